@@ -1,0 +1,320 @@
+Namespace Data
+Partial Module BatchRunner
+    ''' <summary>
+    ''' Opens the ReportExtraColumnS table under the lock chosen by mode and retries while it is
+    ''' held. Returns True once it is open and ordered. Returns False when a round of tries runs out
+    ''' and askUser is False, or when any exception is thrown.
+    ''' </summary>
+    Public Function ProcessPrimaryBatch3(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
+
+        Try
+            ' Cleared first so the Catch block can tell whether this call got as far as holding an
+            ' area.
+            PrimaryBatchIndex = 0
+
+            Dim cont As Integer = 0
+            ' The mode picks the lock: a match with string 70 opens for appending, anything else
+            ' opens for reading. Both branches keep the same retry rules.
+            If mode = Resources2.StringTable.GetString2(70) Then
+                ' The loop repeats while the lock call returns True, so True means the table could
+                ' not be taken yet. There is no pause between tries.
+                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnS, PrimaryBatchIndex, Resources2.StringTable.GetString2(1265114), "", 0)
+                    cont += 1
+                    ' cont counts failed tries, so the limit is passed on try _maxFailures + 1.
+                    ' With _maxFailures at 3, the log entry and prompt come after the fourth
+                    ' failure.
+                    If cont > _maxFailures Then
+                        AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnS + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
+                        ' Resetting the count gives each Retry a full fresh round of tries before
+                        ' the next log entry and prompt.
+                        cont = 0
+                        ' With askUser the style adds OkCancel (1) and YesNo (4) into 5, which is
+                        ' RetryCancel, plus Critical (16) and Question (32) into 48, the
+                        ' exclamation icon, for a total of 53. Retry matches no Case, so the loop
+                        ' tries again. Cancel closes every area and ends the program.
+                        If askUser Then
+                            Select QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnS, CType(MsgBoxStyle.OkCancel + MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, MsgBoxStyle), Resources2.StringTable.GetString2(1720))
+                                Case MsgBoxResult.Cancel
+                                    ' All areas are closed, not only this one, before the program
+                                    ' is ended.
+                                    Apollo.ApolloAPI.sx_CloseAll()
+                                    AmountTools.AppHelpers.ExitApplication(False, "")
+                            End Select
+                        Else
+                            ' Without askUser the caller gets False after the first full round.
+                            ' Nothing is shown on screen; the failure is only in the log.
+                            Return False
+                        End If
+                    End If
+                End While
+            Else
+                ' Read branch; it counts, logs, prompts and gives up exactly like the append
+                ' branch.
+                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnS, PrimaryBatchIndex, Resources2.StringTable.GetString2(1265114), "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnS + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
+                        cont = 0
+                        If askUser Then
+                            Select QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnS, CType(MsgBoxStyle.OkCancel + MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, MsgBoxStyle), Resources2.StringTable.GetString2(1720))
+                                Case MsgBoxResult.Cancel
+                                    Apollo.ApolloAPI.sx_CloseAll()
+                                    AmountTools.AppHelpers.ExitApplication(False, "")
+                            End Select
+                        Else
+                            Return False
+                        End If
+                    End If
+                End While
+            End If
+            ' The order is set only after the loop ends with the table held. It uses the tag named
+            ' by string 30350, which all five functions share.
+            Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
+        Catch ex As Exception
+            ' A value above zero means this attempt left an area behind, so it is closed and the
+            ' field goes back to zero, the mark for not open.
+            If PrimaryBatchIndex > 0 Then
+                Apollo.ApolloAPI.sx_Close()
+                PrimaryBatchIndex = 0
+            End If
+            Return False
+        End Try
+
+        Return True
+
+    End Function
+    ''' <summary>
+    ''' Same steps as ProcessPrimaryBatch3 for ReportExtraColumnAA, tracked in SecondaryBatchIndex.
+    ''' It returns True only when the table is open and ordered.
+    ''' </summary>
+    Public Function ProcessSecondaryBatch(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
+
+        Try
+            SecondaryBatchIndex = 0
+
+            Dim cont As Integer = 0
+            If mode = Resources2.StringTable.GetString2(70) Then
+                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnAA, SecondaryBatchIndex, Resources2.StringTable.GetString2(1265124), "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAA + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
+                        cont = 0
+                        If askUser Then
+                            Select QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAA, CType(MsgBoxStyle.OkCancel + MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, MsgBoxStyle), Resources2.StringTable.GetString2(1720))
+                                Case MsgBoxResult.Cancel
+                                    Apollo.ApolloAPI.sx_CloseAll()
+                                    AmountTools.AppHelpers.ExitApplication(False, "")
+                            End Select
+                        Else
+                            Return False
+                        End If
+                    End If
+                End While
+            Else
+                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnAA, SecondaryBatchIndex, Resources2.StringTable.GetString2(1265124), "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAA + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
+                        cont = 0
+                        If askUser Then
+                            Select QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAA, CType(MsgBoxStyle.OkCancel + MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, MsgBoxStyle), Resources2.StringTable.GetString2(1720))
+                                Case MsgBoxResult.Cancel
+                                    Apollo.ApolloAPI.sx_CloseAll()
+                                    AmountTools.AppHelpers.ExitApplication(False, "")
+                            End Select
+                        Else
+                            Return False
+                        End If
+                    End If
+                End While
+            End If
+            ' Reached only once the table is held.
+            Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
+        Catch ex As Exception
+            ' Closes only an area this call left open.
+            If SecondaryBatchIndex > 0 Then
+                Apollo.ApolloAPI.sx_Close()
+                SecondaryBatchIndex = 0
+            End If
+            Return False
+        End Try
+
+        Return True
+
+    End Function
+    ''' <summary>
+    ''' Same steps for ReportExtraColumnAB, tracked in Setting53. It returns False on a silent
+    ''' give-up or any exception.
+    ''' </summary>
+    Public Function ProcessTertiaryBatch3(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
+
+        Try
+            Setting53 = 0
+
+            Dim cont As Integer = 0
+            If mode = Resources2.StringTable.GetString2(70) Then
+                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnAB, Setting53, Resources2.StringTable.GetString2(1265134), "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAB + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
+                        cont = 0
+                        If askUser Then
+                            Select QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAB, CType(MsgBoxStyle.OkCancel + MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, MsgBoxStyle), Resources2.StringTable.GetString2(1720))
+                                Case MsgBoxResult.Cancel
+                                    Apollo.ApolloAPI.sx_CloseAll()
+                                    AmountTools.AppHelpers.ExitApplication(False, "")
+                            End Select
+                        Else
+                            Return False
+                        End If
+                    End If
+                End While
+            Else
+                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnAB, Setting53, Resources2.StringTable.GetString2(1265134), "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAB + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
+                        cont = 0
+                        If askUser Then
+                            Select QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAB, CType(MsgBoxStyle.OkCancel + MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, MsgBoxStyle), Resources2.StringTable.GetString2(1720))
+                                Case MsgBoxResult.Cancel
+                                    Apollo.ApolloAPI.sx_CloseAll()
+                                    AmountTools.AppHelpers.ExitApplication(False, "")
+                            End Select
+                        Else
+                            Return False
+                        End If
+                    End If
+                End While
+            End If
+            ' Reached only once the table is held.
+            Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
+        Catch ex As Exception
+            ' Closes only an area this call left open.
+            If Setting53 > 0 Then
+                Apollo.ApolloAPI.sx_Close()
+                Setting53 = 0
+            End If
+            Return False
+        End Try
+
+        Return True
+
+    End Function
+    ''' <summary>
+    ''' Same steps for ReportExtraColumnAE, tracked in QuaternaryBatchIndex.
+    ''' </summary>
+    Public Function ProcessQuaternaryBatch3(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
+
+        Try
+            QuaternaryBatchIndex = 0
+
+            Dim cont As Integer = 0
+            If mode = Resources2.StringTable.GetString2(70) Then
+                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnAE, QuaternaryBatchIndex, Resources2.StringTable.GetString2(699142), "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAE + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
+                        cont = 0
+                        If askUser Then
+                            Select QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAE, CType(MsgBoxStyle.OkCancel + MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, MsgBoxStyle), Resources2.StringTable.GetString2(1720))
+                                Case MsgBoxResult.Cancel
+                                    Apollo.ApolloAPI.sx_CloseAll()
+                                    AmountTools.AppHelpers.ExitApplication(False, "")
+                            End Select
+                        Else
+                            Return False
+                        End If
+                    End If
+                End While
+            Else
+                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnAE, QuaternaryBatchIndex, Resources2.StringTable.GetString2(699142), "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAE + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
+                        cont = 0
+                        If askUser Then
+                            Select QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAE, CType(MsgBoxStyle.OkCancel + MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, MsgBoxStyle), Resources2.StringTable.GetString2(1720))
+                                Case MsgBoxResult.Cancel
+                                    Apollo.ApolloAPI.sx_CloseAll()
+                                    AmountTools.AppHelpers.ExitApplication(False, "")
+                            End Select
+                        Else
+                            Return False
+                        End If
+                    End If
+                End While
+            End If
+            Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
+        Catch ex As Exception
+            ' Closes only an area this call left open.
+            If QuaternaryBatchIndex > 0 Then
+                Apollo.ApolloAPI.sx_Close()
+                QuaternaryBatchIndex = 0
+            End If
+            Return False
+        End Try
+
+        Return True
+
+    End Function
+    ''' <summary>
+    ''' Same steps for ReportExtraColumnAD, tracked in QuinaryBatchIndex.
+    ''' </summary>
+    Public Function ProcessQuinaryBatch3(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
+
+        Try
+            QuinaryBatchIndex = 0
+
+            Dim cont As Integer = 0
+            If mode = Resources2.StringTable.GetString2(70) Then
+                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnAD, QuinaryBatchIndex, Resources2.StringTable.GetString2(699152), "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAD + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
+                        cont = 0
+                        If askUser Then
+                            Select QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAD, CType(MsgBoxStyle.OkCancel + MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, MsgBoxStyle), Resources2.StringTable.GetString2(1720))
+                                Case MsgBoxResult.Cancel
+                                    Apollo.ApolloAPI.sx_CloseAll()
+                                    AmountTools.AppHelpers.ExitApplication(False, "")
+                            End Select
+                        Else
+                            Return False
+                        End If
+                    End If
+                End While
+            Else
+                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnAD, QuinaryBatchIndex, Resources2.StringTable.GetString2(699152), "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAD + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
+                        cont = 0
+                        If askUser Then
+                            Select QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAD, CType(MsgBoxStyle.OkCancel + MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, MsgBoxStyle), Resources2.StringTable.GetString2(1720))
+                                Case MsgBoxResult.Cancel
+                                    Apollo.ApolloAPI.sx_CloseAll()
+                                    AmountTools.AppHelpers.ExitApplication(False, "")
+                            End Select
+                        Else
+                            Return False
+                        End If
+                    End If
+                End While
+            End If
+            Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
+        Catch ex As Exception
+            ' Closes only an area this call left open.
+            If QuinaryBatchIndex > 0 Then
+                Apollo.ApolloAPI.sx_Close()
+                QuinaryBatchIndex = 0
+            End If
+            Return False
+        End Try
+
+        Return True
+
+    End Function
+
+End Module
+End Namespace

@@ -1,0 +1,368 @@
+Namespace Data
+Partial Module BatchRunner
+    ''' <summary>
+    ''' One state field per lock routine, from One for receipts in RunPrimaryBatch to Seven for the
+    ''' cash register counter in RunSeptenaryBatch. Each routine resets and passes only its own
+    ''' field.
+    ''' </summary>
+    Public BlockCursorOne As Int16
+    Public BlockCursorFive As Int16
+    Public BlockCursorSeven As Int16
+
+    ''' <summary>
+    ''' Takes the receipts lock file either for append (mode "ULock") or for read, keeping its state
+    ''' in BlockCursorOne. Returns False only when showPrompt is False and the retry count passes
+    ''' _maxFailures. Every other path returns True.
+    ''' </summary>
+    Public Function RunPrimaryBatch(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
+        Try
+            ' Cleared before the attempts start so that no value left by an earlier call is passed
+            ' to the lock routine.
+            BlockCursorOne = 0
+
+            Dim cont As Int32 = 0
+            ' Only the exact string "ULock" selects the append path. The default empty mode and
+            ' any other value take the read path.
+            If mode = "ULock" Then
+                ' The loop repeats while the call returns True, and each repeat adds one attempt
+                ' to cont.
+                While TryLockFileForAppend(SessionState.AppState.IncassiLockFile, BlockCursorOne, "Lock Documento incassi", "", 0)
+                    cont += 1
+                    ' With _maxFailures = 5, the sixth True result is the first to prompt or fail.
+                    ' Because cont keeps growing, every later True result prompts again.
+                    If cont > _maxFailures Then
+                        If showPrompt = True Then
+                            ' Only Cancel ends the program. Any other answer goes back to the loop
+                            ' for another attempt.
+                            If QuickMastro.MsgBoxOverrides.MsgBox("Sembra esserci qualcuno occupato con la modifica di un Documento.." & vbCrLf & SessionState.AppState.IncassiLockFile, vbCritical + vbYesNo + vbOKCancel + vbQuestion, "Attenzione") = vbCancel Then
+                                ' Apollo areas are closed first so nothing stays open when the
+                                ' application exits.
+                                Apollo.ApolloAPI.sx_CloseAll()
+                                AmountTools.AppHelpers.ExitApplication(False, "")
+                            End If
+                        Else
+                            ' Without a prompt the routine gives up here, and the caller must
+                            ' handle the lock not being obtained.
+                            Return False
+                        End If
+                    End If
+                End While
+            Else
+                ' Same retry and prompt rules as the append branch, using TryLockFileForRead.
+                While TryLockFileForRead(SessionState.AppState.IncassiLockFile, BlockCursorOne, "Lock Documento incassi", "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        If showPrompt = True Then
+                            If QuickMastro.MsgBoxOverrides.MsgBox("Sembra esserci qualcuno occupato con la modifica di un Documento.." & vbCrLf & SessionState.AppState.IncassiLockFile, vbCritical + vbYesNo + vbOKCancel + vbQuestion, "Attenzione") = vbCancel Then
+                                Apollo.ApolloAPI.sx_CloseAll()
+                                AmountTools.AppHelpers.ExitApplication(False, "")
+                            End If
+                        Else
+                            Return False
+                        End If
+                    End If
+                End While
+            End If
+            ' Reached after either loop ends. Only the False return skips it.
+            Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
+
+
+        Catch ex As Exception
+
+        End Try
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Same rules as RunPrimaryBatch, applied to the document numbering lock file and
+    ''' BlockCursorTwo.
+    ''' </summary>
+    Public Function RunSecondaryBatch2(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
+        Try
+            BlockCursorTwo = 0
+            Dim cont As Int32 = 0
+            If mode = "ULock" Then
+                ' The loop repeats while the call returns True. Past _maxFailures it prompts on
+                ' every attempt or returns False.
+                While TryLockFileForAppend(SessionState.AppState.NextNumeroLockFile, BlockCursorTwo, "Lock next_Numero", "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        If showPrompt = True Then
+                            If QuickMastro.MsgBoxOverrides.MsgBox("Sembra esserci qualcuno occupato con la modifica di un Documento.." & vbCrLf & SessionState.AppState.NextNumeroLockFile, vbCritical + vbYesNo + vbOKCancel + vbQuestion, "Attenzione") = vbCancel Then
+                                Apollo.ApolloAPI.sx_CloseAll()
+                                AmountTools.AppHelpers.ExitApplication(False, "")
+                            End If
+                        Else
+                            Return False
+                        End If
+                    End If
+                End While
+            Else
+                While TryLockFileForRead(SessionState.AppState.NextNumeroLockFile, BlockCursorTwo, "Lock next_Numero", "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        If showPrompt = True Then
+                            If QuickMastro.MsgBoxOverrides.MsgBox("Sembra esserci qualcuno occupato con la modifica di un Documento.." & vbCrLf & SessionState.AppState.NextNumeroLockFile, vbCritical + vbYesNo + vbOKCancel + vbQuestion, "Attenzione") = vbCancel Then
+                                Apollo.ApolloAPI.sx_CloseAll()
+                                AmountTools.AppHelpers.ExitApplication(False, "")
+                            End If
+                        Else
+                            Return False
+                        End If
+                    End If
+                End While
+            End If
+            Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
+
+
+        Catch ex As Exception
+
+        End Try
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Same rules as RunPrimaryBatch, applied to the series lock file and BlockCursorThree.
+    ''' </summary>
+    Public Function RunTertiaryBatch2(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
+        Try
+            BlockCursorThree = 0
+
+            Dim cont As Int32 = 0
+            If mode = "ULock" Then
+                ' The loop repeats while the call returns True. Past _maxFailures it prompts on
+                ' every attempt or returns False.
+                While TryLockFileForAppend(SessionState.AppState.TabSerieLockFile, BlockCursorThree, "Lock TabSerie", "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        If showPrompt = True Then
+                            If QuickMastro.MsgBoxOverrides.MsgBox("Sembra esserci qualcuno occupato con la modifica di un Documento.." & vbCrLf & SessionState.AppState.TabSerieLockFile, vbCritical + vbYesNo + vbOKCancel + vbQuestion, "Attenzione") = vbCancel Then
+                                Apollo.ApolloAPI.sx_CloseAll()
+                                AmountTools.AppHelpers.ExitApplication(False, "")
+                            End If
+                        Else
+                            Return False
+                        End If
+                    End If
+                End While
+            Else
+                While TryLockFileForRead(SessionState.AppState.TabSerieLockFile, BlockCursorThree, "Lock TabSerie", "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        If showPrompt = True Then
+                            If QuickMastro.MsgBoxOverrides.MsgBox("Sembra esserci qualcuno occupato con la modifica di un Documento.." & vbCrLf & SessionState.AppState.TabSerieLockFile, vbCritical + vbYesNo + vbOKCancel + vbQuestion, "Attenzione") = vbCancel Then
+                                Apollo.ApolloAPI.sx_CloseAll()
+                                AmountTools.AppHelpers.ExitApplication(False, "")
+                            End If
+                        Else
+                            Return False
+                        End If
+                    End If
+                End While
+            End If
+            Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
+
+
+        Catch ex As Exception
+
+        End Try
+        Return True
+    End Function
+    ''' <summary>
+    ''' Same rules as RunPrimaryBatch, applied to the status lock file and BlockCursorFour.
+    ''' </summary>
+    Public Function RunQuaternaryBatch(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
+        Try
+            BlockCursorFour = 0
+
+            Dim cont As Int32 = 0
+            If mode = "ULock" Then
+                ' The loop repeats while the call returns True. Past _maxFailures it prompts on
+                ' every attempt or returns False.
+                While TryLockFileForAppend(SessionState.AppState.StatusLockFile, BlockCursorFour, "Lock STATUS", "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        If showPrompt = True Then
+                            If QuickMastro.MsgBoxOverrides.MsgBox("Sembra esserci qualcuno occupato con la modifica di un Documento.." & vbCrLf & SessionState.AppState.StatusLockFile, vbCritical + vbYesNo + vbOKCancel + vbQuestion, "Attenzione") = vbCancel Then
+                                Apollo.ApolloAPI.sx_CloseAll()
+                                AmountTools.AppHelpers.ExitApplication(False, "")
+                            End If
+                        Else
+                            Return False
+                        End If
+
+                    End If
+                End While
+            Else
+                While TryLockFileForRead(SessionState.AppState.StatusLockFile, BlockCursorFour, "Lock STATUS", "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        If showPrompt = True Then
+                            If QuickMastro.MsgBoxOverrides.MsgBox("Sembra esserci qualcuno occupato con la modifica di un Documento.." & vbCrLf & SessionState.AppState.StatusLockFile, vbCritical + vbYesNo + vbOKCancel + vbQuestion, "Attenzione") = vbCancel Then
+                                Apollo.ApolloAPI.sx_CloseAll()
+                                AmountTools.AppHelpers.ExitApplication(False, "")
+                            End If
+                        Else
+                            Return False
+                        End If
+                    End If
+                End While
+            End If
+            Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
+
+
+        Catch ex As Exception
+
+        End Try
+        Return True
+    End Function
+    ''' <summary>
+    ''' Same rules as RunPrimaryBatch, applied to the customer payments lock file and
+    ''' BlockCursorFive.
+    ''' </summary>
+    Public Function RunQuinaryBatch(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
+        Try
+            BlockCursorFive = 0
+
+            Dim cont As Int32 = 0
+            If mode = "ULock" Then
+                ' The loop repeats while the call returns True. Past _maxFailures it prompts on
+                ' every attempt or returns False.
+                While TryLockFileForAppend(SessionState.AppState.CliPagamesLockFile, BlockCursorFive, "Lock Cli_Pagames", "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        If showPrompt = True Then
+                            If QuickMastro.MsgBoxOverrides.MsgBox("Sembra esserci qualcuno occupato con la modifica di un Documento.." & vbCrLf & SessionState.AppState.CliPagamesLockFile, vbCritical + vbYesNo + vbOKCancel + vbQuestion, "Attenzione") = vbCancel Then
+                                Apollo.ApolloAPI.sx_CloseAll()
+                                AmountTools.AppHelpers.ExitApplication(False, "")
+                            End If
+                        Else
+                            Return False
+                        End If
+
+                    End If
+                End While
+            Else
+                While TryLockFileForRead(SessionState.AppState.CliPagamesLockFile, BlockCursorFive, "Lock Cli_Pagames", "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        If showPrompt = True Then
+                            If QuickMastro.MsgBoxOverrides.MsgBox("Sembra esserci qualcuno occupato con la modifica di un Documento.." & vbCrLf & SessionState.AppState.CliPagamesLockFile, vbCritical + vbYesNo + vbOKCancel + vbQuestion, "Attenzione") = vbCancel Then
+                                Apollo.ApolloAPI.sx_CloseAll()
+                                AmountTools.AppHelpers.ExitApplication(False, "")
+                            End If
+                        Else
+                            Return False
+                        End If
+                    End If
+                End While
+            End If
+            Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
+
+
+        Catch ex As Exception
+
+        End Try
+        Return True
+    End Function
+    ''' <summary>
+    ''' Same rules as RunPrimaryBatch, applied to the ledgers lock file and BlockCursorSix.
+    ''' </summary>
+    Public Function RunSenaryBatch(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
+        Try
+            BlockCursorSix = 0
+
+            Dim cont As Int32 = 0
+            If mode = "ULock" Then
+                ' The loop repeats while the call returns True. Past _maxFailures it prompts on
+                ' every attempt or returns False.
+                While TryLockFileForAppend(SessionState.AppState.MastriniLockFile, BlockCursorSix, "Lock Mastrini", "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        If showPrompt = True Then
+                            If QuickMastro.MsgBoxOverrides.MsgBox("Sembra esserci qualcuno occupato con la modifica di un Documento.." & vbCrLf & SessionState.AppState.MastriniLockFile, vbCritical + vbYesNo + vbOKCancel + vbQuestion, "Attenzione") = vbCancel Then
+                                Apollo.ApolloAPI.sx_CloseAll()
+                                AmountTools.AppHelpers.ExitApplication(False, "")
+                            End If
+                        Else
+                            Return False
+                        End If
+                    End If
+                End While
+            Else
+                While TryLockFileForRead(SessionState.AppState.MastriniLockFile, BlockCursorSix, "Lock Mastrini", "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        If showPrompt = True Then
+                            If QuickMastro.MsgBoxOverrides.MsgBox("Sembra esserci qualcuno occupato con la modifica di un Documento.." & vbCrLf & SessionState.AppState.MastriniLockFile, vbCritical + vbYesNo + vbOKCancel + vbQuestion, "Attenzione") = vbCancel Then
+                                Apollo.ApolloAPI.sx_CloseAll()
+                                AmountTools.AppHelpers.ExitApplication(False, "")
+                            End If
+                        Else
+                            Return False
+                        End If
+                    End If
+                End While
+            End If
+            Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
+
+
+        Catch ex As Exception
+
+        End Try
+        Return True
+    End Function
+    ''' <summary>
+    ''' Same rules as RunPrimaryBatch, applied to the cash register counter lock file and
+    ''' BlockCursorSeven.
+    ''' </summary>
+    Public Function RunSeptenaryBatch(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
+        Try
+            BlockCursorSeven = 0
+
+            Dim cont As Int32 = 0
+            If mode = "ULock" Then
+                ' The loop repeats while the call returns True. Past _maxFailures it prompts on
+                ' every attempt or returns False.
+                While TryLockFileForAppend(SessionState.AppState.ProgressivoGestCassaLockFile, BlockCursorSeven, "Lock ProgressivoGestCassa", "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        If showPrompt = True Then
+                            If QuickMastro.MsgBoxOverrides.MsgBox("Sembra esserci qualcuno occupato con la modifica di un Documento.." & vbCrLf & SessionState.AppState.ProgressivoGestCassaLockFile, vbCritical + vbYesNo + vbOKCancel + vbQuestion, "Attenzione") = vbCancel Then
+                                Apollo.ApolloAPI.sx_CloseAll()
+                                AmountTools.AppHelpers.ExitApplication(False, "")
+                            End If
+
+                        Else
+                            Return False
+                        End If
+
+                    End If
+                End While
+            Else
+                While TryLockFileForRead(SessionState.AppState.ProgressivoGestCassaLockFile, BlockCursorSeven, "Lock ProgressivoGestCassa", "", 0)
+                    cont += 1
+                    If cont > _maxFailures Then
+                        If showPrompt = True Then
+                            If QuickMastro.MsgBoxOverrides.MsgBox("Sembra esserci qualcuno occupato con la modifica di un Documento.." & vbCrLf & SessionState.AppState.ProgressivoGestCassaLockFile, vbCritical + vbYesNo + vbOKCancel + vbQuestion, "Attenzione") = vbCancel Then
+                                Apollo.ApolloAPI.sx_CloseAll()
+                                AmountTools.AppHelpers.ExitApplication(False, "")
+                            End If
+                        Else
+                            Return False
+                        End If
+
+                    End If
+                End While
+            End If
+            Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
+
+
+        Catch ex As Exception
+
+        End Try
+        Return True
+    End Function
+
+End Module
+End Namespace

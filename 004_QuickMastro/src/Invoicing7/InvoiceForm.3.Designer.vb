@@ -1,0 +1,19 @@
+Namespace Invoicing7
+Partial Class InvoiceForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents Label18 As Label
+    Public WithEvents lblContributi As Label
+    Public WithEvents lblRivalsa As Label
+    Public WithEvents Label19 As Label
+    Public WithEvents WithholdingTaxLabel As Label
+    Public WithEvents lblTotale As Label
+    Public WithEvents VatAmountLabel As Label
+    Public WithEvents Label3 As Label
+    Public WithEvents Label6 As Label
+    Public WithEvents Label10 As Label
+    Public WithEvents Label12 As Label
+    Public WithEvents frameTotFattura As GroupBox
+    Public WithEvents FlexTemp As UC_FLEXGRID.UC_DataGridView
+End Class
+End Namespace

@@ -1,0 +1,58 @@
+Namespace Invoicing7
+Partial Class InvoiceForm
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal Disposing As Boolean)
+        If Disposing Then
+            If Not (_components Is Nothing) Then
+                _components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(Disposing)
+    End Sub
+    Public WithEvents FrameMulti As System.Windows.Forms.GroupBox
+    Public WithEvents cmdAzzera As System.Windows.Forms.Button
+    Public WithEvents cmdAddArticolo As System.Windows.Forms.Button
+    Public WithEvents cmdRiordina As System.Windows.Forms.Button
+    Public WithEvents flexFatture As UC_FLEXGRID.UC_DataGridView
+    Public WithEvents _SSTab_TabPage0 As System.Windows.Forms.TabPage
+    Public WithEvents _SSTab_TabPage1 As System.Windows.Forms.TabPage
+    Public WithEvents ssTAB_FT_CORPO As System.Windows.Forms.TabControl
+    Public WithEvents cmdShowAllegatoCliente As System.Windows.Forms.Button
+    Public WithEvents mskDeskContoExtra As mrTextbox.mrTextbox
+    Public WithEvents chkRicercaEan As System.Windows.Forms.CheckBox
+    Public WithEvents cmdGoogleMapStrada As System.Windows.Forms.Button
+    Public WithEvents cmdNewCliente As System.Windows.Forms.Button
+    Public WithEvents cmdPromemoria As System.Windows.Forms.Button
+    Public WithEvents txtCliente As mrTextbox.mrTextbox
+    Public WithEvents txtPIVA As mrTextbox.mrTextbox
+    Public WithEvents txtCodFiscale As mrTextbox.mrTextbox
+    Public WithEvents mskDeskConto As mrTextbox.mrTextbox
+    Public WithEvents _txtIndirizzo_0 As mrTextbox.mrTextbox
+    Public WithEvents _txtIndirizzo_1 As mrTextbox.mrTextbox
+    Public WithEvents _txtIndirizzo_2 As mrTextbox.mrTextbox
+    Public WithEvents lblConto As System.Windows.Forms.Label
+    Public WithEvents Label13 As System.Windows.Forms.Label
+    Public WithEvents Label14 As System.Windows.Forms.Label
+    Public WithEvents Label11 As System.Windows.Forms.Label
+    Public WithEvents frameClifornitore As System.Windows.Forms.Panel
+    Public WithEvents _ssTabIntesta_TabPage0 As System.Windows.Forms.TabPage
+    Public WithEvents cmbSelDestinatario As System.Windows.Forms.ComboBox
+    Public WithEvents cmdMappaSpedizione As System.Windows.Forms.Button
+    Public WithEvents txtDestina0 As mrTextbox.mrTextbox
+    Public WithEvents txtIndirizzoDesti0 As mrTextbox.mrTextbox
+    Public WithEvents txtIndirizzoDesti1 As mrTextbox.mrTextbox
+    Public WithEvents txtIndirizzoDesti2 As mrTextbox.mrTextbox
+    Public WithEvents txtDestina1 As mrTextbox.mrTextbox
+    Public WithEvents txtID_Desti As mrTextbox.mrTextbox
+    Public WithEvents Label56 As System.Windows.Forms.Label
+    Public WithEvents Label55 As System.Windows.Forms.Label
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents Label27 As System.Windows.Forms.Label
+    Public WithEvents FrameDestinatario As System.Windows.Forms.Panel
+    Public WithEvents _ssTabIntesta_TabPage1 As System.Windows.Forms.TabPage
+    Public WithEvents ssTAB_FT_HEADER As System.Windows.Forms.TabControl
+End Class
+End Namespace

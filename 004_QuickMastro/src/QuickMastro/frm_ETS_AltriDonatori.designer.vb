@@ -1,0 +1,2500 @@
+Namespace QuickMastro
+Partial Class frm_ETS_AltriDonatori
+    Inherits System.Windows.Forms.Form
+
+    'NOTA: la procedura che segue è richiesta da Progettazione Windows Form
+    'Può essere modificata in Progettazione Windows Form.  
+    'Non modificarla nell'editor del codice.
+    <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me._components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_ETS_AltriDonatori))
+        Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle5 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle6 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Me.TabControlMenu = New System.Windows.Forms.TabControl()
+        Me.TabPageMenuSoci = New System.Windows.Forms.TabPage()
+        Me.btnExit = New CButtonLib.CButton()
+        Me.cmbAbbonamentoFiltro = New System.Windows.Forms.ComboBox()
+        Me.Label38 = New System.Windows.Forms.Label()
+        Me.btnStampa = New CButtonLib.CButton()
+        Me.chkIncludiDimessi = New System.Windows.Forms.CheckBox()
+        Me.cmbTipologiaFiltro = New System.Windows.Forms.ComboBox()
+        Me.Label20 = New System.Windows.Forms.Label()
+        Me.btnFiltra = New CButtonLib.CButton()
+        Me.txtFiltroTesto = New mrTextbox.mrTextbox()
+        Me.gridLista = New UC_FLEXGRID.UC_DataGridView()
+        Me.TabPageMenuAnagrafica = New System.Windows.Forms.TabPage()
+        Me.Label17 = New System.Windows.Forms.Label()
+        Me.TabControlAdditional = New System.Windows.Forms.TabControl()
+        Me.TabPageIndi = New System.Windows.Forms.TabPage()
+        Me.txtCAP = New mrTextbox.mrTextbox()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.txtStato = New mrTextbox.mrTextbox()
+        Me.Label14 = New System.Windows.Forms.Label()
+        Me.txtProvincia = New mrTextbox.mrTextbox()
+        Me.Label13 = New System.Windows.Forms.Label()
+        Me.txtCitta = New mrTextbox.mrTextbox()
+        Me.Label12 = New System.Windows.Forms.Label()
+        Me.txtIndirizzo = New mrTextbox.mrTextbox()
+        Me.Label11 = New System.Windows.Forms.Label()
+        Me.TabPageAna = New System.Windows.Forms.TabPage()
+        Me.DTP_DOB = New mrTextbox.mrTextbox()
+        Me.btnCreaCodFiscale = New CButtonLib.CButton()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.rbMaschio = New System.Windows.Forms.RadioButton()
+        Me.RBFemmina = New System.Windows.Forms.RadioButton()
+        Me.txtPOB = New mrTextbox.mrTextbox()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.txtSOB = New mrTextbox.mrTextbox()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.txtCOB = New mrTextbox.mrTextbox()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.TabPageDocu = New System.Windows.Forms.TabPage()
+        Me.GroupBox3 = New System.Windows.Forms.GroupBox()
+        Me.btnCertificato1 = New CButtonLib.CButton()
+        Me.btnCertificato2 = New CButtonLib.CButton()
+        Me.btnShowAlleg2 = New CButtonLib.CButton()
+        Me.DTPAllegato1 = New mrTextbox.mrTextbox()
+        Me.DTPAllegato2 = New mrTextbox.mrTextbox()
+        Me.chkPromemoria1 = New System.Windows.Forms.CheckBox()
+        Me.chkPromemoria2 = New System.Windows.Forms.CheckBox()
+        Me.btnShowAlleg1 = New CButtonLib.CButton()
+        Me.TabPageNote = New System.Windows.Forms.TabPage()
+        Me.txtNote = New System.Windows.Forms.TextBox()
+        Me.Label19 = New System.Windows.Forms.Label()
+        Me.TabPageMailing = New System.Windows.Forms.TabPage()
+        Me.chkAutorizzaSMS = New System.Windows.Forms.CheckBox()
+        Me.chkAutorizzaEMAIL = New System.Windows.Forms.CheckBox()
+        Me.Label25 = New System.Windows.Forms.Label()
+        Me.txtSMS = New mrTextbox.mrTextbox()
+        Me.Label23 = New System.Windows.Forms.Label()
+        Me.txtEmailList = New mrTextbox.mrTextbox()
+        Me.Label22 = New System.Windows.Forms.Label()
+        Me.TabPageAbbona = New System.Windows.Forms.TabPage()
+        Me.GB_NewAbb = New System.Windows.Forms.GroupBox()
+        Me.Label39 = New System.Windows.Forms.Label()
+        Me.txtSingolaRataNewAbb = New mrTextbox.mrTextbox()
+        Me.btnSalvaAbbonamento = New CButtonLib.CButton()
+        Me.Label16 = New System.Windows.Forms.Label()
+        Me.Label21 = New System.Windows.Forms.Label()
+        Me.txtNoteNewAbb = New mrTextbox.mrTextbox()
+        Me.Label24 = New System.Windows.Forms.Label()
+        Me.cmbListaAbbonamenti = New System.Windows.Forms.ComboBox()
+        Me.Label30 = New System.Windows.Forms.Label()
+        Me.txtTotaleNewAbb = New mrTextbox.mrTextbox()
+        Me.DTP_END_NEWABB = New mrTextbox.mrTextbox()
+        Me.DTP_INI_NEWABB = New mrTextbox.mrTextbox()
+        Me.Label29 = New System.Windows.Forms.Label()
+        Me.cmbModPagamento = New System.Windows.Forms.ComboBox()
+        Me.Label27 = New System.Windows.Forms.Label()
+        Me.gridAbbonamenti = New UC_FLEXGRID.UC_DataGridView()
+        Me.GB_ABBONAMENTI = New System.Windows.Forms.GroupBox()
+        Me.chkRecesso = New System.Windows.Forms.CheckBox()
+        Me.btnEliminaRecord = New CButtonLib.CButton()
+        Me.cmbTipologia = New System.Windows.Forms.ComboBox()
+        Me.Label18 = New System.Windows.Forms.Label()
+        Me.btnAnnulla = New CButtonLib.CButton()
+        Me.DTP_FineIscrizione = New mrTextbox.mrTextbox()
+        Me.btnSalva = New CButtonLib.CButton()
+        Me.DTP_InizioIscrizione = New mrTextbox.mrTextbox()
+        Me.Label15 = New System.Windows.Forms.Label()
+        Me.txtEmail = New mrTextbox.mrTextbox()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.txtTelefono = New mrTextbox.mrTextbox()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.txtCodiceFiscale = New mrTextbox.mrTextbox()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.txtNome = New mrTextbox.mrTextbox()
+        Me.txtCognome = New mrTextbox.mrTextbox()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.cmdCercaCF = New CButtonLib.CButton()
+        Me.TabPageCancella = New System.Windows.Forms.TabPage()
+        Me.btnDeleteRecords = New CButtonLib.CButton()
+        Me.txtEndID = New mrTextbox.mrTextbox()
+        Me.Label26 = New System.Windows.Forms.Label()
+        Me.txtStartID = New mrTextbox.mrTextbox()
+        Me.Label28 = New System.Windows.Forms.Label()
+        Me.TabControlMenu.SuspendLayout()
+        Me.TabPageMenuSoci.SuspendLayout()
+        CType(Me.gridLista, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TabPageMenuAnagrafica.SuspendLayout()
+        Me.TabControlAdditional.SuspendLayout()
+        Me.TabPageIndi.SuspendLayout()
+        Me.TabPageAna.SuspendLayout()
+        Me.GroupBox1.SuspendLayout()
+        Me.TabPageDocu.SuspendLayout()
+        Me.GroupBox3.SuspendLayout()
+        Me.TabPageNote.SuspendLayout()
+        Me.TabPageMailing.SuspendLayout()
+        Me.TabPageAbbona.SuspendLayout()
+        Me.GB_NewAbb.SuspendLayout()
+        CType(Me.gridAbbonamenti, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TabPageCancella.SuspendLayout()
+        Me.SuspendLayout()
+        'TabControlMenu
+        Me.TabControlMenu.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TabControlMenu.Controls.Add(Me.TabPageMenuSoci)
+        Me.TabControlMenu.Controls.Add(Me.TabPageMenuAnagrafica)
+        Me.TabControlMenu.Controls.Add(Me.TabPageCancella)
+        Me.TabControlMenu.ItemSize = New System.Drawing.Size(62, 28)
+        Me.TabControlMenu.Location = New System.Drawing.Point(2, 3)
+        Me.TabControlMenu.Name = "TabControlMenu"
+        Me.TabControlMenu.SelectedIndex = 0
+        Me.TabControlMenu.Size = New System.Drawing.Size(1020, 550)
+        Me.TabControlMenu.TabIndex = 0
+        'TabPageMenuSoci
+        Me.TabPageMenuSoci.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.TabPageMenuSoci.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TabPageMenuSoci.Controls.Add(Me.btnExit)
+        Me.TabPageMenuSoci.Controls.Add(Me.cmbAbbonamentoFiltro)
+        Me.TabPageMenuSoci.Controls.Add(Me.Label38)
+        Me.TabPageMenuSoci.Controls.Add(Me.btnStampa)
+        Me.TabPageMenuSoci.Controls.Add(Me.chkIncludiDimessi)
+        Me.TabPageMenuSoci.Controls.Add(Me.cmbTipologiaFiltro)
+        Me.TabPageMenuSoci.Controls.Add(Me.Label20)
+        Me.TabPageMenuSoci.Controls.Add(Me.btnFiltra)
+        Me.TabPageMenuSoci.Controls.Add(Me.txtFiltroTesto)
+        Me.TabPageMenuSoci.Controls.Add(Me.gridLista)
+        Me.TabPageMenuSoci.Location = New System.Drawing.Point(4, 32)
+        Me.TabPageMenuSoci.Name = "TabPageMenuSoci"
+        Me.TabPageMenuSoci.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabPageMenuSoci.Size = New System.Drawing.Size(1012, 514)
+        Me.TabPageMenuSoci.TabIndex = 0
+        Me.TabPageMenuSoci.Text = "     ELENCO SOCI     "
+        'btnExit
+        Me.btnExit.BorderColor = System.Drawing.Color.Silver
+        Me.btnExit.ColorFillSolid = System.Drawing.Color.White
+        Me.btnExit.Corners.All = CType(3, Short)
+        Me.btnExit.Corners.LowerLeft = CType(3, Short)
+        Me.btnExit.Corners.LowerRight = CType(3, Short)
+        Me.btnExit.Corners.UpperLeft = CType(3, Short)
+        Me.btnExit.Corners.UpperRight = CType(3, Short)
+        Me.btnExit.DesignerSelected = False
+        Me.btnExit.FillType = CButtonLib.CButton.eFillType.Solid
+        Me.btnExit.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnExit.ForeColor = System.Drawing.Color.Black
+        Me.btnExit.Image = CType(resources.GetObject("btnExit.Image"), System.Drawing.Image)
+        Me.btnExit.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnExit.ImageIndex = 0
+        Me.btnExit.Location = New System.Drawing.Point(6, 11)
+        Me.btnExit.Name = "btnExit"
+        Me.btnExit.Size = New System.Drawing.Size(68, 28)
+        Me.btnExit.TabIndex = 283
+        Me.btnExit.Text = "Esci"
+        Me.btnExit.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.btnExit.TextShadow = System.Drawing.Color.Black
+        Me.btnExit.TextShadowShow = False
+        'cmbAbbonamentoFiltro
+        Me.cmbAbbonamentoFiltro.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbAbbonamentoFiltro.Font = New System.Drawing.Font("Tahoma", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbAbbonamentoFiltro.FormattingEnabled = True
+        Me.cmbAbbonamentoFiltro.Location = New System.Drawing.Point(312, 19)
+        Me.cmbAbbonamentoFiltro.Name = "cmbAbbonamentoFiltro"
+        Me.cmbAbbonamentoFiltro.Size = New System.Drawing.Size(191, 20)
+        Me.cmbAbbonamentoFiltro.TabIndex = 244
+        'Label38
+        Me.Label38.AutoSize = True
+        Me.Label38.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label38.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label38.Location = New System.Drawing.Point(309, 3)
+        Me.Label38.Name = "Label38"
+        Me.Label38.Size = New System.Drawing.Size(73, 13)
+        Me.Label38.TabIndex = 245
+        Me.Label38.Text = "Abbonamento"
+        'btnStampa
+        Me.btnStampa.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnStampa.BorderColor = System.Drawing.Color.Silver
+        Me.btnStampa.ColorFillSolid = System.Drawing.Color.White
+        Me.btnStampa.Corners.All = CType(3, Short)
+        Me.btnStampa.Corners.LowerLeft = CType(3, Short)
+        Me.btnStampa.Corners.LowerRight = CType(3, Short)
+        Me.btnStampa.Corners.UpperLeft = CType(3, Short)
+        Me.btnStampa.Corners.UpperRight = CType(3, Short)
+        Me.btnStampa.DesignerSelected = False
+        Me.btnStampa.FillType = CButtonLib.CButton.eFillType.Solid
+        Me.btnStampa.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnStampa.ForeColor = System.Drawing.Color.Black
+        Me.btnStampa.Image = CType(resources.GetObject("btnStampa.Image"), System.Drawing.Image)
+        Me.btnStampa.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnStampa.ImageIndex = 0
+        Me.btnStampa.Location = New System.Drawing.Point(928, 11)
+        Me.btnStampa.Name = "btnStampa"
+        Me.btnStampa.Size = New System.Drawing.Size(68, 28)
+        Me.btnStampa.TabIndex = 23
+        Me.btnStampa.Text = "Stampa"
+        Me.btnStampa.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.btnStampa.TextShadow = System.Drawing.Color.Black
+        Me.btnStampa.TextShadowShow = False
+        'chkIncludiDimessi
+        Me.chkIncludiDimessi.AutoSize = True
+        Me.chkIncludiDimessi.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.chkIncludiDimessi.Location = New System.Drawing.Point(547, 2)
+        Me.chkIncludiDimessi.Name = "chkIncludiDimessi"
+        Me.chkIncludiDimessi.Size = New System.Drawing.Size(62, 17)
+        Me.chkIncludiDimessi.TabIndex = 20
+        Me.chkIncludiDimessi.Text = "Dimessi"
+        Me.chkIncludiDimessi.UseVisualStyleBackColor = True
+        'cmbTipologiaFiltro
+        Me.cmbTipologiaFiltro.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbTipologiaFiltro.Font = New System.Drawing.Font("Tahoma", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbTipologiaFiltro.FormattingEnabled = True
+        Me.cmbTipologiaFiltro.Location = New System.Drawing.Point(100, 19)
+        Me.cmbTipologiaFiltro.Name = "cmbTipologiaFiltro"
+        Me.cmbTipologiaFiltro.Size = New System.Drawing.Size(191, 20)
+        Me.cmbTipologiaFiltro.TabIndex = 18
+        'Label20
+        Me.Label20.AutoSize = True
+        Me.Label20.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label20.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label20.Location = New System.Drawing.Point(97, 3)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Size = New System.Drawing.Size(50, 13)
+        Me.Label20.TabIndex = 19
+        Me.Label20.Text = "Tipologia"
+        'btnFiltra
+        Me.btnFiltra.BorderColor = System.Drawing.Color.Silver
+        Me.btnFiltra.ColorFillSolid = System.Drawing.Color.White
+        Me.btnFiltra.Corners.All = CType(3, Short)
+        Me.btnFiltra.Corners.LowerLeft = CType(3, Short)
+        Me.btnFiltra.Corners.LowerRight = CType(3, Short)
+        Me.btnFiltra.Corners.UpperLeft = CType(3, Short)
+        Me.btnFiltra.Corners.UpperRight = CType(3, Short)
+        Me.btnFiltra.DesignerSelected = False
+        Me.btnFiltra.FillType = CButtonLib.CButton.eFillType.Solid
+        Me.btnFiltra.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnFiltra.ForeColor = System.Drawing.Color.Black
+        Me.btnFiltra.Image = CType(resources.GetObject("btnFiltra.Image"), System.Drawing.Image)
+        Me.btnFiltra.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnFiltra.ImageIndex = 0
+        Me.btnFiltra.Location = New System.Drawing.Point(689, 11)
+        Me.btnFiltra.Name = "btnFiltra"
+        Me.btnFiltra.Size = New System.Drawing.Size(60, 29)
+        Me.btnFiltra.TabIndex = 11
+        Me.btnFiltra.Text = "Filtra"
+        Me.btnFiltra.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.btnFiltra.TextShadow = System.Drawing.Color.Black
+        Me.btnFiltra.TextShadowShow = False
+        'txtFiltroTesto
+        Me.txtFiltroTesto.AllowEmptyDateTextValue = False
+        Me.txtFiltroTesto.AllowNegative = False
+        Me.txtFiltroTesto.AutoTab = False
+        Me.txtFiltroTesto.BorderColor = System.Drawing.Color.Silver
+        Me.txtFiltroTesto.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtFiltroTesto.BP = False
+        Me.txtFiltroTesto.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtFiltroTesto.CMcopy = "&Copia@"
+        Me.txtFiltroTesto.CMcut = "&Taglia@"
+        Me.txtFiltroTesto.CMdel = "&Elimina@"
+        Me.txtFiltroTesto.CMpaste = "&Incolla@"
+        Me.txtFiltroTesto.CtlEnabled = True
+        Me.txtFiltroTesto.DecimalPlaces = 0
+        Me.txtFiltroTesto.DecimalSign = ","
+        Me.txtFiltroTesto.ErrorBeep = False
+        Me.txtFiltroTesto.Flash = False
+        Me.txtFiltroTesto.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.txtFiltroTesto.IsTextToBeSelected = False
+        Me.txtFiltroTesto.Location = New System.Drawing.Point(547, 19)
+        Me.txtFiltroTesto.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtFiltroTesto.MaxLength = 50
+        Me.txtFiltroTesto.MaxNumber = 0L
+        Me.txtFiltroTesto.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtFiltroTesto.MinNumber = 0L
+        Me.txtFiltroTesto.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtFiltroTesto.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtFiltroTesto.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtFiltroTesto.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.txtFiltroTesto.Name = "txtFiltroTesto"
+        Me.txtFiltroTesto.NegativeAllowed = False
+        Me.txtFiltroTesto.NumericEmptyIsNotZero = False
+        Me.txtFiltroTesto.Range = False
+        Me.txtFiltroTesto.RangeMax = 0R
+        Me.txtFiltroTesto.RangeMin = 0R
+        Me.txtFiltroTesto.ShortcutsEnabled = False
+        Me.txtFiltroTesto.ShowCalendar = False
+        Me.txtFiltroTesto.Size = New System.Drawing.Size(135, 20)
+        Me.txtFiltroTesto.TabIndex = 10
+        Me.txtFiltroTesto.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtFiltroTesto.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtFiltroTesto.ValidCharaters = ""
+        Me.txtFiltroTesto.Value = New Date(2024, 8, 22, 13, 28, 30, 158)
+        Me.txtFiltroTesto.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'gridLista
+        Me.gridLista.AllowUserToAddRows = False
+        Me.gridLista.AllowUserToDeleteRows = False
+        Me.gridLista.AllowUserToResizeColumns = False
+        Me.gridLista.AllowUserToResizeRows = False
+        Me.gridLista.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.gridLista.BackColorFixed = System.Drawing.SystemColors.Control
+        Me.gridLista.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.gridLista.CausesValidation = False
+        Me.gridLista.ClipboardCopyMode = System.Windows.Forms.DataGridViewClipboardCopyMode.EnableAlwaysIncludeHeaderText
+        Me.gridLista.ClipSeparators = ""
+        Me.gridLista.ColSel = 0
+        Me.gridLista.ColumCount = 0
+        Me.gridLista.ColumnHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
+        Me.gridLista.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+        Me.gridLista.DecimalSeparator = ","
+        DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle2.BackColor = System.Drawing.SystemColors.Window
+        DataGridViewCellStyle2.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle2.ForeColor = System.Drawing.SystemColors.ControlText
+        DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(209, Byte), Integer), CType(CType(234, Byte), Integer), CType(CType(208, Byte), Integer))
+        DataGridViewCellStyle2.SelectionForeColor = System.Drawing.Color.Black
+        DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.gridLista.DefaultCellStyle = DataGridViewCellStyle2
+        Me.gridLista.EditMode = System.Windows.Forms.DataGridViewEditMode.EditOnKeystroke
+        Me.gridLista.EnableHeadersVisualStyles = False
+        Me.gridLista.ExtendLastCol = False
+        Me.gridLista.FixedCols = 0
+        Me.gridLista.ForeColorFixed = System.Drawing.SystemColors.Control
+        Me.gridLista.GrigliaColor = System.Drawing.Color.WhiteSmoke
+        Me.gridLista.IsNewTable = False
+        Me.gridLista.IsOnHeaderClick_AvvisoRiordina = False
+        Me.gridLista.LeftCol = 0
+        Me.gridLista.Location = New System.Drawing.Point(2, 51)
+        Me.gridLista.Name = "gridLista"
+        Me.gridLista.NextCurrentCol = -1
+        Me.gridLista.NextCurrentRow = -1
+        Me.gridLista.OnEnterGoNextCol = True
+        Me.gridLista.Row = 0
+        Me.gridLista.RowHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
+        DataGridViewCellStyle5.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle5.BackColor = System.Drawing.SystemColors.Control
+        DataGridViewCellStyle5.Font = New System.Drawing.Font("Tahoma", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle5.ForeColor = System.Drawing.SystemColors.Control
+        DataGridViewCellStyle5.SelectionBackColor = System.Drawing.SystemColors.Highlight
+        DataGridViewCellStyle5.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle5.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.gridLista.RowHeadersDefaultCellStyle = DataGridViewCellStyle5
+        Me.gridLista.RowHeadersVisible = False
+        Me.gridLista.RowHeadersWidthSizeMode = System.Windows.Forms.DataGridViewRowHeadersWidthSizeMode.DisableResizing
+        Me.gridLista.RowSel = 0
+        Me.gridLista.ScrollTrack = True
+        Me.gridLista.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.gridLista.SetGridStyle = 7
+        Me.gridLista.ShowCellToolTips = False
+        Me.gridLista.Size = New System.Drawing.Size(1006, 455)
+        Me.gridLista.StandardTab = True
+        Me.gridLista.StopPaint = False
+        Me.gridLista.TabIndex = 9
+        'TabPageMenuAnagrafica
+        Me.TabPageMenuAnagrafica.BackColor = System.Drawing.Color.Gainsboro
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.Label17)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.TabControlAdditional)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.chkRecesso)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.btnEliminaRecord)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.cmbTipologia)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.Label18)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.btnAnnulla)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.DTP_FineIscrizione)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.btnSalva)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.DTP_InizioIscrizione)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.Label15)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.txtEmail)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.Label10)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.txtTelefono)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.Label9)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.txtCodiceFiscale)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.Label3)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.Label2)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.txtNome)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.txtCognome)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.Label1)
+        Me.TabPageMenuAnagrafica.Controls.Add(Me.cmdCercaCF)
+        Me.TabPageMenuAnagrafica.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TabPageMenuAnagrafica.Location = New System.Drawing.Point(4, 32)
+        Me.TabPageMenuAnagrafica.Name = "TabPageMenuAnagrafica"
+        Me.TabPageMenuAnagrafica.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabPageMenuAnagrafica.Size = New System.Drawing.Size(1012, 514)
+        Me.TabPageMenuAnagrafica.TabIndex = 1
+        Me.TabPageMenuAnagrafica.Text = "      ANAGRAFICA     "
+        'Label17
+        Me.Label17.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Label17.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.Label17.Font = New System.Drawing.Font("MS Reference Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label17.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label17.Location = New System.Drawing.Point(921, 13)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(82, 41)
+        Me.Label17.TabIndex = 136
+        Me.Label17.Text = "Numero " & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Socio"
+        Me.Label17.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        'TabControlAdditional
+        Me.TabControlAdditional.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TabControlAdditional.Controls.Add(Me.TabPageIndi)
+        Me.TabControlAdditional.Controls.Add(Me.TabPageAna)
+        Me.TabControlAdditional.Controls.Add(Me.TabPageDocu)
+        Me.TabControlAdditional.Controls.Add(Me.TabPageNote)
+        Me.TabControlAdditional.Controls.Add(Me.TabPageMailing)
+        Me.TabControlAdditional.Controls.Add(Me.TabPageAbbona)
+        Me.TabControlAdditional.ItemSize = New System.Drawing.Size(100, 24)
+        Me.TabControlAdditional.Location = New System.Drawing.Point(18, 184)
+        Me.TabControlAdditional.Name = "TabControlAdditional"
+        Me.TabControlAdditional.SelectedIndex = 0
+        Me.TabControlAdditional.Size = New System.Drawing.Size(976, 287)
+        Me.TabControlAdditional.TabIndex = 132
+        Me.TabControlAdditional.TabStop = False
+        'TabPageIndi
+        Me.TabPageIndi.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.TabPageIndi.Controls.Add(Me.txtCAP)
+        Me.TabPageIndi.Controls.Add(Me.Label8)
+        Me.TabPageIndi.Controls.Add(Me.txtStato)
+        Me.TabPageIndi.Controls.Add(Me.Label14)
+        Me.TabPageIndi.Controls.Add(Me.txtProvincia)
+        Me.TabPageIndi.Controls.Add(Me.Label13)
+        Me.TabPageIndi.Controls.Add(Me.txtCitta)
+        Me.TabPageIndi.Controls.Add(Me.Label12)
+        Me.TabPageIndi.Controls.Add(Me.txtIndirizzo)
+        Me.TabPageIndi.Controls.Add(Me.Label11)
+        Me.TabPageIndi.Location = New System.Drawing.Point(4, 28)
+        Me.TabPageIndi.Name = "TabPageIndi"
+        Me.TabPageIndi.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabPageIndi.Size = New System.Drawing.Size(968, 255)
+        Me.TabPageIndi.TabIndex = 0
+        Me.TabPageIndi.Text = "       INDIRIZZO       "
+        'txtCAP
+        Me.txtCAP.AllowEmptyDateTextValue = False
+        Me.txtCAP.AllowNegative = False
+        Me.txtCAP.AutoTab = False
+        Me.txtCAP.BorderColor = System.Drawing.Color.Silver
+        Me.txtCAP.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtCAP.BP = False
+        Me.txtCAP.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtCAP.CMcopy = "&Copia@"
+        Me.txtCAP.CMcut = "&Taglia@"
+        Me.txtCAP.CMdel = "&Elimina@"
+        Me.txtCAP.CMpaste = "&Incolla@"
+        Me.txtCAP.CtlEnabled = True
+        Me.txtCAP.DecimalPlaces = 0
+        Me.txtCAP.DecimalSign = ","
+        Me.txtCAP.ErrorBeep = False
+        Me.txtCAP.Flash = False
+        Me.txtCAP.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.txtCAP.IsTextToBeSelected = False
+        Me.txtCAP.Location = New System.Drawing.Point(82, 137)
+        Me.txtCAP.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtCAP.MaxLength = 5
+        Me.txtCAP.MaxNumber = 0L
+        Me.txtCAP.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtCAP.MinNumber = 0L
+        Me.txtCAP.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtCAP.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtCAP.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtCAP.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.txtCAP.Name = "txtCAP"
+        Me.txtCAP.NegativeAllowed = False
+        Me.txtCAP.NumericEmptyIsNotZero = False
+        Me.txtCAP.Range = False
+        Me.txtCAP.RangeMax = 0R
+        Me.txtCAP.RangeMin = 0R
+        Me.txtCAP.ShortcutsEnabled = False
+        Me.txtCAP.ShowCalendar = False
+        Me.txtCAP.Size = New System.Drawing.Size(59, 22)
+        Me.txtCAP.TabIndex = 34
+        Me.txtCAP.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtCAP.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtCAP.ValidCharaters = ""
+        Me.txtCAP.Value = New Date(2024, 8, 22, 13, 28, 30, 188)
+        Me.txtCAP.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'Label8
+        Me.Label8.AutoSize = True
+        Me.Label8.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label8.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label8.Location = New System.Drawing.Point(11, 141)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(31, 13)
+        Me.Label8.TabIndex = 34
+        Me.Label8.Text = "CAP"
+        'txtStato
+        Me.txtStato.AllowEmptyDateTextValue = False
+        Me.txtStato.AllowNegative = False
+        Me.txtStato.AutoTab = False
+        Me.txtStato.BorderColor = System.Drawing.Color.Silver
+        Me.txtStato.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtStato.BP = False
+        Me.txtStato.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtStato.CMcopy = "&Copia@"
+        Me.txtStato.CMcut = "&Taglia@"
+        Me.txtStato.CMdel = "&Elimina@"
+        Me.txtStato.CMpaste = "&Incolla@"
+        Me.txtStato.CtlEnabled = True
+        Me.txtStato.DecimalPlaces = 0
+        Me.txtStato.DecimalSign = ","
+        Me.txtStato.ErrorBeep = False
+        Me.txtStato.Flash = False
+        Me.txtStato.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.txtStato.IsTextToBeSelected = False
+        Me.txtStato.Location = New System.Drawing.Point(82, 106)
+        Me.txtStato.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtStato.MaxLength = 2
+        Me.txtStato.MaxNumber = 0L
+        Me.txtStato.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtStato.MinNumber = 0L
+        Me.txtStato.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtStato.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtStato.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtStato.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.txtStato.Name = "txtStato"
+        Me.txtStato.NegativeAllowed = False
+        Me.txtStato.NumericEmptyIsNotZero = False
+        Me.txtStato.Range = False
+        Me.txtStato.RangeMax = 0R
+        Me.txtStato.RangeMin = 0R
+        Me.txtStato.ShortcutsEnabled = False
+        Me.txtStato.ShowCalendar = False
+        Me.txtStato.Size = New System.Drawing.Size(34, 22)
+        Me.txtStato.TabIndex = 33
+        Me.txtStato.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtStato.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtStato.ValidCharaters = ""
+        Me.txtStato.Value = New Date(2024, 8, 22, 13, 28, 30, 194)
+        Me.txtStato.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'Label14
+        Me.Label14.AutoSize = True
+        Me.Label14.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label14.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label14.Location = New System.Drawing.Point(11, 110)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(37, 13)
+        Me.Label14.TabIndex = 17
+        Me.Label14.Text = "Stato"
+        'txtProvincia
+        Me.txtProvincia.AllowEmptyDateTextValue = False
+        Me.txtProvincia.AllowNegative = False
+        Me.txtProvincia.AutoTab = False
+        Me.txtProvincia.BorderColor = System.Drawing.Color.Silver
+        Me.txtProvincia.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtProvincia.BP = False
+        Me.txtProvincia.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtProvincia.CMcopy = "&Copia@"
+        Me.txtProvincia.CMcut = "&Taglia@"
+        Me.txtProvincia.CMdel = "&Elimina@"
+        Me.txtProvincia.CMpaste = "&Incolla@"
+        Me.txtProvincia.CtlEnabled = True
+        Me.txtProvincia.DecimalPlaces = 0
+        Me.txtProvincia.DecimalSign = ","
+        Me.txtProvincia.ErrorBeep = False
+        Me.txtProvincia.Flash = False
+        Me.txtProvincia.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.txtProvincia.IsTextToBeSelected = False
+        Me.txtProvincia.Location = New System.Drawing.Point(82, 74)
+        Me.txtProvincia.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtProvincia.MaxLength = 2
+        Me.txtProvincia.MaxNumber = 0L
+        Me.txtProvincia.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtProvincia.MinNumber = 0L
+        Me.txtProvincia.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtProvincia.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtProvincia.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtProvincia.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.txtProvincia.Name = "txtProvincia"
+        Me.txtProvincia.NegativeAllowed = False
+        Me.txtProvincia.NumericEmptyIsNotZero = False
+        Me.txtProvincia.Range = False
+        Me.txtProvincia.RangeMax = 0R
+        Me.txtProvincia.RangeMin = 0R
+        Me.txtProvincia.ShortcutsEnabled = False
+        Me.txtProvincia.ShowCalendar = False
+        Me.txtProvincia.Size = New System.Drawing.Size(34, 22)
+        Me.txtProvincia.TabIndex = 32
+        Me.txtProvincia.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtProvincia.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtProvincia.ValidCharaters = ""
+        Me.txtProvincia.Value = New Date(2024, 8, 22, 13, 28, 30, 213)
+        Me.txtProvincia.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'Label13
+        Me.Label13.AutoSize = True
+        Me.Label13.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label13.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label13.Location = New System.Drawing.Point(11, 78)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(54, 13)
+        Me.Label13.TabIndex = 15
+        Me.Label13.Text = "Provincia"
+        'txtCitta
+        Me.txtCitta.AllowEmptyDateTextValue = False
+        Me.txtCitta.AllowNegative = False
+        Me.txtCitta.AutoTab = False
+        Me.txtCitta.BorderColor = System.Drawing.Color.Silver
+        Me.txtCitta.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtCitta.BP = False
+        Me.txtCitta.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtCitta.CMcopy = "&Copia@"
+        Me.txtCitta.CMcut = "&Taglia@"
+        Me.txtCitta.CMdel = "&Elimina@"
+        Me.txtCitta.CMpaste = "&Incolla@"
+        Me.txtCitta.CtlEnabled = True
+        Me.txtCitta.DecimalPlaces = 0
+        Me.txtCitta.DecimalSign = ","
+        Me.txtCitta.ErrorBeep = False
+        Me.txtCitta.Flash = False
+        Me.txtCitta.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.txtCitta.IsTextToBeSelected = False
+        Me.txtCitta.Location = New System.Drawing.Point(82, 44)
+        Me.txtCitta.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtCitta.MaxLength = 30
+        Me.txtCitta.MaxNumber = 0L
+        Me.txtCitta.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtCitta.MinNumber = 0L
+        Me.txtCitta.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtCitta.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtCitta.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtCitta.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.txtCitta.Name = "txtCitta"
+        Me.txtCitta.NegativeAllowed = False
+        Me.txtCitta.NumericEmptyIsNotZero = False
+        Me.txtCitta.Range = False
+        Me.txtCitta.RangeMax = 0R
+        Me.txtCitta.RangeMin = 0R
+        Me.txtCitta.ShortcutsEnabled = False
+        Me.txtCitta.ShowCalendar = False
+        Me.txtCitta.Size = New System.Drawing.Size(288, 22)
+        Me.txtCitta.TabIndex = 31
+        Me.txtCitta.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtCitta.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtCitta.ValidCharaters = ""
+        Me.txtCitta.Value = New Date(2024, 8, 22, 13, 28, 30, 221)
+        Me.txtCitta.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'Label12
+        Me.Label12.AutoSize = True
+        Me.Label12.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label12.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label12.Location = New System.Drawing.Point(11, 48)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(34, 13)
+        Me.Label12.TabIndex = 13
+        Me.Label12.Text = "Città"
+        'txtIndirizzo
+        Me.txtIndirizzo.AllowEmptyDateTextValue = False
+        Me.txtIndirizzo.AllowNegative = False
+        Me.txtIndirizzo.AutoTab = False
+        Me.txtIndirizzo.BorderColor = System.Drawing.Color.Silver
+        Me.txtIndirizzo.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtIndirizzo.BP = False
+        Me.txtIndirizzo.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtIndirizzo.CMcopy = "&Copia@"
+        Me.txtIndirizzo.CMcut = "&Taglia@"
+        Me.txtIndirizzo.CMdel = "&Elimina@"
+        Me.txtIndirizzo.CMpaste = "&Incolla@"
+        Me.txtIndirizzo.CtlEnabled = True
+        Me.txtIndirizzo.DecimalPlaces = 0
+        Me.txtIndirizzo.DecimalSign = ","
+        Me.txtIndirizzo.ErrorBeep = False
+        Me.txtIndirizzo.Flash = False
+        Me.txtIndirizzo.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.txtIndirizzo.IsTextToBeSelected = False
+        Me.txtIndirizzo.Location = New System.Drawing.Point(82, 14)
+        Me.txtIndirizzo.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtIndirizzo.MaxLength = 50
+        Me.txtIndirizzo.MaxNumber = 0L
+        Me.txtIndirizzo.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtIndirizzo.MinNumber = 0L
+        Me.txtIndirizzo.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtIndirizzo.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtIndirizzo.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtIndirizzo.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.txtIndirizzo.Name = "txtIndirizzo"
+        Me.txtIndirizzo.NegativeAllowed = False
+        Me.txtIndirizzo.NumericEmptyIsNotZero = False
+        Me.txtIndirizzo.Range = False
+        Me.txtIndirizzo.RangeMax = 0R
+        Me.txtIndirizzo.RangeMin = 0R
+        Me.txtIndirizzo.ShortcutsEnabled = False
+        Me.txtIndirizzo.ShowCalendar = False
+        Me.txtIndirizzo.Size = New System.Drawing.Size(310, 22)
+        Me.txtIndirizzo.TabIndex = 30
+        Me.txtIndirizzo.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtIndirizzo.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtIndirizzo.ValidCharaters = ""
+        Me.txtIndirizzo.Value = New Date(2024, 8, 22, 13, 28, 30, 227)
+        Me.txtIndirizzo.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'Label11
+        Me.Label11.AutoSize = True
+        Me.Label11.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label11.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label11.Location = New System.Drawing.Point(11, 18)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(51, 13)
+        Me.Label11.TabIndex = 11
+        Me.Label11.Text = "Indirizzo"
+        'TabPageAna
+        Me.TabPageAna.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.TabPageAna.Controls.Add(Me.DTP_DOB)
+        Me.TabPageAna.Controls.Add(Me.btnCreaCodFiscale)
+        Me.TabPageAna.Controls.Add(Me.GroupBox1)
+        Me.TabPageAna.Controls.Add(Me.txtPOB)
+        Me.TabPageAna.Controls.Add(Me.Label7)
+        Me.TabPageAna.Controls.Add(Me.txtSOB)
+        Me.TabPageAna.Controls.Add(Me.Label6)
+        Me.TabPageAna.Controls.Add(Me.txtCOB)
+        Me.TabPageAna.Controls.Add(Me.Label5)
+        Me.TabPageAna.Controls.Add(Me.Label4)
+        Me.TabPageAna.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TabPageAna.Location = New System.Drawing.Point(4, 28)
+        Me.TabPageAna.Name = "TabPageAna"
+        Me.TabPageAna.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabPageAna.Size = New System.Drawing.Size(968, 255)
+        Me.TabPageAna.TabIndex = 1
+        Me.TabPageAna.Text = "           ALTRI DETTAGLI            "
+        'DTP_DOB
+        Me.DTP_DOB.AllowEmptyDateTextValue = False
+        Me.DTP_DOB.AllowNegative = False
+        Me.DTP_DOB.AutoTab = True
+        Me.DTP_DOB.BorderColor = System.Drawing.Color.Black
+        Me.DTP_DOB.BP = True
+        Me.DTP_DOB.CMcopy = "&Copia@"
+        Me.DTP_DOB.CMcut = "&Taglia@"
+        Me.DTP_DOB.CMdel = "&Elimina@"
+        Me.DTP_DOB.CMpaste = "&Incolla@"
+        Me.DTP_DOB.CtlEnabled = True
+        Me.DTP_DOB.DecimalPlaces = 0
+        Me.DTP_DOB.DecimalSign = ","
+        Me.DTP_DOB.ErrorBeep = True
+        Me.DTP_DOB.Flash = False
+        Me.DTP_DOB.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DTP_DOB.InputType = mrTextbox.mrTextbox._IType.Date
+        Me.DTP_DOB.IsTextToBeSelected = False
+        Me.DTP_DOB.Location = New System.Drawing.Point(127, 10)
+        Me.DTP_DOB.MaxDate = New Date(2040, 12, 31, 0, 0, 0, 0)
+        Me.DTP_DOB.MaxLength = 10
+        Me.DTP_DOB.MaxNumber = 0L
+        Me.DTP_DOB.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.DTP_DOB.MinNumber = 0L
+        Me.DTP_DOB.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.DTP_DOB.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.DTP_DOB.mrBorderStyle = mrTextbox.mrTextbox._BorderType.Flat
+        Me.DTP_DOB.mrTextType = mrTextbox.mrTextbox._TextType.Date
+        Me.DTP_DOB.Name = "DTP_DOB"
+        Me.DTP_DOB.NegativeAllowed = False
+        Me.DTP_DOB.NumericEmptyIsNotZero = False
+        Me.DTP_DOB.Range = False
+        Me.DTP_DOB.RangeMax = 0R
+        Me.DTP_DOB.RangeMin = 0R
+        Me.DTP_DOB.ShortcutsEnabled = False
+        Me.DTP_DOB.ShowCalendar = True
+        Me.DTP_DOB.Size = New System.Drawing.Size(101, 22)
+        Me.DTP_DOB.TabIndex = 20
+        Me.DTP_DOB.Text = "01/01/1900"
+        Me.DTP_DOB.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.DTP_DOB.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.DTP_DOB.ValidCharaters = ""
+        Me.DTP_DOB.Value = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.DTP_DOB.WhatType = mrTextbox.mrTextbox._WhatType.Date
+        'btnCreaCodFiscale
+        Me.btnCreaCodFiscale.BorderColor = System.Drawing.Color.Silver
+        Me.btnCreaCodFiscale.ColorFillSolid = System.Drawing.Color.White
+        Me.btnCreaCodFiscale.Corners.All = CType(3, Short)
+        Me.btnCreaCodFiscale.Corners.LowerLeft = CType(3, Short)
+        Me.btnCreaCodFiscale.Corners.LowerRight = CType(3, Short)
+        Me.btnCreaCodFiscale.Corners.UpperLeft = CType(3, Short)
+        Me.btnCreaCodFiscale.Corners.UpperRight = CType(3, Short)
+        Me.btnCreaCodFiscale.DesignerSelected = False
+        Me.btnCreaCodFiscale.FillType = CButtonLib.CButton.eFillType.Solid
+        Me.btnCreaCodFiscale.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnCreaCodFiscale.ForeColor = System.Drawing.Color.Black
+        Me.btnCreaCodFiscale.ImageIndex = 0
+        Me.btnCreaCodFiscale.Location = New System.Drawing.Point(125, 194)
+        Me.btnCreaCodFiscale.Name = "btnCreaCodFiscale"
+        Me.btnCreaCodFiscale.Size = New System.Drawing.Size(87, 36)
+        Me.btnCreaCodFiscale.TabIndex = 36
+        Me.btnCreaCodFiscale.TabStop = False
+        Me.btnCreaCodFiscale.Text = "Crea Cod. Fiscale"
+        Me.btnCreaCodFiscale.TextShadow = System.Drawing.Color.Black
+        Me.btnCreaCodFiscale.TextShadowShow = False
+        Me.btnCreaCodFiscale.Visible = False
+        'GroupBox1
+        Me.GroupBox1.Controls.Add(Me.rbMaschio)
+        Me.GroupBox1.Controls.Add(Me.RBFemmina)
+        Me.GroupBox1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.GroupBox1.Location = New System.Drawing.Point(14, 158)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(98, 72)
+        Me.GroupBox1.TabIndex = 28
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "Sesso"
+        'rbMaschio
+        Me.rbMaschio.AutoSize = True
+        Me.rbMaschio.Checked = True
+        Me.rbMaschio.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.rbMaschio.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.rbMaschio.Location = New System.Drawing.Point(6, 19)
+        Me.rbMaschio.Name = "rbMaschio"
+        Me.rbMaschio.Size = New System.Drawing.Size(63, 17)
+        Me.rbMaschio.TabIndex = 25
+        Me.rbMaschio.TabStop = True
+        Me.rbMaschio.Text = "Maschio"
+        Me.rbMaschio.UseVisualStyleBackColor = True
+        'RBFemmina
+        Me.RBFemmina.AutoSize = True
+        Me.RBFemmina.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.RBFemmina.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.RBFemmina.Location = New System.Drawing.Point(6, 42)
+        Me.RBFemmina.Name = "RBFemmina"
+        Me.RBFemmina.Size = New System.Drawing.Size(67, 17)
+        Me.RBFemmina.TabIndex = 26
+        Me.RBFemmina.TabStop = True
+        Me.RBFemmina.Text = "Femmina"
+        Me.RBFemmina.UseVisualStyleBackColor = True
+        'txtPOB
+        Me.txtPOB.AllowEmptyDateTextValue = False
+        Me.txtPOB.AllowNegative = False
+        Me.txtPOB.AutoTab = False
+        Me.txtPOB.BorderColor = System.Drawing.Color.Silver
+        Me.txtPOB.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtPOB.BP = False
+        Me.txtPOB.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtPOB.CMcopy = "&Copia@"
+        Me.txtPOB.CMcut = "&Taglia@"
+        Me.txtPOB.CMdel = "&Elimina@"
+        Me.txtPOB.CMpaste = "&Incolla@"
+        Me.txtPOB.CtlEnabled = True
+        Me.txtPOB.DecimalPlaces = 0
+        Me.txtPOB.DecimalSign = ","
+        Me.txtPOB.ErrorBeep = False
+        Me.txtPOB.Flash = False
+        Me.txtPOB.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.txtPOB.IsTextToBeSelected = False
+        Me.txtPOB.Location = New System.Drawing.Point(125, 116)
+        Me.txtPOB.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtPOB.MaxLength = 2
+        Me.txtPOB.MaxNumber = 0L
+        Me.txtPOB.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtPOB.MinNumber = 0L
+        Me.txtPOB.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtPOB.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtPOB.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtPOB.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.txtPOB.Name = "txtPOB"
+        Me.txtPOB.NegativeAllowed = False
+        Me.txtPOB.NumericEmptyIsNotZero = False
+        Me.txtPOB.Range = False
+        Me.txtPOB.RangeMax = 0R
+        Me.txtPOB.RangeMin = 0R
+        Me.txtPOB.ShortcutsEnabled = False
+        Me.txtPOB.ShowCalendar = False
+        Me.txtPOB.Size = New System.Drawing.Size(30, 22)
+        Me.txtPOB.TabIndex = 23
+        Me.txtPOB.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtPOB.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtPOB.ValidCharaters = ""
+        Me.txtPOB.Value = New Date(2024, 8, 22, 13, 28, 30, 267)
+        Me.txtPOB.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'Label7
+        Me.Label7.AutoSize = True
+        Me.Label7.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label7.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label7.Location = New System.Drawing.Point(11, 120)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(102, 13)
+        Me.Label7.TabIndex = 9
+        Me.Label7.Text = "Provincia di nascita"
+        'txtSOB
+        Me.txtSOB.AllowEmptyDateTextValue = False
+        Me.txtSOB.AllowNegative = False
+        Me.txtSOB.AutoTab = False
+        Me.txtSOB.BorderColor = System.Drawing.Color.Silver
+        Me.txtSOB.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtSOB.BP = False
+        Me.txtSOB.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtSOB.CMcopy = "&Copia@"
+        Me.txtSOB.CMcut = "&Taglia@"
+        Me.txtSOB.CMdel = "&Elimina@"
+        Me.txtSOB.CMpaste = "&Incolla@"
+        Me.txtSOB.CtlEnabled = True
+        Me.txtSOB.DecimalPlaces = 0
+        Me.txtSOB.DecimalSign = ","
+        Me.txtSOB.ErrorBeep = False
+        Me.txtSOB.Flash = False
+        Me.txtSOB.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.txtSOB.IsTextToBeSelected = False
+        Me.txtSOB.Location = New System.Drawing.Point(125, 45)
+        Me.txtSOB.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtSOB.MaxLength = 2
+        Me.txtSOB.MaxNumber = 0L
+        Me.txtSOB.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtSOB.MinNumber = 0L
+        Me.txtSOB.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtSOB.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtSOB.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtSOB.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.txtSOB.Name = "txtSOB"
+        Me.txtSOB.NegativeAllowed = False
+        Me.txtSOB.NumericEmptyIsNotZero = False
+        Me.txtSOB.Range = False
+        Me.txtSOB.RangeMax = 0R
+        Me.txtSOB.RangeMin = 0R
+        Me.txtSOB.ShortcutsEnabled = False
+        Me.txtSOB.ShowCalendar = False
+        Me.txtSOB.Size = New System.Drawing.Size(33, 22)
+        Me.txtSOB.TabIndex = 21
+        Me.txtSOB.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtSOB.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtSOB.ValidCharaters = ""
+        Me.txtSOB.Value = New Date(2024, 8, 22, 13, 28, 30, 274)
+        Me.txtSOB.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'Label6
+        Me.Label6.AutoSize = True
+        Me.Label6.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label6.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label6.Location = New System.Drawing.Point(11, 49)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(86, 13)
+        Me.Label6.TabIndex = 7
+        Me.Label6.Text = "Stato di nascita"
+        'txtCOB
+        Me.txtCOB.AllowEmptyDateTextValue = False
+        Me.txtCOB.AllowNegative = False
+        Me.txtCOB.AutoTab = False
+        Me.txtCOB.BorderColor = System.Drawing.Color.Silver
+        Me.txtCOB.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtCOB.BP = False
+        Me.txtCOB.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtCOB.CMcopy = "&Copia@"
+        Me.txtCOB.CMcut = "&Taglia@"
+        Me.txtCOB.CMdel = "&Elimina@"
+        Me.txtCOB.CMpaste = "&Incolla@"
+        Me.txtCOB.CtlEnabled = True
+        Me.txtCOB.DecimalPlaces = 0
+        Me.txtCOB.DecimalSign = ","
+        Me.txtCOB.ErrorBeep = False
+        Me.txtCOB.Flash = False
+        Me.txtCOB.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.txtCOB.IsTextToBeSelected = False
+        Me.txtCOB.Location = New System.Drawing.Point(125, 79)
+        Me.txtCOB.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtCOB.MaxLength = 40
+        Me.txtCOB.MaxNumber = 0L
+        Me.txtCOB.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtCOB.MinNumber = 0L
+        Me.txtCOB.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtCOB.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtCOB.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtCOB.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.txtCOB.Name = "txtCOB"
+        Me.txtCOB.NegativeAllowed = False
+        Me.txtCOB.NumericEmptyIsNotZero = False
+        Me.txtCOB.Range = False
+        Me.txtCOB.RangeMax = 0R
+        Me.txtCOB.RangeMin = 0R
+        Me.txtCOB.ShortcutsEnabled = False
+        Me.txtCOB.ShowCalendar = False
+        Me.txtCOB.Size = New System.Drawing.Size(340, 22)
+        Me.txtCOB.TabIndex = 22
+        Me.txtCOB.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtCOB.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtCOB.ValidCharaters = ""
+        Me.txtCOB.Value = New Date(2024, 8, 22, 13, 28, 30, 280)
+        Me.txtCOB.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'Label5
+        Me.Label5.AutoSize = True
+        Me.Label5.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label5.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label5.Location = New System.Drawing.Point(11, 83)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(82, 13)
+        Me.Label5.TabIndex = 5
+        Me.Label5.Text = "Comune bted"
+        'Label4
+        Me.Label4.AutoSize = True
+        Me.Label4.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label4.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label4.Location = New System.Drawing.Point(11, 16)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(82, 13)
+        Me.Label4.TabIndex = 3
+        Me.Label4.Text = "Data di nascita"
+        'TabPageDocu
+        Me.TabPageDocu.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.TabPageDocu.Controls.Add(Me.GroupBox3)
+        Me.TabPageDocu.Location = New System.Drawing.Point(4, 28)
+        Me.TabPageDocu.Name = "TabPageDocu"
+        Me.TabPageDocu.Size = New System.Drawing.Size(968, 255)
+        Me.TabPageDocu.TabIndex = 3
+        Me.TabPageDocu.Text = "     ALLEGATI      "
+        'GroupBox3
+        Me.GroupBox3.Controls.Add(Me.btnCertificato1)
+        Me.GroupBox3.Controls.Add(Me.btnCertificato2)
+        Me.GroupBox3.Controls.Add(Me.btnShowAlleg2)
+        Me.GroupBox3.Controls.Add(Me.DTPAllegato1)
+        Me.GroupBox3.Controls.Add(Me.DTPAllegato2)
+        Me.GroupBox3.Controls.Add(Me.chkPromemoria1)
+        Me.GroupBox3.Controls.Add(Me.chkPromemoria2)
+        Me.GroupBox3.Controls.Add(Me.btnShowAlleg1)
+        Me.GroupBox3.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.GroupBox3.Location = New System.Drawing.Point(8, 11)
+        Me.GroupBox3.Name = "GroupBox3"
+        Me.GroupBox3.Size = New System.Drawing.Size(420, 151)
+        Me.GroupBox3.TabIndex = 131
+        Me.GroupBox3.TabStop = False
+        Me.GroupBox3.Text = "Allegati"
+        'btnCertificato1
+        Me.btnCertificato1.BorderColor = System.Drawing.Color.Silver
+        Me.btnCertificato1.ColorFillSolid = System.Drawing.Color.White
+        Me.btnCertificato1.Corners.All = CType(3, Short)
+        Me.btnCertificato1.Corners.LowerLeft = CType(3, Short)
+        Me.btnCertificato1.Corners.LowerRight = CType(3, Short)
+        Me.btnCertificato1.Corners.UpperLeft = CType(3, Short)
+        Me.btnCertificato1.Corners.UpperRight = CType(3, Short)
+        Me.btnCertificato1.DesignerSelected = False
+        Me.btnCertificato1.FillType = CButtonLib.CButton.eFillType.Solid
+        Me.btnCertificato1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnCertificato1.ForeColor = System.Drawing.Color.Black
+        Me.btnCertificato1.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnCertificato1.ImageIndex = 0
+        Me.btnCertificato1.Location = New System.Drawing.Point(16, 41)
+        Me.btnCertificato1.Name = "btnCertificato1"
+        Me.btnCertificato1.SideImage = CType(resources.GetObject("btnCertificato1.SideImage"), System.Drawing.Image)
+        Me.btnCertificato1.SideImageSize = New System.Drawing.Size(24, 24)
+        Me.btnCertificato1.Size = New System.Drawing.Size(92, 25)
+        Me.btnCertificato1.TabIndex = 113
+        Me.btnCertificato1.Text = "Apri Certificato"
+        Me.btnCertificato1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnCertificato1.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.btnCertificato1.TextShadow = System.Drawing.Color.Black
+        Me.btnCertificato1.TextShadowShow = False
+        'btnCertificato2
+        Me.btnCertificato2.BorderColor = System.Drawing.Color.Silver
+        Me.btnCertificato2.ColorFillSolid = System.Drawing.Color.White
+        Me.btnCertificato2.Corners.All = CType(3, Short)
+        Me.btnCertificato2.Corners.LowerLeft = CType(3, Short)
+        Me.btnCertificato2.Corners.LowerRight = CType(3, Short)
+        Me.btnCertificato2.Corners.UpperLeft = CType(3, Short)
+        Me.btnCertificato2.Corners.UpperRight = CType(3, Short)
+        Me.btnCertificato2.DesignerSelected = False
+        Me.btnCertificato2.FillType = CButtonLib.CButton.eFillType.Solid
+        Me.btnCertificato2.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnCertificato2.ForeColor = System.Drawing.Color.Black
+        Me.btnCertificato2.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnCertificato2.ImageIndex = 0
+        Me.btnCertificato2.Location = New System.Drawing.Point(229, 38)
+        Me.btnCertificato2.Name = "btnCertificato2"
+        Me.btnCertificato2.SideImage = CType(resources.GetObject("btnCertificato2.SideImage"), System.Drawing.Image)
+        Me.btnCertificato2.SideImageSize = New System.Drawing.Size(24, 24)
+        Me.btnCertificato2.Size = New System.Drawing.Size(92, 28)
+        Me.btnCertificato2.TabIndex = 120
+        Me.btnCertificato2.Text = "Apri Certificato"
+        Me.btnCertificato2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnCertificato2.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.btnCertificato2.TextShadow = System.Drawing.Color.Black
+        Me.btnCertificato2.TextShadowShow = False
+        'btnShowAlleg2
+        Me.btnShowAlleg2.BorderColor = System.Drawing.Color.Silver
+        Me.btnShowAlleg2.ColorFillSolid = System.Drawing.Color.White
+        Me.btnShowAlleg2.Corners.All = CType(3, Short)
+        Me.btnShowAlleg2.Corners.LowerLeft = CType(3, Short)
+        Me.btnShowAlleg2.Corners.LowerRight = CType(3, Short)
+        Me.btnShowAlleg2.Corners.UpperLeft = CType(3, Short)
+        Me.btnShowAlleg2.Corners.UpperRight = CType(3, Short)
+        Me.btnShowAlleg2.DesignerSelected = False
+        Me.btnShowAlleg2.FillType = CButtonLib.CButton.eFillType.Solid
+        Me.btnShowAlleg2.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnShowAlleg2.ForeColor = System.Drawing.Color.Black
+        Me.btnShowAlleg2.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnShowAlleg2.ImageIndex = 0
+        Me.btnShowAlleg2.Location = New System.Drawing.Point(327, 38)
+        Me.btnShowAlleg2.Name = "btnShowAlleg2"
+        Me.btnShowAlleg2.SideImage = CType(resources.GetObject("btnShowAlleg2.SideImage"), System.Drawing.Image)
+        Me.btnShowAlleg2.SideImageSize = New System.Drawing.Size(24, 24)
+        Me.btnShowAlleg2.Size = New System.Drawing.Size(29, 28)
+        Me.btnShowAlleg2.TabIndex = 123
+        Me.btnShowAlleg2.Text = ""
+        Me.btnShowAlleg2.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.btnShowAlleg2.TextShadow = System.Drawing.Color.Black
+        Me.btnShowAlleg2.TextShadowShow = False
+        Me.btnShowAlleg2.Visible = False
+        'DTPAllegato1
+        Me.DTPAllegato1.AllowEmptyDateTextValue = False
+        Me.DTPAllegato1.AllowNegative = False
+        Me.DTPAllegato1.AutoTab = True
+        Me.DTPAllegato1.BorderColor = System.Drawing.Color.Black
+        Me.DTPAllegato1.BP = False
+        Me.DTPAllegato1.CMcopy = "&Copia@"
+        Me.DTPAllegato1.CMcut = "&Taglia@"
+        Me.DTPAllegato1.CMdel = "&Elimina@"
+        Me.DTPAllegato1.CMpaste = "&Incolla@"
+        Me.DTPAllegato1.CtlEnabled = True
+        Me.DTPAllegato1.DecimalPlaces = 0
+        Me.DTPAllegato1.DecimalSign = ","
+        Me.DTPAllegato1.ErrorBeep = False
+        Me.DTPAllegato1.Flash = False
+        Me.DTPAllegato1.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.DTPAllegato1.IsTextToBeSelected = False
+        Me.DTPAllegato1.Location = New System.Drawing.Point(34, 95)
+        Me.DTPAllegato1.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.DTPAllegato1.MaxLength = 50
+        Me.DTPAllegato1.MaxNumber = 0L
+        Me.DTPAllegato1.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.DTPAllegato1.MinNumber = 0L
+        Me.DTPAllegato1.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.DTPAllegato1.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.DTPAllegato1.mrBorderStyle = mrTextbox.mrTextbox._BorderType.Flat
+        Me.DTPAllegato1.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.DTPAllegato1.Name = "DTPAllegato1"
+        Me.DTPAllegato1.NegativeAllowed = False
+        Me.DTPAllegato1.NumericEmptyIsNotZero = False
+        Me.DTPAllegato1.Range = False
+        Me.DTPAllegato1.RangeMax = 0R
+        Me.DTPAllegato1.RangeMin = 0R
+        Me.DTPAllegato1.ShortcutsEnabled = False
+        Me.DTPAllegato1.ShowCalendar = False
+        Me.DTPAllegato1.Size = New System.Drawing.Size(93, 20)
+        Me.DTPAllegato1.TabIndex = 118
+        Me.DTPAllegato1.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.DTPAllegato1.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.DTPAllegato1.ValidCharaters = ""
+        Me.DTPAllegato1.Value = New Date(2024, 8, 22, 13, 28, 30, 318)
+        Me.DTPAllegato1.Visible = False
+        Me.DTPAllegato1.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'DTPAllegato2
+        Me.DTPAllegato2.AllowEmptyDateTextValue = False
+        Me.DTPAllegato2.AllowNegative = False
+        Me.DTPAllegato2.AutoTab = True
+        Me.DTPAllegato2.BorderColor = System.Drawing.Color.Black
+        Me.DTPAllegato2.BP = False
+        Me.DTPAllegato2.CMcopy = "&Copia@"
+        Me.DTPAllegato2.CMcut = "&Taglia@"
+        Me.DTPAllegato2.CMdel = "&Elimina@"
+        Me.DTPAllegato2.CMpaste = "&Incolla@"
+        Me.DTPAllegato2.CtlEnabled = True
+        Me.DTPAllegato2.DecimalPlaces = 0
+        Me.DTPAllegato2.DecimalSign = ","
+        Me.DTPAllegato2.ErrorBeep = False
+        Me.DTPAllegato2.Flash = False
+        Me.DTPAllegato2.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.DTPAllegato2.IsTextToBeSelected = False
+        Me.DTPAllegato2.Location = New System.Drawing.Point(246, 95)
+        Me.DTPAllegato2.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.DTPAllegato2.MaxLength = 50
+        Me.DTPAllegato2.MaxNumber = 0L
+        Me.DTPAllegato2.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.DTPAllegato2.MinNumber = 0L
+        Me.DTPAllegato2.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.DTPAllegato2.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.DTPAllegato2.mrBorderStyle = mrTextbox.mrTextbox._BorderType.Flat
+        Me.DTPAllegato2.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.DTPAllegato2.Name = "DTPAllegato2"
+        Me.DTPAllegato2.NegativeAllowed = False
+        Me.DTPAllegato2.NumericEmptyIsNotZero = False
+        Me.DTPAllegato2.Range = False
+        Me.DTPAllegato2.RangeMax = 0R
+        Me.DTPAllegato2.RangeMin = 0R
+        Me.DTPAllegato2.ShortcutsEnabled = False
+        Me.DTPAllegato2.ShowCalendar = False
+        Me.DTPAllegato2.Size = New System.Drawing.Size(93, 20)
+        Me.DTPAllegato2.TabIndex = 122
+        Me.DTPAllegato2.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.DTPAllegato2.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.DTPAllegato2.ValidCharaters = ""
+        Me.DTPAllegato2.Value = New Date(2024, 8, 22, 13, 28, 30, 322)
+        Me.DTPAllegato2.Visible = False
+        Me.DTPAllegato2.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'chkPromemoria1
+        Me.chkPromemoria1.AutoSize = True
+        Me.chkPromemoria1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkPromemoria1.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.chkPromemoria1.Location = New System.Drawing.Point(16, 72)
+        Me.chkPromemoria1.Name = "chkPromemoria1"
+        Me.chkPromemoria1.Size = New System.Drawing.Size(175, 17)
+        Me.chkPromemoria1.TabIndex = 117
+        Me.chkPromemoria1.Text = "Imposta un promemoria"
+        Me.chkPromemoria1.UseVisualStyleBackColor = True
+        'chkPromemoria2
+        Me.chkPromemoria2.AutoSize = True
+        Me.chkPromemoria2.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkPromemoria2.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.chkPromemoria2.Location = New System.Drawing.Point(229, 72)
+        Me.chkPromemoria2.Name = "chkPromemoria2"
+        Me.chkPromemoria2.Size = New System.Drawing.Size(178, 17)
+        Me.chkPromemoria2.TabIndex = 121
+        Me.chkPromemoria2.Text = "Imposta un promemoria"
+        Me.chkPromemoria2.UseVisualStyleBackColor = True
+        'btnShowAlleg1
+        Me.btnShowAlleg1.BorderColor = System.Drawing.Color.Silver
+        Me.btnShowAlleg1.ColorFillSolid = System.Drawing.Color.White
+        Me.btnShowAlleg1.Corners.All = CType(3, Short)
+        Me.btnShowAlleg1.Corners.LowerLeft = CType(3, Short)
+        Me.btnShowAlleg1.Corners.LowerRight = CType(3, Short)
+        Me.btnShowAlleg1.Corners.UpperLeft = CType(3, Short)
+        Me.btnShowAlleg1.Corners.UpperRight = CType(3, Short)
+        Me.btnShowAlleg1.DesignerSelected = False
+        Me.btnShowAlleg1.FillType = CButtonLib.CButton.eFillType.Solid
+        Me.btnShowAlleg1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnShowAlleg1.ForeColor = System.Drawing.Color.Black
+        Me.btnShowAlleg1.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnShowAlleg1.ImageIndex = 0
+        Me.btnShowAlleg1.Location = New System.Drawing.Point(114, 41)
+        Me.btnShowAlleg1.Name = "btnShowAlleg1"
+        Me.btnShowAlleg1.SideImage = CType(resources.GetObject("btnShowAlleg1.SideImage"), System.Drawing.Image)
+        Me.btnShowAlleg1.SideImageSize = New System.Drawing.Size(24, 24)
+        Me.btnShowAlleg1.Size = New System.Drawing.Size(29, 25)
+        Me.btnShowAlleg1.TabIndex = 119
+        Me.btnShowAlleg1.Text = ""
+        Me.btnShowAlleg1.TextShadow = System.Drawing.Color.Black
+        Me.btnShowAlleg1.TextShadowShow = False
+        Me.btnShowAlleg1.Visible = False
+        'TabPageNote
+        Me.TabPageNote.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.TabPageNote.Controls.Add(Me.txtNote)
+        Me.TabPageNote.Controls.Add(Me.Label19)
+        Me.TabPageNote.Location = New System.Drawing.Point(4, 28)
+        Me.TabPageNote.Name = "TabPageNote"
+        Me.TabPageNote.Size = New System.Drawing.Size(968, 255)
+        Me.TabPageNote.TabIndex = 2
+        Me.TabPageNote.Text = "      ULTERIORI NOTE      "
+        'txtNote
+        Me.txtNote.Location = New System.Drawing.Point(4, 24)
+        Me.txtNote.MaxLength = 300
+        Me.txtNote.Multiline = True
+        Me.txtNote.Name = "txtNote"
+        Me.txtNote.ScrollBars = System.Windows.Forms.ScrollBars.Both
+        Me.txtNote.Size = New System.Drawing.Size(957, 161)
+        Me.txtNote.TabIndex = 13
+        'Label19
+        Me.Label19.AutoSize = True
+        Me.Label19.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label19.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label19.Location = New System.Drawing.Point(8, 6)
+        Me.Label19.Name = "Label19"
+        Me.Label19.Size = New System.Drawing.Size(33, 13)
+        Me.Label19.TabIndex = 12
+        Me.Label19.Text = "Note"
+        'TabPageMailing
+        Me.TabPageMailing.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.TabPageMailing.Controls.Add(Me.chkAutorizzaSMS)
+        Me.TabPageMailing.Controls.Add(Me.chkAutorizzaEMAIL)
+        Me.TabPageMailing.Controls.Add(Me.Label25)
+        Me.TabPageMailing.Controls.Add(Me.txtSMS)
+        Me.TabPageMailing.Controls.Add(Me.Label23)
+        Me.TabPageMailing.Controls.Add(Me.txtEmailList)
+        Me.TabPageMailing.Controls.Add(Me.Label22)
+        Me.TabPageMailing.Location = New System.Drawing.Point(4, 28)
+        Me.TabPageMailing.Name = "TabPageMailing"
+        Me.TabPageMailing.Size = New System.Drawing.Size(968, 255)
+        Me.TabPageMailing.TabIndex = 4
+        Me.TabPageMailing.Text = "      MAILING    "
+        'chkAutorizzaSMS
+        Me.chkAutorizzaSMS.AutoSize = True
+        Me.chkAutorizzaSMS.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkAutorizzaSMS.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.chkAutorizzaSMS.Location = New System.Drawing.Point(70, 84)
+        Me.chkAutorizzaSMS.Name = "chkAutorizzaSMS"
+        Me.chkAutorizzaSMS.Size = New System.Drawing.Size(94, 17)
+        Me.chkAutorizzaSMS.TabIndex = 144
+        Me.chkAutorizzaSMS.Text = "Autorizzazione"
+        Me.chkAutorizzaSMS.UseVisualStyleBackColor = True
+        'chkAutorizzaEMAIL
+        Me.chkAutorizzaEMAIL.AutoSize = True
+        Me.chkAutorizzaEMAIL.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkAutorizzaEMAIL.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.chkAutorizzaEMAIL.Location = New System.Drawing.Point(70, 19)
+        Me.chkAutorizzaEMAIL.Name = "chkAutorizzaEMAIL"
+        Me.chkAutorizzaEMAIL.Size = New System.Drawing.Size(104, 17)
+        Me.chkAutorizzaEMAIL.TabIndex = 143
+        Me.chkAutorizzaEMAIL.Text = "Autorizzazione"
+        Me.chkAutorizzaEMAIL.UseVisualStyleBackColor = True
+        'Label25
+        Me.Label25.AutoSize = True
+        Me.Label25.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label25.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label25.Location = New System.Drawing.Point(70, 127)
+        Me.Label25.Name = "Label25"
+        Me.Label25.Size = New System.Drawing.Size(129, 13)
+        Me.Label25.TabIndex = 142
+        Me.Label25.Text = "Datto mobile telefonico"
+        'txtSMS
+        Me.txtSMS.AllowEmptyDateTextValue = False
+        Me.txtSMS.AllowNegative = False
+        Me.txtSMS.AutoTab = False
+        Me.txtSMS.BorderColor = System.Drawing.Color.Silver
+        Me.txtSMS.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtSMS.BP = False
+        Me.txtSMS.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtSMS.CMcopy = "&Copia@"
+        Me.txtSMS.CMcut = "&Taglia@"
+        Me.txtSMS.CMdel = "&Elimina@"
+        Me.txtSMS.CMpaste = "&Incolla@"
+        Me.txtSMS.CtlEnabled = True
+        Me.txtSMS.DecimalPlaces = 0
+        Me.txtSMS.DecimalSign = ","
+        Me.txtSMS.ErrorBeep = False
+        Me.txtSMS.Flash = False
+        Me.txtSMS.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.txtSMS.IsTextToBeSelected = False
+        Me.txtSMS.Location = New System.Drawing.Point(70, 102)
+        Me.txtSMS.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtSMS.MaxLength = 10
+        Me.txtSMS.MaxNumber = 0L
+        Me.txtSMS.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtSMS.MinNumber = 0L
+        Me.txtSMS.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtSMS.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtSMS.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtSMS.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.txtSMS.Name = "txtSMS"
+        Me.txtSMS.NegativeAllowed = False
+        Me.txtSMS.NumericEmptyIsNotZero = False
+        Me.txtSMS.Range = False
+        Me.txtSMS.RangeMax = 0R
+        Me.txtSMS.RangeMin = 0R
+        Me.txtSMS.ShortcutsEnabled = False
+        Me.txtSMS.ShowCalendar = False
+        Me.txtSMS.Size = New System.Drawing.Size(129, 22)
+        Me.txtSMS.TabIndex = 141
+        Me.txtSMS.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtSMS.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtSMS.ValidCharaters = ""
+        Me.txtSMS.Value = New Date(2024, 8, 22, 13, 28, 30, 365)
+        Me.txtSMS.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'Label23
+        Me.Label23.AutoSize = True
+        Me.Label23.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label23.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label23.Location = New System.Drawing.Point(13, 106)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Size = New System.Drawing.Size(31, 13)
+        Me.Label23.TabIndex = 13
+        Me.Label23.Text = "SMS"
+        'txtEmailList
+        Me.txtEmailList.AllowEmptyDateTextValue = False
+        Me.txtEmailList.AllowNegative = False
+        Me.txtEmailList.AutoTab = False
+        Me.txtEmailList.BorderColor = System.Drawing.Color.Silver
+        Me.txtEmailList.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtEmailList.BP = False
+        Me.txtEmailList.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtEmailList.CMcopy = "&Copia@"
+        Me.txtEmailList.CMcut = "&Taglia@"
+        Me.txtEmailList.CMdel = "&Elimina@"
+        Me.txtEmailList.CMpaste = "&Incolla@"
+        Me.txtEmailList.CtlEnabled = True
+        Me.txtEmailList.DecimalPlaces = 0
+        Me.txtEmailList.DecimalSign = ","
+        Me.txtEmailList.ErrorBeep = False
+        Me.txtEmailList.Flash = False
+        Me.txtEmailList.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.txtEmailList.IsTextToBeSelected = False
+        Me.txtEmailList.Location = New System.Drawing.Point(70, 40)
+        Me.txtEmailList.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtEmailList.MaxLength = 50
+        Me.txtEmailList.MaxNumber = 0L
+        Me.txtEmailList.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtEmailList.MinNumber = 0L
+        Me.txtEmailList.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtEmailList.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtEmailList.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtEmailList.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.txtEmailList.Name = "txtEmailList"
+        Me.txtEmailList.NegativeAllowed = False
+        Me.txtEmailList.NumericEmptyIsNotZero = False
+        Me.txtEmailList.Range = False
+        Me.txtEmailList.RangeMax = 0R
+        Me.txtEmailList.RangeMin = 0R
+        Me.txtEmailList.ShortcutsEnabled = False
+        Me.txtEmailList.ShowCalendar = False
+        Me.txtEmailList.Size = New System.Drawing.Size(310, 22)
+        Me.txtEmailList.TabIndex = 140
+        Me.txtEmailList.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtEmailList.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtEmailList.ValidCharaters = ""
+        Me.txtEmailList.Value = New Date(2024, 8, 22, 13, 28, 30, 372)
+        Me.txtEmailList.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'Label22
+        Me.Label22.AutoSize = True
+        Me.Label22.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label22.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label22.Location = New System.Drawing.Point(13, 44)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Size = New System.Drawing.Size(35, 13)
+        Me.Label22.TabIndex = 11
+        Me.Label22.Text = "EMAIL"
+        'TabPageAbbona
+        Me.TabPageAbbona.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.TabPageAbbona.Controls.Add(Me.GB_NewAbb)
+        Me.TabPageAbbona.Controls.Add(Me.gridAbbonamenti)
+        Me.TabPageAbbona.Controls.Add(Me.GB_ABBONAMENTI)
+        Me.TabPageAbbona.Location = New System.Drawing.Point(4, 28)
+        Me.TabPageAbbona.Name = "TabPageAbbona"
+        Me.TabPageAbbona.Size = New System.Drawing.Size(968, 255)
+        Me.TabPageAbbona.TabIndex = 5
+        Me.TabPageAbbona.Text = "      ABBONAMENTI      "
+        'GB_NewAbb
+        Me.GB_NewAbb.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.GB_NewAbb.Controls.Add(Me.Label39)
+        Me.GB_NewAbb.Controls.Add(Me.txtSingolaRataNewAbb)
+        Me.GB_NewAbb.Controls.Add(Me.btnSalvaAbbonamento)
+        Me.GB_NewAbb.Controls.Add(Me.Label16)
+        Me.GB_NewAbb.Controls.Add(Me.Label21)
+        Me.GB_NewAbb.Controls.Add(Me.txtNoteNewAbb)
+        Me.GB_NewAbb.Controls.Add(Me.Label24)
+        Me.GB_NewAbb.Controls.Add(Me.cmbListaAbbonamenti)
+        Me.GB_NewAbb.Controls.Add(Me.Label30)
+        Me.GB_NewAbb.Controls.Add(Me.txtTotaleNewAbb)
+        Me.GB_NewAbb.Controls.Add(Me.DTP_END_NEWABB)
+        Me.GB_NewAbb.Controls.Add(Me.DTP_INI_NEWABB)
+        Me.GB_NewAbb.Controls.Add(Me.Label29)
+        Me.GB_NewAbb.Controls.Add(Me.cmbModPagamento)
+        Me.GB_NewAbb.Controls.Add(Me.Label27)
+        Me.GB_NewAbb.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.GB_NewAbb.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.GB_NewAbb.Location = New System.Drawing.Point(631, 6)
+        Me.GB_NewAbb.Name = "GB_NewAbb"
+        Me.GB_NewAbb.Size = New System.Drawing.Size(334, 244)
+        Me.GB_NewAbb.TabIndex = 17
+        Me.GB_NewAbb.TabStop = False
+        Me.GB_NewAbb.Text = "Nuovo abbonamento"
+        'Label39
+        Me.Label39.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label39.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label39.Location = New System.Drawing.Point(12, 156)
+        Me.Label39.Name = "Label39"
+        Me.Label39.Size = New System.Drawing.Size(74, 13)
+        Me.Label39.TabIndex = 217
+        Me.Label39.Text = "Prezzo"
+        Me.Label39.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'txtSingolaRataNewAbb
+        Me.txtSingolaRataNewAbb.AllowEmptyDateTextValue = False
+        Me.txtSingolaRataNewAbb.AllowNegative = True
+        Me.txtSingolaRataNewAbb.AutoTab = False
+        Me.txtSingolaRataNewAbb.BorderColor = System.Drawing.Color.Silver
+        Me.txtSingolaRataNewAbb.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtSingolaRataNewAbb.BP = False
+        Me.txtSingolaRataNewAbb.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtSingolaRataNewAbb.CMcopy = "&Copia@"
+        Me.txtSingolaRataNewAbb.CMcut = "&Taglia@"
+        Me.txtSingolaRataNewAbb.CMdel = "&Elimina@"
+        Me.txtSingolaRataNewAbb.CMpaste = "&Incolla@"
+        Me.txtSingolaRataNewAbb.CtlEnabled = True
+        Me.txtSingolaRataNewAbb.DecimalPlaces = 2
+        Me.txtSingolaRataNewAbb.DecimalSign = ","
+        Me.txtSingolaRataNewAbb.ErrorBeep = False
+        Me.txtSingolaRataNewAbb.Flash = False
+        Me.txtSingolaRataNewAbb.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtSingolaRataNewAbb.InputType = mrTextbox.mrTextbox._IType.ClassicNumeric
+        Me.txtSingolaRataNewAbb.IsTextToBeSelected = False
+        Me.txtSingolaRataNewAbb.Location = New System.Drawing.Point(88, 150)
+        Me.txtSingolaRataNewAbb.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtSingolaRataNewAbb.MaxLength = 10
+        Me.txtSingolaRataNewAbb.MaxNumber = 0L
+        Me.txtSingolaRataNewAbb.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtSingolaRataNewAbb.MinNumber = 0L
+        Me.txtSingolaRataNewAbb.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtSingolaRataNewAbb.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtSingolaRataNewAbb.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtSingolaRataNewAbb.mrTextType = mrTextbox.mrTextbox._TextType.Number
+        Me.txtSingolaRataNewAbb.Name = "txtSingolaRataNewAbb"
+        Me.txtSingolaRataNewAbb.NegativeAllowed = True
+        Me.txtSingolaRataNewAbb.NumericEmptyIsNotZero = False
+        Me.txtSingolaRataNewAbb.Range = False
+        Me.txtSingolaRataNewAbb.RangeMax = 0R
+        Me.txtSingolaRataNewAbb.RangeMin = 0R
+        Me.txtSingolaRataNewAbb.ShortcutsEnabled = False
+        Me.txtSingolaRataNewAbb.ShowCalendar = False
+        Me.txtSingolaRataNewAbb.Size = New System.Drawing.Size(106, 22)
+        Me.txtSingolaRataNewAbb.TabIndex = 206
+        Me.txtSingolaRataNewAbb.TabStop = False
+        Me.txtSingolaRataNewAbb.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSingolaRataNewAbb.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtSingolaRataNewAbb.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtSingolaRataNewAbb.ValidCharaters = ""
+        Me.txtSingolaRataNewAbb.Value = New Date(2024, 8, 22, 13, 28, 30, 398)
+        Me.txtSingolaRataNewAbb.WhatType = mrTextbox.mrTextbox._WhatType.Number
+        'btnSalvaAbbonamento
+        Me.btnSalvaAbbonamento.BorderColor = System.Drawing.Color.DimGray
+        Me.btnSalvaAbbonamento.ColorFillSolid = System.Drawing.Color.FromArgb(CType(CType(46, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(30, Byte), Integer))
+        Me.btnSalvaAbbonamento.Corners.All = CType(3, Short)
+        Me.btnSalvaAbbonamento.Corners.LowerLeft = CType(3, Short)
+        Me.btnSalvaAbbonamento.Corners.LowerRight = CType(3, Short)
+        Me.btnSalvaAbbonamento.Corners.UpperLeft = CType(3, Short)
+        Me.btnSalvaAbbonamento.Corners.UpperRight = CType(3, Short)
+        Me.btnSalvaAbbonamento.DesignerSelected = False
+        Me.btnSalvaAbbonamento.FillType = CButtonLib.CButton.eFillType.Solid
+        Me.btnSalvaAbbonamento.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnSalvaAbbonamento.ImageIndex = 0
+        Me.btnSalvaAbbonamento.Location = New System.Drawing.Point(255, 214)
+        Me.btnSalvaAbbonamento.Name = "btnSalvaAbbonamento"
+        Me.btnSalvaAbbonamento.Size = New System.Drawing.Size(66, 25)
+        Me.btnSalvaAbbonamento.TabIndex = 215
+        Me.btnSalvaAbbonamento.Text = "Salva"
+        Me.btnSalvaAbbonamento.TextShadow = System.Drawing.Color.Black
+        Me.btnSalvaAbbonamento.TextShadowShow = False
+        'Label16
+        Me.Label16.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label16.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label16.Location = New System.Drawing.Point(7, 59)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(74, 13)
+        Me.Label16.TabIndex = 213
+        Me.Label16.Text = "Inizio"
+        Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'Label21
+        Me.Label21.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label21.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label21.Location = New System.Drawing.Point(7, 185)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Size = New System.Drawing.Size(79, 13)
+        Me.Label21.TabIndex = 210
+        Me.Label21.Text = "Note"
+        Me.Label21.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'txtNoteNewAbb
+        Me.txtNoteNewAbb.AllowEmptyDateTextValue = False
+        Me.txtNoteNewAbb.AllowNegative = False
+        Me.txtNoteNewAbb.AutoTab = False
+        Me.txtNoteNewAbb.BorderColor = System.Drawing.Color.Silver
+        Me.txtNoteNewAbb.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtNoteNewAbb.BP = False
+        Me.txtNoteNewAbb.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtNoteNewAbb.CMcopy = "&Copia@"
+        Me.txtNoteNewAbb.CMcut = "&Taglia@"
+        Me.txtNoteNewAbb.CMdel = "&Elimina@"
+        Me.txtNoteNewAbb.CMpaste = "&Incolla@"
+        Me.txtNoteNewAbb.CtlEnabled = True
+        Me.txtNoteNewAbb.DecimalPlaces = 0
+        Me.txtNoteNewAbb.DecimalSign = ","
+        Me.txtNoteNewAbb.ErrorBeep = False
+        Me.txtNoteNewAbb.Flash = False
+        Me.txtNoteNewAbb.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.txtNoteNewAbb.IsTextToBeSelected = False
+        Me.txtNoteNewAbb.Location = New System.Drawing.Point(88, 181)
+        Me.txtNoteNewAbb.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtNoteNewAbb.MaxLength = 30
+        Me.txtNoteNewAbb.MaxNumber = 0L
+        Me.txtNoteNewAbb.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtNoteNewAbb.MinNumber = 0L
+        Me.txtNoteNewAbb.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtNoteNewAbb.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtNoteNewAbb.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtNoteNewAbb.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.txtNoteNewAbb.Name = "txtNoteNewAbb"
+        Me.txtNoteNewAbb.NegativeAllowed = False
+        Me.txtNoteNewAbb.NumericEmptyIsNotZero = False
+        Me.txtNoteNewAbb.Range = False
+        Me.txtNoteNewAbb.RangeMax = 0R
+        Me.txtNoteNewAbb.RangeMin = 0R
+        Me.txtNoteNewAbb.ShortcutsEnabled = False
+        Me.txtNoteNewAbb.ShowCalendar = False
+        Me.txtNoteNewAbb.Size = New System.Drawing.Size(233, 20)
+        Me.txtNoteNewAbb.TabIndex = 211
+        Me.txtNoteNewAbb.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtNoteNewAbb.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtNoteNewAbb.ValidCharaters = ""
+        Me.txtNoteNewAbb.Value = New Date(2024, 8, 22, 13, 28, 30, 411)
+        Me.txtNoteNewAbb.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'Label24
+        Me.Label24.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label24.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label24.Location = New System.Drawing.Point(3, 25)
+        Me.Label24.Name = "Label24"
+        Me.Label24.Size = New System.Drawing.Size(83, 13)
+        Me.Label24.TabIndex = 16
+        Me.Label24.Text = "Num Abbonamento"
+        Me.Label24.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'cmbListaAbbonamenti
+        Me.cmbListaAbbonamenti.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbListaAbbonamenti.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbListaAbbonamenti.FormattingEnabled = True
+        Me.cmbListaAbbonamenti.Location = New System.Drawing.Point(88, 20)
+        Me.cmbListaAbbonamenti.Name = "cmbListaAbbonamenti"
+        Me.cmbListaAbbonamenti.Size = New System.Drawing.Size(233, 21)
+        Me.cmbListaAbbonamenti.Sorted = True
+        Me.cmbListaAbbonamenti.TabIndex = 200
+        'Label30
+        Me.Label30.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label30.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label30.Location = New System.Drawing.Point(12, 127)
+        Me.Label30.Name = "Label30"
+        Me.Label30.Size = New System.Drawing.Size(74, 13)
+        Me.Label30.TabIndex = 18
+        Me.Label30.Text = "Prezzo"
+        Me.Label30.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'txtTotaleNewAbb
+        Me.txtTotaleNewAbb.AllowEmptyDateTextValue = False
+        Me.txtTotaleNewAbb.AllowNegative = True
+        Me.txtTotaleNewAbb.AutoTab = False
+        Me.txtTotaleNewAbb.BorderColor = System.Drawing.Color.Silver
+        Me.txtTotaleNewAbb.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtTotaleNewAbb.BP = False
+        Me.txtTotaleNewAbb.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtTotaleNewAbb.CMcopy = "&Copia@"
+        Me.txtTotaleNewAbb.CMcut = "&Taglia@"
+        Me.txtTotaleNewAbb.CMdel = "&Elimina@"
+        Me.txtTotaleNewAbb.CMpaste = "&Incolla@"
+        Me.txtTotaleNewAbb.CtlEnabled = True
+        Me.txtTotaleNewAbb.DecimalPlaces = 2
+        Me.txtTotaleNewAbb.DecimalSign = ","
+        Me.txtTotaleNewAbb.ErrorBeep = False
+        Me.txtTotaleNewAbb.Flash = False
+        Me.txtTotaleNewAbb.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtTotaleNewAbb.InputType = mrTextbox.mrTextbox._IType.ClassicNumeric
+        Me.txtTotaleNewAbb.IsTextToBeSelected = False
+        Me.txtTotaleNewAbb.Location = New System.Drawing.Point(88, 121)
+        Me.txtTotaleNewAbb.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtTotaleNewAbb.MaxLength = 50
+        Me.txtTotaleNewAbb.MaxNumber = 0L
+        Me.txtTotaleNewAbb.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtTotaleNewAbb.MinNumber = 0L
+        Me.txtTotaleNewAbb.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtTotaleNewAbb.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtTotaleNewAbb.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtTotaleNewAbb.mrTextType = mrTextbox.mrTextbox._TextType.Number
+        Me.txtTotaleNewAbb.Name = "txtTotaleNewAbb"
+        Me.txtTotaleNewAbb.NegativeAllowed = True
+        Me.txtTotaleNewAbb.NumericEmptyIsNotZero = False
+        Me.txtTotaleNewAbb.Range = False
+        Me.txtTotaleNewAbb.RangeMax = 0R
+        Me.txtTotaleNewAbb.RangeMin = 0R
+        Me.txtTotaleNewAbb.ShortcutsEnabled = False
+        Me.txtTotaleNewAbb.ShowCalendar = False
+        Me.txtTotaleNewAbb.Size = New System.Drawing.Size(106, 22)
+        Me.txtTotaleNewAbb.TabIndex = 205
+        Me.txtTotaleNewAbb.TabStop = False
+        Me.txtTotaleNewAbb.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTotaleNewAbb.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtTotaleNewAbb.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtTotaleNewAbb.ValidCharaters = ""
+        Me.txtTotaleNewAbb.Value = New Date(2024, 8, 22, 13, 28, 30, 422)
+        Me.txtTotaleNewAbb.WhatType = mrTextbox.mrTextbox._WhatType.Number
+        'DTP_END_NEWABB
+        Me.DTP_END_NEWABB.AllowEmptyDateTextValue = False
+        Me.DTP_END_NEWABB.AllowNegative = False
+        Me.DTP_END_NEWABB.AutoTab = True
+        Me.DTP_END_NEWABB.BorderColor = System.Drawing.Color.Black
+        Me.DTP_END_NEWABB.BP = True
+        Me.DTP_END_NEWABB.CMcopy = "&Copia@"
+        Me.DTP_END_NEWABB.CMcut = "&Taglia@"
+        Me.DTP_END_NEWABB.CMdel = "&Elimina@"
+        Me.DTP_END_NEWABB.CMpaste = "&Incolla@"
+        Me.DTP_END_NEWABB.CtlEnabled = True
+        Me.DTP_END_NEWABB.DecimalPlaces = 0
+        Me.DTP_END_NEWABB.DecimalSign = ","
+        Me.DTP_END_NEWABB.ErrorBeep = True
+        Me.DTP_END_NEWABB.Flash = False
+        Me.DTP_END_NEWABB.InputType = mrTextbox.mrTextbox._IType.Date
+        Me.DTP_END_NEWABB.IsTextToBeSelected = False
+        Me.DTP_END_NEWABB.Location = New System.Drawing.Point(226, 53)
+        Me.DTP_END_NEWABB.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.DTP_END_NEWABB.MaxLength = 10
+        Me.DTP_END_NEWABB.MaxNumber = 0L
+        Me.DTP_END_NEWABB.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.DTP_END_NEWABB.MinNumber = 0L
+        Me.DTP_END_NEWABB.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.DTP_END_NEWABB.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.DTP_END_NEWABB.mrBorderStyle = mrTextbox.mrTextbox._BorderType.Flat
+        Me.DTP_END_NEWABB.mrTextType = mrTextbox.mrTextbox._TextType.Date
+        Me.DTP_END_NEWABB.Name = "DTP_END_NEWABB"
+        Me.DTP_END_NEWABB.NegativeAllowed = False
+        Me.DTP_END_NEWABB.NumericEmptyIsNotZero = False
+        Me.DTP_END_NEWABB.Range = False
+        Me.DTP_END_NEWABB.RangeMax = 0R
+        Me.DTP_END_NEWABB.RangeMin = 0R
+        Me.DTP_END_NEWABB.ShortcutsEnabled = False
+        Me.DTP_END_NEWABB.ShowCalendar = True
+        Me.DTP_END_NEWABB.Size = New System.Drawing.Size(95, 20)
+        Me.DTP_END_NEWABB.TabIndex = 204
+        Me.DTP_END_NEWABB.Text = "01/01/1900"
+        Me.DTP_END_NEWABB.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.DTP_END_NEWABB.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.DTP_END_NEWABB.ValidCharaters = ""
+        Me.DTP_END_NEWABB.Value = New Date(2024, 8, 22, 13, 28, 30, 427)
+        Me.DTP_END_NEWABB.WhatType = mrTextbox.mrTextbox._WhatType.Date
+        'DTP_INI_NEWABB
+        Me.DTP_INI_NEWABB.AllowEmptyDateTextValue = False
+        Me.DTP_INI_NEWABB.AllowNegative = False
+        Me.DTP_INI_NEWABB.AutoTab = True
+        Me.DTP_INI_NEWABB.BorderColor = System.Drawing.Color.Black
+        Me.DTP_INI_NEWABB.BP = True
+        Me.DTP_INI_NEWABB.CMcopy = "&Copia@"
+        Me.DTP_INI_NEWABB.CMcut = "&Taglia@"
+        Me.DTP_INI_NEWABB.CMdel = "&Elimina@"
+        Me.DTP_INI_NEWABB.CMpaste = "&Incolla@"
+        Me.DTP_INI_NEWABB.CtlEnabled = True
+        Me.DTP_INI_NEWABB.DecimalPlaces = 0
+        Me.DTP_INI_NEWABB.DecimalSign = ","
+        Me.DTP_INI_NEWABB.ErrorBeep = True
+        Me.DTP_INI_NEWABB.Flash = False
+        Me.DTP_INI_NEWABB.InputType = mrTextbox.mrTextbox._IType.Date
+        Me.DTP_INI_NEWABB.IsTextToBeSelected = False
+        Me.DTP_INI_NEWABB.Location = New System.Drawing.Point(88, 53)
+        Me.DTP_INI_NEWABB.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.DTP_INI_NEWABB.MaxLength = 10
+        Me.DTP_INI_NEWABB.MaxNumber = 0L
+        Me.DTP_INI_NEWABB.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.DTP_INI_NEWABB.MinNumber = 0L
+        Me.DTP_INI_NEWABB.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.DTP_INI_NEWABB.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.DTP_INI_NEWABB.mrBorderStyle = mrTextbox.mrTextbox._BorderType.Flat
+        Me.DTP_INI_NEWABB.mrTextType = mrTextbox.mrTextbox._TextType.Date
+        Me.DTP_INI_NEWABB.Name = "DTP_INI_NEWABB"
+        Me.DTP_INI_NEWABB.NegativeAllowed = False
+        Me.DTP_INI_NEWABB.NumericEmptyIsNotZero = False
+        Me.DTP_INI_NEWABB.Range = False
+        Me.DTP_INI_NEWABB.RangeMax = 0R
+        Me.DTP_INI_NEWABB.RangeMin = 0R
+        Me.DTP_INI_NEWABB.ShortcutsEnabled = False
+        Me.DTP_INI_NEWABB.ShowCalendar = True
+        Me.DTP_INI_NEWABB.Size = New System.Drawing.Size(95, 20)
+        Me.DTP_INI_NEWABB.TabIndex = 203
+        Me.DTP_INI_NEWABB.Text = "01/01/1900"
+        Me.DTP_INI_NEWABB.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.DTP_INI_NEWABB.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.DTP_INI_NEWABB.ValidCharaters = ""
+        Me.DTP_INI_NEWABB.Value = New Date(2024, 8, 22, 13, 28, 30, 431)
+        Me.DTP_INI_NEWABB.WhatType = mrTextbox.mrTextbox._WhatType.Date
+        'Label29
+        Me.Label29.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label29.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label29.Location = New System.Drawing.Point(189, 59)
+        Me.Label29.Name = "Label29"
+        Me.Label29.Size = New System.Drawing.Size(32, 13)
+        Me.Label29.TabIndex = 14
+        Me.Label29.Text = "Fine"
+        Me.Label29.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'cmbModPagamento
+        Me.cmbModPagamento.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbModPagamento.FormattingEnabled = True
+        Me.cmbModPagamento.Location = New System.Drawing.Point(88, 86)
+        Me.cmbModPagamento.MaxLength = 15
+        Me.cmbModPagamento.Name = "cmbModPagamento"
+        Me.cmbModPagamento.Size = New System.Drawing.Size(233, 21)
+        Me.cmbModPagamento.TabIndex = 208
+        'Label27
+        Me.Label27.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label27.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label27.Location = New System.Drawing.Point(7, 91)
+        Me.Label27.Name = "Label27"
+        Me.Label27.Size = New System.Drawing.Size(79, 13)
+        Me.Label27.TabIndex = 10
+        Me.Label27.Text = "Modalità"
+        Me.Label27.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'gridAbbonamenti
+        Me.gridAbbonamenti.AllowUserToAddRows = False
+        Me.gridAbbonamenti.AllowUserToDeleteRows = False
+        Me.gridAbbonamenti.AllowUserToResizeColumns = False
+        Me.gridAbbonamenti.AllowUserToResizeRows = False
+        Me.gridAbbonamenti.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.gridAbbonamenti.BackColorFixed = System.Drawing.SystemColors.Control
+        Me.gridAbbonamenti.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.gridAbbonamenti.CausesValidation = False
+        Me.gridAbbonamenti.ClipboardCopyMode = System.Windows.Forms.DataGridViewClipboardCopyMode.EnableAlwaysIncludeHeaderText
+        Me.gridAbbonamenti.ClipSeparators = ""
+        Me.gridAbbonamenti.ColSel = 0
+        Me.gridAbbonamenti.ColumCount = 0
+        Me.gridAbbonamenti.ColumnHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
+        Me.gridAbbonamenti.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+        Me.gridAbbonamenti.DecimalSeparator = ","
+        DataGridViewCellStyle6.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle6.BackColor = System.Drawing.SystemColors.Window
+        DataGridViewCellStyle6.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle6.ForeColor = System.Drawing.SystemColors.ControlText
+        DataGridViewCellStyle6.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(209, Byte), Integer), CType(CType(234, Byte), Integer), CType(CType(208, Byte), Integer))
+        DataGridViewCellStyle6.SelectionForeColor = System.Drawing.Color.Black
+        DataGridViewCellStyle6.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.gridAbbonamenti.DefaultCellStyle = DataGridViewCellStyle6
+        Me.gridAbbonamenti.EditMode = System.Windows.Forms.DataGridViewEditMode.EditOnKeystroke
+        Me.gridAbbonamenti.EnableHeadersVisualStyles = False
+        Me.gridAbbonamenti.ExtendLastCol = False
+        Me.gridAbbonamenti.FixedCols = 0
+        Me.gridAbbonamenti.ForeColorFixed = System.Drawing.SystemColors.Control
+        Me.gridAbbonamenti.GrigliaColor = System.Drawing.Color.WhiteSmoke
+        Me.gridAbbonamenti.IsNewTable = False
+        Me.gridAbbonamenti.IsOnHeaderClick_AvvisoRiordina = False
+        Me.gridAbbonamenti.LeftCol = 0
+        Me.gridAbbonamenti.Location = New System.Drawing.Point(9, 16)
+        Me.gridAbbonamenti.Name = "gridAbbonamenti"
+        Me.gridAbbonamenti.NextCurrentCol = -1
+        Me.gridAbbonamenti.NextCurrentRow = -1
+        Me.gridAbbonamenti.OnEnterGoNextCol = True
+        Me.gridAbbonamenti.Row = 0
+        Me.gridAbbonamenti.RowHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
+        DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle3.BackColor = System.Drawing.SystemColors.Control
+        DataGridViewCellStyle3.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle3.ForeColor = System.Drawing.SystemColors.Control
+        DataGridViewCellStyle3.SelectionBackColor = System.Drawing.SystemColors.Highlight
+        DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.gridAbbonamenti.RowHeadersDefaultCellStyle = DataGridViewCellStyle3
+        Me.gridAbbonamenti.RowHeadersVisible = False
+        Me.gridAbbonamenti.RowHeadersWidthSizeMode = System.Windows.Forms.DataGridViewRowHeadersWidthSizeMode.DisableResizing
+        Me.gridAbbonamenti.RowSel = 0
+        Me.gridAbbonamenti.ScrollTrack = True
+        Me.gridAbbonamenti.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.gridAbbonamenti.SetGridStyle = 7
+        Me.gridAbbonamenti.ShowCellToolTips = False
+        Me.gridAbbonamenti.Size = New System.Drawing.Size(610, 228)
+        Me.gridAbbonamenti.StandardTab = True
+        Me.gridAbbonamenti.StopPaint = False
+        Me.gridAbbonamenti.TabIndex = 220
+        'GB_ABBONAMENTI
+        Me.GB_ABBONAMENTI.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.GB_ABBONAMENTI.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.GB_ABBONAMENTI.Location = New System.Drawing.Point(3, 6)
+        Me.GB_ABBONAMENTI.Name = "GB_ABBONAMENTI"
+        Me.GB_ABBONAMENTI.Size = New System.Drawing.Size(622, 246)
+        Me.GB_ABBONAMENTI.TabIndex = 0
+        Me.GB_ABBONAMENTI.TabStop = False
+        'chkRecesso
+        Me.chkRecesso.AutoSize = True
+        Me.chkRecesso.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkRecesso.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.chkRecesso.Location = New System.Drawing.Point(833, 63)
+        Me.chkRecesso.Name = "chkRecesso"
+        Me.chkRecesso.Size = New System.Drawing.Size(175, 17)
+        Me.chkRecesso.TabIndex = 131
+        Me.chkRecesso.Text = "Recesso tacitamente rinnovato"
+        Me.chkRecesso.UseVisualStyleBackColor = True
+        'btnEliminaRecord
+        Me.btnEliminaRecord.BorderColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.btnEliminaRecord.ColorFillSolid = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btnEliminaRecord.Corners.All = CType(3, Short)
+        Me.btnEliminaRecord.Corners.LowerLeft = CType(3, Short)
+        Me.btnEliminaRecord.Corners.LowerRight = CType(3, Short)
+        Me.btnEliminaRecord.Corners.UpperLeft = CType(3, Short)
+        Me.btnEliminaRecord.Corners.UpperRight = CType(3, Short)
+        Me.btnEliminaRecord.DesignerSelected = False
+        Me.btnEliminaRecord.FillType = CButtonLib.CButton.eFillType.Solid
+        Me.btnEliminaRecord.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnEliminaRecord.ImageIndex = 0
+        Me.btnEliminaRecord.Location = New System.Drawing.Point(134, 480)
+        Me.btnEliminaRecord.Name = "btnEliminaRecord"
+        Me.btnEliminaRecord.Size = New System.Drawing.Size(75, 25)
+        Me.btnEliminaRecord.TabIndex = 110
+        Me.btnEliminaRecord.Text = "Elimina"
+        Me.btnEliminaRecord.TextShadow = System.Drawing.Color.Black
+        Me.btnEliminaRecord.TextShadowShow = False
+        'cmbTipologia
+        Me.cmbTipologia.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbTipologia.FormattingEnabled = True
+        Me.cmbTipologia.ItemHeight = 16
+        Me.cmbTipologia.Location = New System.Drawing.Point(18, 133)
+        Me.cmbTipologia.Name = "cmbTipologia"
+        Me.cmbTipologia.Size = New System.Drawing.Size(232, 24)
+        Me.cmbTipologia.TabIndex = 17
+        'Label18
+        Me.Label18.AutoSize = True
+        Me.Label18.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label18.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label18.Location = New System.Drawing.Point(17, 113)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(58, 13)
+        Me.Label18.TabIndex = 17
+        Me.Label18.Text = "Tipologia"
+        'btnAnnulla
+        Me.btnAnnulla.BorderColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.btnAnnulla.ColorFillSolid = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer))
+        Me.btnAnnulla.Corners.All = CType(3, Short)
+        Me.btnAnnulla.Corners.LowerLeft = CType(3, Short)
+        Me.btnAnnulla.Corners.LowerRight = CType(3, Short)
+        Me.btnAnnulla.Corners.UpperLeft = CType(3, Short)
+        Me.btnAnnulla.Corners.UpperRight = CType(3, Short)
+        Me.btnAnnulla.DesignerSelected = False
+        Me.btnAnnulla.FillType = CButtonLib.CButton.eFillType.Solid
+        Me.btnAnnulla.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnAnnulla.ForeColor = System.Drawing.Color.Black
+        Me.btnAnnulla.ImageIndex = 0
+        Me.btnAnnulla.Location = New System.Drawing.Point(20, 480)
+        Me.btnAnnulla.Name = "btnAnnulla"
+        Me.btnAnnulla.Size = New System.Drawing.Size(93, 25)
+        Me.btnAnnulla.TabIndex = 108
+        Me.btnAnnulla.Text = "Annulla"
+        Me.btnAnnulla.TextShadow = System.Drawing.Color.Black
+        Me.btnAnnulla.TextShadowShow = False
+        'DTP_FineIscrizione
+        Me.DTP_FineIscrizione.AllowEmptyDateTextValue = False
+        Me.DTP_FineIscrizione.AllowNegative = False
+        Me.DTP_FineIscrizione.AutoTab = False
+        Me.DTP_FineIscrizione.BorderColor = System.Drawing.Color.Black
+        Me.DTP_FineIscrizione.BP = True
+        Me.DTP_FineIscrizione.CMcopy = "&Copia@"
+        Me.DTP_FineIscrizione.CMcut = "&Taglia@"
+        Me.DTP_FineIscrizione.CMdel = "&Elimina@"
+        Me.DTP_FineIscrizione.CMpaste = "&Incolla@"
+        Me.DTP_FineIscrizione.CtlEnabled = True
+        Me.DTP_FineIscrizione.DecimalPlaces = 0
+        Me.DTP_FineIscrizione.DecimalSign = ","
+        Me.DTP_FineIscrizione.ErrorBeep = True
+        Me.DTP_FineIscrizione.Flash = False
+        Me.DTP_FineIscrizione.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DTP_FineIscrizione.InputType = mrTextbox.mrTextbox._IType.Date
+        Me.DTP_FineIscrizione.IsTextToBeSelected = False
+        Me.DTP_FineIscrizione.Location = New System.Drawing.Point(854, 84)
+        Me.DTP_FineIscrizione.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.DTP_FineIscrizione.MaxLength = 10
+        Me.DTP_FineIscrizione.MaxNumber = 0L
+        Me.DTP_FineIscrizione.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.DTP_FineIscrizione.MinNumber = 0L
+        Me.DTP_FineIscrizione.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.DTP_FineIscrizione.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.DTP_FineIscrizione.mrBorderStyle = mrTextbox.mrTextbox._BorderType.Flat
+        Me.DTP_FineIscrizione.mrTextType = mrTextbox.mrTextbox._TextType.Date
+        Me.DTP_FineIscrizione.Name = "DTP_FineIscrizione"
+        Me.DTP_FineIscrizione.NegativeAllowed = False
+        Me.DTP_FineIscrizione.NumericEmptyIsNotZero = False
+        Me.DTP_FineIscrizione.Range = False
+        Me.DTP_FineIscrizione.RangeMax = 0R
+        Me.DTP_FineIscrizione.RangeMin = 0R
+        Me.DTP_FineIscrizione.ShortcutsEnabled = False
+        Me.DTP_FineIscrizione.ShowCalendar = True
+        Me.DTP_FineIscrizione.Size = New System.Drawing.Size(101, 22)
+        Me.DTP_FineIscrizione.TabIndex = 16
+        Me.DTP_FineIscrizione.Text = "01/01/1900"
+        Me.DTP_FineIscrizione.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.DTP_FineIscrizione.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.DTP_FineIscrizione.ValidCharaters = ""
+        Me.DTP_FineIscrizione.Value = New Date(2024, 8, 22, 13, 28, 30, 488)
+        Me.DTP_FineIscrizione.Visible = False
+        Me.DTP_FineIscrizione.WhatType = mrTextbox.mrTextbox._WhatType.Date
+        'btnSalva
+        Me.btnSalva.BorderColor = System.Drawing.Color.DimGray
+        Me.btnSalva.ColorFillSolid = System.Drawing.Color.FromArgb(CType(CType(46, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(30, Byte), Integer))
+        Me.btnSalva.Corners.All = CType(3, Short)
+        Me.btnSalva.Corners.LowerLeft = CType(3, Short)
+        Me.btnSalva.Corners.LowerRight = CType(3, Short)
+        Me.btnSalva.Corners.UpperLeft = CType(3, Short)
+        Me.btnSalva.Corners.UpperRight = CType(3, Short)
+        Me.btnSalva.DesignerSelected = False
+        Me.btnSalva.FillType = CButtonLib.CButton.eFillType.Solid
+        Me.btnSalva.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnSalva.ImageIndex = 0
+        Me.btnSalva.Location = New System.Drawing.Point(230, 480)
+        Me.btnSalva.Name = "btnSalva"
+        Me.btnSalva.Size = New System.Drawing.Size(90, 25)
+        Me.btnSalva.TabIndex = 109
+        Me.btnSalva.Text = "Salva/Aggiorna"
+        Me.btnSalva.TextShadow = System.Drawing.Color.Black
+        Me.btnSalva.TextShadowShow = False
+        'DTP_InizioIscrizione
+        Me.DTP_InizioIscrizione.AllowEmptyDateTextValue = False
+        Me.DTP_InizioIscrizione.AllowNegative = False
+        Me.DTP_InizioIscrizione.AutoTab = False
+        Me.DTP_InizioIscrizione.BorderColor = System.Drawing.Color.Black
+        Me.DTP_InizioIscrizione.BP = True
+        Me.DTP_InizioIscrizione.CMcopy = "&Copia@"
+        Me.DTP_InizioIscrizione.CMcut = "&Taglia@"
+        Me.DTP_InizioIscrizione.CMdel = "&Elimina@"
+        Me.DTP_InizioIscrizione.CMpaste = "&Incolla@"
+        Me.DTP_InizioIscrizione.CtlEnabled = True
+        Me.DTP_InizioIscrizione.DecimalPlaces = 0
+        Me.DTP_InizioIscrizione.DecimalSign = ","
+        Me.DTP_InizioIscrizione.ErrorBeep = True
+        Me.DTP_InizioIscrizione.Flash = False
+        Me.DTP_InizioIscrizione.InputType = mrTextbox.mrTextbox._IType.Date
+        Me.DTP_InizioIscrizione.IsTextToBeSelected = False
+        Me.DTP_InizioIscrizione.Location = New System.Drawing.Point(694, 83)
+        Me.DTP_InizioIscrizione.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.DTP_InizioIscrizione.MaxLength = 10
+        Me.DTP_InizioIscrizione.MaxNumber = 0L
+        Me.DTP_InizioIscrizione.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.DTP_InizioIscrizione.MinNumber = 0L
+        Me.DTP_InizioIscrizione.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.DTP_InizioIscrizione.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.DTP_InizioIscrizione.mrBorderStyle = mrTextbox.mrTextbox._BorderType.Flat
+        Me.DTP_InizioIscrizione.mrTextType = mrTextbox.mrTextbox._TextType.Date
+        Me.DTP_InizioIscrizione.Name = "DTP_InizioIscrizione"
+        Me.DTP_InizioIscrizione.NegativeAllowed = False
+        Me.DTP_InizioIscrizione.NumericEmptyIsNotZero = False
+        Me.DTP_InizioIscrizione.Range = False
+        Me.DTP_InizioIscrizione.RangeMax = 0R
+        Me.DTP_InizioIscrizione.RangeMin = 0R
+        Me.DTP_InizioIscrizione.ShortcutsEnabled = False
+        Me.DTP_InizioIscrizione.ShowCalendar = True
+        Me.DTP_InizioIscrizione.Size = New System.Drawing.Size(106, 22)
+        Me.DTP_InizioIscrizione.TabIndex = 13
+        Me.DTP_InizioIscrizione.Text = "01/01/1900"
+        Me.DTP_InizioIscrizione.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.DTP_InizioIscrizione.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.DTP_InizioIscrizione.ValidCharaters = ""
+        Me.DTP_InizioIscrizione.Value = New Date(2024, 8, 22, 13, 28, 30, 495)
+        Me.DTP_InizioIscrizione.WhatType = mrTextbox.mrTextbox._WhatType.Date
+        'Label15
+        Me.Label15.AutoSize = True
+        Me.Label15.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label15.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label15.Location = New System.Drawing.Point(691, 64)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(66, 13)
+        Me.Label15.TabIndex = 11
+        Me.Label15.Text = "Anzianità:"
+        'txtEmail
+        Me.txtEmail.AllowEmptyDateTextValue = False
+        Me.txtEmail.AllowNegative = False
+        Me.txtEmail.AutoTab = False
+        Me.txtEmail.BorderColor = System.Drawing.Color.Silver
+        Me.txtEmail.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtEmail.BP = False
+        Me.txtEmail.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtEmail.CMcopy = "&Copia@"
+        Me.txtEmail.CMcut = "&Taglia@"
+        Me.txtEmail.CMdel = "&Elimina@"
+        Me.txtEmail.CMpaste = "&Incolla@"
+        Me.txtEmail.CtlEnabled = True
+        Me.txtEmail.DecimalPlaces = 0
+        Me.txtEmail.DecimalSign = ","
+        Me.txtEmail.ErrorBeep = False
+        Me.txtEmail.Flash = False
+        Me.txtEmail.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.txtEmail.IsTextToBeSelected = False
+        Me.txtEmail.Location = New System.Drawing.Point(356, 83)
+        Me.txtEmail.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtEmail.MaxLength = 50
+        Me.txtEmail.MaxNumber = 0L
+        Me.txtEmail.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtEmail.MinNumber = 0L
+        Me.txtEmail.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtEmail.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtEmail.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtEmail.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.txtEmail.Name = "txtEmail"
+        Me.txtEmail.NegativeAllowed = False
+        Me.txtEmail.NumericEmptyIsNotZero = False
+        Me.txtEmail.Range = False
+        Me.txtEmail.RangeMax = 0R
+        Me.txtEmail.RangeMin = 0R
+        Me.txtEmail.ShortcutsEnabled = False
+        Me.txtEmail.ShowCalendar = False
+        Me.txtEmail.Size = New System.Drawing.Size(310, 22)
+        Me.txtEmail.TabIndex = 8
+        Me.txtEmail.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtEmail.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtEmail.ValidCharaters = ""
+        Me.txtEmail.Value = New Date(2024, 8, 22, 13, 28, 30, 500)
+        Me.txtEmail.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'Label10
+        Me.Label10.AutoSize = True
+        Me.Label10.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label10.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label10.Location = New System.Drawing.Point(353, 64)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(37, 13)
+        Me.Label10.TabIndex = 9
+        Me.Label10.Text = "Email"
+        'txtTelefono
+        Me.txtTelefono.AllowEmptyDateTextValue = False
+        Me.txtTelefono.AllowNegative = False
+        Me.txtTelefono.AutoTab = False
+        Me.txtTelefono.BorderColor = System.Drawing.Color.Silver
+        Me.txtTelefono.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtTelefono.BP = False
+        Me.txtTelefono.CMcopy = "&Copia@"
+        Me.txtTelefono.CMcut = "&Taglia@"
+        Me.txtTelefono.CMdel = "&Elimina@"
+        Me.txtTelefono.CMpaste = "&Incolla@"
+        Me.txtTelefono.CtlEnabled = True
+        Me.txtTelefono.DecimalPlaces = 0
+        Me.txtTelefono.DecimalSign = ","
+        Me.txtTelefono.ErrorBeep = False
+        Me.txtTelefono.Flash = False
+        Me.txtTelefono.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.txtTelefono.IsTextToBeSelected = False
+        Me.txtTelefono.Location = New System.Drawing.Point(18, 83)
+        Me.txtTelefono.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtTelefono.MaxLength = 15
+        Me.txtTelefono.MaxNumber = 0L
+        Me.txtTelefono.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtTelefono.MinNumber = 0L
+        Me.txtTelefono.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtTelefono.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtTelefono.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtTelefono.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.txtTelefono.Name = "txtTelefono"
+        Me.txtTelefono.NegativeAllowed = False
+        Me.txtTelefono.NumericEmptyIsNotZero = False
+        Me.txtTelefono.Range = False
+        Me.txtTelefono.RangeMax = 0R
+        Me.txtTelefono.RangeMin = 0R
+        Me.txtTelefono.ShortcutsEnabled = False
+        Me.txtTelefono.ShowCalendar = False
+        Me.txtTelefono.Size = New System.Drawing.Size(198, 22)
+        Me.txtTelefono.TabIndex = 7
+        Me.txtTelefono.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtTelefono.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtTelefono.ValidCharaters = ""
+        Me.txtTelefono.Value = New Date(2024, 8, 22, 13, 28, 30, 507)
+        Me.txtTelefono.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'Label9
+        Me.Label9.AutoSize = True
+        Me.Label9.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label9.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label9.Location = New System.Drawing.Point(15, 64)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(56, 13)
+        Me.Label9.TabIndex = 7
+        Me.Label9.Text = "Telefono"
+        'txtCodiceFiscale
+        Me.txtCodiceFiscale.AllowEmptyDateTextValue = False
+        Me.txtCodiceFiscale.AllowNegative = False
+        Me.txtCodiceFiscale.AutoTab = False
+        Me.txtCodiceFiscale.BorderColor = System.Drawing.Color.Silver
+        Me.txtCodiceFiscale.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtCodiceFiscale.BP = False
+        Me.txtCodiceFiscale.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtCodiceFiscale.CMcopy = "&Copia@"
+        Me.txtCodiceFiscale.CMcut = "&Taglia@"
+        Me.txtCodiceFiscale.CMdel = "&Elimina@"
+        Me.txtCodiceFiscale.CMpaste = "&Incolla@"
+        Me.txtCodiceFiscale.CtlEnabled = True
+        Me.txtCodiceFiscale.DecimalPlaces = 0
+        Me.txtCodiceFiscale.DecimalSign = ","
+        Me.txtCodiceFiscale.ErrorBeep = False
+        Me.txtCodiceFiscale.Flash = False
+        Me.txtCodiceFiscale.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.txtCodiceFiscale.IsTextToBeSelected = False
+        Me.txtCodiceFiscale.Location = New System.Drawing.Point(694, 31)
+        Me.txtCodiceFiscale.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtCodiceFiscale.MaxLength = 16
+        Me.txtCodiceFiscale.MaxNumber = 0L
+        Me.txtCodiceFiscale.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtCodiceFiscale.MinNumber = 0L
+        Me.txtCodiceFiscale.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtCodiceFiscale.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtCodiceFiscale.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtCodiceFiscale.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.txtCodiceFiscale.Name = "txtCodiceFiscale"
+        Me.txtCodiceFiscale.NegativeAllowed = False
+        Me.txtCodiceFiscale.NumericEmptyIsNotZero = False
+        Me.txtCodiceFiscale.Range = False
+        Me.txtCodiceFiscale.RangeMax = 0R
+        Me.txtCodiceFiscale.RangeMin = 0R
+        Me.txtCodiceFiscale.ShortcutsEnabled = False
+        Me.txtCodiceFiscale.ShowCalendar = False
+        Me.txtCodiceFiscale.Size = New System.Drawing.Size(184, 22)
+        Me.txtCodiceFiscale.TabIndex = 4
+        Me.txtCodiceFiscale.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtCodiceFiscale.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtCodiceFiscale.ValidCharaters = ""
+        Me.txtCodiceFiscale.Value = New Date(2024, 8, 22, 13, 28, 30, 514)
+        Me.txtCodiceFiscale.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'Label3
+        Me.Label3.AutoSize = True
+        Me.Label3.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label3.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label3.Location = New System.Drawing.Point(691, 12)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(85, 13)
+        Me.Label3.TabIndex = 5
+        Me.Label3.Text = "Cod. Fiscale"
+        'Label2
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label2.Location = New System.Drawing.Point(353, 12)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(39, 13)
+        Me.Label2.TabIndex = 4
+        Me.Label2.Text = "Nome"
+        'txtNome
+        Me.txtNome.AllowEmptyDateTextValue = False
+        Me.txtNome.AllowNegative = False
+        Me.txtNome.AutoTab = False
+        Me.txtNome.BorderColor = System.Drawing.Color.Silver
+        Me.txtNome.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtNome.BP = False
+        Me.txtNome.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtNome.CMcopy = "&Copia@"
+        Me.txtNome.CMcut = "&Taglia@"
+        Me.txtNome.CMdel = "&Elimina@"
+        Me.txtNome.CMpaste = "&Incolla@"
+        Me.txtNome.CtlEnabled = True
+        Me.txtNome.DecimalPlaces = 0
+        Me.txtNome.DecimalSign = ","
+        Me.txtNome.ErrorBeep = False
+        Me.txtNome.Flash = False
+        Me.txtNome.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.txtNome.IsTextToBeSelected = False
+        Me.txtNome.Location = New System.Drawing.Point(356, 31)
+        Me.txtNome.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtNome.MaxLength = 50
+        Me.txtNome.MaxNumber = 0L
+        Me.txtNome.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtNome.MinNumber = 0L
+        Me.txtNome.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtNome.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtNome.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtNome.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.txtNome.Name = "txtNome"
+        Me.txtNome.NegativeAllowed = False
+        Me.txtNome.NumericEmptyIsNotZero = False
+        Me.txtNome.Range = False
+        Me.txtNome.RangeMax = 0R
+        Me.txtNome.RangeMin = 0R
+        Me.txtNome.ShortcutsEnabled = False
+        Me.txtNome.ShowCalendar = False
+        Me.txtNome.Size = New System.Drawing.Size(310, 22)
+        Me.txtNome.TabIndex = 3
+        Me.txtNome.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtNome.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtNome.ValidCharaters = ""
+        Me.txtNome.Value = New Date(2024, 8, 22, 13, 28, 30, 525)
+        Me.txtNome.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'txtCognome
+        Me.txtCognome.AllowEmptyDateTextValue = False
+        Me.txtCognome.AllowNegative = False
+        Me.txtCognome.AutoTab = False
+        Me.txtCognome.BorderColor = System.Drawing.Color.Silver
+        Me.txtCognome.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtCognome.BP = False
+        Me.txtCognome.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtCognome.CMcopy = "&Copia@"
+        Me.txtCognome.CMcut = "&Taglia@"
+        Me.txtCognome.CMdel = "&Elimina@"
+        Me.txtCognome.CMpaste = "&Incolla@"
+        Me.txtCognome.CtlEnabled = True
+        Me.txtCognome.DecimalPlaces = 0
+        Me.txtCognome.DecimalSign = ","
+        Me.txtCognome.ErrorBeep = False
+        Me.txtCognome.Flash = False
+        Me.txtCognome.InputType = mrTextbox.mrTextbox._IType.Classic
+        Me.txtCognome.IsTextToBeSelected = False
+        Me.txtCognome.Location = New System.Drawing.Point(18, 31)
+        Me.txtCognome.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtCognome.MaxLength = 50
+        Me.txtCognome.MaxNumber = 0L
+        Me.txtCognome.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtCognome.MinNumber = 0L
+        Me.txtCognome.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtCognome.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtCognome.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtCognome.mrTextType = mrTextbox.mrTextbox._TextType.Text
+        Me.txtCognome.Name = "txtCognome"
+        Me.txtCognome.NegativeAllowed = False
+        Me.txtCognome.NumericEmptyIsNotZero = False
+        Me.txtCognome.Range = False
+        Me.txtCognome.RangeMax = 0R
+        Me.txtCognome.RangeMin = 0R
+        Me.txtCognome.ShortcutsEnabled = False
+        Me.txtCognome.ShowCalendar = False
+        Me.txtCognome.Size = New System.Drawing.Size(310, 22)
+        Me.txtCognome.TabIndex = 2
+        Me.txtCognome.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtCognome.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtCognome.ValidCharaters = ""
+        Me.txtCognome.Value = New Date(2024, 8, 22, 13, 28, 30, 530)
+        Me.txtCognome.WhatType = mrTextbox.mrTextbox._WhatType.Classic
+        'Label1
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label1.Location = New System.Drawing.Point(15, 12)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(60, 13)
+        Me.Label1.TabIndex = 1
+        Me.Label1.Text = "Cognome"
+        'cmdCercaCF
+        Me.cmdCercaCF.BorderColor = System.Drawing.Color.Silver
+        Me.cmdCercaCF.ColorFillSolid = System.Drawing.Color.WhiteSmoke
+        Me.cmdCercaCF.Corners.All = CType(3, Short)
+        Me.cmdCercaCF.Corners.LowerLeft = CType(3, Short)
+        Me.cmdCercaCF.Corners.LowerRight = CType(3, Short)
+        Me.cmdCercaCF.Corners.UpperLeft = CType(3, Short)
+        Me.cmdCercaCF.Corners.UpperRight = CType(3, Short)
+        Me.cmdCercaCF.DesignerSelected = False
+        Me.cmdCercaCF.FillType = CButtonLib.CButton.eFillType.Solid
+        Me.cmdCercaCF.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdCercaCF.ForeColor = System.Drawing.Color.Black
+        Me.cmdCercaCF.Image = CType(resources.GetObject("cmdCercaCF.Image"), System.Drawing.Image)
+        Me.cmdCercaCF.ImageIndex = 0
+        Me.cmdCercaCF.Location = New System.Drawing.Point(884, 31)
+        Me.cmdCercaCF.Name = "cmdCercaCF"
+        Me.cmdCercaCF.Size = New System.Drawing.Size(27, 22)
+        Me.cmdCercaCF.TabIndex = 5
+        Me.cmdCercaCF.TabStop = False
+        Me.cmdCercaCF.Text = ""
+        Me.cmdCercaCF.TextShadow = System.Drawing.Color.Black
+        Me.cmdCercaCF.TextShadowShow = False
+        Me.cmdCercaCF.Visible = False
+        'TabPageCancella
+        Me.TabPageCancella.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.TabPageCancella.Controls.Add(Me.btnDeleteRecords)
+        Me.TabPageCancella.Controls.Add(Me.txtEndID)
+        Me.TabPageCancella.Controls.Add(Me.Label26)
+        Me.TabPageCancella.Controls.Add(Me.txtStartID)
+        Me.TabPageCancella.Controls.Add(Me.Label28)
+        Me.TabPageCancella.Location = New System.Drawing.Point(4, 32)
+        Me.TabPageCancella.Name = "TabPageCancella"
+        Me.TabPageCancella.Size = New System.Drawing.Size(1012, 514)
+        Me.TabPageCancella.TabIndex = 2
+        Me.TabPageCancella.Text = "        CANCELLA RECORD        "
+        'btnDeleteRecords
+        Me.btnDeleteRecords.BorderColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.btnDeleteRecords.ColorFillSolid = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btnDeleteRecords.Corners.All = CType(3, Short)
+        Me.btnDeleteRecords.Corners.LowerLeft = CType(3, Short)
+        Me.btnDeleteRecords.Corners.LowerRight = CType(3, Short)
+        Me.btnDeleteRecords.Corners.UpperLeft = CType(3, Short)
+        Me.btnDeleteRecords.Corners.UpperRight = CType(3, Short)
+        Me.btnDeleteRecords.DesignerSelected = False
+        Me.btnDeleteRecords.FillType = CButtonLib.CButton.eFillType.Solid
+        Me.btnDeleteRecords.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnDeleteRecords.ImageIndex = 0
+        Me.btnDeleteRecords.Location = New System.Drawing.Point(231, 87)
+        Me.btnDeleteRecords.Name = "btnDeleteRecords"
+        Me.btnDeleteRecords.Size = New System.Drawing.Size(110, 25)
+        Me.btnDeleteRecords.TabIndex = 116
+        Me.btnDeleteRecords.Text = "ELIMINA RECORD"
+        Me.btnDeleteRecords.TextShadow = System.Drawing.Color.Black
+        Me.btnDeleteRecords.TextShadowShow = False
+        'txtEndID
+        Me.txtEndID.AllowEmptyDateTextValue = False
+        Me.txtEndID.AllowNegative = True
+        Me.txtEndID.AutoTab = False
+        Me.txtEndID.BorderColor = System.Drawing.Color.Silver
+        Me.txtEndID.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtEndID.BP = False
+        Me.txtEndID.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtEndID.CMcopy = "&Copia@"
+        Me.txtEndID.CMcut = "&Taglia@"
+        Me.txtEndID.CMdel = "&Elimina@"
+        Me.txtEndID.CMpaste = "&Incolla@"
+        Me.txtEndID.CtlEnabled = True
+        Me.txtEndID.DecimalPlaces = 0
+        Me.txtEndID.DecimalSign = ","
+        Me.txtEndID.ErrorBeep = False
+        Me.txtEndID.Flash = False
+        Me.txtEndID.InputType = mrTextbox.mrTextbox._IType.Numeric
+        Me.txtEndID.IsTextToBeSelected = False
+        Me.txtEndID.Location = New System.Drawing.Point(231, 43)
+        Me.txtEndID.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtEndID.MaxLength = 13
+        Me.txtEndID.MaxNumber = 0L
+        Me.txtEndID.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtEndID.MinNumber = 0L
+        Me.txtEndID.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtEndID.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtEndID.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtEndID.mrTextType = mrTextbox.mrTextbox._TextType.Number
+        Me.txtEndID.Name = "txtEndID"
+        Me.txtEndID.NegativeAllowed = True
+        Me.txtEndID.NumericEmptyIsNotZero = False
+        Me.txtEndID.Range = False
+        Me.txtEndID.RangeMax = 0R
+        Me.txtEndID.RangeMin = 0R
+        Me.txtEndID.ShortcutsEnabled = False
+        Me.txtEndID.ShowCalendar = False
+        Me.txtEndID.Size = New System.Drawing.Size(91, 20)
+        Me.txtEndID.TabIndex = 115
+        Me.txtEndID.TabStop = False
+        Me.txtEndID.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtEndID.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtEndID.ValidCharaters = ""
+        Me.txtEndID.Value = New Date(2024, 8, 22, 13, 28, 30, 583)
+        Me.txtEndID.WhatType = mrTextbox.mrTextbox._WhatType.Number
+        'Label26
+        Me.Label26.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label26.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label26.Location = New System.Drawing.Point(160, 45)
+        Me.Label26.Name = "Label26"
+        Me.Label26.Size = New System.Drawing.Size(67, 13)
+        Me.Label26.TabIndex = 114
+        Me.Label26.Text = "to record ID"
+        Me.Label26.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'txtStartID
+        Me.txtStartID.AllowEmptyDateTextValue = False
+        Me.txtStartID.AllowNegative = True
+        Me.txtStartID.AutoTab = False
+        Me.txtStartID.BorderColor = System.Drawing.Color.Silver
+        Me.txtStartID.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtStartID.BP = False
+        Me.txtStartID.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtStartID.CMcopy = "&Copia@"
+        Me.txtStartID.CMcut = "&Taglia@"
+        Me.txtStartID.CMdel = "&Elimina@"
+        Me.txtStartID.CMpaste = "&Incolla@"
+        Me.txtStartID.CtlEnabled = True
+        Me.txtStartID.DecimalPlaces = 0
+        Me.txtStartID.DecimalSign = ","
+        Me.txtStartID.ErrorBeep = False
+        Me.txtStartID.Flash = False
+        Me.txtStartID.InputType = mrTextbox.mrTextbox._IType.Numeric
+        Me.txtStartID.IsTextToBeSelected = False
+        Me.txtStartID.Location = New System.Drawing.Point(231, 14)
+        Me.txtStartID.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
+        Me.txtStartID.MaxLength = 13
+        Me.txtStartID.MaxNumber = 0L
+        Me.txtStartID.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.txtStartID.MinNumber = 0L
+        Me.txtStartID.mrAlignment = mrTextbox.mrTextbox._Align.Left
+        Me.txtStartID.mrAppearance = mrTextbox.mrTextbox._Appearance.Flat
+        Me.txtStartID.mrBorderStyle = mrTextbox.mrTextbox._BorderType.FixedSingle
+        Me.txtStartID.mrTextType = mrTextbox.mrTextbox._TextType.Number
+        Me.txtStartID.Name = "txtStartID"
+        Me.txtStartID.NegativeAllowed = True
+        Me.txtStartID.NumericEmptyIsNotZero = False
+        Me.txtStartID.Range = False
+        Me.txtStartID.RangeMax = 0R
+        Me.txtStartID.RangeMin = 0R
+        Me.txtStartID.ShortcutsEnabled = False
+        Me.txtStartID.ShowCalendar = False
+        Me.txtStartID.Size = New System.Drawing.Size(91, 20)
+        Me.txtStartID.TabIndex = 113
+        Me.txtStartID.TabStop = False
+        Me.txtStartID.TriangleColor = mrTextbox.mrTextbox._TriColor.LightGray
+        Me.txtStartID.TriPosition = mrTextbox.mrTextbox._TriPos.Classic
+        Me.txtStartID.ValidCharaters = ""
+        Me.txtStartID.Value = New Date(2024, 8, 22, 13, 28, 30, 595)
+        Me.txtStartID.WhatType = mrTextbox.mrTextbox._WhatType.Number
+        'Label28
+        Me.Label28.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label28.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.Label28.Location = New System.Drawing.Point(13, 19)
+        Me.Label28.Name = "Label28"
+        Me.Label28.Size = New System.Drawing.Size(214, 13)
+        Me.Label28.TabIndex = 112
+        Me.Label28.Text = "dal record (id univoco) del DataBase"
+        Me.Label28.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'frm_ETS_AltriDonatori
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.BackColor = System.Drawing.Color.Gainsboro
+        Me.ClientSize = New System.Drawing.Size(1025, 557)
+        Me.Controls.Add(Me.TabControlMenu)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
+        Me.Name = "frm_ETS_AltriDonatori"
+        Me.ShowIcon = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Text = "Anagrafica Soci Persone Fisiche"
+        Me.TabControlMenu.ResumeLayout(False)
+        Me.TabPageMenuSoci.ResumeLayout(False)
+        Me.TabPageMenuSoci.PerformLayout()
+        CType(Me.gridLista, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TabPageMenuAnagrafica.ResumeLayout(False)
+        Me.TabPageMenuAnagrafica.PerformLayout()
+        Me.TabControlAdditional.ResumeLayout(False)
+        Me.TabPageIndi.ResumeLayout(False)
+        Me.TabPageIndi.PerformLayout()
+        Me.TabPageAna.ResumeLayout(False)
+        Me.TabPageAna.PerformLayout()
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.TabPageDocu.ResumeLayout(False)
+        Me.GroupBox3.ResumeLayout(False)
+        Me.GroupBox3.PerformLayout()
+        Me.TabPageNote.ResumeLayout(False)
+        Me.TabPageNote.PerformLayout()
+        Me.TabPageMailing.ResumeLayout(False)
+        Me.TabPageMailing.PerformLayout()
+        Me.TabPageAbbona.ResumeLayout(False)
+        Me.GB_NewAbb.ResumeLayout(False)
+        Me.GB_NewAbb.PerformLayout()
+        CType(Me.gridAbbonamenti, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TabPageCancella.ResumeLayout(False)
+        Me.TabPageCancella.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,88 @@
+Imports Apollo.ApolloAPI
+
+Namespace QuickMastro
+Partial Public Class frm_ETS_Istruttori
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Returns False at the first failed check, which blocks the save.
+    ''' </summary>
+    Private Function ValidateInstructor() As Boolean
+
+
+        If txtCognome.Text.Trim = "" Then MsgBox(C_ATTENZIONE_CAMPI_OBBLIGATORI_MANCANTI & " Cognome", MsgBoxStyle.Exclamation, C_TITOLO_MSGBOX) : Return False
+        If txtNome.Text.Trim = "" Then MsgBox(C_ATTENZIONE_CAMPI_OBBLIGATORI_MANCANTI & " Nome", MsgBoxStyle.Exclamation, C_TITOLO_MSGBOX) : Return False
+
+        If chkCessazione.Checked = True Then
+            ' Equal dates pass. Only an end before the start is rejected.
+            If DTP_FineIscrizione.Value < DTP_InizioIscrizione.Value Then
+                MsgBox(Txt_150cec4880bf4370a2c8748c2cc40adc, MsgBoxStyle.Exclamation, C_TITOLO_MSGBOX)
+                Return False
+            End If
+        End If
+
+
+        If txtCodiceFiscale.Enabled = True Then
+            Dim vErrore As String = TaxUtilities.VatRules.ValidateCodiceFiscale(txtCodiceFiscale.Text.Trim)
+            If vErrore <> "" Then
+                ' An invalid tax code only warns. OK carries on with the save and Cancel blocks
+                ' it.
+                If MsgBox(vErrore & Chr(13) & Txt_ddefe0f4f7d64d90afd6cd22bfe12fcb, MsgBoxStyle.Critical Or MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, C_TITOLO_MSGBOX) = MsgBoxResult.Cancel Then
+                    Return False
+                End If
+            End If
+        End If
+
+
+        If pubIsNewRecord = True Then
+            ' The similar-person search runs only for a new record with no registry code linked
+            ' yet.
+            If pubCodAna = "" Then
+
+                If ValidationHelpers.ValidationChecks.OpenEtsAnagrafica("", True) = True Then
+
+                    Dim vCodAna As String = ""
+                    Dim vCognome As String = ""
+                    Dim vNome As String = ""
+                    Dim vCodFiscale As String = ""
+                    Dim vCodUnivoco As String = ""
+
+                    vCodAna = rll_ETSANA_SEEK_CODANA("", txtCodiceFiscale.Text.Trim, txtCognome.Text.Trim, txtNome.Text.Trim, vCodUnivoco)
+                    ' The sx_Close after End If runs whether or not a code was found.
+                    If vCodAna <> "" Then
+                        sx_SetOrder(sx_TagArea(Txt_5d35d077d55d4fa8ab709df321676455))
+                        If sx_Seek(vCodAna) Then
+                            vCodFiscale = sx_GetString(Txt_a466dc5346c2431781ca3a36b0582175).TrimEnd
+                            vCognome = sx_GetString(Txt_3252fc0969ac45a499bccefb5eeac4cd).TrimEnd
+                            vNome = sx_GetString(Txt_0901c8851ee2491e811e471380def7d0).TrimEnd
+                        End If
+                    End If : sx_Close()
+
+                    ' A match on vCodUnivoco alone is enough to open the list.
+                    If vCodUnivoco <> "" Or vCodAna <> "" Then
+                        Dim vFrm As New frm_ETS_LISTA_ANAGRAFICA
+                        vFrm.pubCodFiscale = txtCodiceFiscale.Text.Trim
+                        vFrm.pubCognome = txtCognome.Text.Trim
+                        vFrm.pubNome = txtNome.Text.Trim
+
+                        '**Trovato Omonimo
+                        vFrm.SetListaOmonimie()
+
+                        vFrm.Text = Txt_08a7764893d643a8a4aa6bf7b9d05128
+                        vFrm.ShowDialog()
+                        pubCodAna = vFrm.pubRET_CODANA.Trim
+
+                        ' Closing the list without a selection leaves pubCodAna empty and blocks
+                        ' the save. A chosen code stays in pubCodAna, so a later call skips this
+                        ' search.
+                        If pubCodAna = "" Then Return False
+                    End If
+                End If
+            End If
+        End If
+
+        Return True
+    End Function
+
+End Class
+End Namespace

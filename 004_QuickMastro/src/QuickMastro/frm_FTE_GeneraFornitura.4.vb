@@ -1,0 +1,33 @@
+Imports QuickMastro.S001ModuloVB
+Imports UC_FLEXGRID
+Namespace QuickMastro
+Partial Public Class frm_FTE_GeneraFornitura
+    Inherits System.Windows.Forms.Form
+
+    Private Sub OnSaveFileClicked(sender As Object, e As EventArgs)
+
+        Dim SFD1 As New SaveFileDialog
+        ' Takes characters 1-2, 4-5 and 7-10 of the issue date, so a separated day, month and
+        ' four-digit year become eight digits; shorter text just yields fewer characters.
+        SFD1.FileName = mdNOME_CLIENTE & frmFTE_SCHEDA_CLIENTE.txtGIORNO_DEL_MESE_FATTURAZIONE.Text & Mid(txtDATA_EMISSIONE.Text, 1, 2) & Mid(txtDATA_EMISSIONE.Text, 4, 2) & Mid(txtDATA_EMISSIONE.Text, 7, 4)
+        SFD1.Filter = Resources2.StringTable.GetString2(45016)
+        SFD1.Title = Resources2.StringTable.GetString2(16970)
+        On Error Resume Next
+        Dim Rv = SFD1.ShowDialog()
+        If Rv = System.Windows.Forms.DialogResult.OK And SFD1.FileName.Trim <> "" Then
+
+            If CsvSupport.ExcelExport.ExportGridToFile(SFD1.FileName, dgwLISTA, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, 0, "", False, -1, 0) = True Then
+                ' DefaultButton2 makes No the default, so pressing Enter leaves the exported file
+                ' unopened.
+                Select Case MsgBox(Resources2.StringTable.GetString2(45114), MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo, Resources2.StringTable.GetString2(1720))
+                    Case MsgBoxResult.Yes
+                        AmountTools.AppHelpers.OpenFileExternally(SFD1.FileName, "")
+                End Select
+
+            End If
+        End If
+
+    End Sub
+
+End Class
+End Namespace
