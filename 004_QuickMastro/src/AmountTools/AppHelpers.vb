@@ -23,6 +23,17 @@ Partial Module AppHelpers
     End Function
 
     Private Declare Function ShowWindow Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal nCmdShow As WindowShowState) As Boolean
+    ''' <summary>The nCmdShow values of ShowWindow.</summary>
+    Private Enum WindowShowState
+        Hide = 0
+        ShowNormal = 1
+        ShowMinimized = 2
+        ShowMaximized = 3
+        ShowNoActivate = 4
+        Show = 5
+        Minimize = 6
+        Restore = 9
+    End Enum
 
     Private Declare Function GetWindowTextA Lib "user32.dll" (ByVal hwnd As Long, ByVal lpString As String, ByVal cch As Long) As Long
 

@@ -16,7 +16,7 @@ Partial Module BatchRunner
     ''' the failure limit is passed. Otherwise it returns True once the lock helper returns False
     ''' and the order is set.
     ''' </summary>
-    Public Function RunFirstPass(Optional ByVal tent As String = "", Optional ByVal be_quiet As Boolean = True) As Boolean
+    Public Function RunFirstPass2(Optional ByVal tent As String = "", Optional ByVal be_quiet As Boolean = True) As Boolean
         Try
             Dim cont As Integer = 0
             Dim ris As Boolean

@@ -83,7 +83,7 @@ Partial Module BatchRunner
     ''' <summary>
     ''' Same steps as RunPrimaryScan, for ReportExtraColumnAC and ScanOffsetSecondary.
     ''' </summary>
-    Public Function RunSecondaryScan(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
+    Public Function RunSecondaryScan2(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
         Try
             ScanOffsetSecondary = 0
             Dim failureCount As Integer = 0

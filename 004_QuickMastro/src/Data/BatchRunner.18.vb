@@ -14,7 +14,7 @@ Partial Module BatchRunner
     ''' in BlockCursorOne. Returns False only when showPrompt is False and the retry count passes
     ''' _maxFailures. Every other path returns True.
     ''' </summary>
-    Public Function RunPrimaryBatch(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
+    Public Function RunPrimaryBatch2(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
         Try
             ' Cleared before the attempts start so that no value left by an earlier call is passed
             ' to the lock routine.

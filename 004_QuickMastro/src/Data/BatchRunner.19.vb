@@ -12,7 +12,6 @@ Namespace Data
 
         Public LastUseResult2 As Short
         Public RecordIndex As Short
-        Dim _maxFailures As Integer
 
         ''' <summary>
         ''' Loops while the lock helper returns True, which it does whenever the file did not open.

@@ -75,7 +75,7 @@ Partial Module BatchRunner
   ''' <summary>
   ''' Same retry pattern as ProcessPrimaryBatch2, applied to ThirdFolderPath and SecondaryCursor.
   ''' </summary>
-  Public Function ProcessSecondaryBatch2(Optional ByVal mode As String = "", Optional ByVal prompt As Boolean = True) As Boolean
+  Public Function ProcessSecondaryBatch4(Optional ByVal mode As String = "", Optional ByVal prompt As Boolean = True) As Boolean
     Try
       SecondaryCursor = 0
       Dim i As Integer = 0

@@ -94,5 +94,14 @@ Partial Module TextBoxValidators
             End If
         End If
     End Sub
+    ''' <summary>The check AttachKeyValidation attaches to a text box.</summary>
+    Public Enum ValidationMode
+        NumericOnly
+        DecimalOnly
+        BlockedChars
+        Required
+        Pattern
+        SignedDecimal
+    End Enum
 End Module
 End Namespace
