@@ -123,7 +123,7 @@ Partial Module AppHelpers
         Dim psERR As String
         Dim pHwnd As Int32 = GetDesktopWindow()
         '**********************************************************************************
-        xRetTmp = ShellExecute(pHwnd, StringTable.GetString2(393858), xFullScript, "", StringTable.GetString2(178466), 1)
+        xRetTmp = ShellExecuteA(pHwnd, StringTable.GetString2(393858), xFullScript, "", StringTable.GetString2(178466), 1)
         '**********************************************************************************
         If Not (xRetTmp > 32) Then
             Select Case xRetTmp
@@ -281,7 +281,7 @@ Partial Module AppHelpers
         Else
             Dim pHwnd As Int32 = GetDesktopWindow()
             '**********************************************************************************
-            xRetTmp = ShellExecute(pHwnd, StringTable.GetString2(393858), filePath, "", StringTable.GetString2(178466), 1)
+            xRetTmp = ShellExecuteA(pHwnd, StringTable.GetString2(393858), filePath, "", StringTable.GetString2(178466), 1)
             '**********************************************************************************
             If Not (xRetTmp > 32) Then
                 Select Case xRetTmp

@@ -304,7 +304,7 @@ chkErr:
         Dim ret As Object
 
         ' This opens the TmpDirOUT folder, and a message appears only when that fails.
-        ret = ShellExecute(GetDesktopWindow(), "open", SessionState.AppState.TmpDirOUT, "", Resources2.StringTable.GetString2(178466), 1)
+        ret = ShellExecuteA(GetDesktopWindow(), "open", SessionState.AppState.TmpDirOUT, "", Resources2.StringTable.GetString2(178466), 1)
 
         ' ShellExecute returns above 32 on success. Codes not listed, including 0, fall to Case
         ' Else.

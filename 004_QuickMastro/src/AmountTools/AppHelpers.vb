@@ -101,6 +101,19 @@ Partial Module AppHelpers
     End Function
 
     ''' <summary>
+    ''' The date in the text (day first: dd/MM/yyyy, d/M/yyyy, dd/MM/yy, dd-MM-yyyy, ddMMyyyy or
+    ''' yyyyMMdd, with an optional time), or Date.MinValue when it holds none; a message tells so
+    ''' when c is True.
+    ''' </summary>
+    Public Function ParseDate(ByVal a As String, Optional ByVal c As Boolean = False) As Date
+        Dim formats() As String = {"dd/MM/yyyy", "d/M/yyyy", "dd/MM/yy", "dd-MM-yyyy", "ddMMyyyy", "yyyyMMdd", "dd/MM/yyyy HH:mm", "dd/MM/yyyy HH:mm:ss"}
+        Dim parsed As Date
+        If DateTime.TryParseExact(Trim(a), formats, Globalization.CultureInfo.InvariantCulture, DateTimeStyles.None, parsed) Then Return parsed
+        If c Then QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1320058) & a, MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(2244))
+        Return Date.MinValue
+    End Function
+
+    ''' <summary>
     ''' Works only for types that BinaryFormatter can serialize. Otherwise Serialize throws.
     ''' </summary>
     Public Function DeepClone(Of T)(ByVal source As T) As T

@@ -262,7 +262,7 @@ Module DataHelper
     End Function
 
     Public Function AddDaysToDate(ByVal a As String, Optional b As Short = 0) As String
-        Dim nd As Date = DateSerial(AppHelpers.getDateHM(a, False).Year, AppHelpers.getDateHM(a, False).Month, AppHelpers.getDateHM(a, False).Day)
+        Dim nd As Date = DateSerial(AppHelpers.ParseDate(a, False).Year, AppHelpers.ParseDate(a, False).Month, AppHelpers.ParseDate(a, False).Day)
 
 
         nd = nd.AddDays(b)
@@ -278,11 +278,11 @@ Module DataHelper
 
 
         If A.Month > d.Month Then
-            Return AppHelpers.getDateHM(d.ToString(Resources2.StringTable.GetString2(1114)), False)
+            Return AppHelpers.ParseDate(d.ToString(Resources2.StringTable.GetString2(1114)), False)
         Else
             Dim C As Date = DateTime.FromOADate(DateSerial(DateAndTime.Year(d), DateAndTime.Month(d) + 1, 1).ToOADate - 1)
 
-            Return AppHelpers.getDateHM(C.ToString(Resources2.StringTable.GetString2(1114)), False)
+            Return AppHelpers.ParseDate(C.ToString(Resources2.StringTable.GetString2(1114)), False)
         End If
 
     End Function

@@ -43,5 +43,16 @@ Partial Module LicenseVerifier
         Apollo.ApolloAPI.sx_Close()
 
     End Sub
+
+    ''' <summary>
+    ''' Rebuilds the indexes of a table after it was rewritten, packed or reset; with no table
+    ''' name it rebuilds the index-settings file (CREAIND3). A table that does not open is left alone.
+    ''' </summary>
+    Public Sub RunProcess(tablePath As String, Optional p2 As Boolean = False, Optional p3 As Boolean = False, Optional p4 As Boolean = False)
+        If tablePath = "" Then CREAIND3() : Exit Sub
+        If Apollo.ApolloAPI.sx_Use(tablePath, "", 2, 3) = 0 Then Exit Sub
+        Apollo.ApolloAPI.sx_Reindex()
+        Apollo.ApolloAPI.sx_Close()
+    End Sub
 End Module
 End Namespace

@@ -687,7 +687,7 @@ Namespace Data
             Do
 
                 Dim amiExist As Boolean
-                Dim BuildDB As String = Bootstrapper.LockDatabasePath
+                Dim BuildDB As String = Bootstrapper.FirstFolderFile
 
                 If ControlloPath = StringTable.GetString2(70) Then
 
@@ -701,17 +701,17 @@ Namespace Data
 
                 If ControlloPath = StringTable.GetString2(70) Then
 
-                    LastUseResult2 = Apollo.ApolloAPI.sx_Use(Bootstrapper.LockDatabasePath, StringTable.GetString2(1266214), 2, 3)
+                    LastUseResult2 = Apollo.ApolloAPI.sx_Use(Bootstrapper.FirstFolderFile, StringTable.GetString2(1266214), 2, 3)
 
                 Else
 
-                    LastUseResult2 = Apollo.ApolloAPI.sx_Use(Bootstrapper.LockDatabasePath, StringTable.GetString2(1266214), 1, 3)
+                    LastUseResult2 = Apollo.ApolloAPI.sx_Use(Bootstrapper.FirstFolderFile, StringTable.GetString2(1266214), 1, 3)
 
                 End If
 
                 If LastUseResult2 <> 0 Then Exit Do
 
-                If MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) & Bootstrapper.LockDatabasePath, vbRetryCancel + vbYesNo + vbExclamation, StringTable.GetString2(1720)) = vbCancel Then
+                If MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) & Bootstrapper.FirstFolderFile, vbRetryCancel + vbYesNo + vbExclamation, StringTable.GetString2(1720)) = vbCancel Then
 
                     Apollo.ApolloAPI.sx_CloseAll()
                     AppHelpers.ExitApplication(False, "")

@@ -80,7 +80,7 @@ Partial Module AmountFormatter
 
         c = Trim(Str(Val(a) + 1))
 
-        If Global.Activation.LicenseChecks.LicenseLevel = "2" Then
+        If Global.Activation.LicenseChecks.DocumentType = "2" Then
 
             If Val(c) >= 100 Then
                 Global.QuickMastro.MsgBoxOverrides.MsgBox("Tope numero raggiunto : " & 100 & Global.Resources2.StringTable.GetString2(1311846), MsgBoxStyle.Information, Global.Resources2.StringTable.GetString2(1720))
@@ -89,17 +89,17 @@ Partial Module AmountFormatter
                 Return "     0"
             End If
 
-        ElseIf Global.Activation.LicenseChecks.LicenseLevel = "3" Then
+        ElseIf Global.Activation.LicenseChecks.DocumentType = "3" Then
             If Val(c) >= 5000 Then
                 Global.QuickMastro.MsgBoxOverrides.MsgBox("Tope numero raggiunto : " & 5000 & Global.Resources2.StringTable.GetString2(1311846), MsgBoxStyle.Information, Global.Resources2.StringTable.GetString2(1720))
                 Return "     0"
             End If
-        ElseIf Global.Activation.LicenseChecks.LicenseLevel = "4" Then
+        ElseIf Global.Activation.LicenseChecks.DocumentType = "4" Then
             If Val(c) >= 50000 Then
                 Global.QuickMastro.MsgBoxOverrides.MsgBox("Tope numero raggiunto : " & 50000 & Global.Resources2.StringTable.GetString2(1311846), MsgBoxStyle.Information, Global.Resources2.StringTable.GetString2(1720))
                 Return "     0"
             End If
-        ElseIf Global.Activation.LicenseChecks.LicenseLevel = "5" Then
+        ElseIf Global.Activation.LicenseChecks.DocumentType = "5" Then
             If Val(c) >= 500 Then
                 Global.QuickMastro.MsgBoxOverrides.MsgBox("Tope numero raggiunto : " & 500 & Global.Resources2.StringTable.GetString2(1311846), MsgBoxStyle.Information, Global.Resources2.StringTable.GetString2(1720))
                 Return "     0"

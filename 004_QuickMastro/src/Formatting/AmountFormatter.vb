@@ -133,7 +133,7 @@ Partial Module AmountFormatter
         If AmountTools.AppHelpers.IsFormattedCode(a) Then
             a = Trim(a)
             b = Replace(a, Resources2.StringTable.GetString2(584), "")
-            Return ToDecimalValue(b)
+            Return ParseDecimal(b)
         Else
             Return 0
         End If

@@ -122,7 +122,7 @@ Module Bootstrapper
             ' InitializePaths.
             FD = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & CHR
             FDSrc = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & BasePath & CHR
-            FileCopier.FileReplacer.ReplaceFile(FD, FDSrc, Resources2.StringTable.GetString2(70))
+            FileUtilities.FileReplacer.ReplaceFile(FD, FDSrc, Resources2.StringTable.GetString2(70))
         Next i
 
         ' Runs only after all seven files have been copied.
