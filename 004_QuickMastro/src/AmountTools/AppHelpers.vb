@@ -23,6 +23,17 @@ Partial Module AppHelpers
     End Function
 
     Private Declare Function ShowWindow Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal nCmdShow As WindowShowState) As Boolean
+    ''' <summary>The nCmdShow values of ShowWindow.</summary>
+    Private Enum WindowShowState
+        Hide = 0
+        ShowNormal = 1
+        ShowMinimized = 2
+        ShowMaximized = 3
+        ShowNoActivate = 4
+        Show = 5
+        Minimize = 6
+        Restore = 9
+    End Enum
 
     Private Declare Function GetWindowTextA Lib "user32.dll" (ByVal hwnd As Long, ByVal lpString As String, ByVal cch As Long) As Long
 
@@ -87,6 +98,19 @@ Partial Module AppHelpers
 
             Return ""
         End If
+    End Function
+
+    ''' <summary>
+    ''' The date in the text (day first: dd/MM/yyyy, d/M/yyyy, dd/MM/yy, dd-MM-yyyy, ddMMyyyy or
+    ''' yyyyMMdd, with an optional time), or Date.MinValue when it holds none; a message tells so
+    ''' when c is True.
+    ''' </summary>
+    Public Function ParseDate(ByVal a As String, Optional ByVal c As Boolean = False) As Date
+        Dim formats() As String = {"dd/MM/yyyy", "d/M/yyyy", "dd/MM/yy", "dd-MM-yyyy", "ddMMyyyy", "yyyyMMdd", "dd/MM/yyyy HH:mm", "dd/MM/yyyy HH:mm:ss"}
+        Dim parsed As Date
+        If DateTime.TryParseExact(Trim(a), formats, Globalization.CultureInfo.InvariantCulture, DateTimeStyles.None, parsed) Then Return parsed
+        If c Then QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1320058) & a, MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(2244))
+        Return Date.MinValue
     End Function
 
     ''' <summary>
