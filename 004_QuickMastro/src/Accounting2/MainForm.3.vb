@@ -101,6 +101,7 @@ Partial Friend Class MainForm
                 ' This is the number of days from today to the parsed date. For example, a date 10
                 ' days ahead gives 10 and a date 100 days ago gives -100.
                 LicenseChecks.FailureCount = CInt(DateDiff(DateInterval.Day, Now.Date, AppHelpers.ParseDate(GetString2(265356) & LicenseChecks.VersionNumber)))
+                AppState.nr_days_to_go = CStr(LicenseChecks.FailureCount)
 
                 ' From 0 to 34 days a notice is shown. From -90 to -1 the loop exits silently.
                 ' Below -90 the loop repeats.
@@ -122,31 +123,31 @@ Partial Friend Class MainForm
                 AppHelpers.ExitApplication(False, "")
             End If
 
-            LicenseChecks.ProductYearCode = ""
+            LicenseChecks.DocumentType = ""
             LicenseChecks.IsLicensed = True
 
             ' VersionNumber must have at least two characters, or Substring throws.
             versionSuffix = LicenseChecks.VersionNumber.Substring(2)
-            ' There is no Case Else. A key that matches none of these leaves ProductYearCode
+            ' There is no Case Else. A key that matches none of these leaves DocumentType
             ' empty, as set at 113, and leaves DetailText unchanged.
             Select Case LicenseChecks.RegistrationKey
                 Case versionSuffix & GetString2(28506)
-                    LicenseChecks.ProductYearCode = GetString2(349654)
+                    LicenseChecks.DocumentType = GetString2(349654)
                     LicenseChecks.DetailText = GetString2(1123622)
                 Case versionSuffix & GetString2(1123636)
-                    LicenseChecks.ProductYearCode = GetString2(90530)
+                    LicenseChecks.DocumentType = GetString2(90530)
                     LicenseChecks.DetailText = GetString2(1102626)
                 Case versionSuffix & GetString2(545386)
-                    LicenseChecks.ProductYearCode = GetString2(624816)
+                    LicenseChecks.DocumentType = GetString2(624816)
                     LicenseChecks.DetailText = GetString2(1102508)
                 Case versionSuffix & GetString2(1123644)
-                    LicenseChecks.ProductYearCode = GetString2(232906)
+                    LicenseChecks.DocumentType = GetString2(232906)
                     LicenseChecks.DetailText = GetString2(1102598)
                 Case versionSuffix & GetString2(1123652)
-                    LicenseChecks.ProductYearCode = GetString2(246952)
+                    LicenseChecks.DocumentType = GetString2(246952)
                     LicenseChecks.DetailText = GetString2(1102566)
                 Case versionSuffix & GetString2(1123660)
-                    LicenseChecks.ProductYearCode = GetString2(690)
+                    LicenseChecks.DocumentType = GetString2(690)
                     LicenseChecks.DetailText = GetString2(1102534)
             End Select
 
@@ -202,24 +203,24 @@ Partial Friend Class MainForm
 
         ' This is the default. The checks below can replace it, and if more than one prefix
         ' matches, the last check wins, so their order matters.
-        LicenseChecks.ProductYearCode = GetString2(246952)
+        LicenseChecks.DocumentType = GetString2(246952)
         LicenseChecks.IsLicensed = True
 
         If editionArg.StartsWith(GetString2(1102566)) Then
-            LicenseChecks.ProductYearCode = GetString2(246952)
+            LicenseChecks.DocumentType = GetString2(246952)
         End If
 
         If editionArg.StartsWith(GetString2(1102598)) Then
-            LicenseChecks.ProductYearCode = GetString2(232906)
+            LicenseChecks.DocumentType = GetString2(232906)
         End If
         If editionArg.StartsWith(GetString2(1102626)) Then
-            LicenseChecks.ProductYearCode = GetString2(90530)
+            LicenseChecks.DocumentType = GetString2(90530)
         End If
         If editionArg.StartsWith(GetString2(1102508)) Then
-            LicenseChecks.ProductYearCode = GetString2(624816)
+            LicenseChecks.DocumentType = GetString2(624816)
         End If
         If editionArg.StartsWith(GetString2(1123622)) Then
-            LicenseChecks.ProductYearCode = GetString2(349654)
+            LicenseChecks.DocumentType = GetString2(349654)
         End If
 
         AppState.InitializeSession()
