@@ -36,7 +36,7 @@ Partial Public Class frm_MenuHome
         txtDataAgenda.Text = Now.ToString("")
     End Sub
 
-    Private Sub FlexAgendaCellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs)
+    Private Sub FlexAgendaCellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles flexAgenda.CellPainting
 
         ' Only image cells in data rows are drawn by hand; header cells (row or column index -1)
         ' keep the grid's default painting.

@@ -297,7 +297,7 @@ label_bottomFunc:
         End Sub
 
         Private Sub OpenSettingsForm(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnEsterometro.ClickButtonArea
-            If Activation.LicenseChecks.LicenseControlByCode(Resources2.StringTable.GetString2(1093536), False) Then
+            If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(1093536), False) Then
                 Con_Menu()
                 Con_Menu()
                 Dim pDlg As New App.Forms.FiscalRepresentative.ContributorForm()
@@ -314,7 +314,7 @@ label_bottomFunc:
             Menu_Exit()
         End Sub
 
-        Private Sub ApplyFormLayout(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Private Sub ApplyFormLayout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
             If pubIsFromMenu Then
                 ControlTheming.AppUtilities.SetFormGraphicProperty(Me, SessionState.AppState.MenuBackColorCode, SessionState.AppState.ItemCount, False)
                 Me.BackColor = SessionState.AppState.HeaderColor

@@ -489,7 +489,7 @@ EndRegister:
     ''' Shows the simplified-register group only in the tax-exempt case, and hides the general books
     ''' when they do not apply.
     ''' </summary>
-    Private Sub UpdateMenuVisibility(sender As Object, e As EventArgs)
+    Private Sub UpdateMenuVisibility(sender As Object, e As EventArgs) Handles MyBase.Load
         If SessionState.AppState.IsTaxExempt Then
             GB_SEMPLIFICATA.Visible = True
         Else

@@ -32,11 +32,11 @@ Partial Public Class frm__MainMenu
         ImpostaActiveForm(btnFornitori.Text)
     End Sub
 
-    Private Sub OpenHelpLink(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OpenHelpLink(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         Process.Start(Activation.LicenseChecks.HelpUrl)
     End Sub
 
-    Private Sub OnBarcodeKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnBarcodeKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.Enter Then
             If _elapsedTimer IsNot Nothing Then
                 _elapsedTimer.Stop()
@@ -76,7 +76,7 @@ Partial Public Class frm__MainMenu
         End If
     End Sub
 
-    Private Sub OpenExpiredSearchMenu(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OpenExpiredSearchMenu(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnRicercheMovScade.ClickButtonArea
         If EsisteTaskAttivo() Then
             Exit Sub
         End If
@@ -85,7 +85,7 @@ Partial Public Class frm__MainMenu
         ImpostaActiveForm(btnRegistrazioni.Text)
     End Sub
 
-    Private Sub FocusSearchBox(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FocusSearchBox(ByVal sender As Object, ByVal e As System.EventArgs) Handles LabelTrovaFunzione.Click
         LabelTrovaFunzione.Visible = False
         txtRicerca.Focus()
     End Sub
@@ -111,7 +111,7 @@ Partial Public Class frm__MainMenu
         End While
     End Sub
 
-    Private Sub ApplyFullMenuSetting(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ApplyFullMenuSetting(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkMenuCompleto.CheckedChanged
         ' Nothing happens while _isBusy2 is set.
         If Not _isBusy2 Then
             If chkMenuCompleto.Checked Then
@@ -138,28 +138,28 @@ Partial Public Class frm__MainMenu
         End If
     End Sub
 
-    Private Sub ClearSearchBox(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ClearSearchBox(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtRicerca.Enter
         txtRicerca.Text = ""
     End Sub
 
     Private Sub HandleNoOp(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub CaptureMainScreen(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CaptureMainScreen(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Move
         pubMainScreen = Screen.FromControl(Me)
     End Sub
 
-    Private Sub ConfirmPendingSync(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ConfirmPendingSync(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.FormClosing
         ' The confirmation is asked only when the module is licensed and the transform flag is
         ' off.
-        If Activation.LicenseChecks.IsModuleLicensed(Resources2.StringTable.GetString2(1061040), False) AndAlso Not SessionState.AppState.IsTransformEnabled Then
+        If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(1061040), False) AndAlso Not SessionState.AppState.IsTransformEnabled Then
             If MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1061066), MsgBoxStyle.Question + MsgBoxStyle.YesNo, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
                 Formatting.AmountFormatter.RunMaintenance()
             End If
         End If
     End Sub
 
-    Private Async Sub OnSearchTextEntered(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Async Sub OnSearchTextEntered(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRicerca.Click
         If EsisteTaskAttivo() Then
             Exit Sub
         End If
