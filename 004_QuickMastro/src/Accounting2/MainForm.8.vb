@@ -252,7 +252,7 @@ Partial Friend Class MainForm
             Else
                 ' Without the module licence the loop returns to the selection dialog instead of
                 ' leaving.
-                If Activation.LicenseChecks.CheckModuleLicense(Resources2.StringTable.GetString2(252476), False) = False Then
+                If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(252476), False) = False Then
                     Continue Do
                 End If
                 Dim frmCausale5 As New JournalEntryForms.MainForm
@@ -314,7 +314,7 @@ Partial Friend Class MainForm
     Private Sub OnProtocolClick(sender As Object, e As EventArgs) Handles cmdScadClienti.Click
         ' The licence is checked before BeginStep, so an unlicensed click exits with nothing to
         ' undo.
-        If Activation.LicenseChecks.CheckModuleLicense(Resources2.StringTable.GetString2(104054), False) = False Then Exit Sub
+        If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(104054), False) = False Then Exit Sub
         BeginStep()
 
         Dim frmScadC As New Accounting3.AccountingForm
@@ -328,7 +328,7 @@ Partial Friend Class MainForm
     End Sub
 
     Private Sub OnProtocolAltClick(sender As Object, e As EventArgs) Handles cmdScadeForni.Click
-        If Activation.LicenseChecks.CheckModuleLicense(Resources2.StringTable.GetString2(104054), False) = False Then Exit Sub
+        If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(104054), False) = False Then Exit Sub
 
         BeginStep()
 

@@ -49,7 +49,7 @@ Partial Public Class frm_MenuHome
                         ' Column 10 holds the key used to seek the agenda record.
                         tempostr = Trim(.TextMatrix(x, 10))
 
-                        USR_Usr.sx_OpenDb(VB(gbl_GEL_NomeDb))
+                        Global.Data.BatchRunner.WaitForTertiaryUse("")
                         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(v_AGE))
                         If ApolloAPI.sx_Seek(tempostr) <> 0 Then
                             Id = ApolloAPI.sx_GetString(v_AGE_Stato_Attuale)

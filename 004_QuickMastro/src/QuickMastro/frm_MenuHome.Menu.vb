@@ -2,6 +2,13 @@ Namespace QuickMastro
 Partial Public Class frm_MenuHome
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>Font of the agenda grid.</summary>
+    Private Const constFontGridStd As String = "Tahoma"
+    ''' <summary>The agenda table (DIARIO, opened by BatchRunner.WaitForTertiaryUse): the tag
+    ''' ordered by the reminder key of grid column 10, and the field with the event's state.</summary>
+    Private Const v_AGE As String = "NOTEDEL"
+    Private Const v_AGE_Stato_Attuale As String = "VISTOTICK"
+
     ''' <summary>Sets the form up as a page of the main window: no frame, no control box.</summary>
     Private Sub Init()
         Me.FormBorderStyle = FormBorderStyle.None
@@ -30,4 +37,10 @@ Partial Public Class frm_MenuHome
     End Sub
 
 End Class
+
+''' <summary>The program's own facts shown on the home page.</summary>
+Module GlobalInstance
+    ''' <summary>Date of the program file (dd/mm/yyyy).</summary>
+    Public ReadOnly EXEDate As String = IO.File.GetLastWriteTime(Application.ExecutablePath).ToString("dd/MM/yyyy")
+End Module
 End Namespace

@@ -112,7 +112,7 @@ Partial Public Class frm_MenuIVA
 
                         If options._actionCode = Resources2.StringTable.GetString2(282584) Then
 
-                            If Activation.LicenseChecks.DomandaConferma(Resources2.StringTable.GetString2(1093732), False) Then
+                            If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(1093732), False) Then
 
                                 ' The default name joins the location, register type and register
                                 ' number. Str gives " 12" for 12, and Trim drops the leading space
@@ -275,7 +275,7 @@ EndRegister:
 
                     If options._actionCode = Resources2.StringTable.GetString2(282584) Then
 
-                        If Activation.LicenseChecks.DomandaConferma(Resources2.StringTable.GetString2(1093732), False) Then
+                        If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(1093732), False) Then
 
                             Dim saveFD As New SaveFileDialog With {.FileName = SessionState.AppState.LocationName & Resources2.StringTable.GetString2(227518) & register.RegisterType & Resources2.StringTable.GetString2(1308) & Str(register.RegisterNumber).Trim & Resources2.StringTable.GetString2(352618), .Title = Resources2.StringTable.GetString2(16970), .Filter = Resources2.StringTable.GetString2(103976)}
 
@@ -427,7 +427,7 @@ EndRegister:
 
                         If options._actionCode = Resources2.StringTable.GetString2(282584) Then
 
-                            If Activation.LicenseChecks.DomandaConferma(Resources2.StringTable.GetString2(1093732), False) Then
+                            If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(1093732), False) Then
 
                                 Dim saveFD As New SaveFileDialog With {.FileName = SessionState.AppState.LocationName & Resources2.StringTable.GetString2(227518) & register.RegisterType & Resources2.StringTable.GetString2(1308) & Str(register.RegisterNumber).Trim & Resources2.StringTable.GetString2(352618), .Title = Resources2.StringTable.GetString2(16970), .Filter = Resources2.StringTable.GetString2(103976)}
 

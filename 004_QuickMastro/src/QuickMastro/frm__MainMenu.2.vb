@@ -138,7 +138,7 @@ Partial Public Class frm__MainMenu
                         ' Record 3 did not hold the expected value, but the flag was already set
                         ' in AppState. The value is written back and committed so the stored
                         ' record matches the flag.
-                        Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(425266), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(695160)))
+                        Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(425266), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(695160)))
                         Apollo.ApolloAPI.sx_Commit()
                     End If
                 End If
@@ -265,7 +265,7 @@ Partial Public Class frm__MainMenu
                 If BatchRunner.RunUnorderedBatch(StringTable.GetString2(70), True) Then
                     Apollo.ApolloAPI.sx_Go(2)
                     If Apollo.ApolloAPI.sx_Eof <> 0 Then Apollo.ApolloAPI.sx_AppendBlank()
-                    Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(695052), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(425290)))
+                    Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(695052), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(425290)))
                     Apollo.ApolloAPI.sx_Commit()
                     Apollo.ApolloAPI.sx_Close()
                 End If
@@ -288,7 +288,7 @@ Partial Public Class frm__MainMenu
             BatchRunner.RunQuaternaryScan(StringTable.GetString2(70), True)
             Apollo.ApolloAPI.sx_Go(2)
             If Apollo.ApolloAPI.sx_Eof <> 0 Then Apollo.ApolloAPI.sx_AppendBlank()
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(308424), 1024, ByteConverter.ToDefaultBytes(CTip))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(308424), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(CTip))
             Apollo.ApolloAPI.sx_Commit()
             Apollo.ApolloAPI.sx_Close()
         End If
