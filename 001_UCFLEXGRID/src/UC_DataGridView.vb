@@ -5,7 +5,7 @@ Imports System.Reflection
 
 <ToolboxItem(True), ToolboxBitmap(GetType(TheToolboxItem), "icon.bmp")>
 Partial Public Class UC_DataGridView
-    Inherits System.Windows.Forms.DataGridView
+    Inherits UC_DataGridViewBase
 
 #Region "Hotfix código nuovo win 10"
     ''' <summary>
@@ -348,6 +348,8 @@ Partial Public Class UC_DataGridView
         Raised
         SingleAlternato
         SingleStd
+        STData = SingleStd
+        ControlStile = SingleStd
     End Enum
     ''' <summary>
     ''' Takes an Integer, so callers pass the enum or a raw number. Values without a branch, 5 and
@@ -897,6 +899,7 @@ Partial Public Class UC_DataGridView
                 'gestione Collegamento alla pulizia Merge cell
                 For r As Integer = 0 To MyBase.RowCount - 1
                     For c As Integer = actCols To MyBase.ColumnCount - 1
+                        prvArrMergeTheRowCells(r, c) = -1
                     Next
                 Next
             End If
@@ -1622,7 +1625,7 @@ Partial Public Class UC_DataGridView
         Me.Rows.Clear()
         ClearArrayMergedRowCol()
     End Sub
-    Sub ColWidth(ByVal iCol As Integer, ByVal iSize As Integer)
+    Private Sub ColWidth(ByVal iCol As Integer, ByVal iSize As Integer)
         Dim curColumn As DataGridViewColumn = Columns(iCol)
         ' Auto-size is turned off first, so the width set here is not recomputed.
         curColumn.AutoSizeMode = DataGridViewAutoSizeColumnMode.None
@@ -1715,7 +1718,7 @@ Partial Public Class UC_DataGridView
     Sub set_ColHidden(ByVal iCol As Integer, ByVal isHidden As Boolean)
         ColHidden(iCol, isHidden)
     End Sub
-    Sub ColHidden(ByVal iCol As Integer, ByVal isHidden As Boolean)
+    Private Sub ColHidden(ByVal iCol As Integer, ByVal isHidden As Boolean)
         If iCol < 0 Then iCol = 0
         If isHidden Then
             Columns(iCol).Visible = False
@@ -1811,7 +1814,7 @@ Partial Public Class UC_DataGridView
     ''' matching column class. Called without a type, it returns the stored type, or String when
     ''' none was set. A negative column index becomes 0.
     ''' </summary>
-    Public Function ColDataType(ByVal iCol As Integer, Optional ByVal tType As Type = Nothing) As Type
+    Private Function ColDataType(ByVal iCol As Integer, Optional ByVal tType As Type = Nothing) As Type
 
         If iCol < 0 Then iCol = 0
         Try
@@ -1898,7 +1901,7 @@ Partial Public Class UC_DataGridView
     Sub set_ColAlignment(ByVal iCol As Integer, ByVal iAlign As DataGridViewContentAlignment)
         ColAlignment(iCol, iAlign)
     End Sub
-    Sub ColAlignment(ByVal iCol As Integer, ByVal iAlign As DataGridViewContentAlignment)
+    Private Sub ColAlignment(ByVal iCol As Integer, ByVal iAlign As DataGridViewContentAlignment)
         If iCol < 0 Then iCol = 0
         Columns(iCol).DefaultCellStyle.Alignment = iAlign
 
