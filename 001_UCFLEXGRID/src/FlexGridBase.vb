@@ -53,7 +53,10 @@ Public MustInherit Class UC_DataGridViewBase
             Flex.set_ColAlignment(iCol, value)
         End Set
     End Property
-    Public WriteOnly Property ColDataType(ByVal iCol As Integer) As Type
+    Public Property ColDataType(ByVal iCol As Integer) As Type
+        Get
+            Return Flex.get_ColDataType(iCol)
+        End Get
         Set(ByVal value As Type)
             Flex.set_ColDataType(iCol, value)
         End Set

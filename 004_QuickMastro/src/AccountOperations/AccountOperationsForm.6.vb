@@ -96,18 +96,18 @@ Partial Friend Class AccountOperationsForm
             .ColWidth(11) = 120
             .ColWidth(12) = 500 'note azienda
 
-            .HeaderTextValue(0) = "DATA"
-            .HeaderTextValue(1) = "CAU"
-            .HeaderTextValue(2) = "CAUSALE"
-            .HeaderTextValue(3) = "REG.IVA"
-            .HeaderTextValue(4) = "N.DOC"
-            .HeaderTextValue(5) = "CLIENTE/FORNITORE"
-            .HeaderTextValue(6) = "DARE"
-            .HeaderTextValue(7) = "AVERE"
-            .HeaderTextValue(8) = "NOTE"
-            .HeaderTextValue(9) = "Data Doc"
-            .HeaderTextValue(10) = "Tot.Dare"
-            .HeaderTextValue(11) = "Tot.Avere"
+            .HeaderTextValue(0, "DATA")
+            .HeaderTextValue(1, "CAU")
+            .HeaderTextValue(2, "CAUSALE")
+            .HeaderTextValue(3, "REG.IVA")
+            .HeaderTextValue(4, "N.DOC")
+            .HeaderTextValue(5, "CLIENTE/FORNITORE")
+            .HeaderTextValue(6, "DARE")
+            .HeaderTextValue(7, "AVERE")
+            .HeaderTextValue(8, "NOTE")
+            .HeaderTextValue(9, "Data Doc")
+            .HeaderTextValue(10, "Tot.Dare")
+            .HeaderTextValue(11, "Tot.Avere")
 
             .Columns(0).ValueType = GetType(DateTime)
             .Columns(3).ValueType = GetType(DateTime)
@@ -118,7 +118,7 @@ Partial Friend Class AccountOperationsForm
             End If
 
             If _flagSix Then
-                .HeaderTextValue(12) = "COMM.AZI" ' <-- colonna da cui prendo la nota fissa per la riga
+                .HeaderTextValue(12, "COMM.AZI" ' <-- colonna da cui prendo la nota fissa per la riga)
                 .ColHidden(12) = False
             Else
                 .ColHidden(12) = True

@@ -330,8 +330,8 @@ EventExit:
 			
 			.ColComboList(3) = StringTable.GetString2(461008)
 			
-			.ColAlignment(3, System.Windows.Forms.DataGridViewContentAlignment.MiddleRight)
-			.ColAlignment(4, System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter)
+			.set_ColAlignment(3, System.Windows.Forms.DataGridViewContentAlignment.MiddleRight)
+			.set_ColAlignment(4, System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter)
 			
 			' The five-character limit matches the profile and code values below, which are padded
 			' with spaces and cut to exactly 5 characters.

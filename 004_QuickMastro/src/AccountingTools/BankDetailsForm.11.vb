@@ -109,7 +109,7 @@ Partial Friend Class BankDetailsForm
 			.ColWidth(0) = 40
 			.ColWidth(1) = 320
 			.ColWidth(2) = 90
-			.ColAlignment(2, DataGridViewContentAlignment.MiddleCenter)
+			.set_ColAlignment(2, DataGridViewContentAlignment.MiddleCenter)
 			.RowCount = 0
 			Dim Column As Integer
 			.AllowUserToOrderColumns = False

@@ -338,8 +338,8 @@ Partial Friend Class BalanceSheetForm
                 Next
 
                 ' Hides the zero-width columns 0 and 4 so they cannot be resized into view.
-                .ColHidden(0, True)
-                .ColHidden(4, True)
+                .set_ColHidden(0, True)
+                .set_ColHidden(4, True)
 
                 ' Columns 1 and 5 and the amount columns 3 and 7 are right-aligned. The
                 ' descriptions in columns 2 and 6 are left-aligned.

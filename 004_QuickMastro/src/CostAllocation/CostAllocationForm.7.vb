@@ -9,11 +9,11 @@ Namespace CostAllocation
             ' The Visible check skips the event raised while the form is being set up.
             If Me.Visible Then
                 If chkCodContiOff.Checked Then
-                    flexBilancioCentri.ColHidden(0, True)
-                    flexBilancioCentri.ColHidden(3, True)
+                    flexBilancioCentri.set_ColHidden(0, True)
+                    flexBilancioCentri.set_ColHidden(3, True)
                 Else
-                    Me.flexBilancioCentri.ColHidden(0, False)
-                    Me.flexBilancioCentri.ColHidden(3, False)
+                    Me.flexBilancioCentri.set_ColHidden(0, False)
+                    Me.flexBilancioCentri.set_ColHidden(3, False)
                 End If
             End If
         End Sub

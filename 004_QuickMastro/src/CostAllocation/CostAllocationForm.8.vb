@@ -303,11 +303,11 @@ Partial Friend Class CostAllocationForm
                 CloneGridForTab(sTabSel, gr)
                 With gr
                     If sTabSel = "TabPage3" Then
-                        .ColDataType(2, GetType(Double))
+                        .set_ColDataType(2, GetType(Double))
                         ' AddItem at index 0 pushes earlier rows down, so the second call ends up
                         ' on top: "TOTALE ESERCIZIO" prints above "STAMPATO DA". The Double types
                         ' let the N2 format apply to these columns.
-                        .ColDataType(5, GetType(Double))
+                        .set_ColDataType(5, GetType(Double))
                         .Columns(2).DefaultCellStyle.Format = "N2"
                         .Columns(5).DefaultCellStyle.Format = "N2"
 
@@ -321,8 +321,8 @@ Partial Friend Class CostAllocationForm
                         gr.AddItem("STAMPATO DA: " & AppState.ImportPath & " del " & AppState.ImportNote, 0)
                         gr.AddItem(AppState.PaddedSpacer, 0)
 
-                        .ColDataType(1, GetType(Double))
-                        .ColDataType(3, GetType(Double))
+                        .set_ColDataType(1, GetType(Double))
+                        .set_ColDataType(3, GetType(Double))
 
                         .Columns(1).DefaultCellStyle.Format = "N2"
                         .Columns(3).DefaultCellStyle.Format = "N2"

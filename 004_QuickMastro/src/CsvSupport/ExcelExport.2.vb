@@ -122,7 +122,7 @@ Namespace CsvSupport
 
                     For si = 0 To .ColumnCount - 1
                         Dim fe As Boolean = True
-                        Dim ty As Type = .ColDataType(si, Nothing)
+                        Dim ty As Type = .ColDataType(si)
                         arrayTypes(si) = ty
                         ' Every DataTable column is String; header text and cell values are stored
                         ' as text.
@@ -1044,7 +1044,7 @@ Namespace CsvSupport
 
                     For iCol = 0 To .ColumnCount - 1
                         Dim fe As Boolean = True
-                        Dim ty As Type = .ColDataType(iCol, Nothing)
+                        Dim ty As Type = .ColDataType(iCol)
                         arrayTypes(iCol) = ty
                         If fe Then DT.Columns.Add(.Columns(iCol).Name, GetType(String))
                     Next
@@ -1617,7 +1617,7 @@ Namespace CsvSupport
                 With grid
                     For si = 0 To .ColumnCount - 1
                         Dim fe As Boolean = True
-                        Dim ty As Type = .ColDataType(si, Nothing)
+                        Dim ty As Type = .ColDataType(si)
                         arrayTypes(si) = ty
                         If fe Then DT.Columns.Add(.Columns(si).Name, GetType(String))
                     Next

@@ -35,15 +35,15 @@ Friend Class ResultsForm
             .HeaderTextValue(2, "Operatore")
             .HeaderTextValue(3, "Log")
             .ColumnHeadersVisible = True
-            .ColHidden(0, True)
+            .set_ColHidden(0, True)
             .ColWidth(0) = a
             .ColWidth(1) = c
             .ColWidth(2) = d
             .ColWidth(3) = 100
-            .ColAlignment(0, DataGridViewContentAlignment.MiddleCenter)
-            .ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
-            .ColAlignment(2, DataGridViewContentAlignment.MiddleLeft)
-            .ColAlignment(3, DataGridViewContentAlignment.MiddleLeft)
+            .set_ColAlignment(0, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
+            .set_ColAlignment(2, DataGridViewContentAlignment.MiddleLeft)
+            .set_ColAlignment(3, DataGridViewContentAlignment.MiddleLeft)
             .EditMode = DataGridViewEditMode.EditOnEnter
         End With
     End Sub

@@ -324,11 +324,11 @@ Partial Friend Class InvoiceEntryForm
             .HeaderTextValue(7, StringTable.GetString2(28908))
             .HeaderTextValue(8, StringTable.GetString2(28926))
 
-            .ColAlignment(2, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(4, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(5, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(6, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(7, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(2, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(4, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(5, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(6, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(7, DataGridViewContentAlignment.MiddleRight)
             .ColHidden(6) = True
             .ColHidden(7) = True
             .ColHidden(8) = True

@@ -89,11 +89,11 @@ Partial Friend Class InvoiceEntryForm
             .HeaderTextValue(7, My.Resources.String_155)
             .HeaderTextValue(8, My.Resources.String_157)
 
-            .ColAlignment(2, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(4, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(5, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(6, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(7, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(2, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(4, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(5, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(6, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(7, DataGridViewContentAlignment.MiddleRight)
 
             .ColWidth(0) = 110 : .ColWidth(1) = 350
             .ColWidth(2) = 90 : .ColWidth(3) = 70

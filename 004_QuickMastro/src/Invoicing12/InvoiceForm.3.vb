@@ -55,14 +55,14 @@ Partial Friend Class InvoiceForm
 		FlexFA.ColAlignment(6) = DataGridViewContentAlignment.MiddleCenter
 		FlexFA.ColAlignment(7) = DataGridViewContentAlignment.MiddleCenter
 
-		FlexFA.HeaderTextValue(0) = UCase("Cod.") ' Codice 
-		FlexFA.HeaderTextValue(1) = UCase("Descrizione")
-		FlexFA.HeaderTextValue(2) = UCase("Importo")
-		FlexFA.HeaderTextValue(3) = UCase("Irpeg")
-		FlexFA.HeaderTextValue(4) = UCase("Iva")
-		FlexFA.HeaderTextValue(5) = UCase("Emessa il")
-		FlexFA.HeaderTextValue(6) = UCase("Irpef")
-		FlexFA.HeaderTextValue(7) = UCase("Rivalsa")
+		FlexFA.HeaderTextValue(0, UCase("Cod.") ' Codice) 
+		FlexFA.HeaderTextValue(1, UCase("Descrizione"))
+		FlexFA.HeaderTextValue(2, UCase("Importo"))
+		FlexFA.HeaderTextValue(3, UCase("Irpeg"))
+		FlexFA.HeaderTextValue(4, UCase("Iva"))
+		FlexFA.HeaderTextValue(5, UCase("Emessa il"))
+		FlexFA.HeaderTextValue(6, UCase("Irpef"))
+		FlexFA.HeaderTextValue(7, UCase("Rivalsa"))
 
 		' The issue-date column stays in the grid but is hidden, so index 5 still exists for code
 		' that reads it.
@@ -136,13 +136,13 @@ Partial Friend Class InvoiceForm
 		FlexFA2.ColAlignment(5) = DataGridViewContentAlignment.MiddleLeft
 		FlexFA2.ColAlignment(6) = DataGridViewContentAlignment.MiddleCenter
 
-		FlexFA2.HeaderTextValue(0) = UCase("Cod.") ' Codice 
-		FlexFA2.HeaderTextValue(1) = UCase("Descrizione")
-		FlexFA2.HeaderTextValue(2) = UCase("Importo")
-		FlexFA2.HeaderTextValue(3) = UCase("Irpeg")
-		FlexFA2.HeaderTextValue(4) = UCase("Iva")
-		FlexFA2.HeaderTextValue(5) = UCase("Emessa il")
-		FlexFA2.HeaderTextValue(6) = UCase("Irpef")
+		FlexFA2.HeaderTextValue(0, UCase("Cod.") ' Codice) 
+		FlexFA2.HeaderTextValue(1, UCase("Descrizione"))
+		FlexFA2.HeaderTextValue(2, UCase("Importo"))
+		FlexFA2.HeaderTextValue(3, UCase("Irpeg"))
+		FlexFA2.HeaderTextValue(4, UCase("Iva"))
+		FlexFA2.HeaderTextValue(5, UCase("Emessa il"))
+		FlexFA2.HeaderTextValue(6, UCase("Irpef"))
 
 		FlexFA2.Clear()
 		FlexFA2.ClearMergeCells()
@@ -219,14 +219,14 @@ Partial Friend Class InvoiceForm
 			FlexRatei.ColAlignment(6) = DataGridViewContentAlignment.MiddleRight
 			FlexRatei.ColAlignment(7) = DataGridViewContentAlignment.MiddleRight
 
-			FlexRatei.HeaderTextValue(0) = UCase("Data")
-			FlexRatei.HeaderTextValue(1) = UCase("Descrizione")
-			FlexRatei.HeaderTextValue(2) = UCase("Importo")
-			FlexRatei.HeaderTextValue(3) = UCase("Competenza Dal")
-			FlexRatei.HeaderTextValue(4) = UCase("Competenza Al")
-			FlexRatei.HeaderTextValue(5) = UCase("N.°")
-			FlexRatei.HeaderTextValue(6) = UCase("Mandato")
-			FlexRatei.HeaderTextValue(7) = UCase("Pianif.")
+			FlexRatei.HeaderTextValue(0, UCase("Data"))
+			FlexRatei.HeaderTextValue(1, UCase("Descrizione"))
+			FlexRatei.HeaderTextValue(2, UCase("Importo"))
+			FlexRatei.HeaderTextValue(3, UCase("Competenza Dal"))
+			FlexRatei.HeaderTextValue(4, UCase("Competenza Al"))
+			FlexRatei.HeaderTextValue(5, UCase("N.°"))
+			FlexRatei.HeaderTextValue(6, UCase("Mandato"))
+			FlexRatei.HeaderTextValue(7, UCase("Pianif."))
 
 			FlexRatei.Clear()
 			FlexRatei.ClearMergeCells()
@@ -292,14 +292,14 @@ Partial Friend Class InvoiceForm
 			FlexFV.ColAlignment(5) = DataGridViewContentAlignment.MiddleLeft
 			FlexFV.ColAlignment(6) = DataGridViewContentAlignment.MiddleCenter
 
-			FlexFV.HeaderTextValue(0) = UCase("Cod.") ' Codice 
-			FlexFV.HeaderTextValue(1) = UCase("Descrizione")
-			FlexFV.HeaderTextValue(2) = UCase("Importo")
-			FlexFV.HeaderTextValue(3) = UCase("Irpeg")
-			FlexFV.HeaderTextValue(4) = UCase("Iva")
-			FlexFV.HeaderTextValue(5) = UCase("Emessa il")
-			FlexFV.HeaderTextValue(6) = UCase("Irpef")
-			FlexFV.HeaderTextValue(7) = UCase("Peso")
+			FlexFV.HeaderTextValue(0, UCase("Cod.") ' Codice) 
+			FlexFV.HeaderTextValue(1, UCase("Descrizione"))
+			FlexFV.HeaderTextValue(2, UCase("Importo"))
+			FlexFV.HeaderTextValue(3, UCase("Irpeg"))
+			FlexFV.HeaderTextValue(4, UCase("Iva"))
+			FlexFV.HeaderTextValue(5, UCase("Emessa il"))
+			FlexFV.HeaderTextValue(6, UCase("Irpef"))
+			FlexFV.HeaderTextValue(7, UCase("Peso"))
 
 			FlexFV.ColHidden(5) = True
 			' Column 7 (Peso) is shown or hidden according to MainForm.HideGrid. It is the only
@@ -364,11 +364,11 @@ Partial Friend Class InvoiceForm
 			FlexGC.ColAlignment(3) = DataGridViewContentAlignment.MiddleRight
 			FlexGC.ColAlignment(4) = DataGridViewContentAlignment.MiddleLeft
 
-			FlexGC.HeaderTextValue(0) = UCase("Cod.") ' Codice 
-			FlexGC.HeaderTextValue(1) = UCase("Descrizione")
-			FlexGC.HeaderTextValue(2) = UCase("Importo")
-			FlexGC.HeaderTextValue(3) = UCase("Costi")
-			FlexGC.HeaderTextValue(4) = UCase("Commessa")
+			FlexGC.HeaderTextValue(0, UCase("Cod.") ' Codice) 
+			FlexGC.HeaderTextValue(1, UCase("Descrizione"))
+			FlexGC.HeaderTextValue(2, UCase("Importo"))
+			FlexGC.HeaderTextValue(3, UCase("Costi"))
+			FlexGC.HeaderTextValue(4, UCase("Commessa"))
 
 			FlexGC.ColHidden(4) = True
 			FlexGC.Clear()

@@ -353,14 +353,14 @@ Namespace LedgerBalances
                 .HeaderTextValue(13, "Tot. Documento")
                 .HeaderTextValue(14, "Totale rif.")
 
-                .ColAlignment(6, DataGridViewContentAlignment.MiddleRight)
-                .ColAlignment(7, DataGridViewContentAlignment.MiddleRight)
-                .ColAlignment(8, DataGridViewContentAlignment.MiddleRight)
-                .ColAlignment(9, DataGridViewContentAlignment.MiddleRight)
-                .ColAlignment(11, DataGridViewContentAlignment.MiddleCenter)
-                .ColAlignment(12, DataGridViewContentAlignment.MiddleCenter)
-                .ColAlignment(13, DataGridViewContentAlignment.MiddleRight)
-                .ColAlignment(14, DataGridViewContentAlignment.MiddleRight)
+                .set_ColAlignment(6, DataGridViewContentAlignment.MiddleRight)
+                .set_ColAlignment(7, DataGridViewContentAlignment.MiddleRight)
+                .set_ColAlignment(8, DataGridViewContentAlignment.MiddleRight)
+                .set_ColAlignment(9, DataGridViewContentAlignment.MiddleRight)
+                .set_ColAlignment(11, DataGridViewContentAlignment.MiddleCenter)
+                .set_ColAlignment(12, DataGridViewContentAlignment.MiddleCenter)
+                .set_ColAlignment(13, DataGridViewContentAlignment.MiddleRight)
+                .set_ColAlignment(14, DataGridViewContentAlignment.MiddleRight)
 
                 .Row = -1
                 .ScrollTrack = True

@@ -84,20 +84,20 @@ Partial Friend Class LedgerBalanceForm
             .HeaderTextValue(17, "DESCRI")
 
 
-            .ColAlignment(6, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(7, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(8, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(9, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(6, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(7, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(8, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(9, DataGridViewContentAlignment.MiddleRight)
 
-            .ColAlignment(11, DataGridViewContentAlignment.MiddleCenter)
-            .ColAlignment(12, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(11, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(12, DataGridViewContentAlignment.MiddleCenter)
 
-            .ColAlignment(13, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(14, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(13, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(14, DataGridViewContentAlignment.MiddleRight)
 
-            .ColAlignment(15, DataGridViewContentAlignment.MiddleCenter)
-            .ColAlignment(16, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(17, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(15, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(16, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(17, DataGridViewContentAlignment.MiddleCenter)
 
             .Row = -1
 

@@ -688,7 +688,7 @@ Namespace LedgerImport
                                 ' Six date characters, a space and a midnight time make 19
                                 ' characters. Only the part before the space is kept.
                                 If elemento.Length = 19 And elemento.EndsWith("00:00:00.000") Then
-                                    Dim myty As Type = griglia.ColDataType(piuc, Nothing)
+                                    Dim myty As Type = griglia.ColDataType(piuc)
                                     Dim split1 As String() = elemento.Split(" "c)
                                     If split1.Length > 1 Then
                                         griglia.TextMatrix(piul, piuc) = split1(0)

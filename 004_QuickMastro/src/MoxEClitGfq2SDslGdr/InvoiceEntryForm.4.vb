@@ -59,9 +59,9 @@ Partial Friend Class InvoiceEntryForm
 
         If AppState.CacheMinutes = 4 Then
             ' Column 7 is shown only when CacheMinutes is 4.
-            FlexConti.ColHidden(7, False)
+            FlexConti.set_ColHidden(7, False)
         Else
-            FlexConti.ColHidden(7, True)
+            FlexConti.set_ColHidden(7, True)
         End If
 
         'Prepara Frame Conti

@@ -285,7 +285,7 @@ Partial Friend Class VatRegisterForm
 					Call .set_ColDataType(2, GetType(System.DateTime))
 					.ColumnHeadersHeight = 32
 					.RowTemplate.Height = 24
-					.ColHidden(18, True)
+					.set_ColHidden(18, True)
 				End With
 
 				LoadRegisterData(flexINCPG, loadedCount, filterFrom, filterTo, filterStart, _rowLimit, TIPO_GRUPPO)

@@ -154,17 +154,17 @@ Partial Public Class frm_FTE_DettaglioFA
             .ColWidth(10) = 180
             .ColWidth(11) = 55
             .ColHidden(11) = True
-            .ColAlignment(0, DataGridViewContentAlignment.MiddleLeft)
-            .ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
-            .ColAlignment(2, DataGridViewContentAlignment.MiddleCenter)
-            .ColAlignment(3, DataGridViewContentAlignment.MiddleCenter)
-            .ColAlignment(4, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(5, DataGridViewContentAlignment.MiddleCenter)
-            .ColAlignment(6, DataGridViewContentAlignment.MiddleCenter)
-            .ColAlignment(7, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(8, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(9, DataGridViewContentAlignment.MiddleCenter)
-            .ColAlignment(10, DataGridViewContentAlignment.MiddleLeft)
+            .set_ColAlignment(0, DataGridViewContentAlignment.MiddleLeft)
+            .set_ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
+            .set_ColAlignment(2, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(3, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(4, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(5, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(6, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(7, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(8, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(9, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(10, DataGridViewContentAlignment.MiddleLeft)
             .SelectionMode = DataGridViewSelectionMode.CellSelect
             .AllowUserToOrderColumns = False
             .EditMode = DataGridViewEditMode.EditOnKeystroke
@@ -223,17 +223,17 @@ Partial Public Class frm_FTE_DettaglioFA
             .ColWidth(9) = 40
             .ColWidth(10) = 200
 
-            .ColAlignment(0, DataGridViewContentAlignment.MiddleLeft)
-            .ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
-            .ColAlignment(2, DataGridViewContentAlignment.MiddleCenter)
-            .ColAlignment(3, DataGridViewContentAlignment.MiddleCenter)
-            .ColAlignment(4, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(5, DataGridViewContentAlignment.MiddleCenter)
-            .ColAlignment(6, DataGridViewContentAlignment.MiddleCenter)
-            .ColAlignment(7, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(8, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(9, DataGridViewContentAlignment.MiddleCenter)
-            .ColAlignment(10, DataGridViewContentAlignment.MiddleLeft)
+            .set_ColAlignment(0, DataGridViewContentAlignment.MiddleLeft)
+            .set_ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
+            .set_ColAlignment(2, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(3, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(4, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(5, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(6, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(7, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(8, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(9, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(10, DataGridViewContentAlignment.MiddleLeft)
             .SelectionMode = DataGridViewSelectionMode.CellSelect
 
             .EditMode = DataGridViewEditMode.EditOnKeystroke
@@ -272,11 +272,11 @@ Partial Public Class frm_FTE_DettaglioFA
             .ColWidth(3) = 110
             .ColWidth(4) = 300
 
-            .ColAlignment(0, DataGridViewContentAlignment.MiddleLeft)
-            .ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
-            .ColAlignment(2, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(3, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(4, DataGridViewContentAlignment.MiddleLeft)
+            .set_ColAlignment(0, DataGridViewContentAlignment.MiddleLeft)
+            .set_ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
+            .set_ColAlignment(2, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(3, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(4, DataGridViewContentAlignment.MiddleLeft)
 
             .SelectionMode = DataGridViewSelectionMode.CellSelect
             .EditMode = DataGridViewEditMode.EditOnKeystroke
@@ -334,17 +334,17 @@ Partial Public Class frm_FTE_DettaglioFA
             .ColWidth(9) = 40
             .ColWidth(10) = 200
 
-            .ColAlignment(0, DataGridViewContentAlignment.MiddleLeft)
-            .ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
-            .ColAlignment(2, DataGridViewContentAlignment.MiddleCenter)
-            .ColAlignment(3, DataGridViewContentAlignment.MiddleCenter)
-            .ColAlignment(4, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(5, DataGridViewContentAlignment.MiddleCenter)
-            .ColAlignment(6, DataGridViewContentAlignment.MiddleCenter)
-            .ColAlignment(7, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(8, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(9, DataGridViewContentAlignment.MiddleCenter)
-            .ColAlignment(10, DataGridViewContentAlignment.MiddleLeft)
+            .set_ColAlignment(0, DataGridViewContentAlignment.MiddleLeft)
+            .set_ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
+            .set_ColAlignment(2, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(3, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(4, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(5, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(6, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(7, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(8, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(9, DataGridViewContentAlignment.MiddleCenter)
+            .set_ColAlignment(10, DataGridViewContentAlignment.MiddleLeft)
             .SelectionMode = DataGridViewSelectionMode.CellSelect
 
             .EditMode = DataGridViewEditMode.EditOnKeystroke
@@ -381,11 +381,11 @@ Partial Public Class frm_FTE_DettaglioFA
             .ColWidth(3) = 110
             .ColWidth(4) = 300
 
-            .ColAlignment(0, DataGridViewContentAlignment.MiddleLeft)
-            .ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
-            .ColAlignment(2, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(3, DataGridViewContentAlignment.MiddleRight)
-            .ColAlignment(4, DataGridViewContentAlignment.MiddleLeft)
+            .set_ColAlignment(0, DataGridViewContentAlignment.MiddleLeft)
+            .set_ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
+            .set_ColAlignment(2, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(3, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(4, DataGridViewContentAlignment.MiddleLeft)
 
             .SelectionMode = DataGridViewSelectionMode.CellSelect
             .EditMode = DataGridViewEditMode.EditOnKeystroke

@@ -288,17 +288,17 @@ Partial Public Class frm_FTE_DettaglioFV
         End If
 
 
-        ObjGrid.ColAlignment(0, DataGridViewContentAlignment.MiddleLeft)
-        ObjGrid.ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
-        ObjGrid.ColAlignment(2, DataGridViewContentAlignment.MiddleCenter)
-        ObjGrid.ColAlignment(3, DataGridViewContentAlignment.MiddleCenter)
-        ObjGrid.ColAlignment(4, DataGridViewContentAlignment.MiddleRight)
-        ObjGrid.ColAlignment(5, DataGridViewContentAlignment.MiddleCenter)
-        ObjGrid.ColAlignment(6, DataGridViewContentAlignment.MiddleCenter)
-        ObjGrid.ColAlignment(7, DataGridViewContentAlignment.MiddleRight)
-        ObjGrid.ColAlignment(8, DataGridViewContentAlignment.MiddleRight)
-        ObjGrid.ColAlignment(9, DataGridViewContentAlignment.MiddleCenter)
-        ObjGrid.ColAlignment(10, DataGridViewContentAlignment.MiddleLeft)
+        ObjGrid.set_ColAlignment(0, DataGridViewContentAlignment.MiddleLeft)
+        ObjGrid.set_ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
+        ObjGrid.set_ColAlignment(2, DataGridViewContentAlignment.MiddleCenter)
+        ObjGrid.set_ColAlignment(3, DataGridViewContentAlignment.MiddleCenter)
+        ObjGrid.set_ColAlignment(4, DataGridViewContentAlignment.MiddleRight)
+        ObjGrid.set_ColAlignment(5, DataGridViewContentAlignment.MiddleCenter)
+        ObjGrid.set_ColAlignment(6, DataGridViewContentAlignment.MiddleCenter)
+        ObjGrid.set_ColAlignment(7, DataGridViewContentAlignment.MiddleRight)
+        ObjGrid.set_ColAlignment(8, DataGridViewContentAlignment.MiddleRight)
+        ObjGrid.set_ColAlignment(9, DataGridViewContentAlignment.MiddleCenter)
+        ObjGrid.set_ColAlignment(10, DataGridViewContentAlignment.MiddleLeft)
 
         ObjGrid.SelectionMode = DataGridViewSelectionMode.CellSelect
         ObjGrid.AllowUserToOrderColumns = False

@@ -63,15 +63,15 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 .ColWidth(6) = 180
                 .ColWidth(7) = 60
                 .ColWidth(8) = 180
-                .ColAlignment(0, DataGridViewContentAlignment.MiddleCenter)
-                .ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(2, DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(3, DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(4, DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(5, DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(6, DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(7, DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(8, DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(0, DataGridViewContentAlignment.MiddleCenter)
+                .set_ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(2, DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(3, DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(4, DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(5, DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(6, DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(7, DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(8, DataGridViewContentAlignment.MiddleLeft)
                 .EditMode = DataGridViewEditMode.EditOnEnter
                 .RowCount = 0 'Svuota la griglia
             End With

@@ -86,38 +86,38 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 ' "d" shows a short date in the current culture; it only applies while the cells
                 ' hold DateTime values.
                 .Columns(3).DefaultCellStyle.Format = "d"
-                .ColAlignment(0, DataGridViewContentAlignment.MiddleCenter)
-                .ColAlignment(1, DataGridViewContentAlignment.MiddleCenter)
-                .ColAlignment(2, DataGridViewContentAlignment.MiddleCenter)
-                .ColAlignment(3, DataGridViewContentAlignment.MiddleCenter)
-                .ColAlignment(4, DataGridViewContentAlignment.MiddleCenter)
-                .ColAlignment(5, DataGridViewContentAlignment.MiddleCenter)
+                .set_ColAlignment(0, DataGridViewContentAlignment.MiddleCenter)
+                .set_ColAlignment(1, DataGridViewContentAlignment.MiddleCenter)
+                .set_ColAlignment(2, DataGridViewContentAlignment.MiddleCenter)
+                .set_ColAlignment(3, DataGridViewContentAlignment.MiddleCenter)
+                .set_ColAlignment(4, DataGridViewContentAlignment.MiddleCenter)
+                .set_ColAlignment(5, DataGridViewContentAlignment.MiddleCenter)
 
-                .ColAlignment(6, DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(7, DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(8, DataGridViewContentAlignment.MiddleCenter)
+                .set_ColAlignment(6, DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(7, DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(8, DataGridViewContentAlignment.MiddleCenter)
 
-                .ColAlignment(9, DataGridViewContentAlignment.MiddleCenter)
-                .ColAlignment(10, DataGridViewContentAlignment.MiddleRight)
-                .ColAlignment(11, DataGridViewContentAlignment.MiddleRight)
-                .ColAlignment(12, DataGridViewContentAlignment.MiddleRight)
-                .ColAlignment(13, DataGridViewContentAlignment.MiddleCenter)
+                .set_ColAlignment(9, DataGridViewContentAlignment.MiddleCenter)
+                .set_ColAlignment(10, DataGridViewContentAlignment.MiddleRight)
+                .set_ColAlignment(11, DataGridViewContentAlignment.MiddleRight)
+                .set_ColAlignment(12, DataGridViewContentAlignment.MiddleRight)
+                .set_ColAlignment(13, DataGridViewContentAlignment.MiddleCenter)
 
-                .ColAlignment(14, DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(15, DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(16, DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(14, DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(15, DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(16, DataGridViewContentAlignment.MiddleLeft)
 
-                .ColAlignment(17, DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(18, DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(17, DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(18, DataGridViewContentAlignment.MiddleLeft)
 
-                .ColAlignment(19, DataGridViewContentAlignment.MiddleCenter)
-                .ColAlignment(20, DataGridViewContentAlignment.MiddleRight)
-                .ColAlignment(21, DataGridViewContentAlignment.MiddleRight)
-                .ColAlignment(22, DataGridViewContentAlignment.MiddleRight)
-                .ColAlignment(23, DataGridViewContentAlignment.MiddleRight)
+                .set_ColAlignment(19, DataGridViewContentAlignment.MiddleCenter)
+                .set_ColAlignment(20, DataGridViewContentAlignment.MiddleRight)
+                .set_ColAlignment(21, DataGridViewContentAlignment.MiddleRight)
+                .set_ColAlignment(22, DataGridViewContentAlignment.MiddleRight)
+                .set_ColAlignment(23, DataGridViewContentAlignment.MiddleRight)
 
-                .ColAlignment(24, DataGridViewContentAlignment.MiddleRight)
-                .ColAlignment(25, DataGridViewContentAlignment.MiddleRight)
+                .set_ColAlignment(24, DataGridViewContentAlignment.MiddleRight)
+                .set_ColAlignment(25, DataGridViewContentAlignment.MiddleRight)
 
 
                 Dim i As Integer

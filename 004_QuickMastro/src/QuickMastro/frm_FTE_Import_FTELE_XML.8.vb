@@ -47,15 +47,15 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             gridAliqRicavi.ColWidth(7) = 60
             gridAliqRicavi.ColWidth(8) = 180
 
-            gridAliqRicavi.ColAlignment(0, DataGridViewContentAlignment.MiddleCenter)
-            gridAliqRicavi.ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
-            gridAliqRicavi.ColAlignment(2, DataGridViewContentAlignment.MiddleLeft)
-            gridAliqRicavi.ColAlignment(3, DataGridViewContentAlignment.MiddleLeft)
-            gridAliqRicavi.ColAlignment(4, DataGridViewContentAlignment.MiddleLeft)
-            gridAliqRicavi.ColAlignment(5, DataGridViewContentAlignment.MiddleLeft)
-            gridAliqRicavi.ColAlignment(6, DataGridViewContentAlignment.MiddleLeft)
-            gridAliqRicavi.ColAlignment(7, DataGridViewContentAlignment.MiddleLeft)
-            gridAliqRicavi.ColAlignment(8, DataGridViewContentAlignment.MiddleLeft)
+            gridAliqRicavi.set_ColAlignment(0, DataGridViewContentAlignment.MiddleCenter)
+            gridAliqRicavi.set_ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
+            gridAliqRicavi.set_ColAlignment(2, DataGridViewContentAlignment.MiddleLeft)
+            gridAliqRicavi.set_ColAlignment(3, DataGridViewContentAlignment.MiddleLeft)
+            gridAliqRicavi.set_ColAlignment(4, DataGridViewContentAlignment.MiddleLeft)
+            gridAliqRicavi.set_ColAlignment(5, DataGridViewContentAlignment.MiddleLeft)
+            gridAliqRicavi.set_ColAlignment(6, DataGridViewContentAlignment.MiddleLeft)
+            gridAliqRicavi.set_ColAlignment(7, DataGridViewContentAlignment.MiddleLeft)
+            gridAliqRicavi.set_ColAlignment(8, DataGridViewContentAlignment.MiddleLeft)
 
             gridAliqRicavi.EditMode = DataGridViewEditMode.EditOnEnter
             ' The rates grid is left with no rows after layout.
@@ -82,9 +82,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             gridIBAN.ColWidth(1) = 60
             gridIBAN.ColWidth(2) = 200
 
-            gridIBAN.ColAlignment(0, DataGridViewContentAlignment.MiddleLeft)
-            gridIBAN.ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
-            gridIBAN.ColAlignment(2, DataGridViewContentAlignment.MiddleLeft)
+            gridIBAN.set_ColAlignment(0, DataGridViewContentAlignment.MiddleLeft)
+            gridIBAN.set_ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
+            gridIBAN.set_ColAlignment(2, DataGridViewContentAlignment.MiddleLeft)
 
             gridIBAN.EditMode = DataGridViewEditMode.EditOnEnter
             gridIBAN.RowCount = 23
@@ -109,9 +109,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             gridCodiceValore.ColWidth(1) = 70
             gridCodiceValore.ColWidth(2) = 300
 
-            gridCodiceValore.ColAlignment(0, DataGridViewContentAlignment.MiddleLeft)
-            gridCodiceValore.ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
-            gridCodiceValore.ColAlignment(2, DataGridViewContentAlignment.MiddleLeft)
+            gridCodiceValore.set_ColAlignment(0, DataGridViewContentAlignment.MiddleLeft)
+            gridCodiceValore.set_ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
+            gridCodiceValore.set_ColAlignment(2, DataGridViewContentAlignment.MiddleLeft)
 
             ' Unlike gridIBAN and gridAbbModInc, this grid is given no rows during layout.
             gridCodiceValore.EditMode = DataGridViewEditMode.EditOnEnter
@@ -137,9 +137,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             gridAbbModInc.ColWidth(1) = 65
             gridAbbModInc.ColWidth(2) = 250
 
-            gridAbbModInc.ColAlignment(0, DataGridViewContentAlignment.MiddleLeft)
-            gridAbbModInc.ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
-            gridAbbModInc.ColAlignment(2, DataGridViewContentAlignment.MiddleLeft)
+            gridAbbModInc.set_ColAlignment(0, DataGridViewContentAlignment.MiddleLeft)
+            gridAbbModInc.set_ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
+            gridAbbModInc.set_ColAlignment(2, DataGridViewContentAlignment.MiddleLeft)
 
             gridAbbModInc.EditMode = DataGridViewEditMode.EditOnEnter
             ' Must stay at least 23, because rows 0 to 22 receive their fixed labels below.

@@ -65,8 +65,8 @@ Partial Public Class frm_FTE_InversioneContabile
         Dim fd_rowhead As System.Drawing.Font = flexTmp.RowHeadersDefaultCellStyle.Font
         Dim fd_cells As System.Drawing.Font = flexTmp.DefaultCellStyle.Font
 
-        flexTmp.ColHidden(0, True)
-        flexTmp.ColHidden(23, True)
+        flexTmp.set_ColHidden(0, True)
+        flexTmp.set_ColHidden(23, True)
 
         flexTmp.DefaultCellStyle.BackColor = Color.White
 

@@ -298,29 +298,29 @@ Partial Public Class frm_FTE_ServiziTelematici
 				.ColWidth(18) = 80
 				.ColWidth(19) = 40
 
-				.ColAlignment(0, DataGridViewContentAlignment.MiddleCenter)
-				.ColAlignment(1, DataGridViewContentAlignment.MiddleCenter)
-				.ColAlignment(2, DataGridViewContentAlignment.MiddleLeft)
-				.ColAlignment(3, DataGridViewContentAlignment.MiddleCenter)
-				.ColAlignment(4, DataGridViewContentAlignment.MiddleLeft)
+				.set_ColAlignment(0, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(1, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(2, DataGridViewContentAlignment.MiddleLeft)
+				.set_ColAlignment(3, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(4, DataGridViewContentAlignment.MiddleLeft)
 
-				.ColAlignment(5, DataGridViewContentAlignment.MiddleCenter)
-				.ColAlignment(6, DataGridViewContentAlignment.MiddleCenter)
-				.ColAlignment(7, DataGridViewContentAlignment.MiddleCenter)
-				.ColAlignment(8, DataGridViewContentAlignment.MiddleCenter)
-				.ColAlignment(9, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(5, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(6, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(7, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(8, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(9, DataGridViewContentAlignment.MiddleCenter)
 
 
-				.ColAlignment(11, DataGridViewContentAlignment.MiddleCenter)
-				.ColAlignment(12, DataGridViewContentAlignment.MiddleRight)
-				.ColAlignment(13, DataGridViewContentAlignment.MiddleLeft)
-				.ColAlignment(14, DataGridViewContentAlignment.MiddleCenter)
-				.ColAlignment(15, DataGridViewContentAlignment.MiddleCenter)
-				.ColAlignment(16, DataGridViewContentAlignment.MiddleCenter)
-				.ColAlignment(17, DataGridViewContentAlignment.MiddleLeft)
-				.ColAlignment(18, DataGridViewContentAlignment.MiddleRight)
+				.set_ColAlignment(11, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(12, DataGridViewContentAlignment.MiddleRight)
+				.set_ColAlignment(13, DataGridViewContentAlignment.MiddleLeft)
+				.set_ColAlignment(14, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(15, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(16, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(17, DataGridViewContentAlignment.MiddleLeft)
+				.set_ColAlignment(18, DataGridViewContentAlignment.MiddleRight)
 
-				.ColAlignment(19, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(19, DataGridViewContentAlignment.MiddleCenter)
 
 				' The hides below must come after this loop, because it unhides 0-10. In the end
 				' 4, 5, 8, 10 and 15 are hidden.

@@ -64,9 +64,9 @@ Partial Public Class frm_FT_CREA_XML_15
 
         With Me.flexIVA
 
-            .ColHidden(2, True)                      ' Tassativamente escluso (fatt. Estero ...)
-            .ColHidden(3, True)                      ' No reverse charge
-            .ColHidden(6, True)                      ' No split IVA....
+            .set_ColHidden(2, True)                      ' Tassativamente escluso (fatt. Estero ...)
+            .set_ColHidden(3, True)                      ' No reverse charge
+            .set_ColHidden(6, True)                      ' No split IVA....
         End With
 
         With Me.flexLinee
@@ -76,14 +76,14 @@ Partial Public Class frm_FT_CREA_XML_15
             ' Hide every column, then show the five used; a column added to the grid stays hidden
             ' unless listed below.
             For shRig As Integer = 0 To .Cols - 1
-                .ColHidden(shRig, True)
+                .set_ColHidden(shRig, True)
             Next
 
-            .ColHidden(0, False) ' cod articolo
-            .ColHidden(2, False) ' descrizione
-            .ColHidden(8, False) ' quantita
-            .ColHidden(9, False) ' prezzo 
-            .ColHidden(18, False) ' iva 
+            .set_ColHidden(0, False) ' cod articolo
+            .set_ColHidden(2, False) ' descrizione
+            .set_ColHidden(8, False) ' quantita
+            .set_ColHidden(9, False) ' prezzo 
+            .set_ColHidden(18, False) ' iva 
 
         End With
 

@@ -180,27 +180,27 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             c.set_ColHidden(SkipColumnIndex, False)
         End If
 
-        c.ColAlignment(0, DataGridViewContentAlignment.MiddleCenter)
-        c.ColAlignment(BaseColumn + 1, DataGridViewContentAlignment.MiddleCenter)
-        c.ColAlignment(BaseColumn + 2, DataGridViewContentAlignment.MiddleCenter)
-        c.ColAlignment(BaseColumn + 3, DataGridViewContentAlignment.MiddleCenter)
-        c.ColAlignment(BaseColumn + 4, DataGridViewContentAlignment.MiddleCenter)
-        c.ColAlignment(BaseColumn + 5, DataGridViewContentAlignment.MiddleLeft)
-        c.ColAlignment(BaseColumn + 6, DataGridViewContentAlignment.MiddleLeft)
-        c.ColAlignment(BaseColumn + 7, DataGridViewContentAlignment.MiddleLeft)
-        c.ColAlignment(BaseColumn + 8, DataGridViewContentAlignment.MiddleLeft)
-        c.ColAlignment(BaseColumn + 9, DataGridViewContentAlignment.MiddleCenter)
-        c.ColAlignment(BaseColumn + 10, DataGridViewContentAlignment.MiddleCenter)
-        c.ColAlignment(BaseColumn + 11, DataGridViewContentAlignment.MiddleCenter)
-        c.ColAlignment(BaseColumn + 12, DataGridViewContentAlignment.MiddleRight)
-        c.ColAlignment(BaseColumn + 13, DataGridViewContentAlignment.MiddleCenter)
-        c.ColAlignment(BaseColumn + 15, DataGridViewContentAlignment.MiddleLeft)
-        c.ColAlignment(BaseColumn + 19, DataGridViewContentAlignment.MiddleLeft)
-        c.ColAlignment(BaseColumn + 21, DataGridViewContentAlignment.MiddleLeft)
-        c.ColAlignment(BaseColumn + 22, DataGridViewContentAlignment.MiddleLeft)
-        c.ColAlignment(BaseColumn + 23, DataGridViewContentAlignment.MiddleLeft)
-        c.ColAlignment(BaseColumn + 24, DataGridViewContentAlignment.MiddleCenter)
-        c.ColAlignment(BaseColumn + 25, DataGridViewContentAlignment.MiddleCenter)
+        c.set_ColAlignment(0, DataGridViewContentAlignment.MiddleCenter)
+        c.set_ColAlignment(BaseColumn + 1, DataGridViewContentAlignment.MiddleCenter)
+        c.set_ColAlignment(BaseColumn + 2, DataGridViewContentAlignment.MiddleCenter)
+        c.set_ColAlignment(BaseColumn + 3, DataGridViewContentAlignment.MiddleCenter)
+        c.set_ColAlignment(BaseColumn + 4, DataGridViewContentAlignment.MiddleCenter)
+        c.set_ColAlignment(BaseColumn + 5, DataGridViewContentAlignment.MiddleLeft)
+        c.set_ColAlignment(BaseColumn + 6, DataGridViewContentAlignment.MiddleLeft)
+        c.set_ColAlignment(BaseColumn + 7, DataGridViewContentAlignment.MiddleLeft)
+        c.set_ColAlignment(BaseColumn + 8, DataGridViewContentAlignment.MiddleLeft)
+        c.set_ColAlignment(BaseColumn + 9, DataGridViewContentAlignment.MiddleCenter)
+        c.set_ColAlignment(BaseColumn + 10, DataGridViewContentAlignment.MiddleCenter)
+        c.set_ColAlignment(BaseColumn + 11, DataGridViewContentAlignment.MiddleCenter)
+        c.set_ColAlignment(BaseColumn + 12, DataGridViewContentAlignment.MiddleRight)
+        c.set_ColAlignment(BaseColumn + 13, DataGridViewContentAlignment.MiddleCenter)
+        c.set_ColAlignment(BaseColumn + 15, DataGridViewContentAlignment.MiddleLeft)
+        c.set_ColAlignment(BaseColumn + 19, DataGridViewContentAlignment.MiddleLeft)
+        c.set_ColAlignment(BaseColumn + 21, DataGridViewContentAlignment.MiddleLeft)
+        c.set_ColAlignment(BaseColumn + 22, DataGridViewContentAlignment.MiddleLeft)
+        c.set_ColAlignment(BaseColumn + 23, DataGridViewContentAlignment.MiddleLeft)
+        c.set_ColAlignment(BaseColumn + 24, DataGridViewContentAlignment.MiddleCenter)
+        c.set_ColAlignment(BaseColumn + 25, DataGridViewContentAlignment.MiddleCenter)
 
         ' These seven columns are hidden in both modes. Widths set above for some of them only
         ' show if the column is made visible again.
@@ -261,10 +261,10 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         c.set_ColWidth(3, 320)
 
 
-        c.ColAlignment(0, DataGridViewContentAlignment.MiddleCenter)
-        c.ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
-        c.ColAlignment(2, DataGridViewContentAlignment.MiddleCenter)
-        c.ColAlignment(3, DataGridViewContentAlignment.MiddleLeft)
+        c.set_ColAlignment(0, DataGridViewContentAlignment.MiddleCenter)
+        c.set_ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
+        c.set_ColAlignment(2, DataGridViewContentAlignment.MiddleCenter)
+        c.set_ColAlignment(3, DataGridViewContentAlignment.MiddleLeft)
 
         ' Cells enter edit mode on selection, unlike the list grid, which only changes from code.
         DGW_ABB_ALIQIVA.EditMode = DataGridViewEditMode.EditOnEnter
@@ -314,15 +314,15 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 .set_ColWidth(7, 60)
                 .set_ColWidth(8, 180)
 
-                .ColAlignment(0, System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter)
-                .ColAlignment(1, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(2, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(3, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(4, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(5, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(6, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(7, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(8, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(0, System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter)
+                .set_ColAlignment(1, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(2, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(3, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(4, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(5, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(6, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(7, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(8, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
                 gridAliqCosti.EditMode = DataGridViewEditMode.EditOnEnter
                 ' Rows are cleared again after the layout, so the grid starts empty.
                 .RowCount = 0
@@ -349,9 +349,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 .set_ColWidth(1, 65)
                 .set_ColWidth(2, 250)
 
-                .ColAlignment(0, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(1, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
-                .ColAlignment(2, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(0, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(1, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
+                .set_ColAlignment(2, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft)
 
                 gridModPag.EditMode = DataGridViewEditMode.EditOnEnter
 

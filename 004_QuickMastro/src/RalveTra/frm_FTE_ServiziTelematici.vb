@@ -84,18 +84,18 @@ Partial Public Class frm_FTE_ServiziTelematici
 				.ColWidth(15) = 100
 				.ColWidth(16) = 50
 
-				.ColAlignment(0, DataGridViewContentAlignment.MiddleCenter)
-				.ColAlignment(1, DataGridViewContentAlignment.MiddleCenter)
-				.ColAlignment(2, DataGridViewContentAlignment.MiddleCenter)
-				.ColAlignment(3, DataGridViewContentAlignment.MiddleCenter)
-				.ColAlignment(4, DataGridViewContentAlignment.MiddleCenter)
-				.ColAlignment(5, DataGridViewContentAlignment.MiddleLeft)
-				.ColAlignment(6, DataGridViewContentAlignment.MiddleLeft)
-				.ColAlignment(7, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(0, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(1, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(2, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(3, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(4, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(5, DataGridViewContentAlignment.MiddleLeft)
+				.set_ColAlignment(6, DataGridViewContentAlignment.MiddleLeft)
+				.set_ColAlignment(7, DataGridViewContentAlignment.MiddleCenter)
 
-				.ColAlignment(14, DataGridViewContentAlignment.MiddleRight)
+				.set_ColAlignment(14, DataGridViewContentAlignment.MiddleRight)
 
-				.ColAlignment(16, DataGridViewContentAlignment.MiddleCenter)
+				.set_ColAlignment(16, DataGridViewContentAlignment.MiddleCenter)
 
 				'colonne visibili
 				For i = 0 To 6

@@ -100,9 +100,9 @@ Partial Friend Class TaxReportForm
         ' it is.
         If Me.Visible = True Then
             If chkShowConto.Checked = True Then
-                FlexFiscale.ColHidden(4, False)
+                FlexFiscale.set_ColHidden(4, False)
             Else
-                FlexFiscale.ColHidden(4, True)
+                FlexFiscale.set_ColHidden(4, True)
             End If
 
         End If
@@ -111,9 +111,9 @@ Partial Friend Class TaxReportForm
     Private Sub ToggleDifferenzaColumn(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkShowDifferenza.CheckedChanged
         If Me.Visible = True Then
             If chkShowDifferenza.Checked = True Then
-                FlexFiscale.ColHidden(5, False)
+                FlexFiscale.set_ColHidden(5, False)
             Else
-                FlexFiscale.ColHidden(5, True)
+                FlexFiscale.set_ColHidden(5, True)
             End If
         End If
     End Sub

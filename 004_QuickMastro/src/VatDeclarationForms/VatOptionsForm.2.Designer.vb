@@ -813,7 +813,7 @@ Partial Class VatOptionsForm
         Me.FlexGrid.RowSel = 0
         Me.FlexGrid.ScrollTrack = True
         Me.FlexGrid.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.FlexGrid.SetGridStyle = UC_FLEXGRID.UC_DataGridView._GridStyle.ControlStile
+        Me.FlexGrid.SetGridStyle = UC_FLEXGRID.UC_DataGridView.GridStyle.ControlStile
         Me.FlexGrid.ShowCellToolTips = False
         Me.FlexGrid.Size = New System.Drawing.Size(633, 153)
         Me.FlexGrid.StandardTab = True

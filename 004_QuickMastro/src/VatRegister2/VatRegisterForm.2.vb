@@ -156,8 +156,8 @@ Partial Friend Class VatRegisterForm
             MyFooterMiddle = StringTable.GetString2(104234) & MyData & StringTable.GetString2(104250) & MyPagina & StringTable.GetString2(59918)
 
             ' Columns 0 and 23 are left out of the printout and shown again once Print returns.
-            gridRegIVA.ColHidden(0, True)
-            gridRegIVA.ColHidden(23, True)
+            gridRegIVA.set_ColHidden(0, True)
+            gridRegIVA.set_ColHidden(23, True)
             Dim myStP As New QuickMastro.ClassPrintGriglia(gridRegIVA, MyStampaConRiga, Nothing, MyPaginaHor, "")
 
             myStP.pubHeaderLeft = MyHeaderLeft
@@ -166,8 +166,8 @@ Partial Friend Class VatRegisterForm
             myStP.pubFooterLeft = MyFooterLeft
             myStP.pubFooterRight = MyFooterRight
             myStP.Print(True)
-            gridRegIVA.ColHidden(0, False)
-            gridRegIVA.ColHidden(23, False)
+            gridRegIVA.set_ColHidden(0, False)
+            gridRegIVA.set_ColHidden(23, False)
         Else
 
         End If

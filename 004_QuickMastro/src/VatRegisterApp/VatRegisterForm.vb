@@ -157,8 +157,8 @@ Friend Class VatRegisterForm
             ' Columns 0 and 23 are hidden only for printing and shown again afterwards. Errors
             ' from ColHidden are swallowed, so a missing column never stops the print.
             Try
-                gridRegIVA.ColHidden(0, True)
-                gridRegIVA.ColHidden(23, True)
+                gridRegIVA.set_ColHidden(0, True)
+                gridRegIVA.set_ColHidden(23, True)
 
             Catch ex As Exception
 
@@ -172,8 +172,8 @@ Friend Class VatRegisterForm
             Stampagriglia.pubFooterRight = LocalPiede_dx
             Stampagriglia.Print(True)
             Try
-                gridRegIVA.ColHidden(0, False)
-                gridRegIVA.ColHidden(23, False)
+                gridRegIVA.set_ColHidden(0, False)
+                gridRegIVA.set_ColHidden(23, False)
 
             Catch ex As Exception
 

@@ -343,7 +343,7 @@ Partial Friend Class VatRegisterForm
             .set_ColWidth(10, 80)
             .set_ColWidth(11, 300)
             .set_ColWidth(12, 250)
-            .ColAlignment(7, DataGridViewContentAlignment.MiddleRight)
+            .set_ColAlignment(7, DataGridViewContentAlignment.MiddleRight)
 
             .AllowUserToOrderColumns = False
             .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None

@@ -330,13 +330,13 @@ MyExit1:
         If uscita = System.Windows.Forms.DialogResult.OK And saveFileDialog1.FileName.Trim() <> "" Then
             ' The hidden column is left out of the export and must be shown again afterwards,
             ' whatever the export returns.
-            gridRegIVA.ColHidden(HiddenColumnIndex, True)
+            gridRegIVA.set_ColHidden(HiddenColumnIndex, True)
             If ExcelExport.ExportGridToFile(saveFileDialog1.FileName, gridRegIVA, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, 0, "", False, -1, 0) Then
                 If MsgBox("Excel creato, Apro ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, NOMEAPPLICA) = vbYes Then
                     AppHelpers.OpenFileExternally(saveFileDialog1.FileName, "")
                 End If
             End If
-            gridRegIVA.ColHidden(HiddenColumnIndex, False)
+            gridRegIVA.set_ColHidden(HiddenColumnIndex, False)
         End If
     End Sub
 

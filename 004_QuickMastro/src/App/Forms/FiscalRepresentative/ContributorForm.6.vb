@@ -574,7 +574,7 @@ Partial Friend Class ContributorForm
             ' Type, width and visibility are copied from the source grid for each column index.
             ' This loop must run before the overrides below, or it would undo them.
             For c = 0 To FlexSource.ColumnCount - 1
-                .set_ColDataType(c, FlexSource.ColDataType(c, Nothing))
+                .set_ColDataType(c, FlexSource.ColDataType(c))
                 .set_ColWidth(c, FlexSource.get_get_ColWidth(c))
                 .set_ColHidden(c, FlexSource.get_ColHidden(c))
             Next
