@@ -177,7 +177,7 @@ Partial Friend Class DeferredVatForm
             End With
         End If
     End Sub
-    Private Sub ShowHelpMessage(sender As Object, e As EventArgs) Handles cmdhelp.Click
+    Private Sub ShowHelpMessage(sender As Object, e As EventArgs) Handles HelpButton2.Click
         QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(321548), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
     End Sub
     Public Sub RequestCancellation()
