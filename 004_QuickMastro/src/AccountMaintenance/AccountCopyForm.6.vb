@@ -10,6 +10,8 @@ Imports QuickMastro
 Namespace AccountMaintenance
 Partial Friend Class AccountCopyForm
     Inherits System.Windows.Forms.Form
+    ' Mark of a row left out of the selection (the one MarkRowsInRange writes outside the range).
+    Private ReadOnly cNonSelect As String = StringTable.GetString2(1580)
 
     ''' <summary>
     ''' Conto = "CO.GE" edits the current linked account; any other value edits the replacement

@@ -13,6 +13,17 @@ Imports SessionState
 Namespace AccountOperations
 Partial Friend Class AccountOperationsForm
     Inherits System.Windows.Forms.Form
+    ' Row columns are tab separated (UC_DataGridView.AddItems). The transfer causals are the keys
+    ' LoadLedgerReport compares; the two field names have no known text and hold their own name.
+    Private Const SEPARATORE As String = vbTab
+    Private Const fld544 As String = "fld544", fld1286 As String = "fld1286"
+    Private ReadOnly NotaTras1 As String = Resources2.StringTable.GetString2(59224), NotaTras5 As String = Resources2.StringTable.GetString2(59232)
+    Private ReadOnly NotaTras6 As String = Resources2.StringTable.GetString2(59242), NotaTras7 As String = Resources2.StringTable.GetString2(59252)
+    Private ReadOnly NotaTras23 As String = Resources2.StringTable.GetString2(132828), NotaTras24 As String = Resources2.StringTable.GetString2(132836)
+    Private ReadOnly NotaTras25 As String = Resources2.StringTable.GetString2(132846), NotaTras26 As String = Resources2.StringTable.GetString2(132856)
+    Private ReadOnly NotaTras94 As String = Resources2.StringTable.GetString2(233792)
+    ' Start number handed over by the journal book dialog; PopulateLedgerGrid filters the operator field by it.
+    Public StartNumberText As Object
     ''' <summary>
     ''' This fills GridLibGio with one row per kept entry plus a totals row. Empty arguments mean no
     ''' operator or supplier filter.
@@ -171,7 +182,7 @@ Partial Friend Class AccountOperationsForm
         sx_SetOrder(sx_TagArea("t35ute-ordx"))
         ' Val turns non-numeric input into 0. Str puts a leading space before positive numbers
         ' inside the filter expression.
-        Dim StrFind As String = "USEROPE = " & Str(Val(_userOperatorCode)) & " .And. LEFT(SCODCHI+CODCAU,8) = " & Str(Val(_filterTextFour))
+        Dim StrFind As String = "USEROPE = " & Str(Val(StartNumberText)) & " .And. LEFT(SCODCHI+CODCAU,8) = " & Str(Val(_filterTextFour))
         sx_SetFilter(StrFind)
         Dim vRet As Integer = sx_Query(StrFind)
 
