@@ -127,7 +127,7 @@ Partial Friend Class DeferredVatForm
             End If
         Else
             Me.txtTypeDoc.Text = AccountCodePrefix
-            Call RegisterAmounts()
+            Call PrepareNewRecord()
 
             Me.Refresh()
             mskDataReg.Focus()
