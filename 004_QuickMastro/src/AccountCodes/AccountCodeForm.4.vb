@@ -189,15 +189,15 @@ Partial Friend Class AccountCodeForm
 
                         ApolloAPI.sx_Select(BatchRunner.ScanCursorOne)
                         ApolloAPI.sx_AppendBlank()
-                        ApolloAPI.sx_Replace("0", 1024, ByteConverter.ToDefaultBytes(CStr(i)))
-                        ApolloAPI.sx_Replace(StringTable.GetString2(60826), 1024, ByteConverter.ToDefaultBytes(Stampe_Conti))
+                        ApolloAPI.sx_Replace("0", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(CStr(i)))
+                        ApolloAPI.sx_Replace(StringTable.GetString2(60826), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Stampe_Conti))
 
 
-                        ApolloAPI.sx_Replace(StringTable.GetString2(29632), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatPaddedValue(CStr(rec), 2)))
-                        ApolloAPI.sx_Replace(StringTable.GetString2(61082), 1024, ByteConverter.ToDefaultBytes("Bilancio"))
+                        ApolloAPI.sx_Replace(StringTable.GetString2(29632), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(AmountFormatter.FormatPaddedValue(CStr(rec), 2)))
+                        ApolloAPI.sx_Replace(StringTable.GetString2(61082), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes("Bilancio"))
 
-                        ApolloAPI.sx_Replace(StringTable.GetString2(61138), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(61156)))
-                        ApolloAPI.sx_Replace(StringTable.GetString2(29676), 1024, ByteConverter.ToDefaultBytes(AppState.CurrencyCode))
+                        ApolloAPI.sx_Replace(StringTable.GetString2(61138), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(61156)))
+                        ApolloAPI.sx_Replace(StringTable.GetString2(29676), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(AppState.CurrencyCode))
 
 
                         ' A page takes up to sixteen lines and stops at the last kept account.
@@ -212,7 +212,7 @@ Partial Friend Class AccountCodeForm
                             ' characters. Mid cuts longer values and the padding fills shorter
                             ' ones. Field10 comes before Field9 in the layout.
                             Stringa = Mid(v(d).Field1 & Space(13), 1, 13) & Mid(v(d).Field2 & Space(70), 1, 70) & Mid(v(d).Field3 & Space(16), 1, 16) & Mid(v(d).Field4 & Space(10), 1, 10) & Mid(v(d).Field5 & Space(5), 1, 5) & Mid(v(d).Field6 & Space(5), 1, 5) & Mid(v(d).Field7 & Space(1), 1, 1) & Mid(v(d).Field8 & Space(16), 1, 16) & Mid(v(d).Field10 & Space(16), 1, 16) & Mid(v(d).Field9 & Space(7), 1, 7) & Mid(v(d).Field11 & Space(1), 1, 1) & Mid(v(d).Field12 & Space(7), 1, 7)
-                            ApolloAPI.sx_Replace(StringTable.GetString2(29806) & prInt3.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(Stringa & Space(167)))
+                            ApolloAPI.sx_Replace(StringTable.GetString2(29806) & prInt3.ToString(StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Stringa & Space(167)))
                             ApolloAPI.sx_Commit()
 
                         Next d
@@ -249,7 +249,7 @@ Partial Friend Class AccountCodeForm
         ApolloAPI.sx_CloseAll()
 
         ' This refresh runs after all four sections. It also runs when the table selection fails.
-        AdjustmentBatch.AggiornaBilancio(True, "", "", "", True, True, True, True)
+        AdjustmentBatch.RebuildBalances(True, "", "", "", True, True, True, True)
 
     End Sub
 

@@ -669,7 +669,7 @@ Partial Friend Class AccountLookupForm
 
                             etichetta = ""
                             ' A code missing from CachedRows gives index -1 and an empty label.
-                            keyIndex = CachedRows.FindIndex(Function(key As Ledger.Numbering.DocumentNumbering.NumberingKey) key.Code = Prefix.Trim)
+                            keyIndex = CachedRows.FindIndex(Function(key As Ledger.Numbering.DocumentNumbering.NumberingKey) key.Prefix = Prefix.Trim)
                             If Not keyIndex < 0 Then etichetta = CachedRows(keyIndex).Label.Trim
                             ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
 

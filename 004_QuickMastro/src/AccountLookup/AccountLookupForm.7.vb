@@ -1,7 +1,7 @@
 Namespace AccountLookup
 Partial Friend Class AccountLookupForm
 	Inherits System.Windows.Forms.Form
-    Public Function SearchAccounts(ByVal searchText As String, ByVal searchCode As String) As Boolean
+    Public Function SearchByTaxIds(ByVal searchText As String, ByVal searchCode As String) As Boolean
         Dim keyLength, foundRow As Integer
         Dim riga, w, t As Integer
         Dim rowText As String = ""
@@ -32,7 +32,7 @@ Partial Friend Class AccountLookupForm
         Dim tm1 As String = "", tm2 As String = "", tm3 As String = ""
         Dim codint As String = ""
 
-        SearchAccounts = False
+        SearchByTaxIds = False
         flexConti.RowCount = 0
         SessionState.AppState.CurrentDescription = Resources2.StringTable.GetString2(30560)
         If ActionCode = Resources2.StringTable.GetString2(330) Or ActionCode = Resources2.StringTable.GetString2(58) Or ActionCode = Resources2.StringTable.GetString2(602974) Or ActionCode = Resources2.StringTable.GetString2(505516) Then SessionState.AppState.AllPrefixes = True
@@ -59,7 +59,7 @@ Partial Friend Class AccountLookupForm
         t = Apollo.ApolloAPI.sx_Query(q)
         w = Apollo.ApolloAPI.sx_QueryRecCount()
         If w = 0 Then
-            SearchAccounts = False
+            SearchByTaxIds = False
         Else
             Dim i3 As New List(Of String)
 
@@ -175,7 +175,7 @@ Partial Friend Class AccountLookupForm
                                     End If
                                     rub = ""
                                     With CachedRows
-                                        keyIndex = .FindIndex(Function(xh As Ledger.Numbering.DocumentNumbering.NumberingKey) xh.KeyPrefix.Trim = Mid(tm1, 1, 1))
+                                        keyIndex = .FindIndex(Function(xh As Ledger.Numbering.DocumentNumbering.NumberingKey) xh.Prefix.Trim = Mid(tm1, 1, 1))
                                         If keyIndex >= 0 Then
                                             rub = CachedRows(keyIndex).Label.Trim
                                         End If
@@ -203,7 +203,7 @@ Partial Friend Class AccountLookupForm
                 Apollo.ApolloAPI.sx_Skip(1)
             Loop
             flexConti.AddItems(i3, -1)
-            SearchAccounts = True
+            SearchByTaxIds = True
         End If
 
         Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.QueryArea)
