@@ -1,5 +1,5 @@
 Namespace AccountingEntry
-Partial Public Class AccountingEntryForm
+Partial Friend Class AccountingEntryForm
     Inherits System.Windows.Forms.Form
 
     ''' <summary>

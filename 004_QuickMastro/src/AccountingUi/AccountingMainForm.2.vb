@@ -340,7 +340,7 @@ Partial Class AccountingMainForm
 
     End Function
 
-    Private Sub OnShowMessageClick(sender As System.Object, e As System.EventArgs) Handles cmdPDF.Click
+    Private Sub OnShowMessageClick(sender As System.Object, e As System.EventArgs) Handles PdfButton.Click
         Me.ExportGridToFile(Resources2.StringTable.GetString2(103976))
     End Sub
 

@@ -353,7 +353,7 @@ Partial Friend Class AccountingMainForm
 
     End Sub
 
-    Private Sub OnExportClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdXLS.Click
+    Private Sub OnExportClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles XlsButton.Click
 
         ' The filter text is used by the save dialog on every tab.
         Call ExportGridToFile(StringTable.GetString2(45016))

@@ -141,7 +141,7 @@ Partial Friend Class LedgerBalanceForm
     End Sub
 
 
-    Private Sub ExportGridToFile(ByVal sender As Object, ByVal e As EventArgs) Handles cmdXLS.Click
+    Private Sub ExportGridToFile(ByVal sender As Object, ByVal e As EventArgs) Handles ExportExcelButton.Click
         ' The export runs only if this check returns True.
         If LicenseChecks.pubCheckFileUtenteSuFileSystem(GetString2(514536), False) = True Then
             Dim saveDialog As New SaveFileDialog()
@@ -161,7 +161,7 @@ Partial Friend Class LedgerBalanceForm
         End If
     End Sub
 
-    Private Sub ExportGridByPeriod(ByVal sender As Object, ByVal e As EventArgs) Handles cmdPDF.Click
+    Private Sub ExportGridByPeriod(ByVal sender As Object, ByVal e As EventArgs) Handles ExportPdfButton.Click
         Dim saveDialog As New SaveFileDialog()
         ' Adds characters 1-2, 4-5 and 7-10 of the date text, so "dd/mm/yyyy" becomes "ddmmyyyy"
         ' with no separators.

@@ -101,7 +101,7 @@ Partial Friend Class ReportForm
         End With
     End Sub
 
-    Private Sub ExportToFile(sender As Object, e As EventArgs) Handles cmdPDF.Click
+    Private Sub ExportToFile(sender As Object, e As EventArgs) Handles PdfButton.Click
         Dim resuf As DialogResult
         Dim salva As New SaveFileDialog ' controllino per avere il nome package
 
