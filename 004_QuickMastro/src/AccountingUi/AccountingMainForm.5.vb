@@ -53,12 +53,12 @@ Partial Friend Class AccountingMainForm
 
 
 
-            Call PrepareRegioniGrid()
+            Call LoadRegionSummary()
 
 
             '****INS***
             If .ColumnCount < 18 Then .ColumnCount = 18
-            ' Two header rows are inserted at the top after PrepareRegioniGrid, so its rows move
+            ' Two header rows are inserted at the top after LoadRegionSummary, so its rows move
             ' down by two. Row 0 holds group captions at columns 1, 7, 11 and 15, and row 1 holds
             ' four subheadings per group in columns 6 to 17. This needs at least 18 columns.
             .AddItem(StringTable.GetString2(480), 0)

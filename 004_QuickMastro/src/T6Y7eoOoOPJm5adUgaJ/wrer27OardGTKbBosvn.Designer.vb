@@ -1,6 +1,6 @@
 Namespace T6Y7eoOoOPJm5adUgaJ
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class wrer27OardGTKbBosvn
+Partial Class frmLibroGiornale
 #Region "Windows Form Designer generated code "
 	<System.Diagnostics.DebuggerNonUserCode()> Public Sub New()
 		MyBase.New()
@@ -52,7 +52,7 @@ Partial Class wrer27OardGTKbBosvn
 	'Do not modify it using the code editor.
 	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
 		Me.components = New System.ComponentModel.Container()
-		Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(wrer27OardGTKbBosvn))
+		Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmLibroGiornale))
 		Me._toolTip = New System.Windows.Forms.ToolTip(Me.components)
 		Me.cmdPrimaNota = New System.Windows.Forms.Button()
 		Me.cmdOK = New System.Windows.Forms.Button()

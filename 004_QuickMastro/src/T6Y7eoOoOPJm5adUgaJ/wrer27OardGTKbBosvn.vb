@@ -1,5 +1,5 @@
 Namespace T6Y7eoOoOPJm5adUgaJ
-Friend Class wrer27OardGTKbBosvn
+Friend Class frmLibroGiornale
 	Inherits System.Windows.Forms.Form
 	Public UseThemeColors As Boolean = False
 	''' <summary>
