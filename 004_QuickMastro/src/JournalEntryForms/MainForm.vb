@@ -381,9 +381,9 @@ Friend Class MainForm
             strNote = " "
 
             If Not Apollo.ApolloAPI.sx_Eof() Then
-                RecordLoader.LeggiMovimento(DataRef, DataOp, CapoGestTitolar, decImporto, Segno, RIFDOC, Includi, currDes, currMese, TipoRiga, conto, NoteRiga, CodiceReg, strNote)
+                RecordLoader.MX_Estrai_Dati_Riga_Zero(DataRef, DataOp, CapoGestTitolar, decImporto, Segno, RIFDOC, Includi, currDes, currMese, TipoRiga, conto, NoteRiga, CodiceReg, strNote)
                 ' Selected again so "quadro" is read from the alpha cursor whatever area
-                ' LeggiMovimento left selected.
+                ' MX_Estrai_Dati_Riga_Zero left selected.
                 Apollo.ApolloAPI.sx_Select(BatchRunner.AlphaCursor)
                 QuadroCorrente = Apollo.ApolloAPI.sx_GetString("quadro")
                 ' The loader gives ddmmyyyy, and slashes are inserted at positions 3 and 5 for
