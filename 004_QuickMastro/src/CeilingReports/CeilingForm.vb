@@ -351,7 +351,7 @@ Friend Class CeilingForm
         SSTabPlafond.TabPages.Item(0).Text = "Anno in Corso"
 
         FlexGrid.RowCount = 0
-        Call SetupGrid()
+        Call SetupGrids()
         chkRielaboraPlafond.Checked = False
         ' Setting Checked to False when it is already False raises no event. The explicit call
         ' forces the label, the date box and the synthetic view into their unchecked state.

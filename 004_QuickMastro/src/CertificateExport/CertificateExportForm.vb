@@ -74,7 +74,7 @@ Partial Friend Class CertificateExportForm
         ' the walk is done.
         sx_GoTop()
         Do Until sx_Eof()
-            Percipiente = sx_GetString(DittaG_PasswordAdmin)
+            Percipiente = sx_GetString("KEY")
             cmbPercipiente.Items.Add(Percipiente)
             sx_Skip(1)
         Loop

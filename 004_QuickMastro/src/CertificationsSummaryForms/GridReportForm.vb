@@ -557,7 +557,7 @@ Friend Class GridReportForm
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
         ' Printing goes ahead only when HasPermission grants this code. Otherwise the click does
         ' nothing.
-        If HasPermission("X0266X34BXX", False) Then
+        If IsFieldEditable("X0266X34BXX", False) Then
             ' The print header and footer texts come from the first record of this batch table,
             ' which is closed before the grid is printed.
             RunUnorderedBatch("", True)

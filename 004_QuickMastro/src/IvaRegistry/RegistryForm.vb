@@ -164,7 +164,7 @@ Friend Class RegistryForm
             Dim ym As Integer = Val(Mid(mskData2.Text, 7, 4))
 
 
-            DateChecks.DateInRange(ss, ynm, mnm, dnm, yn, mn, dn, ym, mm, dm)
+            DateChecks.IsDatePartsInRange(ss, ynm, mnm, dnm, yn, mn, dn, ym, mm, dm)
             If ss = 1 Then
 
                 Dim t50 = AmountFormatter.FormatDecimal(New Decimal(sx_GetDouble(StringTable.GetString2(477172))), 2)

@@ -299,7 +299,7 @@ Partial Friend Class VatRegisterForm
 						flexINCPG.set_TextMatrix(rowIndex, 12, flexINCPG.get_TextMatrix(rowIndex, 8))
 						flexINCPG.set_TextMatrix(rowIndex, 8, StringTable.GetString2(480))
 					Next
-					LedgerOperations.MergeLedgerRows(flexINCPG, CStr(_clientKey), _periodDate, _extendedLayout, _isBusy, _includeCancelled, _includeSummary, _showPercent, TIPO_GRUPPO, _isFinalPeriod)
+					LedgerOperations.LoadStatementGrid(flexINCPG, CStr(_clientKey), _periodDate, _extendedLayout, _isBusy, _includeCancelled, _includeSummary, _showPercent, TIPO_GRUPPO, _isFinalPeriod)
 				End If
 
 				With flexINCPG
@@ -1092,7 +1092,7 @@ Partial Friend Class VatRegisterForm
 				docType = StringTable.GetString2(45662)
 				extraText = StringTable.GetString2(480)
 
-				RecordLoader.ReadRegisterRecord(docDate, regDate, partyName, amount, signCode, docNumber, includeFlag, startDate, endDate, recordType, accountCode, refText, docType, extraText)
+				RecordLoader.MX_Estrai_Dati_Riga_Zero(docDate, regDate, partyName, amount, signCode, docNumber, includeFlag, startDate, endDate, recordType, accountCode, refText, docType, extraText)
 
 				partyName = Trim(partyName)
 				refText = Trim(refText)

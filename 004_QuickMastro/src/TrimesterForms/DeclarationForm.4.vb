@@ -433,7 +433,7 @@ EndFunction:
             ' Hidden grids are skipped.
             If .Visible Then
                 ' Locked cells are neither reformatted nor recalculated.
-                If IsCellLocked(e.RowIndex, e.ColumnIndex, gridVP1) = True Then Exit Sub
+                If ValidateGridCell(e.RowIndex, e.ColumnIndex, gridVP1) = True Then Exit Sub
                 Dim lValore As Double
 
                 lValore = Val(AmountFormatter.RemoveGroupSeparator((.TextMatrix(e.RowIndex, e.ColumnIndex))))
@@ -450,7 +450,7 @@ EndFunction:
     Private Sub OnGridVP2CellChanged(sender As Object, e As DataGridViewCellEventArgs) Handles gridVP2.CellEndEdit
         With gridVP2
             If .Visible Then
-                If IsCellLocked(e.RowIndex, e.ColumnIndex, gridVP2) = True Then Exit Sub
+                If ValidateGridCell(e.RowIndex, e.ColumnIndex, gridVP2) = True Then Exit Sub
                 Dim lValore As Double
 
                 lValore = Val(AmountFormatter.RemoveGroupSeparator((.TextMatrix(e.RowIndex, e.ColumnIndex))))
@@ -466,7 +466,7 @@ EndFunction:
     Private Sub OnGridVP3CellChanged(sender As Object, e As DataGridViewCellEventArgs) Handles gridVP3.CellEndEdit
         With gridVP3
             If .Visible Then
-                If IsCellLocked(e.RowIndex, e.ColumnIndex, gridVP3) = True Then Exit Sub
+                If ValidateGridCell(e.RowIndex, e.ColumnIndex, gridVP3) = True Then Exit Sub
                 Dim lValore As Double
 
                 lValore = Val(AmountFormatter.RemoveGroupSeparator((.TextMatrix(e.RowIndex, e.ColumnIndex))))

@@ -16,7 +16,7 @@ Partial Friend Class DeclarationForm
             Return
         End If
         ' A locked cell keeps its text exactly as it was, and no recalculation runs for it.
-        If IsCellLocked(e.RowIndex, e.ColumnIndex, gridVP4) = True Then
+        If ValidateGridCell(e.RowIndex, e.ColumnIndex, gridVP4) = True Then
             Return
         End If
         ' Group separators are stripped before Val because Val stops at the first character it
@@ -31,7 +31,7 @@ Partial Friend Class DeclarationForm
         If gridVP5.Visible = False Then
             Return
         End If
-        If IsCellLocked(e.RowIndex, e.ColumnIndex, gridVP5) = True Then
+        If ValidateGridCell(e.RowIndex, e.ColumnIndex, gridVP5) = True Then
             Return
         End If
         Dim num As Double = Val(AmountFormatter.RemoveGroupSeparator((gridVP5.TextMatrix(e.RowIndex, e.ColumnIndex))))
@@ -43,7 +43,7 @@ Partial Friend Class DeclarationForm
         If gridVP6.Visible = False Then
             Return
         End If
-        If IsCellLocked(e.RowIndex, e.ColumnIndex, gridVP6) = True Then
+        If ValidateGridCell(e.RowIndex, e.ColumnIndex, gridVP6) = True Then
             Return
         End If
         Dim num As Double = Val(AmountFormatter.RemoveGroupSeparator((gridVP6.TextMatrix(e.RowIndex, e.ColumnIndex))))
@@ -55,7 +55,7 @@ Partial Friend Class DeclarationForm
         If gridVP7.Visible = False Then
             Return
         End If
-        If IsCellLocked(e.RowIndex, e.ColumnIndex, gridVP7) = True Then
+        If ValidateGridCell(e.RowIndex, e.ColumnIndex, gridVP7) = True Then
             Return
         End If
         Dim num As Double = Val(AmountFormatter.RemoveGroupSeparator((gridVP7.TextMatrix(e.RowIndex, e.ColumnIndex))))
@@ -67,7 +67,7 @@ Partial Friend Class DeclarationForm
         If gridVP8.Visible = False Then
             Return
         End If
-        If IsCellLocked(e.RowIndex, e.ColumnIndex, gridVP8) = True Then
+        If ValidateGridCell(e.RowIndex, e.ColumnIndex, gridVP8) = True Then
             Return
         End If
         Dim num As Double = Val(AmountFormatter.RemoveGroupSeparator((gridVP8.TextMatrix(e.RowIndex, e.ColumnIndex))))
@@ -79,7 +79,7 @@ Partial Friend Class DeclarationForm
         If gridVP9.Visible = False Then
             Return
         End If
-        If IsCellLocked(e.RowIndex, e.ColumnIndex, gridVP9) = True Then
+        If ValidateGridCell(e.RowIndex, e.ColumnIndex, gridVP9) = True Then
             Return
         End If
         Dim num As Double = Val(AmountFormatter.RemoveGroupSeparator((gridVP9.TextMatrix(e.RowIndex, e.ColumnIndex))))
@@ -91,7 +91,7 @@ Partial Friend Class DeclarationForm
         If gridVP10.Visible = False Then
             Return
         End If
-        If IsCellLocked(e.RowIndex, e.ColumnIndex, gridVP10) = True Then
+        If ValidateGridCell(e.RowIndex, e.ColumnIndex, gridVP10) = True Then
             Return
         End If
         Dim num As Double = Val(AmountFormatter.RemoveGroupSeparator((gridVP10.TextMatrix(e.RowIndex, e.ColumnIndex))))
@@ -103,7 +103,7 @@ Partial Friend Class DeclarationForm
         If gridVP11.Visible = False Then
             Return
         End If
-        If IsCellLocked(e.RowIndex, e.ColumnIndex, gridVP11) = True Then
+        If ValidateGridCell(e.RowIndex, e.ColumnIndex, gridVP11) = True Then
             Return
         End If
         Dim num As Double = Val(AmountFormatter.RemoveGroupSeparator((gridVP11.TextMatrix(e.RowIndex, e.ColumnIndex))))
@@ -115,7 +115,7 @@ Partial Friend Class DeclarationForm
         If gridVP12.Visible = False Then
             Return
         End If
-        If IsCellLocked(e.RowIndex, e.ColumnIndex, gridVP12) = True Then
+        If ValidateGridCell(e.RowIndex, e.ColumnIndex, gridVP12) = True Then
             Return
         End If
         Dim num As Double = Val(AmountFormatter.RemoveGroupSeparator((gridVP12.TextMatrix(e.RowIndex, e.ColumnIndex))))
@@ -127,7 +127,7 @@ Partial Friend Class DeclarationForm
         If gridTRIM1.Visible = False Then
             Return
         End If
-        If IsCellLocked(e.RowIndex, e.ColumnIndex, gridTRIM1) = True Then
+        If ValidateGridCell(e.RowIndex, e.ColumnIndex, gridTRIM1) = True Then
             Return
         End If
         Dim num As Double = Val(AmountFormatter.RemoveGroupSeparator((gridTRIM1.TextMatrix(e.RowIndex, e.ColumnIndex))))
@@ -139,7 +139,7 @@ Partial Friend Class DeclarationForm
         If gridTRIM2.Visible = False Then
             Return
         End If
-        If IsCellLocked(e.RowIndex, e.ColumnIndex, gridTRIM2) = True Then
+        If ValidateGridCell(e.RowIndex, e.ColumnIndex, gridTRIM2) = True Then
             Return
         End If
         Dim num As Double = Val(AmountFormatter.RemoveGroupSeparator((gridTRIM2.TextMatrix(e.RowIndex, e.ColumnIndex))))
@@ -151,7 +151,7 @@ Partial Friend Class DeclarationForm
         If gridTRIM3.Visible = False Then
             Return
         End If
-        If IsCellLocked(e.RowIndex, e.ColumnIndex, gridTRIM3) = True Then
+        If ValidateGridCell(e.RowIndex, e.ColumnIndex, gridTRIM3) = True Then
             Return
         End If
         Dim num As Double = Val(AmountFormatter.RemoveGroupSeparator((gridTRIM3.TextMatrix(e.RowIndex, e.ColumnIndex))))
@@ -163,7 +163,7 @@ Partial Friend Class DeclarationForm
         If gridTRIM4.Visible = False Then
             Return
         End If
-        If IsCellLocked(e.RowIndex, e.ColumnIndex, gridTRIM4) = True Then
+        If ValidateGridCell(e.RowIndex, e.ColumnIndex, gridTRIM4) = True Then
             Return
         End If
         Dim num As Double = Val(AmountFormatter.RemoveGroupSeparator((gridTRIM4.TextMatrix(e.RowIndex, e.ColumnIndex))))
@@ -175,7 +175,7 @@ Partial Friend Class DeclarationForm
         If gridTRIM5.Visible = False Then
             Return
         End If
-        If IsCellLocked(e.RowIndex, e.ColumnIndex, gridTRIM5) = True Then
+        If ValidateGridCell(e.RowIndex, e.ColumnIndex, gridTRIM5) = True Then
             Return
         End If
         ' In this grid only columns 3 and 5 hold amounts. Edits anywhere else are neither

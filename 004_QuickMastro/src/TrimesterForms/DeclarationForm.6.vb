@@ -43,50 +43,50 @@ Partial Friend Class DeclarationForm
             PercorsoIntermediario = StringTable.GetString2(666) & _outputFileName & StringTable.GetString2(755336)
             perc5 = RootPercorso & perc2 & perc1
             percorsoSoggetto = perc5 & PercorsoIntermediario
-            Valore = GetDocumentText(perc4 & _outputFileName & StringTable.GetString2(4454), xmlDoc)
-            ValoreRet = GetDocumentText(perc4 & _outputFileName & StringTable.GetString2(755352), xmlDoc)
+            Valore = SelectLastNodeText(perc4 & _outputFileName & StringTable.GetString2(4454), xmlDoc)
+            ValoreRet = SelectLastNodeText(perc4 & _outputFileName & StringTable.GetString2(755352), xmlDoc)
             ' A different tax year or taxpayer code only triggers a notice. Loading continues with
             ' the file's values.
             If ValoreRet <> _taxYear Then QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(755378) & ValoreRet, MsgBoxStyle.Information, StringTable.GetString2(2244))
             If Valore <> _contribTaxCode Then QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(755458) & Valore, MsgBoxStyle.Information, StringTable.GetString2(2244))
 
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(755616), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(755616), xmlDoc)
             txtCodFornitura.Text = radice
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(755650), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(755650), xmlDoc)
             txtCodCaricaDic.Text = radice
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(755678), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(755678), xmlDoc)
             txtCodFiscaleDichiarante.Text = radice
 
             'CONTRIBUENTE
             percorso = perc4
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(4454), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(4454), xmlDoc)
             txtCodFiscaleContrib.Text = radice
 
 
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(755352), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(755352), xmlDoc)
             txtAnnoImposta.Text = radice
 
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(755730), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(755730), xmlDoc)
             txtPartitaIVAContrib.Text = radice
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(755754), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(755754), xmlDoc)
             txtPartitaIVAControllante.Text = radice
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(755790), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(755790), xmlDoc)
             txtUltimoMese.Text = radice
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(755814), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(755814), xmlDoc)
             txtLiqDelGruppo.Text = radice
 
             ' These replace the declarant tax code and role code read from the supplier section
             ' above. The value read here wins.
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(755854), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(755854), xmlDoc)
             txtCodFiscaleDichiarante.Text = radice
 
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(755884), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(755884), xmlDoc)
             txtCodCaricaDic.Text = radice
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(755934), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(755934), xmlDoc)
             txtCodFiscSocDichiarante.Text = radice
 
             'Sezione firma destinataria
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(755978), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(755978), xmlDoc)
             ' Cleared first so the box is ticked only when the file holds the flag value.
             chkFIRMADICHIARAZIONE.Checked = False
             If radice.Trim() = StringTable.GetString2(16796) Then
@@ -95,9 +95,9 @@ Partial Friend Class DeclarationForm
 
 
             'Impegno intermediario
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(756018), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(756018), xmlDoc)
             txtCodFiscaleIntermediario.Text = radice
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(756052), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(756052), xmlDoc)
             ' If the value matches neither option, neither radio button is changed here.
             If radice.Trim() = StringTable.GetString2(16796) Then
                 RB_PredContrib.Checked = True
@@ -107,19 +107,19 @@ Partial Friend Class DeclarationForm
             End If
 
 
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(756096), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(756096), xmlDoc)
             'attento al formato della data
             If Len(radice) = 8 Then radice = Mid(radice, 1, 2) & StringTable.GetString2(666) & Mid(radice, 3, 2) & StringTable.GetString2(666) & Mid(radice, 5, 4)
             txtDataImpegno.Text = radice
 
 
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(756122), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(756122), xmlDoc)
             chkFirmaInterm.Checked = False
             If radice.Trim() = StringTable.GetString2(16796) Then
                 chkFirmaInterm.Checked = True
             End If
 
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(756162), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(756162), xmlDoc)
 
             If radice.Trim() = StringTable.GetString2(16796) Then
                 chkFlagConferma.Checked = True
@@ -127,7 +127,7 @@ Partial Friend Class DeclarationForm
                 chkFlagConferma.Checked = False
             End If
 
-            radice = GetDocumentText(percorso & _outputFileName & StringTable.GetString2(756190), xmlDoc)
+            radice = SelectLastNodeText(percorso & _outputFileName & StringTable.GetString2(756190), xmlDoc)
 
             'Trimestri
             percorso = perc5

@@ -153,7 +153,7 @@ Partial Friend Class VatOptionsForm
             End If
 
             ' DateDiff does not count the first day, so 01-01-2024 to 31-12-2024 gives 365.
-            iNumGiorni = DateDiff(Microsoft.VisualBasic.DateInterval.Day, sDateIni, sDateFin)
+            iNumGiorni = DateDiff(Microsoft.VisualBasic.DateInterval.Day, CDate(sDateIni), CDate(sDateFin))
 
             ' The end year must be the fiscal year or the next one, and the span may not exceed
             ' 730 days. With year 2024, an end of 30-06-2025 passes and one of 01-01-2026 fails.

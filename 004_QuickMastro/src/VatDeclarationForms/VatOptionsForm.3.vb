@@ -236,7 +236,7 @@ Primanota6:
             Connections.LicenseVerifier.RunProcess("", False, False, False)
             DatabaseRepair.DatabaseMaintenance.CheckRequiredFiles()
             If PianoContiUsato = StringTable.GetString2(16802) Then
-                Maintenance2.DatabaseMaintenance.RunMaintenance()
+                Maintenance.DatabaseMaintenance.RunMaintenance()
             End If
             AccountBalancing.BalanceProcessor.RebalanceAccounts()
             Data.BatchRunner.RunUnorderedBatch(StringTable.GetString2(70), True)

@@ -292,7 +292,7 @@ Partial Friend Class WithholdingPaymentForm
 
         Dim conteggio As Integer = 0
         Dim cErr As Integer = 0
-        Dim fmlist = AppHelpers.ReturnListOfOpenForms()
+        Dim fmlist = AppHelpers.GetOpenForms()
         Dim moduloFlag As Boolean = False
         For Each fphp In fmlist
             If fphp IsNot Nothing Then

@@ -1,0 +1,6 @@
+Namespace SessionState
+    ' AppState fields read by the VAT/tax screens (part E) that no other file declares.
+    Partial Module AppState
+        Public MotoreAttivo As String
+    End Module
+End Namespace
