@@ -87,7 +87,7 @@ Partial Friend Class RavvedimentoForm
         Controlli = False
         If Trim(cmbSezione.Text) <> "Erario" Then
             If Trim(txtCodRegCom.Text) = "" Then
-                QuickMastro.MsgBoxOverrides.MsgBox("Inserire il " & lblCodRegComune.Text & "!", MsgBoxStyle.Critical, Form1.Caption) 'cod regione e cod comune
+                QuickMastro.MsgBoxOverrides.MsgBox("Inserire il " & lblCodRegComune.Text & "!", MsgBoxStyle.Critical, Me.Text) 'cod regione e cod comune
                 Exit Function
             End If
         Else
@@ -99,35 +99,35 @@ Partial Friend Class RavvedimentoForm
         ' A zero penalty rate blocks confirmation. This includes the zero rate set when the day
         ' count is zero.
         If Val(txtAliqSanz.Text) = 0 Then
-            QuickMastro.MsgBoxOverrides.MsgBox("Verificare la % di sanzione!", MsgBoxStyle.Information, Form1.Caption)
+            QuickMastro.MsgBoxOverrides.MsgBox("Verificare la % di sanzione!", MsgBoxStyle.Information, Me.Text)
             Exit Function
         End If
 
         ' Both the entered amount and the computed debt must be non-zero.
         If Val(txtImportoDaRavvedere.Text) = 0 Or Val(txtDebito.Text) = 0 Then
-            QuickMastro.MsgBoxOverrides.MsgBox("Manca l'ammontare o il codice del tributo da ravvedere" & Chr(13) & vbCrLf & "Verificare gli importi e/o i codici tributo!", MsgBoxStyle.Information, Form1.Caption)
+            QuickMastro.MsgBoxOverrides.MsgBox("Manca l'ammontare o il codice del tributo da ravvedere" & Chr(13) & vbCrLf & "Verificare gli importi e/o i codici tributo!", MsgBoxStyle.Information, Me.Text)
             Exit Function
         End If
 
         ' The reference year must be at least 2010.
         If Trim(txtAnnoRif.Text) = "" Or Val(txtAnnoRif.Text) < 2010 Then
-            QuickMastro.MsgBoxOverrides.MsgBox("Inserire un anno di riferimento!", MsgBoxStyle.Information, Form1.Caption)
+            QuickMastro.MsgBoxOverrides.MsgBox("Inserire un anno di riferimento!", MsgBoxStyle.Information, Me.Text)
             Exit Function
         End If
 
         If Val(Mid(cmbCodTrib.Text, 1, 4)) <= 0 Then
-            QuickMastro.MsgBoxOverrides.MsgBox("Inserire il codice tributo!", MsgBoxStyle.Information, Form1.Caption)
+            QuickMastro.MsgBoxOverrides.MsgBox("Inserire il codice tributo!", MsgBoxStyle.Information, Me.Text)
             Exit Function
         End If
 
         ' A penalty code is required only while a separate penalty amount is shown.
         If Val(Mid(cmbCodSanz.Text, 1, 4)) <= 0 And Val(txtImportoSanz.Text) <> 0 Then
-            QuickMastro.MsgBoxOverrides.MsgBox("Inserire il codice tributo per la sanzione scelta!", MsgBoxStyle.Information, Form1.Caption)
+            QuickMastro.MsgBoxOverrides.MsgBox("Inserire il codice tributo per la sanzione scelta!", MsgBoxStyle.Information, Me.Text)
             Exit Function
         End If
 
         If Val(Mid(cmbCodInt.Text, 1, 4)) <= 0 And Val(txtImportoInt.Text) <> 0 Then
-            QuickMastro.MsgBoxOverrides.MsgBox("Inserire il codice tributo per gli interessi!", MsgBoxStyle.Information, Form1.Caption)
+            QuickMastro.MsgBoxOverrides.MsgBox("Inserire il codice tributo per gli interessi!", MsgBoxStyle.Information, Me.Text)
             Exit Function
         End If
         Controlli = True
@@ -410,13 +410,13 @@ Partial Friend Class RavvedimentoForm
         If IsDate(mDataScadenza) = False Then
             ' On an invalid date the field is reset and nothing else is recomputed, so the day
             ' fields stay at 0.
-            QuickMastro.MsgBoxOverrides.MsgBox("Errata data di scadenza" & (" " + mDataScadenza), MsgBoxStyle.Critical, Form1.Caption)
+            QuickMastro.MsgBoxOverrides.MsgBox("Errata data di scadenza" & (" " + mDataScadenza), MsgBoxStyle.Critical, Me.Text)
             txtDataScadenza.Text = SessionState.AppState.CurrentDateTimeText
             Exit Sub
         End If
 
         If IsDate(mDataRavv) = False Then
-            QuickMastro.MsgBoxOverrides.MsgBox("Errata data di scadenza" & (" " + mDataRavv), MsgBoxStyle.Critical, Form1.Caption)
+            QuickMastro.MsgBoxOverrides.MsgBox("Errata data di scadenza" & (" " + mDataRavv), MsgBoxStyle.Critical, Me.Text)
             txtDataRavv.Text = SessionState.AppState.CurrentDateTimeText
             Exit Sub
         End If
@@ -431,13 +431,13 @@ Partial Friend Class RavvedimentoForm
         ' Due or payment years before 2012 are rejected, and so is a payment date that falls more
         ' than one day before the due date.
         If gg3 < 0 Or Aaa < 2012 Or msett < 2012 Then
-            QuickMastro.MsgBoxOverrides.MsgBox("VERIFICARE LA DATA DI RAVVEDIMENTO E LA DATA DI SCADENZA", MsgBoxStyle.Information, Form1.Caption)
+            QuickMastro.MsgBoxOverrides.MsgBox("VERIFICARE LA DATA DI RAVVEDIMENTO E LA DATA DI SCADENZA", MsgBoxStyle.Information, Me.Text)
             Exit Sub
         End If
 
         ' The payment year may be at most one year after the due year.
         If msett - Aaa > 1 Then
-            QuickMastro.MsgBoxOverrides.MsgBox("VERIFICARE LA DATA DI RAVVEDIMENTO: NON E' AMMESSO IL RAVVEDIMENTO ESTERNO DEL SECONDO ANNO SUCCESSIVO", MsgBoxStyle.Information, Form1.Caption)
+            QuickMastro.MsgBoxOverrides.MsgBox("VERIFICARE LA DATA DI RAVVEDIMENTO: NON E' AMMESSO IL RAVVEDIMENTO ESTERNO DEL SECONDO ANNO SUCCESSIVO", MsgBoxStyle.Information, Me.Text)
             Exit Sub
         End If
 
@@ -548,7 +548,7 @@ Partial Friend Class RavvedimentoForm
         ' A zero, negative or unreadable amount stops here and leaves the previous results on
         ' screen.
         If decImporto <= 0 Then
-            QuickMastro.MsgBoxOverrides.MsgBox("Manca l'ammontare o il codice del tributo da ravvedere" & Chr(13) & vbCrLf & "Verificare gli importi e/o i codici tributo!", MsgBoxStyle.Information, Form1.Caption)
+            QuickMastro.MsgBoxOverrides.MsgBox("Manca l'ammontare o il codice del tributo da ravvedere" & Chr(13) & vbCrLf & "Verificare gli importi e/o i codici tributo!", MsgBoxStyle.Information, Me.Text)
             Exit Sub
         End If
 
