@@ -18,7 +18,7 @@ Friend Class RegistryForm
 
     Public Sub New()
         InitializeComponent()
-        AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        AppUtilities.FC_AutoForeColorsubControls(Me, Nothing, Nothing)
         AppHelpers.StyleStatusBar(StatusBar1)
     End Sub
 

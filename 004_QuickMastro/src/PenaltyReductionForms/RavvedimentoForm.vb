@@ -21,7 +21,7 @@ Partial Friend Class RavvedimentoForm
 
     Public Sub New()
         InitializeComponent()
-        ControlTheming.AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        ControlTheming.AppUtilities.FC_AutoForeColorsubControls(Me, Nothing, Nothing)
     End Sub
 
     ''' <summary>

@@ -62,7 +62,7 @@ Partial Friend Class VatRegisterForm
 		InitializeComponent()
 		_isBusy = False
 		ResizeToScreen()
-		AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+		AppUtilities.FC_AutoForeColorsubControls(Me, Nothing, Nothing)
 		AppHelpers.StyleStatusBar(StatusBar1)
 		' These amount columns are typed as Decimal with a comma separator from the start.
 		' BuildRegister sets the same types again before any export.

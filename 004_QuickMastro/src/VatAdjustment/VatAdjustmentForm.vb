@@ -31,7 +31,7 @@ Partial Friend Class VatAdjustmentForm
         'This call is required by the Windows Form Designer.
         InitializeComponent()
         ' Themes are applied after InitializeComponent so that the controls exist.
-        AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        AppUtilities.FC_AutoForeColorsubControls(Me, Nothing, Nothing)
     End Sub
 
 	''' <summary>

@@ -14,7 +14,7 @@ Partial Friend Class VatOptionsForm
 
     Public Sub New()
         InitializeComponent()
-        ControlTheming.AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        ControlTheming.AppUtilities.FC_AutoForeColorsubControls(Me, Nothing, Nothing)
         AmountTools.AppHelpers.StyleStatusBar(StatusBar1)
         AccessCode = ""
         ' Defaults are applied first so the presets below can override them. A selection name with

@@ -14,7 +14,7 @@ Partial Friend Class WithholdingForm
         InitializeComponent()
         ' Theming runs after InitializeComponent because it works on controls that must already
         ' exist.
-        ControlTheming.AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        ControlTheming.AppUtilities.FC_AutoForeColorsubControls(Me, Nothing, Nothing)
         AmountTools.AppHelpers.StyleStatusBar(StatusBar1)
         ExemptAmount = 0
         ExitCode = 0
