@@ -239,7 +239,7 @@ Friend Class CeilingForm
     End Sub
 
     Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
-        If LicenseChecks.HasFeature("EXCELSHEETQTES", False) And FlexGrid.RowCount > 0 Then
+        If LicenseChecks.IsFieldEditable("EXCELSHEETQTES", False) And FlexGrid.RowCount > 0 Then
             ' The first record of the batch file supplies the header and footer fields. The file
             ' is closed before printing starts.
             BatchRunner.RunUnorderedBatch("", True)
@@ -286,7 +286,7 @@ Friend Class CeilingForm
     End Sub
 
     Private Sub cmdXLS_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdXLS.Click
-        If LicenseChecks.HasFeature("EXCELSHEETQTES", False) And FlexGrid.RowCount > 0 Then
+        If LicenseChecks.IsFieldEditable("EXCELSHEETQTES", False) And FlexGrid.RowCount > 0 Then
 
             Dim objSaveFileDialog As New SaveFileDialog()
             Dim Risultato As DialogResult

@@ -29,7 +29,7 @@ Partial Friend Class CertificationForm
     Private Sub PrintCertifications(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
 
         ' Without the licensed feature nothing is read or printed.
-        If Activation.LicenseChecks.CheckFeature(StringTable.GetString2(356818), False) = False Then Exit Sub
+        If Activation.LicenseChecks.IsFieldEditable(StringTable.GetString2(356818), False) = False Then Exit Sub
 
         Data.BatchRunner.RunUnorderedBatch("", True)
 
@@ -135,7 +135,7 @@ nextP:
 
     Private Sub ExportCertifications(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdXLS.Click
 
-        If Activation.LicenseChecks.CheckFeature(StringTable.GetString2(356818), False) = False Then Exit Sub
+        If Activation.LicenseChecks.IsFieldEditable(StringTable.GetString2(356818), False) = False Then Exit Sub
 
         Dim smfd As SaveFileDialog
         smfd = New SaveFileDialog()

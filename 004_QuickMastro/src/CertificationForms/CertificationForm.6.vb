@@ -17,7 +17,7 @@ Partial Class CertificationForm
 
         Dim NomeFileEntratel, CodFiscaleSoggContribGrid As String
 
-        If Activation.LicenseChecks.IsFeatureAllowed(StringTable.GetString2(347442), False) = True Then
+        If Activation.LicenseChecks.IsFieldEditable(StringTable.GetString2(347442), False) = True Then
 
 
             If flexLavAutonomi.RowCount < 1 Then

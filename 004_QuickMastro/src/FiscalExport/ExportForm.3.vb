@@ -125,7 +125,7 @@ gestErr:
 
 
     Private Sub OnImportReceipts(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdImportScontrini.Click
-        If LicenseChecks.CheckPermission("MENU'DELLE PROCEDURE#IMPORT SCONTRINI PER RICETTE ASL", False) Then
+        If LicenseChecks.IsFieldEditable("MENU'DELLE PROCEDURE#IMPORT SCONTRINI PER RICETTE ASL", False) Then
             flexRegistro.RowCount = 0
 
             Dim j, i As Integer
@@ -176,7 +176,7 @@ gestErr:
         Dim CodIntermediario As String
         On Error GoTo gest_Errori
 
-        If Not LicenseChecks.CheckPermission("MENU'DELLE PROCEDURE#INVIO E RICEVUTA RICETTE ASL", False) Then Exit Sub
+        If Not LicenseChecks.IsFieldEditable("MENU'DELLE PROCEDURE#INVIO E RICEVUTA RICETTE ASL", False) Then Exit Sub
         Dim CARTPROV As String
         ' Base paths get a trailing backslash before names are appended.
         CARTPROV = Trim(IIf(Strings.Right(Application.StartupPath, 1) = "\", Application.StartupPath, Application.StartupPath & "\"))

@@ -171,7 +171,7 @@ Partial Friend Class VatRegisterForm
 		Dim filterStart, reportKey, filterTo, filterFrom, cityName, postCode, companyAddress, taxCode, vatNumber, companyName As String
 		Dim passCount As Short = 0
 
-		If LicenseChecks.CheckLicense(StringTable.GetString2(671436), False) Then
+		If LicenseChecks.IsFieldEditable(StringTable.GetString2(671436), False) Then
 			Dim loadedCount As Short
 			Dim rowLimit, pagesBefore, docNumber As Integer
 			Dim tmpRowCount As Short
@@ -1321,7 +1321,7 @@ Partial Friend Class VatRegisterForm
 
 
 	Private Sub cmdXLS_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdXLS.Click
-		If LicenseChecks.CheckLicense(StringTable.GetString2(671436), False) Then
+		If LicenseChecks.IsFieldEditable(StringTable.GetString2(671436), False) Then
 			Dim w_Color_Foreground As Integer
 			Dim w_Color_Background As Integer
 

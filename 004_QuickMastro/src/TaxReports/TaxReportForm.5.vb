@@ -4,7 +4,7 @@ Partial Friend Class TaxReportForm
 
     Private Sub ExportFiscalData(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPDF.Click
 
-        If Activation.LicenseChecks.CheckPermission(Resources2.StringTable.GetString2(305050), False) Then
+        If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(305050), False) Then
             RightAlignGridCells(1, 4)
 
             ' Tab 2 has no exportable grid, so the user is told and nothing is read or written,

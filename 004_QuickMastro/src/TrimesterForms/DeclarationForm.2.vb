@@ -9,6 +9,11 @@ Namespace TrimesterForms
 Partial Friend Class DeclarationForm
     Inherits System.Windows.Forms.Form
 
+    ' Month numbers of the VP tabs; a tab's character in the month flags is "1" when it is used.
+    Private Const MESE_GENNAIO As String = "1", MESE_FEBBRAIO As String = "2", MESE_MARZO As String = "3", MESE_APRILE As String = "4"
+    Private Const MESE_MAGGIO As String = "5", MESE_GIUGNO As String = "6", MESE_LUGLIO As String = "7", MESE_AGOSTO As String = "8"
+    Private Const MESE_SETTEMBRE As String = "9", MESE_OTTOBRE As String = "10", MESE_NOVEMBRE As String = "11", MESE_DICEMBRE As String = "12"
+
     Private Sub LoadTabValues()
         txtMeseVP1.Text = MESE_GENNAIO
         txtMeseVP2.Text = MESE_FEBBRAIO

@@ -197,7 +197,7 @@ Partial Friend Class VatOptionsForm
         comboPeriodoIVA.SelectedIndex = 0
 
         comboPianoConti.Items.Clear()
-        If Activation.LicenseChecks.IsFeatureEnabled("Piano Conti Esteso Attivo", False) = True Then
+        If Activation.LicenseChecks.IsFieldEditable("Piano Conti Esteso Attivo", False) = True Then
             comboPianoConti.Items.Add("Piano Conti Gestionale")
             comboPianoConti.Items.Add("Piano Conti Esteso")
         Else

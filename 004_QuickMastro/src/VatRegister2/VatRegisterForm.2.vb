@@ -98,7 +98,7 @@ Partial Friend Class VatRegisterForm
 
     Private Sub PrintRegister(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdPrint.Click
         ' Without the permission the click does nothing.
-        If LicenseChecks.IsFeatureEnabled(StringTable.GetString2(104054), False) Then
+        If LicenseChecks.IsFieldEditable(StringTable.GetString2(104054), False) Then
 
             Dim MyIntest As String
             Dim MyNumOrd As String
