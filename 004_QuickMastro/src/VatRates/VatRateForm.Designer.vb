@@ -348,7 +348,7 @@ Namespace VatRates
 		Me.txtAliq1.MinNumber = 0
 		Me.txtAliq1.mrAlignment = mrTextbox.mrTextbox.HorizontalAlignment.Left
 		Me.txtAliq1.mrAppearance = mrTextbox.mrTextbox.InputAppearance.[Single]
-		Me.txtAliq1.mrBorderStyle = mrTextbox.mrTextbox.BorderStyle.FixedSingle
+		Me.txtAliq1.mrBorderStyle = mrTextbox.mrTextbox._BorderStyle.FixedSingle
 		Me.txtAliq1.mrTextType = mrTextbox.mrTextbox.TextType.mrString
 		Me.txtAliq1.Name = StringResources.StringTable.GetString(196966)
 		Me.txtAliq1.NegativeAllowed = False
@@ -360,7 +360,7 @@ Namespace VatRates
 		Me.txtAliq1.TabIndex = 22
 		Me.txtAliq1.TriangleColor = mrTextbox.mrTextbox._TriColor.Black
 		Me.txtAliq1.TriPosition = mrTextbox.mrTextbox._TriPos.BottomRight
-		Me.txtAliq1.WhatType = mrTextbox.mrTextbox.InputType.Text
+		Me.txtAliq1.WhatType = mrTextbox.mrTextbox._IType.Text
 		'
 		'txtAliq2
 		'
@@ -385,7 +385,7 @@ Namespace VatRates
 		Me.txtAliq2.MinNumber = 0
 		Me.txtAliq2.mrAlignment = mrTextbox.mrTextbox.HorizontalAlignment.Left
 		Me.txtAliq2.mrAppearance = mrTextbox.mrTextbox.InputAppearance.[Single]
-		Me.txtAliq2.mrBorderStyle = mrTextbox.mrTextbox.BorderStyle.FixedSingle
+		Me.txtAliq2.mrBorderStyle = mrTextbox.mrTextbox._BorderStyle.FixedSingle
 		Me.txtAliq2.mrTextType = mrTextbox.mrTextbox.TextType.mrString
 		Me.txtAliq2.Name = StringResources.StringTable.GetString(196986)
 		Me.txtAliq2.NegativeAllowed = False
@@ -397,7 +397,7 @@ Namespace VatRates
 		Me.txtAliq2.TabIndex = 23
 		Me.txtAliq2.TriangleColor = mrTextbox.mrTextbox._TriColor.Black
 		Me.txtAliq2.TriPosition = mrTextbox.mrTextbox._TriPos.BottomRight
-		Me.txtAliq2.WhatType = mrTextbox.mrTextbox.InputType.Text
+		Me.txtAliq2.WhatType = mrTextbox.mrTextbox._IType.Text
 		'
 		'txtAliqCalcoloFinale
 		'
@@ -422,7 +422,7 @@ Namespace VatRates
 		Me.txtAliqCalcoloFinale.MinNumber = 0
 		Me.txtAliqCalcoloFinale.mrAlignment = mrTextbox.mrTextbox.HorizontalAlignment.Left
 		Me.txtAliqCalcoloFinale.mrAppearance = mrTextbox.mrTextbox.InputAppearance.[Single]
-		Me.txtAliqCalcoloFinale.mrBorderStyle = mrTextbox.mrTextbox.BorderStyle.FixedSingle
+		Me.txtAliqCalcoloFinale.mrBorderStyle = mrTextbox.mrTextbox._BorderStyle.FixedSingle
 		Me.txtAliqCalcoloFinale.mrTextType = mrTextbox.mrTextbox.TextType.mrString
 		Me.txtAliqCalcoloFinale.Name = StringResources.StringTable.GetString(197006)
 		Me.txtAliqCalcoloFinale.NegativeAllowed = False
@@ -434,7 +434,7 @@ Namespace VatRates
 		Me.txtAliqCalcoloFinale.TabIndex = 26
 		Me.txtAliqCalcoloFinale.TriangleColor = mrTextbox.mrTextbox._TriColor.Black
 		Me.txtAliqCalcoloFinale.TriPosition = mrTextbox.mrTextbox._TriPos.BottomRight
-		Me.txtAliqCalcoloFinale.WhatType = mrTextbox.mrTextbox.InputType.Text
+		Me.txtAliqCalcoloFinale.WhatType = mrTextbox.mrTextbox._IType.Text
 		'
 		'Label10
 		'
@@ -601,7 +601,7 @@ Namespace VatRates
 		Me.txtaliquota.MinNumber = 0
 		Me.txtaliquota.mrAlignment = mrTextbox.mrTextbox.HorizontalAlignment.Left
 		Me.txtaliquota.mrAppearance = mrTextbox.mrTextbox.InputAppearance.[Single]
-		Me.txtaliquota.mrBorderStyle = mrTextbox.mrTextbox.BorderStyle.FixedSingle
+		Me.txtaliquota.mrBorderStyle = mrTextbox.mrTextbox._BorderStyle.FixedSingle
 		Me.txtaliquota.mrTextType = mrTextbox.mrTextbox.TextType.mrString
 		Me.txtaliquota.Name = StringResources.StringTable.GetString(39010)
 		Me.txtaliquota.NegativeAllowed = False
@@ -613,7 +613,7 @@ Namespace VatRates
 		Me.txtaliquota.TabIndex = 5
 		Me.txtaliquota.TriangleColor = mrTextbox.mrTextbox._TriColor.Black
 		Me.txtaliquota.TriPosition = mrTextbox.mrTextbox._TriPos.BottomRight
-		Me.txtaliquota.WhatType = mrTextbox.mrTextbox.InputType.Text
+		Me.txtaliquota.WhatType = mrTextbox.mrTextbox._IType.Text
 		'
 		'txtDescrizione
 		'
@@ -638,7 +638,7 @@ Namespace VatRates
 		Me.txtDescrizione.MinNumber = 0
 		Me.txtDescrizione.mrAlignment = mrTextbox.mrTextbox.HorizontalAlignment.Left
 		Me.txtDescrizione.mrAppearance = mrTextbox.mrTextbox.InputAppearance.[Single]
-		Me.txtDescrizione.mrBorderStyle = mrTextbox.mrTextbox.BorderStyle.FixedSingle
+		Me.txtDescrizione.mrBorderStyle = mrTextbox.mrTextbox._BorderStyle.FixedSingle
 		Me.txtDescrizione.mrTextType = mrTextbox.mrTextbox.TextType.mrString
 		Me.txtDescrizione.Name = StringResources.StringTable.GetString(197508)
 		Me.txtDescrizione.NegativeAllowed = False
@@ -650,7 +650,7 @@ Namespace VatRates
 		Me.txtDescrizione.TabIndex = 6
 		Me.txtDescrizione.TriangleColor = mrTextbox.mrTextbox._TriColor.Black
 		Me.txtDescrizione.TriPosition = mrTextbox.mrTextbox._TriPos.BottomRight
-		Me.txtDescrizione.WhatType = mrTextbox.mrTextbox.InputType.Text
+		Me.txtDescrizione.WhatType = mrTextbox.mrTextbox._IType.Text
 		'
 		'txtAliqReale
 		'
@@ -675,7 +675,7 @@ Namespace VatRates
 		Me.txtAliqReale.MinNumber = 0
 		Me.txtAliqReale.mrAlignment = mrTextbox.mrTextbox.HorizontalAlignment.Left
 		Me.txtAliqReale.mrAppearance = mrTextbox.mrTextbox.InputAppearance.[Single]
-		Me.txtAliqReale.mrBorderStyle = mrTextbox.mrTextbox.BorderStyle.FixedSingle
+		Me.txtAliqReale.mrBorderStyle = mrTextbox.mrTextbox._BorderStyle.FixedSingle
 		Me.txtAliqReale.mrTextType = mrTextbox.mrTextbox.TextType.mrString
 		Me.txtAliqReale.Name = StringResources.StringTable.GetString(197540)
 		Me.txtAliqReale.NegativeAllowed = False
@@ -687,7 +687,7 @@ Namespace VatRates
 		Me.txtAliqReale.TabIndex = 7
 		Me.txtAliqReale.TriangleColor = mrTextbox.mrTextbox._TriColor.Black
 		Me.txtAliqReale.TriPosition = mrTextbox.mrTextbox._TriPos.BottomRight
-		Me.txtAliqReale.WhatType = mrTextbox.mrTextbox.InputType.Text
+		Me.txtAliqReale.WhatType = mrTextbox.mrTextbox._IType.Text
 		'
 		'lblAliqCompensazione
 		'
