@@ -1,13 +1,13 @@
 Namespace BillingReports
 Partial Class ReportFilterForm
 
-    Public ResultCode As Short
+    Public ExitCode As Short
     Public FirstDate As Object
     Public SecondDate As String
     Public RecordCount As Integer
     Public IncludePageNumbers As Boolean
     Public IncludeWithheld As Boolean
-    Public ReportCode As String
+    Public SelectedRegister As String
     Public ExportRequested As Boolean
     Public IncludeOpen As Boolean
     Public IncludeInvoices As Boolean
@@ -18,7 +18,7 @@ Partial Class ReportFilterForm
     Public ExcludeM As Boolean
     Public ReportKind As String
     Public IncludeCo As Boolean
-    Public ApplyTheme As Boolean = False
+    Public PaymentsMode As Boolean = False
     Sub New()
         MyBase.New()
         Me.InitializeComponent()
@@ -76,10 +76,10 @@ Partial Class ReportFilterForm
         End If
 
         ExportRequested = False
-        ResultCode = 13
+        ExitCode = 13
         FirstDate = Me.mskData1.Text
         SecondDate = Me.mskData2.Text
-        ReportCode = Resources2.StringTable.GetString2(291222)
+        SelectedRegister = Resources2.StringTable.GetString2(291222)
         ReportKind = a
 
         ' Only the export button passes 1. The report buttons pass 2, which leaves ExportRequested
@@ -134,7 +134,7 @@ Partial Class ReportFilterForm
         ' OverflowException here.
         ProgressiveNumber = Val(Me.txtNumProgr.Text)
         ' The form is hidden rather than closed, so the public fields stay readable on this
-        ' instance. ResultCode 13 marks a requested run and 3 a cancel.
+        ' instance. ExitCode 13 marks a requested run and 3 a cancel.
         Me.Visible = False
     End Sub
     Private Sub ReportFilterForm_KeyPress(eventSender As Object, eventArgs As KeyPressEventArgs) Handles MyBase.KeyPress
@@ -147,7 +147,7 @@ Partial Class ReportFilterForm
         End If
 
         If KeyAscii = System.Windows.Forms.Keys.Escape Then
-            ResultCode = 3
+            ExitCode = 3
             Me.Close()
         End If
 
@@ -163,7 +163,7 @@ Partial Class ReportFilterForm
         ExportRequested = False
         IncludeOpen = False
         Me.chkFatture.CheckState = CheckState.Checked
-        ResultCode = 0
+        ExitCode = 0
         Me.mskData1.Text = SessionState.AppState.CurrencyCode
         Me.mskData2.Text = SessionState.AppState.CurrencySymbol
         Me.chkNumProg.CheckState = CheckState.Checked
@@ -173,12 +173,12 @@ Partial Class ReportFilterForm
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
         If UnloadMode = System.Windows.Forms.CloseReason.UserClosing Then
-            ResultCode = 3
+            ExitCode = 3
         End If
         eventArgs.Cancel = Cancel
     End Sub
     Private Sub cmdExit_Click(eventSender As Object, eventArgs As EventArgs) Handles cmdExit.Click
-        ResultCode = 3
+        ExitCode = 3
 
         Me.Hide()
     End Sub
@@ -211,16 +211,16 @@ Partial Class ReportFilterForm
         End If
     End Sub
     Private Sub ReportFilterForm_Shown(eventSender As Object, eventArgs As EventArgs) Handles MyBase.Shown
-        ' ApplyTheme must be set before the form is shown. A dark header switches the controls'
+        ' PaymentsMode must be set before the form is shown. A dark header switches the controls'
         ' text to white.
-        If ApplyTheme = True Then
-            ControlTheming.AppUtilities.ApplyFormStyle(Me, SessionState.AppState.ThemeStyle, SessionState.AppState.ItemCount, False)
+        If PaymentsMode = True Then
+            ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.ThemeStyle, SessionState.AppState.ItemCount, False)
             Me.BackColor = SessionState.AppState.HeaderColor
-            If ControlTheming.AppUtilities.IsColorDarker(SessionState.AppState.HeaderColor, 175) Then
-                Call ControlTheming.AppUtilities.SetControlsForeColor(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
+            If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then
+                Call ControlTheming.AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
             End If
         Else
-            ControlTheming.AppUtilities.ApplyFormStyle(Me, 0, 0, True)
+            ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         End If
     End Sub
     Private Sub mskData1_TextChanged(eventSender As Object, eventArgs As EventArgs) Handles mskData1.TextChanged

@@ -12,6 +12,7 @@ Partial Friend Class DocumentTypeForm
     Public _resultCode As Short = 27
     Public SelectedDocType As String
     Public _useClassicTheme As Boolean = False
+    Private ReadOnly cCAPTION As String = Resources2.StringTable.GetString2(1720)
 
     ''' <summary>
     ''' The list is built once here, so the settings that shape it are read at construction time.
@@ -55,13 +56,13 @@ Partial Friend Class DocumentTypeForm
 
     Private Sub SceltaTipoDocumento_Shown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Shown
         If _useClassicTheme = True Then
-            AppUtilities.RiquadraForm(Me, AppState.FrameWidth, AppState.ItemCount, False)
+            AppUtilities.PositionForm(Me, AppState.FrameWidth, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
-            If AppUtilities.ColoreSuperiore(AppState.HeaderColor, 175) Then
-                Call AppUtilities.VisualizzaFormAppropriata(Me, Color.White, AppState.HeaderColor)
+            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+                Call AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
         Else
-            AppUtilities.RiquadraForm(Me, 0, 0, True)
+            AppUtilities.PositionForm(Me, 0, 0, True)
         End If
         cTipoDoc.Focus()
     End Sub

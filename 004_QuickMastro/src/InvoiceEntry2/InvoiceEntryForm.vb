@@ -54,8 +54,6 @@ Partial Friend Class InvoiceEntryForm
     Private _importCancelled As Boolean
     Private _fiscalCode As String
     Private _resultCount As String
-    Private SecondaryPrefix As String
-    Private TertiaryPrefix As String
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -20,12 +20,6 @@ Partial Friend Class InvoiceForm
     Friend WithEvents _requestedDeliveryBox As mrTextbox.mrTextbox
     Friend WithEvents _expectedDeliveryBox As mrTextbox.mrTextbox
     Friend WithEvents _referenceBox As mrTextbox.mrTextbox
-    Friend WithEvents _label46 As System.Windows.Forms.Label
-    Friend WithEvents _label45 As System.Windows.Forms.Label
-    Friend WithEvents _label40 As System.Windows.Forms.Label
-    Friend WithEvents _label24 As System.Windows.Forms.Label
-    Friend WithEvents _label23 As System.Windows.Forms.Label
-    Friend WithEvents _label22 As System.Windows.Forms.Label
     Friend WithEvents _annotationFrame As System.Windows.Forms.Panel
     Friend WithEvents _corporateTabPage As System.Windows.Forms.TabPage
     Friend WithEvents _corporateTabs As System.Windows.Forms.TabControl
@@ -40,12 +34,8 @@ Partial Friend Class InvoiceForm
     Friend WithEvents _addressBox1 As mrTextbox.mrTextbox
     Friend WithEvents _addressBox2 As mrTextbox.mrTextbox
     Friend WithEvents _extraAccountBox As mrTextbox.mrTextbox
-    Friend WithEvents _label2 As System.Windows.Forms.Label
     Friend WithEvents _ceeLabel As System.Windows.Forms.Label
     Friend WithEvents _accountLabel As System.Windows.Forms.Label
-    Friend WithEvents _label13 As System.Windows.Forms.Label
-    Friend WithEvents _label14 As System.Windows.Forms.Label
-    Friend WithEvents _label11 As System.Windows.Forms.Label
     Friend WithEvents _countryFrame As System.Windows.Forms.Panel
     Friend WithEvents _introTabPage0 As System.Windows.Forms.TabPage
     Friend WithEvents _companyDataButton As System.Windows.Forms.Button
@@ -55,18 +45,12 @@ Partial Friend Class InvoiceForm
     Friend WithEvents _shippingAddress1Box As mrTextbox.mrTextbox
     Friend WithEvents _shippingAddress2Box As mrTextbox.mrTextbox
     Friend WithEvents _destination1Box As mrTextbox.mrTextbox
-    Friend WithEvents _label5 As System.Windows.Forms.Label
-    Friend WithEvents _label27 As System.Windows.Forms.Label
-    Friend WithEvents _frame3 As System.Windows.Forms.Panel
     Friend WithEvents _introTabPage1 As System.Windows.Forms.TabPage
     Friend WithEvents _introTabs As System.Windows.Forms.TabControl
     Friend WithEvents _multiCurrencyButton As System.Windows.Forms.Button
     Friend WithEvents _shipDateBox As mrTextbox.mrTextbox
     Friend WithEvents _exchangeRateBox As mrTextbox.mrTextbox
     Friend WithEvents _exchangeIsoBox As mrTextbox.mrTextbox
-    Friend WithEvents _label53 As System.Windows.Forms.Label
-    Friend WithEvents _label52 As System.Windows.Forms.Label
-    Friend WithEvents _label33 As System.Windows.Forms.Label
     Friend WithEvents _paymentFrame As System.Windows.Forms.GroupBox
     Friend WithEvents _clearButton As System.Windows.Forms.Button
     Friend WithEvents _totalInvoiceBox As mrTextbox.mrTextbox
@@ -74,18 +58,13 @@ Partial Friend Class InvoiceForm
     Friend WithEvents _nonTaxableBox As mrTextbox.mrTextbox
     Friend WithEvents _taxableBox As mrTextbox.mrTextbox
     Friend WithEvents _totalDiscountBox As mrTextbox.mrTextbox
-    Friend WithEvents _label43 As System.Windows.Forms.Label
     Friend WithEvents _totalLabel As System.Windows.Forms.Label
-    Friend WithEvents _label10 As System.Windows.Forms.Label
-    Friend WithEvents _label12 As System.Windows.Forms.Label
     Friend WithEvents _totalFrame As System.Windows.Forms.GroupBox
     Friend WithEvents _okButton As System.Windows.Forms.Button
     Friend WithEvents _cancelButton As System.Windows.Forms.Button
     Friend WithEvents _buttonFrame As System.Windows.Forms.GroupBox
     Friend WithEvents _dateBox As mrTextbox.mrTextbox
     Friend WithEvents _registrationNumberLabel As System.Windows.Forms.Label
-    Friend WithEvents _label4 As System.Windows.Forms.Label
-    Friend WithEvents _label1 As System.Windows.Forms.Label
     Friend WithEvents _typeFrame As System.Windows.Forms.GroupBox
     Friend WithEvents _statusPanel1 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents _statusPanel2 As System.Windows.Forms.ToolStripStatusLabel

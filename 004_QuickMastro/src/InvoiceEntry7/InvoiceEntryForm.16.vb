@@ -62,7 +62,7 @@ Partial Class InvoiceEntryForm
         End With
     End Sub
 
-    Private Sub OnStatusLabelClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles StatusBar1_Panel1.Click, StatusBar1_Panel2.Click, StatusBar1_Panel3.Click, StatusBar1_Panel4.Click, StatusBar1_Panel5.Click, StatusBar1_Panel6.Click, StatusBar1_Panel7.Click, StatusBar1_Panel8.Click, StatusBar1_Panel9.Click, StatusBar1_Panel10.Click, StatusBar1_Panel11.Click, StatusBar1_Panel12.Click, StatusBar1_Panel13.Click, StatusBar1_Panel14.Click
+    Private Sub OnStatusLabelClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _StatusBar1_Panel1.Click, _StatusBar1_Panel2.Click, _StatusBar1_Panel3.Click, _StatusBar1_Panel4.Click, _StatusBar1_Panel5.Click, _StatusBar1_Panel6.Click, _StatusBar1_Panel7.Click, _StatusBar1_Panel8.Click, _StatusBar1_Panel9.Click, _StatusBar1_Panel10.Click, _StatusBar1_Panel11.Click, _StatusBar1_Panel12.Click, _StatusBar1_Panel13.Click, _StatusBar1_Panel14.Click
         Dim Etichetta As ToolStripStatusLabel = CType(sender, ToolStripStatusLabel)
         Dim Tasto As Object
         Dim Shell As Object = CreateObject(Resources2.StringTable.GetString2(87654), "")

@@ -145,11 +145,6 @@ Partial Friend Class InvoiceEntryForm
     Private ApolloAddress As String
     Private LastKeyCode As Short
     Private EmptyText As String
-    ''' <summary>
-    ''' Arrays declared without a size stay Nothing until assigned or ReDim'd, so reading Length or
-    ''' an element before then throws NullReferenceException.
-    ''' </summary>
-    Private ItemCodes() As String
     Private Remarks As String
     Private AttachmentPath2 As String
     Private AttachmentName As String

@@ -35,6 +35,33 @@ Partial Class InvoiceEntryForm
     Public WithEvents btnPrecNum As Button
     Public WithEvents btnNextNum As Button
     Public WithEvents LabelMaxLimite As Label
+    Friend WithEvents cmdSaveBollaCarico As System.Windows.Forms.Button
+    Friend WithEvents cmdCancel As System.Windows.Forms.Button
+    Friend WithEvents cmdCodeBarFile As System.Windows.Forms.Button
+    Friend WithEvents cmdVebCam As System.Windows.Forms.Button
+    Friend WithEvents cmdAnnotazioni As System.Windows.Forms.Button
+    Friend WithEvents FrameNumProg As System.Windows.Forms.GroupBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents FrameDataIVA As System.Windows.Forms.GroupBox
+    Friend WithEvents chkEscludiCompetenza As System.Windows.Forms.CheckBox
+    Friend WithEvents lblIVA As System.Windows.Forms.Label
+    Friend WithEvents SSTabExtra As System.Windows.Forms.TabControl
+    Friend WithEvents _SSTabExtra_TabPage0 As System.Windows.Forms.TabPage
+    Friend WithEvents _SSTabExtra_TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents frameSalva As System.Windows.Forms.GroupBox
+    Friend WithEvents FrameLato As System.Windows.Forms.GroupBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents frameElenchi As System.Windows.Forms.GroupBox
+    Friend WithEvents txtAnnoFatRif As mrTextbox.mrTextbox
+    Friend WithEvents lable13 As System.Windows.Forms.Label
+    Friend WithEvents FrameProtIVA As System.Windows.Forms.GroupBox
+    Friend WithEvents lblRegIVA As System.Windows.Forms.Label
+    Friend WithEvents lblProtIVA As System.Windows.Forms.Label
+    Friend WithEvents lblReg As System.Windows.Forms.Label
+    Friend WithEvents lblProt As System.Windows.Forms.Label
+    Friend WithEvents LabelMESSAGGIO As System.Windows.Forms.Label
 #End Region
 End Class
 End Namespace

@@ -58,7 +58,7 @@ Namespace Jec1TH0MDkIwd4SPply
         ''' InitializeComponent run. Every other control field stays Nothing until
         ''' InitializeComponent assigns it.
         ''' </summary>
-        Friend WithEvents OptCliente As CustomerSelectionOption = New CustomerSelectionOption()
+        Friend WithEvents OptCliente As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray = New Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray()
 
         ''' <summary>
         ''' Short limits the index to -32768 through 32767.

@@ -4,16 +4,10 @@ Imports Formatting
 Imports SessionState
 Imports ApolloFormatting
 
-Namespace Magazzino
+Namespace Jec1TH0MDkIwd4SPply
 Partial Friend Class PriceListForm
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents txtaliquota As mrTextbox.mrTextbox
-    Public WithEvents Frame2 As System.Windows.Forms.GroupBox
-    Public WithEvents txtCliente As mrTextbox.mrTextbox
-    Public WithEvents ProgressBar As System.Windows.Forms.ProgressBar
-    Public WithEvents labelfondo As System.Windows.Forms.Label
-    Public WithEvents labeltop As System.Windows.Forms.Label
 
     Private _extraPriceList As String
 

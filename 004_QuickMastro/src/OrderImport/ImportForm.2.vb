@@ -85,8 +85,6 @@ Partial Friend Class ImportForm
     ''' URLDownloadToFileA returns 0 (S_OK) on success; any other value is a failure code, so
     ''' DownloadFile is True only on a zero result.
     ''' </summary>
-    Private Declare Function DownloadUrlToFile Lib "urlmon" Alias "URLDownloadToFileA" (ByVal p0 As Integer, ByVal p1 As String, ByVal p2 As String, ByVal p3 As Integer, ByVal p4 As Integer) As Integer
-    Private Declare Function DeleteUrlCacheEntry Lib "wininet.dll" Alias "DeleteUrlCacheEntryA" (ByVal p0 As String) As Integer
     Public Function DownloadFile(ByVal vUrl As String, ByVal FileZip As String) As Boolean
 
         Dim nRet As Integer

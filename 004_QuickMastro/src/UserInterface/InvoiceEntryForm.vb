@@ -9,7 +9,7 @@ Imports ModeRouting
 Imports QuickMastro
 Imports SessionState
 
-Namespace UserInterface
+Namespace MoxEClitGfq2SDslGdr
     Partial Friend Class InvoiceEntryForm
         Inherits Form
 

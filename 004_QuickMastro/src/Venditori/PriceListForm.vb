@@ -1,6 +1,6 @@
 Imports UC_FLEXGRID.UC_DataGridView
 
-Namespace Venditori
+Namespace Jec1TH0MDkIwd4SPply
 Partial Friend Class PriceListForm
 	Inherits System.Windows.Forms.Form
 	'*************************************************************************

@@ -13,6 +13,7 @@ Imports QuickMastro
 Namespace WarehouseStockMovements
 Partial Friend Class StockMovementsForm
 	Inherits System.Windows.Forms.Form
+	Private Const szSuonoNo As String = vbNullChar
 	Public Sub New()
 		MyBase.New()
       'This call is required by the Windows Form Designer.
@@ -27,7 +28,7 @@ Partial Friend Class StockMovementsForm
 			If .Width > 1400 Then .Width = 1400
 		End With
       Dim FormArea As System.Drawing.Rectangle
-      FormArea = ControlTheming.AppUtilities.FitToScreen(Me, 0, 0, True)
+      FormArea = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 	End Sub
    Private Sub cmdCleanPack_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
 Handles cmdCleanPack.Click
