@@ -93,7 +93,7 @@ Partial Friend Class ArticleSearchForm
             Data.BatchRunner.ProcessPrimaryBatch4("", True)
             sx_GoTop()
         End If
-        _groupFilter = byGroup
+        _filterByGroup = byGroup
 
         Data.BatchRunner.RunPrimaryIndexedBatch("", True)
         Data.BatchRunner.RunPrimaryScan("", True)

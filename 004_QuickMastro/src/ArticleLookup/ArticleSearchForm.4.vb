@@ -202,7 +202,7 @@ Partial Friend Class ArticleSearchForm
         End If
 
         Dim Area_Rid As Rectangle
-        Area_Rid = AppUtilities.RescaleForm(Me, 0, 0, True)
+        Area_Rid = AppUtilities.PositionForm(Me, 0, 0, True)
 
         FlexConti.Width = Me.Width - 30
         ' The grid is sized after RescaleForm, taking the filter frame and a further 110 pixels

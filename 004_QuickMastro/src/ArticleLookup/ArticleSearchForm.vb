@@ -16,6 +16,7 @@ Partial Friend Class ArticleSearchForm
 
     Private _isClosed As Boolean = False
     Private _autoRefresh As Boolean = False
+    Private _filterByGroup As Boolean = False
     Private _lastRowLeft As Long = -1
 
     Public Sub New()

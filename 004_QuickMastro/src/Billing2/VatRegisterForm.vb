@@ -29,7 +29,7 @@ Friend Class VatRegisterForm
 
     Public Sub New()
         InitializeComponent()
-        ControlTheming.AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        ControlTheming.AppUtilities.ApplyDefaultTheme(Me, Nothing, Nothing)
         AmountTools.AppHelpers.StyleStatusBar(StatusBar1)
         LoadCliFornitore_da_DB = False
         mskData1.Text = SessionState.AppState.CurrencyCode

@@ -74,7 +74,7 @@ Partial Friend Class InvoiceEntryForm
 		IsLoading = True
 		InitializeGrids()
 
-		Call AppUtilities.SetBackColors(Me, System.Drawing.Color.White, Nothing)
+		Call AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, Nothing)
 
 		'-----------------------------------IMPOSTAZIONI CLIENTE
 		If BatchRunner.ProcessFifthBatch("", True) Then

@@ -197,7 +197,7 @@ Partial Friend Class InvoiceEntryForm
         ' Width is the screen width less 40, capped at 1600.
         If Me.Width > 1600 Then Me.Width = 1600
         Dim formBounds As Rectangle
-        formBounds = AppUtilities.CenterForm(Me, 0, 0, True)
+        formBounds = AppUtilities.PositionForm(Me, 0, 0, True)
         ' The form is centred first. Then its left edge is set to 20 past the screen's left, so
         ' only the vertical placement comes from centring.
         Me.Left = AppState.MainMenuForm.pubMainScreen.Bounds.Left + 20

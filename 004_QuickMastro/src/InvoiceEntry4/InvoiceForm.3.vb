@@ -88,7 +88,7 @@ Partial Class InvoiceForm
 	' *
 	' *************************************************************
 
-	Private Sub OpenInvoiceSelection(ByVal Sender As Object, ByVal e As System.EventArgs) Handles cmdCopyFT.Click
+	Private Sub OpenInvoiceSelection(ByVal Sender As Object, ByVal e As System.EventArgs) Handles CopyInvoiceButton.Click
 		Dim sKey As String = ""
 		Dim identRecord As Integer
 		Dim scelte As New ImportForm

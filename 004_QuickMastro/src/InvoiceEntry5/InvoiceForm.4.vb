@@ -319,7 +319,7 @@ Partial Class InvoiceForm
                 Case Is > 1500
                     .Width = 1500
             End Select
-            Dim ret As Drawing.Rectangle = AppUtilities.FitFormToScreen(Me, 0, 0, True)
+            Dim ret As Drawing.Rectangle = AppUtilities.PositionForm(Me, 0, 0, True)
         End With
     End Sub
 

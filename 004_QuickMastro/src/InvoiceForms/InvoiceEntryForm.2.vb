@@ -39,7 +39,7 @@ Partial Friend Class InvoiceEntryForm
 		
 		' Theming and status bar styling must follow InitializeComponent, because the controls
 		' they touch exist only from then on.
-		ControlTheming.AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+		ControlTheming.AppUtilities.ApplyDefaultTheme(Me, Nothing, Nothing)
 		AmountTools.AppHelpers.StyleStatusBar(StatusBar1)
 		
 		ModeText = mode

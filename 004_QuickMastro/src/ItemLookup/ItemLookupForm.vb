@@ -752,7 +752,7 @@ Friend Class ItemLookupForm
 
         InitializeComponent()
 
-        AppUtilities.ApplicaGraficaEOttimizzazioni(Me, Nothing, Nothing)
+        AppUtilities.ApplyDefaultTheme(Me, Nothing, Nothing)
 
         AppHelpers.StyleStatusBar(Me.StatusBar1)
 

@@ -318,7 +318,7 @@ Partial Friend Class PriceListForm
         If Me.Width > 1600 Then Me.Width = 1600
 
 
-        Dim ff As Rectangle = AppUtilities.DimSchermo(Me, 0, 0, True)
+        Dim ff As Rectangle = AppUtilities.PositionForm(Me, 0, 0, True)
 
         With FlexConti
             ' The grid fills the form below its top edge, keeping a 50-pixel margin.

@@ -85,5 +85,7 @@ Namespace Jec1TH0MDkIwd4SPply
         Public _unitName As String
         Public _notes As String
         Private _isImporting As Boolean
+        Private ReadOnly DITTA_ As String = Resources2.StringTable.GetString2(1720)
+        Private Const COD_INESISTENTE As String = "Codice inesistente", NO_REC_PRESENTE As String = "Nessun record presente"
     End Class
 End Namespace

@@ -9,7 +9,6 @@ Partial Friend Class PriceListForm
     Inherits System.Windows.Forms.Form
 
 
-    Private _extraPriceList As String
 
     ''' <summary>
     ''' Raises every non-zero price in the grid by the percentage in txtaliquota and saves it. The

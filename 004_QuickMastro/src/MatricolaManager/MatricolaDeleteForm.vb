@@ -142,7 +142,7 @@ Friend Class MatricolaDeleteForm
 		If Me.Width > 1200 Then Me.Width = 1200
 
 		Dim rcMaschera As Rectangle
-		rcMaschera = AppUtilities.SistemaMaschera(Me, 0, 0, True)
+		rcMaschera = AppUtilities.PositionForm(Me, 0, 0, True)
 
 	End Sub
 End Class

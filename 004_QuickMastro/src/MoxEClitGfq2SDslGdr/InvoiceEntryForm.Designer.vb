@@ -38,6 +38,8 @@ Namespace MoxEClitGfq2SDslGdr
         Public ProgressText As String
         Public AuxiliaryCode As String
         Public DocumentType As String
+        Public ReferenceDate As String = ""
+        Private _pendingText As String, _primaryVatCode As String
         Public VatCode As String
         Public AccountFlag As String
         Public AuxiliaryText As String

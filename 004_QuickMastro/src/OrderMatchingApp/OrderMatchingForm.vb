@@ -21,7 +21,7 @@ Partial Friend Class OrderMatchingForm
 
     Public Sub New()
         InitializeComponent()
-        AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        AppUtilities.ApplyDefaultTheme(Me, Nothing, Nothing)
     End Sub
 
     Private Sub SizeForm()
@@ -34,7 +34,7 @@ Partial Friend Class OrderMatchingForm
         If Me.Width > 1600 Then Me.Width = 1400
         If Me.Height > 1024 Then Me.Height = 1024
 
-        ov = AppUtilities.FitFormToScreen(Me, 0, 0, True)
+        ov = AppUtilities.PositionForm(Me, 0, 0, True)
 
     End Sub
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
@@ -541,7 +541,7 @@ Partial Friend Class OrderMatchingForm
 
     End Sub
     Private Sub OrderMatchingForm_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
-        AppUtilities.FitFormToScreen(Me, 0, 0, True)
+        AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
     Public Function LookupRateDescription(ByVal s As Object) As String
         Dim row As Object

@@ -7,6 +7,7 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6.Support
 Namespace ProductLookup
 Partial Friend Class ProductLookupForm
     Inherits System.Windows.Forms.Form
+    Private ReadOnly QCDataGridViewFont As Font = Control.DefaultFont
     ''' <summary>
     ''' Holds up to 1001 preselected rows. Column 0 is the serial key, column 1 is shown in the "not
     ''' available" message, and the first blank key in column 0 ends the preselection scan in

@@ -7,9 +7,7 @@ Partial Friend Class PriceListForm
 	' Modulo.....: LinguettaQueryArticoli
 	' Funzione...: Interrogazione Anagrafica Articoli
 	'*************************************************************************
-    Public PriceListIndex As Short 'variabile pubblica x code x keyboard
 
-	Dim _isImporting As Boolean ' x questione gestione tab
 
 	'=====================================================
 	Private Sub RefreshListing()
@@ -117,7 +115,7 @@ Partial Friend Class PriceListForm
 	End Sub
 	
 	'=====================================================
-	Private Sub ExportToExcel(ByVal a As System.Object, ByVal c As System.EventArgs) Handles cmdXLS.Click
+	Private Sub ExportToExcel(ByVal a As System.Object, ByVal c As System.EventArgs) Handles ExportXlsButton.Click
         Dim rowi As Object
         Dim coli As Object
         Dim sSave As SaveFileDialog

@@ -57,7 +57,7 @@ Friend Class InvoiceSummaryForm
         ' Sized 50 pixels smaller than the main screen in each direction.
         Me.Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 50
         Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width - 50
-        MyXY = AppUtilities.ApplyFormLayout(Me, 0, 0, True)
+        MyXY = AppUtilities.PositionForm(Me, 0, 0, True)
         With FlexVersamenti
             .Clear()
             .FixedRows = 1
