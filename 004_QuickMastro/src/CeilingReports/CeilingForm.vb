@@ -239,7 +239,7 @@ Friend Class CeilingForm
     End Sub
 
     Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
-        If LicenseChecks.HasFeature("EXCELSHEETQTES", False) And FlexGrid.RowCount > 0 Then
+        If LicenseChecks.IsFieldEditable("EXCELSHEETQTES", False) And FlexGrid.RowCount > 0 Then
             ' The first record of the batch file supplies the header and footer fields. The file
             ' is closed before printing starts.
             BatchRunner.RunUnorderedBatch("", True)
@@ -286,7 +286,7 @@ Friend Class CeilingForm
     End Sub
 
     Private Sub cmdXLS_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdXLS.Click
-        If LicenseChecks.HasFeature("EXCELSHEETQTES", False) And FlexGrid.RowCount > 0 Then
+        If LicenseChecks.IsFieldEditable("EXCELSHEETQTES", False) And FlexGrid.RowCount > 0 Then
 
             Dim objSaveFileDialog As New SaveFileDialog()
             Dim Risultato As DialogResult
@@ -351,7 +351,7 @@ Friend Class CeilingForm
         SSTabPlafond.TabPages.Item(0).Text = "Anno in Corso"
 
         FlexGrid.RowCount = 0
-        Call SetupGrid()
+        Call SetupGrids()
         chkRielaboraPlafond.Checked = False
         ' Setting Checked to False when it is already False raises no event. The explicit call
         ' forces the label, the date box and the synthetic view into their unchecked state.

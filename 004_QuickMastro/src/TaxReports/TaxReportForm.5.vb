@@ -4,7 +4,7 @@ Partial Friend Class TaxReportForm
 
     Private Sub ExportFiscalData(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPDF.Click
 
-        If Activation.LicenseChecks.CheckPermission(Resources2.StringTable.GetString2(305050), False) Then
+        If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(305050), False) Then
             RightAlignGridCells(1, 4)
 
             ' Tab 2 has no exportable grid, so the user is told and nothing is read or written,
@@ -100,9 +100,9 @@ Partial Friend Class TaxReportForm
         ' it is.
         If Me.Visible = True Then
             If chkShowConto.Checked = True Then
-                FlexFiscale.ColHidden(4, False)
+                FlexFiscale.set_ColHidden(4, False)
             Else
-                FlexFiscale.ColHidden(4, True)
+                FlexFiscale.set_ColHidden(4, True)
             End If
 
         End If
@@ -111,9 +111,9 @@ Partial Friend Class TaxReportForm
     Private Sub ToggleDifferenzaColumn(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkShowDifferenza.CheckedChanged
         If Me.Visible = True Then
             If chkShowDifferenza.Checked = True Then
-                FlexFiscale.ColHidden(5, False)
+                FlexFiscale.set_ColHidden(5, False)
             Else
-                FlexFiscale.ColHidden(5, True)
+                FlexFiscale.set_ColHidden(5, True)
             End If
         End If
     End Sub
