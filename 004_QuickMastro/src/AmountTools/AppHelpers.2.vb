@@ -53,7 +53,7 @@ Partial Module AppHelpers
         ' function still commits and returns True.
         If Impor <> "" Then
             ' nome del file del plugin
-            xNomeFile = Trim(pluginName) & StringTable.GetString2(1308) & GetPluginFileName(importPath)
+            xNomeFile = Trim(pluginName) & StringTable.GetString2(1308) & IO.Path.GetFileName(importPath)
 
             ' creo le cartelle se non esistono
             spath = AppState.ClientCode & AppState.ClientRegion & Trim(AppState.SpacerTwenty & StringTable.GetString2(37186))

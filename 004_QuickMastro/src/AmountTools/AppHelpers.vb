@@ -346,7 +346,7 @@ Partial Module AppHelpers
 
         If pa1 <> "" Then
             ' The stored name is the key, a separator, and the source file's name.
-            Dim fr As String = Trim(c) & Resources2.StringTable.GetString2(1308) & GetFileNamePart(a)
+            Dim fr As String = Trim(c) & Resources2.StringTable.GetString2(1308) & IO.Path.GetFileName(a)
             pt = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Trim(SessionState.AppState.SpacerTwenty & Resources2.StringTable.GetString2(37186))
             If Not Directory.Exists(pt) Then Directory.CreateDirectory(pt)
             pt = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Trim(SessionState.AppState.SpacerTwenty & Resources2.StringTable.GetString2(37186) & SessionState.AppState.ClientNote)

@@ -53,7 +53,7 @@ Partial Friend Class MainForm
         InitializeComponent()
 
         'Colora il form
-        ControlTheming.AppUtilities.InizializzaForm(Me, Nothing, Nothing)
+        ControlTheming.AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
 
         Me.Text = "Ripristina Backup " & NameSWHouse & " " & SWVersion
         FrameSel.Text = "Seleziona il File BackUP .ZIP"

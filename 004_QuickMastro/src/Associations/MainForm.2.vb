@@ -22,7 +22,7 @@ Partial Class MainForm
 
         'This call is required by the Windows Form Designer.
         InitializeComponent()
-        ControlTheming.AppUtilities.SetAppColors(Me, Nothing, Nothing)
+        ControlTheming.AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
         ControlTheming.AppUtilities.ApplyButtonTheme(Me, Nothing, Color.FromArgb(250, 250, 250), Nothing)
         AmountTools.AppHelpers.StyleStatusBar(StatusBarSelAzi)
 
@@ -102,7 +102,7 @@ Partial Class MainForm
         End If
         ' Restore runs only if the backup time-stamp file exists on the server path. Its full path
         ' is stored in SessionState before the extractor form opens.
-        If Activation.LicenseChecks.CheckFile((ServerBackupPath & "BackupTimeStamp.txt"), False) Then
+        If IO.File.Exists(ServerBackupPath & "BackupTimeStamp.txt") Then
             SessionState.AppState.SpacerTwenty = (ServerBackupPath & "BackupTimeStamp.txt")
             Dim f86 As New ArchiveExtractor.MainForm
             f86.ShowDialog()

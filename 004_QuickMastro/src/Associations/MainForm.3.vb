@@ -486,7 +486,7 @@ Partial Friend Class MainForm
 
         AppState.LastOperatorNote = AppState.ClientCode & AppState.ClientRegion & Trim(AppState.SpacerTwenty & GetString2(695764))
         ELENCOO = New List(Of ControlTheming.AppUtilities.CustomField)
-        ELENCOO = ControlTheming.AppUtilities.GetCustomFields(GetString2(410224))
+        ELENCOO = ControlTheming.AppUtilities.LoadCustomFields(GetString2(410224))
 
         If ELENCOO IsNot Nothing Then
             Dim locu As Integer = ELENCOO.FindIndex(Function(x) x.Value = GetString2(105))

@@ -24,7 +24,7 @@ Partial Friend Class MainForm
                 EditData()
             Case System.Windows.Forms.Keys.F8
                 ' F8 does nothing unless the licence check passes.
-                If Activation.LicenseChecks.CheckLicense(Resources2.StringTable.GetString2(696192), False) Then
+                If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(696192), False) Then
                     KeyCode = 0
 
                     ShowFlexGrid()

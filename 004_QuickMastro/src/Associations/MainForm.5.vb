@@ -123,7 +123,7 @@ ModoTerzaLiv:
                             End If
                             ' The marker folder name depends on the program mode and is compared
                             ' case-insensitively. OkRag keeps its index, and the last match wins.
-                            If Activation.LicenseChecks.ProgramMode = "Trasferimento Dati" Then
+                            If Activation.LicenseChecks.DocumentType = "Trasferimento Dati" Then
                                 If Trim(UCase(Direc)) = Trim(UCase("xdr")) Then
                                     OkRag = l
                                     AziOk = 1
@@ -265,7 +265,7 @@ ModoTerzaLiv:
                             If AziOk = 1 Then
                                 If Trim(ElencoMesi3azi(OkRag)) = Trim(ElencoMesi3azi(az7)) And Trim(ElencoMesi3azi(OkRag)) <> "" Then
                                     AziCorrente = 1
-                                    If Activation.LicenseChecks.ProgramMode = Resources2.StringTable.GetString2(690) Then
+                                    If Activation.LicenseChecks.DocumentType = Resources2.StringTable.GetString2(690) Then
                                         If StatoAzi <> Resources2.StringTable.GetString2(396) Then
                                             QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(697298), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
                                             Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(552558), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(396)))
@@ -279,7 +279,7 @@ ModoTerzaLiv:
                             ' The two program modes keep opposite sets. In the first, only
                             ' companies whose state equals that value are kept. In the other, only
                             ' those whose state differs are kept.
-                            If Activation.LicenseChecks.ProgramMode = Resources2.StringTable.GetString2(690) Then
+                            If Activation.LicenseChecks.DocumentType = Resources2.StringTable.GetString2(690) Then
                                 If StatoAzi <> Resources2.StringTable.GetString2(396) Then
                                     OkPeriodo = 0
                                 End If

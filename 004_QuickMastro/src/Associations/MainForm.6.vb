@@ -37,10 +37,10 @@ Partial Class MainForm
         End With
         AppState.IsStartupCheck = True
         If IsDirty Then
-            Call AppUtilities.SetDimForm(Me, AppState.GridFullWidth, AppState.ItemCount, False)
+            Call AppUtilities.PositionForm(Me, AppState.GridFullWidth, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
         Else
-            Call AppUtilities.SetDimForm(Me, 0, 0, True)
+            Call AppUtilities.PositionForm(Me, 0, 0, True)
         End If
         If AppState.StampaVerticale Then
             StatusBarSelAzi.Items(StatusBarSelAzi.Items.Count - 1).Text = "V"

@@ -438,7 +438,7 @@ Partial Friend Class MainForm
         _canNavigate = True ' timer function Verifica se deve ricalcolare gli esercizi
 
         ' The flag must already be set when the recalculation runs.
-        RicalcolaEsercizi()
+        SetLetteraSede()
 
     End Sub
 

@@ -143,7 +143,7 @@ Partial Class MainForm
 
     Private Sub OnKeyDownEnter(ByVal a As Object, ByVal c As KeyEventArgs) Handles FlexGrid.KeyDown
         If (c.KeyCode = Keys.Enter Or c.KeyCode = Keys.Return) And _exitState = 77 Then
-            jXoubr3QIiL()
+            SetLetteraSede()
             Exit Sub
         End If
     End Sub

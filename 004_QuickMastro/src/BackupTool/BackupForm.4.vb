@@ -24,9 +24,9 @@ Partial Friend Class BackupForm
                 ' ScanFilesAsync filters files through ShouldKeepFile only when this flag is set.
                 IsInitialized = Incremental
                 Dim NewMainWorker As New BackgroundWorker() With {.WorkerReportsProgress = False, .WorkerSupportsCancellation = True}
-                SetBgBackup(NewMainWorker)
+                BgBackup = NewMainWorker
                 Dim NewProgressWorker As New BackgroundWorker() With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
-                SetBgWorkerProgBar(NewProgressWorker)
+                BgWorkerProgBar = NewProgressWorker
                 ' This must be reset before the progress worker starts, or its polling loop ends
                 ' at once.
                 IsCompleted = False

@@ -185,7 +185,7 @@ Partial Friend Class BackupForm
 
                     ' Cancellation here ends the whole run, not just this folder, and IsCompleted
                     ' is not set.
-                    If GetBackgroundWorker().CancellationPending Then
+                    If BgBackup.CancellationPending Then
                         Exit Function
                     End If
 
@@ -243,7 +243,7 @@ Partial Friend Class BackupForm
                                             _targetPath = AddedCount.ToString & "/" & ProcessedCount.ToString & " " & CurrentFileItem.FileName
                                             ' On cancel the temp archive is deleted, so nothing
                                             ' from this folder is moved into FinalArchivePath.
-                                            If GetBackgroundWorker().CancellationPending Then
+                                            If BgBackup.CancellationPending Then
                                                 UpdateZip.CommitUpdate()
                                                 UpdateZip.Close()
                                                 File.Delete(TempZipPath)
@@ -322,7 +322,7 @@ Partial Friend Class BackupForm
                                 WrittenCount += 1
                                 _targetPath = WrittenCount.ToString & "/" & _pendingJobs.Count.ToString & " " & ArchiveItem.FileName
 
-                                If GetBackgroundWorker().CancellationPending Then
+                                If BgBackup.CancellationPending Then
                                     ' Finish writes the central directory, so the partial temp
                                     ' file is still a readable ZIP. Exit Function skips the move
                                     ' and the dated copy.

@@ -33,7 +33,7 @@ Partial Friend Class BackupForm
         Me.lblProgressText = New System.Windows.Forms.Label()
         Me.ProgressBar1 = New System.Windows.Forms.ProgressBar()
         Me.StatusBar1 = New System.Windows.Forms.StatusStrip()
-        Me.SetFolderDialog(New System.Windows.Forms.FolderBrowserDialog())
+        Me.FolderDialog = New System.Windows.Forms.FolderBrowserDialog()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
         Me.Label2 = New System.Windows.Forms.Label()

@@ -152,14 +152,14 @@ Friend Class ChoiceDialogForm
             Me.Top = CInt((Owner.Height - Me.Height) / 3)
         End If
         If ThemeEnabled Then
-            ControlTheming.AppUtilities.ApplyTheme(Me, SessionState.AppState.ThemeMode, SessionState.AppState.ItemCount, False)
+            ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.ThemeMode, SessionState.AppState.ItemCount, False)
             Me.BackColor = SessionState.AppState.HeaderColor
             ' Headers darker than threshold 175 get white text.
-            If ControlTheming.AppUtilities.IsDarkColor(SessionState.AppState.HeaderColor, 175) Then
-                ControlTheming.AppUtilities.ChangeColors(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
+            If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then
+                ControlTheming.AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
             End If
         Else
-            ControlTheming.AppUtilities.ApplyTheme(Me, 0, 0, True)
+            ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         End If
     End Sub
 

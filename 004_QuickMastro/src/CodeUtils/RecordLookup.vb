@@ -691,7 +691,7 @@ Module RecordLookup
                             ' code are skipped.
                             .sCodice = Mid(mRigpage, 1, 7)
                             .sDareAvere = Mid(mRigpage, 17, 1)
-                            .dImporto = Val(AmountFormatter.NormalizeAmountText(Mid(mRigpage, 8, 9)))
+                            .dImporto = Val(AmountFormatter.NormalizeDecimalText(Mid(mRigpage, 8, 9)))
                             If .sCodice <> Space(7) Then aConti.Add(ConstAux)
                         End With
 

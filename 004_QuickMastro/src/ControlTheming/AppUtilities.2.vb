@@ -133,7 +133,7 @@ Namespace ControlTheming
                     ' Main row layout is chars 1-7 code, 8-16 amount and 17 sign. The amount is
                     ' rounded to 2 decimals before it is compared with the archive.
                     mainCode = Mid(rowText, 1, 7)
-                    mainAmount = CDec(Math.Round(Val(AmountFormatter.CleanAmountText(Mid(rowText, 8, 9))), 2))
+                    mainAmount = CDec(Math.Round(Val(AmountFormatter.NormalizeDecimalText(Mid(rowText, 8, 9))), 2))
                     mainAmountCopy = mainAmount
                     ' This overwrites the default sign and later decides which account the total
                     ' line uses.
@@ -147,12 +147,12 @@ Namespace ControlTheming
                         fieldName = StringTable.GetString2(134930) & Trim(Str(index))
                         rowText = ApolloAPI.sx_GetString(fieldName)
                         lineCodes(index) = Mid(rowText, 1, 7)
-                        lineAmounts(index) = CDec(Math.Round(Val(AmountFormatter.CleanAmountText(Mid(rowText, 8, 9))), 2))
+                        lineAmounts(index) = CDec(Math.Round(Val(AmountFormatter.NormalizeDecimalText(Mid(rowText, 8, 9))), 2))
                         lineCurrencies(index) = Mid(rowText, 17, 3)
                         ' The value at chars 20-28 is taken only when the line has a key.
                         ' Otherwise a fixed string-table text is kept.
                         If AppHelpers.HasText(lineKeys(index)) Then
-                            lineValues(index) = AmountFormatter.CleanAmountText(Mid(rowText, 20, 9))
+                            lineValues(index) = AmountFormatter.NormalizeDecimalText(Mid(rowText, 20, 9))
                         Else
                             lineValues(index) = StringTable.GetString2(1580)
                         End If
@@ -190,11 +190,11 @@ Namespace ControlTheming
                         archiveDateToFormatted = Mid(archiveDateTo, 1, 2) & StringTable.GetString2(666) & Mid(archiveDateTo, 3, 2) & StringTable.GetString2(666) & Mid(archiveDateTo, 5, 4)
                         rowText = ApolloAPI.sx_GetString(StringTable.GetString2(135150))
                         archiveCode = Mid(rowText, 1, 7)
-                        archiveAmount = CDec(Val(AmountFormatter.CleanAmountText(Mid(rowText, 8, 9))))
+                        archiveAmount = CDec(Val(AmountFormatter.NormalizeDecimalText(Mid(rowText, 8, 9))))
                         archiveSign = Mid(rowText, 17, 1)
                         archiveStatus = Mid(archiveStatus, 1, 1)
                         totalCode = Mid(archiveTotal, 1, 7)
-                        totalAmount = CDec(Val(AmountFormatter.CleanAmountText(Mid(archiveTotal, 8, 9))))
+                        totalAmount = CDec(Val(AmountFormatter.NormalizeDecimalText(Mid(archiveTotal, 8, 9))))
                         totalSign = Mid(archiveTotal, 17, 1)
                     End If
                     ' The archive stores the source table number minus AppState.HeaderRowHeight.

@@ -150,7 +150,7 @@ Namespace ControlTheming
                     If rateType = Resources2.StringTable.GetString2(94) Then
                         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor2)
                     Else
-                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.AlternateCursor)
+                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
                     End If
                     ' A flag is cleared only when its register is non-blank, is found, and passes
                     ' the test. A blank register is always reported as missing.

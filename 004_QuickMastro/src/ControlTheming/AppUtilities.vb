@@ -236,9 +236,9 @@ Partial Module AppUtilities
         Dim FILExERR As String = SessionState.AppState.ClientCode + SessionState.AppState.ClientRegion + SessionState.AppState.ButtonUndoText + Resources2.StringTable.GetString2(177568)
         ' Any old error file is removed before the table is opened.
         If Dir(FILExERR, vbNormal) <> "" Then File.Delete(FILExERR)
-        Data.BatchRunner.UseResult = Sx_Use(FILEGLN, Resources2.StringTable.GetString2(552514), 2, 3)
+        Data.BatchRunner.FileUseResult = Sx_Use(FILEGLN, Resources2.StringTable.GetString2(552514), 2, 3)
         Dim RlEsc As Integer
-        If Data.BatchRunner.OpenResult = 0 Then
+        If Data.BatchRunner.FileUseResult = 0 Then
             MsgBox(Resources2.StringTable.GetString2(265868) & FILEGLN, MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
         Else
             ' The index is built only when the table has exactly 18 fields.

@@ -22,7 +22,7 @@ Namespace CsvSupport
                 If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
                     ' With a cache module active, the workbook comes from it; otherwise it is read
                     ' from disk with the XLS load options.
-                    ef = SessionHost.SpreadsheetCacheModule.Instance.sjaIqQXC07P(sFile, False)
+                    ef = SessionHost.SpreadsheetCacheModule.Instance.GetFile(sFile, False)
                 Else
                     ef = ExcelFile.Load(sFile, LoadOptions.XlsDefault)
                 End If
@@ -63,7 +63,7 @@ Namespace CsvSupport
 
                         ' 18/09/2024
                         If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-                            ef = SessionHost.SpreadsheetCacheModule.Instance.sjaIqQXC07P(ssviliscy, False)
+                            ef = SessionHost.SpreadsheetCacheModule.Instance.GetFile(ssviliscy, False)
                         Else
                             ef = ExcelFile.Load(ssviliscy, LoadOptions.XlsDefault)
                         End If
@@ -89,7 +89,7 @@ Namespace CsvSupport
         '18/09/2024
         Public Function ExistsInCache(ByVal sFile As String) As Boolean
             ' False when no cache module is active.
-            If SessionHost.SpreadsheetCacheModule.Instance Is Nothing Then Return False Else Return SessionHost.SpreadsheetCacheModule.Instance.GkyIqzAgMYK(sFile)
+            If SessionHost.SpreadsheetCacheModule.Instance Is Nothing Then Return False Else Return SessionHost.SpreadsheetCacheModule.Instance.Contains(sFile)
         End Function
 
         ''' <summary>
@@ -164,9 +164,9 @@ Namespace CsvSupport
                     ' With the cache, an existing cache entry counts like an existing file. With
                     ' bAppend False, the workbook comes from WMIIqmiqYxP instead.
                     If (IO.File.Exists(sFile) = True Or ExistsInCache(sFile) = True) And bAppend = True Then
-                        ef = SessionHost.SpreadsheetCacheModule.Instance.sjaIqQXC07P(sFile, False)
+                        ef = SessionHost.SpreadsheetCacheModule.Instance.GetFile(sFile, False)
                     Else
-                        ef = SessionHost.SpreadsheetCacheModule.Instance.WMIIqmiqYxP(sFile)
+                        ef = SessionHost.SpreadsheetCacheModule.Instance.CreateFile(sFile)
                     End If
                 Else
                     ' 18/09/2024
@@ -254,9 +254,9 @@ Namespace CsvSupport
                         '19/11/2024
                         If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
                             If (IO.File.Exists(sFile) = True Or ExistsInCache(sFile) = True) And bAppend = True Then
-                                ef = SessionHost.SpreadsheetCacheModule.Instance.sjaIqQXC07P(ssviliscy, False)
+                                ef = SessionHost.SpreadsheetCacheModule.Instance.GetFile(ssviliscy, False)
                             Else
-                                ef = SessionHost.SpreadsheetCacheModule.Instance.WMIIqmiqYxP(ssviliscy)
+                                ef = SessionHost.SpreadsheetCacheModule.Instance.CreateFile(ssviliscy)
                             End If
                         Else
                             ' 18/09/2024
@@ -350,7 +350,7 @@ Namespace CsvSupport
                             If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
                                 ' The first part is stored under the current file name, in the
                                 ' cache through phXIqvQJggK or on disk.
-                                SessionHost.SpreadsheetCacheModule.Instance.phXIqvQJggK(sFile, oSheet1)
+                                SessionHost.SpreadsheetCacheModule.Instance.StoreFile(sFile, oSheet1)
                             Else
                                 ' The old file is deleted before the reduced workbook is saved
                                 ' under the same name.
@@ -363,7 +363,7 @@ Namespace CsvSupport
                             ics2 += 1
                             If sFile <> sOrigFile Then
                                 If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-                                    ef = SessionHost.SpreadsheetCacheModule.Instance.sjaIqQXC07P(sOrigFile, False)
+                                    ef = SessionHost.SpreadsheetCacheModule.Instance.GetFile(sOrigFile, False)
                                 Else
                                     oSheet1 = ExcelFile.Load(sOrigFile, LoadOptions.XlsDefault)
                                 End If
@@ -381,7 +381,7 @@ Namespace CsvSupport
                             Next
 
                             If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-                                SessionHost.SpreadsheetCacheModule.Instance.phXIqvQJggK(sFile, oSheet1)
+                                SessionHost.SpreadsheetCacheModule.Instance.StoreFile(sFile, oSheet1)
                             Else
                                 oSheet1.Save(sFile, SaveOptions.XlsDefault)
                             End If
@@ -392,7 +392,7 @@ Namespace CsvSupport
                             ' The moved sheets go to folder + base name + new count + extension,
                             ' so a count of 2 gives Conti2.xls.
                             If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-                                SessionHost.SpreadsheetCacheModule.Instance.phXIqvQJggK(sFile, oSheet2)
+                                SessionHost.SpreadsheetCacheModule.Instance.StoreFile(sFile, oSheet2)
                             Else
                                 oSheet2.Save(sFile, SaveOptions.XlsDefault)
                             End If
@@ -407,7 +407,7 @@ Namespace CsvSupport
 
                             ef = New ExcelFile
                             If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-                                ef = SessionHost.SpreadsheetCacheModule.Instance.sjaIqQXC07P(sFile, False)
+                                ef = SessionHost.SpreadsheetCacheModule.Instance.GetFile(sFile, False)
                             Else
                                 ef = ExcelFile.Load(sFile, LoadOptions.XlsDefault)
                             End If
@@ -443,7 +443,7 @@ Namespace CsvSupport
                                     If bTr = False Then
                                         If IO.File.Exists(ssviliscy) Then
                                             bTr = True
-                                            ef = SessionHost.SpreadsheetCacheModule.Instance.vBDIqEsFGug(ssviliscy)
+                                            ef = SessionHost.SpreadsheetCacheModule.Instance.OpenFile(ssviliscy)
                                         End If
 
                                     End If
@@ -455,7 +455,7 @@ Namespace CsvSupport
                                 If bTr Then ' Solo dei successivi ne ottempero la verifica da uno solo, ed esco
 
                                     If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-                                        ef = SessionHost.SpreadsheetCacheModule.Instance.sjaIqQXC07P(ssviliscy, False)
+                                        ef = SessionHost.SpreadsheetCacheModule.Instance.GetFile(ssviliscy, False)
                                     Else
                                         ef = ExcelFile.Load(ssviliscy, LoadOptions.XlsDefault)
                                     End If
@@ -466,7 +466,7 @@ Namespace CsvSupport
                                     If ef.Worksheets.Count >= MaxSheetsPerFile Then 'l'ultimo file della sequenza è pieno
                                         ics2 = ics2 + 1 'Allora in realtà l'ultimo fa parte ancora del foglio precedente
                                         If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-                                            ef = SessionHost.SpreadsheetCacheModule.Instance.sjaIqQXC07P(sOrigFile, False)
+                                            ef = SessionHost.SpreadsheetCacheModule.Instance.GetFile(sOrigFile, False)
                                         Else
                                             ef = ExcelFile.Load(sOrigFile, LoadOptions.XlsDefault)
                                         End If
@@ -480,7 +480,7 @@ Namespace CsvSupport
 
                                         Dim ssviliscyBIS As String = spercorso & IO.Path.GetFileNameWithoutExtension(sOrigFile) & ics2.ToString & IO.Path.GetExtension(sOrigFile)
                                         If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-                                            ef = SessionHost.SpreadsheetCacheModule.Instance.sjaIqQXC07P(sOrigFile, False)
+                                            ef = SessionHost.SpreadsheetCacheModule.Instance.GetFile(sOrigFile, False)
                                         Else
                                             ef = ExcelFile.Load(sOrigFile, LoadOptions.XlsDefault)
                                         End If
@@ -640,7 +640,7 @@ Namespace CsvSupport
                 If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
                     ' With the cache active, the workbook is handed to the cache instead of being
                     ' written to disk here.
-                    SessionHost.SpreadsheetCacheModule.Instance.phXIqvQJggK(sFile, ef)
+                    SessionHost.SpreadsheetCacheModule.Instance.StoreFile(sFile, ef)
                 Else
 
                     ef.Save(sFile, SaveOptions.XlsDefault)
@@ -698,13 +698,13 @@ Namespace CsvSupport
                     ' Without the cache, .XLSM paths load with the XLS options and all others with
                     ' the XLSX options.
                     If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-                        ef2 = SessionHost.SpreadsheetCacheModule.Instance.sjaIqQXC07P(sFile, False)
+                        ef2 = SessionHost.SpreadsheetCacheModule.Instance.GetFile(sFile, False)
                     Else
                         ef2 = ExcelFile.Load(sFile, LoadOptions.XlsDefault)
                     End If
                 Else
                     If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-                        ef2 = SessionHost.SpreadsheetCacheModule.Instance.sjaIqQXC07P(sFile, False)
+                        ef2 = SessionHost.SpreadsheetCacheModule.Instance.GetFile(sFile, False)
                     Else
                         ef2 = ExcelFile.Load(sFile, LoadOptions.XlsxDefault)
                     End If
@@ -742,7 +742,7 @@ Namespace CsvSupport
                             If IO.File.Exists(sFile) Or ExistsInCache(sFile) Then
 
                                 If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-                                    ef2 = SessionHost.SpreadsheetCacheModule.Instance.sjaIqQXC07P(xx, False)
+                                    ef2 = SessionHost.SpreadsheetCacheModule.Instance.GetFile(xx, False)
                                 Else
                                     ef2 = ExcelFile.Load(xx, LoadOptions.XlsDefault)
                                 End If
@@ -775,7 +775,7 @@ Namespace CsvSupport
                 ics = 5
                 ' Salva il risultato su di un file
                 If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-                    SessionHost.SpreadsheetCacheModule.Instance.phXIqvQJggK(sFile, ef)
+                    SessionHost.SpreadsheetCacheModule.Instance.StoreFile(sFile, ef)
                 Else
                     ef.Save(sFile, SaveOptions.XlsDefault)
                 End If
@@ -804,7 +804,7 @@ Namespace CsvSupport
                 Dim ef As ExcelFile
                 '18/09/2024
                 If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-                    ef = SessionHost.SpreadsheetCacheModule.Instance.sjaIqQXC07P(sFile, False)
+                    ef = SessionHost.SpreadsheetCacheModule.Instance.GetFile(sFile, False)
                 Else
                     ef = ExcelFile.Load(sFile, LoadOptions.XlsDefault)
                 End If
@@ -842,7 +842,7 @@ Namespace CsvSupport
                             ' Only companions present on disk are read, even with the cache
                             ' active, and the search stops at the first file holding sSheet.
                             If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-                                ef = SessionHost.SpreadsheetCacheModule.Instance.sjaIqQXC07P(sviliscy, False)
+                                ef = SessionHost.SpreadsheetCacheModule.Instance.GetFile(sviliscy, False)
                             Else
                                 ef = ExcelFile.Load(sviliscy, LoadOptions.XlsDefault)
                             End If
@@ -875,7 +875,7 @@ Namespace CsvSupport
 
                         ' serve per avere lo zero file attivo e lo inserisce
                         If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-                            SessionHost.SpreadsheetCacheModule.Instance.phXIqvQJggK(sFile, ef)
+                            SessionHost.SpreadsheetCacheModule.Instance.StoreFile(sFile, ef)
                         Else
                             ef.Save(sFile, SaveOptions.XlsDefault)
                         End If
@@ -907,7 +907,7 @@ Namespace CsvSupport
 
                         ' serve per avere lo zero file attivo e lo inserisce
                         If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-                            SessionHost.SpreadsheetCacheModule.Instance.phXIqvQJggK(sFile, ef)
+                            SessionHost.SpreadsheetCacheModule.Instance.StoreFile(sFile, ef)
                         Else
                             ef.Save(sFile, SaveOptions.XlsDefault)
                         End If
@@ -1603,7 +1603,7 @@ Namespace CsvSupport
             Dim iRet As Integer = -1
             ' Set before anything can fail, so an error leaves iLastPage equal to iStartPage.
             iLastPage = iStartPage ' le uso per l'aggiornamento delle pagine INIZIALI
-            If Activation.LicenseChecks.lGroDNdncim = "GEMEXPI" Then
+            If Activation.LicenseChecks.DocumentType = "GEMEXPI" Then
                 sHeadLeft = ""
                 sFootLeft = ""
             End If
@@ -1664,12 +1664,12 @@ Namespace CsvSupport
                                                 row(ce.ColumnIndex) = Str(Val(ce.Value.ToString.Replace(",", ""))).Trim
                                             End If
                                         Else
-                                            row(ce.ColumnIndex) = AmountTools.AppHelpers.VGSosytU8sV(ce.Value.ToString)
+                                            row(ce.ColumnIndex) = Formatting.AmountFormatter.NormalizeDecimalText(ce.Value.ToString)
                                         End If
                                     Else
                                         'Standardizzo
 
-                                        row(ce.ColumnIndex) = AmountTools.AppHelpers.VGSosytU8sV(ce.Value.ToString)
+                                        row(ce.ColumnIndex) = Formatting.AmountFormatter.NormalizeDecimalText(ce.Value.ToString)
 
                                     End If
 

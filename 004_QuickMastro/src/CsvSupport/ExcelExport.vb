@@ -472,7 +472,7 @@ Namespace CsvSupport
                     End If
 
                     ' GESTIONE MARGINI
-                    If margins = Nothing Then
+                    If margins.Equals(New System.Windows.Thickness) Then
                         ' Thickness is a structure, so Nothing equals all four sides zero, and
                         ' explicit zero margins also get these defaults. Given margins go straight
                         ' into the print options, in the same unit as the defaults, and leave the

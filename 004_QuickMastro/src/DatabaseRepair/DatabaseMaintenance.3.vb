@@ -46,14 +46,14 @@ Partial Module DatabaseMaintenance
             MsgBox(StringTable.GetString2(1171544) & AppState.DefaultFilter & StringTable.GetString2(1171632), MsgBoxStyle.Information, StringTable.GetString2(1720))
             sourcePath = AppState.ClientCode & AppState.ClientRegion & StringTable.GetString2(1171870)
             targetPath = AppState.DefaultFilter
-            FileReplacer.CopyFile(sourcePath, targetPath, StringTable.GetString2(70))
+            FileReplacer.ReplaceFile(sourcePath, targetPath, StringTable.GetString2(70))
         End If
         If Not IO.File.Exists(AppState.CountryName) Then
             missingFlag = StringTable.GetString2(106)
             MsgBox(StringTable.GetString2(1171544) & AppState.CountryName & StringTable.GetString2(1171632), MsgBoxStyle.Information, StringTable.GetString2(1720))
             sourcePath = AppState.ClientCode & AppState.ClientRegion & StringTable.GetString2(1171892)
             targetPath = AppState.CountryName
-            FileReplacer.CopyFile(sourcePath, targetPath, StringTable.GetString2(70))
+            FileReplacer.ReplaceFile(sourcePath, targetPath, StringTable.GetString2(70))
             LicenseVerifier.RunProcess(AppState.ItemCategory, False, False, False)
         End If
         If Not IO.File.Exists(AppState.StateName) Then
@@ -61,7 +61,7 @@ Partial Module DatabaseMaintenance
             MsgBox(StringTable.GetString2(1171544) & AppState.StateName & StringTable.GetString2(1171632), MsgBoxStyle.Information, StringTable.GetString2(1720))
             sourcePath = AppState.ClientCode & AppState.ClientRegion & StringTable.GetString2(1171914)
             targetPath = AppState.StateName
-            FileReplacer.CopyFile(sourcePath, targetPath, StringTable.GetString2(70))
+            FileReplacer.ReplaceFile(sourcePath, targetPath, StringTable.GetString2(70))
             LicenseVerifier.RunProcess(AppState.SupplierName, False, False, False)
         End If
         If Not IO.File.Exists(AppState.PhoneNumber) Then
@@ -69,7 +69,7 @@ Partial Module DatabaseMaintenance
             MsgBox(StringTable.GetString2(1171544) & AppState.PhoneNumber & StringTable.GetString2(1171632), MsgBoxStyle.Information, StringTable.GetString2(1720))
             sourcePath = AppState.ClientCode & AppState.ClientRegion & StringTable.GetString2(1171936)
             targetPath = AppState.PhoneNumber
-            FileReplacer.CopyFile(sourcePath, targetPath, StringTable.GetString2(70))
+            FileReplacer.ReplaceFile(sourcePath, targetPath, StringTable.GetString2(70))
             LicenseVerifier.RunProcess(AppState.SupplierCode, False, False, False)
         End If
         If Not IO.File.Exists(AppState.FaxNumber) Then
@@ -77,7 +77,7 @@ Partial Module DatabaseMaintenance
             MsgBox(StringTable.GetString2(1171544) & AppState.FaxNumber & StringTable.GetString2(1171632), MsgBoxStyle.Information, StringTable.GetString2(1720))
             sourcePath = AppState.ClientCode & AppState.ClientRegion & StringTable.GetString2(1171958)
             targetPath = AppState.FaxNumber
-            FileReplacer.CopyFile(sourcePath, targetPath, StringTable.GetString2(70))
+            FileReplacer.ReplaceFile(sourcePath, targetPath, StringTable.GetString2(70))
             LicenseVerifier.RunProcess(AppState.WarehouseName, False, False, False)
         End If
         If Not IO.File.Exists(AppState.EmailAddress) Then
@@ -85,7 +85,7 @@ Partial Module DatabaseMaintenance
             MsgBox(StringTable.GetString2(1171544) & AppState.EmailAddress & StringTable.GetString2(1171632), MsgBoxStyle.Information, StringTable.GetString2(1720))
             sourcePath = AppState.ClientCode & AppState.ClientRegion & StringTable.GetString2(1171980)
             targetPath = AppState.EmailAddress
-            FileReplacer.CopyFile(sourcePath, targetPath, StringTable.GetString2(70))
+            FileReplacer.ReplaceFile(sourcePath, targetPath, StringTable.GetString2(70))
             LicenseVerifier.RunProcess(AppState.EmailTableName, False, False, False)
         End If
 
@@ -151,7 +151,7 @@ Partial Module DatabaseMaintenance
                             End Select
                             If buttonText <> "" Then sourcePath = AppState.PathSeparatorPrefix & StringTable.GetString2(254760) & buttonText & StringTable.GetString2(90252)
                         End If
-                        FileReplacer.CopyFile(sourcePath, targetPath, StringTable.GetString2(70))
+                        FileReplacer.ReplaceFile(sourcePath, targetPath, StringTable.GetString2(70))
                         LicenseVerifier.RunProcess(entryCopy, False, False, False)
                     End If
                 End If
@@ -184,7 +184,7 @@ Partial Module DatabaseMaintenance
                 ' table is copied to it.
                 Dim tempFile As String = IO.Path.GetTempFileName()
                 tempFile = tempFile.Replace(StringTable.GetString2(268014), StringTable.GetString2(90252))
-                FileReplacer.CopyFile(sourceFile, tempFile, StringTable.GetString2(70))
+                FileReplacer.ReplaceFile(sourceFile, tempFile, StringTable.GetString2(70))
                 _currentStep = 203
                 ' If the copy cannot be opened, the whole migration is skipped with no message.
                 Dim areaId As Integer = BatchRunner.TryOpenUniqueFile(tempFile, StringTable.GetString2(70), StringTable.GetString2(396))
@@ -199,7 +199,7 @@ Partial Module DatabaseMaintenance
                     ' table, so neither file is held open during the copy.
                     Apollo.ApolloAPI.sx_CloseAll()
                     _currentStep = 204
-                    FileReplacer.CopyFile(tempFile, AppState.ReportSpacerText, StringTable.GetString2(70))
+                    FileReplacer.ReplaceFile(tempFile, AppState.ReportSpacerText, StringTable.GetString2(70))
                     _currentStep = 205
                     If IO.File.Exists(tempFile) Then Kill(tempFile)
                     Dim recordNo As Integer

@@ -88,7 +88,7 @@ Partial Module DatabaseMaintenance
             _currentStep = 2
             Dim bok_azi_legacy As Boolean = MigrateLegacyRecords()
             _currentStep = 3
-            bok_fat_perfin = RepairInvoiceTable()
+            bok_fat_perfin = RepairPaymentTable()
 
             _currentStep = 4
             bok_tab_aziende = RepairPairedTables()

@@ -33,7 +33,7 @@ Partial Module DatabaseMaintenance
                 ' becomes "k2j4h1._dbf" in the temp folder.
                 sTemp1 = System.IO.Path.ChangeExtension(sTemp1, "_dbf")
                 sTemp1 = System.IO.Path.Combine(System.IO.Path.GetTempPath(), sTemp1)
-                FileUtilities.FileReplacer.sy_copy(sResponso1, sTemp1, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sResponso1, sTemp1, Resources2.StringTable.GetString2(70))
                 Dim xiUnita As Long
                 ' This loop exits only when the temp copy opens. Cancel ends the whole
                 ' application, and any other answer retries the open.
@@ -56,7 +56,7 @@ Partial Module DatabaseMaintenance
                 ' is held open while the original is overwritten.
                 sx_CloseAll()
                 'ESEGUO IL COPY DEL FILE TEMPORANEO SUL ORIGINALE
-                FileUtilities.FileReplacer.sy_copy(sTemp1, SessionState.AppState.CountryName, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sTemp1, SessionState.AppState.CountryName, Resources2.StringTable.GetString2(70))
                 ' The temp file is removed only after it has been copied over the original.
                 If System.IO.File.Exists(sTemp1) Then System.IO.File.Delete(sTemp1)
                 sx_CloseAll()
@@ -80,7 +80,7 @@ Partial Module DatabaseMaintenance
                 Dim sTemp1 As String = System.IO.Path.GetRandomFileName
                 sTemp1 = System.IO.Path.ChangeExtension(sTemp1, "_dbf")
                 sTemp1 = System.IO.Path.Combine(System.IO.Path.GetTempPath(), sTemp1)
-                FileUtilities.FileReplacer.sy_copy(sResponso1, sTemp1, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sResponso1, sTemp1, Resources2.StringTable.GetString2(70))
                 Dim xiUnita As Long
                 While True
                     xiUnita = sx_Use(sTemp1, Resources2.StringTable.GetString2(1172310), 2, 3)
@@ -95,7 +95,7 @@ Partial Module DatabaseMaintenance
                 Dim yiUnita As Integer = sx_AppendFrom(SessionState.AppState.StateName, 3, "")
                 sx_CloseAll()
                 'ESEGUO IL COPY DEL FILE TEMPORANEO SUL ORIGINALE
-                FileUtilities.FileReplacer.sy_copy(sTemp1, SessionState.AppState.StateName, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sTemp1, SessionState.AppState.StateName, Resources2.StringTable.GetString2(70))
                 If System.IO.File.Exists(sTemp1) Then System.IO.File.Delete(sTemp1)
                 sx_CloseAll()
             End If
@@ -120,7 +120,7 @@ Partial Module DatabaseMaintenance
                 Dim sTemp1 As String = System.IO.Path.GetRandomFileName
                 sTemp1 = System.IO.Path.ChangeExtension(sTemp1, "_dbf")
                 sTemp1 = System.IO.Path.Combine(System.IO.Path.GetTempPath(), sTemp1)
-                FileUtilities.FileReplacer.sy_copy(sResponso1, sTemp1, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sResponso1, sTemp1, Resources2.StringTable.GetString2(70))
                 Dim xiUnita As Long
                 While True
                     xiUnita = sx_Use(sTemp1, Resources2.StringTable.GetString2(1172298), 2, 3)
@@ -135,7 +135,7 @@ Partial Module DatabaseMaintenance
                 Dim yiUnita As Integer = sx_AppendFrom(SessionState.AppState.FaxNumber, 3, "")
                 sx_CloseAll()
                 'ESEGUO IL COPY DEL FILE TEMPORANEO SUL ORIGINALE
-                FileUtilities.FileReplacer.sy_copy(sTemp1, SessionState.AppState.FaxNumber, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sTemp1, SessionState.AppState.FaxNumber, Resources2.StringTable.GetString2(70))
                 If System.IO.File.Exists(sTemp1) Then System.IO.File.Delete(sTemp1)
                 sx_CloseAll()
             End If
@@ -158,7 +158,7 @@ Partial Module DatabaseMaintenance
                 Dim sTemp1 As String = System.IO.Path.GetRandomFileName
                 sTemp1 = System.IO.Path.ChangeExtension(sTemp1, "_dbf")
                 sTemp1 = System.IO.Path.Combine(System.IO.Path.GetTempPath(), sTemp1)
-                FileUtilities.FileReplacer.sy_copy(sResponso1, sTemp1, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sResponso1, sTemp1, Resources2.StringTable.GetString2(70))
                 Dim xiUnita As Long
                 While True
                     xiUnita = sx_Use(sTemp1, Resources2.StringTable.GetString2(1172298), 2, 3)
@@ -173,7 +173,7 @@ Partial Module DatabaseMaintenance
                 Dim yiUnita As Integer = sx_AppendFrom(SessionState.AppState.PhoneNumber, 3, "")
                 sx_CloseAll()
                 'ESEGUO IL COPY DEL FILE TEMPORANEO SUL ORIGINALE
-                FileUtilities.FileReplacer.sy_copy(sTemp1, SessionState.AppState.PhoneNumber, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sTemp1, SessionState.AppState.PhoneNumber, Resources2.StringTable.GetString2(70))
                 If System.IO.File.Exists(sTemp1) Then System.IO.File.Delete(sTemp1)
                 sx_CloseAll()
             End If
@@ -201,7 +201,7 @@ Partial Module DatabaseMaintenance
                 Dim sTemp1 As String = System.IO.Path.GetRandomFileName
                 sTemp1 = System.IO.Path.ChangeExtension(sTemp1, "_dbf")
                 sTemp1 = System.IO.Path.Combine(System.IO.Path.GetTempPath(), sTemp1)
-                FileUtilities.FileReplacer.sy_copy(sResponso1, sTemp1, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sResponso1, sTemp1, Resources2.StringTable.GetString2(70))
                 Dim xiUnita As Integer
                 While True
                     xiUnita = sx_Use(sTemp1, "ACTDC00F", 2, 3)
@@ -216,7 +216,7 @@ Partial Module DatabaseMaintenance
                 Dim yiUnita As Integer = sx_AppendFrom(SessionState.AppState.ReportExtraColumnAK, 3, "")
                 sx_CloseAll()
                 'ESEGUO IL COPY DEL FILE TEMPORANEO SUL ORIGINALE
-                FileUtilities.FileReplacer.sy_copy(sTemp1, SessionState.AppState.ReportExtraColumnAK, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sTemp1, SessionState.AppState.ReportExtraColumnAK, Resources2.StringTable.GetString2(70))
                 If System.IO.File.Exists(sTemp1) Then Kill(sTemp1)
             End If
         End If
@@ -233,7 +233,7 @@ Partial Module DatabaseMaintenance
                 Dim sTemp1 As String = System.IO.Path.GetRandomFileName
                 sTemp1 = System.IO.Path.ChangeExtension(sTemp1, "_dbf")
                 sTemp1 = System.IO.Path.Combine(System.IO.Path.GetTempPath(), sTemp1)
-                FileUtilities.FileReplacer.sy_copy(sResponso1, sTemp1, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sResponso1, sTemp1, Resources2.StringTable.GetString2(70))
                 Dim xiUnita As Integer
                 While True
                     xiUnita = sx_Use(sTemp1, "ACTDC00F", 2, 3)
@@ -248,7 +248,7 @@ Partial Module DatabaseMaintenance
                 Dim yiUnita As Integer = sx_AppendFrom(SessionState.AppState.ReportExtraColumnAY, 3, "")
                 sx_CloseAll()
                 'ESEGUO IL COPY DEL FILE TEMPORANEO SUL ORIGINALE
-                FileUtilities.FileReplacer.sy_copy(sTemp1, SessionState.AppState.ReportExtraColumnAY, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sTemp1, SessionState.AppState.ReportExtraColumnAY, Resources2.StringTable.GetString2(70))
                 If System.IO.File.Exists(sTemp1) Then Kill(sTemp1)
             End If
         End If

@@ -159,7 +159,7 @@ Partial Module DatabaseMaintenance
         cTmpDbf = IO.Path.Combine(IO.Path.GetTempPath, cTmpDbf)
         ' The rebuilt table takes its field layout from this file. Its rows are thrown away by the
         ' zap below, and the live data is appended in their place.
-        FileReplacer.CopyFile(cFilOriDBF, cTmpDbf, StringTable.GetString2(70))
+        FileReplacer.ReplaceFile(cFilOriDBF, cTmpDbf, StringTable.GetString2(70))
         '
         Do
             nWrkUse = Apollo.ApolloAPI.sx_Use(cTmpDbf, "APLTAB", 2, 3)
@@ -188,7 +188,7 @@ Partial Module DatabaseMaintenance
         cFilOriDBF = AppState.ReportKeyColumn
         cFilDesDBF = cTmpDbf
         ' The temp copy, now holding the live data in the new layout, replaces the live table.
-        FileReplacer.CopyFile(cFilDesDBF, cFilOriDBF, StringTable.GetString2(70))
+        FileReplacer.ReplaceFile(cFilDesDBF, cFilOriDBF, StringTable.GetString2(70))
 
         If System.IO.File.Exists(cTmpDbf) Then Kill(cTmpDbf)
         '
@@ -235,7 +235,7 @@ Partial Module DatabaseMaintenance
 
             cTmpDbf = IO.Path.Combine(IO.Path.GetTempPath, cTmpDbf)
 
-            FileReplacer.CopyFile(cFilOriDBF, cTmpDbf, StringTable.GetString2(70))
+            FileReplacer.ReplaceFile(cFilOriDBF, cTmpDbf, StringTable.GetString2(70))
 
             Do
                 nWrkUse = Apollo.ApolloAPI.sx_Use(cTmpDbf, "ANACAU", 2, 3)
@@ -263,7 +263,7 @@ Partial Module DatabaseMaintenance
             Dim cFilDesDBF As String = AppState.ReportExtraColumnAF
 
 
-            FileReplacer.CopyFile(cFilOriDBF, cFilDesDBF, StringTable.GetString2(70))
+            FileReplacer.ReplaceFile(cFilOriDBF, cFilDesDBF, StringTable.GetString2(70))
 
             If Dir(cFilOriDBF) <> "" Then Kill(cFilOriDBF)
 
@@ -316,7 +316,7 @@ Partial Module DatabaseMaintenance
         End If
         If ritorno Then
             Dim cFilOriDBF As String = AppState.PathSeparatorPrefix & StringTable.GetString2(254760) & AppState.ArchiveFolderName & StringTable.GetString2(90252)
-            FileReplacer.CopyFile(cFilOriDBF, AppState.ArchiveTablePath, StringTable.GetString2(70))
+            FileReplacer.ReplaceFile(cFilOriDBF, AppState.ArchiveTablePath, StringTable.GetString2(70))
         End If
         Return False
     End Function
@@ -344,7 +344,7 @@ Partial Module DatabaseMaintenance
                 cTmpDbf = IO.Path.ChangeExtension(cTmpDbf, "DBF")
                 cTmpDbf = IO.Path.Combine(IO.Path.GetTempPath, cTmpDbf)
                 cFilOriDBF = AppState.PathSeparatorPrefix & StringTable.GetString2(254760) & AppState.DescriptionsFolderName & StringTable.GetString2(90252)
-                FileReplacer.CopyFile(cFilOriDBF, cTmpDbf, StringTable.GetString2(70))
+                FileReplacer.ReplaceFile(cFilOriDBF, cTmpDbf, StringTable.GetString2(70))
 
                 Do
                     nWrkUse = Apollo.ApolloAPI.sx_Use(cTmpDbf, "ANADES", 2, 3)
@@ -370,7 +370,7 @@ Partial Module DatabaseMaintenance
                 Dim cFilDesDBF As String = AppState.DescriptionsTablePath
                 cFilOriDBF = cTmpDbf
 
-                FileReplacer.CopyFile(cFilOriDBF, cFilDesDBF, StringTable.GetString2(70))
+                FileReplacer.ReplaceFile(cFilOriDBF, cFilDesDBF, StringTable.GetString2(70))
                 ' The temp file is deleted only after its contents have been copied over the live
                 ' table.
                 If System.IO.File.Exists(cFilOriDBF) Then Kill(cFilOriDBF)

@@ -31,7 +31,7 @@ Partial Module DatabaseMaintenance
                 ' The temporary file starts as a copy of this file, so the rebuilt table takes its
                 ' field layout from here. Its records are discarded below and refilled from the
                 ' backup.
-                FileUtilities.FileReplacer.CopyFile(sSourceFileName, sTempFileName, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sSourceFileName, sTempFileName, Resources2.StringTable.GetString2(70))
 
                 Dim Area As Integer
                 Do
@@ -61,7 +61,7 @@ Partial Module DatabaseMaintenance
                 sSourceFileName = sTempFileName
                 ' The rebuilt file overwrites the backup path. From now on the backup has the new
                 ' layout with the old records.
-                FileUtilities.FileReplacer.CopyFile(sSourceFileName, SessionState.AppState.TableOneBackupPath, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sSourceFileName, SessionState.AppState.TableOneBackupPath, Resources2.StringTable.GetString2(70))
 
                 ' Kill raises an error when the file is missing, so it is called only if the
                 ' temporary file still exists.
@@ -90,7 +90,7 @@ Partial Module DatabaseMaintenance
                 sTempFileName = System.IO.Path.ChangeExtension(sTempFileName, Resources2.StringTable.GetString2(1171242))
 
                 Dim sSourceFileName As String = SessionState.AppState.PathSeparatorPrefix & Resources2.StringTable.GetString2(254760) & SessionState.AppState.ReportNumberText & Resources2.StringTable.GetString2(90252)
-                FileUtilities.FileReplacer.CopyFile(sSourceFileName, sTempFileName, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sSourceFileName, sTempFileName, Resources2.StringTable.GetString2(70))
 
                 Dim Area As Integer
                 Do
@@ -114,7 +114,7 @@ Partial Module DatabaseMaintenance
                 ApolloAPI.sx_CloseAll()
 
                 sSourceFileName = sTempFileName
-                FileUtilities.FileReplacer.CopyFile(sSourceFileName, SessionState.AppState.TableTwoBackupPath, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sSourceFileName, SessionState.AppState.TableTwoBackupPath, Resources2.StringTable.GetString2(70))
 
                 If System.IO.File.Exists(sSourceFileName) Then
                     Kill(sSourceFileName)
@@ -141,7 +141,7 @@ Partial Module DatabaseMaintenance
                 sTempFileName = System.IO.Path.ChangeExtension(sTempFileName, Resources2.StringTable.GetString2(1171242))
 
                 Dim sSourceFileName As String = SessionState.AppState.PathSeparatorPrefix & Resources2.StringTable.GetString2(254760) & SessionState.AppState.ReportTitleSuffix & Resources2.StringTable.GetString2(90252)
-                FileUtilities.FileReplacer.CopyFile(sSourceFileName, sTempFileName, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sSourceFileName, sTempFileName, Resources2.StringTable.GetString2(70))
 
                 Dim Area As Integer
                 Do
@@ -162,7 +162,7 @@ Partial Module DatabaseMaintenance
                 ApolloAPI.sx_CloseAll()
 
                 sSourceFileName = sTempFileName
-                FileUtilities.FileReplacer.CopyFile(sSourceFileName, SessionState.AppState.TableThreeBackupPath, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sSourceFileName, SessionState.AppState.TableThreeBackupPath, Resources2.StringTable.GetString2(70))
 
                 If System.IO.File.Exists(sSourceFileName) Then
                     Kill(sSourceFileName)
@@ -189,7 +189,7 @@ Partial Module DatabaseMaintenance
                 sTempFileName = System.IO.Path.ChangeExtension(sTempFileName, Resources2.StringTable.GetString2(1171242))
 
                 Dim sSourceFileName As String = SessionState.AppState.PathSeparatorPrefix & Resources2.StringTable.GetString2(254760) & SessionState.AppState.ReportTitlePrefix & Resources2.StringTable.GetString2(90252)
-                FileUtilities.FileReplacer.CopyFile(sSourceFileName, sTempFileName, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sSourceFileName, sTempFileName, Resources2.StringTable.GetString2(70))
 
                 Dim Area As Integer
                 Do
@@ -212,7 +212,7 @@ Partial Module DatabaseMaintenance
                 ApolloAPI.sx_CloseAll()
 
                 sSourceFileName = sTempFileName
-                FileUtilities.FileReplacer.CopyFile(sSourceFileName, SessionState.AppState.TableFourBackupPath, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(sSourceFileName, SessionState.AppState.TableFourBackupPath, Resources2.StringTable.GetString2(70))
 
                 If System.IO.File.Exists(sSourceFileName) Then
                     Kill(sSourceFileName)

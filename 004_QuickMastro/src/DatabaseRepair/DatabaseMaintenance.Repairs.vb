@@ -27,7 +27,7 @@ Partial Module DatabaseMaintenance
                 fn = Path.GetRandomFileName()
                 fn = Path.ChangeExtension(fn, StringTable.GetString2(1171242))
                 cmp = AppState.PathSeparatorPrefix + StringTable.GetString2(254760) + AppState.ReportApprovedByText + StringTable.GetString2(90252)
-                FileReplacer.CopyFile(cmp, fn, StringTable.GetString2(70))
+                FileReplacer.ReplaceFile(cmp, fn, StringTable.GetString2(70))
 1203:
                 qq = Apollo.ApolloAPI.sx_Use(fn, StringTable.GetString2(1172388), 2, 3)
                 ' sx_Use returns 0 when the copy cannot be opened. Retry opens it again and Cancel
@@ -52,7 +52,7 @@ Partial Module DatabaseMaintenance
                 Apollo.ApolloAPI.sx_CloseAll()
                 cmp = AppState.PaymentTablePath
                 ' The rebuilt copy replaces the live table, and then the work file is deleted.
-                FileReplacer.CopyFile(fn, cmp, StringTable.GetString2(70))
+                FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
                 If File.Exists(fn) Then Kill(fn)
             End If
         End If
@@ -71,7 +71,7 @@ Partial Module DatabaseMaintenance
                 fn = Path.GetRandomFileName()
                 fn = Path.ChangeExtension(fn, StringTable.GetString2(1171242))
                 cmp = AppState.PathSeparatorPrefix + StringTable.GetString2(254760) + AppState.ReportBranchText + StringTable.GetString2(90252)
-                FileReplacer.CopyFile(cmp, fn, StringTable.GetString2(70))
+                FileReplacer.ReplaceFile(cmp, fn, StringTable.GetString2(70))
 1210:
                 qq = Apollo.ApolloAPI.sx_Use(fn, StringTable.GetString2(1172388), 2, 3)
                 If qq = 0 Then If MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) + fn, vbRetryCancel + vbQuestion, StringTable.GetString2(1720)) = vbCancel Then AppHelpers.ExitApplication(False, "")
@@ -82,7 +82,7 @@ Partial Module DatabaseMaintenance
                 qq = Apollo.ApolloAPI.sx_AppendFrom(AppState.SecondaryTablePath, 3, "")
                 Apollo.ApolloAPI.sx_CloseAll()
                 cmp = AppState.SecondaryTablePath
-                FileReplacer.CopyFile(fn, cmp, StringTable.GetString2(70))
+                FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
                 If File.Exists(fn) Then Kill(fn)
             End If
         End If
@@ -102,7 +102,7 @@ Partial Module DatabaseMaintenance
                 fn = Path.GetRandomFileName()
                 fn = Path.ChangeExtension(fn, StringTable.GetString2(1171242))
                 cmp = AppState.PathSeparatorPrefix + StringTable.GetString2(254760) + AppState.ReportHeaderPrefix + StringTable.GetString2(90252)
-                FileReplacer.CopyFile(cmp, fn, StringTable.GetString2(70))
+                FileReplacer.ReplaceFile(cmp, fn, StringTable.GetString2(70))
 1203:
                 qq = Apollo.ApolloAPI.sx_Use(fn, StringTable.GetString2(1172388), 2, 3)
                 If qq = 0 Then If MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) + fn, vbRetryCancel + vbQuestion, StringTable.GetString2(1720)) = vbCancel Then AppHelpers.ExitApplication(False, "")
@@ -133,7 +133,7 @@ Partial Module DatabaseMaintenance
                 ' Here the file copied over the live ledger comes from a fixed name under the path
                 ' prefix.
                 fn = AppState.PathSeparatorPrefix + StringTable.GetString2(1172584)
-                FileReplacer.CopyFile(fn, cmp, StringTable.GetString2(70))
+                FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
                 If File.Exists(fn) Then Kill(fn)
             End If
         End If
@@ -152,7 +152,7 @@ Partial Module DatabaseMaintenance
                 fn = Path.GetRandomFileName()
                 fn = Path.ChangeExtension(fn, StringTable.GetString2(1171242))
                 cmp = AppState.PathSeparatorPrefix + StringTable.GetString2(254760) + AppState.ReportFooterPrefix + StringTable.GetString2(90252)
-                FileReplacer.CopyFile(cmp, fn, StringTable.GetString2(70))
+                FileReplacer.ReplaceFile(cmp, fn, StringTable.GetString2(70))
 1203:
                 qq = Apollo.ApolloAPI.sx_Use(fn, StringTable.GetString2(1172388), 2, 3)
                 If qq = 0 Then If MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) + fn, vbRetryCancel + vbQuestion, StringTable.GetString2(1720)) = vbCancel Then AppHelpers.ExitApplication(False, "")
@@ -163,7 +163,7 @@ Partial Module DatabaseMaintenance
                 qq = Apollo.ApolloAPI.sx_AppendFrom(AppState.ArchiveTablePath, 3, "")
                 Apollo.ApolloAPI.sx_CloseAll()
                 cmp = AppState.ArchiveTablePath
-                FileReplacer.CopyFile(fn, cmp, StringTable.GetString2(70))
+                FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
                 If File.Exists(fn) Then Kill(fn)
             End If
         End If
@@ -182,7 +182,7 @@ Partial Module DatabaseMaintenance
                 fn = Path.GetRandomFileName()
                 fn = Path.ChangeExtension(fn, StringTable.GetString2(1171242))
                 cmp = AppState.PathSeparatorPrefix + StringTable.GetString2(254760) + AppState.ReportPeriodText + StringTable.GetString2(90252)
-                FileReplacer.CopyFile(cmp, fn, StringTable.GetString2(70))
+                FileReplacer.ReplaceFile(cmp, fn, StringTable.GetString2(70))
 1203:
                 qq = Apollo.ApolloAPI.sx_Use(fn, StringTable.GetString2(1172388), 2, 3)
                 If qq = 0 Then If MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) + fn, vbRetryCancel + vbQuestion, StringTable.GetString2(1720)) = vbCancel Then AppHelpers.ExitApplication(False, "")
@@ -193,7 +193,7 @@ Partial Module DatabaseMaintenance
                 qq = Apollo.ApolloAPI.sx_AppendFrom(AppState.AuditTablePath, 3, "")
                 Apollo.ApolloAPI.sx_CloseAll()
                 cmp = AppState.AuditTablePath
-                FileReplacer.CopyFile(fn, cmp, StringTable.GetString2(70))
+                FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
                 If File.Exists(fn) Then Kill(fn)
             End If
         End If
@@ -215,7 +215,7 @@ Partial Module DatabaseMaintenance
                 CopyTemplateFile = True
                 fn = AppState.ReportTextColumn
                 cmp = AppState.PathSeparatorPrefix + StringTable.GetString2(254760) + AppState.ButtonAddText + StringTable.GetString2(90252)
-                FileReplacer.CopyFile(cmp, fn, StringTable.GetString2(70))
+                FileReplacer.ReplaceFile(cmp, fn, StringTable.GetString2(70))
             End If
         End If
     End Function
@@ -233,7 +233,7 @@ Partial Module DatabaseMaintenance
                 fn = Path.GetRandomFileName()
                 fn = Path.ChangeExtension(fn, StringTable.GetString2(1171242))
                 cmp = AppState.PathSeparatorPrefix + StringTable.GetString2(254760) + AppState.ReportRegionText + StringTable.GetString2(90252)
-                FileReplacer.CopyFile(cmp, fn, StringTable.GetString2(70))
+                FileReplacer.ReplaceFile(cmp, fn, StringTable.GetString2(70))
 1203:
                 qq = Apollo.ApolloAPI.sx_Use(fn, StringTable.GetString2(1172388), 2, 3)
                 If qq = 0 Then If MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) + fn, vbRetryCancel + vbQuestion, StringTable.GetString2(1720)) = vbCancel Then AppHelpers.ExitApplication(False, "")
@@ -244,7 +244,7 @@ Partial Module DatabaseMaintenance
                 qq = Apollo.ApolloAPI.sx_AppendFrom(AppState.IndexTablePath, 3, "")
                 Apollo.ApolloAPI.sx_CloseAll()
                 cmp = AppState.IndexTablePath
-                FileReplacer.CopyFile(fn, cmp, StringTable.GetString2(70))
+                FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
                 If File.Exists(fn) Then Kill(fn)
             End If
         End If
@@ -263,7 +263,7 @@ Partial Module DatabaseMaintenance
                 fn = Path.GetRandomFileName()
                 fn = Path.ChangeExtension(fn, StringTable.GetString2(1171242))
                 cmp = AppState.PathSeparatorPrefix + StringTable.GetString2(254760) + AppState.ReportSummaryText + StringTable.GetString2(90252)
-                FileReplacer.CopyFile(cmp, fn, StringTable.GetString2(70))
+                FileReplacer.ReplaceFile(cmp, fn, StringTable.GetString2(70))
 1203:
                 qq = Apollo.ApolloAPI.sx_Use(fn, StringTable.GetString2(1172388), 2, 3)
                 If qq = 0 Then If MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) + fn, vbRetryCancel + vbQuestion, StringTable.GetString2(1720)) = vbCancel Then AppHelpers.ExitApplication(False, "")
@@ -274,7 +274,7 @@ Partial Module DatabaseMaintenance
                 qq = Apollo.ApolloAPI.sx_AppendFrom(AppState.SummaryTablePath, 3, "")
                 Apollo.ApolloAPI.sx_CloseAll()
                 cmp = AppState.SummaryTablePath
-                FileReplacer.CopyFile(fn, cmp, StringTable.GetString2(70))
+                FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
                 If File.Exists(fn) Then Kill(fn)
             End If
         End If

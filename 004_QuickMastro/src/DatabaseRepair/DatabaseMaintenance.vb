@@ -3,15 +3,7 @@ Imports SessionState
 
 Namespace DatabaseRepair
 Partial Module DatabaseMaintenance
-    Dim MinorVersion As Long
-    Dim PatchLevel As Long
-    Dim ReleaseStage As Long
-    Dim UpdateWindow As Long
-    Dim BuildLimit As Long
     Dim LastCheckTicks As Long
-    Dim RetryDelay As Long
-    Dim TimeoutTicks As Long
-    Dim SyncCounter As Long
     Public DatabaseVersion As String = ""
     Dim _currentStep As Integer = 0
 
@@ -31,7 +23,7 @@ Partial Module DatabaseMaintenance
             Dim destFileNameCtrL As String = Path.GetRandomFileName()
             destFileNameCtrL = Path.ChangeExtension(destFileNameCtrL, "")
             destFileNameCtrL = Path.Combine(Path.GetTempPath(), destFileNameCtrL)
-            FileUtilities.FileReplacer.CopyFile(sourceFilePath, destFileNameCtrL, "")
+            FileUtilities.FileReplacer.ReplaceFile(sourceFilePath, destFileNameCtrL, "")
 
             ' This retries the open until sx_Use returns a nonzero area; choosing Cancel ends the
             ' application instead of continuing without the table.
@@ -66,7 +58,7 @@ Partial Module DatabaseMaintenance
             ' runs after the table is closed.
             Apollo.ApolloAPI.sx_CloseAll()
 
-            FileUtilities.FileReplacer.CopyFile(destFileNameCtrL, AppState.ReportExtraColumnAG, "")
+            FileUtilities.FileReplacer.ReplaceFile(destFileNameCtrL, AppState.ReportExtraColumnAG, "")
             If System.IO.File.Exists(destFileNameCtrL) Then
                 Kill(destFileNameCtrL)
             End If
@@ -110,7 +102,7 @@ Partial Module DatabaseMaintenance
                 ' that path.
                 Dim filedestinationPathC As String = Path.GetTempFileName().Replace("", "")
 
-                FileUtilities.FileReplacer.CopyFile(sourceFilePathNC, filedestinationPathC, "")
+                FileUtilities.FileReplacer.ReplaceFile(sourceFilePathNC, filedestinationPathC, "")
 
                 Dim i As Integer
 
@@ -130,7 +122,7 @@ Partial Module DatabaseMaintenance
                 Dim j2 As Integer = Apollo.ApolloAPI.sx_AppendFrom(m, 3, "")
                 Apollo.ApolloAPI.sx_CloseAll()
 
-                FileUtilities.FileReplacer.CopyFile(filedestinationPathC, m, "")
+                FileUtilities.FileReplacer.ReplaceFile(filedestinationPathC, m, "")
                 If System.IO.File.Exists(filedestinationPathC) Then
                     Kill(filedestinationPathC)
                 End If

@@ -57,7 +57,7 @@ Friend Class DateEntryForm
 	End Sub
 	
 	Private Sub DateEntryForm_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
-        Dim tscData As String = AmountTools.AppHelpers.NormalizeDateText(mskData.Text)
+        Dim tscData As String = AmountTools.AppHelpers.NormalizeDateString(mskData.Text)
         Try
             ' If the box already shows today, the Oggi button is hidden. If the parse fails, the
             ' button keeps its previous state.
@@ -92,7 +92,7 @@ Friend Class DateEntryForm
 			' Any failure leaves the designer's placeholder text in place.
 			mskData.Text = AmountTools.AppHelpers.BuildDateFromInput(SessionState.AppState.CurrentDateTimeText)
             LabelEsercizio.Text = LocalizedStrings.ResourceStrings.FiscalYearPrefix & Mid(mskData.Text, 7, 4)
-			lblGiornoSettimana.Text = UCase(WeekdayName(Weekday(AmountTools.AppHelpers.ParseDateText(mskData.Text, False), FirstDayOfWeek.Sunday), , FirstDayOfWeek.Sunday))
+			lblGiornoSettimana.Text = UCase(WeekdayName(Weekday(AmountTools.AppHelpers.ParseDate(mskData.Text, False), FirstDayOfWeek.Sunday), , FirstDayOfWeek.Sunday))
 		Catch ex2 As Exception
 		End Try
 	End Sub
@@ -191,9 +191,9 @@ Friend Class DateEntryForm
 		If mbAttivo = True Then
 			If SessionState.AppState.CurrencyCode IsNot Nothing AndAlso IsDate(SessionState.AppState.CurrencyCode) = True Then
 				If SessionState.AppState.CurrencySymbol IsNot Nothing AndAlso IsDate(SessionState.AppState.CurrencySymbol) = True Then
-                    Dim data_Minima As Date = AmountTools.AppHelpers.ParseDateText(SessionState.AppState.CurrencyCode, False)
-                    Dim data_Massima As Date = AmountTools.AppHelpers.ParseDateText(SessionState.AppState.CurrencySymbol, False)
-                    Dim dataInput As Date = AmountTools.AppHelpers.ParseDateText(mskData.Text, False)
+                    Dim data_Minima As Date = AmountTools.AppHelpers.ParseDate(SessionState.AppState.CurrencyCode, False)
+                    Dim data_Massima As Date = AmountTools.AppHelpers.ParseDate(SessionState.AppState.CurrencySymbol, False)
+                    Dim dataInput As Date = AmountTools.AppHelpers.ParseDate(mskData.Text, False)
 					If dataInput < data_Minima Or dataInput > data_Massima Then
                         MsgBoxOverrides.MsgBox("La data immessa è al di fuori del Registro" & vbNewLine & "Iniziale: " & SessionState.AppState.CurrencyCode & vbNewLine & "Finale: " & SessionState.AppState.CurrencySymbol, MsgBoxStyle.Information)
 						mskData.Text = SessionState.AppState.CurrentDateTimeText
@@ -213,8 +213,8 @@ Friend Class DateEntryForm
 			ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.SavedFormLeft, SessionState.AppState.ItemCount, False)
 			Me.BackColor = SessionState.AppState.HeaderColor
 			' A header colour judged dark against 175 switches the controls to white for contrast.
-			If ControlTheming.AppUtilities.IsDarkColor(SessionState.AppState.HeaderColor, 175) Then
-				ControlTheming.AppUtilities.ApplyContrastColors(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
+			If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then
+				ControlTheming.AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
 			End If
 		End If
 		
@@ -262,12 +262,12 @@ Friend Class DateEntryForm
 		If Me.Visible = True Then
 			' Empty or invalid text is replaced by the current date and time before the range
 			' check.
-			If mskData.Text.Trim = "" OrElse IsDate(mskData.Text) = False Then mskData.Text = AmountTools.AppHelpers.NormalizeDateText(CStr(Now))
+			If mskData.Text.Trim = "" OrElse IsDate(mskData.Text) = False Then mskData.Text = AmountTools.AppHelpers.NormalizeDateString(CStr(Now))
 			If TestDataPerAnnoPrec = False Then
 				eventArgs.Cancel = True
 			Else
                 LabelEsercizio.Text = LocalizedStrings.ResourceStrings.FiscalYearPrefix & Mid(mskData.Text, 7, 4)
-				lblGiornoSettimana.Text = UCase(WeekdayName(Weekday(AmountTools.AppHelpers.ParseDateText(mskData.Text, False), FirstDayOfWeek.Sunday), , FirstDayOfWeek.Sunday))
+				lblGiornoSettimana.Text = UCase(WeekdayName(Weekday(AmountTools.AppHelpers.ParseDate(mskData.Text, False), FirstDayOfWeek.Sunday), , FirstDayOfWeek.Sunday))
 			End If
 		End If
 	End Sub

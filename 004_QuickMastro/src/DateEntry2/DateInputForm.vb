@@ -80,12 +80,12 @@ erh:
 
     Private Sub DateInputForm_Shown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Shown
         If Me.blnPrimaVolta Then
-            AppUtilities.AggiustaForm(Me, AppState.ItemSize, AppState.ItemCount, False)
+            AppUtilities.PositionForm(Me, AppState.ItemSize, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
             ' Over a dark header colour, the form's controls are recoloured in white.
-            If AppUtilities.IsDark(AppState.HeaderColor, 175) Then AppUtilities.alternaColore(Me, Color.White, AppState.HeaderColor)
+            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
         Else
-            AppUtilities.AggiustaForm(Me, 0, 0, True)
+            AppUtilities.PositionForm(Me, 0, 0, True)
         End If
     End Sub
 End Class

@@ -315,7 +315,7 @@ Partial Class DateFormatForm
         Me._lblSepara_0.Cursor = System.Windows.Forms.Cursors.Default
         Me._lblSepara_0.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._lblSepara_0.ForeColor = System.Drawing.Color.Black
-        Me.lblSepara.SetIndex(Me._lblSepara_0, CType(0, Short))
+        Me.lblSepara.SetOrAppend(Me._lblSepara_0, CType(0, Short))
         Me._lblSepara_0.Location = New System.Drawing.Point(136, 75)
         Me._lblSepara_0.Name = "_lblSepara_0"
         Me._lblSepara_0.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -685,7 +685,7 @@ Partial Class DateFormatForm
         Me.RowLabel16.BackColor = System.Drawing.Color.Transparent
         Me.RowLabel16.Cursor = System.Windows.Forms.Cursors.Default
         Me.RowLabel16.ForeColor = System.Drawing.Color.Black
-        Me.RowLabels.SetIndex(Me.RowLabel16, CType(16, Short))
+        Me.RowLabels.SetOrAppend(Me.RowLabel16, CType(16, Short))
         Me.RowLabel16.Location = New System.Drawing.Point(320, 201)
         Me.RowLabel16.Name = "RowLabel16"
         Me.RowLabel16.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -699,7 +699,7 @@ Partial Class DateFormatForm
         Me.RowLabel15.BackColor = System.Drawing.Color.Transparent
         Me.RowLabel15.Cursor = System.Windows.Forms.Cursors.Default
         Me.RowLabel15.ForeColor = System.Drawing.Color.Black
-        Me.RowLabels.SetIndex(Me.RowLabel15, CType(15, Short))
+        Me.RowLabels.SetOrAppend(Me.RowLabel15, CType(15, Short))
         Me.RowLabel15.Location = New System.Drawing.Point(304, 175)
         Me.RowLabel15.Name = "RowLabel15"
         Me.RowLabel15.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -713,7 +713,7 @@ Partial Class DateFormatForm
         Me.RowLabel13.BackColor = System.Drawing.Color.Transparent
         Me.RowLabel13.Cursor = System.Windows.Forms.Cursors.Default
         Me.RowLabel13.ForeColor = System.Drawing.Color.Black
-        Me.RowLabels.SetIndex(Me.RowLabel13, CType(13, Short))
+        Me.RowLabels.SetOrAppend(Me.RowLabel13, CType(13, Short))
         Me.RowLabel13.Location = New System.Drawing.Point(304, 150)
         Me.RowLabel13.Name = "RowLabel13"
         Me.RowLabel13.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -727,7 +727,7 @@ Partial Class DateFormatForm
         Me.RowLabel12.BackColor = System.Drawing.Color.Transparent
         Me.RowLabel12.Cursor = System.Windows.Forms.Cursors.Default
         Me.RowLabel12.ForeColor = System.Drawing.Color.Black
-        Me.RowLabels.SetIndex(Me.RowLabel12, CType(12, Short))
+        Me.RowLabels.SetOrAppend(Me.RowLabel12, CType(12, Short))
         Me.RowLabel12.Location = New System.Drawing.Point(320, 124)
         Me.RowLabel12.Name = "RowLabel12"
         Me.RowLabel12.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -741,7 +741,7 @@ Partial Class DateFormatForm
         Me.RowLabel11.BackColor = System.Drawing.Color.Transparent
         Me.RowLabel11.Cursor = System.Windows.Forms.Cursors.Default
         Me.RowLabel11.ForeColor = System.Drawing.Color.Black
-        Me.RowLabels.SetIndex(Me.RowLabel11, CType(11, Short))
+        Me.RowLabels.SetOrAppend(Me.RowLabel11, CType(11, Short))
         Me.RowLabel11.Location = New System.Drawing.Point(320, 98)
         Me.RowLabel11.Name = "RowLabel11"
         Me.RowLabel11.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -755,7 +755,7 @@ Partial Class DateFormatForm
         Me.RowLabel9.BackColor = System.Drawing.Color.Transparent
         Me.RowLabel9.Cursor = System.Windows.Forms.Cursors.Default
         Me.RowLabel9.ForeColor = System.Drawing.Color.Black
-        Me.RowLabels.SetIndex(Me.RowLabel9, CType(9, Short))
+        Me.RowLabels.SetOrAppend(Me.RowLabel9, CType(9, Short))
         Me.RowLabel9.Location = New System.Drawing.Point(320, 72)
         Me.RowLabel9.Name = "RowLabel9"
         Me.RowLabel9.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -769,7 +769,7 @@ Partial Class DateFormatForm
         Me.RowLabel8.BackColor = System.Drawing.Color.Transparent
         Me.RowLabel8.Cursor = System.Windows.Forms.Cursors.Default
         Me.RowLabel8.ForeColor = System.Drawing.Color.Black
-        Me.RowLabels.SetIndex(Me.RowLabel8, CType(8, Short))
+        Me.RowLabels.SetOrAppend(Me.RowLabel8, CType(8, Short))
         Me.RowLabel8.Location = New System.Drawing.Point(320, 46)
         Me.RowLabel8.Name = "RowLabel8"
         Me.RowLabel8.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -783,7 +783,7 @@ Partial Class DateFormatForm
         Me.RowLabel14.BackColor = System.Drawing.Color.Transparent
         Me.RowLabel14.Cursor = System.Windows.Forms.Cursors.Default
         Me.RowLabel14.ForeColor = System.Drawing.Color.Black
-        Me.RowLabels.SetIndex(Me.RowLabel14, CType(14, Short))
+        Me.RowLabels.SetOrAppend(Me.RowLabel14, CType(14, Short))
         Me.RowLabel14.Location = New System.Drawing.Point(32, 176)
         Me.RowLabel14.Name = "RowLabel14"
         Me.RowLabel14.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -797,7 +797,7 @@ Partial Class DateFormatForm
         Me.RowLabel7.BackColor = System.Drawing.Color.Transparent
         Me.RowLabel7.Cursor = System.Windows.Forms.Cursors.Default
         Me.RowLabel7.ForeColor = System.Drawing.Color.Black
-        Me.RowLabels.SetIndex(Me.RowLabel7, CType(7, Short))
+        Me.RowLabels.SetOrAppend(Me.RowLabel7, CType(7, Short))
         Me.RowLabel7.Location = New System.Drawing.Point(307, 14)
         Me.RowLabel7.Name = "RowLabel7"
         Me.RowLabel7.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -811,7 +811,7 @@ Partial Class DateFormatForm
         Me.RowLabel6.BackColor = System.Drawing.Color.Transparent
         Me.RowLabel6.Cursor = System.Windows.Forms.Cursors.Default
         Me.RowLabel6.ForeColor = System.Drawing.Color.Black
-        Me.RowLabels.SetIndex(Me.RowLabel6, CType(6, Short))
+        Me.RowLabels.SetOrAppend(Me.RowLabel6, CType(6, Short))
         Me.RowLabel6.Location = New System.Drawing.Point(32, 202)
         Me.RowLabel6.Name = "RowLabel6"
         Me.RowLabel6.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -825,7 +825,7 @@ Partial Class DateFormatForm
         Me.RowLabel5.BackColor = System.Drawing.Color.Transparent
         Me.RowLabel5.Cursor = System.Windows.Forms.Cursors.Default
         Me.RowLabel5.ForeColor = System.Drawing.Color.Black
-        Me.RowLabels.SetIndex(Me.RowLabel5, CType(5, Short))
+        Me.RowLabels.SetOrAppend(Me.RowLabel5, CType(5, Short))
         Me.RowLabel5.Location = New System.Drawing.Point(32, 150)
         Me.RowLabel5.Name = "RowLabel5"
         Me.RowLabel5.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -839,7 +839,7 @@ Partial Class DateFormatForm
         Me.RowLabel4.BackColor = System.Drawing.Color.Transparent
         Me.RowLabel4.Cursor = System.Windows.Forms.Cursors.Default
         Me.RowLabel4.ForeColor = System.Drawing.Color.Black
-        Me.RowLabels.SetIndex(Me.RowLabel4, CType(4, Short))
+        Me.RowLabels.SetOrAppend(Me.RowLabel4, CType(4, Short))
         Me.RowLabel4.Location = New System.Drawing.Point(35, 125)
         Me.RowLabel4.Name = "RowLabel4"
         Me.RowLabel4.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -853,7 +853,7 @@ Partial Class DateFormatForm
         Me.RowLabel3.BackColor = System.Drawing.Color.Transparent
         Me.RowLabel3.Cursor = System.Windows.Forms.Cursors.Default
         Me.RowLabel3.ForeColor = System.Drawing.Color.Black
-        Me.RowLabels.SetIndex(Me.RowLabel3, CType(3, Short))
+        Me.RowLabels.SetOrAppend(Me.RowLabel3, CType(3, Short))
         Me.RowLabel3.Location = New System.Drawing.Point(32, 99)
         Me.RowLabel3.Name = "RowLabel3"
         Me.RowLabel3.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -867,7 +867,7 @@ Partial Class DateFormatForm
         Me.RowLabel2.BackColor = System.Drawing.Color.Transparent
         Me.RowLabel2.Cursor = System.Windows.Forms.Cursors.Default
         Me.RowLabel2.ForeColor = System.Drawing.Color.Black
-        Me.RowLabels.SetIndex(Me.RowLabel2, CType(2, Short))
+        Me.RowLabels.SetOrAppend(Me.RowLabel2, CType(2, Short))
         Me.RowLabel2.Location = New System.Drawing.Point(32, 73)
         Me.RowLabel2.Name = "RowLabel2"
         Me.RowLabel2.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -881,7 +881,7 @@ Partial Class DateFormatForm
         Me.RowLabel1.BackColor = System.Drawing.Color.Transparent
         Me.RowLabel1.Cursor = System.Windows.Forms.Cursors.Default
         Me.RowLabel1.ForeColor = System.Drawing.Color.Black
-        Me.RowLabels.SetIndex(Me.RowLabel1, CType(1, Short))
+        Me.RowLabels.SetOrAppend(Me.RowLabel1, CType(1, Short))
         Me.RowLabel1.Location = New System.Drawing.Point(8, 47)
         Me.RowLabel1.Name = "RowLabel1"
         Me.RowLabel1.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -895,7 +895,7 @@ Partial Class DateFormatForm
         Me.RowLabel0.BackColor = System.Drawing.Color.Transparent
         Me.RowLabel0.Cursor = System.Windows.Forms.Cursors.Default
         Me.RowLabel0.ForeColor = System.Drawing.Color.Black
-        Me.RowLabels.SetIndex(Me.RowLabel0, CType(0, Short))
+        Me.RowLabels.SetOrAppend(Me.RowLabel0, CType(0, Short))
         Me.RowLabel0.Location = New System.Drawing.Point(24, 21)
         Me.RowLabel0.Name = "RowLabel0"
         Me.RowLabel0.RightToLeft = System.Windows.Forms.RightToLeft.No

@@ -17,7 +17,7 @@ Class DateFormatForm
             Me.Width = 1500
         End If
         Dim boundsRectangle As Rectangle
-        boundsRectangle = ControlTheming.AppUtilities.SetFormBounds(Me, 0, 0, True)
+        boundsRectangle = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     Private Sub cmdExit_Click(sender As System.Object, e As System.EventArgs) Handles cmdExit.Click

@@ -11,7 +11,7 @@ Partial Module DecimalFormatter
         Dim InPos, virgolaPos As Integer
         Dim charVirgola As Short = 99
         Dim s As String
-        FormatFixedDouble(CDbl(dbl), s, 15, charVirgola)
+        DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(dbl), s, 15, charVirgola)
         ' Both marks are located before either is replaced, so a swapped mark is never found
         ' again.
         virgolaPos = InStr(1, s, GetString2(672))

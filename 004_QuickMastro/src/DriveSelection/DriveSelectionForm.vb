@@ -189,7 +189,7 @@ lbl_Errore:
 
         On Error GoTo lbl_Errore
         ' Without the "GENERALI" feature the click saves nothing and leaves the form open.
-        If LicenseChecks.IsFeatureEnabled("GENERALI", False) Then
+        If LicenseChecks.IsFieldEditable("GENERALI", False) Then
             Dim ChiaveAttuale As String
             Dim PathAttuale As String
             Dim Ntemp As Integer

@@ -55,7 +55,7 @@ Partial Friend Class GridPrintForm
     Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
 
         ' A refused check leaves the grid and the form untouched.
-        If Activation.LicenseChecks.CheckOperation("STAMPA START", False) = False Then Exit Sub
+        If Activation.LicenseChecks.IsFieldEditable("STAMPA START", False) = False Then Exit Sub
         Me.FlexPrint.Visible = False
         Data.BatchRunner.RunUnorderedBatch("", True)
 
@@ -116,7 +116,7 @@ Partial Friend Class GridPrintForm
 
     Private Sub cmdXLS_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdXLS.Click
 
-        If Activation.LicenseChecks.CheckOperation("ESPORTA GRIGLIA", False) = False Then Exit Sub
+        If Activation.LicenseChecks.IsFieldEditable("ESPORTA GRIGLIA", False) = False Then Exit Sub
 
         Dim clcSaveFile As New SaveFileDialog
 

@@ -59,7 +59,7 @@ Partial Friend Module AmountFormatter
     Public Function FormatNumber(ByRef a As String) As String
 
         If AppState.IsTransformEnabled Then
-            FormatNumber = TransformNumber(a)
+            FormatNumber = ConvertCentsToText(a)
         Else
             ' Val stops at the first character it cannot read and reads only a period as decimal
             ' separator, so "1,5" gives 1.
@@ -78,7 +78,7 @@ Partial Friend Module AmountFormatter
     Public Function FormatNumberText(ByRef a As String) As String
 
         If AppState.IsTransformEnabled Then
-            FormatNumberText = TransformNumber(a)
+            FormatNumberText = ConvertCentsToText(a)
         Else
             If Val(a) < 0 Then
                 FormatNumberText = StringTable.GetString2(684) & Math.Abs(Val(a)).ToString(StringTable.GetString2(486))
@@ -92,7 +92,7 @@ Partial Friend Module AmountFormatter
     Public Function NormalizeText(ByRef a As String) As String
 
         If AppState.IsTransformEnabled Then
-            NormalizeText = TransformText(a)
+            NormalizeText = DecodeAmountText(a)
         Else
             NormalizeText = a
         End If
@@ -103,7 +103,7 @@ Partial Friend Module AmountFormatter
 
         Try
             If AppState.IsTransformEnabled Then
-                NormalizeTextSafe = TransformText(a)
+                NormalizeTextSafe = DecodeAmountText(a)
             Else
                 NormalizeTextSafe = a
             End If

@@ -9,7 +9,7 @@ Partial Module AmountFormatter
         Dim g As String
 
         ' Leaves the areas work area selected when the function returns.
-        sx_Select(Global.Data.BatchRunner.AreasWorkArea)
+        sx_Select(Global.Data.BatchRunner.AltUseStatus)
         sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(92264)))
 
 
@@ -167,7 +167,7 @@ Partial Module AmountFormatter
         d = Trim(a)
         If Math.Abs(Val(d)) > 99 Then
             d = FormatDecimalPlaces(a, 2)
-            e = ConvertAmountText(d)
+            e = ConvertCentsToText(d)
             ' Pads with spaces or truncates to exactly c characters.
             f = Mid(e + Space(c), 1, c)
             Return f

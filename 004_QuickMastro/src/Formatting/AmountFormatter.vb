@@ -49,7 +49,7 @@ Partial Module AmountFormatter
                     ' The slices cover characters 1-7, 8-16, 17, 18-31 and 32. Any change here has
                     ' to match the widths used when writing the sub-line below.
                     NUM_P1(n) = Mid(AA1, 1, 7)
-                    DT_P1(n) = Trim(CStr(Val(ConvertDateField(Mid(AA1, 8, 9)))))
+                    DT_P1(n) = Trim(CStr(Val(NormalizeByLeadingChar(Mid(AA1, 8, 9)))))
                     COD_P(n) = Mid(AA1, 17, 1)
                     NUM_P2(n) = Mid(AA1, 18, 14)
                     IND_P(n) = Mid(AA1, 32, 1)

@@ -8,7 +8,7 @@ Partial Module DecimalTextHelpers
         Dim lungFloat As Short
         Dim strOUT As String
         lungFloat = 99
-        Call DoubleFieldFormatter.FormatFixedDouble(CDbl(valore), strOUT, 15, lungFloat)
+        Call DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(valore), strOUT, 15, lungFloat)
         ' Both positions are found before any replacement, so the second search cannot land on a
         ' character the first replacement just wrote.
         i = InStr(1, strOUT, Resources2.StringTable.GetString2(672), CompareMethod.Binary)

@@ -55,7 +55,7 @@ Candid_error:
         Dim f2 As FileInfo
         Dim sin As String
         For i = 1 To 99
-            sPath = DatabaseRepair.DatabaseMaintenance.GetFileName2(i)
+            sPath = DatabaseRepair.DatabaseMaintenance.GetFilePath(i)
             If sPath <> "" Then
                 ' If any used slot lacks this file, the check stops and returns False, leaving the
                 ' later slots unprocessed.
@@ -161,7 +161,7 @@ Candid_error:
             If i <= FlexPrint.RowCount Then
                 Hash = Trim(FlexPrint.TextMatrix(i - 1, 0))
                 j = Val(FlexPrint.TextMatrix(i - 1, 1))
-                DoubleFieldFormatter.FormatFixedDouble(j, sNum, 15, 99)
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(j, sNum, 15, 99)
                 Hash = Space(15 - Len(Hash)) & Hash
                 If Trim(Hash) <> "" Then
                     Nipot = Hash & sNum
@@ -176,7 +176,7 @@ Candid_error:
                     If Hash = sPart Then
                         Hash = Trim(FlexPrint.TextMatrix(k, 0))
                         j = Val(FlexPrint.TextMatrix(k, 1))
-                        DoubleFieldFormatter.FormatFixedDouble(j, sNum, 15, 99)
+                        DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(j, sNum, 15, 99)
                         Hash = Space(15 - Len(Hash)) & Hash
                         If Trim(Hash) <> "" Then
                             Nipot = Hash & sNum
@@ -254,7 +254,7 @@ Candid_error:
             ' Num is Integer, so a file size above 2,147,483,647 raises an overflow. There is no
             ' handler here.
             Num = Val(FlexPrint.TextMatrix(As1, 1))
-            DoubleFieldFormatter.FormatFixedDouble(Num, IniFile, 15, 99)
+            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(Num, IniFile, 15, 99)
             ' Both fields are right-aligned to 15 characters. An 11-character name gets 4 leading
             ' spaces, which keeps the fixed layout that ShowHashComparison reads back with Mid(…,
             ' 1, 15).

@@ -49,8 +49,8 @@ Friend Class ActivationForm
 
         Dim ret As Object = txtPartitaIVACF.Text.Trim.ToUpper
         ' The value is still saved unless CheckPivaCf returns a message.
-        If AppHelpers.Check_Partita_IVA_Codice_Fiscale(ret, "") <> 0 Then
-            Dim possibile_errore As String = AppHelpers.CheckPivaCf(ret)
+        If AppHelpers.ControllaPIVACF(ret, "") <> 0 Then
+            Dim possibile_errore As String = AppHelpers.PIVACFtoAscii(ret)
             If Not possibile_errore = "" Then
                 QuickMastro.MsgBoxOverrides.MsgBox("ATTENZIONE : il codice " + possibile_errore, MsgBoxStyle.Information, "QuickMastro")
                 Exit Sub

@@ -124,7 +124,7 @@ Partial Friend Class LoginForm
         Select Case KeyCode
 
             Case System.Windows.Forms.Keys.F7
-                If Activation.LicenseChecks.lGroDNdncim = "ASYMLITE" Then
+                If Activation.LicenseChecks.DocumentType = "ASYMLITE" Then
                     MsgBox("Applicazione NON Attiva", MsgBoxStyle.Information, EVLEDEX_TITOLO)
                     KeyCode = 0
                     Exit Sub
@@ -205,7 +205,7 @@ Partial Friend Class LoginForm
             If Activation.LicenseChecks.CustomerName = Activation.LicenseChecks.ActivationUrl Then
                 PB_TRIAL.Visible = True
             Else
-                Select Case Activation.LicenseChecks.lGroDNdncim
+                Select Case Activation.LicenseChecks.DocumentType
 
                     Case "ASYMLITE"
                         ImageAziendaLight.Visible = True
@@ -234,7 +234,7 @@ Partial Friend Class LoginForm
     End Sub
 
     Private Sub LoginForm_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
-        Call ControlTheming.AppUtilities.C6xor8BnEVY(Me, 0, 0, True)
+        Call ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 End Class
 End Namespace

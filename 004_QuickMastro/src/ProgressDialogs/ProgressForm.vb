@@ -2,7 +2,7 @@ Namespace ProgressDialogs
 Friend Class ProgressForm
     Private Sub ProgressForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
 
-        ControlTheming.AppUtilities.CenterFormToParentBodyForm(Me, 0, 0, True)
+        ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 
     End Sub
 
@@ -22,7 +22,7 @@ Friend Class ProgressForm
         Dim iPosX As Integer
         Dim iPosY As Integer
 
-        Dim objOpenSpreadsheet As List(Of Form) = AmountTools.AppHelpers.GetOpenChildForms()
+        Dim objOpenSpreadsheet As List(Of Form) = AmountTools.AppHelpers.GetOpenForms()
         Dim IsMdiSpreadsheetActive As Boolean = False
 
         For Each Item As Form In objOpenSpreadsheet

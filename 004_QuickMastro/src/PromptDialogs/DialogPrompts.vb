@@ -5,9 +5,9 @@ Module DialogPrompts
     ''' </summary>
     Public Sub PromptForText(ByRef value As String, ByRef result As Integer, Optional decimals As Boolean = False, Optional flag As Boolean = False)
         Dim frmDATA As New DateEntry2.DateInputForm
-        frmDATA.qtt8WinGyCo = flag
+        frmDATA.blnPrimaVolta = flag
         frmDATA.mskData.Text = SessionState.AppState.CurrentDateTimeText
-        frmDATA.qtt8WinGyCo = True
+        frmDATA.blnPrimaVolta = True
         ' When CacheMinutes is 7 or 6, CurrencySymbol replaces the default text.
         If SessionState.AppState.CacheMinutes = 7 Or SessionState.AppState.CacheMinutes = 6 Then
             frmDATA.mskData.Text = SessionState.AppState.CurrencySymbol

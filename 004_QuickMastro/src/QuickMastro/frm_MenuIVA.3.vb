@@ -316,16 +316,16 @@ label_bottomFunc:
 
         Private Sub ApplyFormLayout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
             If pubIsFromMenu Then
-                ControlTheming.AppUtilities.SetFormGraphicProperty(Me, SessionState.AppState.MenuBackColorCode, SessionState.AppState.ItemCount, False)
+                ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.MenuBackColorCode, SessionState.AppState.ItemCount, False)
                 Me.BackColor = SessionState.AppState.HeaderColor
 
                 ' When GrayScale returns True for the header color, the form's text is switched to
                 ' white on that color.
-                If ControlTheming.AppUtilities.GrayScale(SessionState.AppState.HeaderColor, 175) Then
-                    ControlTheming.AppUtilities.SetControlColor(Me, Color.White, SessionState.AppState.HeaderColor)
+                If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then
+                    ControlTheming.AppUtilities.AutoForeColorControls(Me, Color.White, SessionState.AppState.HeaderColor)
                 End If
             Else
-                ControlTheming.AppUtilities.SetFormGraphicProperty(Me, 0, 0, True)
+                ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
             End If
         End Sub
 

@@ -85,12 +85,12 @@ Friend Class RegistrationDialog
 
     Private Sub RefreshBackColor(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
         If ThemeEnabled = True Then
-            ControlTheming.AppUtilities.DisableColorForm(Me, SessionState.AppState.ThemeMode, SessionState.AppState.ItemCount, False)
+            ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.ThemeMode, SessionState.AppState.ItemCount, False)
             Me.BackColor = SessionState.AppState.HeaderColor
             ' Dark header colours get white text so the labels stay readable.
-            If ControlTheming.AppUtilities.IsDark(SessionState.AppState.HeaderColor, 175) Then ControlTheming.AppUtilities.SetContrastColors(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
+            If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then ControlTheming.AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
         Else
-            ControlTheming.AppUtilities.DisableColorForm(Me, 0, 0, True)
+            ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         End If
     End Sub
 

@@ -19,7 +19,7 @@ Friend Class MainForm
 
     Public Sub New()
         InitializeComponent()
-        AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
         AppHelpers.StyleStatusBar(StatusBar1)
         ImpostaDimensioni()
         ' FormLoad runs inside the constructor, so it reads _currentUser before any caller can
@@ -33,7 +33,7 @@ Friend Class MainForm
         Me.Width = AppState.ScreenInfo.pubMainScreen.Bounds.Width
         If Me.Width > 1400 Then Me.Width = 1400
         Dim rettangolo As Rectangle
-        rettangolo = AppUtilities.CenterForm(Me, 0, 0, True)
+        rettangolo = AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     Private Sub cmdExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExit.Click
@@ -149,7 +149,7 @@ Friend Class MainForm
                 nrGiorni += 1
                 nrGiorniparz += 1
                 perc = nrGiorniparz / nrGiorni * 100
-                perc = AppHelpers.GetNumber(perc)
+                perc = AppHelpers.FormatNumber(perc)
             Else
                 perc = "0,0"
                 nrGiorniparz = 0
@@ -159,7 +159,7 @@ Friend Class MainForm
             .set_TextMatrix(r, 7, nrGiorniparz)
             ' calcolo dell'importo
             txt = .get_TextMatrix(r, 2)
-            importo = AppHelpers.GetValMLDNLD(txt)
+            importo = AmountFormatter.ParseDecimalOrZero(txt)
             If nrGiorni <> 0 Then
                 ' Worked example: importo 1000 over 10 days with 5 elapsed gives 1000 / 10 * 5 =
                 ' 500,00, rounded to 2 decimals.
@@ -173,7 +173,7 @@ Friend Class MainForm
                 importotemp = importo
                 .set_TextMatrix(r, 6, "100,0")
             End If
-            strData = AppHelpers.GetNumber(importotemp)
+            strData = AppHelpers.FormatNumber(importotemp)
             .set_TextMatrix(r, 8, strData)
         End With
 
@@ -374,11 +374,11 @@ Friend Class MainForm
             For nr = 0 To .RowCount - 1
                 dataInizio = .get_TextMatrix(nr, 0)
                 dataFine = .get_TextMatrix(nr, 1)
-                importo = AppHelpers.GetValMLDNLD(.get_TextMatrix(nr, 2))
+                importo = AmountFormatter.ParseDecimalOrZero(.get_TextMatrix(nr, 2))
                 note = .get_TextMatrix(nr, 3)
                 taglio = .get_TextMatrix(nr, 4)
                 perc = .get_TextMatrix(nr, 6)
-                quota = AppHelpers.GetValMLDNLD(.get_TextMatrix(nr, 8))
+                quota = AmountFormatter.ParseDecimalOrZero(.get_TextMatrix(nr, 8))
                 residuo = importo - quota
                 If importo <> 0 Then
                     ' A row with an amount needs a code of at least 7 non-blank characters with a
@@ -424,11 +424,11 @@ Friend Class MainForm
             For nr = 0 To .RowCount - 1
                 dataInizioCella = .get_TextMatrix(nr, 0)
                 dataFineCella = .get_TextMatrix(nr, 1)
-                importo = AppHelpers.GetValMLDNLD(.get_TextMatrix(nr, 2))
+                importo = AmountFormatter.ParseDecimalOrZero(.get_TextMatrix(nr, 2))
                 note = .get_TextMatrix(nr, 3)
                 taglio = .get_TextMatrix(nr, 4)
                 perc = .get_TextMatrix(nr, 6)
-                quota = AppHelpers.GetValMLDNLD(.get_TextMatrix(nr, 8))
+                quota = AmountFormatter.ParseDecimalOrZero(.get_TextMatrix(nr, 8))
                 residuo = importo - quota
                 ' Rows with a zero amount are neither numbered nor saved. This keeps the 50
                 ' prefilled rows out of the archive.
@@ -489,7 +489,7 @@ Friend Class MainForm
 			If e.ColumnIndex = 2 Or e.ColumnIndex = 8 Then
 				Dim prm As Object
 				Dim str As String = FlexRatei.get_TextMatrix(e.RowIndex, e.ColumnIndex)
-				prm = AppHelpers.GetNumber(str)
+				prm = AppHelpers.FormatNumber(str)
 				FlexRatei.set_TextMatrix(e.RowIndex, e.ColumnIndex, prm)
 			End If
 		End If

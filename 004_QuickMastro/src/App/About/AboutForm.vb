@@ -35,7 +35,7 @@ Partial Friend Class AboutForm
 	End Sub
 
 	Private Sub AboutForm_Shown(eventSender As Object, eventArgs As EventArgs) Handles Me.Shown
-		AppUtilities.ApplyTheme(Me, AppState.ThemeSetting, AppState.ItemCount, False)
+		AppUtilities.PositionForm(Me, AppState.ThemeSetting, AppState.ItemCount, False)
 	End Sub
 End Class
 End Namespace

@@ -30,6 +30,7 @@ Module Bootstrapper
     Public SeventhFolderPath As String
     Public FirstFolderPath As String
     Public SecondFolderBase As String
+    Public FourthFolderBase As String
     Public FifthFolderBase As String
     Public ThirdFolderBase As String
     Public SixthFolderBase As String
@@ -62,6 +63,7 @@ Module Bootstrapper
         ThirdFolderPath = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & BasePath & ThirdFolderName & ".mdf"
         ThirdFolderBase = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & BasePath & ThirdFolderName
         FourthFolderPath = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & BasePath & FourthFolderName & ".mdf"
+        FourthFolderBase = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & BasePath & FourthFolderName
         FifthFolderPath = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & BasePath & FifthFolderName & ".mdf"
         FifthFolderBase = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & BasePath & FifthFolderName
         SixthFolderPath = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & BasePath & SixthFolderName & ".mdf"
