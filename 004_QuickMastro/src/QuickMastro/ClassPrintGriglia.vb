@@ -9,7 +9,7 @@ Namespace QuickMastro
 ''' pubNumPageStartAt) at the bottom right. Print(True) previews, Print(False) prints; it returns
 ''' "" or the error message.
 ''' </summary>
-Public Class ClassPrintGriglia
+Partial Public Class ClassPrintGriglia
     Public pubHeaderLeft As String = "", pubHeaderMiddle As String = ""
     Public pubFooterLeft As String = "", pubFooterMiddle As String = "", pubFooterRight As String = ""
     Public pubNumPageStartAt As Integer = 1

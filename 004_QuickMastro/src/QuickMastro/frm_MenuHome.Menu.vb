@@ -25,17 +25,6 @@ Partial Public Class frm_MenuHome
         LoadAgendaGrid()
     End Sub
 
-    Private Sub OpenCompanyList(ByVal sender As Object, ByVal e As MouseEventArgs) Handles btnListaAziende.ClickButtonArea
-        Dim f As New Associations.MainForm
-        f.ShowDialog()
-        ' IsReady stays True when the list closes without a company chosen.
-        If Not f.IsReady AndAlso TypeOf Me.MdiParent Is frm__MainMenu Then
-            Dim menu As frm__MainMenu = CType(Me.MdiParent, frm__MainMenu)
-            menu.BackGroundStart()
-            menu.btnHome_ClickButtonArea(Nothing, Nothing)
-        End If
-    End Sub
-
 End Class
 
 ''' <summary>The program's own facts shown on the home page.</summary>

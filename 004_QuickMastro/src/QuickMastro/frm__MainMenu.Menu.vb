@@ -5,6 +5,10 @@ Partial Public Class frm__MainMenu
     ''' <summary>The sub-menu page shown now in the main window (set by ImpostaActiveForm).</summary>
     Private _subMenu As Form
 
+    ''' <summary>Working date and company at the start (frm__MainMenu.Companies.vb, built with the company list).</summary>
+    Partial Private Sub SelectDateAndCompany()
+    End Sub
+
     ''' <summary>
     ''' At the start (pubStartSelAzienda, set by the launcher after the licence check) the working
     ''' date is asked and, when it lies in no open year, the company list; then the archives are
@@ -14,7 +18,7 @@ Partial Public Class frm__MainMenu
         _elapsedTimer = New Stopwatch()
         If pubStartSelAzienda Then
             pubStartSelAzienda = False
-            Activation2.ActivationHelper.ShowActivationDialog(False)
+            SelectDateAndCompany()
             Global.DatabaseRepair.DatabaseMaintenance.RunMigration()
         End If
         BackGroundStart()
@@ -70,26 +74,6 @@ Partial Public Class frm__MainMenu
         If EsisteTaskAttivo() Then Exit Sub
         pubActiveForm = New frm_MenuIVA
         ImpostaActiveForm(bnRegistriIVA.Text)
-    End Sub
-
-    ''' <summary>Working date (and company when the date lies in no open year), then the settings
-    ''' of the company are read again.</summary>
-    Private Sub ChangeWorkingDate(ByVal sender As Object, ByVal e As EventArgs) Handles CambioDataToolStripMenuItem.Click
-        If EsisteTaskAttivo() Then Exit Sub
-        Activation2.ActivationHelper.ShowActivationDialog(False)
-        BackGroundStart()
-        btnHome_ClickButtonArea(Nothing, Nothing)
-    End Sub
-
-    Private Sub OpenCompanyList(ByVal sender As Object, ByVal e As EventArgs) Handles ListaAziendeToolStripMenuItem.Click
-        If EsisteTaskAttivo() Then Exit Sub
-        Dim f As New Associations.MainForm
-        f.ShowDialog()
-        ' IsReady stays True when the list closes without a company chosen.
-        If Not f.IsReady Then
-            BackGroundStart()
-            btnHome_ClickButtonArea(Nothing, Nothing)
-        End If
     End Sub
 
     ''' <summary>The licence dialog; an accepted licence takes effect at the next start.</summary>
