@@ -342,7 +342,7 @@ Partial Friend Class AccountCodeForm
 #End Region
 
     Private Sub CenterFormOnLoad(ByVal sender As Object, ByVal e As EventArgs)
-        AppUtilities.CenterForm(Me, 0, 0, True)
+        AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
 End Class

@@ -595,17 +595,17 @@ Friend Class DocumentSearchForm
     Private Sub Form_Shown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Shown
 
         If _useCustomColors = True Then
-            ' When custom colors are on, the back color is the header color. SetForeColors is
-            ' called when IsLightColor passes with threshold 175.
-            Call ControlTheming.AppUtilities.ApplyFormTheme(Me, SessionState.AppState.ThemeStyle, SessionState.AppState.ItemCount, False)
+            ' When custom colors are on, the back color is the header color. AutoForeColorControls is
+            ' called when EqLorlobmor passes with threshold 175.
+            Call ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.ThemeStyle, SessionState.AppState.ItemCount, False)
 
             Me.BackColor = SessionState.AppState.HeaderColor
-            If ControlTheming.AppUtilities.IsLightColor(SessionState.AppState.HeaderColor, 175) = True Then
-                ControlTheming.AppUtilities.SetForeColors(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
+            If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) = True Then
+                ControlTheming.AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
             End If
 
         Else
-            Call ControlTheming.AppUtilities.ApplyFormTheme(Me, 0, 0, True)
+            Call ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         End If
 
 

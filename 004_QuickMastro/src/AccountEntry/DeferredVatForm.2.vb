@@ -71,7 +71,7 @@ Partial Friend Class DeferredVatForm
     End Sub
 
     Private Sub ApplyFormLayout()
-        ControlTheming.AppUtilities.StileForm(Me, Nothing, Nothing)
+        ControlTheming.AppUtilities.ApplyDefaultTheme(Me, Nothing, Nothing)
         AmountTools.AppHelpers.StyleStatusBar(StatusBar1)
         IsAutomatic = False
         ' The help button is shown only when CacheMinutes is 4 or 8; otherwise its visibility is

@@ -21,7 +21,7 @@ Partial Friend Class MainForm
             Me.Width = 1600
         End If
 
-        ControlTheming.AppUtilities.ArrangeForm(Me, 0, 0, True)
+        ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 
 
         FlexConti.Clear()

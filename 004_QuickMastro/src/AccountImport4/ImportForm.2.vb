@@ -123,7 +123,7 @@ Partial Friend Class ImportForm
             Me.Width = 1600
         End If
 
-        Dim R As Rectangle = AppUtilities.CenterWindow(Me, 0, 0, True)
+        Dim R As Rectangle = AppUtilities.PositionForm(Me, 0, 0, True)
 
     End Sub
 

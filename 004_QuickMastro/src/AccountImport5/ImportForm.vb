@@ -50,7 +50,7 @@ Friend Class ImportForm
         ' The width follows the main screen but is capped at 1400; the height leaves 60 pixels
         ' free.
         If Me.Width > 1400 Then Me.Width = 1400
-        AppUtilities.MoveFormToCenter(Me, 0, 0, True)
+        AppUtilities.PositionForm(Me, 0, 0, True)
 
     End Sub
     ' ------  ELIMINAZIONE PROMEMORIA  ------*

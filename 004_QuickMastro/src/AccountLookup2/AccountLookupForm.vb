@@ -45,7 +45,7 @@ Partial Class AccountLookupForm
         Me.Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 100
         Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width - 40
         If Me.Width > 1600 Then Me.Width = 1600
-        AppUtilities.SIstemaForm(Me, 0, 0, True)
+        AppUtilities.PositionForm(Me, 0, 0, True)
 
     End Sub
 

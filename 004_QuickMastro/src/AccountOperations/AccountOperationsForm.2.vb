@@ -29,7 +29,7 @@ Partial Friend Class AccountOperationsForm
 
     Sub New()
         InitializeComponent()
-        Call AppUtilities.SetColorForm(Me, Nothing, Nothing)
+        Call AppUtilities.ApplyDefaultTheme(Me, Nothing, Nothing)
         Call AppHelpers.StyleStatusBar(StatusBar1)
         First = True
         _flagEight = False
@@ -42,7 +42,7 @@ Partial Friend Class AccountOperationsForm
         Me.Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 60
         Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width
         If Me.Width > 1600 Then Me.Width = 1600
-        Dim offset As Rectangle = AppUtilities.ResizeForm(Me, 0, 0, True)
+        Dim offset As Rectangle = AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     Private Sub ToggleNumberColumn(sender As Object, e As System.EventArgs) Handles chkNumDoc.CheckStateChanged

@@ -266,7 +266,7 @@ Friend Class PrintLedgerForm
             Me.Width = 1600
         End If
         Dim myRect As Rectangle
-        myRect = AppUtilities.C6xor8BnEVY(Me, 0, 0, True)
+        myRect = AppUtilities.PositionForm(Me, 0, 0, True)
         With FlexRatei
             ' The grid fills down to 50 pixels above FrameBottom. With the designer values, 547 -
             ' 89 - 50 gives 408.
