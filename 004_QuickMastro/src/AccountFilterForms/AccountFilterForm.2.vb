@@ -142,7 +142,7 @@ Namespace AccountFilterForms
                             ' Only these record types are looked up in the lookup area by Ndoc.
                             ' Other types keep the empty values set above.
                             If DataDoc = Resources2.StringTable.GetString2(58) Or DataDoc = Resources2.StringTable.GetString2(330) Then
-                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LookupArea)
+                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
                                 Apollo.ApolloAPI.sx_Seek(Ndoc)
                                 If Apollo.ApolloAPI.sx_Found <> 0 Then
                                     TipoConto = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31566)) 'DESCRIZIONE
@@ -211,7 +211,7 @@ Namespace AccountFilterForms
             ' Both work areas are closed after every call, including when the seek failed.
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
             Apollo.ApolloAPI.sx_Close()
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LookupArea)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
             Apollo.ApolloAPI.sx_Close()
         End Sub
 

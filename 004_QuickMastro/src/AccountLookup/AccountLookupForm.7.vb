@@ -65,9 +65,9 @@ Partial Friend Class AccountLookupForm
 
             tm1 = Space(3)
             riga = 1
-            Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.QueryArea)
+            Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ThirdCursor2)
             Do While Not Apollo.ApolloAPI.sx_Eof()
-                Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.QueryArea)
+                Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ThirdCursor2)
                 tm1 = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(190678))
                 If tm1.Trim() <> "" Then
                     If chiave = "" Then
@@ -75,7 +75,7 @@ Partial Friend Class AccountLookupForm
                     End If
                     dsc = Space(10)
 
-                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.AccountSelector)
+                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
                     If Apollo.ApolloAPI.sx_Seek(tm1) Then
                         cap = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606))
                         und = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127542))
@@ -135,7 +135,7 @@ Partial Friend Class AccountLookupForm
                                 Else
                                     Dim keyIndex As Integer
                                     If und = Resources2.StringTable.GetString2(58) Or und = Resources2.StringTable.GetString2(330) Then
-                                        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.QueryArea)
+                                        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ThirdCursor2)
                                         dsc = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31566))
                                         TextAl = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(131222)).Trim
                                         TextIn = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(131230)).Trim
@@ -181,7 +181,7 @@ Partial Friend Class AccountLookupForm
                                         End If
                                     End With
 
-                                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.AccountSelector)
+                                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
 
                                     Dim jui3 As Double = Val(imo) + Val(dm1) - (Val(ac1) + Val(ac2))
                                     Dim qty3 As String = Format(jui3, Resources2.StringTable.GetString2(127652))
@@ -199,17 +199,17 @@ Partial Friend Class AccountLookupForm
                         End If
                     End If
                 End If
-                Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.QueryArea)
+                Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ThirdCursor2)
                 Apollo.ApolloAPI.sx_Skip(1)
             Loop
             flexConti.AddItems(i3, -1)
             SearchByTaxIds = True
         End If
 
-        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.QueryArea)
+        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ThirdCursor2)
         Apollo.ApolloAPI.sx_Close()
 
-        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.AccountSelector)
+        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
         Apollo.ApolloAPI.sx_Close()
 
 

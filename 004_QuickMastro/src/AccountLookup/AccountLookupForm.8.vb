@@ -129,7 +129,7 @@ Partial Class AccountLookupForm
             Dim index As Integer
             Dim DISPONIB As Double
             If TIPO = StringTable.GetString2(58) Or TIPO = StringTable.GetString2(330) Then
-              ApolloAPI.sx_Select(BatchRunner.LookupArea)
+              ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
               If ApolloAPI.sx_Seek(keyFilter.Prefix) Then
                 CORSIVO = ApolloAPI.sx_GetString(StringTable.GetString2(31566))
                 TAGLIE = ApolloAPI.sx_GetString(StringTable.GetString2(131222))
@@ -201,7 +201,7 @@ Partial Class AccountLookupForm
         ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
         ApolloAPI.sx_Skip(1)
       End While
-      ApolloAPI.sx_Select(BatchRunner.LookupArea)
+      ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
       ApolloAPI.sx_Close()
       flexConti.AddItems(LISTAGG, -1)
       SearchAccounts = True

@@ -412,7 +412,7 @@ Friend Class AccountExportImportForm
                   (vTipoConto = "F" And _partyType = "F") Then
                     If Mid(IDConto, 1, 1) = "CG" Or Mid(IDConto, 1, 1) = "CP" Then
                         AssPdc = ""
-                        Call ApolloAPI.sx_Select(BatchRunner.MastersAlias)
+                        Call ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                         Call ApolloAPI.sx_Seek(IDConto)
                         Mastro = ApolloAPI.sx_GetString("LC_DRF_MAS")
                         vLC_DRF_MAS = ApolloAPI.sx_GetString("LD_DRF_MAS")
@@ -462,7 +462,7 @@ Friend Class AccountExportImportForm
 
         Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
         Call ApolloAPI.sx_Close()
-        Call ApolloAPI.sx_Select(BatchRunner.MastersAlias)
+        Call ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
         Call ApolloAPI.sx_Close()
     End Sub
 
@@ -888,7 +888,7 @@ Friend Class AccountExportImportForm
                     vLF_DRF_MAS = ""
                     AssPdc = ""
                     If vTipoConto = "C" And _partyType = "C" Or vTipoConto = "F" And _partyType = "F" Then
-                        Call ApolloAPI.sx_Select(BatchRunner.MastersAlias)
+                        Call ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                         If ApolloAPI.sx_Seek(vIDconto) Then
                             Mastro = ApolloAPI.sx_GetString("LC_DRF_MAS")
                             vLD_DRF_MAS = ApolloAPI.sx_GetString("LD_DRF_MAS")
@@ -938,7 +938,7 @@ Friend Class AccountExportImportForm
                 End If
             Loop
 
-            Call ApolloAPI.sx_Select(BatchRunner.MastersAlias)
+            Call ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
             Call ApolloAPI.sx_Close()
 
         End If
@@ -1228,7 +1228,7 @@ Friend Class AccountExportImportForm
         Dim Cancel As Boolean = e.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = e.CloseReason
         If UnloadMode = System.Windows.Forms.CloseReason.UserClosing Then
-            AppState.LastKeyCode = vbKeyEscape
+            AppState.LastKeyCode = Keys.Escape
         End If
         e.Cancel = Cancel
 
@@ -1314,7 +1314,7 @@ Friend Class AccountExportImportForm
                     If (Mid(_partyType & Space(1), 1, 1) = "F" Or Mid(_partyType & Space(1), 1, 1) = "C") And Stringa1 <> vTipoConto Then
                     Else
                         If vTipoConto = "C" Or vTipoConto = "F" Then
-                            Call ApolloAPI.sx_Select(BatchRunner.MastersAlias)
+                            Call ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                             Call ApolloAPI.sx_Seek(IDConto)
                             If ApolloAPI.sx_Found() <> 0 Then
                                 vLC_DRF_MAS = ApolloAPI.sx_GetString("LC_DRF_MAS")
@@ -1354,7 +1354,7 @@ Friend Class AccountExportImportForm
                 ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                 ApolloAPI.sx_Skip(1)
             Loop
-            Call ApolloAPI.sx_Select(BatchRunner.MastersAlias)
+            Call ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
             Call ApolloAPI.sx_Close()
             Esito = True
         End If
