@@ -2,6 +2,7 @@ Namespace Invoicing
 Partial Class InvoiceEntryForm
   Inherits System.Windows.Forms.Form
 
+  Public WithEvents cmdCancel As Button
   Public WithEvents chkFatNC As System.Windows.Forms.CheckBox
   Public WithEvents txtDescrizione As mrTextbox.mrTextbox
   Public WithEvents txtDeskCassa As mrTextbox.mrTextbox

@@ -55,7 +55,7 @@ Partial Friend Class InvoiceForm
 		FlexFA.ColAlignment(6) = DataGridViewContentAlignment.MiddleCenter
 		FlexFA.ColAlignment(7) = DataGridViewContentAlignment.MiddleCenter
 
-		FlexFA.HeaderTextValue(0, UCase("Cod.") ' Codice) 
+		FlexFA.HeaderTextValue(0, UCase("Cod.")) ' Codice
 		FlexFA.HeaderTextValue(1, UCase("Descrizione"))
 		FlexFA.HeaderTextValue(2, UCase("Importo"))
 		FlexFA.HeaderTextValue(3, UCase("Irpeg"))
@@ -136,7 +136,7 @@ Partial Friend Class InvoiceForm
 		FlexFA2.ColAlignment(5) = DataGridViewContentAlignment.MiddleLeft
 		FlexFA2.ColAlignment(6) = DataGridViewContentAlignment.MiddleCenter
 
-		FlexFA2.HeaderTextValue(0, UCase("Cod.") ' Codice) 
+		FlexFA2.HeaderTextValue(0, UCase("Cod.")) ' Codice
 		FlexFA2.HeaderTextValue(1, UCase("Descrizione"))
 		FlexFA2.HeaderTextValue(2, UCase("Importo"))
 		FlexFA2.HeaderTextValue(3, UCase("Irpeg"))
@@ -292,7 +292,7 @@ Partial Friend Class InvoiceForm
 			FlexFV.ColAlignment(5) = DataGridViewContentAlignment.MiddleLeft
 			FlexFV.ColAlignment(6) = DataGridViewContentAlignment.MiddleCenter
 
-			FlexFV.HeaderTextValue(0, UCase("Cod.") ' Codice) 
+			FlexFV.HeaderTextValue(0, UCase("Cod.")) ' Codice
 			FlexFV.HeaderTextValue(1, UCase("Descrizione"))
 			FlexFV.HeaderTextValue(2, UCase("Importo"))
 			FlexFV.HeaderTextValue(3, UCase("Irpeg"))
@@ -364,7 +364,7 @@ Partial Friend Class InvoiceForm
 			FlexGC.ColAlignment(3) = DataGridViewContentAlignment.MiddleRight
 			FlexGC.ColAlignment(4) = DataGridViewContentAlignment.MiddleLeft
 
-			FlexGC.HeaderTextValue(0, UCase("Cod.") ' Codice) 
+			FlexGC.HeaderTextValue(0, UCase("Cod.")) ' Codice
 			FlexGC.HeaderTextValue(1, UCase("Descrizione"))
 			FlexGC.HeaderTextValue(2, UCase("Importo"))
 			FlexGC.HeaderTextValue(3, UCase("Costi"))

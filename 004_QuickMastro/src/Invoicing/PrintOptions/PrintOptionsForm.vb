@@ -225,12 +225,12 @@ Friend Class PrintOptionsForm
 		' The caller must set UseCustomColors before the form is shown, because it is read only
 		' here.
 		If Me.UseCustomColors Then
-			AppUtilities.SetFormFont(Me, AppState.FontName, AppState.ItemCount, False)
+			AppUtilities.PositionForm(Me, AppState.FontName, AppState.ItemCount, False)
 			Me.BackColor = AppState.HeaderColor
 			' On a dark header colour the text is switched to white so it stays readable.
-			If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) = True Then AppUtilities.SetContrastColors(Me, System.Drawing.Color.White, AppState.HeaderColor)
+			If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) = True Then AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, AppState.HeaderColor)
 		Else
-			AppUtilities.SetFormFont(Me, 0, 0, True)
+			AppUtilities.PositionForm(Me, 0, 0, True)
 		End If 
 		
 	End Sub

@@ -68,7 +68,7 @@ Partial Class VatRegisterForm
         ShowNotes = True
         ShowDates = True
         SetWindowSize()
-        AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
         With cmbCodIVA
             .Items.Clear()
             .Items.Add("")
@@ -136,7 +136,7 @@ Partial Class VatRegisterForm
         ' Width follows the main screen but is capped at 1600 pixels.
         If Me.Width > 1600 Then Me.Width = 1600
         Dim formBounds As Rectangle
-        formBounds = AppUtilities.CenterForm(Me, 0, 0, True)
+        formBounds = AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     Private Sub cmdAnnulla_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdAnnulla.Click
@@ -145,7 +145,7 @@ Partial Class VatRegisterForm
 
     Private Sub cmdXLS_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdXLS.Click
         Dim result As DialogResult
-        If LicenseChecks.IsFeatureEnabled("", False) Then
+        If LicenseChecks.IsFieldEditable("", False) Then
             Dim dlg As SaveFileDialog = New SaveFileDialog
             Select Case Me.ssTabRegIVA.SelectedIndex
                 Case 0
@@ -185,11 +185,11 @@ Partial Class VatRegisterForm
     End Sub
 
     Private Sub cmdPrint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdPrint.Click
-        If LicenseChecks.IsFeatureEnabled("", False) Then
+        If LicenseChecks.IsFieldEditable("", False) Then
             Dim rowIndex As Integer = ExportRowIndex
             Dim tempFile As String = CreatePrintFile(True)
             If tempFile <> "" And File.Exists(tempFile) Then
-                ExcelExport.PrintFile(tempFile, rowIndex, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, False, False, True, "")
+                ExcelExport.PrintExcelFile(tempFile, rowIndex, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, False, False, True, "")
                 ' The temporary file is deleted and the form closed only when a print file was
                 ' actually created.
                 File.Delete(tempFile)
@@ -601,6 +601,33 @@ Partial Class VatRegisterForm
             OpenDocumentAtRow(currentRow)
         End If
     End Sub
+
+    ''' <summary>Builds the register for the whole selected range (the VAT menu's on-screen report).</summary>
+    Public Sub CalcolaSintesiIVAPerformance()
+        BuildRegister("")
+    End Sub
+
+    ''' <summary>Builds the register and returns the spreadsheet that CreatePrintFile writes.</summary>
+    Public Function CreatePdfFile(ByVal reportMode As String, Optional ByVal showAll As String = "N") As String
+        BuildRegister(reportMode, showAll)
+        Return CreatePrintFile(True)
+    End Function
+
+    Public Function EstrazionePDFtoSplit(ByVal landscape As Boolean) As String
+        BuildRegister("")
+        Return CreatePrintFile(landscape)
+    End Function
+
+    ''' <summary>
+    ''' Writes the register grid to a temporary spreadsheet (title and period in the header, pages
+    ''' numbered from ExportRowIndex) that the callers print or turn into PDF/Excel copies and then
+    ''' delete. Returns its path, or "" when the export fails.
+    ''' </summary>
+    Private Function CreatePrintFile(ByVal landscape As Boolean) As String
+        Dim tempFile As String = Path.Combine(Path.GetTempPath(), "RegIVA_" & Guid.NewGuid().ToString("N") & ".xlsx")
+        If ExcelExport.ExportGridToFile(tempFile, Me.gridRegIVA, landscape, ReportTitle, PeriodCode, StartDate & " - " & EndDate, Nothing, Nothing, Nothing, True, ExportRowIndex) Then Return tempFile
+        Return ""
+    End Function
 
 End Class
 End Namespace

@@ -1,19 +1,9 @@
 Imports mrBusinessRulesLayerNET
 
-Namespace Invoicing
+Namespace MoxEClitGfq2SDslGdr
     Partial Class InvoiceEntryForm
         Inherits System.Windows.Forms.Form
 
-        Public WithEvents mskDeskConto As mrTextbox.mrTextbox
-        Public WithEvents mskConto As mrTextbox.mrTextbox
-        Public WithEvents cmdCancel As Button
-
-        Public DocumentType As String
-
-
-        Private IsBusy2 As Boolean
-        Private AccountCode As String, DefaultCode2 As String, _invoiceStatus As String, _branch1Account As String, _branch2Account As String, _branch3Account As String, _mainCode As String, _branch1Code As String, _amountText As String, _branch3Code As String, _mainDeskAccount As String, _branch1DeskAccount As String, _branch2DeskAccount As String, _branch3DeskAccount As String, _mainSecondaryCode As String, _branch1SecondaryCode As String, _branch2SecondaryCode As String, _branch3SecondaryCode As String
-        Public DeskAccount As String, ExemptReason As String
         '-----------------------------------------------------------------------------------------
         Public Function SplitRowAmount(ByVal riga As Int16, ByVal colonna As Integer) As Boolean
             ' Splits a row whose column 4 holds "SC" plus a percentage into two rows, each taking

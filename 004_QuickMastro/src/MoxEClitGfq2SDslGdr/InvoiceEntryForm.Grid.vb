@@ -6,14 +6,9 @@ Imports Formatting
 Imports App.VatDetails
 Imports SessionState
 
-Namespace Invoicing
+Namespace MoxEClitGfq2SDslGdr
 Partial Friend Class InvoiceEntryForm
     Inherits System.Windows.Forms.Form
-
-    ''' <summary>
-    ''' Holds column 0 as it was when column 1 was last edited.
-    ''' </summary>
-    Dim FirstColumnValue As String
 
     ''' <summary>
     ''' Completes and checks dates in columns 0 and 1, formats amounts, computes VAT per line and
