@@ -5,15 +5,15 @@ Partial Friend Class InvoiceEntryForm
 
     Private Sub HandleFormLoad(sender As Object, e As EventArgs)
         If Me.ApplyRates Then
-            ControlTheming.AppUtilities.SetTitleColor(Me, SessionState.AppState.blnSmartClient, SessionState.AppState.ItemCount, False)
+            ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.blnSmartClient, SessionState.AppState.ItemCount, False)
             Me.BackColor = SessionState.AppState.HeaderColor
 
-            If ControlTheming.AppUtilities.BolorLev(SessionState.AppState.HeaderColor, 175) Then
-                ControlTheming.AppUtilities.ColoreControlli_Glow(Me, Color.White, SessionState.AppState.HeaderColor)
+            If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then
+                ControlTheming.AppUtilities.AutoForeColorControls(Me, Color.White, SessionState.AppState.HeaderColor)
             End If
 
         Else
-            ControlTheming.AppUtilities.SetTitleColor(Me, 0, 0, True)
+            ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         End If
 
         If Me.AccountingEnabled Then

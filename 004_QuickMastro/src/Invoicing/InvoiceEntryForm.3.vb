@@ -51,7 +51,8 @@ Partial Friend Class InvoiceEntryForm
 	''' The date is held as a String; this declaration enforces no date format.
 	''' </summary>
 	Public InvoiceDate As String
-	Public AuxiliaryCode As String
+	Public FilterText As String
+	Public OperationDescription As String
 	Public AccountingEnabled As Boolean
 	Public ForceTotalCalculation As Boolean
 	Public IsDirty As Boolean

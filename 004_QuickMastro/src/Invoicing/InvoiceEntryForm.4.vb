@@ -25,7 +25,7 @@ Partial Friend Class InvoiceEntryForm
     Public Sub New()
 
         InitializeComponent()
-        AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
         AppHelpers.StyleStatusBar(Me.StatusBar1)
         CreditNote = False
         DefaultAmount = 0

@@ -130,7 +130,7 @@ Partial Friend Class InvoiceEntryForm
         For c = 0 To FlexScadenze.RowCount - 1
             Dim tmp As String = CType(FlexScadenze.TextMatrix(c, 1), String)
             ' Each row is rounded to 2 decimals before summing, and a blank amount adds 0.
-            ImpTot = ImpTot + Math.Round(Val(AmountFormatter.NormalizeAmount(tmp)), 2)
+            ImpTot = ImpTot + Math.Round(Val(AmountFormatter.NormalizeDecimalText(tmp)), 2)
         Next
         ' Leftover is the document total minus the instalments, e.g. 100.00 - (33.33 + 33.33 +
         ' 33.33) = 0.01, and that 0.01 is shown in the message.
@@ -203,7 +203,7 @@ Partial Friend Class InvoiceEntryForm
                     DescriptionPrefix = StringTable.GetString2(44972)
             End Select
 
-            If BatchRunner.UseTable(StringTable.GetString2(70), True) Then
+            If BatchRunner.RunQuaternaryOrderPass(StringTable.GetString2(70), True) Then
                 For c = 0 To FlexScadenze.RowCount - 1
                     Dim tmp As String = CType(FlexScadenze.TextMatrix(c, 1), String)
                     ' Rows whose amount reads as zero write no journal row.
@@ -214,10 +214,10 @@ Partial Friend Class InvoiceEntryForm
 
                     ' Credit-note amounts are stored negated, e.g. 120.50 becomes -120.50.
                     If Mid(scampoFatturaNC, 2, 2) = StringTable.GetString2(110500) Then ' NC
-                        imp = CDec(Math.Round(Val(AmountFormatter.NormalizeAmount(tmp)) * -1, 2))
+                        imp = CDec(Math.Round(Val(AmountFormatter.NormalizeDecimalText(tmp)) * -1, 2))
                         tmp = AmountFormatter.FormatDecimalPlaces(imp, 2)
                     Else
-                        tmp = AmountFormatter.NormalizeAmount(tmp)
+                        tmp = AmountFormatter.NormalizeDecimalText(tmp)
                     End If
 
                     sScadenza = FlexScadenze.TextMatrix(c, 0)
@@ -282,9 +282,9 @@ SkipRow:
     Private Sub ValidateCustomerCode(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtCodCliForni.Validating
         Dim Cancel As Boolean = e.Cancel
         If Mid(CompanyTypeCode, 1, 1) = StringTable.GetString2(88) Then       '05/03/2014-CZ9
-            CheckCounterpartAccount(Me.txtCodCliForni.Text, StringTable.GetString2(704850)) 'cliente/fornitore
+            SearchCassaImpose(Me.txtCodCliForni.Text, StringTable.GetString2(704850)) 'cliente/fornitore
         Else
-            CheckCounterpartAccount(Me.txtCodCliForni.Text, StringTable.GetString2(122776)) 'cliente/fornitore
+            SearchCassaImpose(Me.txtCodCliForni.Text, StringTable.GetString2(122776)) 'cliente/fornitore
         End If
         e.Cancel = Cancel
     End Sub
@@ -292,9 +292,9 @@ SkipRow:
     Private Sub ValidateCashAccountCode(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtCodCassa.Validating
         Dim Cancel As Boolean = e.Cancel
         If Mid(CompanyTypeCode, 1, 1) = StringTable.GetString2(88) Or chkQualsiasiConto.Checked = True Then
-            CheckCounterpartAccount(Me.txtCodCassa.Text, StringTable.GetString2(704872)) 'cassa
+            SearchCassaImpose(Me.txtCodCassa.Text, StringTable.GetString2(704872)) 'cassa
         Else
-            CheckCounterpartAccount(Me.txtCodCassa.Text, StringTable.GetString2(557030)) 'cassa
+            SearchCassaImpose(Me.txtCodCassa.Text, StringTable.GetString2(557030)) 'cassa
         End If
         e.Cancel = Cancel
     End Sub

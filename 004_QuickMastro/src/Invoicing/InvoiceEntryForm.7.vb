@@ -224,7 +224,7 @@ Partial Friend Class InvoiceEntryForm
                             Numeric = AppState.MinimumAmount
                             FlexScadenze.TextMatrix(kk, 1) = AmountFormatter.FormatDecimal(AppState.MinimumAmount, 2)
                         End If
-                        nDavereParz += Math.Round(Val(AmountFormatter.ToPlainNumber(Numeric)), 2)
+                        nDavereParz += Math.Round(Val(AmountFormatter.NormalizeDecimalText(Numeric)), 2)
                     Next kk
                     ' This is the amount still unscheduled. For example, a total of 1000 with
                     ' instalments of 300 and 200, and the other rows at zero with a zero minimum,

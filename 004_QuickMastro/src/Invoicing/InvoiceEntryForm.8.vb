@@ -143,7 +143,7 @@ Namespace Invoicing
 
                 If chkTotale.Checked Or ForceTotalCalculation Then
                     ' Characters 8 to 16 of pscarico hold the amount, normalised before Val.
-                    TotalAmount = CDec(Val(AmountFormatter.NormalizeAmount(Mid$(pscarico, 8, 9))))
+                    TotalAmount = CDec(Val(AmountFormatter.NormalizeDecimalText(Mid$(pscarico, 8, 9))))
                     txtTotale.Text = AmountFormatter.FormatDecimal(TotalAmount, 2)
                     ' Padding to 2 characters keeps the comparison on exactly two characters when
                     ' CompanyTypeCode is shorter.
@@ -172,7 +172,7 @@ Namespace Invoicing
                             If nRec000 > 0 Then
                                 Dim ImponibileApp As String = ApolloAPI.sx_GetString(StringTable.GetString2(135150))
 
-                                Dim impApp As Decimal = CDec(Val(AmountFormatter.NormalizeAmount(Mid$(ImponibileApp, 8, 9))))
+                                Dim impApp As Decimal = CDec(Val(AmountFormatter.NormalizeDecimalText(Mid$(ImponibileApp, 8, 9))))
                                 ' The advance already invoiced is subtracted. The total can go
                                 ' negative if the advance exceeds it.
                                 TotalAmount -= impApp

@@ -83,14 +83,14 @@ Namespace Invoicing
                 If Mid(CompanyTypeCode, 1, 2) = "CF" Then
                     lblForCli.Text = "Fornit."
                     lblPagInc.Text = "Pag/Inc+"
-                    txtDescrizione.Text = DocumentNumber
+                    txtDescrizione.Text = OperationDescription
                     CashCode = "_"
                 End If
 
                 If Mid(CompanyTypeCode, 1, 2) = "CM" Then
                     lblForCli.Text = "Cliente"
                     lblPagInc.Text = "Pag/Inc-"
-                    txtDescrizione.Text = DocumentNumber
+                    txtDescrizione.Text = OperationDescription
                     CashCode = "."
                 End If
 
@@ -100,7 +100,7 @@ Namespace Invoicing
                 If Mid(CompanyTypeCode, 1, 1) = "C" Then
                     lblForCli.Text = "Fornit."
                     lblPagInc.Text = "Pag/Inc+"
-                    txtDescrizione.Text = DocumentNumber
+                    txtDescrizione.Text = OperationDescription
                     CashCode = "_"
 
                     StatusMessage = ""
@@ -121,10 +121,10 @@ Namespace Invoicing
                 ' refer to an invoice and use "_".
                 If StatusMessage = "contabilizza" Then
                     If Mid(CompanyTypeCode, 1, 2) = "CF" Then
-                        txtDescrizione.Text = "rif. bolla n. " & DocumentNumber
+                        txtDescrizione.Text = "rif. bolla n. " & OperationDescription
                         CashCode = "."
                     Else
-                        txtDescrizione.Text = "rif. fattura n. " & DocumentNumber
+                        txtDescrizione.Text = "rif. fattura n. " & OperationDescription
                         CashCode = "_"
                     End If
                 End If
@@ -483,7 +483,7 @@ Namespace Invoicing
 
             Catch ex As Exception
                 ' Any exception stops the remaining steps, so the grid can be left partly filled.
-                QuickMastro.MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Critical, NAME_PROGRAM)
+                QuickMastro.MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Critical, Activation.LicenseChecks.AppName)
             End Try
 
         End Sub

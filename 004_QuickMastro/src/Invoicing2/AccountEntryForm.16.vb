@@ -67,14 +67,14 @@ Partial Friend Class AccountEntryForm
             sx_Replace(Resources2.StringTable.GetString2(529100), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(sCodFisc))
             ' Val returns 0 for text it cannot parse, so an empty or non-numeric box stores 0.
             ' Values are rounded to two decimals, e.g. 12.3456 becomes 12.35.
-            sx_PutDouble(Resources2.StringTable.GetString2(127594), System.Math.Round(Val(Formatting.AmountFormatter.ToNumericText(txtAliqAmm.Text)), 2))
-            sx_PutDouble(Resources2.StringTable.GetString2(127614), System.Math.Round(Val(Formatting.AmountFormatter.ToNumericText(txtAliqInd.Text)), 2))
+            sx_PutDouble(Resources2.StringTable.GetString2(127594), System.Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqAmm.Text)), 2))
+            sx_PutDouble(Resources2.StringTable.GetString2(127614), System.Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqInd.Text)), 2))
             sx_Replace(Resources2.StringTable.GetString2(131136), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtCEE_DARE_COD.Text))
             sx_Replace(Resources2.StringTable.GetString2(131148), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtCEE_AVERE_COD.Text))
             sx_Replace(Resources2.StringTable.GetString2(254324), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtCEE_DARE_COD_ABB.Text))
             sx_Replace(Resources2.StringTable.GetString2(254346), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtCEE_AVERE_COD_ABB.Text))
             sx_Replace(Resources2.StringTable.GetString2(44948), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtCodFondo.Text))
-            sx_PutDouble(Resources2.StringTable.GetString2(132046), System.Math.Round(Val(Formatting.AmountFormatter.ToNumericText(txtAliqIndetraibile.Text)), 2))
+            sx_PutDouble(Resources2.StringTable.GetString2(132046), System.Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqIndetraibile.Text)), 2))
             sx_Replace(Resources2.StringTable.GetString2(132070), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtCodSDS.Text))
 
 

@@ -137,16 +137,16 @@ startdup:
         Call sx_Replace("do", 1024, ToDefaultBytes(cDatap))
 
         ' Str reserves a leading sign position, so 12.3456 is stored as " 12.35".
-        Call sx_Replace("Aliq", 1024, ToDefaultBytes(Str(Round(Val(Formatting.AmountFormatter.NormalizeNumber(txtAliqAmm.Text)), 2))))
+        Call sx_Replace("Aliq", 1024, ToDefaultBytes(Str(Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqAmm.Text)), 2))))
 
-        Call sx_Replace("AliInd", 1024, ToDefaultBytes(Str(Round(Val(Formatting.AmountFormatter.NormalizeNumber(txtAliqInd.Text)), 2))))
+        Call sx_Replace("AliInd", 1024, ToDefaultBytes(Str(Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqInd.Text)), 2))))
 
         Call sx_Replace("CEE_DARE_COD", 1024, ToDefaultBytes(txtCEE_DARE_COD.Text))
         Call sx_Replace("CEE_AVERE_COD", 1024, ToDefaultBytes(txtCEE_AVERE_COD.Text))
         Call sx_Replace("CEE_DARE_COD_ABB", 1024, ToDefaultBytes(txtCEE_DARE_COD_ABB.Text))
         Call sx_Replace("CEE_AVERE_COD_ABB", 1024, ToDefaultBytes(txtCEE_AVERE_COD_ABB.Text))
 
-        Call sx_Replace("AliInde", 1024, ToDefaultBytes(Str(Round(Val(Formatting.AmountFormatter.NormalizeNumber(txtAliqIndetraibile.Text)), 2))))
+        Call sx_Replace("AliInde", 1024, ToDefaultBytes(Str(Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqIndetraibile.Text)), 2))))
 
         Call sx_Replace("CodSDS", 1024, ToDefaultBytes(txtCodSDS.Text))
 

@@ -311,9 +311,9 @@ Partial Friend Class InvoiceSettingsForm
 
         ' Val only accepts a period as decimal separator, so the text is normalized first.
         ' Math.Round rounds halves to even, so 0.125 is stored as 0.12.
-        Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(77902), Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimal(txtAliqRifRitenuta.Text)), 2))
-        Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(77926), Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimal(txtAliqRifContrib.Text)), 2))
-        Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(77950), Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimal(txtAliqRifRivalsa.Text)), 2))
+        Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(77902), Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRifRitenuta.Text)), 2))
+        Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(77926), Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRifContrib.Text)), 2))
+        Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(77950), Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRifRivalsa.Text)), 2))
 
         Dim NumDDT As String = Val(DeliveryNoteCountTextBox.Text).ToString(Resources2.StringTable.GetString2(894))
         Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(77072), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(NumDDT))
