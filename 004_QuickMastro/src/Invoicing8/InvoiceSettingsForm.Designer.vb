@@ -21,5 +21,11 @@ Namespace Invoicing8
     Private _exportText As Object
     Private _sourceText As String
     Private _printerIndex As Short
+
+    ''' <summary>The designer layout is lost; the declared controls are built and placed by FormLayoutBuilder.</summary>
+    Private Sub InitializeComponent()
+        _components = New System.ComponentModel.Container()
+        FormLayoutBuilder.Build(Me)
+    End Sub
 End Class
 End Namespace

@@ -1,0 +1,83 @@
+Imports System.Reflection
+Imports System.Runtime.CompilerServices
+
+Namespace Invoicing8
+''' <summary>
+''' Builds the controls of a form whose designer layout (InitializeComponent) was lost: every
+''' declared control field that is still Nothing is created (WithEvents ones through their property,
+''' so the Handles clauses are wired), status labels go into the status strip, tab pages into the
+''' tab control, and the other controls into the next container declared after them (the order the
+''' upgraded designers declare them in), laid out in rows. What is left goes on the form, which
+''' scrolls.
+''' </summary>
+Friend Module FormLayoutBuilder
+    Public Sub Build(form As Form)
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+        Dim made As New List(Of Object)
+        For Each f As FieldInfo In form.GetType().GetFields(flags Or BindingFlags.DeclaredOnly)
+            Dim t As Type = f.FieldType
+            If t.IsAbstract OrElse GetType(Form).IsAssignableFrom(t) OrElse f.GetValue(form) IsNot Nothing Then Continue For
+            If Not (GetType(Control).IsAssignableFrom(t) OrElse GetType(ToolStripItem).IsAssignableFrom(t) OrElse t Is GetType(ToolTip)) Then Continue For
+            Dim item As Object = Activator.CreateInstance(t)
+            Dim viaProperty As AccessedThroughPropertyAttribute = f.GetCustomAttribute(Of AccessedThroughPropertyAttribute)()
+            If viaProperty IsNot Nothing Then
+                form.GetType().GetProperty(viaProperty.PropertyName, flags).SetValue(form, item)
+            Else
+                f.SetValue(form, item)
+            End If
+            If TypeOf item Is Control Then CType(item, Control).Name = If(viaProperty IsNot Nothing, viaProperty.PropertyName, f.Name)
+            made.Add(item)
+        Next
+        Dim strip As StatusStrip = made.OfType(Of StatusStrip)().FirstOrDefault()
+        Dim tabs As TabControl = made.OfType(Of TabControl)().FirstOrDefault()
+        Dim pending As New List(Of Control)
+        For Each item As Object In made
+            If TypeOf item Is ToolStripItem Then
+                If strip IsNot Nothing Then strip.Items.Add(CType(item, ToolStripItem))
+            ElseIf TypeOf item Is TabPage Then
+                If tabs IsNot Nothing Then tabs.TabPages.Add(CType(item, TabPage)) Else pending.Add(CType(item, Control))
+            ElseIf TypeOf item Is StatusStrip OrElse TypeOf item Is TabControl Then
+                ' the first of each is placed below; a second copy declared under another name stays off the form
+            ElseIf TypeOf item Is Control Then
+                Dim c As Control = CType(item, Control)
+                If (TypeOf c Is GroupBox OrElse TypeOf c Is Panel) AndAlso pending.Count > 0 Then
+                    Arrange(c, pending)
+                    pending.Clear()
+                End If
+                pending.Add(c)
+            End If
+        Next
+        form.SuspendLayout()
+        form.AutoScroll = True
+        If form.ClientSize.Width < 800 Then form.ClientSize = New Size(800, 600)
+        If tabs IsNot Nothing Then
+            tabs.Dock = DockStyle.Fill
+            If tabs.TabPages.Count > 0 Then Arrange(tabs.TabPages(0), pending) Else Arrange(form, pending)
+            form.Controls.Add(tabs)
+        Else
+            Arrange(form, pending)
+        End If
+        If strip IsNot Nothing Then form.Controls.Add(strip)
+        form.ResumeLayout(False)
+    End Sub
+
+    ''' <summary>Places the controls in rows inside the container, which grows to hold them.</summary>
+    Private Sub Arrange(container As Control, children As List(Of Control))
+        Dim x As Integer = 8, y As Integer = 20, rowHeight As Integer = 0
+        Dim width As Integer = Math.Max(container.Width, 760)
+        For Each c As Control In children
+            If TypeOf c Is Label AndAlso c.Text = "" Then c.Text = c.Name
+            If (TypeOf c Is ButtonBase) AndAlso c.Text = "" Then c.Text = c.Name
+            If TypeOf c Is GroupBox AndAlso c.Text = "" Then c.Text = c.Name
+            If x + c.Width > width - 8 AndAlso x > 8 Then
+                x = 8 : y += rowHeight + 6 : rowHeight = 0
+            End If
+            c.Location = New Point(x, y)
+            container.Controls.Add(c)
+            x += c.Width + 6
+            rowHeight = Math.Max(rowHeight, c.Height)
+        Next
+        If Not TypeOf container Is Form AndAlso Not TypeOf container Is TabPage Then container.Size = New Size(width, y + rowHeight + 10)
+    End Sub
+End Module
+End Namespace
