@@ -294,7 +294,7 @@ Partial Friend Class AccountEntryForm
 		Dim area As Rectangle
 		Dim mapHeight, mapWidth As Integer
 		Dim browser As QuickMastro.frm_ShowWebBrowser
-		area = ControlTheming.AppUtilities.GetFormArea(Me, 0, 0, True)
+		area = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 		mapHeight = area.Height - 30
 		mapWidth = area.Width - 10
 		browser = New QuickMastro.frm_ShowWebBrowser()
@@ -367,7 +367,7 @@ Partial Friend Class AccountEntryForm
 			If IsNewEntry Then
 				ExportInvoiceToLedger()
 				ResetForm()
-				PrepareNewEntry("")
+				PrepareNewAccount("")
 				txtDescriConto.Focus()
 			Else
 				SaveJournalEntries()
@@ -392,7 +392,7 @@ Partial Friend Class AccountEntryForm
 		If code = "" Or Not (Len(code) = 7) Then
 			QuickMastro.MsgBoxOverrides.MsgBox(GetString2(264014), MsgBoxStyle.Information, GetString2(1720))
 		Else
-			CopyFromCode()
+			CopyFromAccount()
 		End If
 	End Sub
 

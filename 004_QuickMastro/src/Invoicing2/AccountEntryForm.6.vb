@@ -210,32 +210,32 @@ Namespace Invoicing2
                             If SubjectType <> Resources2.StringTable.GetString2(330) And
                                 SubjectType <> Resources2.StringTable.GetString2(58) Then
 
-                                HideTab(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(648786)))
-                                ShowTab(Me.SSTab.TabPages.Item(
+                                HideTabPage(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(648786)))
+                                ShowTabPage(Me.SSTab.TabPages.Item(
                                                     Resources2.StringTable.GetString2(640780)))
-                                HideTab(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(641800)))
-                                HideTab(Me.SSTab.TabPages.Item(
+                                HideTabPage(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(641800)))
+                                HideTabPage(Me.SSTab.TabPages.Item(
                                                  Resources2.StringTable.GetString2(643278)))
-                                HideTab(Me.SSTab.TabPages.Item(
+                                HideTabPage(Me.SSTab.TabPages.Item(
                                                  Resources2.StringTable.GetString2(644208)))
-                                HideTab(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(644424)))
-                                HideTab(Me.SSTab.TabPages.Item(
+                                HideTabPage(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(644424)))
+                                HideTabPage(Me.SSTab.TabPages.Item(
                                                  Resources2.StringTable.GetString2(645096)))
 
                             Else
 
-                                ShowTab(Me.SSTab.TabPages.Item(
+                                ShowTabPage(Me.SSTab.TabPages.Item(
                                                Resources2.StringTable.GetString2(648786)))
-                                ShowTab(Me.SSTab.TabPages.Item(
+                                ShowTabPage(Me.SSTab.TabPages.Item(
                                                     Resources2.StringTable.GetString2(640780)))
-                                ShowTab(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(641800)))
-                                ShowTab(Me.SSTab.TabPages.Item(
+                                ShowTabPage(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(641800)))
+                                ShowTabPage(Me.SSTab.TabPages.Item(
                                                     Resources2.StringTable.GetString2(643278)))
-                                ShowTab(Me.SSTab.TabPages.Item(
+                                ShowTabPage(Me.SSTab.TabPages.Item(
                                                     Resources2.StringTable.GetString2(644208)))
-                                ShowTab(Me.SSTab.TabPages.Item(
+                                ShowTabPage(Me.SSTab.TabPages.Item(
                                                     Resources2.StringTable.GetString2(644424)))
-                                ShowTab(Me.SSTab.TabPages.Item(
+                                ShowTabPage(Me.SSTab.TabPages.Item(
                                                     Resources2.StringTable.GetString2(645096)))
                             End If
 
@@ -256,10 +256,10 @@ Namespace Invoicing2
                                 txtCoAbbiMain.Text = Resources2.StringTable.GetString2(
                                     2625)
 
-                                HideTab(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(641800)))
-                                HideTab(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(644208)))
-                                HideTab(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(644424)))
-                                HideTab(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(645096)))
+                                HideTabPage(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(641800)))
+                                HideTabPage(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(644208)))
+                                HideTabPage(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(644424)))
+                                HideTabPage(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(645096)))
 
                                 If IsDuplicateFound = True Then
                                     Me.txtContoAbbi.Visible = False
@@ -277,30 +277,30 @@ Namespace Invoicing2
                                 Me.txtContoAbbi.Text = Resources2.StringTable.GetString2(2625)
                                 Me.txtDescriAbbi.Text = Resources2.StringTable.GetString2(2625)
 
-                                ShowTab(Me.SSTab.TabPages.Item(
+                                ShowTabPage(Me.SSTab.TabPages.Item(
                                                     Resources2.StringTable.GetString2(648786)))
-                                ShowTab(Me.SSTab.TabPages.Item(
+                                ShowTabPage(Me.SSTab.TabPages.Item(
                                                     Resources2.StringTable.GetString2(640780)))
 
-                                ShowTab(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(641800)))
-                                ShowTab(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(644208)))
-                                ShowTab(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(644424)))
-                                ShowTab(Me.SSTab.TabPages.Item(
+                                ShowTabPage(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(641800)))
+                                ShowTabPage(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(644208)))
+                                ShowTabPage(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(644424)))
+                                ShowTabPage(Me.SSTab.TabPages.Item(
                                                     Resources2.StringTable.GetString2(645096)))
 
-                                HideTab(Me.SSTab.TabPages.Item(
+                                HideTabPage(Me.SSTab.TabPages.Item(
                                                  Resources2.StringTable.GetString2(643278)))
                             End If
                         Else
 
-                            HideTab(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(648786)))
-                            ShowTab(Me.SSTab.TabPages.Item(
+                            HideTabPage(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(648786)))
+                            ShowTabPage(Me.SSTab.TabPages.Item(
                                                 Resources2.StringTable.GetString2(640780)))
-                            HideTab(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(641800)))
-                            HideTab(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(644208)))
-                            HideTab(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(644424)))
-                            HideTab(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(645096)))
-                            HideTab(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(643278)))
+                            HideTabPage(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(641800)))
+                            HideTabPage(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(644208)))
+                            HideTabPage(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(644424)))
+                            HideTabPage(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(645096)))
+                            HideTabPage(Me.SSTab.TabPages.Item(Resources2.StringTable.GetString2(643278)))
                         End If
                     End If
 
@@ -571,9 +571,9 @@ Namespace Invoicing2
                 ' needs at least 101 elements.
                 Do
 
-                    _addressCodes(i) = Resources2.StringTable.GetString2(314)
+                    ArFieldsConti(i) = Resources2.StringTable.GetString2(314)
                     _recipientCodes(i) = Resources2.StringTable.GetString2(314)
-                    _regionCodes(i) = Resources2.StringTable.GetString2(314)
+                    ArFieldsMastriAbbr(i) = Resources2.StringTable.GetString2(314)
                     _attachmentPaths(i) = Resources2.StringTable.GetString2(314)
 
                     i = i + 1
@@ -606,9 +606,9 @@ Namespace Invoicing2
                         ' trimmed, then the type, separated by single spaces.
                         Me.cmbMastroDuplicazione.Items.Add(codice & Space(1) & Trim(
                                                                Mid(des & Space(30), 1, 30)) & Space(1) & gruppo_)
-                        _addressCodes(i) = via_
+                        ArFieldsConti(i) = via_
                         _recipientCodes(i) = comune_
-                        _regionCodes(i) = regione_
+                        ArFieldsMastriAbbr(i) = regione_
                         _attachmentPaths(i) = stato_
                         _fiscalCodeList(i) = codice
                         i = i + 1

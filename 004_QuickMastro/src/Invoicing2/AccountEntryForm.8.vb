@@ -490,9 +490,9 @@ startdup:
                     ' the CEE codes of the first account are kept for the mirror.
                     For jjj = 0 To 100
                         If Mid(cMastroDup + Space(3), 1, 3) = _fiscalCodeList(jjj) Then
-                            txtCEE_DARE_COD.Text = _ceeDebitCodes(jjj)
+                            txtCEE_DARE_COD.Text = ArFieldsConti(jjj)
                             txtCEE_AVERE_COD.Text = _recipientCodes(jjj)
-                            txtCEE_DARE_COD_ABB.Text = _ceeDebitAbbrevCodes(jjj)
+                            txtCEE_DARE_COD_ABB.Text = ArFieldsMastriAbbr(jjj)
                             txtCEE_AVERE_COD_ABB.Text = _attachmentPaths(jjj)
                             Exit For
                         End If

@@ -109,7 +109,7 @@ Partial Friend Class AccountEntryForm
     Private Sub OnFormPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles FrameAnagrafica.Paint
 
     End Sub
-    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles mskGruppo.TextChanged
+    Private Sub OnGroupTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mskGruppo.TextChanged
 
     End Sub
     Private Sub SelectDareWithAbbreviation(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDare_CEE_ABB.Click

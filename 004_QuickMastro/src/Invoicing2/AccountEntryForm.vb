@@ -101,5 +101,11 @@ Partial Friend Class AccountEntryForm
     Private Shared Sub Sleep(ByVal p0 As Integer)
     End Sub
 
+
+    ''' <summary>The designer layout is lost; the declared controls are built and placed by FormLayoutBuilder.</summary>
+    Private Sub InitializeComponent()
+        _components = New System.ComponentModel.Container()
+        Invoicing8.FormLayoutBuilder.Build(Me)
+    End Sub
 End Class
 End Namespace
