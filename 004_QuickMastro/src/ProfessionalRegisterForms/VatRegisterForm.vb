@@ -62,7 +62,7 @@ Partial Friend Class VatRegisterForm
 		InitializeComponent()
 		_isBusy = False
 		ResizeToScreen()
-		AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+		AppUtilities.FC_AutoForeColorsubControls(Me, Nothing, Nothing)
 		AppHelpers.StyleStatusBar(StatusBar1)
 		' These amount columns are typed as Decimal with a comma separator from the start.
 		' BuildRegister sets the same types again before any export.
@@ -171,7 +171,7 @@ Partial Friend Class VatRegisterForm
 		Dim filterStart, reportKey, filterTo, filterFrom, cityName, postCode, companyAddress, taxCode, vatNumber, companyName As String
 		Dim passCount As Short = 0
 
-		If LicenseChecks.CheckLicense(StringTable.GetString2(671436), False) Then
+		If LicenseChecks.IsFieldEditable(StringTable.GetString2(671436), False) Then
 			Dim loadedCount As Short
 			Dim rowLimit, pagesBefore, docNumber As Integer
 			Dim tmpRowCount As Short
@@ -299,7 +299,7 @@ Partial Friend Class VatRegisterForm
 						flexINCPG.set_TextMatrix(rowIndex, 12, flexINCPG.get_TextMatrix(rowIndex, 8))
 						flexINCPG.set_TextMatrix(rowIndex, 8, StringTable.GetString2(480))
 					Next
-					LedgerOperations.MergeLedgerRows(flexINCPG, CStr(_clientKey), _periodDate, _extendedLayout, _isBusy, _includeCancelled, _includeSummary, _showPercent, TIPO_GRUPPO, _isFinalPeriod)
+					LedgerOperations.LoadStatementGrid(flexINCPG, CStr(_clientKey), _periodDate, _extendedLayout, _isBusy, _includeCancelled, _includeSummary, _showPercent, TIPO_GRUPPO, _isFinalPeriod)
 				End If
 
 				With flexINCPG
@@ -1092,7 +1092,7 @@ Partial Friend Class VatRegisterForm
 				docType = StringTable.GetString2(45662)
 				extraText = StringTable.GetString2(480)
 
-				RecordLoader.ReadRegisterRecord(docDate, regDate, partyName, amount, signCode, docNumber, includeFlag, startDate, endDate, recordType, accountCode, refText, docType, extraText)
+				RecordLoader.MX_Estrai_Dati_Riga_Zero(docDate, regDate, partyName, amount, signCode, docNumber, includeFlag, startDate, endDate, recordType, accountCode, refText, docType, extraText)
 
 				partyName = Trim(partyName)
 				refText = Trim(refText)
@@ -1321,7 +1321,7 @@ Partial Friend Class VatRegisterForm
 
 
 	Private Sub cmdXLS_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdXLS.Click
-		If LicenseChecks.CheckLicense(StringTable.GetString2(671436), False) Then
+		If LicenseChecks.IsFieldEditable(StringTable.GetString2(671436), False) Then
 			Dim w_Color_Foreground As Integer
 			Dim w_Color_Background As Integer
 
