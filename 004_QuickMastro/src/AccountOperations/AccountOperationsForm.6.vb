@@ -118,7 +118,7 @@ Partial Friend Class AccountOperationsForm
             End If
 
             If _flagSix Then
-                .HeaderTextValue(12, "COMM.AZI" ' <-- colonna da cui prendo la nota fissa per la riga)
+                .HeaderTextValue(12, "COMM.AZI") ' <-- colonna da cui prendo la nota fissa per la riga
                 .ColHidden(12) = False
             Else
                 .ColHidden(12) = True
