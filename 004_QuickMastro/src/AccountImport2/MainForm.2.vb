@@ -204,7 +204,7 @@ CmdFileError:
     End Sub
 
     Private Sub ConfirmSelection(eventSender As Object, eventArgs As EventArgs) Handles cmdRegistra.Click
-        If Activation.LicenseChecks.AskConfirm(Resources2.StringTable.GetString2(561048), False) Then
+        If Activation.LicenseChecks.AskConfirmation(Resources2.StringTable.GetString2(561048), False) Then
             Dim NumeroMastro As Integer = 0
             If comboMastro.SelectedIndex >= 0 Then
                 ' Val reads only leading digits, so a non-numeric start gives 0 and the selection

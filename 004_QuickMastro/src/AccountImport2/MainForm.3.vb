@@ -250,7 +250,7 @@ Namespace AccountImport2
             Dim doUpdate As Boolean
             Dim isNew As Boolean
 
-            ' The loop later selects BatchRunner.OrderedPagePosition and TertiaryPosition, so
+            ' The loop later selects BatchRunner.ThirdCursor2 and TertiaryPosition, so
             ' these calls must follow sx_CloseAll and the index rebuild.
             Call sx_CloseAll()
             Call RebuildIndexFiles()
@@ -327,25 +327,25 @@ Namespace AccountImport2
                     ' SelectedIndex - 1 is the grid column; index 0 gives -1 and leaves the field
                     ' at its default.
                     columnIndex = Val(CStr(GetFieldComboBoxes()(0).SelectedIndex)) - 1
-                    If columnIndex >= 0 Then documentNumber = AppHelpers.CleanField(.TextMatrix(gridRow, columnIndex))
+                    If columnIndex >= 0 Then documentNumber = AppHelpers.SanitizeUpperText(.TextMatrix(gridRow, columnIndex))
                     columnIndex = Val(CStr(GetFieldComboBoxes()(1).SelectedIndex)) - 1
                     ' The second document column, when mapped, is appended after a separator. With
                     ' only this column mapped, the number starts with the separator.
-                    If columnIndex >= 0 Then documentNumber = documentNumber & GetString2(480) & AppHelpers.CleanField(.TextMatrix(gridRow, columnIndex))
+                    If columnIndex >= 0 Then documentNumber = documentNumber & GetString2(480) & AppHelpers.SanitizeUpperText(.TextMatrix(gridRow, columnIndex))
                     columnIndex = Val(CStr(GetFieldComboBoxes()(2).SelectedIndex)) - 1
-                    If columnIndex >= 0 Then orderNumber = AppHelpers.CleanField(.TextMatrix(gridRow, columnIndex))
+                    If columnIndex >= 0 Then orderNumber = AppHelpers.SanitizeUpperText(.TextMatrix(gridRow, columnIndex))
                     columnIndex = Val(CStr(GetFieldComboBoxes()(3).SelectedIndex)) - 1
-                    If columnIndex >= 0 Then entryNumber = AppHelpers.CleanField(.TextMatrix(gridRow, columnIndex))
+                    If columnIndex >= 0 Then entryNumber = AppHelpers.SanitizeUpperText(.TextMatrix(gridRow, columnIndex))
                     columnIndex = Val(CStr(GetFieldComboBoxes()(4).SelectedIndex)) - 1
-                    If columnIndex >= 0 Then ddtDate = AppHelpers.CleanField(.TextMatrix(gridRow, columnIndex))
+                    If columnIndex >= 0 Then ddtDate = AppHelpers.SanitizeUpperText(.TextMatrix(gridRow, columnIndex))
                     columnIndex = Val(CStr(GetFieldComboBoxes()(5).SelectedIndex)) - 1
-                    If columnIndex >= 0 Then ddtNumber = AppHelpers.CleanField(.TextMatrix(gridRow, columnIndex))
+                    If columnIndex >= 0 Then ddtNumber = AppHelpers.SanitizeUpperText(.TextMatrix(gridRow, columnIndex))
                     columnIndex = Val(CStr(GetFieldComboBoxes()(6).SelectedIndex)) - 1
-                    If columnIndex >= 0 Then ddtType = AppHelpers.CleanField(UCase(.TextMatrix(gridRow, columnIndex)))
+                    If columnIndex >= 0 Then ddtType = AppHelpers.SanitizeUpperText(UCase(.TextMatrix(gridRow, columnIndex)))
                     columnIndex = Val(CStr(GetFieldComboBoxes()(7).SelectedIndex)) - 1
-                    If columnIndex >= 0 Then vatRegister = AppHelpers.CleanField(.TextMatrix(gridRow, columnIndex))
+                    If columnIndex >= 0 Then vatRegister = AppHelpers.SanitizeUpperText(.TextMatrix(gridRow, columnIndex))
                     columnIndex = Val(CStr(GetFieldComboBoxes()(8).SelectedIndex)) - 1
-                    If columnIndex >= 0 Then vatCode = AppHelpers.NormalizeCode(AppHelpers.CleanField(.TextMatrix(gridRow, columnIndex)))
+                    If columnIndex >= 0 Then vatCode = AppHelpers.NormalizeCode(AppHelpers.SanitizeUpperText(.TextMatrix(gridRow, columnIndex)))
                     columnIndex = Val(CStr(GetFieldComboBoxes()(9).SelectedIndex)) - 1
                     If columnIndex >= 0 Then countryCode = .TextMatrix(gridRow, columnIndex)
                     columnIndex = Val(CStr(GetFieldComboBoxes()(10).SelectedIndex)) - 1
@@ -363,9 +363,9 @@ Namespace AccountImport2
                     columnIndex = Val(CStr(GetFieldComboBoxes()(12).SelectedIndex)) - 1
                     If columnIndex >= 0 Then accountCode = .TextMatrix(gridRow, columnIndex)
                     columnIndex = Val(CStr(GetFieldComboBoxes()(13).SelectedIndex)) - 1
-                    If columnIndex >= 0 Then masterCode = AppHelpers.CleanField(.TextMatrix(gridRow, columnIndex))
+                    If columnIndex >= 0 Then masterCode = AppHelpers.SanitizeUpperText(.TextMatrix(gridRow, columnIndex))
                     columnIndex = Val(CStr(GetFieldComboBoxes()(14).SelectedIndex)) - 1
-                    If columnIndex >= 0 Then registrationType = AppHelpers.CleanField(.TextMatrix(gridRow, columnIndex))
+                    If columnIndex >= 0 Then registrationType = AppHelpers.SanitizeUpperText(.TextMatrix(gridRow, columnIndex))
                     columnIndex = Val(CStr(GetFieldComboBoxes()(15).SelectedIndex)) - 1
                     If columnIndex >= 0 Then bankProvince = .TextMatrix(gridRow, columnIndex)
                     columnIndex = Val(CStr(GetFieldComboBoxes()(16).SelectedIndex)) - 1
@@ -381,19 +381,19 @@ Namespace AccountImport2
                     columnIndex = Val(CStr(GetFieldComboBoxes()(21).SelectedIndex)) - 1
                     If columnIndex >= 0 Then bankAbi = .TextMatrix(gridRow, columnIndex)
                     columnIndex = Val(CStr(GetFieldComboBoxes()(22).SelectedIndex)) - 1
-                    If columnIndex >= 0 Then currencyValue = AppHelpers.CleanField(.TextMatrix(gridRow, columnIndex))
+                    If columnIndex >= 0 Then currencyValue = AppHelpers.SanitizeUpperText(.TextMatrix(gridRow, columnIndex))
                     columnIndex = Val(CStr(GetFieldComboBoxes()(23).SelectedIndex)) - 1
                     If columnIndex >= 0 Then supplierCode = .TextMatrix(gridRow, columnIndex)
                     columnIndex = Val(CStr(GetFieldComboBoxes()(24).SelectedIndex)) - 1
-                    If columnIndex >= 0 Then taxCode = AppHelpers.NormalizeCode(AppHelpers.CleanField(.TextMatrix(gridRow, columnIndex)))
+                    If columnIndex >= 0 Then taxCode = AppHelpers.NormalizeCode(AppHelpers.SanitizeUpperText(.TextMatrix(gridRow, columnIndex)))
                     columnIndex = Val(CStr(GetFieldComboBoxes()(25).SelectedIndex)) - 1
-                    If columnIndex >= 0 Then vatData = AppHelpers.CleanField(.TextMatrix(gridRow, columnIndex))
+                    If columnIndex >= 0 Then vatData = AppHelpers.SanitizeUpperText(.TextMatrix(gridRow, columnIndex))
                     columnIndex = Val(CStr(GetFieldComboBoxes()(26).SelectedIndex)) - 1
-                    If columnIndex >= 0 Then jobCode = AppHelpers.CleanField(.TextMatrix(gridRow, columnIndex))
+                    If columnIndex >= 0 Then jobCode = AppHelpers.SanitizeUpperText(.TextMatrix(gridRow, columnIndex))
                     columnIndex = Val(CStr(GetFieldComboBoxes()(27).SelectedIndex)) - 1
                     ' sectionalKey is not reset per row. When mapped, every row overwrites it;
                     ' when unmapped, it stays unset and pads to three spaces below.
-                    If columnIndex >= 0 Then sectionalKey = AppHelpers.CleanField(.TextMatrix(gridRow, columnIndex))
+                    If columnIndex >= 0 Then sectionalKey = AppHelpers.SanitizeUpperText(.TextMatrix(gridRow, columnIndex))
 
                 End With
 
@@ -448,7 +448,7 @@ Namespace AccountImport2
                     ' Controllo se esiste già un movimento con questo numero di documento
                     doUpdate = False
 
-                    sx_Select(BatchRunner.OrderedPagePosition)
+                    sx_Select(BatchRunner.ThirdCursor2)
                     sx_SetOrder(sx_TagArea(GetString2(61350)))
 
                     Dim found As Boolean
@@ -680,7 +680,7 @@ Namespace AccountImport2
 
                             entriesCount = entriesCount + 1
 
-                            Call sx_Select(BatchRunner.OrderedPagePosition)
+                            Call sx_Select(BatchRunner.ThirdCursor2)
                             Call sx_SetOrder(sx_TagArea(GetString2(30350)))
 
                             ' Cerco se esiste un progressivo già memorizzato

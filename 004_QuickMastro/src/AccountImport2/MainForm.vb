@@ -21,6 +21,17 @@ Partial Friend Class MainForm
 
     Private _dataFilePath As String
 
+    ' The designer and the field code reach the field combo array and the open dialog through these.
+    Private Function GetFieldComboBoxes() As Microsoft.VisualBasic.Compatibility.VB6.ComboBoxArray
+        Return cmbField
+    End Function
+    Private Sub SetFieldComboBoxes(value As Microsoft.VisualBasic.Compatibility.VB6.ComboBoxArray)
+        cmbField = value
+    End Sub
+    Private Sub SetCommonDialogOpen(value As System.Windows.Forms.OpenFileDialog)
+        CommonDialogOpen = value
+    End Sub
+
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal Disposing As Boolean)

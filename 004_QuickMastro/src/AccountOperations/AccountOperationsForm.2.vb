@@ -69,7 +69,7 @@ Partial Friend Class AccountOperationsForm
     Private Sub cmdPrint_Click(sender As Object, e As System.EventArgs) Handles cmdPrint.Click
         Dim FlxCloned As UC_FLEXGRID.UC_DataGridView
         ' If the user declines this prompt, nothing is built or printed.
-        If LicenseChecks.multiyesnoMG(StringTable.GetString2(252476), False) = False Then Exit Sub
+        If LicenseChecks.IsFieldEditable(StringTable.GetString2(252476), False) = False Then Exit Sub
         FlxCloned = New UC_FLEXGRID.UC_DataGridView
         ' Printing works on a copy so that the recoloring and footer rows added below never show
         ' on the grid on screen.
@@ -205,7 +205,7 @@ Partial Friend Class AccountOperationsForm
     End Sub
 
     Private Sub OnExportClick(sender As Object, e As System.EventArgs) Handles cmdXLS.Click
-        If LicenseChecks.multiyesnoMG(StringTable.GetString2(252476), False) = False Then Exit Sub
+        If LicenseChecks.IsFieldEditable(StringTable.GetString2(252476), False) = False Then Exit Sub
         Dim SaveFileDialog1 As New SaveFileDialog
         If OpenedFromDetail = True Then
             ' This takes characters 1-2, 4-5 and 7-10 and skips positions 3 and 6. For example,
