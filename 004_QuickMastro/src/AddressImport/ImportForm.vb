@@ -116,7 +116,7 @@ MsgError:
 		 ByVal eventArgs As System.EventArgs) _
 		Handles cmdRegistra.Click
 		' Records are saved only if the access check passes; the form then closes.
-		If Activation.LicenseChecks.CheckAccess(Resources2.StringTable.GetString2(561048), False) = True Then
+		If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(561048), False) = True Then
 			SaveRecords()
 			Me.Close()
 		End If

@@ -254,7 +254,7 @@ Partial Friend Class InvoiceSearchForm
         Me.Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 60
         Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width
         If Me.Width > 1600 Then Me.Width = 1700
-        Dim objRectangle As Rectangle = AppUtilities.CenterForm(Me, 0, 0, True)
+        Dim objRectangle As Rectangle = AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     Private Sub OnActivatedCheckRows(sender As Object, e As EventArgs) Handles MyBase.Activated

@@ -402,7 +402,7 @@ Namespace AllDueDatesForms
                 li_TestoScad = 0
                 ' The registration date must fall inside the From/To range, inclusive at both
                 ' ends. Records outside it are excluded at 407.
-                If AppHelpers.ToDate(ls_DateReg, False) >= AppHelpers.ToDate(DateFromText, False) And AppHelpers.ToDate(ls_DateReg, False) <= AppHelpers.ToDate(DateToText, False) Then li_TestoScad = 1
+                If AppHelpers.ParseDate(ls_DateReg, False) >= AppHelpers.ParseDate(DateFromText, False) And AppHelpers.ParseDate(ls_DateReg, False) <= AppHelpers.ParseDate(DateToText, False) Then li_TestoScad = 1
 
                 ls_Tipo = StringTable.GetString2(480)
                 ' The document number filter is a case-insensitive substring match on the trimmed
@@ -472,7 +472,7 @@ Namespace AllDueDatesForms
                 End If
 
                 ls_descriz = Space(25)
-                Apollo.ApolloAPI.sx_Select(BatchRunner.CausalsArea)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                 ' When the cause is not found, only header records of this type try the second
                 ' table. Other records show an error and are still added with a blank description.
                 If Apollo.ApolloAPI.sx_Seek(ls_Causale) <> 0 Then
@@ -595,10 +595,10 @@ Namespace AllDueDatesForms
                         ' Nine characters from position 8 of the field are read as an amount. The
                         ' same slice is taken at 536.
                         ldt_DateDecorrenza = Mid(ls_DataDecorr, 8, 9)
-                        ld_ImportoBolAlDoc = CDec(Val(AmountFormatter.ToAmountText(ldt_DateDecorrenza)))
+                        ld_ImportoBolAlDoc = CDec(Val(AmountFormatter.DecodeAmountText(ldt_DateDecorrenza)))
                         ls_DateScad = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135150))
                         ldt_DateDecorrenza = Mid(ls_DateScad, 8, 9)
-                        ld_ScadenzeApertoAlDoc = CDec(Val(AmountFormatter.ToAmountText(ldt_DateDecorrenza)))
+                        ld_ScadenzeApertoAlDoc = CDec(Val(AmountFormatter.DecodeAmountText(ldt_DateDecorrenza)))
                         ' The open amount minus the billed amount gives the due amount. For
                         ' example, 1500.00 open and 400.00 billed gives 1100.00.
                         ld_ImportoScad = ld_ScadenzeApertoAlDoc - ld_ImportoBolAlDoc

@@ -380,7 +380,7 @@ Partial Friend Class InvoiceSearchForm
     Private Sub PrintGridReport(sender As Object, e As EventArgs) Handles cmdPrint.Click
 
         ' The whole print runs only when this check returns True.
-        If Activation.LicenseChecks.YN_ABLED(StringTable.GetString2(104054), False) = True Then
+        If Activation.LicenseChecks.IsFieldEditable(StringTable.GetString2(104054), False) = True Then
             Dim Numero, Causale, Nominativo, Indirizzo, Font_DY, Riferimento As String
 
             Dim aLayout As UC_FLEXGRID.UC_DataGridView = New UC_FLEXGRID.UC_DataGridView()

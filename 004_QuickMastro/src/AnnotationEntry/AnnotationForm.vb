@@ -38,7 +38,7 @@ Friend Class AnnotationForm
         Dim checkletto As String
         Dim annoProssimo As String
 
-        AppUtilities.ApplyTheme(Me)
+        AppUtilities.AutoForeColorControls(Me)
         AppHelpers.StyleStatusBar(StatusBar1)
         ' The code is the text of CurrentFile before its first comma, so "ABC,xyz" gives 3 and
         ' "ABC". With no comma, InStr returns 0 and the whole trimmed length is used.

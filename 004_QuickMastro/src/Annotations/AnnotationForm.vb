@@ -81,7 +81,7 @@ Friend Class AnnotationForm
                 BatchRunner.SecondCursor4 = CShort(BatchRunner.TryOpenUniqueFile(gwherestring, "ALIAS_NAME", "DRIVER_NAME"))
                 sx_SetOrder(sx_TagArea("TAG_NAME"))
             Else
-                BatchRunner.OpenDefaultTable("ALIAS_NAME", True)
+                BatchRunner.ProcessSecondQueue("ALIAS_NAME", True)
             End If
 
             sx_GoTop()
@@ -313,7 +313,7 @@ Friend Class AnnotationForm
             BatchRunner.SecondCursor4 = CShort(BatchRunner.TryOpenUniqueFile(gwherestring, "", "DRIVER_NAME"))
             sx_SetOrder(sx_TagArea("TAG_NAME"))
         Else
-            BatchRunner.OpenDefaultTable("", True)
+            BatchRunner.ProcessSecondQueue("", True)
         End If
 
 
@@ -472,7 +472,7 @@ Friend Class AnnotationForm
             BatchRunner.SecondCursor4 = CShort(BatchRunner.TryOpenUniqueFile(gwherestring, "", "DRIVER_NAME"))
             sx_SetOrder(sx_TagArea("TAG_NAME"))
         Else
-            BatchRunner.OpenDefaultTable("", True)
+            BatchRunner.ProcessSecondQueue("", True)
         End If
 
         sx_Select(BatchRunner.SecondCursor4)
@@ -650,7 +650,7 @@ Friend Class AnnotationForm
             BatchRunner.SecondCursor4 = CShort(BatchRunner.TryOpenUniqueFile(gwherestring, "ALIAS_NAME", "DRIVER_NAME"))
             sx_SetOrder(sx_TagArea("TAG_NAME"))
         Else
-            BatchRunner.OpenDefaultTable("ALIAS_NAME", True)
+            BatchRunner.ProcessSecondQueue("ALIAS_NAME", True)
         End If
         ' A new block continues the numbering after the last record's HKey. If the bottom record
         ' has HKey "41", the first saved line gets key 42 and the next one 43. On an empty table
@@ -801,7 +801,7 @@ Friend Class AnnotationForm
                 Dim nVal_3 As Double
                 If Trim(FlexAnnote.TextMatrix(Row, 1)) <> "" Then
                     sVal = FlexAnnote.TextMatrix(Row, 1)
-                    nVal_3 = CDbl(AppHelpers.ParseAmount(sVal))
+                    nVal_3 = CDbl(Formatting.AmountFormatter.ParseAmount(sVal))
                     ' The quantity is rounded to two places and rewritten with Str, whose "."
                     ' separator matches the Val used when saving.
                     FlexAnnote.TextMatrix(Row, 1) = Str(Round(nVal_3, 2)).Trim
@@ -816,12 +816,12 @@ Friend Class AnnotationForm
 
                 If Trim(FlexAnnote.TextMatrix(Row, 1)) <> "" Then
                     sVal = FlexAnnote.TextMatrix(Row, 1)
-                    nPrz_2 = CDbl(AppHelpers.ParseAmount(sVal))
+                    nPrz_2 = CDbl(Formatting.AmountFormatter.ParseAmount(sVal))
                 End If
 
                 If Trim(FlexAnnote.TextMatrix(Row, 3)) <> "" Then
                     sVal = FlexAnnote.TextMatrix(Row, 3)
-                    nQta_1 = CDbl(AppHelpers.ParseAmount(sVal))
+                    nQta_1 = CDbl(Formatting.AmountFormatter.ParseAmount(sVal))
                 End If
                 ' The total is rate times unit amount, rounded to two places: 3 × 2.499 = 7.497,
                 ' shown as 7.5. Str always writes "." as the decimal separator, which is what Val
@@ -833,7 +833,7 @@ Friend Class AnnotationForm
                 FlexAnnote.TextMatrix(Row, 3) = Str(nVal_3).Trim
 
                 sVal = FlexAnnote.TextMatrix(Row, 1)
-                nVal_3 = CDbl(AppHelpers.ParseAmount(sVal))
+                nVal_3 = CDbl(Formatting.AmountFormatter.ParseAmount(sVal))
                 FlexAnnote.TextMatrix(Row, 1) = Str(nVal_3).Trim
 
             End If
@@ -994,15 +994,15 @@ Friend Class AnnotationForm
         Dim sKeyCheck As String
 
         If UseThemeColors Then
-            AppUtilities.LoadResizePic(Me, AppState.PictureId, AppState.ItemCount, False)
+            AppUtilities.PositionForm(Me, AppState.PictureId, AppState.ItemCount, False)
             BackColor = AppState.HeaderColor
             ' For a light header colour (threshold 175), white in the controls is replaced by the
             ' header colour.
-            If AppUtilities.IsLight(AppState.HeaderColor, 175) Then
-                AppUtilities.ReplaceColor(Me, Color.White, AppState.HeaderColor)
+            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+                AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
         Else
-            AppUtilities.LoadResizePic(Me, 0, 0, True)
+            AppUtilities.PositionForm(Me, 0, 0, True)
         End If
 
         ' PopulateAndShow sets RefreshPending and it is cleared here, so the sort and the lookup

@@ -54,7 +54,7 @@ Partial Friend Class BulkMailForm
             For XXX = 0 To ContactIndex - 1
                 xxx2 = Trim(_bccAddresses(XXX))
 
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.EmailTableHandle)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
                 ' A contact whose key is not found, or whose stored address fails validation, is
                 ' skipped with no message.
                 If (Apollo.ApolloAPI.sx_Seek(xxx2) <> 0) Then

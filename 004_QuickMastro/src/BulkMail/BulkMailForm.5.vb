@@ -15,7 +15,7 @@ Partial Friend Class BulkMailForm
 	Inherits System.Windows.Forms.Form
 
 	Private Async Sub SendButtonClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles cmdSend.ClickButtonArea
-		If LicenseChecks.IsFeatureEnabled(StringTable.GetString(1342662), False) Then
+		If LicenseChecks.IsFieldEditable(StringTable.GetString(1342662), False) Then
 			Me._isAttachmentMode = False
 			Me._mailOptions = New ProgressForm
 			' The license must be set before any GemBox object is created in the loop.
@@ -30,7 +30,7 @@ Partial Friend Class BulkMailForm
 				Me.SSTabConfiguraz.SelectTab(0)
 				Me.SSTabConfiguraz.Refresh()
 				Me._storedTextA = StringTable.GetString(770664)
-				If Not (LicenseChecks.IsFeatureEnabled(StringTable.GetString(1342950), False)) Then GoTo Uscita
+				If Not (LicenseChecks.IsFieldEditable(StringTable.GetString(1342950), False)) Then GoTo Uscita
 
 				If Me.BccPending = True Then
 					Me.IsNewMessage = False
@@ -230,7 +230,7 @@ Partial Friend Class BulkMailForm
 						_rowKey = Me._bccAddresses(_recipientIndex)
 						Dim _rowEmail As String
 						_rowEmail = ""
-						sx_Select(BatchRunner.ContactsArea)
+						sx_Select(BatchRunner.ThirdCursor2)
 						' A key that is not found queues nothing and logs nothing. Only rows whose
 						' stored address is not valid are reported below.
 						If sx_Seek(_rowKey) <> 0 Then

@@ -482,7 +482,7 @@ Partial Friend Class ExportForm
                 If (FornitoreCliente = "C" And chkClienti.Checked) Or (FornitoreCliente = "F" And chkFornitori.Checked) Then
 
                     ' From here until the reselect below, field reads come from the lookup area.
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.LookupArea)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
 
                     ' A result of 0 means the key was not found. Code 0000 is never reported here
                     ' and never listed.
@@ -980,7 +980,7 @@ Partial Friend Class ExportForm
                 ' Same filter as the report: only C and F records whose box is checked.
                 If (FornitoreCliente = "C" And chkClienti.CheckState = CheckState.Checked) Or (FornitoreCliente = "F" And chkFornitori.Checked = True) Then
 
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.LookupArea)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
 
 
                     If Apollo.ApolloAPI.sx_Seek(wKeyTipoPar) = 0 Then
@@ -1214,20 +1214,20 @@ ERRORNONPREVISTOesplosione1:
         If ApplyTheme Then
 
             ' La finestra Ë stata invocata dal programma ElencoOperazioniNonCorrispettivi="S"
-            AppUtilities.SetupForm(Me, AppState.WindowStyle, AppState.ItemCount, False)
+            AppUtilities.PositionForm(Me, AppState.WindowStyle, AppState.ItemCount, False)
 
             'COLORAZIONI
             Me.BackColor = AppState.HeaderColor
             ' When IsDarkColor reports the header color as dark at threshold 175, control text
             ' turns white against it.
-            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) = True Then
-                AppUtilities.SetControlsForeColor(Me, Color.White, AppState.HeaderColor)
+            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) = True Then
+                AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
             'Fine Colorazioni
 
         Else
             ' La finestra  stata invocata direttamente
-            AppUtilities.SetupForm(Me, 0, 0, True)
+            AppUtilities.PositionForm(Me, 0, 0, True)
         End If
     End Sub
 End Class

@@ -120,7 +120,7 @@ Partial Class CollectionCodeForm
         If Me.Width > 1000 Then
             Me.Width = 1000
         End If
-        Call AppUtilities.ridimensiona(Me, 0, 0, True)
+        Call AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     Private Sub frmCentriCosto_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -220,7 +220,7 @@ Partial Class CollectionCodeForm
 
                 ' FRetail must be selected again before Skip. Otherwise the loop would advance the
                 ' table used for the description lookup instead of the scanned one.
-                Call sx_Select(BatchRunner.FRetail)
+                Call sx_Select(BatchRunner.TertiaryCursor)
                 Call sx_Skip(1)
             Loop
         End If

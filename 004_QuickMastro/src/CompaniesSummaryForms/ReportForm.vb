@@ -629,7 +629,7 @@ Partial Friend Class ReportForm
         Me.Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 100
         Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width - 50
         If Me.Width > 1600 Then Me.Width = 1600
-        AppUtilities.CenterForm(Me, 0, 0, True)
+        AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click

@@ -321,7 +321,7 @@ Namespace CompanyInfo
                 If e.RowIndex >= .FixedRows And e.ColumnIndex > 0 Then
 
                     If Trim(.TextMatrix(e.RowIndex, e.ColumnIndex)) <> "" Then
-                        xElem = AmountFormatter.Valuta(.TextMatrix(e.RowIndex, e.ColumnIndex))
+                        xElem = AmountTools.AppHelpers.FormatNumber(.TextMatrix(e.RowIndex, e.ColumnIndex))
                         .TextMatrix(e.RowIndex, e.ColumnIndex) = xElem
                     End If
 

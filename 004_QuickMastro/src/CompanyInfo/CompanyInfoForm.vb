@@ -15,7 +15,7 @@ Partial Friend Class CompanyInfoForm
         ' Chiamata richiesta da Progettazione Windows Form.
         InitializeComponent()
         ' Aggiungere le eventuali istruzioni di inizializzazione  dopo la chiamata a InitializeComponent().
-        ControlTheming.AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        ControlTheming.AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
 
         ExitCode = 27
         ' The grid is configured before LoadCompanyData, which may fill it from the file and set

@@ -572,7 +572,7 @@ Inherits System.Windows.Forms.Form
               extraField = ApolloAPI.sx_GetString(StringTable.GetString2(59848))
 
               'controllo dei dati in anagrafica
-              ApolloAPI.sx_Select(BatchRunner.CustomerArea)
+              ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
               If ApolloAPI.sx_Seek(Trim(accountCode)) Then
                 customerField1 = ApolloAPI.sx_GetString(StringTable.GetString2(31582)).Trim() & ApolloAPI.sx_GetString(StringTable.GetString2(31592))
                 customerField2 = ApolloAPI.sx_GetString(StringTable.GetString2(31600))

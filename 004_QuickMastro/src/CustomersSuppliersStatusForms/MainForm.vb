@@ -64,7 +64,7 @@ Friend Class MainForm
         Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width - 10
 
         Dim formBounds As System.Drawing.Rectangle
-        formBounds = AppUtilities.FitFormToScreen(Me, 0, 0, True)
+        formBounds = AppUtilities.PositionForm(Me, 0, 0, True)
 
         ' The column counts set here are provisional; each loader sets its own count before
         ' filling.

@@ -285,7 +285,7 @@ Module ImportModule
                     ArrImporto(i) = 0
                     ArrFlag(i) = StringTable.GetString2(360)
                     If StatoC <> 0 Then
-                        sx_Select(BatchRunner.ThirdPageCursor)
+                        sx_Select(BatchRunner.FourthPassCursor)
                         sx_Go(CInt(RecC))
                         If sx_Eof() <> 0 Then
                             If RecC <> 0 Then
@@ -300,7 +300,7 @@ Module ImportModule
                                     StatoC = 0
                                     RecC = 0
                                     Fase = 5
-                                    sx_Select(BatchRunner.ThirdPageCursor)
+                                    sx_Select(BatchRunner.FourthPassCursor)
                                     sx_Close()
                                 End If
                                 ArrImporto(i) = Importo
@@ -642,7 +642,7 @@ Module ImportModule
                             sx_AppendBlank()
                             nBase = importo - avere
                         Else
-                            sx_Select(BatchRunner.ThirdPageCursor)
+                            sx_Select(BatchRunner.FourthPassCursor)
                             sx_AppendBlank()
                             nBase = avere - importo
                         End If

@@ -358,7 +358,7 @@ Module TransferModule
                         ApolloAPI.sx_Select(ctrComet)
                         If ApolloAPI.sx_Seek(bCODSTUD) Then
                             ApolloAPI.sx_GetRecord(buffer2)
-                            ApolloAPI.sx_Select(BatchRunner.LinkedArea)
+                            ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                             Dim wnew As Boolean = False
                             If wIscai = 2 Then
                                 ApolloAPI.sx_AppendBlank()

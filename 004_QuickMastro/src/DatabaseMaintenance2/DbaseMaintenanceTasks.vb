@@ -128,7 +128,7 @@ Namespace DatabaseMaintenance2
                     aRate(xr) = Mid(aRigaN, 1, 7)
                     ' Val gives 0 for text that does not start with a number, so an unreadable
                     ' amount is written back as 0.
-                    aImpon(xr) = Val(Formatting.AmountFormatter.NormalizeAmountText(Mid(aRigaN, 8, 9)))
+                    aImpon(xr) = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(aRigaN, 8, 9)))
                     aSEGNO1(xr) = Mid(aRigaN, 17, 1)
                     aIva1(xr) = Mid(aRigaN, 18, 14)
                     aIva2(xr) = Mid(aRigaN, 32, 1)

@@ -21,7 +21,7 @@ Friend Class DateSelectionForm
     End Sub
 
     Private Sub cmdOk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOk.Click
-        If Activation.LicenseChecks.CheckPermission("STR_CONFIRM_GO", False) Then
+        If Activation.LicenseChecks.IsFieldEditable("STR_CONFIRM_GO", False) Then
             ExecuteRestore()
         End If
     End Sub

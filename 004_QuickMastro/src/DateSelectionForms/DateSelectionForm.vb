@@ -17,7 +17,7 @@ Partial Friend Class DateSelectionForm
 
 
     Private Sub cmdOk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOk.Click
-        If Activation.LicenseChecks.MakeMessageBoxDialog("Attenzione! Aggiornamento irreversibile. Continuare e aggiornare?", False) Then
+        If Activation.LicenseChecks.IsFieldEditable("Attenzione! Aggiornamento irreversibile. Continuare e aggiornare?", False) Then
             DoIt()
         End If
     End Sub

@@ -46,7 +46,7 @@ Module DatedRecordLoader
             If Mid(Cc2, 1, ln) = X And Mid(Cc2, 1, ln) <> Space(ln) Then
                 Cod = Mid(Cc2, 1, 7)
                 SG = Mid(Cc2, 17, 1)
-                TOT = Math.Round(Val(AmountFormatter.DecodeAmount(Mid(Cc2, 8, 9))), 2)
+                TOT = Math.Round(Val(AmountFormatter.DecodeAmountText(Mid(Cc2, 8, 9))), 2)
                 Nome = dvc
                 conta = 1
             Else
@@ -60,7 +60,7 @@ Module DatedRecordLoader
             If Mid(Cc2, 1, ln) = X Then
                 Cod = Mid(Cc2, 1, 7)
                 SG = Mid(Cc2, 17, 1)
-                TOT = Math.Round(Val(AmountFormatter.DecodeAmount(Mid(Cc2, 8, 9))), 2)
+                TOT = Math.Round(Val(AmountFormatter.DecodeAmountText(Mid(Cc2, 8, 9))), 2)
                 ' Abs is never negative, so any match counts, including a zero amount.
                 If Math.Abs(TOT) >= 0 Then conta = 1
             End If

@@ -217,7 +217,7 @@ Namespace DbfExport
                                 x_Articolo(wb) = Mid(w_Codice, 1, 7)
                                 ' Val returns 0 for text with no leading number, so a blank amount
                                 ' reads as 0.
-                                x_AliIva(wb) = Val(AmountFormatter.CleanNumericText(Mid(w_Codice, 8, 9)))
+                                x_AliIva(wb) = Val(AmountFormatter.DecodeAmountText(Mid(w_Codice, 8, 9)))
                                 x_AliIvaDes(wb) = Mid(w_Codice, 17, 1)
 
                                 If x_AliIvaDes(wb) = StringTable.GetString2(46) Then
@@ -331,12 +331,12 @@ Namespace DbfExport
                         ' in place of the amount for articles that start with the filter.
                         If FiltroCliP <> "" Then
                             If x_Articolo(wb).StartsWith(FiltroCliP) Then
-                                w_descrizione = Mid(Trim(AmountFormatter.FormatTextAmount(StringTable.GetString2(1580), 9)) & Space(9), 1, 9)
+                                w_descrizione = Mid(Trim(AmountFormatter.FormatPaddedValue(StringTable.GetString2(1580), 9)) & Space(9), 1, 9)
                             End If
                         End If
                         If FiltroArtP <> "" Then
                             If x_Articolo(wb).StartsWith(FiltroArtP) Then
-                                w_descrizione = Mid(Trim(AmountFormatter.FormatTextAmount(StringTable.GetString2(1580), 9)) & Space(9), 1, 9)
+                                w_descrizione = Mid(Trim(AmountFormatter.FormatPaddedValue(StringTable.GetString2(1580), 9)) & Space(9), 1, 9)
                             End If
                         End If
 
@@ -576,7 +576,7 @@ Namespace DbfExport
                                 w_Codice = StringTable.GetString2(134930) & Trim(Str(wm))
                                 w_Articolo = Apollo.ApolloAPI.sx_GetString(w_Codice)
                                 x_Articolo(wb) = Mid(w_Articolo, 1, 7)
-                                x_AliIva(wb) = Val(AmountFormatter.CleanNumericText(Mid(w_Articolo, 8, 9)))
+                                x_AliIva(wb) = Val(AmountFormatter.DecodeAmountText(Mid(w_Articolo, 8, 9)))
                                 x_AliIvaDes(wb) = Mid(w_Articolo, 17, 1)
                                 If x_AliIvaDes(wb) = StringTable.GetString2(46) Then
                                     x_AliIvaDes(wb) = StringTable.GetString2(64)

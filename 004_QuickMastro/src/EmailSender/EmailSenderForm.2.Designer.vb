@@ -63,7 +63,7 @@ Partial Class EmailSenderForm
 
     Public Sub New()
         InitializeComponent()
-        AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
         AppHelpers.StyleStatusBar(StatusBarMain)
         _isLoaded = False
         IsToEmailEnabled = True

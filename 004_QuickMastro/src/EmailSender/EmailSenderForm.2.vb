@@ -204,7 +204,7 @@ L0:
                 ' throws.
                 sKey = Trim(RecipientAddresses(i))
 
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.WorkArea)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
 
                 If Apollo.ApolloAPI.sx_Seek(sKey) Then
 

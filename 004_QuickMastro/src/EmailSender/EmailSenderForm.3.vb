@@ -374,7 +374,7 @@ Partial Friend Class EmailSenderForm
 
 		oScad = New QuickMastro.Mod_VARIE_ETS.clsScadenzario
 		' Only the current record of the clients table is read, so at most one entry is added.
-		Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ClientsTable)
+		Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
 		'Prendo l'intera ragione sociale
 		Dim strRagioneSociale As String = CStr(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(104746))).Trim
 		oScad.strEmail = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(131230)).Trim

@@ -196,7 +196,7 @@ Partial Friend Class EmailSenderForm
         Dim SecondoNome As String = ""
 
         ' The customer area must be selected before the seek, so that c is looked up in that area.
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.CustomerArea)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
         If Apollo.ApolloAPI.sx_Seek(c) <> 0 Then 'ANAG
             RaSoCliFor = Trim(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(104746)))
             Category = Trim(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(132184)))

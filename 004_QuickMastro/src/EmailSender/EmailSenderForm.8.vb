@@ -50,7 +50,7 @@ Partial Friend Class EmailSenderForm
             _currentRecipient = vbCrLf & "Non sono stati trovati destinatari nel database." & vbCrLf & "Controllare la selezione dei dati effettuata nella combo 'Seleziona Tabella'."
 
             ' When this feature is not enabled, the click does nothing and shows no message.
-            If LicenseChecks.IsFeatureEnabled(StringTable.GetString2(1342950), False) Then
+            If LicenseChecks.IsFieldEditable(StringTable.GetString2(1342950), False) Then
 
                 If IsMultipleSend Then
                     IsToEmailEnabled = False
@@ -253,7 +253,7 @@ Partial Friend Class EmailSenderForm
                         ' in RecipientAddresses(RowIndex) have the code of the anagraphic table (customer, supplier...)
                         RecipientId = RecipientAddresses(RowIndex)
                         Dim RecipientEmail As String = ""
-                        sx_Select(BatchRunner.WorkArea)
+                        sx_Select(BatchRunner.ThirdCursor2)
                         ' A code that sSeek does not find is skipped without a log entry and
                         ' without touching the discarded counter.
                         If sx_Seek(RecipientId) <> 0 Then
@@ -324,7 +324,7 @@ Partial Friend Class EmailSenderForm
                         Dim FallbackToEmail As String = Me.textToEmail.Text.Trim
                         Dim ToText As String = Me.textToEmail.Text.Trim
 
-                        sx_Select(BatchRunner.WorkArea)
+                        sx_Select(BatchRunner.ThirdCursor2)
                         If sx_Seek(CurrentCode) <> 0 Then
                             LoadRecipients()
                         End If

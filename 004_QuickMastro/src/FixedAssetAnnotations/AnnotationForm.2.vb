@@ -24,7 +24,7 @@ Namespace FixedAssetAnnotations
             MyBase.New()
             InitializeComponent()
 
-            AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+            AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
             txtNumPag.Text = StringTable.GetString2(16796)
             chkNumPagina.Checked = True
 
@@ -95,7 +95,7 @@ Namespace FixedAssetAnnotations
             End If
 
             Dim rect As System.Drawing.Rectangle
-            rect = AppUtilities.RiallineaDimensioniVideoForm(Me, 0, 0, True)
+            rect = AppUtilities.PositionForm(Me, 0, 0, True)
 
         End Sub
 
@@ -309,7 +309,7 @@ Namespace FixedAssetAnnotations
 
                                 Dim CAminMR As Decimal
 
-                                CAminMR = AppHelpers.ParseAmount(.get_TextMatrix(iVa, 1))
+                                CAminMR = Formatting.AmountFormatter.ParseAmount(.get_TextMatrix(iVa, 1))
 
                                 ' The number is written as text, using the format string from the
                                 ' table.

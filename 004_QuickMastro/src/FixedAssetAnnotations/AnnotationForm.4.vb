@@ -152,7 +152,7 @@ Partial Class AnnotationForm
             Data.BatchRunner.SecondCursor4 = Data.BatchRunner.TryOpenUniqueFile(percorso, "", StringTable.GetString2(396))
             sx_SetOrder(sx_TagArea("REGISTRI"))
         Else
-            Data.BatchRunner.OpenLocalRegisters("", True)
+            Data.BatchRunner.ProcessSecondQueue("", True)
         End If
 
 
@@ -261,7 +261,7 @@ Partial Class AnnotationForm
             Data.BatchRunner.SecondCursor4 = Data.BatchRunner.TryOpenUniqueFile(percorso, "", StringTable.GetString2(396))
             sx_SetOrder(sx_TagArea("REGISTRI"))
         Else
-            Data.BatchRunner.OpenLocalRegisters("", True)
+            Data.BatchRunner.ProcessSecondQueue("", True)
         End If
 
         ' When appending, the next number is the last record's document number plus one, e.g.
@@ -293,18 +293,18 @@ Partial Class AnnotationForm
                 ' Type 0 stores only the amount from column 1. The other types store column 1 as
                 ' VAT, column 3 as credit and column 4 as debit, and leave the amount at zero.
                 If cmbTipoAnnotazione.SelectedIndex = 0 Then
-                    imponibile = AmountTools.AppHelpers.ParseAmount(FlexAnnote.TextMatrix(i, 1))
+                    imponibile = Formatting.AmountFormatter.ParseAmount(FlexAnnote.TextMatrix(i, 1))
 
                     avere = 0
                     dare = 0
                     iva = 0
                 Else
                     imponibile = 0
-                    iva = AmountTools.AppHelpers.ParseAmount(FlexAnnote.TextMatrix(i, 1))
+                    iva = Formatting.AmountFormatter.ParseAmount(FlexAnnote.TextMatrix(i, 1))
 
-                    avere = AmountTools.AppHelpers.ParseAmount(FlexAnnote.TextMatrix(i, 3))
+                    avere = Formatting.AmountFormatter.ParseAmount(FlexAnnote.TextMatrix(i, 3))
 
-                    dare = AmountTools.AppHelpers.ParseAmount(FlexAnnote.TextMatrix(i, 4))
+                    dare = Formatting.AmountFormatter.ParseAmount(FlexAnnote.TextMatrix(i, 4))
 
                 End If
 

@@ -235,7 +235,7 @@ Partial Class AnnotationForm
                             ' 2.
                             StrMaster = FlexListAnnote.TextMatrix(intrig0010, 3).Replace(StringTable.GetString2(599766), "").Replace(StringTable.GetString2(599780), "")
                             StrDetail = FlexListAnnote.TextMatrix(intrig0010, 4)
-                            StrDetail = .Format(AppHelpers.NV(FlexListAnnote.TextMatrix(intrig0010, 4)), StringTable.GetString2(554766))
+                            StrDetail = .Format(Formatting.AmountFormatter.ParseAmount(FlexListAnnote.TextMatrix(intrig0010, 4)), StringTable.GetString2(554766))
                             TipoAnnotazione = FlexListAnnote.TextMatrix(intrig0010, 1) & "~" & StrMaster.TrimEnd & "~" & StrDetail
 
                         End If
@@ -245,9 +245,9 @@ Partial Class AnnotationForm
                             StrDetail = FlexListAnnote.TextMatrix(intrig0010, 5)
                             StrAnnot = FlexListAnnote.TextMatrix(intrig0010, 6)
                             TipoAnnotazione = FlexListAnnote.TextMatrix(intrig0010, 3).Replace(StringTable.GetString2(599766), "").Replace(StringTable.GetString2(599780), "")
-                            StrMaster = .Format(AppHelpers.NV(FlexListAnnote.TextMatrix(intrig0010, 4)), StringTable.GetString2(554766))
-                            StrDetail = .Format(AppHelpers.NV(FlexListAnnote.TextMatrix(intrig0010, 5)), StringTable.GetString2(554766))
-                            StrAnnot = .Format(AppHelpers.NV(FlexListAnnote.TextMatrix(intrig0010, 6)), StringTable.GetString2(554766))
+                            StrMaster = .Format(Formatting.AmountFormatter.ParseAmount(FlexListAnnote.TextMatrix(intrig0010, 4)), StringTable.GetString2(554766))
+                            StrDetail = .Format(Formatting.AmountFormatter.ParseAmount(FlexListAnnote.TextMatrix(intrig0010, 5)), StringTable.GetString2(554766))
+                            StrAnnot = .Format(Formatting.AmountFormatter.ParseAmount(FlexListAnnote.TextMatrix(intrig0010, 6)), StringTable.GetString2(554766))
                             TipoAnnotazione = FlexListAnnote.TextMatrix(intrig0010, 1) & "~" & TipoAnnotazione.TrimEnd & "~" & StrMaster & "~" & StrDetail & "~" & StrAnnot
 
                         End If
@@ -256,9 +256,9 @@ Partial Class AnnotationForm
                             StrDetail = FlexListAnnote.TextMatrix(intrig0010, 5)
                             StrAnnot = FlexListAnnote.TextMatrix(intrig0010, 6)
                             TipoAnnotazione = FlexListAnnote.TextMatrix(intrig0010, 3).Replace(StringTable.GetString2(599766), "").Replace(StringTable.GetString2(599780), "")
-                            StrMaster = .Format(AppHelpers.NV(FlexListAnnote.TextMatrix(intrig0010, 4)), StringTable.GetString2(554766))
-                            StrDetail = .Format(AppHelpers.NV(FlexListAnnote.TextMatrix(intrig0010, 5)), StringTable.GetString2(554766))
-                            StrAnnot = .Format(AppHelpers.NV(FlexListAnnote.TextMatrix(intrig0010, 6)), StringTable.GetString2(554766))
+                            StrMaster = .Format(Formatting.AmountFormatter.ParseAmount(FlexListAnnote.TextMatrix(intrig0010, 4)), StringTable.GetString2(554766))
+                            StrDetail = .Format(Formatting.AmountFormatter.ParseAmount(FlexListAnnote.TextMatrix(intrig0010, 5)), StringTable.GetString2(554766))
+                            StrAnnot = .Format(Formatting.AmountFormatter.ParseAmount(FlexListAnnote.TextMatrix(intrig0010, 6)), StringTable.GetString2(554766))
                             TipoAnnotazione = FlexListAnnote.TextMatrix(intrig0010, 1) & "~" & TipoAnnotazione.TrimEnd & "~" & StrMaster & "~" & StrDetail & "~" & StrAnnot
                         End If
                         LS_FlexList.AddItem(TipoAnnotazione)

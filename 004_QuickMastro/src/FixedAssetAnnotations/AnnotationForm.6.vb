@@ -60,7 +60,7 @@ Partial Friend Class AnnotationForm
 
                             Dim doubTemp As String
                             doubTemp = .TextMatrix(IndiceCes, 2)
-                            myD = AmountTools.AppHelpers.ParseAmount(doubTemp)
+                            myD = Formatting.AmountFormatter.ParseAmount(doubTemp)
                             ' Both amount fields get the same parsed amount, and the other two
                             ' numeric fields are always 0.
                             valutazione = myD
@@ -111,7 +111,7 @@ Partial Friend Class AnnotationForm
 
                                 Dim doubTemp As String
                                 doubTemp = .TextMatrix(IndiceCes, 2)
-                                myD = AmountTools.AppHelpers.ParseAmount(doubTemp)
+                                myD = Formatting.AmountFormatter.ParseAmount(doubTemp)
                                 valutazione = myD
                                 wStringa = wNumChiave.ToString(Resources2.StringTable.GetString2(486))
 

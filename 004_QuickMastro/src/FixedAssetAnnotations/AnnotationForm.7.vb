@@ -158,7 +158,7 @@ Namespace FixedAssetAnnotations
                                     ApolloAPI.sx_AppendBlank()
                                     dImportoBene = BeneAcquisizione - BeneRiBassato
                                 Else
-                                    ApolloAPI.sx_Select(BatchRunner.PreparedReducedCursor)
+                                    ApolloAPI.sx_Select(BatchRunner.FourthPassCursor)
                                     ApolloAPI.sx_AppendBlank()
                                     dImportoBene = BeneRiBassato - BeneAcquisizione
                                 End If
@@ -263,7 +263,7 @@ Namespace FixedAssetAnnotations
                 ' 50 characters, so the amounts line up.
                 sStrRigaAcq = sAcq & Space(5) & Mid(sAss & Space(50), 1, 50)
 
-                sStrImpAcq = myClassVB_6Upz.Format(AppHelpers.ParseAmount(dValore), StringTable.GetString2(554766))
+                sStrImpAcq = myClassVB_6Upz.Format(Formatting.AmountFormatter.ParseAmount(dValore), StringTable.GetString2(554766))
 
                 iRecIniziale = iRecIniziale + 1
 
@@ -283,7 +283,7 @@ Namespace FixedAssetAnnotations
 
             Do While True
 
-                ApolloAPI.sx_Select(BatchRunner.PreparedReducedCursor)
+                ApolloAPI.sx_Select(BatchRunner.FourthPassCursor)
                 ApolloAPI.sx_Go(iRecFinale)
 
                 If ApolloAPI.sx_Eof() Then Exit Do
@@ -302,7 +302,7 @@ Namespace FixedAssetAnnotations
 
                 sStrRigaAmm = sAmmIne & Space(5) & Mid(sAss & Space(50), 1, 50)
 
-                sStrImpAmm = myClassVB_6Upz.Format(AppHelpers.ParseAmount(dValore), StringTable.GetString2(554766))
+                sStrImpAmm = myClassVB_6Upz.Format(Formatting.AmountFormatter.ParseAmount(dValore), StringTable.GetString2(554766))
 
                 iRecFinale = iRecFinale + 1
 
@@ -316,7 +316,7 @@ Namespace FixedAssetAnnotations
 
             ApolloAPI.sx_Select(BatchRunner.Setting28)
             ApolloAPI.sx_Close()
-            ApolloAPI.sx_Select(BatchRunner.PreparedReducedCursor)
+            ApolloAPI.sx_Select(BatchRunner.FourthPassCursor)
             ApolloAPI.sx_Close()
 
             ProgressBar.Value = 10
@@ -361,7 +361,7 @@ Namespace FixedAssetAnnotations
 
                     sStrRigaAcq = sAcq & Space(5) & Mid(sAss & Space(50), 1, 50)
 
-                    sStrImpAcq = myClassVB_6Upz.Format(AppHelpers.ParseAmount(dValore), StringTable.GetString2(554766))
+                    sStrImpAcq = myClassVB_6Upz.Format(Formatting.AmountFormatter.ParseAmount(dValore), StringTable.GetString2(554766))
 
                     iRecIniziale = iRecIniziale + 1
 
@@ -398,7 +398,7 @@ Namespace FixedAssetAnnotations
 
                     sStrRigaAmm = sAmmIne & Space(5) & Mid(sAss & Space(50), 1, 50)
 
-                    sStrImpAmm = myClassVB_6Upz.Format(AppHelpers.ParseAmount(dValore), StringTable.GetString2(554766))
+                    sStrImpAmm = myClassVB_6Upz.Format(Formatting.AmountFormatter.ParseAmount(dValore), StringTable.GetString2(554766))
 
                     iRecFinale = iRecFinale + 1
 

@@ -18,9 +18,9 @@ Partial Friend Class AnnotationForm
 			If cmbTipoAnnotazione.SelectedIndex = 0 Then
 				If Trim(FlexAnnote.TextMatrix(e.RowIndex, 1)) <> "" Then
 					sValue = FlexAnnote.TextMatrix(e.RowIndex, 1)
-					dValue = CDec(AppHelpers.Sostituisci(sValue))
+					dValue = CDec(Formatting.AmountFormatter.ParseAmount(sValue))
 					' Math.Round rounds midpoints to even, so 1.125 becomes 1.12.
-					FlexAnnote.TextMatrix(e.RowIndex, 1) = AppHelpers.FT(Math.Round(dValue, 2))
+					FlexAnnote.TextMatrix(e.RowIndex, 1) = AppHelpers.FormatNumber(Math.Round(dValue, 2))
 				End If
 			End If
 
@@ -32,26 +32,26 @@ Partial Friend Class AnnotationForm
 
 				If Trim(FlexAnnote.TextMatrix(e.RowIndex, 1)) <> "" Then
 					sValue = FlexAnnote.TextMatrix(e.RowIndex, 1)
-					Quanti = CDec(AppHelpers.Sostituisci(sValue))
+					Quanti = CDec(Formatting.AmountFormatter.ParseAmount(sValue))
 				End If
 
 				If Trim(FlexAnnote.TextMatrix(e.RowIndex, 3)) <> "" Then
 					sValue = FlexAnnote.TextMatrix(e.RowIndex, 3)
-					Prezzo = CDec(AppHelpers.Sostituisci(sValue))
+					Prezzo = CDec(Formatting.AmountFormatter.ParseAmount(sValue))
 				End If
 
 				' COSTO TOTALE
 				Totale = Math.Round(Quanti * Prezzo, 2)
-				FlexAnnote.TextMatrix(e.RowIndex, 4) = AppHelpers.FT(Totale)
+				FlexAnnote.TextMatrix(e.RowIndex, 4) = AppHelpers.FormatNumber(Totale)
 
 				' The total uses the price before rounding, so quantity 3 at 1.004 gives 3.01
 				' while the price shows 1.00.
 				dValue = Math.Round(Prezzo, 2)
-				FlexAnnote.TextMatrix(e.RowIndex, 3) = AppHelpers.FT(dValue)
+				FlexAnnote.TextMatrix(e.RowIndex, 3) = AppHelpers.FormatNumber(dValue)
 
 				sValue = FlexAnnote.TextMatrix(e.RowIndex, 1)
-				dValue = CDec(AppHelpers.Sostituisci(sValue))
-				FlexAnnote.TextMatrix(e.RowIndex, 1) = AppHelpers.FT(dValue)
+				dValue = CDec(Formatting.AmountFormatter.ParseAmount(sValue))
+				FlexAnnote.TextMatrix(e.RowIndex, 1) = AppHelpers.FormatNumber(dValue)
 
 			End If
 
@@ -64,24 +64,24 @@ Partial Friend Class AnnotationForm
 
 				If Trim(FlexAnnote.TextMatrix(e.RowIndex, 1)) <> "" Then
 					sValue = FlexAnnote.TextMatrix(e.RowIndex, 1)
-					Costo = CDec(AppHelpers.Sostituisci(sValue))
+					Costo = CDec(Formatting.AmountFormatter.ParseAmount(sValue))
 				End If
 				If Trim(FlexAnnote.TextMatrix(e.RowIndex, 3)) <> "" Then
 					sValue = FlexAnnote.TextMatrix(e.RowIndex, 3)
-					Prezzo = CDec(AppHelpers.Sostituisci(sValue))
+					Prezzo = CDec(Formatting.AmountFormatter.ParseAmount(sValue))
 				End If
 
 				' COSTO TOTALE
 				Totale = Math.Round(Costo + Prezzo, 2)
-				FlexAnnote.TextMatrix(e.RowIndex, 4) = AppHelpers.FT(Totale)
+				FlexAnnote.TextMatrix(e.RowIndex, 4) = AppHelpers.FormatNumber(Totale)
 
 
 				dValue = Math.Round(Prezzo, 2)
-				FlexAnnote.TextMatrix(e.RowIndex, 3) = AppHelpers.FT(dValue)
+				FlexAnnote.TextMatrix(e.RowIndex, 3) = AppHelpers.FormatNumber(dValue)
 
 				sValue = FlexAnnote.TextMatrix(e.RowIndex, 1)
-				Costo = CDec(AppHelpers.Sostituisci(sValue))
-				FlexAnnote.TextMatrix(e.RowIndex, 1) = AppHelpers.FT(Costo)
+				Costo = CDec(Formatting.AmountFormatter.ParseAmount(sValue))
+				FlexAnnote.TextMatrix(e.RowIndex, 1) = AppHelpers.FormatNumber(Costo)
 
 			End If
 

@@ -36,7 +36,7 @@ Partial Friend Class GroupSelectionForm
         Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width - 60
         If Me.Width > 1400 Then Me.Width = 1400
         Dim area As Rectangle
-        area = AppUtilities.PlaceForm(Me, 0, 0, True)
+        area = AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     ''' <summary>
@@ -674,7 +674,7 @@ Partial Friend Class GroupSelectionForm
             ' row whose account code equals gNuovaCateg is left out.
             If Trim(Mid(Chiave, 1, 1)) = Trim("M") Then
                 If Trim(cond) = "" Then 'libero come mia categoria
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.OrderedPagePosition)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                     If Apollo.ApolloAPI.sx_Seek(Chiave) <> 0 Then 'se esiste
                         Descrizione = Apollo.ApolloAPI.sx_GetString(MECCANOGRAMMA_19_COMMENTO_IN_SCHEMA)
                         Codice = Apollo.ApolloAPI.sx_GetString(MECCANOGRAMMA_19_FOR)
@@ -696,7 +696,7 @@ Partial Friend Class GroupSelectionForm
         End While
 
         ' Each area is selected before sx_Close so that both tables get closed.
-        Apollo.ApolloAPI.sx_Select(BatchRunner.OrderedPagePosition)
+        Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
         Apollo.ApolloAPI.sx_Close()
 
         Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)

@@ -370,7 +370,7 @@ Module LegacyRecordModule
         End If
         '------------------------
 
-        Data.BatchRunner.RunFunctionSequence("", True)
+        Data.BatchRunner.RunOrderFour("", True)
         ric_tot_eleme = Apollo.ApolloAPI.sx_RecCount()
         Apollo.ApolloAPI.sx_Close()
         '
@@ -388,7 +388,7 @@ Module LegacyRecordModule
             Apollo.ApolloAPI.sx_Zap()
             '------------------------------------------
             '
-            Data.BatchRunner.RunFunctionSequence("", True)
+            Data.BatchRunner.RunOrderFour("", True)
             '--------------------
             recordIndex = 1
             '

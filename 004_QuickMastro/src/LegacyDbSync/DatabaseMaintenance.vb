@@ -216,7 +216,7 @@ Module DatabaseMaintenance
         sx_Select(BatchRunner.SecondaryCursor6) : sx_PutRecord(Rec_)
         sx_Replace(StringTable.GetString2(425522), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(106)))
         sx_Replace(StringTable.GetString2(602782), 1024, ByteConverter.ToDefaultBytes(Nuovo_)) : sx_Commit()
-        sx_Select(BatchRunner.DocumentCursor) : sx_Replace(StringTable.GetString2(602782), 1024, ByteConverter.ToDefaultBytes(Nuovo_)) : sx_Commit()
+        sx_Select(BatchRunner.ThirdCursor2) : sx_Replace(StringTable.GetString2(602782), 1024, ByteConverter.ToDefaultBytes(Nuovo_)) : sx_Commit()
         ' The new code is also written into the first record of the unordered table.
         BatchRunner.RunUnorderedBatch(StringTable.GetString2(70), True) : sx_GoTop() : sx_Replace(StringTable.GetString2(602782), 1024, ByteConverter.ToDefaultBytes(Nuovo_)) : sx_Commit()
         sx_CloseAll()
@@ -295,11 +295,11 @@ Module DatabaseMaintenance
                 Mastro_ = Codice & Prossimo_
             Loop
 
-            sx_Select(BatchRunner.DocumentCursor) : sx_AppendBlank()
+            sx_Select(BatchRunner.ThirdCursor2) : sx_AppendBlank()
         Else
             ' An existing key keeps its stored code. The tertiary record is appended only if that
             ' code is missing.
-            sx_Select(BatchRunner.DocumentCursor)
+            sx_Select(BatchRunner.ThirdCursor2)
             Mastro_ = sx_GetString(StringTable.GetString2(103644)).Trim()
             sx_Select(BatchRunner.TertiaryPosition)
             If Not sx_Seek(Mastro_) Then sx_AppendBlank()
@@ -307,7 +307,7 @@ Module DatabaseMaintenance
 
         ' The whole source record is copied first, so the replacements after it override the
         ' copied code and flag fields.
-        sx_Select(BatchRunner.DocumentCursor) : sx_PutRecord(Rec_)
+        sx_Select(BatchRunner.ThirdCursor2) : sx_PutRecord(Rec_)
         sx_Replace(StringTable.GetString2(103644), 1024, ByteConverter.ToDefaultBytes(Mastro_))
         sx_Replace(StringTable.GetString2(425522), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(106)))
         sx_Replace(StringTable.GetString2(602782), 1024, ByteConverter.ToDefaultBytes(Vuoto_))

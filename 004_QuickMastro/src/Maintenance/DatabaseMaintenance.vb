@@ -235,7 +235,7 @@ Module DatabaseMaintenance
 
             ApolloAPI.sx_CloseAll()
 
-            BatchRunner.OpenPaymentArea(GetString2(70), True)
+            BatchRunner.RunQuaternaryOrderPass(GetString2(70), True)
             ApolloAPI.sx_GoTop()
 
             Dim CodPa As String

@@ -869,7 +869,7 @@ GestioneErrore:
         sx_Replace(StringTable.GetString2(265218), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(480)))
         ' This field is set from the license type: one entry for that type, and the blank entry
         ' for any other.
-        If LicenseChecks.LicenseType = StringTable.GetString2(690) Then
+        If LicenseChecks.DocumentType = StringTable.GetString2(690) Then
             sx_Replace(StringTable.GetString2(552558), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(396)))
         Else
             sx_Replace(StringTable.GetString2(552558), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(480)))

@@ -29,7 +29,7 @@ Partial Friend Class ModelRegistrationForm
 		Me.Height = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Height - 60
 		Me.Width = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Width
         If Me.Width > 1200 Then Me.Width = 1200
-        Call ControlTheming.AppUtilities.InizializzaFunzioniForm(Me, 0, 0, True)
+        Call ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         Me.flexLayout.RowCount = 0
         Me.flexLayout.Cols = 0
     End Sub
@@ -455,7 +455,7 @@ ErrOp:
         Dim ASCOLTA As Boolean
         Dim PresidioVoce As Integer
 
-        ASCOLTA = Activation.LicenseChecks.SELECT_Archivio("CrDB", True)
+        ASCOLTA = Activation.LicenseChecks.IsFieldEditable("CrDB", True)
         PresidioVoce = 1
 
         With cmbModello

@@ -237,14 +237,14 @@ Friend Class MonthSelectionForm
         If _rememberPosition Then
             Me.Left = AppState.MDIWindowLeft
             Me.Top = AppState.ItemCount
-            AppUtilities.MDIChild_SetBounds(Me, AppState.MDIWindowLeft, AppState.ItemCount, False)
+            AppUtilities.PositionForm(Me, AppState.MDIWindowLeft, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
-            If AppUtilities.IsLightColor(AppState.HeaderColor, 175) Then
-                Call AppUtilities.SetControlsForeColor_In_Container(Me, Color.White, AppState.HeaderColor)
+            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+                Call AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
         Else
 
-            AppUtilities.MDIChild_SetBounds(Me, 0, 0, True)
+            AppUtilities.PositionForm(Me, 0, 0, True)
 
         End If
     End Sub

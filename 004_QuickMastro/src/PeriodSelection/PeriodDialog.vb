@@ -98,14 +98,14 @@ Friend Class PeriodDialog
         Dim CurrForm As System.Windows.Forms.Form
         If UseThemeColors = True Then
             CurrForm = Me
-            ControlTheming.AppUtilities.ApplyFormStyle(CurrForm, SessionState.AppState.ThemeStyle, SessionState.AppState.ItemCount, False)
+            ControlTheming.AppUtilities.PositionForm(CurrForm, SessionState.AppState.ThemeStyle, SessionState.AppState.ItemCount, False)
             Me.BackColor = SessionState.AppState.HeaderColor
-            If ControlTheming.AppUtilities.IsColorDark(SessionState.AppState.HeaderColor, 175) = True Then
-                Call ControlTheming.AppUtilities.ReplaceControlColor(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
+            If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) = True Then
+                Call ControlTheming.AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
             End If
         Else
             CurrForm = Me
-            ControlTheming.AppUtilities.ApplyFormStyle(CurrForm, 0, 0, True)
+            ControlTheming.AppUtilities.PositionForm(CurrForm, 0, 0, True)
         End If
     End Sub
 End Class

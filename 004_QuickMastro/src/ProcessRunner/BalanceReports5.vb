@@ -134,7 +134,7 @@ Namespace ProcessRunner
                 wDescr = Space(30)
                 ' Each pass reads the current record before testing Eof, and the test after
                 ' sx_Skip ends the loop once the last record has been handled.
-                If BatchRunner.OpenJournalFile("", True) Then
+                If BatchRunner.ProcessThirdBatch("", True) Then
                     sx_GoTop()
                     Do
                         Dim wCausale As String = sx_GetString(GetString2(134900))
@@ -159,7 +159,7 @@ Namespace ProcessRunner
                             Dim wContoPrinc As String
                             ' If the normalised text doesn't start with a number, Val gives 0 and
                             ' the row adds nothing.
-                            wImportoRiga = Val(AmountFormatter.NormalizeAmountText(Mid(wRiga, 8, 9)))
+                            wImportoRiga = Val(AmountFormatter.DecodeAmountText(Mid(wRiga, 8, 9)))
                             wDaAvRiga = Mid(wRiga, 17, 1)
                             wDescrRiga = Mid(wRiga, 18, 14)
                             wFlagRiga = Mid(wRiga, 32, 1)
@@ -171,7 +171,7 @@ Namespace ProcessRunner
                                 sCampo = GetString2(134930) + Trim(Str(nIndice))
                                 wRiga = sx_GetString(sCampo)
                                 conto2(k) = Mid(wRiga, 1, 7)
-                                imp(k) = Val(AmountFormatter.NormalizeAmountText(Mid(wRiga, 8, 9)))
+                                imp(k) = Val(AmountFormatter.DecodeAmountText(Mid(wRiga, 8, 9)))
                                 DaAv(k) = Mid(wRiga, 17, 1)
                                 conto(k) = Mid(wRiga, 18, 14)
                                 SS_Conto1(k) = Mid(wRiga, 32, 1)
@@ -456,7 +456,7 @@ Namespace ProcessRunner
                 wDataFine = AppState.CurrentDateTimeText
                 wCodice = Space(7)
                 wDescr = Space(30)
-                If BatchRunner.OpenJournalFile("", True) Then
+                If BatchRunner.ProcessThirdBatch("", True) Then
                     sx_GoTop()
                     Do
                         wRiferimento = sx_GetString(GetString2(134854))
@@ -471,7 +471,7 @@ Namespace ProcessRunner
                             wDescrMov = sx_GetString(GetString2(132866))
                             wRiga = sx_GetString(GetString2(134958))
                             wContoRiga = Mid(wRiga, 1, 7)
-                            wImportoRiga = Val(AmountFormatter.NormalizeAmountText(Mid(wRiga, 8, 9)))
+                            wImportoRiga = Val(AmountFormatter.DecodeAmountText(Mid(wRiga, 8, 9)))
                             wDaAvRiga = Mid(wRiga, 17, 1)
                             wDescrRiga = Mid(wRiga, 18, 14)
                             wFlagRiga = Mid(wRiga, 32, 1)
@@ -479,7 +479,7 @@ Namespace ProcessRunner
                                 sCampo = GetString2(134930) + Trim(Str(k - 1))
                                 wRiga = sx_GetString(sCampo)
                                 conto2(k) = Mid(wRiga, 1, 7)
-                                imp(k) = Val(AmountFormatter.NormalizeAmountText(Mid(wRiga, 8, 9)))
+                                imp(k) = Val(AmountFormatter.DecodeAmountText(Mid(wRiga, 8, 9)))
                                 DaAv(k) = Mid(wRiga, 17, 1)
                                 conto(k) = Mid(wRiga, 18, 14)
                                 SS_Conto1(k) = Mid(wRiga, 32, 1)
@@ -763,7 +763,7 @@ Namespace ProcessRunner
                             wDescrMov = sx_GetString(GetString2(132866))
                             wRiga = sx_GetString(GetString2(134958))
                             wContoRiga = Mid(wRiga, 1, 7)
-                            wImportoRiga = CDec(Val(AmountFormatter.NormalizeAmountText(Mid(wRiga, 8, 9))))
+                            wImportoRiga = CDec(Val(AmountFormatter.DecodeAmountText(Mid(wRiga, 8, 9))))
                             wDaAvRiga = Mid(wRiga, 17, 1)
                             wDescrRiga = Mid(wRiga, 18, 14)
                             wFlagRiga = Mid(wRiga, 32, 1)
@@ -779,7 +779,7 @@ Namespace ProcessRunner
                                     sCampo = GetString2(134930) + Trim(Str(contp2 - 1))
                                     wRiga = sx_GetString(sCampo)
                                     FUNC(nRighe) = Mid(wRiga, 1, 7)
-                                    VALORE(nRighe) = CDec(Val(AmountFormatter.NormalizeAmountText(Mid(wRiga, 8, 9))))
+                                    VALORE(nRighe) = CDec(Val(AmountFormatter.DecodeAmountText(Mid(wRiga, 8, 9))))
                                     Tipoconto(nRighe) = Mid(wRiga, 17, 1)
                                     COD(nRighe) = Mid(wRiga, 18, 14)
                                     DareAvere(nRighe) = Mid(wRiga, 32, 1)
@@ -1131,7 +1131,7 @@ Namespace ProcessRunner
                     SS_Ripartiz = 0
                     SS_ContoRip = Space(7)
                     SS_DescrRip = Space(30)
-                    BatchRunner.OpenJournalFile("", True)
+                    BatchRunner.ProcessThirdBatch("", True)
                     sx_Select(BatchRunner.LastIndexThird)
                     sx_GoTop()
                     Do
@@ -1149,7 +1149,7 @@ Namespace ProcessRunner
                             Dim wImportoRiga As Decimal
                             Dim wDaAvRiga, wDescrRiga, wFlagRiga As String
                             ' Amounts are summed as Decimal and written back through CDbl.
-                            wImportoRiga = CDec(Val(AmountFormatter.NormalizeAmountText(Mid(wRiga, 8, 9))))
+                            wImportoRiga = CDec(Val(AmountFormatter.DecodeAmountText(Mid(wRiga, 8, 9))))
                             wDaAvRiga = Mid(wRiga, 17, 1)
                             wDescrRiga = Mid(wRiga, 18, 14)
                             wFlagRiga = Mid(wRiga, 32, 1)
@@ -1160,7 +1160,7 @@ Namespace ProcessRunner
                                 sCampo = GetString2(134930) + Trim(Str(nIndice))
                                 wRiga = sx_GetString(sCampo)
                                 conto2(nRiga) = Mid(wRiga, 1, 7)
-                                imp(nRiga) = CDec(Val(AmountFormatter.NormalizeAmountText(Mid(wRiga, 8, 9))))
+                                imp(nRiga) = CDec(Val(AmountFormatter.DecodeAmountText(Mid(wRiga, 8, 9))))
                                 DaAv(nRiga) = Mid(wRiga, 17, 1)
                                 conto(nRiga) = Mid(wRiga, 18, 14)
                                 SS_Conto1(nRiga) = Mid(wRiga, 32, 1)

@@ -197,13 +197,13 @@ Friend Class RecipientDialog
     End Sub
     Private Sub RecipientDialog_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         If _isThemed Then
-            AppUtilities.AddGradient(CType(Me, Form), AppState.PnLeft, AppState.ItemCount, False)
+            AppUtilities.PositionForm(CType(Me, Form), AppState.PnLeft, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
-            If AppUtilities.LighterColor(AppState.HeaderColor, 175) Then
-                AppUtilities.ControlsTransparentBackcolor(CType(Me, Control), Color.White, AppState.HeaderColor)
+            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+                AppUtilities.AutoForeColorControls(CType(Me, Control), Color.White, AppState.HeaderColor)
             End If
         Else
-            AppUtilities.AddGradient(CType(Me, Form), 0, 0, True)
+            AppUtilities.PositionForm(CType(Me, Form), 0, 0, True)
         End If
     End Sub
 

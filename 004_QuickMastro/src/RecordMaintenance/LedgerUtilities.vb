@@ -115,7 +115,7 @@ Module LedgerUtilities
                 fatturaImponibile = CDec(ApolloAPI.sx_GetDouble(StringTable.GetString2(492912)))
                 fatturaCodBanca = ApolloAPI.sx_GetString(StringTable.GetString2(135150))
                 cFatTEMPIVAPagamento = Mid(fatturaCodBanca, 8, 9)
-                totPagato = CDec(Val(AmountFormatter.NormalizeNumber(cFatTEMPIVAPagamento)))
+                totPagato = CDec(Val(AmountFormatter.DecodeAmountText(cFatTEMPIVAPagamento)))
                 esisteDiff = False
                 If (fatturaIdFatt = idFatturaOld) And (codCliente = cFatTEMPIVAPIVA) Then
                     ' Rows with the same id and client arrive together under the order set above.
@@ -184,7 +184,7 @@ Module LedgerUtilities
 
             ' When the code equals ClientNote, the seek below runs in whichever area
             ' LastIndexThird holds after OpenLookupTable.
-            If fatturaIvaAnagra = AppState.ClientNote Then BatchRunner.OpenLookupTable("", True)
+            If fatturaIvaAnagra = AppState.ClientNote Then BatchRunner.ProcessThirdBatch("", True)
 
             If fatturaIvaAnagra <> AppState.ClientNote And Trim(fatturaIvaAnagra) <> "" Then
 
@@ -414,7 +414,7 @@ Module LedgerUtilities
             fatturaCodBanca = ApolloAPI.sx_GetString(StringTable.GetString2(135150))
 
             cFatTEMPIVAPagamento = Mid(fatturaCodBanca, 8, 9)
-            totPagato = CDec(Val(AmountFormatter.NormalizeNumber(cFatTEMPIVAPagamento)))
+            totPagato = CDec(Val(AmountFormatter.DecodeAmountText(cFatTEMPIVAPagamento)))
             '
             fatturaIvaPCliente = StringTable.GetString2(1223160) & cFatTEMPIVAPIVAOld & StringTable.GetString2(1978)
             fatturaIvaPCliente = fatturaIvaPCliente & StringTable.GetString2(1223206) & idNotul & StringTable.GetString2(1978)
@@ -433,7 +433,7 @@ Module LedgerUtilities
                     fatturaImponibile = CDec(ApolloAPI.sx_GetDouble(StringTable.GetString2(492912)))
                     fatturaCodBanca = ApolloAPI.sx_GetString(StringTable.GetString2(135150))
                     cFatTEMPIVAPagamento = Mid(fatturaCodBanca, 8, 9)
-                    importoRiga = CDec(Val(AmountFormatter.NormalizeNumber(cFatTEMPIVAPagamento)))
+                    importoRiga = CDec(Val(AmountFormatter.DecodeAmountText(cFatTEMPIVAPagamento)))
                     ' The sum stops at the first row whose client or id differs, so it covers only
                     ' the matching rows that follow in sequence.
                     If cFatTEMPIVAPIVAOld <> cFatTEMPIVAPIVARiga Or idNotul <> idNotulRiga Then Exit While
@@ -481,7 +481,7 @@ Module LedgerUtilities
                     fatturaImponibile = CDec(ApolloAPI.sx_GetDouble(StringTable.GetString2(492912)))
                     fatturaCodBanca = ApolloAPI.sx_GetString(StringTable.GetString2(135150))
                     cFatTEMPIVAPagamento = Mid(fatturaCodBanca, 8, 9)
-                    totPagato = CDec(Val(AmountFormatter.NormalizeNumber(cFatTEMPIVAPagamento)))
+                    totPagato = CDec(Val(AmountFormatter.DecodeAmountText(cFatTEMPIVAPagamento)))
                     totFatt = 0
                     If Trim(idNotul) <> "" And Trim(cFatTEMPIVAPIVAOld) <> "" Then
 
@@ -511,7 +511,7 @@ Module LedgerUtilities
                             fatturaImponibile = CDec(ApolloAPI.sx_GetDouble(StringTable.GetString2(492912)))
                             fatturaCodBanca = ApolloAPI.sx_GetString(StringTable.GetString2(135150))
                             cFatTEMPIVAPagamento = Mid(fatturaCodBanca, 8, 9)
-                            importoRiga = CDec(Val(AmountFormatter.NormalizeNumber(cFatTEMPIVAPagamento)))
+                            importoRiga = CDec(Val(AmountFormatter.DecodeAmountText(cFatTEMPIVAPagamento)))
                             If cFatTEMPIVAPIVAOld <> cFatTEMPIVAPIVARiga Or idNotul <> idNotulRiga Then Exit While
                             totImponibile = totImponibile + fatturaImponibile
                             If fatturaImponibile = 0 Then esisteImportoZero = True
@@ -629,7 +629,7 @@ Module LedgerUtilities
                     residuoRiga = CDec(ApolloAPI.sx_GetDouble(StringTable.GetString2(492972)))
                     codiceBanca = ApolloAPI.sx_GetString(StringTable.GetString2(135150))
                     pagamentoTesto = Mid(codiceBanca, 8, 9)
-                    totPagato = CDec(Val(AmountFormatter.NormalizeNumber(pagamentoTesto)))
+                    totPagato = CDec(Val(AmountFormatter.DecodeAmountText(pagamentoTesto)))
                     If clienteRiga <> codiceCliente Or numeroRiga <> numeroDocumento Then Exit While
                     importoBase = totPagato
                     ' The base is the amount held in characters 8–16 of the code field, unless the
@@ -644,7 +644,7 @@ Module LedgerUtilities
                     If (abbinamentoRiga = "" And rifRiga.Trim() = "") Or Mid(rifRiga, 1, 1) = StringTable.GetString2(1474) Then
                         codiceBanca = ApolloAPI.sx_GetString(StringTable.GetString2(134958))
                         pagamentoTesto = Mid(codiceBanca, 8, 9)
-                        pagatoSecondario = CDec(Val(AmountFormatter.NormalizeNumber(pagamentoTesto)))
+                        pagatoSecondario = CDec(Val(AmountFormatter.DecodeAmountText(pagamentoTesto)))
                         ' The record is captured before any field is overwritten, so the row
                         ' appended below starts from the values the row had before this
                         ' allocation. With chiudiRiga set, that copy is kept exactly as captured.
@@ -697,7 +697,7 @@ Module LedgerUtilities
         If BatchRunner.ScanBetaTags(StringTable.GetString2(70), True) Then
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(46454)))
             ApolloAPI.sx_GoTop()
-            If BatchRunner.OpenLookupTable("", True) Then
+            If BatchRunner.ProcessThirdBatch("", True) Then
                 ApolloAPI.sx_GoTop()
                 While True
                     ApolloAPI.sx_Select(BatchRunner.BetaCursor)

@@ -415,7 +415,7 @@ Namespace RecordMaintenance2
 
                 BatchRunner.RunSecondaryCapture("", True)
                 BatchRunner.RunTertiaryCapture("PianoContab", True)
-                BatchRunner.OpenTableForUpdate("PianoContab", True)
+                BatchRunner.RunThirdPass2("PianoContab", True)
                 BatchRunner.RunThirdPass2("PianoContab", True)
                 sx_GoTop()
                 Do
@@ -937,7 +937,7 @@ Namespace RecordMaintenance2
                 sx_Close()
             End If
 
-            If BatchRunner.OpenTableForUpdate("PianoContab", True) Then
+            If BatchRunner.RunThirdPass2("PianoContab", True) Then
                 sx_GoTop()
                 nCanc = 0
                 Do While Not sx_Eof()
@@ -984,7 +984,7 @@ Namespace RecordMaintenance2
                 cProgress.Refresh()
             End With
 
-            If BatchRunner.OpenTableForUpdate("PianoContab", True) Then
+            If BatchRunner.RunThirdPass2("PianoContab", True) Then
                 sx_GoTop()
                 nTot = 0
                 While Not sx_Eof()
@@ -1063,7 +1063,7 @@ Let_Err:
 
             cRisultato = StringTable.GetString2(1580)
 
-            If LicenseChecks.CheckLicense(StringTable.GetString2(285874), True) Then
+            If LicenseChecks.IsFieldEditable(StringTable.GetString2(285874), True) Then
 
                 Dim cSegno, cDataFin, cDataRif, cDataIni, cTipoRep, cPctIvaA, cValoreA, cDataScadA, cValore, cCodCarta As String
 
@@ -1191,7 +1191,7 @@ Let_Err:
 
                     BatchRunner.RunSecondaryCapture("", True)
                     BatchRunner.RunTertiaryCapture("PianoContab", True)
-                    BatchRunner.OpenTableForUpdate("PianoContab", True)
+                    BatchRunner.RunThirdPass2("PianoContab", True)
                     BatchRunner.RunThirdPass2("PianoContab", True)
                     sx_GoTop()
                     Do

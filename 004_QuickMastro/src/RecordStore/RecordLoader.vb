@@ -46,7 +46,7 @@ Module RecordLoader
             If Strings.Mid(cc, 1, 7) <> Strings.Space(7) Then
                 X = Strings.Mid(cc, 1, 7)
                 SG = Strings.Mid(cc, 17, 1)
-                TOT = Val(AmountFormatter.DecodeAmount(Strings.Mid(cc, 8, 9)))
+                TOT = Val(AmountFormatter.DecodeAmountText(Strings.Mid(cc, 8, 9)))
                 Nome = ccf
                 conta = 1
             End If
@@ -57,7 +57,7 @@ Module RecordLoader
             If Strings.Mid(cc, 1, 7) <> Strings.Space(7) Then
                 X = Strings.Mid(cc, 1, 7)
                 SG = Strings.Mid(cc, 17, 1)
-                TOT = Val(AmountFormatter.DecodeAmount(Strings.Mid(cc, 8, 9)))
+                TOT = Val(AmountFormatter.DecodeAmountText(Strings.Mid(cc, 8, 9)))
                 Nome = ""
                 ' Unlike the numbered lines, the extra line counts only with a nonzero amount.
                 If Math.Abs(TOT) > 0 Then conta = 1
@@ -149,7 +149,7 @@ Module RecordLoader
                 MsgBox(StringTable.GetString2(1225086) & B & StringTable.GetString2(1225154) & Cod, MsgBoxStyle.Critical, StringTable.GetString2(1720))
                 Return False
             End If
-            D1 = AmountFormatter.DecodeAmount(Strings.Mid(A, 8, 9))
+            D1 = AmountFormatter.DecodeAmountText(Strings.Mid(A, 8, 9))
             ' Str puts a leading space before non-negative values, and the result is not trimmed.
             Si = Str(Val(D1))
 
@@ -159,7 +159,7 @@ Module RecordLoader
             ' The second amount is decoded only when the numbered field holds a nonzero number.
             ' Otherwise the raw 9 characters are returned.
             If Val(Nu) <> 0 Then
-                D2 = AmountFormatter.DecodeAmount(Strings.Mid(A, 20, 9))
+                D2 = AmountFormatter.DecodeAmountText(Strings.Mid(A, 20, 9))
                 Imp = Str(Val(D2))
             Else
                 Imp = Strings.Mid(A, 20, 9)

@@ -47,7 +47,7 @@ Friend Class CleanupForm
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        Call AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        Call AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
 
         With FlexGrid
             .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None

@@ -135,7 +135,7 @@ Namespace Checkup.Sync
                         scod_cadenzato = Mid(pagam_reg, 1, 7)
                         Dim bVal As Boolean
                         Dim Lb2 As String
-                        NetoMerce1 = Val(Formatting.AmountFormatter.NormalizeAmount(Mid(pagam_reg, 8, 9)))
+                        NetoMerce1 = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(pagam_reg, 8, 9)))
                         ctipo_mov = Mid(pagam_reg, 17, 1)
                         ' All per-record totals are cleared here, before the nine lines, so
                         ' amounts from the previous record are not carried into this one.
@@ -158,7 +158,7 @@ Namespace Checkup.Sync
                             Lb1 = Resources2.StringTable.GetString2(134930) & Trim(Str(r))
                             pagam_reg = Apollo.ApolloAPI.sx_GetString(Lb1)
                             CodCadenzato(r) = Mid(pagam_reg, 1, 7)
-                            XPerc(r) = Formatting.AmountFormatter.NormalizeAmount(Mid(pagam_reg, 8, 9))
+                            XPerc(r) = Formatting.AmountFormatter.DecodeAmountText(Mid(pagam_reg, 8, 9))
                             IvaPl(r) = Mid(pagam_reg, 17, 3)
                             TipoDi(r) = Mid(pagam_reg, 29, 1)
                             RigaFlag(r) = Mid(pagam_reg, 30, 1)
@@ -169,7 +169,7 @@ Namespace Checkup.Sync
                             If Val(XVal(r)) = 0 Then
                                 CodImp(r) = Mid(pagam_reg, 20, 9)
                             Else
-                                CodImp(r) = Formatting.AmountFormatter.NormalizeAmount(Mid(pagam_reg, 20, 9))
+                                CodImp(r) = Formatting.AmountFormatter.DecodeAmountText(Mid(pagam_reg, 20, 9))
                             End If
                             clicodice = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(134854))
                             tipo_regi = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(132866))
@@ -198,7 +198,7 @@ Namespace Checkup.Sync
                             IVA_reg = CInt(Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(134974)))
                             ndata_liq = UCase(Mid(ndata_liq, 1, 1))
                             scod_pag = Mid(pagam_reg, 1, 7)
-                            NetoMerce2 = Val(Formatting.AmountFormatter.NormalizeAmount(Mid(pagam_reg, 8, 9)))
+                            NetoMerce2 = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(pagam_reg, 8, 9)))
                             ctipo_det = Mid(pagam_reg, 17, 1)
                             ntotricomp = SessionState.AppState.HeaderRowHeight
                             ' Back to the movement file, so that the next field reads and the skip
@@ -330,7 +330,7 @@ Namespace Checkup.Sync
                             ' creates the row before its totals are read.
                             If Not Apollo.ApolloAPI.sx_Seek(scod_cadenzato & nanno) Then
                                 If cal2 > 16 Then
-                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryArea)
+                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
                                     If Apollo.ApolloAPI.sx_Seek(scod_cadenzato) <> 0 Then
                                         ' Here it is a hit in SecondaryArea that brings up the
                                         ' prompt. OK takes the name and coordinate from
@@ -442,7 +442,7 @@ Namespace Checkup.Sync
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
             Apollo.ApolloAPI.sx_Close()
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryArea)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_CloseAll()
             frmStampeMastriCliente.Close()
@@ -567,7 +567,7 @@ Namespace Checkup.Sync
                         pagam_reg = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(135150))
                         scod_cadenzato = Mid(pagam_reg, 1, 7)
                         Dim Lb2 As String
-                        NetoMerce1 = Val(Formatting.AmountFormatter.NormalizeAmount(Mid(pagam_reg, 8, 9)))
+                        NetoMerce1 = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(pagam_reg, 8, 9)))
                         ctipo_mov = Mid(pagam_reg, 17, 1)
                         ImponibileSPED = 0
                         Su_ImponibileAL = 0
@@ -586,14 +586,14 @@ Namespace Checkup.Sync
                             Lb1 = Resources2.StringTable.GetString2(134930) & Trim(Str(r))
                             pagam_reg = Apollo.ApolloAPI.sx_GetString(Lb1)
                             CodCadenzato(r) = Mid(pagam_reg, 1, 7)
-                            XPerc(r) = Formatting.AmountFormatter.NormalizeAmount(Mid(pagam_reg, 8, 9))
+                            XPerc(r) = Formatting.AmountFormatter.DecodeAmountText(Mid(pagam_reg, 8, 9))
                             IvaPl(r) = Mid(pagam_reg, 17, 3)
                             TipoDi(r) = Mid(pagam_reg, 29, 1)
                             RigaFlag(r) = Mid(pagam_reg, 30, 1)
                             If Val(XVal(r)) = 0 Then
                                 CodImp(r) = Mid(pagam_reg, 20, 9)
                             Else
-                                CodImp(r) = Formatting.AmountFormatter.NormalizeAmount(Mid(pagam_reg, 20, 9))
+                                CodImp(r) = Formatting.AmountFormatter.DecodeAmountText(Mid(pagam_reg, 20, 9))
                             End If
                             ' The sign depends only on the record's type character, so all nine
                             ' lines of a record share it. A match gives -1.
@@ -648,7 +648,7 @@ Namespace Checkup.Sync
                             ' SecondaryArea is offered to the user, and OK falls back to the
                             ' TertiaryPosition name with blank fiscal fields.
                             If increm > 16 Then
-                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryArea)
+                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
                                 If Apollo.ApolloAPI.sx_Seek(scod_cadenzato) = 0 Then
                                     If QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1178656) & scod_cadenzato & Resources2.StringTable.GetString2(1178820) & clicodice, MsgBoxStyle.OkCancel, "") = MsgBoxResult.Cancel Then
                                         Apollo.ApolloAPI.sx_CloseAll()
@@ -748,7 +748,7 @@ Namespace Checkup.Sync
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
             Apollo.ApolloAPI.sx_Close()
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryArea)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_CloseAll()
             frmStampeMastriCliente.Close()
@@ -900,7 +900,7 @@ Namespace Checkup.Sync
                         nanno = Mid(ndata_reg, 5, 4)
                         pagam_reg = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(135150))
                         scod_cadenzato = Mid(pagam_reg, 1, 7)
-                        NetoMerce1 = Val(Formatting.AmountFormatter.NormalizeAmount(Mid(pagam_reg, 8, 9)))
+                        NetoMerce1 = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(pagam_reg, 8, 9)))
                         ctipo_mov = Mid(pagam_reg, 17, 1)
                         ImponibileSPED = 0
                         Su_ImponibileAL = 0
@@ -933,14 +933,14 @@ Namespace Checkup.Sync
                                 Lb1 = Resources2.StringTable.GetString2(134930) & Trim(Str(r))
                                 pagam_reg = Apollo.ApolloAPI.sx_GetString(Lb1)
                                 CodCadenzato(r) = Mid(pagam_reg, 1, 7)
-                                XPerc(r) = Formatting.AmountFormatter.NormalizeAmount(Mid(pagam_reg, 8, 9))
+                                XPerc(r) = Formatting.AmountFormatter.DecodeAmountText(Mid(pagam_reg, 8, 9))
                                 IvaPl(r) = Mid(pagam_reg, 17, 3)
                                 TipoDi(r) = Mid(pagam_reg, 29, 1)
                                 RigaFlag(r) = Mid(pagam_reg, 30, 1)
                                 If Val(XVal(r)) = 0 Then
                                     CodImp(r) = Mid(pagam_reg, 20, 9)
                                 Else
-                                    CodImp(r) = Formatting.AmountFormatter.NormalizeAmount(Mid(pagam_reg, 20, 9))
+                                    CodImp(r) = Formatting.AmountFormatter.DecodeAmountText(Mid(pagam_reg, 20, 9))
                                 End If
                                 clicodice = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(134854))
                                 tipo_regi = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(132866))
@@ -963,7 +963,7 @@ Namespace Checkup.Sync
                                 IVA_reg = CInt(Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(134974)))
                                 ndata_liq = UCase(Mid(ndata_liq, 1, 1))
                                 scod_pag = Mid(pagam_reg, 1, 7)
-                                NetoMerce2 = Val(Formatting.AmountFormatter.NormalizeAmount(Mid(pagam_reg, 8, 9)))
+                                NetoMerce2 = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(pagam_reg, 8, 9)))
                                 ctipo_det = Mid(pagam_reg, 17, 1)
                                 ntotricomp = SessionState.AppState.HeaderRowHeight
                                 Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting144)
@@ -1060,7 +1060,7 @@ Namespace Checkup.Sync
                             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(46454)))
                             If Not Apollo.ApolloAPI.sx_Seek(scod_cadenzato & nanno) Then
                                 If cal2 > 16 Then
-                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryArea)
+                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
                                     ' A code missing from SecondaryArea is offered to the user. OK
                                     ' takes the name and coordinate from TertiaryPosition with
                                     ' blank fiscal fields, and Cancel ends the run with -1.
@@ -1152,7 +1152,7 @@ Namespace Checkup.Sync
                 Apollo.ApolloAPI.sx_Close()
                 Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
                 Apollo.ApolloAPI.sx_Close()
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryArea)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
                 Apollo.ApolloAPI.sx_Close()
                 Apollo.ApolloAPI.sx_CloseAll()
                 frmStampeMastriCliente.Close()
