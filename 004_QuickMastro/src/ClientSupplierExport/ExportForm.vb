@@ -627,7 +627,7 @@ Partial Friend Class ExportForm
                         If ContieneLettere Then
                             ' A code containing letters gets the full check, and its result text
                             ' is appended as returned.
-                            Errori &= AppHelpers.CheckCodeText(CodiceFiscale)
+                            Errori &= AppHelpers.PIVACFtoAscii(CodiceFiscale)
                         Else
                             ' A code of digits only is reported just for subject types 1, 2 and 4.
                             ' Example: 12345678901 with type 2 adds the error; with type 3 it adds
@@ -641,7 +641,7 @@ Partial Friend Class ExportForm
                     If PartitaIva <> "" And (UCase(Nazione) = "IT" Or Trim(Nazione) = "") Then
                         ' Any non-zero result from CheckVatCode counts as an invalid Partita IVA;
                         ' the same country rule as above applies.
-                        If AppHelpers.CheckVatCode(PartitaIva, "IT") <> 0 Then
+                        If AppHelpers.ControllaPIVACF(PartitaIva, "IT") <> 0 Then
                             Errori &= "Partita IVA errata; "
                         End If
                     End If

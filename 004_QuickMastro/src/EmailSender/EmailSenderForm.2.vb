@@ -62,7 +62,7 @@ Partial Friend Class EmailSenderForm
 
         textToEmail.Text = toEmail
 
-        AmountTools.AppHelpers.LoadTemplate(5, Nothing, textSubject, textBody)
+        QuickMastro.Mod_VARIE_ETS.rll_ReadModelloEmail_ETS(5, Nothing, textSubject, textBody)
 
         ' The template is loaded a second time only when the first load left both subject and body
         ' empty, after the path has been written to Preview.html.
@@ -72,7 +72,7 @@ Partial Friend Class EmailSenderForm
             sPathHtml = sPathHtml.Replace(Chr(10), "_")
             File.WriteAllText(SessionState.AppState.PathSeparatorPrefix & Trim(SessionState.AppState.CurrentFolder) & "\File_Html\Lettera\Preview.html", sPathHtml)
 
-            AmountTools.AppHelpers.LoadTemplate(5, Nothing, textSubject, textBody)
+            QuickMastro.Mod_VARIE_ETS.rll_ReadModelloEmail_ETS(5, Nothing, textSubject, textBody)
         End If
 
         textBody.AppendText(System.Environment.NewLine & " ")

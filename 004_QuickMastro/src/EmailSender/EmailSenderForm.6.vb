@@ -160,19 +160,19 @@ Partial Friend Class EmailSenderForm
     ''' </summary>
     Public Sub ApplyModifiers()
         If RB_Mod1.Checked = True Then
-            AmountTools.AppHelpers.LoadMailModel(1, Nothing, textSubject, textBody)
+            QuickMastro.Mod_VARIE_ETS.rll_ReadModelloEmail_ETS(1, Nothing, textSubject, textBody)
         End If
         If RB_Mod2.Checked = True Then
-            AmountTools.AppHelpers.LoadMailModel(2, Nothing, textSubject, textBody)
+            QuickMastro.Mod_VARIE_ETS.rll_ReadModelloEmail_ETS(2, Nothing, textSubject, textBody)
         End If
         If RB_Mod3.Checked = True Then
-            AmountTools.AppHelpers.LoadMailModel(3, Nothing, textSubject, textBody)
+            QuickMastro.Mod_VARIE_ETS.rll_ReadModelloEmail_ETS(3, Nothing, textSubject, textBody)
         End If
         If RB_Mod4.Checked = True Then
-            AmountTools.AppHelpers.LoadMailModel(4, Nothing, textSubject, textBody)
+            QuickMastro.Mod_VARIE_ETS.rll_ReadModelloEmail_ETS(4, Nothing, textSubject, textBody)
         End If
         If RB_Mod5.Checked = True Then
-            AmountTools.AppHelpers.LoadMailModel(5, Nothing, textSubject, textBody)
+            QuickMastro.Mod_VARIE_ETS.rll_ReadModelloEmail_ETS(5, Nothing, textSubject, textBody)
         End If
 
         ' Deadline placeholders are filled from the first entry only, and only when RB_ModNonSel

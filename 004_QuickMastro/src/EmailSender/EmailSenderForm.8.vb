@@ -439,7 +439,7 @@ Partial Friend Class EmailSenderForm
                     Me.Close()
                 Else
                     If Val(Me.lblInviiCompletati.Text) = 0 Then
-                        Call AppHelpers.HandleNoSends()
+                        Call AppHelpers.NotifyNothingSent()
 
                     End If
 

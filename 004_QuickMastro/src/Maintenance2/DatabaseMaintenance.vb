@@ -1436,7 +1436,7 @@ GestioneErrore:
 
         ' The record migration runs with the source returned by GetMigrationSource. It runs after
         ' the tables above are cleared and before the remaining ones.
-        CodMigrazione = AppHelpers.GetMigrationSource()
+        CodMigrazione = AppState.ClientNote
         DbfMigrator.MigrateRecords(CodMigrazione)
 
         BatchRunner.RunRouteSequence(StringTable.GetString2(70), True)

@@ -367,7 +367,7 @@ Partial Friend Class ModelRegistrationForm
         End If
 
         If UCase(PercorsoFiles) <> UCase(FileNewPath) And Trim(PercorsoFiles) <> "" Then
-            Call AmountTools.AppHelpers.SPOSTAFILE(PercorsoFiles, FileNewPath)
+            My.Computer.FileSystem.MoveFile(PercorsoFiles, FileNewPath, True)
         End If
 
 

@@ -87,7 +87,7 @@ Friend Class CleanupForm
     Private Sub cmdCancella_Click(sender As Object, e As EventArgs) Handles cmdCancella.Click
 
         If Trim(lblAzienda.Text) = "" Then
-            MsgBoxOverrides.MsgBox("Selezionare Azienda....", vbCritical + vbOKOnly, g_messaggi)
+            MsgBoxOverrides.MsgBox("Selezionare Azienda....", vbCritical + vbOKOnly, StringTable.GetString2(1720))
             Exit Sub
         End If
 
@@ -109,7 +109,7 @@ Friend Class CleanupForm
         sApp = "explorer.exe" + sJ
         ' Window style 2 opens Explorer minimised with focus.
         Shell(StringTable.GetString2(313534) & sApp, 2)
-        MsgBoxOverrides.MsgBox(StringTable.GetString2(108348), vbInformation + vbOKOnly, g_messaggi)
+        MsgBoxOverrides.MsgBox(StringTable.GetString2(108348), vbInformation + vbOKOnly, StringTable.GetString2(1720))
         Me.Close()
     End Sub
     Private Sub pulisciCampi()
@@ -142,10 +142,10 @@ Friend Class CleanupForm
         wAzienda = Trim(Mid(lblAzienda.Text, 1, 8))
 
         If OptCancelloTutto.Checked = True Then
-            MsgTrovati = MsgBoxOverrides.MsgBox("Confermi Cancellazione Definitiva di tutti i file e contenuti della Cartella Azienda =" & wAzienda, vbQuestion + vbYesNo, g_messaggi)
+            MsgTrovati = MsgBoxOverrides.MsgBox("Confermi Cancellazione Definitiva di tutti i file e contenuti della Cartella Azienda =" & wAzienda, vbQuestion + vbYesNo, StringTable.GetString2(1720))
             If MsgTrovati = vbNo Then Exit Function
         Else
-            MsgTrovati = MsgBoxOverrides.MsgBox(StringTable.GetString2(313658) & wAzienda, vbQuestion + vbYesNo, g_messaggi)
+            MsgTrovati = MsgBoxOverrides.MsgBox(StringTable.GetString2(313658) & wAzienda, vbQuestion + vbYesNo, StringTable.GetString2(1720))
             If MsgTrovati = vbNo Then Exit Function
         End If
 
@@ -242,7 +242,7 @@ Friend Class CleanupForm
             End If
         End If
         idleCancella_Anno = 0
-        MsgBoxOverrides.MsgBox(StringTable.GetString2(108348), vbInformation + vbOKOnly, g_messaggi)
+        MsgBoxOverrides.MsgBox(StringTable.GetString2(108348), vbInformation + vbOKOnly, StringTable.GetString2(1720))
         Exit Function
 
 ERR_lDeleteAziende:
@@ -318,7 +318,7 @@ ERR_lDeleteAziende:
         If T = 0 And OptOnlyONE.Checked Then
             FlexGrid.Visible = True
             Me.Enabled = True
-            MsgBoxOverrides.MsgBox("Non Trovato Azienda con   Base Dati =  " & txtAnnoSelezione.Text & StringTable.GetString2(314212), vbExclamation + vbOKOnly, g_messaggi)
+            MsgBoxOverrides.MsgBox("Non Trovato Azienda con   Base Dati =  " & txtAnnoSelezione.Text & StringTable.GetString2(314212), vbExclamation + vbOKOnly, StringTable.GetString2(1720))
             Exit Sub
         End If
 
@@ -377,7 +377,7 @@ ERR_lDeleteAziende:
 
                         If wMese <> "" Then
                             If Len(wMese) > 12 Then
-                                MsgBoxOverrides.MsgBox("Anno dErrato  ---> " & wMese, MsgBoxStyle.Exclamation, g_messaggi)
+                                MsgBoxOverrides.MsgBox("Anno dErrato  ---> " & wMese, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                             Else
                                 iMese = Len(wMese) - 4
                                 ' A cell holds the name without its last 4 characters, padded to
