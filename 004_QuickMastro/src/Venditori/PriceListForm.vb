@@ -1,15 +1,13 @@
 Imports UC_FLEXGRID.UC_DataGridView
 
-Namespace Venditori
+Namespace Jec1TH0MDkIwd4SPply
 Partial Friend Class PriceListForm
 	Inherits System.Windows.Forms.Form
 	'*************************************************************************
 	' Modulo.....: LinguettaQueryArticoli
 	' Funzione...: Interrogazione Anagrafica Articoli
 	'*************************************************************************
-    Public PriceListIndex As Short 'variabile pubblica x code x keyboard
 
-	Dim _isImporting As Boolean ' x questione gestione tab
 
 	'=====================================================
 	Private Sub RefreshListing()
@@ -117,7 +115,7 @@ Partial Friend Class PriceListForm
 	End Sub
 	
 	'=====================================================
-	Private Sub ExportToExcel(ByVal a As System.Object, ByVal c As System.EventArgs) Handles cmdXLS.Click
+	Private Sub ExportToExcel(ByVal a As System.Object, ByVal c As System.EventArgs) Handles ExportXlsButton.Click
         Dim rowi As Object
         Dim coli As Object
         Dim sSave As SaveFileDialog
