@@ -275,7 +275,7 @@ Partial Friend Class InvoiceSearchForm
             .ColumnHeadersDefaultCellStyle.Font = New Font("Courier New", 10)
             .RowHeadersDefaultCellStyle.Font = New Font("Courier New", 10)
 
-            .SetGridStyle = GridStyle.grdWinXP
+            .SetGridStyle = UC_FLEXGRID.UC_DataGridView.GridStyle.SingleStd
             .AllowUserToOrderColumns = True
             .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
             .AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.None

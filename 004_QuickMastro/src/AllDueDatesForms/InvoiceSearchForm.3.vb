@@ -19,6 +19,7 @@ Namespace AllDueDatesForms
             Dim ls_PagamentoRif As String
             Dim ls_FilTipo As String
             Dim ls_Iva As String
+            Dim ls_Causale As String
             Dim li_Messaggi As Integer
             Dim ln_PercStampaOld As Integer
             Dim ln_PercStampa As Integer
@@ -392,7 +393,7 @@ Namespace AllDueDatesForms
                     ' Only Cancel runs UpdateApolloRecords. Both answers leave the grid partly
                     ' filled.
                     If MsgBoxOverrides.MsgBox(StringTable.GetString2(679450), MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical, "") = MsgBoxResult.Cancel Then
-                        AppUtilities.UpdateApolloRecords()
+                        AppUtilities.ProcessRecords()
                     End If
                     Me.Enabled = True
                     FlexConti.Visible = True

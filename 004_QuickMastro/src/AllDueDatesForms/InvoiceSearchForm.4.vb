@@ -480,7 +480,7 @@ Partial Friend Class InvoiceSearchForm
                 If Output <> "" Then
 
                     If System.IO.File.Exists(Output) Then
-                        Dim NewStruttPage = CsvSupport.ExcelExport.Struttura_Layout(Output, ClienteFornitoreani_aCapo, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, False, False, TEMPO_OVER, "")
+                        Dim NewStruttPage = CsvSupport.ExcelExport.PrintExcelFile(Output, ClienteFornitoreani_aCapo, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, False, False, TEMPO_OVER, "")
                         ' The layout result replaces the value passed in, and the temporary sheet
                         ' file is deleted afterwards.
                         ClienteFornitoreani_aCapo = NewStruttPage

@@ -339,7 +339,7 @@ Partial Friend Class InvoiceSearchForm
                             StringaNota = StringaNota & StringTable.GetString2(480) & MastroRigaTmp & StringTable.GetString2(480) & CodPartitaRiga & Trim(cParCatalogo) & StringTable.GetString2(480) & CodPartitaRiga_A
                         End If
 
-                        cap = LedgerUtilities.CountOpenEntries(numFatturaRiga, IScodiceabbinato(0))
+                        cap = LedgerUtilities.CountMatchingRecords(numFatturaRiga, IScodiceabbinato(0))
 
                         ' Both descriptions start out equal to the invoice code, so the note still
                         ' carries the code if the lookup does not replace them.

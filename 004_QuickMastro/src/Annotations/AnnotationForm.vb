@@ -932,7 +932,7 @@ Friend Class AnnotationForm
                         .CurrentCell = FlexAnnote(0, CInt(nRow + 1))
                     End If
                 Else
-                    .CurrentCell = FlexAnnote.TextMatrix(nCol + 1, nRow)
+                    .CurrentCell = FlexAnnote(CInt(nCol + 1), CInt(nRow))
                 End If
             End With
         End If

@@ -315,20 +315,20 @@ Partial Class AnnotationForm
                 sx_AppendBlank()
                 ' The registration date goes into the same field that LoadAnnotations reads into
                 ' nReg.
-                sx_Replace(StringTable.GetString2(258972), 1024, ByteConverter.ToDefaultBytes(dataReg))
-                sx_Replace(StringTable.GetString2(258990), 1024, ByteConverter.ToDefaultBytes(nDocu))
+                sx_Replace(StringTable.GetString2(258972), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(dataReg))
+                sx_Replace(StringTable.GetString2(258990), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(nDocu))
                 ' Writing the same status that LoadAnnotations filters on keeps saved entries
                 ' visible in the list.
-                sx_Replace("STATUS", 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(598860)))
-                sx_Replace("INDEST", 1024, ByteConverter.ToDefaultBytes(chiave))
+                sx_Replace("STATUS", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(598860)))
+                sx_Replace("INDEST", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(chiave))
                 If cmbTipoAnnotazione.SelectedIndex = 0 Then
-                    sx_Replace("TPREG", 1024, ByteConverter.ToDefaultBytes("PA"))
+                    sx_Replace("TPREG", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes("PA"))
                 End If
                 If cmbTipoAnnotazione.SelectedIndex = 1 Then
-                    sx_Replace("TPREG", 1024, ByteConverter.ToDefaultBytes("VE"))
+                    sx_Replace("TPREG", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes("VE"))
                 End If
                 If cmbTipoAnnotazione.SelectedIndex = 2 Then
-                    sx_Replace("TPREG", 1024, ByteConverter.ToDefaultBytes("AC"))
+                    sx_Replace("TPREG", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes("AC"))
                 End If
 
                 sx_PutDouble("IMPORTO", Convert.ToDouble(imponibile))

@@ -26,7 +26,7 @@ Partial Class AnnotationForm
         FileName = BuildExportFile("")
         ' Printing runs only if the export actually produced the file.
         If FileName <> "" And File.Exists(FileName) Then
-            pg = ExcelExport.DTRStampaPDF(FileName, pg, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, False, False, False, "")
+            pg = ExcelExport.PrintExcelFile(FileName, pg, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, False, False, False, "")
             Try
                 ' The temp report is removed after printing. A failed delete is reported to the
                 ' user and not rethrown.

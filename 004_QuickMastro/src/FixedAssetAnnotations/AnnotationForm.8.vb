@@ -96,7 +96,7 @@ Partial Friend Class AnnotationForm
 
 	End Sub
 
-	Private Sub OnSaveButtonClick(sender As Object, e As EventArgs) Handles pdfButton2.Click
+	Private Sub OnSaveButtonClick(sender As Object, e As EventArgs) Handles PdfButton.Click
 		Dim FD As New SaveFileDialog
 
 		' The type text needs at least five characters or Substring throws. Date characters 1-2,
