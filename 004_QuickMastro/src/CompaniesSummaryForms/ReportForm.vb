@@ -437,19 +437,19 @@ Partial Friend Class ReportForm
                 ' The checks run quarter by quarter and the first match wins, so a record is
                 ' counted in at most one quarter. CInt raises on a blank or non-numeric date, so
                 ' these records must carry a full date.
-                DateChecks.CheckDateRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(118928)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(674426)), CInt(StringTable.GetString2(674434)))
+                DateChecks.IsDatePartsInRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(118928)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(674426)), CInt(StringTable.GetString2(674434)))
                 If le = 1 Then
                     nIstr1 = nIstr1 + 1
                 Else
-                    DateChecks.CheckDateRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(674442)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(498116)), CInt(StringTable.GetString2(674434)))
+                    DateChecks.IsDatePartsInRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(674442)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(498116)), CInt(StringTable.GetString2(674434)))
                     If le = 1 Then
                         nIstr2 = nIstr2 + 1
                     Else
-                        DateChecks.CheckDateRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(498124)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(674450)), CInt(StringTable.GetString2(674434)))
+                        DateChecks.IsDatePartsInRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(498124)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(674450)), CInt(StringTable.GetString2(674434)))
                         If le = 1 Then
                             nIstr3 = nIstr3 + 1
                         Else
-                            DateChecks.CheckDateRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(173948)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(291790)), CInt(StringTable.GetString2(674434)))
+                            DateChecks.IsDatePartsInRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(173948)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(291790)), CInt(StringTable.GetString2(674434)))
                             If le = 1 Then nIstr4 = nIstr4 + 1
                         End If
                     End If
@@ -476,19 +476,19 @@ Partial Friend Class ReportForm
                 xb_mese = Mid(xb_data, 4, 2)
                 xb_anno = Mid(xb_data, 7, 4)
                 le = 0
-                DateChecks.CheckDateRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(118928)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(674426)), CInt(StringTable.GetString2(674434)))
+                DateChecks.IsDatePartsInRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(118928)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(674426)), CInt(StringTable.GetString2(674434)))
                 If le = 1 Then
                     nPre1 = nPre1 + 1
                 Else
-                    DateChecks.CheckDateRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(674442)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(498116)), CInt(StringTable.GetString2(674434)))
+                    DateChecks.IsDatePartsInRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(674442)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(498116)), CInt(StringTable.GetString2(674434)))
                     If le = 1 Then
                         nPre2 = nPre2 + 1
                     Else
-                        DateChecks.CheckDateRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(498124)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(674450)), CInt(StringTable.GetString2(674434)))
+                        DateChecks.IsDatePartsInRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(498124)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(674450)), CInt(StringTable.GetString2(674434)))
                         If le = 1 Then
                             nPre3 = nPre3 + 1
                         Else
-                            DateChecks.CheckDateRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(173948)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(291790)), CInt(StringTable.GetString2(674434)))
+                            DateChecks.IsDatePartsInRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(173948)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(291790)), CInt(StringTable.GetString2(674434)))
                             If le = 1 Then nPre4 = nPre4 + 1
                         End If
                     End If
@@ -510,19 +510,19 @@ Partial Friend Class ReportForm
             le = 0
             ' Here a day of zero or a blank day skips every check. le stays 0 and the record is
             ' counted in no quarter.
-            If Val(xb_giorno) <> 0 Then DateChecks.CheckDateRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(118928)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(674426)), CInt(StringTable.GetString2(674434)))
+            If Val(xb_giorno) <> 0 Then DateChecks.IsDatePartsInRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(118928)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(674426)), CInt(StringTable.GetString2(674434)))
             If le = 1 Then
                 nAcc1 = nAcc1 + 1
             Else
-                If Val(xb_giorno) <> 0 Then DateChecks.CheckDateRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(674442)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(498116)), CInt(StringTable.GetString2(674434)))
+                If Val(xb_giorno) <> 0 Then DateChecks.IsDatePartsInRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(674442)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(498116)), CInt(StringTable.GetString2(674434)))
                 If le = 1 Then
                     nAcc2 = nAcc2 + 1
                 Else
-                    If Val(xb_giorno) <> 0 Then DateChecks.CheckDateRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(498124)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(674450)), CInt(StringTable.GetString2(674434)))
+                    If Val(xb_giorno) <> 0 Then DateChecks.IsDatePartsInRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(498124)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(674450)), CInt(StringTable.GetString2(674434)))
                     If le = 1 Then
                         nAcc3 = nAcc3 + 1
                     Else
-                        If Val(xb_giorno) <> 0 Then DateChecks.CheckDateRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(173948)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(291790)), CInt(StringTable.GetString2(674434)))
+                        If Val(xb_giorno) <> 0 Then DateChecks.IsDatePartsInRange(le, CInt(xb_anno), CInt(xb_mese), CInt(xb_giorno), CInt(Data), CInt(StringTable.GetString2(173948)), CInt(StringTable.GetString2(118928)), CInt(annoBilancioDimorobb), CInt(StringTable.GetString2(291790)), CInt(StringTable.GetString2(674434)))
                         If le = 1 Then nAcc4 = nAcc4 + 1
                     End If
                 End If

@@ -70,15 +70,15 @@ Module ImportModule
             xx.Close()
             Exit Sub
         Else
-            FileReplacer.ReplaceFile(DbName, DbDest, StringTable.GetString2(70))
+            FileUtilities.FileReplacer.ReplaceFile(DbName, DbDest, StringTable.GetString2(70))
             DbName = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.ButtonCalculateText & AppState.ClientNote & StringTable.GetString2(177568)
             DbDest = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.ReportTargetText & AppState.ClientNote & StringTable.GetString2(177568)
             If System.IO.File.Exists(DbName) Then
-                FileReplacer.ReplaceFile(DbName, DbDest, StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(DbName, DbDest, StringTable.GetString2(70))
             End If
             DbName = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.ReportTargetText & AppState.ClientNote & StringTable.GetString2(90252)
             DbDest = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.ButtonSortText & AppState.ClientNote & StringTable.GetString2(90252)
-            FileReplacer.ReplaceFile(DbName, DbDest, StringTable.GetString2(70))
+            FileUtilities.FileReplacer.ReplaceFile(DbName, DbDest, StringTable.GetString2(70))
         End If
 
         xx.ProgressBar.Value = 5

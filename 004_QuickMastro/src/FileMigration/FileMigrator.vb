@@ -19,7 +19,7 @@ Module FileMigrator
         ' Any runtime error, including a failed copy, closes the progress form and returns False.
         On Error GoTo L0
         newYear = "0001"
-        If MsgBoxOverrides.MsgBox("PREMENDO [OK] IL PROGRAMA AZZERERA' IL TUTTI I TUOI ANNI. VUOI CONTINUARE ESEGUENDO UN NUOVO BACKUP ?", MsgBoxStyle.Exclamation + MsgBoxStyle.OkCancel + MsgBoxStyle.DefaultButton2, PROGUTENTE) = MsgBoxResult.Ok Then
+        If MsgBoxOverrides.MsgBox("PREMENDO [OK] IL PROGRAMA AZZERERA' IL TUTTI I TUOI ANNI. VUOI CONTINUARE ESEGUENDO UN NUOVO BACKUP ?", MsgBoxStyle.Exclamation + MsgBoxStyle.OkCancel + MsgBoxStyle.DefaultButton2, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Ok Then
             ' Tables are closed first so their files can be copied.
             Call ApolloAPI.sx_CloseAll()
 
@@ -81,7 +81,7 @@ Module FileMigrator
 L0:
 
         progress.Close()
-        MsgBoxOverrides.MsgBox("Errore durante Inizializzazione anno dei Database  " & SessionState.AppState.SpacerThirty & " - " & " REPORT_ERROR:" & Chr(9) & UCase(Err.Description) & Chr(9) & "ERR-NUMBER: " & Err.Number, vbMsgBoxSetForeground, PROGUTENTE)
+        MsgBoxOverrides.MsgBox("Errore durante Inizializzazione anno dei Database  " & SessionState.AppState.SpacerThirty & " - " & " REPORT_ERROR:" & Chr(9) & UCase(Err.Description) & Chr(9) & "ERR-NUMBER: " & Err.Number, vbMsgBoxSetForeground, Resources2.StringTable.GetString2(1720))
 
         Return False
     End Function
@@ -135,7 +135,7 @@ L0:
                 Case 25
                     AppoInAP = SessionState.AppState.ReportNotesText
                 Case Else
-                    MsgBoxOverrides.MsgBox("ERRORE codice personalizzato: " & CStr(URL), MsgBoxStyle.Critical, PROGUTENTE)
+                    MsgBoxOverrides.MsgBox("ERRORE codice personalizzato: " & CStr(URL), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                     Return False
             End Select
 
@@ -151,7 +151,7 @@ L0:
             ' file is only skipped.
             FilDB2 = SessionState.AppState.ClientCode + SessionState.AppState.ClientRegion + SessionState.AppState.SpacerTwenty + AppoInAP + Anno + "\DITTE.DTA"
             If Dir$(FilDB2, vbNormal) = "" Then
-                MsgBoxOverrides.MsgBox("ERRORE al reperimento file: " + FilDB2 + Anno, MsgBoxStyle.Critical, PROGUTENTE)
+                MsgBoxOverrides.MsgBox("ERRORE al reperimento file: " + FilDB2 + Anno, MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                 Return False
             End If
 
@@ -171,13 +171,13 @@ L0:
                 ' A zero result only shows a message. The loop still goes on to the next source
                 ' and folder.
                 If ApolloAPI.sx_AppendFrom(FilDB, 3, FilDBOK) = 0 Then
-                    MsgBoxOverrides.MsgBox("ERRORE Copia Contenuto Tab. Mastro Ditta", MsgBoxStyle.Critical, PROGUTENTE)
+                    MsgBoxOverrides.MsgBox("ERRORE Copia Contenuto Tab. Mastro Ditta", MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                 End If
             End If
 
             If FilDB1 <> "" Then
                 If ApolloAPI.sx_AppendFrom(FilDB1, 3, FilDBOK) = 0 Then
-                    MsgBoxOverrides.MsgBox("ERRORE Copia Contenuto Tab. Mastro Ditta", MsgBoxStyle.Critical, PROGUTENTE)
+                    MsgBoxOverrides.MsgBox("ERRORE Copia Contenuto Tab. Mastro Ditta", MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                 End If
             End If
 
@@ -224,7 +224,7 @@ L0:
         End If
         fai = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & SessionState.AppState.SpacerTwenty & SessionState.AppState.ReportNotesText & Mid(fnd, 3, 2) & "\DITTE.DTA"
         If Not System.IO.File.Exists(fai) Then
-            MsgBoxOverrides.MsgBox("[ERRORE - File Ditte Anno: " & fnd & " non Presente.]", MsgBoxStyle.Information, PROGUTENTE)
+            MsgBoxOverrides.MsgBox("[ERRORE - File Ditte Anno: " & fnd & " non Presente.]", MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
             Exit Function
         End If
 
@@ -269,7 +269,7 @@ L0:
             SessionState.AppState.StatusCode = 0
 
             Call Connections.LicenseVerifier.RunProcess("", False, False, False)
-            Call DataImport2.DataImporter.ReloadData()
+            Call DataImport2.DataImporter.UpdatePriceSequences()
         End If
 
         If mode = "RIPRISTINO" Then

@@ -55,7 +55,7 @@ Namespace ProcessRunner
                     mesata2 = AppState.CurrentDateTimeText
                     testa = 0
                     If bDataPeriodo Then
-                        DialogPrompts.PromptForDateRange(wDataSaldi, mesata2, testa, bDecimali, bIsFromMenu, False)
+                        DialogPrompts.PromptForPeriod(wDataSaldi, mesata2, testa, bDecimali, bIsFromMenu, False)
                         ' When the prompt leaves testa at 3, no file is read and the empty
                         ' dictionary is returned.
                         If testa = 3 Then
@@ -382,7 +382,7 @@ Namespace ProcessRunner
                         mesata2 = AppState.CurrentDateTimeText
                         testa = 0
                         If bDataPeriodo Then
-                            DialogPrompts.PromptForDateRange(wDataSaldi, mesata2, testa, bDecimali, bIsFromMenu, False)
+                            DialogPrompts.PromptForPeriod(wDataSaldi, mesata2, testa, bDecimali, bIsFromMenu, False)
                             If testa = 3 Then
                                 Return dictConti
                             End If
@@ -650,7 +650,7 @@ Namespace ProcessRunner
                     testa = 0
                     If bDataPeriodo = True Then
                         mesata = AppState.CurrencyCode : mesata2 = AppState.CurrentDateTimeText
-                        DialogPrompts.PromptForDateRange(mesata, mesata2, testa, bDecimali, bIsFromMenu, False)
+                        DialogPrompts.PromptForPeriod(mesata, mesata2, testa, bDecimali, bIsFromMenu, False)
                         If testa = 3 Then Return dictSaldi
                     Else
                         DialogPrompts.PromptForText(mesata2, testa, bDecimali, bIsFromMenu)

@@ -9,6 +9,7 @@ Namespace RecipientSelection
 
 Friend Class RecipientDialog
     Inherits System.Windows.Forms.Form
+    Private Const SINGLEQUOTE As String = "'", SM_SEARCH As String = "SM_SEARCH", NOTAXDESCRIPTION As String = "NOTAXDESCRIPTION", PARAM_PERCIPIENTI As String = "PARAM_PERCIPIENTI"
     ''' <summary>
     ''' Set to 27 on cancel or Escape and to 0 on confirm, so the caller can read it after the
     ''' dialog closes.

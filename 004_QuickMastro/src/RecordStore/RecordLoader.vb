@@ -89,7 +89,7 @@ Module RecordLoader
         esito = 0
         ' The line counts only if the call sets esito to nonzero. Otherwise conta is cleared and
         ' TOT and SG are left as read.
-        DateChecks.IsDateInRange(esito, wy, wi, wi3, wi2, wi1, tx, wf3, wf2, wf1)
+        DateChecks.IsDatePartsInRange(esito, wy, wi, wi3, wi2, wi1, tx, wf3, wf2, wf1)
         If esito = 0 Then
             conta = 0
         Else
