@@ -482,7 +482,7 @@ Partial Friend Class ExportForm
                 If (FornitoreCliente = "C" And chkClienti.Checked) Or (FornitoreCliente = "F" And chkFornitori.Checked) Then
 
                     ' From here until the reselect below, field reads come from the lookup area.
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.LookupArea)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
 
                     ' A result of 0 means the key was not found. Code 0000 is never reported here
                     ' and never listed.
@@ -627,7 +627,7 @@ Partial Friend Class ExportForm
                         If ContieneLettere Then
                             ' A code containing letters gets the full check, and its result text
                             ' is appended as returned.
-                            Errori &= AppHelpers.CheckCodeText(CodiceFiscale)
+                            Errori &= AppHelpers.PIVACFtoAscii(CodiceFiscale)
                         Else
                             ' A code of digits only is reported just for subject types 1, 2 and 4.
                             ' Example: 12345678901 with type 2 adds the error; with type 3 it adds
@@ -641,7 +641,7 @@ Partial Friend Class ExportForm
                     If PartitaIva <> "" And (UCase(Nazione) = "IT" Or Trim(Nazione) = "") Then
                         ' Any non-zero result from CheckVatCode counts as an invalid Partita IVA;
                         ' the same country rule as above applies.
-                        If AppHelpers.CheckVatCode(PartitaIva, "IT") <> 0 Then
+                        If AppHelpers.ControllaPIVACF(PartitaIva, "IT") <> 0 Then
                             Errori &= "Partita IVA errata; "
                         End If
                     End If
@@ -980,7 +980,7 @@ Partial Friend Class ExportForm
                 ' Same filter as the report: only C and F records whose box is checked.
                 If (FornitoreCliente = "C" And chkClienti.CheckState = CheckState.Checked) Or (FornitoreCliente = "F" And chkFornitori.Checked = True) Then
 
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.LookupArea)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
 
 
                     If Apollo.ApolloAPI.sx_Seek(wKeyTipoPar) = 0 Then
@@ -1214,20 +1214,20 @@ ERRORNONPREVISTOesplosione1:
         If ApplyTheme Then
 
             ' La finestra Ë stata invocata dal programma ElencoOperazioniNonCorrispettivi="S"
-            AppUtilities.SetupForm(Me, AppState.WindowStyle, AppState.ItemCount, False)
+            AppUtilities.PositionForm(Me, AppState.WindowStyle, AppState.ItemCount, False)
 
             'COLORAZIONI
             Me.BackColor = AppState.HeaderColor
             ' When IsDarkColor reports the header color as dark at threshold 175, control text
             ' turns white against it.
-            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) = True Then
-                AppUtilities.SetControlsForeColor(Me, Color.White, AppState.HeaderColor)
+            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) = True Then
+                AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
             'Fine Colorazioni
 
         Else
             ' La finestra  stata invocata direttamente
-            AppUtilities.SetupForm(Me, 0, 0, True)
+            AppUtilities.PositionForm(Me, 0, 0, True)
         End If
     End Sub
 End Class
