@@ -130,8 +130,8 @@ Partial Module AllocationReport
                                         Dim scad As New ResultRow
                                         scad.Pass = livelloScad
                                         scad.Code = codice
-                                        scad.FirstValue = Val(Formatting.AmountFormatter.ycloRSkXaKu(Mid(testoArticolo, 8, 9)))
-                                        scad.SecondValue = Val(Formatting.AmountFormatter.ycloRSkXaKu(Mid(testoArticolo, 20, 9)))
+                                        scad.FirstValue = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(testoArticolo, 8, 9)))
+                                        scad.SecondValue = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(testoArticolo, 20, 9)))
                                         Dim livello As Integer = livelloScad
                                         ' The key is the code together with the pass, so the same
                                         ' code seen in different passes stays in separate rows.

@@ -77,16 +77,16 @@ Partial Module AllocationReport
             previousSign = Mid(record, 17, 1)
             Dim lineTotal As Decimal
             Dim amountText As String = Mid(record, 8, 9)
-            previousAmount = Val(Formatting.AmountFormatter.ParseAmountText(amountText)).ToString(Resources2.StringTable.GetString2(1490))
+            previousAmount = Val(Formatting.AmountFormatter.DecodeAmountText(amountText)).ToString(Resources2.StringTable.GetString2(1490))
             extraText = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(617552))
             headerText = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(135200))
             record = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(134958))
             amountText = Mid(record, 8, 9)
-            formattedRecordAmount = Val(Formatting.AmountFormatter.ParseAmountText(amountText)).ToString(Resources2.StringTable.GetString2(1490))
+            formattedRecordAmount = Val(Formatting.AmountFormatter.DecodeAmountText(amountText)).ToString(Resources2.StringTable.GetString2(1490))
             ' In the record, characters 1 to 7 are the code, 8 to 16 the amount and 17 the sign.
             recordCode = Mid(record, 1, 7)
             amountText = Mid(record, 8, 9)
-            recordAmount = CDec(Val(Formatting.AmountFormatter.ParseAmountText(amountText)))
+            recordAmount = CDec(Val(Formatting.AmountFormatter.DecodeAmountText(amountText)))
             sign = Mid(record, 17, 1)
             description = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(132866))
             documentAmount = CDec(Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(492912)))
@@ -115,9 +115,9 @@ Partial Module AllocationReport
                     If Val(valueText) <> 0 Then
 
                         amountText = Mid(record, 20, 9)
-                        residualPart = CDec(Formatting.AmountFormatter.ParseAmountText(amountText))
+                        residualPart = CDec(Formatting.AmountFormatter.DecodeAmountText(amountText))
                         amountText = Mid(record, 8, 9)
-                        allocatedPart = CDec(Val(Formatting.AmountFormatter.ParseAmountText(amountText)))
+                        allocatedPart = CDec(Val(Formatting.AmountFormatter.DecodeAmountText(amountText)))
                         lineTotal = lineTotal + allocatedPart
                     End If
 

@@ -180,26 +180,26 @@ Partial Module AllocationReport
                                 If conto2 >= 0 Then
                                     If Mid$(SingolaPartita, 30, 1) = Resources2.StringTable.GetString2(64) Then
                                         cImporto1 = Mid$(SingolaPartita, 8, 9)
-                                        MontoDare = Val(Formatting.AmountFormatter.CleanAmount(cImporto1))
+                                        MontoDare = Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         MontoAvere = 0
                                         ' The credit amount is read only when cPartita1 is a
                                         ' numeric code; otherwise MontoAvere stays 0.
                                         If AmountTools.AppHelpers.IsNumericCode(cPartita1) Then
 
                                             cImporto1 = Mid$(SingolaPartita, 20, 9)
-                                            MontoAvere = Val(Formatting.AmountFormatter.CleanAmount(cImporto1))
+                                            MontoAvere = Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         End If
 
                                     Else
                                         Dim sgnDouble As Double = -1
                                         cImporto1 = Mid$(SingolaPartita, 8, 9)
-                                        MontoDare = sgnDouble * Val(Formatting.AmountFormatter.CleanAmount(cImporto1))
+                                        MontoDare = sgnDouble * Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         MontoAvere = 0
                                         If AmountTools.AppHelpers.IsNumericCode(cPartita1) Then
 
                                             sgnDouble = -1
                                             cImporto1 = Mid$(SingolaPartita, 20, 9)
-                                            MontoAvere = sgnDouble * Val(Formatting.AmountFormatter.CleanAmount(cImporto1))
+                                            MontoAvere = sgnDouble * Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         End If
                                     End If
 
@@ -220,22 +220,22 @@ Partial Module AllocationReport
 
                                     If Mid$(SingolaPartita, 30, 1) = Resources2.StringTable.GetString2(64) Then
                                         cImporto1 = Mid$(SingolaPartita, 8, 9)
-                                        MontoDare = Val(Formatting.AmountFormatter.CleanAmount(cImporto1))
+                                        MontoDare = Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         MontoAvere = 0
                                         If AmountTools.AppHelpers.IsNumericCode(cPartita1) Then
                                             cImporto1 = Mid$(SingolaPartita, 20, 9)
-                                            MontoAvere = Val(Formatting.AmountFormatter.CleanAmount(cImporto1))
+                                            MontoAvere = Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         End If
 
                                     Else
                                         Dim sgnDouble As Double = -1
                                         cImporto1 = Mid$(SingolaPartita, 8, 9)
-                                        MontoDare = sgnDouble * Val(Formatting.AmountFormatter.CleanAmount(cImporto1))
+                                        MontoDare = sgnDouble * Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         MontoAvere = 0
                                         If AmountTools.AppHelpers.IsNumericCode(cPartita1) Then
                                             sgnDouble = -1
                                             cImporto1 = Mid$(SingolaPartita, 20, 9)
-                                            MontoAvere = sgnDouble * Val(Formatting.AmountFormatter.CleanAmount(cImporto1))
+                                            MontoAvere = sgnDouble * Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         End If
                                     End If
 
@@ -256,20 +256,20 @@ Partial Module AllocationReport
                                     If Mid$(SingolaPartita, 30, 1) = Resources2.StringTable.GetString2(64) Then
                                         Dim sgnDouble As Double = -1
                                         cImporto1 = Mid$(SingolaPartita, 8, 9)
-                                        MontoDare = sgnDouble * Val(Formatting.AmountFormatter.CleanAmount(cImporto1))
+                                        MontoDare = sgnDouble * Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         MontoAvere = 0
                                         If AmountTools.AppHelpers.IsNumericCode(cPartita1) Then
                                             sgnDouble = -1
                                             cImporto1 = Mid$(SingolaPartita, 20, 9)
-                                            MontoAvere = sgnDouble * Val(Formatting.AmountFormatter.CleanAmount(cImporto1))
+                                            MontoAvere = sgnDouble * Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         End If
                                     Else
                                         cImporto1 = Mid$(SingolaPartita, 8, 9)
-                                        MontoDare = Val(Formatting.AmountFormatter.CleanAmount(cImporto1))
+                                        MontoDare = Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         MontoAvere = 0
                                         If AmountTools.AppHelpers.IsNumericCode(cPartita1) Then
                                             cImporto1 = Mid$(SingolaPartita, 20, 9)
-                                            MontoAvere = Val(Formatting.AmountFormatter.CleanAmount(cImporto1))
+                                            MontoAvere = Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         End If
                                     End If
 
@@ -289,21 +289,21 @@ Partial Module AllocationReport
                                     If Mid$(SingolaPartita, 30, 1) = Resources2.StringTable.GetString2(64) Then
                                         Dim sgnDouble As Double = -1
                                         cImporto1 = Mid$(SingolaPartita, 8, 9)
-                                        MontoDare = sgnDouble * Val(Formatting.AmountFormatter.CleanAmount(cImporto1))
+                                        MontoDare = sgnDouble * Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         MontoAvere = 0
                                         If AmountTools.AppHelpers.IsNumericCode(cPartita1) Then
                                             sgnDouble = -1
                                             cImporto1 = Mid$(SingolaPartita, 20, 9)
-                                            MontoAvere = sgnDouble * Val(Formatting.AmountFormatter.CleanAmount(cImporto1))
+                                            MontoAvere = sgnDouble * Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         End If
 
                                     Else
                                         cImporto1 = Mid$(SingolaPartita, 8, 9)
-                                        MontoDare = Val(Formatting.AmountFormatter.CleanAmount(cImporto1))
+                                        MontoDare = Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         MontoAvere = 0
                                         If AmountTools.AppHelpers.IsNumericCode(cPartita1) Then
                                             cImporto1 = Mid$(SingolaPartita, 20, 9)
-                                            MontoAvere = Val(Formatting.AmountFormatter.CleanAmount(cImporto1))
+                                            MontoAvere = Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         End If
                                     End If
 

@@ -265,7 +265,7 @@ Namespace ApolloGridReports
                                                     ' and always takes "." as the decimal point,
                                                     ' whatever the culture. An empty or non-numeric
                                                     ' string gives 0.
-                                                    dblAvereTemp = Val(AmountFormatter.CleanAmount(lsApp))
+                                                    dblAvereTemp = Val(AmountFormatter.DecodeAmountText(lsApp))
 
 
                                                     dblDareTemp = Nothing
@@ -274,7 +274,7 @@ Namespace ApolloGridReports
 
                                                         lsApp = Mid(ls2s, 20, 9)
 
-                                                        dblDareTemp = Val(AmountFormatter.CleanAmount(lsApp))
+                                                        dblDareTemp = Val(AmountFormatter.DecodeAmountText(lsApp))
 
                                                     End If
 
@@ -285,7 +285,7 @@ Namespace ApolloGridReports
 
                                                     Dim lsApp As String = Strings.Mid(ls2s, 8, 9)
 
-                                                    dblAvereTemp = dblTemp * Val(AmountFormatter.CleanAmount(lsApp))
+                                                    dblAvereTemp = dblTemp * Val(AmountFormatter.DecodeAmountText(lsApp))
 
 
                                                     dblDareTemp = Nothing
@@ -295,7 +295,7 @@ Namespace ApolloGridReports
                                                         Dim dblTemp1 As Double = -1
 
                                                         lsApp = Strings.Mid(ls2s, 20, 9)
-                                                        dblDareTemp = dblTemp1 * Val(AmountFormatter.CleanAmount(lsApp))
+                                                        dblDareTemp = dblTemp1 * Val(AmountFormatter.DecodeAmountText(lsApp))
 
                                                     End If
                                                 End If
@@ -340,7 +340,7 @@ Namespace ApolloGridReports
 
                                                     Dim lsApp As String = Strings.Mid(ls2s, 8, 9)
 
-                                                    dblAvereTemp = Val(AmountFormatter.CleanAmount(lsApp))
+                                                    dblAvereTemp = Val(AmountFormatter.DecodeAmountText(lsApp))
 
 
                                                     dblDareTemp = Nothing
@@ -349,7 +349,7 @@ Namespace ApolloGridReports
 
                                                         lsApp = Mid(ls2s, 20, 9)
 
-                                                        dblDareTemp = Val(AmountFormatter.CleanAmount(lsApp))
+                                                        dblDareTemp = Val(AmountFormatter.DecodeAmountText(lsApp))
 
                                                     End If
 
@@ -359,7 +359,7 @@ Namespace ApolloGridReports
 
                                                     Dim lsApp As String = Strings.Mid(ls2s, 8, 9)
 
-                                                    dblAvereTemp = dblTemp * Val(AmountFormatter.CleanAmount(lsApp))
+                                                    dblAvereTemp = dblTemp * Val(AmountFormatter.DecodeAmountText(lsApp))
 
 
                                                     dblDareTemp = Nothing
@@ -370,7 +370,7 @@ Namespace ApolloGridReports
 
                                                         lsApp = Mid(ls2s, 20, 9)
 
-                                                        dblDareTemp = dblTemp1 * Val(AmountFormatter.CleanAmount(lsApp))
+                                                        dblDareTemp = dblTemp1 * Val(AmountFormatter.DecodeAmountText(lsApp))
 
                                                     End If
                                                 End If
@@ -412,7 +412,7 @@ Namespace ApolloGridReports
 
                                                     Dim lsApp As String = Strings.Mid(ls2s, 8, 9)
 
-                                                    dblAvereTemp = dblTemp * Val(AmountFormatter.CleanAmount(lsApp))
+                                                    dblAvereTemp = dblTemp * Val(AmountFormatter.DecodeAmountText(lsApp))
 
                                                     dblDareTemp = Nothing
 
@@ -422,7 +422,7 @@ Namespace ApolloGridReports
 
                                                         lsApp = Mid(ls2s, 20, 9)
 
-                                                        dblDareTemp = dblTemp1 * Val(AmountFormatter.CleanAmount(lsApp))
+                                                        dblDareTemp = dblTemp1 * Val(AmountFormatter.DecodeAmountText(lsApp))
 
                                                     End If
                                                 Else
@@ -431,7 +431,7 @@ Namespace ApolloGridReports
                                                     Dim lsApp As String = Strings.Mid(ls2s, 8, 9)
 
 
-                                                    dblAvereTemp = Val(AmountFormatter.CleanAmount(lsApp))
+                                                    dblAvereTemp = Val(AmountFormatter.DecodeAmountText(lsApp))
 
 
                                                     dblDareTemp = Nothing
@@ -440,7 +440,7 @@ Namespace ApolloGridReports
 
                                                         lsApp = Mid(ls2s, 20, 9)
 
-                                                        dblDareTemp = Val(AmountFormatter.CleanAmount(lsApp))
+                                                        dblDareTemp = Val(AmountFormatter.DecodeAmountText(lsApp))
                                                     End If
 
                                                 End If
@@ -468,7 +468,7 @@ Namespace ApolloGridReports
 
                                                     Dim lsApp As String = Strings.Mid(ls2s, 8, 9)
 
-                                                    dblAvereTemp = dblTemp * Val(AmountFormatter.CleanAmount(lsApp))
+                                                    dblAvereTemp = dblTemp * Val(AmountFormatter.DecodeAmountText(lsApp))
 
                                                     dblDareTemp = Nothing
 
@@ -479,20 +479,20 @@ Namespace ApolloGridReports
 
                                                         lsApp = Mid(ls2s, 20, 9)
 
-                                                        dblDareTemp = dblTemp1 * Val(AmountFormatter.CleanAmount(lsApp))
+                                                        dblDareTemp = dblTemp1 * Val(AmountFormatter.DecodeAmountText(lsApp))
                                                     End If
 
                                                 Else
 
                                                     Dim lsApp As String = Strings.Mid(ls2s, 8, 9)
-                                                    dblAvereTemp = Val(AmountFormatter.CleanAmount(lsApp))
+                                                    dblAvereTemp = Val(AmountFormatter.DecodeAmountText(lsApp))
                                                     dblDareTemp = Nothing
 
                                                     If AppHelpers.IsDepartmentCode(lspi.Department) Then
 
                                                         lsApp = Mid(ls2s, 20, 9)
 
-                                                        dblDareTemp = Val(AmountFormatter.CleanAmount(lsApp))
+                                                        dblDareTemp = Val(AmountFormatter.DecodeAmountText(lsApp))
 
                                                     End If
                                                 End If

@@ -25,7 +25,7 @@ Partial Module BalanceReportBuilder
 
             ' Compared as dates, not text, so the whole check runs only when the filter date
             ' equals CurrencySymbol's date.
-            If AppHelpers.ToDate(AppState.SpecialInstructions, False) = AppHelpers.ToDate(AppState.CurrencySymbol, False) Then
+            If AppHelpers.ParseDate(AppState.SpecialInstructions, False) = AppHelpers.ParseDate(AppState.CurrencySymbol, False) Then
 
                 BatchRunner.RunSecondPass2("", True)
 

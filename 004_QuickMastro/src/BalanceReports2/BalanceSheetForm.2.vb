@@ -23,7 +23,7 @@ Partial Friend Class BalanceSheetForm
         InitializeComponent()
         Dim formBounds As Rectangle
         Dim FS As Integer
-        AppUtilities.ColoraMaschera(Me, Nothing, Nothing)
+        AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
         ' The tab control needs at least five pages, since Item(4) throws
         ' ArgumentOutOfRangeException with fewer.
         SSTab.TabPages.Item(4).Enabled = False
@@ -36,7 +36,7 @@ Partial Friend Class BalanceSheetForm
         ' Any width over 1600 drops to 1500, not to 1600.
         If Width > 1600 Then Width = 1500
         If Height > 1024 Then Height = 1024
-        formBounds = AppUtilities.FormIniziale(Me, 0, 0, True)
+        formBounds = AppUtilities.PositionForm(Me, 0, 0, True)
         SSTab.Visible = False
         ' The help label sits just above frameTotali and overlaps it by 3 px. With frameTotali.Top
         ' at 500 and a 20 px label, Top is 483.

@@ -18,7 +18,7 @@ Partial Friend Class BalanceSheetForm
         ' Val reads only the leading number, so empty or non-numeric text sets the threshold to 0.
         PercentageThreshold = Val(txtFiltroPercentuale.Text)
 
-        If Activation.LicenseChecks.IsEnabled("OPTIMIZED_CEE", True) Then STAMPA_CREDIT_DEBIT_SALDO_ENTITY_BASED = True
+        If Activation.LicenseChecks.IsFieldEditable("OPTIMIZED_CEE", True) Then STAMPA_CREDIT_DEBIT_SALDO_ENTITY_BASED = True
 
         'FLEX TAB
         _FlexBilancio_4.Visible = False

@@ -117,7 +117,7 @@ Partial Friend Class BalanceSheetForm
                     ' an earlier row's result cannot carry over.
                     RegistrazioneOK = 0
 
-                    Calculations.DateChecks.FiltriRicerca(RegistrazioneOK, AnnoReg, MeseReg, GiornoReg, Anno, Mese, Giorno, AnnoC, MeseC, GiornoC)
+                    Calculations.DateChecks.IsDatePartsInRange(RegistrazioneOK, AnnoReg, MeseReg, GiornoReg, Anno, Mese, Giorno, AnnoC, MeseC, GiornoC)
 
                     If RegistrazioneOK = 1 Then
 
@@ -143,7 +143,7 @@ Partial Friend Class BalanceSheetForm
                                 If Mid(Txt1, 1, 7) <> Space(7) And Mid(Txt1, 1, 7) = CodicePiano Then
                                     app2 = Mid(Txt1, 17, 1)
                                     ImportoTxt = Mid(Txt1, 8, 9)
-                                    Valore = Val(Formatting.AmountFormatter.DecodeAmount(ImportoTxt))
+                                    Valore = Val(Formatting.AmountFormatter.DecodeAmountText(ImportoTxt))
 
                                     If app2 <> RL Then Valore = Valore * -1
 

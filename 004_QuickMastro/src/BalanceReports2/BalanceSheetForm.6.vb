@@ -164,7 +164,7 @@ Partial Friend Class BalanceSheetForm
         myTabActive = SSTab.SelectedTab.Name
 
         ' When this license check fails, nothing is exported and no message is shown.
-        If LicenseChecks.CheckValoreFisso(Costanti.StampaComparativoParallelo, False) Then
+        If LicenseChecks.IsFieldEditable(Costanti.StampaComparativoParallelo, False) Then
 
             Dim flexAppoggio As UC_FLEXGRID.UC_DataGridView
             flexAppoggio = New UC_FLEXGRID.UC_DataGridView

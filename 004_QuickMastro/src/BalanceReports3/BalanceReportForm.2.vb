@@ -217,8 +217,8 @@ Partial Friend Class BalanceReportForm
             decImportoVTacc = Trim$(gridRegIVA.TextMatrix(row, 13))
             strImportoFattura = Trim$(gridRegIVA.TextMatrix(row, 19))
             iGiorniScadenzaRitenuta = Trim$(gridRegIVA.TextMatrix(row, 20))
-            dblImportoFattura = Math.Round(AppHelpers.ParseAmount(strImportoFattura), 2)
-            dblRitenuta = Math.Round(AppHelpers.ParseAmount(sDataVTacc), 2)
+            dblImportoFattura = Math.Round(Formatting.AmountFormatter.ParseAmount(strImportoFattura), 2)
+            dblRitenuta = Math.Round(Formatting.AmountFormatter.ParseAmount(sDataVTacc), 2)
             bScadenzeRitenute = False
 
             ' Allowed only when column 9 is empty and either the cost centre is blank or column 4
@@ -358,9 +358,9 @@ Partial Friend Class BalanceReportForm
                             ImportoTotale = sx_GetString(StringTable.GetString2(135150))
                             ' The amount is the 9 characters starting at position 8 of the text
                             ' field.
-                            dblImportoRitenuta = Val(AmountFormatter.NormalizeAmount(Mid$(ImportoTotale, 8, 9)))
+                            dblImportoRitenuta = Val(AmountFormatter.DecodeAmountText(Mid$(ImportoTotale, 8, 9)))
                             IVAScaduta = sx_GetString(StringTable.GetString2(134958))
-                            dblImportoIVA = Val(AmountFormatter.NormalizeAmount(Mid$(IVAScaduta, 8, 9)))
+                            dblImportoIVA = Val(AmountFormatter.DecodeAmountText(Mid$(IVAScaduta, 8, 9)))
                             dblRitenutaRegistrazione = sx_GetDouble(StringTable.GetString2(492932))
                             dblIvaRegistrazione = sx_GetDouble(StringTable.GetString2(492972))
                             dblImponibileRegistrazione = sx_GetDouble(StringTable.GetString2(492972))

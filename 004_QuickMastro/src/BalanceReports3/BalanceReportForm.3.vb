@@ -14,7 +14,7 @@ Partial Friend Class BalanceReportForm
         Me.Height = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Height - 50
         Me.Width = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Width - 50
         Dim objRect As Rectangle
-        objRect = ControlTheming.AppUtilities.AdC(Me, 0, 0, True)
+        objRect = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     Private Sub ExportSelectedGrid(sender As Object, e As System.EventArgs) Handles cmdPrint.Click

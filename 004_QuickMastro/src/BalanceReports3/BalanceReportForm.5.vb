@@ -600,9 +600,9 @@ Namespace BalanceReports3
 
                     tipoRiga0 = Mid(rIntest1, 17, 1)
                     temp = Mid(rIntest1, 8, 9)
-                    NonImpon = Val(AmountFormatter.DecodeAmount(temp))
+                    NonImpon = Val(AmountFormatter.DecodeAmountText(temp))
                     temp = Mid(rIntest1, 8, 9)
-                    TLin = cvx1.Format(Val(AmountFormatter.DecodeAmount(temp)), StringTable.GetString2(60400))
+                    TLin = cvx1.Format(Val(AmountFormatter.DecodeAmountText(temp)), StringTable.GetString2(60400))
 
                     FileFatt = ApolloAPI.sx_GetString(StringTable.GetString2(617552))
                     idFiscale = ApolloAPI.sx_GetString(StringTable.GetString2(135200))
@@ -611,10 +611,10 @@ Namespace BalanceReports3
                     ' type.
                     rIntest1 = ApolloAPI.sx_GetString(StringTable.GetString2(134958))
                     temp = Mid(rIntest1, 8, 9)
-                    TLinTot = cvx1.Format(Val(AmountFormatter.DecodeAmount(temp)), StringTable.GetString2(60400))
+                    TLinTot = cvx1.Format(Val(AmountFormatter.DecodeAmountText(temp)), StringTable.GetString2(60400))
                     contoc = Mid(rIntest1, 1, 7)
                     temp = Mid(rIntest1, 8, 9)
-                    valoreRiga = Val(AmountFormatter.DecodeAmount(temp))
+                    valoreRiga = Val(AmountFormatter.DecodeAmountText(temp))
                     tipoRiga = Mid(rIntest1, 17, 1)
                     DescCliFor = ApolloAPI.sx_GetString(StringTable.GetString2(132866))
                     TotDocumento = ApolloAPI.sx_GetDouble(StringTable.GetString2(492912))
@@ -624,7 +624,7 @@ Namespace BalanceReports3
                     TotDovuto = ApolloAPI.sx_GetDouble(StringTable.GetString2(492972))
                     TotIncassato = 0
                     temp = Mid(rIntest1, 8, 9)
-                    valoreRiga = Val(AmountFormatter.DecodeAmount(temp))
+                    valoreRiga = Val(AmountFormatter.DecodeAmountText(temp))
                     tipoRiga = Mid(rIntest1, 17, 1)
 
                     For Riga = 1 To 9
@@ -646,7 +646,7 @@ Namespace BalanceReports3
                         If contoRiga <> Space(Len(contoRiga)) Then
                             ContoVett(Riga) = contoRiga
                             temp = Mid(rIntest1, 8, 9)
-                            ImponVett(Riga) = Val(AmountFormatter.DecodeAmount(temp))
+                            ImponVett(Riga) = Val(AmountFormatter.DecodeAmountText(temp))
                             campoAliq = StringTable.GetString2(135162) + Trim(Str(Riga))
                             AliqVett(Riga) = ApolloAPI.sx_GetString(campoAliq).Trim()
 
@@ -656,7 +656,7 @@ Namespace BalanceReports3
                             ' space keeps Val from seeing an empty string.
                             If Val(Mid(AliqVett(Riga) + Space(1), 1, 1)) > 0 Then
                                 temp = Mid(rIntest1, 20, 9)
-                                ImpostaVett(Riga) = Val(AmountFormatter.DecodeAmount(temp))
+                                ImpostaVett(Riga) = Val(AmountFormatter.DecodeAmountText(temp))
                             Else
                                 EsenteVett(Riga) = ImponVett(Riga)
                                 ImponVett(Riga) = 0
@@ -998,19 +998,19 @@ Namespace BalanceReports3
                     For Righe = 0 To (.RowCount - 1)
 
                         temp = .TextMatrix(Righe, 7)
-                        TotCol7 = TotCol7 + Math.Round(AppHelpers.ParseAmount(temp), 2)
+                        TotCol7 = TotCol7 + Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                         temp = .TextMatrix(Righe, 8)
-                        TotCol8 = TotCol8 + Math.Round(AppHelpers.ParseAmount(temp), 2)
+                        TotCol8 = TotCol8 + Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                         temp = .TextMatrix(Righe, 11)
-                        impoRdolet0 = impoRdolet0 + Math.Round(AppHelpers.ParseAmount(temp), 2)
+                        impoRdolet0 = impoRdolet0 + Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                         temp = .TextMatrix(Righe, 12)
-                        TotCol12 = TotCol12 + Math.Round(AppHelpers.ParseAmount(temp), 2)
+                        TotCol12 = TotCol12 + Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                         temp = .TextMatrix(Righe, 13)
-                        Pignoramento1 = Pignoramento1 + Math.Round(AppHelpers.ParseAmount(temp), 2)
+                        Pignoramento1 = Pignoramento1 + Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                         temp = .TextMatrix(Righe, 16)
-                        Pignoramento2 = Pignoramento2 + Math.Round(AppHelpers.ParseAmount(temp), 2)
+                        Pignoramento2 = Pignoramento2 + Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                         temp = .TextMatrix(Righe, 17)
-                        Pignoramento3 = Pignoramento3 + Math.Round(AppHelpers.ParseAmount(temp), 2)
+                        Pignoramento3 = Pignoramento3 + Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
 
                         tb = Trim(.TextMatrix(Righe, 15))
                         ' In VB, And binds tighter than Or. A row qualifies if its rate is numeric
@@ -1018,7 +1018,7 @@ Namespace BalanceReports3
                         ' three characters are numeric above zero.
                         If Val(.TextMatrix(Righe, 15)) > 0 Or Mid(tb, 1, 1) = StringTable.GetString2(342) And Val(Mid(tb + Space(3), 2, 3)) > 0 Then
                             temp = .TextMatrix(Righe, 18)
-                            TotBenDeducibili = TotBenDeducibili + Math.Round(AppHelpers.ParseAmount(temp), 2)
+                            TotBenDeducibili = TotBenDeducibili + Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                         End If
 
 
@@ -1086,15 +1086,15 @@ Namespace BalanceReports3
                                appaliq = Trim(.TextMatrix(Righe, 9)) Then
 
                                 temp = .TextMatrix(Righe, 11)
-                                impostaRigo = Math.Round(AppHelpers.ParseAmount(temp), 2)
+                                impostaRigo = Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                                 temp = .TextMatrix(num, 11)
-                                impostaTotale = Math.Round(AppHelpers.ParseAmount(temp), 2)
+                                impostaTotale = Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                                 .TextMatrix(num, 11) = cvx1.Format(impostaTotale, StringTable.GetString2(60400))
 
                                 temp = .TextMatrix(Righe, 18)
-                                impostaRigo = Math.Round(AppHelpers.ParseAmount(temp), 2)
+                                impostaRigo = Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                                 temp = .TextMatrix(num, 18)
-                                impostaTotale = Math.Round(AppHelpers.ParseAmount(temp), 2)
+                                impostaTotale = Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                                 .TextMatrix(num, 18) = cvx1.Format(impostaTotale, StringTable.GetString2(60400))
 
                                 .TextMatrix(Righe, 3) = ""
@@ -1181,19 +1181,19 @@ Namespace BalanceReports3
                                     ' columns are summed for every code.
                                     If Val(Mid(Trim(tb) + Space(1), 1, 1)) > 0 Then
                                         temp = .TextMatrix(Righe, 7)
-                                        RiepCol7(elementi, puntaORRR) = RiepCol7(elementi, puntaORRR) + Math.Round(AppHelpers.ParseAmount(temp), 2)
+                                        RiepCol7(elementi, puntaORRR) = RiepCol7(elementi, puntaORRR) + Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                                         temp = .TextMatrix(Righe, 18)
-                                        RiepCol18(elementi, puntaORRR) = RiepCol18(elementi, puntaORRR) + Math.Round(AppHelpers.ParseAmount(temp), 2)
+                                        RiepCol18(elementi, puntaORRR) = RiepCol18(elementi, puntaORRR) + Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                                     End If
 
                                     temp = .TextMatrix(Righe, 8)
-                                    RiepCol8(elementi, puntaORRR) = RiepCol8(elementi, puntaORRR) + Math.Round(AppHelpers.ParseAmount(temp), 2)
+                                    RiepCol8(elementi, puntaORRR) = RiepCol8(elementi, puntaORRR) + Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                                     temp = .TextMatrix(Righe, 11)
-                                    RiepCol11(elementi, puntaORRR) = RiepCol11(elementi, puntaORRR) + Math.Round(AppHelpers.ParseAmount(temp), 2)
+                                    RiepCol11(elementi, puntaORRR) = RiepCol11(elementi, puntaORRR) + Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                                     temp = .TextMatrix(Righe, 16)
-                                    RiepCol16(elementi, puntaORRR) = RiepCol16(elementi, puntaORRR) + Math.Round(AppHelpers.ParseAmount(temp), 2)
+                                    RiepCol16(elementi, puntaORRR) = RiepCol16(elementi, puntaORRR) + Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                                     temp = .TextMatrix(Righe, 17)
-                                    RiepCol17(elementi, puntaORRR) = RiepCol17(elementi, puntaORRR) + Math.Round(AppHelpers.ParseAmount(temp), 2)
+                                    RiepCol17(elementi, puntaORRR) = RiepCol17(elementi, puntaORRR) + Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                                     Exit Do
                                 End If
                                 elementi = elementi + 1

@@ -93,14 +93,14 @@ Partial Friend Class BalanceReportForm
             sRecord = ApolloAPI.sx_GetString(sCampo)
             ' The amount is the 9 characters starting at position 8 of that field.
             Valore = Mid(sRecord, 8, 9)
-            nImporto = Val(Formatting.AmountFormatter.NormalizeAmount(Valore))
+            nImporto = Val(Formatting.AmountFormatter.DecodeAmountText(Valore))
         Else
             If sChiaveAlt <> "" Then
                 If ApolloAPI.sx_Seek(sChiaveAlt) Then
                     sCampo = "3" & "!"
                     sRecord = ApolloAPI.sx_GetString(sCampo)
                     Valore = Mid(sRecord, 8, 9)
-                    nImporto = Val(Formatting.AmountFormatter.NormalizeAmount(Valore))
+                    nImporto = Val(Formatting.AmountFormatter.DecodeAmountText(Valore))
                 End If
             End If
         End If
@@ -141,11 +141,11 @@ Partial Friend Class BalanceReportForm
             Description = .TextMatrix(.Row, 3)
             FilterFrom = .TextMatrix(.Row, 9) 'numero interno reg provv
             Category = .TextMatrix(.Row, 4)
-            BaseAmount = Math.Round(AmountTools.AppHelpers.ParseAmount(.TextMatrix(.Row, 7)), 2)
-            SelectedKey = Math.Round(AmountTools.AppHelpers.ParseAmount(.TextMatrix(.Row, 8)), 2)
-            CreditAmount = Math.Round(AmountTools.AppHelpers.ParseAmount(.TextMatrix(.Row, 12)), 2)
-            LastSource = Math.Round(AmountTools.AppHelpers.ParseAmount(.TextMatrix(.Row, 13)), 2)
-            Total = Math.Round(AmountTools.AppHelpers.ParseAmount(.TextMatrix(.Row, 19)), 2)
+            BaseAmount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(.Row, 7)), 2)
+            SelectedKey = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(.Row, 8)), 2)
+            CreditAmount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(.Row, 12)), 2)
+            LastSource = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(.Row, 13)), 2)
+            Total = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(.Row, 19)), 2)
             FilterTo = .TextMatrix(.Row, 10)
             Group = .TextMatrix(.Row, 6)
 

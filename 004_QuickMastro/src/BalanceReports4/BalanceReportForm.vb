@@ -36,7 +36,7 @@ Friend Class BalanceReportForm
         InitializeComponent()
         Me.Visible = False
         DimensionaForm()
-        AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
         AppHelpers.StyleStatusBar(StatusBar1)
     End Sub
 
@@ -46,7 +46,7 @@ Friend Class BalanceReportForm
         Me.Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 30
         Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width - 10
         Dim rect As System.Drawing.Rectangle
-        rect = AppUtilities.CenterForm(Me, 0, 0, True)
+        rect = AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
 #Region "BASE"

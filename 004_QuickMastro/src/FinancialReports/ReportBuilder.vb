@@ -134,7 +134,7 @@ Module ReportBuilder
     Public Function ComputeSubtotals(ByRef a(,) As Double) As String
         ' When the feature check fails, rows 1 to 125 are zeroed in all six columns before the
         ' subtotals run, so the grids show only zeros.
-        If Not LicenseChecks.IsFeatureEnabled(StringTable.GetString2(1137832), True) Then
+        If Not LicenseChecks.IsFieldEditable(StringTable.GetString2(1137832), True) Then
             Dim i As Integer
             For i = 1 To 125
                 a(i, 1) = 0

@@ -224,7 +224,7 @@ Guest:
         ' 1020.
         Me.Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 60
         Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width
-        Dim newg As Rectangle = AppUtilities.Impact(Me, 0, 0, True)
+        Dim newg As Rectangle = AppUtilities.PositionForm(Me, 0, 0, True)
 
         Dim i As Integer
         Dim X As Integer

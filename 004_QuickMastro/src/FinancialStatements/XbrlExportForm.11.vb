@@ -21,7 +21,7 @@ Partial Friend Class XbrlExportForm
 
     Private Sub ExportTabToFile(ByVal vTipoFile As String)
         ' When the licence feature is off the export stops here without any message.
-        If LicenseChecks.IsFeatureEnabled(StringTable.GetString2(737952), False) = False Then Return
+        If LicenseChecks.IsFieldEditable(StringTable.GetString2(737952), False) = False Then Return
 
         Dim dlgSave As New SaveFileDialog
         Dim nIndiceTab As Integer = 0

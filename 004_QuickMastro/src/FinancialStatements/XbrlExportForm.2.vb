@@ -33,7 +33,7 @@ Partial Friend Class XbrlExportForm
 
         Dim i As Integer
 
-        ControlTheming.AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        ControlTheming.AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
 
         AmountTools.AppHelpers.StyleStatusBar(StatusBar1)
 

@@ -11,7 +11,7 @@ Partial Friend Class XbrlExportForm
         Dim ret As String, c As String
         Dim I As Integer
 
-        If Activation.LicenseChecks.IsFeatureEnabled(StringTable.GetString2(733432), False) Then
+        If Activation.LicenseChecks.IsFieldEditable(StringTable.GetString2(733432), False) Then
 
             If ExportMode = "BILANCIO" Then supportFile = SessionState.AppState.MessageBoxTitle
             If ExportMode = "NOTA INTEGRATIVA" Then supportFile = SessionState.AppState.WindowCaption

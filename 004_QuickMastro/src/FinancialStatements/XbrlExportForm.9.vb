@@ -226,7 +226,7 @@ ErrHandler:
     Private Sub PrintCurrentTab(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
 
         ' When the feature is not licensed, nothing is printed and the form stays visible.
-        If Activation.LicenseChecks.IsFeatureLicensed(ChrW(83) & ChrW(108) & ChrW(105) & ChrW(104) & ChrW(82) & ChrW(101) & ChrW(115) & ChrW(117) & ChrW(108) & ChrW(116) & ChrW(115) & ChrW(66) & ChrW(97) & ChrW(108) & ChrW(97) & ChrW(110) & ChrW(99) & ChrW(101) & ChrW(83) & ChrW(104), False) Then
+        If Activation.LicenseChecks.IsFieldEditable(ChrW(83) & ChrW(108) & ChrW(105) & ChrW(104) & ChrW(82) & ChrW(101) & ChrW(115) & ChrW(117) & ChrW(108) & ChrW(116) & ChrW(115) & ChrW(66) & ChrW(97) & ChrW(108) & ChrW(97) & ChrW(110) & ChrW(99) & ChrW(101) & ChrW(83) & ChrW(104), False) Then
 
             ' The form is hidden while the batch runs and the grids print. It is shown again at
             ' the end.

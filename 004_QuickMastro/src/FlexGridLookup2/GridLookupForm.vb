@@ -123,7 +123,7 @@ Friend Partial Class GridLookupForm
 		InitializeComponent()
 
 		'Add any initialization after the InitializeComponent() call.
-		ControlTheming.AppUtilities.Brushit(Me, Nothing, Nothing)
+		ControlTheming.AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
 		AmountTools.AppHelpers.StyleStatusBar(StatusBar1)
 		InitGriglia()
 	End Sub

@@ -509,7 +509,7 @@ Namespace FlexGridReports2
                                                 sContoContro = Mid(sMovimento, 1, 7)
                                                 sSegnoContro = Mid(sMovimento, 17, 1)
                                                 sImportoContro = Mid(sMovimento, 8, 9)
-                                                nImporto = Math.Round(Val(Global.Formatting.AmountFormatter.ycloRSkXaKu(sImportoContro)), 2)
+                                                nImporto = Math.Round(Val(Global.Formatting.AmountFormatter.DecodeAmountText(sImportoContro)), 2)
                                                 ' Only lines with the opposite sign and a non-blank
                                                 ' account count as counter-entries.
                                                 If sSegno <> sSegnoContro And Trim(sContoContro) <> "" Then

@@ -53,7 +53,7 @@ Partial Class ReportForm
       .Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 60
       .Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width
       If .Width > 1600 Then .Width = 1600
-      Dim screenArea As System.Drawing.Rectangle = AppUtilities.ResizeFormToScreen(Me, 0, 0, True)
+      Dim screenArea As System.Drawing.Rectangle = AppUtilities.PositionForm(Me, 0, 0, True)
     End With
 
   End Sub
@@ -65,7 +65,7 @@ Partial Class ReportForm
     Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
         ' Printing goes through a spreadsheet file, so it stops here when the "Excel" check
         ' returns False.
-        If LicenseChecks.PublicFunctionToMethod("Excel", False) = False Then
+        If LicenseChecks.IsFieldEditable("Excel", False) = False Then
             Exit Sub
         End If
 
@@ -149,7 +149,7 @@ Partial Class ReportForm
     End Sub
 
     Private Sub ExportXlsButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExportXlsButton.Click
-        If LicenseChecks.PublicFunctionToMethod("Excel", False) = False Then
+        If LicenseChecks.IsFieldEditable("Excel", False) = False Then
             Exit Sub
         End If
 

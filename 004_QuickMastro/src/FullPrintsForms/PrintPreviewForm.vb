@@ -77,7 +77,7 @@ Partial Friend Class PrintPreviewForm
 
         Call InitializeComponent()
 
-        AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
 
         m_currentPageIndex = 0
 
@@ -112,7 +112,7 @@ Partial Friend Class PrintPreviewForm
         On Error GoTo ErrorHandler
 
         ' The export is skipped without a message when the feature is not enabled.
-        If Not LicenseChecks.IsFeatureEnabled(StringTable.GetString2(16882), False) Then Exit Sub
+        If Not LicenseChecks.IsFieldEditable(StringTable.GetString2(16882), False) Then Exit Sub
 
         Dim pSaveFD As New SaveFileDialog()
         Dim strFileName As String
@@ -217,7 +217,7 @@ ErrorHandler:
         If Me.Width > 1200 Then Me.Width = 1200
         Dim rArea As Rectangle
         Dim posX, posY As Object
-        rArea = AppUtilities.GetScreenArea(Me, 0, 0, True)
+        rArea = AppUtilities.PositionForm(Me, 0, 0, True)
         frameOption.Left = Me.Width - (frameOption.Width + 20)
         PanelScrolling.Width = Me.Width - (frameOption.Width + 30)
         PanelScrolling.Height = Me.Height - 40

@@ -25,7 +25,7 @@ Friend Class PrintExportForm
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
         AppHelpers.StyleStatusBar(StatusBar1)
         ' Runs in the constructor, before FormShown changes the size.
         ConfigureGrid()
@@ -34,7 +34,7 @@ Friend Class PrintExportForm
 
     Public Sub ConfigureGrid()
 
-        Dim AreaForm As Rectangle = AppUtilities.GetFormArea(Me, 0, 0, True)
+        Dim AreaForm As Rectangle = AppUtilities.PositionForm(Me, 0, 0, True)
 
         ' Carica l'intestazione della tabella 
         With FlexPrint
@@ -204,7 +204,7 @@ Friend Class PrintExportForm
     Private Sub cmd4Excel_Click(sender As Object, e As EventArgs) Handles XlsButton.Click
 
         ' When the licence check fails, the click does nothing and shows no message.
-        If LicenseChecks.IsFeatureAllowed("EsportaExcel", False) Then
+        If LicenseChecks.IsFieldEditable("EsportaExcel", False) Then
             Dim Sd = CType(New SaveFileDialog(), SaveFileDialog)
             ' Default name is DefaultFileName.ExportFileTag.ddMMyyyy, taken from characters 1-2,
             ' 4-5 and 7-10 of CurrentDateTimeText. This needs that text to start as dd/MM/yyyy.

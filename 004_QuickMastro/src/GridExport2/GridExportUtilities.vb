@@ -959,7 +959,7 @@ errori:
                                     nEsito = 0
                                     ' Only nEsito = 1 lets the document through; any other value
                                     ' leaves it untouched.
-                                    Calculations.DateChecks.CheckDateInRange(nEsito, CInt(aDoc), CInt(mDoc), CInt(gDoc), CInt(aDal), CInt(mDal), CInt(gDal), CInt(aAl), CInt(mAl), CInt(gAl))
+                                    Calculations.DateChecks.IsDatePartsInRange(nEsito, CInt(aDoc), CInt(mDoc), CInt(gDoc), CInt(aDal), CInt(mDal), CInt(gDal), CInt(aAl), CInt(mAl), CInt(gAl))
                                     If nEsito = 1 Then
                                         ' Without register processing, documents tied to a
                                         ' register (nReg > 0, or either causal value 135234 or
@@ -1336,7 +1336,7 @@ errori:
                                             mDoc = CStr(Val(Mid(sDataRiga, 4, 2)))
                                             aDoc = CStr(Val(Mid(sDataRiga, 7, 4)))
                                             nEsito = 0
-                                            Calculations.DateChecks.CheckDateInRange(nEsito, CInt(aDoc), CInt(mDoc), CInt(gDoc), CInt(aDal), CInt(mDal), CInt(gDal), CInt(aAl), CInt(mAl), CInt(gAl))
+                                            Calculations.DateChecks.IsDatePartsInRange(nEsito, CInt(aDoc), CInt(mDoc), CInt(gDoc), CInt(aDal), CInt(mDal), CInt(gDal), CInt(aAl), CInt(mAl), CInt(gAl))
                                             Apollo.ApolloAPI.sx_Select(qDestinazione)
                                             ' Rows whose key already exists in the destination are
                                             ' skipped, so copying the same archive twice does not

@@ -508,7 +508,7 @@ Partial Module GridRowBuilder
                 lDataReg = Mid(lDataRegRaw, 1, 2) & StringTable.GetString2(666) & Mid(lDataRegRaw, 3, 2) & StringTable.GetString2(666) & Mid(lDataRegRaw, 5, 4)
                 lRec = ApolloAPI.sx_GetString(StringTable.GetString2(135150))
                 lConto = Mid(lRec, 1, 7)
-                nImporto = CDec(Val(AmountFormatter.ToDecimalText(Mid(lRec, 8, 9))))
+                nImporto = CDec(Val(AmountFormatter.DecodeAmountText(Mid(lRec, 8, 9))))
                 lSegno = Mid(lRec, 17, 1)
                 lRif2 = Mid(lRec, 18, 14)
                 lCausale &= Space(13)
@@ -520,7 +520,7 @@ Partial Module GridRowBuilder
                     codIvaRiga(j) = lCodIva
                     lRec = ApolloAPI.sx_GetString(StringTable.GetString2(113250) & Trim(Str(j)))
                     contoRiga(j) = Mid(lRec, 1, 7)
-                    imponibileRiga(j) = CDec(Val(AmountFormatter.ToDecimalText(Mid(lRec, 8, 9))))
+                    imponibileRiga(j) = CDec(Val(AmountFormatter.DecodeAmountText(Mid(lRec, 8, 9))))
                     codSez(j) = Mid(lRec, 17, 3)
                     ' Positions 20-28 of a line record hold two different things. For a VAT code
                     ' whose Val is above zero they are the tax amount, converted by ToDecimalText.
@@ -530,7 +530,7 @@ Partial Module GridRowBuilder
                     ' zero.
                     desEsenzione(j) = Mid(lRec, 20, 9).TrimEnd()
                     If Val(codIvaRiga(j)) > 0 Then
-                        impostaRiga(j) = AmountFormatter.ToDecimalText(Mid(lRec, 20, 9))
+                        impostaRiga(j) = AmountFormatter.DecodeAmountText(Mid(lRec, 20, 9))
                     Else
                         impostaRiga(j) = Mid(lRec, 20, 9).TrimEnd()
                     End If

@@ -36,7 +36,7 @@ Partial Friend Class ReportForm
 		
 		' This call is required by the Windows Form Designer.
 		InitializeComponent()
-		ControlTheming.AppUtilities.CtrlColorSetup(Me, Nothing, Nothing)
+		ControlTheming.AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
 		AmountTools.AppHelpers.StyleStatusBar(StatusBar1)
 
         With FlexGridMastri
@@ -77,7 +77,7 @@ Partial Friend Class ReportForm
 
         Me.Height = altezza
         Me.Width = larghezza
-        ControlTheming.AppUtilities.FormSetPos_Smart(Me, 0, 0, True)
+        ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 
 
     End Sub

@@ -7,7 +7,7 @@ Friend Class ResultsForm
         MyBase.New()
         Call InitializeComponent()
         Dim ctl As Control = Me
-        ControlTheming.AppUtilities.ApplyStyleSheet(ctl, Nothing, Nothing)
+        ControlTheming.AppUtilities.AutoForeColorControls(ctl, Nothing, Nothing)
         Call ConfigureGrid(60, 270, 700)
     End Sub
 

@@ -734,14 +734,14 @@ EventExitSub:
 
     Private Sub Form_Visual_Stampa_Anagrafica_Tabelle_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         If _useCenteredLayout Then
-            AppUtilities.ApplyFormLayout(Me, AppState.ItemSize, AppState.ItemCount, False)
+            AppUtilities.PositionForm(Me, AppState.ItemSize, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
             ' White text is used on header colours darker than the 175 threshold.
-            If AppUtilities.IsColorDarkerThan(AppState.HeaderColor, 175) Then
-                AppUtilities.ApplyForeColor(Me, Color.White, AppState.HeaderColor)
+            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+                AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
         Else
-            AppUtilities.ApplyFormLayout(Me, 0, 0, True)
+            AppUtilities.PositionForm(Me, 0, 0, True)
         End If
     End Sub
 

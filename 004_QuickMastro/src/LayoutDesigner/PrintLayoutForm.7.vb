@@ -164,7 +164,7 @@ Partial Friend Class PrintLayoutForm
         ' free.
         If Me.Width > 1600 Then Me.Width = 1600
 
-        AppUtilities.CentraForm(Me, 0, 0, True)
+        AppUtilities.PositionForm(Me, 0, 0, True)
 
     End Sub
 	

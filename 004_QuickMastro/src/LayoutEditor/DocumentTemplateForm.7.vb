@@ -55,7 +55,7 @@ Partial Friend Class DocumentTemplateForm
 		Width = AppState.ScreenInfo.pubMainScreen.Bounds.Width
 		If Width > 1600 Then Width = 1600
 		Dim formRect As Rectangle
-		formRect = AppUtilities.PlaceForm(Me, 0, 0, True)
+		formRect = AppUtilities.PositionForm(Me, 0, 0, True)
 		
 	End Sub
 	

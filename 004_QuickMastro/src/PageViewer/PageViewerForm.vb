@@ -25,7 +25,7 @@ Friend Class PageViewerForm
     Sub New()
         MyBase.New()
         InitializeComponent()
-        ControlTheming.AppUtilities.ApplyFormColors(Me, Nothing, Nothing)
+        ControlTheming.AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
         _isFirstFileLoaded = False
         _isSecondFileLoaded = False
         _fileIndex = 1
@@ -40,7 +40,7 @@ Friend Class PageViewerForm
         Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width
         If Me.Width > 1400 Then Me.Width = 1400
         Dim formBounds As Rectangle
-        formBounds = ControlTheming.AppUtilities.CalculateFormBounds(Me, 0, 0, True)
+        formBounds = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
 	Private Sub EU_AnteprimaDocuCliFisc_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Me.Activated

@@ -86,7 +86,7 @@ Module PdfExporter
                                Optional ByVal showMessages As Boolean = True)
 
         ' If the feature check fails, no file is written and no message is shown.
-        If Activation.LicenseChecks.CheckFeature(Resources2.StringTable.GetString2(16882), False) = False Then Exit Sub
+        If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(16882), False) = False Then Exit Sub
 
         Dim Doc As New MigraDoc.DocumentObjectModel.Document
 

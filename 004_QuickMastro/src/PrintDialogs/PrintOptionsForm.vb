@@ -84,14 +84,14 @@ Friend Class PrintOptionsForm
 
 	Private Sub cmdPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
 		' Printing requires this permission. Video does not check it.
-		If LicenseChecks.CheckPermission(StringTable.GetString2(294330), False) Then
+		If LicenseChecks.IsFieldEditable(StringTable.GetString2(294330), False) Then
 			_actionCode = StringTable.GetString2(282584)
 			ApplySelections()
 		End If
 	End Sub
 
 	Private Sub cmdPrintAndBlock_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPrintAndBlock.Click
-		If LicenseChecks.CheckPermission(StringTable.GetString2(294330), False) Then
+		If LicenseChecks.IsFieldEditable(StringTable.GetString2(294330), False) Then
 			_actionCode = StringTable.GetString2(282584)
 			' ApplySelections must run first. It refreshes _endDate from the date box, and resets
 			' that box to the defaults when whole-year is chosen.
@@ -109,16 +109,16 @@ Friend Class PrintOptionsForm
 				storedDate = Apollo.ApolloAPI.sx_GetString(fieldName).Trim()
 				' Overwrites the field only when it is empty or when it sorts below _endDate as
 				' text. The value written is formattedDate, not _endDate.
-				If storedDate = "" Or storedDate < _endDate Then Apollo.ApolloAPI.sx_Replace(fieldName, 1024, ByteConverter.ToDefaultBytes(formattedDate))
+				If storedDate = "" Or storedDate < _endDate Then Apollo.ApolloAPI.sx_Replace(fieldName, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(formattedDate))
 			End If
 			If Mid(_mode & Space(3), 1, 3) = StringTable.GetString2(272102) Then
 				fieldName = StringTable.GetString2(129704) & Trim(CStr(_registerIndex))
 				storedDate = Apollo.ApolloAPI.sx_GetString(fieldName).Trim()
-				If storedDate = "" Or storedDate < _endDate Then Apollo.ApolloAPI.sx_Replace(fieldName, 1024, ByteConverter.ToDefaultBytes(formattedDate))
+				If storedDate = "" Or storedDate < _endDate Then Apollo.ApolloAPI.sx_Replace(fieldName, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(formattedDate))
 			End If
 			If Mid(_mode & Space(3), 1, 3) = StringTable.GetString2(294356) Then
 				storedDate = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(129682)).Trim()
-				If storedDate = "" Or storedDate < _endDate Then Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(129682), 1024, ByteConverter.ToDefaultBytes(formattedDate))
+				If storedDate = "" Or storedDate < _endDate Then Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(129682), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(formattedDate))
 			End If
 			' Commit comes before Close so the replacements above are kept.
 			Apollo.ApolloAPI.sx_Commit()
@@ -277,7 +277,7 @@ Friend Class PrintOptionsForm
 	End Sub
 
 	Private Sub btnSoloStampa_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSoloStampa.Click
-		If LicenseChecks.CheckPermission(StringTable.GetString2(294330), False) Then
+		If LicenseChecks.IsFieldEditable(StringTable.GetString2(294330), False) Then
 			_actionCode = StringTable.GetString2(294420)
 			ApplySelections()
 		End If
@@ -325,15 +325,15 @@ Friend Class PrintOptionsForm
 	Private Sub PrintOptionsForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 		Dim selectionSuffix As String
 		' _centerOnParent selects the theming path here. Text turns white only when
-		' AppUtilities.IsDarkColor reports HeaderColor dark against 175.
+		' AppUtilities.EqLorlobmor reports HeaderColor dark against 175.
 		If _centerOnParent Then
-			AppUtilities.ApplyFormStyle(Me, AppState.StyleIndex, AppState.ItemCount, False)
+			AppUtilities.PositionForm(Me, AppState.StyleIndex, AppState.ItemCount, False)
 			Me.BackColor = AppState.HeaderColor
-			If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) Then
-				AppUtilities.SetControlColors(Me, Color.White, AppState.HeaderColor)
+			If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+				AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
 			End If
 		Else
-			AppUtilities.ApplyFormStyle(Me, 0, 0, True)
+			AppUtilities.PositionForm(Me, 0, 0, True)
 		End If
 		' Items were cleared on Load and are filled here according to _mode. Setting SelectedIndex
 		' = 0 raises cmbRegistro_SelectedIndexChanged, which resets the causale boxes.

@@ -73,15 +73,15 @@ Friend Class ReportOptionsForm
 
     Private Sub ReportOptionsForm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         If Me.UseThemeColors Then
-            ControlTheming.AppUtilities.ApplyFormSettings(Me, SessionState.AppState.FORM_ALL_ANAGRAFICHE, SessionState.AppState.ItemCount, False)
+            ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.FORM_ALL_ANAGRAFICHE, SessionState.AppState.ItemCount, False)
 
             Me.BackColor = SessionState.AppState.HeaderColor
-            If ControlTheming.AppUtilities.IsDarkColor(SessionState.AppState.HeaderColor, 175) Then
-                ControlTheming.AppUtilities.BackcolorWhiteForeColorBlack(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
+            If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then
+                ControlTheming.AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
             End If
         Else
             'non so da dove arrivo posiziono a 0,0
-            ControlTheming.AppUtilities.ApplyFormSettings(Me, 0, 0, True)
+            ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         End If
     End Sub
 

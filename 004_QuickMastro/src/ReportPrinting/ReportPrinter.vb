@@ -411,7 +411,7 @@ Namespace ReportPrinting
                     ' Movement line layout: characters 1-7 are the account code, 8-16 the amount
                     ' and 17 the sign flag.
                     conto = Mid(str4, 1, 7)
-                    importo = Val(AmountFormatter.CleanNumber(Mid(str4, 8, 9)))
+                    importo = Val(AmountFormatter.DecodeAmountText(Mid(str4, 8, 9)))
                     segnoCap = Mid(str4, 17, 1)
                     ribimp = 0
                     impos = 0
@@ -432,11 +432,11 @@ Namespace ReportPrinting
                         ' flags at 29 and 30.
                         str4 = ApolloAPI.sx_GetString(campo2)
                         contoRiga(np) = Mid(str4, 1, 7)
-                        impRiga(np) = Val(AmountFormatter.CleanNumber(Mid(str4, 8, 9)))
+                        impRiga(np) = Val(AmountFormatter.DecodeAmountText(Mid(str4, 8, 9)))
                         codIvaRiga(np) = Mid(str4, 17, 3)
                         flag1Riga(np) = Mid(str4, 29, 1)
                         flag2Riga(np) = Mid(str4, 30, 1)
-                        ribRiga(np) = AmountFormatter.CleanNumber(Mid(str4, 20, 9))
+                        ribRiga(np) = AmountFormatter.DecodeAmountText(Mid(str4, 20, 9))
                         ' The income statement (limitaz 21) and the balance sheet (limitaz 17)
                         ' test the sign flag against different strings. Any other flag value keeps
                         ' the sign positive.

@@ -19,7 +19,7 @@ Partial Friend Class PrintPreviewForm
 
     Private Sub OnSaveClicked(sender As Object, e As EventArgs) Handles cmdPDF.Click
 
-        If Not LicenseChecks.AskConfirmation("Stai per generare un formato PDF: procedere?", False) Then Exit Sub
+        If Not LicenseChecks.IsFieldEditable("Stai per generare un formato PDF: procedere?", False) Then Exit Sub
 
         Dim bodycenterblock As String
         Dim nbase As String

@@ -225,7 +225,7 @@ Module RecordProcessor
 		Dim RISULTATO As String = ""
 
 		' The license check is done before any dialog is shown or any table is opened.
-		If Not LicenseChecks.CheckLicense(StringTable.GetString2(297566), True) Then Return RISULTATO
+		If Not LicenseChecks.IsFieldEditable(StringTable.GetString2(297566), True) Then Return RISULTATO
 
 		Dim parte5, parte4, parte3, parte2, parte1, dataTesto, dataDocTesto, tipoMovimento, ultimoNumero, progressivo, statoConto, descrEsistente As String
 		Dim nuovoConto As Integer

@@ -36,9 +36,9 @@ Partial Module FlexGridHelper
                 Dim d5 As Decimal
                 ' The record is fixed-width: first amount at chars 8-16, second at 20-28 (read
                 ' only when the flag in d is on, else 0), and sign marker at 30.
-                i = Val(AmountFormatter.CleanNumber(Mid(a, 8, 9)))
+                i = Val(AmountFormatter.DecodeAmountText(Mid(a, 8, 9)))
                 d5 = 0
-                If AppHelpers.IsFlagOn(d) Then d5 = Val(AmountFormatter.CleanNumber(Mid(a, 20, 9)))
+                If AppHelpers.IsFlagOn(d) Then d5 = Val(AmountFormatter.DecodeAmountText(Mid(a, 20, 9)))
 
                 Dim it As String, fc8 As String
                 fc8 = Mid(a, 17, 3)
@@ -173,11 +173,11 @@ Partial Module FlexGridHelper
                 Dim u As String
 
                 u = Mid(a, 8, 9)
-                i = Val(AmountFormatter.CleanNumber(u))
+                i = Val(AmountFormatter.DecodeAmountText(u))
                 d5 = 0
                 If AppHelpers.IsFlagOn(d) Then
                     u = Mid(a, 20, 9)
-                    d5 = Val(AmountFormatter.CleanNumber(u))
+                    d5 = Val(AmountFormatter.DecodeAmountText(u))
                 End If
                 hh = Mid(a, 30, 1)
                 ' The sign marker is compared with a different table entry than in the primary

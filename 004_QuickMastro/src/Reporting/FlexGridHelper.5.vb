@@ -48,8 +48,8 @@ Namespace Reporting
             Dim giacenzaText As String = Str(nCurSettCarico)
             ' stkfisImp arrives as display text, so it is parsed and re-rendered with Str. That
             ' gives it the same numeric form as the other stored fields.
-            Dim stockImpText As String = Str(AmountTools.AppHelpers.ParseAmount(stkfisImp))
-            Dim stockAppValue As Decimal = CDec(AmountTools.AppHelpers.ParseAmount(Stkfisapp))
+            Dim stockImpText As String = Str(Formatting.AmountFormatter.ParseAmount(stkfisImp))
+            Dim stockAppValue As Decimal = CDec(Formatting.AmountFormatter.ParseAmount(Stkfisapp))
             Dim shortfallText As String
             Dim surplusText As String
 

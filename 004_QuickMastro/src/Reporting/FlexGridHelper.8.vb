@@ -317,23 +317,23 @@ Stampa_altro_giornale:
         ' avere.
         If i >= 17 And i <= 20 Then
             c_ric = Mid(d0_0, 8, 9)
-            w_t = Val(AmountFormatter.ParseAmountText(c_ric)) * w_perc
+            w_t = Val(AmountFormatter.DecodeAmountText(c_ric)) * w_perc
             For ripresa = 1 To 9
                 c_tmp = "Totale" & ripresa.ToString("00")
                 c_ric = sx_GetString(c_tmp)
                 ' This sums characters 8 to 16 of Totale01 through Totale09. For example, Totale01
                 ' parsing to 10.00 and Totale02 to 5.00, with w_perc at -1, give -15.00.
-                w_qta1 += Val(AmountFormatter.ParseAmountText(Mid(c_ric, 8, 9))) * w_perc
+                w_qta1 += Val(AmountFormatter.DecodeAmountText(Mid(c_ric, 8, 9))) * w_perc
             Next
         End If
 
         If (i >= 21 And i <= 24) Or i = 16 Then
             c_ric = Mid(d0_0, 8, 9)
-            w_t_pp = Val(AmountFormatter.ParseAmountText(c_ric)) * w_perc
+            w_t_pp = Val(AmountFormatter.DecodeAmountText(c_ric)) * w_perc
             For ripresa = 1 To 9
                 c_tmp = "Totale" & ripresa.ToString("00")
                 c_ric = sx_GetString(c_tmp)
-                w_qta2 += Val(AmountFormatter.ParseAmountText(Mid(c_ric, 8, 9))) * w_perc
+                w_qta2 += Val(AmountFormatter.DecodeAmountText(Mid(c_ric, 8, 9))) * w_perc
             Next
         End If
 

@@ -189,7 +189,7 @@ Namespace ReportingApp
                         ' sign in 17, description in 18-31 and flag in 32. The same layout is
                         ' parsed for the ten line fields below.
                         mainAccount = Mid(recordText, 1, 7)
-                        mainAmount = Val(AmountFormatter.ParseAmountText(Mid(recordText, 8, 9)))
+                        mainAmount = Val(AmountFormatter.DecodeAmountText(Mid(recordText, 8, 9)))
                         mainSign = Mid(recordText, 17, 1)
                         mainDescription = Mid(recordText, 18, 14)
                         mainFlag = Mid(recordText, 32, 1)
@@ -201,7 +201,7 @@ Namespace ReportingApp
                             fieldName = StringTable.GetString2(134930) & Trim(Str(slot))
                             recordText = ApolloAPI.sx_GetString(fieldName)
                             accountCodes(index) = Mid(recordText, 1, 7)
-                            amounts(index) = Val(AmountFormatter.ParseAmountText(Mid(recordText, 8, 9)))
+                            amounts(index) = Val(AmountFormatter.DecodeAmountText(Mid(recordText, 8, 9)))
                             signs(index) = Mid(recordText, 17, 1)
                             descriptions(index) = Mid(recordText, 18, 14)
                             flags(index) = Mid(recordText, 32, 1)
@@ -381,7 +381,7 @@ Namespace ReportingApp
                                                 fieldName = StringTable.GetString2(134930) & Trim(Str(index))
                                                 recordText = ApolloAPI.sx_GetString(fieldName)
                                                 lineAccount = Mid(recordText, 1, 7)
-                                                lineAmount = Val(AmountFormatter.ParseAmountText(Mid(recordText, 8, 9)))
+                                                lineAmount = Val(AmountFormatter.DecodeAmountText(Mid(recordText, 8, 9)))
                                                 If lineAccount <> Space(Len(lineAccount)) Then
                                                     If Mid(Trim(lineAccount), 1, 1) = StringTable.GetString2(46092) Then assetCount = assetCount + 1
                                                     If Mid(Trim(lineAccount), 1, 1) = StringTable.GetString2(44972) Then liabilityCount = liabilityCount + 1

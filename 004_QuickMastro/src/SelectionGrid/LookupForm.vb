@@ -99,7 +99,7 @@ Friend Class LookupForm
 
         'Centro il video rispetto al MDI
         Dim rcVideo As Drawing.Rectangle
-        rcVideo = ControlTheming.AppUtilities.CenterForm(Me, 0, 0, True)
+        rcVideo = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 
         With Me.FlexCee
             .FixedRows = (0)

@@ -174,7 +174,7 @@ Partial Friend Class ContiReportForm
         End If
 
         Dim rcDesktop As System.Drawing.Rectangle
-        rcDesktop = ControlTheming.AppUtilities.SetFormToDesktop(Me, 0, 0, True)
+        rcDesktop = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 
         With FlexConti
             .Clear()

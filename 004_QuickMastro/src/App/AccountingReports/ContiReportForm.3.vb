@@ -487,7 +487,7 @@ Partial Friend Class ContiReportForm
                 ' FilterTextTwo and FilterTextThree.
                 If FlagTwo Then
                     nOld = 0
-                    If Date.Compare(AmountTools.AppHelpers.ToDate(xDataDoc, False), AmountTools.AppHelpers.ToDate(xDataTmp, False)) >= 0 And Date.Compare(AmountTools.AppHelpers.ToDate(xDataDoc, False), AmountTools.AppHelpers.ToDate(xDataTmp1, False)) <= 0 Then nOld = 1
+                    If Date.Compare(AmountTools.AppHelpers.ParseDate(xDataDoc, False), AmountTools.AppHelpers.ParseDate(xDataTmp, False)) >= 0 And Date.Compare(AmountTools.AppHelpers.ParseDate(xDataDoc, False), AmountTools.AppHelpers.ParseDate(xDataTmp1, False)) <= 0 Then nOld = 1
                     If nOld = 0 Then
                         Msg = "Fuori date"
                     End If
@@ -580,7 +580,7 @@ Partial Friend Class ContiReportForm
                             ' ends of the same range.
                             If FlagOne Then
                                 nOld = 0
-                                If Date.Compare(AmountTools.AppHelpers.ToDate(eScadenza, False), AmountTools.AppHelpers.ToDate(xDataTmp, False)) >= 0 And Date.Compare(AmountTools.AppHelpers.ToDate(eScadenza, False), AmountTools.AppHelpers.ToDate(xDataTmp1, False)) <= 0 Then nOld = 1
+                                If Date.Compare(AmountTools.AppHelpers.ParseDate(eScadenza, False), AmountTools.AppHelpers.ParseDate(xDataTmp, False)) >= 0 And Date.Compare(AmountTools.AppHelpers.ParseDate(eScadenza, False), AmountTools.AppHelpers.ParseDate(xDataTmp1, False)) <= 0 Then nOld = 1
                                 If nOld = 0 Then mInData = False
                             End If
 

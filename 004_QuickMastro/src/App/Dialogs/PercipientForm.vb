@@ -107,8 +107,8 @@ Partial Friend Class PercipientForm
             Call AppUtilities.PositionForm(Me, AppState.ParentLeft, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
             ' White text is applied only when the header colour counts as dark against 175.
-            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) = True Then
-                Call AppUtilities.SetControlColors(Me, Color.White, AppState.HeaderColor)
+            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) = True Then
+                Call AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
         Else
             Call AppUtilities.PositionForm(Me, 0, 0, True)

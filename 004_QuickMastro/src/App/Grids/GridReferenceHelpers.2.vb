@@ -506,7 +506,7 @@ Namespace App.Grids
                     recordText = ApolloAPI.sx_GetString(StringTable.GetString2(135150))
                     docAccount = Mid(recordText, 1, 7)
                     workText = Mid(recordText, 8, 9)
-                    docAmount = CDec(Val(AmountFormatter.ParseAmountText(workText)))
+                    docAmount = CDec(Val(AmountFormatter.DecodeAmountText(workText)))
                     signFlag = Mid(recordText, 17, 1)
                     extraCode = Mid(recordText, 18, 14)
                     ' The document account is copied here because docAccount is overwritten with
@@ -534,7 +534,7 @@ Namespace App.Grids
                         recordText = ApolloAPI.sx_GetString(rateField)
                         rateAccounts(rateIndex) = Mid(recordText, 1, 7)
                         workText = Mid(recordText, 8, 9)
-                        rateAmounts(rateIndex) = CDec(Val(AmountFormatter.ParseAmountText(workText)))
+                        rateAmounts(rateIndex) = CDec(Val(AmountFormatter.DecodeAmountText(workText)))
                         rateCodes3(rateIndex) = Mid(recordText, 17, 3)
                         rateRawAmounts(rateIndex) = Mid(recordText, 20, 9)
 
@@ -543,7 +543,7 @@ Namespace App.Grids
                         ' used as the group description further down.
                         If Val(ratePaymentCodes(rateIndex)) > 0 Then
                             workText = Mid(recordText, 20, 9)
-                            rateForeignAmounts(rateIndex) = AmountFormatter.ParseAmountText(workText)
+                            rateForeignAmounts(rateIndex) = AmountFormatter.DecodeAmountText(workText)
                         Else
                             rateForeignAmounts(rateIndex) = Mid(recordText, 20, 9)
                         End If
@@ -595,7 +595,7 @@ Namespace App.Grids
                     ' In search mode the period dates are ignored. A record qualifies when its
                     ' document number, read as a number, is not above limitValue.
                     If searchMode <> StringTable.GetString2(106) Then
-                        DateChecks.CheckScadenza(inRange, dueYear, dueMonth, dueDay, fromYear, fromMonth, fromDay, toYear, toMonth, toDay)
+                        DateChecks.IsDatePartsInRange(inRange, dueYear, dueMonth, dueDay, fromYear, fromMonth, fromDay, toYear, toMonth, toDay)
                     Else
                         If Val(docNumber) <= Val(limitValue) Then inRange = 1
                     End If
@@ -1373,7 +1373,7 @@ Namespace App.Grids
                             dueMonth = CInt(Val(Mid(dueDateRaw, 4, 2)))
                             dueYear = CInt(Val(Mid(dueDateRaw, 7, 4)))
 
-                            DateChecks.CheckScadenza(inRange, dueYear, dueMonth, dueDay, fromYear, fromMonth, fromDay, toYear, toMonth, toDay)
+                            DateChecks.IsDatePartsInRange(inRange, dueYear, dueMonth, dueDay, fromYear, fromMonth, fromDay, toYear, toMonth, toDay)
 
                             If inRange <> 0 Then
                                 noteType = ApolloAPI.sx_GetString(StringTable.GetString2(29664))
@@ -1449,7 +1449,7 @@ Namespace App.Grids
                             dueMonth = CInt(Val(Mid(dueDateRaw, 4, 2)))
                             dueYear = CInt(Val(Mid(dueDateRaw, 7, 4)))
 
-                            DateChecks.CheckScadenza(inRange, dueYear, dueMonth, dueDay, fromYear, fromMonth, fromDay, toYear, toMonth, toDay)
+                            DateChecks.IsDatePartsInRange(inRange, dueYear, dueMonth, dueDay, fromYear, fromMonth, fromDay, toYear, toMonth, toDay)
 
                             If inRange <> 0 Then
                                 noteType = ApolloAPI.sx_GetString(StringTable.GetString2(29664))

@@ -389,7 +389,7 @@ Partial Module GridReferenceHelpers
                     ' Fixed layout: account 1-7, amount 8-16, one flag character at 17, then 14
                     ' characters from 18.
                     codice_conto = Mid(collab_uno, 1, 7)
-                    arrotonda = Val(AmountFormatter.CleanAmount(Mid(collab_uno, 8, 9)))
+                    arrotonda = Val(AmountFormatter.DecodeAmountText(Mid(collab_uno, 8, 9)))
                     collab_tre = Mid(collab_uno, 17, 1)
                     cw_cod = Mid(collab_uno, 18, 14)
 
@@ -406,7 +406,7 @@ Partial Module GridReferenceHelpers
                         ' three characters at 17-19, a second amount at 20-28, then single
                         ' characters at 29 and 30, the last being the sign.
                         np5(k) = Mid(collab_uno, 1, 7)
-                        pna1(k) = Val(AmountFormatter.CleanAmount(Mid(collab_uno, 8, 9)))
+                        pna1(k) = Val(AmountFormatter.DecodeAmountText(Mid(collab_uno, 8, 9)))
                         np2(k) = Mid(collab_uno, 17, 3)
 
                         np1(k) = Mid(collab_uno, 20, 9)
@@ -414,7 +414,7 @@ Partial Module GridReferenceHelpers
                         ' The second amount is cleaned only when the matching pna7 value is
                         ' positive; otherwise its raw text is kept.
                         If Val(pna7(k)) > 0 Then
-                            np3(k) = AmountFormatter.CleanAmount(Mid(collab_uno, 20, 9))
+                            np3(k) = AmountFormatter.DecodeAmountText(Mid(collab_uno, 20, 9))
                         Else
                             np3(k) = Mid(collab_uno, 20, 9)
                         End If
@@ -464,7 +464,7 @@ Partial Module GridReferenceHelpers
                     creg = 0
                     ' creg is reset first, so a record only reaches the grid when this call sets
                     ' creg to 1 for that record.
-                    DateChecks.CheckDateRange(creg, anno_reg, mese_reg, giorno_reg, anno_da, mese_da, giorno_da, anno_a, mese_a, giorno_a)
+                    DateChecks.IsDatePartsInRange(creg, anno_reg, mese_reg, giorno_reg, anno_da, mese_da, giorno_da, anno_a, mese_a, giorno_a)
                     If creg = 1 Then
 
                         ' Keeping the first six characters and characters 9-10 gives day,

@@ -472,7 +472,7 @@ Partial Module GridReferenceHelpers
                 RigaIva = sx_GetString(Resources2.StringTable.GetString2(135150))
                 D_IVA = Mid(RigaIva, 1, 7)
                 Val14 = Mid(RigaIva, 8, 9)
-                D_IMPO_IMPON = Val(Formatting.AmountFormatter.CleanAmount(Val14))
+                D_IMPO_IMPON = Val(Formatting.AmountFormatter.DecodeAmountText(Val14))
                 SegnoImporto = Mid(RigaIva, 17, 1)
                 RECORD_D = Mid(RigaIva, 18, 14)
                 val239 = Mid(RigaIva, 17, 1)
@@ -487,13 +487,13 @@ Partial Module GridReferenceHelpers
                     ValImponCampo = Resources2.StringTable.GetString2(134930) & Trim(Str(j))
                     RigaIva = sx_GetString(ValImponCampo)
                     DettSplitPayment(j) = Mid(RigaIva, 1, 7)
-                    ImponibileTot(j) = Val(Formatting.AmountFormatter.CleanAmount(Mid(RigaIva, 8, 9)))
+                    ImponibileTot(j) = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(RigaIva, 8, 9)))
                     DettVendite(j) = Mid(RigaIva, 17, 3)
                     TipoRegistro(j) = Mid(RigaIva, 20, 9)
                     ' The tax text goes through CleanAmount only when the line's N_PROT field
                     ' holds a positive number; otherwise it is kept as stored.
                     If Val(ClientFromPar(j)) > 0 Then
-                        DettAcquisti(j) = Formatting.AmountFormatter.CleanAmount(Mid(RigaIva, 20, 9))
+                        DettAcquisti(j) = Formatting.AmountFormatter.DecodeAmountText(Mid(RigaIva, 20, 9))
                     Else
                         DettAcquisti(j) = Mid(RigaIva, 20, 9)
                     End If
@@ -557,7 +557,7 @@ Partial Module GridReferenceHelpers
                 ' date must lie in datainizio..datafine with both ends included.
                 If AmountTools.AppHelpers.IsFormattedCode(Mid(D_DATA_DOC1, 1, 2)) Then
                     If IsDate(D_DATA_DOC1) = True Then
-                        If AmountTools.AppHelpers.ToDate(D_DATA_DOC1, False) >= AmountTools.AppHelpers.ToDate(datainizio, False) And AmountTools.AppHelpers.ToDate(D_DATA_DOC1, False) <= AmountTools.AppHelpers.ToDate(datafine, False) Then
+                        If AmountTools.AppHelpers.ParseDate(D_DATA_DOC1, False) >= AmountTools.AppHelpers.ParseDate(datainizio, False) And AmountTools.AppHelpers.ParseDate(D_DATA_DOC1, False) <= AmountTools.AppHelpers.ParseDate(datafine, False) Then
                             ContaR = 1
                         End If
                     End If

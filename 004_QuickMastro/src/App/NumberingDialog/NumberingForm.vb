@@ -26,7 +26,7 @@ Friend Class NumberingForm
     Public Sub New()
         MyBase.New()
         InitializeComponent()
-        AppUtilities.ApplyFormStyle(Me, Nothing, Nothing)
+        AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
         Call AppHelpers.StyleStatusBar(StatusBar1)
         BatchRunner.RunUnorderedBatch("", True)
         sx_Go(1)

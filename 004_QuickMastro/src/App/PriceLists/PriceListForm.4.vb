@@ -142,7 +142,7 @@ Partial Friend Class PriceListForm
         Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width - 40
         If Me.Width > 1600 Then Me.Width = 1600
 
-        Dim rect As Rectangle = AppUtilities.CenterForm(Me, 0, 0, True)
+        Dim rect As Rectangle = AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     ''' <summary>

@@ -134,7 +134,7 @@ Partial Friend Class ReportForm
         NumeroRecord = (NumeroEstrattoConto + 1).ToString(StringTable.GetString2(103462))
         DataEsecuzioneBonifico = txtScadenzaRIBA.Text
         ' Val yields 0 for text that is not numeric, so a blank amount is saved as zero.
-        ImportoRIBA = Val(Formatting.AmountFormatter.NormalizeAmount(txtImportoRIBA.Text))
+        ImportoRIBA = Val(Formatting.AmountFormatter.DecodeAmountText(txtImportoRIBA.Text))
         CodiceAziendaDitta = CompanyCode
         DataDocumento = txtShowDataDoc.Text
         NumeroCliente = txtShowCodCliente.Text

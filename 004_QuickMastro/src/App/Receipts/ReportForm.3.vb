@@ -147,7 +147,7 @@ Namespace App.Receipts
                         importoTesto = flexGriglia.TextMatrix(dscROW, 6)
                         ' Rounding to 2 decimals before adding keeps the total equal to the sum of
                         ' the amounts printed on each line.
-                        importo = Math.Round(AppHelpers.ParseAmount(importoTesto), 2)
+                        importo = Math.Round(Formatting.AmountFormatter.ParseAmount(importoTesto), 2)
                         chiaveParte1 = flexGriglia.TextMatrix(dscROW, 14)
                         chiaveParte2 = flexGriglia.TextMatrix(dscROW, 15)
 
@@ -403,7 +403,7 @@ Namespace App.Receipts
                 scadenza = flexGriglia.TextMatrix(rwa, 5)
                 ' The amount text is normalised to 2 decimals before Val reads it. Val accepts
                 ' only '.' as the decimal point and stops at the first character it cannot read.
-                importo = CDec(Val(AmountFormatter.NormalizeAmountText(flexGriglia.TextMatrix(rwa, 6), 2)))
+                importo = CDec(Val(AmountFormatter.DecodeAmountText(flexGriglia.TextMatrix(rwa, 6))))
 
                 ' Columns 14 and 15 are the same key parts the report joins to find the receipt
                 ' record.

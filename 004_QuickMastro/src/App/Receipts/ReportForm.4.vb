@@ -147,7 +147,7 @@ Partial Friend Class ReportForm
             Dim importoTesto As String = flexGriglia.TextMatrix(indiceRiga, 6)
             ' The amount is rounded to two decimals before it is added to the total. This keeps
             ' the printed total equal to the sum of the printed row amounts.
-            Dim importoRata As Decimal = Math.Round(AppHelpers.ParseAmount(importoTesto), 2)
+            Dim importoRata As Decimal = Math.Round(Formatting.AmountFormatter.ParseAmount(importoTesto), 2)
 
             Dim DataScad As String = flexGriglia.TextMatrix(indiceRiga, 14)
             Dim NumRata As String = flexGriglia.TextMatrix(indiceRiga, 15)
@@ -474,7 +474,7 @@ Partial Friend Class ReportForm
             Me.Width = 1400
         End If
         Dim formRect As Rectangle
-        formRect = AppUtilities.CenterForm(Me, 0, 0, True)
+        formRect = AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
 End Class

@@ -263,7 +263,7 @@ Partial Friend Class ReportForm
 			sDATA = Mid(sDataPrevista, 1, 2) & "/" & Mid(sDataPrevista, 3, 2) & "/" & Mid(sDataPrevista, 5, 4)
 			' A row is kept only when its expected date falls between the two text-box dates, both
 			' ends inclusive. Rows outside the range are skipped silently.
-			If AmountTools.AppHelpers.ToDate(sDATA, False) >= AmountTools.AppHelpers.ToDate(SavedData1, False) And AmountTools.AppHelpers.ToDate(sDATA, False) <= AmountTools.AppHelpers.ToDate(EndDate, False) Then iReturn = 1
+			If AmountTools.AppHelpers.ParseDate(sDATA, False) >= AmountTools.AppHelpers.ParseDate(SavedData1, False) And AmountTools.AppHelpers.ParseDate(sDATA, False) <= AmountTools.AppHelpers.ParseDate(EndDate, False) Then iReturn = 1
 			If iReturn = 1 Then
 				
 				'**(Non vengono scartati quelli senza evento)

@@ -229,12 +229,12 @@ Namespace App.Reporting
                                                 ' characters 5-8 of docDate; if not, 0 is added and
                                                 ' the slot is still claimed.
                                                 If Mid(accountLine, 30, 1) = StringTable.GetString2(64) Then
-                                                    amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
-                                                    amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
+                                                    amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
+                                                    amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
                                                 Else
                                                     If headerKey = Mid(docDate, 5, 4) Then
-                                                        amount = CDec(-1 * Val(AmountFormatter.StripAmountText(Mid(accountLine, 8, 9))))
-                                                        secondAmount = CDec(-1 * Val(AmountFormatter.StripAmountText(Mid(accountLine, 20, 9))))
+                                                        amount = CDec(-1 * Val(AmountFormatter.DecodeAmountText(Mid(accountLine, 8, 9))))
+                                                        secondAmount = CDec(-1 * Val(AmountFormatter.DecodeAmountText(Mid(accountLine, 20, 9))))
                                                     End If
                                                 End If
                                                 depreciationByAsset(slot, periodIndex) = depreciationByAsset(slot, periodIndex) + amount
@@ -248,12 +248,12 @@ Namespace App.Reporting
                                             If assetCodes(slot) = Space(6) Then
                                                 assetCodes(slot) = causeCode
                                                 If Mid(accountLine, 30, 1) = StringTable.GetString2(64) Then
-                                                    amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
-                                                    amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
+                                                    amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
+                                                    amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
                                                 Else
                                                     If headerKey = Mid(docDate, 5, 4) Then
-                                                        amount = CDec(-1 * Val(AmountFormatter.StripAmountText(Mid(accountLine, 8, 9))))
-                                                        secondAmount = CDec(-1 * Val(AmountFormatter.StripAmountText(Mid(accountLine, 20, 9))))
+                                                        amount = CDec(-1 * Val(AmountFormatter.DecodeAmountText(Mid(accountLine, 8, 9))))
+                                                        secondAmount = CDec(-1 * Val(AmountFormatter.DecodeAmountText(Mid(accountLine, 20, 9))))
                                                     End If
                                                 End If
                                                 depreciationByAsset(slot, periodIndex) = depreciationByAsset(slot, periodIndex) + amount
@@ -269,13 +269,13 @@ Namespace App.Reporting
                                             If causeCode = assetCodes(slot) Then
                                                 If Mid(accountLine, 30, 1) = StringTable.GetString2(64) Then
                                                     If headerKey = Mid(docDate, 5, 4) Then
-                                                        amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
-                                                        amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
+                                                        amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
+                                                        amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
                                                         depreciationByAsset(slot, periodIndex) = depreciationByAsset(slot, periodIndex) + amount
                                                     End If
                                                 Else
-                                                    amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
-                                                    amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
+                                                    amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
+                                                    amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
                                                 End If
                                                 ' consistencyByPeriod gets the same acquisition
                                                 ' amount, summed over all asset slots of the period.
@@ -286,13 +286,13 @@ Namespace App.Reporting
                                                 assetCodes(slot) = causeCode
                                                 If Mid(accountLine, 30, 1) = StringTable.GetString2(64) Then
                                                     If headerKey = Mid(docDate, 5, 4) Then
-                                                        amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
-                                                        amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
+                                                        amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
+                                                        amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
                                                         depreciationByAsset(slot, periodIndex) = depreciationByAsset(slot, periodIndex) + amount
                                                     End If
                                                 Else
-                                                    amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
-                                                    amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
+                                                    amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
+                                                    amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
                                                 End If
                                                 acquisitionByAsset(slot, periodIndex) = acquisitionByAsset(slot, periodIndex) + amount : consistencyByPeriod(periodIndex) = consistencyByPeriod(periodIndex) + amount
                                                 Exit Do
@@ -918,12 +918,12 @@ uscita:
                                                 ' amounts are negated only when headerKey equals
                                                 ' docDate characters 5-8; otherwise 0 is added.
                                                 If Mid(accountLine, 30, 1) = StringTable.GetString2(64) Then
-                                                    amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
-                                                    amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
+                                                    amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
+                                                    amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
                                                 Else
                                                     If headerKey = Mid(docDate, 5, 4) Then
-                                                        amount = CDec(-1 * Val(AmountFormatter.StripAmountText(Mid(accountLine, 8, 9))))
-                                                        secondAmount = CDec(-1 * Val(AmountFormatter.StripAmountText(Mid(accountLine, 20, 9))))
+                                                        amount = CDec(-1 * Val(AmountFormatter.DecodeAmountText(Mid(accountLine, 8, 9))))
+                                                        secondAmount = CDec(-1 * Val(AmountFormatter.DecodeAmountText(Mid(accountLine, 20, 9))))
                                                     End If
                                                 End If
                                                 depreciationByAsset(slot, periodIndex) = depreciationByAsset(slot, periodIndex) + amount
@@ -934,12 +934,12 @@ uscita:
                                             If assetCodes(slot) = Space(6) Then
                                                 assetCodes(slot) = causeCode
                                                 If Mid(accountLine, 30, 1) = StringTable.GetString2(64) Then
-                                                    amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
-                                                    amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
+                                                    amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
+                                                    amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
                                                 Else
                                                     If headerKey = Mid(docDate, 5, 4) Then
-                                                        amount = CDec(-1 * Val(AmountFormatter.StripAmountText(Mid(accountLine, 8, 9))))
-                                                        secondAmount = CDec(-1 * Val(AmountFormatter.StripAmountText(Mid(accountLine, 20, 9))))
+                                                        amount = CDec(-1 * Val(AmountFormatter.DecodeAmountText(Mid(accountLine, 8, 9))))
+                                                        secondAmount = CDec(-1 * Val(AmountFormatter.DecodeAmountText(Mid(accountLine, 20, 9))))
                                                     End If
                                                 End If
                                                 depreciationByAsset(slot, periodIndex) = depreciationByAsset(slot, periodIndex) + amount
@@ -953,13 +953,13 @@ uscita:
                                             If causeCode = assetCodes(slot) Then
                                                 If Mid(accountLine, 30, 1) = StringTable.GetString2(64) Then
                                                     If headerKey = Mid(docDate, 5, 4) Then
-                                                        amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
-                                                        amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
+                                                        amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
+                                                        amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
                                                         depreciationByAsset(slot, periodIndex) = depreciationByAsset(slot, periodIndex) + amount
                                                     End If
                                                 Else
-                                                    amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
-                                                    amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
+                                                    amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
+                                                    amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
                                                 End If
                                                 acquisitionByAsset(slot, periodIndex) = acquisitionByAsset(slot, periodIndex) + amount : consistencyByPeriod(periodIndex) = consistencyByPeriod(periodIndex) + amount
                                                 Exit Do
@@ -968,13 +968,13 @@ uscita:
                                                 assetCodes(slot) = causeCode
                                                 If Mid(accountLine, 30, 1) = StringTable.GetString2(64) Then
                                                     If headerKey = Mid(docDate, 5, 4) Then
-                                                        amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
-                                                        amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
+                                                        amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
+                                                        amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
                                                         depreciationByAsset(slot, periodIndex) = depreciationByAsset(slot, periodIndex) + amount
                                                     End If
                                                 Else
-                                                    amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
-                                                    amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.StripAmountText(amountText)))
+                                                    amountText = Mid(accountLine, 8, 9) : amount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
+                                                    amountText = Mid(accountLine, 20, 9) : secondAmount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
                                                 End If
                                                 acquisitionByAsset(slot, periodIndex) = acquisitionByAsset(slot, periodIndex) + amount : consistencyByPeriod(periodIndex) = consistencyByPeriod(periodIndex) + amount
                                                 Exit Do

@@ -234,7 +234,7 @@ Namespace App.Reports
                     QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(1155642), MsgBoxStyle.Information, StringTable.GetString2(1720))
                     canProceed = 0
                 Else
-                    FileUtilities.FileReplacer.CopyFile(sourcePath, targetPath, StringTable.GetString2(70))
+                    FileUtilities.FileReplacer.ReplaceFile(sourcePath, targetPath, StringTable.GetString2(70))
                 End If
             Else
                 Data.BatchRunner.RunSecondaryOrderPass(StringTable.GetString2(70), True)

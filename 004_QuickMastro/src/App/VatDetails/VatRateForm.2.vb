@@ -42,7 +42,7 @@ Partial Friend Class VatRateForm
 
         Call InitializeComponent()
 
-        AppUtilities.ColoraForm(Me, Nothing, Nothing)
+        AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
 
         Text = StringTable.GetString(1113642)
 

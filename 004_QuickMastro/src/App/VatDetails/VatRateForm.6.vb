@@ -322,7 +322,7 @@ Partial Friend Class VatRateForm
 
                 Dim ok As Integer
                 ok = 0
-                Calculations.DateChecks.CheckDateInRange(ok, zAA, zMM, zGG, AAi, MMi, GGi, AAs, MMs, GGs)
+                Calculations.DateChecks.IsDatePartsInRange(ok, zAA, zMM, zGG, AAi, MMi, GGi, AAs, MMs, GGs)
 
                 ' A record outside the period is skipped. A record inside it adds one for each of
                 ' its nine service fields that matches, so a single record can add up to 9.

@@ -406,7 +406,7 @@ Partial Friend Class InvoiceExportForm
             ' characters must not read as a number and must not equal the excluded prefix.
             If wPiva <> "" And wPiva <> wCodf Then
                 If Val(Mid(wPiva & Space(2), 1, 2)) = 0 And Mid(wPiva & Space(2), 1, 2) <> StringTable.GetString2(498) Then
-                    wCheck = AmountTools.AppHelpers.CheckVatNumber(wPiva)
+                    wCheck = AmountTools.AppHelpers.ControllaPIVACF(wPiva)
                     If wCheck <> "" Then
                         wGridListVIEW.AddGridRow(wCodClie & StringTable.GetString2(480) & Mid(wNum & Space(15), 1, 15) & StringTable.GetString2(480) & wCheck & StringTable.GetString2(45662) & wPiva & StringTable.GetString2(480) & wCodf, "", False)
                     End If
@@ -433,7 +433,7 @@ Partial Friend Class InvoiceExportForm
 
 
         ' Without this feature, the button does nothing.
-        If Activation.LicenseChecks.HasFeature(StringTable.GetString2(920260), False) Then
+        If Activation.LicenseChecks.IsFieldEditable(StringTable.GetString2(920260), False) Then
             Dim wFrmImportCADCF As New ReceiptExport2.ReceiptExportForm
 
             With wFrmImportCADCF
@@ -457,7 +457,7 @@ Partial Friend Class InvoiceExportForm
         Dim wCancel As Boolean
 
         Dim wFrame_DuePatPerform As New ChoiceDialog.ChoiceDialogForm
-        If Activation.LicenseChecks.HasFeature(StringTable.GetString2(920282), False) Then
+        If Activation.LicenseChecks.IsFieldEditable(StringTable.GetString2(920282), False) Then
 
             wAnno = 1
 

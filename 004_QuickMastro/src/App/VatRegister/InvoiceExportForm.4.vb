@@ -40,7 +40,7 @@ Partial Friend Class InvoiceExportForm
         Height = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Height - 60
         Width = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Width - 40
         If Width > 1400 Then Width = 1400
-        AppUtilities.ApplyFormLayout(Me, 0, 0, True)
+        AppUtilities.PositionForm(Me, 0, 0, True)
         ' The tab is sized after ApplyFormLayout, from the form's Height and Width at that point,
         ' leaving 77 below it and 10 at the side.
         With ssTabRegIVA
@@ -59,7 +59,7 @@ Partial Friend Class InvoiceExportForm
     Private Sub OnPrintClicked(ByVal sender As Object,
                             ByVal e As System.EventArgs) Handles cmdPrint.Click
         ' Without the module licence, printing does nothing.
-        If LicenseChecks.IsModuleLicensed(StringTable.GetString2(104054), False) = True Then
+        If LicenseChecks.IsFieldEditable(StringTable.GetString2(104054), False) = True Then
             ' All document fields are read between sx_Go(1) and sx_Close. Any new field read has
             ' to go before sx_Close.
             BatchRunner.RunUnorderedBatch("", True)

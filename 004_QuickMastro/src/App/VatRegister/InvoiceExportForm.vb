@@ -38,7 +38,7 @@ Partial Friend Class InvoiceExportForm
         InitializeComponent()
 
         'Aggiungere il codice di inizializzazione dopo la chiamata a InitializeComponent()
-        ControlTheming.AppUtilities.InitForm(Me, Nothing, Nothing)
+        ControlTheming.AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
         _isLoading = False
         AmountTools.AppHelpers.StyleStatusBar(StatusBar1)
 

@@ -181,7 +181,7 @@ Partial Class ContributorForm
             Dim contoRigo As String
             Dim nImporto, nspe As Object
             Dim npre As Double
-            importoBase = Val(AmountFormatter.CleanNumberText(Mid(ff, 8, 9)))
+            importoBase = Val(AmountFormatter.DecodeAmountText(Mid(ff, 8, 9)))
 
 
             CheckCodice = Mid(ff, 17, 1)
@@ -210,13 +210,13 @@ Partial Class ContributorForm
                 ' Line layout: characters 1-7 hold the account, 8-16 the amount and 20-28 the
                 ' expense.
                 contoRigo = Mid(ff, 1, 7)
-                npre = Val(AmountFormatter.CleanNumberText(Mid(ff, 8, 9)))
+                npre = Val(AmountFormatter.DecodeAmountText(Mid(ff, 8, 9)))
 
 
                 ' The expense is read only for a valid code or one starting with GetString2(46).
                 ' Otherwise it stays zero.
                 If AppHelpers.IsValidCode(ospesa) Or Mid(ospesa, 1, 1) = GetString2(46) Then
-                    nspe = Val(AmountFormatter.CleanNumberText(Mid(ff, 20, 9)))
+                    nspe = Val(AmountFormatter.DecodeAmountText(Mid(ff, 20, 9)))
                 Else
                     rCausale1 = ""
                     nspe = 0

@@ -231,7 +231,7 @@ L0:
         Dim v_RIG As Object
         Dim v_TRV As Object
 
-        If LicenseChecks.R3WoDZhVinn(StringTable.GetString2(387446), False) Then
+        If LicenseChecks.IsFieldEditable(StringTable.GetString2(387446), False) Then
             If Trim(txtIdFile.Text) = "" Then
                 MsgBoxOverrides.MsgBox(StringTable.GetString2(396830), MsgBoxStyle.Critical, "Quick Mastro")
                 Exit Sub

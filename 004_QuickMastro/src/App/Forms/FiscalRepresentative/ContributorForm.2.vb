@@ -33,7 +33,7 @@ Partial Friend Class ContributorForm
         'Add any initialization after the InitializeComponent() call.
 
         Dim dataSetCode As String, periodCode As String
-        ControlTheming.AppUtilities.ApplyTheme(Me)
+        ControlTheming.AppUtilities.AutoForeColorControls(Me)
         If SessionState.AppState.UnitOfMeasure = Resources2.StringTable.GetString2(360) Then
             ' When the period prompt is declined the form asks to close. Authorized stays False,
             ' so the closing handler skips restoring the data set.

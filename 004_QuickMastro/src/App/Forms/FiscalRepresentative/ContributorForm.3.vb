@@ -321,7 +321,7 @@ Namespace App.Forms.FiscalRepresentative
                         docYear = Val(Mid(paymentDateRaw, 5, 4))
 
                         inRange = 0
-                        DateChecks.CheckDateInRange(inRange, docYear, docMonth, docDay, startYear, startMonth, startDay, endYear, endMonth, endDay)
+                        DateChecks.IsDatePartsInRange(inRange, docYear, docMonth, docDay, startYear, startMonth, startDay, endYear, endMonth, endDay)
                         ' Any result other than 1 drops the record.
                         If inRange <> 1 Then include = False
 
@@ -380,7 +380,7 @@ Namespace App.Forms.FiscalRepresentative
                             ' Val reads the parsed text with a dot separator. The CStr then CDec
                             ' round trip runs in the current culture, so both directions use the
                             ' same separator.
-                            documentAmount = CDec(CStr(Val(AmountFormatter.ParseAmountText(Mid(memoText, 8, 9)))))
+                            documentAmount = CDec(CStr(Val(AmountFormatter.DecodeAmountText(Mid(memoText, 8, 9)))))
                             memoFlag = Mid(memoText, 17, 1)
 
                             memoText2 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135150))
@@ -402,7 +402,7 @@ Namespace App.Forms.FiscalRepresentative
                                 ' Line layout: 1 to 7 account, 8 to 16 amount, 17 to 19 type, 20
                                 ' to 28 tax, and 29 and 30 two single-character flags.
                                 lineAccounts(idx) = Mid(memoText, 1, 7)
-                                lineAmounts(idx) = CStr(Val(AmountFormatter.ParseAmountText(Mid(memoText, 8, 9))))
+                                lineAmounts(idx) = CStr(Val(AmountFormatter.DecodeAmountText(Mid(memoText, 8, 9))))
                                 lineTypes(idx) = Mid(memoText, 17, 3)
                                 lineFlagsA(idx) = Mid(memoText, 29, 1)
                                 lineFlagsB(idx) = Mid(memoText, 30, 1)
@@ -411,7 +411,7 @@ Namespace App.Forms.FiscalRepresentative
                                 ' take the tax column. They are then replaced by the linked code
                                 ' stored for the record with the same key.
                                 If AppHelpers.IsTaxCode(lineCodes(idx)) Or Mid(lineCodes(idx), 1, 1) = StringTable.GetString2(46) Then
-                                    lineTaxes(idx) = Val(AmountFormatter.ParseAmountText(Mid(memoText, 20, 9)))
+                                    lineTaxes(idx) = Val(AmountFormatter.DecodeAmountText(Mid(memoText, 20, 9)))
 
                                     If Mid(lineCodes(idx), 1, 1) = StringTable.GetString2(46) Then
                                         counter = 0
@@ -740,7 +740,7 @@ Namespace App.Forms.FiscalRepresentative
                                 If residenceCountry = StringTable.GetString2(8586) Or Trim(residenceCountry) = "" Then
                                     If chkPIVANoValid.CheckState = CheckState.Checked Then
                                         If Mid(subjectCode, 1, 1) = StringTable.GetString2(336) Then
-                                            If AppHelpers.CheckVatNumber(Trim(vatNumber), StringTable.GetString2(8586)) <> 0 Then
+                                            If AppHelpers.ControllaPIVACF(Trim(vatNumber), StringTable.GetString2(8586)) <> 0 Then
                                                 If Not (Trim(vatNumber) = "" And Trim(taxCode) <> "") Then
                                                     selectedFlag = StringTable.GetString2(1580)
                                                     noteFlag = StringTable.GetString2(1580)
@@ -1040,7 +1040,7 @@ Namespace App.Forms.FiscalRepresentative
                         docYear = Val(Mid(paymentDateRaw, 5, 4))
 
                         inRange = 0
-                        DateChecks.CheckDateInRange(inRange, docYear, docMonth, docDay, startYear, startMonth, startDay, endYear, endMonth, endDay)
+                        DateChecks.IsDatePartsInRange(inRange, docYear, docMonth, docDay, startYear, startMonth, startDay, endYear, endMonth, endDay)
                         If inRange <> 1 Then include = False
 
                         If Mid(documentType, 1, 3) = StringTable.GetString2(251614) Then
@@ -1083,7 +1083,7 @@ Namespace App.Forms.FiscalRepresentative
 
                             memoText = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135150))
                             accountCode = Mid(memoText, 1, 7)
-                            documentAmount = CDec(CStr(Val(AmountFormatter.ParseAmountText(Mid(memoText, 8, 9)))))
+                            documentAmount = CDec(CStr(Val(AmountFormatter.DecodeAmountText(Mid(memoText, 8, 9)))))
                             memoFlag = Mid(memoText, 17, 1)
 
                             memoText2 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135150))
@@ -1098,7 +1098,7 @@ Namespace App.Forms.FiscalRepresentative
                                 memoText = Apollo.ApolloAPI.sx_GetString(valueField)
 
                                 lineAccounts(idx) = Mid(memoText, 1, 7)
-                                lineAmounts(idx) = CStr(Val(AmountFormatter.ParseAmountText(Mid(memoText, 8, 9))))
+                                lineAmounts(idx) = CStr(Val(AmountFormatter.DecodeAmountText(Mid(memoText, 8, 9))))
                                 lineTypes(idx) = Mid(memoText, 17, 3)
                                 lineFlagsA(idx) = Mid(memoText, 29, 1)
                                 lineFlagsB(idx) = Mid(memoText, 30, 1)
@@ -1106,7 +1106,7 @@ Namespace App.Forms.FiscalRepresentative
                                 ' Only real tax codes take the tax column here, and this branch
                                 ' does no remapping through docTable.
                                 If AppHelpers.IsTaxCode(lineCodes(idx)) Then
-                                    lineTaxes(idx) = Val(AmountFormatter.ParseAmountText(Mid(memoText, 20, 9)))
+                                    lineTaxes(idx) = Val(AmountFormatter.DecodeAmountText(Mid(memoText, 20, 9)))
                                 Else
                                     lineTaxes(idx) = StringTable.GetString2(1580)
                                 End If
@@ -1352,7 +1352,7 @@ Namespace App.Forms.FiscalRepresentative
                                 If chkPIVANoValid.CheckState = CheckState.Checked Then
                                     If Mid(subjectCode, 1, 1) = StringTable.GetString2(336) Then
                                         If residenceCountry = StringTable.GetString2(8586) Or Trim(residenceCountry) = "" Then
-                                            If AppHelpers.CheckVatNumber(Trim(vatNumber), StringTable.GetString2(8586)) <> 0 Or Trim(vatNumber) = "" Then
+                                            If AppHelpers.ControllaPIVACF(Trim(vatNumber), StringTable.GetString2(8586)) <> 0 Or Trim(vatNumber) = "" Then
                                                 selectedFlag = StringTable.GetString2(1580)
                                                 noteFlag = StringTable.GetString2(1580)
                                             End If

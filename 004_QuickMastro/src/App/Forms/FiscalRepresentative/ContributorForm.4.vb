@@ -15,7 +15,7 @@ Partial Friend Class ContributorForm
             Exit Sub
         End If
 
-        If Activation.LicenseChecks.AskConfirmation(objStrLoadMastro(eFMastro.RichiestaSalvataggioFileTxt), False) Then
+        If Activation.LicenseChecks.IsFieldEditable(objStrLoadMastro(eFMastro.RichiestaSalvataggioFileTxt), False) Then
 
             SaveDlg.Filter = "Tutti i file (*.*)|*.*"
 
@@ -333,7 +333,7 @@ Partial Friend Class ContributorForm
     End Sub
 
     Private Sub OnCreateTelematicFileClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdFileEntratel.Click
-        If Activation.LicenseChecks.AskConfirmation("Confermi la creazione del file telematico ?", False) Then
+        If Activation.LicenseChecks.IsFieldEditable("Confermi la creazione del file telematico ?", False) Then
             CreaFileTelematico()
         End If
     End Sub

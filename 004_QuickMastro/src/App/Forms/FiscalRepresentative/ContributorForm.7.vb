@@ -16,7 +16,7 @@ Partial Friend Class ContributorForm
         Me.Width = AppState.ScreenInfo.pubMainScreen.Bounds.Width - 50
 
         Dim formBounds As Rectangle
-        formBounds = AppUtilities.FormWidthHeight_Default(Me, 0, 0, True)
+        formBounds = AppUtilities.PositionForm(Me, 0, 0, True)
 
     End Sub
 

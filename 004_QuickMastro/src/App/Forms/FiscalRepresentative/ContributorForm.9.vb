@@ -116,7 +116,7 @@ Partial Class ContributorForm
                     Mystring = "Specificare il Codice Identificativo Fiscale Cedente/Committente per il flusso."
                 Else
                     ' Any non-zero result from ControllaPartitaIva counts as an invalid code.
-                    If AppHelpers.ControllaPartitaIva(codSoggCC, "IT") <> 0 Then
+                    If AppHelpers.ControllaPIVACF(codSoggCC, "IT") <> 0 Then
                         Mystring = "Specificare un Codice Identificativo Fiscale Cedente/Committente italiano."
                     End If
                 End If
@@ -249,7 +249,7 @@ Partial Class ContributorForm
                                         If xCodIvaAssociato = "" Then
                                             Mystring = StringTable.GetString2(391700)
                                         Else
-                                            If AppHelpers.ControllaPartitaIva(xCodIvaAssociato, "IT") <> 0 Then Mystring = StringTable.GetString2(391740)
+                                            If AppHelpers.ControllaPIVACF(xCodIvaAssociato, "IT") <> 0 Then Mystring = StringTable.GetString2(391740)
                                         End If
                                     End If
                                 Else
@@ -376,7 +376,7 @@ Partial Class ContributorForm
                                         Mystring = StringTable.GetString2(391700)
                                     Else
                                         If codiceCC = "IT" Or codiceCC = "" Then
-                                            If AppHelpers.ControllaPartitaIva(xCodIvaAssociato, "IT") <> 0 Then Mystring = StringTable.GetString2(391740)
+                                            If AppHelpers.ControllaPIVACF(xCodIvaAssociato, "IT") <> 0 Then Mystring = StringTable.GetString2(391740)
                                         End If
                                     End If
                                 Else
@@ -479,7 +479,7 @@ Partial Class ContributorForm
                                             If xCodIvaAssociato = "" Then
                                                 Mystring = StringTable.GetString2(391700)
                                             Else
-                                                If AppHelpers.ControllaPartitaIva(xCodIvaAssociato, "IT") <> 0 Then Mystring = StringTable.GetString2(391740)
+                                                If AppHelpers.ControllaPIVACF(xCodIvaAssociato, "IT") <> 0 Then Mystring = StringTable.GetString2(391740)
                                             End If
                                         End If
                                     Else
@@ -570,7 +570,7 @@ Partial Class ContributorForm
                                             If xCodIvaAssociato = "" Then
                                                 Mystring = StringTable.GetString2(391700)
                                             Else
-                                                If AppHelpers.ControllaPartitaIva(xCodIvaAssociato, "IT") <> 0 Then Mystring = StringTable.GetString2(391740)
+                                                If AppHelpers.ControllaPIVACF(xCodIvaAssociato, "IT") <> 0 Then Mystring = StringTable.GetString2(391740)
                                             End If
                                         End If
                                     Else
