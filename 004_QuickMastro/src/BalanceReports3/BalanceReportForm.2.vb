@@ -258,7 +258,7 @@ Partial Friend Class BalanceReportForm
 
                     ' The string is converted under the current culture. AddYears-style clamping
                     ' turns 29/02/2024 into 28/02/2025.
-                    dtScadenza1 = DateAdd(DateInterval.Year, 1, dtOperazione)
+                    dtScadenza1 = DateAdd(DateInterval.Year, 1, CDate(dtOperazione))
                     strDataScadBCSComodo = dtScadenza1.Day.ToString(StringTable.GetString2(498)) & StringTable.GetString2(684) & Month(dtScadenza1).ToString(StringTable.GetString2(498)) & StringTable.GetString2(684) & Year(dtScadenza1).ToString(StringTable.GetString2(486))
 
                     hdl = sx_Query("")

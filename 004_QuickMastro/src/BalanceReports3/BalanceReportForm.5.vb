@@ -422,7 +422,7 @@ Namespace BalanceReports3
             TTotX = 0
 
             Call BatchRunner.RunOrderedPageBatch("", True)
-            Call BatchRunner.OpenDetailTable("", True)
+            Call BatchRunner.ProcessThirdBatch("", True)
             Call BatchRunner.ScanBetaTags("", True)
 
             DataD1 = mskData1.Text
@@ -750,7 +750,7 @@ Namespace BalanceReports3
                         If FileAperto <> "" Then
                             ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
                             ApolloAPI.sx_Close()
-                            BatchRunner.OpenDetailTable("", True)
+                            BatchRunner.ProcessThirdBatch("", True)
                         End If
                         FileAperto = ""
                     End If

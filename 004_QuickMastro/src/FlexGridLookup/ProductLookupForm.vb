@@ -108,7 +108,7 @@ Friend Class ProductLookupForm
             vWrkRecNo = Apollo.ApolloAPI.sx_RecNo()
             vWrkpIV = ""
             vWrkAcc = ""
-            Call Apollo.ApolloAPI.sx_Select(BatchRunner.AccountsCursor)
+            Call Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
             Call Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("CULCNT"))
             ' The linked customer code is looked up under the CULCNT order of the accounts cursor.
             ' A miss shows a message but still adds the row.

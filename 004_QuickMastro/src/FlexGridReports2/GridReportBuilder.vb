@@ -221,7 +221,7 @@ Namespace FlexGridReports2
 
             nLivMovAtt = 0
             nPasso = 1
-            Global.Data.BatchRunner.VoooLWU2XdS("", True)
+            Global.Data.BatchRunner.RunTertiaryCapture("", True)
             Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
 
             ' The query limits accounts to the range from sContoDa to sContoA. The row check

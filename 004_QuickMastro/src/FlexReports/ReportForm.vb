@@ -346,7 +346,7 @@ Partial Class ReportForm
                 AppState.ClientNote = yearSuffix
                 AppState.ArchiveKey = AppState.ClientNote
                 FileSetup.rll_setfile()
-                BatchRunner.OpenDetailTable("", True)
+                BatchRunner.ProcessThirdBatch("", True)
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
                 recordCount = Apollo.ApolloAPI.sx_RecCount()
                 recordCounter = 0
@@ -490,7 +490,7 @@ Partial Class ReportForm
                 If Val(filterCode) > 0 Then
                     fileCode = Mid(filterCode & Space(1), 1, 1)
                     fileCodeCopy = Mid(filterCode & Space(1), 1, 1)
-                    BatchRunner.OpenDetailTable("", True)
+                    BatchRunner.ProcessThirdBatch("", True)
                     Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
                     recordCount = Apollo.ApolloAPI.sx_RecCount()
                     recordCounter = 0

@@ -446,7 +446,7 @@ Partial Friend Class ReportForm
         bStampaDaQuery = True
         sQueryStampa = sQuery
         ' The form itself is passed in, so the fill writes into this form's grid.
-        Call FlexGridReports2.GridReportBuilder.FillReportGrid(sError, sQueryStampa, ShowHeader, Me)
+        Call FlexGridReports2.GridReportBuilder.LoadLedgerGrid(sError, sQueryStampa, ShowHeader, Me)
 
         If HidePriceColumn = False Then        'escludo forzatamente i codici con giacenza nulla
             FlexGridMastri.ColHidden(5) = True

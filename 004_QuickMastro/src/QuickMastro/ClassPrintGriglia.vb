@@ -73,7 +73,7 @@ Partial Public Class ClassPrintGriglia
         End While
         g.DrawString(pubFooterLeft, prvFont, Brushes.Black, m.Left, m.Bottom + lineH)
         g.DrawString(pubFooterMiddle, prvFont, Brushes.Black, m.Left + m.Width / 2.0F - g.MeasureString(pubFooterMiddle, prvFont).Width / 2, m.Bottom + lineH)
-        Dim right As String = (pubFooterRight & " " & prvPage).Trim
+        Dim right As String = (pubFooterRight & If(pubShowNumPage_BottomRight, " " & prvPage, "")).Trim
         g.DrawString(right, prvFont, Brushes.Black, m.Right - g.MeasureString(right, prvFont).Width, m.Bottom + lineH)
         prvPage += 1
         e.HasMorePages = prvRow < prvDataGridView1.RowCount

@@ -142,8 +142,8 @@ Friend Class NumberingForm
         If AppState.UnitOfMeasure = "0" Then
             ' For UnitOfMeasure "0" the new period runs from the day after the old end date to
             ' twelve months after it. For example, 30/06/2024 gives 01/07/2024 and 30/06/2025.
-            Dim tstD As DateTime = DateAdd(DateInterval.Day, 1, AppState.CurrencySymbol)
-            Dim tstR As DateTime = DateAdd(DateInterval.Month, 12, AppState.CurrencySymbol)
+            Dim tstD As DateTime = DateAdd(DateInterval.Day, 1, CDate(AppState.CurrencySymbol))
+            Dim tstR As DateTime = DateAdd(DateInterval.Month, 12, CDate(AppState.CurrencySymbol))
             A = tstD.Day.ToString("00") & "/" & tstD.Month.ToString("00") & "/" & tstD.Year.ToString("0000")
             B = tstR.Day.ToString("00") & "/" & tstR.Month.ToString("00") & "/" & tstR.Year.ToString("0000")
         End If

@@ -142,7 +142,7 @@ Partial Friend Class VatRateForm
             ' and reopen.
             ApolloAPI.sx_Commit()
             ApolloAPI.sx_CloseAll()
-            Call LicenseVerifier.Open_Tabelle(AppState.FormSubheadText, False, False, False)
+            Call LicenseVerifier.RunProcess(AppState.FormSubheadText, False, False, False)
 
             ' Cutting the grid to one row drops the old rows, so LoadGridRows does not append to
             ' stale data.

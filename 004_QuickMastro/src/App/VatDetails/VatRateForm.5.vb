@@ -163,7 +163,7 @@ Partial Friend Class VatRateForm
 
 				sx_Select(BatchRunner.LastIndexSecond)
 				sx_CloseAll()
-                LicenseVerifier.FillCodIVA(AppState.FormSubheadText, False, False, False)
+                LicenseVerifier.RunProcess(AppState.FormSubheadText, False, False, False)
                 ' The grid is emptied before reloading so rows from the rewritten table are not
                 ' doubled.
                 FlexConti.RowCount = 0
@@ -210,7 +210,7 @@ Partial Friend Class VatRateForm
         End If
     End Sub
 
-    Private Sub ShowHelp(sender As Object, e As EventArgs) Handles cmdHELP.Click
+    Private Sub ShowHelp(sender As Object, e As EventArgs) Handles HelpCommandButton.Click
         Dim frmHelp As New frm_HELP
         frmHelp.Hide()
         frmHelp.SetInfo("Tabella aliquote IVA")

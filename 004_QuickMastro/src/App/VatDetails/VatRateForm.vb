@@ -73,6 +73,10 @@ Namespace App.VatDetails
     Private _codeNumber As Short
     Public SelectedOrdinaryAgriRate As String
     Private _flagNine As Boolean
+    Private _flagSeven As Boolean
+    ' Title of the form's message boxes, and the open mode (the append lock) its rate table is written in.
+    Private ReadOnly SyranorTitle As String = Resources2.StringTable.GetString2(1720)
+    Private ReadOnly cFILEATECO As String = Resources2.StringTable.GetString2(70)
     Private _currentRecNo As Integer
 End Class
 End Namespace

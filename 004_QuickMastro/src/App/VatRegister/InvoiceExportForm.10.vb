@@ -346,7 +346,7 @@ Partial Friend Class InvoiceExportForm
                 Dim myDataDoc As String = Me.gridRegIVA.TextMatrix(LastNumDoc, 1)
                 ' Days from 1 Feb 2015 to the document date in column 1; negative means an earlier
                 ' document. The string is converted with the current culture.
-                Dim myGG As Long = DateDiff(DateInterval.Day, #2/1/2015#, (myDataDoc))
+                Dim myGG As Long = DateDiff(DateInterval.Day, #2/1/2015#, CDate(myDataDoc))
                 Dim myOggi As String = (myFunc.Format(Today, StringTable.GetString2(1114)))
                 ' Mid offsets assume the formatted date holds the month at characters 4 and 5 and
                 ' the year at characters 7 to 10.

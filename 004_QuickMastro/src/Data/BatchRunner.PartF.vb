@@ -1,0 +1,13 @@
+Namespace Data
+Partial Module BatchRunner
+    ' Openers called by the report folders (part F) that the first commit does not define; each
+    ' opens the table of its own name the way the openers in BatchRunner.Openers.vb do, and
+    ' leaves it selected.
+    Public Function Open_Fatture(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("Open_Fatture", mode, askUser) > 0
+    End Function
+    Public Function GoSubFindConto(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("GoSubFindConto", mode, askUser) > 0
+    End Function
+End Module
+End Namespace
