@@ -3,6 +3,8 @@ Imports UC_FLEXGRID
 Namespace GridForms
 Friend Class GridSelectionForm
 
+    ' The font the grid is drawn in (the Windows Forms default face).
+    Private Const DEFAULT_FONT_NAME As String = "Microsoft Sans Serif"
     Public Accepted As Boolean
 
     Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
