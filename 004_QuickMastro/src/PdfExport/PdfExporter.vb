@@ -129,17 +129,20 @@ Module PdfExporter
                             'Ora aggiunge l'immagine
                             Dim graph As PdfSharp.Drawing.XGraphics = PdfSharp.Drawing.XGraphics.FromPdfPage(Page)
 
-                            Dim x1 As PdfSharp.Drawing.XImage = images(imageIndex)
+                            Dim imageStream As New System.IO.MemoryStream()
+                            images(imageIndex).Save(imageStream, System.Drawing.Imaging.ImageFormat.Png)
+                            imageStream.Position = 0
+                            Dim x1 As PdfSharp.Drawing.XImage = PdfSharp.Drawing.XImage.FromStream(imageStream)
 
                             ' The image is drawn at the origin with no scaling, which makes it
                             ' fill the page sized above.
-                            graph.DrawImage(images(imageIndex), _
+                            graph.DrawImage(x1, _
                                 0, _
                                 0)
 
-                            If Activation.LicenseChecks.LicenseState = Resources2.StringTable.GetString2(690) Then
+                            If Activation.LicenseChecks.DocumentType = Resources2.StringTable.GetString2(690) Then
 
-                                Dim watermarkFont As New PdfSharp.Drawing.XFont(Resources2.StringTable.GetString2(929370), 18, PdfSharp.Drawing.XFontStyle.Regular)
+                                Dim watermarkFont As New PdfSharp.Drawing.XFont(Resources2.StringTable.GetString2(929370), 18, PdfSharp.Drawing.XFontStyleEx.Regular)
 
                                 Dim Brush As PdfSharp.Drawing.XBrush = PdfSharp.Drawing.XBrushes.Black
 
