@@ -1,0 +1,32 @@
+' Part F (reports, grids and printing): jobs of its folders that are in the build.
+Public Class PartF_ReportTests
+
+    ' The lot/model choice the invoice forms open (GridForms.GridSelectionForm): the rows typed in
+    ' come back in order, and rows left blank or holding only spaces are skipped.
+    <Fact>
+    Public Sub SelectionGridReturnsOnlyTheFilledRows()
+        Using f As New GridForms.GridSelectionForm()
+            f.FlexGrid.TextMatrix(0, 0) = "LOT1"
+            f.FlexGrid.TextMatrix(1, 0) = "   "
+            f.FlexGrid.TextMatrix(3, 0) = "LOT2 "
+            Assert.Equal(New List(Of String) From {"LOT1", "LOT2 "}, f.GetNonBlankItems())
+        End Using
+    End Sub
+
+    ' The results log the document list and the telematic services show (GridResultsDialog): a line
+    ' lands in the Log column, an error line is marked, and configuring again empties the log.
+    <Fact>
+    Public Sub ResultsLogMarksErrorLinesAndConfigureEmptiesIt()
+        Using f As New GridResultsDialog.ResultsForm()
+            f.ConfigureGrid()
+            f.AddResultLine("ok")
+            f.AddResultLine("failed", True)
+            Dim g = f.gridResults
+            Assert.Equal("failed", g.TextMatrix(g.RowCount - 1, 3))
+            Assert.Equal(Drawing.Color.Maroon, g.Rows(g.RowCount - 1).DefaultCellStyle.BackColor)
+            Assert.NotEqual(Drawing.Color.Maroon, g.Rows(g.RowCount - 2).DefaultCellStyle.BackColor)
+            f.ConfigureGrid()
+            Assert.Equal(0, g.RowCount)
+        End Using
+    End Sub
+End Class
