@@ -780,7 +780,7 @@ err_:
 
         gnum = 365
         If startDate <> AppState.CurrencySymbol Then
-            days = DateDiff(DateInterval.Day, AppHelpers.Data_Ita(startDate, False), AppHelpers.Data_Ita(AppState.CurrencySymbol, False), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
+            days = DateDiff(DateInterval.Day, AppHelpers.ParseDate(startDate, False), AppHelpers.ParseDate(AppState.CurrencySymbol, False), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
             gnum = CInt(365 - days)
         End If
 

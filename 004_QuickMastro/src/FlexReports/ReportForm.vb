@@ -143,7 +143,7 @@ Partial Class ReportForm
 
         ' Prints only if the sheet file was written, and deletes the temporary file afterwards.
         If tempFile <> "" And System.IO.File.Exists(tempFile) Then
-            copies = ExcelExport.PrintSheetFile(tempFile, copies, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, False, False, showHeader, "")
+            copies = ExcelExport.PrintExcelFile(tempFile, copies, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, False, False, showHeader, "")
             System.IO.File.Delete(tempFile)
         End If
     End Sub

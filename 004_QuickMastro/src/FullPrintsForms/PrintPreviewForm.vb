@@ -38,7 +38,7 @@ Partial Friend Class PrintPreviewForm
     Private m_LicenseMatched As Boolean
     Dim m_currentPageIndex As Integer
 
-    Public Records As List(Of classTestoPDF)
+    Public Records As List(Of QuickMastro.classTestoPDF)
 
     Private m_Headers() As String
     Private m_Widths() As String
@@ -134,7 +134,7 @@ Partial Friend Class PrintPreviewForm
         ' Thickness takes left, top, right, bottom, so the right side gets no spacing.
         Dim CellSpacing As New System.Windows.Thickness(0.2, 0.2, 0, 0.2)
         Dim bOption As Boolean = True
-        If ExcelExport.ExportPdf(strFileName, aBMPDoc, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, CellSpacing, bOption, Records) Then
+        If ExcelExport.ExportImagesToPdf(strFileName, aBMPDoc, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, CellSpacing, bOption, Records) Then
             If MsgBoxOverrides.MsgBox("Avvio excel per traspositura Dati ? excel deve essere predisposto", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Avvio Excel..") = MsgBoxResult.Yes Then AppHelpers.OpenFileExternally(strFileName, "")
         End If
 
@@ -179,7 +179,9 @@ ErrorHandler:
         Try
             Dim wi As XUnit = pdfDocumentVB.Pages(iPage).Width
             Dim he As XUnit = pdfDocumentVB.Pages(iPage).Height
-            Dim tmpIm As XImage = CType(ResizeImage(PB_Fatture, CInt(he), CInt(wi)), XImage)
+            Dim pngStream As New System.IO.MemoryStream()
+            ResizeImage(PB_Fatture, CInt(he), CInt(wi)).Save(pngStream, System.Drawing.Imaging.ImageFormat.Png) : pngStream.Position = 0
+            Dim tmpIm As XImage = XImage.FromStream(pngStream)
             gfxVB.DrawImage(tmpIm, 0, 0, wi, he)
 
         Catch ex As Exception
@@ -241,7 +243,7 @@ ErrorHandler:
     End Sub
 
     Public Sub CheckState()
-        If LicenseChecks.LicenseLevel = StringTable.GetString2(690) Then m_LicenseMatched = True
+        If LicenseChecks.DocumentType = StringTable.GetString2(690) Then m_LicenseMatched = True
     End Sub
 
     ''' <summary>

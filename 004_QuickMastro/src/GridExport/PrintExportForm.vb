@@ -193,7 +193,7 @@ Friend Class PrintExportForm
         ' The file is printed only if the export actually created it, and it is deleted after
         ' printing.
         If cFileName <> "" And System.IO.File.Exists(cFileName) Then
-            Dim NumeroPagineStampate As Integer = ExcelExport.PrintPdfFile(cFileName, li_start_duplex_passcount, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, False, False, MostraVideoDopo, "")
+            Dim NumeroPagineStampate As Integer = ExcelExport.PrintExcelFile(cFileName, li_start_duplex_passcount, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, False, False, MostraVideoDopo, "")
             li_start_duplex_passcount = NumeroPagineStampate
             System.IO.File.Delete(cFileName)
         End If

@@ -287,7 +287,7 @@ Partial Friend Class VatRateForm
                 QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1119488), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(2244))
                 'CHIUDE IL DATABASE
                 Apollo.ApolloAPI.sx_CloseAll()
-                DataImport2.DataImporter.HandleDatabaseError()
+                AmountTools.AppHelpers.ExitApplication(False, "")
                 Exit Function
             End If
             Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.Setting144)
