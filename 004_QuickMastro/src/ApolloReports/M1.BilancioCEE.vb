@@ -997,7 +997,7 @@ Namespace ApolloReports
                         Exit Do
                     End If
                     primoCar = Mid(Bilancio(y, 1), 1, 1)
-                    NumberFormatting.DoubleFieldFormatter.PadDoubleLeft(Bilancio(y, 3), CFd, 15, AltuN)
+                    DoubleFormatting.DoubleFieldFormatter.PadDoubleLeft(Bilancio(y, 3), CFd, 15, AltuN)
                     v = Bilancio(y, 1)
                     Conto_Prec = Bilancio(y, 6)
                     s = Mid(Bilancio(y, 2) + Space(77), 1, 77) & Space(0) & CFd & Space(1) & Cfa & Space(132)
@@ -1040,11 +1040,11 @@ Namespace ApolloReports
                                     CFd = Space(15)
                                     Cfa = Space(15)
                                     BilancioOrd = Space(15)
-                                    NumberFormatting.DoubleFieldFormatter.PadDoubleLeft(primcifra, CFd, 15, 2)
-                                    NumberFormatting.DoubleFieldFormatter.PadDoubleLeft(saldo03, Cfa, 15, 2)
+                                    DoubleFormatting.DoubleFieldFormatter.PadDoubleLeft(primcifra, CFd, 15, 2)
+                                    DoubleFormatting.DoubleFieldFormatter.PadDoubleLeft(saldo03, Cfa, 15, 2)
                                     ' The third figure is current minus previous: 1,500.00 and
                                     ' 1,200.00 give 300.00.
-                                    NumberFormatting.DoubleFieldFormatter.PadDoubleLeft(primcifra - saldo03, BilancioOrd, 15, 2)
+                                    DoubleFormatting.DoubleFieldFormatter.PadDoubleLeft(primcifra - saldo03, BilancioOrd, 15, 2)
                                     ' When both years are equal and the formatter leaves the
                                     ' difference blank, a fixed text is shown in its place.
                                     If primcifra = saldo03 And Trim(BilancioOrd) = "" Then
@@ -1095,8 +1095,8 @@ Namespace ApolloReports
                             Exit Do
                         End If
                         primoCar = Mid(Bilancio(y, 1), 1, 1)
-                        NumberFormatting.DoubleFieldFormatter.PadDoubleLeft(Bilancio(y, 3), CFd, 15, AltuN)
-                        NumberFormatting.DoubleFieldFormatter.PadDoubleLeft(Bilancio(y, 4), Cfa, 15, AltuN)
+                        DoubleFormatting.DoubleFieldFormatter.PadDoubleLeft(Bilancio(y, 3), CFd, 15, AltuN)
+                        DoubleFormatting.DoubleFieldFormatter.PadDoubleLeft(Bilancio(y, 4), Cfa, 15, AltuN)
                         v = Bilancio(y, 1)
                         Conto_Prec = Bilancio(y, 6)
                         s = Mid(Bilancio(y, 2) + Space(77), 1, 77) & Space(0) & CFd & Space(1) & Cfa & Space(132)
@@ -1129,8 +1129,8 @@ Namespace ApolloReports
                                     If ApolloAPI.sx_Seek(contoDett) <> 0 Then
                                         m1 = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606))
                                         CFd = Space(15)
-                                        NumberFormatting.DoubleFieldFormatter.PadDoubleLeft(primcifra, CFd, 15, 2)
-                                        NumberFormatting.DoubleFieldFormatter.PadDoubleLeft(saldo03, Cfa, 15, 2)
+                                        DoubleFormatting.DoubleFieldFormatter.PadDoubleLeft(primcifra, CFd, 15, 2)
+                                        DoubleFormatting.DoubleFieldFormatter.PadDoubleLeft(saldo03, Cfa, 15, 2)
                                         s = Space(3) & Mid(m1 & Space(77), 1, 76) & Space(15) & CFd & Space(132)
                                         gr.AddItem(Space(10) & Mid(s, 1, 78) & Resources2.StringTable.GetString2(11550) & Space(15) & Resources2.StringTable.GetString2(11550) + CFd + Resources2.StringTable.GetString2(519852) + contoDett + Resources2.StringTable.GetString2(11550) + Bilancio(y, 8) + Resources2.StringTable.GetString2(11550) + Bilancio(y, 1), -1)
                                         w = w + 1
@@ -1178,8 +1178,8 @@ Namespace ApolloReports
                 If x > LgCBil1 Then
                     Exit Do
                 End If
-                NumberFormatting.DoubleFieldFormatter.PadDoubleLeft(bilancio1(x, 3), CFd, 15, AltuN)
-                NumberFormatting.DoubleFieldFormatter.PadDoubleLeft(bilancio1(x, 4), Cfa, 15, AltuN)
+                DoubleFormatting.DoubleFieldFormatter.PadDoubleLeft(bilancio1(x, 3), CFd, 15, AltuN)
+                DoubleFormatting.DoubleFieldFormatter.PadDoubleLeft(bilancio1(x, 4), Cfa, 15, AltuN)
                 v = bilancio1(x, 1)
                 Conto_Prec = bilancio1(x, 6)
                 s = Mid(bilancio1(x, 2) + Space(77), 1, 77) & Space(0) & CFd & Space(1) & Cfa & Space(132)
@@ -1213,7 +1213,7 @@ Namespace ApolloReports
                             If ApolloAPI.sx_Seek(contoDett) <> 0 Then
                                 m1 = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606))
                                 CFd = Space(15)
-                                NumberFormatting.DoubleFieldFormatter.PadDoubleLeft(primcifra, CFd, 15, 2)
+                                DoubleFormatting.DoubleFieldFormatter.PadDoubleLeft(primcifra, CFd, 15, 2)
                                 s = Space(4) & Mid(m1 & Space(77), 1, 76) & Space(14) & CFd & Space(132)
                                 gr.AddItem(Space(10) & Mid(s, 1, 78) & Resources2.StringTable.GetString2(11550) & Space(15) & Resources2.StringTable.GetString2(11550) + CFd + Resources2.StringTable.GetString2(519852) + contoDett + Resources2.StringTable.GetString2(11550) + bilancio1(x, 8) + Resources2.StringTable.GetString2(11550) + bilancio1(x, 1), -1)
                                 w = w + 1

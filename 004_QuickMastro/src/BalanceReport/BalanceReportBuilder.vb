@@ -1163,8 +1163,8 @@ Lee43:
             vb = Space(15)
 
             primaCifra = Mid(TotsaldiDett(fin, 1), 1, 1)
-            Call S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(TotsaldiDett(fin, 3), vg, 15, ParStampaSuppletivaCC)
-            Call S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(TotsaldiDett(fin, 4), vb, 15, ParStampaSuppletivaCC)
+            Call DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(TotsaldiDett(fin, 3), vg, 15, ParStampaSuppletivaCC)
+            Call DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(TotsaldiDett(fin, 4), vb, 15, ParStampaSuppletivaCC)
 
             t1 = TotsaldiDett(fin, 1)
 
@@ -1224,8 +1224,8 @@ Lee434:
                 vb = Space(15)
 
                 primaCifra = Mid(TotsaldiDett(fin, 1), 1, 1)
-                Call S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(TotsaldiDett(fin, 3), vg, 15, ParStampaSuppletivaCC)
-                Call S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(TotsaldiDett(fin, 4), vb, 15, ParStampaSuppletivaCC)
+                Call DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(TotsaldiDett(fin, 3), vg, 15, ParStampaSuppletivaCC)
+                Call DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(TotsaldiDett(fin, 4), vb, 15, ParStampaSuppletivaCC)
 
                 t1 = TotsaldiDett(fin, 1)
                 t2 = TotsaldiDett(fin, 6)
@@ -1291,8 +1291,8 @@ Esci434:
                 vg = Space(15)
                 vb = Space(15)
 
-                Call S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(TotSaldiDiff(posz, 3), vg, 15, ParStampaSuppletivaCC)
-                Call S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(TotSaldiDiff(posz, 4), vb, 15, ParStampaSuppletivaCC)
+                Call DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(TotSaldiDiff(posz, 3), vg, 15, ParStampaSuppletivaCC)
+                Call DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(TotSaldiDiff(posz, 4), vb, 15, ParStampaSuppletivaCC)
 
                 t1 = TotSaldiDiff(posz, 1)
                 t2 = TotSaldiDiff(posz, 6)

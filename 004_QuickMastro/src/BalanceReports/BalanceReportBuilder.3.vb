@@ -195,16 +195,16 @@ Partial Module BalanceReportBuilder
 
             '
             tmp_descr = Space(16)
-            DoubleFieldFormatter.FormatFixedDouble(tot_attivoDevA, tmp_descr, 15, 2)
+            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(tot_attivoDevA, tmp_descr, 15, 2)
             a.lblAttivo.Text = tmp_descr
-            DoubleFieldFormatter.FormatFixedDouble(tot_passivoDevA, tmp_descr, 15, 2)
+            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(tot_passivoDevA, tmp_descr, 15, 2)
             a.lblPassivo.Text = tmp_descr
-            DoubleFieldFormatter.FormatFixedDouble(tot_costiDevA, tmp_descr, 15, 2)
+            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(tot_costiDevA, tmp_descr, 15, 2)
             a.lblCosti.Text = tmp_descr
-            DoubleFieldFormatter.FormatFixedDouble(tot_ricaviDevA, tmp_descr, 15, 2)
+            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(tot_ricaviDevA, tmp_descr, 15, 2)
             a.lblRicavi.Text = tmp_descr
             '
-            DoubleFieldFormatter.FormatFixedDouble(tot_attivoDevA - tot_passivoDevA, tmp_descr, 15, 2)
+            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(tot_attivoDevA - tot_passivoDevA, tmp_descr, 15, 2)
             ' A zero result counts as positive and is shown in green.
             If (tot_attivoDevA - tot_passivoDevA) < 0 Then
                 a.lblRisultato.ForeColor = Color.FromArgb(166, 0, 0)

@@ -325,7 +325,7 @@ Namespace BalanceReports
                         Else
                             strc1 = strc1 + valore
                             strc2 = strc2 + valore
-                            NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(valore), rec, 15, 2)
+                            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(valore), rec, 15, 2)
                             ' The description is padded and cut to exactly 70 characters, so the
                             ' amount columns line up. The second section uses 50.
                             linea = numconto + Space(5) + Mid(descr + Space(70), 1, 70)
@@ -356,7 +356,7 @@ Namespace BalanceReports
                         Else
                             strc3 = strc3 + valore
                             strc4 = strc4 + valore
-                            NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(valore), rec, 15, 2)
+                            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(valore), rec, 15, 2)
                             linea2 = cdataesp + Space(5) + Mid(descr + Space(70), 1, 70)
                             linea3 = Mid(rec, 1, 15)
                             saldoav = saldoav + 1
@@ -374,7 +374,7 @@ Namespace BalanceReports
                             linea1 = New String("-"c, 15)
                         End If
                         If fase = 2 Then
-                            NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc2), rec, 15, 2)
+                            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc2), rec, 15, 2)
                             linea = Space(62)
                             linea1 = Mid(rec, 1, 15)
                             strc2 = 0
@@ -401,7 +401,7 @@ Namespace BalanceReports
                             linea3 = New String("-"c, 15)
                         End If
                         If fase1 = 2 Then
-                            NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc4), rec, 15, 2)
+                            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc4), rec, 15, 2)
                             linea2 = Space(62)
                             linea3 = Mid(rec, 1, 15)
                             strc4 = 0
@@ -429,8 +429,8 @@ Namespace BalanceReports
                     End If
                     grid.AddItem(linea + StringTable.GetString2(11550) + Trim(linea1) + StringTable.GetString2(11550) + linea2 + StringTable.GetString2(11550) + Trim(linea3), -1)
                 Loop
-                NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc1), rec, 15, 2)
-                NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc3), rec1, 15, 2)
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc1), rec, 15, 2)
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc3), rec1, 15, 2)
                 linea = StringTable.GetString2(414476) + Space(44)
                 linea1 = rec
                 linea2 = StringTable.GetString2(414476) + Space(44)
@@ -442,7 +442,7 @@ Namespace BalanceReports
                 ' column and both totals read 5000. Equal sides take the Else branch and print
                 ' 0.00 on the left.
                 If strc1 > strc3 Then
-                    NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc1 - strc3), rec1, 15, 2)
+                    DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc1 - strc3), rec1, 15, 2)
                     linea = Space(65)
                     linea1 = ""
                     If AppState.CacheMinutes = 7 Then
@@ -454,7 +454,7 @@ Namespace BalanceReports
                     tot1 = strc1
                     tot2 = strc3 + (strc1 - strc3)
                 Else
-                    NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc3 - strc1), rec, 15, 2)
+                    DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc3 - strc1), rec, 15, 2)
                     If AppState.CacheMinutes = 7 Then
                         linea = StringTable.GetString2(1160568) + Space(30)
                     Else
@@ -467,8 +467,8 @@ Namespace BalanceReports
                     tot2 = strc3
                 End If
                 grid.AddItem(linea + StringTable.GetString2(11550) + Trim(linea1) + StringTable.GetString2(11550) + linea2 + StringTable.GetString2(11550) + Trim(linea3), -1)
-                NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(tot1), rec, 15, 2)
-                NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(tot2), rec1, 15, 2)
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(tot1), rec, 15, 2)
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(tot2), rec1, 15, 2)
                 linea = StringTable.GetString2(1160660) + Space(30)
                 linea1 = rec
                 linea2 = Space(50)
@@ -555,7 +555,7 @@ Namespace BalanceReports
                         fase = 0
                         strc5 = strc5 + valore
                         strc2 = strc2 + valore
-                        NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(valore), rec, 15, 2)
+                        DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(valore), rec, 15, 2)
                         linea4 = numconto + Space(5) + Mid(descr + Space(50), 1, 50)
                         linea5 = Mid(rec, 1, 15)
                         saldoda1 = saldoda1 + 1
@@ -585,7 +585,7 @@ Namespace BalanceReports
                         fase1 = 0
                         strc4 = strc4 + valore
                         strc6 = strc6 + valore
-                        NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(valore), rec, 15, 2)
+                        DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(valore), rec, 15, 2)
                         linea6 = cdataesp + Space(5) + Mid(descr + Space(50), 1, 50)
                         linea7 = Mid(rec, 1, 15)
                         saldoav1 = saldoav1 + 1
@@ -598,7 +598,7 @@ Namespace BalanceReports
                         linea5 = New String("-"c, 15)
                     End If
                     If fase = 2 Then
-                        NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc2), rec, 15, 2)
+                        DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc2), rec, 15, 2)
                         linea4 = Space(65)
                         linea5 = Mid(rec, 1, 15)
                         strc2 = 0
@@ -623,7 +623,7 @@ Namespace BalanceReports
                         linea7 = New String("-"c, 15)
                     End If
                     If fase1 = 2 Then
-                        NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc4), rec, 15, 2)
+                        DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc4), rec, 15, 2)
                         linea6 = Space(50)
                         linea7 = Mid(rec, 1, 15)
                         strc4 = 0
@@ -652,8 +652,8 @@ Namespace BalanceReports
             progres.labelfondo.Text = Str(Int(progres.ProgressBar.Value / progres.ProgressBar.Maximum * 100)) + StringTable.GetString2(118050)
             progres.Show()
             progres.Refresh()
-            NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc5), rec, 15, 2)
-            NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc6), rec1, 15, 2)
+            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc5), rec, 15, 2)
+            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc6), rec1, 15, 2)
             linea4 = StringTable.GetString2(414476) + Space(44)
             linea5 = rec
             linea6 = StringTable.GetString2(414476) + Space(44)
@@ -665,7 +665,7 @@ Namespace BalanceReports
             ' Same balancing as in the first section, with the result label placed on the smaller
             ' side. Here tot1 and tot2 both end up as the larger of strc5 and strc6.
             If strc5 > strc6 Then
-                NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc5 - strc6), rec1, 15, 2)
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc5 - strc6), rec1, 15, 2)
                 linea4 = Space(65)
                 linea5 = ""
                 If AppState.CacheMinutes = 7 Then
@@ -677,7 +677,7 @@ Namespace BalanceReports
                 tot1 = strc5
                 tot2 = strc6 + (strc5 - strc6)
             Else
-                NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc6 - strc5), rec, 15, 2)
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(strc6 - strc5), rec, 15, 2)
                 If AppState.CacheMinutes = 7 Then
                     linea4 = StringTable.GetString2(1160478) + Space(30)
                 Else
@@ -693,8 +693,8 @@ Namespace BalanceReports
             grid.AddItem(linea4 + StringTable.GetString2(11550) + Trim(linea5) + StringTable.GetString2(11550) + linea6 + StringTable.GetString2(11550) + Trim(linea7), -1)
             rec = Space(15)
             rec1 = Space(15)
-            NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(tot1), rec, 15, 2)
-            NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(tot2), rec1, 15, 2)
+            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(tot1), rec, 15, 2)
+            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(tot2), rec1, 15, 2)
             linea4 = StringTable.GetString2(1160660) + Space(30)
             linea5 = rec
             linea6 = Space(50)

@@ -176,7 +176,7 @@ Guest:
         If e.ColumnIndex = 2 And FlexPrint.Visible = True Then
             SSr = FlexPrint.TextMatrix(e.RowIndex, e.ColumnIndex)
             colOfst = 99
-            Call DoubleFieldFormatter.FormatFixedDouble(Val(SSr), PPt, 15, colOfst)
+            Call DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(Val(SSr), PPt, 15, colOfst)
 
             FlexPrint.TextMatrix(e.RowIndex, e.ColumnIndex) = PPt
         End If
@@ -199,7 +199,7 @@ Guest:
         If e.ColumnIndex = 2 And flexOrdinario.Visible = True Then
             SSr = flexOrdinario.TextMatrix(e.RowIndex, e.ColumnIndex)
             colOfst = 99
-            Call DoubleFieldFormatter.FormatFixedDouble(Val(SSr), PPt, 15, colOfst)
+            Call DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(Val(SSr), PPt, 15, colOfst)
             flexOrdinario.TextMatrix(e.RowIndex, e.ColumnIndex) = PPt
         End If
 

@@ -58,7 +58,7 @@ Namespace LanUpcHhil4s3K5DlPU
             ' This is a 15-character buffer for A133, formatted with 2 decimals, and it feeds
             ' #myriferimentoordine#. CDbl throws if A133 is not numeric.
             lDescM = Space(15)
-            S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(CDbl(A133), lDescM, 15, 2)
+            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(A133), lDescM, 15, 2)
 
             Data.BatchRunner.RunUnorderedBatch("", True)
 

@@ -47,9 +47,9 @@ Namespace LayoutDesigner
                 ' match.
                 For i = 1 To 200
                     sx_AppendBlank()
-                    sx_Replace("TAG", 1024, ByteConverter.ToDefaultBytes(x_layout))
+                    sx_Replace("TAG", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(x_layout))
                     sx_PutDouble("ID", Val(i))
-                    sx_Replace("NOME_COLONNA", 1024, ByteConverter.ToDefaultBytes(""))
+                    sx_Replace("NOME_COLONNA", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(""))
 
                 Next
                 ' Seek again so the record pointer sits on the first record of the new tag.
@@ -89,13 +89,13 @@ Namespace LayoutDesigner
                                 nCod = Val(.TextMatrix(OrigCtrl, 0))
 
                                 If nCod = Val(sCod) Then
-                                    sx_Replace("NOME_COLONNA", 1024, ByteConverter.ToDefaultBytes(.TextMatrix(OrigCtrl, 2)))
-                                    sx_Replace("NOME_VARIABILE", 1024, ByteConverter.ToDefaultBytes(.TextMatrix(OrigCtrl, 3)))
-                                    sx_Replace("FORMULA", 1024, ByteConverter.ToDefaultBytes(.TextMatrix(OrigCtrl, 4)))
-                                    sx_Replace("FORMATO", 1024, ByteConverter.ToDefaultBytes(.TextMatrix(OrigCtrl, 5)))
+                                    sx_Replace("NOME_COLONNA", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(OrigCtrl, 2)))
+                                    sx_Replace("NOME_VARIABILE", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(OrigCtrl, 3)))
+                                    sx_Replace("FORMULA", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(OrigCtrl, 4)))
+                                    sx_Replace("FORMATO", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(OrigCtrl, 5)))
                                     ' Column 12 holds the sort position set by AssignSortCodes, so
                                     ' that code is what DESCRIZIONE receives.
-                                    sx_Replace("DESCRIZIONE", 1024, ByteConverter.ToDefaultBytes(.TextMatrix(OrigCtrl, 12)))
+                                    sx_Replace("DESCRIZIONE", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(OrigCtrl, 12)))
                                     Select Case .TextMatrix(OrigCtrl, 6)
                                         Case ""
                                             sTmp = "N"
@@ -124,8 +124,8 @@ Namespace LayoutDesigner
                                             sTmp = "S"
                                     End Select
 
-                                    sx_Replace("TIPO_OBJ", 1024, ByteConverter.ToDefaultBytes(sTmp))
-                                    sx_Replace("TRIBUTO", 1024, ByteConverter.ToDefaultBytes(.TextMatrix(OrigCtrl, 7))) 'nCol
+                                    sx_Replace("TIPO_OBJ", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(sTmp))
+                                    sx_Replace("TRIBUTO", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(OrigCtrl, 7))) 'nCol
                                     ' CInt throws when column 7 is not a number. That happens
                                     ' before sx_Commit, and the exception reaches the handler in
                                     ' LoadLayoutFile.
@@ -133,15 +133,15 @@ Namespace LayoutDesigner
                                     ' Only the exact text NO stores N. Any other value, lowercase
                                     ' "no" included, stores S.
                                     If .TextMatrix(OrigCtrl, 8) = "NO" Then
-                                        sx_Replace("CALCOLATO", 1024, ByteConverter.ToDefaultBytes("N"))
+                                        sx_Replace("CALCOLATO", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes("N"))
                                     Else
-                                        sx_Replace("CALCOLATO", 1024, ByteConverter.ToDefaultBytes("S"))
+                                        sx_Replace("CALCOLATO", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes("S"))
                                     End If
-                                    sx_Replace("NOMECALC", 1024, ByteConverter.ToDefaultBytes(.TextMatrix(OrigCtrl, 9)))
+                                    sx_Replace("NOMECALC", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(OrigCtrl, 9)))
                                     If .TextMatrix(OrigCtrl, 10) = "NO" Then
-                                        sx_Replace("CHIAVE", 1024, ByteConverter.ToDefaultBytes("N"))
+                                        sx_Replace("CHIAVE", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes("N"))
                                     Else
-                                        sx_Replace("CHIAVE", 1024, ByteConverter.ToDefaultBytes("S"))
+                                        sx_Replace("CHIAVE", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes("S"))
                                     End If
 
                                     sx_Commit()

@@ -51,9 +51,9 @@ Namespace LayoutEditor
 				'Carica le righe vuote
 				For i = 1 To 200
 					sx_AppendBlank()
-					sx_Replace(StringTable.GetString2(173900), 1024, ByteConverter.ToDefaultBytes(W_RIF))
+					sx_Replace(StringTable.GetString2(173900), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(W_RIF))
 					sx_PutDouble(StringTable.GetString2(172992), Val(i))
-					sx_Replace(StringTable.GetString2(173004), 1024, ByteConverter.ToDefaultBytes(""))
+					sx_Replace(StringTable.GetString2(173004), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(""))
 				Next i
 
 				'Ricerca a questo punto
@@ -90,11 +90,11 @@ Namespace LayoutEditor
 								ordine = Val(.TextMatrix(i, 0)) 'Ordinamento
 								'
 								If ordine = Val(rif_macrocat) Then
-									sx_Replace(StringTable.GetString2(173004), 1024, ByteConverter.ToDefaultBytes(.TextMatrix(i, 2)))
-									sx_Replace("CODICE1", 1024, ByteConverter.ToDefaultBytes(.TextMatrix(i, 3)))
-									sx_Replace("CODICE2", 1024, ByteConverter.ToDefaultBytes(.TextMatrix(i, 4)))
-									sx_Replace("CODICE3", 1024, ByteConverter.ToDefaultBytes(.TextMatrix(i, 5)))
-									sx_Replace(StringTable.GetString2(173154), 1024, ByteConverter.ToDefaultBytes(.TextMatrix(i, 12)))
+									sx_Replace(StringTable.GetString2(173004), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(i, 2)))
+									sx_Replace("CODICE1", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(i, 3)))
+									sx_Replace("CODICE2", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(i, 4)))
+									sx_Replace("CODICE3", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(i, 5)))
+									sx_Replace(StringTable.GetString2(173154), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(i, 12)))
 
 									tipo_codice = .TextMatrix(i, 6)
 									' Any type in column 6 that is not listed falls back to the
@@ -114,25 +114,25 @@ Namespace LayoutEditor
 										Case Else : codice_colonna = StringTable.GetString2(1580)
 									End Select
 
-									sx_Replace("CODCOL", 1024, ByteConverter.ToDefaultBytes(codice_colonna))
+									sx_Replace("CODCOL", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(codice_colonna))
 
-									sx_Replace("COLFORM", 1024, ByteConverter.ToDefaultBytes(.TextMatrix(i, 7)))
+									sx_Replace("COLFORM", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(i, 7)))
 									' Column 7 is converted implicitly, so non-numeric text throws
 									' here.
 									colonna = .TextMatrix(i, 7)
 									' Only an exact "*" selects the first value. Any other text,
 									' including empty, selects the default.
 									If .TextMatrix(i, 8) = "*" Then
-										sx_Replace("NUMCOL", 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(16796)))
+										sx_Replace("NUMCOL", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(16796)))
 									Else
-										sx_Replace("NUMCOL", 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(1580)))
+										sx_Replace("NUMCOL", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(1580)))
 									End If
 
-									sx_Replace("COLALMIN", 1024, ByteConverter.ToDefaultBytes(.TextMatrix(i, 9)))
+									sx_Replace("COLALMIN", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(i, 9)))
 									If .TextMatrix(i, 10) = "*" Then
-										sx_Replace("COLALMAX", 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(16796)))
+										sx_Replace("COLALMAX", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(16796)))
 									Else
-										sx_Replace("COLALMAX", 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(1580)))
+										sx_Replace("COLALMAX", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(1580)))
 									End If
 
 									sx_Commit()

@@ -1169,8 +1169,8 @@ Module ReportBuilder
 
             curr_sez = Mid(matrice_conti(tipo_conto_sez, 1), 1, 1)
 
-            S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(matrice_conti(tipo_conto_sez, 3), tsoc, 15, CShort(old_base0))
-            S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(matrice_conti(tipo_conto_sez, 4), tprecsoc, 15, CShort(old_base0))
+            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(matrice_conti(tipo_conto_sez, 3), tsoc, 15, CShort(old_base0))
+            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(matrice_conti(tipo_conto_sez, 4), tprecsoc, 15, CShort(old_base0))
             old_nCodConto = matrice_conti(tipo_conto_sez, 1)
             old_nCod4 = matrice_conti(tipo_conto_sez, 6)
             ' The description is padded or cut to 77 characters and followed by the two
@@ -1260,8 +1260,8 @@ Module ReportBuilder
 
                 curr_sez = Mid(matrice_conti(tipo_conto_sez, 1), 1, 1)
 
-                S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(matrice_conti(tipo_conto_sez, 3), tsoc, 15, CShort(old_base0))
-                S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(matrice_conti(tipo_conto_sez, 4), tprecsoc, 15, CShort(old_base0))
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(matrice_conti(tipo_conto_sez, 3), tsoc, 15, CShort(old_base0))
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(matrice_conti(tipo_conto_sez, 4), tprecsoc, 15, CShort(old_base0))
                 old_nCodConto = matrice_conti(tipo_conto_sez, 1)
                 old_nCod4 = matrice_conti(tipo_conto_sez, 6)
                 Riga_descrizione = Mid(matrice_conti(tipo_conto_sez, 2) + Space(77), 1, 77) + Space(0) + tsoc + Space(1) + tprecsoc + Space(132)
@@ -1333,8 +1333,8 @@ Module ReportBuilder
             If tipo_conto_est <= num_rows_est Then
                 tsoc = Space(15)
                 tprecsoc = Space(15)
-                S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(matrice_conti_est(tipo_conto_est, 3), tsoc, 15, CShort(old_base0))
-                S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(matrice_conti_est(tipo_conto_est, 4), tprecsoc, 15, CShort(old_base0))
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(matrice_conti_est(tipo_conto_est, 3), tsoc, 15, CShort(old_base0))
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(matrice_conti_est(tipo_conto_est, 4), tprecsoc, 15, CShort(old_base0))
                 old_nCodConto = matrice_conti_est(tipo_conto_est, 1)
                 old_nCod4 = matrice_conti_est(tipo_conto_est, 6)
                 Riga_descrizione = Mid(matrice_conti_est(tipo_conto_est, 2) + Space(77), 1, 77) + Space(0) + tsoc + Space(1) + tprecsoc + Space(132)

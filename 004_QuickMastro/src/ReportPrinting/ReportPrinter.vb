@@ -11,6 +11,7 @@ Imports SessionState
 
 Namespace ReportPrinting
     Module ReportPrinter
+        Private Const TB As String = vbTab
         ''' <summary>
         ''' Field-name tables indexed 1-12 by month; slots 0 and 13-15 stay unset.
         ''' </summary>
@@ -493,7 +494,7 @@ Namespace ReportPrinting
                     ApolloAPI.sx_Select(BatchRunner.ScanOffsetQuaternary)
                     If ApolloAPI.sx_Seek(conto) = 0 Then
                         If limitaz > 16 Then
-                            ApolloAPI.sx_Select(BatchRunner.AnagraficaArea)
+                            ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                             ' An account missing from AnagraficaArea asks the user. Cancel stops
                             ' with result -1; OK takes the COMPANN text from TertiaryPosition and
                             ' sets codAlt and codExt to spaces, so the DESCONT filter below treats
@@ -530,7 +531,7 @@ Namespace ReportPrinting
                             End If
                         End If
                     Else
-                        ApolloAPI.sx_Select(BatchRunner.AnagraficaArea)
+                        ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                         If ApolloAPI.sx_Seek(conto) = 0 Then
                             If QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(1178656) + conto + StringTable.GetString2(1178820) + ccausa, MsgBoxStyle.OkCancel, "") = MsgBoxResult.Cancel Then
                                 ApolloAPI.sx_CloseAll()
@@ -575,10 +576,10 @@ Namespace ReportPrinting
                             ApolloAPI.sx_AppendBlank()
                             ' DESCOBB receives the account code and COBBLIGO its description;
                             ' PrintReport reads them in that order into columns 0 and 1.
-                            ApolloAPI.sx_Replace("DESCOBB", 1024, ByteConverter.ToDefaultBytes(conto))
-                            ApolloAPI.sx_Replace("COBBLIGO", 1024, ByteConverter.ToDefaultBytes(descConto))
-                            ApolloAPI.sx_Replace(StringTable.GetString2(1178886), 1024, ByteConverter.ToDefaultBytes(codExt))
-                            ApolloAPI.sx_Replace(StringTable.GetString2(153898), 1024, ByteConverter.ToDefaultBytes(codAlt))
+                            ApolloAPI.sx_Replace("DESCOBB", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(conto))
+                            ApolloAPI.sx_Replace("COBBLIGO", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(descConto))
+                            ApolloAPI.sx_Replace(StringTable.GetString2(1178886), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(codExt))
+                            ApolloAPI.sx_Replace(StringTable.GetString2(153898), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(codAlt))
                             amov1 = 0
                             amov2 = 0
                             amov3 = 0
@@ -642,7 +643,7 @@ Namespace ReportPrinting
             ApolloAPI.sx_Close()
             ApolloAPI.sx_Select(BatchRunner.ScanOffsetQuaternary)
             ApolloAPI.sx_Close()
-            ApolloAPI.sx_Select(BatchRunner.AnagraficaArea)
+            ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
             ApolloAPI.sx_Close()
             ApolloAPI.sx_CloseAll()
             lstopr.Close()
