@@ -19,6 +19,9 @@ Partial Friend Class Form_Visual_Stampa_Anagrafica_Tabelle
     Public _useCenteredLayout As Boolean = False
     Public _resultCode As Integer = -1
     Private CodiceGruppo As String
+    Private Enum enuDataType
+        _CHR = 1024
+    End Enum
     Public Sub New()
         MyBase.New()
 
@@ -240,8 +243,8 @@ Partial Friend Class Form_Visual_Stampa_Anagrafica_Tabelle
     ''' The form takes the size of the startup form and is placed at the top-left corner.
     ''' </summary>
     Public Sub MatchStartupSize()
-        Me.Height = My.Forms.frm__Avvio.Height
-        Me.Width = My.Forms.frm__Avvio.Width
+        Me.Height = My.Forms.frm__MainMenu.Height
+        Me.Width = My.Forms.frm__MainMenu.Width
         Me.Top = 0
         Me.Left = 0
     End Sub
@@ -344,7 +347,7 @@ Partial Friend Class Form_Visual_Stampa_Anagrafica_Tabelle
 
     Public Function NormalizeRecords() As Boolean
 
-        BatchRunner.OpenRecordsTable("", True)
+        BatchRunner.RunQuaternaryOrderPass("", True)
         ' With indexes closed, the scan follows physical record order from record 1. Rewriting key
         ' fields therefore cannot move the cursor within an index order.
         ApolloAPI.sx_CloseIndexes()
