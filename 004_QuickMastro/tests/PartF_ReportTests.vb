@@ -29,4 +29,29 @@ Public Class PartF_ReportTests
             Assert.Equal(0, g.RowCount)
         End Using
     End Sub
+
+    ' Gestione tabelle (App.VatDetails.VatRateForm, opened as the archive menu does): each stored VAT
+    ' code with a code becomes one grid row, numeric codes lose their leading zeros, and the
+    ' requested code is found in the grid.
+    <Fact>
+    Public Sub VatRateTableListsStoredCodesAndFindsTheSelectedOne()
+        Dim t As String = IO.Path.Combine(IO.Path.GetTempPath(), "partf" & Guid.NewGuid().ToString("N") & ".dbf")
+        Apollo.ApolloAPI.sx_Use(t, "T")
+        For Each r As String() In {New String() {"", "blank"}, New String() {"007", "seven"}, New String() {"EX", "exempt"}}
+            Apollo.ApolloAPI.sx_AppendBlank()
+            Apollo.ApolloAPI.sx_Replace("CB_HANDOVERS.CNTCODE", 1024, r(0))
+            Apollo.ApolloAPI.sx_Replace("CB_HANDOVERS.CNOCNT", 1024, r(1))
+        Next
+        Apollo.ApolloAPI.sx_Commit() : Apollo.ApolloAPI.sx_CloseAll()
+        SessionState.AppState.ReportDateColumn = t
+        Using f As New App.VatDetails.VatRateForm()
+            f.Hide() : f.IsClosing = True : f.SelectedCode = "EX"
+            f.PopulateForm()
+            Dim g = f.FlexConti
+            Assert.Equal(2, g.RowCount)
+            Assert.Equal({"7", "seven"}, {g.TextMatrix(0, 0), g.TextMatrix(0, 1)})
+            Assert.Equal("exempt", f.SelectedDescription)
+        End Using
+        IO.File.Delete(t)
+    End Sub
 End Class
