@@ -263,7 +263,7 @@ Namespace ApolloReports
                 ApolloAPI.sx_Zap()
                 ApolloAPI.sx_Close()
             Else
-                FileUtilities.FileReplacer.ApriArchivioConCollegamento(archPrec, archCorr, Resources2.StringTable.GetString2(70))
+                FileUtilities.FileReplacer.ReplaceFile(archPrec, archCorr, Resources2.StringTable.GetString2(70))
             End If
 
             ' First pass: adds each account's balance into column 4 and into the

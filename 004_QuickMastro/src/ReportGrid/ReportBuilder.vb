@@ -267,13 +267,13 @@ Module ReportBuilder
         formavanzamento.Refresh()
 
         Data.BatchRunner.ProcessFirstBatch("", True)
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ExtendedCursor)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
         rownr = 1
         rownr2 = 1
         ' rownr counts stored rows and rownr2 the record position. Reading stops at the end, or at
         ' a code starting with GetString2(396).
         Do
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ExtendedCursor)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
             Apollo.ApolloAPI.sx_Go(rownr2)
 
             If Apollo.ApolloAPI.sx_Eof() <> 0 Then Exit Do
@@ -294,7 +294,7 @@ Module ReportBuilder
             End If
             rownr2 = rownr2 + 1
         Loop
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ExtendedCursor)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
         Apollo.ApolloAPI.sx_Close()
         num_rows_est = rownr - 1
 
@@ -373,7 +373,7 @@ Module ReportBuilder
                 ' Codes are resolved only in this pass, and only when ClientNote is 16 or less.
                 ' The current-year pass uses nCod4 and nCod4_totale as read.
                 If Val(SessionState.AppState.ClientNote) <= 16 Then
-                    App.Reports.CodeResolver.ResolveCodes(segno, nCod4, nCod4_totale, CodContoUtile, nCodContoUtilePerditaEserc)
+                    App.Reports.CodeResolver.ResolveCodePair(segno, nCod4, nCod4_totale, CodContoUtile, nCodContoUtilePerditaEserc)
                 End If
 
                 nCod4 = Mid(nCod4, 1, 8)
@@ -505,7 +505,7 @@ Module ReportBuilder
         If tipo = StringTable.GetString2(1160272) Then
             Csql = SessionState.AppState.CurrentDateTimeText
             formavanzamento.Hide()
-            faQqpRQUypRos7rvuFV.BalanceReports5.BuildBalanceSheet(errore, Csql, StringTable.GetString2(480), False, False, True, False)
+            ProcessRunner.BalanceReports5.BuildBalanceSheet(errore, Csql, StringTable.GetString2(480), False, False, True, False)
             formavanzamento.Show()
 
             If errore = 3 Then
@@ -518,7 +518,7 @@ Module ReportBuilder
         Else
             Csql = Space(10)
             formavanzamento.Hide()
-            faQqpRQUypRos7rvuFV.BalanceReports5.BuildBalanceSheet(errore, Csql, StringTable.GetString2(52), False, False, True, False)
+            ProcessRunner.BalanceReports5.BuildBalanceSheet(errore, Csql, StringTable.GetString2(52), False, False, True, False)
             formavanzamento.Show()
 
             If errore = 3 Then

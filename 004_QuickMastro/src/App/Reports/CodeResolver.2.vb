@@ -180,11 +180,11 @@ Namespace App.Reports
             progress.Refresh()
 
             Data.BatchRunner.ProcessFirstBatch("", True)
-            ApolloAPI.sx_Select(Data.BatchRunner.IncomeAccountsCursor)
+            ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
             recordIndex = 1
             incomeRow = 1
             Do
-                ApolloAPI.sx_Select(Data.BatchRunner.IncomeAccountsCursor)
+                ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
                 ApolloAPI.sx_Go(recordIndex)
                 If ApolloAPI.sx_Eof() <> 0 Then Exit Do
                 ' Income accounts are the records whose code starts with the GetString2(396)
@@ -206,7 +206,7 @@ Namespace App.Reports
                 End If
                 recordIndex = recordIndex + 1
             Loop
-            ApolloAPI.sx_Select(Data.BatchRunner.IncomeAccountsCursor)
+            ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
             ApolloAPI.sx_Close()
             incomeCount = incomeRow - 1
 
@@ -291,7 +291,7 @@ Namespace App.Reports
                     ' through NormalizeAccountCodes. Otherwise only the leading GetString2(396)
                     ' marker is stripped.
                     If Val(SessionState.AppState.ClientNote) <= 16 And Not useStoredCodes Then
-                        NormalizeAccountCodes(movementCode, debitCode, creditCode, debitCode2, creditCode2)
+                        ResolveCodePair(movementCode, debitCode, creditCode, debitCode2, creditCode2)
                     Else
                         If Mid(debitCode2, 1, 1) = StringTable.GetString2(396) Then
                             debitCode2 = Mid(debitCode2, 2, 8)
@@ -427,7 +427,7 @@ Namespace App.Reports
             If IsDate(reportDate) Then
                 periodText = reportDate
                 progress.Hide()
-                faQqpRQUypRos7rvuFV.BalanceReports5.BuildBalanceSheet(sheetResult, periodText, "", False, False, True, False)
+                ProcessRunner.BalanceReports5.BuildBalanceSheet(sheetResult, periodText, "", False, False, True, False)
                 progress.Show()
                 If sheetResult = 3 Then
                     ApolloAPI.sx_CloseAll()
@@ -439,7 +439,7 @@ Namespace App.Reports
                 If reportDate = StringTable.GetString2(1160272) Then
                     periodText = SessionState.AppState.CurrentDateTimeText
                     progress.Hide()
-                    faQqpRQUypRos7rvuFV.BalanceReports5.BuildBalanceSheet(sheetResult, periodText, StringTable.GetString2(480), False, False, True, False)
+                    ProcessRunner.BalanceReports5.BuildBalanceSheet(sheetResult, periodText, StringTable.GetString2(480), False, False, True, False)
                     progress.Show()
                     If sheetResult = 3 Then
                         ApolloAPI.sx_CloseAll()
@@ -450,7 +450,7 @@ Namespace App.Reports
                 Else
                     periodText = Space(10)
                     progress.Hide()
-                    faQqpRQUypRos7rvuFV.BalanceReports5.BuildBalanceSheet(sheetResult, periodText, StringTable.GetString2(52), False, False, True, False)
+                    ProcessRunner.BalanceReports5.BuildBalanceSheet(sheetResult, periodText, StringTable.GetString2(52), False, False, True, False)
                     progress.Show()
                     If sheetResult = 3 Then
                         ApolloAPI.sx_CloseAll()
