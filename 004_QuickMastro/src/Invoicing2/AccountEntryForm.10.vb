@@ -247,7 +247,7 @@ Namespace Invoicing2
                         appo = Apollo.ApolloAPI.sx_GetString("CodFiscale").Trim
                         xTxt = Apollo.ApolloAPI.sx_GetString("descriconto")
                     End If
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.TAB_CLIENTI)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                     Apollo.ApolloAPI.sx_Close()
 
                     If checkOK Then

@@ -169,19 +169,19 @@ Partial Friend Class AccountEntryForm
             ' Non-resident accounts take their data from _selectedReference; all others take it
             ' from _currentOptions.
             If _isNonResident = True Then
-                txtSTATO.Text = _selectedReference.SubjectInfo.CountryCode.Trim.ToUpper
+                txtSTATO.Text = _selectedReference.SubjectInfo.RegisteredAddress.CountryName.Trim.ToUpper
                 txtPIVA.Text = _selectedReference.SubjectInfo.PIVA.Trim
                 cmbFTECodDestinatario.Text = _selectedReference.RecipientChannel.RecipientCode.Trim
-                txtEMAILPEC.Text = _selectedReference.RecipientChannel.PEC.Trim
+                txtEMAILPEC.Text = _selectedReference.RecipientChannel.CertifiedEmailAddress.Trim
                 ' The company name fills both the description and the business name, trimmed and
                 ' upper-cased. The city below is copied without trimming.
                 txtDescriConto.Text = _selectedReference.SubjectInfo.CompanyName.Trim.ToUpper
                 txtRagione.Text = _selectedReference.SubjectInfo.CompanyName.Trim.ToUpper
-                txtIndirizzo.Text = _selectedReference.SubjectInfo.RegisteredOffice.Street.Trim
-                txtNumCivico.Text = _selectedReference.SubjectInfo.RegisteredOffice.StreetNumber.Trim
-                txtProv.Text = _selectedReference.SubjectInfo.RegisteredOffice.Province.Trim.ToUpper
-                txtCap.Text = _selectedReference.SubjectInfo.RegisteredOffice.Cap.Trim
-                txtCitta.Text = _selectedReference.SubjectInfo.RegisteredOffice.City
+                txtIndirizzo.Text = _selectedReference.SubjectInfo.RegisteredAddress.StreetAddress.Trim
+                txtNumCivico.Text = _selectedReference.SubjectInfo.RegisteredAddress.CivicNumber.Trim
+                txtProv.Text = _selectedReference.SubjectInfo.RegisteredAddress.Province.Trim.ToUpper
+                txtCap.Text = _selectedReference.SubjectInfo.RegisteredAddress.Cap.Trim
+                txtCitta.Text = _selectedReference.SubjectInfo.RegisteredAddress.Municipality
                 ' If the name contains any of these markers, the subject type becomes index 2.
                 ' Otherwise the current selection is left as it is. txtRagione is already upper
                 ' case, so the first check behaves like the others without ToUpper.

@@ -67,7 +67,7 @@ Partial Class AccountEntryForm
         Else
             IsLoading = False
             ResetForm()
-            ClearAccount("")
+            ResetForm2()
             txtConto.Text = ""
             txtDescriConto.Text = ""
             txtDescriConto.Focus()

@@ -300,7 +300,7 @@ Partial Class AccountEntryForm
 
             ResetForm()
 
-            LoadAccountGrid("")
+            LoadAccountView()
 
             txtDescriConto.Focus()
 
@@ -356,7 +356,7 @@ Partial Class AccountEntryForm
                     ' is ignored, and the label and button keep their earlier state.
                     If _selectedReference.SubjectInfo.PIVA.Trim() <> "" AndAlso _selectedReference.SubjectInfo.PIVA.Trim.Length >= 11 Then
 
-                        labelVIES.Text = _selectedReference.SubjectInfo.CompanyName.Trim.ToUpper & ", " & _selectedReference.SubjectInfo.Location.Street.Trim & " " & _selectedReference.SubjectInfo.Location.PostalCode
+                        labelVIES.Text = _selectedReference.SubjectInfo.CompanyName.Trim.ToUpper & ", " & _selectedReference.SubjectInfo.RegisteredAddress.StreetAddress.Trim & " " & _selectedReference.SubjectInfo.RegisteredAddress.Cap
 
                         labelVIES.Visible = True
 
@@ -404,6 +404,7 @@ Partial Class AccountEntryForm
         Public Province As String = ""
         Public Country As String = ""
         Public PostalCode As String = ""
+        Public StreetNumber As String = ""
 
         Public Phone As String = ""
 

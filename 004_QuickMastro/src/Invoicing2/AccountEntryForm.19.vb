@@ -70,7 +70,7 @@ Partial Friend Class AccountEntryForm
                 .Email = VatNumber
                 .Status = CountryCode
                 .Address = Street
-                .ZipCode = HouseNumber
+                .StreetNumber = HouseNumber
             End With
         Catch ex As Exception
             Dim [Error] = ex

@@ -102,7 +102,7 @@ Namespace Invoicing2
                             254346))
                         ' Keeps the matched record's codes in form properties for use elsewhere.
                         ItemReference = prima
-                        ItemCreditCode = cedeb
+                        ItemValue = cedeb
                         ItemOwner = ctdare1
                         ItemStatus = ctavere1
 

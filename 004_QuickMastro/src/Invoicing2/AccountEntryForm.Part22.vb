@@ -176,7 +176,7 @@ Partial Friend Class AccountEntryForm
     Private Sub ValidateFundCode(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtCodFondo.Validating
         ' An empty fund code is accepted without running the check.
         If Trim(Me.txtCodFondo.Text) <> "" Then
-            proVerificaCodiceFdo()
+            OpenFundLookup()
         End If
     End Sub
     Private Sub OnGroupChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCodFondo.Enter

@@ -1,0 +1,22 @@
+Namespace Data
+Partial Module BatchRunner
+    ''' <summary>Checks an IBAN by its ISO 13616 check digits (mod 97). Returns True when it is valid; with
+    ''' showMessage a wrong IBAN is reported to the user.</summary>
+    Public Function fNOCheckCodeIban(ByVal iban As String, Optional ByVal showMessage As Boolean = True) As Boolean
+        Dim code As String = UCase(Replace(Trim(iban), " ", ""))
+        Dim valid As Boolean = code.Length >= 15 AndAlso code.Length <= 34 AndAlso System.Text.RegularExpressions.Regex.IsMatch(code, "^[A-Z]{2}[0-9]{2}[A-Z0-9]+$")
+        If valid Then
+            Dim remainder As Integer = 0
+            For Each c As Char In code.Substring(4) & code.Substring(0, 4)
+                Dim digits As String = If(Char.IsDigit(c), c.ToString(), (AscW(c) - 55).ToString())
+                For Each d As Char In digits
+                    remainder = (remainder * 10 + AscW(d) - 48) Mod 97
+                Next
+            Next
+            valid = remainder = 1
+        End If
+        If Not valid AndAlso showMessage Then QuickMastro.MsgBoxOverrides.MsgBox("Codice IBAN non valido.", MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
+        Return valid
+    End Function
+End Module
+End Namespace
