@@ -127,7 +127,7 @@ Namespace Invoicing10
                                             price = 0
                                         End If
                                     End If
-                                    .TextMatrix(priceRow, 4) = AmountFormatter.CleanAmount(Str(price))
+                                    .TextMatrix(priceRow, 4) = AmountFormatter.NormalizeDecimalText(Str(price))
                                 End If
                             Next
                             ' Both tables are closed and the totals recomputed, so the header
@@ -165,15 +165,15 @@ Namespace Invoicing10
                                     ' A mark starting with "m" is stored as 500 plus column 12, so
                                     ' a column 12 value of 3 is saved as 503. Any other mark
                                     ' stores column 11 as it is.
-                                    RowAmounts(rowIndex) = 500 + Val(AmountFormatter.CleanAmount(.TextMatrix(gridRow, 12)))
+                                    RowAmounts(rowIndex) = 500 + Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(gridRow, 12)))
                                 Else
-                                    RowAmounts(rowIndex) = Val(AmountFormatter.CleanAmount(.TextMatrix(gridRow, 11)))
+                                    RowAmounts(rowIndex) = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(gridRow, 11)))
                                 End If
                                 RowFlags(rowIndex) = Val(.TextMatrix(gridRow, 13))
                                 ' Column 7 is cleaned as an amount only when the VAT code is
                                 ' numeric and non-zero. Otherwise its text is kept as typed.
                                 If Val(_invoiceRows(rowIndex).Field4) <> 0 Then
-                                    _invoiceRows(rowIndex).Field10 = AmountFormatter.CleanAmount(.TextMatrix(gridRow, 7))
+                                    _invoiceRows(rowIndex).Field10 = AmountFormatter.NormalizeDecimalText(.TextMatrix(gridRow, 7))
                                 Else
                                     _invoiceRows(rowIndex).Field10 = Trim(.TextMatrix(gridRow, 7))
                                 End If
@@ -218,10 +218,10 @@ Namespace Invoicing10
                     End If
 
                     Dim computedNet As Decimal = 0
-                    Dim netAmount As Decimal = Val(AmountFormatter.CleanAmount(txtNetto.Text))
+                    Dim netAmount As Decimal = Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text))
                     Dim difference As String = Math.Round(Decimal.Subtract(computedNet, netAmount), 2).ToString("0.00")
 
-                    If computedNet <> 0 And Math.Round(computedNet, 2) <> Math.Round(Val(AmountFormatter.CleanAmount(txtNetto.Text)), 2) And Math.Abs(Val(difference)) > 0.05 Then
+                    If computedNet <> 0 And Math.Round(computedNet, 2) <> Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Val(difference)) > 0.05 Then
                         MsgBox("Sono problemi di arrotondamenti del netto a pagare" & vbCrLf & "di questa fattura " & difference & vbCrLf & vbCrLf &
                        "IMPOSIBILE CREARE IL DOCUMENTO FATTURA", MsgBoxStyle.Critical, "ATTENZIONE")
                         result = 99
@@ -391,13 +391,13 @@ Namespace Invoicing10
 
                             Next
 
-                            sx_PutDouble("SCONTTOT", Val(AmountFormatter.CleanAmount(txtTotSconto.Text)))
+                            sx_PutDouble("SCONTTOT", Val(AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))
                             sx_PutDouble("TOTSCON", CDbl(_exchangeRate))
-                            sx_PutDouble("TOTNONIMPO", Val(AmountFormatter.CleanAmount(txtNonImponibile.Text)))
-                            sx_PutDouble("IVA_VAL", Val(AmountFormatter.CleanAmount(txtIVA.Text)))
-                            sx_PutDouble("TOTIMPONI", Val(AmountFormatter.CleanAmount(txtImponibile.Text)))
-                            sx_PutDouble("TOTFAT", Val(AmountFormatter.CleanAmount(txtTotFattura.Text)))
-                            sx_PutDouble("NETTO", Val(AmountFormatter.CleanAmount(txtNetto.Text)))
+                            sx_PutDouble("TOTNONIMPO", Val(AmountFormatter.NormalizeDecimalText(txtNonImponibile.Text)))
+                            sx_PutDouble("IVA_VAL", Val(AmountFormatter.NormalizeDecimalText(txtIVA.Text)))
+                            sx_PutDouble("TOTIMPONI", Val(AmountFormatter.NormalizeDecimalText(txtImponibile.Text)))
+                            sx_PutDouble("TOTFAT", Val(AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)))
+                            sx_PutDouble("NETTO", Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)))
                             sx_Replace("DATASCAD", 1024, ByteConverter.ToDefaultBytes(txtDataDoc.Text))
                             sx_Replace("COLLETTAME", 1024, ByteConverter.ToDefaultBytes(txtPIVA.Text))
                             sx_Replace("PIVAFISCAL", 1024, ByteConverter.ToDefaultBytes(txtCodFiscale.Text))
@@ -449,7 +449,7 @@ Namespace Invoicing10
 
                             If Trim(articleCode) <> "" And Trim(articleCode) <> Trim("SPESE") And Trim(articleCode) <> Trim("DESCR") Then
 
-                                quantity = Val(AmountFormatter.CleanAmount(.TextMatrix(priceRow, 2)))
+                                quantity = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(priceRow, 2)))
 
                                 sx_Select(BatchRunner.ScanOffsetPrimary)
                                 If sx_Seek(articleCode) Then

@@ -115,7 +115,7 @@ Partial Friend Class InvoiceForm
                         code = Mid(Trim(DitteFatt(idx, 0)) & Space(15), 1, 15)
                         ' Val yields 0 for text that isn't numeric, so a malformed amount is
                         ' written as zero.
-                        amount = Val(AmountFormatter.UnformatAmount(DitteFatt(idx, 1)))
+                        amount = Val(AmountFormatter.NormalizeDecimalText(DitteFatt(idx, 1)))
                         ' A code with no master record is reported and skipped. The remaining
                         ' codes are still written.
                         If sx_Seek(code & GetString2(1194)) = 0 Then

@@ -181,7 +181,7 @@ Partial Friend Class InvoiceForm
                     Exit For
                 End If
 
-                num_art_max_ins = Val(Formatting.AmountFormatter.FormatAmount(.TextMatrix(i, 5), 2))
+                num_art_max_ins = Val(Formatting.AmountFormatter.FormatAmountText(.TextMatrix(i, 5), 2))
                 flag_riga = Val(.TextMatrix(i, 9))
 
                 ' Keeps column 8 of the first row with the largest amount and column 9 equal to 0.

@@ -104,13 +104,13 @@ Partial Friend Class InvoiceForm
                 If UCase(Mid(quantityText & Space(1), 1, 1)) = StringTable.GetString2(106) Then
                     ItemQuantities(itemCount) = CDec(500 + Val(flexFatture.TextMatrix(rowIndex, 12)))
                 Else
-                    ItemQuantities(itemCount) = CDec(Val(AmountFormatter.ToPlainNumber(flexFatture.TextMatrix(rowIndex, 11))))
+                    ItemQuantities(itemCount) = CDec(Val(AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(rowIndex, 11))))
                 End If
                 ItemFlags(itemCount) = Val(flexFatture.TextMatrix(rowIndex, 13))
                 ' When column 6 holds a non-zero number, column 7 is stored as a plain number.
                 ' Otherwise it is stored as trimmed text.
                 If Val(Items(itemCount).Field4) <> 0 Then
-                    Items(itemCount).Field10 = AmountFormatter.ToPlainNumber(flexFatture.TextMatrix(rowIndex, 7))
+                    Items(itemCount).Field10 = AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(rowIndex, 7))
                 Else
                     Items(itemCount).Field10 = Trim(flexFatture.TextMatrix(rowIndex, 7))
                 End If
@@ -143,15 +143,15 @@ Partial Friend Class InvoiceForm
         scheduleIndex = 0
         Do While scheduleIndex <= 3
             installment = 0
-            If scheduleIndex = 0 And chkScade0.Checked = True Then installment = Val(AmountFormatter.ToPlainNumber(txtRataScad0.Text))
-            If scheduleIndex = 1 And chkScade1.Checked = True Then installment = Val(AmountFormatter.ToPlainNumber(txtRataScad1.Text))
-            If scheduleIndex = 2 And chkScade2.Checked = True Then installment = Val(AmountFormatter.ToPlainNumber(txtRataScad2.Text))
-            If scheduleIndex = 3 And chkScade3.Checked = True Then installment = Val(AmountFormatter.ToPlainNumber(txtRataScad3.Text))
+            If scheduleIndex = 0 And chkScade0.Checked = True Then installment = Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
+            If scheduleIndex = 1 And chkScade1.Checked = True Then installment = Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text))
+            If scheduleIndex = 2 And chkScade2.Checked = True Then installment = Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text))
+            If scheduleIndex = 3 And chkScade3.Checked = True Then installment = Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text))
             installmentsTotal = installmentsTotal + installment
             scheduleIndex = scheduleIndex + 1
         Loop
 
-        netAmount = Val(AmountFormatter.ToPlainNumber(txtNetto.Text))
+        netAmount = Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text))
         ' The difference is positive when the instalments exceed the net amount. This text is
         ' shown to the user at 143.
         differenceText = Math.Round(installmentsTotal - netAmount, 2).ToString
@@ -160,7 +160,7 @@ Partial Friend Class InvoiceForm
         ' totals differ, and the gap exceeds 0.05. For example, instalments of 100.03 against a
         ' net of 100.00 pass, while 100.06 is rejected with "0.06" in the message. If no
         ' instalment is ticked, the check is skipped.
-        If installmentsTotal <> 0 And Math.Round(installmentsTotal, 2) <> Math.Round(Val(AmountFormatter.ToPlainNumber(txtNetto.Text)), 2) And Math.Abs(Val(differenceText)) > 0.05 Then
+        If installmentsTotal <> 0 And Math.Round(installmentsTotal, 2) <> Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Val(differenceText)) > 0.05 Then
             MsgBox(StringTable.GetString2(91918) & differenceText & StringTable.GetString2(92044), vbCritical + vbOKOnly, StringTable.GetString2(1720))
             a = 99
             _suppressWarnings = False
@@ -265,10 +265,10 @@ Partial Friend Class InvoiceForm
             ApolloAPI.sx_Replace(StringTable.GetString2(90428), 1024, ByteConverter.ToDefaultBytes(txtCodPagamento.Text))
             ' These four amounts are overwritten with zero at 244 to 247 before the commit. The
             ' stored values come only from the loop at 251.
-            ApolloAPI.sx_PutDouble(StringTable.GetString2(94734), Val(AmountFormatter.ToPlainNumber(txtRataScad0.Text)))
-            ApolloAPI.sx_PutDouble(StringTable.GetString2(94756), Val(AmountFormatter.ToPlainNumber(txtRataScad1.Text)))
-            ApolloAPI.sx_PutDouble(StringTable.GetString2(94778), Val(AmountFormatter.ToPlainNumber(txtRataScad2.Text)))
-            ApolloAPI.sx_PutDouble(StringTable.GetString2(94800), Val(AmountFormatter.ToPlainNumber(txtRataScad3.Text)))
+            ApolloAPI.sx_PutDouble(StringTable.GetString2(94734), Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)))
+            ApolloAPI.sx_PutDouble(StringTable.GetString2(94756), Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text)))
+            ApolloAPI.sx_PutDouble(StringTable.GetString2(94778), Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text)))
+            ApolloAPI.sx_PutDouble(StringTable.GetString2(94800), Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text)))
             'SVUOTA LE SCADENZE
             ApolloAPI.sx_Replace(StringTable.GetString2(94670), 1024, ByteConverter.ToDefaultBytes(Space(8)))
             ApolloAPI.sx_Replace(StringTable.GetString2(94686), 1024, ByteConverter.ToDefaultBytes(Space(8)))
@@ -291,22 +291,22 @@ Partial Friend Class InvoiceForm
                 dateField = StringTable.GetString2(94842) & dueNumber.ToString
                 If scheduleIndex = 0 And chkScade0.Checked = True Then
                     ApolloAPI.sx_Replace(dateField, 1024, ByteConverter.ToDefaultBytes(txtScade0.Text))
-                    ApolloAPI.sx_PutDouble(amountField, Val(AmountFormatter.ToPlainNumber(txtRataScad0.Text)))
+                    ApolloAPI.sx_PutDouble(amountField, Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)))
                     dueNumber = dueNumber + 1
                 End If
                 If scheduleIndex = 1 And chkScade1.Checked = True Then
                     ApolloAPI.sx_Replace(dateField, 1024, ByteConverter.ToDefaultBytes(txtScade1.Text))
-                    ApolloAPI.sx_PutDouble(amountField, Val(AmountFormatter.ToPlainNumber(txtRataScad1.Text)))
+                    ApolloAPI.sx_PutDouble(amountField, Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text)))
                     dueNumber = dueNumber + 1
                 End If
                 If scheduleIndex = 2 And chkScade2.Checked = True Then
                     ApolloAPI.sx_Replace(dateField, 1024, ByteConverter.ToDefaultBytes(txtScade2.Text))
-                    ApolloAPI.sx_PutDouble(amountField, Val(AmountFormatter.ToPlainNumber(txtRataScad2.Text)))
+                    ApolloAPI.sx_PutDouble(amountField, Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text)))
                     dueNumber = dueNumber + 1
                 End If
                 If scheduleIndex = 3 And chkScade3.Checked = True Then
                     ApolloAPI.sx_Replace(dateField, 1024, ByteConverter.ToDefaultBytes(txtScade3.Text))
-                    ApolloAPI.sx_PutDouble(amountField, Val(AmountFormatter.ToPlainNumber(txtRataScad3.Text)))
+                    ApolloAPI.sx_PutDouble(amountField, Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text)))
                     dueNumber = dueNumber + 1
                 End If
                 scheduleIndex = scheduleIndex + 1
@@ -327,7 +327,7 @@ Partial Friend Class InvoiceForm
             ApolloAPI.sx_Replace(StringTable.GetString2(100086), 1024, ByteConverter.ToDefaultBytes(txtConsegnaPrevista.Text))
             ApolloAPI.sx_Replace(StringTable.GetString2(100106), 1024, ByteConverter.ToDefaultBytes(txtRiferimento.Text))
             Dim totalQuantity As String
-            totalQuantity = Val(AmountFormatter.ToPlainNumber(TotalQuantityTextBox.Text)).ToString()
+            totalQuantity = Val(AmountFormatter.NormalizeDecimalText(TotalQuantityTextBox.Text)).ToString()
             ApolloAPI.sx_Replace(StringTable.GetString2(94822), 1024, ByteConverter.ToDefaultBytes(totalQuantity))
             ApolloAPI.sx_PutDouble(StringTable.GetString2(56436), Val(txtChange_Val.Text))
 
@@ -357,17 +357,17 @@ Partial Friend Class InvoiceForm
             If bankIndex = 0 Then bankIndex = 1
             ApolloAPI.sx_Replace(StringTable.GetString2(91334), 1024, ByteConverter.ToDefaultBytes(bankIndex.ToString().Trim))
 
-            ApolloAPI.sx_PutDouble(StringTable.GetString2(94910), Val(AmountFormatter.ToPlainNumber(txtTotSconto.Text)))
+            ApolloAPI.sx_PutDouble(StringTable.GetString2(94910), Val(AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))
 
             ApolloAPI.sx_PutDouble(StringTable.GetString2(94932), ExchangeRate)
-            ApolloAPI.sx_PutDouble(StringTable.GetString2(30010), Val(AmountFormatter.ToPlainNumber(txtNonImponibile.Text)))
-            ApolloAPI.sx_PutDouble(StringTable.GetString2(28908), Val(AmountFormatter.ToPlainNumber(txtIVA.Text)))
-            ApolloAPI.sx_PutDouble(StringTable.GetString2(30032), Val(AmountFormatter.ToPlainNumber(txtImponibile.Text)))
-            ApolloAPI.sx_PutDouble(StringTable.GetString2(30056), Val(AmountFormatter.ToPlainNumber(txtTotFattura.Text)))
-            ApolloAPI.sx_PutDouble(StringTable.GetString2(91512), Val(AmountFormatter.ToPlainNumber(txtRitenuta.Text)))
-            ApolloAPI.sx_PutDouble(StringTable.GetString2(91532), Val(AmountFormatter.ToPlainNumber(txtContributi.Text)))
-            ApolloAPI.sx_PutDouble(StringTable.GetString2(91556), Val(AmountFormatter.ToPlainNumber(txtRivalsa.Text)))
-            ApolloAPI.sx_PutDouble(StringTable.GetString2(91574), Val(AmountFormatter.ToPlainNumber(txtNetto.Text)))
+            ApolloAPI.sx_PutDouble(StringTable.GetString2(30010), Val(AmountFormatter.NormalizeDecimalText(txtNonImponibile.Text)))
+            ApolloAPI.sx_PutDouble(StringTable.GetString2(28908), Val(AmountFormatter.NormalizeDecimalText(txtIVA.Text)))
+            ApolloAPI.sx_PutDouble(StringTable.GetString2(30032), Val(AmountFormatter.NormalizeDecimalText(txtImponibile.Text)))
+            ApolloAPI.sx_PutDouble(StringTable.GetString2(30056), Val(AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)))
+            ApolloAPI.sx_PutDouble(StringTable.GetString2(91512), Val(AmountFormatter.NormalizeDecimalText(txtRitenuta.Text)))
+            ApolloAPI.sx_PutDouble(StringTable.GetString2(91532), Val(AmountFormatter.NormalizeDecimalText(txtContributi.Text)))
+            ApolloAPI.sx_PutDouble(StringTable.GetString2(91556), Val(AmountFormatter.NormalizeDecimalText(txtRivalsa.Text)))
+            ApolloAPI.sx_PutDouble(StringTable.GetString2(91574), Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)))
 
             ApolloAPI.sx_Replace(StringTable.GetString2(91072), 1024, ByteConverter.ToDefaultBytes(txtDataDoc.Text))
             ApolloAPI.sx_Replace(StringTable.GetString2(29970), 1024, ByteConverter.ToDefaultBytes(txtPIVA.Text))
@@ -439,7 +439,7 @@ Partial Friend Class InvoiceForm
             ' Grid rows with a blank code are skipped. So are rows whose code matches string
             ' 31160, the same rows checked for VAT at 42, and rows matching string 30530.
             If Trim(itemKey) <> "" And Trim(itemKey) <> Trim(StringTable.GetString2(31160)) And Trim(itemKey) <> Trim(StringTable.GetString2(30530)) Then
-                rowAmount = Val(AmountFormatter.ToPlainNumber(flexFatture.TextMatrix(scanRow, 2)))
+                rowAmount = Val(AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(scanRow, 2)))
                 ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
                 If ApolloAPI.sx_Seek(itemKey) <> 0 Then
                     ' Invoices add the row amount to one field and credit notes to another. Both

@@ -146,7 +146,7 @@ Partial Friend Class InvoiceForm
                             Items(itemCount).Field2 = .get_TextMatrix(rowIndex, 1)
                             Items(itemCount).Field12 = AmountFormatter.NormalizeDecimalText(.get_TextMatrix(rowIndex, 2))
                             Items(itemCount).Field6 = .get_TextMatrix(rowIndex, 3)
-                            Items(itemCount).Field3 = AmountFormatter.FormatAmount(.get_TextMatrix(rowIndex, 5), 2)
+                            Items(itemCount).Field3 = AmountFormatter.FormatAmountText(.get_TextMatrix(rowIndex, 5), 2)
                             Items(itemCount).Field4 = .get_TextMatrix(rowIndex, 6)
                             codeText = Trim(.get_TextMatrix(rowIndex, 11))
                             ' When column 11 starts with the marker text, the quantity comes from
@@ -171,7 +171,7 @@ Partial Friend Class InvoiceForm
                             Else
                                 Items(itemCount).Field7 = StringTable.GetString2(16796)
                             End If
-                            Items(itemCount).Field8 = AmountFormatter.FormatAmount(.get_TextMatrix(rowIndex, 4), AppState.PaymentTermsDays)
+                            Items(itemCount).Field8 = AmountFormatter.FormatAmountText(.get_TextMatrix(rowIndex, 4), AppState.PaymentTermsDays)
                             If Val(.get_TextMatrix(rowIndex, 10)) = 0 Then
                                 Items(itemCount).Field11 = StringTable.GetString2(1580)
                             Else

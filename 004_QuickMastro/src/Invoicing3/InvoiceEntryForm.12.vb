@@ -123,7 +123,7 @@ Namespace Invoicing3
                     Dim Descriz As String = .TextMatrix(iLoop, 1).TrimEnd()
                     Dim Note As String = .TextMatrix(iLoop, 2).TrimEnd()
                     Dim IVA As String = Formatting.AmountFormatter.NormalizeDecimalText(Note)
-                    Dim sQta As Decimal = Val(Formatting.AmountFormatter.CleanAmount(.TextMatrix(iLoop, 5).TrimEnd()))
+                    Dim sQta As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(iLoop, 5).TrimEnd()))
 
                     ' Receipt line layout: rate padded to 6, "|", description, all cut to 40
                     ' characters, then "|" and the quantity padded to 11; rate "22" and quantity 5
@@ -132,9 +132,9 @@ Namespace Invoicing3
 
                     ' salva aliquote in Righe per i Totali
                     Dim mQta As Decimal = Val(IVA)
-                    Dim mPrezzo As Decimal = Val(Formatting.AmountFormatter.CleanAmount(.TextMatrix(iLoop, 4).TrimEnd()))
-                    Dim mTot As Decimal = Val(Formatting.AmountFormatter.CleanAmount(.TextMatrix(iLoop, 5).TrimEnd()))
-                    Dim mImporto As Decimal = Val(Formatting.AmountFormatter.CleanAmount(.TextMatrix(iLoop, 7).TrimEnd()))
+                    Dim mPrezzo As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(iLoop, 4).TrimEnd()))
+                    Dim mTot As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(iLoop, 5).TrimEnd()))
+                    Dim mImporto As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(iLoop, 7).TrimEnd()))
                     ' A zero rate in column 2 makes this division throw.
                     Dim UnitPrice As Decimal = System.Decimal.Round(mImporto / mQta, 8)
                     ' Column 4 plus column 7 divided by the rate, e.g. 10 + 2.2 / 22 = 10.10.
@@ -187,21 +187,21 @@ Namespace Invoicing3
 
             Next
 
-            vCfg.TotalAmount = Val(Formatting.AmountFormatter.CleanAmount(txtTotFattura.Text))
-            vCfg.VatAmount = Val(Formatting.AmountFormatter.CleanAmount(txtIVA.Text))
-            vCfg.TaxableAmount = Val(Formatting.AmountFormatter.CleanAmount(txtImponibile.Text))
-            vCfg.CashAmount = Val(Formatting.AmountFormatter.CleanAmount(txtContanti.Text))
-            vCfg.ElectronicAmount = Val(Formatting.AmountFormatter.CleanAmount(txtElettronico.Text))
+            vCfg.TotalAmount = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtTotFattura.Text))
+            vCfg.VatAmount = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtIVA.Text))
+            vCfg.TaxableAmount = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtImponibile.Text))
+            vCfg.CashAmount = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtContanti.Text))
+            vCfg.ElectronicAmount = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtElettronico.Text))
 
             Dim f As New ElectronicReceipts.DigitalReceiptForm
             f._issuerName = InvoiceNumberBox.Text.Trim
             f.Recipients = tRows
             f.DiscountAmount = 0
-            f.MaxAmount = Val(Formatting.AmountFormatter.CleanAmount(txtTotFattura.Text))
-            f.PaidAmount = Val(Formatting.AmountFormatter.CleanAmount(txtTotSconto.Text))
-            f.TaxAmount = Val(Formatting.AmountFormatter.CleanAmount(txtIVA.Text))
-            f.DiscountAmount2 = Val(Formatting.AmountFormatter.CleanAmount(txtContanti.Text))
-            f.TaxAmount2 = Val(Formatting.AmountFormatter.CleanAmount(txtElettronico.Text))
+            f.MaxAmount = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtTotFattura.Text))
+            f.PaidAmount = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtTotSconto.Text))
+            f.TaxAmount = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtIVA.Text))
+            f.DiscountAmount2 = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtContanti.Text))
+            f.TaxAmount2 = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtElettronico.Text))
             f.Text = "Contabilizzazione Fattura"
             f.Top = Me.Top + Me.Height / 2 - f.Height / 2
             f.Left = Me.Left + Me.Width / 2 - f.Width / 2

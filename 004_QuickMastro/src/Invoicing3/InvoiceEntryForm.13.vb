@@ -130,7 +130,7 @@ Partial Friend Class InvoiceEntryForm
                         ' The amount is padded, trimmed, then cut or filled to exactly 9
                         ' characters. Together with the 7-character causale and the 1-character
                         ' sign, the field is always 17 characters wide.
-                        Dim operTotal As String = Mid(Trim(AmountFormatter.PadAmount(Str(vdbl_Totale), 9)) & Space(9), 1, 9)
+                        Dim operTotal As String = Mid(Trim(AmountFormatter.FormatCheckAmount(Str(vdbl_Totale), 9)) & Space(9), 1, 9)
                         Dim operSegno As String = Mid(SegnoDare, 1, 1)
                         sx_Replace(StringTable.GetString2(135150), 1024, ByteConverter.ToDefaultBytes(operContro & operTotal & operSegno))
                     End If
@@ -138,7 +138,7 @@ Partial Friend Class InvoiceEntryForm
                     If vdbl_Ele <> 0 And strDocum = "" Then
                         strDocum = CausaleSPESE
                         operContro = Mid(CausaleSPESE, 1, 7)
-                        Dim operTotal As String = Mid(Trim(AmountFormatter.PadAmount(Str(vdbl_Totale), 9)) & Space(9), 1, 9)
+                        Dim operTotal As String = Mid(Trim(AmountFormatter.FormatCheckAmount(Str(vdbl_Totale), 9)) & Space(9), 1, 9)
                         Dim operSegno As String = Mid(SegnoDare, 1, 1)
                         sx_Replace(StringTable.GetString2(135150), 1024, ByteConverter.ToDefaultBytes(operContro & operTotal & operSegno))
                     End If
@@ -147,13 +147,13 @@ Partial Friend Class InvoiceEntryForm
 
                         strDocum = Speciale
                         operContro = Mid(Speciale, 1, 7)
-                        Dim operTotal As String = Mid(Trim(AmountFormatter.PadAmount(Str(vdbl_Totale), 9)) & Space(9), 1, 9)
+                        Dim operTotal As String = Mid(Trim(AmountFormatter.FormatCheckAmount(Str(vdbl_Totale), 9)) & Space(9), 1, 9)
                         Dim operSegno As String = Mid(SegnoDare, 1, 1)
                         sx_Replace(StringTable.GetString2(135150), 1024, ByteConverter.ToDefaultBytes(operContro & operTotal & operSegno))
                     End If
 
                     operContro = Mid(CausaleIVA, 1, 7)
-                    Dim operImport As String = Mid(Trim(AmountFormatter.PadAmount(Str(vdbl_Imponibile), 9)) & Space(9), 1, 9)
+                    Dim operImport As String = Mid(Trim(AmountFormatter.FormatCheckAmount(Str(vdbl_Imponibile), 9)) & Space(9), 1, 9)
                     Dim operSegnoImport As String = Mid(sgnCns, 1, 1)
                     Dim Key1 As String = StringTable.GetString2(233800) & strIdTrx
                     ' The description keeps only the first 14 characters. The full key is written
@@ -183,7 +183,7 @@ Partial Friend Class InvoiceEntryForm
                     Next
 
                     operContro = Mid(CausaleDebito, 1, 7)
-                    operImport = Mid(Trim(AmountFormatter.PadAmount(Str(vdbl_Imposta), 9)) & Space(9), 1, 9)
+                    operImport = Mid(Trim(AmountFormatter.FormatCheckAmount(Str(vdbl_Imposta), 9)) & Space(9), 1, 9)
                     operSegnoImport = Mid(SegnoAvere, 1, 1)
 
                     operDescr = Space(14)
@@ -241,14 +241,14 @@ Partial Friend Class InvoiceEntryForm
                     sx_Replace(StringTable.GetString2(135036), 1024, ByteConverter.ToDefaultBytes(cdXX))
 
                     operContro = Mid(strDocum, 1, 7)
-                    operImport = Mid(Trim(AmountFormatter.PadAmount(Str(vdbl_Totale), 9)) & Space(9), 1, 9)
+                    operImport = Mid(Trim(AmountFormatter.FormatCheckAmount(Str(vdbl_Totale), 9)) & Space(9), 1, 9)
                     operSegnoImport = Mid(SegnoDare, 1, 1)
 
                     sx_Replace(StringTable.GetString2(135150), 1024, ByteConverter.ToDefaultBytes(operContro & operImport & operSegnoImport))
 
 
                     operContro = Mid(CausaleIVA, 1, 7)
-                    operImport = Mid(Trim(AmountFormatter.PadAmount(Str(vdbl_Imponibile), 9)) & Space(9), 1, 9)
+                    operImport = Mid(Trim(AmountFormatter.FormatCheckAmount(Str(vdbl_Imponibile), 9)) & Space(9), 1, 9)
                     ' The VAT code is cut or filled to 3 characters inside the row. The separate
                     ' code field below uses 6.
                     operSegnoImport = Mid(Trim(strCodIVA) & Space(3), 1, 3)
@@ -258,7 +258,7 @@ Partial Friend Class InvoiceEntryForm
                     If Val(strImposta) = 0 Then
                         operDescr = Mid(Trim(strImposta) & Space(9), 1, 9)
                     Else
-                        operDescr = Mid(Trim(AmountFormatter.PadAmount(strImposta, 9)) & Space(9), 1, 9)
+                        operDescr = Mid(Trim(AmountFormatter.FormatCheckAmount(strImposta, 9)) & Space(9), 1, 9)
                     End If
                     Imponibile = StringTable.GetString2(360)
                     operSegnoCns = sgnCns
@@ -276,13 +276,13 @@ Partial Friend Class InvoiceEntryForm
                     For Riga As Integer = 2 To 9
 
                         operContro = Mid(CausaleIVA, 1, 7)
-                        operImport = Mid(Trim(AmountFormatter.PadAmount(Str(vdbl_Imponibile), 9)) & Space(9), 1, 9)
+                        operImport = Mid(Trim(AmountFormatter.FormatCheckAmount(Str(vdbl_Imponibile), 9)) & Space(9), 1, 9)
                         operSegnoImport = Mid(Trim(strCodIVA) & Space(3), 1, 3)
 
                         If Val(strImposta) = 0 Then
                             operDescr = Mid(Trim(strImposta) & Space(9), 1, 9)
                         Else
-                            operDescr = Mid(Trim(AmountFormatter.PadAmount(strImposta, 9)) & Space(9), 1, 9)
+                            operDescr = Mid(Trim(AmountFormatter.FormatCheckAmount(strImposta, 9)) & Space(9), 1, 9)
                         End If
                         Imponibile = StringTable.GetString2(360)
                         operSegnoCns = sgnCns

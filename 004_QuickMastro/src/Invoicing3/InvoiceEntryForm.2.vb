@@ -190,7 +190,7 @@ Partial Friend Class InvoiceEntryForm
                     Me._invoiceRows(SNrig).Field2 = .get_TextMatrix(i, 1)
                     Me._invoiceRows(SNrig).Field12 = Formatting.AmountFormatter.NormalizeText(.get_TextMatrix(i, 2))
                     Me._invoiceRows(SNrig).Field6 = .get_TextMatrix(i, 3)
-                    Me._invoiceRows(SNrig).Field3 = Formatting.AmountFormatter.FormatAmount(.get_TextMatrix(i, 5), 2)
+                    Me._invoiceRows(SNrig).Field3 = Formatting.AmountFormatter.FormatAmountText(.get_TextMatrix(i, 5), 2)
                     Me._invoiceRows(SNrig).Field9 = .get_TextMatrix(i, 6)
                     ' Column 7 is normalised only when column 6 holds a non-zero number. Otherwise
                     ' it is kept as trimmed text.
@@ -204,7 +204,7 @@ Partial Friend Class InvoiceEntryForm
                     Else
                         Me._invoiceRows(SNrig).Field7 = Resources2.StringTable.GetString2(16796)
                     End If
-                    Me._invoiceRows(SNrig).Field8 = Formatting.AmountFormatter.FormatAmount(.get_TextMatrix(i, 4), CShort(SessionState.AppState.PaymentTermsDays))
+                    Me._invoiceRows(SNrig).Field8 = Formatting.AmountFormatter.FormatAmountText(.get_TextMatrix(i, 4), CShort(SessionState.AppState.PaymentTermsDays))
                     If Val(.get_TextMatrix(i, 10)) = 0 Then
                         Me._invoiceRows(SNrig).Field11 = Resources2.StringTable.GetString2(1580)
                     Else
@@ -248,7 +248,7 @@ Partial Friend Class InvoiceEntryForm
         Dim row As Integer
         Dim saveResult As Short = 0
         For row = 0 To flexFatture.RowCount - 1
-            quantity = Formatting.AmountFormatter.FormatAmount(flexFatture.get_TextMatrix(row, 5), 2)
+            quantity = Formatting.AmountFormatter.FormatAmountText(flexFatture.get_TextMatrix(row, 5), 2)
             unitCode = Trim(flexFatture.get_TextMatrix(row, 6))
             ' A row with a non-zero quantity in column 5 must have a code in column 6. The message
             ' shows the zero-based grid row.
@@ -300,7 +300,7 @@ Partial Friend Class InvoiceEntryForm
                             ArtSrc = Trim(.get_TextMatrix(ii, 0))
                             DesSrc = .get_TextMatrix(ii, 1)
                             AnoSrc = .get_TextMatrix(ii, 6)
-                            QtaSrc = Val(Formatting.AmountFormatter.FormatAmount(.get_TextMatrix(ii, 4), CShort(SessionState.AppState.PaymentTermsDays)))
+                            QtaSrc = Val(Formatting.AmountFormatter.FormatAmountText(.get_TextMatrix(ii, 4), CShort(SessionState.AppState.PaymentTermsDays)))
                             rigaSrc = ii
                             j = 1
                         Else
@@ -309,15 +309,15 @@ Partial Friend Class InvoiceEntryForm
                             ' matches on column 4, the trimmed article code in column 0, the
                             ' description in column 1 and column 6; column 2 is the value that
                             ' gets added.
-                            If CDec(QtaSrc) = Val(Formatting.AmountFormatter.FormatAmount(.get_TextMatrix(ii, 4), CShort(SessionState.AppState.PaymentTermsDays))) And
+                            If CDec(QtaSrc) = Val(Formatting.AmountFormatter.FormatAmountText(.get_TextMatrix(ii, 4), CShort(SessionState.AppState.PaymentTermsDays))) And
                                 ArtSrc = Trim(.get_TextMatrix(ii, 0)) And
                                 DesSrc = .get_TextMatrix(ii, 1) And
                                 AnoSrc = .get_TextMatrix(ii, 6) Then
                                 ArtTrg = Formatting.AmountFormatter.NormalizeText(.get_TextMatrix(ii, 2))
-                                MatteTrg = Formatting.AmountFormatter.FormatAmount(.get_TextMatrix(ii, 5), 2)
+                                MatteTrg = Formatting.AmountFormatter.FormatAmountText(.get_TextMatrix(ii, 5), 2)
                                 AnoTrg = .get_TextMatrix(ii, 6)
                                 kkNotaTrg = Formatting.AmountFormatter.NormalizeText(.get_TextMatrix(ii, 7))
-                                QtaSrc = Val(Formatting.AmountFormatter.FormatAmount(.get_TextMatrix(ii, 4), CShort(SessionState.AppState.PaymentTermsDays)))
+                                QtaSrc = Val(Formatting.AmountFormatter.FormatAmountText(.get_TextMatrix(ii, 4), CShort(SessionState.AppState.PaymentTermsDays)))
                                 kkNotaSrc = Formatting.AmountFormatter.NormalizeText(.get_TextMatrix(rigaSrc, 2))
                                 ' The duplicate's column 2 is added into the source row. For
                                 ' example, source 3 and duplicate 2 make the source show 5 and the

@@ -24,7 +24,7 @@ Partial Friend Class InvoiceEntryForm
         Dim CodiceMast As String
 
         'Controllo che il totale sia verificato
-        If CDec(Val(AmountFormatter.RicercaImporti(txtTotFattura.Text))) <> CDec(Val(AmountFormatter.RicercaImporti(txtContanti.Text))) + CDec(Val(AmountFormatter.RicercaImporti(txtElettronico.Text))) Then
+        If CDec(Val(AmountFormatter.NormalizeDecimalText(txtTotFattura.Text))) <> CDec(Val(AmountFormatter.NormalizeDecimalText(txtContanti.Text))) + CDec(Val(AmountFormatter.NormalizeDecimalText(txtElettronico.Text))) Then
             MsgBox(Messaggi(233076), MsgBoxStyle.Critical, Messaggi(1720))
             a = 99
             Exit Sub
@@ -61,16 +61,16 @@ Partial Friend Class InvoiceEntryForm
                     If Mid(cText, 1, 1) = Messaggi(106) Then
                         ' A column 11 value starting with Messaggi(106) stores 500 plus the column
                         ' 12 amount, so "20" in column 12 gives 520.
-                        _rowAmounts(iItem) = 500 + Val(AmountFormatter.RicercaImporti(.TextMatrix(j, 12)))
+                        _rowAmounts(iItem) = 500 + Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(j, 12)))
                     Else
-                        _rowAmounts(iItem) = Val(AmountFormatter.RicercaImporti(.TextMatrix(j, 11)))
+                        _rowAmounts(iItem) = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(j, 11)))
                     End If
                     LineVatCodes(iItem) = Val(.TextMatrix(j, 13))
 
                     ' Column 7 is parsed as an amount only when Field4 is nonzero. Otherwise its
                     ' trimmed text is kept as is.
                     If Val(_invoiceRows(iItem).Field4) <> 0 Then
-                        _invoiceRows(iItem).Field10 = AmountFormatter.RicercaImporti(.TextMatrix(j, 7))
+                        _invoiceRows(iItem).Field10 = AmountFormatter.NormalizeDecimalText(.TextMatrix(j, 7))
                     Else
                         _invoiceRows(iItem).Field10 = Trim(.TextMatrix(j, 7))
                     End If
@@ -171,7 +171,7 @@ Partial Friend Class InvoiceEntryForm
                     ApolloAPI.sx_Replace("RIF_ORD", 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatPaddedValue(i, 2)))
                     ApolloAPI.sx_Replace("campo1", 1024, ByteConverter.ToDefaultBytes(txtnote.Text.TrimEnd))
 
-                    cImporto = Val(AmountFormatter.RicercaImporti(TotalQuantityBox.Text)).ToString
+                    cImporto = Val(AmountFormatter.NormalizeDecimalText(TotalQuantityBox.Text)).ToString
                     ApolloAPI.sx_Replace("simbolo_val", 1024, ByteConverter.ToDefaultBytes(cImporto))
                     ApolloAPI.sx_Replace("con", 1024, ByteConverter.ToDefaultBytes(Messaggi(94856)))
                     ApolloAPI.sx_Replace("data_doc", 1024, ByteConverter.ToDefaultBytes(txtDataDoc.Text))
@@ -195,19 +195,19 @@ Partial Friend Class InvoiceEntryForm
                         End If
                     Next
 
-                    ApolloAPI.sx_PutDouble("sconto", Val(AmountFormatter.RicercaImporti(txtTotSconto.Text)))
+                    ApolloAPI.sx_PutDouble("sconto", Val(AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))
                     ApolloAPI.sx_PutDouble("coeff1", DiscountAmount)
-                    ApolloAPI.sx_PutDouble("simbolo_val1", Val(AmountFormatter.RicercaImporti(txtNonImponibile.Text)))
-                    ApolloAPI.sx_PutDouble("IVA", Val(AmountFormatter.RicercaImporti(txtIVA.Text)))
-                    ApolloAPI.sx_PutDouble("totdoc", Val(AmountFormatter.RicercaImporti(txtImponibile.Text)))
-                    ApolloAPI.sx_PutDouble("pagato", Val(AmountFormatter.RicercaImporti(txtTotFattura.Text)))
+                    ApolloAPI.sx_PutDouble("simbolo_val1", Val(AmountFormatter.NormalizeDecimalText(txtNonImponibile.Text)))
+                    ApolloAPI.sx_PutDouble("IVA", Val(AmountFormatter.NormalizeDecimalText(txtIVA.Text)))
+                    ApolloAPI.sx_PutDouble("totdoc", Val(AmountFormatter.NormalizeDecimalText(txtImponibile.Text)))
+                    ApolloAPI.sx_PutDouble("pagato", Val(AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)))
                     ' Stores the total line count of the whole invoice in every record, not the
                     ' count held in this record.
                     ApolloAPI.sx_PutInteger("pippo", iItem)
                     ApolloAPI.sx_Replace("DES_TESSE", 1024, ByteConverter.ToDefaultBytes(Messaggi(480)))
 
-                    ApolloAPI.sx_PutDouble("CAMPO2", CDbl(Val(AmountFormatter.RicercaImporti(txtContanti.Text))))
-                    ApolloAPI.sx_PutDouble("cod_tra", CDbl(Val(AmountFormatter.RicercaImporti(txtElettronico.Text))))
+                    ApolloAPI.sx_PutDouble("CAMPO2", CDbl(Val(AmountFormatter.NormalizeDecimalText(txtContanti.Text))))
+                    ApolloAPI.sx_PutDouble("cod_tra", CDbl(Val(AmountFormatter.NormalizeDecimalText(txtElettronico.Text))))
                     ApolloAPI.sx_Commit()
                     j = j + 15
                     i = i + 1
@@ -234,7 +234,7 @@ Partial Friend Class InvoiceEntryForm
                 ' Blank codes and the two codes from Messaggi(31160) and Messaggi(30530) add
                 ' nothing to any customer total.
                 If Trim(cCodice) <> "" And Trim(cCodice) <> Trim(Messaggi(31160)) And Trim(cCodice) <> Trim(Messaggi(30530)) Then
-                    iImporto = Val(AmountFormatter.RicercaImporti(.TextMatrix(i, 2)))
+                    iImporto = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(i, 2)))
 
                     ' The seek works on the selected area, so the scan area is selected again
                     ' before each row.

@@ -25,7 +25,7 @@ Partial Class InvoiceEntryForm
                 End If
             Next
             '-------------------------------
-            dec_valtot = Val(Formatting.AmountFormatter.UnformatAmount(txtTotFattura.Text))
+            dec_valtot = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtTotFattura.Text))
             ' Math.Round without a MidpointRounding argument rounds half to even. A total of
             ' 123.45 gives 123 and a difference of -0.45. A total of 123.50 gives 124 and +0.50,
             ' but 124.50 gives 124 and -0.50.

@@ -56,9 +56,9 @@ Partial Friend Class InvoiceEntryForm
             _dataLoaded = False
             Exit Sub
         End If
-        Dim invoiceTotal As Decimal = Val(AmountFormatter.ToPlainNumber(txtTotFattura.Text))
-        Dim cashAmount As Decimal = Val(AmountFormatter.ToPlainNumber(txtContanti.Text))
-        Dim electronicAmount As Decimal = Val(AmountFormatter.ToPlainNumber(txtElettronico.Text))
+        Dim invoiceTotal As Decimal = Val(AmountFormatter.NormalizeDecimalText(txtTotFattura.Text))
+        Dim cashAmount As Decimal = Val(AmountFormatter.NormalizeDecimalText(txtContanti.Text))
+        Dim electronicAmount As Decimal = Val(AmountFormatter.NormalizeDecimalText(txtElettronico.Text))
         ' The amounts are compared as exact decimals. A total of 100.00 paid with 60.00 cash and
         ' 39.99 card is rejected.
         If invoiceTotal <> cashAmount + electronicAmount Then
@@ -91,13 +91,13 @@ Partial Friend Class InvoiceEntryForm
                     ' as a plain number.
                     _rowAmounts(lineCount) = 500.0# + Val(flexFatture.TextMatrix(gridRow, 12))
                 Else
-                    _rowAmounts(lineCount) = Val(AmountFormatter.ToPlainNumber(flexFatture.TextMatrix(gridRow, 11)))
+                    _rowAmounts(lineCount) = Val(AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(gridRow, 11)))
                 End If
                 LineVatCodes(lineCount) = Val(flexFatture.TextMatrix(gridRow, 13))
                 ' Column 7 is normalised as a number only when Field4 is a nonzero number.
                 ' Otherwise it is kept as trimmed text.
                 If Val(_invoiceRows(lineCount).Field4) <> 0 Then
-                    _invoiceRows(lineCount).Field10 = AmountFormatter.ToPlainNumber(flexFatture.TextMatrix(gridRow, 7))
+                    _invoiceRows(lineCount).Field10 = AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(gridRow, 7))
                 Else
                     _invoiceRows(lineCount).Field10 = Trim(flexFatture.TextMatrix(gridRow, 7))
                 End If
@@ -165,7 +165,7 @@ Partial Friend Class InvoiceEntryForm
                 sx_Replace(GetString2(29676), 1024, ByteConverter.ToDefaultBytes(txtDataDoc.Text))
                 ' Val drops the formatting of the box, so the quantity is stored as a plain
                 ' number.
-                Dim quantityText As String = Val(AmountFormatter.ToPlainNumber(TotalQuantityBox.Text)).ToString
+                Dim quantityText As String = Val(AmountFormatter.NormalizeDecimalText(TotalQuantityBox.Text)).ToString
                 sx_Replace(GetString2(94822), 1024, ByteConverter.ToDefaultBytes(quantityText))
                 Dim slot As Integer
                 For lineIndex As Integer = firstLine To firstLine + 15
@@ -185,17 +185,17 @@ Partial Friend Class InvoiceEntryForm
                         sx_Replace(GetString2(29026) & slot.ToString(GetString2(498)), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatCode(LineVatCodes(lineIndex))))
                     End If
                 Next
-                sx_PutDouble(GetString2(94910), Val(AmountFormatter.ToPlainNumber(txtTotSconto.Text)))
-                sx_PutDouble(GetString2(30010), Val(AmountFormatter.ToPlainNumber(txtNonImponibile.Text)))
-                sx_PutDouble(GetString2(28908), Val(AmountFormatter.ToPlainNumber(txtIVA.Text)))
-                sx_PutDouble(GetString2(30032), Val(AmountFormatter.ToPlainNumber(txtImponibile.Text)))
-                sx_PutDouble(GetString2(30056), Val(AmountFormatter.ToPlainNumber(txtTotFattura.Text)))
+                sx_PutDouble(GetString2(94910), Val(AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))
+                sx_PutDouble(GetString2(30010), Val(AmountFormatter.NormalizeDecimalText(txtNonImponibile.Text)))
+                sx_PutDouble(GetString2(28908), Val(AmountFormatter.NormalizeDecimalText(txtIVA.Text)))
+                sx_PutDouble(GetString2(30032), Val(AmountFormatter.NormalizeDecimalText(txtImponibile.Text)))
+                sx_PutDouble(GetString2(30056), Val(AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)))
                 sx_PutInteger(GetString2(29818), lineCount)
                 sx_Replace(GetString2(59848), 1024, ByteConverter.ToDefaultBytes(_lastInvoiceNumber))
 
                 'poniamo i contanti e il pos
-                sx_PutDouble(GetString2(233176), Val(AmountFormatter.ToPlainNumber(txtContanti.Text)))
-                sx_PutDouble(GetString2(233196), Val(AmountFormatter.ToPlainNumber(txtElettronico.Text)))
+                sx_PutDouble(GetString2(233176), Val(AmountFormatter.NormalizeDecimalText(txtContanti.Text)))
+                sx_PutDouble(GetString2(233196), Val(AmountFormatter.NormalizeDecimalText(txtElettronico.Text)))
 
                 sx_Commit()
 
@@ -215,7 +215,7 @@ Partial Friend Class InvoiceEntryForm
                 Dim articleCode As String = Mid(Trim(.TextMatrix(articleRow, 0)) & Space(13), 1, 13)
                 Dim quantity As Decimal = Nothing
                 If Trim(articleCode) <> "" And Trim(articleCode) <> Trim(GetString2(31160)) And Trim(articleCode) <> Trim(GetString2(30530)) Then 'codice cliente fittizio ed anonimo  
-                    quantity = Val(AmountFormatter.ToPlainNumber(.TextMatrix(articleRow, 2)))
+                    quantity = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(articleRow, 2)))
                     sx_Select(BatchRunner.ScanOffsetPrimary)
                     If sx_Seek(articleCode) Then
                         If optFattura.Checked Then

@@ -150,10 +150,10 @@ Partial Friend Class InvoiceForm
 
                     'leggere importi di tutte le aliquote
                     'leggere delle prime 4 aliquote la percentuale e caricarle nella griglia
-                    Dim NumVal As Decimal = Val(AmountFormatter.ToPlainNumber(txtRataScad0.Text))
-                    Dim NumVal1 As Decimal = Val(AmountFormatter.ToPlainNumber(txtRataScad0.Text))
-                    Dim NumVal2 As Decimal = Val(AmountFormatter.ToPlainNumber(txtRataScad0.Text))
-                    Dim NumVal3 As Decimal = Val(AmountFormatter.ToPlainNumber(txtRataScad0.Text))
+                    Dim NumVal As Decimal = Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
+                    Dim NumVal1 As Decimal = Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
+                    Dim NumVal2 As Decimal = Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
+                    Dim NumVal3 As Decimal = Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
 
 
                     ' Four installments are read, and each field name is the base name plus 1 to
@@ -186,7 +186,7 @@ Partial Friend Class InvoiceForm
                                 StrPerc = StringTable.GetString2(94338) & Trim(ia.ToString)
                                 AliqRata = sx_GetString(StrPerc).Trim()
                                 txtAliqRata0.Text = AliqRata
-                                If Val(AmountFormatter.ToPlainNumber(txtAliqRata0.Text)) > 0 Or NumVal > 0 Then
+                                If Val(AmountFormatter.NormalizeDecimalText(txtAliqRata0.Text)) > 0 Or NumVal > 0 Then
                                     chkScade0.Checked = True
                                 Else
                                     chkScade0.Checked = False
@@ -198,7 +198,7 @@ Partial Friend Class InvoiceForm
                                 StrPerc = StringTable.GetString2(94338) & Trim(ia.ToString)
                                 AliqRata = sx_GetString(StrPerc).Trim()
                                 txtAliqRata1.Text = AliqRata
-                                If Val(AmountFormatter.ToPlainNumber(txtAliqRata1.Text)) > 0 Or NumVal1 > 0 Then
+                                If Val(AmountFormatter.NormalizeDecimalText(txtAliqRata1.Text)) > 0 Or NumVal1 > 0 Then
                                     chkScade1.Checked = True
                                 Else
                                     chkScade1.Checked = False
@@ -209,7 +209,7 @@ Partial Friend Class InvoiceForm
                                 StrPerc = StringTable.GetString2(94338) & Trim(ia.ToString)
                                 AliqRata = sx_GetString(StrPerc).Trim()
                                 txtAliqRata2.Text = AliqRata
-                                If Val(AmountFormatter.ToPlainNumber(txtAliqRata2.Text)) > 0 Or NumVal2 > 0 Then
+                                If Val(AmountFormatter.NormalizeDecimalText(txtAliqRata2.Text)) > 0 Or NumVal2 > 0 Then
                                     chkScade2.Checked = True
                                 Else
                                     chkScade2.Checked = False
@@ -220,7 +220,7 @@ Partial Friend Class InvoiceForm
                                 StrPerc = StringTable.GetString2(94338) & Trim(ia.ToString)
                                 AliqRata = sx_GetString(StrPerc).Trim()
                                 txtAliqRata3.Text = AliqRata
-                                If Val(AmountFormatter.ToPlainNumber(txtAliqRata3.Text)) > 0 Or NumVal3 > 0 Then
+                                If Val(AmountFormatter.NormalizeDecimalText(txtAliqRata3.Text)) > 0 Or NumVal3 > 0 Then
                                     chkScade3.Checked = True
                                 Else
                                     chkScade3.Checked = False

@@ -154,7 +154,7 @@ Partial Friend Class InvoiceForm
                         ' key. For example, "123" becomes "123" followed by 12 spaces.
                         paddedNumber = Microsoft.VisualBasic.Left(Trim(tb(i, 0)) & Space(15), 15)
 
-                        amount = VB.Val(Formatting.AmountFormatter.ToPlainNumber(tb(i, 1)))
+                        amount = VB.Val(Formatting.AmountFormatter.NormalizeDecimalText(tb(i, 1)))
 
                         seekKey = paddedNumber & StringTable.GetString2(1194)
 

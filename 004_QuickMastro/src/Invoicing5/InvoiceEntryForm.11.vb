@@ -466,7 +466,7 @@ Namespace Invoicing5
                 ' numbers, so field names end in 1 to 9.
                 For rowIndex = 1 To 9
                     accountCode = Mid(New String(purchaseRows(rowIndex).Part1) & Space(7), 1, 7)
-                    amountText = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(purchaseRows(rowIndex).Part2), 9)) & Space(9), 1, 9)
+                    amountText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(purchaseRows(rowIndex).Part2), 9)) & Space(9), 1, 9)
                     signText = Mid(New String(purchaseRows(rowIndex).Part6) & Space(1), 1, 1)
                     detailText = Mid(New String(purchaseRows(rowIndex).Part7) & Space(14), 1, 14)
                     dueText = Mid(New String(purchaseRows(rowIndex).Part5) & Space(1), 1, 1)
@@ -577,7 +577,7 @@ Namespace Invoicing5
                 sx_Replace(StringTable.GetString2(318612), 1024, ByteConverter.ToDefaultBytes(accountCode & amountText & signText))
                 For rowIndex = 1 To 9
                     accountCode = Mid(New String(purchaseRows(rowIndex).Part1) & Space(7), 1, 7)
-                    amountText = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(purchaseRows(rowIndex).Part2), 9)) & Space(9), 1, 9)
+                    amountText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(purchaseRows(rowIndex).Part2), 9)) & Space(9), 1, 9)
                     ' Register row layout is 7 account + 9 amount + 3 VAT code + 9 VAT amount + 1
                     ' + 1 + 14 cause, which is 44 characters. The full VAT code is also written,
                     ' padded to 6, into its own numbered field.
@@ -587,7 +587,7 @@ Namespace Invoicing5
                     If Val(purchaseVat(rowIndex)) = 0 And Val(New String(purchaseRows(rowIndex).Part4)) = 0 Then
                         detailText = Mid(Trim(New String(purchaseRows(rowIndex).Part4)) & Space(9), 1, 9)
                     Else
-                        detailText = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(purchaseRows(rowIndex).Part4), 9)) & Space(9), 1, 9)
+                        detailText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(purchaseRows(rowIndex).Part4), 9)) & Space(9), 1, 9)
                     End If
                     dueText = Mid(New String(purchaseRows(rowIndex).Part5) & Space(1), 1, 1)
                     kindText = Mid(New String(purchaseRows(rowIndex).Part6) & Space(1), 1, 1)
@@ -661,7 +661,7 @@ Namespace Invoicing5
                 For rowIndex = 1 To 9
 
                     accountCode = Mid(New String(salesRows(rowIndex).Part1) & Space(7), 1, 7)
-                    amountText = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(salesRows(rowIndex).Part2), 9)) & Space(9), 1, 9)
+                    amountText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(salesRows(rowIndex).Part2), 9)) & Space(9), 1, 9)
                     signText = Mid(New String(salesRows(rowIndex).Part6) & Space(1), 1, 1)
                     detailText = Mid(New String(salesRows(rowIndex).Part7) & Space(14), 1, 14)
                     dueText = Mid(New String(salesRows(rowIndex).Part5) & Space(1), 1, 1)
@@ -740,12 +740,12 @@ Namespace Invoicing5
 
                 For rowIndex = 1 To 9
                     accountCode = Mid(New String(salesRows(rowIndex).Part1) & Space(7), 1, 7)
-                    amountText = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(salesRows(rowIndex).Part2), 9)) & Space(9), 1, 9)
+                    amountText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(salesRows(rowIndex).Part2), 9)) & Space(9), 1, 9)
                     signText = Mid(Trim(New String(salesRows(rowIndex).Part3)) & Space(3), 1, 3)
                     If Val(salesVat(rowIndex)) = 0 And Val(New String(salesRows(rowIndex).Part4)) = 0 Then
                         detailText = Mid(Trim(New String(salesRows(rowIndex).Part4)) & Space(9), 1, 9)
                     Else
-                        detailText = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(salesRows(rowIndex).Part4), 9)) & Space(9), 1, 9)
+                        detailText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(salesRows(rowIndex).Part4), 9)) & Space(9), 1, 9)
                     End If
                     dueText = Mid(New String(salesRows(rowIndex).Part5) & Space(1), 1, 1)
                     kindText = Mid(New String(salesRows(rowIndex).Part6) & Space(1), 1, 1)
@@ -806,7 +806,7 @@ Namespace Invoicing5
                     ' records use suffixes 1 to 9 for the same field names.
                     Dim rowLabel As Object = rowIndex - 1
                     accountCode = Mid(New String(paymentRows(rowIndex).Part1) & Space(7), 1, 7)
-                    amountText = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(paymentRows(rowIndex).Part2), 9)) & Space(9), 1, 9)
+                    amountText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(paymentRows(rowIndex).Part2), 9)) & Space(9), 1, 9)
                     signText = Mid(New String(paymentRows(rowIndex).Part6) & Space(1), 1, 1)
                     detailText = Mid(New String(paymentRows(rowIndex).Part7) & Space(14), 1, 14)
                     dueText = Mid(New String(paymentRows(rowIndex).Part5) & Space(1), 1, 1)

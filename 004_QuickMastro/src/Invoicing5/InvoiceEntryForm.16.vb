@@ -227,8 +227,8 @@ Partial Friend Class InvoiceEntryForm
             CodConto = Mid(rows(k).Part1, 1, 7)
             CodArt = Mid(Trim(rows(k).Part2) & Space(12), 1, 12)
 
-            scrata = Formatting.AmountFormatter.UnformatAmount(FlexRatei.TextMatrix(k - 1, 6))
-            xsc = Formatting.AmountFormatter.UnformatAmount(InterestAmounts(k))
+            scrata = Formatting.AmountFormatter.NormalizeDecimalText(FlexRatei.TextMatrix(k - 1, 6))
+            xsc = Formatting.AmountFormatter.NormalizeDecimalText(InterestAmounts(k))
 
             Cau = Mid(rows(k).Part6, 1, 1)
             ' Remaining amount is the line total in Part2 minus both computed parts, rounded to

@@ -280,8 +280,8 @@ Partial Friend Class InvoiceEntryForm
 
                 strNumRecFT = Mid(RigSez(k).Part1, 1, 7)
                 strDataCorr = Mid(Trim(RigSez(k).Part2) & Space(12), 1, 12)
-                strvB = AmountFormatter.UnformatAmount(FlexRatei.get_TextMatrix(k - 1, 6))
-                strvC = AmountFormatter.UnformatAmount(_customsCodes(k))
+                strvB = AmountFormatter.NormalizeDecimalText(FlexRatei.get_TextMatrix(k - 1, 6))
+                strvC = AmountFormatter.NormalizeDecimalText(_customsCodes(k))
                 strSign = Mid(RigSez(k).Part6, 1, 1)
                 ' Part2 minus the two parts, rounded to 2 places. For example, 100 - (60 + 22)
                 ' gives 18 in TGAk.

@@ -342,7 +342,7 @@ GestioneErrore:
 
             Dim netto, nettoArrotondato, differenza, importoRiga, scontoRiga, importoMassimo As Decimal
 
-            netto = Val(AmountFormatter.ToPlainNumber(txtNetto.Text))
+            netto = Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text))
             ' Math.Round rounds half to even by default: 10.50 becomes 10 and 11.50 becomes 12.
             ' For example, a net of 123.46 rounds to 123, giving a difference of -0.46.
             nettoArrotondato = Math.Round(netto, 0)

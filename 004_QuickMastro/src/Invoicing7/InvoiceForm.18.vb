@@ -98,11 +98,11 @@ Partial Friend Class InvoiceForm
                         ' numeric value of column 11.
                         RowAmounts(rowCount) = 500 + Val(.TextMatrix(gridRow, 12))
                     Else
-                        RowAmounts(rowCount) = Val(Formatting.AmountFormatter.ToPlainNumber(.TextMatrix(gridRow, 11)))
+                        RowAmounts(rowCount) = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(gridRow, 11)))
                     End If
                     RowVatCodes(rowCount) = Val(.TextMatrix(gridRow, 13))
                     If Val(Rows(rowCount).Field4) <> 0 Then
-                        Rows(rowCount).Field10 = Formatting.AmountFormatter.ToPlainNumber(.TextMatrix(gridRow, 7))
+                        Rows(rowCount).Field10 = Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(gridRow, 7))
                     Else
                         Rows(rowCount).Field10 = Trim(.TextMatrix(gridRow, 7))
                     End If
@@ -134,11 +134,11 @@ Partial Friend Class InvoiceForm
             Exit Sub
         End If
 
-        netAmount = Val(Formatting.AmountFormatter.ToPlainNumber(txtNetto.Text))
+        netAmount = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text))
         differenceText = Math.Round(expectedTotal - netAmount, 2).ToString
         ' The check only applies when an expected total is set. Differences up to 0.05 are
         ' tolerated, so small rounding remainders still pass.
-        If expectedTotal <> 0 And Not Math.Round(expectedTotal, 2) = Math.Round(Val(Formatting.AmountFormatter.ToPlainNumber(txtNetto.Text)), 2) And Math.Abs(Val(differenceText)) > 0.05 Then 'per gestire eventuali resti
+        If expectedTotal <> 0 And Not Math.Round(expectedTotal, 2) = Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Val(differenceText)) > 0.05 Then 'per gestire eventuali resti
             RalveTra.MsgBoxOverrides.MsgBox(StringTable.GetString2(91918) & differenceText & StringTable.GetString2(92044), vbCritical, StringTable.GetString2(1720))
             result = 99
             _isBusy = False
@@ -203,7 +203,7 @@ Partial Friend Class InvoiceForm
                 sx_Replace(StringTable.GetString2(100106), 1024, ByteConverter.ToDefaultBytes(txtRiferimento.Text))
                 ' Val then ToString stores the total quantity as a plain number. An empty or
                 ' non-numeric box is stored as "0".
-                quantityValue = Val(Formatting.AmountFormatter.ToPlainNumber(TotalQuantityBox.Text)).ToString
+                quantityValue = Val(Formatting.AmountFormatter.NormalizeDecimalText(TotalQuantityBox.Text)).ToString
                 sx_Replace(StringTable.GetString2(94822), 1024, ByteConverter.ToDefaultBytes(quantityValue))
                 sx_PutDouble(StringTable.GetString2(56436), Val(txtChange_Val.Text))
 
@@ -236,16 +236,16 @@ Partial Friend Class InvoiceForm
                     sx_PutDouble(StringTable.GetString2(29994) & lineNumber.ToString, RowAmounts(lineIndex))
                     sx_Replace(StringTable.GetString2(29026) & lineNumber.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(Formatting.AmountFormatter.FormatVatCode(RowVatCodes(lineIndex))))
                 Next
-                sx_PutDouble(StringTable.GetString2(94910), Val(Formatting.AmountFormatter.ToPlainNumber(txtTotSconto.Text)))
+                sx_PutDouble(StringTable.GetString2(94910), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))
                 sx_PutDouble(StringTable.GetString2(94932), _exchangeRate)
-                sx_PutDouble(StringTable.GetString2(30010), Val(Formatting.AmountFormatter.ToPlainNumber(txtNonImponibile.Text)))
-                sx_PutDouble(StringTable.GetString2(28908), Val(Formatting.AmountFormatter.ToPlainNumber(txtIVA.Text)))
-                sx_PutDouble(StringTable.GetString2(30032), Val(Formatting.AmountFormatter.ToPlainNumber(txtImponibile.Text)))
-                sx_PutDouble(StringTable.GetString2(30056), Val(Formatting.AmountFormatter.ToPlainNumber(txtTotFattura.Text)))
-                sx_PutDouble(StringTable.GetString2(91512), Val(Formatting.AmountFormatter.ToPlainNumber(txtRitenuta.Text)))
-                sx_PutDouble(StringTable.GetString2(91532), Val(Formatting.AmountFormatter.ToPlainNumber(txtContributi.Text)))
-                sx_PutDouble(StringTable.GetString2(91556), Val(Formatting.AmountFormatter.ToPlainNumber(txtRivalsa.Text)))
-                sx_PutDouble(StringTable.GetString2(91574), Val(Formatting.AmountFormatter.ToPlainNumber(txtNetto.Text)))
+                sx_PutDouble(StringTable.GetString2(30010), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNonImponibile.Text)))
+                sx_PutDouble(StringTable.GetString2(28908), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtIVA.Text)))
+                sx_PutDouble(StringTable.GetString2(30032), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtImponibile.Text)))
+                sx_PutDouble(StringTable.GetString2(30056), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)))
+                sx_PutDouble(StringTable.GetString2(91512), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRitenuta.Text)))
+                sx_PutDouble(StringTable.GetString2(91532), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtContributi.Text)))
+                sx_PutDouble(StringTable.GetString2(91556), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRivalsa.Text)))
+                sx_PutDouble(StringTable.GetString2(91574), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text)))
                 sx_Replace(StringTable.GetString2(91072), 1024, ByteConverter.ToDefaultBytes(txtDataDoc.Text))
                 sx_Replace(StringTable.GetString2(29970), 1024, ByteConverter.ToDefaultBytes(txtPIVA.Text))
                 sx_Replace(StringTable.GetString2(29946), 1024, ByteConverter.ToDefaultBytes(txtCodFiscale.Text))
