@@ -25,7 +25,7 @@ Partial Friend Class InvoiceForm
     ''' VB array bounds are inclusive, so (150, 10) gives 151 x 11 cells and the 1480-sized arrays
     ''' below hold 1481 entries.
     ''' </summary>
-    Dim _gridCellValues(150, 10) As String, ActionMode As Integer = 1
+    Dim _gridCellValues(150, 10) As String
     Dim _noteRefs(3000) As String
     Dim InvoiceIds(300) As String, InvoiceDescriptions(300) As String, SelectedIds(300) As String, SelectedSuffixes(300) As String, _pendingSuffixes(300) As String, ReferenceSuffixes(300) As String
     Dim _invoiceRows(1480) As Accounting.RecordExporter.StringLayoutTwo, RowAmounts(1480) As Decimal, RowFlags(1480) As Short, _lineBarcodes(1480) As String, _lineCatalogCodes(1480) As String

@@ -36,7 +36,7 @@ Partial Friend Class InvoiceForm
     ''' <summary>
     ''' Short, so any value assigned must fit between -32768 and 32767.
     ''' </summary>
-    Public ActionMode As Short
+    Public ActionMode As Short = 1
     Private PrimaryPrefix As String
     Private TertiaryPrefix As String
     Private SecondaryPrefix As String

@@ -62,14 +62,8 @@ Partial Friend Class InvoiceForm
     Private TargetFile As String
     Private _exportPath As String
     Private _attachmentRemoved As Boolean
-    Private _pageCount As Integer
-    Private _maxRowCount As Integer
     Private _errorMessage As String
     Private _auxText As String
-    Private _customerName As String
-    Private _supplierName As String
-    Private _documentReference As String
-    Private _paymentTerms As String
 #End Region
 End Class
 End Namespace

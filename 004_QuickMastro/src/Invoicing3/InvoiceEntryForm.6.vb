@@ -25,7 +25,7 @@ Partial Friend Class InvoiceEntryForm
 
         'Controllo che il totale sia verificato
         If CDec(Val(AmountFormatter.NormalizeDecimalText(txtTotFattura.Text))) <> CDec(Val(AmountFormatter.NormalizeDecimalText(txtContanti.Text))) + CDec(Val(AmountFormatter.NormalizeDecimalText(txtElettronico.Text))) Then
-            MsgBox(Messaggi(233076), MsgBoxStyle.Critical, Messaggi(1720))
+            MsgBox(StringTable.GetString2(233076), MsgBoxStyle.Critical, StringTable.GetString2(1720))
             a = 99
             Exit Sub
         End If
@@ -33,7 +33,7 @@ Partial Friend Class InvoiceEntryForm
         DocumentNumber = ""
 
         If IsDate(txtDataDoc.Text) = False Then
-            MsgBox(Messaggi(29392), MsgBoxStyle.Exclamation, Messaggi(1720))
+            MsgBox(StringTable.GetString2(29392), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
             txtDataDoc.Focus()
             a = 99
             Exit Sub
@@ -58,8 +58,8 @@ Partial Friend Class InvoiceEntryForm
                     _invoiceRows(iItem).Field4 = .TextMatrix(j, 6)
 
                     cText = Trim(.TextMatrix(j, 11))
-                    If Mid(cText, 1, 1) = Messaggi(106) Then
-                        ' A column 11 value starting with Messaggi(106) stores 500 plus the column
+                    If Mid(cText, 1, 1) = StringTable.GetString2(106) Then
+                        ' A column 11 value starting with StringTable.GetString2(106) stores 500 plus the column
                         ' 12 amount, so "20" in column 12 gives 520.
                         _rowAmounts(iItem) = 500 + Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(j, 12)))
                     Else
@@ -76,16 +76,16 @@ Partial Friend Class InvoiceEntryForm
                     End If
 
                     If Val(.TextMatrix(j, 9)) = 0 Then
-                        _invoiceRows(iItem).Field7 = Messaggi(1580)
+                        _invoiceRows(iItem).Field7 = StringTable.GetString2(1580)
                     Else
-                        _invoiceRows(iItem).Field7 = Messaggi(16796)
+                        _invoiceRows(iItem).Field7 = StringTable.GetString2(16796)
                     End If
                     _invoiceRows(iItem).Field8 = AmountFormatter.RicercaNumero(.TextMatrix(j, 4), AppState.PaymentTermsDays)
 
                     If Val(.TextMatrix(j, 10)) = 0 Then
-                        _invoiceRows(iItem).Field11 = Messaggi(1580)
+                        _invoiceRows(iItem).Field11 = StringTable.GetString2(1580)
                     Else
-                        _invoiceRows(iItem).Field11 = Messaggi(16796)
+                        _invoiceRows(iItem).Field11 = StringTable.GetString2(16796)
                     End If
                 End If
                 j = j + 1
@@ -95,7 +95,7 @@ Partial Friend Class InvoiceEntryForm
 
         'Controllo che ci sia almeno un dato
         If iItem = 0 Then
-            MsgBox(Messaggi(59302), MsgBoxStyle.Critical, Messaggi(1720))
+            MsgBox(StringTable.GetString2(59302), MsgBoxStyle.Critical, StringTable.GetString2(1720))
             a = 99
             Exit Sub
         End If
@@ -122,8 +122,8 @@ Partial Friend Class InvoiceEntryForm
         cBL = "B  " & AppState.ClientNote
         ' Mid positions refer to cBL, so its three-character prefix counts. Characters 1-2 are "B
         ' ", 4-5 are the first two of ClientNote, and 7-10 are its fourth to seventh.
-        cDataFiltro = Messaggi(1978) & Mid(cBL, 1, 2) & Messaggi(684) & Mid(cBL, 4, 2) & Messaggi(684) & Mid(cBL, 7, 4) & Messaggi(1978)
-        cFiltro = Messaggi(54522) & cDataFiltro & Messaggi(54702)
+        cDataFiltro = StringTable.GetString2(1978) & Mid(cBL, 1, 2) & StringTable.GetString2(684) & Mid(cBL, 4, 2) & StringTable.GetString2(684) & Mid(cBL, 7, 4) & StringTable.GetString2(1978)
+        cFiltro = StringTable.GetString2(54522) & cDataFiltro & StringTable.GetString2(54702)
         ApolloAPI.sx_SetFilter(cFiltro)
         NOrd = ApolloAPI.sx_Query(cFiltro)
         NRec = ApolloAPI.sx_QueryRecCount
@@ -140,7 +140,7 @@ Partial Friend Class InvoiceEntryForm
                 ' Positive when the stored date d1 is after the entered date d2, meaning this
                 ' invoice would be dated before the last one.
                 If DateDiff(DateInterval.Day, d2, d1) > 0 Then
-                    If MsgBox(Messaggi(60858), MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Messaggi(1720)) = MsgBoxResult.Cancel Then
+                    If MsgBox(StringTable.GetString2(60858), MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                         a = 99
                         ApolloAPI.sx_Close()
                         Exit Sub
@@ -159,9 +159,9 @@ Partial Friend Class InvoiceEntryForm
             ' A nonzero record means this number already exists, so nothing is appended.
             lRecord = ApolloAPI.sx_Seek(cFt)
             If lRecord <> 0 Then
-                MsgBox(Messaggi(94516) & cFt, MsgBoxStyle.Critical, Messaggi(1720))
+                MsgBox(StringTable.GetString2(94516) & cFt, MsgBoxStyle.Critical, StringTable.GetString2(1720))
                 ApolloAPI.sx_CloseAll()
-                a = Messaggi(61058)
+                a = StringTable.GetString2(61058)
                 Exit Sub
             Else
                 DocumentNumber = cFt
@@ -173,7 +173,7 @@ Partial Friend Class InvoiceEntryForm
 
                     cImporto = Val(AmountFormatter.NormalizeDecimalText(TotalQuantityBox.Text)).ToString
                     ApolloAPI.sx_Replace("simbolo_val", 1024, ByteConverter.ToDefaultBytes(cImporto))
-                    ApolloAPI.sx_Replace("con", 1024, ByteConverter.ToDefaultBytes(Messaggi(94856)))
+                    ApolloAPI.sx_Replace("con", 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(94856)))
                     ApolloAPI.sx_Replace("data_doc", 1024, ByteConverter.ToDefaultBytes(txtDataDoc.Text))
 
                     ' Each appended record holds the header values plus the lines from j to j + 15
@@ -204,7 +204,7 @@ Partial Friend Class InvoiceEntryForm
                     ' Stores the total line count of the whole invoice in every record, not the
                     ' count held in this record.
                     ApolloAPI.sx_PutInteger("pippo", iItem)
-                    ApolloAPI.sx_Replace("DES_TESSE", 1024, ByteConverter.ToDefaultBytes(Messaggi(480)))
+                    ApolloAPI.sx_Replace("DES_TESSE", 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(480)))
 
                     ApolloAPI.sx_PutDouble("CAMPO2", CDbl(Val(AmountFormatter.NormalizeDecimalText(txtContanti.Text))))
                     ApolloAPI.sx_PutDouble("cod_tra", CDbl(Val(AmountFormatter.NormalizeDecimalText(txtElettronico.Text))))
@@ -231,9 +231,9 @@ Partial Friend Class InvoiceEntryForm
                 ' so the seek key matches.
                 cCodice = Mid(Trim(.TextMatrix(i, 0)) & Space(13), 1, 13)
                 iImporto = 0
-                ' Blank codes and the two codes from Messaggi(31160) and Messaggi(30530) add
+                ' Blank codes and the two codes from StringTable.GetString2(31160) and StringTable.GetString2(30530) add
                 ' nothing to any customer total.
-                If Trim(cCodice) <> "" And Trim(cCodice) <> Trim(Messaggi(31160)) And Trim(cCodice) <> Trim(Messaggi(30530)) Then
+                If Trim(cCodice) <> "" And Trim(cCodice) <> Trim(StringTable.GetString2(31160)) And Trim(cCodice) <> Trim(StringTable.GetString2(30530)) Then
                     iImporto = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(i, 2)))
 
                     ' The seek works on the selected area, so the scan area is selected again
@@ -246,11 +246,11 @@ Partial Friend Class InvoiceEntryForm
                         If optFattura.Checked Then
                             ' The field name ends in the document type. With _documentType 3, the
                             ' prefix is followed by "3".
-                            CodiceMast = Messaggi(61256) & Trim(_documentType.ToString)
+                            CodiceMast = StringTable.GetString2(61256) & Trim(_documentType.ToString)
                             lTotaleFatturaAttuale = ApolloAPI.sx_GetDouble(CodiceMast)
                             ApolloAPI.sx_PutDouble(CodiceMast, CDbl(lTotaleFatturaAttuale + iImporto))
                         Else
-                            CodiceMast = Messaggi(61206) & Trim(_documentType.ToString)
+                            CodiceMast = StringTable.GetString2(61206) & Trim(_documentType.ToString)
                             lTotaleVeneAttuale = ApolloAPI.sx_GetDouble(CodiceMast)
                             ApolloAPI.sx_PutDouble(CodiceMast, CDbl(lTotaleVeneAttuale + iImporto))
                         End If
@@ -258,7 +258,7 @@ Partial Friend Class InvoiceEntryForm
 
                     Else
                         ' An unknown code only shows a message. The other rows are still added.
-                        MsgBox(Messaggi(61274) & cCodice, MsgBoxStyle.Information, Messaggi(53912))
+                        MsgBox(StringTable.GetString2(61274) & cCodice, MsgBoxStyle.Information, StringTable.GetString2(53912))
                     End If
 
 
@@ -280,18 +280,18 @@ Partial Friend Class InvoiceEntryForm
         ' Two-digit day and month and four-digit year, separated by "/".
         txtDataDoc.Text = Today.Day().ToString("00") & "/" & Today.Month().ToString("00") & "/" & Today.Year().ToString("0000")
 
-        txtNonImponibile.Text = Messaggi(1580)
-        txtIVA.Text = Messaggi(1580)
-        txtImponibile.Text = Messaggi(1580)
-        txtTotFattura.Text = Messaggi(1580)
-        txtContanti.Text = Messaggi(1580)
+        txtNonImponibile.Text = StringTable.GetString2(1580)
+        txtIVA.Text = StringTable.GetString2(1580)
+        txtImponibile.Text = StringTable.GetString2(1580)
+        txtTotFattura.Text = StringTable.GetString2(1580)
+        txtContanti.Text = StringTable.GetString2(1580)
         txtElettronico.Text = ""
-        txtTotSconto.Text = Messaggi(1580)
+        txtTotSconto.Text = StringTable.GetString2(1580)
 
 
     End Sub
     Private Sub ConfirmClearGrid(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAzzera.Click
-        If MsgBox(Messaggi(28640), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "") = MsgBoxResult.Yes Then
+        If MsgBox(StringTable.GetString2(28640), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "") = MsgBoxResult.Yes Then
             With flexFatture
                 ' Dropping every row before restoring 600 leaves the grid with 600 empty rows.
                 .RowCount = 0

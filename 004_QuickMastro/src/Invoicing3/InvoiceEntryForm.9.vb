@@ -158,15 +158,15 @@ Partial Friend Class InvoiceEntryForm
             Do
                 sx_Select(BatchRunner.InvoiceArea)
                 sx_AppendBlank()
-                sx_Replace(GetString2(29616), 1024, ByteConverter.ToDefaultBytes(invoiceNumber))
-                sx_Replace(GetString2(29632), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatPaddedValue(recordNumber, 2)))
-                sx_Replace(GetString2(61138), 1024, ByteConverter.ToDefaultBytes(GetString2(94856)))
-                sx_Replace(GetString2(122798), 1024, ByteConverter.ToDefaultBytes(txtnote.Text.TrimEnd))
-                sx_Replace(GetString2(29676), 1024, ByteConverter.ToDefaultBytes(txtDataDoc.Text))
+                sx_Replace(GetString2(29616), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(invoiceNumber))
+                sx_Replace(GetString2(29632), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(AmountFormatter.FormatPaddedValue(recordNumber, 2)))
+                sx_Replace(GetString2(61138), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(GetString2(94856)))
+                sx_Replace(GetString2(122798), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtnote.Text.TrimEnd))
+                sx_Replace(GetString2(29676), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtDataDoc.Text))
                 ' Val drops the formatting of the box, so the quantity is stored as a plain
                 ' number.
                 Dim quantityText As String = Val(AmountFormatter.NormalizeDecimalText(TotalQuantityBox.Text)).ToString
-                sx_Replace(GetString2(94822), 1024, ByteConverter.ToDefaultBytes(quantityText))
+                sx_Replace(GetString2(94822), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(quantityText))
                 Dim slot As Integer
                 For lineIndex As Integer = firstLine To firstLine + 15
                     If lineIndex <= lineCount Then
@@ -179,10 +179,10 @@ Partial Friend Class InvoiceEntryForm
                         & Mid(_invoiceRows(lineIndex).Field5 & Space(5), 1, 5) & Mid(_invoiceRows(lineIndex).Field6 & Space(5), 1, 5) & Mid(_invoiceRows(lineIndex).Field7 & Space(1), 1, 1) _
                         & Mid(_invoiceRows(lineIndex).Field8 & Space(16), 1, 16) & Mid(_invoiceRows(lineIndex).Field10 & Space(16), 1, 16) & Mid(_invoiceRows(lineIndex).Field9 & Space(7), 1, 7) _
                         & Mid(_invoiceRows(lineIndex).Field11 & Space(1), 1, 1) & Mid(_invoiceRows(lineIndex).Field12 & Space(7), 1, 7)
-                        sx_Replace(GetString2(29806) & slot.ToString(GetString2(498)), 1024, ByteConverter.ToDefaultBytes(lineRecord))
+                        sx_Replace(GetString2(29806) & slot.ToString(GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(lineRecord))
                         sx_PutDouble(GetString2(29994) & slot.ToString, _rowAmounts(lineIndex))
 
-                        sx_Replace(GetString2(29026) & slot.ToString(GetString2(498)), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatCode(LineVatCodes(lineIndex))))
+                        sx_Replace(GetString2(29026) & slot.ToString(GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(AmountFormatter.FormatCode(LineVatCodes(lineIndex))))
                     End If
                 Next
                 sx_PutDouble(GetString2(94910), Val(AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))
@@ -191,7 +191,7 @@ Partial Friend Class InvoiceEntryForm
                 sx_PutDouble(GetString2(30032), Val(AmountFormatter.NormalizeDecimalText(txtImponibile.Text)))
                 sx_PutDouble(GetString2(30056), Val(AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)))
                 sx_PutInteger(GetString2(29818), lineCount)
-                sx_Replace(GetString2(59848), 1024, ByteConverter.ToDefaultBytes(_lastInvoiceNumber))
+                sx_Replace(GetString2(59848), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(_lastInvoiceNumber))
 
                 'poniamo i contanti e il pos
                 sx_PutDouble(GetString2(233176), Val(AmountFormatter.NormalizeDecimalText(txtContanti.Text)))

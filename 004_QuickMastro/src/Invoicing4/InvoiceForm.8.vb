@@ -188,9 +188,9 @@ Partial Friend Class InvoiceForm
             ' An exact key match is updated in place. The combo is reloaded, and the typed text is
             ' put back because the reload would replace it.
             If sx_Seek(StringTable.GetString2(79058) & UCase(Mid(cmbPagamento.Text & Space(50), 1, 50))) <> 0 Then
-                sx_Replace(StringTable.GetString2(31266), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(79058)))
-                sx_Replace(StringTable.GetString2(79066), 1024, ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
-                sx_Replace(StringTable.GetString2(93328), 1024, ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
+                sx_Replace(StringTable.GetString2(31266), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(79058)))
+                sx_Replace(StringTable.GetString2(79066), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
+                sx_Replace(StringTable.GetString2(93328), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
                 Call sx_Close()
 
                 Dim vall As String = cmbPagamento.Text
@@ -209,9 +209,9 @@ Partial Friend Class InvoiceForm
                 Call sx_Skip(1)
             Loop
             Call sx_AppendBlank()
-            sx_Replace(StringTable.GetString2(31266), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(79058)))
-            sx_Replace(StringTable.GetString2(79066), 1024, ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
-            sx_Replace(StringTable.GetString2(93328), 1024, ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
+            sx_Replace(StringTable.GetString2(31266), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(79058)))
+            sx_Replace(StringTable.GetString2(79066), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
+            sx_Replace(StringTable.GetString2(93328), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
             Call sx_Close()
 
             desc = UCase(cmbPagamento.Text)
@@ -246,8 +246,8 @@ Partial Friend Class InvoiceForm
         Loop
 
         Call sx_AppendBlank()
-        sx_Replace(StringTable.GetString2(31266), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(93348)))
-        sx_Replace(StringTable.GetString2(79066), 1024, ByteConverter.ToDefaultBytes(Trim(cmbVettore.Text)))
+        sx_Replace(StringTable.GetString2(31266), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(93348)))
+        sx_Replace(StringTable.GetString2(79066), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(cmbVettore.Text)))
         Call sx_Close()
 
         desc = cmbVettore.Text

@@ -329,7 +329,7 @@ Partial Friend Class InvoiceForm
             ' depend on where the generation steps left the cursor.
             Call BatchRunner.RunSecondaryScanWithRetry("", True)
             If sx_Seek(chiave) Then
-                Call sx_Replace("NRDOC", 1024, ByteConverter.ToDefaultBytes(lastdate))
+                Call sx_Replace("NRDOC", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(lastdate))
                 sx_Commit()
             End If
 

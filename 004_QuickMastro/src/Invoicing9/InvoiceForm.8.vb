@@ -27,11 +27,11 @@ Partial Friend Class InvoiceForm
 
 				' On an exact match the existing record is rewritten with the current code instead
 				' of adding a new one.
-				ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(31266), 1024, ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(79058)))
+				ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(31266), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(79058)))
 
-				ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(79066), 1024, ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
+				ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(79066), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
 
-				ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(93328), 1024, ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
+				ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(93328), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
 
 				ApolloAPI.sx_Close()
 
@@ -54,11 +54,11 @@ Partial Friend Class InvoiceForm
 
 					ApolloAPI.sx_AppendBlank()
 
-					ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(31266), 1024, ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(79058)))
+					ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(31266), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(79058)))
 
-					ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(79066), 1024, ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
+					ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(79066), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
 
-					ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(93328), 1024, ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
+					ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(93328), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
 
 					ApolloAPI.sx_Close()
 
@@ -115,9 +115,9 @@ Partial Friend Class InvoiceForm
 
 				ApolloAPI.sx_AppendBlank()
 
-				ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(31266), 1024, ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(93348)))
+				ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(31266), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(93348)))
 
-				ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(79066), 1024, ByteConverter.ToDefaultBytes(Trim(cmbVettore.Text)))
+				ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(79066), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(cmbVettore.Text)))
 
 				ApolloAPI.sx_Close()
 
