@@ -81,7 +81,8 @@ Namespace SessionState
         Public AccountFilter8, AccountMarker, AccountTypeFilter1, AccountTypeFilter2, AccountTypeFilter3, AccountTypeFilter4, AccountTypeFilter5, AccountTypeFilter6 As Object
         Public AccountTypeFilter7, AccountTypeFilter8, ActionMode, ActivePeriodEnd, AgentCode, AgentName, AgentPrefix, AllowedType1 As Object
         Public AllowedType2, AllowedType3, AllowedType4, AllowedType5, AllowedType6, AllowedType7, AllowedType8, AlternatePeriodText As Object
-        Public AmbientColor, AmountFormat, ANNO_PassaggioContabilita, ArchiveVersion, ASTERISCHI, AttachmentsPath, BackupFile, BalanceExportPath As Object
+        Public AmbientColor, AmountFormat, ArchiveVersion, ASTERISCHI, AttachmentsPath, BackupFile, BalanceExportPath As Object
+        Public ANNO_PassaggioContabilita As String = ""
         Public BankPrefix, BGloBecS1DI, blnSmartClient, BranchCode, BranchName, Campo1, CHIAVE2RITORNATA, ClosingDateText As Object
         Public Codice1_2, Codice_Controllo_IVA, CodiceViaggi, CollectionStatus, ColumnHeader1, ColumnHeader2, ColumnHeader3, ColumnHeader4 As Object
         Public ColumnHeader5, ColumnHeader6, ColumnHeader7, ColumnHeader8, CompanyAddress1, CompanyFiscalCode, CompanyLevel, CompanyPhone As Object
