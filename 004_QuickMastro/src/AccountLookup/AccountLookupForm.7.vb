@@ -1,7 +1,7 @@
 Namespace AccountLookup
 Partial Friend Class AccountLookupForm
 	Inherits System.Windows.Forms.Form
-    Public Function SearchAccounts(ByVal searchText As String, ByVal searchCode As String) As Boolean
+    Public Function SearchByTaxIds(ByVal searchText As String, ByVal searchCode As String) As Boolean
         Dim keyLength, foundRow As Integer
         Dim riga, w, t As Integer
         Dim rowText As String = ""
@@ -32,7 +32,7 @@ Partial Friend Class AccountLookupForm
         Dim tm1 As String = "", tm2 As String = "", tm3 As String = ""
         Dim codint As String = ""
 
-        SearchAccounts = False
+        SearchByTaxIds = False
         flexConti.RowCount = 0
         SessionState.AppState.CurrentDescription = Resources2.StringTable.GetString2(30560)
         If ActionCode = Resources2.StringTable.GetString2(330) Or ActionCode = Resources2.StringTable.GetString2(58) Or ActionCode = Resources2.StringTable.GetString2(602974) Or ActionCode = Resources2.StringTable.GetString2(505516) Then SessionState.AppState.AllPrefixes = True
@@ -59,15 +59,15 @@ Partial Friend Class AccountLookupForm
         t = Apollo.ApolloAPI.sx_Query(q)
         w = Apollo.ApolloAPI.sx_QueryRecCount()
         If w = 0 Then
-            SearchAccounts = False
+            SearchByTaxIds = False
         Else
             Dim i3 As New List(Of String)
 
             tm1 = Space(3)
             riga = 1
-            Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.QueryArea)
+            Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ThirdCursor2)
             Do While Not Apollo.ApolloAPI.sx_Eof()
-                Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.QueryArea)
+                Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ThirdCursor2)
                 tm1 = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(190678))
                 If tm1.Trim() <> "" Then
                     If chiave = "" Then
@@ -75,7 +75,7 @@ Partial Friend Class AccountLookupForm
                     End If
                     dsc = Space(10)
 
-                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.AccountSelector)
+                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
                     If Apollo.ApolloAPI.sx_Seek(tm1) Then
                         cap = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606))
                         und = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127542))
@@ -135,7 +135,7 @@ Partial Friend Class AccountLookupForm
                                 Else
                                     Dim keyIndex As Integer
                                     If und = Resources2.StringTable.GetString2(58) Or und = Resources2.StringTable.GetString2(330) Then
-                                        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.QueryArea)
+                                        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ThirdCursor2)
                                         dsc = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31566))
                                         TextAl = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(131222)).Trim
                                         TextIn = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(131230)).Trim
@@ -175,13 +175,13 @@ Partial Friend Class AccountLookupForm
                                     End If
                                     rub = ""
                                     With CachedRows
-                                        keyIndex = .FindIndex(Function(xh As Ledger.Numbering.DocumentNumbering.NumberingKey) xh.KeyPrefix.Trim = Mid(tm1, 1, 1))
+                                        keyIndex = .FindIndex(Function(xh As Ledger.Numbering.DocumentNumbering.NumberingKey) xh.Prefix.Trim = Mid(tm1, 1, 1))
                                         If keyIndex >= 0 Then
                                             rub = CachedRows(keyIndex).Label.Trim
                                         End If
                                     End With
 
-                                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.AccountSelector)
+                                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
 
                                     Dim jui3 As Double = Val(imo) + Val(dm1) - (Val(ac1) + Val(ac2))
                                     Dim qty3 As String = Format(jui3, Resources2.StringTable.GetString2(127652))
@@ -199,17 +199,17 @@ Partial Friend Class AccountLookupForm
                         End If
                     End If
                 End If
-                Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.QueryArea)
+                Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ThirdCursor2)
                 Apollo.ApolloAPI.sx_Skip(1)
             Loop
             flexConti.AddItems(i3, -1)
-            SearchAccounts = True
+            SearchByTaxIds = True
         End If
 
-        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.QueryArea)
+        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ThirdCursor2)
         Apollo.ApolloAPI.sx_Close()
 
-        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.AccountSelector)
+        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
         Apollo.ApolloAPI.sx_Close()
 
 

@@ -254,7 +254,7 @@ Partial Friend Class InvoiceSearchForm
         Me.Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 60
         Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width
         If Me.Width > 1600 Then Me.Width = 1700
-        Dim objRectangle As Rectangle = AppUtilities.CenterForm(Me, 0, 0, True)
+        Dim objRectangle As Rectangle = AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     Private Sub OnActivatedCheckRows(sender As Object, e As EventArgs) Handles MyBase.Activated
@@ -275,7 +275,7 @@ Partial Friend Class InvoiceSearchForm
             .ColumnHeadersDefaultCellStyle.Font = New Font("Courier New", 10)
             .RowHeadersDefaultCellStyle.Font = New Font("Courier New", 10)
 
-            .SetGridStyle = GridStyle.grdWinXP
+            .SetGridStyle = UC_FLEXGRID.UC_DataGridView.GridStyle.SingleStd
             .AllowUserToOrderColumns = True
             .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
             .AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.None

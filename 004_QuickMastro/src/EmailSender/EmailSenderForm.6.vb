@@ -160,19 +160,19 @@ Partial Friend Class EmailSenderForm
     ''' </summary>
     Public Sub ApplyModifiers()
         If RB_Mod1.Checked = True Then
-            AmountTools.AppHelpers.LoadMailModel(1, Nothing, textSubject, textBody)
+            QuickMastro.Mod_VARIE_ETS.rll_ReadModelloEmail_ETS(1, Nothing, textSubject, textBody)
         End If
         If RB_Mod2.Checked = True Then
-            AmountTools.AppHelpers.LoadMailModel(2, Nothing, textSubject, textBody)
+            QuickMastro.Mod_VARIE_ETS.rll_ReadModelloEmail_ETS(2, Nothing, textSubject, textBody)
         End If
         If RB_Mod3.Checked = True Then
-            AmountTools.AppHelpers.LoadMailModel(3, Nothing, textSubject, textBody)
+            QuickMastro.Mod_VARIE_ETS.rll_ReadModelloEmail_ETS(3, Nothing, textSubject, textBody)
         End If
         If RB_Mod4.Checked = True Then
-            AmountTools.AppHelpers.LoadMailModel(4, Nothing, textSubject, textBody)
+            QuickMastro.Mod_VARIE_ETS.rll_ReadModelloEmail_ETS(4, Nothing, textSubject, textBody)
         End If
         If RB_Mod5.Checked = True Then
-            AmountTools.AppHelpers.LoadMailModel(5, Nothing, textSubject, textBody)
+            QuickMastro.Mod_VARIE_ETS.rll_ReadModelloEmail_ETS(5, Nothing, textSubject, textBody)
         End If
 
         ' Deadline placeholders are filled from the first entry only, and only when RB_ModNonSel
@@ -196,7 +196,7 @@ Partial Friend Class EmailSenderForm
         Dim SecondoNome As String = ""
 
         ' The customer area must be selected before the seek, so that c is looked up in that area.
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.CustomerArea)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
         If Apollo.ApolloAPI.sx_Seek(c) <> 0 Then 'ANAG
             RaSoCliFor = Trim(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(104746)))
             Category = Trim(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(132184)))

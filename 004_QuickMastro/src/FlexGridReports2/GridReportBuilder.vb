@@ -221,7 +221,7 @@ Namespace FlexGridReports2
 
             nLivMovAtt = 0
             nPasso = 1
-            Global.Data.BatchRunner.VoooLWU2XdS("", True)
+            Global.Data.BatchRunner.RunTertiaryCapture("", True)
             Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
 
             ' The query limits accounts to the range from sContoDa to sContoA. The row check
@@ -509,7 +509,7 @@ Namespace FlexGridReports2
                                                 sContoContro = Mid(sMovimento, 1, 7)
                                                 sSegnoContro = Mid(sMovimento, 17, 1)
                                                 sImportoContro = Mid(sMovimento, 8, 9)
-                                                nImporto = Math.Round(Val(Global.Formatting.AmountFormatter.ycloRSkXaKu(sImportoContro)), 2)
+                                                nImporto = Math.Round(Val(Global.Formatting.AmountFormatter.DecodeAmountText(sImportoContro)), 2)
                                                 ' Only lines with the opposite sign and a non-blank
                                                 ' account count as counter-entries.
                                                 If sSegno <> sSegnoContro And Trim(sContoContro) <> "" Then

@@ -9,6 +9,7 @@ Namespace RecipientSelection
 
 Friend Class RecipientDialog
     Inherits System.Windows.Forms.Form
+    Private Const SINGLEQUOTE As String = "'", SM_SEARCH As String = "SM_SEARCH", NOTAXDESCRIPTION As String = "NOTAXDESCRIPTION", PARAM_PERCIPIENTI As String = "PARAM_PERCIPIENTI"
     ''' <summary>
     ''' Set to 27 on cancel or Escape and to 0 on confirm, so the caller can read it after the
     ''' dialog closes.
@@ -197,13 +198,13 @@ Friend Class RecipientDialog
     End Sub
     Private Sub RecipientDialog_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         If _isThemed Then
-            AppUtilities.AddGradient(CType(Me, Form), AppState.PnLeft, AppState.ItemCount, False)
+            AppUtilities.PositionForm(CType(Me, Form), AppState.PnLeft, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
-            If AppUtilities.LighterColor(AppState.HeaderColor, 175) Then
-                AppUtilities.ControlsTransparentBackcolor(CType(Me, Control), Color.White, AppState.HeaderColor)
+            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+                AppUtilities.AutoForeColorControls(CType(Me, Control), Color.White, AppState.HeaderColor)
             End If
         Else
-            AppUtilities.AddGradient(CType(Me, Form), 0, 0, True)
+            AppUtilities.PositionForm(CType(Me, Form), 0, 0, True)
         End If
     End Sub
 
