@@ -91,7 +91,7 @@ Partial Module AppUtilities
 
             If Not sx_Eof() Then
 
-                Call RecordStore.RecordLoader.LoadMovement(Data, CodiceControllo, Descrizione, AppoDare, Segno, Riga, IndicatoreImporto, DtInizio, DtFine, TipoGE, Cont, Nominativo1, Nominativo, SedeDec)
+                Call RecordStore.RecordLoader.MX_Estrai_Dati_Riga_Zero(Data, CodiceControllo, Descrizione, AppoDare, Segno, Riga, IndicatoreImporto, DtInizio, DtFine, TipoGE, Cont, Nominativo1, Nominativo, SedeDec)
 
                 sx_Select(BatchRunner.AlphaCursor)
                 Autorizzazione = sx_GetString(StringTable.GetString2(318028))
