@@ -37,7 +37,7 @@ Friend Class CeilingForm
         If Me.Width > 1600 Then
             Me.Width = 1600
         End If
-        formRect = AppUtilities.ResizeForm(Me, 0, 0, True)
+        formRect = AppUtilities.PositionForm(Me, 0, 0, True)
 
         SSTabPlafond.Top = Frame1.Top + Frame1.Height + 5
 

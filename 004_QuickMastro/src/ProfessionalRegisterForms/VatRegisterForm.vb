@@ -104,7 +104,7 @@ Partial Friend Class VatRegisterForm
 
 		End If
 		Dim tmpRect As Rectangle
-		tmpRect = AppUtilities.RECT_App_Grid((Me), 0, 0, True)
+		tmpRect = AppUtilities.PositionForm((Me), 0, 0, True)
 
 
 	End Sub
@@ -667,9 +667,9 @@ Partial Friend Class VatRegisterForm
 				collectionsBalance = 0
 				With collectionsReport.FlexConti
 					If totalRow > 0 Then
-						collectionsTotal = AppHelpers.ParseAmount(.get_TextMatrix(totalRow, 8))
-						collectionsPaid = AppHelpers.ParseAmount(.get_TextMatrix(totalRow, 12))
-						collectionsOther = AppHelpers.ParseAmount(.get_TextMatrix(totalRow, 13))
+						collectionsTotal = Formatting.AmountFormatter.ParseAmount(.get_TextMatrix(totalRow, 8))
+						collectionsPaid = Formatting.AmountFormatter.ParseAmount(.get_TextMatrix(totalRow, 12))
+						collectionsOther = Formatting.AmountFormatter.ParseAmount(.get_TextMatrix(totalRow, 13))
 						' The balance is the total minus paid and other, rounded to two places;
 						' for example, 1000.00 - (600.00 + 150.00) = 250.00.
 						collectionsBalance = Math.Round(collectionsTotal - (collectionsPaid + collectionsOther), 2)
@@ -698,8 +698,8 @@ Partial Friend Class VatRegisterForm
 				contiAmount = 0
 				With contiReport.FlexConti
 					If totalRow > 0 Then
-						contiDeducted = AppHelpers.ParseAmount(.get_TextMatrix(totalRow, 14))
-						contiAmount = AppHelpers.ParseAmount(.get_TextMatrix(totalRow, 10))
+						contiDeducted = Formatting.AmountFormatter.ParseAmount(.get_TextMatrix(totalRow, 14))
+						contiAmount = Formatting.AmountFormatter.ParseAmount(.get_TextMatrix(totalRow, 10))
 					End If
 				End With
 
@@ -729,9 +729,9 @@ Partial Friend Class VatRegisterForm
 				paymentsBalance = 0
 				With paymentsReport.FlexConti
 					If totalRow > 0 Then
-						paymentsTotal = AppHelpers.ParseAmount(.get_TextMatrix(totalRow, 8))
-						paymentsPaid = AppHelpers.ParseAmount(.get_TextMatrix(totalRow, 12))
-						paymentsOther = AppHelpers.ParseAmount(.get_TextMatrix(totalRow, 13))
+						paymentsTotal = Formatting.AmountFormatter.ParseAmount(.get_TextMatrix(totalRow, 8))
+						paymentsPaid = Formatting.AmountFormatter.ParseAmount(.get_TextMatrix(totalRow, 12))
+						paymentsOther = Formatting.AmountFormatter.ParseAmount(.get_TextMatrix(totalRow, 13))
 						paymentsBalance = Math.Round(paymentsTotal - (paymentsPaid + paymentsOther), 2)
 					End If
 				End With

@@ -269,19 +269,19 @@ Partial Friend Class VatAdjustmentForm
 
         ' Compensazioni, Interessi and IntRavv accept only zero or negative values. A positive
         ' entry is reported and reset to 0, and the re-reads below then pick up the reset value.
-        Dim Compensazioni As Decimal = CDec(Round(Val(AmountFormatter.UnformatNumber(txtCompensazioni.Text)), 2))
+        Dim Compensazioni As Decimal = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtCompensazioni.Text)), 2))
         If Compensazioni > 0 Then
             QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(943060), MsgBoxStyle.Information, StringTable.GetString2(1720))
             txtCompensazioni.Text = AmountFormatter.FormatDecimal(0, 2)
         End If
 
-        Interessi = CDec(Round(Val(AmountFormatter.UnformatNumber(txtInteressi.Text)), 2))
+        Interessi = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtInteressi.Text)), 2))
         If Interessi > 0 Then
             QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(943176), MsgBoxStyle.Information, StringTable.GetString2(1720))
             txtInteressi.Text = AmountFormatter.FormatDecimal(0, 2)
         End If
 
-        IntRavv = CDec(Round(Val(AmountFormatter.UnformatNumber(txtIntRavv.Text)), 2))
+        IntRavv = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtIntRavv.Text)), 2))
         If IntRavv > 0 Then
             QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(943278), MsgBoxStyle.Information, StringTable.GetString2(1720))
             txtIntRavv.Text = AmountFormatter.FormatDecimal(0, 2)
@@ -289,25 +289,25 @@ Partial Friend Class VatAdjustmentForm
 
         RiportoGen = CreditBalance
 
-        RiportoDodici = CDec(Round(Val(AmountFormatter.UnformatNumber(txtAccontoIVA.Text)), 2))
+        RiportoDodici = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtAccontoIVA.Text)), 2))
 
         VerSecondaRata1 = TrimmedInterest
 
-        IvaVersata = CDec(Round(Val(AmountFormatter.UnformatNumber(txtIVAVersata.Text)), 2))
+        IvaVersata = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtIVAVersata.Text)), 2))
 
-        CredDebMat = CDec(Round(Val(AmountFormatter.UnformatNumber(txtCredDebMat.Text)), 2))
+        CredDebMat = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtCredDebMat.Text)), 2))
 
-        Rettifica = CDec(Round(Val(AmountFormatter.UnformatNumber(txtRettifica.Text)), 2))
+        Rettifica = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtRettifica.Text)), 2))
 
-        Interessi = CDec(Round(Val(AmountFormatter.UnformatNumber(txtInteressi.Text)), 2))
+        Interessi = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtInteressi.Text)), 2))
 
-        Compensazioni = CDec(Round(Val(AmountFormatter.UnformatNumber(txtCompensazioni.Text)), 2))
+        Compensazioni = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtCompensazioni.Text)), 2))
 
-        IntRavv = CDec(Round(Val(AmountFormatter.UnformatNumber(txtIntRavv.Text)), 2))
+        IntRavv = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtIntRavv.Text)), 2))
 
-        Dim VersaAuto As Decimal = CDec(Round(Val(AmountFormatter.UnformatNumber(txtVersamentiAUTOUE.Text)), 2))
+        Dim VersaAuto As Decimal = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtVersamentiAUTOUE.Text)), 2))
 
-        Dim CreditiImposta As Decimal = CDec(Round(Val(AmountFormatter.UnformatNumber(txtCreditiImposta.Text)), 2))
+        Dim CreditiImposta As Decimal = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtCreditiImposta.Text)), 2))
 
         ' This starts from CreditBalance, which uses the same terms as DebCred, so the screen and
         ' the save agree with the load.
@@ -405,8 +405,8 @@ Partial Friend Class VatAdjustmentForm
         End If
 
         ApolloAPI.sx_Go(CInt(Val(PeriodCode)))
-        CredDebi = CDec(Round(Val(AmountFormatter.UnformatNumber(txtAccontoIVA.Text)), 2))
-        InteressiCredito = CDec(Round(Val(AmountFormatter.UnformatNumber(txtIVACredDeb.Text)), 2))
+        CredDebi = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtAccontoIVA.Text)), 2))
+        InteressiCredito = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtIVACredDeb.Text)), 2))
         ' txtIVACredDeb shows only the magnitude, so the sign comes back from VersatoDebito. A
         ' debit (VersatoDebito True) is stored negative: a shown 250.00 is written as -250.00 to
         ' both fields below.
@@ -420,21 +420,21 @@ Partial Friend Class VatAdjustmentForm
         ApolloAPI.sx_Replace(StringTable.GetString2(674520), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtDataPagamento.Text))
         ApolloAPI.sx_Replace(StringTable.GetString2(942726), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtBanca.Text))
         ApolloAPI.sx_Replace(StringTable.GetString2(942742), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtDipendenza.Text))
-        Compensazioni = CDec(Round(Val(AmountFormatter.UnformatNumber(txtCompensazioni.Text)), 2))
+        Compensazioni = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtCompensazioni.Text)), 2))
         ApolloAPI.sx_PutDouble(StringTable.GetString2(753410), CDbl(Compensazioni))
-        Dim CrediImposta As Decimal = CDec(Round(Val(AmountFormatter.UnformatNumber(txtCreditiImposta.Text)), 2))
-        Dim VersaAuto As Decimal = CDec(Round(Val(AmountFormatter.UnformatNumber(txtVersamentiAUTOUE.Text)), 2))
+        Dim CrediImposta As Decimal = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtCreditiImposta.Text)), 2))
+        Dim VersaAuto As Decimal = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtVersamentiAUTOUE.Text)), 2))
         ApolloAPI.sx_PutDouble(StringTable.GetString2(753430), CDbl(CrediImposta))
         ApolloAPI.sx_PutDouble(StringTable.GetString2(753450), CDbl(VersaAuto))
 
         ApolloAPI.sx_Select(BatchRunner.LastIndexFourth)
         If Val(PeriodCode) = 12 Then
-            IvaVersata = CDec(Round(Val(AmountFormatter.UnformatNumber(txtIVAVersata.Text)), 2))
+            IvaVersata = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtIVAVersata.Text)), 2))
             ApolloAPI.sx_Go(CInt(Val(PeriodCode)))
             ApolloAPI.sx_PutDouble(StringTable.GetString2(674496), CDbl(IvaVersata))
         Else
             ApolloAPI.sx_Go(CInt(Val(PeriodCode)))
-            IvaVersata = CDec(Round(Val(AmountFormatter.UnformatNumber(txtIVAVersata.Text)), 2))
+            IvaVersata = CDec(Round(Val(AmountFormatter.NormalizeDecimalText(txtIVAVersata.Text)), 2))
             ApolloAPI.sx_PutDouble(StringTable.GetString2(674496), CDbl(IvaVersata))
         End If
 

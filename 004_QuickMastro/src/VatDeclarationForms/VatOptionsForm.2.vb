@@ -23,7 +23,7 @@ Partial Friend Class VatOptionsForm
     Private Sub OnFineAnnoValidating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txtFineAnno.Validating
         Dim Cancel As Boolean = e.Cancel
         If Not IsDate(txtFineAnno.Text) Then
-            MsgBox("Data invalida, la data va indicata nel formato gg-mm-aaaa", MsgBoxStyle.Information, msgTitle)
+            MsgBox("Data invalida, la data va indicata nel formato gg-mm-aaaa", MsgBoxStyle.Information, StringTable.GetString2(1720))
             txtFineAnno.Text = SessionState.AppState.CurrencySymbol
             Cancel = True
         End If
@@ -44,7 +44,7 @@ Partial Friend Class VatOptionsForm
         ' The year is read from characters 7 to 10, which assumes the gg-mm-aaaa layout; the start
         ' date must fall in the fiscal year typed in txtAnno.
         If Not IsDate(txtInizioAnno.Text) Or Mid(txtInizioAnno.Text, 7, 4) <> txtAnno.Text Then
-            MsgBox("Data invalida, la data va indicata nel formato gg-mm-aaaa dell'anno: ", MsgBoxStyle.Information, msgTitle)
+            MsgBox("Data invalida, la data va indicata nel formato gg-mm-aaaa dell'anno: ", MsgBoxStyle.Information, StringTable.GetString2(1720))
             txtInizioAnno.Text = SessionState.AppState.CurrencyCode
             Cancel = True
         Else
@@ -129,7 +129,7 @@ Partial Friend Class VatOptionsForm
                        InStr(1, sParola, Resources2.StringTable.GetString2(1458), CompareMethod.Text) <> 0 Or InStr(1, sParola, Resources2.StringTable.GetString2(158752), CompareMethod.Text) <> 0 Or InStr(1, sParola, Resources2.StringTable.GetString2(158740), CompareMethod.Text) <> 0 Or InStr(1, sParola, Resources2.StringTable.GetString2(422098), CompareMethod.Text) <> 0 Or InStr(1, sParola, Resources2.StringTable.GetString2(1978), CompareMethod.Text) <> 0 Or
                        InStr(1, sParola, Resources2.StringTable.GetString2(31402), CompareMethod.Text) <> 0 Or InStr(1, sParola, Resources2.StringTable.GetString2(422104), CompareMethod.Text) <> 0 Or InStr(1, sParola, Resources2.StringTable.GetString2(226698), CompareMethod.Text) <> 0 Or InStr(1, sParola, Resources2.StringTable.GetString2(684), CompareMethod.Text) <> 0 Or InStr(1, sParola, Resources2.StringTable.GetString2(422110), CompareMethod.Text) <> 0 Or InStr(1, sParola, Resources2.StringTable.GetString2(313896), CompareMethod.Text) <> 0 Or InStr(1, sParola, Resources2.StringTable.GetString2(1744), CompareMethod.Text) <> 0 Or
                        InStr(1, sParola, Resources2.StringTable.GetString2(1938), CompareMethod.Text) <> 0 Or InStr(1, sParola, Resources2.StringTable.GetString2(88796), CompareMethod.Text) <> 0 Or InStr(1, sParola, Resources2.StringTable.GetString2(1202), CompareMethod.Text) <> 0 Or InStr(1, sParola, Resources2.StringTable.GetString2(666), CompareMethod.Text) <> 0 Or InStr(1, sParola, Resources2.StringTable.GetString2(37208), CompareMethod.Text) <> 0 Then
-            MsgBox("Simbolo non ammesso", MsgBoxStyle.Information, msgTitle)
+            MsgBox("Simbolo non ammesso", MsgBoxStyle.Information, StringTable.GetString2(1720))
             lOkSave = False
         Else
             'verifica intervallo date
@@ -137,7 +137,7 @@ Partial Friend Class VatOptionsForm
             If IsDate(txtInizioAnno.Text) Then
                 sDateIni = Trim(txtInizioAnno.Text)
             Else
-                MsgBox("Data invalida, la data va indicata nel formato gg-mm-aaaa", MsgBoxStyle.Information, msgTitle)
+                MsgBox("Data invalida, la data va indicata nel formato gg-mm-aaaa", MsgBoxStyle.Information, StringTable.GetString2(1720))
                 lOkSave = False
                 ' Leaving here skips the assignment at the bottom, so the function returns the
                 ' Boolean default, False.
@@ -147,7 +147,7 @@ Partial Friend Class VatOptionsForm
             If IsDate(txtFineAnno.Text) Then
                 sDateFin = Trim(txtFineAnno.Text)
             Else
-                MsgBox("Data invalida, la data va indicata nel formato gg-mm-aaaa", MsgBoxStyle.Information, msgTitle)
+                MsgBox("Data invalida, la data va indicata nel formato gg-mm-aaaa", MsgBoxStyle.Information, StringTable.GetString2(1720))
                 lOkSave = False
                 Exit Function
             End If
@@ -158,8 +158,8 @@ Partial Friend Class VatOptionsForm
             ' The end year must be the fiscal year or the next one, and the span may not exceed
             ' 730 days. With year 2024, an end of 30-06-2025 passes and one of 01-01-2026 fails.
             If Val(Mid(sDateFin, 7, 4)) > Val(txtAnno.Text) + 1 Or Val(Mid(sDateFin, 7, 4)) < Val(txtAnno.Text) Or iNumGiorni > 730 Then
-                MsgBox(msgTitle & vbCrLf & vbCrLf & "Date non coerenze con l'anno selezionato" & vbCrLf & "DA: " & sDateIni & " A: " & sDateFin & " Giorni: " &
-                       iNumGiorni, MsgBoxStyle.Information, msgTitle)
+                MsgBox(StringTable.GetString2(1720) & vbCrLf & vbCrLf & "Date non coerenze con l'anno selezionato" & vbCrLf & "DA: " & sDateIni & " A: " & sDateFin & " Giorni: " &
+                       iNumGiorni, MsgBoxStyle.Information, StringTable.GetString2(1720))
                 lOkSave = False
             End If
         End If
@@ -234,7 +234,7 @@ Partial Friend Class VatOptionsForm
             If RunVatExport() = 0 Then
                 ' With AccessCode "0" the whole application ends rather than just this window.
                 If AccessCode = "0" Then
-                    MsgBox("Assegnare prima il Valore al Prezzario Listino" & vbCrLf & "Altrimenti non è possibile pubblicare il Listino su Sito aziendale", MsgBoxStyle.Information, msgTitle)
+                    MsgBox("Assegnare prima il Valore al Prezzario Listino" & vbCrLf & "Altrimenti non è possibile pubblicare il Listino su Sito aziendale", MsgBoxStyle.Information, StringTable.GetString2(1720))
                     AmountTools.AppHelpers.ExitApplication(False, "")
                     End
                 End If

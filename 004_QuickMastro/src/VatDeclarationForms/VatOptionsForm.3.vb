@@ -475,7 +475,7 @@ Primanota6:
             ' Record 1 is cleared with 40 spaces. It receives the restored session value at 543.
             ApolloAPI.sx_Replace(StringTable.GetString2(264736), 1024, ByteConverter.ToDefaultBytes(Space(40)))
             ApolloAPI.sx_Replace(StringTable.GetString2(264750), 1024, ByteConverter.ToDefaultBytes(""))
-            If Activation.LicenseChecks.LicenseType = StringTable.GetString2(690) Then
+            If Activation.LicenseChecks.DocumentType = StringTable.GetString2(690) Then
                 ApolloAPI.sx_Replace(StringTable.GetString2(426180), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(396)))
             Else
                 ApolloAPI.sx_Replace(StringTable.GetString2(426180), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(480)))
@@ -502,8 +502,8 @@ Primanota6:
             End If
             ' Amounts are normalized, then rounded to two decimals, e.g. 1234.567 becomes 1234.57.
             ' Text that Val cannot read gives 0.
-            ApolloAPI.sx_PutDouble(StringTable.GetString2(270480), Math.Round(Val(Formatting.AmountFormatter.NormalizeAmount(Me.txtCreditoIVAPrec.Text)), 2))
-            ApolloAPI.sx_PutDouble(StringTable.GetString2(270498), Math.Round(Val(Formatting.AmountFormatter.NormalizeAmount(Me.txtCreditoDiCosto.Text)), 2))
+            ApolloAPI.sx_PutDouble(StringTable.GetString2(270480), Math.Round(Val(Formatting.AmountFormatter.DecodeAmountText(Me.txtCreditoIVAPrec.Text)), 2))
+            ApolloAPI.sx_PutDouble(StringTable.GetString2(270498), Math.Round(Val(Formatting.AmountFormatter.DecodeAmountText(Me.txtCreditoDiCosto.Text)), 2))
             ApolloAPI.sx_Commit()
             ApolloAPI.sx_Close()
 

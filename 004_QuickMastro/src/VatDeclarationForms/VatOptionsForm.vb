@@ -138,7 +138,7 @@ Partial Friend Class VatOptionsForm
 
         ' chkLargeProgNum is enabled only for this edition code. Otherwise it keeps its designer
         ' state.
-        If Activation.LicenseChecks.EditionCode = Resources2.StringTable.GetString2(246952) Then
+        If Activation.LicenseChecks.DocumentType = Resources2.StringTable.GetString2(246952) Then
             Me.chkLargeProgNum.Enabled = True
         End If
     End Sub
