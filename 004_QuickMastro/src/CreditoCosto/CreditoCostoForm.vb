@@ -30,8 +30,8 @@ Partial Friend Class CreditoCostoForm
             Apollo.ApolloAPI.sx_Go(3)
         End If
         ' Both amounts are rounded to two decimals before saving, e.g. 12.346 is stored as 12.35.
-        Apollo.ApolloAPI.sx_PutDouble("NPO", Math.Round(Val(AmountFormatter.NormalizeNumber(mskImporto.Text)), 2))
-        If AppState.IsConnected Or AppState.IsSecureMode Then Apollo.ApolloAPI.sx_PutDouble("NPOOK", Math.Round(Val(AmountFormatter.NormalizeNumber(txtCreditoDiCosto)), 2))
+        Apollo.ApolloAPI.sx_PutDouble("NPO", Math.Round(Val(AmountFormatter.DecodeAmountText(mskImporto.Text)), 2))
+        If AppState.IsConnected Or AppState.IsSecureMode Then Apollo.ApolloAPI.sx_PutDouble("NPOOK", Math.Round(Val(AmountFormatter.DecodeAmountText(txtCreditoDiCosto.Text)), 2))
         ' Commit comes before Close so the writes are kept.
         Apollo.ApolloAPI.sx_Commit()
         Apollo.ApolloAPI.sx_Close()
@@ -77,16 +77,16 @@ Partial Friend Class CreditoCostoForm
     Private Sub CreditoCostoForm_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 
         If IsCreditoEnabled = True Then
-            AppUtilities.CenterForm(Me, AppState.FormWidth, AppState.ItemCount, False)
+            AppUtilities.PositionForm(Me, AppState.FormWidth, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
 
             ' On a header colour darker than threshold 175, white text keeps the labels readable.
-            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) Then
-                AppUtilities.ApplyColors(Me, Color.White, AppState.HeaderColor)
+            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+                AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
 
         Else
-            AppUtilities.CenterForm(Me, 0, 0, True)
+            AppUtilities.PositionForm(Me, 0, 0, True)
         End If
 
     End Sub

@@ -25,7 +25,7 @@ Friend Class RecordListForm
     Public Sub FitHeightAndCenter()
         ' The height is the main screen height less 200 pixels, so 1080 gives 880.
         Me.Height = SessionState.AppState.ScreenInfo.pubMainScreen.Bounds.Height - 200
-        ControlTheming.AppUtilities.C6xor8BnEVY(Me, 0, 0, True)
+        ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     Private Sub frmSelCliente_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -130,7 +130,7 @@ Friend Class RecordListForm
                 End If
             Loop
         End With
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.makog378xyd)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
         Apollo.ApolloAPI.sx_Close()
 
     End Sub

@@ -923,7 +923,7 @@ Partial Class RavvedimentoForm
         Me._Label5_1.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label5_1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._Label5_1.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label5.SetIndex(Me._Label5_1, CType(1, Short))
+        Me.Label5.SetOrAppend(Me._Label5_1, CType(1, Short))
         Me._Label5_1.Location = New System.Drawing.Point(504, 44)
         Me._Label5_1.Name = "_Label5_1"
         Me._Label5_1.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -976,7 +976,7 @@ Partial Class RavvedimentoForm
         Me._Label5_0.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label5_0.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._Label5_0.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label5.SetIndex(Me._Label5_0, CType(0, Short))
+        Me.Label5.SetOrAppend(Me._Label5_0, CType(0, Short))
         Me._Label5_0.Location = New System.Drawing.Point(504, 19)
         Me._Label5_0.Name = "_Label5_0"
         Me._Label5_0.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1103,7 +1103,7 @@ Partial Class RavvedimentoForm
         Me._Label5_6.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label5_6.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._Label5_6.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label5.SetIndex(Me._Label5_6, CType(6, Short))
+        Me.Label5.SetOrAppend(Me._Label5_6, CType(6, Short))
         Me._Label5_6.Location = New System.Drawing.Point(504, 75)
         Me._Label5_6.Name = "_Label5_6"
         Me._Label5_6.RightToLeft = System.Windows.Forms.RightToLeft.No

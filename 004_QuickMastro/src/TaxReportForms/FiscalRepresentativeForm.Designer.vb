@@ -1071,7 +1071,7 @@ Partial Class FiscalRepresentativeForm
         Me._Label8_13.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_13.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(26478), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._Label8_13.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_13, 13)
+        Me.Label8.SetOrAppend(Me._Label8_13, 13)
         Me._Label8_13.Location = New System.Drawing.Point(352, 24)
         Me._Label8_13.Name = Resources2.StringTable.GetString2(338920)
         Me._Label8_13.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1084,7 +1084,7 @@ Partial Class FiscalRepresentativeForm
         Me._Label8_14.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_14.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(26478), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._Label8_14.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_14, 14)
+        Me.Label8.SetOrAppend(Me._Label8_14, 14)
         Me._Label8_14.Location = New System.Drawing.Point(8, 64)
         Me._Label8_14.Name = Resources2.StringTable.GetString2(342620)
         Me._Label8_14.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1097,7 +1097,7 @@ Partial Class FiscalRepresentativeForm
         Me._Label8_15.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_15.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(26478), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._Label8_15.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_15, 15)
+        Me.Label8.SetOrAppend(Me._Label8_15, 15)
         Me._Label8_15.Location = New System.Drawing.Point(8, 24)
         Me._Label8_15.Name = Resources2.StringTable.GetString2(342518)
         Me._Label8_15.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1110,7 +1110,7 @@ Partial Class FiscalRepresentativeForm
         Me._Label8_16.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_16.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(26478), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._Label8_16.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_16, 16)
+        Me.Label8.SetOrAppend(Me._Label8_16, 16)
         Me._Label8_16.Location = New System.Drawing.Point(264, 24)
         Me._Label8_16.Name = Resources2.StringTable.GetString2(333998)
         Me._Label8_16.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1123,7 +1123,7 @@ Partial Class FiscalRepresentativeForm
         Me._Label8_17.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_17.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(26478), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._Label8_17.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_17, 17)
+        Me.Label8.SetOrAppend(Me._Label8_17, 17)
         Me._Label8_17.Location = New System.Drawing.Point(352, 64)
         Me._Label8_17.Name = Resources2.StringTable.GetString2(333844)
         Me._Label8_17.RightToLeft = System.Windows.Forms.RightToLeft.No

@@ -417,11 +417,11 @@ FlexPrevious_Error:
 		' "A" plus five spaces.
 		Key = Mid(Trim(UCase(txtaliquota.Text)) & Space(6), 1, 6)
 
-		PercSconto = Val(Formatting.AmountFormatter.NormalizeDecimal(Trim(txtAliqReale.Text)))
+		PercSconto = Val(Formatting.AmountFormatter.NormalizeDecimalText(Trim(txtAliqReale.Text)))
 
 		' Despite its name, Descrizione holds the rate key built from the percentage. On add it is
 		' used to reject a second code with the same percentage.
-		Descrizione = AmountTools.AppHelpers.FormatRateKey(PercSconto)
+		Descrizione = Formatting.AmountFormatter.FormatDecimal(PercSconto)
 
 		'********************************************************************************************************
 		Data.BatchRunner.ProcessQuinaryArea(StringResources.StringTable.GetString(70), True)
@@ -472,7 +472,7 @@ FlexPrevious_Error:
 		Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuaternaryCursor)
 		Apollo.ApolloAPI.sx_Close()
 		'***************************************************************************************
-		Connections.LicenseVerifier.lock_SoloNormale(SessionState.AppState.ButtonScanText, False, False, False)
+		Connections.LicenseVerifier.RunProcess(SessionState.AppState.ButtonScanText, False, False, False)
 		'***************************************************************************************
 		Call CaricaGriglia()
 		'*******************************************************************
@@ -484,8 +484,8 @@ FlexPrevious_Error:
 	''' </summary>
 	Private Sub calcoloSconto()
 		Dim per1, per2, percf As Decimal
-		per1 = Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimal(txtAliq1.Text)), 2)
-		per2 = Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimal(txtAliq2.Text)), 2)
+		per1 = Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliq1.Text)), 2)
+		per2 = Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliq2.Text)), 2)
 		txtAliq1.Text = Str(per1)
 		txtAliq2.Text = Str(per2)
 		Dim PERC_RESTO As Decimal
@@ -519,7 +519,7 @@ FlexPrevious_Error:
 		' Rounds the entered rate to 2 decimals, for example 22.456 becomes 22.46. Math.Round
 		' rounds half to even by default. Str writes "." as the decimal sign whatever the culture,
 		' and Trim drops the leading space Str adds.
-		pp = Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimal(txtAliqReale.Text)), 2)
+		pp = Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqReale.Text)), 2)
 		txtAliqReale.Text = Trim(Str(pp))
 		eventArgs.Cancel = Canc
 	End Sub
