@@ -1,4 +1,10 @@
 Imports System.IO
+Imports Apollo.ApolloAPI
+Imports Resources2.StringTable
+Imports SessionState
+
+' The program keeps its session in shared modules (AppState, open work areas): tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ' Part E (VAT, tax and withholding): jobs of its folders that are in the build.
 Public Class PartE_VatTests
@@ -14,5 +20,90 @@ Public Class PartE_VatTests
         Finally
             File.Delete(f)
         End Try
+    End Sub
+
+    ' A company folder: the program composes its table paths as ClientCode & ClientRegion & SpacerTwenty & name & yy.
+    Private Shared Function NewCompanyFolder() As String
+        Dim d As String = Path.Combine(Path.GetTempPath(), "parte" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(d)
+        AppState.ClientCode = d & "/" : AppState.ClientRegion = "" : AppState.SpacerTwenty = ""
+        Return d
+    End Function
+
+    ' Writes 13 monthly records (record n = period n) into a table of the company folder.
+    Private Shared Sub SeedPeriods(d As String, name As String, period As Integer, ParamArray fields() As Object)
+        Dim area = sx_Use(Path.Combine(d, name), "", 2, 3)
+        For r = 1 To 13
+            sx_AppendBlank()
+            If r = period Then
+                For i = 0 To fields.Length - 1 Step 2
+                    If TypeOf fields(i + 1) Is String Then sx_Replace(fields(i), 1024, fields(i + 1)) Else sx_PutDouble(fields(i), CDbl(fields(i + 1)))
+                Next
+            End If
+        Next
+        sx_Commit() : sx_Close()
+    End Sub
+
+    ' VAT payments (Accounting2 OnPaymentsClick, the IVA menu's btnVersamentiIVA): year and period are
+    ' set, LoadFromArchive reads the rate, the period adjustments and the balances, and the screen
+    ' shows the period balance and the interest owed on it.
+    Private Shared Function OpenVatPayments(period As Integer, credit As Double, advance As Double) As VatAdjustment.VatAdjustmentForm
+        Dim d = NewCompanyFolder()
+        AppState.UnitOfMeasure = GetString2(360)
+        AppState.ButtonStopText = "RS" : AppState.ButtonGoText = "RG" : AppState.FormNoteText = "PL"
+        AppState.PageMarginInches = 1000000000.0
+        AppState.MotoreAttivo = GetString2(16802)
+        SeedPeriods(d, "RS24", 1, GetString2(389292), "1")
+        SeedPeriods(d, "RG24", period)
+        SeedPeriods(d, "PL24", period, GetString2(787790), 500.0, GetString2(787806), credit, GetString2(753172), advance)
+        Dim f As New VatAdjustment.VatAdjustmentForm()
+        f.FiscalCode = "2024" : f.PeriodCode = CStr(period) : f.ReferenceCode = "03/2024"
+        f.LoadFromArchive()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub VatPaymentsShowThePeriodCreditAndItsInterest()
+        Using f = OpenVatPayments(3, 1500.0, 0)
+            Assert.Equal(-1000D, f.CreditBalance)
+            Assert.Equal("1000.00", f.txtIVACredDeb.Text)
+            Assert.Equal(Drawing.Color.Red, f.txtIVACredDeb.ForeColor)
+            Assert.Equal("10.00", f.txtIntTrim.Text)
+            Assert.Equal(-1010D, f.MaturedCredit)
+            Assert.False(f.txtAccontoIVA.Visible)
+        End Using
+    End Sub
+
+    ' Period 12: the December advance joins the base the interest is reckoned on.
+    <Fact>
+    Public Sub VatPaymentsOfDecemberReckonInterestAfterTheAdvance()
+        Using f = OpenVatPayments(12, 1500.0, 200.0)
+            f.Show()
+            Assert.True(f.txtAccontoIVA.Visible)
+            Assert.Equal("200.00", f.txtAccontoIVA.Text)
+            Assert.Equal("8.00", f.txtIntTrim.Text)
+            Assert.Equal(-808D, f.MaturedCredit)
+        End Using
+    End Sub
+
+    ' The VAT ceiling screen (IVA menu btnPlafondIVA): the previous two years fill 24 month rows, and
+    ' only a year whose balance files do not exist yet may be typed in (green), others are locked.
+    <Fact>
+    Public Sub CeilingScreenLocksTheYearsThatHaveBalanceFiles()
+        Dim d = NewCompanyFolder()
+        AppState.CurrencyCode = "01/01/2024" : AppState.CurrencySymbol = "01/01/2024" : AppState.CurrentDateTimeText = "15/03/2024"
+        AppState.ReportSourceText = "FA" : AppState.WebsiteUrl = "NC" : AppState.FormNoteText = "PL" : AppState.ReportBodyText = "FB"
+        AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Windows.Forms.Screen.PrimaryScreen}
+        File.WriteAllText(Path.Combine(d, "FA22.DBF"), "")
+        Using f As New CeilingReports.CeilingForm()
+            f.Show()
+            f.FillPreviousYearGrid()
+            Dim g = f.flexEsercizioPrec
+            Assert.Equal(24, g.RowCount)
+            Assert.Equal("01/01/2022", g.TextMatrix(0, 0))
+            Assert.Equal(Drawing.Color.Maroon, g.Rows(0).Cells(1).Style.ForeColor)
+            Assert.Equal("01/12/2023", g.TextMatrix(23, 0))
+            Assert.Equal(Drawing.Color.FromArgb(22, 116, 50), g.Rows(23).Cells(1).Style.ForeColor)
+        End Using
     End Sub
 End Class
