@@ -749,7 +749,7 @@ Namespace ClinicLedger
             LicenseVerifier.RunProcess(AppState.ReportNotesText, False, False, False)
             BatchRunner.RunOrderedPageBatch("", True)
             BatchRunner.RunZoneSequence(StringTable.GetString2(70), True)
-            BatchRunner.RunQueryBatch(StringTable.GetString2(70), True)
+            BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True)
             ' Each table from 17 to 24 is opened through ModeRouter.ApplyMode before its records
             ' are read.
             tableNumber = 17
@@ -945,7 +945,7 @@ Namespace ClinicLedger
                             ' The catalog flag is upper-cased before the comparison. A main
                             ' service missing from the catalog keeps the 360 value and gets no fee
                             ' lookup.
-                            Apollo.ApolloAPI.sx_Select(BatchRunner.ServiceCatalog)
+                            Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                             If Apollo.ApolloAPI.sx_Seek(mainServiceCode) <> 0 Then    '# Prestazione
                                 billableFlag = UCase(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(94182)))
                             End If
@@ -1081,7 +1081,7 @@ Namespace ClinicLedger
             If AppState.IsInventoryTracked = True Then
                 FillGridFromQuery(grid)
 
-                BatchRunner.RunQueryBatch("", True)
+                BatchRunner.ProcessThirdBatch("", True)
                 ' With the indexes closed, the query rows come back in record order.
                 Apollo.ApolloAPI.sx_CloseIndexes()
                 queryText = StringTable.GetString2(1280832)
@@ -1110,7 +1110,7 @@ Namespace ClinicLedger
         Sub FillGridFromQuery(ByRef grid As UC_DataGridView)
             Dim rawPatient As String
             Dim patientLabel As String
-            BatchRunner.RunQueryBatch("", True)
+            BatchRunner.ProcessThirdBatch("", True)
             Apollo.ApolloAPI.sx_CloseIndexes()
             Dim queryText As String
             Dim doctorField As String
@@ -1425,7 +1425,7 @@ Namespace ClinicLedger
                 rowExtra = Space(14)
                 rowCategory = StringTable.GetString2(45662)
                 rowMark = StringTable.GetString2(480)
-                RecordLoader.ReadRowFields(rowDate2, rowDate1, rowDescription, rowAmount, rowSide, rowKey, printFlag, dateFrom, dateTo, rowSlot, serviceCode, rowExtra, rowCategory, rowMark)
+                RecordLoader.MX_Estrai_Dati_Riga_Zero(rowDate2, rowDate1, rowDescription, rowAmount, rowSide, rowKey, printFlag, dateFrom, dateTo, rowSlot, serviceCode, rowExtra, rowCategory, rowMark)
                 If Val(rowKey) = 5 Then
                     If mode = StringTable.GetString2(94) Then rowDescription = Trim(rowDescription)
                 End If
@@ -1541,7 +1541,7 @@ Namespace ClinicLedger
                     End If
                 End If
                 If printFlag = 1 And (groupMatch = StringTable.GetString2(58) Or groupMatch = StringTable.GetString2(330)) Then
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.ServiceCatalog)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                     If Apollo.ApolloAPI.sx_Seek(serviceCode) <> 0 Then
                         catalogNote = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31592)).Trim()
                         catalogDetail = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31608)).Trim()
@@ -1773,7 +1773,7 @@ Namespace ClinicLedger
             Dim clientCode As String
             Dim yearCode As String
             Dim entityKey As String
-            BatchRunner.RunQueryBatch("", True)
+            BatchRunner.ProcessThirdBatch("", True)
             BatchRunner.RunBankSequence(StringTable.GetString2(70), True)
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
             Apollo.ApolloAPI.sx_GoTop()
@@ -1941,7 +1941,7 @@ Namespace ClinicLedger
             Dim recordField As String
             Dim recordCode As String
             Dim linkedCode As String
-            BatchRunner.RunPurgeBatch(StringTable.GetString2(70), True)
+            BatchRunner.OpenTable(StringTable.GetString2(70), True)
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(46454)))
             Apollo.ApolloAPI.sx_GoTop()
             Do
@@ -1975,7 +1975,7 @@ Namespace ClinicLedger
             Dim entryCode As String
             Dim yearCode As String
             HasOpenBalance = True
-            BatchRunner.RunQueryBatch("", True)
+            BatchRunner.ProcessThirdBatch("", True)
             BatchRunner.RunBankSequence("", True)
             Apollo.ApolloAPI.sx_GoTop()
             Do
@@ -2224,7 +2224,7 @@ Namespace ClinicLedger
             Dim workArea As Integer
             ApplyStatusAdjustments = True
             BatchRunner.RunTertiaryCapture("", True)
-            BatchRunner.RunQueryBatch("", True)
+            BatchRunner.ProcessThirdBatch("", True)
             BatchRunner.RunZoneSequence(StringTable.GetString2(70), True)
             Apollo.ApolloAPI.sx_GoTop()
             Do
