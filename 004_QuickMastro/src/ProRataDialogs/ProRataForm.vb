@@ -629,7 +629,7 @@ Friend Class ProRataForm
                         End If
                         appTextt = appTextt & Space(2)
                     Next
-                    My.Forms.frmCheckup.AddLine(appTextt, "", False)
+                    My.Forms.frmCheckup.AddGridRow(appTextt, "", False)
                 Next
             End With
             My.Forms.frmCheckup.ShowDialog()

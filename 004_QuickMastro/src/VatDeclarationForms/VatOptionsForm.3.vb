@@ -594,7 +594,7 @@ Primanota6:
 
             ' The checkup runs only when a margin regime is ticked.
             If chkRegMargAnalit.CheckState = CheckState.Checked Or chkRegMargForf.CheckState = CheckState.Checked Or chkRegMargGlob.CheckState = CheckState.Checked Then
-                My.Forms.frmCheckup.Check_Up()
+                My.Forms.frmCheckup.LoadAndShowData()
             End If
 
             ' These values are written to records 1 to 4 only when the open call returns True.

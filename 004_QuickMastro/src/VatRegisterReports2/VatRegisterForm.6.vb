@@ -687,7 +687,7 @@ Namespace VatRegisterReports2
                                     indice = My.Forms.frmCheckup.FlexGrid.FindRow(rigaTesto, -1, 0, False, False)
 
                                     If indice < 0 Then
-                                        My.Forms.frmCheckup.AddCheckupRow(rigaTesto, "", False)
+                                        My.Forms.frmCheckup.AddGridRow(rigaTesto, "", False)
                                     End If
                                     nonTrovato = 1
                                 End If
