@@ -153,74 +153,74 @@ Partial Class ExportForm
                                 ' 14-83, amount 84-99, rate 100-109, VAT code 115-119, sign 120,
                                 ' taxable 121-136, tax 137-152, nature 153-159, nature flag 160,
                                 ' percentage 161-167.
-                                _records(indice).Code = Trim(Mid(rigaDettaglio, 1, 13))
-                                _records(indice).Description = Trim(Mid(rigaDettaglio, 14, 70))
+                                _records(indice).Field1 = Trim(Mid(rigaDettaglio, 1, 13))
+                                _records(indice).Field2 = Trim(Mid(rigaDettaglio, 14, 70))
 
                                 ' indice restarts at 0 for each run, so _records entries are
                                 ' reused. A slot with a blank code is reset to defaults so values
                                 ' from an earlier run do not carry over.
-                                If Trim(_records(indice).Code) = "" Then
-                                    _records(indice).Amount = ""
-                                    _records(indice).VatRate = ""
-                                    _records(indice).Percentage = ""
-                                    _records(indice).VatCode = ""
-                                    _records(indice).Sign = Resources2.StringTable.GetString2(1580)
-                                    _records(indice).Taxable = ""
-                                    _records(indice).Tax = ""
-                                    _records(indice).Nature = ""
-                                    _records(indice).NatureFlag = Resources2.StringTable.GetString2(1580)
+                                If Trim(_records(indice).Field1) = "" Then
+                                    _records(indice).Field3 = ""
+                                    _records(indice).Field4 = ""
+                                    _records(indice).Field5 = ""
+                                    _records(indice).Field6 = ""
+                                    _records(indice).Field7 = Resources2.StringTable.GetString2(1580)
+                                    _records(indice).Field8 = ""
+                                    _records(indice).Field9 = ""
+                                    _records(indice).Field10 = ""
+                                    _records(indice).Field11 = Resources2.StringTable.GetString2(1580)
                                 Else
                                     ultimaRiga = indice
-                                    _records(indice).Amount = FormatCode(Mid(rigaDettaglio, 84, 16))
+                                    _records(indice).Field3 = FormatCode(Mid(rigaDettaglio, 84, 16))
                                     aliquotaTesto = Mid(rigaDettaglio, 100, 10)
 
                                     ' Tax goes through FormatCode only when the rate reads as
                                     ' non-zero. For a zero or non-numeric rate, both rate and tax
                                     ' keep their raw text.
                                     If Val(aliquotaTesto) <> 0 Then
-                                        _records(indice).VatRate = Formatting.AmountFormatter.FormatDecimal(CDec(Val(aliquotaTesto)), 2)
-                                        _records(indice).Tax = FormatCode(Mid(rigaDettaglio, 137, 16))
+                                        _records(indice).Field4 = Formatting.AmountFormatter.FormatDecimal(CDec(Val(aliquotaTesto)), 2)
+                                        _records(indice).Field9 = FormatCode(Mid(rigaDettaglio, 137, 16))
                                     Else
-                                        _records(indice).VatRate = Trim(aliquotaTesto)
-                                        _records(indice).Tax = Mid(rigaDettaglio, 137, 16)
+                                        _records(indice).Field4 = Trim(aliquotaTesto)
+                                        _records(indice).Field9 = Mid(rigaDettaglio, 137, 16)
                                     End If
 
-                                    _records(indice).Percentage = FormatCode(Mid(rigaDettaglio, 161, 7))
-                                    _records(indice).VatCode = Trim(Mid(rigaDettaglio, 115, 5))
+                                    _records(indice).Field5 = FormatCode(Mid(rigaDettaglio, 161, 7))
+                                    _records(indice).Field6 = Trim(Mid(rigaDettaglio, 115, 5))
 
                                     If Mid(rigaDettaglio, 120, 1) = Resources2.StringTable.GetString2(1580) Then
-                                        _records(indice).Sign = Resources2.StringTable.GetString2(360)
+                                        _records(indice).Field7 = Resources2.StringTable.GetString2(360)
                                     Else
-                                        _records(indice).Sign = Resources2.StringTable.GetString2(106)
+                                        _records(indice).Field7 = Resources2.StringTable.GetString2(106)
                                     End If
 
-                                    _records(indice).Taxable = FormatCode(Mid(rigaDettaglio, 121, 16))
-                                    _records(indice).Nature = Trim(Mid(rigaDettaglio, 153, 7))
+                                    _records(indice).Field8 = FormatCode(Mid(rigaDettaglio, 121, 16))
+                                    _records(indice).Field10 = Trim(Mid(rigaDettaglio, 153, 7))
 
                                     If Mid(rigaDettaglio, 160, 1) = Resources2.StringTable.GetString2(1580) Then
-                                        _records(indice).NatureFlag = Resources2.StringTable.GetString2(1580)
+                                        _records(indice).Field11 = Resources2.StringTable.GetString2(1580)
                                     Else
-                                        _records(indice).NatureFlag = Resources2.StringTable.GetString2(16796)
+                                        _records(indice).Field11 = Resources2.StringTable.GetString2(16796)
                                     End If
 
-                                    If primaNatura = "" And Trim(_records(indice).Nature) <> "" Then primaNatura = _records(indice).Nature
+                                    If primaNatura = "" And Trim(_records(indice).Field10) <> "" Then primaNatura = _records(indice).Field10
                                     If primoPagamento = "" And Trim(codicePagamento) <> "" Then primoPagamento = Trim(codicePagamento)
                                 End If
 
                                 ' primaAliquota, primaNatura and primoPagamento keep the first
                                 ' non-empty value seen across the whole run, not per record.
-                                If primaAliquota = "" And _records(indice).VatRate <> "" Then primaAliquota = Trim(_records(indice).VatRate)
+                                If primaAliquota = "" And _records(indice).Field4 <> "" Then primaAliquota = Trim(_records(indice).Field4)
 
-                                importoDettaglio = CDec(Val(_records(indice).Amount))
-                                aliquotaDettaglio = Trim(_records(indice).VatRate)
+                                importoDettaglio = CDec(Val(_records(indice).Field3))
+                                aliquotaDettaglio = Trim(_records(indice).Field4)
 
                                 ' VB's And binds tighter than Or, so a slot counts when its amount
                                 ' is non-zero, or when its rate is neither empty nor string 1580.
                                 ' A zero amount with a blank rate is not counted.
                                 If importoDettaglio <> 0 Or aliquotaDettaglio <> Resources2.StringTable.GetString2(1580) And aliquotaDettaglio <> "" Then
-                                    If Trim(_records(indice).Code) <> "" And Trim(_records(indice).Code) <> Trim(Resources2.StringTable.GetString2(30530)) Then
+                                    If Trim(_records(indice).Field1) <> "" And Trim(_records(indice).Field1) <> Trim(Resources2.StringTable.GetString2(30530)) Then
                                         righeValide = righeValide + 1
-                                        descrizioneRiga = RTrim(_records(indice).Description)
+                                        descrizioneRiga = RTrim(_records(indice).Field2)
 
                                         If descrizioneSospesa <> "" Then
                                             descrizioneRiga = RTrim(descrizioneSospesa) & Resources2.StringTable.GetString2(480) & descrizioneRiga

@@ -12,6 +12,7 @@ Partial Friend Class ExportForm
 	''' <summary>
 	''' VB array bounds are inclusive: (5000) gives indices 0 to 5000, so 5001 records fit.
 	''' </summary>
+	' Record fields: 1 code, 2 description, 3 amount, 4 VAT rate, 5 percentage, 6 VAT code, 7 sign, 8 taxable, 9 tax, 10 nature, 11 nature flag.
 	Private _records(5000) As Accounting.RecordExporter.StringLayoutTwo
 	''' <summary>
 	''' This array has the same upper bound of 5000 as _records, so any index valid there is valid

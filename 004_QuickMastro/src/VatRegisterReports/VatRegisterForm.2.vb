@@ -204,56 +204,56 @@ Namespace VatRegisterReports
                                         ' code with blank values. The check before matching then
                                         ' leaves it out of _printRows.
                                         If Trim(Mid(cTmp, 1, 13)) = Trim(StringTable.GetString2(30530)) Then
-                                            _registerLines(iFetta).ArticleCode = StringTable.GetString2(30530)
-                                            _registerLines(iFetta).Weight = ""
-                                            _registerLines(iFetta).Packages = ""
-                                            _registerLines(iFetta).Quantity = ""
-                                            _registerLines(iFetta).UnitOfMeasure = ""
-                                            _registerLines(iFetta).UnitPrice = ""
+                                            _registerLines(iFetta).Field1 = StringTable.GetString2(30530)
+                                            _registerLines(iFetta).Field2 = ""
+                                            _registerLines(iFetta).Field3 = ""
+                                            _registerLines(iFetta).Field4 = ""
+                                            _registerLines(iFetta).Field5 = ""
+                                            _registerLines(iFetta).Field6 = ""
                                             oQta = 0
                                         Else
                                             ' The layout is: 1-13 code, 14-83 description, 84-99
                                             ' weight, 100-109 packages, 115-119 unit of measure,
                                             ' 121-136 unit price, 137-152 amount, 153-159 VAT code
                                             ' and 161-167 quantity.
-                                            _registerLines(iFetta).ArticleCode = Trim(Mid(cTmp, 1, 13))
-                                            _registerLines(iFetta).Weight = Str(Val(Trim(Mid(cTmp, 84, 16))))
-                                            _registerLines(iFetta).Packages = Trim(Mid(cTmp, 100, 10))
+                                            _registerLines(iFetta).Field1 = Trim(Mid(cTmp, 1, 13))
+                                            _registerLines(iFetta).Field2 = Str(Val(Trim(Mid(cTmp, 84, 16))))
+                                            _registerLines(iFetta).Field3 = Trim(Mid(cTmp, 100, 10))
                                             oQta = Str(Math.Round(Val(Mid(cTmp, 161, 7)), 2))
-                                            _registerLines(iFetta).Quantity = oQta
-                                            _registerLines(iFetta).UnitOfMeasure = Trim(Mid(cTmp, 115, 5))
+                                            _registerLines(iFetta).Field4 = oQta
+                                            _registerLines(iFetta).Field5 = Trim(Mid(cTmp, 115, 5))
                                             ' The unit price is rounded to
                                             ' AppState.PaymentTermsDays decimals.
-                                            _registerLines(iFetta).UnitPrice = Str(Math.Round(Val(Mid(cTmp, 121, 16)), AppState.PaymentTermsDays))
+                                            _registerLines(iFetta).Field6 = Str(Math.Round(Val(Mid(cTmp, 121, 16)), AppState.PaymentTermsDays))
                                         End If
 
-                                        _registerLines(iFetta).Description = Trim(Mid(cTmp, 14, 70))
+                                        _registerLines(iFetta).Field7 = Trim(Mid(cTmp, 14, 70))
 
                                         ' The amount is normalised through Val only when packages
                                         ' are positive or start with this character. Otherwise the
                                         ' raw text is kept.
-                                        If Val(_registerLines(iFetta).Packages) > 0 Or Mid(_registerLines(iFetta).Packages & Space(1), 1, 1) = StringTable.GetString2(46) Then
-                                            _registerLines(iFetta).LineAmount = Str(Val(Trim(Mid(cTmp, 137, 16))))
+                                        If Val(_registerLines(iFetta).Field3) > 0 Or Mid(_registerLines(iFetta).Field3 & Space(1), 1, 1) = StringTable.GetString2(46) Then
+                                            _registerLines(iFetta).Field8 = Str(Val(Trim(Mid(cTmp, 137, 16))))
                                         Else
-                                            _registerLines(iFetta).LineAmount = Trim(Mid(cTmp, 137, 16))
+                                            _registerLines(iFetta).Field8 = Trim(Mid(cTmp, 137, 16))
                                         End If
 
-                                        _registerLines(iFetta).VatCode = Trim(Mid(cTmp, 153, 7))
+                                        _registerLines(iFetta).Field9 = Trim(Mid(cTmp, 153, 7))
                                     Next
 
                                     For iFetta = 1 To 15
 
-                                        If Trim(_registerLines(iFetta).ArticleCode) <> "" Then
+                                        If Trim(_registerLines(iFetta).Field1) <> "" Then
 
                                             MovCarico = True
 
                                             ' A blank quantity or price gives a line value of 0.
-                                            If Trim(_registerLines(iFetta).Quantity) = "" Or Trim(_registerLines(iFetta).UnitPrice) = "" Then
+                                            If Trim(_registerLines(iFetta).Field4) = "" Or Trim(_registerLines(iFetta).Field6) = "" Then
                                                 Prezzo = 0
-                                                If Trim(_registerLines(iFetta).UnitPrice) = "" Then PrezzoDoc = 0
+                                                If Trim(_registerLines(iFetta).Field6) = "" Then PrezzoDoc = 0
                                             Else
-                                                PrezzoDoc = Val(_registerLines(iFetta).UnitPrice)
-                                                Prezzo = Val(_registerLines(iFetta).Quantity) * PrezzoDoc
+                                                PrezzoDoc = Val(_registerLines(iFetta).Field6)
+                                                Prezzo = Val(_registerLines(iFetta).Field4) * PrezzoDoc
                                             End If
 
                                             TmpImport = Prezzo.ToString("0.00")
@@ -288,12 +288,12 @@ Namespace VatRegisterReports
 
                                             j = -1
 
-                                            If Trim(_registerLines(iFetta).ArticleCode) <> Trim(StringTable.GetString2(30530)) And _registerLines(iFetta).ArticleCode <> "" And MovCarico Then
-                                                If Trim(_registerLines(iFetta).ArticleCode) = StringaDaControllare Or StringaDaControllare = "" Then
+                                            If Trim(_registerLines(iFetta).Field1) <> Trim(StringTable.GetString2(30530)) And _registerLines(iFetta).Field1 <> "" And MovCarico Then
+                                                If Trim(_registerLines(iFetta).Field1) = StringaDaControllare Or StringaDaControllare = "" Then
                                                     ' Quantities come from Str, which puts a space
                                                     ' before non-negative numbers, so they are trimmed
                                                     ' before conversion.
-                                                    TmpQta = Math.Round(CType(Trim(_registerLines(iFetta).Quantity), Double), 2).ToString("0.00")
+                                                    TmpQta = Math.Round(CType(Trim(_registerLines(iFetta).Field4), Double), 2).ToString("0.00")
                                                     ' Only goods-in notes whose type matched at the
                                                     ' TipoDoc check record a purchase price. Other types
                                                     ' are read but leave _printRows unchanged.
@@ -303,14 +303,14 @@ Namespace VatRegisterReports
                                                         ' overwrites an earlier one, so the last record read
                                                         ' wins. Records are read day by day and, within a
                                                         ' day, in file order.
-                                                        Dim ivaExc = Me._printRows.FindIndex(Function(r) r.Key = _registerLines(iFetta).ArticleCode)
+                                                        Dim ivaExc = Me._printRows.FindIndex(Function(r) r.Key = _registerLines(iFetta).Field1)
                                                         Dim ivaE As New RegisterRow
                                                         If ivaExc >= 0 Then
 
                                                             ivaE = Me._printRows(ivaExc)
 
-                                                            ivaE.Amount = Val(_registerLines(iFetta).UnitPrice)
-                                                            ivaE.Total = Val(_registerLines(iFetta).Quantity)
+                                                            ivaE.Amount = Val(_registerLines(iFetta).Field6)
+                                                            ivaE.Total = Val(_registerLines(iFetta).Field4)
                                                             ' DataRif is read as day in characters 1-2, month in
                                                             ' 4-5 and year in 7-10. A shorter or non-numeric
                                                             ' string throws here.
@@ -320,9 +320,9 @@ Namespace VatRegisterReports
 
                                                         Else
 
-                                                            ivaE.Key = _registerLines(iFetta).ArticleCode
-                                                            ivaE.Amount = Val(_registerLines(iFetta).UnitPrice)
-                                                            ivaE.Total = Val(_registerLines(iFetta).Quantity)
+                                                            ivaE.Key = _registerLines(iFetta).Field1
+                                                            ivaE.Amount = Val(_registerLines(iFetta).Field6)
+                                                            ivaE.Total = Val(_registerLines(iFetta).Field4)
                                                             ivaE.Date = New Date(DataRif.Substring(6, 4), DataRif.Substring(3, 2), DataRif.Substring(0, 2))
 
                                                             Me._printRows.Add(ivaE)
@@ -449,45 +449,45 @@ Namespace VatRegisterReports
 
                                     cTmp = sx_GetString(StringTable.GetString2(29806) & ix.ToString("0"))
 
-                                    _registerLines(ix).ArticleCode = Trim(Mid(cTmp, 1, 13))
-                                    _registerLines(ix).Description = Trim(Mid(cTmp, 14, 70))
+                                    _registerLines(ix).Field1 = Trim(Mid(cTmp, 1, 13))
+                                    _registerLines(ix).Field7 = Trim(Mid(cTmp, 14, 70))
 
-                                    If Trim(_registerLines(ix).ArticleCode) = "" Then
+                                    If Trim(_registerLines(ix).Field1) = "" Then
 
-                                        _registerLines(ix).Weight = ""
-                                        _registerLines(ix).Packages = ""
-                                        _registerLines(ix).Quantity = ""
-                                        _registerLines(ix).UnitOfMeasure = ""
-                                        _registerLines(ix).UnitFlag = StringTable.GetString2(1580)
-                                        _registerLines(ix).UnitPrice = ""
-                                        _registerLines(ix).LineAmount = ""
-                                        _registerLines(ix).VatCode = ""
-                                        _registerLines(ix).VatFlag = StringTable.GetString2(1580)
+                                        _registerLines(ix).Field2 = ""
+                                        _registerLines(ix).Field3 = ""
+                                        _registerLines(ix).Field4 = ""
+                                        _registerLines(ix).Field5 = ""
+                                        _registerLines(ix).Field10 = StringTable.GetString2(1580)
+                                        _registerLines(ix).Field6 = ""
+                                        _registerLines(ix).Field8 = ""
+                                        _registerLines(ix).Field9 = ""
+                                        _registerLines(ix).Field11 = StringTable.GetString2(1580)
                                     Else
-                                        _registerLines(ix).Weight = Str(Math.Round(Val(Mid(cTmp, 84, 16)), 2))
+                                        _registerLines(ix).Field2 = Str(Math.Round(Val(Mid(cTmp, 84, 16)), 2))
                                         If Val(Mid(cTmp, 100, 10)) <> 0 Then
-                                            _registerLines(ix).Packages = Str(Int(Val(Mid(cTmp, 100, 10))))
-                                            _registerLines(ix).LineAmount = Str(Math.Round(Val(Mid(cTmp, 137, 16)), 2))
+                                            _registerLines(ix).Field3 = Str(Int(Val(Mid(cTmp, 100, 10))))
+                                            _registerLines(ix).Field8 = Str(Math.Round(Val(Mid(cTmp, 137, 16)), 2))
                                         Else
-                                            _registerLines(ix).Packages = Trim(Mid(cTmp, 100, 10))
-                                            _registerLines(ix).LineAmount = Mid(cTmp, 137, 16)
+                                            _registerLines(ix).Field3 = Trim(Mid(cTmp, 100, 10))
+                                            _registerLines(ix).Field8 = Mid(cTmp, 137, 16)
                                         End If
 
                                         ' The quantity is multiplied by Tpd, which this method
                                         ' sets to 1 on both branches.
-                                        _registerLines(ix).Quantity = Str(Math.Round(Val(Mid(cTmp, 161, 7)) * Tpd, 2))
+                                        _registerLines(ix).Field4 = Str(Math.Round(Val(Mid(cTmp, 161, 7)) * Tpd, 2))
 
-                                        _registerLines(ix).UnitOfMeasure = Trim(Mid(cTmp, 115, 5))
+                                        _registerLines(ix).Field5 = Trim(Mid(cTmp, 115, 5))
 
                                         ' Column 120 holds the unit flag and column 160 holds the
                                         ' VAT flag. A match with this character keeps it, and any
                                         ' other value becomes "X".
-                                        If Mid(cTmp, 120, 1) = StringTable.GetString2(1580) Then _registerLines(ix).UnitFlag = StringTable.GetString2(1580) Else _registerLines(ix).UnitFlag = "X"
+                                        If Mid(cTmp, 120, 1) = StringTable.GetString2(1580) Then _registerLines(ix).Field10 = StringTable.GetString2(1580) Else _registerLines(ix).Field10 = "X"
 
-                                        _registerLines(ix).UnitPrice = Str(Math.Round(Val(Mid(cTmp, 121, 16)), AppState.PaymentTermsDays))
-                                        _registerLines(ix).VatCode = Trim(Mid(cTmp, 153, 7))
+                                        _registerLines(ix).Field6 = Str(Math.Round(Val(Mid(cTmp, 121, 16)), AppState.PaymentTermsDays))
+                                        _registerLines(ix).Field9 = Trim(Mid(cTmp, 153, 7))
 
-                                        If Mid(cTmp, 160, 1) = StringTable.GetString2(1580) Then _registerLines(ix).VatFlag = StringTable.GetString2(1580) Else _registerLines(ix).VatFlag = "X"
+                                        If Mid(cTmp, 160, 1) = StringTable.GetString2(1580) Then _registerLines(ix).Field11 = StringTable.GetString2(1580) Else _registerLines(ix).Field11 = "X"
 
                                     End If
 
@@ -496,11 +496,11 @@ Namespace VatRegisterReports
                                 For iFetta = IL To IL + 15
                                     ix = 1 + (iFetta - IL)
 
-                                    If Trim(_registerLines(ix).ArticleCode) <> "" Then
+                                    If Trim(_registerLines(ix).Field1) <> "" Then
 
                                         MovCarico = True
 
-                                        PrezzoDoc = Val(_registerLines(ix).UnitPrice)
+                                        PrezzoDoc = Val(_registerLines(ix).Field6)
                                         TmpPrezzo = PrezzoDoc.ToString("0.00")
 
                                         Qta = _amountTotals(ix)
@@ -514,7 +514,7 @@ Namespace VatRegisterReports
                                         ' 10 and quantity 3 give Prz_Mezzo = 2 and ImpTot = (20 -
                                         ' 2) * 3 = 54.
                                         Prz_Mezzo = PrezzoDoc * (Qta / 100)
-                                        ImpTot = (PrezzoDoc - Prz_Mezzo) * Val(_registerLines(ix).Quantity)
+                                        ImpTot = (PrezzoDoc - Prz_Mezzo) * Val(_registerLines(ix).Field4)
                                         cTmp4 = ImpTot.ToString("0.00")
 
                                         Select Case AppState.PaymentTermsDays
@@ -545,7 +545,7 @@ Namespace VatRegisterReports
 
                                         End Select
 
-                                        Prezzo = Val(_registerLines(ix).Quantity) * Val(_registerLines(ix).UnitPrice)
+                                        Prezzo = Val(_registerLines(ix).Field4) * Val(_registerLines(ix).Field6)
                                         TmpImport = Prezzo.ToString("0.00")
 
                                         j = -1
@@ -557,26 +557,26 @@ Namespace VatRegisterReports
                                         ' and the previous one is ix - 1, so indices 0 to 17 must
                                         ' exist.
                                         If chkLotti.Checked Then
-                                            ii1 = InStr(1, _registerLines(ix).Description, "LOTTO", vbBinaryCompare)
-                                            ii2 = InStr(1, _registerLines(ix + 1).Description, "LOTTO", vbBinaryCompare)
+                                            ii1 = InStr(1, _registerLines(ix).Field7, "LOTTO", vbBinaryCompare)
+                                            ii2 = InStr(1, _registerLines(ix + 1).Field7, "LOTTO", vbBinaryCompare)
                                             If ii1 <= 0 And ii2 <= 0 Then MovCarico = False
                                             ' A lot line directly after a line with the chosen
                                             ' article passes the article filter even though its
                                             ' own code differs.
                                             If ii1 > 0 Then
-                                                If Trim(_registerLines(ix - 1).ArticleCode) = StringaDaControllare And StringaDaControllare <> "" Then lControlloLotto = True
+                                                If Trim(_registerLines(ix - 1).Field1) = StringaDaControllare And StringaDaControllare <> "" Then lControlloLotto = True
                                             End If
                                         End If
 
                                         ' una nota di credito non ha il prezzo
-                                        If Trim(_registerLines(ix).ArticleCode) <> Trim(StringTable.GetString2(30530)) And Trim(_registerLines(ix).ArticleCode) <> "" And MovCarico Then
-                                            If Trim(_registerLines(ix).ArticleCode) = StringaDaControllare Or StringaDaControllare = "" Or lControlloLotto Then
+                                        If Trim(_registerLines(ix).Field1) <> Trim(StringTable.GetString2(30530)) And Trim(_registerLines(ix).Field1) <> "" And MovCarico Then
+                                            If Trim(_registerLines(ix).Field1) = StringaDaControllare Or StringaDaControllare = "" Or lControlloLotto Then
 
                                                 ' Despite its name, PrezzoTMP holds the invoiced
                                                 ' quantity rounded to 2 decimals.
-                                                PrezzoTMP = Math.Round(Val(Trim(_registerLines(ix).Quantity)), 2)
+                                                PrezzoTMP = Math.Round(Val(Trim(_registerLines(ix).Field4)), 2)
 
-                                                TmpQta = Math.Round(Val(Trim(_registerLines(ix).Quantity)), 2).ToString("0.00")
+                                                TmpQta = Math.Round(Val(Trim(_registerLines(ix).Field4)), 2).ToString("0.00")
 
                                                 PrezzoConSconto = 0
                                                 ImportoSconto = 0
@@ -585,7 +585,7 @@ Namespace VatRegisterReports
                                                 ' by exact article code. Codes that differ only in
                                                 ' trailing spaces do not match, because both sides
                                                 ' are trimmed when stored.
-                                                Dim productid = Me._printRows.FindIndex(Function(r) r.Key = _registerLines(ix).ArticleCode)
+                                                Dim productid = Me._printRows.FindIndex(Function(r) r.Key = _registerLines(ix).Field1)
                                                 Dim ivaE As New RegisterRow
                                                 If productid >= 0 Then
 
@@ -618,8 +618,8 @@ Namespace VatRegisterReports
                                                     ' and the hidden columns below address columns by
                                                     ' position.
                                                     _SSconto.Add(StringTable.GetString2(48970) & DataRif & StringTable.GetString2(11550) &
-                                                        _registerLines(ix).ArticleCode & StringTable.GetString2(11550) &
-                                                        _registerLines(ix).Description & StringTable.GetString2(11550) &
+                                                        _registerLines(ix).Field1 & StringTable.GetString2(11550) &
+                                                        _registerLines(ix).Field7 & StringTable.GetString2(11550) &
                                                         DataDoc & StringTable.GetString2(11550) &
                                                         Moltipl & StringTable.GetString2(11550) &
                                                         TmpQta & StringTable.GetString2(11550) &
@@ -649,7 +649,7 @@ Namespace VatRegisterReports
 
                                                         cTmp4 = Math.Round(ImpTot * -1, 2).ToString("0.00")
 
-                                                        TotaleRigheNotaCredito += Val(_registerLines(ix).Quantity)
+                                                        TotaleRigheNotaCredito += Val(_registerLines(ix).Field4)
 
                                                         TmpTotRighe = TmpTotRighe - ImpTot
 
@@ -658,8 +658,8 @@ Namespace VatRegisterReports
                                                         ' row shows the document price and the list value
                                                         ' twice.
                                                         _SSconto.Add(StringTable.GetString2(48970) & DataRif & StringTable.GetString2(11550) &
-                                                            _registerLines(ix).ArticleCode & StringTable.GetString2(11550) &
-                                                            _registerLines(ix).Description & StringTable.GetString2(11550) &
+                                                            _registerLines(ix).Field1 & StringTable.GetString2(11550) &
+                                                            _registerLines(ix).Field7 & StringTable.GetString2(11550) &
                                                             DataDoc & StringTable.GetString2(11550) &
                                                             TmpPrezzo & StringTable.GetString2(11550) &
                                                             TmpQta & StringTable.GetString2(11550) &

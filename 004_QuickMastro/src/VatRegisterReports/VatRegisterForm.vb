@@ -16,6 +16,7 @@ Partial Friend Class VatRegisterForm
     ''' <summary>
     ''' Both arrays hold 201 entries, indices 0 to 200.
     ''' </summary>
+    ' Row fields: 1 article code, 2 weight, 3 packages, 4 quantity, 5 unit, 6 unit price, 7 description, 8 line amount, 9 VAT code, 10 unit flag, 11 VAT flag.
     Dim _registerLines(200) As Accounting.RecordExporter.StringLayoutTwo
     Dim _amountTotals(200) As Double
     Dim _printRows As New List(Of RegisterRow)

@@ -29,6 +29,7 @@ Partial Friend Class VatRegisterForm
     ''' <summary>
     ''' (200) declares 201 elements, indices 0 to 200.
     ''' </summary>
+    ' Row fields: 1 code, 2 list price, 3 number, 4 quantity, 5 unit, 6 price, 7 description, 8 amount, 9 VAT code, 10 unit flag, 11 VAT flag.
     Dim _entries(200) As RecordExporter.StringLayoutTwo
 
     Dim _rowAmounts(200) As Double

@@ -314,47 +314,47 @@ Partial Friend Class VatRegisterForm
                                     ' but keeps its description. It never reaches the grid,
                                     ' because the final test rejects the marker code.
                                     If Trim(Mid(stRiga, 1, 13)) = Trim(StringTable.GetString2(30530)) Then
-                                        _entries(j).Code = StringTable.GetString2(30530)
-                                        _entries(j).ListPrice = ""
-                                        _entries(j).Number = ""
-                                        _entries(j).Quantity = ""
-                                        _entries(j).Unit = ""
-                                        _entries(j).Price = ""
+                                        _entries(j).Field1 = StringTable.GetString2(30530)
+                                        _entries(j).Field2 = ""
+                                        _entries(j).Field3 = ""
+                                        _entries(j).Field4 = ""
+                                        _entries(j).Field5 = ""
+                                        _entries(j).Field6 = ""
                                         qtyObj = 0
                                     Else
-                                        _entries(j).Code = Trim(Mid(stRiga, 1, 13))
-                                        _entries(j).ListPrice = Str(Val(Trim(Mid(stRiga, 84, 16))))
-                                        _entries(j).Number = Trim(Mid(stRiga, 100, 10))
+                                        _entries(j).Field1 = Trim(Mid(stRiga, 1, 13))
+                                        _entries(j).Field2 = Str(Val(Trim(Mid(stRiga, 84, 16))))
+                                        _entries(j).Field3 = Trim(Mid(stRiga, 100, 10))
                                         ' Str writes "." as the decimal separator and a leading
                                         ' space for positive values, e.g. Str(2.5) = " 2.5".
                                         ' Quantities and prices are kept in this text form and
                                         ' read back with Val, which also expects ".".
                                         qtyObj = Str(Math.Round(Val(Mid(stRiga, 161, 7)), 2))
-                                        _entries(j).Quantity = qtyObj
-                                        _entries(j).Unit = Trim(Mid(stRiga, 115, 5))
+                                        _entries(j).Field4 = qtyObj
+                                        _entries(j).Field5 = Trim(Mid(stRiga, 115, 5))
                                         ' Price is rounded to the number of decimals given by
                                         ' AppState.PaymentTermsDays. The same value picks the
                                         ' display format further down.
-                                        _entries(j).Price = Str(Math.Round(Val(Mid(stRiga, 121, 16)), AppState.PaymentTermsDays))
+                                        _entries(j).Field6 = Str(Math.Round(Val(Mid(stRiga, 121, 16)), AppState.PaymentTermsDays))
                                     End If
 
-                                    _entries(j).Description = Trim(Mid(stRiga, 14, 70))
+                                    _entries(j).Field7 = Trim(Mid(stRiga, 14, 70))
 
                                     ' Amount becomes a number only when Number is positive or
                                     ' starts with the given character. Otherwise the raw slice
                                     ' text is kept.
-                                    If Val(_entries(j).Number) > 0 Or Mid(_entries(j).Number & Space(1), 1, 1) = StringTable.GetString2(46) Then
-                                        _entries(j).Amount = Str(Val(Trim(Mid(stRiga, 137, 16))))
+                                    If Val(_entries(j).Field3) > 0 Or Mid(_entries(j).Field3 & Space(1), 1, 1) = StringTable.GetString2(46) Then
+                                        _entries(j).Field8 = Str(Val(Trim(Mid(stRiga, 137, 16))))
                                     Else
-                                        _entries(j).Amount = Trim(Mid(stRiga, 137, 16))
+                                        _entries(j).Field8 = Trim(Mid(stRiga, 137, 16))
                                     End If
 
-                                    _entries(j).VatCode = Trim(Mid(stRiga, 153, 7))
+                                    _entries(j).Field9 = Trim(Mid(stRiga, 153, 7))
 
                                 Next
                                 For j = 1 To 15
 
-                                    If Trim(_entries(j).Code) <> "" Then
+                                    If Trim(_entries(j).Field1) <> "" Then
                                         ch2 = True
 
                                         ' Group filter. Code found under the group with chkEsclude
@@ -364,7 +364,7 @@ Partial Friend Class VatRegisterForm
                                         If ISloted Then
 
                                             ApolloAPI.sx_Select(BatchRunner.PrimaryCursor)
-                                            seekKey = groupKey & _entries(j).Code
+                                            seekKey = groupKey & _entries(j).Field1
                                             If ApolloAPI.sx_Seek(seekKey) <> 0 Then
                                                 If chkEsclude.Checked = False Then
                                                     ch2 = True
@@ -383,14 +383,14 @@ Partial Friend Class VatRegisterForm
                                             ApolloAPI.sx_Select(BatchRunner.ScanCursorOne)
                                         End If
                                         ' Gross is 0 when either quantity or price is blank.
-                                        If Trim(_entries(j).Quantity) = "" Or Trim(_entries(j).Price) = "" Then
+                                        If Trim(_entries(j).Field4) = "" Or Trim(_entries(j).Field6) = "" Then
                                             ArtBrutto = 0
-                                            If Trim(_entries(j).Price) = "" Then scor = 0
+                                            If Trim(_entries(j).Field6) = "" Then scor = 0
                                         Else
 
-                                            scor = Val(_entries(j).Price)
+                                            scor = Val(_entries(j).Field6)
 
-                                            ArtBrutto = Val(_entries(j).Quantity) * scor
+                                            ArtBrutto = Val(_entries(j).Field4) * scor
 
                                         End If
 
@@ -425,24 +425,24 @@ Partial Friend Class VatRegisterForm
                                         ' requested article passes the article filter through
                                         ' isLotRow.
                                         If chkLotti.Checked Then
-                                            lotPos = InStr(1, _entries(j).Description, StringTable.GetString2(59996))
-                                            lotPosNext = InStr(1, _entries(j + 1).Description, StringTable.GetString2(59996))
+                                            lotPos = InStr(1, _entries(j).Field7, StringTable.GetString2(59996))
+                                            lotPosNext = InStr(1, _entries(j + 1).Field7, StringTable.GetString2(59996))
 
                                             If lotPos <= 0 And lotPosNext <= 0 Then ch2 = False
                                             ' Goods-in search ignores case because both sides are
                                             ' upper-cased. The order, DDT and invoice blocks
                                             ' compare the text as typed, under the module's Option
                                             ' Compare setting.
-                                            If lotPosNext > 0 Then intDir = InStr(1, _entries(j + 1).Description.ToString.Trim.ToUpper, txtRicerca.Text.Trim.ToUpper)
+                                            If lotPosNext > 0 Then intDir = InStr(1, _entries(j + 1).Field7.ToString.Trim.ToUpper, txtRicerca.Text.Trim.ToUpper)
                                             If lotPos > 0 Then
-                                                If Trim(_entries(j - 1).Code) = strCodArti And strCodArti <> "" Then isLotRow = True
+                                                If Trim(_entries(j - 1).Field1) = strCodArti And strCodArti <> "" Then isLotRow = True
                                             End If
                                         End If
                                         ' Empty search text disables this filter. intDir starts at
                                         ' -1, so without lot mode only this line's own description
                                         ' is searched.
                                         If Trim(txtRicerca.Text) <> "" Then
-                                            searchPos = InStr(1, _entries(j).Description.ToString.Trim.ToUpper, txtRicerca.Text.Trim.ToUpper)
+                                            searchPos = InStr(1, _entries(j).Field7.ToString.Trim.ToUpper, txtRicerca.Text.Trim.ToUpper)
                                             If searchPos <= 0 And intDir <= 0 Then
 
                                                 ch2 = False
@@ -450,12 +450,12 @@ Partial Friend Class VatRegisterForm
                                             End If
                                         End If
 
-                                        If Trim(_entries(j).Code) <> Trim(StringTable.GetString2(30530)) And _entries(j).Code <> "" And ch2 Then
+                                        If Trim(_entries(j).Field1) <> Trim(StringTable.GetString2(30530)) And _entries(j).Field1 <> "" And ch2 Then
 
 
-                                            If Trim(_entries(j).Code) = strCodArti Or strCodArti = "" Or isLotRow Then
+                                            If Trim(_entries(j).Field1) = strCodArti Or strCodArti = "" Or isLotRow Then
 
-                                                qtyText = Format(Math.Round(CDbl(Trim(_entries(j).Quantity)), 2), StringTable.GetString2(118088))
+                                                qtyText = Format(Math.Round(CDbl(Trim(_entries(j).Field4)), 2), StringTable.GetString2(118088))
                                                 ' Inbound lines feed totQty1/totVal1 and put the
                                                 ' quantity in the first quantity column. Outbound
                                                 ' lines feed totQty2/totVal2 and the second column.
@@ -466,29 +466,29 @@ Partial Friend Class VatRegisterForm
                                                 ' and a value difference of -8.
                                                 If isInbound Then
 
-                                                    totQty1 = totQty1 + Val(_entries(j).Quantity)
+                                                    totQty1 = totQty1 + Val(_entries(j).Field4)
                                                     totVal1 = totVal1 + ArtBrutto
 
                                                     stDiffVal = Format(Math.Round(totVal2 - totVal1, 2), StringTable.GetString2(60400))
                                                     stDiffQty = Format(Math.Round(totQty1 - totQty2, 2), StringTable.GetString2(60400))
-                                                    gridLines.Add(StringTable.GetString2(1580) & StringTable.GetString2(11550) + docDate + StringTable.GetString2(11550) + _entries(j).Code +
-                                                        StringTable.GetString2(11550) + _entries(j).Description + StringTable.GetString2(11550) + docNumber +
-                                                        StringTable.GetString2(11550) + strPrz1 + StringTable.GetString2(11550) + _entries(j).Unit +
+                                                    gridLines.Add(StringTable.GetString2(1580) & StringTable.GetString2(11550) + docDate + StringTable.GetString2(11550) + _entries(j).Field1 +
+                                                        StringTable.GetString2(11550) + _entries(j).Field7 + StringTable.GetString2(11550) + docNumber +
+                                                        StringTable.GetString2(11550) + strPrz1 + StringTable.GetString2(11550) + _entries(j).Field5 +
                                                         StringTable.GetString2(11550) + qtyText + StringTable.GetString2(11550) + StringTable.GetString2(11550) + totRigaText +
                                                         StringTable.GetString2(386766) + docType + StringTable.GetString2(11550) + stDiffQty +
                                                         StringTable.GetString2(11550) + stDiffVal + StringTable.GetString2(11550) + discountText +
                                                         StringTable.GetString2(11550) + netText + StringTable.GetString2(11550) + CStr(_registerNumber) +
                                                         StringTable.GetString2(11550) + cli + StringTable.GetString2(11550) + Trim(anagforn))
                                                 Else
-                                                    totQty2 = totQty2 + Val(_entries(j).Quantity)
+                                                    totQty2 = totQty2 + Val(_entries(j).Field4)
                                                     totVal2 = totVal2 + ArtBrutto
 
                                                     stDiffVal = Format(Math.Round(totVal2 - totVal1, 2), StringTable.GetString2(60400))
                                                     stDiffQty = Format(Math.Round(totQty1 - totQty2, 2), StringTable.GetString2(60400))
 
-                                                    gridLines.Add(StringTable.GetString2(1580) & StringTable.GetString2(11550) + docDate + StringTable.GetString2(11550) + _entries(j).Code +
-                                                        StringTable.GetString2(11550) + _entries(j).Description + StringTable.GetString2(11550) + docNumber +
-                                                        StringTable.GetString2(11550) + strPrz1 + StringTable.GetString2(11550) + _entries(j).Unit +
+                                                    gridLines.Add(StringTable.GetString2(1580) & StringTable.GetString2(11550) + docDate + StringTable.GetString2(11550) + _entries(j).Field1 +
+                                                        StringTable.GetString2(11550) + _entries(j).Field7 + StringTable.GetString2(11550) + docNumber +
+                                                        StringTable.GetString2(11550) + strPrz1 + StringTable.GetString2(11550) + _entries(j).Field5 +
                                                         StringTable.GetString2(11550) + StringTable.GetString2(11550) + qtyText + StringTable.GetString2(11550) +
                                                         StringTable.GetString2(11550) + totRigaText + StringTable.GetString2(11550) + docType +
                                                         StringTable.GetString2(11550) + stDiffQty + StringTable.GetString2(11550) + stDiffVal +
@@ -618,44 +618,44 @@ Partial Friend Class VatRegisterForm
                                 ' match the field names in the file.
                                 _rowAmounts(tt) = ApolloAPI.sx_GetDouble(StringTable.GetString2(29994) & tt)
                                 stRiga = ApolloAPI.sx_GetString(StringTable.GetString2(29806) & Format(tt, StringTable.GetString2(498)))
-                                _entries(tt).Code = Trim(Mid(stRiga, 1, 13))
-                                _entries(tt).Description = Trim(Mid(stRiga, 14, 70))
+                                _entries(tt).Field1 = Trim(Mid(stRiga, 1, 13))
+                                _entries(tt).Field7 = Trim(Mid(stRiga, 14, 70))
 
-                                If Trim(_entries(tt).Code) = "" Then
-                                    _entries(tt).ListPrice = ""
-                                    _entries(tt).Number = ""
-                                    _entries(tt).Quantity = ""
-                                    _entries(tt).Unit = ""
-                                    _entries(tt).UnitFlag = StringTable.GetString2(1580)
-                                    _entries(tt).Price = ""
-                                    _entries(tt).Amount = ""
-                                    _entries(tt).VatCode = ""
-                                    _entries(tt).VatFlag = StringTable.GetString2(1580)
+                                If Trim(_entries(tt).Field1) = "" Then
+                                    _entries(tt).Field2 = ""
+                                    _entries(tt).Field3 = ""
+                                    _entries(tt).Field4 = ""
+                                    _entries(tt).Field5 = ""
+                                    _entries(tt).Field10 = StringTable.GetString2(1580)
+                                    _entries(tt).Field6 = ""
+                                    _entries(tt).Field8 = ""
+                                    _entries(tt).Field9 = ""
+                                    _entries(tt).Field11 = StringTable.GetString2(1580)
                                 Else
-                                    _entries(tt).ListPrice = AmountFormatter.FormatDecimal(CDec(Val(Mid(stRiga, 84, 16))), 2)
+                                    _entries(tt).Field2 = AmountFormatter.FormatDecimal(CDec(Val(Mid(stRiga, 84, 16))), 2)
 
                                     If Not Val(Mid(stRiga, 100, 10)) = 0 Then
-                                        _entries(tt).Number = Str(Int(Val(Mid(stRiga, 100, 10))))
-                                        _entries(tt).Amount = AmountFormatter.FormatDecimal(CDec(Val(Mid(stRiga, 137, 16))), 2)
+                                        _entries(tt).Field3 = Str(Int(Val(Mid(stRiga, 100, 10))))
+                                        _entries(tt).Field8 = AmountFormatter.FormatDecimal(CDec(Val(Mid(stRiga, 137, 16))), 2)
                                     Else
-                                        _entries(tt).Number = Trim(Mid(stRiga, 100, 10))
-                                        _entries(tt).Amount = Mid(stRiga, 137, 16)
+                                        _entries(tt).Field3 = Trim(Mid(stRiga, 100, 10))
+                                        _entries(tt).Field8 = Mid(stRiga, 137, 16)
                                     End If
 
-                                    _entries(tt).Quantity = Str(Math.Round(Val(Mid(stRiga, 161, 7)) * qtySign, 2))
-                                    _entries(tt).Unit = Trim(Mid(stRiga, 115, 5))
+                                    _entries(tt).Field4 = Str(Math.Round(Val(Mid(stRiga, 161, 7)) * qtySign, 2))
+                                    _entries(tt).Field5 = Trim(Mid(stRiga, 115, 5))
                                     If Mid(stRiga, 120, 1) = StringTable.GetString2(1580) Then
-                                        _entries(tt).UnitFlag = StringTable.GetString2(1580)
+                                        _entries(tt).Field10 = StringTable.GetString2(1580)
                                     Else
-                                        _entries(tt).UnitFlag = StringTable.GetString2(16796)
+                                        _entries(tt).Field10 = StringTable.GetString2(16796)
                                     End If
 
-                                    _entries(tt).Price = Str(Math.Round(Val(Mid(stRiga, 121, 16)), AppState.PaymentTermsDays))
-                                    _entries(tt).VatCode = Trim(Mid(stRiga, 153, 7))
+                                    _entries(tt).Field6 = Str(Math.Round(Val(Mid(stRiga, 121, 16)), AppState.PaymentTermsDays))
+                                    _entries(tt).Field9 = Trim(Mid(stRiga, 153, 7))
                                     If Mid(stRiga, 160, 1) = StringTable.GetString2(1580) Then
-                                        _entries(tt).VatFlag = StringTable.GetString2(1580)
+                                        _entries(tt).Field11 = StringTable.GetString2(1580)
                                     Else
-                                        _entries(tt).VatFlag = StringTable.GetString2(16796)
+                                        _entries(tt).Field11 = StringTable.GetString2(16796)
                                     End If
                                 End If
 
@@ -664,14 +664,14 @@ Partial Friend Class VatRegisterForm
                             For j = mRow To mRow + 15
 
                                 tt = 1 + (j - mRow)
-                                If Trim(_entries(tt).Code) <> "" Then
+                                If Trim(_entries(tt).Field1) <> "" Then
 
                                     ch2 = True
 
                                     If ISloted Then
 
                                         ApolloAPI.sx_Select(BatchRunner.PrimaryCursor)
-                                        seekKey = groupKey & _entries(tt).Code
+                                        seekKey = groupKey & _entries(tt).Field1
                                         If ApolloAPI.sx_Seek(seekKey) <> 0 Then
                                             If chkEsclude.Checked = False Then
                                                 ch2 = True
@@ -689,7 +689,7 @@ Partial Friend Class VatRegisterForm
                                         ApolloAPI.sx_Select(ordArea)
                                     End If
 
-                                    scor = Val(_entries(tt).Price)
+                                    scor = Val(_entries(tt).Field6)
                                     scPerc = _rowAmounts(tt)
                                     ' Discounts above 500 are stored with 500 added, and removing
                                     ' it gives the percentage. Example: 510 means 10%. Net is
@@ -700,7 +700,7 @@ Partial Friend Class VatRegisterForm
                                     End If
                                     discountText = Format(scPerc, StringTable.GetString2(60400))
                                     scAmount = scor * (scPerc / 100)
-                                    netValue = (scor - scAmount) * Val(_entries(tt).Quantity)
+                                    netValue = (scor - scAmount) * Val(_entries(tt).Field4)
                                     netText = Format(netValue, StringTable.GetString2(60400))
 
                                     ' Decimal counts without a case here keep the discount and net
@@ -727,21 +727,21 @@ Partial Friend Class VatRegisterForm
                                     ' Gross uses the undiscounted price and is what feeds the
                                     ' totals and running differences. The discounted net is only
                                     ' shown in its own column.
-                                    ArtBrutto = Val(_entries(tt).Quantity) * Val(_entries(tt).Price)
+                                    ArtBrutto = Val(_entries(tt).Field4) * Val(_entries(tt).Field6)
                                     totRigaText = Format(ArtBrutto, StringTable.GetString2(60400))
 
                                     intDir = -1
                                     isLotRow = False
                                     If chkLotti.Checked Then
 
-                                        lotPos = InStr(1, _entries(tt).Description, StringTable.GetString2(59996))
-                                        lotPosNext = InStr(1, _entries(tt + 1).Description, StringTable.GetString2(59996))
+                                        lotPos = InStr(1, _entries(tt).Field7, StringTable.GetString2(59996))
+                                        lotPosNext = InStr(1, _entries(tt + 1).Field7, StringTable.GetString2(59996))
                                         If lotPos <= 0 And lotPosNext <= 0 Then ch2 = False
 
-                                        If lotPosNext > 0 Then intDir = InStr(1, _entries(tt + 1).Description, txtRicerca.Text)
+                                        If lotPosNext > 0 Then intDir = InStr(1, _entries(tt + 1).Field7, txtRicerca.Text)
 
                                         If lotPos > 0 Then
-                                            If Trim(_entries(tt - 1).Code) = strCodArti And strCodArti <> "" Then isLotRow = True
+                                            If Trim(_entries(tt - 1).Field1) = strCodArti And strCodArti <> "" Then isLotRow = True
 
                                         End If
 
@@ -749,17 +749,17 @@ Partial Friend Class VatRegisterForm
 
                                     If Trim(txtRicerca.Text) <> "" Then
 
-                                        searchPos = InStr(1, _entries(tt).Description, txtRicerca.Text)
+                                        searchPos = InStr(1, _entries(tt).Field7, txtRicerca.Text)
 
                                         If searchPos <= 0 And intDir <= 0 Then ch2 = False
 
                                     End If
 
-                                    If Trim(_entries(tt).Code) <> Trim(StringTable.GetString2(30530)) And Trim(_entries(tt).Code) <> "" And ch2 Then
+                                    If Trim(_entries(tt).Field1) <> Trim(StringTable.GetString2(30530)) And Trim(_entries(tt).Field1) <> "" And ch2 Then
 
-                                        If Trim(_entries(tt).Code) = strCodArti Or strCodArti = "" Or isLotRow Then
+                                        If Trim(_entries(tt).Field1) = strCodArti Or strCodArti = "" Or isLotRow Then
 
-                                            qtyText = Format(Math.Round(CDbl(Trim(_entries(tt).Quantity)), 2), StringTable.GetString2(118088))
+                                            qtyText = Format(Math.Round(CDbl(Trim(_entries(tt).Field4)), 2), StringTable.GetString2(118088))
 
                                             ' Lines of the matched kind go to totQty2/totVal2 and
                                             ' the second quantity column, and show docKind. All
@@ -768,16 +768,16 @@ Partial Friend Class VatRegisterForm
                                             ' in both branches, so no quantity is negated.
                                             If isKind Then
 
-                                                qtyVal = Val(_entries(tt).Quantity)
-                                                totQty2 = totQty2 + Val(_entries(tt).Quantity)
+                                                qtyVal = Val(_entries(tt).Field4)
+                                                totQty2 = totQty2 + Val(_entries(tt).Field4)
                                                 totVal2 = totVal2 + ArtBrutto
 
                                                 stDiffVal = Format(Math.Round(totVal2 - totVal1, 2), StringTable.GetString2(60400))
                                                 stDiffQty = Format(Math.Round(totQty1 - totQty2, 2), StringTable.GetString2(60400))
 
-                                                gridLines.Add(StringTable.GetString2(1580) & StringTable.GetString2(11550) + docDate + StringTable.GetString2(11550) + _entries(tt).Code +
-                                                    StringTable.GetString2(11550) + _entries(tt).Description + StringTable.GetString2(11550) + docNumber +
-                                                    StringTable.GetString2(11550) + strPrz1 + StringTable.GetString2(11550) + _entries(tt).Unit +
+                                                gridLines.Add(StringTable.GetString2(1580) & StringTable.GetString2(11550) + docDate + StringTable.GetString2(11550) + _entries(tt).Field1 +
+                                                    StringTable.GetString2(11550) + _entries(tt).Field7 + StringTable.GetString2(11550) + docNumber +
+                                                    StringTable.GetString2(11550) + strPrz1 + StringTable.GetString2(11550) + _entries(tt).Field5 +
                                                     StringTable.GetString2(11550) + StringTable.GetString2(11550) + qtyText + StringTable.GetString2(386766) +
                                                     totRigaText + StringTable.GetString2(11550) + docKind + StringTable.GetString2(11550) + stDiffQty +
                                                     StringTable.GetString2(11550) + stDiffVal + StringTable.GetString2(11550) + discountText +
@@ -786,16 +786,16 @@ Partial Friend Class VatRegisterForm
 
                                             Else
                                                 kindText = StringTable.GetString2(926526)
-                                                qtyVal = Val(_entries(tt).Quantity)
-                                                totQty1 = totQty1 + Val(_entries(tt).Quantity)
+                                                qtyVal = Val(_entries(tt).Field4)
+                                                totQty1 = totQty1 + Val(_entries(tt).Field4)
                                                 totVal1 = totVal1 + ArtBrutto
 
                                                 stDiffVal = Format(Math.Round(totVal2 - totVal1, 2), StringTable.GetString2(60400))
                                                 stDiffQty = Format(Math.Round(totQty1 - totQty2, 2), StringTable.GetString2(60400))
 
-                                                gridLines.Add(StringTable.GetString2(1580) & StringTable.GetString2(11550) + docDate + StringTable.GetString2(11550) + _entries(tt).Code +
-                                                    StringTable.GetString2(11550) + _entries(tt).Description + StringTable.GetString2(11550) + docNumber +
-                                                    StringTable.GetString2(11550) + strPrz1 + StringTable.GetString2(11550) + _entries(tt).Unit +
+                                                gridLines.Add(StringTable.GetString2(1580) & StringTable.GetString2(11550) + docDate + StringTable.GetString2(11550) + _entries(tt).Field1 +
+                                                    StringTable.GetString2(11550) + _entries(tt).Field7 + StringTable.GetString2(11550) + docNumber +
+                                                    StringTable.GetString2(11550) + strPrz1 + StringTable.GetString2(11550) + _entries(tt).Field5 +
                                                     StringTable.GetString2(11550) + qtyText + StringTable.GetString2(11550) + StringTable.GetString2(11550) +
                                                     totRigaText + StringTable.GetString2(386766) + kindText + StringTable.GetString2(11550) + stDiffQty +
                                                     StringTable.GetString2(11550) + stDiffVal + StringTable.GetString2(11550) + discountText +
@@ -908,44 +908,44 @@ Partial Friend Class VatRegisterForm
                                 tt = 1 + (j - mRow)
                                 _rowAmounts(tt) = ApolloAPI.sx_GetDouble(StringTable.GetString2(29994) & tt)
                                 stRiga = ApolloAPI.sx_GetString(StringTable.GetString2(29806) & Format(tt, StringTable.GetString2(498)))
-                                _entries(tt).Code = Trim(Mid(stRiga, 1, 13))
-                                _entries(tt).Description = Trim(Mid(stRiga, 14, 70))
+                                _entries(tt).Field1 = Trim(Mid(stRiga, 1, 13))
+                                _entries(tt).Field7 = Trim(Mid(stRiga, 14, 70))
 
-                                If Trim(_entries(tt).Code) = "" Then
-                                    _entries(tt).ListPrice = ""
-                                    _entries(tt).Number = ""
-                                    _entries(tt).Quantity = ""
-                                    _entries(tt).Unit = ""
-                                    _entries(tt).UnitFlag = StringTable.GetString2(1580)
-                                    _entries(tt).Price = ""
-                                    _entries(tt).Amount = ""
-                                    _entries(tt).VatCode = ""
-                                    _entries(tt).VatFlag = StringTable.GetString2(1580)
+                                If Trim(_entries(tt).Field1) = "" Then
+                                    _entries(tt).Field2 = ""
+                                    _entries(tt).Field3 = ""
+                                    _entries(tt).Field4 = ""
+                                    _entries(tt).Field5 = ""
+                                    _entries(tt).Field10 = StringTable.GetString2(1580)
+                                    _entries(tt).Field6 = ""
+                                    _entries(tt).Field8 = ""
+                                    _entries(tt).Field9 = ""
+                                    _entries(tt).Field11 = StringTable.GetString2(1580)
                                 Else
-                                    _entries(tt).ListPrice = AmountFormatter.FormatDecimal(CDec(Val(Mid(stRiga, 84, 16))), 2)
+                                    _entries(tt).Field2 = AmountFormatter.FormatDecimal(CDec(Val(Mid(stRiga, 84, 16))), 2)
 
                                     If Not Val(Mid(stRiga, 100, 10)) = 0 Then
-                                        _entries(tt).Number = Str(Int(Val(Mid(stRiga, 100, 10))))
-                                        _entries(tt).Amount = AmountFormatter.FormatDecimal(CDec(Val(Mid(stRiga, 137, 16))), 2)
+                                        _entries(tt).Field3 = Str(Int(Val(Mid(stRiga, 100, 10))))
+                                        _entries(tt).Field8 = AmountFormatter.FormatDecimal(CDec(Val(Mid(stRiga, 137, 16))), 2)
                                     Else
-                                        _entries(tt).Number = Trim(Mid(stRiga, 100, 10))
-                                        _entries(tt).Amount = Mid(stRiga, 137, 16)
+                                        _entries(tt).Field3 = Trim(Mid(stRiga, 100, 10))
+                                        _entries(tt).Field8 = Mid(stRiga, 137, 16)
                                     End If
 
-                                    _entries(tt).Quantity = Str(Math.Round(Val(Mid(stRiga, 161, 7)) * qtySign, 2))
-                                    _entries(tt).Unit = Trim(Mid(stRiga, 115, 5))
+                                    _entries(tt).Field4 = Str(Math.Round(Val(Mid(stRiga, 161, 7)) * qtySign, 2))
+                                    _entries(tt).Field5 = Trim(Mid(stRiga, 115, 5))
                                     If Mid(stRiga, 120, 1) = StringTable.GetString2(1580) Then
-                                        _entries(tt).UnitFlag = StringTable.GetString2(1580)
+                                        _entries(tt).Field10 = StringTable.GetString2(1580)
                                     Else
-                                        _entries(tt).UnitFlag = StringTable.GetString2(16796)
+                                        _entries(tt).Field10 = StringTable.GetString2(16796)
                                     End If
 
-                                    _entries(tt).Price = Str(Math.Round(Val(Mid(stRiga, 121, 16)), AppState.PaymentTermsDays))
-                                    _entries(tt).VatCode = Trim(Mid(stRiga, 153, 7))
+                                    _entries(tt).Field6 = Str(Math.Round(Val(Mid(stRiga, 121, 16)), AppState.PaymentTermsDays))
+                                    _entries(tt).Field9 = Trim(Mid(stRiga, 153, 7))
                                     If Mid(stRiga, 160, 1) = StringTable.GetString2(1580) Then
-                                        _entries(tt).VatFlag = StringTable.GetString2(1580)
+                                        _entries(tt).Field11 = StringTable.GetString2(1580)
                                     Else
-                                        _entries(tt).VatFlag = StringTable.GetString2(16796)
+                                        _entries(tt).Field11 = StringTable.GetString2(16796)
                                     End If
                                 End If
 
@@ -954,14 +954,14 @@ Partial Friend Class VatRegisterForm
                             For j = mRow To mRow + 15
 
                                 tt = 1 + (j - mRow)
-                                If Trim(_entries(tt).Code) <> "" Then
+                                If Trim(_entries(tt).Field1) <> "" Then
 
                                     ch2 = True
 
                                     If ISloted Then
 
                                         ApolloAPI.sx_Select(BatchRunner.PrimaryCursor)
-                                        seekKey = groupKey & _entries(tt).Code
+                                        seekKey = groupKey & _entries(tt).Field1
                                         If ApolloAPI.sx_Seek(seekKey) <> 0 Then
                                             If chkEsclude.Checked = False Then
                                                 ch2 = True
@@ -979,14 +979,14 @@ Partial Friend Class VatRegisterForm
                                         ApolloAPI.sx_Select(ddtArea)
                                     End If
 
-                                    scor = Val(_entries(tt).Price)
+                                    scor = Val(_entries(tt).Field6)
                                     scPerc = _rowAmounts(tt)
                                     If scPerc > 500 Then
                                         scPerc = _rowAmounts(tt) - 500
                                     End If
                                     discountText = Format(scPerc, StringTable.GetString2(60400))
                                     scAmount = scor * (scPerc / 100)
-                                    netValue = (scor - scAmount) * Val(_entries(tt).Quantity)
+                                    netValue = (scor - scAmount) * Val(_entries(tt).Field4)
                                     netText = Format(netValue, StringTable.GetString2(60400))
 
                                     Select Case AppState.PaymentTermsDays
@@ -1008,21 +1008,21 @@ Partial Friend Class VatRegisterForm
                                             netText = Format(netValue, StringTable.GetString2(60432))
                                     End Select
 
-                                    ArtBrutto = Val(_entries(tt).Quantity) * Val(_entries(tt).Price)
+                                    ArtBrutto = Val(_entries(tt).Field4) * Val(_entries(tt).Field6)
                                     totRigaText = Format(ArtBrutto, StringTable.GetString2(60400))
 
                                     intDir = -1
                                     isLotRow = False
                                     If chkLotti.Checked Then
 
-                                        lotPos = InStr(1, _entries(tt).Description, StringTable.GetString2(59996))
-                                        lotPosNext = InStr(1, _entries(tt + 1).Description, StringTable.GetString2(59996))
+                                        lotPos = InStr(1, _entries(tt).Field7, StringTable.GetString2(59996))
+                                        lotPosNext = InStr(1, _entries(tt + 1).Field7, StringTable.GetString2(59996))
                                         If lotPos <= 0 And lotPosNext <= 0 Then ch2 = False
 
-                                        If lotPosNext > 0 Then intDir = InStr(1, _entries(tt + 1).Description, txtRicerca.Text)
+                                        If lotPosNext > 0 Then intDir = InStr(1, _entries(tt + 1).Field7, txtRicerca.Text)
 
                                         If lotPos > 0 Then
-                                            If Trim(_entries(tt - 1).Code) = strCodArti And strCodArti <> "" Then isLotRow = True
+                                            If Trim(_entries(tt - 1).Field1) = strCodArti And strCodArti <> "" Then isLotRow = True
 
                                         End If
 
@@ -1030,30 +1030,30 @@ Partial Friend Class VatRegisterForm
 
                                     If Trim(txtRicerca.Text) <> "" Then
 
-                                        searchPos = InStr(1, _entries(tt).Description, txtRicerca.Text)
+                                        searchPos = InStr(1, _entries(tt).Field7, txtRicerca.Text)
 
                                         If searchPos <= 0 And intDir <= 0 Then ch2 = False
 
                                     End If
 
-                                    If Trim(_entries(tt).Code) <> Trim(StringTable.GetString2(30530)) And Trim(_entries(tt).Code) <> "" And ch2 Then
+                                    If Trim(_entries(tt).Field1) <> Trim(StringTable.GetString2(30530)) And Trim(_entries(tt).Field1) <> "" And ch2 Then
 
-                                        If Trim(_entries(tt).Code) = strCodArti Or strCodArti = "" Or isLotRow Then
+                                        If Trim(_entries(tt).Field1) = strCodArti Or strCodArti = "" Or isLotRow Then
 
-                                            qtyText = Format(Math.Round(Val(Trim(_entries(tt).Quantity)), 2), StringTable.GetString2(118088))
+                                            qtyText = Format(Math.Round(Val(Trim(_entries(tt).Field4)), 2), StringTable.GetString2(118088))
 
                                             If isKind Then
 
-                                                qtyVal = Val(_entries(tt).Quantity)
-                                                totQty2 = totQty2 + Val(_entries(tt).Quantity)
+                                                qtyVal = Val(_entries(tt).Field4)
+                                                totQty2 = totQty2 + Val(_entries(tt).Field4)
                                                 totVal2 = totVal2 + ArtBrutto
 
                                                 stDiffVal = Format(Math.Round(totVal2 - totVal1, 2), StringTable.GetString2(60400))
                                                 stDiffQty = Format(Math.Round(totQty1 - totQty2, 2), StringTable.GetString2(60400))
 
-                                                gridLines.Add(StringTable.GetString2(1580) & StringTable.GetString2(11550) + docDate + StringTable.GetString2(11550) + _entries(tt).Code +
-                                                    StringTable.GetString2(11550) + _entries(tt).Description + StringTable.GetString2(11550) + docNumber +
-                                                    StringTable.GetString2(11550) + strPrz1 + StringTable.GetString2(11550) + _entries(tt).Unit +
+                                                gridLines.Add(StringTable.GetString2(1580) & StringTable.GetString2(11550) + docDate + StringTable.GetString2(11550) + _entries(tt).Field1 +
+                                                    StringTable.GetString2(11550) + _entries(tt).Field7 + StringTable.GetString2(11550) + docNumber +
+                                                    StringTable.GetString2(11550) + strPrz1 + StringTable.GetString2(11550) + _entries(tt).Field5 +
                                                     StringTable.GetString2(11550) + StringTable.GetString2(11550) + qtyText + StringTable.GetString2(386766) +
                                                     totRigaText + StringTable.GetString2(11550) + docKind + StringTable.GetString2(11550) + stDiffQty +
                                                     StringTable.GetString2(11550) + stDiffVal + StringTable.GetString2(11550) + discountText +
@@ -1062,16 +1062,16 @@ Partial Friend Class VatRegisterForm
 
                                             Else
                                                 kindText = StringTable.GetString2(926526)
-                                                qtyVal = Val(_entries(tt).Quantity)
-                                                totQty1 = totQty1 + Val(_entries(tt).Quantity)
+                                                qtyVal = Val(_entries(tt).Field4)
+                                                totQty1 = totQty1 + Val(_entries(tt).Field4)
                                                 totVal1 = totVal1 + ArtBrutto
 
                                                 stDiffVal = Format(Math.Round(totVal2 - totVal1, 2), StringTable.GetString2(60400))
                                                 stDiffQty = Format(Math.Round(totQty1 - totQty2, 2), StringTable.GetString2(60400))
 
-                                                gridLines.Add(StringTable.GetString2(1580) & StringTable.GetString2(11550) + docDate + StringTable.GetString2(11550) + _entries(tt).Code +
-                                                    StringTable.GetString2(11550) + _entries(tt).Description + StringTable.GetString2(11550) + docNumber +
-                                                    StringTable.GetString2(11550) + strPrz1 + StringTable.GetString2(11550) + _entries(tt).Unit +
+                                                gridLines.Add(StringTable.GetString2(1580) & StringTable.GetString2(11550) + docDate + StringTable.GetString2(11550) + _entries(tt).Field1 +
+                                                    StringTable.GetString2(11550) + _entries(tt).Field7 + StringTable.GetString2(11550) + docNumber +
+                                                    StringTable.GetString2(11550) + strPrz1 + StringTable.GetString2(11550) + _entries(tt).Field5 +
                                                     StringTable.GetString2(11550) + qtyText + StringTable.GetString2(11550) + StringTable.GetString2(11550) +
                                                     totRigaText + StringTable.GetString2(386766) + kindText + StringTable.GetString2(11550) + stDiffQty +
                                                     StringTable.GetString2(11550) + stDiffVal + StringTable.GetString2(11550) + discountText +
@@ -1172,44 +1172,44 @@ Partial Friend Class VatRegisterForm
                                 tt = 1 + (j - mRow)
                                 _rowAmounts(tt) = ApolloAPI.sx_GetDouble(StringTable.GetString2(29994) & tt)
                                 stRiga = ApolloAPI.sx_GetString(StringTable.GetString2(29806) & Format(tt, StringTable.GetString2(498)))
-                                _entries(tt).Code = Trim(Mid(stRiga, 1, 13))
-                                _entries(tt).Description = Trim(Mid(stRiga, 14, 70))
+                                _entries(tt).Field1 = Trim(Mid(stRiga, 1, 13))
+                                _entries(tt).Field7 = Trim(Mid(stRiga, 14, 70))
 
-                                If Trim(_entries(tt).Code) = "" Then
-                                    _entries(tt).ListPrice = ""
-                                    _entries(tt).Number = ""
-                                    _entries(tt).Quantity = ""
-                                    _entries(tt).Unit = ""
-                                    _entries(tt).UnitFlag = StringTable.GetString2(1580)
-                                    _entries(tt).Price = ""
-                                    _entries(tt).Amount = ""
-                                    _entries(tt).VatCode = ""
-                                    _entries(tt).VatFlag = StringTable.GetString2(1580)
+                                If Trim(_entries(tt).Field1) = "" Then
+                                    _entries(tt).Field2 = ""
+                                    _entries(tt).Field3 = ""
+                                    _entries(tt).Field4 = ""
+                                    _entries(tt).Field5 = ""
+                                    _entries(tt).Field10 = StringTable.GetString2(1580)
+                                    _entries(tt).Field6 = ""
+                                    _entries(tt).Field8 = ""
+                                    _entries(tt).Field9 = ""
+                                    _entries(tt).Field11 = StringTable.GetString2(1580)
                                 Else
-                                    _entries(tt).ListPrice = Str(Math.Round(Val(Mid(stRiga, 84, 16)), 2))
+                                    _entries(tt).Field2 = Str(Math.Round(Val(Mid(stRiga, 84, 16)), 2))
 
                                     If Not Val(Mid(stRiga, 100, 10)) = 0 Then
-                                        _entries(tt).Number = Str(Int(Val(Mid(stRiga, 100, 10))))
-                                        _entries(tt).Amount = Str(Math.Round(Val(Mid(stRiga, 137, 16)), 2))
+                                        _entries(tt).Field3 = Str(Int(Val(Mid(stRiga, 100, 10))))
+                                        _entries(tt).Field8 = Str(Math.Round(Val(Mid(stRiga, 137, 16)), 2))
                                     Else
-                                        _entries(tt).Number = Trim(Mid(stRiga, 100, 10))
-                                        _entries(tt).Amount = Mid(stRiga, 137, 16)
+                                        _entries(tt).Field3 = Trim(Mid(stRiga, 100, 10))
+                                        _entries(tt).Field8 = Mid(stRiga, 137, 16)
                                     End If
 
-                                    _entries(tt).Quantity = Str(Math.Round(Val(Mid(stRiga, 161, 7)) * qtySign, 2))
-                                    _entries(tt).Unit = Trim(Mid(stRiga, 115, 5))
+                                    _entries(tt).Field4 = Str(Math.Round(Val(Mid(stRiga, 161, 7)) * qtySign, 2))
+                                    _entries(tt).Field5 = Trim(Mid(stRiga, 115, 5))
                                     If Mid(stRiga, 120, 1) = StringTable.GetString2(1580) Then
-                                        _entries(tt).UnitFlag = StringTable.GetString2(1580)
+                                        _entries(tt).Field10 = StringTable.GetString2(1580)
                                     Else
-                                        _entries(tt).UnitFlag = StringTable.GetString2(16796)
+                                        _entries(tt).Field10 = StringTable.GetString2(16796)
                                     End If
 
-                                    _entries(tt).Price = Str(Math.Round(Val(Mid(stRiga, 121, 16)), AppState.PaymentTermsDays))
-                                    _entries(tt).VatCode = Trim(Mid(stRiga, 153, 7))
+                                    _entries(tt).Field6 = Str(Math.Round(Val(Mid(stRiga, 121, 16)), AppState.PaymentTermsDays))
+                                    _entries(tt).Field9 = Trim(Mid(stRiga, 153, 7))
                                     If Mid(stRiga, 160, 1) = StringTable.GetString2(1580) Then
-                                        _entries(tt).VatFlag = StringTable.GetString2(1580)
+                                        _entries(tt).Field11 = StringTable.GetString2(1580)
                                     Else
-                                        _entries(tt).VatFlag = StringTable.GetString2(16796)
+                                        _entries(tt).Field11 = StringTable.GetString2(16796)
                                     End If
                                 End If
 
@@ -1219,12 +1219,12 @@ Partial Friend Class VatRegisterForm
                             For j = mRow To mRow + 15
 
                                 tt = 1 + (j - mRow)
-                                If Trim(_entries(tt).Code) <> "" Then
+                                If Trim(_entries(tt).Field1) <> "" Then
                                     ch2 = True
                                     If ISloted Then
 
                                         ApolloAPI.sx_Select(BatchRunner.PrimaryCursor)
-                                        seekKey = groupKey & _entries(tt).Code
+                                        seekKey = groupKey & _entries(tt).Field1
                                         If ApolloAPI.sx_Seek(seekKey) <> 0 Then
                                             If chkEsclude.Checked = False Then
                                                 ch2 = True
@@ -1241,7 +1241,7 @@ Partial Friend Class VatRegisterForm
 
                                         ApolloAPI.sx_Select(invArea)
                                     End If
-                                    scor = Val(_entries(tt).Price)
+                                    scor = Val(_entries(tt).Field6)
                                     strPrz1 = Format(scor, StringTable.GetString2(60400))
                                     scPerc = _rowAmounts(tt)
                                     If scPerc > 500 Then
@@ -1249,7 +1249,7 @@ Partial Friend Class VatRegisterForm
                                     End If
                                     discountText = Format(scPerc, StringTable.GetString2(60400))
                                     scAmount = scor * (scPerc / 100)
-                                    netValue = (scor - scAmount) * Val(_entries(tt).Quantity)
+                                    netValue = (scor - scAmount) * Val(_entries(tt).Field4)
                                     netText = Format(netValue, StringTable.GetString2(60400))
 
                                     Select Case AppState.PaymentTermsDays
@@ -1271,21 +1271,21 @@ Partial Friend Class VatRegisterForm
                                             netText = Format(netValue, StringTable.GetString2(60432))
                                     End Select
 
-                                    ArtBrutto = Val(_entries(tt).Quantity) * Val(_entries(tt).Price)
+                                    ArtBrutto = Val(_entries(tt).Field4) * Val(_entries(tt).Field6)
                                     totRigaText = Format(ArtBrutto, StringTable.GetString2(60400))
 
                                     intDir = -1
                                     isLotRow = False
                                     If chkLotti.Checked Then
 
-                                        lotPos = InStr(1, _entries(tt).Description, StringTable.GetString2(59996))
-                                        lotPosNext = InStr(1, _entries(tt + 1).Description, StringTable.GetString2(59996))
+                                        lotPos = InStr(1, _entries(tt).Field7, StringTable.GetString2(59996))
+                                        lotPosNext = InStr(1, _entries(tt + 1).Field7, StringTable.GetString2(59996))
                                         If lotPos <= 0 And lotPosNext <= 0 Then ch2 = False
 
-                                        If lotPosNext > 0 Then intDir = InStr(1, _entries(tt + 1).Description, txtRicerca.Text)
+                                        If lotPosNext > 0 Then intDir = InStr(1, _entries(tt + 1).Field7, txtRicerca.Text)
 
                                         If lotPos > 0 Then
-                                            If Trim(_entries(tt - 1).Code) = strCodArti And strCodArti <> "" Then isLotRow = True
+                                            If Trim(_entries(tt - 1).Field1) = strCodArti And strCodArti <> "" Then isLotRow = True
 
                                         End If
 
@@ -1293,17 +1293,17 @@ Partial Friend Class VatRegisterForm
 
                                     If Trim(txtRicerca.Text) <> "" Then
 
-                                        searchPos = InStr(1, _entries(tt).Description, txtRicerca.Text)
+                                        searchPos = InStr(1, _entries(tt).Field7, txtRicerca.Text)
 
                                         If searchPos <= 0 And intDir <= 0 Then ch2 = False
 
                                     End If
 
-                                    If Trim(_entries(tt).Code) <> Trim(StringTable.GetString2(30530)) And Trim(_entries(tt).Code) <> "" And ch2 Then
+                                    If Trim(_entries(tt).Field1) <> Trim(StringTable.GetString2(30530)) And Trim(_entries(tt).Field1) <> "" And ch2 Then
 
-                                        If Trim(_entries(tt).Code) = strCodArti Or strCodArti = "" Or isLotRow Then
+                                        If Trim(_entries(tt).Field1) = strCodArti Or strCodArti = "" Or isLotRow Then
 
-                                            qtyText = Format(Math.Round(Val(Trim(_entries(tt).Quantity)), 2), StringTable.GetString2(118088))
+                                            qtyText = Format(Math.Round(Val(Trim(_entries(tt).Field4)), 2), StringTable.GetString2(118088))
 
                                             ' Only invoice lines change totNet. Matched-kind lines
                                             ' add their net value and all others subtract it.
@@ -1311,16 +1311,16 @@ Partial Friend Class VatRegisterForm
                                             ' line with net 20 leave totNet at 34.
                                             If isKind Then
 
-                                                totQty2 = totQty2 + Val(_entries(tt).Quantity)
+                                                totQty2 = totQty2 + Val(_entries(tt).Field4)
                                                 totVal2 = totVal2 + ArtBrutto
                                                 totNet = totNet + netValue
 
                                                 stDiffVal = Format(Math.Round(totVal2 - totVal1, 2), StringTable.GetString2(60400))
                                                 stDiffQty = Format(Math.Round(totQty1 - totQty2, 2), StringTable.GetString2(60400))
 
-                                                gridLines.Add(StringTable.GetString2(1580) & StringTable.GetString2(11550) + docDate + StringTable.GetString2(11550) + _entries(tt).Code +
-                                                    StringTable.GetString2(11550) + _entries(tt).Description + StringTable.GetString2(11550) + docNumber +
-                                                    StringTable.GetString2(11550) + strPrz1 + StringTable.GetString2(11550) + _entries(tt).Unit +
+                                                gridLines.Add(StringTable.GetString2(1580) & StringTable.GetString2(11550) + docDate + StringTable.GetString2(11550) + _entries(tt).Field1 +
+                                                    StringTable.GetString2(11550) + _entries(tt).Field7 + StringTable.GetString2(11550) + docNumber +
+                                                    StringTable.GetString2(11550) + strPrz1 + StringTable.GetString2(11550) + _entries(tt).Field5 +
                                                     StringTable.GetString2(11550) + StringTable.GetString2(11550) + qtyText + StringTable.GetString2(386766) +
                                                     totRigaText + StringTable.GetString2(11550) + docKind + StringTable.GetString2(11550) + stDiffQty +
                                                     StringTable.GetString2(11550) + stDiffVal + StringTable.GetString2(11550) + discountText +
@@ -1328,16 +1328,16 @@ Partial Friend Class VatRegisterForm
                                                     StringTable.GetString2(11550) + cli + StringTable.GetString2(11550) + Trim(anagforn))
 
                                             Else
-                                                totQty1 = totQty1 + Val(_entries(tt).Quantity)
+                                                totQty1 = totQty1 + Val(_entries(tt).Field4)
                                                 totVal1 = totVal1 + ArtBrutto
                                                 totNet = totNet - netValue
 
                                                 stDiffVal = Format(Math.Round(totVal2 - totVal1, 2), StringTable.GetString2(60400))
                                                 stDiffQty = Format(Math.Round(totQty1 - totQty2, 2), StringTable.GetString2(60400))
 
-                                                gridLines.Add(StringTable.GetString2(1580) & StringTable.GetString2(11550) + docDate + StringTable.GetString2(11550) + _entries(tt).Code +
-                                                    StringTable.GetString2(11550) + _entries(tt).Description + StringTable.GetString2(11550) + docNumber +
-                                                    StringTable.GetString2(11550) + strPrz1 + StringTable.GetString2(11550) + _entries(tt).Unit +
+                                                gridLines.Add(StringTable.GetString2(1580) & StringTable.GetString2(11550) + docDate + StringTable.GetString2(11550) + _entries(tt).Field1 +
+                                                    StringTable.GetString2(11550) + _entries(tt).Field7 + StringTable.GetString2(11550) + docNumber +
+                                                    StringTable.GetString2(11550) + strPrz1 + StringTable.GetString2(11550) + _entries(tt).Field5 +
                                                     StringTable.GetString2(11550) + qtyText + StringTable.GetString2(11550) + StringTable.GetString2(386766) +
                                                     totRigaText + StringTable.GetString2(11550) + docKind + StringTable.GetString2(11550) + stDiffQty +
                                                     StringTable.GetString2(11550) + stDiffVal + StringTable.GetString2(11550) + discountText +
