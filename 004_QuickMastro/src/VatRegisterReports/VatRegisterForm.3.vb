@@ -16,6 +16,8 @@ Imports AccountLookup
 Namespace VatRegisterReports
 Partial Friend Class VatRegisterForm
 	Inherits System.Windows.Forms.Form
+	' Amount cells are read by swapping the decimal comma for the point Val reads; sums are written back as #,##0.00.
+	Private Const ImpVirgola As String = ",", ImpPunto As String = ".", ImpFmt As String = "#,##0.00"
 
 	Public Structure RegisterRow
 		Dim Key As String
@@ -167,11 +169,11 @@ Partial Friend Class VatRegisterForm
 			With FrmSelDesk
 				' The code is padded or cut to 13 characters for the lookup.
 				AppState.CurrentCode = Mid(Trim(cICodArt) & Space(13), 1, 13)
-				AppState.CurrentDescription = levelE5
+				AppState.CurrentDescription = Resources2.StringTable.GetString2(30560)
 				AppState.SearchIsDescription = False
 				.RefreshTitle()
 				' The dialog is shown only when RefreshTitle left the description unresolved.
-				If AppState.CurrentDescription = levelE5 Then
+				If AppState.CurrentDescription = Resources2.StringTable.GetString2(30560) Then
 					AppState.CurrentCode = cICodArt
 					.ShowDialog()
 				End If
@@ -217,7 +219,7 @@ Partial Friend Class VatRegisterForm
 
 		Dim FrmSearch As New AccountLookupForm
 		AppState.CurrentCode = RifParziale
-		AppState.CurrentDescription = levelE5
+		AppState.CurrentDescription = Resources2.StringTable.GetString2(30560)
 		AppState.SearchIsDescription = False
 		' Filters are cleared so that a previous search doesn't narrow this one.
 		AppState.SearchFilter1 = ""
@@ -230,7 +232,7 @@ Partial Friend Class VatRegisterForm
 		AppState.SearchFilter8 = ""
 		FrmSearch.ActionCode = Resources2.StringTable.GetString2(61580)
 		If FrmSearch.LookupItemCode(Resources2.StringTable.GetString2(1580)) = "" Then
-			If AppState.CurrentDescription = levelE5 Then
+			If AppState.CurrentDescription = Resources2.StringTable.GetString2(30560) Then
 				FrmSearch.ShowDialog(Me)
 			End If
 		End If
@@ -270,7 +272,7 @@ Partial Friend Class VatRegisterForm
 
 			ExcelExport.ExportGridToFile(NomeFile, gridRegIVA, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, 0, "", False, -1, 0)
 
-			If QuickMastro.MsgBoxOverrides.MsgBox("Vuoi visualizzare il file?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, parAvvisi) = MsgBoxResult.Yes Then
+			If QuickMastro.MsgBoxOverrides.MsgBox("Vuoi visualizzare il file?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
 				AppHelpers.OpenFileExternally(saveFD.FileName, "")
 			End If
 

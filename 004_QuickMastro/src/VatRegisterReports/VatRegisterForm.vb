@@ -28,7 +28,7 @@ Partial Friend Class VatRegisterForm
         InitializeComponent()
 
         ' Colours are applied before Form_Load, which sizes the form from the main screen.
-        Call ControlTheming.AppUtilities.ApplyColors(Me, Nothing, Nothing)
+        Call ControlTheming.AppUtilities.FC_AutoForeColorsubControls(Me, Nothing, Nothing)
 
         Call Form_Load()
 
@@ -129,7 +129,7 @@ Partial Friend Class VatRegisterForm
         Me.Height = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Height - 60
         Me.Width = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Width - 40
 
-        Dim r As System.Drawing.Rectangle = ControlTheming.AppUtilities.ApriForm(Me, 0, 0, True)
+        Dim r As System.Drawing.Rectangle = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 
     End Sub
 
