@@ -31,6 +31,8 @@ Partial Friend Class VatRegisterForm
     ''' </summary>
     ' Row fields: 1 code, 2 list price, 3 number, 4 quantity, 5 unit, 6 price, 7 description, 8 amount, 9 VAT code, 10 unit flag, 11 VAT flag.
     Dim _entries(200) As RecordExporter.StringLayoutTwo
+    ' Register 1 to 4, from the _OptRegNum options; the window title shows it.
+    Private _registerNumber As Integer
 
     Dim _rowAmounts(200) As Double
 
@@ -102,7 +104,7 @@ Partial Friend Class VatRegisterForm
 	Private Sub ApplyDateFilter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdApplica.Click
         ' When the start date is after the end date, only the message is shown. DateFrom, DateTo
         ' and the grid keep their previous values.
-        If AppHelpers.DateValue(mskData1.Text, False) > AppHelpers.DateValue(mskData2.Text, False) Then
+        If AppHelpers.ParseDate(mskData1.Text, False) > AppHelpers.ParseDate(mskData2.Text, False) Then
 			RalveTra.MsgBoxOverrides.MsgBox(StringTable.GetString2(115802), MsgBoxStyle.Information, StringTable.GetString2(1720))
 		Else
             DateFrom = mskData1.Text
@@ -155,7 +157,7 @@ Partial Friend Class VatRegisterForm
     Public Sub New()
         '************************************************************
         InitializeComponent()
-        AppUtilities.PcbGraphicsAssignments(Me, Nothing, Nothing)
+        AppUtilities.FC_AutoForeColorsubControls(Me, Nothing, Nothing)
         ApplyEmptyLayout()
         selRegNum = 1
         RegIndex = 1

@@ -1454,12 +1454,12 @@ Partial Friend Class VatRegisterForm
                                 If docMode = IDKEY10 Then
                                     For col = 7 To 15
                                         If col <> 11 And col <> 14 Then
-                                            ' Sums are parsed with ParseDecimal and written back
+                                            ' Sums are parsed with ParseAmount and written back
                                             ' with Str. Str always uses "." as the decimal
                                             ' separator and puts a leading space before positive
                                             ' values. The pass below reformats every row
                                             ' afterwards.
-                                            .TextMatrix(k, col) = Str(AppHelpers.ParseDecimal((.TextMatrix(k, col))) + AppHelpers.ParseDecimal((.TextMatrix(i, col))))
+                                            .TextMatrix(k, col) = Str(Formatting.AmountFormatter.ParseAmount((.TextMatrix(k, col))) + Formatting.AmountFormatter.ParseAmount((.TextMatrix(i, col))))
                                         End If
                                     Next col
                                     ' There is no increment after RemoveItem because the next row
@@ -1494,7 +1494,7 @@ Partial Friend Class VatRegisterForm
                 For i = 0 To .RowCount - 1
                     For col = 7 To 15
                         If col <> 11 And col <> 14 Then
-                            .TextMatrix(i, col) = Format(Math.Round(AppHelpers.ParseDecimal((.TextMatrix(i, col))), 2), StringTable.GetString2(60400))
+                            .TextMatrix(i, col) = Format(Math.Round(Formatting.AmountFormatter.ParseAmount((.TextMatrix(i, col))), 2), StringTable.GetString2(60400))
 
                         End If
                     Next
