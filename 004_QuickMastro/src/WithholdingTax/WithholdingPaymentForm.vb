@@ -58,7 +58,7 @@ Partial Friend Class WithholdingPaymentForm
         wAnnoVR = txtANNO.Text
         '
         If Trim(txtDataVersamento.Text) = "" Or (Not IsDate(txtDataVersamento.Text)) Or Val(wAnnoXX) < 2002 Then
-            MsgBoxOverrides.MsgBox("La Data del Versamento non è corretta: gg/mm/aaaa ! ", MsgBoxStyle.Information, msgTitle)
+            MsgBoxOverrides.MsgBox("La Data del Versamento non è corretta: gg/mm/aaaa ! ", MsgBoxStyle.Information, StringTable.GetString2(1720))
             Exit Sub
         End If
         ' A payment year later than the 770 year passes without a prompt only when it is exactly
@@ -70,27 +70,27 @@ Partial Friend Class WithholdingPaymentForm
             If Val(wAnnoXX) = Val(wAnnoVR) + 1 And wxMese = 1 And wxGiorno < 18 Then
             Else
                 If MsgBoxOverrides.MsgBox("L'Anno del Versamento e' SUPERIORE a quello indicato nel Modello 770 (" & Me.txtANNO.Text & ")" & vbCrLf &
-                          "Continuo ? ", vbQuestion + vbYesNo + vbDefaultButton2, msgTitle) = vbNo Then Exit Sub
+                          "Continuo ? ", vbQuestion + vbYesNo + vbDefaultButton2, StringTable.GetString2(1720)) = vbNo Then Exit Sub
             End If
         End If
         ' The 770 year is validated only after it has already been compared with the payment year
         ' above.
         If Trim(txtANNO.Text) = "" Or Val(txtANNO.Text) = 0 Or Val(txtANNO.Text) < 2002 Then
-            MsgBoxOverrides.MsgBox("L'Anno del Versamento non e' definito ! ", MsgBoxStyle.Information, msgTitle)
+            MsgBoxOverrides.MsgBox("L'Anno del Versamento non e' definito ! ", MsgBoxStyle.Information, StringTable.GetString2(1720))
             Exit Sub
         End If
         '
-        Dim wValoreVersato As String = AmountFormatter.GetNoE(txtVersato.Text)
+        Dim wValoreVersato As String = AmountFormatter.DecodeAmountText(txtVersato.Text)
         ' A zero payment is refused only when TaxAmount is positive. With TaxAmount 0, a zero
         ' payment is saved.
         If Val(wValoreVersato) = 0 And TaxAmount > 0 Then
-            MsgBoxOverrides.MsgBox("Non è possibile avere un versamento a 0 ! ", MsgBoxStyle.Information, msgTitle)
+            MsgBoxOverrides.MsgBox("Non è possibile avere un versamento a 0 ! ", MsgBoxStyle.Information, StringTable.GetString2(1720))
             Exit Sub
         Else
             Dim wRispo As String
             wRispo = W_import_Flusso_F24_OnLine()
             If wRispo <> "" Then
-                MsgBoxOverrides.MsgBox("Dati Registrati con Successo", MsgBoxStyle.Information, msgTitle)
+                MsgBoxOverrides.MsgBox("Dati Registrati con Successo", MsgBoxStyle.Information, StringTable.GetString2(1720))
             End If
             Me.Close()
         End If
@@ -109,13 +109,13 @@ Partial Friend Class WithholdingPaymentForm
         Dim wValoreCoErogante As String
         Dim wValoreCoPercipiente As String
 
-        wCodiceFiscale = AmountFormatter.GetNoE(txtFiscale.Text)
-        wValoreVersato = AmountFormatter.GetNoE(txtVersato.Text)
+        wCodiceFiscale = AmountFormatter.DecodeAmountText(txtFiscale.Text)
+        wValoreVersato = AmountFormatter.DecodeAmountText(txtVersato.Text)
 
-        wValoreCoErogante = AmountFormatter.GetNoE(txtContrCaricoErogante.Text)
-        wValoreCoPercipiente = AmountFormatter.GetNoE(txtContrCaricoPercipiente.Text)
+        wValoreCoErogante = AmountFormatter.DecodeAmountText(txtContrCaricoErogante.Text)
+        wValoreCoPercipiente = AmountFormatter.DecodeAmountText(txtContrCaricoPercipiente.Text)
 
-        wValoreIntFR = AmountFormatter.GetNoE(txtInteressi.Text)
+        wValoreIntFR = AmountFormatter.DecodeAmountText(txtInteressi.Text)
         '
         BatchRunner.ProcessSecondaryBatch2("DATVRF", True)
         '
@@ -191,7 +191,7 @@ Partial Friend Class WithholdingPaymentForm
     Private Function STO_ChekAnnoVersamento() As Boolean
         STO_ChekAnnoVersamento = True
         If Mid$(txtDataVersamento.Text, 7, 4) <> txtANNO.Text Then
-            If MsgBoxOverrides.MsgBox("L'Anno della Data del Versamento e' diverso da quello indicato nel Modello 770. Continuo ? ", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, msgTitle) = MsgBoxResult.No Then Return False
+            If MsgBoxOverrides.MsgBox("L'Anno della Data del Versamento e' diverso da quello indicato nel Modello 770. Continuo ? ", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.No Then Return False
         End If
     End Function
     Private Sub cmdRegistraEContabilizza_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdRegistraEContabilizza.Click
@@ -200,24 +200,24 @@ Partial Friend Class WithholdingPaymentForm
         Dim wxValoreVRS As String
         Dim wValoreVersato As Decimal
         wxDataVRS = txtDataVersamento.Text
-        wxValoreVRS = AmountFormatter.GetNoE(txtVersato.Text)
+        wxValoreVRS = AmountFormatter.DecodeAmountText(txtVersato.Text)
         wValoreVersato = Val(wxValoreVRS)
         '
         If IsDate(wxDataVRS) Then
             If Not AppHelpers.IsValidCode(wxDataVRS) Then
-                MsgBoxOverrides.MsgBox("La Data " & wxDataVRS & " non è corretta: gg/mm/aaaa  correnti:" & AppState.CurrencyCode & "/" & AppState.CurrencySymbol & " !", MsgBoxStyle.Information, msgTitle)
+                MsgBoxOverrides.MsgBox("La Data " & wxDataVRS & " non è corretta: gg/mm/aaaa  correnti:" & AppState.CurrencyCode & "/" & AppState.CurrencySymbol & " !", MsgBoxStyle.Information, StringTable.GetString2(1720))
                 Exit Sub
             Else    'data ok  ------------------------------------------------------------------------------------
                 ' This form treats result code 3 as a date later than today.
                 Dim wxx0 As Object = 0
                 Call DateChecks.CheckRemoteExpiry(wxDataVRS, wxx0)
                 If wxx0 = 3 Then
-                    MsgBoxOverrides.MsgBox("Data Maggiore di quella Odierna", MsgBoxStyle.Exclamation, msgTitle)
+                    MsgBoxOverrides.MsgBox("Data Maggiore di quella Odierna", MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                     Exit Sub
                 End If
             End If
         Else
-            MsgBoxOverrides.MsgBox("La Data " & wxDataVRS & " non è corretta: gg/mm/aaaa !", MsgBoxStyle.Information, msgTitle)
+            MsgBoxOverrides.MsgBox("La Data " & wxDataVRS & " non è corretta: gg/mm/aaaa !", MsgBoxStyle.Information, StringTable.GetString2(1720))
             Exit Sub
         End If
         '-------------------------------------------------------------------------------------------
@@ -279,7 +279,7 @@ Partial Friend Class WithholdingPaymentForm
             '-------------------------------------------------------------------------------------------
         End If
         '
-        MsgBoxOverrides.MsgBox("Dati Registrati con Successo", MsgBoxStyle.Information, msgTitle)
+        MsgBoxOverrides.MsgBox("Dati Registrati con Successo", MsgBoxStyle.Information, StringTable.GetString2(1720))
         Me.Close()
     End Sub
     Private Sub Form_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
