@@ -54,7 +54,7 @@ Partial Friend Class CertificateExportForm
     Private Sub cmdAggAna_Click(sender As Object, e As EventArgs) Handles cmdAggAna.Click
         PriceListModule.ImportPriceList(False, True)
         cmbPercipiente.Text = ""
-        MsgBox("Fase di aggiornamento presenze terminata, verifica eventuali incomplete compilando il modulo ANAGRAFICA PERCIPIENTI ", MsgBoxStyle.Information, NomeEnte)
+        MsgBox("Fase di aggiornamento presenze terminata, verifica eventuali incomplete compilando il modulo ANAGRAFICA PERCIPIENTI ", MsgBoxStyle.Information, StringTable.GetString2(1720))
     End Sub
     Private Sub carica_cmbPercipiente()
         cmbPercipiente.Items.Clear()
@@ -138,7 +138,7 @@ Partial Friend Class CertificateExportForm
             ' Characters 7-10 hold the year of a dd/mm/yyyy date, e.g. "19/01/2024" gives 2024.
             ' Cancel returns before PrintDate and _exitCode are set, so the dialog stays open.
             If Val(Mid(txtDataStampa.Text, 7, 4)) < Val(Mid(AppState.CurrencyCode, 7, 4)) Then
-                If MsgBox("Attenzione indicata data di stampa con ANNO precedente a quello di stampa. Confermi?", MsgBoxStyle.OkCancel Or MsgBoxStyle.Information, NomeEnte) = MsgBoxResult.Cancel Then
+                If MsgBox("Attenzione indicata data di stampa con ANNO precedente a quello di stampa. Confermi?", MsgBoxStyle.OkCancel Or MsgBoxStyle.Information, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                     Exit Sub
                 End If
             End If
@@ -172,18 +172,18 @@ ErrOpenFile:
         If Err.Number = 2 Then
             Exit Sub
         End If
-        MsgBox("Errore: " & Err.Description, MsgBoxStyle.Exclamation, NomeEnte)
+        MsgBox("Errore: " & Err.Description, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
     End Sub
     Private Sub cmdStampaCertificUnica_Click(sender As Object, e As EventArgs) Handles cmdStampaCertificUnica.Click
-        If Val(txtAnno.Text) < 2015 Then MsgBox("Non è possibile emettere le CA unifica per gli anni precedenti al 2015", MsgBoxStyle.Information, NomeEnte)
+        If Val(txtAnno.Text) < 2015 Then MsgBox("Non è possibile emettere le CA unifica per gli anni precedenti al 2015", MsgBoxStyle.Information, StringTable.GetString2(1720))
         If Trim(cmbPercipiente.Text) = "" And SelectedAnagraficaCodes = "" Then
-            MsgBox("Definire un percipiente.", vbCritical, NomeEnte)
+            MsgBox("Definire un percipiente.", vbCritical, StringTable.GetString2(1720))
             cmbPercipiente.Focus()
             Exit Sub
         End If
         ' Only years from 2002 to 2050 are accepted here.
         If Val(txtAnno.Text) < 2002 Or Val(txtAnno.Text) > 2050 Then
-            MsgBox("Anno non corretto.", vbCritical, NomeEnte)
+            MsgBox("Anno non corretto.", vbCritical, StringTable.GetString2(1720))
             txtAnno.Focus()
             Exit Sub
         End If
@@ -256,13 +256,13 @@ ErrOpenFile:
     End Sub
     Private Sub CertificateExportForm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         If IsEmbeddedMode Then
-            AppUtilities.CaricaImgSFondo(Me, AppState.NomeSfondoMaschere, AppState.ItemCount, False)
+            AppUtilities.PositionForm(Me, AppState.NomeSfondoMaschere, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
-            If AppUtilities.ColorExceeds(AppState.HeaderColor, 175) Then
-                AppUtilities.OrCambiaTuttiColoriMaschere(Me, Color.White, AppState.HeaderColor)
+            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+                AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
         Else
-            AppUtilities.CaricaImgSFondo(Me, 0, 0, True)
+            AppUtilities.PositionForm(Me, 0, 0, True)
         End If
     End Sub
     Private Sub txtDataStampa_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtDataStampa.Validating
@@ -273,13 +273,13 @@ ErrOpenFile:
         ' while formatting is handled the same way.
         ffs = myc.Format(txtDataStampa.Text, "dd/mm/yyyy")
         If IsDate(ffs) = False Then
-            MsgBox("Data di stampa non corretta.", MsgBoxStyle.Exclamation, NomeEnte)
+            MsgBox("Data di stampa non corretta.", MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
             e.Cancel = True
             Exit Sub
         End If
         Exit Sub
 ErrData:
-        MsgBox("Data non corretta.", MsgBoxStyle.Exclamation, NomeEnte)
+        MsgBox("Data non corretta.", MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
         e.Cancel = True
     End Sub
 End Class

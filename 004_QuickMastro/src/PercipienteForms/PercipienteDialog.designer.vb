@@ -184,7 +184,7 @@ Partial Friend Class PercipienteDialog
         Me._Label8_30.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_30.Font = New System.Drawing.Font("Verdana", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._Label8_30.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_30, CType(30, Short))
+        Me.Label8.SetOrAppend(Me._Label8_30, CType(30, Short))
         Me._Label8_30.Location = New System.Drawing.Point(8, 57)
         Me._Label8_30.Name = "_Label8_30"
         Me._Label8_30.RightToLeft = System.Windows.Forms.RightToLeft.No

@@ -142,15 +142,15 @@ Friend Class PercipienteDialog
     Private Sub msgChoice_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         If ThemeEnabled = True Then
 
-            AppUtilities.LL_CaricaAutoScegliTipo(Me, AppState.ThemeMode, AppState.ItemCount, False)
+            AppUtilities.PositionForm(Me, AppState.ThemeMode, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
 
-            If AppUtilities.LL_GetAutoIsDark(AppState.HeaderColor, 175) = True Then
-                Call AppUtilities.LL_ForceLLControlsForeColor(Me, Color.White, AppState.HeaderColor)
+            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) = True Then
+                Call AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
 
         Else
-            AppUtilities.LL_CaricaAutoScegliTipo(Me, 0, 0, True)
+            AppUtilities.PositionForm(Me, 0, 0, True)
         End If
     End Sub
 End Class
