@@ -15,6 +15,8 @@ Imports SessionState
 
 Namespace TaxRates
 Partial Friend Class TaxRateForm 'PredocVisualizza
+    ' Amount mask of the grid cells (the same pattern the totals use).
+    Private Const NUMMASK1 As String = "#,##0.00"
     Public ExitCode As Short
     Public SelectedCode As String
     Public SelectedDate As String
@@ -33,11 +35,11 @@ Partial Friend Class TaxRateForm 'PredocVisualizza
     Public Sub New()
         MyBase.New()
         InitializeComponent()
-        AppUtilities.frmStyle(Me, Nothing, Nothing) : AppHelpers.StyleStatusBar(StatusBar1)
+        AppUtilities.FC_AutoForeColorsubControls(Me, Nothing, Nothing) : AppHelpers.StyleStatusBar(StatusBar1)
         Me.Height = AppState.ScreenInfo.pubMainScreen.Bounds.Height - 60
         ' Height is the screen height less 60, and width is capped at 1600.
         Me.Width = AppState.ScreenInfo.pubMainScreen.Bounds.Width : If Me.Width > 1600 Then Me.Width = 1600
-        AppUtilities.Centra_Form(Me, 0, 0, True)
+        AppUtilities.PositionForm(Me, 0, 0, True)
         'SETTO DELLE GRIGLIE
         SetupGrid(True)
 
@@ -275,7 +277,7 @@ Partial Friend Class TaxRateForm 'PredocVisualizza
         On Error Resume Next
         Dim PDB As New SaveFileDialog
         PDB.Filter = "Excel files (*.xls)|*.xls"
-        PDB.FileName = AppState.DefaultFileName & "_" & cVbCrLf
+        PDB.FileName = AppState.DefaultFileName & "_" & vbCrLf
         Dim DialogResult As System.Windows.Forms.DialogResult = PDB.ShowDialog()
         If DialogResult = Windows.Forms.DialogResult.OK And PDB.FileName.Trim <> "" Then
             Dim nomeFilePDF As String
@@ -486,7 +488,7 @@ Partial Friend Class TaxRateForm 'PredocVisualizza
         Dim i As Integer
         ' Rate and deduction are rounded to 2 decimals with Math.Round, which rounds halves to
         ' even by default, and are then stored as text.
-        Dim myconto As String = Trim(txtCodConto.Text), myal As String = Math.Round(Val(AmountFormatter.ParseDecimalText(txtAliquota.Text)), 2), myDed As String = Math.Round(Val(AmountFormatter.ParseDecimalText(txtAliqDed.Text)), 2)
+        Dim myconto As String = Trim(txtCodConto.Text), myal As String = Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtAliquota.Text)), 2), myDed As String = Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtAliqDed.Text)), 2)
         If myconto = "" Then MsgBox("Inserire il conto da trovare con il codice mastro.", MsgBoxStyle.Information, "Prima Nota") : Exit Sub
         With FlexConti
             ' Does nothing with fewer than two rows.
@@ -585,7 +587,7 @@ Partial Friend Class TaxRateForm 'PredocVisualizza
         Dim i As Integer
         Dim cDaDesel As String
         If CheckSelAll.Checked = True Then
-            cDaDesel = cVbCrLf
+            cDaDesel = vbCrLf
         Else
             cDaDesel = "**"
         End If
