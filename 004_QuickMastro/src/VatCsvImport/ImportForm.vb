@@ -104,7 +104,7 @@ Friend Class ImportForm
 		Me.Width = AppState.ScreenInfo.pubMainScreen.Bounds.Width - 40
         If Me.Width > 1600 Then Me.Width = 1600
 
-        Call AppUtilities.setMaxSizeForm(Me, 0, 0, True)
+        Call AppUtilities.PositionForm(Me, 0, 0, True)
 	End Sub
 
     Private Sub cmdFile_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdFile.Click
@@ -208,7 +208,7 @@ ERR_handler:
         Dim nProgr As Short
         With FlexConti
             Do While nRiga <= .RowCount - 1
-                sCodArt = AppHelpers.FBKosxcTccC(.TextMatrix(nRiga, nColOrd))
+                sCodArt = AppHelpers.SanitizeUpperText(.TextMatrix(nRiga, nColOrd))
                 ' Pre-scan before anything is written. The first over-long code asks once; after
                 ' the user agrees, later long rows are skipped without asking again.
                 If Len(sCodArt) > 13 And Not bCodiciLunghi Then
@@ -275,25 +275,25 @@ ERR_handler:
             ' row or from before the loop.
             With FlexConti
                 nCol = Val(CStr(cmbField(0).SelectedIndex)) - 1
-                If nCol >= 0 Then sCodArt = AppHelpers.FBKosxcTccC(.TextMatrix(nRiga, nCol))
+                If nCol >= 0 Then sCodArt = AppHelpers.SanitizeUpperText(.TextMatrix(nRiga, nCol))
                 nCol = Val(CStr(cmbField(1).SelectedIndex)) - 1
-                If nCol >= 0 Then sValore = AppHelpers.FBKosxcTccC(.TextMatrix(nRiga, nCol))
+                If nCol >= 0 Then sValore = AppHelpers.SanitizeUpperText(.TextMatrix(nRiga, nCol))
                 nCol = Val(CStr(cmbField(6).SelectedIndex)) - 1
-                If nCol >= 0 Then sSconto1 = AppHelpers.FBKosxcTccC(.TextMatrix(nRiga, nCol))
+                If nCol >= 0 Then sSconto1 = AppHelpers.SanitizeUpperText(.TextMatrix(nRiga, nCol))
                 nCol = Val(CStr(cmbField(7).SelectedIndex)) - 1
-                If nCol >= 0 Then sSconto2 = AppHelpers.FBKosxcTccC(.TextMatrix(nRiga, nCol))
+                If nCol >= 0 Then sSconto2 = AppHelpers.SanitizeUpperText(.TextMatrix(nRiga, nCol))
                 nCol = Val(CStr(cmbField(3).SelectedIndex)) - 1
-                If nCol >= 0 Then sPrezzoNetto = AppHelpers.FBKosxcTccC(NormalizeDecimal(.TextMatrix(nRiga, nCol)))
+                If nCol >= 0 Then sPrezzoNetto = AppHelpers.SanitizeUpperText(NormalizeDecimal(.TextMatrix(nRiga, nCol)))
                 nCol = Val(CStr(cmbField(2).SelectedIndex)) - 1
-                If nCol >= 0 Then sAliquota = NormalizeDecimal(AppHelpers.FBKosxcTccC(.TextMatrix(nRiga, nCol)))
+                If nCol >= 0 Then sAliquota = NormalizeDecimal(AppHelpers.SanitizeUpperText(.TextMatrix(nRiga, nCol)))
                 nCol = Val(CStr(cmbField(4).SelectedIndex)) - 1
-                If nCol >= 0 Then sSconto = AppHelpers.FBKosxcTccC(.TextMatrix(nRiga, nCol))
+                If nCol >= 0 Then sSconto = AppHelpers.SanitizeUpperText(.TextMatrix(nRiga, nCol))
                 nCol = Val(CStr(cmbField(5).SelectedIndex)) - 1
-                If nCol >= 0 Then sCodMag = AppHelpers.FBKosxcTccC(.TextMatrix(nRiga, nCol))
+                If nCol >= 0 Then sCodMag = AppHelpers.SanitizeUpperText(.TextMatrix(nRiga, nCol))
                 nCol = Val(CStr(cmbField(8).SelectedIndex)) - 1
-                If nCol >= 0 Then sNumDoc = AppHelpers.FBKosxcTccC(.TextMatrix(nRiga, nCol))
+                If nCol >= 0 Then sNumDoc = AppHelpers.SanitizeUpperText(.TextMatrix(nRiga, nCol))
                 nCol = Val(CStr(cmbField(9).SelectedIndex)) - 1
-                If nCol >= 0 Then sCdc = AppHelpers.FBKosxcTccC(NormalizeDecimal(.TextMatrix(nRiga, nCol)))
+                If nCol >= 0 Then sCdc = AppHelpers.SanitizeUpperText(NormalizeDecimal(.TextMatrix(nRiga, nCol)))
             End With
 
             PrezzoNetto = CDec(Val(sPrezzoNetto))
@@ -418,7 +418,7 @@ ERR_handler:
         sx_Pack()
 
         sx_CloseAll()
-        LicenseVerifier.c8fodyckvFF(AppState.ButtonNoneText, False, False, False)
+        LicenseVerifier.RunProcess(AppState.ButtonNoneText, False, False, False)
 
         FrameProgress.Visible = False
         FlexConti.Visible = True
