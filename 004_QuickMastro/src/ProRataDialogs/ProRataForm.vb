@@ -71,11 +71,11 @@ Friend Class ProRataForm
         '----------------------------------------------
         'Salva la % Prorata
         '----------------------------------------------
-        If BatchRunner.RunUnorderedBatch(NOMEFILECONF, True) Then
+        If BatchRunner.RunUnorderedBatch(StringTable.GetString2(70), True) Then
             ' The rate is saved first, so InitForm pre-fills it next time even if processing stops
             ' early.
             sx_Go(1)
-            appComodo = Trim(AmountFormatter.CleanNumberText(txtaliqProrata.Text))
+            appComodo = Trim(AmountFormatter.DecodeAmountText(txtaliqProrata.Text))
             sx_Replace("PercProrata", 1024S, ByteConverter.ToDefaultBytes(appComodo))
             sx_Close()
         End If
@@ -92,7 +92,7 @@ Friend Class ProRataForm
         Dim AppPredCnt9(9) As String
         Dim AppImpOp, SpIVA, SpeseIv As Decimal
         ' Rounded to two decimals. cmdOK_Click has already limited it to 0..100.
-        Dim aliqProrata As Decimal = Math.Round(Val(AmountFormatter.CleanNumberText(txtaliqProrata.Text)), 2)
+        Dim aliqProrata As Decimal = Math.Round(Val(AmountFormatter.DecodeAmountText(txtaliqProrata.Text)), 2)
         ' Removes the "1A" records of an earlier run, so a rerun replaces them instead of adding
         ' to them.
         Cleared = CShort(ClearMonthlyEntries())
@@ -167,7 +167,7 @@ Friend Class ProRataForm
                     AppMese = appNumOper + AppState.HeaderRowHeight
                     ' CntrAziende layout: chars 1-7 account, 8-16 amount, 17 side flag.
                     appContoOp = Mid(appCntr, 1, 7)
-                    AppImpOp = Val(AmountFormatter.ParseAmountText(Mid(appCntr, 8, 9)))
+                    AppImpOp = Val(AmountFormatter.DecodeAmountText(Mid(appCntr, 8, 9)))
                     appAvereCP = Mid(appCntr, 17, 1)
                     '------------------------------------------------
                     For n1 = 1 To 9
@@ -228,7 +228,7 @@ Friend Class ProRataForm
                     appCntr = sx_GetString("CntrAziende")
                     appConto = Mid(appCntr, 1, 7)
                     appMovFlag = Mid(appCntr, 17, 1)
-                    AppImpOpRec = Val(AmountFormatter.ParseAmountText(Mid(appCntr, 8, 9)))
+                    AppImpOpRec = Val(AmountFormatter.DecodeAmountText(Mid(appCntr, 8, 9)))
                     '------------------------------------------------------
                     appCntr = sx_GetString("CntrAziende")
                     For n1 = 1 To 9
@@ -247,8 +247,8 @@ Friend Class ProRataForm
                             AppListinoP = Val(Mid(appCntr, 17, 3))
                             AppPercIva = "PP" & Trim(Str(n1))
                             appAliqIvCo = sx_GetString(AppPercIva).Trim()
-                            SpVal = Val(AmountFormatter.ParseAmountText(Mid(appCntr, 8, 9)))
-                            SpeseIv = Val(AmountFormatter.ParseAmountText(Mid(appCntr, 20, 9)))
+                            SpVal = Val(AmountFormatter.DecodeAmountText(Mid(appCntr, 8, 9)))
+                            SpeseIv = Val(AmountFormatter.DecodeAmountText(Mid(appCntr, 20, 9)))
                             '---------------------
                             If appAliqIvCo = "IdiVAorata" Then bViolaProrata = True
                             '--------------------------------------------------------
@@ -436,7 +436,7 @@ Friend Class ProRataForm
         ClearMonthlyEntries = False
         ' Returns True only if the table opened. Deleted rows are removed physically by the pack
         ' after the scan.
-        If BatchRunner.OpenTempTable(NOMEFILECONF, True) Then
+        If BatchRunner.OpenTempTable(StringTable.GetString2(70), True) Then
             sx_GoTop()
             Do While sx_Eof() = 0
                 appTypeR = sx_GetString("Record").Trim()
@@ -455,7 +455,7 @@ Friend Class ProRataForm
     Private Sub LoadLastOperationNumber()
         Dim SaveAppAnno As String
         SaveAppAnno = "0000"
-        If BatchRunner.OpenTempTable(NOMEFILECONF, True) Then
+        If BatchRunner.OpenTempTable(StringTable.GetString2(70), True) Then
             sx_GoBottom()
             SaveAppAnno = sx_GetString("NumPP")
             SaveAppAnno = AmountFormatter.NormalizeTextSafe(SaveAppAnno)
@@ -562,7 +562,7 @@ Friend Class ProRataForm
         mskDataReg.Text = "31/12/" & Mid(AppState.CurrencyCode, 7, 4)
         txtTypeDoc.Text = "1A"
         '----------------------------------------
-        If BatchRunner.RunUnorderedBatch(NOMEFILECONF, True) Then
+        If BatchRunner.RunUnorderedBatch(StringTable.GetString2(70), True) Then
             sx_Go(1)
             appPerc = sx_GetString("PercProrata").Trim()
             ' If no rate has been saved yet, it falls back to the AppIvaPP value.
@@ -759,7 +759,7 @@ Friend Class ProRataForm
             AppNumOperComodo = 0
             '----------------------------------
             With FlexConti
-                If BatchRunner.OpenTempTable(NOMEFILECONF, True) Then
+                If BatchRunner.OpenTempTable(StringTable.GetString2(70), True) Then
                     sx_Select(BatchRunner.LastIndexThird)
                     sx_GoBottom()
                     appNumPP = sx_GetString("NumPP")
@@ -831,7 +831,7 @@ Friend Class ProRataForm
                         For n2 = 1 To 9
                             appIdx = n2 - 1
                             Cap1 = Mid(arrReferenceData(n2).Part1 & Space(7), 1, 7)
-                            Cap2 = Mid(Trim(AmountFormatter.PadAmount(arrReferenceData(n2).Part2, 9)) & Space(9), 1, 9)
+                            Cap2 = Mid(Trim(AmountFormatter.FormatCheckAmount(arrReferenceData(n2).Part2, 9)) & Space(9), 1, 9)
                             Cap7 = Mid(arrReferenceData(n2).Part6 & Space(1), 1, 1)
                             Cap8 = Mid(arrReferenceData(n2).Part7 & Space(14), 1, 14)
                             Cap9 = Mid(arrReferenceData(n2).Part5 & Space(1), 1, 1)
@@ -852,7 +852,7 @@ Friend Class ProRataForm
                 End If
             End With
             '-----------------------
-            If BatchRunner.RunUnorderedBatch(NOMEFILECONF, True) Then
+            If BatchRunner.RunUnorderedBatch(StringTable.GetString2(70), True) Then
                 ' The stored record total grows by the number of records appended in this call.
                 ' GestioneMAStro gets the current date-time text.
                 Tb1 = sx_GetInteger("NumeroRecordTotali")
@@ -876,7 +876,7 @@ Friend Class ProRataForm
         Dim ContoP As Decimal
         ' Normalizes the rate to two decimals as it is typed; ProcessProrata reads the same text
         ' again.
-        ContoP = Math.Round(Val(AmountFormatter.CleanNumberText(txtaliqProrata.Text)), 2)
+        ContoP = Math.Round(Val(AmountFormatter.DecodeAmountText(txtaliqProrata.Text)), 2)
         txtaliqProrata.Text = AmountFormatter.FormatDecimal(Val(CStr(ContoP)), 2)
     End Sub
 
