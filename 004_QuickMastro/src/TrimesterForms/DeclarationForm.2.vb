@@ -13,6 +13,8 @@ Partial Friend Class DeclarationForm
     Private Const MESE_GENNAIO As String = "1", MESE_FEBBRAIO As String = "2", MESE_MARZO As String = "3", MESE_APRILE As String = "4"
     Private Const MESE_MAGGIO As String = "5", MESE_GIUGNO As String = "6", MESE_LUGLIO As String = "7", MESE_AGOSTO As String = "8"
     Private Const MESE_SETTEMBRE As String = "9", MESE_OTTOBRE As String = "10", MESE_NOVEMBRE As String = "11", MESE_DICEMBRE As String = "12"
+    ' Payment frequency handed to FillGridRows: "S" monthly, "C" quarterly.
+    Private Const VERSAMENTOMENSILE As String = "S", VERSAMENTOTRIMESTRALE As String = "C"
 
     Private Sub LoadTabValues()
         txtMeseVP1.Text = MESE_GENNAIO
@@ -75,11 +77,11 @@ Partial Friend Class DeclarationForm
 
         ' Or evaluates both conditions. Mid(AnnoImposta, 3, 2) takes the last two characters of
         ' the four-character year taken from CurrencyCode.
-        If AppState.UnitOfMeasure = ANNO_CORRENTE - 2 Or Mid(AnnoImposta, 3, 2) <> AppState.ClientNote Then
+        If AppState.UnitOfMeasure = StringTable.GetString2(360) Or Mid(AnnoImposta, 3, 2) <> AppState.ClientNote Then
             sSQL = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.FormNoteText & Mid(AnnoImposta, 3, 2)
             ' CShort raises an OverflowException if the returned index falls outside the Short
             ' range.
-            BatchRunner.LastIndexFourth = CShort(BatchRunner.TryOpenUniqueFile(sSQL, "", MASTERTSX_CON))
+            BatchRunner.LastIndexFourth = CShort(BatchRunner.TryOpenUniqueFile(sSQL, "", StringTable.GetString2(396)))
         Else
             BatchRunner.ProcessFourthBatch("", True)
         End If

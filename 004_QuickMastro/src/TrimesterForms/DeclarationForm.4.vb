@@ -49,7 +49,7 @@ Partial Class DeclarationForm
             .ColAlignment(4) = DataGridViewContentAlignment.MiddleRight
             .ColAlignment(5) = DataGridViewContentAlignment.MiddleRight
 
-            .HeaderTextValue(0, cvbCRLF)
+            .HeaderTextValue(0, vbCrLf)
             .HeaderTextValue(1, "")
             .HeaderTextValue(2, "")
             .HeaderTextValue(3, "Dare")

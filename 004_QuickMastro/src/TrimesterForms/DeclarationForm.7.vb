@@ -412,9 +412,9 @@ errsub:
             With dGrid
                 ' Row 8 column 5 becomes IVDV and row 9 becomes IVAC, each passed through
                 ' two-decimal formatting before conversion.
-                vpiva1 = CDec(CDbl(AppHelpers.FormatNumber(.TextMatrix(8, 5), 2)))
-                vpiva2 = CDec(CDbl(AppHelpers.FormatNumber(.TextMatrix(9, 5), 2)))
-                vpiva3 = CDec(CDbl(AppHelpers.FormatNumber(.TextMatrix(11, 5), 2)))
+                vpiva1 = CDec(CDbl(AppHelpers.FormatPaddedNumber(.TextMatrix(8, 5), 2)))
+                vpiva2 = CDec(CDbl(AppHelpers.FormatPaddedNumber(.TextMatrix(9, 5), 2)))
+                vpiva3 = CDec(CDbl(AppHelpers.FormatPaddedNumber(.TextMatrix(11, 5), 2)))
                 codatt = dGrid.TextMatrix(11, 3).Trim
             End With
             ' The record must be positioned before each sx_PutDouble, because the puts write to
@@ -431,7 +431,7 @@ errsub:
             If Mid(_codeFormatB, 5, 1) = "X" Then
                 Apollo.ApolloAPI.sx_Go(5)
                 codattpiuliberi = Me.gridTRIM5.TextMatrix(11, 3).Trim
-                vpiva3 = CDec(CDbl(AppHelpers.FormatNumber(Me.gridTRIM5.TextMatrix(11, 5), 2)))
+                vpiva3 = CDec(CDbl(AppHelpers.FormatPaddedNumber(Me.gridTRIM5.TextMatrix(11, 5), 2)))
                 Apollo.ApolloAPI.sx_PutDouble("IVAD", vpiva3)
             End If
         Else

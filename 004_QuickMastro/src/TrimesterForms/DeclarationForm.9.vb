@@ -101,7 +101,7 @@ Partial Friend Class DeclarationForm
             ' The rotation is undone right after drawing, so any later drawing on this Graphics is
             ' not skewed. cpi is already stored in PageImages(1), so this text still ends up on
             ' that page.
-            If Activation.LicenseChecks.LicenseMode = StringTable.GetString2(690) Then
+            If Activation.LicenseChecks.DocumentType = StringTable.GetString2(690) Then
                 gr.RotateTransform(45.0F)
                 Dim fnt As New Font(StringTable.GetString2(196698), 18, FontStyle.Regular)
                 Dim frm As StringFormat = StringFormat.GenericTypographic
@@ -224,62 +224,62 @@ Partial Friend Class DeclarationForm
                         With AdvDim
                             cella = .TextMatrix(0, 3).Trim
                             If cella <> "" Then
-                                SCA_A_PARTIZ_stringa = AmountTools.AppHelpers.FormatDecimals(cella, 2)
+                                SCA_A_PARTIZ_stringa = AmountTools.AppHelpers.FormatPaddedNumber(cella, 2)
                                 C01 = CDbl(SCA_A_PARTIZ_stringa)
                             End If
                             cella = .TextMatrix(1, 5).Trim
                             If cella <> "" Then
-                                SCC_A_PARTIZ_stringa = AmountTools.AppHelpers.FormatDecimals(cella, 2)
+                                SCC_A_PARTIZ_stringa = AmountTools.AppHelpers.FormatPaddedNumber(cella, 2)
                                 C02 = CDbl(SCC_A_PARTIZ_stringa)
                             End If
                             cella = .TextMatrix(2, 3).Trim
                             If cella <> "" Then
-                                SCA_B_PARTIZ_stringa = AmountTools.AppHelpers.FormatDecimals(cella, 2)
+                                SCA_B_PARTIZ_stringa = AmountTools.AppHelpers.FormatPaddedNumber(cella, 2)
                                 C03 = CDbl(SCA_B_PARTIZ_stringa)
                             End If
                             cella = .TextMatrix(3, 5).Trim
                             If cella <> "" Then
-                                SCC_B_PARTIZ_stringa = AmountTools.AppHelpers.FormatDecimals(cella, 2)
+                                SCC_B_PARTIZ_stringa = AmountTools.AppHelpers.FormatPaddedNumber(cella, 2)
                                 C04 = CDbl(SCC_B_PARTIZ_stringa)
                             End If
                             cella = .TextMatrix(4, 3).Trim
                             If cella <> "" Then
-                                SCA_C_stringa = AmountTools.AppHelpers.FormatDecimals(cella, 2)
+                                SCA_C_stringa = AmountTools.AppHelpers.FormatPaddedNumber(cella, 2)
                                 C05 = CDbl(SCA_C_stringa)
                             End If
                             cella = .TextMatrix(4, 5).Trim
                             If cella <> "" Then
-                                SCC_A_4_PARTIZIONE = AmountTools.AppHelpers.FormatDecimals(cella, 2)
+                                SCC_A_4_PARTIZIONE = AmountTools.AppHelpers.FormatPaddedNumber(cella, 2)
                                 C06 = CDbl(SCC_A_4_PARTIZIONE)
                             End If
                             cella = .TextMatrix(5, 3).Trim
                             If cella <> "" Then
-                                SCA_C_Terzo_PARTIZIONE = AmountTools.AppHelpers.FormatDecimals(cella, 2)
+                                SCA_C_Terzo_PARTIZIONE = AmountTools.AppHelpers.FormatPaddedNumber(cella, 2)
                                 C07 = CDbl(SCA_C_Terzo_PARTIZIONE)
                             End If
                             cella = .TextMatrix(6, 5).Trim
                             If cella <> "" Then
-                                SCC_A_Terzo_PARTIZIONE = AmountTools.AppHelpers.FormatDecimals(cella, 2)
+                                SCC_A_Terzo_PARTIZIONE = AmountTools.AppHelpers.FormatPaddedNumber(cella, 2)
                                 C08 = CDbl(SCC_A_Terzo_PARTIZIONE)
                             End If
                             cella = .TextMatrix(7, 5).Trim
                             If cella <> "" Then
-                                SCC_A_Secondo_PARTIZIONE = AmountTools.AppHelpers.FormatDecimals(cella, 2)
+                                SCC_A_Secondo_PARTIZIONE = AmountTools.AppHelpers.FormatPaddedNumber(cella, 2)
                                 C09 = CDbl(SCC_A_Secondo_PARTIZIONE)
                             End If
                             cella = .TextMatrix(8, 5).Trim
                             If cella <> "" Then
-                                SCC_A_Primo_PARTIZIONE = AmountTools.AppHelpers.FormatDecimals(cella, 2)
+                                SCC_A_Primo_PARTIZIONE = AmountTools.AppHelpers.FormatPaddedNumber(cella, 2)
                                 C10 = CDbl(SCC_A_Primo_PARTIZIONE)
                             End If
                             cella = .TextMatrix(9, 5).Trim
                             If cella <> "" Then
-                                SCC_B_Terzo_PARTIZIONE = AmountTools.AppHelpers.FormatDecimals(cella, 2)
+                                SCC_B_Terzo_PARTIZIONE = AmountTools.AppHelpers.FormatPaddedNumber(cella, 2)
                                 C11 = CDbl(SCC_B_Terzo_PARTIZIONE)
                             End If
                             cella = .TextMatrix(10, 3).Trim
                             If cella <> "" Then
-                                SCP_Terzo_Trimestre = AmountTools.AppHelpers.FormatDecimals(cella, 2)
+                                SCP_Terzo_Trimestre = AmountTools.AppHelpers.FormatPaddedNumber(cella, 2)
                                 C12 = CDbl(SCP_Terzo_Trimestre)
                             End If
 
@@ -292,17 +292,17 @@ Partial Friend Class DeclarationForm
                             End If
                             cella = .TextMatrix(11, 5).Trim
                             If cella <> "" Then
-                                cod_30 = AmountTools.AppHelpers.FormatDecimals(cella, 2)
+                                cod_30 = AmountTools.AppHelpers.FormatPaddedNumber(cella, 2)
                                 C13 = CDbl(cod_30)
                             End If
                             cella = .TextMatrix(12, 3).Trim
                             If cella <> "" Then
-                                SCR_Debiti_Trimestre_precedente = AmountTools.AppHelpers.FormatDecimals(cella, 2)
+                                SCR_Debiti_Trimestre_precedente = AmountTools.AppHelpers.FormatPaddedNumber(cella, 2)
                                 C14 = CDbl(SCR_Debiti_Trimestre_precedente)
                             End If
                             cella = .TextMatrix(12, 5).Trim
                             If cella <> "" Then
-                                SOMMA_V_COD_31 = AmountTools.AppHelpers.FormatDecimals(cella, 2)
+                                SOMMA_V_COD_31 = AmountTools.AppHelpers.FormatPaddedNumber(cella, 2)
                                 C15 = CDbl(SOMMA_V_COD_31)
                             End If
                         End With
@@ -377,7 +377,7 @@ Partial Friend Class DeclarationForm
                         ' slot 2.
                         stampa.PageImages(contaModuli + 1) = immagine3_1
 
-                        If Activation.LicenseChecks.LicenseMode = StringTable.GetString2(690) Then
+                        If Activation.LicenseChecks.DocumentType = StringTable.GetString2(690) Then
                             gr.RotateTransform(45.0F)
                             Dim fnt As New Font(StringTable.GetString2(196698), 18, FontStyle.Regular)
                             Dim frm As StringFormat = StringFormat.GenericTypographic

@@ -28,7 +28,7 @@ Partial Class DeclarationForm
         MyBase.New()
 
         Me.InitializeComponent()
-        Call ControlTheming.AppUtilities.InizializzaStyle(Me, Nothing, Nothing)
+        Call ControlTheming.AppUtilities.FC_AutoForeColorsubControls(Me, Nothing, Nothing)
         Call ResetFormData()
 
         Me.FrameFrontespizio.Text = "  " & SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & SessionState.AppState.SpacerTwenty
