@@ -50,7 +50,7 @@ Partial Friend Class CertificationForm
         ' Blank is accepted; otherwise exactly four characters after trimming, with digits not
         ' checked.
         If Len(Indice) <> 4 And Indice <> "" Then
-            MsgBox(My.Resources.Language.La_ricerca_per & txtCodComunePost_Dipende.Text, MsgBoxStyle.Information, TitoloMessaggi)
+            MsgBox(My.Resources.Language.La_ricerca_per & txtCodComunePost_Dipende.Text, MsgBoxStyle.Information, StringTable.GetString2(1720))
             txtCodComunePost_Dipende.Text = ""
         End If
         e.Cancel = cancel
@@ -61,7 +61,7 @@ Partial Friend Class CertificationForm
         Dim Indice As String
         Indice = Trim(txtCodComunePre_Dipende.Text)
         If Len(Indice) <> 4 And Indice <> "" Then
-            MsgBox(My.Resources.Language.La_ricerca_per & txtCodComunePre_Dipende.Text, MsgBoxStyle.Information, TitoloMessaggi)
+            MsgBox(My.Resources.Language.La_ricerca_per & txtCodComunePre_Dipende.Text, MsgBoxStyle.Information, StringTable.GetString2(1720))
             txtCodComunePre_Dipende.Text = ""
         End If
         e.Cancel = cancel
@@ -74,7 +74,7 @@ Partial Friend Class CertificationForm
             Indice = Val(txtCodSede_DatLav.Text).ToString("000")
             'Controllo la validità
             If Indice = "000" Then
-                MsgBox(My.Resources.Language.La_ricerca_per & txtCodSede_DatLav.Text, MsgBoxStyle.Information, TitoloMessaggi)
+                MsgBox(My.Resources.Language.La_ricerca_per & txtCodSede_DatLav.Text, MsgBoxStyle.Information, StringTable.GetString2(1720))
                 Indice = ""
             End If
             txtCodSede_DatLav.Text = Indice
@@ -86,7 +86,7 @@ Partial Friend Class CertificationForm
         Dim cancel As Boolean = e.Cancel
         If Trim(txtData_ANA.Text) <> "" Then
             If Not IsDate(txtData_ANA.Text) Then
-                MsgBox(My.Resources.Language.Il_campo_Data_non_e, MsgBoxStyle.Information, TitoloMessaggi)
+                MsgBox(My.Resources.Language.Il_campo_Data_non_e, MsgBoxStyle.Information, StringTable.GetString2(1720))
                 txtData_ANA.Text = ""
             End If
         End If
@@ -97,7 +97,7 @@ Partial Friend Class CertificationForm
         Dim cancel As Boolean = e.Cancel
         If Trim(txtDataImpegno.Text) <> "" Then
             If Not IsDate(txtDataImpegno.Text) Then
-                MsgBox(My.Resources.Language.Il_campo_Data_non_e, MsgBoxStyle.Information, TitoloMessaggi)
+                MsgBox(My.Resources.Language.Il_campo_Data_non_e, MsgBoxStyle.Information, StringTable.GetString2(1720))
                 txtDataImpegno.Text = ""
             Else
                 'Controllo che sia compresa entro l'anno Cu-2
@@ -108,7 +108,7 @@ Partial Friend Class CertificationForm
                 ' rejected.
                 DataStart = Val(Indice) - 2
                 If CDate(txtDataImpegno.Text) < CDate(My.Resources.Language.First_of_January & DataStart) Then
-                    MsgBox(My.Resources.Language.Data_fuori_range_ammeso & Indice & "", MsgBoxStyle.Information, TitoloMessaggi)
+                    MsgBox(My.Resources.Language.Data_fuori_range_ammeso & Indice & "", MsgBoxStyle.Information, StringTable.GetString2(1720))
                     txtDataImpegno.Text = ""
                 End If
             End If

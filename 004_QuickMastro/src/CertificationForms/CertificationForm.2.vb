@@ -265,7 +265,7 @@ Partial Friend Class CertificationForm
         Me.Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 50
 
         Dim r As New Rectangle()
-        r = AppUtilities.SetFormSize(Me, 0, 0, True)
+        r = AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     Private Sub SaveRecordToApollo()
@@ -335,10 +335,10 @@ Partial Friend Class CertificationForm
 
     'Stampa l'UNICO
     Private Sub ValidateBeforeSubmit(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdStampaCU.Click
-        If LicenseChecks.AskYesNo("ATTENZIONE! STAMPARE ESEMPLARE INTEGRALE COMPRESIVO DI ALLEGATI?", False) Then
+        If LicenseChecks.AskConfirmation("ATTENZIONE! STAMPARE ESEMPLARE INTEGRALE COMPRESIVO DI ALLEGATI?", False) Then
             ' Export runs only after the user confirms and the grid has at least one row.
             If flexLavAutonomi.RowCount <= 0 Then
-                MsgBoxOverrides.MsgBox("ATTENZIONE! NON CI SONO DATI DA STAMPARE", MsgBoxStyle.Information, NomeProdotto)
+                MsgBoxOverrides.MsgBox("ATTENZIONE! NON CI SONO DATI DA STAMPARE", MsgBoxStyle.Information, StringTable.GetString2(1720))
                 Exit Sub
             End If
 
@@ -354,7 +354,7 @@ Partial Friend Class CertificationForm
         ' This only warns; it does not block processing when a code is present without the
         ' signature.
         If (txtCodFiscaleIntermediario.Text <> "") And (chkFirmaIntermediario.CheckState = CheckState.Unchecked) Then
-            MsgBoxOverrides.MsgBox("ATTENZIONE! Inserire anche la firma", MsgBoxStyle.Information, NomeProdotto)
+            MsgBoxOverrides.MsgBox("ATTENZIONE! Inserire anche la firma", MsgBoxStyle.Information, StringTable.GetString2(1720))
         End If
     End Sub
 
@@ -379,14 +379,14 @@ Partial Friend Class CertificationForm
                         txt = flexLavAutonomi.get_TextMatrix(r, 0) & " " & flexLavAutonomi.get_TextMatrix(r, 1)
                         Ritorno = MsgBoxOverrides.MsgBox("Attenzione: stai per cancellare" & " " & txt & vbCrLf & vbCrLf & _
                                     "Sei sicuro di voler continuare?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + _
-                                    MsgBoxStyle.DefaultButton2, NomeProdotto)
+                                    MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720))
                         If Ritorno = MsgBoxResult.Yes Then
                             flexLavAutonomi.RemoveItem(r)
                         Else
                             Exit Sub
                         End If
                     Else
-                        MsgBoxOverrides.MsgBox("Selezionare il rigo da cancellare...", MsgBoxStyle.Information, NomeProdotto)
+                        MsgBoxOverrides.MsgBox("Selezionare il rigo da cancellare...", MsgBoxStyle.Information, StringTable.GetString2(1720))
                     End If
                 End If
             End If

@@ -17,7 +17,7 @@ Partial Friend Class CertificationForm
         Dim sData2 As String
         Dim sData3 As String
         Dim sCHAR_RID As String
-        Dim mclass As DateFormatter
+        Dim mclass As QuickMastro.DateFormatter
 
         With flexAnagrafica
             ' A negative index means no row matched; in that case the fields are not refilled from
@@ -191,7 +191,7 @@ Partial Friend Class CertificationForm
         End If
         ' The formatter is used only to shape the office code before it is padded to 16
         ' characters.
-        mclass = New DateFormatter
+        mclass = New QuickMastro.DateFormatter
         'codice attività
         If Trim(txtCodAttiv_DatLav.Text) <> "" Then
             sCHAR_RID = sCHAR_RID & StringTable.GetString2(354492)
