@@ -23,6 +23,11 @@ Partial Friend Class CertificationForm
         InitializeComponent()
     End Sub
 
+    ''' <summary>The designer layout is lost; the declared controls are built and placed by FormLayoutBuilder.</summary>
+    Private Sub InitializeComponent()
+        Invoicing8.FormLayoutBuilder.Build(Me)
+    End Sub
+
     Private Sub UpdateSubstituteSignature(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkFirmaComunicazione.CheckStateChanged
         If chkFirmaComunicazione.CheckState = CheckState.Checked Then
             ' Each part is trimmed and joined with a single space. Unchecking the box clears both

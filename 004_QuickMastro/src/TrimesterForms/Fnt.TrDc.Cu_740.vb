@@ -34,6 +34,11 @@ Partial Class DeclarationForm
         Me.FrameFrontespizio.Text = "  " & SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & SessionState.AppState.SpacerTwenty
 
     End Sub
+
+    ''' <summary>The designer layout is lost; the declared controls are built and placed by FormLayoutBuilder.</summary>
+    Private Sub InitializeComponent()
+        Invoicing8.FormLayoutBuilder.Build(Me)
+    End Sub
     ''' <summary>
     ''' Clears every field and grid, then fills the taxpayer and intermediary data from the data
     ''' source opened by sx_Go(1).
