@@ -25,11 +25,11 @@ Partial Friend Class WithholdingForm
         Dim ExtContrCarErogante As String
         Dim ExtContrCarPercipiente As String
 
-        SommaBuoni = Val(LeggiImportoImmesso(txtCompensoSoggRit.Text))
-        SommaBuoni_2 = Val(LeggiImportoImmesso(txtSommeNonSogg.Text))
-        Importolordo = Val(LeggiImportoImmesso(txtAmmontareLordo.Text))
-        SommaBuoni_22 = Val(LeggiImportoImmesso(txtSommeNonSogg_2.Text))
-        SommaBuoni_23 = Val(LeggiImportoImmesso(txtSommeNonSogg_3.Text))
+        SommaBuoni = Val(DecodeAmountText(txtCompensoSoggRit.Text))
+        SommaBuoni_2 = Val(DecodeAmountText(txtSommeNonSogg.Text))
+        Importolordo = Val(DecodeAmountText(txtAmmontareLordo.Text))
+        SommaBuoni_22 = Val(DecodeAmountText(_txtSommeNonSoggSecond.Text))
+        SommaBuoni_23 = Val(DecodeAmountText(_txtSommeNonSoggThird.Text))
         ' Each exempt sum is subtracted from the gross amount, rounded to 2 decimals, and the
         ' result is compared with the entered compensation. For example, gross 1000.00 with exempt
         ' sums 100.00, 50.00 and 0 gives 850.00, so an entered 800.00 triggers the prompt.
@@ -108,7 +108,7 @@ Partial Friend Class WithholdingForm
             MsgBox(GetString2(721116), MsgBoxStyle.Information, GetString2(1720))
             Exit Sub
         End If
-        ExtRitAcconto = LeggiImportoImmesso(txtRitAcconto.Text)
+        ExtRitAcconto = DecodeAmountText(txtRitAcconto.Text)
 
         ' A zero ExemptAmount skips this comparison entirely.
         If ExemptAmount <> 0 Then
@@ -118,10 +118,10 @@ Partial Friend Class WithholdingForm
         End If
 
 
-        ExtRitAcconto = LeggiImportoImmesso(txtRitAcconto.Text)
-        ExtRitImposta = LeggiImportoImmesso(txtRitImposta.Text)
-        ExtContrCarErogante = LeggiImportoImmesso(txtContrCaricoErogante.Text)
-        ExtContrCarPercipiente = LeggiImportoImmesso(txtContrCaricoPercipiente.Text)
+        ExtRitAcconto = DecodeAmountText(txtRitAcconto.Text)
+        ExtRitImposta = DecodeAmountText(txtRitImposta.Text)
+        ExtContrCarErogante = DecodeAmountText(txtContrCaricoErogante.Text)
+        ExtContrCarPercipiente = DecodeAmountText(txtContrCaricoPercipiente.Text)
 
         ' Fields are written only when this call returns True.
         If BatchRunner.ProcessSecondaryBatch2(GetString2(70), True) Then
@@ -154,19 +154,19 @@ Partial Friend Class WithholdingForm
             sx_Replace(GetString2(463078), 1024, ToDefaultBytes(comboCausale.Text.Trim))
             sx_Replace(GetString2(463088), 1024, ToDefaultBytes(txtCodTributo.Text.Trim))
             sx_Replace(GetString2(463098), 1024, ToDefaultBytes(txtNumDoc.Text.Trim))
-            sx_Replace(GetString2(463108), 1024, ToDefaultBytes(LeggiImportoImmesso(txtTotFatt.Text.Trim)))
-            sx_Replace(GetString2(463118), 1024, ToDefaultBytes(LeggiImportoImmesso(txtIVA.Text.Trim)))
-            sx_Replace(GetString2(463128), 1024, ToDefaultBytes(LeggiImportoImmesso(txtImponibile.Text.Trim)))
+            sx_Replace(GetString2(463108), 1024, ToDefaultBytes(DecodeAmountText(txtTotFatt.Text.Trim)))
+            sx_Replace(GetString2(463118), 1024, ToDefaultBytes(DecodeAmountText(txtIVA.Text.Trim)))
+            sx_Replace(GetString2(463128), 1024, ToDefaultBytes(DecodeAmountText(txtImponibile.Text.Trim)))
 
-            sx_Replace(GetString2(463160), 1024, ToDefaultBytes(LeggiImportoImmesso(txtSommeNonSogg.Text.Trim)))
-            sx_Replace(GetString2(675266), 1024, ToDefaultBytes(LeggiImportoImmesso(txtSommeNonSogg_2.Text.Trim)))
-            sx_Replace(GetString2(675280), 1024, ToDefaultBytes(LeggiImportoImmesso(txtSommeNonSogg_3.Text.Trim)))
+            sx_Replace(GetString2(463160), 1024, ToDefaultBytes(DecodeAmountText(txtSommeNonSogg.Text.Trim)))
+            sx_Replace(GetString2(675266), 1024, ToDefaultBytes(DecodeAmountText(_txtSommeNonSoggSecond.Text.Trim)))
+            sx_Replace(GetString2(675280), 1024, ToDefaultBytes(DecodeAmountText(_txtSommeNonSoggThird.Text.Trim)))
 
             ' This field always gets the same string-table value, whatever was entered.
             sx_Replace(GetString2(463184), 1024, ToDefaultBytes(GetString2(1580)))
 
-            sx_Replace(GetString2(463196), 1024, ToDefaultBytes(LeggiImportoImmesso(txtCompensoSoggRit.Text.Trim)))
-            sx_Replace(GetString2(463208), 1024, ToDefaultBytes(LeggiImportoImmesso(txtRitAcconto.Text.Trim)))
+            sx_Replace(GetString2(463196), 1024, ToDefaultBytes(DecodeAmountText(txtCompensoSoggRit.Text.Trim)))
+            sx_Replace(GetString2(463208), 1024, ToDefaultBytes(DecodeAmountText(txtRitAcconto.Text.Trim)))
 
             ' These two numeric fields are reset to 0 on every save, including when an existing
             ' record is rewritten.
@@ -174,23 +174,23 @@ Partial Friend Class WithholdingForm
 
             sx_PutInteger(GetString2(463608), 0)
 
-            sx_Replace(GetString2(463656), 1024, ToDefaultBytes(LeggiImportoImmesso(txtNonImponibile.Text.Trim)))
+            sx_Replace(GetString2(463656), 1024, ToDefaultBytes(DecodeAmountText(txtNonImponibile.Text.Trim)))
 
-            sx_Replace(GetString2(463680), 1024, ToDefaultBytes(LeggiImportoImmesso(txtEsenti.Text.Trim)))
-            sx_Replace(GetString2(463696), 1024, ToDefaultBytes(LeggiImportoImmesso(txtRitImposta.Text.Trim)))
-            sx_Replace(GetString2(463720), 1024, ToDefaultBytes(LeggiImportoImmesso(txtImportoContrInt.Text.Trim)))
-            sx_Replace(GetString2(463744), 1024, ToDefaultBytes(LeggiImportoImmesso(txtAmmontareLordo.Text.Trim)))
+            sx_Replace(GetString2(463680), 1024, ToDefaultBytes(DecodeAmountText(txtEsenti.Text.Trim)))
+            sx_Replace(GetString2(463696), 1024, ToDefaultBytes(DecodeAmountText(txtRitImposta.Text.Trim)))
+            sx_Replace(GetString2(463720), 1024, ToDefaultBytes(DecodeAmountText(txtImportoContrInt.Text.Trim)))
+            sx_Replace(GetString2(463744), 1024, ToDefaultBytes(DecodeAmountText(txtAmmontareLordo.Text.Trim)))
 
-            sx_Replace(GetString2(463220), 1024, ToDefaultBytes(LeggiImportoImmesso(txtContrCaricoErogante.Text.Trim)))
-            sx_Replace(GetString2(463244), 1024, ToDefaultBytes(LeggiImportoImmesso(txtContrCaricoPercipiente.Text.Trim)))
+            sx_Replace(GetString2(463220), 1024, ToDefaultBytes(DecodeAmountText(txtContrCaricoErogante.Text.Trim)))
+            sx_Replace(GetString2(463244), 1024, ToDefaultBytes(DecodeAmountText(txtContrCaricoPercipiente.Text.Trim)))
             sx_Replace(GetString2(463268), 1024, ToDefaultBytes(Trim(txtCodiceP6.Text)))
             sx_Replace(GetString2(720258), 1024, ToDefaultBytes(Trim(txtCodiceP6_2.Text)))
             sx_Replace(GetString2(720280), 1024, ToDefaultBytes(Trim(txtCodiceP6_3.Text)))
-            sx_Replace(GetString2(463288), 1024, ToDefaultBytes(LeggiImportoImmesso(txtAddRegRit.Text.Trim)))
-            sx_Replace(GetString2(463310), 1024, ToDefaultBytes(LeggiImportoImmesso(txtAddRegImp.Text.Trim)))
-            sx_Replace(GetString2(463332), 1024, ToDefaultBytes(LeggiImportoImmesso(txtAddRegSos.Text.Trim)))
-            sx_Replace(GetString2(463354), 1024, ToDefaultBytes(LeggiImportoImmesso(txtAddComRit.Text.Trim)))
-            sx_Replace(GetString2(463376), 1024, ToDefaultBytes(LeggiImportoImmesso(txtAddComImp.Text.Trim)))
+            sx_Replace(GetString2(463288), 1024, ToDefaultBytes(DecodeAmountText(txtAddRegRit.Text.Trim)))
+            sx_Replace(GetString2(463310), 1024, ToDefaultBytes(DecodeAmountText(txtAddRegImp.Text.Trim)))
+            sx_Replace(GetString2(463332), 1024, ToDefaultBytes(DecodeAmountText(txtAddRegSos.Text.Trim)))
+            sx_Replace(GetString2(463354), 1024, ToDefaultBytes(DecodeAmountText(txtAddComRit.Text.Trim)))
+            sx_Replace(GetString2(463376), 1024, ToDefaultBytes(DecodeAmountText(txtAddComImp.Text.Trim)))
 
 
             sx_Close()

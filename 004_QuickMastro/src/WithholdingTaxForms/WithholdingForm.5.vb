@@ -196,12 +196,12 @@ Partial Friend Class WithholdingForm
             cmbPercipiente.Enabled = True
             cmdClienteOK.Visible = True
             cmdOK.Visible = False
-            PreparePercipientSelection()
+            LoadPercipienti()
         End If
 
         If FormMode = StringTable.GetString2(493574) Then
             cmdClienteOK.Visible = True
-            PreparePercipientSelection()
+            LoadPercipienti()
         End If
 
         chkRegimiNoIrpef.Checked = False
@@ -254,24 +254,24 @@ Partial Friend Class WithholdingForm
 
     Public Sub RecalculateTotals()
         ' Val reads only a period as the decimal separator and stops at the first character it
-        ' cannot parse, so each text goes through ToNumericText first. Empty text gives 0.
-        Dim totFattura As Double : totFattura = Val(Formatting.AmountFormatter.ToNumericText(txtTotFatt.Text))
-        Dim iva As Double : iva = Val(Formatting.AmountFormatter.ToNumericText(txtIVA.Text))
-        Dim imponibile As Double : imponibile = Val(Formatting.AmountFormatter.ToNumericText(txtImponibile.Text))
-        Dim nonImponibile As Double : nonImponibile = Val(Formatting.AmountFormatter.ToNumericText(txtNonImponibile.Text))
-        Dim esenti As Double : esenti = Val(Formatting.AmountFormatter.ToNumericText(txtEsenti.Text))
-        Dim contrInt As Double : contrInt = Val(Formatting.AmountFormatter.ToNumericText(txtImportoContrInt.Text))
-        Dim sommeNonSogg As Double : sommeNonSogg = Val(Formatting.AmountFormatter.ToNumericText(txtSommeNonSogg.Text))
-        sommeNonSogg = sommeNonSogg + Val(Formatting.AmountFormatter.ToNumericText(_txtSommeNonSoggSecond.Text))
-        sommeNonSogg = sommeNonSogg + Val(Formatting.AmountFormatter.ToNumericText(_txtSommeNonSoggThird.Text))
+        ' cannot parse, so each text goes through DecodeAmountText first. Empty text gives 0.
+        Dim totFattura As Double : totFattura = Val(Formatting.AmountFormatter.DecodeAmountText(txtTotFatt.Text))
+        Dim iva As Double : iva = Val(Formatting.AmountFormatter.DecodeAmountText(txtIVA.Text))
+        Dim imponibile As Double : imponibile = Val(Formatting.AmountFormatter.DecodeAmountText(txtImponibile.Text))
+        Dim nonImponibile As Double : nonImponibile = Val(Formatting.AmountFormatter.DecodeAmountText(txtNonImponibile.Text))
+        Dim esenti As Double : esenti = Val(Formatting.AmountFormatter.DecodeAmountText(txtEsenti.Text))
+        Dim contrInt As Double : contrInt = Val(Formatting.AmountFormatter.DecodeAmountText(txtImportoContrInt.Text))
+        Dim sommeNonSogg As Double : sommeNonSogg = Val(Formatting.AmountFormatter.DecodeAmountText(txtSommeNonSogg.Text))
+        sommeNonSogg = sommeNonSogg + Val(Formatting.AmountFormatter.DecodeAmountText(_txtSommeNonSoggSecond.Text))
+        sommeNonSogg = sommeNonSogg + Val(Formatting.AmountFormatter.DecodeAmountText(_txtSommeNonSoggThird.Text))
         Dim diffImponibile As Double : diffImponibile = imponibile - sommeNonSogg
         ' Example: a total of 1220, IVA of 200 and a contribution of 20 give a gross amount of
         ' 1000.
         GrossAmount = (totFattura - (iva + contrInt))          'Differenza Importo Totale meno IVA e Inps
         txtAmmontareLordo.Text = Formatting.AmountFormatter.FormatDecimalPlaces(Math.Round(GrossAmount, 2), 2)
         Dim diffLordo As Double : diffLordo = GrossAmount - sommeNonSogg        'Differenza tra ammontare Lordo e non Soggetti
-        Dim ritAcconto As Double : ritAcconto = Val(Formatting.AmountFormatter.ToNumericText(txtRitAcconto.Text))
-        Dim compensoSogg As Double : compensoSogg = Val(Formatting.AmountFormatter.ToNumericText(txtCompensoSoggRit.Text))
+        Dim ritAcconto As Double : ritAcconto = Val(Formatting.AmountFormatter.DecodeAmountText(txtRitAcconto.Text))
+        Dim compensoSogg As Double : compensoSogg = Val(Formatting.AmountFormatter.DecodeAmountText(txtCompensoSoggRit.Text))
         ' The start value comes from the string table by implicit conversion. It is kept when
         ' either amount is zero, so the division never runs on a zero divisor.
         Dim aliquota As Double : aliquota = StringTable.GetString2(1580)
@@ -398,7 +398,7 @@ Partial Friend Class WithholdingForm
     Private Sub ValidateRitImposta(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtRitImposta.Validating
         Dim keepCancel As Boolean : keepCancel = e.Cancel
         Dim ritImposta As Decimal
-        ritImposta = Val(Formatting.AmountFormatter.ToNumericText(txtRitImposta.Text))
+        ritImposta = Val(Formatting.AmountFormatter.DecodeAmountText(txtRitImposta.Text))
         If ritImposta <> 0 Then
             ' With a non-zero tax withheld, the advance withholding is zeroed and totals are not
             ' recalculated. The rate label therefore keeps its previous value.

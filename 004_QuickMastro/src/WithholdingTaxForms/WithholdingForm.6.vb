@@ -127,19 +127,19 @@ Partial Friend Class WithholdingForm
 
 		Dim compensoLordo As Double
 
-		compensoLordo = CDbl(Val(AmountFormatter.str_DBHelper(txtAmmontareLordo.Text)))
+		compensoLordo = CDbl(Val(AmountFormatter.DecodeAmountText(txtAmmontareLordo.Text)))
 
-		Dim sogg As Double = CDbl(Val(AmountFormatter.str_DBHelper(txtSommeNonSogg.Text)))
+		Dim sogg As Double = CDbl(Val(AmountFormatter.DecodeAmountText(txtSommeNonSogg.Text)))
 
-		Dim nonSogg_2 As Double = CDbl(Val(AmountFormatter.str_DBHelper(_txtSommeNonSoggSecond.Text)))
+		Dim nonSogg_2 As Double = CDbl(Val(AmountFormatter.DecodeAmountText(_txtSommeNonSoggSecond.Text)))
 
-		Dim nonSogg_3 As Double = CDbl(Val(AmountFormatter.str_DBHelper(_txtSommeNonSoggThird.Text)))
+		Dim nonSogg_3 As Double = CDbl(Val(AmountFormatter.DecodeAmountText(_txtSommeNonSoggThird.Text)))
 
 		Dim compensoSogg As Double = compensoLordo - (sogg + nonSogg_2 + nonSogg_3)
 
 		' The taxable field is overwritten when it is zero or differs from the computed value, so
 		' a hand-typed amount that disagrees is replaced.
-		If CDec(Val(AmountFormatter.str_DBHelper(txtCompensoSoggRit.Text))) = 0 Or compensoSogg <> CDec(Val(AmountFormatter.str_DBHelper(txtCompensoSoggRit.Text))) Then
+		If CDec(Val(AmountFormatter.DecodeAmountText(txtCompensoSoggRit.Text))) = 0 Or compensoSogg <> CDec(Val(AmountFormatter.DecodeAmountText(txtCompensoSoggRit.Text))) Then
 			Me.txtCompensoSoggRit.Text = AmountFormatter.FormatDecimalPlaces(System.Math.Round(compensoSogg, 2), 2)
 
 		End If
@@ -154,17 +154,17 @@ Partial Friend Class WithholdingForm
 
 		Dim compensoLordo As Double
 
-		compensoLordo = Val(AmountFormatter.str_DBHelper(txtAmmontareLordo.Text))
+		compensoLordo = Val(AmountFormatter.DecodeAmountText(txtAmmontareLordo.Text))
 
-		Dim sogg As Double = Val(AmountFormatter.str_DBHelper(txtSommeNonSogg.Text))
+		Dim sogg As Double = Val(AmountFormatter.DecodeAmountText(txtSommeNonSogg.Text))
 
-		Dim nonSogg_2 As Double = Val(AmountFormatter.str_DBHelper(_txtSommeNonSoggSecond.Text))
+		Dim nonSogg_2 As Double = Val(AmountFormatter.DecodeAmountText(_txtSommeNonSoggSecond.Text))
 
-		Dim nonSogg_3 As Double = Val(AmountFormatter.str_DBHelper(_txtSommeNonSoggThird.Text))
+		Dim nonSogg_3 As Double = Val(AmountFormatter.DecodeAmountText(_txtSommeNonSoggThird.Text))
 
 		Dim compensoSogg As Double = compensoLordo - (sogg + nonSogg_2 + nonSogg_3)
 
-		If Val(AmountFormatter.str_DBHelper(txtCompensoSoggRit.Text)) = 0 Or compensoSogg <> Val(AmountFormatter.str_DBHelper(txtCompensoSoggRit.Text)) Then
+		If Val(AmountFormatter.DecodeAmountText(txtCompensoSoggRit.Text)) = 0 Or compensoSogg <> Val(AmountFormatter.DecodeAmountText(txtCompensoSoggRit.Text)) Then
 			Me.txtCompensoSoggRit.Text = AmountFormatter.FormatDecimalPlaces(System.Math.Round(compensoSogg, 2), 2)
 		End If
 
@@ -177,17 +177,17 @@ Partial Friend Class WithholdingForm
 
 		Dim compensoLordo As Double
 
-		compensoLordo = CDbl(Val(AmountFormatter.str_DBHelper(txtAmmontareLordo.Text)))
+		compensoLordo = CDbl(Val(AmountFormatter.DecodeAmountText(txtAmmontareLordo.Text)))
 
-		Dim sogg As Double = CDbl(Val(AmountFormatter.str_DBHelper(txtSommeNonSogg.Text)))
+		Dim sogg As Double = CDbl(Val(AmountFormatter.DecodeAmountText(txtSommeNonSogg.Text)))
 
-		Dim nonSogg_2 As Double = CDbl(Val(AmountFormatter.str_DBHelper(_txtSommeNonSoggSecond.Text)))
+		Dim nonSogg_2 As Double = CDbl(Val(AmountFormatter.DecodeAmountText(_txtSommeNonSoggSecond.Text)))
 
-		Dim nonSogg_3 As Double = CDbl(Val(AmountFormatter.str_DBHelper(_txtSommeNonSoggThird.Text)))
+		Dim nonSogg_3 As Double = CDbl(Val(AmountFormatter.DecodeAmountText(_txtSommeNonSoggThird.Text)))
 
 		Dim compensoSogg As Double = compensoLordo - (sogg + nonSogg_2 + nonSogg_3)
 
-		If CDbl(Val(AmountFormatter.str_DBHelper(txtCompensoSoggRit.Text))) = 0 Or compensoSogg <> CDbl(Val(AmountFormatter.str_DBHelper(txtCompensoSoggRit.Text))) Then
+		If CDbl(Val(AmountFormatter.DecodeAmountText(txtCompensoSoggRit.Text))) = 0 Or compensoSogg <> CDbl(Val(AmountFormatter.DecodeAmountText(txtCompensoSoggRit.Text))) Then
 			Me.txtCompensoSoggRit.Text = AmountFormatter.FormatDecimalPlaces(System.Math.Round(compensoSogg, 2), 2)
 
 		End If
