@@ -119,7 +119,7 @@ gestErr:
         Me.Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 60
         Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width - 40
         Dim rcForm As System.Drawing.Rectangle
-        rcForm = AppUtilities.CenterForm(Me, 0, 0, True)
+        rcForm = AppUtilities.PositionForm(Me, 0, 0, True)
 
     End Sub
 

@@ -180,7 +180,7 @@ Partial Friend Class ExportForm
             Dim nSkip As Short
             Dim sWa_r As String
 
-            sKo_valore = CStr(Val(Formatting.AmountFormatter.DecodeField(Mid(sCodice_anag, 8, 9))))
+            sKo_valore = CStr(Val(Formatting.AmountFormatter.DecodeAmountText(Mid(sCodice_anag, 8, 9))))
             cIndice_pre = Mid(sCodice_anag, 17, 1)
             cIndice_Rigo = sx_GetString(Resources2.StringTable.GetString2(132866))
             ' There are nine slots, numbered 1 to 9 in the field names. nSkip is the same slot
@@ -233,7 +233,7 @@ Partial Friend Class ExportForm
             End If
             ' Val returns 0 when the decoded text is not numeric, so a bad amount becomes 0 rather
             ' than an error.
-            sKo_upper = Val(Formatting.AmountFormatter.DecodeField(Mid(sCodice_anag, 8, 9)))
+            sKo_upper = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(sCodice_anag, 8, 9)))
 
             sCodice_anag = sx_GetString(Resources2.StringTable.GetString2(135150))
             ' These totals are reset for each record, so they cover only this record's nine slots.
@@ -261,7 +261,7 @@ Partial Friend Class ExportForm
                 If sMov_pre <> Space(Len(sMov_pre)) Then
                     cMov_fatt(nSkip) = Mid(sCodice_anag, 1, 7)
 
-                    cDay_mov = Formatting.AmountFormatter.DecodeField(Mid(sCodice_anag, 8, 9))
+                    cDay_mov = Formatting.AmountFormatter.DecodeAmountText(Mid(sCodice_anag, 8, 9))
 
                     cTest_mov(nnn).Part1 = CType(sMov_pre, Char())
                     cTest_mov(nnn).Part2 = CType(cDay_mov, Char())
@@ -276,7 +276,7 @@ Partial Friend Class ExportForm
                     If Val(cDescrizione_Orig) <> 0 Then
                         cDescrizione_pa(nnn) = cDescrizione_Orig
                         cTest_mov(nnn).Part3 = CType(xAccount.Format(nImp_residuo, Resources2.StringTable.GetString2(30566)), Char())
-                        cImporto_dec = Formatting.AmountFormatter.DecodeField(Mid(sCodice_anag, 20, 9))
+                        cImporto_dec = Formatting.AmountFormatter.DecodeAmountText(Mid(sCodice_anag, 20, 9))
                         cTest_mov(nnn).Part4 = CType(cImporto_dec, Char())
 
                         sDescrizione_Orig(nnn) = Formatting.AmountFormatter.FormatDecimal(CDec(Val(cImporto_dec)), 2)
