@@ -602,14 +602,14 @@ Riapri:
                     ' Characters 8 to 16 of the area hold the amount. It is kept both as a number
                     ' and as two-decimal text.
                     X = Mid(AreaAttiva, 8, 9)
-                    AmountDbl = Val(AmountFormatter.CleanNumber(X))
+                    AmountDbl = Val(AmountFormatter.DecodeAmountText(X))
                     X = Mid(AreaAttiva, 8, 9)
-                    AmountStr = AmountFormatter.FormatDecimal(Val(AmountFormatter.CleanNumber(X)), 2)
+                    AmountStr = AmountFormatter.FormatDecimal(Val(AmountFormatter.DecodeAmountText(X)), 2)
 
                     AreaAttiva = sx_GetString(StringTable.GetString2(134958))
                     ' The tax amount is read from the same positions in a second field.
                     X = Mid(AreaAttiva, 8, 9)
-                    ImpostaDbl = Val(AmountFormatter.CleanNumber(X))
+                    ImpostaDbl = Val(AmountFormatter.DecodeAmountText(X))
                     ImpostaStr = AmountFormatter.FormatDecimal(ImpostaDbl, 2)
 
                     If Mid(KDESCT, 1, 3) = StringTable.GetString2(251614) Then
@@ -643,7 +643,7 @@ Riapri:
                         DataRegfinaleMM = Val(Mid(mskData2.Text, 4, 2))
                         DataRegfinaleAA = Val(Mid(mskData2.Text, 7, 4))
 
-                        DateChecks.CheckDateRange(ii, DataRegistrazioneIvaAA, DataRegistrazioneIvaMM, DataRegistrazioneIvaDB, DataRegininiAA, DataRegininiMM, DataRegininiDB, DataRegfinaleAA, DataRegfinaleMM, DataRegfinaleDB)
+                        DateChecks.IsDatePartsInRange(ii, DataRegistrazioneIvaAA, DataRegistrazioneIvaMM, DataRegistrazioneIvaDB, DataRegininiAA, DataRegininiMM, DataRegininiDB, DataRegfinaleAA, DataRegfinaleMM, DataRegfinaleDB)
                         ' Rows where both AreaTotali and the protocol date are set are excluded.
                         If AreaTotali <> "" And DataR_Str <> "" Then
                             ii = 0
@@ -755,7 +755,7 @@ Riapri:
                                 End If
                                 AreaAttiva = sx_GetString(StringTable.GetString2(135150))
                                 X = Mid(AreaAttiva, 8, 9)
-                                ImportoInt = Int(Val(AmountFormatter.CleanNumber(X)))
+                                ImportoInt = Int(Val(AmountFormatter.DecodeAmountText(X)))
                                 AreaTemp = sx_GetString(StringTable.GetString2(135150))
                                 TipoMov = Mid(AreaTemp & Space(17), 17, 1)
 
@@ -771,10 +771,10 @@ Riapri:
                                     X = Mid(AreaAttiva, 8, 9)
                                     ' Only the integer part is kept. Int rounds toward negative
                                     ' infinity, so 12.99 gives 12 and -1.5 gives -2.
-                                    arrIdxFATSCX(n) = CStr(Int(Val(AmountFormatter.CleanNumber(X))))
+                                    arrIdxFATSCX(n) = CStr(Int(Val(AmountFormatter.DecodeAmountText(X))))
                                     arrTipo(n) = Mid(AreaAttiva, 30, 1)
                                     X = Mid(AreaAttiva, 20, 9)
-                                    arrImporto2(n) = CStr(Int(Val(AmountFormatter.CleanNumber(X))))
+                                    arrImporto2(n) = CStr(Int(Val(AmountFormatter.DecodeAmountText(X))))
                                     sTORemove = False
 
                                     If Trim(arrRegistro(n)) <> "" Then
@@ -884,16 +884,16 @@ Riapri:
         Dim Selezioni As Integer
         Dim myc As DateFormatter
         Dim testo As String = txtImporto.Text
-        LcPrezzo = AppHelpers.ParseDecimal(testo)
+        LcPrezzo = Formatting.AmountFormatter.ParseAmount(testo)
         Totale = 0
         Selezioni = 0
         With gridRegIVA
             For r = 0 To .RowCount - 1
                 If Trim(.TextMatrix(r, 0)) = "1" Then
                     testo = .TextMatrix(r, 8)
-                    PrezzoBase = System.Math.Round(AppHelpers.ParseDecimal(testo), 2)
+                    PrezzoBase = System.Math.Round(Formatting.AmountFormatter.ParseAmount(testo), 2)
                     testo = .TextMatrix(r, 9)
-                    ResiduoRow = System.Math.Round(AppHelpers.ParseDecimal(testo), 2)
+                    ResiduoRow = System.Math.Round(Formatting.AmountFormatter.ParseAmount(testo), 2)
                     Totale = Totale + ResiduoRow
                     Selezioni = Selezioni + 1
                 End If
@@ -940,7 +940,7 @@ Riapri:
         Dim sd As Object
         Dim testo As String
         testo = txtSelezioni.Text
-        sd = AppHelpers.ParseDecimal(testo)
+        sd = Formatting.AmountFormatter.ParseAmount(testo)
         ' txtSelezioni is written by SelezioniIVA. Zero means nothing is ticked, and the form
         ' stays open.
         If sd = 0 Then
@@ -964,37 +964,37 @@ Riapri:
                                 Category1Code = Trim(.TextMatrix(r, 2))
                                 Category1Description = Trim(.TextMatrix(r, 5))
                                 testo = .TextMatrix(r, 8)
-                                Category1Amount = System.Math.Round(AppHelpers.ParseDecimal(testo), 2)
+                                Category1Amount = System.Math.Round(Formatting.AmountFormatter.ParseAmount(testo), 2)
                                 testo = .TextMatrix(r, 9)
-                                Category1Tax = System.Math.Round(AppHelpers.ParseDecimal(testo), 2)
+                                Category1Tax = System.Math.Round(Formatting.AmountFormatter.ParseAmount(testo), 2)
                             Case 2
                                 Category2Code = Trim(.TextMatrix(r, 2))
                                 Category2Description = Trim(.TextMatrix(r, 5))
                                 testo = .TextMatrix(r, 8)
-                                Category2Amount = System.Math.Round(AppHelpers.ParseDecimal(testo), 2)
+                                Category2Amount = System.Math.Round(Formatting.AmountFormatter.ParseAmount(testo), 2)
                                 testo = .TextMatrix(r, 9)
-                                Category2Tax = System.Math.Round(AppHelpers.ParseDecimal(testo), 2)
+                                Category2Tax = System.Math.Round(Formatting.AmountFormatter.ParseAmount(testo), 2)
                             Case 3
                                 Category3Code = Trim(.TextMatrix(r, 2))
                                 Category3Description = Trim(.TextMatrix(r, 5))
                                 testo = .TextMatrix(r, 8)
-                                Category3Amount = System.Math.Round(AppHelpers.ParseDecimal(testo), 2)
+                                Category3Amount = System.Math.Round(Formatting.AmountFormatter.ParseAmount(testo), 2)
                                 testo = .TextMatrix(r, 9)
-                                Category3Tax = System.Math.Round(AppHelpers.ParseDecimal(testo), 2)
+                                Category3Tax = System.Math.Round(Formatting.AmountFormatter.ParseAmount(testo), 2)
                             Case 4
                                 Category4Code = Trim(.TextMatrix(r, 2))
                                 Category4Description = Trim(.TextMatrix(r, 5))
                                 testo = .TextMatrix(r, 8)
-                                Category4Amount = System.Math.Round(AppHelpers.ParseDecimal(testo), 2)
+                                Category4Amount = System.Math.Round(Formatting.AmountFormatter.ParseAmount(testo), 2)
                                 testo = .TextMatrix(r, 9)
-                                Category4Tax = System.Math.Round(AppHelpers.ParseDecimal(testo), 2)
+                                Category4Tax = System.Math.Round(Formatting.AmountFormatter.ParseAmount(testo), 2)
                             Case 5
                                 Category5Code = Trim(.TextMatrix(r, 2))
                                 Category5Description = Trim(.TextMatrix(r, 5))
                                 testo = .TextMatrix(r, 8)
-                                Category5Amount = System.Math.Round(AppHelpers.ParseDecimal(testo), 2)
+                                Category5Amount = System.Math.Round(Formatting.AmountFormatter.ParseAmount(testo), 2)
                                 testo = .TextMatrix(r, 9)
-                                Category5Tax = System.Math.Round(AppHelpers.ParseDecimal(testo), 2)
+                                Category5Tax = System.Math.Round(Formatting.AmountFormatter.ParseAmount(testo), 2)
                         End Select
                         DD = DD + 1
                         If DD > 5 Then Exit For
