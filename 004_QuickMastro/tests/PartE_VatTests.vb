@@ -106,4 +106,52 @@ Public Class PartE_VatTests
             Assert.Equal(Drawing.Color.FromArgb(22, 116, 50), g.Rows(23).Cells(1).Style.ForeColor)
         End Using
     End Sub
+
+    ' Cost credit (AccountingUi cmdCreditoIVA): the screen shows the company record's amounts; the
+    ' record key chooses record 1, any other key record 3.
+    <Fact>
+    Public Sub CostCreditShowsTheAmountsOfTheRecordTheKeyChooses()
+        Dim d = NewCompanyFolder()
+        AppState.ReportCodeColumn = Path.Combine(d, "CR")
+        SeedPeriods(d, "CR", 1, "NPO", 12.5, "NPOOK", 7.0)
+        SeedPeriods(d, "CR", 3, "NPO", 30.0)
+        AppState.RecordKey = GetString2(16796) : AppState.IsConnected = True
+        Using f As New CreditoCosto.CreditoCostoForm()
+            f.Show()
+            Assert.Equal("12.50", f.mskImporto.Text)
+            Assert.True(f.FrameMargine.Visible)
+            Assert.Equal("7.00", f.txtCreditoDiCosto.Text)
+        End Using
+        AppState.IsConnected = False
+    End Sub
+
+    ' EEC scale settings (AccountListing cmdSetCee): scale rows then notice rows are listed, rows with
+    ' a check field set are shaded and locked, and a value typed in column 4 goes back to its record.
+    <Fact>
+    Public Sub EecSettingsListTheRowsAndStoreAnEditedValue()
+        Dim d = NewCompanyFolder()
+        AppState.ReportSortText = Path.Combine(d, "SC") : AppState.ReportTextColumn = Path.Combine(d, "AV")
+        SeedPeriods(d, "SC", 2, "ScaleScaleZ", "B2", "ScaleCheckS", "X")
+        SeedPeriods(d, "AV", 1, "ScaleScaleZ", "N1")
+        AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Windows.Forms.Screen.PrimaryScreen}
+        AppState.ScreenInfo = AppState.MainMenuForm
+        Using f As New EecSettingsForms.RecordListForm()
+            f.Show()
+            Dim g = f.FlexCee
+            Assert.Equal(26, g.RowCount)
+            Assert.Equal("bilance", g.TextMatrix(1, 1))
+            Assert.Equal("B2", g.TextMatrix(1, 4))
+            Assert.Equal(Drawing.Color.WhiteSmoke, g.Rows(1).Cells(0).Style.BackColor)
+            Assert.Equal("avvisi", g.TextMatrix(13, 1))
+            Dim args As New Windows.Forms.DataGridViewCellCancelEventArgs(4, 1)
+            GetType(Windows.Forms.DataGridView).GetMethod("OnCellBeginEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {args})
+            Assert.True(args.Cancel)
+            g.TextMatrix(0, 4) = "Z9"
+            GetType(Windows.Forms.DataGridView).GetMethod("OnCellEndEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New Windows.Forms.DataGridViewCellEventArgs(4, 0)})
+        End Using
+        sx_Use(Path.Combine(d, "SC"), "", 1, 3)
+        sx_Go(1)
+        Assert.Equal("Z9", sx_GetString("ScaleScaleZ"))
+        sx_Close()
+    End Sub
 End Class

@@ -85,7 +85,7 @@ Friend Class RecordListForm
                 ' Field order here fixes the grid columns: 0 record number, 1 row type, 2
                 ' ScaleCheckP, 3 ScaleCheckS, 4 ScaleScaleZ, 5 notes. The edit handlers read
                 ' columns 0 to 4 by these positions, so any reordering must be matched there.
-                riga = col2 & ";" & col1 & ";" & col5 & ";" & col4 & ";" & col0 & ";" & Trim(col6)
+                riga = col2 & vbTab & col1 & vbTab & col5 & vbTab & col4 & vbTab & col0 & vbTab & Trim(col6)
                 FlexCee.AddItem(riga, -1)
                 If col4 <> "" Or col5 <> "" Then
                     ' A row with either check field set is shaded to mark that it cannot be
@@ -118,7 +118,7 @@ Friend Class RecordListForm
                 col2 = CStr(Apollo.ApolloAPI.sx_RecNo)
                 'tipo di riga
                 col1 = "avvisi"
-                riga = col2 & ";" & col1 & ";" & col5 & ";" & col4 & ";" & col0 & ";" & Trim(col6)
+                riga = col2 & vbTab & col1 & vbTab & col5 & vbTab & col4 & vbTab & col0 & vbTab & Trim(col6)
                 .AddItem(riga, -1)
                 If col4 <> "" Or col5 <> "" Then
                     .Row = .RowCount - 1
