@@ -57,7 +57,7 @@ Partial Class CertificationForm
             ' which these calls fill the grid.
             Call BuildHeaderRecord()
             Call BuildDetailRecord()
-            Call BuildTotalsRecord()
+            Call BuildSummaryRecord()
             Call BuildExportRows()
 
             CodFiscaleSoggContribGrid = Trim(UCase(Me.txtCodFisc_DatLav.Text))

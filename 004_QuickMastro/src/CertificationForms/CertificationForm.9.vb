@@ -16,7 +16,7 @@ Namespace CertificationForms
 			' Every exported row is padded with blanks or cut to exactly 1900 characters. For
 			' example, a 300-character header gets 1600 trailing blanks.
 			FlexGridEntratel.AddItem(Mid(_headerRecord & Space(1900), 1, 1900), -1)
-			FlexGridEntratel.AddItem(Mid(_secondHeaderRecord & Space(1900), 1, 1900), -1)
+			FlexGridEntratel.AddItem(Mid(_detailRecord & Space(1900), 1, 1900), -1)
 
 			Dim i As Integer
 			Dim Change_Enti As String
@@ -612,15 +612,15 @@ Namespace CertificationForms
 
 					Dim TOT_TIPO_DUE As String = myUtilityString.Format(_countTypeTwo, Resources2.StringTable.GetString2(356452))
 					Dim TOT_TIPO_TRE As String = myUtilityString.Format(_countTypeThree, Resources2.StringTable.GetString2(356452))
-					' _footerRecord must already reach column 60, because the Mid statement never
+					' _recordLine must already reach column 60, because the Mid statement never
 					' extends it. The counts go into 9-wide slots at columns 34-42 and 52-60, with
 					' a format different from the 8-wide header slots.
-					Mid(_footerRecord, 34, 9) = TOT_TIPO_DUE
-					Mid(_footerRecord, 52, 9) = TOT_TIPO_TRE
+					Mid(_recordLine, 34, 9) = TOT_TIPO_DUE
+					Mid(_recordLine, 52, 9) = TOT_TIPO_TRE
 
 					' The trailer is always the last row, added only after both counts have been
 					' written into it.
-					FlexGridEntratel.AddItem(Mid(_footerRecord & Space(1900), 1, 1900), -1)
+					FlexGridEntratel.AddItem(Mid(_recordLine & Space(1900), 1, 1900), -1)
 				End If
 			End If
 		End Sub
