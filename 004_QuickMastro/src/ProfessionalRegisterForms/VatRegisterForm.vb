@@ -31,7 +31,7 @@ Partial Friend Class VatRegisterForm
 	''' minus one.
 	''' </summary>
 	Public _rowLimit As Short
-	Public _printStarted As Boolean
+	Public _includePageNumbers As Boolean
 	''' <summary>
 	''' Selects the 15-column layout over the 13-column one. It also lets LoadRegisterData keep
 	''' document types entry 135234 and entry 279772.
