@@ -224,7 +224,7 @@ Partial Friend Class CertificationForm
         My.Forms.WorkerSelectionForm.Close()
         ' A cancelled dialog or a selection with no marked rows leaves the list empty, so nothing
         ' is processed.
-        If lista <> "" Then VisualizzazioneSelettiva(lista)
+        If lista <> "" Then GestioneLavorazioni(lista)
 
     End Sub
 

@@ -5,7 +5,6 @@ Partial Friend Class WithholdingForm
     Public WithEvents StatusBar1 As System.Windows.Forms.StatusStrip
 
     Public PayeeName As String = ""
-    Public svarTotaleFatt As Decimal
     Public FormMode As String = Resources2.StringTable.GetString2(135300)
     Private _irpefExempt As Boolean = False
 
@@ -103,7 +102,7 @@ Partial Friend Class WithholdingForm
         txtIVA.Text = Formatting.AmountFormatter.FormatDecimalPlaces(TaxableAmount, 2)
         txtNumDoc.Text = InvoiceNumber
         cmbPercipiente.Text = PayeeName
-        txtTotFatt.Text = Formatting.AmountFormatter.FormatDecimalPlaces(svarTotaleFatt, 2)
+        txtTotFatt.Text = Formatting.AmountFormatter.FormatDecimalPlaces(TotalAmount, 2)
 
         ' The exempt amount is shown here even when it is zero. The subject compensation is filled
         ' with the gross amount only when the exempt amount is above zero.
