@@ -19,7 +19,7 @@ Namespace VatRegister
 ''' form hides itself on confirmation.
 ''' </summary>
 Friend Class VatEntryForm
-    Public _customerNote As String
+    Public CustomerId As String
     Public SelectedCode As String
     Public SelectedArea As String
     Public _amountTotal As Decimal
