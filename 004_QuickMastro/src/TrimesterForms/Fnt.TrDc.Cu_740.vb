@@ -28,11 +28,16 @@ Partial Class DeclarationForm
         MyBase.New()
 
         Me.InitializeComponent()
-        Call ControlTheming.AppUtilities.InizializzaStyle(Me, Nothing, Nothing)
+        Call ControlTheming.AppUtilities.FC_AutoForeColorsubControls(Me, Nothing, Nothing)
         Call ResetFormData()
 
         Me.FrameFrontespizio.Text = "  " & SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & SessionState.AppState.SpacerTwenty
 
+    End Sub
+
+    ''' <summary>The designer layout is lost; the declared controls are built and placed by FormLayoutBuilder.</summary>
+    Private Sub InitializeComponent()
+        Invoicing8.FormLayoutBuilder.Build(Me)
     End Sub
     ''' <summary>
     ''' Clears every field and grid, then fills the taxpayer and intermediary data from the data
