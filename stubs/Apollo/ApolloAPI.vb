@@ -81,9 +81,11 @@ Namespace Apollo
             Next
         End Sub
         ' Opens the table file (created empty when missing) in a new work area and selects
-        ' it. Returns the area number, 0 when the file cannot be made or is in another format.
+        ' it. A name without an extension gets the engine's default .DBF. Returns the area
+        ' number, 0 when the file cannot be made or is in another format.
         Public Function sx_Use(fileName As String, aliasName As String, Optional openMode As Integer = 0, Optional rdeType As Integer = 0) As Integer
             Try
+                If System.IO.Path.GetExtension(fileName) = "" Then fileName &= ".DBF"
                 Dim t = Attach(Table.MapPath(fileName), True)
                 If t Is Nothing Then Return 0
                 Dim n = NewArea(New Area With {.Table = t, .Alias = If(aliasName, "")})
