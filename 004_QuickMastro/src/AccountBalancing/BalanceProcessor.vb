@@ -80,10 +80,10 @@ Partial Module BalanceProcessor
 
         BatchRunner.RunTertiaryCapture(dbprinc, True)
         BatchRunner.RunSecondaryCapture("", True)
-        sx_Select(BatchRunner.LastIndexThird)
+        sx_Select(BatchRunner.SecondaryPosition)
         sx_GoTop()
         While True
-            sx_Select(BatchRunner.LastIndexThird)
+            sx_Select(BatchRunner.SecondaryPosition)
             codart = sx_GetString(ordini_articolo)
             descart = sx_GetString(ordini_desc)
             work_codart = sx_GetString(articolo_codice)
@@ -93,7 +93,7 @@ Partial Module BalanceProcessor
             ' positions 8 to 16.
             appo_numeric = sx_GetString(ordini_ultimonum)
             appo_numericz = Mid(appo_numeric, 1, 7)
-            appo_nettoorder = Val(AmountFormatter.NormalizeNumber(Mid(appo_numeric, 8, 9)))
+            appo_nettoorder = Val(AmountFormatter.DecodeAmountText(Mid(appo_numeric, 8, 9)))
             appo_neg = Mid(appo_numeric, 17, 1)
             appo_codart = Mid(appo_numeric, 18, 14)
             w_qnt = Mid(appo_numeric, 32, 1)
@@ -104,7 +104,7 @@ Partial Module BalanceProcessor
                 w_connect_name = magstock & Trim(Str(pos))
                 appo_numeric = sx_GetString(w_connect_name)
                 w_bkord(i) = Mid(appo_numeric, 1, 7)
-                w_totqta(i) = Val(AmountFormatter.NormalizeNumber(Mid(appo_numeric, 8, 9)))
+                w_totqta(i) = Val(AmountFormatter.DecodeAmountText(Mid(appo_numeric, 8, 9)))
                 w_ident(i) = Mid(appo_numeric, 17, 1)
                 w_numord(i) = Mid(appo_numeric, 18, 14)
                 w_qta(i) = Mid(appo_numeric, 32, 1)
@@ -190,13 +190,13 @@ Partial Module BalanceProcessor
             End If
             ' The seeks left the warehouse table selected, so the article table must be reselected
             ' before skipping.
-            sx_Select(BatchRunner.LastIndexThird)
+            sx_Select(BatchRunner.SecondaryPosition)
             sx_Skip(1)
             ' The end test follows the skip, so the loop exits only after the last article is
             ' processed.
             If sx_Eof() Then Exit While
         End While
-        sx_Select(BatchRunner.LastIndexThird)
+        sx_Select(BatchRunner.SecondaryPosition)
         sx_Close()
         sx_Select(BatchRunner.TertiaryPosition)
         sx_Close()
