@@ -36,7 +36,7 @@ Partial Friend Class ReportForm
 		
 		' This call is required by the Windows Form Designer.
 		InitializeComponent()
-		ControlTheming.AppUtilities.CtrlColorSetup(Me, Nothing, Nothing)
+		ControlTheming.AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
 		AmountTools.AppHelpers.StyleStatusBar(StatusBar1)
 
         With FlexGridMastri
@@ -77,7 +77,7 @@ Partial Friend Class ReportForm
 
         Me.Height = altezza
         Me.Width = larghezza
-        ControlTheming.AppUtilities.FormSetPos_Smart(Me, 0, 0, True)
+        ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 
 
     End Sub
@@ -446,7 +446,7 @@ Partial Friend Class ReportForm
         bStampaDaQuery = True
         sQueryStampa = sQuery
         ' The form itself is passed in, so the fill writes into this form's grid.
-        Call FlexGridReports2.GridReportBuilder.FillReportGrid(sError, sQueryStampa, ShowHeader, Me)
+        Call FlexGridReports2.GridReportBuilder.LoadLedgerGrid(sError, sQueryStampa, ShowHeader, Me)
 
         If HidePriceColumn = False Then        'escludo forzatamente i codici con giacenza nulla
             FlexGridMastri.ColHidden(5) = True
