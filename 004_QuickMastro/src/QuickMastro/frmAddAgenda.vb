@@ -24,13 +24,13 @@ Public Class frmAddAgenda
 
         If pubIsFromMenu Then
             Me.Left = AppState.FormLeft : Me.Top = AppState.ItemCount
-            AppUtilities.pbuResizeFormDinamically(Me, AppState.FormLeft, AppState.ItemCount, False)
+            AppUtilities.PositionForm(Me, AppState.FormLeft, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
-            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) Then
-                AppUtilities.SetAllColor(Me, Color.White, AppState.HeaderColor)
+            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+                AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
         Else
-            AppUtilities.pbuResizeFormDinamically(Me, 0, 0, True)
+            AppUtilities.PositionForm(Me, 0, 0, True)
         End If
 
         If pubIsAdd Then
@@ -77,7 +77,7 @@ Public Class frmAddAgenda
         Dim Dati_OK As Boolean = False
 
         If txtOggetto.Text.Trim() = "" Then
-            MsgBox("OGGETTO OBBLIGATORIO!", vbExclamation + vbOKOnly, NomeProdotto)
+            MsgBox("OGGETTO OBBLIGATORIO!", vbExclamation + vbOKOnly, AppState.ProductName)
             Exit Sub
         End If
 
@@ -162,13 +162,13 @@ Public Class frmAddAgenda
                 If Trim(pubNewFileAllegato) <> "" Then
                     ' The copy runs after the commit, so the record already holds the code before
                     ' the file exists.
-                    AppHelpers.CopyFile(pubNewFileAllegato, XFileAllegato)
+                    FileUtilities.FileReplacer.ReplaceFile(pubNewFileAllegato, XFileAllegato, "")
                 End If
             End If
 
             sx_Close()
 
-            MsgBox("Evento inserito correttamente.", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, NomeProdotto)
+            MsgBox("Evento inserito correttamente.", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, AppState.ProductName)
 
             Me.Close()
 
@@ -212,7 +212,7 @@ Public Class frmAddAgenda
 
     Private Sub btnShowAllegato_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnShowAllegato.Click
         Dim FileToShow As String = Trim(pubNumAllegato)
-        AppHelpers.ShowAllegato(FileToShow)
+        AppHelpers.OpenFileExternally("", FileToShow)
     End Sub
 
     Private Sub btnDelAllegato_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnDelAllegato.Click
