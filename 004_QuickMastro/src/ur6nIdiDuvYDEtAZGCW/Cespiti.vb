@@ -10,21 +10,14 @@ Imports Resources2
 Imports SessionState
 
 Namespace ur6nIdiDuvYDEtAZGCW
-Partial Friend Class Cespiti
+Partial Friend Class FixedAssets
     Inherits System.Windows.Forms.Form
 
-    Dim _statusMessage As String
-    Dim _isInitialized As Boolean
     Dim _isLocked As Boolean
-    Dim _fontSize As Integer
-    Dim _dataLoaded As Boolean
     Dim xPosizCursore As Short
-    Dim _closeRequested As Boolean
     Dim xlista As List(Of String)
     Dim _lastDescription As String
 
-    Public WithEvents labeltop As Label
-    Public WithEvents labelfondo As Label
 
     Private Sub RunImport()
         Dim xstabile As String
@@ -104,7 +97,7 @@ Partial Friend Class Cespiti
                     ' read again and the scan starts over. Sections already kept are loaded again
                     ' but are not removed, because they still hold data.
                     If Not vai Then
-                        xRet = ExcelExport.RemoveSection(NomeFile, sCespite)
+                        xRet = ExcelExport.RemoveSheetFromAllFiles(NomeFile, sCespite)
                         If xRet <> "" Then
                             ProgressBarra.Close()
                             MsgBox(xRet, MsgBoxStyle.Critical, StringTable.GetString2(1720))
@@ -172,7 +165,7 @@ ProssimaSezione:
         Dim xNumRiga As Integer
         Dim xFiscalAlso As Boolean
         ' Without the USA_PDF feature the click does nothing and shows no message.
-        If LicenseChecks.IsFeatureEnabled("USA_PDF", False) Then
+        If LicenseChecks.IsFieldEditable("USA_PDF", False) Then
             If TryLoadAssetFile() Then
                 RefreshCespitiList()
                 Dim xForm1 As New PrintRangeForm
@@ -326,9 +319,9 @@ ProssimaSezione:
             i = e.RowIndex
             zz = flexCespiti.RowCount - 1
             xsattab = flexCespiti.TextMatrix(3, 2)
-            Cpsat = AppHelpers.ParseAmount(xsattab)
+            Cpsat = Formatting.AmountFormatter.ParseAmount(xsattab)
             xsattab = flexCespiti.TextMatrix(4, 2)
-            aPsat = AppHelpers.ParseAmount(xsattab)
+            aPsat = Formatting.AmountFormatter.ParseAmount(xsattab)
             '-CONTROLLO SE STO MODIFICANDO LA RIGA ULTIMA
             xSearch = Trim(flexCespiti.TextMatrix(zz, 1))
             xCategoria = Trim(flexCespiti.TextMatrix(0, 2))
@@ -413,13 +406,13 @@ ProssimaSezione:
                         e.ColumnIndex = 6 Or e.ColumnIndex = 7 Or e.ColumnIndex = 8 Or e.ColumnIndex = 10 Or e.ColumnIndex = 11 _
                         Or e.ColumnIndex = 12 Then
                         uvw = flexCespiti.TextMatrix(e.RowIndex, e.ColumnIndex)
-                        uvx = AmountFormatter.FormatDecimal(AppHelpers.ParseAmount(uvw), 2)
+                        uvx = AmountFormatter.FormatDecimal(Formatting.AmountFormatter.ParseAmount(uvw), 2)
                         flexCespiti.TextMatrix(e.RowIndex, e.ColumnIndex) = uvx
                     End If
 
                     If e.ColumnIndex = 2 Then                          'Valore vendita non deve essere negativo 
                         uvw = flexCespiti.TextMatrix(e.RowIndex, e.ColumnIndex)
-                        If AppHelpers.ParseAmount(uvw) < 0 Then
+                        If Formatting.AmountFormatter.ParseAmount(uvw) < 0 Then
                             ' The negative amount itself stays; only column 3 gets the XX marker.
                             flexCespiti.TextMatrix(e.RowIndex, 3) = "XX"
                         End If
@@ -434,7 +427,7 @@ ProssimaSezione:
                     If e.ColumnIndex = 1 Or e.ColumnIndex = 2 Or e.ColumnIndex = 3 Or e.ColumnIndex = 4 Or
                        e.ColumnIndex = 5 Or e.ColumnIndex = 6 Or e.ColumnIndex = 7 Or e.ColumnIndex = 8 Or e.ColumnIndex = 10 Then
 
-                        RecalculateAsset()
+                        RecalculateRow(e.RowIndex)
                     End If
                 Else
                     flexCespiti.TextMatrix(e.RowIndex, e.ColumnIndex) = StringTable.GetString2(480)

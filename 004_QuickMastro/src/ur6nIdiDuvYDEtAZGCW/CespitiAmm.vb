@@ -1,13 +1,8 @@
 Namespace ur6nIdiDuvYDEtAZGCW
-Partial Friend Class CespitiAmm
+Partial Friend Class FixedAssets
     Inherits System.Windows.Forms.Form
 
-    Private _isInitialized As Boolean
-    Private _isLocked As Boolean
-    Private _fontSize As Integer
-    Private _defaultPeriodDays As Short
 
-    Private _hasChanges As Boolean
     Private _rowBlockSize As Short
     Private Sub InitializeForm()
         ' Any failing step shows its error text in a message box and execution resumes at the next

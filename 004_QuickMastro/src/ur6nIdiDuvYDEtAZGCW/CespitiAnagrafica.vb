@@ -7,13 +7,10 @@ Imports CsvSupport
 Imports Activation
 
 Namespace ur6nIdiDuvYDEtAZGCW
-Partial Class CespitiAnagrafica
+Partial Friend Class FixedAssets
     Inherits Form
 
-    Public WithEvents labeltop As Label
-    Public WithEvents labelfondo As Label
 
-    Dim _isLocked As Boolean 'FLAG BLOCCO CAMPI
 
     Private Sub ImportButtonClick(sender As Object, e As EventArgs) Handles cmdLock_Unlock.Click
         Call RefreshCespitiList()
@@ -265,7 +262,7 @@ Err.Clear()
 
     Private Sub RestoreBackupClick(sender As Object, e As EventArgs) Handles cmdRipresaSaldi.Click
         Call RefreshCespitiList()
-        If LicenseChecks.CheckFeature(StringTable.GetString2(362164), False) = True Then
+        If LicenseChecks.IsFieldEditable(StringTable.GetString2(362164), False) = True Then
             If File.Exists(AppState.BackupFile) Then
                 If TryLoadAssetFile() = False Then
 

@@ -12,16 +12,12 @@ Imports Resources2
 Imports SessionState
 
 Namespace ur6nIdiDuvYDEtAZGCW
-Partial Friend Class CespitiForm
+Partial Friend Class FixedAssets
     Inherits Form
 
 #Region "Declarations"
 
-    Private _dataLoaded As Boolean
     Private _assetGroups As List(Of AssetGroup)
-    Public WithEvents myProgressBar As ProgressBar
-    Public WithEvents labeltop As Label
-    Public WithEvents labelfondo As Label
 
 #End Region
 
@@ -56,7 +52,7 @@ Partial Friend Class CespitiForm
         ' rewritten after the user's edits, whatever the user chose.
         BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
         Apollo.ApolloAPI.sx_Go(1)
-        Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(363512), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(30576)))
+        Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(363512), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(30576)))
         Apollo.ApolloAPI.sx_Close()
 
 
@@ -70,7 +66,7 @@ Partial Friend Class CespitiForm
     Private Sub LoadSelectedAssetDetails(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDettaglioCespite.Click
 
 
-        If LicenseChecks.IsFeatureEnabled(StringTable.GetString2(362164), False) = True Then
+        If LicenseChecks.IsFieldEditable(StringTable.GetString2(362164), False) = True Then
             Dim strVenditaPer, StrQ, StrC, StrNome, Stranno1, StrPr, StrNa, StrP1, StrP2, stranno2, distinta1, tmpCtocLib As String
             ' Val returns 0 when these four characters are not numeric or the text is too short.
             Dim annoamm As Integer = CInt(Val(Mid(AppState.CurrencySymbol, 7, 4)))
@@ -161,7 +157,7 @@ Partial Friend Class CespitiForm
         Dim ContoCP As String
         Dim rigaCespite As String
 
-        If LicenseChecks.IsFeatureEnabled(StringTable.GetString2(362164), False) = True Then
+        If LicenseChecks.IsFieldEditable(StringTable.GetString2(362164), False) = True Then
             CloneGridTemplate()
             _assetGroups = New List(Of AssetGroup)
 
@@ -298,7 +294,7 @@ Partial Friend Class CespitiForm
             End With
             ' The sort is applied only when at least one row was added.
             If FlexTmp.RowCount > 0 Then
-                FlexTmp.SortOrder(False, finr) = ListSortDirection.Ascending
+                FlexTmp.Set_SortOrder(False, finr, ListSortDirection.Ascending)
             End If
             ExportGridToFile()
         End If

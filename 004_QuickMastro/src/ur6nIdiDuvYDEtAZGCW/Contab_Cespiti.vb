@@ -1,7 +1,7 @@
 Imports QuickMastro
 
 Namespace ur6nIdiDuvYDEtAZGCW
-Partial Friend Class Contab_Cespiti
+Partial Friend Class FixedAssets
     Inherits System.Windows.Forms.Form
 
     Public WithEvents Label8 As System.Windows.Forms.Label
@@ -145,7 +145,7 @@ Partial Friend Class Contab_Cespiti
 
     Private Sub ExportGridToFile(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdXLS.Click
 
-        If Activation.LicenseChecks.GEstioneEsportaXLS("", False) = True Then
+        If Activation.LicenseChecks.IsFieldEditable("", False) = True Then
             Dim savedlg As New SaveFileDialog
             savedlg.FileName = SessionState.AppState.DefaultFileName & "\Cespiti_" & Mid(SessionState.AppState.CurrentDateTimeText, 7, 4)
             savedlg.Filter = "File Excel (*.xls)|*.xls"
@@ -337,7 +337,7 @@ Partial Friend Class Contab_Cespiti
 
                 ' After the purge, the last row is read as the net amount row, column 13.
                 kRowD = .RowCount - 1 'Importo netto
-                kTotR = AmountTools.AppHelpers.CCmpDbl((.TextMatrix(kRowD, 13)))
+                kTotR = Global.Formatting.AmountFormatter.ParseAmount((.TextMatrix(kRowD, 13)))
                 ' A nonzero net amount blocks the disposal. Three empty rows are appended and
                 ' nothing is written to the sheet.
                 If kTotR <> 0 Then

@@ -10,23 +10,15 @@ Imports QuickMastro
 Imports SessionState
 
 Namespace ur6nIdiDuvYDEtAZGCW
-Partial Friend Class Contabilita_Immobilizzazioni
+Partial Friend Class FixedAssets
 	Inherits Form
 
 #Region "Declare "
-	Dim _statusMessage As String
-	Dim _isInitialized As Boolean
-	Dim _isLocked As Boolean
-	Dim _fontSize As Integer
 	Dim _defaultPeriodDays As Short
 
-	Dim _dataLoaded As Boolean
-	Dim _closeRequested As Boolean
 
 	Dim cespiti As List(Of String)
 
-	Public WithEvents labeltop As Label
-	Public WithEvents labelfondo As Label
 
 #End Region
 
@@ -42,19 +34,19 @@ Partial Friend Class Contabilita_Immobilizzazioni
 
 		' Warns when a rate is entered in column 3 for a row whose cost in column 2 is negative;
 		' the recalculation still runs.
-		If sf = 3 And AppHelpers.convNumDec(flexCespiti.get_TextMatrix(sc, 2)) < 0 And AppHelpers.convNumDec(flexCespiti.get_TextMatrix(sc, 3)) <> 0 Then
+		If sf = 3 And Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(sc, 2)) < 0 And Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(sc, 3)) <> 0 Then
 			MsgBox(StringTable.GetString2(368876))
 		End If
 
-		If sf = 7 And AppHelpers.convNumDec(flexCespiti.get_TextMatrix(sc, 2)) < 0 And AppHelpers.convNumDec(flexCespiti.get_TextMatrix(sc, 7)) <> 0 Then
+		If sf = 7 And Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(sc, 2)) < 0 And Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(sc, 7)) <> 0 Then
 			MsgBox(StringTable.GetString2(369050))
 		End If
 
 		' Column 7 is cost times the column 3 rate, e.g. 10000 at 20 gives 2000.00; it is 0 when
 		' either value is 0.
 		If sf = 2 Or sf = 3 Then
-			Dim imponibile As Decimal = AppHelpers.convNumDec(flexCespiti.get_TextMatrix(sc, 2))
-			Dim percent As Decimal = AppHelpers.convNumDec(flexCespiti.get_TextMatrix(sc, 3))
+			Dim imponibile As Decimal = Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(sc, 2))
+			Dim percent As Decimal = Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(sc, 3))
 			Dim importo As Decimal
 			If imponibile <> 0 And percent <> 0 Then
 				importo = imponibile * (percent / 100)
@@ -76,7 +68,7 @@ Partial Friend Class Contabilita_Immobilizzazioni
 			Dim SOpz As String = Trim(flexCespiti.get_TextMatrix(0, 6))
 			If Mid(SOpz & Space(10), 1, 7) = StringTable.GetString2(364570) Then
 				Valore = Mid(SOpz, 8, Len(SOpz) - 7)
-				PerVend = AppHelpers.convNumDec(Valore)
+				PerVend = Formatting.AmountFormatter.ParseAmount(Valore)
 			End If
 
 			ImpVend = importo * (PerVend / 100)
@@ -87,8 +79,8 @@ Partial Friend Class Contabilita_Immobilizzazioni
 
 		' Column 10 is cost times the column 4 rate, computed the same way as column 7.
 		If sf = 2 Or sf = 4 Then
-			Dim imponibile As Decimal = AppHelpers.convNumDec(flexCespiti.get_TextMatrix(sc, 2))
-			Dim fondo As Decimal = AppHelpers.convNumDec(flexCespiti.get_TextMatrix(sc, 4))
+			Dim imponibile As Decimal = Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(sc, 2))
+			Dim fondo As Decimal = Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(sc, 4))
 			Dim importo As Decimal
 			If imponibile <> 0 And fondo <> 0 Then
 				importo = imponibile * (fondo / 100)
@@ -129,21 +121,21 @@ Partial Friend Class Contabilita_Immobilizzazioni
 				' Repeats until the depreciation in columns 7 and 10 no longer exceeds the cost.
 				' One correction pass makes VarAlsPrev 0, so the next pass exits.
 				Do
-					ImpCespsj = AppHelpers.convNumDec(flexCespiti.get_TextMatrix(ni, 2)) 'cespite
+					ImpCespsj = Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(ni, 2)) 'cespite
 					ImpCesps = ImpCespsj
-					ImpTotAmmj = AppHelpers.convNumDec(flexCespiti.get_TextMatrix(ni, 7))
-					ImpTotAmmjOpz = AppHelpers.convNumDec(flexCespiti.get_TextMatrix(ni, 5)) ' opz
-					ImpFondoj = AppHelpers.convNumDec(flexCespiti.get_TextMatrix(ni - 1, 11))
+					ImpTotAmmj = Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(ni, 7))
+					ImpTotAmmjOpz = Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(ni, 5)) ' opz
+					ImpFondoj = Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(ni - 1, 11))
 					Importante = AmountFormatter.FormatDecimal(ImpFondoj + ImpTotAmmj + ImpTotAmmjOpz, 2)
 					flexCespiti.set_TextMatrix(ni, 11, Importante)
 
-					AmmAnd = AppHelpers.convNumDec(flexCespiti.get_TextMatrix(ni, 10))
-					PerFondoj = AppHelpers.convNumDec(flexCespiti.get_TextMatrix(ni - 1, 12))
-					VarAls = AppHelpers.convNumDec(flexCespiti.get_TextMatrix(ni, 6))
+					AmmAnd = Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(ni, 10))
+					PerFondoj = Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(ni - 1, 12))
+					VarAls = Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(ni, 6))
 					Importante = AmountFormatter.FormatDecimal(PerFondoj + AmmAnd + VarAls, 2)
 					flexCespiti.set_TextMatrix(ni, 12, Importante)
 
-					PerVendj = AppHelpers.convNumDec(flexCespiti.get_TextMatrix(ni, 8))
+					PerVendj = Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(ni, 8))
 					' Percentages are only computed for a positive cost, which avoids dividing by
 					' zero; otherwise the cells are left blank.
 					If ImpCespsj > 0 Then
@@ -159,7 +151,7 @@ Partial Friend Class Contabilita_Immobilizzazioni
 
 					' The first data row has no earlier residual, so it starts from 0.
 					If ni > 3 Then
-						ImpResPrec = AppHelpers.convNumDec(flexCespiti.get_TextMatrix(ni - 1, 13))
+						ImpResPrec = Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(ni - 1, 13))
 					Else
 						ImpResPrec = 0
 					End If
@@ -241,8 +233,8 @@ Partial Friend Class Contabilita_Immobilizzazioni
 				Dim Vend As Decimal
 				Dim Clie As Decimal
 
-				Vend = AppHelpers.convNumDec(flexCespiti.get_TextMatrix(ni, 11))
-				Clie = AppHelpers.convNumDec(flexCespiti.get_TextMatrix(ni, 12))
+				Vend = Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(ni, 11))
+				Clie = Formatting.AmountFormatter.ParseAmount(flexCespiti.get_TextMatrix(ni, 12))
 				' The negative-value warning is shown only for rows with a positive cost.
 				If ImpTotAmmj < 0 Or AmmAnd > ImpCesps Or Vend < 0 Or Clie < 0 Then
 					If ImpCesps > 0 Then
@@ -359,7 +351,7 @@ Partial Friend Class Contabilita_Immobilizzazioni
 			For I = 0 To NumFile - 1
 				Nome = ListaPath(I)
 				If Nome.ToUpper <> StringTable.GetString2(362392).ToUpper Then
-					Errore = ExcelExport.DeleteWorksheet(AppState.DefaultFile, Nome)
+					Errore = ExcelExport.RemoveSheetFromAllFiles(AppState.DefaultFile, Nome)
 
 					If Errore <> "" Then
 						Msg.Close()
@@ -392,7 +384,7 @@ Partial Friend Class Contabilita_Immobilizzazioni
 
 
 		' Without the module licence nothing is loaded or printed.
-		If LicenseChecks.IsModuleLicensed(StringTable.GetString2(362164), False) = False Then
+		If LicenseChecks.IsFieldEditable(StringTable.GetString2(362164), False) = False Then
 			Exit Sub
 		End If
 

@@ -4,6 +4,7 @@ Namespace ur6nIdiDuvYDEtAZGCW
         Inherits System.Windows.Forms.Form
 
         Public WithEvents cmdSeek As System.Windows.Forms.Button
+        Public WithEvents cmdHelp As System.Windows.Forms.Button
         Public Shadows WithEvents HelpButton As System.Windows.Forms.Button
         Public WithEvents cmdSeekVendite As System.Windows.Forms.Button
         Public WithEvents cmdRipresaSaldi As System.Windows.Forms.Button
@@ -38,7 +39,6 @@ Namespace ur6nIdiDuvYDEtAZGCW
         Public WithEvents Label2 As System.Windows.Forms.Label
         Public WithEvents Label6 As System.Windows.Forms.Label
         Public WithEvents Label7 As System.Windows.Forms.Label
-        Public WithEvents Label8 As System.Windows.Forms.Label
         Public WithEvents frameTop As System.Windows.Forms.GroupBox
     End Class
 

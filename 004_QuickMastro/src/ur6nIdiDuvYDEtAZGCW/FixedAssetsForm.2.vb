@@ -7,7 +7,7 @@ Imports CsvSupport
 Imports Reports.Export
 
 Namespace ur6nIdiDuvYDEtAZGCW
-    Partial Friend Class FixedAssetsForm
+    Partial Friend Class FixedAssets
         Inherits Form
 
         Private _statusMessage As String
@@ -208,38 +208,38 @@ Namespace ur6nIdiDuvYDEtAZGCW
                                 ' including an empty one, goes to the second.
                                 If groupCode = "001-002" Then
 
-                                    amount = AppHelpers.ARROTONDA(.TextMatrix(ctr, 2))
+                                    amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 2)), 2)
                                     tot1Col2 = tot1Col2 + amount
-                                    amount = AppHelpers.ARROTONDA(.TextMatrix(ctr, 11))
+                                    amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 11)), 2)
                                     tot1Col11 = tot1Col11 + amount
-                                    amount = AppHelpers.ARROTONDA(.TextMatrix(ctr, 12))
+                                    amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 12)), 2)
                                     tot1Col12 = tot1Col12 + amount
-                                    amount = AppHelpers.ARROTONDA(.TextMatrix(ctr, 13))
+                                    amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 13)), 2)
                                     tot1Col13 = tot1Col13 + amount
 
-                                    amount = AppHelpers.ARROTONDA(.TextMatrix(ctr, 7))
+                                    amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 7)), 2)
                                     tot1Col7 = tot1Col7 + amount
-                                    amount = AppHelpers.ARROTONDA(.TextMatrix(ctr, 8))
+                                    amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 8)), 2)
                                     tot1Col8 = tot1Col8 + amount
-                                    amount = AppHelpers.ARROTONDA(.TextMatrix(ctr, 10))
+                                    amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 10)), 2)
                                     tot1Col10 = tot1Col10 + amount
 
                                 Else
 
-                                    amount = AppHelpers.ARROTONDA(.TextMatrix(ctr, 2))
+                                    amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 2)), 2)
                                     tot2Col2 = tot2Col2 + amount
-                                    amount = AppHelpers.ARROTONDA(.TextMatrix(ctr, 11))
+                                    amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 11)), 2)
                                     tot2Col11 = tot2Col11 + amount
-                                    amount = AppHelpers.ARROTONDA(.TextMatrix(ctr, 12))
+                                    amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 12)), 2)
                                     tot2Col12 = tot2Col12 + amount
-                                    amount = AppHelpers.ARROTONDA(.TextMatrix(ctr, 13))
+                                    amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 13)), 2)
                                     tot2Col13 = tot2Col13 + amount
 
-                                    amount = AppHelpers.ARROTONDA(.TextMatrix(ctr, 7))
+                                    amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 7)), 2)
                                     tot2Col7 = tot2Col7 + amount
-                                    amount = AppHelpers.ARROTONDA(.TextMatrix(ctr, 8))
+                                    amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 8)), 2)
                                     tot2Col8 = tot2Col8 + amount
-                                    amount = AppHelpers.ARROTONDA(.TextMatrix(ctr, 10))
+                                    amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 10)), 2)
                                     tot2Col10 = tot2Col10 + amount
 
                                 End If

@@ -8,7 +8,7 @@ Imports Resources2
 Imports SessionState
 
 Namespace ur6nIdiDuvYDEtAZGCW
-    Partial Class FixedAssetsForm
+    Partial Friend Class FixedAssets
         Inherits System.Windows.Forms.Form
 
         ''' <summary>
@@ -49,12 +49,12 @@ Namespace ur6nIdiDuvYDEtAZGCW
                         ' Column 11 takes column 5's value before totalling, so their totals are
                         ' always equal.
                         .TextMatrix(TransRow, 11) = .TextMatrix(TransRow, 5)
-                        TotaliFinal(2) += AppHelpers.CDecimal((.TextMatrix(TransRow, 2)))
-                        TotaliFinal(5) += AppHelpers.CDecimal((.TextMatrix(TransRow, 5)))
-                        TotaliFinal(7) += AppHelpers.CDecimal((.TextMatrix(TransRow, 7)))
-                        TotaliFinal(8) += AppHelpers.CDecimal((.TextMatrix(TransRow, 8)))
-                        TotaliFinal(10) += AppHelpers.CDecimal((.TextMatrix(TransRow, 10)))
-                        TotaliFinal(11) += AppHelpers.CDecimal((.TextMatrix(TransRow, 11)))
+                        TotaliFinal(2) += Formatting.AmountFormatter.ParseAmount((.TextMatrix(TransRow, 2)))
+                        TotaliFinal(5) += Formatting.AmountFormatter.ParseAmount((.TextMatrix(TransRow, 5)))
+                        TotaliFinal(7) += Formatting.AmountFormatter.ParseAmount((.TextMatrix(TransRow, 7)))
+                        TotaliFinal(8) += Formatting.AmountFormatter.ParseAmount((.TextMatrix(TransRow, 8)))
+                        TotaliFinal(10) += Formatting.AmountFormatter.ParseAmount((.TextMatrix(TransRow, 10)))
+                        TotaliFinal(11) += Formatting.AmountFormatter.ParseAmount((.TextMatrix(TransRow, 11)))
                         AppRow = TransRow
                         myr = ""
 
@@ -336,7 +336,7 @@ Namespace ur6nIdiDuvYDEtAZGCW
                     ' Removes the summary marker written below, so a rerun replaces the old
                     ' summary row.
                     If mFindDoc <> "" And mNumDocu <> StringTable.GetString2(362562) Then
-                        tMovIVA = AppHelpers.CDecimal((.TextMatrix(myind, 2)))
+                        tMovIVA = Formatting.AmountFormatter.ParseAmount((.TextMatrix(myind, 2)))
 
                         If mDataCompe <> "" Then
                             ' Only two year characters, at positions 7-8, are read, behind a fixed
@@ -349,19 +349,19 @@ Namespace ur6nIdiDuvYDEtAZGCW
                         End If
 
                         tOperSoll = tOperSoll + tMovIVA
-                        tMovIVA = AppHelpers.CDecimal((.TextMatrix(myind, 5)))
+                        tMovIVA = Formatting.AmountFormatter.ParseAmount((.TextMatrix(myind, 5)))
                         TotaleCosto8 = TotaleCosto8 + tMovIVA
-                        tMovIVA = AppHelpers.CDecimal((.TextMatrix(myind, 6)))
+                        tMovIVA = Formatting.AmountFormatter.ParseAmount((.TextMatrix(myind, 6)))
                         mExtraCosto = mExtraCosto + tMovIVA
-                        tMovIVA = AppHelpers.CDecimal((.TextMatrix(myind, 11)))
+                        tMovIVA = Formatting.AmountFormatter.ParseAmount((.TextMatrix(myind, 11)))
                         tOperAvere = tOperAvere + tMovIVA
-                        tMovIVA = AppHelpers.CDecimal((.TextMatrix(myind, 12)))
+                        tMovIVA = Formatting.AmountFormatter.ParseAmount((.TextMatrix(myind, 12)))
                         Imponibile = Imponibile + tMovIVA
-                        tMovIVA = AppHelpers.CDecimal((.TextMatrix(myind, 7)))
+                        tMovIVA = Formatting.AmountFormatter.ParseAmount((.TextMatrix(myind, 7)))
                         IvaDetraihle = IvaDetraihle + tMovIVA
-                        tMovIVA = AppHelpers.CDecimal((.TextMatrix(myind, 8)))
+                        tMovIVA = Formatting.AmountFormatter.ParseAmount((.TextMatrix(myind, 8)))
                         Indetraibile = Indetraibile + tMovIVA
-                        tMovIVA = AppHelpers.CDecimal((.TextMatrix(myind, 10)))
+                        tMovIVA = Formatting.AmountFormatter.ParseAmount((.TextMatrix(myind, 10)))
                         TotAmmortamento = TotAmmortamento + tMovIVA
                     Else
                         flexCespiti.RemoveItem(myind)

@@ -8,7 +8,7 @@ Imports ApolloFormatting
 Imports TaxRates
 Imports ProgressDialogs
 Namespace ur6nIdiDuvYDEtAZGCW
-Partial Friend Class FixedAssetsForm
+Partial Friend Class FixedAssets
     Inherits System.Windows.Forms.Form
 #Region "Flex Scadenzario"
     Public WithEvents labeltop As System.Windows.Forms.Label

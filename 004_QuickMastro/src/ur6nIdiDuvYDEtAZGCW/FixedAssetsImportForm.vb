@@ -1,6 +1,6 @@
 Imports System.IO
 Namespace ur6nIdiDuvYDEtAZGCW
-Partial Friend Class FixedAssetsImportForm
+Partial Friend Class FixedAssets
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
@@ -20,13 +20,8 @@ Partial Friend Class FixedAssetsImportForm
     Public WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents GroupBoxExit As System.Windows.Forms.GroupBox
     Public WithEvents myProgressBar As System.Windows.Forms.ProgressBar
-    Public WithEvents labeltop As System.Windows.Forms.Label
-    Public WithEvents labelfondo As System.Windows.Forms.Label
     Friend WithEvents Button1 As System.Windows.Forms.Button
 
-    Private _isLocked As Boolean
-    Private _closeRequested As Boolean = False
-    Private _fileOpened As Boolean = True
     Private ListaCespitiPresenti As New List(Of String)
 
     ''' <summary>

@@ -4,29 +4,23 @@ Imports QuickMastro.MsgBoxOverrides
 
 
 Namespace ur6nIdiDuvYDEtAZGCW
-Partial Friend Class FrmCespiti
+Partial Friend Class FixedAssets
     Inherits System.Windows.Forms.Form
 
 
-    Private _statusMessage As String
 
 
-    Private _fontSize As Integer
 
 
-    Private _defaultPeriodDays As Short
 
 
-    Private _dataLoaded As Boolean
 
 
     Private _currentRow As Short
 
 
-    Public WithEvents labeltop As System.Windows.Forms.Label
 
 
-    Public WithEvents labelfondo As System.Windows.Forms.Label
 
 
     '''''''''''''''''''''''''''''''

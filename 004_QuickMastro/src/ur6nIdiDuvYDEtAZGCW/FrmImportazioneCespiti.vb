@@ -6,7 +6,7 @@ Imports System.IO
 Imports UC_FLEXGRID
 
 Namespace ur6nIdiDuvYDEtAZGCW
-Partial Friend Class FrmImportazioneCespiti
+Partial Friend Class FixedAssets
     Inherits System.Windows.Forms.Form
 
     Private _dataLoaded As Boolean
@@ -14,8 +14,6 @@ Partial Friend Class FrmImportazioneCespiti
     Private _fileOpened As Boolean
     Private _cespitiList As List(Of String)
 
-    Public WithEvents labeltop As System.Windows.Forms.Label
-    Public WithEvents labelfondo As System.Windows.Forms.Label
 
     Public Sub InitializeGrid()
         Dim xc As Integer
@@ -223,7 +221,7 @@ Partial Friend Class FrmImportazioneCespiti
                     If cur.Trim <> "" Then
                         If AmountTools.AppHelpers.IsFormattedCode(cur) Then
                             Dim totValue As Decimal
-                            totValue = AmountTools.AppHelpers.FormatToNumber(cur)
+                            totValue = Global.Formatting.AmountFormatter.ParseAmount(cur)
                             valueCur = Formatting.AmountFormatter.FormatDecimal(totValue, 2)
                         End If
                     End If
@@ -418,7 +416,7 @@ error_Renamed:
 
         Call RefreshCespitiList()
 
-        If Activation.LicenseChecks.CheckFeature("FrmCorrispImport_Msg_001", False) Then
+        If Activation.LicenseChecks.IsFieldEditable("FrmCorrispImport_Msg_001", False) Then
 
             Dim B_DD_MM_YYYY As String = "480"
 

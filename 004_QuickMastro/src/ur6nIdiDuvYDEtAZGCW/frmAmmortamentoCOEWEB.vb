@@ -7,14 +7,10 @@ Imports CsvSupport
 Imports QuickMastro
 
 Namespace ur6nIdiDuvYDEtAZGCW
-Partial Friend Class frmAmmortamento
+Partial Friend Class FixedAssets
     Inherits System.Windows.Forms.Form
 
-    Private _dataLoaded As Boolean
-    Private _hasChanges As Boolean
     Private _cespitiItems As List(Of String)
-    Public WithEvents labeltop As System.Windows.Forms.Label
-    Public WithEvents labelfondo As System.Windows.Forms.Label
 
     ''' <summary>
     ''' For each source row whose column 0 is 1 or -1, this finds or creates the asset group, writes
@@ -79,9 +75,9 @@ Partial Friend Class frmAmmortamento
                         flexCespiti.TextMatrix(0, 1) = strConto11.TrimEnd()
 
                         flexCespiti.TextMatrix(0, 2) = strGruppo
-                        flexCespiti.TextMatrix(0, 3) = AmountFormatter.FormatDecimal(AppHelpers.OpToNu(.TextMatrix(iRighe, 6)), 2)
+                        flexCespiti.TextMatrix(0, 3) = AmountFormatter.FormatDecimal(Formatting.AmountFormatter.ParseAmount(.TextMatrix(iRighe, 6)), 2)
                         flexCespiti.TextMatrix(0, 5) = dOperaz8
-                        flexCespiti.TextMatrix(0, 6) = Resources2.StringTable.GetString2(364570) & AmountFormatter.FormatDecimal(AppHelpers.OpToNu(.TextMatrix(iRighe, 8)), 2)
+                        flexCespiti.TextMatrix(0, 6) = Resources2.StringTable.GetString2(364570) & AmountFormatter.FormatDecimal(Formatting.AmountFormatter.ParseAmount(.TextMatrix(iRighe, 8)), 2)
                         ' The combo and _cespitiItems get the new entry only when the worksheet
                         ' write returns an empty string, which keeps the two lists in step.
                         If ExcelExport.WriteGridToWorksheet(AppState.DefaultFile, strGruppo, flexCespiti, True, 0, True) = "" Then
@@ -106,18 +102,18 @@ Partial Friend Class frmAmmortamento
                     Dim strDesc8 As String
                     Dim strValore8, strPerc8, strRid8 As String
                     strDesc8 = Mid(String.Concat(.TextMatrix(iRighe, 4), Space(50)), 1, 50)
-                    strValore8 = AmountFormatter.FormatDecimal(AppHelpers.OpToNu(.TextMatrix(iRighe, 5)), 2)
-                    strPerc8 = AmountFormatter.FormatDecimal(AppHelpers.OpToNu(.TextMatrix(iRighe, 6)), 2)
+                    strValore8 = AmountFormatter.FormatDecimal(Formatting.AmountFormatter.ParseAmount(.TextMatrix(iRighe, 5)), 2)
+                    strPerc8 = AmountFormatter.FormatDecimal(Formatting.AmountFormatter.ParseAmount(.TextMatrix(iRighe, 6)), 2)
                     ' A blank reduction cell leaves the reduction rate at 0.
                     strRid8 = Trim(.TextMatrix(iRighe, 8))
 
                     Dim dValoreOrig, dPercAmm8, dPercRid8, dPercEff8 As Decimal
                     dPercRid8 = 0
                     If strRid8 <> "" Then
-                        dPercRid8 = AppHelpers.OpToNu(.TextMatrix(iRighe, 8))
+                        dPercRid8 = Formatting.AmountFormatter.ParseAmount(.TextMatrix(iRighe, 8))
                     End If
-                    dValoreOrig = AppHelpers.OpToNu(strValore8)
-                    dPercAmm8 = System.Math.Round(AppHelpers.OpToNu(strPerc8), 2)
+                    dValoreOrig = Formatting.AmountFormatter.ParseAmount(strValore8)
+                    dPercAmm8 = System.Math.Round(Formatting.AmountFormatter.ParseAmount(strPerc8), 2)
                     dPercRid8 = System.Math.Round(dPercRid8, 2)
 
                     ' The coefficient scales only a positive rate other than 100 on an operation
@@ -182,20 +178,20 @@ Partial Friend Class frmAmmortamento
                             If Trim(.TextMatrix(iRiga, 1)) <> "" Then
 
                                 Do
-                                    dValoreOrig = System.Math.Round(AppHelpers.OpToNu(.TextMatrix(iRiga, 2)), 2)
+                                    dValoreOrig = System.Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(iRiga, 2)), 2)
                                     dValoreIniz = dValoreOrig
-                                    dQuota9 = System.Math.Round(AppHelpers.OpToNu(.TextMatrix(iRiga, 7)), 2)
-                                    dQuotaRid = System.Math.Round(AppHelpers.OpToNu(.TextMatrix(iRiga, 8)), 2)
-                                    dRiduzione = System.Math.Round(AppHelpers.OpToNu(.TextMatrix(iRiga, 5)), 2)
+                                    dQuota9 = System.Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(iRiga, 7)), 2)
+                                    dQuotaRid = System.Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(iRiga, 8)), 2)
+                                    dRiduzione = System.Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(iRiga, 5)), 2)
                                     ' Column 11 is the cumulative fund: previous fund plus quota
                                     ' plus reduction. Example: 2000 + 1875 + 0 = 3875.00.
-                                    dFondoPrec = System.Math.Round(AppHelpers.OpToNu(.TextMatrix(iRiga - 1, 11)), 2)
+                                    dFondoPrec = System.Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(iRiga - 1, 11)), 2)
 
                                     strQuota = AmountFormatter.FormatDecimal(dFondoPrec + dQuota9 + dRiduzione, 2)
                                     .TextMatrix(iRiga, 11) = strQuota
-                                    dAmmAnt = System.Math.Round(AppHelpers.OpToNu(.TextMatrix(iRiga, 10)), 2)
-                                    dAmmPrec = System.Math.Round(AppHelpers.OpToNu(.TextMatrix(iRiga - 1, 12)), 2)
-                                    dAltro = System.Math.Round(AppHelpers.OpToNu(.TextMatrix(iRiga, 6)), 2)
+                                    dAmmAnt = System.Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(iRiga, 10)), 2)
+                                    dAmmPrec = System.Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(iRiga - 1, 12)), 2)
+                                    dAltro = System.Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(iRiga, 6)), 2)
 
                                     strQuota = AmountFormatter.FormatDecimal(dAmmPrec + dAmmAnt + dAltro, 2)
                                     .TextMatrix(iRiga, 12) = strQuota
@@ -213,7 +209,7 @@ Partial Friend Class frmAmmortamento
                                     .TextMatrix(iRiga, 4) = strPercAnt
 
                                     If iRiga > 3 Then
-                                        sFondoUltimo = System.Math.Round(AppHelpers.OpToNu(.TextMatrix(iRiga - 1, 13)), 2)
+                                        sFondoUltimo = System.Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(iRiga - 1, 13)), 2)
                                     Else
                                         sFondoUltimo = System.Math.Round(0D, 2)
                                     End If
@@ -280,8 +276,8 @@ Partial Friend Class frmAmmortamento
                                     MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(364588) & strConto8 & Resources2.StringTable.GetString2(480) & strConto12 & Resources2.StringTable.GetString2(1866) & .TextMatrix(iRiga, 1) & Resources2.StringTable.GetString2(364878) & AmountFormatter.FormatDecimal(dValoreOrig, 2) & Resources2.StringTable.GetString2(364916) & AmountFormatter.FormatDecimal(dDiff8Cespi, 2), MsgBoxStyle.OkOnly, "")
                                 End If
 
-                                cImporto = System.Math.Round(AppHelpers.OpToNu(.TextMatrix(iRiga, 11)), 2)
-                                dImporto = System.Math.Round(AppHelpers.OpToNu(.TextMatrix(iRiga, 12)), 2)
+                                cImporto = System.Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(iRiga, 11)), 2)
+                                dImporto = System.Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(iRiga, 12)), 2)
                                 If dQuota9 < 0 Or dAmmAnt > dValoreOrig Or cImporto < 0 Or dImporto < 0 Then
                                     If dValoreOrig > 0 Then
                                         MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(364938) & strConto8 & Resources2.StringTable.GetString2(480) & strConto12 & Resources2.StringTable.GetString2(1866) & .TextMatrix(iRiga, 1), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))

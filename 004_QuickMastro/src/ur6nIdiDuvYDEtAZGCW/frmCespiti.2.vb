@@ -7,10 +7,9 @@ Imports Resources2
 Imports SessionState
 
 Namespace ur6nIdiDuvYDEtAZGCW
-Partial Friend Class frmCespiti
+Partial Friend Class FixedAssets
     Inherits System.Windows.Forms.Form
 
-    Private _reportTitle As String
 
     Private Sub BuildFixedAssetReport()
         Dim NewMsg As String
@@ -204,8 +203,8 @@ Partial Friend Class frmCespiti
                     ' it is zero, MovTot makes the next sheet start a new group without adding
                     ' this one and without a subtotal.
                     If Trim(.TextMatrix(Riga, 1)) = StringTable.GetString2(362598) Then
-                        AmmTot = AppHelpers.TXTNumToN((.TextMatrix(Riga, 7)))
-                        AmmTot = AmmTot + AppHelpers.TXTNumToN((.TextMatrix(Riga, 10)))
+                        AmmTot = Formatting.AmountFormatter.ParseAmount((.TextMatrix(Riga, 7)))
+                        AmmTot = AmmTot + Formatting.AmountFormatter.ParseAmount((.TextMatrix(Riga, 10)))
                         Amm = 0
                         AmmAmm = 0
                         AmmIva = 0
@@ -254,29 +253,29 @@ Partial Friend Class frmCespiti
                     End If
                     If Trim(.TextMatrix(Riga, 1)) = StringTable.GetString2(362562) Then
 
-                        Amm = AppHelpers.TXTNumToN((.TextMatrix(Riga, 2)))
+                        Amm = Formatting.AmountFormatter.ParseAmount((.TextMatrix(Riga, 2)))
 
                         ' The prorated charge is column 7 times Coeff plus column 10 in full. For
                         ' example, 1000 × 0.50 + 0 = 500. With columns 11 and 12 summing to 3000,
                         ' FondoImp is 3000 - 500 = 2500.
-                        AmmTot = AppHelpers.TXTNumToN((.TextMatrix(Riga, 7))) * Coeff
-                        AmmTot = AmmTot + AppHelpers.TXTNumToN((.TextMatrix(Riga, 10)))
+                        AmmTot = Formatting.AmountFormatter.ParseAmount((.TextMatrix(Riga, 7))) * Coeff
+                        AmmTot = AmmTot + Formatting.AmountFormatter.ParseAmount((.TextMatrix(Riga, 10)))
 
-                        AmmAmm = AppHelpers.TXTNumToN((.TextMatrix(Riga, 11)))
-                        AmmAmm = AmmAmm + AppHelpers.TXTNumToN((.TextMatrix(Riga, 12)))
-                        AmmIva = AppHelpers.TXTNumToN((.TextMatrix(Riga, 13)))
+                        AmmAmm = Formatting.AmountFormatter.ParseAmount((.TextMatrix(Riga, 11)))
+                        AmmAmm = AmmAmm + Formatting.AmountFormatter.ParseAmount((.TextMatrix(Riga, 12)))
+                        AmmIva = Formatting.AmountFormatter.ParseAmount((.TextMatrix(Riga, 13)))
                         FondoImp = AmmAmm - AmmTot
 
-                        Valore = AppHelpers.TXTNumToN((.TextMatrix(Riga, 2))) * Coeff
+                        Valore = Formatting.AmountFormatter.ParseAmount((.TextMatrix(Riga, 2))) * Coeff
                         SommaAmm = SommaAmm + Valore
-                        Valore = AppHelpers.TXTNumToN((.TextMatrix(Riga, 11)))
+                        Valore = Formatting.AmountFormatter.ParseAmount((.TextMatrix(Riga, 11)))
                         SommaFondo = SommaFondo + Valore
-                        Valore = AppHelpers.TXTNumToN((.TextMatrix(Riga, 12)))
+                        Valore = Formatting.AmountFormatter.ParseAmount((.TextMatrix(Riga, 12)))
                         SommaFondoEs = SommaFondoEs + Valore
-                        Valore = AppHelpers.TXTNumToN((.TextMatrix(Riga, 13)))
+                        Valore = Formatting.AmountFormatter.ParseAmount((.TextMatrix(Riga, 13)))
                         SommaIva = SommaIva + Valore
                         TotaleG = TotaleG + Valore
-                        Valore = AppHelpers.TXTNumToN((.TextMatrix(Riga, 10)))
+                        Valore = Formatting.AmountFormatter.ParseAmount((.TextMatrix(Riga, 10)))
                         TotaleImp = TotaleImp + Valore
                         UltAmmAgg = Valore
 

@@ -7,12 +7,9 @@ Imports SessionState
 Imports ControlTheming
 
 Namespace ur6nIdiDuvYDEtAZGCW
-Partial Friend Class frmCespiti
+Partial Friend Class FixedAssets
 	Inherits System.Windows.Forms.Form
 
-	Private _isInitialized As Boolean
-	Private _hasChanges As Boolean
-	Private _cespitiList As List(Of String)
 
 	Private Sub LoadCespitiRows()
 		' Runtime errors here do not stop the routine: execution resumes at the next statement,
@@ -107,7 +104,7 @@ Partial Friend Class frmCespiti
                 flexCespiti.AddItem(0)
 
                 If InserisciRiga = True Then
-                    Errore = ExcelExport.DeleteWorksheet(AppState.DefaultFile, CodNew)
+                    Errore = ExcelExport.RemoveSheetFromAllFiles(AppState.DefaultFile, CodNew)
                     If Errore <> "" Then
                         MsgBox(Errore, vbCritical, MSG_API_TIT)
                         Exit Sub
@@ -146,17 +143,17 @@ Partial Friend Class frmCespiti
 		Dim DataReg As String
 		Dim PercPost As Decimal, PercDelta As Decimal, sDelta As String, sConto As String
 
-		txtDate = AppHelpers.xnCifra(flexCespiti.TextMatrix(nRiga, 13))
-		txtAmmt = AppHelpers.xnCifra(flexCespiti.TextMatrix(nRiga, 2))
-		txtFdAm = AppHelpers.xnCifra(flexCespiti.TextMatrix(nRiga, 3))
-		txtCont = AppHelpers.xnCifra(flexCespiti.TextMatrix(nRiga, 4))
+		txtDate = Formatting.AmountFormatter.ParseAmount(flexCespiti.TextMatrix(nRiga, 13))
+		txtAmmt = Formatting.AmountFormatter.ParseAmount(flexCespiti.TextMatrix(nRiga, 2))
+		txtFdAm = Formatting.AmountFormatter.ParseAmount(flexCespiti.TextMatrix(nRiga, 3))
+		txtCont = Formatting.AmountFormatter.ParseAmount(flexCespiti.TextMatrix(nRiga, 4))
 
 		PercDelta = 0
 		sDelta = Trim(flexCespiti.TextMatrix(0, 6))
 		' A header such as "Delta %20" gives PercDelta 20, so col8 is 20% of col7; any other
 		' header gives 0.
 		If Mid(sDelta & Space(10), 1, 7) = "Delta %" Then sConto = Mid(sDelta, 8, Len(sDelta) - 7) : _
-            PercDelta = AppHelpers.xnCifra(sConto)
+            PercDelta = Formatting.AmountFormatter.ParseAmount(sConto)
 		If txtAmmt <> 0 And txtFdAm <> 0 Then Coeff = (txtAmmt * (txtFdAm / 100)) Else Coeff = 0
 		If Coeff > txtDate Then Coeff = txtDate
 		txtDate = txtDate - Coeff
@@ -174,9 +171,9 @@ Partial Friend Class frmCespiti
 		DataReg = AmountFormatter.FormatDecimal(CoeffAcconto, 2)
         flexCespiti.TextMatrix(nRiga, 10) = DataReg        'coeffAcconto
 
-		DataReg = AmountFormatter.FormatDecimal((Coeff + AppHelpers.xnCifra(flexCespiti.TextMatrix(nRiga, 5))), 2)
+		DataReg = AmountFormatter.FormatDecimal((Coeff + Formatting.AmountFormatter.ParseAmount(flexCespiti.TextMatrix(nRiga, 5))), 2)
 		flexCespiti.TextMatrix(nRiga, 11) = DataReg 'Ammorta
-		DataReg = AmountFormatter.FormatDecimal((CoeffAcconto + AppHelpers.xnCifra(flexCespiti.TextMatrix(nRiga, 6))), 2)
+		DataReg = AmountFormatter.FormatDecimal((CoeffAcconto + Formatting.AmountFormatter.ParseAmount(flexCespiti.TextMatrix(nRiga, 6))), 2)
 		flexCespiti.TextMatrix(nRiga, 12) = DataReg 'NContImm
 		DataReg = AmountFormatter.FormatDecimal(txtDate, 2)
 		flexCespiti.TextMatrix(nRiga, 13) = DataReg         'Valore
@@ -258,7 +255,7 @@ Partial Friend Class frmCespiti
                                 Dim Errore As String
                                 ' The sheet is deleted first, so a failed delete leaves the combo
                                 ' item in place.
-                                Errore = ExcelExport.DeleteWorksheet(AppState.DefaultFile, sCodAcc)
+                                Errore = ExcelExport.RemoveSheetFromAllFiles(AppState.DefaultFile, sCodAcc)
                                 If Errore <> "" Then
                                     MsgBox(Errore, vbCritical, MSG_API_TIT)
                                     Exit Sub
@@ -366,7 +363,7 @@ Partial Friend Class frmCespiti
 		Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width
 		' Width follows the screen but never exceeds 1600.
 		If Me.Width > 1600 Then Me.Width = 1600
-        Dim pos As Rectangle = AppUtilities.dstopSETTA3(Me, 0, 0, True)
+        Dim pos As Rectangle = AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 End Class
 End Namespace

@@ -1,11 +1,8 @@
 Namespace ur6nIdiDuvYDEtAZGCW
-Partial Class jngfGEiujgb0veje56M
+Partial Friend Class FixedAssets
 	Inherits System.Windows.Forms.Form
 
-    Dim _dataLoaded As Boolean
-    Dim _fileOpened As Boolean
     Dim _archiveNames As List(Of String)
-    Dim _assetGroups As List(Of AssetGroup)
     Private Sub Import(Optional ByVal filePath As String = "")
         Dim yearPart, prefixPart, errorMessage As String
         Dim progress As New ProgressDialogs.ProgressForm
@@ -115,7 +112,7 @@ Partial Class jngfGEiujgb0veje56M
     Private Sub ShowTotal(sender As Object, e As EventArgs) Handles Button1.Click
         Dim message As String
         message = Resources2.StringTable.GetString2(372938)
-        Dim amount As Decimal = AmountTools.AppHelpers.ParseAmount(message)
+        Dim amount As Decimal = Global.Formatting.AmountFormatter.ParseAmount(message)
         QuickMastro.MsgBoxOverrides.MsgBox(message & vbCrLf & amount.ToString(Resources2.StringTable.GetString2(1490)) & vbCrLf & Formatting.AmountFormatter.FormatDecimal(amount, 2), MsgBoxStyle.OkOnly, "")
     End Sub
 
@@ -134,8 +131,6 @@ Partial Class jngfGEiujgb0veje56M
     End Sub
 
 
-    Public WithEvents labeltop As Label
-    Public WithEvents labelfondo As Label
 
     Private Class AssetGroup
         Public Code As String
