@@ -821,5 +821,6 @@ Partial Class frm_FTE_GeneraFornitura
 
     End Sub
 
+    Friend WithEvents _components As System.ComponentModel.Container
 End Class
 End Namespace

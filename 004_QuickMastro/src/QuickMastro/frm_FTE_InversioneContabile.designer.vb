@@ -1019,5 +1019,39 @@ Partial Class frm_FTE_InversioneContabile
 
 End Sub
 #End Region
+    Friend WithEvents cmdPrint As System.Windows.Forms.Button
+    Friend WithEvents FrameFTE As System.Windows.Forms.GroupBox
+    Friend WithEvents btnINFO As System.Windows.Forms.Button
+    Friend WithEvents cmdXML As System.Windows.Forms.Button
+    Friend WithEvents FrameFiltro As System.Windows.Forms.GroupBox
+    Friend WithEvents chkHIDE_XXX As System.Windows.Forms.CheckBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents chkReg3 As System.Windows.Forms.CheckBox
+    Friend WithEvents cmdFiltro As System.Windows.Forms.Button
+    Friend WithEvents chkReg1 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCodConto As System.Windows.Forms.CheckBox
+    Friend WithEvents chkReg2 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkReg4 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDesk As System.Windows.Forms.CheckBox
+    Friend WithEvents txtTestoRicerca As mrTextbox.mrTextbox
+    Friend WithEvents txtImportoMin As mrTextbox.mrTextbox
+    Friend WithEvents txtImportoMax As mrTextbox.mrTextbox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents cmdAnnulla As System.Windows.Forms.Button
+    Friend WithEvents ssTabRegIVA As System.Windows.Forms.TabControl
+    Friend WithEvents _ssTabRegIVA_TabPage0 As System.Windows.Forms.TabPage
+    Friend WithEvents StatusBar1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents _StatusBar1_Panel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents _StatusBar1_Panel2 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents _StatusBar1_Panel3 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents _StatusBar1_Panel5 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents _StatusBar1_Panel6 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents _StatusBar1_Panel7 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents cmdSDI As System.Windows.Forms.Button
+    Friend WithEvents cmdExportXML As System.Windows.Forms.Button
+    Friend WithEvents cmdXLS As System.Windows.Forms.Button
 End Class
 End Namespace
