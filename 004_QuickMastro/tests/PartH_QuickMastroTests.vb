@@ -1,0 +1,60 @@
+' Part H (QuickMastro's own forms, RalveTra, fixed assets): jobs of its files that are in the build.
+Public Class PartH_QuickMastroTests
+
+    ' Message boxes of the code under test are closed as soon as they show.
+    Private Shared Function CloseMessageBoxes() As Windows.Forms.Timer
+        Dim t As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+                                   If f.GetType().Name.Contains("MessageBox") Then f.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Private Shared Function NewAgenda(file As String) As QuickMastro.frmAddAgenda
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+        App.Launcher.Bootstrapper.SeventhFolderPath = file
+        ' As the home page's cmdAdd_Agenda opens it.
+        Dim f As New QuickMastro.frmAddAgenda With {.pubIsAdd = True, .pubIsFromMenu = True}
+        f.Show()
+        Return f
+    End Function
+
+    ' Agenda (home page, add button): the event is stored in the agenda table, the date as yyyyMMdd
+    ' and the first number 000000002 (one past the empty table's start), state A for an active event.
+    <Fact>
+    Public Sub AgendaEventIsStoredWithItsDateTimeAndState()
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "agenda" & Guid.NewGuid().ToString("N") & ".mdf")
+        Dim f = NewAgenda(file)
+        f.txtData.Text = "09/07/2024"
+        f.DTP_ORA.Value = New Date(2024, 7, 9, 14, 30, 0)
+        f.txtOggetto.Text = "Riunione"
+        Using t = CloseMessageBoxes()
+            f.cmdOK.PerformClick()
+        End Using
+        Assert.False(f.Visible)
+        Assert.NotEqual(0, Apollo.ApolloAPI.sx_Use(file, "T", 1, 3))
+        Apollo.ApolloAPI.sx_GoTop()
+        Assert.Equal("20240709", Apollo.ApolloAPI.sx_GetString("DATA").Trim())
+        Assert.Equal("14:30", Apollo.ApolloAPI.sx_GetString("ORA").Trim())
+        Assert.Equal("Riunione", Apollo.ApolloAPI.sx_GetString("OGGETTO").Trim())
+        Assert.Equal("000000002", Apollo.ApolloAPI.sx_GetString("PROG").Trim())
+        Assert.Equal("A", Apollo.ApolloAPI.sx_GetString("STATO").Trim())
+        Apollo.ApolloAPI.sx_Close()
+    End Sub
+
+    ' A date that is no date stores nothing and leaves the form open.
+    <Fact>
+    Public Sub AgendaWithABadDateStoresNothing()
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "agenda" & Guid.NewGuid().ToString("N") & ".mdf")
+        Dim f = NewAgenda(file)
+        f.txtData.Text = "31/02/2024"
+        f.txtOggetto.Text = "Riunione"
+        f.cmdOK.PerformClick()
+        Assert.True(f.Visible)
+        Assert.False(IO.File.Exists(file))
+        f.Close()
+    End Sub
+End Class
