@@ -59,7 +59,7 @@ Partial Public Class LabelPrintForm
         InitializeComponent()
         ' Aggiungere le eventuali istruzioni di inizializzazione dopo la chiamata a InitializeComponent().
 
-        Call ControlTheming.AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        Call ControlTheming.AppUtilities.ApplyDefaultTheme(Me, Nothing, Nothing)
 
         ' This runs after InitializeComponent and the theme, so any size set there is overwritten.
         FitToMainScreen()
@@ -81,7 +81,7 @@ Partial Public Class LabelPrintForm
 
         Dim windowBounds As System.Drawing.Rectangle
         ' This runs only after the width cap, so placement sees the final size.
-        windowBounds = ControlTheming.AppUtilities.PlaceForm(Me, 0, 0, True)
+        windowBounds = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     ''' <summary>

@@ -129,7 +129,7 @@ Partial Public Class frm_ETS_ComunicazErogazioni
         If Me.Width > 1024 Then
             Me.Width = 1024
         End If
-        Dim newLoc As Rectangle = ControlTheming.AppUtilities.CentraFormRispettoAlForm(Me, 0, 0, True)
+        Dim newLoc As Rectangle = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
 #End Region

@@ -294,13 +294,13 @@ Public Class frm_FT_AskNumSingle
         ' From the menu the form takes the session colours, and white backgrounds are replaced by
         ' the header colour when Mid_Luminosity returns true for 175.
         If pubIsFromMenu = True Then
-            ControlTheming.AppUtilities.CambiaTemaAForm(Me, SessionState.AppState.pubMDIForeColor, SessionState.AppState.ItemCount, False)
+            ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.pubMDIForeColor, SessionState.AppState.ItemCount, False)
             Me.BackColor = SessionState.AppState.HeaderColor
-            If ControlTheming.AppUtilities.Mid_Luminosity(SessionState.AppState.HeaderColor, 175) Then
-                ControlTheming.AppUtilities.ChangeMyBackColorFrom(Me, Color.White, SessionState.AppState.HeaderColor)
+            If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then
+                ControlTheming.AppUtilities.AutoForeColorControls(Me, Color.White, SessionState.AppState.HeaderColor)
             End If
         Else
-            ControlTheming.AppUtilities.CambiaTemaAForm(Me, 0, 0, True)
+            ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         End If
 
     End Sub
