@@ -125,14 +125,11 @@ Partial Public Class frm_ETS_AltriDonatori
     ''' The Public fields can be written from outside the form, for example before it is shown. They
     ''' start at False or Nothing until something assigns them.
     ''' </summary>
-    Public pubIsNewRecord As Boolean
     ''' <summary>
     ''' This is Nothing, not an empty string, until assigned. Calling a String method on it before
     ''' then raises NullReferenceException.
     ''' </summary>
-    Public pubCODALTRI As String
     Private _donorId As Integer
-    Public pubCodAna As String
     Private _selectedIndex As Integer
     Private _editedFiscalCode As String
     Private _currentSearchText As String
@@ -146,7 +143,6 @@ Partial Public Class frm_ETS_AltriDonatori
     ''' iterating over them.
     ''' </summary>
     Private _subscriptions As List(Of Mod_VARIE_ETS.clsAbbonamenti)
-    Private _deletedSubscriptions As List(Of Mod_VARIE_ETS.clsAbbonamenti)
     Private _totalCount As Integer
     Private _lastSavedId As Integer
 

@@ -9,19 +9,7 @@ Partial Public Class frm_ETS_Configura
     ''' Each grid has its own column index whose click clears the rest of the row: _pendingCount for
     ''' subscriptions, _maxRows for professions, _pageSize for sponsors.
     ''' </summary>
-    Dim _pendingCount, _paymentPropagateColumn, _maxRows, _instructorPropagateColumn, _memberPropagateColumn, _pageSize, _cardholderPropagateColumn, _otherPropagateColumn As Integer
-    Dim _chargePropagateColumn As String
 
-    Public WithEvents gridListaAbbonamenti As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents gridIstruttori As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents gridAltri As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents gridSponsor As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents gridProfessioni As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents gridModPagamento As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents gridTesserati As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents gridSoci As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents gridCariche As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents dgModelloRic As UC_FLEXGRID.UC_DataGridView
 
 
     Private Sub OnSaveClicked(sender As Object, e As MouseEventArgs)

@@ -4,12 +4,6 @@ Namespace QuickMastro
 Partial Public Class frm_ETS_Tesserati
     Inherits System.Windows.Forms.Form
 
-    Public pubIsNewRecord As Boolean
-    Public pubCodTesserato As String
-    Public pubCodAna As String
-    Private _accessLevel As Integer
-    Public WithEvents DTP_InizioIscrizione As mrTextbox.mrTextbox
-    Public WithEvents DTP_FineIscrizione As mrTextbox.mrTextbox
 
     Private Sub SaveMembershipClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Dim pubErrore As String

@@ -3,11 +3,8 @@ Namespace QuickMastro
 Partial Public Class frm_ETS_Tesserati
     Inherits System.Windows.Forms.Form
 
-    Private _subscriptionList As List(Of clsAbbonamenti)
     Private _subscriptionList2 As List(Of clsAbbonamenti)
-    Private _pendingSubscriptions As List(Of clsAbbonamenti)
 
-    Public WithEvents DTP_ScadQuota As mrTextbox.mrTextbox
 
     Private Sub UpdateSubscriptionFields()
         Try

@@ -7,8 +7,6 @@ Partial Public Class frm_ETS_Tesserati
 
     Public WithEvents gridLista As UC_FLEXGRID.UC_DataGridView
     Public WithEvents gridAbbonamenti As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents gridFigli As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents gridGenitori As UC_FLEXGRID.UC_DataGridView
 
     ''' <summary>
     ''' Column positions of the button and special columns. They let later code tell which column of
@@ -18,10 +16,6 @@ Partial Public Class frm_ETS_Tesserati
     Private _listSecondButtonColumn As Integer
     Private _deleteColumnIndex As Integer
     Private _expiryColumnIndex As Integer
-    Private _childCount As Integer
-    Private _childDeleteColumn As Integer
-    Private _filterIndex As Integer
-    Private _parentLookupColumn As Integer
 
     ''' <summary>
     ''' Builds the layout of the four grids, records where each grid's button columns sit, and only

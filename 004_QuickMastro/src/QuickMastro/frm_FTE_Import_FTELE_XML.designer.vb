@@ -214,7 +214,6 @@ Partial Class frm_FTE_Import_FTELE_XML
     Friend WithEvents chkRicercaClientiNeiMastri As System.Windows.Forms.CheckBox
 
     Public pubIsFromMenu As Boolean '--> indica che la maschera proviene dal menu e non c'e' scelta acquisti o vendite
-    Public pubIsAcquisti As Boolean 'indica che la maschera è aperta in modalita fatture acquisto
     Public pubIsCorrispettivi As Boolean  'indica che la maschera è aperta in modalita corrispettivi
     Public pubIsDocCommOnline As Boolean 'indica che la maschera è aperta in modalita DocumentoCommerciale ONLINE
 
@@ -222,11 +221,6 @@ Partial Class frm_FTE_Import_FTELE_XML
     Public pubPerend As String
     Public pubKeepAlive As Boolean
 
-    Private _buttonColumnIndex As Integer
-    Private _columnIndexE As Integer
-    Private BaseColumn As Integer
-    Private SkipColumnIndex As Integer
-    Private DetailColumnLimit As Integer
     Private _counterSix As Integer
 
     Public listaFATTURE As System.Collections.Generic.List(Of clsFTE_XML)

@@ -1050,7 +1050,6 @@ End Sub
     Friend WithEvents _StatusBar1_Panel5 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents _StatusBar1_Panel6 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents _StatusBar1_Panel7 As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents cmdSDI As System.Windows.Forms.Button
     Friend WithEvents cmdExportXML As System.Windows.Forms.Button
     Friend WithEvents cmdXLS As System.Windows.Forms.Button
 End Class

@@ -6,16 +6,13 @@ Partial Public Class frm_FTE_InversioneContabile
     Public pubOpenNext As String
 
     Public WithEvents chkMassiva As System.Windows.Forms.CheckBox
-    Public WithEvents chkEsitiRCNMC As System.Windows.Forms.CheckBox
     Public WithEvents mskData2 As mrTextbox.mrTextbox
     Public WithEvents mskData1 As mrTextbox.mrTextbox
-    Public WithEvents dgvGriglia As UC_FLEXGRID.UC_DataGridView
     Public WithEvents ProgressBar As System.Windows.Forms.ProgressBar
     Public WithEvents labelfondo As System.Windows.Forms.Label
     Public WithEvents labeltop As System.Windows.Forms.Label
     Public WithEvents flexTmp As UC_FLEXGRID.UC_DataGridView
     Public WithEvents chkEsitiNS As System.Windows.Forms.CheckBox
-    Public WithEvents chkSoloDaInviare As System.Windows.Forms.CheckBox
 
     ''' <summary>
     ''' This is also called with Nothing arguments after XML creation to reload the list; neither

@@ -154,14 +154,10 @@ Partial Public Class frm_FTE_ServiziTelematici
     Private RetryCount As Integer
     Private PageIndex As Integer
     Private RowCount As Integer
-    Private SelectedIndex As Integer
-    Private StepIndex As Integer
     Private ProgressValue As Integer
     Private MaxProgress As Integer
     Private ErrorCount As Integer
     Private WarningCount As Integer
-    Private StuckCount As Integer
-    Private ReceivedCount As Integer
     ''' <summary>
     ''' String fields start as Nothing; VB's = operator treats Nothing as equal to "", but member
     ''' calls such as Length or Trim on Nothing throw.
@@ -175,7 +171,6 @@ Partial Public Class frm_FTE_ServiziTelematici
     Private SelectedFiles As String()
     Private IsSending As Boolean
     Private ProviderCode As String
-    Private ProviderName As String
     Private SessionToken As String
     Private ServerUrl As String
     Private LocalFolder As String

@@ -4,8 +4,6 @@ Namespace QuickMastro
 Partial Public Class frm_FT_Add_OrdiniRicorrenti
     Inherits System.Windows.Forms.Form
 
-    Public pubNUMREGISTRO As Integer
-    Public IsInitializing As Boolean
     Private _invoiceRows() As Accounting.RecordExporter.StringLayoutTwo
     Private _rowAmounts() As Double
     Private _keyPart14() As String
@@ -14,11 +12,9 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
     Private _keyPart16() As String
     Private _keyPart18() As String
 
-    Public WithEvents flexFatture As UC_FLEXGRID.UC_DataGridView
     Public WithEvents txtDataDoc As mrTextbox.mrTextbox
     Public WithEvents txtNumFT As mrTextbox.mrTextbox
     Public WithEvents txtNOTE1 As mrTextbox.mrTextbox
-    Public WithEvents txtCliente As mrTextbox.mrTextbox
 
 #Region "Controlli Maschera"
     Private Sub SaveDocuments(ByVal sender As System.Object)

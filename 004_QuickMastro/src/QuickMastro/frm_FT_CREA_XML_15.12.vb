@@ -38,8 +38,6 @@ Partial Public Class frm_FT_CREA_XML_15
     '
     '
     Public WithEvents OptionSoggPrivato As System.Windows.Forms.RadioButton
-    Public WithEvents flexIVA As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents flexLinee As UC_FLEXGRID.UC_DataGridView
     '
     Private Sub BuildInvoiceLines()
         '

@@ -8,13 +8,10 @@ Partial Public Class frm_FT_CREA_XML_15
     Public WithEvents txtURLFile As TextBox
     Public WithEvents txt_DatiTrasm_IdUni As mrTextbox.mrTextbox
     Public WithEvents txt_DatiTrasm_CodicePaese As mrTextbox.mrTextbox
-    Public WithEvents txt_DatiTrasm_Progressivo As mrTextbox.mrTextbox
     Public WithEvents FrameBollo As GroupBox
     Public WithEvents cmb_TipoDocumento As ComboBox
     Public WithEvents txt_DatiGen_DataDoc As mrTextbox.mrTextbox
-    Public WithEvents txt_DatiGen_Causale As mrTextbox.mrTextbox
     Public WithEvents txt_DatiGen_NumDoc As mrTextbox.mrTextbox
-    Public WithEvents flexScadenze As UC_FLEXGRID.UC_DataGridView
     Public WithEvents txtDataFT_Rettificata As mrTextbox.mrTextbox
 
     ''' <summary>

@@ -137,10 +137,7 @@ Partial Public Class frm_FT_CREA_XML_15
     Friend WithEvents FrameRitenuta As System.Windows.Forms.GroupBox
     Friend WithEvents cmb_DatiGen_TipoCassaPrev As System.Windows.Forms.ComboBox
     Friend WithEvents txt_DatiGen_AliqContrib As mrTextbox.mrTextbox
-    Friend WithEvents txt_DatiGen_ImpContrib As mrTextbox.mrTextbox
-    Friend WithEvents txt_DatiGen_AliqIVACon As mrTextbox.mrTextbox
     Friend WithEvents txt_DatiGen_PrevRifAmm As mrTextbox.mrTextbox
-    Friend WithEvents txt_DatiGen_NaturaAliqIVA As mrTextbox.mrTextbox
     Friend WithEvents txt_DatiGen_ImponibContrib As mrTextbox.mrTextbox
     Friend WithEvents Label80 As System.Windows.Forms.Label
     Friend WithEvents Label60 As System.Windows.Forms.Label
@@ -150,14 +147,12 @@ Partial Public Class frm_FT_CREA_XML_15
     Friend WithEvents Label35 As System.Windows.Forms.Label
     Friend WithEvents Label34 As System.Windows.Forms.Label
     Friend WithEvents FrameCassaPrev As System.Windows.Forms.GroupBox
-    Friend WithEvents flexDDT As UC_FLEXGRID.UC_DataGridView
     Friend WithEvents FrameDatiDDT As System.Windows.Forms.GroupBox
     Friend WithEvents txt_DatiGen_NumFtPrinc As mrTextbox.mrTextbox
     Friend WithEvents txt_DatiGen_DataFTPrinc As mrTextbox.mrTextbox
     Friend WithEvents Label40 As System.Windows.Forms.Label
     Friend WithEvents Label39 As System.Windows.Forms.Label
     Friend WithEvents FrameFattPrinc As System.Windows.Forms.GroupBox
-    Friend WithEvents flexScontoMagg As UC_FLEXGRID.UC_DataGridView
     Friend WithEvents FrameSconto As System.Windows.Forms.GroupBox
     Friend WithEvents chkBolloVirtuale As System.Windows.Forms.CheckBox
     Friend WithEvents txt_DatiGen_ImpBollo As mrTextbox.mrTextbox
@@ -189,13 +184,11 @@ Partial Public Class frm_FT_CREA_XML_15
     Friend WithEvents _ssTabFatture_Pagamento As System.Windows.Forms.TabPage
     Friend WithEvents FlexCollegate As UC_FLEXGRID.UC_DataGridView
     Friend WithEvents FrameFATTCOLL As System.Windows.Forms.GroupBox
-    Friend WithEvents FlexRicezione As UC_FLEXGRID.UC_DataGridView
     Friend WithEvents FrameDRICEZ As System.Windows.Forms.GroupBox
     Friend WithEvents flexConvenzione As UC_FLEXGRID.UC_DataGridView
     Friend WithEvents FrameDCONV As System.Windows.Forms.GroupBox
     Friend WithEvents flexContratto As UC_FLEXGRID.UC_DataGridView
     Friend WithEvents FrameDC As System.Windows.Forms.GroupBox
-    Friend WithEvents flexOrdAcq As UC_FLEXGRID.UC_DataGridView
     Friend WithEvents FrameDOA As System.Windows.Forms.GroupBox
     Friend WithEvents txt_DatiGen_RifFaseSAL As mrTextbox.mrTextbox
     Friend WithEvents Label55 As System.Windows.Forms.Label
@@ -285,24 +278,16 @@ Partial Public Class frm_FT_CREA_XML_15
     ''' This and the other array fields in this class start as Nothing. Check before indexing or
     ''' reading Length.
     ''' </summary>
-    Private _registerCodes As Integer()
-    Private _columnIndexes As Integer()
     ''' <summary>
     ''' Double defaults to 0.0, so an amount that was never set reads the same as a zero amount.
     ''' Binary rounding applies too: 0.1 + 0.2 gives 0.30000000000000004, so round money values
     ''' before comparing them.
     ''' </summary>
-    Private _stampDutyAmount As Double
-    Private _stampDutyCode As String
-    Private _stampDutyDescription As String
-    Private _elementCount As Integer
-    Public pubMassiva As Boolean
     Public pubMessagiMassivi As String
     ''' <summary>
     ''' Short holds -32768 to 32767. With VB's default overflow checking, assigning 40000 from an
     ''' Integer throws OverflowException instead of wrapping.
     ''' </summary>
-    Public pubNUMREGISTRO As Short
     ''' <summary>
     ''' String fields start as Nothing, not an empty string. VB's = operator and Len treat Nothing
     ''' like an empty string, but instance members such as Trim or Length throw on Nothing.
@@ -311,7 +296,6 @@ Partial Public Class frm_FT_CREA_XML_15
     Public PubNumFattura As String
     Public PubDataFattura As String
     Private _fileBytes As Byte()
-    Private _lineItems As Accounting.RecordExporter.StringLayoutTwo()
     ''' <summary>
     ''' A Double array, so the rounding caveat above applies to each element.
     ''' </summary>
@@ -323,13 +307,10 @@ Partial Public Class frm_FT_CREA_XML_15
     ''' their product, so a 5-by-3 array has Length 15. ReDim Preserve can only resize the last
     ''' dimension.
     ''' </summary>
-    Private _gridValues As String(,)
     ''' <summary>
     ''' Same rules as the String(,) above. Its elements are Object, so reading them as numbers or
     ''' text needs a conversion that can fail at run time.
     ''' </summary>
-    Private _gridObjects As Object(,)
-    Private _documentType As String
     Private _lineKeys As String()
     Private _lineNames As String()
     Private _lineValues As String()
@@ -337,7 +318,6 @@ Partial Public Class frm_FT_CREA_XML_15
     ''' Defaults to False, so any check on it reads as not initializing until something sets it to
     ''' True.
     ''' </summary>
-    Private _isInitializing As Boolean
     Private _textValue1 As String
     Private _textValue2 As String
     Private _textValue3 As String
@@ -420,15 +400,12 @@ Partial Public Class frm_FT_CREA_XML_15
     ''' </summary>
     Private _textGrid As String(,)
     Private _textArray3 As String()
-    Private _flag4 As Boolean
     ''' <summary>
     ''' Defaults to 0, so reading 0 back cannot tell an unset value from an explicit zero.
     ''' </summary>
     Public pub_Uscita_code As Integer
     Public pubNomeFileXML As String
     Public pubIsNotaCredito As Boolean
-    Public pubIsSemplificata As Boolean
-    Private _flag5 As Boolean
     Private _textValue69 As String
     ''' <summary>
     ''' Has the same Short range as pubNUMREGISTRO, so values copy between the two without

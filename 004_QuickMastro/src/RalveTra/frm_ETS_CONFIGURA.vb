@@ -1,4 +1,4 @@
-Namespace RalveTra
+Namespace QuickMastro
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frm_ETS_Configura
     Inherits System.Windows.Forms.Form

@@ -3,7 +3,7 @@ Imports RalveTra.Mod_VARIE
 Imports System.IO.Compression
 Imports Newtonsoft.Json
 
-Namespace RalveTra
+Namespace QuickMastro
 Partial Public Class frm_ETS_ImportazioneAna
     Inherits System.Windows.Forms.Form
 

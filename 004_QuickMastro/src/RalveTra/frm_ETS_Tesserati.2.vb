@@ -3,7 +3,7 @@ Imports Apollo
 Imports ApolloFormatting
 Imports RalveTra.Mod_VARIE_ETS
 
-Namespace RalveTra
+Namespace QuickMastro
 Partial Public Class frm_ETS_Tesserati
     Inherits System.Windows.Forms.Form
 

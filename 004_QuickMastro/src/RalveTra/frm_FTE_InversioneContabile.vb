@@ -1,4 +1,4 @@
-Namespace RalveTra
+Namespace QuickMastro
 Partial Public Class frm_FTE_InversioneContabile
     Inherits System.Windows.Forms.Form
 

@@ -7,7 +7,7 @@ Imports Apollo.ApolloAPI
 Imports GemBox.Spreadsheet
 Imports UC_FLEXGRID
 
-Namespace RalveTra
+Namespace QuickMastro
 Partial Public Class frm_FT_CREA_XML_15
     Inherits System.Windows.Forms.Form
 

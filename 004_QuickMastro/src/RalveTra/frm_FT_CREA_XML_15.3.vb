@@ -1,4 +1,4 @@
-Namespace RalveTra
+Namespace QuickMastro
 Partial Public Class frm_FT_CREA_XML_15
     Inherits Form
 

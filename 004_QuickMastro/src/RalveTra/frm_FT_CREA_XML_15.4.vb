@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports AmountTools
 Imports Apollo.ApolloAPI
 
-Namespace RalveTra
+Namespace QuickMastro
 Partial Public Class frm_FT_CREA_XML_15
     Inherits System.Windows.Forms.Form
 
