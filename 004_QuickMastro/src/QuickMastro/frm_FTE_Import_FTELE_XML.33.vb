@@ -203,15 +203,15 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                                 ' Each line is appended and committed on its own. An exception
                                 ' partway through keeps the lines already committed.
                                 Apollo.ApolloAPI.sx_AppendBlank()
-                                Apollo.ApolloAPI.sx_Replace("ide_2409", 1024, ByteConverter.ToDefaultBytes(iLRow.ToString(StringTable.GetString2(103462))))
-                                Apollo.ApolloAPI.sx_Replace("ide_0631", 1024, ByteConverter.ToDefaultBytes(CodiceRegistroIVA))
-                                Apollo.ApolloAPI.sx_Replace("ide_0973", 1024, ByteConverter.ToDefaultBytes(CodiceUnivoco))
-                                Apollo.ApolloAPI.sx_Replace("ide_1547", 1024, ByteConverter.ToDefaultBytes(CodiceCausale))
-                                Apollo.ApolloAPI.sx_Replace("ide_1268", 1024, ByteConverter.ToDefaultBytes(CodiceContropartita))
+                                Apollo.ApolloAPI.sx_Replace("ide_2409", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(iLRow.ToString(StringTable.GetString2(103462))))
+                                Apollo.ApolloAPI.sx_Replace("ide_0631", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(CodiceRegistroIVA))
+                                Apollo.ApolloAPI.sx_Replace("ide_0973", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(CodiceUnivoco))
+                                Apollo.ApolloAPI.sx_Replace("ide_1547", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(CodiceCausale))
+                                Apollo.ApolloAPI.sx_Replace("ide_1268", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(CodiceContropartita))
                                 ' iLocRow is the 0-based position of the line within this invoice.
-                                Apollo.ApolloAPI.sx_Replace("ide_3581", 1024, ByteConverter.ToDefaultBytes(Str(iLocRow).Trim))
-                                Apollo.ApolloAPI.sx_Replace("ide_2361", 1024, ByteConverter.ToDefaultBytes(RawMatEtichetta))
-                                Apollo.ApolloAPI.sx_Replace("ide_0010", 1024, ByteConverter.ToDefaultBytes(ASSOC))
+                                Apollo.ApolloAPI.sx_Replace("ide_3581", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Str(iLocRow).Trim))
+                                Apollo.ApolloAPI.sx_Replace("ide_2361", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(RawMatEtichetta))
+                                Apollo.ApolloAPI.sx_Replace("ide_0010", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(ASSOC))
                                 Apollo.ApolloAPI.sx_Commit()
 
                                 iLocRow = iLocRow + 1

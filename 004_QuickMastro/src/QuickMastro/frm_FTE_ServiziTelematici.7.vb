@@ -133,7 +133,7 @@ Partial Public Class frm_FTE_ServiziTelematici
                                 ' A marked entry may have been deleted later in the same scan, and
                                 ' is then left alone.
                                 If sx_Deleted() = 0 Then
-                                    sx_Replace(Resources2.StringTable.GetString2(113442), 1024, ByteConverter.ToDefaultBytes(tmp.Reference))
+                                    sx_Replace(Resources2.StringTable.GetString2(113442), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(tmp.Reference))
                                     sx_Commit()
                                 End If
 
@@ -288,16 +288,16 @@ Partial Public Class frm_FTE_ServiziTelematici
                                         sAAMMCOMM = lastProgr_Antenna_Dispositivo.ToString(Resources2.StringTable.GetString2(103462))
                                     End If
 
-                                    sx_Replace(Resources2.StringTable.GetString2(113442), 1024, ByteConverter.ToDefaultBytes(tmp.Reference))
-                                    sx_Replace(Resources2.StringTable.GetString2(949428), 1024, ByteConverter.ToDefaultBytes(tmp.Code))
-                                    sx_Replace(Resources2.StringTable.GetString2(490636), 1024, ByteConverter.ToDefaultBytes(sSerRic))
-                                    sx_Replace(Resources2.StringTable.GetString2(921698), 1024, ByteConverter.ToDefaultBytes(tmp.Description))
-                                    sx_Replace(Resources2.StringTable.GetString2(949448), 1024, ByteConverter.ToDefaultBytes(tmp.Status))
-                                    sx_Replace(Resources2.StringTable.GetString2(949466), 1024, ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(16796)))
-                                    sx_Replace(Resources2.StringTable.GetString2(949406), 1024, ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(26292)))
-                                    sx_Replace(Resources2.StringTable.GetString2(113424), 1024, ByteConverter.ToDefaultBytes(sAAMMCOMM))
-                                    sx_Replace(Resources2.StringTable.GetString2(870062), 1024, ByteConverter.ToDefaultBytes(sPRIF))
-                                    sx_Replace(Resources2.StringTable.GetString2(29616), 1024, ByteConverter.ToDefaultBytes(sPRO))
+                                    sx_Replace(Resources2.StringTable.GetString2(113442), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(tmp.Reference))
+                                    sx_Replace(Resources2.StringTable.GetString2(949428), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(tmp.Code))
+                                    sx_Replace(Resources2.StringTable.GetString2(490636), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(sSerRic))
+                                    sx_Replace(Resources2.StringTable.GetString2(921698), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(tmp.Description))
+                                    sx_Replace(Resources2.StringTable.GetString2(949448), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(tmp.Status))
+                                    sx_Replace(Resources2.StringTable.GetString2(949466), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(16796)))
+                                    sx_Replace(Resources2.StringTable.GetString2(949406), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(26292)))
+                                    sx_Replace(Resources2.StringTable.GetString2(113424), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(sAAMMCOMM))
+                                    sx_Replace(Resources2.StringTable.GetString2(870062), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(sPRIF))
+                                    sx_Replace(Resources2.StringTable.GetString2(29616), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(sPRO))
 
                                     sx_Commit()
 
@@ -360,11 +360,11 @@ Partial Public Class frm_FTE_ServiziTelematici
                         If sx_Seek(sPa) <> 0 Then
 
                             Dim otherProgr As String = sx_GetString(Resources2.StringTable.GetString2(113442)).Trim
-                            sx_Replace(Resources2.StringTable.GetString2(921698), 1024, ByteConverter.ToDefaultBytes(curDescr))
+                            sx_Replace(Resources2.StringTable.GetString2(921698), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(curDescr))
 
                             If curProgr <> otherProgr Then
                                 If otherProgr = "" Then
-                                    sx_Replace(Resources2.StringTable.GetString2(113442), 1024, ByteConverter.ToDefaultBytes(curProgr))
+                                    sx_Replace(Resources2.StringTable.GetString2(113442), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(curProgr))
                                 Else
                                     ' A differing, non-empty value is reported for each row and
                                     ' left unchanged.

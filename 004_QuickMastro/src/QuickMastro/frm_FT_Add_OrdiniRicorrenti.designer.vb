@@ -1083,5 +1083,34 @@ Partial Class frm_FT_Add_OrdiniRicorrenti
     End Sub
 #End Region
 
+    Friend WithEvents _SSTab_TabPage0 As System.Windows.Forms.TabPage
+    Friend WithEvents ssTAB_FT_CORPO As System.Windows.Forms.TabControl
+    Friend WithEvents FrameNumData As System.Windows.Forms.GroupBox
+    Friend WithEvents lblNumReg As System.Windows.Forms.Label
+    Friend WithEvents lblRegistro As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cmdGoogleMapStrada As System.Windows.Forms.Button
+    Friend WithEvents cmdNewCliente As System.Windows.Forms.Button
+    Friend WithEvents mskCee As mrTextbox.mrTextbox
+    Friend WithEvents lblCee As System.Windows.Forms.Label
+    Friend WithEvents lblConto As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents frameTotFattura As System.Windows.Forms.GroupBox
+    Friend WithEvents txtTotQta As mrTextbox.mrTextbox
+    Friend WithEvents lblQta As System.Windows.Forms.Label
+    Friend WithEvents lblTotale As System.Windows.Forms.Label
+    Friend WithEvents lblIVA As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents frameBtn As System.Windows.Forms.GroupBox
+    Friend WithEvents cmdOK As System.Windows.Forms.Button
+    Friend WithEvents cmdCancel As System.Windows.Forms.Button
+    Friend WithEvents cmdAddArticolo As System.Windows.Forms.Button
+    Friend WithEvents cmdAzzera As System.Windows.Forms.Button
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
 End Class
 End Namespace

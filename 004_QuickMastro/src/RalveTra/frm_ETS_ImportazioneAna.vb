@@ -1,5 +1,5 @@
-Imports RalveTra.Mod_VARIE_ETS
-Imports RalveTra.Mod_VARIE
+Imports QuickMastro.Mod_VARIE_ETS
+Imports QuickMastro.Mod_VARIE
 Imports System.IO.Compression
 Imports Newtonsoft.Json
 

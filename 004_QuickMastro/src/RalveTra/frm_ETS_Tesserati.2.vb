@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports Apollo
 Imports ApolloFormatting
-Imports RalveTra.Mod_VARIE_ETS
+Imports QuickMastro.Mod_VARIE_ETS
 
 Namespace QuickMastro
 Partial Public Class frm_ETS_Tesserati
@@ -63,15 +63,15 @@ Partial Public Class frm_ETS_Tesserati
                     Dim SDT2 As String = DTP_END_NEWABB.Value.Day.ToString("00") & "/" & DTP_END_NEWABB.Value.Month.ToString("00") & "/" & DTP_END_NEWABB.Value.Year.ToString("0000")
 
                     ApolloAPI.sx_AppendBlank()
-                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(802548), 1024, ByteConverter.ToDefaultBytes(NuovoCodice))
-                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(772640), 1024, ByteConverter.ToDefaultBytes(pLabNumeroTessera))
-                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(802564), 1024, ByteConverter.ToDefaultBytes(NewCodAbb))
-                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(110704), 1024, ByteConverter.ToDefaultBytes(NewTotAbb))
-                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(322452), 1024, ByteConverter.ToDefaultBytes(SDT1))
-                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(322466), 1024, ByteConverter.ToDefaultBytes(SDT2))
-                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(122798), 1024, ByteConverter.ToDefaultBytes(NewNote))
-                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(803900), 1024, ByteConverter.ToDefaultBytes(xTipoAbb))
-                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(803916), 1024, ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(820424)))
+                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(802548), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(NuovoCodice))
+                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(772640), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(pLabNumeroTessera))
+                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(802564), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(NewCodAbb))
+                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(110704), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(NewTotAbb))
+                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(322452), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(SDT1))
+                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(322466), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(SDT2))
+                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(122798), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(NewNote))
+                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(803900), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(xTipoAbb))
+                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(803916), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(820424)))
 
                     ' The subscription table must be closed before the instalment table is
                     ' selected, because both are edited through the same current-table calls.
@@ -102,12 +102,12 @@ Partial Public Class frm_ETS_Tesserati
 
                             NewSeq = (Val(NewSeq) + 1).ToString(Resources2.StringTable.GetString2(356452))
 
-                            ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(803934), 1024, ByteConverter.ToDefaultBytes(NewSeq))
-                            ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(772640), 1024, ByteConverter.ToDefaultBytes(pLabNumeroTessera))
-                            ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(802548), 1024, ByteConverter.ToDefaultBytes(NuovoCodice))
-                            ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(240000), 1024, ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(820424)))
-                            ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(803954), 1024, ByteConverter.ToDefaultBytes(SngRata))
-                            ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(28878), 1024, ByteConverter.ToDefaultBytes(ImpScad))
+                            ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(803934), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(NewSeq))
+                            ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(772640), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(pLabNumeroTessera))
+                            ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(802548), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(NuovoCodice))
+                            ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(240000), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(820424)))
+                            ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(803954), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(SngRata))
+                            ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(28878), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(ImpScad))
                         Next
                     End If
 

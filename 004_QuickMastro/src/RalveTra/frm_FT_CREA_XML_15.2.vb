@@ -1,7 +1,7 @@
-Imports RalveTra.CodiceFiscale
-Imports RalveTra.QMFunctions
-Imports RalveTra.QMConst
-Imports RalveTra.QMDBPath
+Imports QuickMastro.CodiceFiscale
+Imports QuickMastro.QMFunctions
+Imports QuickMastro.QMConst
+Imports QuickMastro.QMDBPath
 Imports Apollo.ApolloInterface
 Imports Apollo.ApolloAPI
 Imports GemBox.Spreadsheet
