@@ -4,7 +4,7 @@
 // address is a line break). A number is valid when its country is a member state, its form is
 // right (Italian numbers: 11 digits with a correct check digit) and the register holds it; an
 // unknown country or a malformed request is answered with the fault INVALID_INPUT, as the service does.
-// Start: mono ViesCheckVat.exe [register file] [port (8731)]
+// Start: mono ViesCheckVat.exe [register file] [port (8085, where My.Settings.VatCheckServiceUrl points)]
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -31,7 +31,7 @@ namespace ViesCheckVat
                     var p = line.Split(';');
                     if (p.Length >= 4) register[p[0].Trim() + Clean(p[1])] = new[] { p[2].Trim(), p[3].Trim().Replace("|", "\n") };
                 }
-            int port = args.Length > 1 ? int.Parse(args[1]) : 8731;
+            int port = args.Length > 1 ? int.Parse(args[1]) : 8085;
             var listener = new HttpListener();
             listener.Prefixes.Add("http://127.0.0.1:" + port + "/");
             listener.Start();
