@@ -162,7 +162,7 @@ Public Class frmAddAgenda
                 If Trim(pubNewFileAllegato) <> "" Then
                     ' The copy runs after the commit, so the record already holds the code before
                     ' the file exists.
-                    FileUtilities.FileReplacer.ReplaceFile(pubNewFileAllegato, XFileAllegato, "")
+                    AppHelpers.CopyFiles(pubNewFileAllegato, XFileAllegato)
                 End If
             End If
 

@@ -183,7 +183,7 @@ Partial Public Class frm_ETS_ComunicazErogazioni
                         strRes = "L'identificativo non sembra essere un codice fiscale/Partita IVA"
                     End If
                 Else
-                    strRes = AmountTools.AppHelpers.CalcolaCFSoc(strVal)
+                    strRes = AmountTools.AppHelpers.CheckFiscalCode(strVal)
                 End If
             End If
             If strRes <> "" Then
@@ -228,7 +228,7 @@ Partial Public Class frm_ETS_ComunicazErogazioni
         If e.ColumnIndex = 1 Then
             strRes = ""
             If strVal <> "" Then
-                strRes = AmountTools.AppHelpers.CalcolaCFSoc(strVal)
+                strRes = AmountTools.AppHelpers.CheckFiscalCode(strVal)
             End If
             If strRes <> "" Then
                 Me.flexRimborsi.TextMatrix(e.RowIndex, e.ColumnIndex) = "0"
