@@ -57,4 +57,22 @@ Public Class PartH_QuickMastroTests
         Assert.False(IO.File.Exists(file))
         f.Close()
     End Sub
+
+    ' E-invoice reading (import screens): the document date comes back as dd/MM/yyyy, the screens cut
+    ' it by position; a TD04 document is a credit note; a file that is no e-invoice gives a reason.
+    <Fact>
+    Public Sub EInvoiceIsReadWithItalianDateAndCreditNoteFlag()
+        Dim file = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(file, "<p:FatturaElettronica versione='FPR12' xmlns:p='http://ivaservizi.agenziaentrate.gov.it/docs/xsd/fatture/v1.2'>" &
+            "<FatturaElettronicaHeader><CedentePrestatore><DatiAnagrafici><Anagrafica><Denominazione>ALFA</Denominazione></Anagrafica></DatiAnagrafici></CedentePrestatore></FatturaElettronicaHeader>" &
+            "<FatturaElettronicaBody><DatiGenerali><DatiGeneraliDocumento><TipoDocumento>TD04</TipoDocumento><Data>2024-07-09</Data><Numero>12</Numero></DatiGeneraliDocumento></DatiGenerali></FatturaElettronicaBody></p:FatturaElettronica>")
+        Dim x As New QuickMastro.clsFTE_XML
+        Assert.Equal("", x.ReadXML(file, False))
+        Assert.True(x.IsFatturaOrdinaria And x.IsNotaDiCredito)
+        Assert.Equal("09/07/2024", x.FTE_ORD.FatturaElettronicaBody(0).DatiGenerali.DatiGeneraliDocumento.Data)
+        Assert.Equal("ALFA", x.FTE_ORD.FatturaElettronicaHeader.CedentePrestatore.DatiAnagrafici.Anagrafica.Denominazione)
+        IO.File.WriteAllText(file, "<Altro/>")
+        Assert.NotEqual("", x.ReadXML(file, False))
+        Assert.False(x.IsFatturaOrdinaria)
+    End Sub
 End Class
