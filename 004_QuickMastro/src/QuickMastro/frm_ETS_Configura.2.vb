@@ -371,7 +371,7 @@ Partial Public Class frm_ETS_Configura
                 ' Zero, negative or non-numeric amounts clear the cell rather than storing 0.
                 Dim n As Decimal = Val(.TextMatrix(e.RowIndex, 3))
                 If n > 0 Then
-                    .TextMatrix(e.RowIndex, 3) = AmountFormatter.FormatAmount(Str(n))
+                    .TextMatrix(e.RowIndex, 3) = AmountFormatter.FormatAmountText(Str(n))
                 Else
                     .TextMatrix(e.RowIndex, 3) = ""
                 End If
@@ -398,7 +398,7 @@ Partial Public Class frm_ETS_Configura
             If e.ColumnIndex = 3 Then
                 Dim n As Decimal = Val(.TextMatrix(e.RowIndex, 3))
                 If n > 0 Then
-                    .TextMatrix(e.RowIndex, 3) = AmountFormatter.FormatAmount(Str(n))
+                    .TextMatrix(e.RowIndex, 3) = AmountFormatter.FormatAmountText(Str(n))
                 Else
                     .TextMatrix(e.RowIndex, 3) = ""
                 End If

@@ -166,14 +166,14 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             ' Each composite field is built from fixed widths: a 7-char account, a 9-char amount
             ' padded or cut, and a 1-char sign. Trim removes the leading space that Str adds to
             ' non-negative numbers.
-            Str_Importo = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(TOTALEINTEFATTURA), 9)) + Space(9), 1, 9)
+            Str_Importo = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(TOTALEINTEFATTURA), 9)) + Space(9), 1, 9)
             Str_Campo3 = Mid(SegnoCliente, 1, 1)
             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(135150), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Str_Conto + Str_Importo + Str_Campo3))
 
 
             For i As Integer = 1 To 9
                 Str_Conto = Mid(New String(RigaIVA(i).Part1), 1, 7)
-                Str_Importo = Mid(Trim(Formatting.AmountFormatter.FormatAmount(New String(RigaIVA(i).Part2), 9)) + Space(9), 1, 9)
+                Str_Importo = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(New String(RigaIVA(i).Part2), 9)) + Space(9), 1, 9)
                 Str_Campo3 = Mid(New String(RigaIVA(i).Part6), 1, 1)
                 Str_Campo4 = Mid(New String(RigaIVA(i).Part7), 1, 14)
                 Str_Campo5 = Mid(New String(RigaIVA(i).Part5), 1, 1)
@@ -196,7 +196,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             Next i
 
             Str_Conto = Mid(Conto_Controp, 1, 7)
-            Str_Importo = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(imposta_sumaddebitipiu), 9)) + Space(9), 1, 9)
+            Str_Importo = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(imposta_sumaddebitipiu), 9)) + Space(9), 1, 9)
             Str_Campo3 = Mid(SegnoIva, 1, 1)
             Str_Campo4 = Mid(DescrizioneMov, 1, 14)
             Str_Campo5 = StringTable.GetString2(360)
@@ -239,7 +239,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(134974), 0)
 
             Str_Conto = Mid(_textFifteen, 1, 7)
-            Str_Importo = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(TOTALEINTEFATTURA), 9)) + Space(9), 1, 9)
+            Str_Importo = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(TOTALEINTEFATTURA), 9)) + Space(9), 1, 9)
             ' The total is posted with the opposite sign to the first entry's total, so the two
             ' entries mirror each other.
             If SegnoCliente = StringTable.GetString2(64) Then
@@ -252,12 +252,12 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(135150), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Str_Conto + Str_Importo + Str_Campo3 + Str_Campo4 + Str_Campo5))
 
             Str_Conto = Mid(_textEight, 1, 7)
-            Str_Importo = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(Imponibile_sumaddebitipiu), 9)) + Space(9), 1, 9)
+            Str_Importo = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(Imponibile_sumaddebitipiu), 9)) + Space(9), 1, 9)
             Str_Campo3 = SegnoCliente
             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(135268), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Str_Conto + Str_Importo + Str_Campo3 + Str_Campo4 + Str_Campo5))
 
             Str_Conto = Mid(ContoIva, 1, 7)
-            Str_Importo = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(imposta_sumaddebitipiu), 9)) + Space(9), 1, 9)
+            Str_Importo = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(imposta_sumaddebitipiu), 9)) + Space(9), 1, 9)
             ' This reuses Str_Campo3, 4 and 5 as set just above, so this posting carries the same
             ' sign as the taxable posting.
             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(589642), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Str_Conto + Str_Importo + Str_Campo3 + Str_Campo4 + Str_Campo5))
@@ -316,20 +316,20 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             Str_Conto = Mid(_textFifteen, 1, 7)
             ' The register total comes from the caller's TotImporto, not from the recomputed
             ' journal total.
-            Str_Importo = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(TotImporto), 9)) + Space(9), 1, 9)
+            Str_Importo = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(TotImporto), 9)) + Space(9), 1, 9)
             Str_Campo3 = Mid(SegnoCliente, 1, 1)
             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(135150), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Str_Conto + Str_Importo + Str_Campo3))
 
             For i As Integer = 1 To 9
                 Str_Conto = Mid(New String(RigaIVA(i).Part1), 1, 7)
-                Str_Importo = Mid(Trim(Formatting.AmountFormatter.FormatAmount(New String(RigaIVA(i).Part2), 9)) + Space(9), 1, 9)
+                Str_Importo = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(New String(RigaIVA(i).Part2), 9)) + Space(9), 1, 9)
                 Str_Campo3 = Mid(Trim(New String(RigaIVA(i).Part3)) + Space(3), 1, 3)
                 ' When both the treatment code and the tax are zero, the raw tax text is kept
                 ' padded rather than formatted.
                 If Val(Cod_Tratt(i)) = 0 And Val(New String(RigaIVA(i).Part4)) = 0 Then
                     Str_Campo4 = Mid(Trim(New String(RigaIVA(i).Part4)) + Space(9), 1, 9)
                 Else
-                    Str_Campo4 = Mid(Trim(Formatting.AmountFormatter.FormatAmount(New String(RigaIVA(i).Part4), 9)) + Space(9), 1, 9)
+                    Str_Campo4 = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(New String(RigaIVA(i).Part4), 9)) + Space(9), 1, 9)
                 End If
                 Str_Campo5 = Mid(New String(RigaIVA(i).Part5), 1, 1)
                 Str_Campo6 = Mid(New String(RigaIVA(i).Part6), 1, 1)

@@ -129,7 +129,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             segment1 = Mid(_textTwenty, 1, 7)
             ' Amount fields are fixed at 9 characters: formatted, trimmed, space-padded, then cut.
             ' With the 7-character account and 1-character side, this header is 17 characters.
-            segment2 = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(grandTotal), 9)) & Space(9), 1, 9)
+            segment2 = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(grandTotal), 9)) & Space(9), 1, 9)
             segment3 = Mid(typeSecond, 1, 1)
 
             Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(135150), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(segment1 & segment2 & segment3))
@@ -141,7 +141,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 segment1 = Mid(New String(rows(j).Part1), 1, 7)
                 If Trim(segment1) = "" Then
                 Else
-                    segment2 = Mid(Trim(Formatting.AmountFormatter.FormatAmount(New String(rows(j).Part2), 9)) & Space(9), 1, 9)
+                    segment2 = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(New String(rows(j).Part2), 9)) & Space(9), 1, 9)
                     segment3 = Mid(New String(rows(j).Part6), 1, 1)
                     segment4 = Mid(New String(rows(j).Part7), 1, 14)
                     segment5 = Mid(New String(rows(j).Part5), 1, 1)
@@ -169,7 +169,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             Next
 
             segment1 = Mid(mainAccount, 1, 7)
-            segment2 = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(expenseTotal), 9)) & Space(9), 1, 9)
+            segment2 = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(expenseTotal), 9)) & Space(9), 1, 9)
             segment3 = Mid(typeFirst, 1, 1)
             segment4 = Mid(causal, 1, 14)
             segment5 = Resources2.StringTable.GetString2(360)
@@ -213,7 +213,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(134974), 0)
 
             segment1 = Mid(_textTwenty, 1, 7)
-            segment2 = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(grandTotal), 9)) & Space(9), 1, 9)
+            segment2 = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(grandTotal), 9)) & Space(9), 1, 9)
             ' This header takes the side opposite the invoice header, which used typeSecond.
             If typeSecond = Resources2.StringTable.GetString2(64) Then
                 segment3 = Resources2.StringTable.GetString2(46)
@@ -230,14 +230,14 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
 
             segment1 = Mid(_textTwentyTwo, 1, 7)
-            segment2 = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(amountTotal), 9)) & Space(9), 1, 9)
+            segment2 = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(amountTotal), 9)) & Space(9), 1, 9)
             segment3 = typeSecond
 
             Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(135268), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(segment1 & segment2 & segment3 & segment4 & segment5))
 
 
             segment1 = Mid(accountCode, 1, 7)
-            segment2 = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(expenseTotal), 9)) & Space(9), 1, 9)
+            segment2 = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(expenseTotal), 9)) & Space(9), 1, 9)
 
             Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(589642), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(segment1 & segment2 & segment3 & segment4 & segment5))
 
@@ -294,7 +294,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(490652), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(480)))
 
         segment1 = Mid(_textTwenty, 1, 7)
-        segment2 = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(grandTotal), 9)) & Space(9), 1, 9)
+        segment2 = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(grandTotal), 9)) & Space(9), 1, 9)
 
         segment3 = Mid(typeSecond, 1, 1)
 
@@ -307,14 +307,14 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             segment1 = Mid(New String(rows(h).Part1), 1, 7)
             If Trim(segment1) = "" Then
             Else
-                segment2 = Mid(Trim(Formatting.AmountFormatter.FormatAmount(New String(rows(h).Part2), 9)) & Space(9), 1, 9)
+                segment2 = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(New String(rows(h).Part2), 9)) & Space(9), 1, 9)
                 segment3 = Mid(Trim(New String(rows(h).Part3)) & Space(3), 1, 3)
                 ' When both the code and Part4 are zero, Part4 is padded as given rather than
                 ' formatted. Val returns 0 for blank text.
                 If Val(rowCodes(h)) = 0 And Val(New String(rows(h).Part4)) = 0 Then
                     segment4 = Mid(Trim(New String(rows(h).Part4)) & Space(9), 1, 9)
                 Else
-                    segment4 = Mid(Trim(Formatting.AmountFormatter.FormatAmount(New String(rows(h).Part4), 9)) & Space(9), 1, 9)
+                    segment4 = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(New String(rows(h).Part4), 9)) & Space(9), 1, 9)
                 End If
 
                 segment5 = Mid(New String(rows(h).Part5), 1, 1)

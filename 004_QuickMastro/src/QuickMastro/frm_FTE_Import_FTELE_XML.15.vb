@@ -1032,12 +1032,12 @@ Namespace QuickMastro
                                             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(94606), 1024, ByteConverter.ToDefaultBytes(emptyField))
                                             accountPart = Mid(supplierAccount, 1, 7)
                                             grandAmount = Math.Round(totalVat + totalTaxable, 2)
-                                            amountPart = Mid(Trim(AmountFormatter.PadAmount(Str(grandAmount), 9)) & Space(9), 1, 9)
+                                            amountPart = Mid(Trim(AmountFormatter.FormatCheckAmount(Str(grandAmount), 9)) & Space(9), 1, 9)
                                             sidePart = Mid(customerSide, 1, 1)
                                             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(135150), 1024, ByteConverter.ToDefaultBytes(accountPart & amountPart & sidePart))
                                             For fieldIndex As Integer = 1 To 9
                                                 accountPart = Mid(New String(rows(fieldIndex).Part1), 1, 7)
-                                                amountPart = Mid(Trim(AmountFormatter.PadAmount(New String(rows(fieldIndex).Part2), 9)) & Space(9), 1, 9)
+                                                amountPart = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(rows(fieldIndex).Part2), 9)) & Space(9), 1, 9)
                                                 sidePart = Mid(New String(rows(fieldIndex).Part6), 1, 1)
                                                 textPart = Mid(New String(rows(fieldIndex).Part7), 1, 14)
                                                 flagPart = Mid(New String(rows(fieldIndex).Part5), 1, 1)
@@ -1047,7 +1047,7 @@ Namespace QuickMastro
                                                 Apollo.ApolloAPI.sx_Replace(noteField, 1024, ByteConverter.ToDefaultBytes(rowDescriptions(fieldIndex)))
                                             Next
                                             accountPart = Mid(vatAccount, 1, 7)
-                                            amountPart = Mid(Trim(AmountFormatter.PadAmount(Str(totalVat), 9)) & Space(9), 1, 9)
+                                            amountPart = Mid(Trim(AmountFormatter.FormatCheckAmount(Str(totalVat), 9)) & Space(9), 1, 9)
                                             sidePart = Mid(vatSide, 1, 1)
                                             textPart = Mid(journalDescription, 1, 14)
                                             flagPart = StringTable.GetString2(360)
@@ -1099,17 +1099,17 @@ Namespace QuickMastro
                                             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(490652), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(480)))
                                             accountPart = Mid(supplierAccount, 1, 7)
                                             grandAmount = Math.Round(totalVat + totalTaxable, 2)
-                                            amountPart = Mid(Trim(AmountFormatter.PadAmount(Str(grandAmount), 9)) & Space(9), 1, 9)
+                                            amountPart = Mid(Trim(AmountFormatter.FormatCheckAmount(Str(grandAmount), 9)) & Space(9), 1, 9)
                                             sidePart = Mid(customerSide, 1, 1)
                                             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(135150), 1024, ByteConverter.ToDefaultBytes(accountPart & amountPart & sidePart))
                                             For fieldIndex As Integer = 1 To 9
                                                 accountPart = Mid(New String(rows(fieldIndex).Part1), 1, 7)
-                                                amountPart = Mid(Trim(AmountFormatter.PadAmount(New String(rows(fieldIndex).Part2), 9)) & Space(9), 1, 9)
+                                                amountPart = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(rows(fieldIndex).Part2), 9)) & Space(9), 1, 9)
                                                 sidePart = Mid(Trim(New String(rows(fieldIndex).Part3)) & Space(3), 1, 3)
                                                 If Val(rowRates(fieldIndex)) = 0 And Val(New String(rows(fieldIndex).Part4)) = 0 Then
                                                     textPart = Mid(Trim(New String(rows(fieldIndex).Part4)) & Space(9), 1, 9)
                                                 Else
-                                                    textPart = Mid(Trim(AmountFormatter.PadAmount(New String(rows(fieldIndex).Part4), 9)) & Space(9), 1, 9)
+                                                    textPart = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(rows(fieldIndex).Part4), 9)) & Space(9), 1, 9)
                                                 End If
                                                 flagPart = Mid(New String(rows(fieldIndex).Part5), 1, 1)
                                                 sidePart2 = Mid(New String(rows(fieldIndex).Part6), 1, 1)
@@ -1153,23 +1153,23 @@ Namespace QuickMastro
                                                     Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(135036), 1024, ByteConverter.ToDefaultBytes(competenceMonth))
                                                     Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(135108), 1024, ByteConverter.ToDefaultBytes(competenceYear))
                                                     accountPart = Mid(supplierAccount, 1, 7)
-                                                    amountPart = Mid(Trim(AmountFormatter.PadAmount(Str(totalTaxable + totalVat), 9)) & Space(9), 1, 9)
+                                                    amountPart = Mid(Trim(AmountFormatter.FormatCheckAmount(Str(totalTaxable + totalVat), 9)) & Space(9), 1, 9)
                                                     sidePart = Mid(customerSide, 1, 1)
                                                     Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(135150), 1024, ByteConverter.ToDefaultBytes(accountPart & amountPart & sidePart))
                                                     accountPart = Mid(vatAccount, 1, 7)
-                                                    amountPart = Mid(Trim(AmountFormatter.PadAmount(Str(totalVat), 9)) & Space(9), 1, 9)
+                                                    amountPart = Mid(Trim(AmountFormatter.FormatCheckAmount(Str(totalVat), 9)) & Space(9), 1, 9)
                                                     sidePart = Mid(vatSide, 1, 1)
                                                     textPart = Mid(journalDescription, 1, 14)
                                                     flagPart = StringTable.GetString2(360)
                                                     Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(134958), 1024, ByteConverter.ToDefaultBytes(accountPart & amountPart & sidePart & textPart & flagPart))
                                                     For fieldIndex As Integer = 1 To 9
                                                         accountPart = Mid(New String(rows(fieldIndex).Part1), 1, 7)
-                                                        amountPart = Mid(Trim(AmountFormatter.PadAmount(New String(rows(fieldIndex).Part2), 9)) & Space(9), 1, 9)
+                                                        amountPart = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(rows(fieldIndex).Part2), 9)) & Space(9), 1, 9)
                                                         sidePart = Mid(Trim(New String(rows(fieldIndex).Part3)) & Space(3), 1, 3)
                                                         If Val(rowRates(fieldIndex)) = 0 And Val(New String(rows(fieldIndex).Part4)) = 0 Then
                                                             textPart = Mid(Trim(New String(rows(fieldIndex).Part4)) & Space(9), 1, 9)
                                                         Else
-                                                            textPart = Mid(Trim(AmountFormatter.PadAmount(New String(rows(fieldIndex).Part4), 9)) & Space(9), 1, 9)
+                                                            textPart = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(rows(fieldIndex).Part4), 9)) & Space(9), 1, 9)
                                                         End If
                                                         flagPart = Mid(New String(rows(fieldIndex).Part5), 1, 1)
                                                         sidePart2 = Mid(New String(rows(fieldIndex).Part6), 1, 1)
@@ -1231,7 +1231,7 @@ Namespace QuickMastro
                                                     Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(320126), 1024, ByteConverter.ToDefaultBytes(protocolShort))
 
                                                     accountPart = Mid(withholdingAccount, 1, 7)
-                                                    amountPart = Mid(Trim(AmountFormatter.PadAmount(Str(withholdingAmount), 9)) & Space(9), 1, 9)
+                                                    amountPart = Mid(Trim(AmountFormatter.FormatCheckAmount(Str(withholdingAmount), 9)) & Space(9), 1, 9)
                                                     sidePart = StringTable.GetString2(64)
                                                     textPart = ""
                                                     flagPart = StringTable.GetString2(360)
@@ -1240,7 +1240,7 @@ Namespace QuickMastro
                                                     Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(135248), 1024, ByteConverter.ToDefaultBytes(""))
 
                                                     accountPart = AppState.TempPath
-                                                    amountPart = Mid(Trim(AmountFormatter.PadAmount(Str(withholdingAmount), 9)) & Space(9), 1, 9)
+                                                    amountPart = Mid(Trim(AmountFormatter.FormatCheckAmount(Str(withholdingAmount), 9)) & Space(9), 1, 9)
                                                     sidePart = StringTable.GetString2(46)
                                                     textPart = ""
                                                     flagPart = StringTable.GetString2(360)
@@ -1253,7 +1253,7 @@ Namespace QuickMastro
                                                     sidePart = StringTable.GetString2(64)
                                                     If cassaWithholdingAmount > 0 Then
                                                         accountPart = Mid(withholdingAccount, 1, 7)
-                                                        amountPart = Mid(Trim(AmountFormatter.PadAmount(Str(cassaWithholdingAmount), 9)) & Space(9), 1, 9)
+                                                        amountPart = Mid(Trim(AmountFormatter.FormatCheckAmount(Str(cassaWithholdingAmount), 9)) & Space(9), 1, 9)
                                                         sidePart = StringTable.GetString2(64)
                                                     End If
                                                     textPart = ""

@@ -496,7 +496,7 @@ Namespace QuickMastro
                 partConto = Mid(incasso, 1, 7)
                 importo = Math.Round(totaleIva + totaleImponibile, 2)
                 ' Cash line layout is account 7, amount 9 and sign 1, which makes 17 characters.
-                partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(importo), 9)) & Space(9), 1, 9)
+                partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importo), 9)) & Space(9), 1, 9)
                 partSegno = Mid(Dc, 1, 1)
                 ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(135150), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(partConto & partImporto & partSegno))
             End If
@@ -504,7 +504,7 @@ Namespace QuickMastro
                 contoIncasso = wCodiceElettr
                 partConto = Mid(wCodiceElettr, 1, 7)
                 importo = Math.Round(totaleIva + totaleImponibile, 2)
-                partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(importo), 9)) & Space(9), 1, 9)
+                partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importo), 9)) & Space(9), 1, 9)
                 partSegno = Mid(Dc, 1, 1)
                 ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(135150), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(partConto & partImporto & partSegno))
             End If
@@ -512,7 +512,7 @@ Namespace QuickMastro
                 contoIncasso = wCodiceTicket
                 partConto = Mid(wCodiceTicket, 1, 7)
                 importo = Math.Round(totaleIva + totaleImponibile, 2)
-                partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(importo), 9)) & Space(9), 1, 9)
+                partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importo), 9)) & Space(9), 1, 9)
                 partSegno = Mid(Dc, 1, 1)
                 ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(135150), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(partConto & partImporto & partSegno))
             End If
@@ -521,7 +521,7 @@ Namespace QuickMastro
             For cqw As Integer = 1 To 9
                 imponibileRiga = _vatRecordArrayTwo(cqw).TaxableAmount
                 partConto = Mid(_vatRecordArrayTwo(cqw).AccountCode, 1, 7)
-                partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmount(_vatRecordArrayTwo(cqw).TaxableAmount, 9)) & Space(9), 1, 9)
+                partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(_vatRecordArrayTwo(cqw).TaxableAmount, 9)) & Space(9), 1, 9)
                 partSegno = Mid(_vatRecordArrayTwo(cqw).Sign, 1, 1)
                 partRif = Mid(_vatRecordArrayTwo(cqw).Reference, 1, 14)
                 partFlag = Mid(_vatRecordArrayTwo(cqw).Flag, 1, 1)
@@ -534,7 +534,7 @@ Namespace QuickMastro
             Next
 
             partConto = Mid(impEuro, 1, 7)
-            partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(totaleIva), 9)) & Space(9), 1, 9)
+            partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(totaleIva), 9)) & Space(9), 1, 9)
             partSegno = Mid(Cr, 1, 1)
             partRif = Mid(desc, 1, 14)
             partFlag = Resources2.StringTable.GetString2(360)
@@ -565,7 +565,7 @@ Namespace QuickMastro
                 If impFid <> 0 And contoIncasso <> wCodiceElettr Then
                     partConto = Mid(contoIncasso, 1, 7)
                     importo = Math.Round(impFid, 2)
-                    partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(importo), 9)) & Space(9), 1, 9)
+                    partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importo), 9)) & Space(9), 1, 9)
                     ' This picks the sign opposite to Dc for the reversing line.
                     If Dc = Resources2.StringTable.GetString2(64) Then
                         partSegno = Resources2.StringTable.GetString2(46)
@@ -579,7 +579,7 @@ Namespace QuickMastro
                     ApolloAPI.sx_Replace(campoCassaElettr, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(partRif))
                     rigaExtra = rigaExtra + 1
                     partConto = Mid(wCodiceElettr, 1, 7)
-                    partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(importo), 9)) & Space(9), 1, 9)
+                    partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importo), 9)) & Space(9), 1, 9)
                     partSegno = Mid(Dc, 1, 1)
                     partRif = Mid(_vatRecordArrayTwo(rigaExtra).Reference, 1, 14)
                     partFlag = Resources2.StringTable.GetString2(360)
@@ -593,7 +593,7 @@ Namespace QuickMastro
                 If impAbb <> 0 And contoIncasso <> wCodiceTicket Then
                     partConto = Mid(contoIncasso, 1, 7)
                     importo = Math.Round(impAbb, 2)
-                    partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(importo), 9)) & Space(9), 1, 9)
+                    partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importo), 9)) & Space(9), 1, 9)
                     If Dc = Resources2.StringTable.GetString2(64) Then
                         partSegno = Resources2.StringTable.GetString2(46)
                     Else
@@ -606,7 +606,7 @@ Namespace QuickMastro
                     ApolloAPI.sx_Replace(campoCassaTicket, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(partRif))
                     rigaExtra = rigaExtra + 1
                     partConto = Mid(wCodiceTicket, 1, 7)
-                    partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(importo), 9)) & Space(9), 1, 9)
+                    partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importo), 9)) & Space(9), 1, 9)
                     partSegno = Mid(Dc, 1, 1)
                     partRif = Mid(_vatRecordArrayTwo(rigaExtra).Reference, 1, 14)
                     partFlag = Resources2.StringTable.GetString2(360)
@@ -660,13 +660,13 @@ Namespace QuickMastro
 
             partConto = Mid(contoIncasso, 1, 7)
             importo = Math.Round(totaleIva + totaleImponibile, 2)
-            partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(importo), 9)) & Space(9), 1, 9)
+            partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importo), 9)) & Space(9), 1, 9)
             partSegno = Mid(Dc, 1, 1)
             ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(135150), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(partConto & partImporto & partSegno))
 
             For crn As Integer = 1 To 9
                 partConto = Mid(_vatRecordArrayTwo(crn).AccountCode, 1, 7)
-                partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmount(_vatRecordArrayTwo(crn).TaxableAmount, 9)) & Space(9), 1, 9)
+                partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(_vatRecordArrayTwo(crn).TaxableAmount, 9)) & Space(9), 1, 9)
                 partSegno = Mid(Trim(_vatRecordArrayTwo(crn).VatCode) & Space(3), 1, 3)
                 ' For rows whose VAT code is not numeric, TaxAmount can hold the deskIVA text set
                 ' during the lookup. That text is written as it stands rather than formatted as an
@@ -674,7 +674,7 @@ Namespace QuickMastro
                 If Val(_stringArrayTwo(crn)) = 0 And Val(_vatRecordArrayTwo(crn).TaxAmount) = 0 Then
                     partRif = Mid(Trim(_vatRecordArrayTwo(crn).TaxAmount) & Space(9), 1, 9)
                 Else
-                    partRif = Mid(Trim(Formatting.AmountFormatter.FormatAmount(_vatRecordArrayTwo(crn).TaxAmount, 9)) & Space(9), 1, 9)
+                    partRif = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(_vatRecordArrayTwo(crn).TaxAmount, 9)) & Space(9), 1, 9)
                 End If
                 partFlag = Mid(_vatRecordArrayTwo(crn).Flag, 1, 1)
                 partSegnoRiga = Mid(_vatRecordArrayTwo(crn).Sign, 1, 1)

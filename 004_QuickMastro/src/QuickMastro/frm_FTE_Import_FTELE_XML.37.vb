@@ -454,7 +454,7 @@ Namespace QuickMastro
                 importoCalcolato = Math.Round(TotFatt1 + TotFatt2, 2)
                 ' The header line is the 7-character account, then the amount padded or cut to 9,
                 ' then one sign character: 17 characters in all.
-                importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(importoCalcolato), 9)) & Space(9), 1, 9)
+                importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importoCalcolato), 9)) & Space(9), 1, 9)
                 aplCodIva1 = Mid(segno, 1, 1)
                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(135150), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(aplSubcod1 & importoFormattato & aplCodIva1))
             End If
@@ -463,7 +463,7 @@ Namespace QuickMastro
                 aplSottoConto = codCaus2
                 aplSubcod1 = Mid(codCaus2, 1, 7)
                 importoCalcolato = Math.Round(TotFatt1 + TotFatt2, 2)
-                importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(importoCalcolato), 9)) & Space(9), 1, 9)
+                importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importoCalcolato), 9)) & Space(9), 1, 9)
                 aplCodIva1 = Mid(segno, 1, 1)
                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(135150), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(aplSubcod1 & importoFormattato & aplCodIva1))
             End If
@@ -472,7 +472,7 @@ Namespace QuickMastro
                 aplSottoConto = codCaus3
                 aplSubcod1 = Mid(codCaus3, 1, 7)
                 importoCalcolato = Math.Round(TotFatt1 + TotFatt2, 2)
-                importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(importoCalcolato), 9)) & Space(9), 1, 9)
+                importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importoCalcolato), 9)) & Space(9), 1, 9)
                 aplCodIva1 = Mid(segno, 1, 1)
                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(135150), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(aplSubcod1 & importoFormattato & aplCodIva1))
             End If
@@ -482,7 +482,7 @@ Namespace QuickMastro
             For i As Integer = 1 To 9
                 Dim importoRecord As String = New String(_vatRecordArrayTwo(i).importo)
                 aplSubcod1 = Mid(New String(_vatRecordArrayTwo(i).codPart), 1, 7)
-                importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmount(New String(_vatRecordArrayTwo(i).importo), 9)) & Space(9), 1, 9)
+                importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(New String(_vatRecordArrayTwo(i).importo), 9)) & Space(9), 1, 9)
                 aplCodIva1 = Mid(New String(_vatRecordArrayTwo(i).tipoRigo), 1, 1)
                 codIVAN1 = Mid(New String(_vatRecordArrayTwo(i).descrPart), 1, 14)
                 codIVANN1 = Mid(New String(_vatRecordArrayTwo(i).descr), 1, 1)
@@ -495,7 +495,7 @@ Namespace QuickMastro
             ' The VAT line posts TotFatt1 to the receipts VAT account from txtCodIvaCorrispettivi,
             ' cut to 7 characters.
             aplSubcod1 = Mid(codIvaCorrispettivi, 1, 7)
-            importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(TotFatt1), 9)) & Space(9), 1, 9)
+            importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(TotFatt1), 9)) & Space(9), 1, 9)
             aplCodIva1 = Mid(tipoRiga, 1, 1)
             codIVAN1 = Mid(clieFor, 1, 14)
             codIVANN1 = Resources2.StringTable.GetString2(360)
@@ -531,7 +531,7 @@ Namespace QuickMastro
                 If importoElettronico <> 0 And aplSottoConto <> codCaus2 Then
                     aplSubcod1 = Mid(aplSottoConto, 1, 7)
                     importoCalcolato = Math.Round(importoElettronico, 2)
-                    importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(importoCalcolato), 9)) & Space(9), 1, 9)
+                    importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importoCalcolato), 9)) & Space(9), 1, 9)
                     ' The sign is switched between the two row-type values, so this row offsets
                     ' the main account line.
                     If segno = Resources2.StringTable.GetString2(64) Then
@@ -547,7 +547,7 @@ Namespace QuickMastro
                     posRigoCliente = posRigoCliente + 1
 
                     aplSubcod1 = Mid(codCaus2, 1, 7)
-                    importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(importoCalcolato), 9)) & Space(9), 1, 9)
+                    importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importoCalcolato), 9)) & Space(9), 1, 9)
                     aplCodIva1 = Mid(segno, 1, 1)
                     ' posRigoCliente has already been advanced, so the description takes the
                     ' receipt reference of the slot with the same index.
@@ -563,7 +563,7 @@ Namespace QuickMastro
                 If importoTicket <> 0 And aplSottoConto <> codCaus3 Then
                     aplSubcod1 = Mid(aplSottoConto, 1, 7)
                     importoCalcolato = Math.Round(importoTicket, 2)
-                    importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(importoCalcolato), 9)) & Space(9), 1, 9)
+                    importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importoCalcolato), 9)) & Space(9), 1, 9)
                     If segno = Resources2.StringTable.GetString2(64) Then
                         aplCodIva1 = Resources2.StringTable.GetString2(46)
                     Else
@@ -577,7 +577,7 @@ Namespace QuickMastro
                     posRigoCliente = posRigoCliente + 1
 
                     aplSubcod1 = Mid(codCaus3, 1, 7)
-                    importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(importoCalcolato), 9)) & Space(9), 1, 9)
+                    importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importoCalcolato), 9)) & Space(9), 1, 9)
                     aplCodIva1 = Mid(segno, 1, 1)
                     codIVAN1 = Mid(New String(_vatRecordArrayTwo(posRigoCliente).descrPart), 1, 14)
                     codIVANN1 = Resources2.StringTable.GetString2(360)
@@ -637,7 +637,7 @@ Namespace QuickMastro
 
             aplSubcod1 = Mid(aplSottoConto, 1, 7)
             importoCalcolato = Math.Round(TotFatt1 + TotFatt2, 2)
-            importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmount(Str(importoCalcolato), 9)) & Space(9), 1, 9)
+            importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importoCalcolato), 9)) & Space(9), 1, 9)
             aplCodIva1 = Mid(segno, 1, 1)
             ' The register header repeats the main account and total of the first journal header.
             Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(135150), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(aplSubcod1 & importoFormattato & aplCodIva1))
@@ -647,12 +647,12 @@ Namespace QuickMastro
             ' raw instead of formatted.
             For z As Integer = 1 To 9
                 aplSubcod1 = Mid(New String(_vatRecordArrayTwo(z).codPart), 1, 7)
-                importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmount(New String(_vatRecordArrayTwo(z).importo), 9)) & Space(9), 1, 9)
+                importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(New String(_vatRecordArrayTwo(z).importo), 9)) & Space(9), 1, 9)
                 aplCodIva1 = Mid(Trim(New String(_vatRecordArrayTwo(z).codIVA)) & Space(3), 1, 3)
                 If Val(_stringArrayTwo(z)) = 0 And Val(New String(_vatRecordArrayTwo(z).percIVA)) = 0 Then
                     codIVAN1 = Mid(Trim(New String(_vatRecordArrayTwo(z).percIVA)) & Space(9), 1, 9)
                 Else
-                    codIVAN1 = Mid(Trim(Formatting.AmountFormatter.FormatAmount(New String(_vatRecordArrayTwo(z).percIVA), 9)) & Space(9), 1, 9)
+                    codIVAN1 = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(New String(_vatRecordArrayTwo(z).percIVA), 9)) & Space(9), 1, 9)
                 End If
                 codIVANN1 = Mid(New String(_vatRecordArrayTwo(z).descr), 1, 1)
                 codIVANNP = Mid(New String(_vatRecordArrayTwo(z).tipoRigo), 1, 1)

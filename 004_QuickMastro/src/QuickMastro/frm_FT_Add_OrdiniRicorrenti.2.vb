@@ -113,7 +113,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
 
                         If X = 5 Then
 
-                            TMP = Formatting.AmountFormatter.CleanNumber(flexFatture.TextMatrix(Y, X))
+                            TMP = Formatting.AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(Y, X))
                             TMP = CStr(Val(TMP))
 
                             ' Column 5 is always shown with 2 decimals.
@@ -123,7 +123,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
                         End If
 
                         If X = 2 Then
-                            TMP = Formatting.AmountFormatter.CleanNumber(flexFatture.TextMatrix(Y, X))
+                            TMP = Formatting.AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(Y, X))
                             strCalcolo = Formatting.AmountFormatter.FormatDecimal(CDec(Val(TMP)), 2)
 
                             flexFatture.TextMatrix(Y, X) = strCalcolo
@@ -168,9 +168,9 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
                         STRUNMIS = .TextMatrix(row, 3)
                         ' For codes not looked up below, the numeric value of column 6 itself is
                         ' used as the VAT percentage at the cod > 0 test.
-                        cod = CStr(Val(Formatting.AmountFormatter.CleanNumber(.TextMatrix(row, 6))))
+                        cod = CStr(Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(row, 6))))
                         DDT = Trim(.TextMatrix(row, 6))
-                        Valore_UM_Primaria = CDec(Val(Formatting.AmountFormatter.CleanNumber(.TextMatrix(row, 13))))
+                        Valore_UM_Primaria = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(row, 13))))
 
                         If Trim(flexFatture.TextMatrix(row, 0)) <> Trim(Resources2.StringTable.GetString2(30530)) Then
 
@@ -199,7 +199,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
                         If Mid(UMFATT, 1, 1) = Resources2.StringTable.GetString2(106) Then
                             PercSconto = CDec(Val(.TextMatrix(row, 12)))
                         Else
-                            PercSconto = CDec(Val(Formatting.AmountFormatter.CleanNumber(.TextMatrix(row, 11))))
+                            PercSconto = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(row, 11))))
                         End If
 
                         Dim lngBlocco As Long

@@ -112,7 +112,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
                         _invoiceRows(conta).Field12 = Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(riga, 2))
                         _invoiceRows(conta).Field6 = .TextMatrix(riga, 3)
 
-                        _invoiceRows(conta).Field3 = Formatting.AmountFormatter.FormatAmount(.TextMatrix(riga, 5))
+                        _invoiceRows(conta).Field3 = Formatting.AmountFormatter.FormatAmountText(.TextMatrix(riga, 5))
                         _invoiceRows(conta).Field4 = .TextMatrix(riga, 6)
 
                         _keyPart14(conta) = Trim(.TextMatrix(riga, 14)) 'NOTE
@@ -128,13 +128,13 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
                         If UCase(Mid(Prezzolotto & Space(1), 1, 1)) = Resources2.StringTable.GetString2(106) Then
                             _rowAmounts(conta) = 500 + Val(.TextMatrix(riga, 12))
                         Else
-                            _rowAmounts(conta) = Val(Formatting.AmountFormatter.FormatAmount(.TextMatrix(riga, 11)))
+                            _rowAmounts(conta) = Val(Formatting.AmountFormatter.FormatAmountText(.TextMatrix(riga, 11)))
                         End If
 
                         ' Column 7 is formatted as an amount only when Field4 is nonzero;
                         ' otherwise the trimmed text is kept.
                         If Val(_invoiceRows(conta).Field4) <> 0 Then
-                            _invoiceRows(conta).Field10 = Formatting.AmountFormatter.FormatAmount(.TextMatrix(riga, 7))
+                            _invoiceRows(conta).Field10 = Formatting.AmountFormatter.FormatAmountText(.TextMatrix(riga, 7))
                         Else
                             _invoiceRows(conta).Field10 = Trim(.TextMatrix(riga, 7))
                         End If
