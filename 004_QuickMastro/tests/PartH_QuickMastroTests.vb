@@ -1,7 +1,4 @@
 ' Part H (QuickMastro's own forms, RalveTra, fixed assets): jobs of its files that are in the build.
-' Forms made on several test threads at once crash Mono's libgdiplus (text layout): tests run one at a time.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 Public Class PartH_QuickMastroTests
 
     ' Message boxes of the code under test are closed as soon as they show.
