@@ -1,9 +1,9 @@
-Imports RalveTra.Mod_VARIE_ETS
-Imports RalveTra.Mod_VARIE
+Imports QuickMastro.Mod_VARIE_ETS
+Imports QuickMastro.Mod_VARIE
 Imports System.IO.Compression
 Imports Newtonsoft.Json
 
-Namespace RalveTra
+Namespace QuickMastro
 Partial Public Class frm_ETS_ImportazioneAna
     Inherits System.Windows.Forms.Form
 
