@@ -186,7 +186,7 @@ Partial Class AccountCopyForm
 
                 'registrazione codice abbinato nuovo conto da parte utente per alleggerire procedura
                 '----------------------------------------------------------------------------------
-                sx_Select(BatchRunner.LinkedAccountPosition)
+                sx_Select(BatchRunner.ThirdCursor2)
                 sx_Seek(pk_conto)
                 ' Append only when no linked record exists yet, so running again updates that
                 ' record instead of adding a duplicate.

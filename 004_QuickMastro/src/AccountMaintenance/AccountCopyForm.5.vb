@@ -261,7 +261,7 @@ Partial Friend Class AccountCopyForm
 
                 If catconto = StringTable.GetString2(58) Or catconto = StringTable.GetString2(330) Then
 
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.ClientSupplierPosition)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
 
                     If Apollo.ApolloAPI.sx_Seek(xConto) Then
 
@@ -307,7 +307,7 @@ Partial Friend Class AccountCopyForm
         End If
 
         ' Each work area is selected before sx_Close, because the close acts on the current area.
-        Apollo.ApolloAPI.sx_Select(BatchRunner.ClientSupplierPosition)
+        Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
         Apollo.ApolloAPI.sx_Close()
         Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
         Apollo.ApolloAPI.sx_Close()

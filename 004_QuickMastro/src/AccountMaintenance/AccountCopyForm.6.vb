@@ -349,7 +349,7 @@ Partial Friend Class AccountCopyForm
                 ' For debit or credit entries, the record with the same code is also deleted from
                 ' the ordered-page table when the seek finds it.
                 If sTipoConto = StringTable.GetString2(58) Or sTipoConto = StringTable.GetString2(330) Then
-                    ApolloAPI.sx_Select(BatchRunner.OrderedPagePosition)
+                    ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                     If ApolloAPI.sx_Seek(sVoce) <> 0 Then
                         ApolloAPI.sx_Delete()
                     End If
@@ -368,7 +368,7 @@ Partial Friend Class AccountCopyForm
         ApolloAPI.sx_Close()
 
 
-        ApolloAPI.sx_Select(BatchRunner.OrderedPagePosition)
+        ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
         If AppState.IsValidated Then ApolloAPI.sx_Pack()
         ApolloAPI.sx_Close()
 
