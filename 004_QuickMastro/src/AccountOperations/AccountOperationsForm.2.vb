@@ -180,7 +180,7 @@ Partial Friend Class AccountOperationsForm
         ' Printing runs only if the save produced the file, and the file is deleted right after
         ' printing.
         If tmpfolder <> "" And IO.File.Exists(tmpfolder) Then
-            Dim risultato As Integer = ExcelExport.PrintFile(tmpfolder, stampante, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, False, False, rek, "")
+            Dim risultato As Integer = ExcelExport.PrintExcelFile(tmpfolder, stampante, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, False, False, rek, "")
             stampante = risultato
             IO.File.Delete(tmpfolder)
         End If

@@ -303,7 +303,7 @@ Partial Friend Class AccountOperationsForm
                 ' ReadRecord fills its arguments by reference. An nHidden of 0 after the filters
                 ' below means the record is not listed. cnt_Bozze goes through a local and is
                 ' copied back.
-                RecordLoader.ReadRecord(vf, yyMmdd, des1, kDare, tipoMov, cau_regmv, nHidden, dbg_NumRaggr, stmp, istmp_cdntes, cpaCli, cau_docum, codCli, codCli2)
+                RecordLoader.MX_Estrai_Dati_Riga_Zero(vf, yyMmdd, des1, kDare, tipoMov, cau_regmv, nHidden, dbg_NumRaggr, stmp, istmp_cdntes, cpaCli, cau_docum, codCli, codCli2)
                 cnt_Bozze = istmp_cdntes
 
                 Apollo.ApolloAPI.sx_Select(BatchRunner.AlphaCursor)
@@ -549,7 +549,7 @@ Partial Friend Class AccountOperationsForm
         dbg_NumRaggr = _filterTextOne
         stmp = _endCode
 
-        ' Both range ends are parsed as dd/mm/yyyy into day, month and year for CheckDateRange.
+        ' Both range ends are parsed as dd/mm/yyyy into day, month and year for IsDatePartsInRange.
         gg_doc1 = Val(Mid(dbg_NumRaggr, 1, 2))
         mm_doc1 = Val(Mid(dbg_NumRaggr, 4, 2))
         aa_doc1 = Val(Mid(dbg_NumRaggr, 7, 4))
@@ -601,7 +601,7 @@ Partial Friend Class AccountOperationsForm
                         aa_doc = Val(Mid(des1, 7, 4))
 
                         DtToc_aaaammgg_num = 0
-                        DateChecks.CheckDateRange(DtToc_aaaammgg_num, aa_doc, mm_doc, gg_doc, aa_doc1, mm_doc1, gg_doc1, aa_doc2, mm_doc2, gg_doc2)
+                        DateChecks.IsDatePartsInRange(DtToc_aaaammgg_num, aa_doc, mm_doc, gg_doc, aa_doc1, mm_doc1, gg_doc1, aa_doc2, mm_doc2, gg_doc2)
                         ' A result left at 0 means the registration date is outside the range, and
                         ' the row is removed. Rows whose column 0 is not a date are kept.
                         If DtToc_aaaammgg_num = 0 Then

@@ -214,7 +214,7 @@ Partial Friend Class AccountOperationsForm
 
 
             If Not sx_Eof() Then
-                RecordLoader.SelRegDOC(SNUMDOC, SDATADOC, SCODCAU, SIMPONIBILE, SSEGNO, SNOTE, STANCOR, SDATAREG, SDATAVAL, FilValPREGAzi, SCLIFOR, SUSER, TmpNameCaus, NoteFix)
+                RecordLoader.MX_Estrai_Dati_Riga_Zero(SNUMDOC, SDATADOC, SCODCAU, SIMPONIBILE, SSEGNO, SNOTE, STANCOR, SDATAREG, SDATAVAL, FilValPREGAzi, SCLIFOR, SUSER, TmpNameCaus, NoteFix)
 
                 sx_Select(BatchRunner.AlphaCursor)
                 ValDocu = sx_GetString(fld544)
@@ -440,9 +440,9 @@ NOPRINT:
                         mm1 = Val(Mid$(cval1, 4, 2))
                         aa1 = Val(Mid$(cval1, 7, 4))
                         IX = 0
-                        ' If ValidateDateRange leaves IX at 0, the row's date is treated as
+                        ' If IsDatePartsInRange leaves IX at 0, the row's date is treated as
                         ' outside the period.
-                        Call DateChecks.ValidateDateRange(IX, aa1, mm1, gg1, aa3, mm3, gg3, aa2, mm2, gg2)
+                        Call DateChecks.IsDatePartsInRange(IX, aa1, mm1, gg1, aa3, mm3, gg3, aa2, mm2, gg2)
                         If IX = 0 Then
                             ' jx stays the same after a removal because the next row shifts into
                             ' position jx.

@@ -520,7 +520,7 @@ Friend Class PrintLedgerForm
             Dim recMonth As Integer = CInt(Val(Mid(recordDate, 3, 2)))
             Dim recYear As Integer = CInt(Val(Mid(recordDate, 5, 4)))
             Dim inRange As Integer = 0
-            DateChecks.FcgoIv9SKIF(inRange, recYear, recMonth, recDay, year1, month1, day1, year2, month2, day2)
+            DateChecks.IsDatePartsInRange(inRange, recYear, recMonth, recDay, year1, month1, day1, year2, month2, day2)
             ' Only inRange = 1 lets the record's slots through. Any other value skips the whole
             ' record.
             If inRange = 1 Then
