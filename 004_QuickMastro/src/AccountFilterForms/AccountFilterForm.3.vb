@@ -218,7 +218,7 @@ Partial Friend Class AccountFilterForm
                                 Or AppState.MastroFilter8 = Mid$(ConOld, 1, Len(AppState.MastroFilter8)) Then
                                 If ConOldFlex = StringTable.GetString2(58) Or ConOldFlex = StringTable.GetString2(330) Then
                                     BatchRunner.RunOrderedPageBatch("", True)
-                                    ApolloAPI.sx_Select(BatchRunner.BankArea)
+                                    ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                                     ApolloAPI.sx_Seek(ConOld)
                                     If ApolloAPI.sx_Found Then
                                         AppState.CurrentReference = ApolloAPI.sx_GetString(StringTable.GetString2(31566))
@@ -292,7 +292,7 @@ Partial Friend Class AccountFilterForm
                     Do While Not ApolloAPI.sx_Eof()
                         BancaOld = Space(10)
 
-                        ' The bank lookup below selects BankArea, so the tertiary area and its
+                        ' The bank lookup below selects ThirdCursor2, so the tertiary area and its
                         ' order are selected again on every row before its fields are read.
                         ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                         If SortMode = 2 Then
@@ -365,7 +365,7 @@ Partial Friend Class AccountFilterForm
                                 Else
                                     RicercaBancaStart = ""
                                     If ConOldFlex = StringTable.GetString2(58) Or ConOldFlex = StringTable.GetString2(330) Then
-                                        ApolloAPI.sx_Select(BatchRunner.BankArea)
+                                        ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                                         ApolloAPI.sx_Seek(ConOld)
                                         If ApolloAPI.sx_Found Then
                                             BancaOld = ApolloAPI.sx_GetString(StringTable.GetString2(31566))
@@ -426,7 +426,7 @@ Partial Friend Class AccountFilterForm
                         End If
                     Loop
                     FlexConti.AddItems(elenco, -1)
-                    ApolloAPI.sx_Select(BatchRunner.BankArea)
+                    ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                     ApolloAPI.sx_Close()
                 End If
             End If
@@ -440,7 +440,7 @@ Partial Friend Class AccountFilterForm
             FlexConti.RowSel = 0
         End If
         uno = -50
-        grigliaStampa(uno)
+        LoadPage(uno)
         ' FindRow returns a negative index when nothing matches, leaving the selection on row 0.
         trv = FlexConti.FindRow(Trim$(AppState.CurrentCode), -1, 1, False, False)
         If trv >= 0 Then FlexConti.Row = trv

@@ -62,7 +62,7 @@ Partial Friend Class AccountFilterForm
                     IsNavigating = False
                     _pendingValue = False
                     AtEndReached = False
-                    LoadAccountGroup(StringTable.GetString2(16796)) 'servizio
+                    LoadAccounts(StringTable.GetString2(16796)) 'servizio
                     .Visible = True
                     .Focus()
                 End With
@@ -78,7 +78,7 @@ Partial Friend Class AccountFilterForm
                     IsNavigating = False
                     _pendingValue = False
                     AtEndReached = False
-                    LoadAccountGroup(StringTable.GetString2(16796)) '-servizio
+                    LoadAccounts(StringTable.GetString2(16796)) '-servizio
                     .Visible = True
                     .Focus()
                 End With
@@ -177,7 +177,7 @@ EsciFu:
                     Else
 
                         If TipoConto = StringTable.GetString2(58) Or TipoConto = StringTable.GetString2(330) Then
-                            ApolloAPI.sx_Select(BatchRunner.AccountDetailsArea)
+                            ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                             ApolloAPI.sx_Seek(ContoClientec)
                             If ApolloAPI.sx_Found() Then
                                 NoteConto = ApolloAPI.sx_GetString(StringTable.GetString2(31566))
@@ -219,7 +219,7 @@ EsciFu:
                 ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                 ApolloAPI.sx_Skip(1)
             Loop
-            ApolloAPI.sx_Select(BatchRunner.AccountDetailsArea)
+            ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
             ApolloAPI.sx_Close()
             SearchAccounts = True
         End If

@@ -18,7 +18,7 @@ Partial Friend Class AccountFilterForm
         Dim tSBar As StatusStrip = StatusBar1
         AppHelpers.StyleStatusBar(tSBar)
         StatusBar1 = tSBar
-        IndicaListino(StringTable.GetString2(1580))
+        LoadAccounts(StringTable.GetString2(1580))
     End Sub
 
     ''' <summary>
@@ -150,7 +150,7 @@ Partial Friend Class AccountFilterForm
         If CheckCosti.CheckState = CheckState.Checked Then AppState.FiltroSQL_6 = StringTable.GetString2(46092) Else AppState.FiltroSQL_6 = StringTable.GetString2(1580)
         If CheckRicavi.CheckState = CheckState.Checked Then AppState.FiltroSQL_5 = StringTable.GetString2(44972) Else AppState.FiltroSQL_5 = StringTable.GetString2(1580)
 
-        IndicaListino(StringTable.GetString2(16796))
+        LoadAccounts(StringTable.GetString2(16796))
 
         FlexConti.Visible = True
         FlexConti.Focus()
@@ -158,7 +158,7 @@ Partial Friend Class AccountFilterForm
 
     Private Sub FiltraPerMastro()
         ' The grid stays hidden while the filters and the list are rebuilt. It is shown and
-        ' focused only after IndicaListino returns.
+        ' focused only after LoadAccounts returns.
         FlexConti.Visible = False
         HideExtraColumns = False
         IsNavigating = False
@@ -192,7 +192,7 @@ Partial Friend Class AccountFilterForm
             AppState.FiltroSQL_8 = StringTable.GetString2(45960)
         End If
 
-        IndicaListino(StringTable.GetString2(16796))
+        LoadAccounts(StringTable.GetString2(16796))
 
         FlexConti.Visible = True
         FlexConti.Focus()
