@@ -355,7 +355,7 @@ Partial Friend Class AccountLookupForm
                                 ' seek by code hits.
                                 If tmpTipoSottoConto = Resources2.StringTable.GetString2(58) Or tmpTipoSottoConto = Resources2.StringTable.GetString2(330) Then
                                     Data.BatchRunner.RunOrderedPageBatch("", True)
-                                    ApolloAPI.sx_Select(Data.BatchRunner.SecondaryPosition)
+                                    ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
                                     If ApolloAPI.sx_Seek(Prefix) Then
                                         SessionState.AppState.CurrentReference = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31566)).Trim
                                         Conto = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31592)).Trim
@@ -451,7 +451,7 @@ Partial Friend Class AccountLookupForm
                 ' the search used. Other cases scan the tertiary table by description or by
                 ' number.
                 If codiceIniziale.StartsWith(Resources2.StringTable.GetString2(17202)) Or codiceIniziale.StartsWith(Resources2.StringTable.GetString2(584)) Then
-                    ApolloAPI.sx_Select(Data.BatchRunner.SecondaryPosition)
+                    ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
 
                     If codiceIniziale.StartsWith(Resources2.StringTable.GetString2(584)) Then
                         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(61350)))
@@ -520,7 +520,7 @@ Partial Friend Class AccountLookupForm
                 ' In marker modes each secondary record names an account code, and the tertiary
                 ' record is positioned by seeking that code.
                 If codiceIniziale.StartsWith(Resources2.StringTable.GetString2(17202)) Or codiceIniziale.StartsWith(Resources2.StringTable.GetString2(584)) Then
-                    ApolloAPI.sx_Select(Data.BatchRunner.SecondaryPosition)
+                    ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
                     Prefix = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(103644)).Trim
                     ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
                     ApolloAPI.sx_Seek(Prefix)
@@ -597,7 +597,7 @@ Partial Friend Class AccountLookupForm
                             Dim keyIndex As Integer
                             Dim aggiungi As Boolean
                             If tmpTipoSottoConto = Resources2.StringTable.GetString2(58) Or tmpTipoSottoConto = Resources2.StringTable.GetString2(330) Then
-                                ApolloAPI.sx_Select(Data.BatchRunner.SecondaryPosition)
+                                ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
                                 ' In marker modes the secondary pointer already sits on the
                                 ' scanned record, so no seek is needed.
                                 If codiceIniziale.StartsWith(Resources2.StringTable.GetString2(17202)) Or codiceIniziale.StartsWith(Resources2.StringTable.GetString2(584)) Then
@@ -705,7 +705,7 @@ Partial Friend Class AccountLookupForm
                 ' Skip moves the table that drives the scan: secondary in marker modes, tertiary
                 ' otherwise.
                 If codiceIniziale.StartsWith(Resources2.StringTable.GetString2(17202)) Or codiceIniziale.StartsWith(Resources2.StringTable.GetString2(584)) Then
-                    ApolloAPI.sx_Select(Data.BatchRunner.SecondaryPosition)
+                    ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
                 Else
                     ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
                 End If
@@ -723,7 +723,7 @@ Partial Friend Class AccountLookupForm
                     End If
                 End If
             End While
-            ApolloAPI.sx_Select(Data.BatchRunner.SecondaryPosition)
+            ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
             ApolloAPI.sx_Close()
         End If
         ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)

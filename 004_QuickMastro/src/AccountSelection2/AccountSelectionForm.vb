@@ -533,7 +533,7 @@ Partial Friend Class AccountSelectionForm
                         SessionState.AppState.MastroFilter8 = Mid(codicereperire, 1, Len(SessionState.AppState.MastroFilter8)) Then
                         If tipoSottoconto = " " Or tipoSottoconto = "C" Then
                             Data.BatchRunner.RunOrderedPageBatch("", True)
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.DetailPosition)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
                             Call Apollo.ApolloAPI.sx_Seek(codicereperire)
                             If Apollo.ApolloAPI.sx_Found Then
                                 SessionState.AppState.CurrentReference = Apollo.ApolloAPI.sx_GetString(Data.BatchRunner.CampoCodiceC2)
@@ -569,7 +569,7 @@ Partial Friend Class AccountSelectionForm
 
                 CodiceC2 = Space(10)
 
-                ' The Seek further down switches the work area to DetailPosition, so the tertiary
+                ' The Seek further down switches the work area to ThirdCursor2, so the tertiary
                 ' area is selected again before each read and before each sx_Go.
                 Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
                 codicereperire = Apollo.ApolloAPI.sx_GetString(Data.BatchRunner.CampoClienteCodice)
@@ -615,7 +615,7 @@ Partial Friend Class AccountSelectionForm
                     ' Only types " " and "C" get a detail lookup. Other accounts keep an empty VAT
                     ' number, codes and e-mail.
                     If tipoMastro = " " Or tipoMastro = "C" Then
-                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.DetailPosition)
+                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
                         If Apollo.ApolloAPI.sx_Seek(codicereperire) <> 0 Then
                             CodiceC2 = Apollo.ApolloAPI.sx_GetString(Data.BatchRunner.CampoCodiceC2)
                             CodicePartita = Apollo.ApolloAPI.sx_GetString(Data.BatchRunner.CampoCodicePartita)
@@ -640,7 +640,7 @@ Partial Friend Class AccountSelectionForm
                 Apollo.ApolloAPI.sx_Go(llGlobal)
             Loop
 
-            Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.DetailPosition)
+            Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
             Apollo.ApolloAPI.sx_Close()
         End If
         ' The tertiary area is closed on every path. The detail area is closed earlier, inside
