@@ -506,11 +506,11 @@ Friend Class DocumentSearchForm
         If IsDate(val1) = True Then
             ' A date after CurrentDate is clamped to CurrentDate. The comparison uses the text
             ' captured before the clamp.
-            If AmountTools.AppHelpers.ToDateValue(val1, False) > AmountTools.AppHelpers.ToDateValue(SessionState.AppState.CurrentDate, False) Then
+            If AmountTools.AppHelpers.ParseDate(val1, False) > AmountTools.AppHelpers.ParseDate(SessionState.AppState.CurrentDate, False) Then
                 'Immessa dopo fine esercizio
                 Me.mskData2.Text = SessionState.AppState.CurrentDate
             End If
-            If AmountTools.AppHelpers.ToDateValue(val1, False) < AmountTools.AppHelpers.ToDateValue(SessionState.AppState.AlternatePeriodText, False) Then
+            If AmountTools.AppHelpers.ParseDate(val1, False) < AmountTools.AppHelpers.ParseDate(SessionState.AppState.AlternatePeriodText, False) Then
 
             End If
             Exit Sub
