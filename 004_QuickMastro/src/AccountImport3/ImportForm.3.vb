@@ -33,6 +33,7 @@ Namespace AccountImport3
 
             ' UltimoNumero is read from record 1 of the current area, and the area is closed
             ' before either grid is loaded.
+            Dim UltimoNumero As String
             BatchRunner.ProcessFifthBatch("", True)
             Apollo.ApolloAPI.sx_Go(1)
             UltimoNumero = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(129660)).Trim()

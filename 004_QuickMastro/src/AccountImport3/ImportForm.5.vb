@@ -226,7 +226,7 @@ EntroCau:
             LicenseVerifier.RunProcess(AppState.WebsiteUrl, False, False, False)
             LicenseVerifier.RunProcess(AppState.ReportNotesText, False, False, False)
             BalanceProcessor.RebalanceAccounts()
-            My.Forms.frmCheckup.RunCheckup()
+            My.Forms.frmCheckup.LoadAndShowData()
             Me.Visible = True
 
             If iSaltati > 0 Then

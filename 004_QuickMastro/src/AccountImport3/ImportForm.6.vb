@@ -151,7 +151,7 @@ Partial Friend Class ImportForm
 						' Field names get suffixes 0 to 8, while RigaArr uses 1 to 9.
 						Indice = Riga - 1
 						ContoBase = Mid(New String(RigaArr(Riga).Part1), 1, 7)
-						ImportoRiga = Mid(Trim(AmountFormatter.FormatAmountField(New String(RigaArr(Riga).Part2), 9)) & Space(9), 1, 9)
+						ImportoRiga = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(RigaArr(Riga).Part2), 9)) & Space(9), 1, 9)
 						Contr = Mid(New String(RigaArr(Riga).Part6), 1, 1)
 						ContConfr = Mid(New String(RigaArr(Riga).Part7), 1, 14)
 						ContConfr1 = Mid(New String(RigaArr(Riga).Part5), 1, 1)
