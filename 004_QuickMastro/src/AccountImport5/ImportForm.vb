@@ -64,7 +64,7 @@ Friend Class ImportForm
                 ' DefaultButton2 makes No the default answer, so pressing Enter does not delete.
                 If MsgBoxOverrides.MsgBox("Attenzione, stai per eliminare un messaggio! Continuare?", MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question + MsgBoxStyle.YesNo, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
 
-                    Call BatchRunner.AcsOpen(StringTable.GetString2(70), True)
+                    Call BatchRunner.RunSecondaryScan2(StringTable.GetString2(70), True)
                     Call ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("chiave"))
                     ' ------  CANCELLO IL RECORD RELATIVO AL PROMEMORIA  ------
                     For x = 0 To .RowCount - 1
@@ -111,7 +111,7 @@ Friend Class ImportForm
             Dim vchiave As String
 
             conta = 0
-            Call BatchRunner.AcsOpen(StringTable.GetString2(70), True)
+            Call BatchRunner.RunSecondaryScan2(StringTable.GetString2(70), True)
             Call ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("chiave"))
 
             clienteprec = ""
@@ -134,7 +134,7 @@ Friend Class ImportForm
                                     ' cpreq comes from the last ImportaDati call. The filter and
                                     ' new-entry paths pass an empty promo, so after either of them
                                     ' this writes empty text.
-                                    Call ApolloAPI.sx_Replace(StringTable.GetString2(93306), 1024, ByteConverter.ToDefaultBytes(Trim(cpreq)))
+                                    Call ApolloAPI.sx_Replace(StringTable.GetString2(93306), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(cpreq)))
                                     Call ApolloAPI.sx_Commit()
                                 End If
                                 Call ApolloAPI.sx_Skip(1)
@@ -276,7 +276,7 @@ Friend Class ImportForm
         End With
 
         Call BatchRunner.RunOrderedPageBatch("", True)
-        Call BatchRunner.AcsOpen("", True)
+        Call BatchRunner.RunSecondaryScan2("", True)
 
         Call ApolloAPI.sx_GoTop()
 
@@ -332,7 +332,7 @@ Friend Class ImportForm
                 ' comes back later, it gets a second header.
                 If x_data <> clienteprec Then
 
-                    Call ApolloAPI.sx_Select(BatchRunner.Anagra1)
+                    Call ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                     ' If the seek fails, only the message is shown. cliente1 keeps the value from
                     ' the previous client and still goes into the header row.
                     If ApolloAPI.sx_Seek(Trim(data1)) <> 0 Then
@@ -362,7 +362,7 @@ Friend Class ImportForm
 
                 End If
 
-                ' The Anagra1 seek above changed the selected area, so the scan area must be
+                ' The ThirdCursor2 seek above changed the selected area, so the scan area must be
                 ' selected again before reading the Venote fields.
                 Call ApolloAPI.sx_Select(BatchRunner.ScanOffsetSecondary)
 
@@ -425,14 +425,14 @@ Friend Class ImportForm
             fuori = fuori + 15
             nrecord = nrecord + 1
 
-            ' Select the scan area again before Skip, so the scan cursor moves and not Anagra1.
+            ' Select the scan area again before Skip, so the scan cursor moves and not ThirdCursor2.
             Call ApolloAPI.sx_Select(BatchRunner.ScanOffsetSecondary)
             Call ApolloAPI.sx_Skip(1)
             If ApolloAPI.sx_Eof() <> 0 Then Exit Do
 
         Loop
 
-        ' This closes every open area, including Anagra1.
+        ' This closes every open area, including ThirdCursor2.
         Call ApolloAPI.sx_CloseAll()
 
         FlexGrid.Visible = True
