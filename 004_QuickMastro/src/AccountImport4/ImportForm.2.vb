@@ -39,6 +39,8 @@ Partial Friend Class ImportForm
     Dim _quantitySlots(300) As String
     Dim _discounts(300) As String
     Dim _noteSlots(300) As String
+    Dim _coefficientSlots(300) As String
+    Dim _blockIndex As Integer, _lastOrderNumber As String = "", _registerHeaderText As String = "", _headerField1 As String = "", _headerField2 As String = ""
     Dim _barcodeSlots(300) As String
     Dim _categorySlots(300) As String
 

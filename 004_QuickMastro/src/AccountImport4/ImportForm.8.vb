@@ -137,7 +137,7 @@ Partial Friend Class ImportForm
 
                 Dim Code As String = ""
                 If objAnagraficheCli_For.SelectToken("codice") IsNot Nothing Then
-                    Code = FBKosxcTccC(objAnagraficheCli_For.SelectToken("codice").ToString.Trim)
+                    Code = AmountTools.AppHelpers.SanitizeUpperText(objAnagraficheCli_For.SelectToken("codice").ToString.Trim)
                 End If
 
                 Dim n0_Des As String = ""
@@ -147,12 +147,12 @@ Partial Friend Class ImportForm
 
                 Dim Description As String = ""
                 If objAnagraficheCli_For.SelectToken("indirizzo") IsNot Nothing Then
-                    Description = FBKosxcTccC(objAnagraficheCli_For.SelectToken("indirizzo").ToString.Trim)
+                    Description = AmountTools.AppHelpers.SanitizeUpperText(objAnagraficheCli_For.SelectToken("indirizzo").ToString.Trim)
                 End If
 
                 Dim ProgramNumber As String = ""
                 If objAnagraficheCli_For.SelectToken("citta") IsNot Nothing Then
-                    ProgramNumber = FBKosxcTccC(objAnagraficheCli_For.SelectToken("citta").ToString.Trim)
+                    ProgramNumber = AmountTools.AppHelpers.SanitizeUpperText(objAnagraficheCli_For.SelectToken("citta").ToString.Trim)
                 End If
 
                 Dim n0_Nce As String = ""
@@ -454,39 +454,39 @@ Partial Friend Class ImportForm
                     .TextMatrix(nirow, 5) = Description
                     .TextMatrix(nirow, 6) = ProgramNumber
 
-                    .TextMatrix(nirow, 7) = FBKosxcTccC(n0_Nce)
-                    .TextMatrix(nirow, 8) = FBKosxcTccC(n0_Prf)
-                    .TextMatrix(nirow, 9) = FBKosxcTccC(n0_Cpi)
-                    .TextMatrix(nirow, 10) = FBKosxcTccC(n0_Cdf)
-                    .TextMatrix(nirow, 11) = FBKosxcTccC(n0_Tel)
+                    .TextMatrix(nirow, 7) = AmountTools.AppHelpers.SanitizeUpperText(n0_Nce)
+                    .TextMatrix(nirow, 8) = AmountTools.AppHelpers.SanitizeUpperText(n0_Prf)
+                    .TextMatrix(nirow, 9) = AmountTools.AppHelpers.SanitizeUpperText(n0_Cpi)
+                    .TextMatrix(nirow, 10) = AmountTools.AppHelpers.SanitizeUpperText(n0_Cdf)
+                    .TextMatrix(nirow, 11) = AmountTools.AppHelpers.SanitizeUpperText(n0_Tel)
                     .TextMatrix(nirow, 12) = ""
 
-                    .TextMatrix(nirow, 13) = FBKosxcTccC(n0_Des)
-                    .TextMatrix(nirow, 14) = FBKosxcTccC(n0_Tlx)
+                    .TextMatrix(nirow, 13) = AmountTools.AppHelpers.SanitizeUpperText(n0_Des)
+                    .TextMatrix(nirow, 14) = AmountTools.AppHelpers.SanitizeUpperText(n0_Tlx)
                     .TextMatrix(nirow, 15) = ""
-                    .TextMatrix(nirow, 16) = FBKosxcTccC(n0_Ema)
-                    .TextMatrix(nirow, 17) = FBKosxcTccC(n0_Cif)
-                    .TextMatrix(nirow, 18) = FBKosxcTccC(n0_Ccf)
-                    .TextMatrix(nirow, 19) = FBKosxcTccC(dnasc1)
-                    .TextMatrix(nirow, 20) = FBKosxcTccC(snasc1)
-                    .TextMatrix(nirow, 21) = FBKosxcTccC(sCampo02)
-                    .TextMatrix(nirow, 22) = FBKosxcTccC(sCampo03)
-                    .TextMatrix(nirow, 23) = FBKosxcTccC(sCampo04)
-                    .TextMatrix(nirow, 24) = FBKosxcTccC(sCampo05)
-                    .TextMatrix(nirow, 25) = FBKosxcTccC(sCampo06)
-                    .TextMatrix(nirow, 26) = FBKosxcTccC(sCampo07)
-                    .TextMatrix(nirow, 27) = FBKosxcTccC(n0_Abi)
-                    .TextMatrix(nirow, 28) = FBKosxcTccC(n0_Cab)
-                    .TextMatrix(nirow, 29) = FBKosxcTccC(sCampo08)
-                    .TextMatrix(nirow, 30) = FBKosxcTccC(sCampo11)
-                    .TextMatrix(nirow, 31) = FBKosxcTccC(sCampo12)
-                    .TextMatrix(nirow, 32) = FBKosxcTccC(sCampo13)
+                    .TextMatrix(nirow, 16) = AmountTools.AppHelpers.SanitizeUpperText(n0_Ema)
+                    .TextMatrix(nirow, 17) = AmountTools.AppHelpers.SanitizeUpperText(n0_Cif)
+                    .TextMatrix(nirow, 18) = AmountTools.AppHelpers.SanitizeUpperText(n0_Ccf)
+                    .TextMatrix(nirow, 19) = AmountTools.AppHelpers.SanitizeUpperText(dnasc1)
+                    .TextMatrix(nirow, 20) = AmountTools.AppHelpers.SanitizeUpperText(snasc1)
+                    .TextMatrix(nirow, 21) = AmountTools.AppHelpers.SanitizeUpperText(sCampo02)
+                    .TextMatrix(nirow, 22) = AmountTools.AppHelpers.SanitizeUpperText(sCampo03)
+                    .TextMatrix(nirow, 23) = AmountTools.AppHelpers.SanitizeUpperText(sCampo04)
+                    .TextMatrix(nirow, 24) = AmountTools.AppHelpers.SanitizeUpperText(sCampo05)
+                    .TextMatrix(nirow, 25) = AmountTools.AppHelpers.SanitizeUpperText(sCampo06)
+                    .TextMatrix(nirow, 26) = AmountTools.AppHelpers.SanitizeUpperText(sCampo07)
+                    .TextMatrix(nirow, 27) = AmountTools.AppHelpers.SanitizeUpperText(n0_Abi)
+                    .TextMatrix(nirow, 28) = AmountTools.AppHelpers.SanitizeUpperText(n0_Cab)
+                    .TextMatrix(nirow, 29) = AmountTools.AppHelpers.SanitizeUpperText(sCampo08)
+                    .TextMatrix(nirow, 30) = AmountTools.AppHelpers.SanitizeUpperText(sCampo11)
+                    .TextMatrix(nirow, 31) = AmountTools.AppHelpers.SanitizeUpperText(sCampo12)
+                    .TextMatrix(nirow, 32) = AmountTools.AppHelpers.SanitizeUpperText(sCampo13)
 
-                    .TextMatrix(nirow, 33) = FBKosxcTccC(sTipoIdentificativo)
-                    .TextMatrix(nirow, 34) = FBKosxcTccC(sIdentificativo)
-                    .TextMatrix(nirow, 35) = FBKosxcTccC(dScadenza)
+                    .TextMatrix(nirow, 33) = AmountTools.AppHelpers.SanitizeUpperText(sTipoIdentificativo)
+                    .TextMatrix(nirow, 34) = AmountTools.AppHelpers.SanitizeUpperText(sIdentificativo)
+                    .TextMatrix(nirow, 35) = AmountTools.AppHelpers.SanitizeUpperText(dScadenza)
 
-                    .TextMatrix(nirow, 36) = FBKosxcTccC(sTelefonoInt)
+                    .TextMatrix(nirow, 36) = AmountTools.AppHelpers.SanitizeUpperText(sTelefonoInt)
                     .TextMatrix(nirow, 37) = ""
 
 
@@ -496,10 +496,10 @@ Partial Friend Class ImportForm
                     .TextMatrix(nirow, 41) = ""
                     .TextMatrix(nirow, 42) = sCodConto
 
-                    .TextMatrix(nirow, 43) = FBKosxcTccC(sCampo01)
-                    .TextMatrix(nirow, 44) = FBKosxcTccC(n0_Rif)
-                    .TextMatrix(nirow, 45) = FBKosxcTccC(n0_Naz)
-                    .TextMatrix(nirow, 46) = FBKosxcTccC(dTotaleImponibile)
+                    .TextMatrix(nirow, 43) = AmountTools.AppHelpers.SanitizeUpperText(sCampo01)
+                    .TextMatrix(nirow, 44) = AmountTools.AppHelpers.SanitizeUpperText(n0_Rif)
+                    .TextMatrix(nirow, 45) = AmountTools.AppHelpers.SanitizeUpperText(n0_Naz)
+                    .TextMatrix(nirow, 46) = AmountTools.AppHelpers.SanitizeUpperText(dTotaleImponibile)
 
                     nPosizione = 6
 

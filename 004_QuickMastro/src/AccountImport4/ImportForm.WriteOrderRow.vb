@@ -410,9 +410,9 @@ Partial Friend Class ImportForm
                 Apollo.ApolloAPI.sx_Replace("flaginc", 1024, ByteConverter.ToDefaultBytes(appo_))
                 Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(77498), 1024, ByteConverter.ToDefaultBytes(CStr(_savedShort1)))
 
-                Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(77926), Val(AmountFormatter.NormalizeNumber(_savedText25)))
-                Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(77950), Val(AmountFormatter.NormalizeNumber(_savedText24)))
-                Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(77902), Val(AmountFormatter.NormalizeNumber(_savedText23)))
+                Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(77926), Val(AmountFormatter.DecodeAmountText(_savedText25)))
+                Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(77950), Val(AmountFormatter.DecodeAmountText(_savedText24)))
+                Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(77902), Val(AmountFormatter.DecodeAmountText(_savedText23)))
 
                 ' Each block is committed on its own, so an error in a later block leaves the
                 ' earlier ones stored.
