@@ -47,13 +47,13 @@ Namespace AccountImport
                 Dim i As Int32 = 0
                 ' An empty grid after blank rows are dropped means no usable file was found.
                 If .RowCount - 1 < 0 Then
-                    MsgBox("Non sono stati individuati file XML FATTURAPA nel percorso " & txtPercorsoFatture.Text, MsgBoxStyle.Information, Quotes(1720))
+                    MsgBox("Non sono stati individuati file XML FATTURAPA nel percorso " & txtPercorsoFatture.Text, MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
                     Exit Sub
                 End If
                 ' Rows must have at least 66 columns (indexes 0-65). Otherwise nothing is
                 ' imported.
                 If .Cols - 1 < 65 Then
-                    MsgBox("Numero di colonne errato nei file selezionati da percorso " & txtPercorsoFatture.Text & "; sembra che le fatture siano postume al 2020: stanno usando un altro programma!!", MsgBoxStyle.Critical, Quotes(1720))
+                    MsgBox("Numero di colonne errato nei file selezionati da percorso " & txtPercorsoFatture.Text & "; sembra che le fatture siano postume al 2020: stanno usando un altro programma!!", MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                     Exit Sub
                 End If
 
@@ -68,8 +68,8 @@ Namespace AccountImport
                 '
                 ' ========================================================================================================
 
-                labeltop.Text = Quotes(1722) ' tutti i file selezionati vengono elaborati             
-                Me.Text = Quotes(1721) 'Caricamento.
+                labeltop.Text = Resources2.StringTable.GetString2(1722) ' tutti i file selezionati vengono elaborati             
+                Me.Text = Resources2.StringTable.GetString2(1721) 'Caricamento.
                 labelfondo.Text = Str$(Int((ProgressBar.Value / ProgressBar.Maximum) * 100)) & "%"
                 ProgressBar.Refresh()
                 frameBarradistato.Visible = True
@@ -99,7 +99,7 @@ Namespace AccountImport
                         If percentuale = 0 Then percentuale = 1
                         If percentuale > 100 Then percentuale = 100
                         If percentuale > vecchio + 5 Then
-                            labeltop.Text = Quotes(1721)
+                            labeltop.Text = Resources2.StringTable.GetString2(1721)
                             labelfondo.Text = Str$(Int((ProgressBar.Value / ProgressBar.Maximum) * 100)) & "%"
                             vecchio = percentuale
                             Refresh()
@@ -151,7 +151,7 @@ Namespace AccountImport
                     Dim ritorno As Integer = 0
                     ModeRouter.ParseModeCode(TipoDoc1, ritorno)
                     Dim operazione As Integer
-                    ModeRouter.ApplyMode(ritorno, operazione, Lingua(70))
+                    ModeRouter.ApplyMode(ritorno, operazione, Resources2.StringTable.GetString2(70))
 
                     ' Operation 3 closes every open Apollo area and leaves without any summary
                     ' message.
@@ -173,7 +173,7 @@ Namespace AccountImport
                         ApolloAPI.sx_Close()
 
                         If Mid(ClienteFatturaPrec, 1, 2) <> Piva Then
-                            MsgBox("ATTENZIONE LA DATA " & DataDoc & " è stata assegnata ad una fattura (n." & ClienteFatturaPrec & ") di un altro cliente ( piva = " & Piva & " ) quindi la data " & DataDoc & " non verra' importata, oppure Apri il file F_TEMP e correggi la data inserita per la fattura di cliente ", MsgBoxStyle.Information, Quotes(1720))
+                            MsgBox("ATTENZIONE LA DATA " & DataDoc & " è stata assegnata ad una fattura (n." & ClienteFatturaPrec & ") di un altro cliente ( piva = " & Piva & " ) quindi la data " & DataDoc & " non verra' importata, oppure Apri il file F_TEMP e correggi la data inserita per la fattura di cliente ", MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
                         End If
                     Else
                         ApolloAPI.sx_Select(BatchRunner.Setting144)
@@ -210,9 +210,9 @@ Namespace AccountImport
             ' failed validation.
             If fileTelematico = False Then
                 If gContaFatturePerImportare = 0 Then
-                    MsgBox("Nessuna Fattura importata." & Str(Importo) & " fatture analizzate. Importate", MsgBoxStyle.Information, Quotes(1720))
+                    MsgBox("Nessuna Fattura importata." & Str(Importo) & " fatture analizzate. Importate", MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
                 Else
-                    MsgBox("Nessuna Fattura importata." & Str(Importo) & " fatture analizzate. Verificare codici Articoli " & gContaFatturePerImportare & " volte", MsgBoxStyle.Information, Quotes(1720))
+                    MsgBox("Nessuna Fattura importata." & Str(Importo) & " fatture analizzate. Verificare codici Articoli " & gContaFatturePerImportare & " volte", MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
                 End If
             End If
 

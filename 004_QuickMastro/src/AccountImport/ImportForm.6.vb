@@ -198,10 +198,10 @@ Partial Class ImportForm
             ' code. The reading side depends on these widths.
             Do
 
-                x = Mid(New String(_records(i).AccountCode), 1, 7)
-                c1Data1 = Mid(Trim(Formatting.AmountFormatter.FormatAmountString(New String(_records(i).Amount), 9)) + Space(9), 1, 9)
-                APPOGGIO = Mid(New String(_records(i).Sign), 1, 1)
-                c1Data2 = Mid(New String(_records(i).Description) + Space(14), 1, 14)
+                x = Mid(New String(_records(i).Part1), 1, 7)
+                c1Data1 = Mid(Trim(Formatting.AmountFormatter.FormatCheckAmount(New String(_records(i).Part2), 9)) + Space(9), 1, 9)
+                APPOGGIO = Mid(New String(_records(i).Part6), 1, 1)
+                c1Data2 = Mid(New String(_records(i).Part7) + Space(14), 1, 14)
                 CodDt = Resources2.StringTable.GetString2(360)
                 APPOGGIO1 = Resources2.StringTable.GetString2(134930) + Trim(Str(i))
 
@@ -215,10 +215,10 @@ Partial Class ImportForm
             Loop Until i = 10
 
             ' Slot 10 goes to its own field, not to a numbered one.
-            x = Mid(New String(_records(10).AccountCode), 1, 7)
-            c1Data1 = Mid(Trim(Formatting.AmountFormatter.FormatAmountString(New String(_records(10).Amount), 9)) + Space(9), 1, 9)
-            APPOGGIO = Mid(New String(_records(10).Sign), 1, 1)
-            c1Data2 = Mid(New String(_records(10).Description), 1, 14)
+            x = Mid(New String(_records(10).Part1), 1, 7)
+            c1Data1 = Mid(Trim(Formatting.AmountFormatter.FormatCheckAmount(New String(_records(10).Part2), 9)) + Space(9), 1, 9)
+            APPOGGIO = Mid(New String(_records(10).Part6), 1, 1)
+            c1Data2 = Mid(New String(_records(10).Part7), 1, 14)
             CodDt = Resources2.StringTable.GetString2(360)
 
             Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(134958), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(x + c1Data1 + APPOGGIO + c1Data2 + CodDt))
@@ -308,9 +308,9 @@ Partial Class ImportForm
 
             ' Slot 0 carries only account, amount and sign. Slots 1-9 also carry VAT code, taxable
             ' amount, code, sign and description, with the label in a separate 6-character field.
-            x = Mid(New String(_records(0).AccountCode), 1, 7)
-            c1Data1 = Mid(Trim(Formatting.AmountFormatter.FormatAmountString(New String(_records(0).Amount), 9)) + Space(9), 1, 9)
-            APPOGGIO = Mid(New String(_records(0).Sign), 1, 1)
+            x = Mid(New String(_records(0).Part1), 1, 7)
+            c1Data1 = Mid(Trim(Formatting.AmountFormatter.FormatCheckAmount(New String(_records(0).Part2), 9)) + Space(9), 1, 9)
+            APPOGGIO = Mid(New String(_records(0).Part6), 1, 1)
 
             Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(135150), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(x + c1Data1 + APPOGGIO))
 
@@ -318,22 +318,22 @@ Partial Class ImportForm
 
             Do
 
-                x = Mid(New String(_records(i).AccountCode), 1, 7)
-                c1Data1 = Mid(Trim(Formatting.AmountFormatter.FormatAmountString(New String(_records(i).Amount), 9)) + Space(9), 1, 9)
-                APPOGGIO = Mid(Trim(New String(_records(i).VatCode)) + Space(3), 1, 3)
+                x = Mid(New String(_records(i).Part1), 1, 7)
+                c1Data1 = Mid(Trim(Formatting.AmountFormatter.FormatCheckAmount(New String(_records(i).Part2), 9)) + Space(9), 1, 9)
+                APPOGGIO = Mid(Trim(New String(_records(i).Part3)) + Space(3), 1, 3)
 
                 ' When both label and taxable amount are zero, the taxable text is copied as it
                 ' stands instead of through FormatAmountString. An empty slot therefore keeps its
                 ' raw content.
-                If Val(_rowLabels(i)) = 0 And Val(New String(_records(i).TaxableAmount)) = 0 Then
-                    c1Data2 = Mid(Trim(New String(_records(i).TaxableAmount)) + Space(9), 1, 9)
+                If Val(_rowLabels(i)) = 0 And Val(New String(_records(i).Part4)) = 0 Then
+                    c1Data2 = Mid(Trim(New String(_records(i).Part4)) + Space(9), 1, 9)
                 Else
-                    c1Data2 = Mid(Trim(Formatting.AmountFormatter.FormatAmountString(New String(_records(i).TaxableAmount), 9)) + Space(9), 1, 9)
+                    c1Data2 = Mid(Trim(Formatting.AmountFormatter.FormatCheckAmount(New String(_records(i).Part4), 9)) + Space(9), 1, 9)
                 End If
 
                 CodDt = Resources2.StringTable.GetString2(360)
-                cSegno = Mid(New String(_records(i).Sign), 1, 1)
-                cCodPag = Mid(New String(_records(i).Description), 1, 14)
+                cSegno = Mid(New String(_records(i).Part6), 1, 1)
+                cCodPag = Mid(New String(_records(i).Part7), 1, 14)
                 APPOGGIO1 = Resources2.StringTable.GetString2(134930) + Trim(Str(i))
 
                 Apollo.ApolloAPI.sx_Replace(APPOGGIO1, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(x + c1Data1 + APPOGGIO + c1Data2 + CodDt + cSegno + cCodPag))
@@ -380,16 +380,16 @@ Partial Class ImportForm
 
                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(135108), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(APPOGGIO))
 
-                x = Mid(New String(_records(0).AccountCode), 1, 7)
-                c1Data1 = Mid(Trim(Formatting.AmountFormatter.FormatAmountString(New String(_records(0).Amount), 9)) + Space(9), 1, 9)
-                APPOGGIO = Mid(New String(_records(0).Sign), 1, 1)
+                x = Mid(New String(_records(0).Part1), 1, 7)
+                c1Data1 = Mid(Trim(Formatting.AmountFormatter.FormatCheckAmount(New String(_records(0).Part2), 9)) + Space(9), 1, 9)
+                APPOGGIO = Mid(New String(_records(0).Part6), 1, 1)
 
                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(135150), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(x + c1Data1 + APPOGGIO))
 
-                x = Mid(New String(_records(10).AccountCode), 1, 7)
-                c1Data1 = Mid(Trim(Formatting.AmountFormatter.FormatAmountString(New String(_records(10).Amount), 9)) + Space(9), 1, 9)
-                APPOGGIO = Mid(New String(_records(10).Sign), 1, 1)
-                c1Data2 = Mid(New String(_records(10).Description), 1, 14)
+                x = Mid(New String(_records(10).Part1), 1, 7)
+                c1Data1 = Mid(Trim(Formatting.AmountFormatter.FormatCheckAmount(New String(_records(10).Part2), 9)) + Space(9), 1, 9)
+                APPOGGIO = Mid(New String(_records(10).Part6), 1, 1)
+                c1Data2 = Mid(New String(_records(10).Part7), 1, 14)
                 CodDt = Resources2.StringTable.GetString2(360)
 
                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(134958), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(x + c1Data1 + APPOGGIO + c1Data2 + CodDt))
@@ -397,19 +397,19 @@ Partial Class ImportForm
                 i = 1
 
                 Do
-                    x = Mid(New String(_records(i).AccountCode), 1, 7)
-                    c1Data1 = Mid(Trim(Formatting.AmountFormatter.FormatAmountString(New String(_records(i).Amount), 9)) + Space(9), 1, 9)
-                    APPOGGIO = Mid(Trim(New String(_records(i).VatCode)) + Space(3), 1, 3)
+                    x = Mid(New String(_records(i).Part1), 1, 7)
+                    c1Data1 = Mid(Trim(Formatting.AmountFormatter.FormatCheckAmount(New String(_records(i).Part2), 9)) + Space(9), 1, 9)
+                    APPOGGIO = Mid(Trim(New String(_records(i).Part3)) + Space(3), 1, 3)
 
-                    If Val(_rowLabels(i)) = 0 And Val(New String(_records(i).TaxableAmount)) = 0 Then
-                        c1Data2 = Mid(Trim(New String(_records(i).TaxableAmount)) + Space(9), 1, 9)
+                    If Val(_rowLabels(i)) = 0 And Val(New String(_records(i).Part4)) = 0 Then
+                        c1Data2 = Mid(Trim(New String(_records(i).Part4)) + Space(9), 1, 9)
                     Else
-                        c1Data2 = Mid(Trim(Formatting.AmountFormatter.FormatAmountString(New String(_records(i).TaxableAmount), 9)) + Space(9), 1, 9)
+                        c1Data2 = Mid(Trim(Formatting.AmountFormatter.FormatCheckAmount(New String(_records(i).Part4), 9)) + Space(9), 1, 9)
                     End If
 
                     CodDt = Resources2.StringTable.GetString2(360)
-                    cSegno = Mid(New String(_records(i).Sign), 1, 1)
-                    cCodPag = Mid(New String(_records(i).Description), 1, 14)
+                    cSegno = Mid(New String(_records(i).Part6), 1, 1)
+                    cCodPag = Mid(New String(_records(i).Part7), 1, 14)
                     APPOGGIO1 = Resources2.StringTable.GetString2(134930) + Trim(Str(i))
 
                     Apollo.ApolloAPI.sx_Replace(APPOGGIO1, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(x + c1Data1 + APPOGGIO + c1Data2 + CodDt + cSegno + cCodPag))
@@ -464,7 +464,7 @@ Partial Class ImportForm
                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(134900), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(135234)))
                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(134916), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(360)))
 
-                x = Mid(New String(_records(0).AccountCode), 1, 7)
+                x = Mid(New String(_records(0).Part1), 1, 7)
                 c1Data1 = Mid(Trim(Formatting.AmountFormatter.FormatCheckAmountDecimal(xTotDoc, 9)) + Space(9), 1, 9)
                 If _currentCode = Resources2.StringTable.GetString2(54278) Then
                     APPOGGIO = Resources2.StringTable.GetString2(46)
@@ -508,11 +508,11 @@ Partial Class ImportForm
 
                 ' TotIva is always 0 here, so ImponibileSpese is slot 0's amount minus xTotDoc.
                 ' For example, 122.00 - 100.00 gives 22.00, and TotDocum equals xTotDoc.
-                x = Mid(New String(_records(0).AccountCode), 1, 7)
-                ImportoBolla = CDec(Val(New String(_records(0).Amount)))
-                APPOGGIO1 = New String(_records(0).Sign)
+                x = Mid(New String(_records(0).Part1), 1, 7)
+                ImportoBolla = CDec(Val(New String(_records(0).Part2)))
+                APPOGGIO1 = New String(_records(0).Part6)
                 CodAlfa = xdisdesc
-                CodNum = CDec(Val(New String(_records(10).Amount)))
+                CodNum = CDec(Val(New String(_records(10).Part2)))
                 TotIva = 0
                 ImponibileSpese = ImportoBolla - (xTotDoc + TotIva)
                 TotDocum = xTotDoc + TotIva

@@ -38,10 +38,11 @@ Partial Friend Class ImportForm
     Dim _textValue12 As String
     ''' <summary>
     ''' VB array bounds give the upper index, so this holds 11 records, indexes 0 to 10, matching
-    ''' _rowLabels.
+    ''' _rowLabels. Parts: 1 account code, 2 amount, 3 VAT code, 4 taxable amount, 6 sign, 7 description.
     ''' </summary>
     Dim _records(10) As Accounting.RecordExporter.FixedCharLayoutOne
     Dim _rowLabels(10) As String
+    Dim _masterAccountCode As String = "", _rowsImported As Integer, _skippedRows As Integer
     ''' <summary>
     ''' Upper bound 4 gives five slots each here and in _columnHeaders.
     ''' </summary>
