@@ -128,7 +128,7 @@ Partial Friend Class AccountingForm
         MyBase.New()
 
         InitializeComponent()
-        Call ControlTheming.AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        Call ControlTheming.AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
         Call AmountTools.AppHelpers.StyleStatusBar(StatusBar1)
 
     End Sub
@@ -167,7 +167,7 @@ Partial Friend Class AccountingForm
         Me.Height = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Height - 60
         Me.Width = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Width
         If Me.Width > 1600 Then Me.Width = 1700
-        Dim formRect As Rectangle = ControlTheming.AppUtilities.Resize_SuForm(Me, 0, 0, True)
+        Dim formRect As Rectangle = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         ' The grid fills the space from the bottom of frameTop to FrameBottom, leaving a 10-pixel
         ' gap.
         FlexConti.Height = FrameBottom.Top - (Me.frameTop.Top + Me.frameTop.Height + 10)

@@ -8,7 +8,7 @@ Partial Class AccountForm
     Public Sub New()
         MyBase.New()
         InitializeComponent()
-        ControlTheming.AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        ControlTheming.AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
         AmountTools.AppHelpers.StyleStatusBar(StatusBar1)
         ShouldSubmit = False
         ' This runs before InitializeGrid, so Close can be called before the grid is set up.

@@ -233,7 +233,7 @@ chiudi:
     Me.Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 60
     Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width
     If Me.Width > 1600 Then Me.Width = 1600
-    Dim r As Rectangle = AppUtilities.FullResize(Me, 0, 0, True)
+    Dim r As Rectangle = AppUtilities.PositionForm(Me, 0, 0, True)
   End Sub
 
   Private Sub EditRow(ByVal xrow As Short)

@@ -22,7 +22,7 @@ Partial Class EntryImportForm
         Dim fDestConfig As String
 
         '--- stato iniziale richiesto dalla form stessa
-        AppUtilities.AmbientForm(Me, Nothing, Nothing)
+        AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
 
         fSourceConfig = AppState.ClientCode & AppState.ClientRegion & Resources2.StringTable.GetString2(543548)
         fDestConfig = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & Resources2.StringTable.GetString2(543570) & AppState.ClientNote & ".pdf"

@@ -208,7 +208,7 @@ Partial Friend Class BankDetailsForm
         ' kept. Height is the main screen's minus 60, so 1080 gives 1020.
         If Me.Width > 1600 Then Me.Width = 1700
         Dim dimensionimaschermata As Rectangle
-        dimensionimaschermata = ControlTheming.AppUtilities.FitFormToScreen(Me, 0, 0, True)
+        dimensionimaschermata = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     Private Sub EditWithholdingCode(ByVal index As Short)

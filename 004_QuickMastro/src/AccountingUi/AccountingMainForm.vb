@@ -19,7 +19,7 @@ Partial Class AccountingMainForm
         Dim sPartIva As String
         Dim sCodFisc As String
         Dim sLeg As String
-        Call ControlTheming.AppUtilities.SetColorsForm(Me, Nothing, Nothing)
+        Call ControlTheming.AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
         ExitCode = 0
         ' The batch runs first. The values are then read from record 1, and the table is closed
         ' again before any control is set up.
@@ -287,7 +287,7 @@ Partial Class AccountingMainForm
         Me.Width = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Width - 10
         If Me.Width > 1250 Then Me.Width = 1250
         Dim ff As Rectangle
-        ff = ControlTheming.AppUtilities.SetPositionForm(Me, 0, 0, True)
+        ff = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         With Me.SSTab1
             ' The tab control is sized from the new form height, leaving 70 below its top.
             .Height = Me.Height - (.Top + 70)

@@ -39,7 +39,7 @@ Friend Class BankLookupForm
 
         'Aggiungere il codice di inizializzazione dopo la chiamata a InitializeComponent
         Dim vTemp As String
-        ControlTheming.AppUtilities.ApplyGlobalColors(Me, Nothing, Nothing) 'APPLICA COLORI GLOBALI
+        ControlTheming.AppUtilities.AutoForeColorControls(Me, Nothing, Nothing) 'APPLICA COLORI GLOBALI
         LastKeyCode = 0
         SelectedCode = StringTable.GetString2(30560)
         vTemp = False
@@ -108,7 +108,7 @@ Friend Class BankLookupForm
         If Me.Width > 1400 Then Me.Width = 1400
 
         Dim screenRect As Rectangle
-        screenRect = ControlTheming.AppUtilities.MoveFormToOrigin(Me, 0, 0, True)
+        screenRect = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
     Private Sub EditSelectedBank()
         '---------------------------------------------

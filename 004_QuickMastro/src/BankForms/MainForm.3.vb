@@ -73,7 +73,7 @@ Partial Friend Class MainForm
     ''' </summary>
     Public Sub New()
         InitializeComponent()
-        ControlTheming.AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        ControlTheming.AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
         AmountTools.AppHelpers.StyleStatusBar(StatusBar1)
     End Sub
 

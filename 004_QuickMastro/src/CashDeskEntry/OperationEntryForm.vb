@@ -29,7 +29,7 @@ Partial Class OperationEntryForm
 
     Public Sub New()
         InitializeComponent()
-        AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
     End Sub
 
     Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click

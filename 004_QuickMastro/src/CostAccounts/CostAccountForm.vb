@@ -693,7 +693,7 @@ Friend Class CostAccountForm
         Me.Top = SessionState.AppState.ScreenInfo.pubMainScreen.Bounds.Top
         If Me.Width > 1600 Then Me.Width = 1600
         Dim screenArea As System.Drawing.Rectangle
-        screenArea = ControlTheming.AppUtilities.FitToScreen(Me, 0, 0, True)
+        screenArea = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 
 	End Sub
 

@@ -38,7 +38,7 @@ Partial Friend Class CostAllocationForm
         Dim formBounds As Rectangle
         Dim fontSize As Integer
 
-        ControlTheming.AppUtilities.ApplyColorScheme(Me, Nothing, Nothing)
+        ControlTheming.AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
 
         DisplayMode = 0
         CompanyCode = SessionState.AppState.CurrencyCode

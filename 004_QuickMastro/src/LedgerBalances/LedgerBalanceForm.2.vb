@@ -121,7 +121,7 @@ Namespace LedgerBalances
                 Me.Width = 1600
             End If
             Dim area As Rectangle
-            area = AppUtilities.RESIZE_FORM(Me, 0, 0, True)
+            area = AppUtilities.PositionForm(Me, 0, 0, True)
         End Sub
 
         Private Sub OpenSelectedDocument()

@@ -120,10 +120,10 @@ Partial Friend Class LedgerBalanceForm
         If IsBusy Then
             Me.Left = AppState.FormLeft
             Me.Top = AppState.ItemCount
-            windowBounds = AppUtilities.MoveWindowFormToSpecificPosition(Me, AppState.FormLeft, AppState.ItemCount, False)
+            windowBounds = AppUtilities.PositionForm(Me, AppState.FormLeft, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
-            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) Then
-                AppUtilities.ChangeChildrenColor(Me, Color.White, AppState.HeaderColor)
+            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+                AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
         Else
             ' Leaves an 80-pixel margin and caps the width. A 1920-pixel screen gives 1840, which
@@ -133,7 +133,7 @@ Partial Friend Class LedgerBalanceForm
             If Me.Width > 1800 Then
                 Me.Width = 1780
             End If
-            windowBounds = AppUtilities.MoveWindowFormToSpecificPosition(Me, 0, 0, True)
+            windowBounds = AppUtilities.PositionForm(Me, 0, 0, True)
         End If
         ' Taken after the sizing above, so they reflect the final layout.
         _gridWidth = FlexGridMastri.Width

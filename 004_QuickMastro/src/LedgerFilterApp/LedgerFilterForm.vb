@@ -35,7 +35,7 @@ Friend Class LedgerFilterForm
         End If
 
 
-        xR = ControlTheming.AppUtilities.SetPositionAndPRCBound(Me, 0, 0, True)
+        xR = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 
     End Sub
 

@@ -18,11 +18,11 @@ Friend Class LedgerSelectionDialog
 
     Private Sub LedgerSelectionDialog_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         If UseAlternateTheme = True Then
-            ControlTheming.AppUtilities.ApplyFormLayout(Me, SessionState.AppState.LayoutMode, SessionState.AppState.ItemCount, False)
+            ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.LayoutMode, SessionState.AppState.ItemCount, False)
             BackColor = SessionState.AppState.HeaderColor
-            If ControlTheming.AppUtilities.IsDarkColor(SessionState.AppState.HeaderColor, 175) = True Then ControlTheming.AppUtilities.SetControlColors(Me, Color.White, SessionState.AppState.HeaderColor)
+            If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) = True Then ControlTheming.AppUtilities.AutoForeColorControls(Me, Color.White, SessionState.AppState.HeaderColor)
         Else
-            Call ControlTheming.AppUtilities.ApplyFormLayout(Me, 0, 0, True)
+            Call ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         End If
 
     End Sub

@@ -43,7 +43,7 @@ Friend Class LedgerForm
     Public Sub New()
         MyBase.New()
         InitializeComponent()
-        ControlTheming.AppUtilities.ApplyColors(Me, Nothing, Nothing)
+        ControlTheming.AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
         AmountTools.AppHelpers.StyleStatusBar(StatusBar1)
         SearchOption2 = False
         SearchOption5 = False
@@ -389,11 +389,11 @@ Friend Class LedgerForm
     End Sub
     Private Sub LedgerForm_Shown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Shown
         If UseThemeColors Then
-            ControlTheming.AppUtilities.ApplyFormTheme(Me, SessionState.AppState.ThemeStyle, SessionState.AppState.ItemCount, False)
+            ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.ThemeStyle, SessionState.AppState.ItemCount, False)
             Me.BackColor = SessionState.AppState.HeaderColor
-            If ControlTheming.AppUtilities.IsDarkColor(SessionState.AppState.HeaderColor, 175) Then ControlTheming.AppUtilities.ApplyColors(Me, Color.White, SessionState.AppState.HeaderColor)
+            If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then ControlTheming.AppUtilities.AutoForeColorControls(Me, Color.White, SessionState.AppState.HeaderColor)
         Else
-            ControlTheming.AppUtilities.ApplyFormTheme(Me, 0, 0, True)
+            ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         End If
         Me.Refresh()
         ' reloadPending is cleared before loading so this first display loads the ledger only

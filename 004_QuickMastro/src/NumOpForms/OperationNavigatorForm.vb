@@ -519,14 +519,14 @@ Friend Class OperationNavigatorForm
 		Dim thisForm As System.Windows.Forms.Form
 		If ThemedStartup Then
 			thisForm = Me
-			ControlTheming.AppUtilities.ApplyFormStyle(thisForm, SessionState.AppState.ThemeMode, SessionState.AppState.ItemCount, False)
+			ControlTheming.AppUtilities.PositionForm(thisForm, SessionState.AppState.ThemeMode, SessionState.AppState.ItemCount, False)
 			Me.BackColor = SessionState.AppState.HeaderColor
-			If ControlTheming.AppUtilities.IsDarkColor(SessionState.AppState.HeaderColor, 175) Then
-				ControlTheming.AppUtilities.SetControlColors(CType(Me, System.Windows.Forms.Control), Color.White, SessionState.AppState.HeaderColor)
+			If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then
+				ControlTheming.AppUtilities.AutoForeColorControls(CType(Me, System.Windows.Forms.Control), Color.White, SessionState.AppState.HeaderColor)
 			End If
 		Else
 			thisForm = Me
-			ControlTheming.AppUtilities.ApplyFormStyle(thisForm, 0, 0, True)
+			ControlTheming.AppUtilities.PositionForm(thisForm, 0, 0, True)
 		End If
 		txtNumOp.Focus()
 		' RefreshOnShow is consumed once; navigating with no number jumps to the bottom record and

@@ -382,7 +382,7 @@ Partial Friend Class FlexGridForm
         Me.Height = SessionState.AppState.ScreenInfo.pubMainScreen.Bounds.Height - 50
         Me.Width = SessionState.AppState.ScreenInfo.pubMainScreen.Bounds.Width
         If Me.Width > 1500 Then Me.Width = 1500
-        Dim rect As Rectangle = ControlTheming.AppUtilities.CenterForm(Me, 0, 0, True)
+        Dim rect As Rectangle = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)

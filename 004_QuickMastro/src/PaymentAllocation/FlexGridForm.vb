@@ -37,7 +37,7 @@ Partial Friend Class FlexGridForm
         MyBase.New()
         'Chiamata richiesta da Progettazione Windows Form.
         InitializeComponent()
-        AppUtilities.ApplyTheme(Me, Nothing, Nothing)
+        AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
         AppHelpers.StyleStatusBar(StatusBar1)
         _decimalValue = 0
         PendingDocument = ""

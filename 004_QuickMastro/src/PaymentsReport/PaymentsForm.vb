@@ -31,7 +31,7 @@ Friend Class PaymentsForm
         Me.Height = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Height - 30
         Me.Width = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Width - 10
         Dim rect As Rectangle
-        rect = ControlTheming.AppUtilities.FitFormToScreen(Me, 0, 0, True)
+        rect = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         With FlexVersamenti
             .Clear()
             .FixedRows = 1

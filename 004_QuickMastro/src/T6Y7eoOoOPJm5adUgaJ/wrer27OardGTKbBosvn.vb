@@ -300,13 +300,13 @@ Friend Class frmLibroGiornale
 	''' </summary>
 	Private Sub wrer27OardGTKbBosvn_Shown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Shown
 		If UseThemeColors Then
-			ControlTheming.AppUtilities.C6xor8BnEVY(Me, SessionState.AppState.MMqo4libsoi, SessionState.AppState.ItemCount, False)
+			ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.MMqo4libsoi, SessionState.AppState.ItemCount, False)
 			Me.BackColor = SessionState.AppState.HeaderColor
 			If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then
-				ControlTheming.AppUtilities.OErorLekAms(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
+				ControlTheming.AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
 			End If
 		Else
-			ControlTheming.AppUtilities.C6xor8BnEVY(Me, 0, 0, True)
+			ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 		End If
 	End Sub
 End Class

@@ -103,7 +103,7 @@ Partial Friend Class ReportForm
         ' Width is the screen width less 50, capped at 1600. A 1920-wide screen gives 1870, cut to
         ' 1600, while a 1280-wide screen keeps 1230.
         If Me.Width > 1600 Then Me.Width = 1600
-        ControlTheming.AppUtilities.SetForm(Me, 0, 0, True)
+        ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         With FlexConti
             .Clear()
             ' The grid takes the height left below its top edge after the bottom frame, the status

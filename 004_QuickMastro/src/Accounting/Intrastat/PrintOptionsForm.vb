@@ -115,11 +115,11 @@ Friend Class PrintOptionsForm
 
     Private Sub Form_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         If UseParentStyle = True Then
-            AppUtilities.AbilitaPuls(Me, AppState.ModuloCorrente, AppState.ItemCount, False)
+            AppUtilities.PositionForm(Me, AppState.ModuloCorrente, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
-            If AppUtilities.ColoreChiaro(AppState.HeaderColor, 175) Then AppUtilities.ImpostaColoreTesto(Me, Color.White, AppState.HeaderColor)
+            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
         Else
-            AppUtilities.AbilitaPuls(Me, 0, 0, True)
+            AppUtilities.PositionForm(Me, 0, 0, True)
         End If
     End Sub
 End Class

@@ -59,7 +59,7 @@ Partial Friend Class RevenueReportForm
         Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width - 50
         Me.Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 50
         Dim screenRect As Rectangle
-        screenRect = AppUtilities.FitFormToScreen(Me, 0, 0, True)
+        screenRect = AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
     Private Sub ExportChartsToImages(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdStampa.Click
         Dim fd As New System.Windows.Forms.SaveFileDialog

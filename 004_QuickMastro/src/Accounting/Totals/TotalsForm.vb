@@ -132,7 +132,7 @@ Friend Class TotalsForm
 
         Me.Height = y
         Me.Width = x
-        AppUtilities.CentroFormParent(Me, 0, 0, True)
+        AppUtilities.PositionForm(Me, 0, 0, True)
 
     End Sub
 

@@ -81,7 +81,7 @@ Partial Friend Class RegistrationForm
             Me.Width = 1600
         End If
         Dim formBounds As System.Drawing.Rectangle
-        formBounds = ControlTheming.AppUtilities.MoveFormToCenter(Me, 0, 0, True)
+        formBounds = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         With FlexConti
             .Clear()
             .FixedRows = 1

@@ -238,13 +238,13 @@ Partial Friend Class LedgerPrintForm
 
     Private Sub LedgerPrintForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         If _useCustomColors Then
-            AppUtilities.AmbienteColori(Me, AppState.AmbientColor, AppState.ItemCount, False)
+            AppUtilities.PositionForm(Me, AppState.AmbientColor, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
-            If AppUtilities.EsitoPrimo(AppState.HeaderColor, 175) Then
-                AppUtilities.SColors(Me, System.Drawing.Color.White, AppState.HeaderColor)
+            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+                AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, AppState.HeaderColor)
             End If
         Else
-            AppUtilities.AmbienteColori(Me, 0, 0, True)
+            AppUtilities.PositionForm(Me, 0, 0, True)
         End If
     End Sub
 
