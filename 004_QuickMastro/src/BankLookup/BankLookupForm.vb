@@ -5,6 +5,8 @@ Imports Data
 
 Namespace BankLookup
 Partial Friend Class BankLookupForm
+    ' Empty key, full-reload mode and search-label text (names of the missing constants as placeholders).
+    Private Const TAGTABELLA As String = "", REFRESH_COMPLETO As String = "1", MESSAGGIOSTRINGA As String = "MESSAGGIOSTRINGA"
 
     Public _displayOrder As Short
     Public _extraCode As String
@@ -1099,4 +1101,8 @@ Partial Friend Class BankLookupForm
     End Sub
 
 End Class
+
+Friend Module MasterNew
+    Public Const Messaggio As String = "Messaggio"
+End Module
 End Namespace

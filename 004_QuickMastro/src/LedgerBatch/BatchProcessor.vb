@@ -123,7 +123,7 @@ Riprova:
                     ' key, 8–16 are the amount added to XERa and iva, and position 17 is the
                     ' register type.
                     tipoorganizz = Mid(lwc, 1, 7)
-                    AppoInt = Val(Formatting.AmountFormatter.NormalizeAmount(Mid(lwc, 8, 9)))
+                    AppoInt = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(lwc, 8, 9)))
                     tiporigistro = Mid(lwc, 17, 1)
                     Tsaldo = 0
                     totDa = 0
@@ -142,10 +142,10 @@ Riprova:
                         ' agg, 29 ped1, 30 ped, 31–44 NOME. The 14 padding spaces make NOME always
                         ' 14 characters, even when the field is shorter.
                         rec(i) = Mid(lwc, 1, 7)
-                        CONT(i) = Val(Formatting.AmountFormatter.NormalizeAmount(Mid(lwc, 8, 9)))
+                        CONT(i) = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(lwc, 8, 9)))
                         CNTAN(i) = Mid(lwc, 17, 3)
-                        If AmountTools.AppHelpers.IsNumericCode(agg1(i)) Then
-                            agg(i) = Formatting.AmountFormatter.NormalizeAmount(Mid(lwc, 20, 9))
+                        If AmountTools.AppHelpers.IsValidNumericCode(agg1(i)) Then
+                            agg(i) = Formatting.AmountFormatter.DecodeAmountText(Mid(lwc, 20, 9))
                         Else
                             agg(i) = Mid(lwc, 20, 9)
                         End If
@@ -241,7 +241,7 @@ Riprova:
                         ' user confirms. On pass 16 a miss in TertiaryPosition ends the whole
                         ' batch with pred = -1.
                         If progAtt > 16 Then
-                            ApolloAPI.sx_Select(Data.BatchRunner.SecondaryArea)
+                            ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
                             ApolloAPI.sx_Seek(tipoorganizz)
                             If Not ApolloAPI.sx_Found() Then
                                 ' Cancel stops the batch with pred = -1. Totals already written
@@ -437,7 +437,7 @@ Riprova:
             ApolloAPI.sx_Close()
             ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
             ApolloAPI.sx_Close()
-            ApolloAPI.sx_Select(Data.BatchRunner.SecondaryArea)
+            ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
             ApolloAPI.sx_Close()
             f.Close()
             If tipo = 2 Then

@@ -450,7 +450,7 @@ Friend Class LedgerLookupForm
                         ' Detail fields are read only for natures "%" and "G".
                         If NaturaConto = "%" Or NaturaConto = "G" Then
                             Data.BatchRunner.RunOrderedPageBatch("", True)
-                            sx_Select(Data.BatchRunner.DetailPosition)
+                            sx_Select(Data.BatchRunner.ThirdCursor2)
                             sx_Seek(Cli)
                             If sx_Found() <> 0 Then
                                 AppState.CurrentReference = sx_GetString("vtr_codice_fiscale")
@@ -526,7 +526,7 @@ Friend Class LedgerLookupForm
                     CodFiscale = ""
                     EMail = ""
                     If GeLCod = "%" Or GeLCod = "G" Then
-                        sx_Select(Data.BatchRunner.DetailPosition)
+                        sx_Select(Data.BatchRunner.ThirdCursor2)
                         If sx_Seek(Cli) <> 0 Then
                             PartitaIva = sx_GetString("vtr_codice_fiscale")
                             Telefono = sx_GetString("vtr_codice").Trim
@@ -558,7 +558,7 @@ Friend Class LedgerLookupForm
                     perc2 = perc1
                 End If
             Loop
-            sx_Select(Data.BatchRunner.DetailPosition)
+            sx_Select(Data.BatchRunner.ThirdCursor2)
             sx_Close()
         End If
         sx_Select(Data.BatchRunner.TertiaryPosition)

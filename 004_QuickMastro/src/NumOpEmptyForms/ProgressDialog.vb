@@ -6,6 +6,8 @@ Namespace NumOpEmptyForms
 Partial Friend Class ProgressDialog
 	Inherits System.Windows.Forms.Form
 
+    ' Table of the operation numbers (its name is the constant's, as placeholder).
+    Private Const TAB_PR_DATI As String = "TAB_PR_DATI"
     Public Exit_Renamed As Short
     Public TotOp As String
     Public NumOp As String

@@ -1,0 +1,10 @@
+Namespace Data
+Partial Module BatchRunner
+    ' Openers the accounting screens call that the first commit neither defines nor names the file of.
+    ' Each opens the table of its own name the way OpenNamedTable does and leaves it selected.
+    ''' <summary>Opens the table the caller names (a table-name constant).</summary>
+    Public Function ChkFile(name As String, Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable(name, "", askUser) > 0
+    End Function
+End Module
+End Namespace
