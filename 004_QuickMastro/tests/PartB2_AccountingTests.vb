@@ -1,0 +1,77 @@
+' Part B2 (accounting, ledgers, banks): jobs of its folders that are in the build.
+Public Class PartB2_AccountingTests
+    Shared Sub New()
+        ' Tables the screens open go to a fresh folder (the stand-in creates them empty).
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "b2_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        SessionState.AppState.ReportTertiaryTable = IO.Path.Combine(dir, "tert.dbf")
+        SessionState.AppState.ReportExtraColumnAG = IO.Path.Combine(dir, "conv.dbf")
+        SessionState.AppState.CurrencyCode = "01/01/2024"
+        SessionState.AppState.CurrencySymbol = "31/12/2024"
+    End Sub
+    Public Sub New()
+        ' Dates are day/month/year text, read as the program's Italian machines read them.
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+    End Sub
+
+    ' The journal-book entry (btnLibroGiornale / cmdLibroGiornale) opens frmLibroGiornale with the
+    ' year's dates, then reads its choices once it hides: 0 = print, with the page numbering asked.
+    <Fact>
+    Public Sub JournalBookConfirmReturnsTheChosenRangeAndNumbering()
+        Using frm As New T6Y7eoOoOPJm5adUgaJ.frmLibroGiornale()
+            frm.Show()
+            Assert.Equal("01/01/2024", frm.mskData1.Text)
+            frm.mskData2.Text = "30/06/2024"
+            frm.chkNumPage.CheckState = Windows.Forms.CheckState.Checked
+            frm.txtNumPag.Text = "7"
+            frm.cmdOK.PerformClick()
+            Assert.Equal(0, frm.DialogResultCode)
+            Assert.Equal("30/06/2024", frm.EndDateText)
+            Assert.Equal(7, frm.PageNumber)
+            Assert.False(frm.IsPrimaNotaMode)
+            Assert.False(frm.Visible)
+        End Using
+    End Sub
+
+    ' Exit reports 3, which ends the menu's loop without printing.
+    <Fact>
+    Public Sub JournalBookExitEndsTheLoop()
+        Using frm As New T6Y7eoOoOPJm5adUgaJ.frmLibroGiornale()
+            frm.Show()
+            frm.cmdExit.PerformClick()
+            Assert.Equal(3, frm.DialogResultCode)
+        End Using
+    End Sub
+
+    ' The draft option turns the confirm button into the draft one and opens the number range.
+    <Fact>
+    Public Sub JournalBookDraftOptionOpensTheNumberRange()
+        Using frm As New T6Y7eoOoOPJm5adUgaJ.frmLibroGiornale()
+            frm.Show()
+            Assert.False(frm.FrameBrogliaccio.Enabled)
+            frm.chkBrogliaccio.CheckState = Windows.Forms.CheckState.Checked
+            Assert.Equal("Brogliaccio", frm.cmdOK.Text)
+            Assert.True(frm.FrameBrogliaccio.Enabled)
+            frm.txtStartNum.Text = "12"
+            frm.cmdOK.PerformClick()
+            Assert.True(frm.IncludeBrogliaccio)
+            Assert.Equal("12", frm.StartNumber)
+        End Using
+    End Sub
+
+    ' The invoice screens open the exchange-rate dialog for one channel; a changed rate is kept
+    ' for the session when the dialog closes.
+    <Fact>
+    Public Sub CashChangeDialogKeepsAChangedRate()
+        SessionState.AppState.ScaleFactorX = 1
+        Using dlg As New CashChangeForm.CashChangeDialog()
+            dlg.ChannelIndex = 2
+            dlg.txtChange_Val.Text = "3"
+            dlg.Show()
+            dlg.cmdOK.PerformClick()
+            Assert.Equal("3", dlg.EnteredValue)
+            dlg.Close()
+        End Using
+        Assert.Equal(3, SessionState.AppState.ScaleFactorX)
+    End Sub
+End Class
