@@ -16,6 +16,7 @@ Partial Friend Class VatRegisterForm
     ''' <summary>
     ''' Both arrays hold 201 entries, indices 0 to 200.
     ''' </summary>
+    ' Row fields: 1 article code, 2 weight, 3 packages, 4 quantity, 5 unit, 6 unit price, 7 description, 8 line amount, 9 VAT code, 10 unit flag, 11 VAT flag.
     Dim _registerLines(200) As Accounting.RecordExporter.StringLayoutTwo
     Dim _amountTotals(200) As Double
     Dim _printRows As New List(Of RegisterRow)
@@ -27,7 +28,7 @@ Partial Friend Class VatRegisterForm
         InitializeComponent()
 
         ' Colours are applied before Form_Load, which sizes the form from the main screen.
-        Call ControlTheming.AppUtilities.ApplyColors(Me, Nothing, Nothing)
+        Call ControlTheming.AppUtilities.FC_AutoForeColorsubControls(Me, Nothing, Nothing)
 
         Call Form_Load()
 
@@ -128,7 +129,7 @@ Partial Friend Class VatRegisterForm
         Me.Height = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Height - 60
         Me.Width = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Width - 40
 
-        Dim r As System.Drawing.Rectangle = ControlTheming.AppUtilities.ApriForm(Me, 0, 0, True)
+        Dim r As System.Drawing.Rectangle = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 
     End Sub
 
