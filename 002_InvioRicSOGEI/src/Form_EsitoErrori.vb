@@ -86,10 +86,10 @@ Public Class Form_EsitoErrori
             ' branch too.
             If Val(outObj.esitoChiamata) = 0 Then
                 With DGWResult
-                    .RowCount = 1
-                    ' ColumnCount must be set before the widths and headers below, which index
-                    ' columns 0 to 6.
+                    ' ColumnCount must be set before the row and the widths and headers below,
+                    ' which index columns 0 to 6.
                     .ColumnCount = 7
+                    .RowCount = 1
                     .RowHeadersVisible = False
 
                     .Columns(0).Width = 110
@@ -125,8 +125,8 @@ Public Class Form_EsitoErrori
             Else    'Esito Negativo della chiamta
 
                 With DGWResult
-                    .RowCount = 1
                     .ColumnCount = 2
+                    .RowCount = 1
                     .RowHeadersVisible = False
                     .Columns(0).Width = 80
                     .Columns(1).Width = 600
@@ -324,6 +324,7 @@ Public Class Form_EsitoErrori
         pubRisposta = "RICEVUTA"
         ' The form is hidden rather than closed, so pubRisposta stays readable on the instance.
         Me.Visible = False
+        Me.DialogResult = DialogResult.OK
 
     End Sub
 

@@ -222,11 +222,13 @@ Public Class Form_InvioSS
         ' Hiding instead of closing keeps the form object available while the caller reads
         ' pubRisposta.
         Me.Visible = False
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub BtnEsito_Click(sender As Object, e As EventArgs) Handles BtnEsito.Click
         pubRisposta = "ESITO"
         Me.Visible = False
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub BtnExit_Click(sender As Object, e As EventArgs) Handles BtnExit.Click

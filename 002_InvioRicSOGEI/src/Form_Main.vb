@@ -160,7 +160,14 @@ Public Class Form_Main
             End If
         End If
 
-
+        ' A setting may put another scheme and host (this machine) in place of the one above.
+        If My.Settings.EndpointBase <> "" Then
+            Dim host As New System.Text.RegularExpressions.Regex("^https://[^/]+")
+            pubWebServiceURL = host.Replace(pubWebServiceURL, My.Settings.EndpointBase)
+            pubWebServicePDFURL = host.Replace(pubWebServicePDFURL, My.Settings.EndpointBase)
+            pubWebServiceDettErroriURL = host.Replace(pubWebServiceDettErroriURL, My.Settings.EndpointBase)
+            pubWebServiceEsitoURL = host.Replace(pubWebServiceEsitoURL, My.Settings.EndpointBase)
+        End If
     End Sub
 
     ''' <summary>
@@ -301,7 +308,7 @@ Public Class Form_Main
             End Try
         Next
         cmbUnita.SelectedIndex = i
-        pubDiscoDiLavoro = Mid(cmbUnita.Text, 1, 1)
+        pubDiscoDiLavoro = My.Settings.DriveRoot & Mid(cmbUnita.Text, 1, 1)
         pubCertURL = pubDiscoDiLavoro.Trim + pubCertPath.Trim
 
     End Sub
@@ -313,6 +320,10 @@ Public Class Form_Main
     ''' </summary>
     Private Sub Form_Main_Load(sender As Object, e As EventArgs) Handles Me.Load
         prvIsLoading = True
+        ' The service calls block this thread; Mono's web requests post their completion to its
+        ' synchronization context, which then never runs. The program uses no such context.
+        WindowsFormsSynchronizationContext.AutoInstall = False
+        Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
 
         GetVersionFromRegistry()
 
@@ -328,7 +339,7 @@ Public Class Form_Main
     Private Sub cmbUnita_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbUnita.SelectedIndexChanged
         ' During Load, ParseCommandLineArgs sets the drive and the certificate path itself.
         If prvIsLoading = True Then Exit Sub
-        pubDiscoDiLavoro = Mid(cmbUnita.Text, 1, 1)
+        pubDiscoDiLavoro = My.Settings.DriveRoot & Mid(cmbUnita.Text, 1, 1)
         pubCertURL = pubDiscoDiLavoro.Trim + pubCertPath.Trim
     End Sub
 

@@ -175,7 +175,11 @@ Public Class Form_RicevutePDF
         If Not File.Exists(prvFileRicevutaPDF) Then
             MessageBox.Show("FILE PDF NON TROVATO !" & vbCr & vbCr & prvFileRicevutaPDF & vbCr)
         Else
-            Process.Start(prvFileRicevutaPDF)
+            Try
+                Process.Start(prvFileRicevutaPDF)
+            Catch ex As System.ComponentModel.Win32Exception
+                MessageBox.Show(ex.Message & vbCr & vbCr & prvFileRicevutaPDF)
+            End Try
         End If
     End Sub
 

@@ -52,6 +52,10 @@ Public Class Form_ShowCSV
         files(0) = pubNomeFileCSV
         Dim dropFileData As New DataObject(DataFormats.FileDrop, files)
         ' Opens the file with the program Windows associates with its extension.
-        System.Diagnostics.Process.Start(pubNomeFileCSV)
+        Try
+            System.Diagnostics.Process.Start(pubNomeFileCSV)
+        Catch ex As System.ComponentModel.Win32Exception
+            MessageBox.Show(ex.Message & vbCr & vbCr & pubNomeFileCSV)
+        End Try
     End Sub
 End Class

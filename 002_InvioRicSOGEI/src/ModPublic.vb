@@ -119,6 +119,8 @@ Module ModPublic
     Public Sub GetVersionFromRegistry()
         ' Opens the registry key for the .NET Framework entry.   
         Dim NetFramework4orMajor As Boolean = False
+        ' Mono has no framework setup keys in its registry and runs the 4.5+ profile itself.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then Exit Sub
 
         Using ndpKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.RegistryKey.OpenRemoteBaseKey(Microsoft.Win32.RegistryHive.LocalMachine, "").OpenSubKey("SOFTWARE\Microsoft\NET Framework Setup\NDP\")
 

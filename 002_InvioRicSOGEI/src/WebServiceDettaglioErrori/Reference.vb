@@ -230,4 +230,38 @@ Namespace WebServiceDettaglioErrori
         End Sub
     End Class
     
+    '''<remarks/>
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://dettaglioerrori.p730.sanita.sogei.it/")>  _
+    Partial Public Class datiOutput
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
+        Public Property esitoChiamata As String
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=1)>  _
+        Public Property esitiPositivi As esitiPositivi
+    End Class
+    
+    <System.ServiceModel.ServiceContractAttribute([Namespace]:="http://dettaglioerrori.p730.sanita.sogei.it/", ConfigurationName:="WebServiceDettaglioErrori.DettaglioErrori730")>  _
+    Public Interface DettaglioErrori730
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=True)>  _
+        Function DettaglioErrori(ByVal datiInput As datiInput) As <System.ServiceModel.MessageParameterAttribute(Name:="datiOutput")> datiOutput
+    End Interface
+    
+    Partial Public Class DettaglioErrori730Client
+        Inherits System.ServiceModel.ClientBase(Of WebServiceDettaglioErrori.DettaglioErrori730)
+        Implements WebServiceDettaglioErrori.DettaglioErrori730
+        
+        Public Sub New(ByVal endpointConfigurationName As String, ByVal remoteAddress As String)
+            MyBase.New(endpointConfigurationName, remoteAddress)
+        End Sub
+        
+        Public Function DettaglioErrori(ByVal datiInput As datiInput) As datiOutput Implements WebServiceDettaglioErrori.DettaglioErrori730.DettaglioErrori
+            Return MyBase.Channel.DettaglioErrori(datiInput)
+        End Function
+    End Class
+    
 End Namespace
