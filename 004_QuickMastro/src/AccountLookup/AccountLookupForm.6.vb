@@ -94,7 +94,7 @@ AppState.LookupPending = False
 Me.Hide()
   End Sub
 	
-	Private Sub HandleFormClosing(ByVal sender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs)
+	Private Sub HandleFormClosing(ByVal sender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 		Dim Cancel As Boolean = eventArgs.Cancel
 		Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
         ' A user close is recorded as Escape, so both routes share one cancel path.

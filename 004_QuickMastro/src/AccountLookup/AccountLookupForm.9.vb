@@ -119,7 +119,7 @@ Partial Friend Class AccountLookupForm
         Me.Refresh()
     End Sub
 
-    Private Sub HandleKeyDown(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleKeyDown(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If _attivitaDone Then eventArgs.SuppressKeyPress = True : Exit Sub
 
         Dim KeyCode As Short = eventArgs.KeyCode
@@ -332,7 +332,7 @@ Partial Friend Class AccountLookupForm
 
     End Sub
 
-    Private Sub OnFormLoad(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub OnFormLoad(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         FitToMainScreen()
 
         If ShowFreeRecords Then
