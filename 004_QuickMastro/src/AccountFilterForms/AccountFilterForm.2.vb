@@ -331,7 +331,7 @@ Namespace AccountFilterForms
             End With
         End Sub
 
-        Private Sub OnFormShown(ByVal sender As Object, ByVal e As System.EventArgs)
+        Private Sub OnFormShown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
             Dim row2 As Integer
             Dim I As Integer
             With FlexConti

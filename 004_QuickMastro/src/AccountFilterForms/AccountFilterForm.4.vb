@@ -36,7 +36,7 @@ Partial Friend Class AccountFilterForm
             End If
         End With
     End Sub
-    Private Sub OnFlexKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnFlexKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles FlexConti.KeyDown
 
         If IsNavigating = True Then
             e.SuppressKeyPress = True
@@ -91,7 +91,7 @@ EsciFu:
         LoadSelectedRow()
         GoTo Fine
     End Sub
-    Private Sub FormClosingHandler(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub FormClosingHandler(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim StopClosing As Boolean = e.Cancel
         Select Case e.CloseReason
 

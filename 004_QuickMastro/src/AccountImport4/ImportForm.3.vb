@@ -297,7 +297,7 @@ Private Sub CopySettingsFromJson(ByVal sender As System.Object, ByVal e As Syste
     _isApplyingSettings = False
 End Sub
 
-Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs)
+Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     ResizeToScreen()
     _isApplyingSettings = False
     _basePath = UCase(AppState.ClientCode & AppState.ClientRegion & StringTable.GetString2(129642) & AppState.SpacerTwenty)
