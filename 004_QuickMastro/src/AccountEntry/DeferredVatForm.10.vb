@@ -15,10 +15,10 @@ Partial Friend Class DeferredVatForm
         Dim newProgress As String
         Dim progressDialog As New NumOpEmptyForms.ProgressDialog
 
-        progressDialog.CurrentProgress = mskProgress.Text
+        progressDialog.txtNumOp.Text = mskProgress.Text
         progressDialog.ShowDialog()
 
-        newProgress = progressDialog.NewProgress
+        newProgress = progressDialog.NumOp
 
         ' CompanyCode and IsDeferred change only when the dialog returns a non-zero number. The
         ' number is reformatted with the session's progress format.
@@ -240,12 +240,12 @@ Partial Friend Class DeferredVatForm
             AccountNumber = Mid(noteText, 1, 7) 'num.legame ori
             ' Characters 1 to 7 of the note hold the link number and characters 8 to 16 hold the
             ' amount. If the note is shorter, Mid returns less text or none, and Val then gives 0.
-            CollectedAmount = Val(Formatting.AmountFormatter.NormalizeNumber(Mid(noteText, 8, 9))) ' importo stornato
+            CollectedAmount = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(noteText, 8, 9))) ' importo stornato
             ActiveVatCode = sx_GetString(Resources2.StringTable.GetString2(135182)) ' data storn
             _keyPrefixes(0) = sx_GetString(Resources2.StringTable.GetString2(135200)) ' rif primanota originale
             noteText = sx_GetString(Resources2.StringTable.GetString2(134958)) ' IMPORTO RETTIFICA
             ' The adjustment amount is read from the same 8 to 16 slice of a different field.
-            CreditAmount = Val(Formatting.AmountFormatter.NormalizeNumber(Mid(noteText, 8, 9)))
+            CreditAmount = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(noteText, 8, 9)))
 
         End If
         ' The table is closed whether or not the seek found a note.

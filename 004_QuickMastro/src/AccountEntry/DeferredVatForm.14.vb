@@ -66,7 +66,7 @@ Partial Friend Class DeferredVatForm
         Dim seekKey As String = AmountFormatter.FormatNumberText(DocumentSeries)
         Dim currentKey As String = ""
         BatchRunner.RunTertiaryCapture("", True)
-        BatchRunner.OpenDetailTable("", True)
+        BatchRunner.ProcessThirdBatch("", True)
         Dim amount As Decimal
         Dim sign As String
         ' A blank key or a failed seek closes every work area and reports the missing number. The
@@ -115,7 +115,7 @@ Partial Friend Class DeferredVatForm
                     amountText = Mid(rowData, 8, 9)
                     ' The amount is parsed here before amountText is reused as a lookup field
                     ' below.
-                    amount = CDec(Val(AmountFormatter.NormalizeAmount(amountText)))
+                    amount = CDec(Val(AmountFormatter.DecodeAmountText(amountText)))
                     ' A blank account code marks an unused slot. It is skipped and the grid row
                     ' does not advance.
                     If Trim(accountCode) <> "" Then
@@ -204,13 +204,13 @@ Partial Friend Class DeferredVatForm
                             rowData = ApolloAPI.sx_GetString(StringTable.GetString2(135150))
                             AccountNumber = Mid(rowData, 1, 7)
                             lookupField7 = Mid(rowData, 8, 9)
-                            collectedValue = CDec(Val(AmountFormatter.NormalizeAmount(lookupField7)))
+                            collectedValue = CDec(Val(AmountFormatter.DecodeAmountText(lookupField7)))
                             rowData = ApolloAPI.sx_GetString(StringTable.GetString2(134958))
                             ' The second field has the same 7-character code and 9-character
                             ' amount layout as a ledger slot.
                             ProtocolDate = Mid(rowData, 1, 7)
                             lookupField7 = Mid(rowData, 8, 9)
-                            creditValue = CDec(Val(AmountFormatter.NormalizeAmount(lookupField7)))
+                            creditValue = CDec(Val(AmountFormatter.DecodeAmountText(lookupField7)))
                             ActiveVatCode = ApolloAPI.sx_GetString(StringTable.GetString2(135182))
                             Currency = ApolloAPI.sx_GetString(StringTable.GetString2(134854))
                             CreditAmount = creditValue

@@ -196,8 +196,8 @@ Partial Friend Class DeferredVatForm
                             descrizione3 = Trim(New String(vetT(HH).Part2)) & Space(12)
                             descrizione3 = Microsoft.VisualBasic.Mid(descrizione3, 1, 12)
 
-                            dare = AmountFormatter.NormalizeAmount(.TextMatrix(gg + HH - 1, 6))
-                            avere = AmountFormatter.NormalizeAmount(CreditAmounts(HH))
+                            dare = AmountFormatter.NormalizeDecimalText(.TextMatrix(gg + HH - 1, 6))
+                            avere = AmountFormatter.NormalizeDecimalText(CreditAmounts(HH))
 
                             descr2 = Microsoft.VisualBasic.Mid(New String(vetT(HH).Part6), 1, 1)
                             ' For example, 100.00 - (30.00 + 20.00) gives 50.00, rounded to 2

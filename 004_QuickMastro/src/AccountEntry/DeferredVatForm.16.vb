@@ -56,7 +56,7 @@ Partial Friend Class DeferredVatForm
         Dim BUFINI_REG_V(CurrentRow) As String
 
         ' The description is normalized and the rate grid refreshed before any row is read.
-        mskDeskOp.Text = AppHelpers.ControllaDescrizioneSIOPE(mskDeskOp.Text)
+        mskDeskOp.Text = AppHelpers.CleanText(mskDeskOp.Text)
         RefreshRateGrid()
 
         'inizializza variabili
@@ -633,7 +633,7 @@ Partial Friend Class DeferredVatForm
                             BUFINI_REG(iRig).Part6 = CType(StringTable.GetString2(46), Char())
                         End If
                         ' Str always uses '.' as the decimal separator whatever the culture, and
-                        ' puts a leading space before non-negative values. FormatFixedAmount
+                        ' puts a leading space before non-negative values. FormatCheckAmount
                         ' receives that text.
                         BUFINI_REG(iRig).Part2 = CType(Str(IL_Importo), Char())
                         BUFINI_REG(iRig).Part7 = CType(Trim(FlexConti.TextMatrix(iRiga, 4)), Char())
@@ -692,7 +692,7 @@ Partial Friend Class DeferredVatForm
                     ' characters in all. Longer values are cut off and shorter ones are padded
                     ' with spaces.
                     Lcl_Codice_conto = Mid(New String(BUFINI_REG(W_Ind).Part1) & Space(7), 1, 7)
-                    lcl_WImporto = Mid(Trim(AmountFormatter.FormatFixedAmount(New String(BUFINI_REG(W_Ind).Part2), 9)) & Space(9), 1, 9)
+                    lcl_WImporto = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(BUFINI_REG(W_Ind).Part2), 9)) & Space(9), 1, 9)
                     Lcl_Dare_ORAvere = Mid(New String(BUFINI_REG(W_Ind).Part6) & Space(1), 1, 1)
                     Lcl_Sottoconto = Mid(New String(BUFINI_REG(W_Ind).Part7) & Space(14), 1, 14)
                     Lcl_VoceContAnalit = Mid(New String(BUFINI_REG(W_Ind).Part5) & Space(1), 1, 1)

@@ -484,7 +484,7 @@ Namespace AccountEntry
                                 Dim journalAccount As String = Mid(fieldText, 1, 7)
                                 Dim journalSide As String = Mid(fieldText, 17, 1)
                                 cellText = Mid(fieldText, 8, 9)
-                                Dim journalAmount As Decimal = Val(AmountFormatter.ParseStoredAmount(cellText))
+                                Dim journalAmount As Decimal = Val(AmountFormatter.DecodeAmountText(cellText))
                                 If Trim(journalAccount) <> "" Then
                                     slot += 1
                                     journalCodes(slot) = journalAccount
@@ -596,7 +596,7 @@ Namespace AccountEntry
                                 ' part is padded and then cut to its width. The status is the
                                 ' first letter of Part5.
                                 fieldText = Mid(New String(records(index).Part1) & Space(7), 1, 7)
-                                amountText = Mid(Trim(AmountFormatter.PadAmount(New String(records(index).Part2), 9)) & Space(9), 1, 9)
+                                amountText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(records(index).Part2), 9)) & Space(9), 1, 9)
                                 signMark = Mid(New String(records(index).Part6) & Space(1), 1, 1)
                                 noteText = Mid(New String(records(index).Part7) & Space(14), 1, 14)
                                 statusMark = Mid(New String(records(index).Part5) & Space(1), 1, 1)

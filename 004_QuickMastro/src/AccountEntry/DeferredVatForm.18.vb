@@ -53,7 +53,7 @@ Partial Friend Class DeferredVatForm
 
    Private Sub ValidateTotalIncome(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtTotIncPg.Validating
       Dim dim_val As Decimal
-      dim_val = Val(AmountFormatter.ToPlainNumber(txtTotIncPg.Text))
+      dim_val = Val(AmountFormatter.NormalizeDecimalText(txtTotIncPg.Text))
       ' An amount above the previous balance is refused. The box is reset to 0, but the previous
       ' balance is what is carried into RoundingAmount.
       If dim_val > PreviousBalance Then

@@ -158,7 +158,7 @@ Partial Friend Class DeferredVatForm
                             ' note 2–15.
                             accountCode = Mid(accountField, 2, 7)
                             'qui raccolgo i valori dei documenti ccontab Pag contanti e non
-                            normalizedAmount = Formatting.AmountFormatter.Normalize(Mid(amountField, 2, 10))
+                            normalizedAmount = Formatting.AmountFormatter.DecodeAmountText(Mid(amountField, 2, 10))
                             ' Val yields 0 for an empty or non-numeric slice. A zero amount then
                             ' shows the placeholder text instead of a formatted figure.
                             amount = CDec(Val(normalizedAmount))

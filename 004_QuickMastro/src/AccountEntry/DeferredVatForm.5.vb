@@ -88,12 +88,12 @@ Namespace AccountEntry
                     ' 8-16 (nine characters) the amount, and character 17 the side flag.
                     stringaDiComodo = ApolloAPI.sx_GetString(StringTable.GetString2(135150))
                     contoIva = Mid(stringaDiComodo, 1, 7)
-                    importo = CDec(Val(AmountFormatter.NormalizeNumber(Mid(stringaDiComodo, 8, 9))))
+                    importo = CDec(Val(AmountFormatter.DecodeAmountText(Mid(stringaDiComodo, 8, 9))))
                     sigla_var = Mid(stringaDiComodo, 17, 1)
 
                     stringaDiComodo = ApolloAPI.sx_GetString(StringTable.GetString2(134958))
                     contoStorno = Mid(stringaDiComodo, 1, 7)
-                    importoStorno = CDec(Val(AmountFormatter.NormalizeNumber(Mid(stringaDiComodo, 8, 9))))
+                    importoStorno = CDec(Val(AmountFormatter.DecodeAmountText(Mid(stringaDiComodo, 8, 9))))
                     siglaStorno = Mid(stringaDiComodo, 17, 1)
 
                     classe = ApolloAPI.sx_GetString(StringTable.GetString2(132866)).Trim()
@@ -135,7 +135,7 @@ Namespace AccountEntry
                     If ApolloAPI.sx_Seek(chiaveSeek) <> 0 Then
                         campoDataScadenza = StringTable.GetString2(135150)
                         stringaDiComodo = ApolloAPI.sx_GetString(campoDataScadenza)
-                        netAtPayment = CDec(Val(AmountFormatter.NormalizeNumber(Mid(stringaDiComodo, 8, 9))))
+                        netAtPayment = CDec(Val(AmountFormatter.DecodeAmountText(Mid(stringaDiComodo, 8, 9))))
                     Else
                         BalanceAmount = 0
                     End If

@@ -74,11 +74,11 @@ Namespace AccountEntry
                 ' dati_documento is fixed width: code in characters 1-7, amount in 8-16, currency
                 ' flag in 17. dati_documento_2 uses the same layout.
                 invoiceCode = Mid$(fieldText, 1, 7)
-                Dim amountText As String = Mid(fieldText, 8, 9) : invoiceAmount = Val(AmountFormatter.ParseAmountText(amountText))
+                Dim amountText As String = Mid(fieldText, 8, 9) : invoiceAmount = Val(AmountFormatter.DecodeAmountText(amountText))
                 currencyFlag = Mid$(fieldText, 17, 1)
                 fieldText = Apollo.ApolloAPI.sx_GetString("dati_documento_2")
                 secondDocument = Mid$(fieldText, 1, 7)
-                amountText = Mid(fieldText, 8, 9) : secondAmount = Val(AmountFormatter.ParseAmountText(amountText))
+                amountText = Mid(fieldText, 8, 9) : secondAmount = Val(AmountFormatter.DecodeAmountText(amountText))
                 secondCurrency = Mid$(fieldText, 17, 1)
                 extraDescription = Apollo.ApolloAPI.sx_GetString("desagg").Trim
                 If currencyFlag = "." Then
@@ -108,9 +108,9 @@ Namespace AccountEntry
                                 ' In each per-rate field the VAT amount is in characters 20-28 and
                                 ' the taxable amount in 8-16.
                                 amountText = Mid$(fieldText, 20, 9)
-                                Dim vatAmount As Decimal = Val(AmountFormatter.ParseAmountText(amountText))
+                                Dim vatAmount As Decimal = Val(AmountFormatter.DecodeAmountText(amountText))
                                 amountText = Mid$(fieldText, 8, 9)
-                                Dim taxableAmount As Decimal = Val(AmountFormatter.ParseAmountText(amountText))
+                                Dim taxableAmount As Decimal = Val(AmountFormatter.DecodeAmountText(amountText))
                                 If Trim(vatFlag) = "N" Then
                                     ' Every taxable amount is added, but VAT is only summed for
                                     ' codes containing 60 or 63.
@@ -167,7 +167,7 @@ Namespace AccountEntry
                     ' stays zero.
                     fieldText = Apollo.ApolloAPI.sx_GetString("residuo")
                     amountText = Mid$(fieldText, 8, 9)
-                    residual = Val(AmountFormatter.ParseAmountText(amountText))
+                    residual = Val(AmountFormatter.DecodeAmountText(amountText))
                 Else
                     BalanceAmount = 0
                 End If

@@ -66,7 +66,7 @@ Namespace AccountEntry
                     With conto
                         .sCodice = Mid(sTmp, 1, 7)
                         .sDareAvere = Mid(sTmp, 17, 1)
-                        .dImporto = Val(AmountFormatter.ParseAmountText(Mid(sTmp, 8, 9)))
+                        .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(sTmp, 8, 9)))
                         If .sCodice <> Space(7) Then col.Add(conto)
                     End With
                 Next n

@@ -32,5 +32,21 @@ Partial Module BatchRunner
         DetailArea = CShort(OpenNamedTable("RunAuxiliaryBatch", mode, askUser))
         Return DetailArea > 0
     End Function
+
+    ' Openers of the deferred-VAT screen (AccountEntry) that leave their table selected, as those of
+    ' BatchRunner.Openers.vb.
+    Public Function OpenJournalTable(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("OpenJournalTable", mode, askUser) > 0
+    End Function
+    Public Function OpenDocumentArchive(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("OpenDocumentArchive", mode, askUser) > 0
+    End Function
+    Public Function ResetBatch(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("ResetBatch", mode, askUser) > 0
+    End Function
+    ''' <summary>Opens the company table of the given name (e.g. CONTIT) for reading.</summary>
+    Public Function TryOpenTable(tableName As String, Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable(tableName, "", askUser) > 0
+    End Function
 End Module
 End Namespace
