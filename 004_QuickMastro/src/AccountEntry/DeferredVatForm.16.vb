@@ -565,7 +565,7 @@ Partial Friend Class DeferredVatForm
         ' The sub-account is read only when the file named by CustomerAddress exists. It is saved
         ' back after posting.
         If IO.File.Exists(CustomerAddress) AndAlso Trim(CustomerAddress) <> "" Then
-            wSottoComp = AppHelpers.ReadSubAccount()
+            wSottoComp = AppHelpers.NextProgressiveNumber()
         Else
             wSottoComp = ""
         End If

@@ -446,7 +446,7 @@ Namespace AccountEntry
                 ' empty.
                 If Trim(SecondaryAccountCode) = "" AndAlso File.Exists(CustomerAddress) AndAlso Trim(CustomerAddress) <> "" Then
                     'Genero un codice a caso
-                    recordCode = AppHelpers.GenerateRandomCode()
+                    recordCode = AppHelpers.NextProgressiveNumber()
                 Else
                     recordCode = SecondaryAccountCode
                 End If
