@@ -122,7 +122,7 @@ Partial Module BalanceProcessor
             If esiste_rec Then
                 appo_numeric = sx_GetString(ordini_ultimonum)
                 appo_numericz = Mid(appo_numeric, 1, 7)
-                appo_nettoorder = Val(AmountFormatter.DecodeAmountText(Mid(appo_numeric, 8, 9)))
+                appo_nettoorder = Val(AmountFormatter.NormalizeNumber(Mid(appo_numeric, 8, 9)))
                 appo_neg = Mid(appo_numeric, 17, 1)
                 appo_codart = Mid(appo_numeric, 18, 14)
                 w_qnt = Mid(appo_numeric, 32, 1)
@@ -134,7 +134,7 @@ Partial Module BalanceProcessor
                     w_connect_name = magstock & Trim(Str(pos))
                     appo_numeric = sx_GetString(w_connect_name)
                     w_bkord(i) = Mid(appo_numeric, 1, 7)
-                    w_totqta(i) = Val(AmountFormatter.DecodeAmountText(Mid(appo_numeric, 8, 9)))
+                    w_totqta(i) = Val(AmountFormatter.NormalizeNumber(Mid(appo_numeric, 8, 9)))
                     w_ident(i) = Mid(appo_numeric, 17, 1)
                     w_numord(i) = Mid(appo_numeric, 18, 14)
                     w_qta(i) = Mid(appo_numeric, 32, 1)

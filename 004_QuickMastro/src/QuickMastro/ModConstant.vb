@@ -38,17 +38,6 @@ Public Module ModConstant
     ''' <summary>Folder of the server backup (empty: the program folder).</summary>
     Public ServerBackupPath As String = ""
 
-    ' Warehouse article/order fields (AccountBalancing.BalanceProcessor); magstock0..9 are the ten slot fields.
-    Public Const ordini_articolo As String = "ordini_articolo", ordini_desc As String = "ordini_desc", ordini_codvar As String = "ordini_codvar"
-    Public Const ordini_ultimonum As String = "ordini_ultimonum", ordini_qtaissued As String = "ordini_qtaissued", ordini_qtanonass As String = "ordini_qtanonass"
-    Public Const ordini_flgrif As String = "ordini_flgrif", articolo_codice As String = "articolo_codice", magstock As String = "magstock"
-    Public Const getNumOrdinatoClienti As String = "getNumOrdinatoClienti", getScortaMinima As String = "getScortaMinima"
-    Public Const gc_done As String = "gc_done", gc_blanco As String = "gc_blanco", gc_blancocontr As String = "gc_blancocontr", gc_unitamisura As String = "gc_unitamisura"
-    Public Const VglOption1 As String = "VglOption1", VglOption03 As String = "VglOption03", strBoxTitle As String = "strBoxTitle"
-    ''' <summary>Article queries of PostTransactions: flagged NO (VglOption03), not flagged NO (VglOption1).</summary>
-    Public Const query_vgl5 As String = "ordini_flgrif = ""NO""", query_vgl5b As String = "ordini_flgrif <> ""NO"""
-    ''' <summary>Open mode of the warehouse table for the recount passes, which write: the append mode other writers pass.</summary>
-    Public ReadOnly dbprinc As String = Resources2.StringTable.GetString2(70)
     ''' <summary>Number formats of the register keys.</summary>
     Public Class ParametriStringa
         Public Const sValore4Byte As String = "000000"
