@@ -9,19 +9,7 @@ Partial Public Class frm_ETS_Configura
     ''' Each grid has its own column index whose click clears the rest of the row: _pendingCount for
     ''' subscriptions, _maxRows for professions, _pageSize for sponsors.
     ''' </summary>
-    Dim _pendingCount, _paymentPropagateColumn, _maxRows, _instructorPropagateColumn, _memberPropagateColumn, _pageSize, _cardholderPropagateColumn, _otherPropagateColumn As Integer
-    Dim _chargePropagateColumn As String
 
-    Public WithEvents gridListaAbbonamenti As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents gridIstruttori As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents gridAltri As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents gridSponsor As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents gridProfessioni As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents gridModPagamento As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents gridTesserati As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents gridSoci As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents gridCariche As UC_FLEXGRID.UC_DataGridView
-    Public WithEvents dgModelloRic As UC_FLEXGRID.UC_DataGridView
 
 
     Private Sub OnSaveClicked(sender As Object, e As MouseEventArgs)
@@ -383,7 +371,7 @@ Partial Public Class frm_ETS_Configura
                 ' Zero, negative or non-numeric amounts clear the cell rather than storing 0.
                 Dim n As Decimal = Val(.TextMatrix(e.RowIndex, 3))
                 If n > 0 Then
-                    .TextMatrix(e.RowIndex, 3) = AmountFormatter.FormatAmount(Str(n))
+                    .TextMatrix(e.RowIndex, 3) = AmountFormatter.FormatAmountText(Str(n))
                 Else
                     .TextMatrix(e.RowIndex, 3) = ""
                 End If
@@ -410,7 +398,7 @@ Partial Public Class frm_ETS_Configura
             If e.ColumnIndex = 3 Then
                 Dim n As Decimal = Val(.TextMatrix(e.RowIndex, 3))
                 If n > 0 Then
-                    .TextMatrix(e.RowIndex, 3) = AmountFormatter.FormatAmount(Str(n))
+                    .TextMatrix(e.RowIndex, 3) = AmountFormatter.FormatAmountText(Str(n))
                 Else
                     .TextMatrix(e.RowIndex, 3) = ""
                 End If

@@ -1,13 +1,13 @@
-Imports RalveTra.CodiceFiscale
-Imports RalveTra.QMFunctions
-Imports RalveTra.QMConst
-Imports RalveTra.QMDBPath
+Imports QuickMastro.CodiceFiscale
+Imports QuickMastro.QMFunctions
+Imports QuickMastro.QMConst
+Imports QuickMastro.QMDBPath
 Imports Apollo.ApolloInterface
 Imports Apollo.ApolloAPI
 Imports GemBox.Spreadsheet
 Imports UC_FLEXGRID
 
-Namespace RalveTra
+Namespace QuickMastro
 Partial Public Class frm_FT_CREA_XML_15
     Inherits System.Windows.Forms.Form
 
