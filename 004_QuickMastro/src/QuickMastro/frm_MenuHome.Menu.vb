@@ -25,6 +25,16 @@ Partial Public Class frm_MenuHome
         LoadAgendaGrid()
     End Sub
 
+    Private Sub OnBackupClick(ByVal sender As Object, ByVal e As MouseEventArgs) Handles btnBackup.ClickButtonArea
+        Dim f As New Global.BackupTool.BackupForm
+        f.ShowDialog(Me)
+    End Sub
+
+    Private Sub OnRestoreClick(ByVal sender As Object, ByVal e As MouseEventArgs) Handles btnRipristinoArchivi.ClickButtonArea
+        Dim f As New Global.ArchiveExtractor.MainForm
+        f.ShowDialog(Me)
+    End Sub
+
 End Class
 
 ''' <summary>The program's own facts shown on the home page.</summary>

@@ -99,5 +99,30 @@ Partial Public Class frm__MainMenu
         End
     End Sub
 
+    ''' <summary>The VAT codes table, opened as the old launcher's mnuAliqIVA does.</summary>
+    Private Sub OpenVatCodes(ByVal sender As Object, ByVal e As EventArgs) Handles GestioneCodiciIVAToolStripMenuItem.Click
+        Dim Frm As New Global.App.VatDetails.VatRateForm
+        Frm.Hide()
+        Frm.IsClosing = True
+        Frm.SelectedCode = Resources2.StringTable.GetString2(387408)
+        Frm.PopulateForm()
+        Frm.ShowDialog(Me)
+    End Sub
+
+    ''' <summary>Rebuilds the archive indexes (the old launcher's btnIndici).</summary>
+    Private Sub RebuildIndexes(ByVal sender As Object, ByVal e As EventArgs) Handles OrganizzazioneArchiviindiciToolStripMenuItem.Click
+        Global.Connections.LicenseVerifier.RunProcess("", False, False, False)
+    End Sub
+
+    Private Sub OpenBackup(ByVal sender As Object, ByVal e As EventArgs) Handles BackupToolStripMenuItem.Click
+        Dim f As New Global.BackupTool.BackupForm
+        f.ShowDialog(Me)
+    End Sub
+
+    Private Sub OpenRestore(ByVal sender As Object, ByVal e As EventArgs) Handles RipristinoArchiviToolStripMenuItem.Click
+        Dim f As New Global.ArchiveExtractor.MainForm
+        f.ShowDialog(Me)
+    End Sub
+
 End Class
 End Namespace
