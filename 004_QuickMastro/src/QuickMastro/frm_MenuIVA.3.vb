@@ -87,7 +87,7 @@ Namespace QuickMastro
 
                                     'apro
                                     If System.IO.File.Exists(nameCopy) Then
-                                        AmountTools.AppHelpers.StartFileForReport(nameCopy, "Ok")
+                                        AmountTools.AppHelpers.ShellOpen(nameCopy, "Ok")
                                     End If
 
                                     ' The intermediate file is removed only after the Excel copy
@@ -259,7 +259,7 @@ label_bottomFunc:
                 End With
                 ' Only result code 0 opens the form. Any other code goes straight to Menu_Exit.
                 If esito = 0 Then
-                    anno = Mid(daPeriodo, 7, 4)
+                    anno = Strings.Right(daPeriodo, 4)
                 Else
                     GoTo label_bottomFunc
                 End If
@@ -278,7 +278,7 @@ label_bottomFunc:
         Private Sub OpenRecordsForm(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdLibroCespiti.ClickButtonArea
             If Not ApolloChecks.ApolloValidator.ValidateItemCode(Resources2.StringTable.GetString2(362164)) Then Return
             Con_Menu()
-            Dim pDlg As New ur6nIdiDuvYDEtAZGCW.FixedAssetBookForm()
+            Dim pDlg As New ur6nIdiDuvYDEtAZGCW.FixedAssets()
             ImpostaActiveForm(pDlg)
             Menu_Exit()
         End Sub
@@ -348,7 +348,7 @@ label_bottomFunc:
                     aPeriodo = .ToPeriod
                 End With
                 If esito = 0 Then
-                    anno = Mid(daPeriodo, 7, 4)
+                    anno = Strings.Right(daPeriodo, 4)
                     apri = True
                 End If
             Else

@@ -71,10 +71,8 @@ Partial Public Class frm_MenuIVA
 
                 Dim movementFilter As String = ._movementFilter
 
-                ' The index is read from the frmAskRegIVA default instance, not from the options
-                ' form just shown. A value of 4 only shows a message, and the loop reopens the
-                ' dialog.
-                If Val(My.Forms.frmAskRegIVA._registerIndex) <> 4 Then
+                ' A register index of 4 only shows a message, and the loop reopens the dialog.
+                If Val(options._registerIndex) <> 4 Then
                     With register
                         .Precision = options._fontSize
                         .ReportTitle = options._registerName
@@ -131,7 +129,7 @@ Partial Public Class frm_MenuIVA
                                         Dim _pathout As String = saveFD.FileName
                                         CsvSupport.ExcelExport.SetPrintOptionsAndSave(pdfPath, _pathout, True, 1, 0)
                                         If File.Exists(_pathout) Then
-                                            AmountTools.AppHelpers.FaiPartireAllegato(_pathout, Resources2.StringTable.GetString2(26292))
+                                            AmountTools.AppHelpers.ShellOpen(_pathout, Resources2.StringTable.GetString2(26292))
                                         End If
                                         ' The intermediate file is removed whether or not the copy
                                         ' to the chosen path appeared.
@@ -291,7 +289,7 @@ EndRegister:
                                     Dim _pathout As String = saveFD.FileName
                                     CsvSupport.ExcelExport.SetPrintOptionsAndSave(pdfPath, _pathout, True, 1, 0)
                                     If File.Exists(_pathout) Then
-                                        AmountTools.AppHelpers.FaiPartireAllegato(_pathout, Resources2.StringTable.GetString2(26292))
+                                        AmountTools.AppHelpers.ShellOpen(_pathout, Resources2.StringTable.GetString2(26292))
                                     End If
                                     File.Delete(pdfPath)
                                 End If
@@ -392,7 +390,7 @@ EndRegister:
 
                 ' The index-4 block applies only when the archive is enabled. With the archive
                 ' disabled the register is always built.
-                If (Val(My.Forms.frmAskRegIVA._registerIndex) <> 4 And SessionState.AppState.IsArchiveEnabled) Or Not SessionState.AppState.IsArchiveEnabled Then
+                If (Val(options._registerIndex) <> 4 And SessionState.AppState.IsArchiveEnabled) Or Not SessionState.AppState.IsArchiveEnabled Then
                     With register
                         .Precision = options._fontSize
                         .ReportTitle = options._registerName
@@ -444,7 +442,7 @@ EndRegister:
                                         Dim _pathout As String = saveFD.FileName
                                         CsvSupport.ExcelExport.SetPrintOptionsAndSave(pdfPath, _pathout, True, 1, 0)
                                         If File.Exists(_pathout) Then
-                                            AmountTools.AppHelpers.FaiPartireAllegato(_pathout, Resources2.StringTable.GetString2(26292))
+                                            AmountTools.AppHelpers.ShellOpen(_pathout, Resources2.StringTable.GetString2(26292))
                                         End If
                                         File.Delete(pdfPath)
                                     End If
