@@ -287,12 +287,12 @@ Dim StrDoc As String = Trim(Descr) & GetString2(480)
     ' the other branches, it always calls ShowDialog, with no flag check.
     If Tipo = 0 And StrDoc <> GetString2(684) Then
         With New AccountEntry.DeferredVatForm
-            ' IsClosing and ApplyLayout come before the field values are assigned. The
+            ' IsClosing and PrepareNewRecord come before the field values are assigned. The
             ' OpenFileWithOptions fallback uses the same order, with IsAccepted in place of
             ' IsClosing.
             .IsClosing = True
 
-            .ApplyLayout()
+            .PrepareNewRecord()
             .AccountCodePrefix = StrDoc
             .CustomerCode = GetString2(97196)
             .CompanyCode = CodeDoc
@@ -389,7 +389,7 @@ Dim StrDoc As String = GetString2(480)
             If Segnala Then
                 .SkipReload = BloccaTxt
                 .ShouldSubmit = True
-                .ActionCode = GetString2(97136)
+                .RequestMode = GetString2(97136)
 
                 .SetModCancella()
 
@@ -610,7 +610,7 @@ Dim StrDoc As String = GetString2(480)
             .DocumentType2 = StrDoc
             If Segnala Then
                 .IsNewDocument = BloccaTxt
-                .IsEmbedded = True
+                .AutoCloseAfterImport = True
                 .DocumentType = GetString2(97136)
 
                 .SetModCancella()
@@ -668,14 +668,14 @@ Dim StrDoc As String = GetString2(480)
         With New AccountEntry.DeferredVatForm
             ' CompanyCode and DocumentSeries both take the looked-up code.
             .IsAccepted = True
-            .ApplyLayout()
+            .PrepareNewRecord()
 
             .CompanyCode = StrCmd
             .DocumentSeries = StrCmd
             .AccountCodePrefix = StrDoc
             If Segnala Then
                 .IsModified = BloccaTxt
-                .IsEmbedded = True
+                .AutoPostAndClose = True
                 .CustomerCode = GetString2(97136)
                 .SetModCancella()
 
@@ -828,7 +828,7 @@ Public Sub ShowSelectedDocument()
 
                                             If CodeDoc = GetString2(317948) Then
                                                 With New AccountEntry.DeferredVatForm
-                                                    .ApplyLayout()
+                                                    .PrepareNewRecord()
                                                     .AccountCodePrefix = CodeDoc
                                                     .ShowDialog()
 
@@ -848,7 +848,7 @@ Public Sub ShowSelectedDocument()
                                                     If NumDoc = 0 Then
                                                         With New AccountEntry.DeferredVatForm
                                                             .AccountCodePrefix = CodeDoc
-                                                            .ApplyLayout()
+                                                            .PrepareNewRecord()
                                                             .ShowDialog()
                                                         End With
                                                     End If

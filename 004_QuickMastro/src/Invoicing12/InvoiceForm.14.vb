@@ -54,5 +54,37 @@ Partial Friend Class InvoiceForm
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' Opens a stored transfer (the four linked records of codes, see ImportInvoiceBatch) for
+    ''' change or deletion, as the document list and DocumentDispatcher call it. ExitStatus holds
+    ''' the current number: the navigation buttons show the one before (from 2 up) and after.
+    ''' A silent delete (IsSilent with the delete action) runs the delete at once.
+    ''' </summary>
+    Public Sub SetModCancella(ByVal codes() As String)
+        frameAvantiDietro.Visible = True
+        btnPrecNum.Text = Resources2.StringTable.GetString2(60844)
+        If Val(ExitStatus) > 1 Then btnPrecNum.Text = (Val(ExitStatus) - 1).ToString(SessionState.AppState.NumberFormat)
+        btnNextNum.Text = (Val(ExitStatus) + 1).ToString(SessionState.AppState.NumberFormat)
+        SessionState.AppState.ExportPath = ""
+        Me.Text = Resources2.StringTable.GetString2(322236)
+        cmdCancella.Visible = True
+        Aborted = False
+        _isConfirmed = False
+        ImportInvoiceBatch(codes)
+        _isLoading = False
+        If IsSilent And ActionCode = Resources2.StringTable.GetString2(97136) And Not Aborted Then cmdCancella_Click(Me, EventArgs.Empty)
+    End Sub
+
+    ' The navigation buttons leave the number to open next in ExportPath for the caller's loop.
+    Private Sub OnPrevNumberClick(sender As Object, e As EventArgs) Handles btnPrecNum.Click
+        SessionState.AppState.ExportPath = btnPrecNum.Text
+        Me.Hide()
+    End Sub
+
+    Private Sub OnNextNumberClick(sender As Object, e As EventArgs) Handles btnNextNum.Click
+        SessionState.AppState.ExportPath = btnNextNum.Text
+        Me.Hide()
+    End Sub
+
 End Class
 End Namespace
