@@ -152,7 +152,7 @@ Namespace Invoicing10
                                 Dim cellText As String = .TextMatrix(gridRow, 2)
                                 _invoiceRows(rowIndex).Field12 = AmountFormatter.NormalizeDecimalText(cellText)
                                 _invoiceRows(rowIndex).Field6 = .TextMatrix(gridRow, 3)
-                                _invoiceRows(rowIndex).Field3 = AmountFormatter.FormatDecimals(.TextMatrix(gridRow, 5), 2)
+                                _invoiceRows(rowIndex).Field3 = AmountFormatter.RoundToDecimals(.TextMatrix(gridRow, 5), 2)
                                 _invoiceRows(rowIndex).Field4 = .TextMatrix(gridRow, 6)
                                 Dim vatIndex As Integer = _vatRates.FindIndex(Function(vat As classIVA) vat.CodeIva = _invoiceRows(rowIndex).Field4)
                                 If vatIndex >= 0 Then
@@ -182,7 +182,7 @@ Namespace Invoicing10
                                 Else
                                     _invoiceRows(rowIndex).Field7 = "1"
                                 End If
-                                _invoiceRows(rowIndex).Field8 = AmountFormatter.FormatDecimals(.TextMatrix(gridRow, 4), CShort(SessionState.AppState.PaymentTermsDays))
+                                _invoiceRows(rowIndex).Field8 = AmountFormatter.RoundToDecimals(.TextMatrix(gridRow, 4), CShort(SessionState.AppState.PaymentTermsDays))
                                 _invoiceRows(rowIndex).Field9 = .TextMatrix(gridRow, 8)
                                 ' StartsWith also matches codes such as DESCR2. Description rows
                                 ' keep their code and text, while quantity, price, columns 5 and 7
@@ -385,7 +385,7 @@ Namespace Invoicing10
 
                                     sx_Replace("DESART" & slot.ToString("00"), 1024, ByteConverter.ToDefaultBytes(rowText & Space(400 - 260)))
                                     sx_PutDouble("QTAPRO" & slot.ToString, CDbl(RowAmounts(row)))
-                                    sx_Replace("COEFIVA" & slot.ToString("00"), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatCode(RowFlags(row))))
+                                    sx_Replace("COEFIVA" & slot.ToString("00"), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.IntToText(RowFlags(row))))
 
                                 End If
 

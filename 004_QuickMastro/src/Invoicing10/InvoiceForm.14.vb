@@ -159,7 +159,7 @@ Partial Friend Class InvoiceForm
                 If Trim(.TextMatrix(i, 0)) = Trim(Resources2.StringTable.GetString2(31160)) And Trim(.TextMatrix(i, 1)) = Trim(Resources2.StringTable.GetString2(96780)) Then .RemoveItem(i) : Call RefreshTotals(False) : Exit For
             Next i
 
-            totNetto = Val(Formatting.AmountFormatter.StripFormatting(txtNetto.Text))
+            totNetto = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text))
 
             ' Math.Round rounds halves to even: 12.50 gives 12 and 13.50 gives 14. For 123.40,
             ' Arrot is -0.40.

@@ -32,7 +32,7 @@ Namespace Invoicing10
             For ContaRig = 0 To flexFatture.RowCount - 1
                 CodSerE = Trim(flexFatture.TextMatrix(ContaRig, 0))
                 If CodSerE = Trim(Resources2.StringTable.GetString2(31160)) Then
-                    totOk = Formatting.AmountFormatter.FormatDecimals(flexFatture.TextMatrix(ContaRig, 5), 2)
+                    totOk = Formatting.AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(ContaRig, 5), 2)
                     totOk = Val(totOk)
                     ScontoRiga = Val(flexFatture.TextMatrix(ContaRig, 11))
                     If totOk = 0 And ScontoRiga <> 100 Then
@@ -78,7 +78,7 @@ Namespace Invoicing10
                         _invoiceRows(OkMot).Field2 = .TextMatrix(cmq, 1)
                         _invoiceRows(OkMot).Field12 = Formatting.AmountFormatter.NormalizeDecimalText((.TextMatrix(cmq, 2)))
                         _invoiceRows(OkMot).Field6 = .TextMatrix(cmq, 3)
-                        _invoiceRows(OkMot).Field3 = Formatting.AmountFormatter.FormatDecimals(.TextMatrix(cmq, 5), 2)
+                        _invoiceRows(OkMot).Field3 = Formatting.AmountFormatter.RoundToDecimals(.TextMatrix(cmq, 5), 2)
                         _invoiceRows(OkMot).Field4 = .TextMatrix(cmq, 6)
 
                         Aliquo = Trim(.TextMatrix(cmq, 11))
@@ -89,17 +89,17 @@ Namespace Invoicing10
                         If UCase(Mid(Aliquo & Space(1), 1, 1)) = Resources2.StringTable.GetString2(106) Then
                             RowAmounts(OkMot) = 500 + Val(.TextMatrix(cmq, 12))
                         Else
-                            RowAmounts(OkMot) = Val(Formatting.AmountFormatter.ToInvariantDecimalText(.TextMatrix(cmq, 11)))
+                            RowAmounts(OkMot) = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(cmq, 11)))
                         End If
                         RowFlags(OkMot) = Val(.TextMatrix(cmq, 13))
                         ' Column 7 is normalised to invariant decimal text only when Field4 is
                         ' nonzero. Otherwise it is kept as trimmed text.
                         If Val(_invoiceRows(OkMot).Field4) <> 0 Then
-                            _invoiceRows(OkMot).Field10 = Formatting.AmountFormatter.ToInvariantDecimalText(.TextMatrix(cmq, 7))
+                            _invoiceRows(OkMot).Field10 = Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(cmq, 7))
                         Else
                             _invoiceRows(OkMot).Field10 = Trim(.TextMatrix(cmq, 7))
                         End If
-                        _invoiceRows(OkMot).Field8 = Formatting.AmountFormatter.FormatDecimals(.TextMatrix(cmq, 4), SessionState.AppState.PaymentTermsDays)
+                        _invoiceRows(OkMot).Field8 = Formatting.AmountFormatter.RoundToDecimals(.TextMatrix(cmq, 4), SessionState.AppState.PaymentTermsDays)
 
                         ' Rows whose status starts with string 30530 carry only text, so every
                         ' amount and quantity field is blanked.
@@ -140,9 +140,9 @@ Namespace Invoicing10
 
             '******CONTROLLO SUL NETTO******
             Dim TotDiff As Decimal = 0, TotDare As Decimal, diff As String
-            TotDare = Val(Formatting.AmountFormatter.ToInvariantDecimalText(txtNetto.Text))
+            TotDare = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text))
             diff = Math.Round(TotDiff - TotDare, 2).ToString
-            If TotDiff <> 0 And Math.Round(TotDiff, 2) <> Math.Round(Val(Formatting.AmountFormatter.ToInvariantDecimalText(txtNetto.Text)), 2) And Math.Abs(Val(diff)) > 0.05 Then
+            If TotDiff <> 0 And Math.Round(TotDiff, 2) <> Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Val(diff)) > 0.05 Then
                 QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(91918) & diff & Resources2.StringTable.GetString2(92044), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                 Ris1 = 99
                 _suppressWarnings = False
@@ -278,16 +278,16 @@ Namespace Invoicing10
                             ' two suffix forms must match the field names in the archive.
                             ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(29806) & RowDest.ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Riga2))
                             ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(29994) & RowDest.ToString(), RowAmounts(ww0))
-                            ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(29026) & RowDest.ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Formatting.AmountFormatter.FormatFlagText(RowFlags(ww0))))
+                            ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(29026) & RowDest.ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Formatting.AmountFormatter.IntToText(RowFlags(ww0))))
                         End If
                     Next
 
-                    ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(94910), Val(Formatting.AmountFormatter.ToInvariantDecimalText(txtTotSconto.Text)))
+                    ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(94910), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))
                     ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(94932), _exchangeRate)
-                    ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(30010), Val(Formatting.AmountFormatter.ToInvariantDecimalText(txtNonImponibile.Text)))
-                    ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(28908), Val(Formatting.AmountFormatter.ToInvariantDecimalText(txtIVA.Text)))
-                    ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(30032), Val(Formatting.AmountFormatter.ToInvariantDecimalText(txtImponibile.Text)))
-                    ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(30056), Val(Formatting.AmountFormatter.ToInvariantDecimalText(txtTotFattura.Text)))
+                    ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(30010), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNonImponibile.Text)))
+                    ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(28908), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtIVA.Text)))
+                    ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(30032), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtImponibile.Text)))
+                    ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(30056), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)))
 
                     ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(91072), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtDataDoc.Text))
                     ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(29970), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtPIVA.Text)) 'Partita IVA
@@ -343,7 +343,7 @@ Namespace Invoicing10
                     ' coded 31160 and rows coded 30530. The code is padded to 13 characters to
                     ' match the key written in the row layout.
                     If Trim(UltimoCampo) <> "" And Trim(UltimoCampo) <> Trim(Resources2.StringTable.GetString2(31160)) And Trim(UltimoCampo) <> Trim(Resources2.StringTable.GetString2(30530)) Then
-                        Impo1 = Val(Formatting.AmountFormatter.ToInvariantDecimalText(.TextMatrix(LoopRighe, 2)))
+                        Impo1 = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(LoopRighe, 2)))
                         ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
                         If ApolloAPI.sx_Seek(UltimoCampo) <> 0 Then
                             If optFattura.Checked Then

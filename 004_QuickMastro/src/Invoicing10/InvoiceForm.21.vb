@@ -117,7 +117,7 @@ Partial Friend Class InvoiceForm
                         ' The key is the VAT code padded or cut to 15 characters, e.g. "22"
                         ' becomes "22" plus 13 spaces, followed by the suffix.
                         COD_IVA = Mid(Trim(mTMP(j, 0)) & Space(15), 1, 15)
-                        importo = CDec(Val(Formatting.AmountFormatter.ToNumberText(mTMP(j, 1))))
+                        importo = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(mTMP(j, 1))))
                         If ApolloAPI.sx_Seek(COD_IVA & Fdoc_ACCOPPA) = 0 Then
                             QuickMastro.MsgBoxOverrides.MsgBox("Errore: Codice Iva " & COD_IVA, MsgBoxStyle.Critical, LETTERE_SUONI)
                         Else

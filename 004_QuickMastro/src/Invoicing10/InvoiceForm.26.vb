@@ -19,7 +19,7 @@ Partial Class InvoiceForm
             wImposta = flexFatture.TextMatrix(nRow, 7)
             ' A negative amount means the current row is itself a discount, so it is not used as
             ' the base and the search below starts from the top.
-            Dim nImporto As Decimal = Val(Formatting.AmountFormatter.NormalizeAmount(wImporto, 2))
+            Dim nImporto As Decimal = Val(Formatting.AmountFormatter.RoundToDecimals(wImporto, 2))
             If nImporto < 0 Then
                 wImporto = ""
                 wImposta = ""
@@ -29,13 +29,13 @@ Partial Class InvoiceForm
             End If
         End If
         If nRow < 0 Then nRow = 0
-        If Val(Formatting.AmountFormatter.NormalizeAmount(wImporto, 2)) = 0 Then
+        If Val(Formatting.AmountFormatter.RoundToDecimals(wImporto, 2)) = 0 Then
             ' Walks upward to the nearest row with a code and a positive price, so a discount
             ' started on a description continuation row (price zero) still applies to its product.
             For nindx As Integer = nRow To 0 Step -1
                 Dim Tmp_code As String = flexFatture.TextMatrix(nindx, 0).Trim
                 Dim wTmp_Prz As String = flexFatture.TextMatrix(nindx, 4).Trim
-                If Not Tmp_code = "" And Val(Formatting.AmountFormatter.NormalizeAmount(wTmp_Prz, 2)) > 0 Then
+                If Not Tmp_code = "" And Val(Formatting.AmountFormatter.RoundToDecimals(wTmp_Prz, 2)) > 0 Then
                     wImporto = wTmp_Prz
                     wImposta = flexFatture.TextMatrix(nindx, 7)
                     wCodice = flexFatture.TextMatrix(nindx, 1).TrimEnd

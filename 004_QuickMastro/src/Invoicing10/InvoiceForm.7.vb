@@ -164,21 +164,21 @@ Partial Class InvoiceForm
                                 xFt = Trim(.TextMatrix(rr, 0))
                                 xDesc = .TextMatrix(rr, 1)
                                 xSConto = .TextMatrix(rr, 6)
-                                xPrezzo = Val(AmountFormatter.NormalizeDecimal(.TextMatrix(rr, 4), AppState.PaymentTermsDays))
+                                xPrezzo = Val(AmountFormatter.RoundToDecimals(.TextMatrix(rr, 4), AppState.PaymentTermsDays))
                                 rif = rr
                                 k = 1
                             Else
-                                If xPrezzo = Val(AmountFormatter.NormalizeDecimal(.TextMatrix(rr, 4), AppState.PaymentTermsDays)) And
+                                If xPrezzo = Val(AmountFormatter.RoundToDecimals(.TextMatrix(rr, 4), AppState.PaymentTermsDays)) And
                                 xFt = Trim(.TextMatrix(rr, 0)) And
                                 xDesc = .TextMatrix(rr, 1) And
                                 xSConto = .TextMatrix(rr, 6) Then
-                                    xRiga = AmountFormatter.NormalizeAmount(.TextMatrix(rr, 2))
-                                    xImporto = AmountFormatter.NormalizeDecimal(.TextMatrix(rr, 5), 2)
+                                    xRiga = AmountFormatter.NormalizeDecimalText(.TextMatrix(rr, 2))
+                                    xImporto = AmountFormatter.RoundToDecimals(.TextMatrix(rr, 5), 2)
                                     xScTmp = .TextMatrix(rr, 6)
-                                    xPrTmp = AmountFormatter.NormalizeAmount(.TextMatrix(rr, 7))
-                                    xPrezzo = Val(AmountFormatter.NormalizeDecimal(.TextMatrix(rr, 4), AppState.PaymentTermsDays))
+                                    xPrTmp = AmountFormatter.NormalizeDecimalText(.TextMatrix(rr, 7))
+                                    xPrezzo = Val(AmountFormatter.RoundToDecimals(.TextMatrix(rr, 4), AppState.PaymentTermsDays))
 
-                                    d = AmountFormatter.NormalizeAmount(.TextMatrix(rif, 2))
+                                    d = AmountFormatter.NormalizeDecimalText(.TextMatrix(rif, 2))
                                     xTot = Val(d) + Val(xRiga)
                                     ' Width 15, with the decimals chosen by ActionMode.
                                     DecimalFieldFormatter.FormatDecimalField(xTot, dmTmp, 15, AppState.ColumnWeights(ActionMode))

@@ -83,7 +83,7 @@ Namespace Invoicing10
                                 LoadVatRecords()
                             End If
                             If Colonna = 4 Then
-                                StrImporto = AmountFormatter.RoundNumberText(flexFatture.TextMatrix(Riga, 4), AppState.PaymentTermsDays)
+                                StrImporto = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(Riga, 4), AppState.PaymentTermsDays)
                                 ' Val accepts only a period as the decimal separator and stops at
                                 ' the first other character.
                                 StrImporto = Val(StrImporto)
@@ -91,14 +91,14 @@ Namespace Invoicing10
                                 flexFatture.TextMatrix(Riga, 4) = StrMigliaio
                             End If
                             If Colonna = 5 Then
-                                StrImporto = AmountFormatter.RoundNumberText(flexFatture.TextMatrix(Riga, 5), 2)
+                                StrImporto = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(Riga, 5), 2)
                                 StrImporto = Val(StrImporto)
                                 DecimalFieldFormatter.FormatDecimalField(StrImporto, StrMigliaio, 15, 2)
                                 flexFatture.TextMatrix(Riga, 5) = StrMigliaio
                             End If
                         End If
                         If Colonna = 2 Then
-                            StrImporto = AmountFormatter.RoundNumberText(flexFatture.TextMatrix(Riga, Colonna), AppState.ColumnWeights(ActionMode))
+                            StrImporto = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(Riga, Colonna), AppState.ColumnWeights(ActionMode))
                             flexFatture.TextMatrix(Riga, Colonna) = StrImporto
                         End If
                     End If
@@ -126,11 +126,11 @@ Namespace Invoicing10
                         CodiceArt = .TextMatrix(NumRiga, 0)
 
                         If Len(Trim(CodiceArt)) > 0 Then
-                            PrezzoUnit = Val(AmountFormatter.RoundNumberText(.TextMatrix(NumRiga, 4), AppState.PaymentTermsDays))
+                            PrezzoUnit = Val(AmountFormatter.RoundToDecimals(.TextMatrix(NumRiga, 4), AppState.PaymentTermsDays))
                             StrQta = .TextMatrix(NumRiga, 2)
                             Quantita = Val(AmountFormatter.NormalizeDecimalText(StrQta))
                             StrColonna3 = .TextMatrix(NumRiga, 3)
-                            AliqRiga = Val(AmountFormatter.GetNumericPart(.TextMatrix(NumRiga, 6)))
+                            AliqRiga = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(NumRiga, 6)))
                             CodIvaRiga = Trim(.TextMatrix(NumRiga, 6))
                             StrScontoRiga = UCase(Trim(.TextMatrix(NumRiga, 11)))
                             ' When column 11 starts with this marker, the discount percentage is
@@ -138,7 +138,7 @@ Namespace Invoicing10
                             If Mid(StrScontoRiga, 1, 1) = StringTable.GetString2(106) Then
                                 PercSconto = Val(.TextMatrix(NumRiga, 12))
                             Else
-                                PercSconto = Val(AmountFormatter.GetNumericPart(.TextMatrix(NumRiga, 11)))
+                                PercSconto = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(NumRiga, 11)))
                             End If
                             ' A zero quantity clears the multiplier column.
                             If Quantita = 0 Then
@@ -150,7 +150,7 @@ Namespace Invoicing10
                                     End If
                                 End If
                             End If
-                            Moltiplicatore = Val(AmountFormatter.GetNumericPart(.TextMatrix(NumRiga, 13)))
+                            Moltiplicatore = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(NumRiga, 13)))
                             ' This text forces a multiplier of 1 and keeps the row out of
                             ' TotQuantita.
                             If .TextMatrix(NumRiga, 13) = StringTable.GetString2(30566) Then
@@ -259,7 +259,7 @@ Namespace Invoicing10
                                 ValoreFiscale = Fix(AliqRiga * ImponibileRiga * 10)
                                 ValoreFiscale = ValoreFiscale / 10
                                 ImpostaTemp = Math.Round(ValoreFiscale / 100, 3)
-                                Imposta = AppHelpers.RoundCents(ImpostaTemp)
+                                Imposta = AppHelpers.RoundAmount(ImpostaTemp)
                                 TotIva = TotIva + Imposta
 
                                 DecimalFieldFormatter.FormatDecimalField(AliqRiga, StrAliquota, 6, 2)
@@ -315,7 +315,7 @@ Namespace Invoicing10
                             ' This reads back the column 5 text written in the first pass, so both
                             ' passes must run in this order; the grouping uses the formatted row
                             ' amount, not ImponibileRiga.
-                            ImportoRiga = Val(AmountFormatter.RoundNumberText(.TextMatrix(NumRiga, 5), 2))
+                            ImportoRiga = Val(AmountFormatter.RoundToDecimals(.TextMatrix(NumRiga, 5), 2))
                             K = 1
 
                             Do
@@ -356,7 +356,7 @@ Namespace Invoicing10
                                 ValoreFiscale = Fix(Val(CodiciAliq(K)) * ImponibileAliq * 10)
                                 ValoreFiscale = ValoreFiscale / 10
                                 ImpostaTemp = Math.Round(ValoreFiscale / 100, 3)
-                                ImpostaAliq(K) = AppHelpers.RoundCents(ImpostaTemp)
+                                ImpostaAliq(K) = AppHelpers.RoundAmount(ImpostaTemp)
                             End If
                             TotIvaAliquote = TotIvaAliquote + ImpostaAliq(K)
                         End If

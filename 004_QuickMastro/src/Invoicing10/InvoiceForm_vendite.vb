@@ -210,14 +210,14 @@ Partial Friend Class InvoiceForm
                         ArLine = ArLine + 1
                         _invoiceRows(ArLine).Field1 = .get_TextMatrix(K, 0)
                         _invoiceRows(ArLine).Field2 = .get_TextMatrix(K, 1)
-                        _invoiceRows(ArLine).Field12 = AmountFormatter.CleanNumber(.get_TextMatrix(K, 2))
+                        _invoiceRows(ArLine).Field12 = AmountFormatter.NormalizeDecimalText(.get_TextMatrix(K, 2))
                         _invoiceRows(ArLine).Field6 = .get_TextMatrix(K, 3)
-                        _invoiceRows(ArLine).Field3 = AmountFormatter.RoundNumber(.get_TextMatrix(K, 5), 2)
+                        _invoiceRows(ArLine).Field3 = AmountFormatter.RoundToDecimals(.get_TextMatrix(K, 5), 2)
                         _invoiceRows(ArLine).VatRate = .get_TextMatrix(K, 6)
                         ' The amount is cleaned as a number only when the VAT rate is non-zero;
                         ' otherwise the text is kept as typed, trimmed.
                         If Val(_invoiceRows(ArLine).VatRate) <> 0 Then
-                            _invoiceRows(ArLine).Field10 = AmountFormatter.CleanNumber(.get_TextMatrix(K, 7))
+                            _invoiceRows(ArLine).Field10 = AmountFormatter.NormalizeDecimalText(.get_TextMatrix(K, 7))
                         Else
                             _invoiceRows(ArLine).Field10 = Trim(.get_TextMatrix(K, 7))
                         End If
@@ -227,7 +227,7 @@ Partial Friend Class InvoiceForm
                             _invoiceRows(ArLine).Field7 = StringTable.GetString2(16796)
                         End If
                         _invoiceRows(ArLine).Field8 =
-                            AmountFormatter.RoundNumber(
+                            AmountFormatter.RoundToDecimals(
                                 .get_TextMatrix(K, 4), AppState.PaymentTermsDays)
                         _invoiceRows(ArLine).Field9 = .get_TextMatrix(K, 8)
                         If Val(.get_TextMatrix(K, 10)) = 0 Then
@@ -250,12 +250,12 @@ Partial Friend Class InvoiceForm
 
                 TotImp = 0
                 If TotImp <> 0 _
-                    And Not (TotImp = Val(AmountFormatter.CleanNumber(txtNetto.Text))) Then
+                    And Not (TotImp = Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text))) Then
 
                     Dim errtot As String
                     errtot = AmountFormatter.FormatDecimal(
                         TotImp - Val(
-                            AmountFormatter.CleanNumber(
+                            AmountFormatter.NormalizeDecimalText(
                                 txtNetto.Text)), 2)
                     QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(91918) & errtot & StringTable.GetString2(92044), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                     Ok = 99
@@ -289,7 +289,7 @@ Partial Friend Class InvoiceForm
     Private Function RunPaymentFlow() As Short
         Dim xOk As Integer
         ' Totals above 400 block saving; ValidateGridLines applies the same limit.
-        If Val(AmountFormatter.CleanNumber(txtTotFattura.Text)) > 400 Then
+        If Val(AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)) > 400 Then
             QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(238844), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
             RunPaymentFlow = 0
             Exit Function
@@ -342,7 +342,7 @@ Partial Friend Class InvoiceForm
     End Function
 
     Private Function ValidateGridLines() As Short
-        If Val(AmountFormatter.CleanNumber(txtTotFattura.Text)) > 400 Then
+        If Val(AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)) > 400 Then
             QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(238844), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
             ValidateGridLines = 0
             Exit Function
@@ -355,7 +355,7 @@ Partial Friend Class InvoiceForm
         Dim TestCausale As String
 
         For I = 0 To flexFatture.RowCount - 1
-            prezzo0 = AmountFormatter.RoundNumber(flexFatture.get_TextMatrix(I, 5), 2)
+            prezzo0 = AmountFormatter.RoundToDecimals(flexFatture.get_TextMatrix(I, 5), 2)
             prezzo1 = Trim(flexFatture.get_TextMatrix(I, 6))
             ' A row with a non-zero price must carry a VAT code that is neither empty nor the
             ' placeholder value; the message reports the zero-based grid row.
@@ -369,7 +369,7 @@ Partial Friend Class InvoiceForm
             ' For this causale a zero price is allowed only when column 11 holds exactly 100.
             If TestCausale = Trim(StringTable.GetString2(31160)) Then
                 Dim PercentVal As Decimal = Val(flexFatture.get_TextMatrix(I, 11))
-                Dim PriceVal As Decimal = Val(AmountFormatter.RoundNumber(flexFatture.get_TextMatrix(I, 5), 2))
+                Dim PriceVal As Decimal = Val(AmountFormatter.RoundToDecimals(flexFatture.get_TextMatrix(I, 5), 2))
                 If PriceVal = 0 And PercentVal <> 100 Then
                     QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(97206) & TestCausale, MsgBoxStyle.Critical, StringTable.GetString2(1720))
                     ValidateGridLines = 27

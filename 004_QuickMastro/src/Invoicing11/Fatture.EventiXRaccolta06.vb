@@ -324,12 +324,12 @@ Partial Friend Class InvoiceForm
         Dim rata0, rata1, rata2, rata3 As Decimal
         ' Val returns 0 for text without a leading number, so a blank amount or percentage field
         ' counts as zero.
-        importo = CDec(Val(Formatting.AmountFormatter.NormalizeAmountText(Me.txtNetto.Text)))
+        importo = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtNetto.Text)))
         If Not Me.chkNoScadAliq.Checked Then
-            rata0 = CDec(Val(Formatting.AmountFormatter.NormalizeAmountText(Me.txtAliqRata0.Text)))
-            rata1 = CDec(Val(Formatting.AmountFormatter.NormalizeAmountText(Me.txtAliqRata1.Text)))
-            rata2 = CDec(Val(Formatting.AmountFormatter.NormalizeAmountText(Me.txtAliqRata2.Text)))
-            rata3 = CDec(Val(Formatting.AmountFormatter.NormalizeAmountText(Me.txtAliqRata3.Text)))
+            rata0 = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtAliqRata0.Text)))
+            rata1 = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtAliqRata1.Text)))
+            rata2 = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtAliqRata2.Text)))
+            rata3 = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtAliqRata3.Text)))
             Dim tot_perc As Decimal
             tot_perc = 0
             tot_perc = tot_perc + rata0

@@ -482,7 +482,7 @@ gesterr:
                     End If
                 Next
 
-                resNormale = Val(AmountFormatter.StripAmountFormatting(txtNetto.Text))
+                resNormale = Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text))
                 ' Math.Round on a Decimal rounds a midpoint to the even number: 12.50 gives 12,
                 ' 13.50 gives 14.
                 resAbb = Math.Round(resNormale, 0)
@@ -500,7 +500,7 @@ gesterr:
                     ' The rounding row goes into the first row with an empty code.
                     If Trim(.TextMatrix(i, 0)) = "" Then ripRiga = CShort(i) : Exit For
 
-                    valo = Val(AmountFormatter.RoundAmountText(.TextMatrix(i, 5), 2))
+                    valo = Val(AmountFormatter.RoundToDecimals(.TextMatrix(i, 5), 2))
                     prez = Val(.TextMatrix(i, 9))
                     If valo > ULTISTOSTORE And prez = 0 Then ULTISTOSTORE = valo
 

@@ -42,7 +42,7 @@ Partial Friend Class InvoiceForm
         For row = 0 To flexFatture.RowCount - 1
             itemCode = Trim(flexFatture.TextMatrix(row, 0))
             If itemCode = Trim(StringTable.GetString2(31160)) Then
-                vatText = AmountFormatter.FormatDecimals(flexFatture.TextMatrix(row, 5), 2)
+                vatText = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(row, 5), 2)
                 vatText = Val(vatText)
                 percentText = Val(flexFatture.TextMatrix(row, 11))
                 'Se l'IVA e' 0 e la percentuale non va al 100 messaggio di errore
@@ -95,7 +95,7 @@ Partial Friend Class InvoiceForm
                 Items(itemCount).Field2 = flexFatture.TextMatrix(rowIndex, 1)
                 Items(itemCount).Field12 = AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(rowIndex, 2))
                 Items(itemCount).Field6 = flexFatture.TextMatrix(rowIndex, 3)
-                Items(itemCount).Field3 = AmountFormatter.FormatDecimals(flexFatture.TextMatrix(rowIndex, 5), 2)
+                Items(itemCount).Field3 = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(rowIndex, 5), 2)
                 Items(itemCount).Field4 = flexFatture.TextMatrix(rowIndex, 6)
                 quantityText = Trim(flexFatture.TextMatrix(rowIndex, 11))
                 ' The quantity column is padded by one space so that an empty cell still yields
@@ -115,7 +115,7 @@ Partial Friend Class InvoiceForm
                     Items(itemCount).Field10 = Trim(flexFatture.TextMatrix(rowIndex, 7))
                 End If
 
-                Items(itemCount).Field8 = AmountFormatter.FormatDecimals(flexFatture.TextMatrix(rowIndex, 4), AppState.PaymentTermsDays)
+                Items(itemCount).Field8 = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(rowIndex, 4), AppState.PaymentTermsDays)
                 ' Columns 9 and 10 become one-character flags, from string 1580 when zero and
                 ' string 16796 otherwise. Only one character is kept at 304.
                 If Val(flexFatture.TextMatrix(rowIndex, 9)) = 0 Then

@@ -92,7 +92,7 @@ Partial Friend Class InvoiceForm
                         ' Pads or cuts the key to exactly 15 characters so the seek matches the
                         ' fixed-width field.
                         itemKey = Mid(Trim(items(index, 0)) & Space(15), 1, 15)
-                        amount = Val(Formatting.AmountFormatter.NormalizeAmount(items(index, 1)))
+                        amount = Val(Formatting.AmountFormatter.NormalizeDecimalText(items(index, 1)))
                         ' A key with no master record is reported and skipped, and the remaining
                         ' lines still run.
                         If sx_Seek(itemKey & StringTable.GetString2(1194)) = 0 Then

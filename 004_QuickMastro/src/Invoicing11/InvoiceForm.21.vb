@@ -396,10 +396,10 @@ Partial Friend Class InvoiceForm
             End If
 
             Dim installment0 As Decimal, installment1 As Decimal, installment2 As Decimal, installment3 As Decimal
-            installment0 = Val(AmountFormatter.RoundAmountText(txtRataScad0.Text, 2))
-            installment1 = Val(AmountFormatter.RoundAmountText(txtRataScad1.Text, 2))
-            installment2 = Val(AmountFormatter.RoundAmountText(txtRataScad2.Text, 2))
-            installment3 = Val(AmountFormatter.RoundAmountText(txtRataScad3.Text, 2))
+            installment0 = Val(AmountFormatter.RoundToDecimals(txtRataScad0.Text, 2))
+            installment1 = Val(AmountFormatter.RoundToDecimals(txtRataScad1.Text, 2))
+            installment2 = Val(AmountFormatter.RoundToDecimals(txtRataScad2.Text, 2))
+            installment3 = Val(AmountFormatter.RoundToDecimals(txtRataScad3.Text, 2))
 
             ' Instalment share of the net total in percent; 250 out of 1000 gives 25.00. netTotal
             ' holds the value from the last record read in the loop. A zero instalment leaves its

@@ -36,16 +36,16 @@ Partial Friend Class InvoiceForm
         Dim Diff As Decimal
 
         vScad = 0
-        vTotDare = Val(AmountFormatter.CampoToDecimal(txtNetto.Text))
+        vTotDare = Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text))
         If chkNoScadAliq.Checked = False Then
 
             ' Skipping a zero net total avoids dividing by zero in the percentage step below.
             If vTotDare = 0 Then Exit Sub
 
-            vScad += Val(AmountFormatter.CampoToDecimal(txtRataScad0.Text))
-            vScad += Val(AmountFormatter.CampoToDecimal(txtRataScad1.Text))
-            vScad += Val(AmountFormatter.CampoToDecimal(txtRataScad2.Text))
-            vScad += Val(AmountFormatter.CampoToDecimal(txtRataScad3.Text))
+            vScad += Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
+            vScad += Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text))
+            vScad += Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text))
+            vScad += Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text))
 
             ' If the instalments add up to more than the net total, only the edited instalment is
             ' zeroed; the others are kept.
@@ -71,7 +71,7 @@ Partial Friend Class InvoiceForm
             For vPar = 0 To 3
                 vAliq = 0
                 If vPar = 0 Then
-                    vScad = Val(AmountFormatter.CampoToDecimal(txtRataScad0.Text))
+                    vScad = Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
                     If vScad > 0 Then
                         ' Rounded to four places before scaling, so the percentage has two
                         ' decimals: 333.33 / 1000 = 0.33333, which becomes 0.3333 and then 33.33.
@@ -82,7 +82,7 @@ Partial Friend Class InvoiceForm
                     End If
                 End If
                 If vPar = 1 Then
-                    vScad = Val(AmountFormatter.CampoToDecimal(txtRataScad1.Text))
+                    vScad = Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text))
                     If vScad > 0 Then
                         vAliq = System.Math.Round(vScad / vTotDare, 4) * 100
                         txtAliqRata1.Text = AmountFormatter.FormatDecimal(vAliq, 2)
@@ -91,7 +91,7 @@ Partial Friend Class InvoiceForm
                     End If
                 End If
                 If vPar = 2 Then
-                    vScad = Val(AmountFormatter.CampoToDecimal(txtRataScad2.Text))
+                    vScad = Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text))
                     If vScad > 0 Then
                         vAliq = System.Math.Round(vScad / vTotDare, 4) * 100
                         txtAliqRata2.Text = AmountFormatter.FormatDecimal(vAliq, 2)
@@ -100,7 +100,7 @@ Partial Friend Class InvoiceForm
                     End If
                 End If
                 If vPar = 3 Then
-                    vScad = Val(AmountFormatter.CampoToDecimal(txtRataScad3.Text))
+                    vScad = Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text))
                     If vScad > 0 Then
                         vAliq = System.Math.Round(vScad / vTotDare, 4) * 100
                         txtAliqRata3.Text = AmountFormatter.FormatDecimal(vAliq, 2)
@@ -139,16 +139,16 @@ Partial Friend Class InvoiceForm
         ' checkbox.
         If chkNoScadAliq.Checked = True Then
             If aIndice = 0 Then
-                If Val(AmountFormatter.CampoToDecimal(txtRataScad0.Text)) <> 0 Then chkScade0.Checked = True
+                If Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)) <> 0 Then chkScade0.Checked = True
             End If
             If aIndice = 1 Then
-                If Val(AmountFormatter.CampoToDecimal(txtRataScad1.Text)) <> 0 Then chkScade1.Checked = True
+                If Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text)) <> 0 Then chkScade1.Checked = True
             End If
             If aIndice = 2 Then
-                If Val(AmountFormatter.CampoToDecimal(txtRataScad2.Text)) <> 0 Then chkScade2.Checked = True
+                If Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text)) <> 0 Then chkScade2.Checked = True
             End If
             If aIndice = 3 Then
-                If Val(AmountFormatter.CampoToDecimal(txtRataScad3.Text)) <> 0 Then chkScade3.Checked = True
+                If Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text)) <> 0 Then chkScade3.Checked = True
             End If
         End If
 
@@ -164,7 +164,7 @@ Partial Friend Class InvoiceForm
 
         Dim vAliq As Decimal
 
-        vAliq = Val(AmountFormatter.CampoToDecimal(txtAliqRata0.Text))
+        vAliq = Val(AmountFormatter.NormalizeDecimalText(txtAliqRata0.Text))
         txtAliqRata0.Text = AmountFormatter.FormatDecimal(vAliq, 3)
         Call CheckInstallmentRates(0)
 
@@ -173,7 +173,7 @@ Partial Friend Class InvoiceForm
 
         Dim vAliq As Decimal
 
-        vAliq = Val(AmountFormatter.CampoToDecimal(txtAliqRata1.Text))
+        vAliq = Val(AmountFormatter.NormalizeDecimalText(txtAliqRata1.Text))
         txtAliqRata1.Text = AmountFormatter.FormatDecimal(vAliq, 3)
         Call CheckInstallmentRates(1)
 
@@ -182,7 +182,7 @@ Partial Friend Class InvoiceForm
 
         Dim vAliq As Decimal
 
-        vAliq = Val(AmountFormatter.CampoToDecimal(txtAliqRata2.Text))
+        vAliq = Val(AmountFormatter.NormalizeDecimalText(txtAliqRata2.Text))
         txtAliqRata2.Text = AmountFormatter.FormatDecimal(vAliq, 3)
         Call CheckInstallmentRates(2)
 
@@ -191,7 +191,7 @@ Partial Friend Class InvoiceForm
 
         Dim vAliq As Decimal
 
-        vAliq = Val(AmountFormatter.CampoToDecimal(txtAliqRata3.Text))
+        vAliq = Val(AmountFormatter.NormalizeDecimalText(txtAliqRata3.Text))
         txtAliqRata3.Text = AmountFormatter.FormatDecimal(vAliq, 3)
         Call CheckInstallmentRates(3)
 

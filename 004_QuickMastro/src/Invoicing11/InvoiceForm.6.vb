@@ -416,7 +416,7 @@ Partial Friend Class InvoiceForm
 								Codice = Trim(.get_TextMatrix(rr, 0))
 								Dizione = .get_TextMatrix(rr, 1)
 								mdes = .get_TextMatrix(rr, 6) 'Primo_Codice
-								picciol = Val(AmountFormatter.NormalizeNumber(.get_TextMatrix(rr, 4), AppState.PaymentTermsDays)) 'prezzoapplicato
+								picciol = Val(AmountFormatter.RoundToDecimals(.get_TextMatrix(rr, 4), AppState.PaymentTermsDays)) 'prezzoapplicato
 								RIG = rr 'marker riga da mantenere
 								alq = 1
 								
@@ -425,17 +425,17 @@ Partial Friend Class InvoiceForm
 								' Rows merge only when price (column 4), code, description and
 								' column 6 all match the kept row. The kept row's column 2 takes
 								' the sum, for example 2 + 3 gives 5.
-								If picciol = Val(AmountFormatter.NormalizeNumber(.get_TextMatrix(rr, 4), AppState.PaymentTermsDays)) And Codice = Trim(.get_TextMatrix(rr, 0)) And Dizione = .get_TextMatrix(rr, 1) And mdes = .get_TextMatrix(rr, 6) Then 'confronta prezzo applicato e codice è uguale
+								If picciol = Val(AmountFormatter.RoundToDecimals(.get_TextMatrix(rr, 4), AppState.PaymentTermsDays)) And Codice = Trim(.get_TextMatrix(rr, 0)) And Dizione = .get_TextMatrix(rr, 1) And mdes = .get_TextMatrix(rr, 6) Then 'confronta prezzo applicato e codice è uguale
 									
-									descr5 = AmountFormatter.NormalizeQuantity(.get_TextMatrix(rr, 2))
-									ggconsegna = AmountFormatter.NormalizeNumber(.get_TextMatrix(rr, 5), 2)
+									descr5 = AmountFormatter.NormalizeDecimalText(.get_TextMatrix(rr, 2))
+									ggconsegna = AmountFormatter.RoundToDecimals(.get_TextMatrix(rr, 5), 2)
 									primoCodice = .get_TextMatrix(rr, 6) 'Primo_Codice
 									
-									Codice2 = AmountFormatter.NormalizeQuantity(.get_TextMatrix(rr, 7)) ' Secondo_Codice
+									Codice2 = AmountFormatter.NormalizeDecimalText(.get_TextMatrix(rr, 7)) ' Secondo_Codice
 									
-									picciol = Val(AmountFormatter.NormalizeNumber(.get_TextMatrix(rr, 4), AppState.PaymentTermsDays)) 'prezzoapplicato
+									picciol = Val(AmountFormatter.RoundToDecimals(.get_TextMatrix(rr, 4), AppState.PaymentTermsDays)) 'prezzoapplicato
 									
-									sstr = AmountFormatter.NormalizeQuantity(.get_TextMatrix(RIG, 2))
+									sstr = AmountFormatter.NormalizeDecimalText(.get_TextMatrix(RIG, 2))
 									'cancella riga duplicata se stesso codice e prezzo
 									
 									sstrResult = Val(sstr) + Val(descr5)

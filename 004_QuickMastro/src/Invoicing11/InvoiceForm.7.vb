@@ -189,7 +189,7 @@ Partial Friend Class InvoiceForm
                         varQuantita = Val(AmountFormatter.NormalizeDecimalText(varAppoggio))
 
                         varParolaRiga = .TextMatrix(varI, 3)
-                        varAliquotaIVA = Val(AmountFormatter.PulisciValore(.TextMatrix(varI, 6)))
+                        varAliquotaIVA = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(varI, 6)))
                         varNOMEConto = Trim(.TextMatrix(varI, 6))
 
                         ' When column 11 starts with the marker, the surcharge percentage comes
@@ -198,7 +198,7 @@ Partial Friend Class InvoiceForm
                         If Mid(varCodLib, 1, 1) = StringTable.GetString2(106) Then
                             varPerRivalsa = Val(.TextMatrix(varI, 12))
                         Else
-                            varPerRivalsa = Val(AmountFormatter.PulisciValore(.TextMatrix(varI, 11)))
+                            varPerRivalsa = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(varI, 11)))
                         End If
 
                         ' A zero quantity clears the coefficient. For the marked article, a
@@ -213,7 +213,7 @@ Partial Friend Class InvoiceForm
                             End If
                         End If
 
-                        varCoeffMoltiplicaz = Val(AmountFormatter.PulisciValore(.TextMatrix(varI, 13)))
+                        varCoeffMoltiplicaz = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(varI, 13)))
                         ' The marker value counts as a coefficient of 1 and keeps the row out of
                         ' the total quantity.
                         If .TextMatrix(varI, 13) = StringTable.GetString2(30566) Then varCoeffMoltiplicaz = 1

@@ -123,10 +123,10 @@ Partial Friend Class InvoiceForm
                     cmbPagamento.Text = Trim(sx_GetString(Resources2.StringTable.GetString2(94300)))
                     cmbVettore.Text = Trim(sx_GetString(Resources2.StringTable.GetString2(85936)))
                     If _referenceCode <> "" And Trim(cmbPagamento.Text) = "" Then SelectPaymentMethod()
-                    Dim ATA1 As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimal(txtRataScad0.Text))
-                    Dim APA1 As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimal(txtRataScad0.Text))
-                    Dim ATP1 As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimal(txtRataScad0.Text))
-                    Dim ATS1 As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimal(txtRataScad0.Text))
+                    Dim ATA1 As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
+                    Dim APA1 As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
+                    Dim ATP1 As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
+                    Dim ATS1 As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
 
 
                     ' Slots 1 to 4 of the record map to controls 0 to 3 through ii - 1.
@@ -164,7 +164,7 @@ Partial Friend Class InvoiceForm
                             TESTOSCA = sx_GetString(z).Trim
                             txtAliqRata0.Text = TESTOSCA
                             ' The slot is checked when its own percentage or ATA1 is positive.
-                            If Val(Formatting.AmountFormatter.NormalizeDecimal(txtAliqRata0.Text)) > 0 Or ATA1 > 0 Then chkScade0.Checked = True Else chkScade0.Checked = False
+                            If Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata0.Text)) > 0 Or ATA1 > 0 Then chkScade0.Checked = True Else chkScade0.Checked = False
                         End If
 
                         If ii - 1 = 1 Then
@@ -174,7 +174,7 @@ Partial Friend Class InvoiceForm
                             z = Resources2.StringTable.GetString2(94338) & Trim(ii.ToString) ''percentuali 
                             TESTOSCA = sx_GetString(z).Trim
                             txtAliqRata1.Text = TESTOSCA
-                            If Val(Formatting.AmountFormatter.NormalizeDecimal(txtAliqRata1.Text)) > 0 Or APA1 > 0 Then chkScade1.Checked = True Else chkScade1.Checked = False
+                            If Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata1.Text)) > 0 Or APA1 > 0 Then chkScade1.Checked = True Else chkScade1.Checked = False
                         End If
 
                         If ii - 1 = 2 Then
@@ -184,7 +184,7 @@ Partial Friend Class InvoiceForm
                             z = Resources2.StringTable.GetString2(94338) & Trim(ii.ToString) ''percentuali 
                             TESTOSCA = sx_GetString(z).Trim
                             txtAliqRata2.Text = TESTOSCA
-                            If Val(Formatting.AmountFormatter.NormalizeDecimal(txtAliqRata2.Text)) > 0 Or ATP1 > 0 Then chkScade2.Checked = True Else chkScade2.Checked = False
+                            If Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata2.Text)) > 0 Or ATP1 > 0 Then chkScade2.Checked = True Else chkScade2.Checked = False
                         End If
 
                         If ii - 1 = 3 Then
@@ -194,7 +194,7 @@ Partial Friend Class InvoiceForm
                             z = Resources2.StringTable.GetString2(94338) & Trim(ii.ToString) ''percentuali 
                             TESTOSCA = sx_GetString(z).Trim
                             txtAliqRata3.Text = TESTOSCA
-                            If Val(Formatting.AmountFormatter.NormalizeDecimal(txtAliqRata3.Text)) > 0 Or ATS1 > 0 Then chkScade3.Checked = True Else chkScade3.Checked = False
+                            If Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata3.Text)) > 0 Or ATS1 > 0 Then chkScade3.Checked = True Else chkScade3.Checked = False
                         End If
 
                     Next ii

@@ -152,15 +152,15 @@ Partial Friend Class InvoiceForm
                             ' When column 11 starts with the marker text, the quantity comes from
                             ' column 12 plus 500, e.g. 3 becomes 503. Otherwise column 11 is used.
                             If Mid(codeText, 1, 1) = StringTable.GetString2(106) Then
-                                ItemQuantities(itemCount) = 500 + Val(AmountFormatter.CleanNumber(.get_TextMatrix(rowIndex, 12)))
+                                ItemQuantities(itemCount) = 500 + Val(AmountFormatter.NormalizeDecimalText(.get_TextMatrix(rowIndex, 12)))
                             Else
-                                ItemQuantities(itemCount) = Val(AmountFormatter.CleanNumber(.get_TextMatrix(rowIndex, 11)))
+                                ItemQuantities(itemCount) = Val(AmountFormatter.NormalizeDecimalText(.get_TextMatrix(rowIndex, 11)))
                             End If
                             ItemFlags(itemCount) = Val(.get_TextMatrix(rowIndex, 13))
                             ' Column 7 is cleaned as a number only when column 6 holds a nonzero
                             ' value. Otherwise the trimmed text is kept.
                             If Val(Items(itemCount).Field4) <> 0 Then
-                                Items(itemCount).Field10 = AmountFormatter.CleanNumber(.get_TextMatrix(rowIndex, 7))
+                                Items(itemCount).Field10 = AmountFormatter.NormalizeDecimalText(.get_TextMatrix(rowIndex, 7))
                             Else
                                 Items(itemCount).Field10 = Trim(.get_TextMatrix(rowIndex, 7))
                             End If
@@ -193,27 +193,27 @@ Partial Friend Class InvoiceForm
                 Dim installmentsTotal As Decimal = 0
                 Dim rataAmount As Decimal = 0
                 If chkScade0.Checked = True Then
-                    rataAmount = Val(AmountFormatter.CleanNumber(txtRataScad0.Text))
+                    rataAmount = Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
                     installmentsTotal = installmentsTotal + rataAmount
                 End If
                 If chkScade1.Checked = True Then
-                    rataAmount = Val(AmountFormatter.CleanNumber(txtRataScad1.Text))
+                    rataAmount = Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text))
                     installmentsTotal = installmentsTotal + rataAmount
                 End If
                 If chkScade2.Checked = True Then
-                    rataAmount = Val(AmountFormatter.CleanNumber(txtRataScad2.Text))
+                    rataAmount = Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text))
                     installmentsTotal = installmentsTotal + rataAmount
                 End If
                 If chkScade3.Checked = True Then
-                    rataAmount = Val(AmountFormatter.CleanNumber(txtRataScad3.Text))
+                    rataAmount = Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text))
                     installmentsTotal = installmentsTotal + rataAmount
                 End If
-                Dim netAmount As Decimal = Val(AmountFormatter.CleanNumber(txtNetto.Text))
+                Dim netAmount As Decimal = Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text))
                 Dim differenceText As String = Math.Round((installmentsTotal - netAmount), 2).ToString(StringTable.GetString2(1490))
                 ' This is checked only when at least one instalment has an amount. A mismatch at
                 ' two decimals is still accepted up to 0.05: with a net of 100.00, instalments
                 ' totalling 99.97 pass and 99.90 do not.
-                If installmentsTotal <> 0 And Math.Round(installmentsTotal, 2) <> Math.Round(Val(AmountFormatter.CleanNumber(txtNetto.Text)), 2) Then
+                If installmentsTotal <> 0 And Math.Round(installmentsTotal, 2) <> Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) Then
                     If Math.Abs(Val(differenceText)) > 0.05 Then
                         MsgBoxOverrides.MsgBox(StringTable.GetString2(91918) & differenceText & StringTable.GetString2(92044), vbCritical, StringTable.GetString2(1720))
                         result = 99
@@ -365,7 +365,7 @@ Partial Friend Class InvoiceForm
                         Query.sx_PutDouble(StringTable.GetString2(94756), 0)
                         Query.sx_PutDouble(StringTable.GetString2(94778), 0)
                         Query.sx_PutDouble(StringTable.GetString2(94800), 0)
-                        Dim totalQuantity As String = Val(AmountFormatter.CleanNumber(TotalQuantityTextBox.Text)).ToString()
+                        Dim totalQuantity As String = Val(AmountFormatter.NormalizeDecimalText(TotalQuantityTextBox.Text)).ToString()
                         Query.sx_Replace(StringTable.GetString2(94822), 1024, ByteConverter.ToDefaultBytes(totalQuantity))
                         Query.sx_PutDouble(StringTable.GetString2(56436), Val(txtChange_Val.Text))
 
@@ -380,28 +380,28 @@ Partial Friend Class InvoiceForm
                             If dueIndex = 0 Then
                                 If chkScade0.Checked = True Then
                                     Query.sx_Replace(dueDateField, 1024, ByteConverter.ToDefaultBytes(txtScade0.Text))
-                                    Query.sx_PutDouble(amountField, Val(AmountFormatter.CleanNumber(txtRataScad0.Text)))
+                                    Query.sx_PutDouble(amountField, Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)))
                                     dueCount = dueCount + 1
                                 End If
                             End If
                             If dueIndex = 1 Then
                                 If chkScade1.Checked = True Then
                                     Query.sx_Replace(dueDateField, 1024, ByteConverter.ToDefaultBytes(txtScade1.Text))
-                                    Query.sx_PutDouble(amountField, Val(AmountFormatter.CleanNumber(txtRataScad1.Text)))
+                                    Query.sx_PutDouble(amountField, Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text)))
                                     dueCount = dueCount + 1
                                 End If
                             End If
                             If dueIndex = 2 Then
                                 If chkScade2.Checked = True Then
                                     Query.sx_Replace(dueDateField, 1024, ByteConverter.ToDefaultBytes(txtScade2.Text))
-                                    Query.sx_PutDouble(amountField, Val(AmountFormatter.CleanNumber(txtRataScad2.Text)))
+                                    Query.sx_PutDouble(amountField, Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text)))
                                     dueCount = dueCount + 1
                                 End If
                             End If
                             If dueIndex = 3 Then
                                 If chkScade3.Checked = True Then
                                     Query.sx_Replace(dueDateField, 1024, ByteConverter.ToDefaultBytes(txtScade3.Text))
-                                    Query.sx_PutDouble(amountField, Val(AmountFormatter.CleanNumber(txtRataScad3.Text)))
+                                    Query.sx_PutDouble(amountField, Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text)))
                                     dueCount = dueCount + 1
                                 End If
                             End If
@@ -451,16 +451,16 @@ Partial Friend Class InvoiceForm
                         Query.sx_Replace(StringTable.GetString2(91334), 1024, ByteConverter.ToDefaultBytes(ContoBancario.ToString.Trim))
 
                         ' Dati del tot Fattura.
-                        Query.sx_PutDouble(StringTable.GetString2(94910), Val(AmountFormatter.CleanNumber(txtTotSconto.Text)))
+                        Query.sx_PutDouble(StringTable.GetString2(94910), Val(AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))
                         Query.sx_PutDouble(StringTable.GetString2(94932), ExchangeRate)
-                        Query.sx_PutDouble(StringTable.GetString2(30010), Val(AmountFormatter.CleanNumber(txtNonImponibile.Text)))
-                        Query.sx_PutDouble(StringTable.GetString2(28908), Val(AmountFormatter.CleanNumber(txtIVA.Text)))
-                        Query.sx_PutDouble(StringTable.GetString2(30032), Val(AmountFormatter.CleanNumber(txtImponibile.Text)))
-                        Query.sx_PutDouble(StringTable.GetString2(30056), Val(AmountFormatter.CleanNumber(txtTotFattura.Text)))
-                        Query.sx_PutDouble(StringTable.GetString2(91512), Val(AmountFormatter.CleanNumber(txtRitenuta.Text)))
-                        Query.sx_PutDouble(StringTable.GetString2(91532), Val(AmountFormatter.CleanNumber(txtContributi.Text)))
-                        Query.sx_PutDouble(StringTable.GetString2(91556), Val(AmountFormatter.CleanNumber(txtRivalsa.Text)))
-                        Query.sx_PutDouble(StringTable.GetString2(91574), Val(AmountFormatter.CleanNumber(txtNetto.Text)))
+                        Query.sx_PutDouble(StringTable.GetString2(30010), Val(AmountFormatter.NormalizeDecimalText(txtNonImponibile.Text)))
+                        Query.sx_PutDouble(StringTable.GetString2(28908), Val(AmountFormatter.NormalizeDecimalText(txtIVA.Text)))
+                        Query.sx_PutDouble(StringTable.GetString2(30032), Val(AmountFormatter.NormalizeDecimalText(txtImponibile.Text)))
+                        Query.sx_PutDouble(StringTable.GetString2(30056), Val(AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)))
+                        Query.sx_PutDouble(StringTable.GetString2(91512), Val(AmountFormatter.NormalizeDecimalText(txtRitenuta.Text)))
+                        Query.sx_PutDouble(StringTable.GetString2(91532), Val(AmountFormatter.NormalizeDecimalText(txtContributi.Text)))
+                        Query.sx_PutDouble(StringTable.GetString2(91556), Val(AmountFormatter.NormalizeDecimalText(txtRivalsa.Text)))
+                        Query.sx_PutDouble(StringTable.GetString2(91574), Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)))
 
 
                         Query.sx_Replace(StringTable.GetString2(91072), 1024, ByteConverter.ToDefaultBytes(txtDataDoc.Text))
@@ -516,7 +516,7 @@ Partial Friend Class InvoiceForm
                     Alph = Mid(Trim(flexFatture.get_TextMatrix(rowLoop, 0)) & Space(13), 1, 13)
                     Dim PrzMed0 As Decimal = 0
                     If Trim(Alph) <> "" And Trim(Alph) <> Trim(StringTable.GetString2(31160)) And Trim(Alph) <> Trim(StringTable.GetString2(30530)) Then
-                        PrzMed0 = Val(AmountFormatter.CleanNumber(flexFatture.get_TextMatrix(rowLoop, 2)))
+                        PrzMed0 = Val(AmountFormatter.NormalizeDecimalText(flexFatture.get_TextMatrix(rowLoop, 2)))
 
                         Query.sx_Select(BatchRunner.ScanOffsetPrimary)
                         If Query.sx_Seek(Alph) <> 0 Then

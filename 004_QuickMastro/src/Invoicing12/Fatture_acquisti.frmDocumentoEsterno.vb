@@ -289,8 +289,8 @@ Partial Friend Class InvoiceForm
             Call sx_Replace(StringTable.GetString2(322724), 1024, ByteConverter.ToDefaultBytes(ContextCode))
             anno = Mid(New String(matXXSN(i).Part1), 1, 7)
             stConto = Mid(Trim(New String(matXXSN(i).Part2)) & Space(12), 1, 12)
-            ImpRV = AmountFormatter.ToPlainAmount(FlexRatei.get_TextMatrix(i - 1, 6))
-            ImpDev = AmountFormatter.ToPlainAmount(_rateCodes(i))
+            ImpRV = AmountFormatter.NormalizeDecimalText(FlexRatei.get_TextMatrix(i - 1, 6))
+            ImpDev = AmountFormatter.NormalizeDecimalText(_rateCodes(i))
             stVal = Mid(New String(matXXSN(i).Part6), 1, 1)
             ' The amount left after the accrued and deferred parts, rounded to two decimals. For
             ' example, 1000 - (300 + 200) gives 500.

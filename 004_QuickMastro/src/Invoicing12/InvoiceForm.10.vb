@@ -149,7 +149,7 @@ Partial Friend Class InvoiceForm
                                             ' row's taxable amount, rounded to 3 decimals and
                                             ' shown with 2. For example, 22 on 100.50 gives 22.11.
                                             Dim imp_nuo As Decimal = CDbl(Math.Round(perc / 100 * imp_prec, 3))
-                                            imp_riga = AmountTools.AppHelpers.fnDouble2Decimal(imp_nuo)
+                                            imp_riga = AmountTools.AppHelpers.RoundAmount(imp_nuo)
                                         End If
 
                                         FlexFA2.TextMatrix(riga_nuova, 2) = Formatting.AmountFormatter.FormatDecimal(imp_riga, 2)
@@ -253,7 +253,7 @@ Partial Friend Class InvoiceForm
                                             Dim gfdf As Decimal = CDec(Fix(Val(aliquota) * CDec(Val(Formatting.AmountFormatter.fnGetValore(.TextMatrix(contaRigo, 2)))) * 10)) / 10
                                             Dim imp_iva As Decimal = CDbl(Math.Round(gfdf / 100, 3))
 
-                                            .TextMatrix(contaRigo, 4) = Formatting.AmountFormatter.FormatDecimal(AmountTools.AppHelpers.fnDouble2Decimal(imp_iva), 2)
+                                            .TextMatrix(contaRigo, 4) = Formatting.AmountFormatter.FormatDecimal(AmountTools.AppHelpers.RoundAmount(imp_iva), 2)
                                         End If
                                     End If
                                 End If

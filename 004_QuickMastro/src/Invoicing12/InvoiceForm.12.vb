@@ -171,7 +171,7 @@ Namespace Invoicing12
             ' written.
             For indCol As Integer = 1 To 9 '230301
                 ColCharCod(indCol).Part1 = FlexFA.TextMatrix(indCol - 1, 0)
-                ColCharCod(indCol).Part2 = AmountFormatter.CleanNumber(FlexFA.TextMatrix(indCol - 1, 2)) '20200326
+                ColCharCod(indCol).Part2 = AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(indCol - 1, 2)) '20200326
                 ColCharCod(indCol).Part3 = FlexFA.TextMatrix(indCol - 1, 3)
                 CtoCodeBI(indCol) = FlexFA.TextMatrix(indCol - 1, 3)
                 ' Column 4 is cleaned as an amount only when column 3 holds a non-zero code.
@@ -179,7 +179,7 @@ Namespace Invoicing12
                 If Val(CtoCodeBI(indCol)) = 0 Then
                     ColCharCod(indCol).Part4 = FlexFA.TextMatrix(indCol - 1, 4)
                 Else
-                    Dim c4 As String = AmountFormatter.CleanNumber(FlexFA.TextMatrix(indCol - 1, 4))
+                    Dim c4 As String = AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(indCol - 1, 4))
                     ColCharCod(indCol).Part4 = c4
                     ' Column 7 splits the coded amounts between tot1 and tot2. Only tot2 is used
                     ' later, in the PostRecord call.
@@ -203,7 +203,7 @@ Namespace Invoicing12
 
             For indCol As Integer = 1 To 9 '230301
                 ColCharCodFV(indCol).Part1 = FlexFA2.TextMatrix(indCol - 1, 0)
-                ColCharCodFV(indCol).Part2 = AmountFormatter.CleanNumber(FlexFA2.TextMatrix(indCol - 1, 2)) '20200326
+                ColCharCodFV(indCol).Part2 = AmountFormatter.NormalizeDecimalText(FlexFA2.TextMatrix(indCol - 1, 2)) '20200326
                 ColCharCodFV(indCol).Part3 = FlexFA2.TextMatrix(indCol - 1, 3)
 
                 CtoCodeSa(indCol) = FlexFA2.TextMatrix(indCol - 1, 3)
@@ -211,7 +211,7 @@ Namespace Invoicing12
                     ColCharCodFV(indCol).Part4 = FlexFA2.TextMatrix(indCol - 1, 4)
 
                 Else '231218
-                    Dim c4 As String = AmountFormatter.CleanNumber(FlexFA2.TextMatrix(indCol - 1, 4))
+                    Dim c4 As String = AmountFormatter.NormalizeDecimalText(FlexFA2.TextMatrix(indCol - 1, 4))
                     ColCharCodFV(indCol).Part4 = c4
                 End If
                 If FlexFA2.TextMatrix(indCol - 1, 6).Contains(GetString2(8578)) Then
@@ -231,13 +231,13 @@ Namespace Invoicing12
             For indCol As Integer = 1 To 9 '230301
                 ColCharCodSo(indCol).Part1 = FlexFV.TextMatrix(indCol - 1, 0)
                 '20210929
-                ColCharCodSo(indCol).Part2 = AmountFormatter.CleanNumber(FlexFV.TextMatrix(indCol - 1, 2)) '20200326
+                ColCharCodSo(indCol).Part2 = AmountFormatter.NormalizeDecimalText(FlexFV.TextMatrix(indCol - 1, 2)) '20200326
                 ColCharCodSo(indCol).Part3 = FlexFV.TextMatrix(indCol - 1, 3)
                 CtoCodeVe(indCol) = FlexFV.TextMatrix(indCol - 1, 3)
                 If Val(CtoCodeVe(indCol)) = 0 Then
                     ColCharCodSo(indCol).Part4 = FlexFV.TextMatrix(indCol - 1, 4)
                 Else
-                    ColCharCodSo(indCol).Part4 = AmountFormatter.CleanNumber(FlexFV.TextMatrix(indCol - 1, 4))
+                    ColCharCodSo(indCol).Part4 = AmountFormatter.NormalizeDecimalText(FlexFV.TextMatrix(indCol - 1, 4))
                 End If
                 If FlexFV.TextMatrix(indCol - 1, 6).Contains(GetString2(8578)) Then
                     ColCharCodSo(indCol).Part5 = GetString2(106)
@@ -282,7 +282,7 @@ Namespace Invoicing12
                 r += 1
             Loop
             '20200526
-            Dim QWX As Decimal = Math.Round(Val(AmountFormatter.CleanNumber(mskTotFattura.Text)), 2)
+            Dim QWX As Decimal = Math.Round(Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)), 2)
             '
             If QWX < 0 Then
                 MsgBoxOverrides.MsgBox(GetString2(491488), MsgBoxStyle.Exclamation, GetString2(1720))
@@ -311,7 +311,7 @@ Namespace Invoicing12
                 r += 1
             Loop
             '20200526
-            Dim WXZ As Decimal = Math.Round(Val(AmountFormatter.CleanNumber(txtTotFA2.Text)), 2)
+            Dim WXZ As Decimal = Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtTotFA2.Text)), 2)
             '
 
             If WXZ < 0 Then
@@ -369,13 +369,13 @@ Namespace Invoicing12
             thi = 0
             r = 0
             Do While r <= 8
-                Dim dfgsSo As Decimal = Val(AmountFormatter.CleanNumber(FlexGC.TextMatrix(r, 2)))
-                Dim dfgsV As Decimal = Val(AmountFormatter.CleanNumber(FlexGC.TextMatrix(r, 3)))
+                Dim dfgsSo As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(r, 2)))
+                Dim dfgsV As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(r, 3)))
                 ' With chkNumAuto the columns are swapped. Equality is unaffected, but the
                 ' difference shown in the message changes sign.
                 If chkNumAuto Then
-                    dfgsSo = Val(AmountFormatter.CleanNumber(FlexGC.TextMatrix(r, 3)))
-                    dfgsV = Val(AmountFormatter.CleanNumber(FlexGC.TextMatrix(r, 2)))
+                    dfgsSo = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(r, 3)))
+                    dfgsV = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(r, 2)))
                 End If
                 tgh = Math.Round(tgh + dfgsSo, 2)
                 thi = Math.Round(thi + dfgsV, 2)
@@ -875,8 +875,8 @@ Namespace Invoicing12
             ' columns keeps only column 3.
             r = 0
             Do While r <= 8
-                Dim importoDare As String = AmountFormatter.CleanNumber(FlexGC.TextMatrix(r, 2))
-                Dim importoAvere As String = AmountFormatter.CleanNumber(FlexGC.TextMatrix(r, 3))
+                Dim importoDare As String = AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(r, 2))
+                Dim importoAvere As String = AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(r, 3))
                 CodConto(r + 1).Part1 = FlexGC.TextMatrix(r, 0)
                 CodConto(r + 1).Part7 = FlexGC.TextMatrix(r, 4)
                 If Val(importoAvere) <> 0 Then

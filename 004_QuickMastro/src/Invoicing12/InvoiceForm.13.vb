@@ -181,7 +181,7 @@ Namespace Invoicing12
             TotIVAcorpo = 0
             For i = 0 To 8
                 RigheDoc(i + 1).Part1 = FlexFA.TextMatrix(i, 0)
-                RigheDoc(i + 1).Part2 = AmountFormatter.NormalizeAmount(FlexFA.TextMatrix(i, 2))
+                RigheDoc(i + 1).Part2 = AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(i, 2))
                 RigheDoc(i + 1).Part3 = FlexFA.TextMatrix(i, 3)
                 RigheDocImpo(i + 1) = FlexFA.TextMatrix(i, 3)
                 ' Val reads only a leading number, takes '.' as the decimal point and returns 0
@@ -190,7 +190,7 @@ Namespace Invoicing12
                 If Val(RigheDocImpo(i + 1)) = 0 Then
                     RigheDoc(i + 1).Part4 = FlexFA.TextMatrix(i, 4)
                 Else
-                    sImpoIVA = AmountFormatter.NormalizeAmount(FlexFA.TextMatrix(i, 4))
+                    sImpoIVA = AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(i, 4))
                     RigheDoc(i + 1).Part4 = sImpoIVA
                     ' VAT from rows whose column 7 holds the marker text goes to TotIVAcorpoX; the
                     ' rest goes to TotIVAcorpo. Only TotIVAcorpo is used later, in the ledger
@@ -217,13 +217,13 @@ Namespace Invoicing12
             Next i
             For i = 0 To 8
                 RigheDocFornitori(i + 1).Part1 = FlexFA2.TextMatrix(i, 0)
-                RigheDocFornitori(i + 1).Part2 = AmountFormatter.NormalizeAmount(FlexFA2.TextMatrix(i, 2))
+                RigheDocFornitori(i + 1).Part2 = AmountFormatter.NormalizeDecimalText(FlexFA2.TextMatrix(i, 2))
                 RigheDocFornitori(i + 1).Part3 = FlexFA2.TextMatrix(i, 3)
                 RigheDocImpoFornitori(i + 1) = FlexFA2.TextMatrix(i, 3)
                 If Val(RigheDocImpoFornitori(i + 1)) = 0 Then
                     RigheDocFornitori(i + 1).Part4 = FlexFA2.TextMatrix(i, 4)
                 Else
-                    sImpoIVA = AmountFormatter.NormalizeAmount(FlexFA2.TextMatrix(i, 4))
+                    sImpoIVA = AmountFormatter.NormalizeDecimalText(FlexFA2.TextMatrix(i, 4))
                     RigheDocFornitori(i + 1).Part4 = sImpoIVA
                 End If
                 If FlexFA2.TextMatrix(i, 6).Contains(StringTable.GetString2(8578)) Then
@@ -241,13 +241,13 @@ Namespace Invoicing12
             '------------------VETTORI
             For i = 0 To 8
                 RigheDocVettori(i + 1).Part1 = FlexFV.TextMatrix(i, 0)
-                RigheDocVettori(i + 1).Part2 = AmountFormatter.NormalizeAmount(FlexFV.TextMatrix(i, 2))
+                RigheDocVettori(i + 1).Part2 = AmountFormatter.NormalizeDecimalText(FlexFV.TextMatrix(i, 2))
                 RigheDocVettori(i + 1).Part3 = FlexFV.TextMatrix(i, 3)
                 Vettori_RigheDocImpo(i + 1) = FlexFV.TextMatrix(i, 3)
                 If Val(Vettori_RigheDocImpo(i + 1)) = 0 Then
                     RigheDocVettori(i + 1).Part4 = FlexFV.TextMatrix(i, 4)
                 Else
-                    RigheDocVettori(i + 1).Part4 = AmountFormatter.NormalizeAmount(FlexFV.TextMatrix(i, 4))
+                    RigheDocVettori(i + 1).Part4 = AmountFormatter.NormalizeDecimalText(FlexFV.TextMatrix(i, 4))
                 End If
                 If FlexFV.TextMatrix(i, 6).Contains(StringTable.GetString2(8578)) Then
                     RigheDocVettori(i + 1).Part5 = StringTable.GetString2(106)
@@ -280,7 +280,7 @@ Namespace Invoicing12
                 End If
                 TotImpVett = TotImpVett + Math.Round(Val(New String(RigheDocVettori(W).Part2)), 2)
             Next
-            TotFT = Math.Round(Val(AmountFormatter.NormalizeAmount(mskTotFattura.Text)), 2)
+            TotFT = Math.Round(Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)), 2)
             If TotFT < 0 Then
                 MsgBoxOverrides.MsgBox(StringTable.GetString2(491488), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                 Exit Sub
@@ -297,7 +297,7 @@ Namespace Invoicing12
                 TotImpFA = TotImpFA + Math.Round(Val(New String(RigheDoc(W).Part2)), 2)
             Next
             'fornitori
-            ImpoTcFt = Math.Round(Val(AmountFormatter.NormalizeAmount(txtTotFA2.Text)), 2)
+            ImpoTcFt = Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtTotFA2.Text)), 2)
             If ImpoTcFt < 0 Then
                 MsgBoxOverrides.MsgBox(StringTable.GetString2(491488), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                 Exit Sub
@@ -318,8 +318,8 @@ Namespace Invoicing12
             TotDareGC = 0
             TotAvereGC = 0
             For i = 0 To 8
-                Dim ImpDare As Decimal = Val(AmountFormatter.NormalizeAmount(FlexGC.TextMatrix(i, 2)))
-                Dim ImpAvere As Decimal = Val(AmountFormatter.NormalizeAmount(FlexGC.TextMatrix(i, 3)))
+                Dim ImpDare As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(i, 2)))
+                Dim ImpAvere As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(i, 3)))
                 TotDareGC = Math.Round(TotDareGC + ImpDare, 2)
                 TotAvereGC = Math.Round(TotAvereGC + ImpAvere, 3)
             Next
@@ -860,8 +860,8 @@ Namespace Invoicing12
             ' Otherwise it takes the first-column amount and sign 64, even when both are zero.
             DeskGC = StringTable.GetString2(501214) & mskDeskOp.Text
             For i = 0 To 8
-                Dim sImpDare As String = AmountFormatter.NormalizeAmount(FlexGC.TextMatrix(i, 2))
-                Dim sImpAvere As String = AmountFormatter.NormalizeAmount(FlexGC.TextMatrix(i, 3))
+                Dim sImpDare As String = AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(i, 2))
+                Dim sImpAvere As String = AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(i, 3))
                 RigheGC(i + 1).Part1 = FlexGC.TextMatrix(i, 0)
                 RigheGC(i + 1).Part7 = FlexGC.TextMatrix(i, 4)
                 If Val(sImpAvere) <> 0 Then

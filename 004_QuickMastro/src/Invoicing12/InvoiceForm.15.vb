@@ -104,7 +104,7 @@ Namespace Invoicing12
                     ' and 17 is a single marker character.
                     PurchaseVatCode = Mid(Ris, 1, 7)
                     FirstColumnSeparator = Mid(Ris, 17, 1)
-                    im1 = CDec(Val(AmountFormatter.ParseAmountText(Mid(Ris, 8, 9))))
+                    im1 = CDec(Val(AmountFormatter.DecodeAmountText(Mid(Ris, 8, 9))))
                     ' Index 0 is read but not placed. Notes 1 to 9 go to grid rows 0 to 8 in
                     ' column 5.
                     For ConAcc = 0 To 9
@@ -136,7 +136,7 @@ Namespace Invoicing12
                     ChoiceGc = _pageCount + AppState.HeaderRowHeight
                     SecondPurchaseVatCode = Mid(Ris, 1, 7)
                     ThirdColumnSeparator = Mid(Ris, 17, 1)
-                    im2 = CDec(Val(AmountFormatter.ParseAmountText(Mid(Ris, 8, 9))))
+                    im2 = CDec(Val(AmountFormatter.DecodeAmountText(Mid(Ris, 8, 9))))
                     For ConAcc = 0 To 9
                         Nota = ApolloAPI.sx_GetString(StringTable.GetString2(134940) & Trim(Str(ConAcc)))
                         Ris = ApolloAPI.sx_GetString(StringTable.GetString2(113250) & ConAcc.ToString().Trim())
@@ -169,7 +169,7 @@ Namespace Invoicing12
                     SalesVatCode = Mid(Ris, 1, 7)
                     FifthColumnSeparator = Mid(Ris, 17, 1)
                     CodIVA_2 = Mid(Ris, 1, 7)
-                    im1 = CDec(Val(AmountFormatter.ParseAmountText(Mid(Ris, 8, 9))))
+                    im1 = CDec(Val(AmountFormatter.DecodeAmountText(Mid(Ris, 8, 9))))
                     Segno3 = Mid(Ris, 17, 1)
                     For ConAcc = 0 To 9
                         Nota = ApolloAPI.sx_GetString(StringTable.GetString2(134940) & Trim(Str(ConAcc)))
@@ -203,7 +203,7 @@ Namespace Invoicing12
                             If CodGC.Trim() <> "" Then
                                 .TextMatrix(ConAcc, 0) = CodGC
                                 SegnoGC = Mid(Ris, 17, 1)
-                                ImportoGC = CDec(Val(AmountFormatter.ParseAmountText(Mid(Ris, 8, 9))))
+                                ImportoGC = CDec(Val(AmountFormatter.DecodeAmountText(Mid(Ris, 8, 9))))
                                 ' The marker character decides the column. A match puts the amount
                                 ' in column 2, and anything else, blank included, puts it in
                                 ' column 3.
@@ -276,7 +276,7 @@ Namespace Invoicing12
                 DotSeparator = Mid(Ris, 17, 1)
                 ' Characters 8-16 of the account field hold the invoice total, shown with two
                 ' decimals.
-                mskTotFattura.Text = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.ParseAmountText(Mid(Ris, 8, 9)))), 2)
+                mskTotFattura.Text = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.DecodeAmountText(Mid(Ris, 8, 9)))), 2)
                 btnTotaleDinamico.Text = StringTable.GetString2(672) & mskTotFattura.Text & StringTable.GetString2(678)
 
                 Dim num As Short
@@ -292,14 +292,14 @@ Namespace Invoicing12
                     With FlexFA
                         If CodArt.Trim() <> "" Then
                             .TextMatrix(num, 0) = Mid(Ris, 1, 7)
-                            ImponTxt = AmountFormatter.ParseAmountText(Mid(Ris, 8, 9))
+                            ImponTxt = AmountFormatter.DecodeAmountText(Mid(Ris, 8, 9))
                             .TextMatrix(num, 2) = AmountFormatter.FormatDecimal(CDec(Val(ImponTxt)), 2)
                             CodIVA = ApolloAPI.sx_GetString(StringTable.GetString2(135162) & Trim(Str(ConAcc))).Trim()
                             ' Val gives 0 for a blank or non-numeric code. In that case the nine
                             ' tax characters are copied as they stand instead of being parsed and
                             ' formatted.
                             If Val(CodIVA) <> 0 Then
-                                ImpostaTxt = AmountFormatter.ParseAmountText(Mid(Ris, 20, 9))
+                                ImpostaTxt = AmountFormatter.DecodeAmountText(Mid(Ris, 20, 9))
                                 .TextMatrix(num, 3) = CodIVA
                                 .TextMatrix(num, 4) = AmountFormatter.FormatDecimal(CDec(Val(ImpostaTxt)), 2)
                             Else
@@ -384,7 +384,7 @@ Namespace Invoicing12
                 SecondColumnSeparator = Mid(Ris, 17, 1)
                 ' When character 17 is blank, the marker is taken from character 30 instead.
                 If Trim(SecondColumnSeparator) = "" Then SecondColumnSeparator = Mid(Ris, 30, 1)
-                txtTotFA2.Text = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.ParseAmountText(Mid(Ris, 8, 9)))), 2)
+                txtTotFA2.Text = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.DecodeAmountText(Mid(Ris, 8, 9)))), 2)
 
                 For ConAcc = 1 To 9
                     num = CShort(ConAcc - 1)
@@ -394,11 +394,11 @@ Namespace Invoicing12
                     With FlexFA2
                         If CodArt.Trim() <> "" Then
                             .TextMatrix(num, 0) = Mid(Ris, 1, 7)
-                            ImponTxt = AmountFormatter.ParseAmountText(Mid(Ris, 8, 9))
+                            ImponTxt = AmountFormatter.DecodeAmountText(Mid(Ris, 8, 9))
                             .TextMatrix(num, 2) = AmountFormatter.FormatDecimal(CDec(Val(ImponTxt)), 2)
                             CodIVA = ApolloAPI.sx_GetString(StringTable.GetString2(135162) & Trim(Str(ConAcc))).Trim()
                             If Val(CodIVA) <> 0 Then
-                                ImpostaTxt = AmountFormatter.ParseAmountText(Mid(Ris, 20, 9))
+                                ImpostaTxt = AmountFormatter.DecodeAmountText(Mid(Ris, 20, 9))
                                 .TextMatrix(num, 3) = CodIVA
                                 .TextMatrix(num, 4) = AmountFormatter.FormatDecimal(CDec(Val(ImpostaTxt)), 2)
                             Else
@@ -460,7 +460,7 @@ Namespace Invoicing12
                 Ris = ApolloAPI.sx_GetString(StringTable.GetString2(318612))
                 txtCodCliente.Text = Mid(Ris, 1, 7)
                 ' The total is held in TotFV and written only after the line loop has finished.
-                TotFV = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.ParseAmountText(Mid(Ris, 8, 9)))), 2)
+                TotFV = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.DecodeAmountText(Mid(Ris, 8, 9)))), 2)
 
                 For ConAcc = 1 To 9
                     num = CShort(ConAcc - 1)
@@ -470,11 +470,11 @@ Namespace Invoicing12
                     With FlexFV
                         If CodArt.Trim() <> "" Then
                             .TextMatrix(num, 0) = Mid(Ris, 1, 7)
-                            ImponTxt = AmountFormatter.ParseAmountText(Mid(Ris, 8, 9))
+                            ImponTxt = AmountFormatter.DecodeAmountText(Mid(Ris, 8, 9))
                             .TextMatrix(num, 2) = AmountFormatter.FormatDecimal(CDec(Val(ImponTxt)), 2)
                             CodIVA = ApolloAPI.sx_GetString(StringTable.GetString2(135162) & Trim(Str(ConAcc))).Trim()
                             If Val(CodIVA) <> 0 Then
-                                ImpostaTxt = AmountFormatter.ParseAmountText(Mid(Ris, 20, 9))
+                                ImpostaTxt = AmountFormatter.DecodeAmountText(Mid(Ris, 20, 9))
                                 .TextMatrix(num, 3) = CodIVA
                                 .TextMatrix(num, 4) = AmountFormatter.FormatDecimal(CDec(Val(ImpostaTxt)), 2)
                             Else

@@ -231,15 +231,15 @@ Partial Friend Class InvoiceForm
 
         ' Val gives 0 for text that is not numeric, which leaves row R1 at 0.00 and the whole
         ' amount goes to the split row.
-        PercSplitRes = Val(AmountFormatter.CleanNumber(F.ResultText))
+        PercSplitRes = Val(AmountFormatter.NormalizeDecimalText(F.ResultText))
 
         '****
         '*** Imposta a maiuscolo la descrizione dell'Iva
         '****
         FlexFA.TextMatrix(R1, 3) = FlexFA.TextMatrix(R1, 3).ToUpper()
-        TotImponibile = Val(AmountFormatter.CleanNumber(FlexFA.TextMatrix(R1, 2)))
+        TotImponibile = Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(R1, 2)))
         ' Math.Round on a Double rounds halves to the even digit by default.
-        DeltaImporto = CDec(System.Math.Round(Val(AmountFormatter.CleanNumber(FlexFA.TextMatrix(R1, 2))) * CDbl(PercSplitRes) / 100, 2))
+        DeltaImporto = CDec(System.Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(R1, 2))) * CDbl(PercSplitRes) / 100, 2))
 
         '****
         'Imposta l'Imponibile della righa corrente senza Iva
@@ -252,10 +252,10 @@ Partial Friend Class InvoiceForm
         RigheDivisePerAliquota = 0
         If R1 <> R2 Then
             k1 = Val(Mid(FlexFA.TextMatrix(R1, 3), 2, 2))
-            k2 = Val(AmountFormatter.CleanNumber(FlexFA.TextMatrix(R1 + 1, 3)))
+            k2 = Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(R1 + 1, 3)))
             ' The next row is reused only if its amount is zero or it carries the same rate.
             ' Otherwise it is left untouched and no remainder is written.
-            If Val(AmountFormatter.CleanNumber(FlexFA.TextMatrix(R1 + 1, 2))) = 0 Or (k1 = k2 And k1 <> 0) Then
+            If Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(R1 + 1, 2))) = 0 Or (k1 = k2 And k1 <> 0) Then
                 k4 = 100 - PercSplitRes
                 ' With a percentage of 100 there is nothing left to split, so no second row is
                 ' created.
@@ -278,7 +278,7 @@ Partial Friend Class InvoiceForm
         ' stays 0, so row R2 column 2 is overwritten with 0.00.
         If UCase(Mid(FlexFA.TextMatrix(R1, 3), 1, 1)) = "S" Then
             k1 = Val(Mid(FlexFA.TextMatrix(R1, 3), 2, 2))
-            DeltaImporto = Val(AmountFormatter.CleanNumber(FlexFA.TextMatrix(R1, 2)))
+            DeltaImporto = Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(R1, 2)))
 
             ' The share is rounded to three decimals first and then passed to
             ' AppHelpers.RoundAmount.
@@ -338,8 +338,8 @@ err_ContaRigheAliquota:
             '*** Imposta a maiuscolo la descrizione dell'Iva
             '****
             .TextMatrix(R1, 3) = .TextMatrix(R1, 3).ToUpper()
-            TotImponibile = Val(AmountFormatter.CleanNumber(.TextMatrix(R1, 2)))
-            DeltaImporto = CDec(System.Math.Round(Val(AmountFormatter.CleanNumber(.TextMatrix(R1, 2))) * CDbl(PercSplitRes) / 100, 2))
+            TotImponibile = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(R1, 2)))
+            DeltaImporto = CDec(System.Math.Round(Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(R1, 2))) * CDbl(PercSplitRes) / 100, 2))
 
             '****
             'Imposta l'Imponibile della righa corrente senza Iva
@@ -352,8 +352,8 @@ err_ContaRigheAliquota:
             RigheDivisePerAliquota = 0
             If R1 <> R2 Then
                 k1 = Val(Mid(.TextMatrix(R1, 3), 2, 2))
-                k2 = Val(AmountFormatter.CleanNumber(.TextMatrix(R1 + 1, 3)))
-                If Val(AmountFormatter.CleanNumber(.TextMatrix(R1 + 1, 2))) = 0 Or (k1 = k2 And k1 <> 0) Then
+                k2 = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(R1 + 1, 3)))
+                If Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(R1 + 1, 2))) = 0 Or (k1 = k2 And k1 <> 0) Then
                     k4 = 100 - PercSplitRes
                     If k4 <> 0 Then
                         .TextMatrix(R1 + 1, 0) = .TextMatrix(R1, 0)
@@ -371,7 +371,7 @@ err_ContaRigheAliquota:
 
             If UCase(Mid(.TextMatrix(R1, 3), 1, 1)) = "S" Then
                 k1 = Val(Mid(.TextMatrix(R1, 3), 2, 2))
-                DeltaImporto = Val(AmountFormatter.CleanNumber(.TextMatrix(R1, 2)))
+                DeltaImporto = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(R1, 2)))
 
                 resto = CDbl(Math.Round(k1 / 100 * DeltaImporto, 3))
                 TotImponibile_Delta = AppHelpers.RoundAmount(resto)
@@ -443,7 +443,7 @@ err_ContaRigheAliquota2:
 
         ' Both paths set _isConfirmed, so ConfirmClosing does not ask again. The non-empty path
         ' also sets IsLocked.
-        If (mskConto.Text.Trim() = "" And Val(AmountFormatter.CleanNumber(mskTotFattura.Text)) = 0) Then
+        If (mskConto.Text.Trim() = "" And Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)) = 0) Then
             _exitKeyCode = vbKeyEscape
             _isConfirmed = True
             Me.Close()

@@ -127,14 +127,14 @@ Partial Class InvoiceForm
                     If Val(selectedCode) = 0 Then
                       .TextMatrix(row, 4) = Mid(selectedDescription & Space(11), 1, 11).TrimEnd
                     Else
-                      Dim unitPrice As Decimal = Val(Formatting.AmountFormatter.NormalizeNumber(.TextMatrix(row, 2)))
+                      Dim unitPrice As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(row, 2)))
                       ' Amount is code times unit price divided by 100, with the product truncated
                       ' to one decimal first. For example, code 22 and price 100,00 give
                       ' Fix(22000) / 10 = 2200, then 2200 / 100 = 22.000, stored as 22.00.
                       Dim lineAmount As Decimal = Fix(Val(selectedCode) * unitPrice * 10)
                       lineAmount = lineAmount / 10
                       Dim roundedAmount As Decimal = CDbl(Math.Round(lineAmount / 100, 3))
-                      Dim centAmount As Decimal = AmountTools.AppHelpers.RoundToCent(roundedAmount)
+                      Dim centAmount As Decimal = AmountTools.AppHelpers.RoundAmount(roundedAmount)
                       .TextMatrix(row, 4) = Formatting.AmountFormatter.FormatDecimal(centAmount, 2)
                     End If
 
@@ -164,8 +164,8 @@ Partial Class InvoiceForm
     ' Every row is summed, even rows with an empty first column. Each cell is rounded to 2
     ' decimals before adding, and the running total is rounded again after each row.
     For totalRow As Integer = 0 To FlexFA.RowCount - 1
-      amountCol2 = Math.Round(Val(Formatting.AmountFormatter.NormalizeNumber(FlexFA.TextMatrix(totalRow, 2))), 2)
-      amountCol4 = Math.Round(Val(Formatting.AmountFormatter.NormalizeNumber(FlexFA.TextMatrix(totalRow, 4))), 2)
+      amountCol2 = Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(totalRow, 2))), 2)
+      amountCol4 = Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(totalRow, 4))), 2)
       total = Math.Round(total + amountCol2 + amountCol4, 2)
     Next totalRow
 

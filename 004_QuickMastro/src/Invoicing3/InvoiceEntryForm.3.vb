@@ -74,7 +74,7 @@ Partial Friend Class InvoiceEntryForm
                         If curCol = 4 Then
                             ' AppState.PaymentTermsDays is used as the number of price decimals
                             ' here and in the net-from-gross conversion.
-                            numText = AmountFormatter.FormatNumberText(flexFatture.TextMatrix(curRow, 4), CShort(AppState.PaymentTermsDays))
+                            numText = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(curRow, 4), CShort(AppState.PaymentTermsDays))
                             ' Val reads only the leading number with a period separator, so
                             ' anything after it is dropped.
                             numText = CStr(Val(numText))
@@ -82,14 +82,14 @@ Partial Friend Class InvoiceEntryForm
                             flexFatture.TextMatrix(curRow, 4) = formattedText
                         End If
                         If curCol = 5 Then
-                            numText = AmountFormatter.FormatNumberText(flexFatture.TextMatrix(curRow, 5), 2)
+                            numText = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(curRow, 5), 2)
                             numText = CStr(Val(numText))
                             DecimalFieldFormatter.FormatDecimalField(numText, formattedText, 15, 2)
                             flexFatture.TextMatrix(curRow, 5) = formattedText
                         End If
                     End If
                     If curCol = 2 Then
-                        numText = AmountFormatter.FormatNumberText(flexFatture.TextMatrix(curRow, curCol), CShort(AppState.ColumnWeights(_documentType)))
+                        numText = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(curRow, curCol), CShort(AppState.ColumnWeights(_documentType)))
                         flexFatture.TextMatrix(curRow, curCol) = numText
                     End If
                 End If
@@ -117,11 +117,11 @@ Partial Friend Class InvoiceEntryForm
                     rowVatRates(row) = 0
                     codeText = .TextMatrix(row, 0)
                     If Len(Trim(codeText)) > 0 Then
-                        unitPrice = CDec(Val(AmountFormatter.FormatNumberText(.TextMatrix(row, 4), CShort(AppState.PaymentTermsDays))))
+                        unitPrice = CDec(Val(AmountFormatter.RoundToDecimals(.TextMatrix(row, 4), CShort(AppState.PaymentTermsDays))))
                         qtyText = .TextMatrix(row, 2)
                         quantity = CDec(Val(AmountFormatter.NormalizeDecimalText(qtyText)))
                         unitText = .TextMatrix(row, 3)
-                        lineVatRate = CDec(Val(AmountFormatter.ExtractNumericText(.TextMatrix(row, 6))))
+                        lineVatRate = CDec(Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(row, 6))))
                         vatCodeText = Trim(.TextMatrix(row, 6))
                         discountText = UCase(Trim(.TextMatrix(row, 11)))
                         ' When column 11 starts with the marker character, the percentage comes
@@ -129,7 +129,7 @@ Partial Friend Class InvoiceEntryForm
                         If Mid(discountText, 1, 1) = StringTable.GetString2(106) Then
                             discountPct = CDec(Val(.TextMatrix(row, 12)))
                         Else
-                            discountPct = CDec(Val(AmountFormatter.ExtractNumericText(.TextMatrix(row, 11))))
+                            discountPct = CDec(Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(row, 11))))
                         End If
                         If quantity = 0 Then
                             .TextMatrix(row, 13) = ""
@@ -138,7 +138,7 @@ Partial Friend Class InvoiceEntryForm
                                 If Val(.TextMatrix(row, 13)) < 0 Then .TextMatrix(row, 13) = StringTable.GetString2(16796)
                             End If
                         End If
-                        lineFlag = CDec(Val(AmountFormatter.ExtractNumericText(.TextMatrix(row, 13))))
+                        lineFlag = CDec(Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(row, 13))))
                         If .TextMatrix(row, 13) = StringTable.GetString2(30566) Then lineFlag = 1
                         ' Rows marked with this value in column 13 are left out of the total
                         ' quantity.
@@ -163,7 +163,7 @@ Partial Friend Class InvoiceEntryForm
                             vatTenths = Fix(lineVatRate * lineTotal * 10)
                             vatTenths = vatTenths / 10
                             vatRounded = Math.Round(vatTenths / 100, 3)
-                            vatAmount = AppHelpers.RoundVatAmount(vatRounded)
+                            vatAmount = AppHelpers.RoundAmount(vatRounded)
                             totalVat = totalVat + vatAmount
                             DecimalFieldFormatter.FormatDecimalField(lineVatRate, vatText, 6, 2)
                             DecimalFieldFormatter.FormatDecimalField(vatAmount, vatAmountText, 15, 2)
@@ -197,7 +197,7 @@ Partial Friend Class InvoiceEntryForm
                         vatText = .TextMatrix(row, 6)
                         ' Re-reads column 5 as rewritten above, so groups add the 2-decimal line
                         ' totals.
-                        rowAmount = CDec(Val(AmountFormatter.FormatNumberText(.TextMatrix(row, 5), 2)))
+                        rowAmount = CDec(Val(AmountFormatter.RoundToDecimals(.TextMatrix(row, 5), 2)))
                         For k = 1 To 100
                             ' First fit: slots fill in order, so the first empty slot means the
                             ' code has not been seen yet. At most 100 distinct codes get a slot.
@@ -228,7 +228,7 @@ Partial Friend Class InvoiceEntryForm
                             vatTenths = CDec(Fix(Val(vatCodes(k)) * CDbl(groupTaxable) * 10))
                             vatTenths = vatTenths / 10
                             vatRounded = Math.Round(vatTenths / 100, 3)
-                            vatTotals(k) = AppHelpers.RoundVatAmount(vatRounded)
+                            vatTotals(k) = AppHelpers.RoundAmount(vatRounded)
                         End If
                         vatSum = vatSum + vatTotals(k)
                     End If

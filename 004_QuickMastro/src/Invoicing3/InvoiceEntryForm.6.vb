@@ -54,7 +54,7 @@ Partial Friend Class InvoiceEntryForm
                     _invoiceRows(iItem).Field2 = .TextMatrix(j, 1)
                     _invoiceRows(iItem).Field12 = AmountFormatter.NormalizeDecimalText(.TextMatrix(j, 2))
                     _invoiceRows(iItem).Field6 = .TextMatrix(j, 3)
-                    _invoiceRows(iItem).Field3 = AmountFormatter.RicercaNumero(.TextMatrix(j, 5), 2)
+                    _invoiceRows(iItem).Field3 = AmountFormatter.RoundToDecimals(.TextMatrix(j, 5), 2)
                     _invoiceRows(iItem).Field4 = .TextMatrix(j, 6)
 
                     cText = Trim(.TextMatrix(j, 11))
@@ -80,7 +80,7 @@ Partial Friend Class InvoiceEntryForm
                     Else
                         _invoiceRows(iItem).Field7 = StringTable.GetString2(16796)
                     End If
-                    _invoiceRows(iItem).Field8 = AmountFormatter.RicercaNumero(.TextMatrix(j, 4), AppState.PaymentTermsDays)
+                    _invoiceRows(iItem).Field8 = AmountFormatter.RoundToDecimals(.TextMatrix(j, 4), AppState.PaymentTermsDays)
 
                     If Val(.TextMatrix(j, 10)) = 0 Then
                         _invoiceRows(iItem).Field11 = StringTable.GetString2(1580)
@@ -191,7 +191,7 @@ Partial Friend Class InvoiceEntryForm
                             ' This suffix is not zero-padded ("1".."16"), unlike da_pr_a_pr and
                             ' aliquota, which use "01".."16".
                             ApolloAPI.sx_PutDouble("imp_pr_serv" & Sotto.ToString(), _rowAmounts(K))
-                            ApolloAPI.sx_Replace("aliquota" & Sotto.ToString("00"), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatVatCode(LineVatCodes(K))))
+                            ApolloAPI.sx_Replace("aliquota" & Sotto.ToString("00"), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.IntToText(LineVatCodes(K))))
                         End If
                     Next
 

@@ -55,7 +55,7 @@ Partial Class InvoiceEntryForm
                         Exit For
                     Else
                         ' Columns 5 and 9 are read here, but nothing below uses their result.
-                        dblTempTot = Val(Formatting.AmountFormatter.RoundAmountText(.TextMatrix(intRRow, 5), 2))
+                        dblTempTot = Val(Formatting.AmountFormatter.RoundToDecimals(.TextMatrix(intRRow, 5), 2))
                         dec_totriga = Val(.TextMatrix(intRRow, 9))
                         If dblTempTot > dblMaxTot And dec_totriga = 0 Then
                             dblMaxTot = dblTempTot

@@ -34,7 +34,7 @@ Partial Friend Class InvoiceEntryForm
             ' Rows with this special code are refused when their amount is zero and the VAT value
             ' is anything other than 100. One such row aborts the whole save.
             If itemCode = Trim(GetString2(31160)) Then
-                amountText = AmountFormatter.FormatWithDecimals(flexFatture.TextMatrix(rowIndex, 5), 2)
+                amountText = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(rowIndex, 5), 2)
                 amountText = Val(amountText)
                 vatCodeText = Val(flexFatture.TextMatrix(rowIndex, 11))
                 If amountText = 0 And vatCodeText <> 100.0# Then
@@ -82,7 +82,7 @@ Partial Friend Class InvoiceEntryForm
                 _invoiceRows(lineCount).Field2 = flexFatture.TextMatrix(gridRow, 1)
                 _invoiceRows(lineCount).Field12 = AmountFormatter.NormalizeDecimalText((flexFatture.TextMatrix(gridRow, 2)))
                 _invoiceRows(lineCount).Field6 = flexFatture.TextMatrix(gridRow, 3)
-                _invoiceRows(lineCount).Field3 = AmountFormatter.FormatWithDecimals(flexFatture.TextMatrix(gridRow, 5), 2)
+                _invoiceRows(lineCount).Field3 = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(gridRow, 5), 2)
                 _invoiceRows(lineCount).Field4 = flexFatture.TextMatrix(gridRow, 6)
                 Dim vatColumn As String = Trim(flexFatture.TextMatrix(gridRow, 11))
                 If UCase(Mid(vatColumn & Space(1), 1, 1)) = GetString2(106) Then
@@ -101,7 +101,7 @@ Partial Friend Class InvoiceEntryForm
                 Else
                     _invoiceRows(lineCount).Field10 = Trim(flexFatture.TextMatrix(gridRow, 7))
                 End If
-                _invoiceRows(lineCount).Field8 = AmountFormatter.FormatWithDecimals(flexFatture.TextMatrix(gridRow, 4), AppState.PaymentTermsDays)
+                _invoiceRows(lineCount).Field8 = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(gridRow, 4), AppState.PaymentTermsDays)
 
                 ' Columns 9 and 10 are reduced to one of two one-character flags, zero or nonzero,
                 ' which fits their width of 1 in the record.
@@ -182,7 +182,7 @@ Partial Friend Class InvoiceEntryForm
                         sx_Replace(GetString2(29806) & slot.ToString(GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(lineRecord))
                         sx_PutDouble(GetString2(29994) & slot.ToString, _rowAmounts(lineIndex))
 
-                        sx_Replace(GetString2(29026) & slot.ToString(GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(AmountFormatter.FormatCode(LineVatCodes(lineIndex))))
+                        sx_Replace(GetString2(29026) & slot.ToString(GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(AmountFormatter.IntToText(LineVatCodes(lineIndex))))
                     End If
                 Next
                 sx_PutDouble(GetString2(94910), Val(AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))

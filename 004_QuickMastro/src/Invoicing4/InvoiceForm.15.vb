@@ -150,23 +150,23 @@ Namespace Invoicing4
                             _invoiceRows(XX1).Field2 = .TextMatrix(lFtElabor, 1)
                             _invoiceRows(XX1).Field12 = AmountFormatter.NormalizeDecimalText((.TextMatrix(lFtElabor, 2)))
                             _invoiceRows(XX1).Field6 = .TextMatrix(lFtElabor, 3)
-                            _invoiceRows(XX1).Field3 = AmountFormatter.FormatDecimals(.TextMatrix(lFtElabor, 5), 2)
+                            _invoiceRows(XX1).Field3 = AmountFormatter.RoundToDecimals(.TextMatrix(lFtElabor, 5), 2)
                             _invoiceRows(XX1).Field4 = .TextMatrix(lFtElabor, 6)
                             Dim lcTipoET = Trim(.TextMatrix(lFtElabor, 11))
 
                             If Mid(lcTipoET, 1, 1) = "#" Then
                                 ' A VAT code starting with "#" is stored as 500 plus column 12. A
                                 ' column 12 value of 20 gives 520.
-                                _amounts(XX1) = 500# + Val(AmountFormatter.ToNumericText(.TextMatrix(lFtElabor, 12))) '500+percep.
+                                _amounts(XX1) = 500# + Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(lFtElabor, 12))) '500+percep.
                             Else
-                                _amounts(XX1) = Val(AmountFormatter.ToNumericText(.TextMatrix(lFtElabor, 11)))
+                                _amounts(XX1) = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(lFtElabor, 11)))
                             End If
 
                             ' CShort throws OverflowException for quantities above 32767 or below
                             ' -32768.
                             _quantities(XX1) = CShort(Val(.TextMatrix(lFtElabor, 13)))
                             If Val(_invoiceRows(XX1).Field4) <> 0 Then
-                                _invoiceRows(XX1).Field10 = AmountFormatter.ToNumericText(.TextMatrix(lFtElabor, 7))
+                                _invoiceRows(XX1).Field10 = AmountFormatter.NormalizeDecimalText(.TextMatrix(lFtElabor, 7))
                             Else
                                 _invoiceRows(XX1).Field10 = Trim(.TextMatrix(lFtElabor, 7))
                             End If
@@ -177,7 +177,7 @@ Namespace Invoicing4
                             End If
                             ' The price is formatted with as many decimals as
                             ' AppState.PaymentTermsDays.
-                            _invoiceRows(XX1).Field8 = AmountFormatter.FormatDecimals(.TextMatrix(lFtElabor, 4), AppState.PaymentTermsDays)
+                            _invoiceRows(XX1).Field8 = AmountFormatter.RoundToDecimals(.TextMatrix(lFtElabor, 4), AppState.PaymentTermsDays)
                             If Val(.TextMatrix(lFtElabor, 10)) = 0 Then
                                 _invoiceRows(XX1).Field11 = "F"
                             Else
@@ -201,32 +201,32 @@ Namespace Invoicing4
                 Dim lCapital As Decimal = 0
                 Dim CostoTemp As Decimal
                 If chkScade0.Checked Then
-                    CostoTemp = Val(AmountFormatter.ToNumericText(txtRataScad0.Text))
+                    CostoTemp = Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
                     lCapital += CostoTemp
                 End If
 
                 If chkScade1.Checked Then
-                    CostoTemp = Val(AmountFormatter.ToNumericText(txtRataScad1.Text))
+                    CostoTemp = Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text))
                     lCapital += CostoTemp
                 End If
 
                 If chkScade2.Checked Then
-                    CostoTemp = Val(AmountFormatter.ToNumericText(txtRataScad2.Text))
+                    CostoTemp = Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text))
                     lCapital += CostoTemp
                 End If
 
                 If chkScade3.Checked Then
-                    CostoTemp = Val(AmountFormatter.ToNumericText(txtRataScad3.Text))
+                    CostoTemp = Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text))
                     lCapital += CostoTemp
                 End If
 
-                Dim lcTotNP As Decimal = Val(AmountFormatter.ToNumericText(txtNetto.Text))
+                Dim lcTotNP As Decimal = Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text))
 
                 Dim llX As String = Math.Round(lCapital - lcTotNP, 2).ToString(StringTable.GetString2(1490))
                 ' The check runs only when at least one checked instalment has an amount. It
                 ' rejects a mismatch with the net total larger than 0.05. With a net of 100.00,
                 ' instalments of 50 + 50.04 pass and 50 + 50.10 are rejected.
-                If lCapital <> 0 And Convert.ToDouble(Math.Round(lCapital, 2)) <> Math.Round(Val(AmountFormatter.ToNumericText(txtNetto.Text)), 2) And Math.Abs(Val(llX)) > 0.05 Then
+                If lCapital <> 0 And Convert.ToDouble(Math.Round(lCapital, 2)) <> Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Val(llX)) > 0.05 Then
                     MsgBoxOverrides.MsgBox(StringTable.GetString2(91918) + llX + StringTable.GetString2(92044), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                     a = 99
                     Exit Sub
@@ -364,7 +364,7 @@ Namespace Invoicing4
                         sx_PutDouble("campoN2", 0)
                         sx_PutDouble("campoN3", 0)
                         sx_PutDouble("campoN4", 0)
-                        Dim lcLQtaC = Val(AmountFormatter.ToNumericText(TotalQuantityBox.Text)).ToString
+                        Dim lcLQtaC = Val(AmountFormatter.NormalizeDecimalText(TotalQuantityBox.Text)).ToString
                         sx_Replace("Qta1", 1024, ByteConverter.ToDefaultBytes(lcLQtaC))
                         sx_PutDouble("USERID", Val(txtChange_Val.Text))
 
@@ -379,7 +379,7 @@ Namespace Invoicing4
                             If x = 0 Then
                                 If chkScade0.Checked Then
                                     sx_Replace(lcCampoN, 1024, ByteConverter.ToDefaultBytes(txtScade0.Text))
-                                    sx_PutDouble(lcCampoS, Val(AmountFormatter.ToNumericText(txtRataScad0.Text)))
+                                    sx_PutDouble(lcCampoS, Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)))
                                     i1 = i1 + 1
                                 End If
                             End If
@@ -387,7 +387,7 @@ Namespace Invoicing4
                             If x = 1 Then
                                 If chkScade1.Checked Then
                                     sx_Replace(lcCampoN, 1024, ByteConverter.ToDefaultBytes(txtScade1.Text))
-                                    sx_PutDouble(lcCampoS, Val(AmountFormatter.ToNumericText(txtRataScad1.Text)))
+                                    sx_PutDouble(lcCampoS, Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text)))
                                     i1 = i1 + 1
                                 End If
 
@@ -396,7 +396,7 @@ Namespace Invoicing4
                             If x = 2 Then
                                 If chkScade2.Checked Then
                                     sx_Replace(lcCampoN, 1024, ByteConverter.ToDefaultBytes(txtScade2.Text))
-                                    sx_PutDouble(lcCampoS, Val(AmountFormatter.ToNumericText(txtRataScad2.Text)))
+                                    sx_PutDouble(lcCampoS, Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text)))
                                     i1 = i1 + 1
                                 End If
                             End If
@@ -404,7 +404,7 @@ Namespace Invoicing4
                             If x = 3 Then
                                 If chkScade3.Checked Then
                                     sx_Replace(lcCampoN, 1024, ByteConverter.ToDefaultBytes(txtScade3.Text))
-                                    sx_PutDouble(lcCampoS, Val(AmountFormatter.ToNumericText(txtRataScad3.Text)))
+                                    sx_PutDouble(lcCampoS, Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text)))
                                     i1 = i1 + 1
                                 End If
                             End If
@@ -467,21 +467,21 @@ Namespace Invoicing4
                         End If
                         sx_Replace("CODPAGBANC", 1024, ByteConverter.ToDefaultBytes(cont.ToString.Trim))
 
-                        sx_PutDouble("campoSc", Val(AmountFormatter.ToNumericText(txtTotSconto.Text))) 'SCONTO
+                        sx_PutDouble("campoSc", Val(AmountFormatter.NormalizeDecimalText(txtTotSconto.Text))) 'SCONTO
                         sx_PutDouble("campoPA", _weightFactor)
-                        sx_PutDouble("campoEI", Val(AmountFormatter.ToNumericText(txtNonImponibile.Text))) 'ESENTE
-                        sx_PutDouble("campoIV", Val(AmountFormatter.ToNumericText(txtIVA.Text))) 'IVA
-                        sx_PutDouble("campoIP", Val(AmountFormatter.ToNumericText(txtImponibile.Text))) 'IMPON.
-                        sx_PutDouble("campoTF", Val(AmountFormatter.ToNumericText(txtTotFattura.Text))) 'TOT.FT
+                        sx_PutDouble("campoEI", Val(AmountFormatter.NormalizeDecimalText(txtNonImponibile.Text))) 'ESENTE
+                        sx_PutDouble("campoIV", Val(AmountFormatter.NormalizeDecimalText(txtIVA.Text))) 'IVA
+                        sx_PutDouble("campoIP", Val(AmountFormatter.NormalizeDecimalText(txtImponibile.Text))) 'IMPON.
+                        sx_PutDouble("campoTF", Val(AmountFormatter.NormalizeDecimalText(txtTotFattura.Text))) 'TOT.FT
 
-                        sx_PutDouble("campoRit", Val(AmountFormatter.ToNumericText(txtRitenuta.Text))) 'RITENUTA
-                        sx_PutDouble("campoC04", Val(AmountFormatter.ToNumericText(txtContributi.Text))) 'CONTRIBUTI
-                        sx_PutDouble("campoRiv", Val(AmountFormatter.ToNumericText(txtRivalsa.Text))) 'RIVALSA
-                        sx_PutDouble("campoNet", Val(AmountFormatter.ToNumericText(txtNetto.Text))) 'TOT. NETTO
+                        sx_PutDouble("campoRit", Val(AmountFormatter.NormalizeDecimalText(txtRitenuta.Text))) 'RITENUTA
+                        sx_PutDouble("campoC04", Val(AmountFormatter.NormalizeDecimalText(txtContributi.Text))) 'CONTRIBUTI
+                        sx_PutDouble("campoRiv", Val(AmountFormatter.NormalizeDecimalText(txtRivalsa.Text))) 'RIVALSA
+                        sx_PutDouble("campoNet", Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text))) 'TOT. NETTO
 
-                        sx_Replace("diRitAcc", 1024, ByteConverter.ToDefaultBytes(AmountFormatter.ToNumericText(txtAliqRitAcc.Text)))
-                        sx_Replace("diRiv", 1024, ByteConverter.ToDefaultBytes(AmountFormatter.ToNumericText(txtAliqRivalsa.Text)))
-                        sx_Replace("diContrib", 1024, ByteConverter.ToDefaultBytes(AmountFormatter.ToNumericText(txtAliqContrib.Text)))
+                        sx_Replace("diRitAcc", 1024, ByteConverter.ToDefaultBytes(AmountFormatter.NormalizeDecimalText(txtAliqRitAcc.Text)))
+                        sx_Replace("diRiv", 1024, ByteConverter.ToDefaultBytes(AmountFormatter.NormalizeDecimalText(txtAliqRivalsa.Text)))
+                        sx_Replace("diContrib", 1024, ByteConverter.ToDefaultBytes(AmountFormatter.NormalizeDecimalText(txtAliqContrib.Text)))
 
                         sx_Replace("DDOC", 1024, ByteConverter.ToDefaultBytes(txtDataDoc.Text))
 
@@ -518,9 +518,9 @@ Namespace Invoicing4
                         sx_Replace("ctIVA", 1024, ByteConverter.ToDefaultBytes(llOv))
                         sx_Replace("ctCNT", 1024, ByteConverter.ToDefaultBytes(lTrCnt))
 
-                        sx_PutDouble("ctAliqRifContrib", Val(AmountFormatter.ToNumericText(txtAliqRifContrib.Text)))
-                        sx_PutDouble("ctAliqRifRivalsa", Val(AmountFormatter.ToNumericText(txtAliqRifRivalsa.Text)))
-                        sx_PutDouble("ctAliqRifRitenuta", Val(AmountFormatter.ToNumericText(txtAliqRifRitenuta.Text)))
+                        sx_PutDouble("ctAliqRifContrib", Val(AmountFormatter.NormalizeDecimalText(txtAliqRifContrib.Text)))
+                        sx_PutDouble("ctAliqRifRivalsa", Val(AmountFormatter.NormalizeDecimalText(txtAliqRifRivalsa.Text)))
+                        sx_PutDouble("ctAliqRifRitenuta", Val(AmountFormatter.NormalizeDecimalText(txtAliqRifRitenuta.Text)))
 
                         ' One commit per record. A failure partway leaves the earlier records of
                         ' this invoice stored.
@@ -564,7 +564,7 @@ Namespace Invoicing4
                         Dim lPrezzo As Decimal = 0
                         If Trim(lboAppo) <> "" And Trim(lboAppo) <> Trim(StringTable.GetString2(31160)) And Trim(lboAppo) <> Trim(StringTable.GetString2(30530)) Then
                             ' Column 2 is added as is, and repricing does not change this column.
-                            lPrezzo = Val(AmountFormatter.ToNumericText(.TextMatrix(xxx, 2)))
+                            lPrezzo = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(xxx, 2)))
 
                             sx_Select(BatchRunner.ScanOffsetPrimary)
                             If sx_Seek(lboAppo) Then

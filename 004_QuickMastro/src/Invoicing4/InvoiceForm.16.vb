@@ -62,7 +62,7 @@ Partial Friend Class InvoiceForm
                         ' The key is forced to exactly 15 characters, e.g. "AB12" becomes "AB12"
                         ' plus 11 spaces, so the seek matches the fixed-width key.
                         itemCode = Mid(Trim(refs(k, 0)) & Space(15), 1, 15)
-                        amount = CDec(Val(Formatting.AmountFormatter.NormalizeAmount(refs(k, 1))))
+                        amount = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(refs(k, 1))))
                         ' An unknown item only raises a message. The remaining references are
                         ' still written.
                         If Apollo.ApolloAPI.sx_Seek(itemCode & Resources2.StringTable.GetString2(1194)) = 0 Then

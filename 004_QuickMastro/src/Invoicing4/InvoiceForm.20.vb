@@ -43,7 +43,7 @@ Partial Friend Class InvoiceForm
 
             '*** Aggiunta del 01/04/2019
             '*** Aggiunta delle righe di arrotondamento 
-            Importo = Val(AmountFormatter.ConvStr2Val(txtNetto.Text))
+            Importo = Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text))
             ' Math.Round rounds halves to even, e.g. net 123.46 gives 123 and a difference of
             ' -0.46, and 122.50 gives 122 and -0.50.
             ArrotImp = Math.Round(Importo, 0)
@@ -58,7 +58,7 @@ Partial Friend Class InvoiceForm
                     nMinRows = lRow
                     Exit For
                 Else
-                    CurImpon = Val(AmountFormatter.ConvStr2ValDec(.TextMatrix(lRow, 5), 2))
+                    CurImpon = Val(AmountFormatter.RoundToDecimals(.TextMatrix(lRow, 5), 2))
                     dTmp = Val(.TextMatrix(lRow, 9))
                     If CurImpon > MaxImponibile And dTmp = 0 Then
                         MaxImponibile = CurImpon
@@ -423,7 +423,7 @@ Partial Friend Class InvoiceForm
 
                 If Trim(.TextMatrix(lRow, 0)) <> "" Then
 
-                    Importo = Val(AmountFormatter.ConvStr2ValDec(.TextMatrix(lRow, 5), 2))
+                    Importo = Val(AmountFormatter.RoundToDecimals(.TextMatrix(lRow, 5), 2))
                     FlgStato = Trim(.TextMatrix(lRow, 11))
                     '***********************************************************************************
                     '*** Modifica del 14/10/2020

@@ -42,7 +42,7 @@ Namespace Invoicing4
                 ' unless column 11 holds 100. Example: rate "0,00" with column 11 "22" is
                 ' rejected; with column 11 "100" it passes.
                 If rowCode = Trim(Resources2.StringTable.GetString2(31160)) Then
-                    rateText = Formatting.AmountFormatter.FormatDecimals(flexFatture.TextMatrix(rowIndex, 5), 2)
+                    rateText = Formatting.AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(rowIndex, 5), 2)
                     ' rateText is a String, so Val's result is stored as text. The = 0 test below
                     ' compares it numerically.
                     rateText = Val(rateText)
@@ -101,7 +101,7 @@ Namespace Invoicing4
                         _invoiceRows(lineCount).Field2 = .TextMatrix(rowPos, 1)
                         _invoiceRows(lineCount).Field12 = Formatting.AmountFormatter.NormalizeDecimalText((.TextMatrix(rowPos, 2)))
                         _invoiceRows(lineCount).Field6 = .TextMatrix(rowPos, 3)
-                        _invoiceRows(lineCount).Field3 = Formatting.AmountFormatter.FormatDecimals(.TextMatrix(rowPos, 5), 2)
+                        _invoiceRows(lineCount).Field3 = Formatting.AmountFormatter.RoundToDecimals(.TextMatrix(rowPos, 5), 2)
                         _invoiceRows(lineCount).Field4 = .TextMatrix(rowPos, 6)
                         refText = Trim(.TextMatrix(rowPos, 11))
                         ' When column 11 starts with the letter in string 106 (any case), the
@@ -111,7 +111,7 @@ Namespace Invoicing4
                         If UCase(Mid(refText & Space(1), 1, 1)) = Resources2.StringTable.GetString2(106) Then
                             _amounts(lineCount) = 500 + Val(.TextMatrix(rowPos, 12))
                         Else
-                            _amounts(lineCount) = Val(Formatting.AmountFormatter.ToNumericText(.TextMatrix(rowPos, 11)))
+                            _amounts(lineCount) = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(rowPos, 11)))
                         End If
                         _quantities(lineCount) = Val(.TextMatrix(rowPos, 13))
                         ' When column 6 is numerically zero, column 7 is kept as trimmed text.
@@ -119,11 +119,11 @@ Namespace Invoicing4
                         If Val(_invoiceRows(lineCount).Field4) = 0 Then
                             _invoiceRows(lineCount).Field10 = Trim(.TextMatrix(rowPos, 7))
                         Else
-                            _invoiceRows(lineCount).Field10 = Formatting.AmountFormatter.ToNumericText(.TextMatrix(rowPos, 7))
+                            _invoiceRows(lineCount).Field10 = Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(rowPos, 7))
                         End If
                         ' The number of decimals comes from
                         ' SessionState.AppState.PaymentTermsDays.
-                        _invoiceRows(lineCount).Field8 = Formatting.AmountFormatter.FormatDecimals(.TextMatrix(rowPos, 4), SessionState.AppState.PaymentTermsDays)
+                        _invoiceRows(lineCount).Field8 = Formatting.AmountFormatter.RoundToDecimals(.TextMatrix(rowPos, 4), SessionState.AppState.PaymentTermsDays)
                         ' Columns 9 and 10 become one-character flags: zero gives string 1580 and
                         ' anything else gives string 16796.
                         If Val(.TextMatrix(rowPos, 9)) = 0 Then
@@ -154,13 +154,13 @@ Namespace Invoicing4
             ' box holds.
             For installmentIndex = 0 To 3
                 installment = 0
-                If installmentIndex = 0 And chkScade0.Checked Then installment = Val(Formatting.AmountFormatter.ToNumericText(txtRataScad0.Text))
-                If installmentIndex = 1 And chkScade1.Checked Then installment = Val(Formatting.AmountFormatter.ToNumericText(txtRataScad1.Text))
-                If installmentIndex = 2 And chkScade2.Checked Then installment = Val(Formatting.AmountFormatter.ToNumericText(txtRataScad2.Text))
-                If installmentIndex = 3 And chkScade3.Checked Then installment = Val(Formatting.AmountFormatter.ToNumericText(txtRataScad3.Text))
+                If installmentIndex = 0 And chkScade0.Checked Then installment = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
+                If installmentIndex = 1 And chkScade1.Checked Then installment = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad1.Text))
+                If installmentIndex = 2 And chkScade2.Checked Then installment = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad2.Text))
+                If installmentIndex = 3 And chkScade3.Checked Then installment = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad3.Text))
                 installmentSum = installmentSum + installment
             Next installmentIndex
-            netTotal = Val(Formatting.AmountFormatter.ToNumericText(txtNetto.Text))
+            netTotal = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text))
 
             difference = Math.Round(installmentSum - netTotal, 2).ToString
 
@@ -168,7 +168,7 @@ Namespace Invoicing4
             ' the rounded totals differ, and the gap is over 0.05. With no checked instalments the
             ' sum is 0 and the check is skipped. Example: instalments 1000.00 against net 1000.04
             ' gives -0.04 and is accepted; against net 1000.10 it gives -0.1 and is rejected.
-            If installmentSum <> 0 And Math.Round(installmentSum, 2) <> Math.Round(Val(Formatting.AmountFormatter.ToNumericText(txtNetto.Text)), 2) And Math.Abs(Val(difference)) > 0.05 Then
+            If installmentSum <> 0 And Math.Round(installmentSum, 2) <> Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Val(difference)) > 0.05 Then
                 QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(91918) & difference & Resources2.StringTable.GetString2(92044), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                 resultCode = 99
                 _suppressValidation = False
@@ -283,10 +283,10 @@ Namespace Invoicing4
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(85936), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(cmbVettore.Text))
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(90406), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(cmbPagamento.Text))
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(90428), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtCodPagamento.Text))
-                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(94734), Val(Formatting.AmountFormatter.ToNumericText(txtRataScad0.Text)))
-                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(94756), Val(Formatting.AmountFormatter.ToNumericText(txtRataScad1.Text)))
-                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(94778), Val(Formatting.AmountFormatter.ToNumericText(txtRataScad2.Text)))
-                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(94800), Val(Formatting.AmountFormatter.ToNumericText(txtRataScad3.Text)))
+                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(94734), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)))
+                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(94756), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad1.Text)))
+                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(94778), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad2.Text)))
+                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(94800), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad3.Text)))
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(94670), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Space(8)))
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(94686), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Space(8)))
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(94702), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Space(8)))
@@ -304,22 +304,22 @@ Namespace Invoicing4
                         dateField = Resources2.StringTable.GetString2(94842) & slot.ToString
                         If installmentIndex = 0 And chkScade0.Checked Then
                             Apollo.ApolloAPI.sx_Replace(dateField, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtScade0.Text))
-                            Apollo.ApolloAPI.sx_PutDouble(amountField, Val(Formatting.AmountFormatter.ToNumericText(txtRataScad0.Text)))
+                            Apollo.ApolloAPI.sx_PutDouble(amountField, Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)))
                             slot = slot + 1
                         End If
                         If installmentIndex = 1 And chkScade1.Checked Then
                             Apollo.ApolloAPI.sx_Replace(dateField, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtScade1.Text))
-                            Apollo.ApolloAPI.sx_PutDouble(amountField, Val(Formatting.AmountFormatter.ToNumericText(txtRataScad1.Text)))
+                            Apollo.ApolloAPI.sx_PutDouble(amountField, Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad1.Text)))
                             slot = slot + 1
                         End If
                         If installmentIndex = 2 And chkScade2.Checked Then
                             Apollo.ApolloAPI.sx_Replace(dateField, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtScade2.Text))
-                            Apollo.ApolloAPI.sx_PutDouble(amountField, Val(Formatting.AmountFormatter.ToNumericText(txtRataScad2.Text)))
+                            Apollo.ApolloAPI.sx_PutDouble(amountField, Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad2.Text)))
                             slot = slot + 1
                         End If
                         If installmentIndex = 3 And chkScade3.Checked Then
                             Apollo.ApolloAPI.sx_Replace(dateField, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtScade3.Text))
-                            Apollo.ApolloAPI.sx_PutDouble(amountField, Val(Formatting.AmountFormatter.ToNumericText(txtRataScad3.Text)))
+                            Apollo.ApolloAPI.sx_PutDouble(amountField, Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad3.Text)))
                             slot = slot + 1
                         End If
                     Next installmentIndex
@@ -341,7 +341,7 @@ Namespace Invoicing4
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(45692), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtPesoLordo.Text))
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(94864), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtFirmaDestinatario.Text))
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(94888), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtOraSpediz.Text))
-                    totalQtyText = Val(Formatting.AmountFormatter.ToNumericText(TotalQuantityBox.Text)).ToString
+                    totalQtyText = Val(Formatting.AmountFormatter.NormalizeDecimalText(TotalQuantityBox.Text)).ToString
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(94822), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(totalQtyText))
                     Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(56436), Val(txtChange_Val.Text))
                     ' Each page holds line slots 1 to 16 and covers lines pageStart to pageStart +
@@ -380,17 +380,17 @@ Namespace Invoicing4
                     zoneIndex = Val(Mid(UCase(cmbContoBancarioPG.Text & Space(1)), 1, 2))
                     If zoneIndex = 0 Then zoneIndex = 1
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(91334), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(zoneIndex.ToString.Trim))
-                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(94910), Val(Formatting.AmountFormatter.ToNumericText(txtTotSconto.Text)))
+                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(94910), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))
                     Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(94932), _weightFactor)
-                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(30010), Val(Formatting.AmountFormatter.ToNumericText(txtNonImponibile.Text)))
-                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(28908), Val(Formatting.AmountFormatter.ToNumericText(txtIVA.Text)))
-                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(30032), Val(Formatting.AmountFormatter.ToNumericText(txtImponibile.Text)))
-                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(30056), Val(Formatting.AmountFormatter.ToNumericText(txtTotFattura.Text)))
+                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(30010), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNonImponibile.Text)))
+                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(28908), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtIVA.Text)))
+                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(30032), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtImponibile.Text)))
+                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(30056), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)))
                     ''____________________________________ IMPORTI
-                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(91512), Val(Formatting.AmountFormatter.ToNumericText(txtRitenuta.Text)))
-                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(91532), Val(Formatting.AmountFormatter.ToNumericText(txtContributi.Text)))
-                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(91556), Val(Formatting.AmountFormatter.ToNumericText(txtRivalsa.Text)))
-                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(91574), Val(Formatting.AmountFormatter.ToNumericText(txtNetto.Text)))
+                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(91512), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRitenuta.Text)))
+                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(91532), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtContributi.Text)))
+                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(91556), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRivalsa.Text)))
+                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(91574), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text)))
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(91588), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtAliqRitAcc.Text))
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(91606), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtAliqRivalsa.Text))
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(91624), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtAliqContrib.Text))
@@ -424,9 +424,9 @@ Namespace Invoicing4
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(91712), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(contribFlags))
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(91736), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(rivalsaFlags))
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(77498), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(contribTreatment))
-                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(77926), Val(Formatting.AmountFormatter.ToNumericText(txtAliqRifContrib.Text)))
-                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(77950), Val(Formatting.AmountFormatter.ToNumericText(txtAliqRifRivalsa.Text)))
-                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(77902), Val(Formatting.AmountFormatter.ToNumericText(txtAliqRifRitenuta.Text)))
+                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(77926), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRifContrib.Text)))
+                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(77950), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRifRivalsa.Text)))
+                    Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(77902), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRifRitenuta.Text)))
                     Apollo.ApolloAPI.sx_Commit()
 
                     pageStart = pageStart + 15
@@ -475,7 +475,7 @@ Namespace Invoicing4
                     itemCode = Mid(Trim(.TextMatrix(itemIndex, 0)) & Space(13), 1, 13)
                     quantity = 0
                     If Trim(itemCode) <> "" And Trim(itemCode) <> Trim(Resources2.StringTable.GetString2(31160)) And Trim(itemCode) <> Trim(Resources2.StringTable.GetString2(30530)) Then
-                        quantity = Val(Formatting.AmountFormatter.ToNumericText(.TextMatrix(itemIndex, 2)))
+                        quantity = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(itemIndex, 2)))
                         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
                         If Apollo.ApolloAPI.sx_Seek(itemCode) Then
                             If optFattura.Checked Then

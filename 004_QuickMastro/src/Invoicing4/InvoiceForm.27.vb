@@ -577,10 +577,10 @@ Partial Friend Class InvoiceForm
 
         ' Each instalment amount is parsed back from its displayed text, so these values are the
         ' rounded 2-decimal figures.
-        LP_SCONTINOP1 = Val(Formatting.AmountFormatter.ParseAmountText(txtRataScad0.Text, 2))
-        LP_SCONTINOP2 = Val(Formatting.AmountFormatter.ParseAmountText(txtRataScad1.Text, 2))
-        LP_SCONTINOP3 = Val(Formatting.AmountFormatter.ParseAmountText(txtRataScad2.Text, 2))
-        LP_SCONTINOP4 = Val(Formatting.AmountFormatter.ParseAmountText(txtRataScad3.Text, 2))
+        LP_SCONTINOP1 = Val(Formatting.AmountFormatter.RoundToDecimals(txtRataScad0.Text, 2))
+        LP_SCONTINOP2 = Val(Formatting.AmountFormatter.RoundToDecimals(txtRataScad1.Text, 2))
+        LP_SCONTINOP3 = Val(Formatting.AmountFormatter.RoundToDecimals(txtRataScad2.Text, 2))
+        LP_SCONTINOP4 = Val(Formatting.AmountFormatter.RoundToDecimals(txtRataScad3.Text, 2))
 
         ' Each nonzero instalment is shown as a percentage of the net total; for example, 250.00
         ' of 1000.00 gives 25.00. A zero instalment leaves its percentage box unchanged. A zero

@@ -405,15 +405,15 @@ Partial Friend Class InvoiceForm
     Private Sub RecalculateInstallments(ByVal index As Integer)
 
 
-        Dim netAmount As Decimal = Val(Formatting.AmountFormatter.NormalizeNumber(txtNetto.Text))
+        Dim netAmount As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text))
         ' With chkNoScadAliq ticked, the instalment amounts are left as they are.
         If chkNoScadAliq.Checked Then
             Return
         End If
-        Dim rate0 As Decimal = CDec(Val(Formatting.AmountFormatter.NormalizeNumber(txtAliqRata0.Text)))
-        Dim rate1 As Decimal = CDec(Val(Formatting.AmountFormatter.NormalizeNumber(txtAliqRata1.Text)))
-        Dim rate2 As Decimal = CDec(Val(Formatting.AmountFormatter.NormalizeNumber(txtAliqRata2.Text)))
-        Dim rate3 As Decimal = CDec(Val(Formatting.AmountFormatter.NormalizeNumber(txtAliqRata3.Text)))
+        Dim rate0 As Decimal = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata0.Text)))
+        Dim rate1 As Decimal = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata1.Text)))
+        Dim rate2 As Decimal = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata2.Text)))
+        Dim rate3 As Decimal = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata3.Text)))
         Dim totalRate As Decimal = 0
         totalRate += rate0
         totalRate += rate1

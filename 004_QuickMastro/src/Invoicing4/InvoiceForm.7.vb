@@ -230,9 +230,9 @@ Partial Class InvoiceForm
         ' Val reads only "." as a decimal point and stops at the first other character, so "4,5"
         ' alone would give 4. Empty text gives 0.
         Call sx_PutDouble("ALIQ_RPC",
-        Val(Formatting.AmountFormatter.NormalizeDecimal(txtAliqRifContrib.Text)))
+        Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRifContrib.Text)))
         Call sx_PutDouble("ALIQ_RP",
-        Val(Formatting.AmountFormatter.NormalizeDecimal(txtAliqRifRivalsa.Text)))
+        Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRifRivalsa.Text)))
         Call sx_Close()
     End Sub
 

@@ -296,19 +296,19 @@ Partial Friend Class InvoiceForm
                             codice = Trim(.TextMatrix(riga, 0))
                             descr = .TextMatrix(riga, 1)
                             SCMT = .TextMatrix(riga, 6)
-                            prezzo = Val(AmountFormatter.FormatNumberText(.TextMatrix(riga, 4), AppState.PaymentTermsDays))
+                            prezzo = Val(AmountFormatter.RoundToDecimals(.TextMatrix(riga, 4), AppState.PaymentTermsDays))
                             totale = riga
                             d = 1
                         Else
 
-                            If prezzo = Val(AmountFormatter.FormatNumberText(.TextMatrix(riga, 4), AppState.PaymentTermsDays)) And codice = Trim(.TextMatrix(riga, 0)) And descr = .TextMatrix(riga, 1) And SCMT = .TextMatrix(riga, 6) Then
+                            If prezzo = Val(AmountFormatter.RoundToDecimals(.TextMatrix(riga, 4), AppState.PaymentTermsDays)) And codice = Trim(.TextMatrix(riga, 0)) And descr = .TextMatrix(riga, 1) And SCMT = .TextMatrix(riga, 6) Then
 
-                                aliq1 = AmountFormatter.NormalizeNumberText(.TextMatrix(riga, 2))
-                                conto1 = AmountFormatter.FormatNumberText(.TextMatrix(riga, 5), 2)
+                                aliq1 = AmountFormatter.NormalizeDecimalText(.TextMatrix(riga, 2))
+                                conto1 = AmountFormatter.RoundToDecimals(.TextMatrix(riga, 5), 2)
                                 SCMT = .TextMatrix(riga, 6)
-                                aliq = AmountFormatter.NormalizeNumberText(.TextMatrix(riga, 7))
-                                prezzo = Val(AmountFormatter.FormatNumberText(.TextMatrix(riga, 4), AppState.PaymentTermsDays))
-                                subtot = AmountFormatter.NormalizeNumberText(.TextMatrix(totale, 2))
+                                aliq = AmountFormatter.NormalizeDecimalText(.TextMatrix(riga, 7))
+                                prezzo = Val(AmountFormatter.RoundToDecimals(.TextMatrix(riga, 4), AppState.PaymentTermsDays))
+                                subtot = AmountFormatter.NormalizeDecimalText(.TextMatrix(totale, 2))
 
                                 tempsubtot = CDec(Val(subtot) + Val(aliq1))
                                 Call DecimalFieldFormatter.FormatDecimalField(tempsubtot, temp, 15, AppState.ColumnWeights(ModeIndex))

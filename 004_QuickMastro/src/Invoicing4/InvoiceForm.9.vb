@@ -220,7 +220,7 @@ Namespace Invoicing4
                             qtaTesto = .TextMatrix(NumRig, 2)
                             QtaImp = Val(AmountFormatter.NormalizeDecimalText(qtaTesto))
                             descrRiga = .TextMatrix(NumRig, 3)
-                            PercIva = Val(AmountFormatter.CleanNumberText(.TextMatrix(NumRig, 6)))
+                            PercIva = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(NumRig, 6)))
                             CodiceIva = Trim(.TextMatrix(NumRig, 6))
 
                             AppoScalaIva = UCase(Trim(.TextMatrix(NumRig, 11)))
@@ -229,7 +229,7 @@ Namespace Invoicing4
                             If Mid(AppoScalaIva, 1, 1) = StringTable.GetString2(106) Then
                                 uIva = Val(.TextMatrix(NumRig, 12))
                             Else
-                                uIva = Val(AmountFormatter.CleanNumberText(.TextMatrix(NumRig, 11)))
+                                uIva = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(NumRig, 11)))
                             End If
 
                             ' With zero quantity, column 13 is cleared. For rows with this code, a
@@ -244,7 +244,7 @@ Namespace Invoicing4
                                 End If
                             End If
 
-                            decRigaIva = Val(AmountFormatter.CleanNumberText(.TextMatrix(NumRig, 13)))
+                            decRigaIva = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(NumRig, 13)))
 
                             ' A row marked this way uses a factor of 1 and adds nothing to the
                             ' total quantity.
@@ -369,7 +369,7 @@ Namespace Invoicing4
                                 decImporto = Fix(PercIva * IvaOrig * 10)
                                 decImporto = decImporto / 10
                                 appImposta = Math.Round(decImporto / 100, 3)
-                                ImpostaApp = AppHelpers.RoundTax(appImposta)
+                                ImpostaApp = AppHelpers.RoundAmount(appImposta)
                                 ' This running per-row sum is replaced further down by the
                                 ' per-rate total. Column 7 still shows each row's own tax.
                                 ivatot = ivatot + ImpostaApp
@@ -459,7 +459,7 @@ Namespace Invoicing4
                                 decImporto = Fix(Val(V(NumIva)) * ImpIva * 10)
                                 decImporto = decImporto / 10
                                 appImposta = Math.Round(decImporto / 100, 3)
-                                Y(NumIva) = AppHelpers.RoundTax(appImposta)
+                                Y(NumIva) = AppHelpers.RoundAmount(appImposta)
                             End If
                             riporto2 = riporto2 + Y(NumIva)
                         End If
@@ -566,7 +566,7 @@ Namespace Invoicing4
                         decImporto = Fix(AliquotaIva * ImponRicalc * 10)
                         decImporto = decImporto / 10
                         appImposta = Math.Round(decImporto / 100, 3)
-                        IvaRicalc = AppHelpers.RoundTax(appImposta)
+                        IvaRicalc = AppHelpers.RoundAmount(appImposta)
                         ivatot = ivatot + IvaRicalc
                     End If
                     ' This stores whichever base was computed last: withholding if set, otherwise

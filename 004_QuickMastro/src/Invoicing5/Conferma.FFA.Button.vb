@@ -185,11 +185,11 @@ Namespace Invoicing5
                                             FlexFA.TextMatrix(row, 7) = "S"
                                             FlexFA.TextMatrix(ordinamento, 7) = "S"
                                             Dim imp As Decimal = Math.Round(0D, 2)
-                                            Dim pinnnn As Decimal = Val(AmountFormatter.NormalizeNumber(oggcampo.TextMatrix(row, 2)))
+                                            Dim pinnnn As Decimal = Val(AmountFormatter.NormalizeDecimalText(oggcampo.TextMatrix(row, 2)))
                                             If UCase(Mid(oggcampo.TextMatrix(row, 3), 1, 1)) = PercentualeAiuto Then
                                                 Dim ciak As Decimal
                                                 ciak = Val(Mid(oggcampo.TextMatrix(row, 3), 2, 2))
-                                                pinnnn = Val(AmountFormatter.NormalizeNumber(oggcampo.TextMatrix(row, 2)))
+                                                pinnnn = Val(AmountFormatter.NormalizeDecimalText(oggcampo.TextMatrix(row, 2)))
                                                 ' The generated amount is rate percent of this row's
                                                 ' column 2, rounded to three places before
                                                 ' RoundAmount. Rate 20 on 150.00 gives 30.000. The
@@ -307,7 +307,7 @@ Namespace Invoicing5
                                                     oggcampo.TextMatrix(row, 4) = Mid(totrovato & Space(11), 1, 11).TrimEnd
                                                 Else
                                                     Dim imp As Decimal
-                                                    Dim pinnnn As Decimal = Val(AmountFormatter.NormalizeNumber(oggcampo.TextMatrix(row, 2)))
+                                                    Dim pinnnn As Decimal = Val(AmountFormatter.NormalizeDecimalText(oggcampo.TextMatrix(row, 2)))
                                                     Dim posc As Decimal
                                                     ' The VAT is truncated, not rounded, to one decimal
                                                     ' of rate times amount, then divided by 100 and
@@ -357,8 +357,8 @@ Namespace Invoicing5
                                         End If
                                         ' Totals are rounded to two places after every addition,
                                         ' so the document total needs no further rounding.
-                                        rowTaxable = Math.Round(Val(AmountFormatter.NormalizeNumber(FlexFA.TextMatrix(row, 2))), 2) 'imp
-                                        rowVat = Math.Round(Val(AmountFormatter.NormalizeNumber(FlexFA.TextMatrix(row, 4))), 2) 'iva
+                                        rowTaxable = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(row, 2))), 2) 'imp
+                                        rowVat = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(row, 4))), 2) 'iva
                                         taxableTotal = Math.Round(taxableTotal + rowTaxable, 2)
                                         vatTotal = Math.Round(vatTotal + rowVat, 2)
                                         outRow = outRow + 1
@@ -405,8 +405,8 @@ Namespace Invoicing5
             ' txtTotMaskFV.
             grandTotal = 0
             For tp As Integer = 0 To FlexFA.RowCount - 1
-                lineTaxable = Math.Round(Val(AmountFormatter.NormalizeNumber(FlexFA.TextMatrix(tp, 2))), 2) 'imp
-                lineVat = Math.Round(Val(AmountFormatter.NormalizeNumber(FlexFA.TextMatrix(tp, 4))), 2) ' iva
+                lineTaxable = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(tp, 2))), 2) 'imp
+                lineVat = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(tp, 4))), 2) ' iva
                 grandTotal = Math.Round(grandTotal + lineTaxable + lineVat, 2)
             Next
             CalcolaImponibileAccessorioCommessa()

@@ -174,7 +174,7 @@ Namespace Invoicing5
                 For iCont = 0 To 8
                     '
                     MatrAcquisti(iCont + 1).Part1 = FlexFA.TextMatrix(iCont, 0)
-                    MatrAcquisti(iCont + 1).Part2 = AmountFormatter.ToInvariantNumber(FlexFA.TextMatrix(iCont, 2))
+                    MatrAcquisti(iCont + 1).Part2 = AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(iCont, 2))
                     '
                     MatrAcquisti(iCont + 1).Part3 = FlexFA.TextMatrix(iCont, 3)
                     '
@@ -187,7 +187,7 @@ Namespace Invoicing5
                     If Val(MatrCodeAcquisti(iCont + 1)) = 0 Then
                         MatrAcquisti(iCont + 1).Part4 = FlexFA.TextMatrix(iCont, 4)
                     Else
-                        sNumConto = AmountFormatter.ToInvariantNumber(FlexFA.TextMatrix(iCont, 4))
+                        sNumConto = AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(iCont, 4))
                         MatrAcquisti(iCont + 1).Part4 = sNumConto
                         If FlexFA.TextMatrix(iCont, 7).Contains(StringTable.GetString2(8578)) = True Then
                             ImpSomma = CDbl(ImpSomma) + Val(sNumConto)
@@ -214,7 +214,7 @@ Namespace Invoicing5
                 For iCont = 0 To 8
                     '
                     MatrModelVendita(iCont + 1).Part1 = FlexFV.TextMatrix(iCont, 0)
-                    MatrModelVendita(iCont + 1).Part2 = AmountFormatter.ToInvariantNumber(FlexFV.TextMatrix(iCont, 2))
+                    MatrModelVendita(iCont + 1).Part2 = AmountFormatter.NormalizeDecimalText(FlexFV.TextMatrix(iCont, 2))
                     MatrModelVendita(iCont + 1).Part3 = FlexFV.TextMatrix(iCont, 3)
                     MatrCodeVendita(iCont + 1) = FlexFV.TextMatrix(iCont, 3)
                     '
@@ -223,7 +223,7 @@ Namespace Invoicing5
                         '
                     Else
                         '
-                        MatrModelVendita(iCont + 1).Part4 = AmountFormatter.ToInvariantNumber(FlexFV.TextMatrix(iCont, 4))
+                        MatrModelVendita(iCont + 1).Part4 = AmountFormatter.NormalizeDecimalText(FlexFV.TextMatrix(iCont, 4))
                     End If
                     If FlexFV.TextMatrix(iCont, 6).Contains(StringTable.GetString2(8578)) = True Then
                         MatrModelVendita(iCont + 1).Part5 = StringTable.GetString2(106)
@@ -259,7 +259,7 @@ Namespace Invoicing5
                 Next
                 ' The document total is read only here; the purchase rows are matched against it
                 ' below.
-                ImpTotDoc = Math.Round(Val(AmountFormatter.ToInvariantNumber(mskTotFattura.Text)), 2)
+                ImpTotDoc = Math.Round(Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)), 2)
                 '
                 If ImpTotDoc < 0 Then
                     'Imponibile negativo
@@ -280,7 +280,7 @@ Namespace Invoicing5
                 ImpSommaV = 0 : ImpSommaC = 0
                 ' All rows of the transfer grid are summed: column 2 is debit, column 3 is credit.
                 For iCont = 0 To FlexGC.RowCount - 1
-                    Dim ImpToDare As Decimal = Val(AmountFormatter.ToInvariantNumber(FlexGC.TextMatrix(iCont, 2))) : Dim ImpToAvere As Decimal = Val(AmountFormatter.ToInvariantNumber(FlexGC.TextMatrix(iCont, 3)))
+                    Dim ImpToDare As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(iCont, 2))) : Dim ImpToAvere As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(iCont, 3)))
                     ImpSommaV = Math.Round(ImpSommaV + ImpToDare, 2) : ImpSommaC = Math.Round(ImpSommaC + ImpToAvere, 3)
                 Next
                 '
@@ -676,8 +676,8 @@ Namespace Invoicing5
                     ' Each transfer row takes its credit amount when non-zero, otherwise its debit
                     ' amount. The sign character is set to match.
                     For iCont = 0 To 8
-                        Dim ImpDareGC As String = AmountFormatter.ToInvariantNumber(FlexGC.TextMatrix(iCont, 2))
-                        Dim ImpAvereGC As String = AmountFormatter.ToInvariantNumber(FlexGC.TextMatrix(iCont, 3))
+                        Dim ImpDareGC As String = AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(iCont, 2))
+                        Dim ImpAvereGC As String = AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(iCont, 3))
                         MatrModelAcquisti(iCont + 1).Part1 = FlexGC.TextMatrix(iCont, 0)
                         MatrModelAcquisti(iCont + 1).Part7 = FlexGC.TextMatrix(iCont, 4)
                         If Not Val(ImpAvereGC) = 0 Then
@@ -759,7 +759,7 @@ Namespace Invoicing5
                         DescrElenco(1) = ""
                         DescrElenco(2) = ""
                         DescrElenco(3) = ""
-                        ImpElencoV(0) = Val(AmountFormatter.ToInvariantNumber(mskTotFattura.Text))
+                        ImpElencoV(0) = Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text))
                         ImpElencoV(1) = 0
                         ImpElencoV(2) = 0
                         ImpElencoV(3) = 0

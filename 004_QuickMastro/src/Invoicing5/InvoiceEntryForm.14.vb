@@ -166,7 +166,7 @@ Partial Class InvoiceEntryForm
                     ' debit/credit flag. Rows whose code is seven spaces are skipped.
                     .sCodice = Mid(rowText, 1, 7)
                     .sDareAvere = Mid(rowText, 17, 1)
-                    .dImporto = Val(AmountFormatter.ParseAmountText(Mid(rowText, 8, 9)))
+                    .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(rowText, 8, 9)))
                 End With
                 If el.sCodice <> Space(7) Then
                     lstConti.Add(el)
@@ -179,7 +179,7 @@ Partial Class InvoiceEntryForm
                     With el
                         .sCodice = Mid(rowText, 1, 7)
                         .sDareAvere = Mid(rowText, 17, 1)
-                        .dImporto = Val(AmountFormatter.ParseAmountText(Mid(rowText, 8, 9)))
+                        .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(rowText, 8, 9)))
                     End With
                     If el.sCodice <> Space(7) Then
                         lstConti.Add(el)
@@ -202,7 +202,7 @@ Partial Class InvoiceEntryForm
                 With el
                     .sCodice = Mid(rowText, 1, 7)
                     .sDareAvere = Mid(rowText, 17, 1)
-                    .dImporto = Val(AmountFormatter.ParseAmountText(Mid(rowText, 8, 9)))
+                    .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(rowText, 8, 9)))
                 End With
                 If el.sCodice <> Space(7) Then lstConti.Add(el)
                 For i As Integer = 0 To 9
@@ -211,7 +211,7 @@ Partial Class InvoiceEntryForm
                     With el
                         .sCodice = Mid(rowText, 1, 7)
                         .sDareAvere = Mid(rowText, 17, 1)
-                        .dImporto = Val(AmountFormatter.ParseAmountText(Mid(rowText, 8, 9)))
+                        .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(rowText, 8, 9)))
                     End With
                     If el.sCodice <> Space(7) Then lstConti.Add(el)
                 Next
@@ -232,7 +232,7 @@ Partial Class InvoiceEntryForm
                     With el
                         .sCodice = Mid(rowText, 1, 7)
                         .sDareAvere = Mid(rowText, 17, 1)
-                        .dImporto = Val(AmountFormatter.ParseAmountText(Mid(rowText, 8, 9)))
+                        .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(rowText, 8, 9)))
                     End With
                     If el.sCodice <> Space(7) Then lstConti.Add(el)
                 Next

@@ -172,14 +172,14 @@ Namespace Invoicing5
                                             FlexFV.TextMatrix(targetRow, 7) = "X"
                                             '
                                             targetAmount = Math.Round(0, 2)
-                                            baseAmount = Val(AmountFormatter.StripFormatting(grid.TextMatrix(row, 2)))
+                                            baseAmount = Val(AmountFormatter.NormalizeDecimalText(grid.TextMatrix(row, 2)))
                                             If UCase(Mid(grid.TextMatrix(row, 3), 1, 1)) = "&" Then
                                                 ' Only the two characters after "&" are read as the
                                                 ' rate, and Val stops at the first non-digit. "&5%"
                                                 ' gives 5, while a three-digit rate such as "&125"
                                                 ' gives 12.
                                                 ratePercent = Val(Mid(grid.TextMatrix(row, 3), 2, 2))
-                                                baseAmount = Val(AmountFormatter.StripFormatting(grid.TextMatrix(row, 2)))
+                                                baseAmount = Val(AmountFormatter.NormalizeDecimalText(grid.TextMatrix(row, 2)))
                                                 '
                                                 rateAmount = Math.Round(ratePercent / 100 * baseAmount, 3)
                                                 targetAmount = AppHelpers.RoundAmount(rateAmount)
@@ -285,7 +285,7 @@ Namespace Invoicing5
                                                 If Val(selectedCode) = 0 Then
                                                     grid.TextMatrix(row, 4) = Mid(selectedDescription & Space(11), 1, 11).TrimEnd()
                                                 Else
-                                                    rowQuantity = Val(AmountFormatter.StripFormatting(grid.TextMatrix(row, 2)))
+                                                    rowQuantity = Val(AmountFormatter.NormalizeDecimalText(grid.TextMatrix(row, 2)))
                                                     ' The code is read as a VAT percentage applied to
                                                     ' the column 2 amount. Fix truncates the product
                                                     ' times ten, so the tax is cut at the third decimal
@@ -300,7 +300,7 @@ Namespace Invoicing5
                                                     extraTotal = extraTotal + rowAmount
                                                 End If
                                                 '
-                                                baseTotal = baseTotal + Val(AmountFormatter.StripFormatting(grid.TextMatrix(row, 2)))
+                                                baseTotal = baseTotal + Val(AmountFormatter.NormalizeDecimalText(grid.TextMatrix(row, 2)))
                                             End If
                                         End If
                                         grid = Nothing
@@ -345,8 +345,8 @@ Namespace Invoicing5
             Dim runningTotal As Decimal = Nothing
             'QUESTA VA IN OGNI CASO:
             For totalRow As Integer = 0 To FlexFV.RowCount - 1
-                Dim netValue As Decimal = Math.Round(Val(AmountFormatter.StripFormatting(FlexFV.TextMatrix(totalRow, 2))), 2)
-                Dim vatValue As Decimal = Math.Round(Val(AmountFormatter.StripFormatting(FlexFV.TextMatrix(totalRow, 4))), 2)
+                Dim netValue As Decimal = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFV.TextMatrix(totalRow, 2))), 2)
+                Dim vatValue As Decimal = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFV.TextMatrix(totalRow, 4))), 2)
                 runningTotal = Math.Round(runningTotal + netValue + vatValue, 2)
             Next
             txtTotMaskFV.Text = "Netto+IVA=" & AmountFormatter.FormatDecimal(runningTotal, 2) & ""

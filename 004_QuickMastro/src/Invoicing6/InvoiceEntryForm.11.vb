@@ -126,7 +126,7 @@ Partial Friend Class InvoiceEntryForm
             With Conti
                 .sCodice = Mid(sRecordPrimanota, 1, 7)
                 .sDareAvere = Mid(sRecordPrimanota, 17, 1)
-                .dImporto = Val(AmountFormatter.NormalizeAmount(Mid(sRecordPrimanota, 8, 9)))
+                .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(sRecordPrimanota, 8, 9)))
                 If .sCodice <> Space(7) Then
                     m_oContiPresenti.Add(Conti)
                 End If
@@ -140,7 +140,7 @@ Partial Friend Class InvoiceEntryForm
                 With Conti
                     .sCodice = Mid(sRecordPrimanota, 1, 7)
                     .sDareAvere = Mid(sRecordPrimanota, 17, 1)
-                    .dImporto = Val(AmountFormatter.NormalizeAmount(Mid(sRecordPrimanota, 8, 9)))
+                    .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(sRecordPrimanota, 8, 9)))
                     If .sCodice <> Space(7) Then
                         m_oContiPresenti.Add(Conti)
                     End If
@@ -167,7 +167,7 @@ Partial Friend Class InvoiceEntryForm
             With Conti
                 .sCodice = Mid(sRecordPrimanota, 1, 7)
                 .sDareAvere = Mid(sRecordPrimanota, 17, 1)
-                .dImporto = Val(AmountFormatter.NormalizeAmount(Mid(sRecordPrimanota, 8, 9)))
+                .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(sRecordPrimanota, 8, 9)))
                 If .sCodice <> Space(7) Then
                     m_oContiPresenti.Add(Conti)
                 End If
@@ -180,7 +180,7 @@ Partial Friend Class InvoiceEntryForm
                 With Conti
                     .sCodice = Mid(sRecordPrimanota, 1, 7)
                     .sDareAvere = Mid(sRecordPrimanota, 17, 1)
-                    .dImporto = Val(AmountFormatter.NormalizeAmount(Mid(sRecordPrimanota, 8, 9)))
+                    .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(sRecordPrimanota, 8, 9)))
                     If .sCodice <> Space(7) Then
                         m_oContiPresenti.Add(Conti)
                     End If
@@ -201,7 +201,7 @@ Partial Friend Class InvoiceEntryForm
                 With Conti
                     .sCodice = Mid(sRecordPrimanota, 1, 7)
                     .sDareAvere = Mid(sRecordPrimanota, 17, 1)
-                    .dImporto = Val(AmountFormatter.NormalizeAmount(Mid(sRecordPrimanota, 8, 9)))
+                    .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(sRecordPrimanota, 8, 9)))
                     If .sCodice <> Space(7) Then
                         m_oContiPresenti.Add(Conti)
                     End If

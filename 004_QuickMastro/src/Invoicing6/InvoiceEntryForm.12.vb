@@ -125,7 +125,7 @@ Namespace Invoicing6
                     ' and shipping passes below read the same positions into different fields.
                     _postalCode = Mid(datiRiga, 1, 7)
                     _currency = Mid(datiRiga, 17, 1)
-                    Importo = Val(Formatting.AmountFormatter.DecodeAmount(Mid(datiRiga, 8, 9)))
+                    Importo = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(datiRiga, 8, 9)))
                     PuntatoreRecord = 0
                     ' This loop reads pointers 0 to 9, but only pointers 1-9 are written, to grid
                     ' rows 0-8 in column 5. The grid therefore needs at least 9 rows.
@@ -256,7 +256,7 @@ Namespace Invoicing6
                 ' position 30 instead. The result decides below whether frameElenchi is shown.
                 ContoCode = Mid(datiRiga, 17, 1)
                 If Trim(ContoCode) = "" Then ContoCode = Mid(datiRiga, 30, 1)
-                txtTotFattura.Text = Formatting.AmountFormatter.FormatDecimal(Val(Formatting.AmountFormatter.DecodeAmount(Mid(datiRiga, 8, 9))), 2)
+                txtTotFattura.Text = Formatting.AmountFormatter.FormatDecimal(Val(Formatting.AmountFormatter.DecodeAmountText(Mid(datiRiga, 8, 9))), 2)
                 ' Line records 1-9 fill grid rows 0-8. Each record uses characters 1-7 for the
                 ' account code, 8-16 for the encoded amount, 20-28 for the net amount and 29 for
                 ' the flag. A blank code clears the whole row, and column 6 then takes its default
@@ -270,14 +270,14 @@ Namespace Invoicing6
                     With FlexFA
                         If codiceRiga.Trim <> "" Then
                             .TextMatrix(rigaGriglia, 0) = Mid(datiRiga, 1, 7)
-                            importoDecodificato = Formatting.AmountFormatter.DecodeAmount(Mid(datiRiga, 8, 9))
+                            importoDecodificato = Formatting.AmountFormatter.DecodeAmountText(Mid(datiRiga, 8, 9))
                             .TextMatrix(rigaGriglia, 2) = Formatting.AmountFormatter.FormatDecimal(Val(importoDecodificato), 2)
                             valoreRiga = sx_GetString(StringTable.GetString2(135162) & Trim(Str(PuntatoreRecord))).Trim
                             ' Val returns 0 for a blank or non-numeric value. In that case the net
                             ' field is copied raw into column 4 without being decoded or
                             ' formatted.
                             If Val(valoreRiga) <> 0 Then
-                                nettoDecodificato = Formatting.AmountFormatter.DecodeAmount(Mid(datiRiga, 20, 9))
+                                nettoDecodificato = Formatting.AmountFormatter.DecodeAmountText(Mid(datiRiga, 20, 9))
                                 .TextMatrix(rigaGriglia, 3) = valoreRiga
                                 .TextMatrix(rigaGriglia, 4) = Formatting.AmountFormatter.FormatDecimal(Val(nettoDecodificato), 2)
                             Else
@@ -341,7 +341,7 @@ Namespace Invoicing6
                 txtNumBolla.Text = sx_GetString(StringTable.GetString2(135022)).TrimEnd
                 datiRiga = sx_GetString(StringTable.GetString2(318612))
                 txtCodDogana.Text = Mid(datiRiga, 1, 7)
-                txtTotDogana.Text = Formatting.AmountFormatter.FormatDecimal(Val(Formatting.AmountFormatter.DecodeAmount(Mid(datiRiga, 8, 9))), 2)
+                txtTotDogana.Text = Formatting.AmountFormatter.FormatDecimal(Val(Formatting.AmountFormatter.DecodeAmountText(Mid(datiRiga, 8, 9))), 2)
                 PuntatoreRecord = 1
                 Do
                     rigaGriglia = CShort(PuntatoreRecord - 1)
@@ -351,11 +351,11 @@ Namespace Invoicing6
                     With FlexFA_DOGANA
                         If codiceRiga.Trim <> "" Then
                             .TextMatrix(rigaGriglia, 0) = Mid(datiRiga, 1, 7)
-                            importoDecodificato = Formatting.AmountFormatter.DecodeAmount(Mid(datiRiga, 8, 9))
+                            importoDecodificato = Formatting.AmountFormatter.DecodeAmountText(Mid(datiRiga, 8, 9))
                             .TextMatrix(rigaGriglia, 2) = Formatting.AmountFormatter.FormatDecimal(Val(importoDecodificato), 2)
                             valoreRiga = sx_GetString(StringTable.GetString2(135162) & Trim(Str(PuntatoreRecord))).Trim
                             If Val(valoreRiga) <> 0 Then
-                                nettoDecodificato = Formatting.AmountFormatter.DecodeAmount(Mid(datiRiga, 20, 9))
+                                nettoDecodificato = Formatting.AmountFormatter.DecodeAmountText(Mid(datiRiga, 20, 9))
                                 .TextMatrix(rigaGriglia, 3) = valoreRiga
                                 .TextMatrix(rigaGriglia, 4) = Formatting.AmountFormatter.FormatDecimal(Val(nettoDecodificato), 2)
                             Else
@@ -412,7 +412,7 @@ Namespace Invoicing6
                 _website = Mid(dataSpedRaw, 1, 2) & StringTable.GetString2(666) & Mid(dataSpedRaw, 3, 2) & StringTable.GetString2(666) & Mid(dataSpedRaw, 5, 4)
                 datiRiga = sx_GetString(StringTable.GetString2(318612))
                 txtCodSpedizioniere.Text = Mid(datiRiga, 1, 7)
-                txtTotaleSpedizione.Text = Formatting.AmountFormatter.FormatDecimal(Val(Formatting.AmountFormatter.DecodeAmount(Mid(datiRiga, 8, 9))), 2)
+                txtTotaleSpedizione.Text = Formatting.AmountFormatter.FormatDecimal(Val(Formatting.AmountFormatter.DecodeAmountText(Mid(datiRiga, 8, 9))), 2)
                 PuntatoreRecord = 1
                 Do
                     rigaGriglia = CShort(PuntatoreRecord - 1)
@@ -422,11 +422,11 @@ Namespace Invoicing6
                     With FlexFA_SPEDIZ
                         If codiceRiga.Trim <> "" Then
                             .TextMatrix(rigaGriglia, 0) = Mid(datiRiga, 1, 7)
-                            importoDecodificato = Formatting.AmountFormatter.DecodeAmount(Mid(datiRiga, 8, 9))
+                            importoDecodificato = Formatting.AmountFormatter.DecodeAmountText(Mid(datiRiga, 8, 9))
                             .TextMatrix(rigaGriglia, 2) = Formatting.AmountFormatter.FormatDecimal(Val(importoDecodificato), 2)
                             valoreRiga = sx_GetString(StringTable.GetString2(135162) & Trim(Str(PuntatoreRecord))).Trim
                             If Val(valoreRiga) <> 0 Then
-                                nettoDecodificato = Formatting.AmountFormatter.DecodeAmount(Mid(datiRiga, 20, 9))
+                                nettoDecodificato = Formatting.AmountFormatter.DecodeAmountText(Mid(datiRiga, 20, 9))
                                 .TextMatrix(rigaGriglia, 3) = valoreRiga
                                 .TextMatrix(rigaGriglia, 4) = Formatting.AmountFormatter.FormatDecimal(Val(nettoDecodificato), 2)
                             Else

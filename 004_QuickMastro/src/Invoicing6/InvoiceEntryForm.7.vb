@@ -235,7 +235,7 @@ Namespace Invoicing6
                                         TotImpO = CDec(0)
                                         If UCase(Mid(FlexFA.TextMatrix(r, 3), 1, 1)) = StringTable.GetString2(342) Then
                                             VV = Val(Mid(FlexFA.TextMatrix(r, 3), 2, 2))
-                                            NN = Val(AmountFormatter.NormalizeAmount(FlexFA.TextMatrix(r, 2)))
+                                            NN = Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(r, 2)))
                                             ' Characters 2–3 of the code give the percentage and
                                             ' column 2 gives the amount. For a percentage of 4 on
                                             ' 1234.56: 4 / 100 * 1234.56 = 49.3824, rounded to 3
@@ -244,7 +244,7 @@ Namespace Invoicing6
                                             ' so the line amount is 0.
                                             TotDaDare = VV / 100 * NN
                                             TotDaDare = CDec(CDbl(Math.Round(TotDaDare, 3)))
-                                            TotImpO = AppHelpers.ArrotondElab(TotDaDare)
+                                            TotImpO = AppHelpers.RoundAmount(TotDaDare)
                                         End If
 
                                         FlexFA.TextMatrix(c, 2) = AmountFormatter.FormatDecimal(TotImpO, 2)
@@ -378,7 +378,7 @@ Namespace Invoicing6
                                                 FlexFA.TextMatrix(r, 4) = Mid(ActRicord & Space(11), 1, 11).TrimEnd
                                             Else
 
-                                                Dim CInOut As Decimal = CDec(Val(AmountFormatter.NormalizeAmount(FlexFA.TextMatrix(r, 2))))
+                                                Dim CInOut As Decimal = CDec(Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(r, 2))))
                                                 ' Rate times amount is scaled by 10 and truncated
                                                 ' toward zero with Fix, so the amount keeps one
                                                 ' decimal before the percentage is applied. For code
@@ -389,7 +389,7 @@ Namespace Invoicing6
                                                 TotSpeseSpe = TotSpeseSpe / 10
 
                                                 Dim TotSpesD As Decimal = CDec(CDbl(Math.Round(TotSpeseSpe / 100, 3)))
-                                                Dim TotSpesA As Decimal = AppHelpers.ArrotondElab(TotSpesD)
+                                                Dim TotSpesA As Decimal = AppHelpers.RoundAmount(TotSpesD)
 
                                                 FlexFA.TextMatrix(r, 4) = AmountFormatter.FormatDecimal(TotSpesA, 2)
 
@@ -556,10 +556,10 @@ Namespace Invoicing6
                                         TotImpO = CDec(0)
                                         If UCase(Mid(FlexFA_DOGANA.TextMatrix(r, 3), 1, 1)) = StringTable.GetString2(342) Then
                                             VV = Val(Mid(FlexFA_DOGANA.TextMatrix(r, 3), 2, 2))
-                                            NN = Val(AmountFormatter.NormalizeAmount(FlexFA_DOGANA.TextMatrix(r, 2)))
+                                            NN = Val(AmountFormatter.NormalizeDecimalText(FlexFA_DOGANA.TextMatrix(r, 2)))
                                             TotDaDare = VV / 100 * NN
                                             TotDaDare = CDec(CDbl(Math.Round(TotDaDare, 3)))
-                                            TotImpO = AppHelpers.ArrotondElab(TotDaDare)
+                                            TotImpO = AppHelpers.RoundAmount(TotDaDare)
                                         End If
                                         FlexFA_DOGANA.TextMatrix(c, 2) = AmountFormatter.FormatDecimal(TotImpO, 2)
 
@@ -655,12 +655,12 @@ Namespace Invoicing6
                                             If Val(OOExit) = 0 Then
                                                 FlexFA_DOGANA.TextMatrix(r, 4) = Mid(ActRicord & Space(11), 1, 11).TrimEnd
                                             Else
-                                                Dim CInOut As Decimal = CDec(Val(AmountFormatter.NormalizeAmount(FlexFA_DOGANA.TextMatrix(r, 2))))
+                                                Dim CInOut As Decimal = CDec(Val(AmountFormatter.NormalizeDecimalText(FlexFA_DOGANA.TextMatrix(r, 2))))
                                                 Dim TotSpeseSpe As Decimal = CDec(Fix(Val(OOExit) * CDec(CInOut) * 10))
                                                 TotSpeseSpe = TotSpeseSpe / 10
 
                                                 Dim TotSpesD As Decimal = CDec(CDbl(Math.Round(TotSpeseSpe / 100, 3)))
-                                                Dim TotSpesA As Decimal = AppHelpers.ArrotondElab(TotSpesD)
+                                                Dim TotSpesA As Decimal = AppHelpers.RoundAmount(TotSpesD)
 
                                                 FlexFA_DOGANA.TextMatrix(r, 4) = AmountFormatter.FormatDecimal(TotSpesA, 2)
 
@@ -823,10 +823,10 @@ Namespace Invoicing6
                                         TotImpO = CDec(0)
                                         If UCase(Mid(DESCRITTUR.TextMatrix(r, 3), 1, 1)) = StringTable.GetString2(342) Then
                                             VV = Val(Mid(DESCRITTUR.TextMatrix(r, 3), 2, 2))
-                                            NN = Val(AmountFormatter.NormalizeAmount(DESCRITTUR.TextMatrix(r, 2)))
+                                            NN = Val(AmountFormatter.NormalizeDecimalText(DESCRITTUR.TextMatrix(r, 2)))
                                             TotDaDare = VV / 100 * NN
                                             TotDaDare = CDec(CDbl(Math.Round(TotDaDare, 3)))
-                                            TotImpO = AppHelpers.ArrotondElab(TotDaDare)
+                                            TotImpO = AppHelpers.RoundAmount(TotDaDare)
                                         End If
                                         DESCRITTUR.TextMatrix(c, 2) = AmountFormatter.FormatDecimal(TotImpO, 2)
 
@@ -925,12 +925,12 @@ Namespace Invoicing6
                                                 DESCRITTUR.TextMatrix(r, 4) = Mid(ActRicord & Space(11), 1, 11).TrimEnd
                                             Else
 
-                                                Dim CInOut As Decimal = CDec(Val(AmountFormatter.NormalizeAmount(DESCRITTUR.TextMatrix(r, 2))))
+                                                Dim CInOut As Decimal = CDec(Val(AmountFormatter.NormalizeDecimalText(DESCRITTUR.TextMatrix(r, 2))))
                                                 Dim TotSpeseSpe As Decimal = CDec(Fix(Val(OOExit) * CDec(CInOut) * 10))
                                                 TotSpeseSpe = TotSpeseSpe / 10
 
                                                 Dim TotSpesD As Decimal = CDec(CDbl(Math.Round(TotSpeseSpe / 100, 3)))
-                                                Dim TotSpesA As Decimal = AppHelpers.ArrotondElab(TotSpesD)
+                                                Dim TotSpesA As Decimal = AppHelpers.RoundAmount(TotSpesD)
 
                                                 DESCRITTUR.TextMatrix(r, 4) = AmountFormatter.FormatDecimal(TotSpesA, 2)
 
@@ -956,8 +956,8 @@ Namespace Invoicing6
             ' running sum rounded after each row. Non-numeric cells count as 0. Rows (100.00,
             ' 22.00) and (50.00, 11.00) give 183.00.
             For t As Integer = 0 To FlexFA.RowCount - 1
-                TotImponibile = Math.Round(Val(AmountFormatter.NormalizeAmount(FlexFA.TextMatrix(t, 2))), 2)
-                TotIVA = Math.Round(Val(AmountFormatter.NormalizeAmount(FlexFA.TextMatrix(t, 4))), 2)
+                TotImponibile = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(t, 2))), 2)
+                TotIVA = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(t, 4))), 2)
                 TotAddebiti = Math.Round(TotAddebiti + TotImponibile + TotIVA, 2)
             Next
             btnTotaleDinamico.Text = StringTable.GetString2(672) & AmountFormatter.FormatDecimal(TotAddebiti, 2) & StringTable.GetString2(678)
@@ -968,8 +968,8 @@ Namespace Invoicing6
             TotIVASpedizione = CDec(0)
             TotImponibileSped = CDec(0)
             For i = 0 To FlexFA_DOGANA.RowCount - 1
-                TotImponibile = Math.Round(Val(AmountFormatter.NormalizeAmount(FlexFA_DOGANA.TextMatrix(i, 2))), 2)
-                TotIVA = Math.Round(Val(AmountFormatter.NormalizeAmount(FlexFA_DOGANA.TextMatrix(i, 4))), 2)
+                TotImponibile = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFA_DOGANA.TextMatrix(i, 2))), 2)
+                TotIVA = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFA_DOGANA.TextMatrix(i, 4))), 2)
                 TotIVASpedizione = Math.Round(TotIVASpedizione + TotIVA, 2)
                 TotImponibileSped = Math.Round(TotImponibileSped + TotImponibile, 2)
             Next
@@ -1036,8 +1036,8 @@ Namespace Invoicing6
             ' The shipping total includes row 0 column 2, which holds the customs column 4 total
             ' set above. txtTotaleSpedizione therefore covers that amount plus the shipping rows.
             For i = 0 To FlexFA_SPEDIZ.RowCount - 1
-                TotImponibile = Math.Round(Val(AmountFormatter.NormalizeAmount(FlexFA_SPEDIZ.TextMatrix(i, 2))), 2)
-                TotIVA = Math.Round(Val(AmountFormatter.NormalizeAmount(FlexFA_SPEDIZ.TextMatrix(i, 4))), 2)
+                TotImponibile = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFA_SPEDIZ.TextMatrix(i, 2))), 2)
+                TotIVA = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFA_SPEDIZ.TextMatrix(i, 4))), 2)
                 TotIVASpedizione = Math.Round(TotIVASpedizione + TotIVA, 2)
                 TotImponibileSped = Math.Round(TotImponibileSped + TotImponibile, 2)
             Next

@@ -89,7 +89,7 @@ Namespace Invoicing6
 
             ' Read without rounding here, and compared below only after both sides are rounded to
             ' 2 decimals.
-            Dim totaleDogana As Decimal = Val(AmountFormatter.ParseAmountText(Me.txtTotDogana.Text))                    'totale dogana
+            Dim totaleDogana As Decimal = Val(AmountFormatter.NormalizeDecimalText(Me.txtTotDogana.Text))                    'totale dogana
             'ricalcolo del totale dogana leggendo le righe di FlexFA_DOGANA, visto che potrebbero esserci stati cambiamenti
             Dim TOTSpedizione As Decimal
             Dim TOTDogana_PreNuovoImporto As Decimal, TOTDogana As Decimal
@@ -112,8 +112,8 @@ Namespace Invoicing6
             ' 100.00 and 22.00 plus 50.00 and 0 give 172.00, which must match the field once both
             ' are rounded to 2 decimals.
             For CurrentRow = 0 To FlexFA_DOGANA.RowCount - 1
-                TOTDogana_PreNuovoImporto = TOTDogana_PreNuovoImporto + Val(AmountFormatter.ParseAmountText(FlexFA_DOGANA.TextMatrix(CurrentRow, 2)))
-                TOTDogana = TOTDogana + Val(AmountFormatter.ParseAmountText(FlexFA_DOGANA.TextMatrix(CurrentRow, 4)))
+                TOTDogana_PreNuovoImporto = TOTDogana_PreNuovoImporto + Val(AmountFormatter.NormalizeDecimalText(FlexFA_DOGANA.TextMatrix(CurrentRow, 2)))
+                TOTDogana = TOTDogana + Val(AmountFormatter.NormalizeDecimalText(FlexFA_DOGANA.TextMatrix(CurrentRow, 4)))
             Next CurrentRow
 
             If Math.Round(totaleDogana, 2) <> Math.Round(TOTDogana + TOTDogana_PreNuovoImporto, 2) Then
@@ -121,7 +121,7 @@ Namespace Invoicing6
                 Exit Sub
             End If
 
-            totale = Math.Round(Val(AmountFormatter.ParseAmountText(Me.txtTotDogana.Text)), 2)
+            totale = Math.Round(Val(AmountFormatter.NormalizeDecimalText(Me.txtTotDogana.Text)), 2)
             ' The customs, shipping and invoice totals must each be nonzero after rounding to 2
             ' decimals, so a total of 0.004 rounds to 0 and is refused.
             If totale = 0 Then
@@ -130,14 +130,14 @@ Namespace Invoicing6
                 Exit Sub
             End If
 
-            totale = Math.Round(Val(AmountFormatter.ParseAmountText(Me.txtTotaleSpedizione.Text)), 2)
+            totale = Math.Round(Val(AmountFormatter.NormalizeDecimalText(Me.txtTotaleSpedizione.Text)), 2)
             If totale = 0 Then
                 MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(497714),
                        MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
                 Exit Sub
             End If
 
-            totale = Math.Round(Val(AmountFormatter.ParseAmountText(Me.txtTotFattura.Text)), 2)
+            totale = Math.Round(Val(AmountFormatter.NormalizeDecimalText(Me.txtTotFattura.Text)), 2)
             If totale = 0 Then
                 MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(497714),
                        MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
@@ -246,13 +246,13 @@ Namespace Invoicing6
                     ' case column 4 is kept as raw text instead of a parsed amount.
                     For gridRow = 0 To 8
                         CSRig(gridRow + 1).Part1 = CType(FlexFA.TextMatrix(gridRow, 0), Char())
-                        CSRig(gridRow + 1).Part2 = CType(AmountFormatter.ParseAmountText(FlexFA.TextMatrix(gridRow, 2)), Char())
+                        CSRig(gridRow + 1).Part2 = CType(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(gridRow, 2)), Char())
                         CSRig(gridRow + 1).Part3 = CType(FlexFA.TextMatrix(gridRow, 3), Char())
                         vParLineeIVA(gridRow + 1) = FlexFA.TextMatrix(gridRow, 3)   'prendo il codice IVA dell'acquisito
                         If Val(vParLineeIVA(gridRow + 1)) = 0 Then              'non esiste il codice IVA
                             CSRig(gridRow + 1).Part4 = CType(FlexFA.TextMatrix(gridRow, 4), Char())
                         Else
-                            sImp = AmountFormatter.ParseAmountText(FlexFA.TextMatrix(gridRow, 4))
+                            sImp = AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(gridRow, 4))
                             CSRig(gridRow + 1).Part4 = CType(sImp, Char())
                         End If
 
@@ -273,13 +273,13 @@ Namespace Invoicing6
 
                     For gridRow = 0 To 8
                         CSRig_DOGANA(gridRow + 1).Part1 = CType(FlexFA_DOGANA.TextMatrix(gridRow, 0), Char())
-                        CSRig_DOGANA(gridRow + 1).Part2 = CType(AmountFormatter.ParseAmountText(FlexFA_DOGANA.TextMatrix(gridRow, 2)), Char())
+                        CSRig_DOGANA(gridRow + 1).Part2 = CType(AmountFormatter.NormalizeDecimalText(FlexFA_DOGANA.TextMatrix(gridRow, 2)), Char())
                         CSRig_DOGANA(gridRow + 1).Part3 = CType(FlexFA_DOGANA.TextMatrix(gridRow, 3), Char())
                         vParLineeIVA_DOGANA(gridRow + 1) = FlexFA_DOGANA.TextMatrix(gridRow, 3)   'prendo il codice IVA dell'acquisito
                         If Val(vParLineeIVA_DOGANA(gridRow + 1)) = 0 Then
                             CSRig_DOGANA(gridRow + 1).Part4 = CType(FlexFA_DOGANA.TextMatrix(gridRow, 4), Char())
                         Else
-                            CSRig_DOGANA(gridRow + 1).Part4 = CType(AmountFormatter.ParseAmountText(FlexFA_DOGANA.TextMatrix(gridRow, 4)), Char())
+                            CSRig_DOGANA(gridRow + 1).Part4 = CType(AmountFormatter.NormalizeDecimalText(FlexFA_DOGANA.TextMatrix(gridRow, 4)), Char())
                         End If
 
                         If FlexFA_DOGANA.TextMatrix(gridRow, 6).Contains(Resources2.StringTable.GetString2(8578)) Then         'tipo det/ind
@@ -294,13 +294,13 @@ Namespace Invoicing6
 
                     For gridRow = 0 To 8
                         CSRig_SPEDIZ(gridRow + 1).Part1 = CType(FlexFA_SPEDIZ.TextMatrix(gridRow, 0), Char())
-                        CSRig_SPEDIZ(gridRow + 1).Part2 = CType(AmountFormatter.ParseAmountText(FlexFA_SPEDIZ.TextMatrix(gridRow, 2)), Char())
+                        CSRig_SPEDIZ(gridRow + 1).Part2 = CType(AmountFormatter.NormalizeDecimalText(FlexFA_SPEDIZ.TextMatrix(gridRow, 2)), Char())
                         CSRig_SPEDIZ(gridRow + 1).Part3 = CType(FlexFA_SPEDIZ.TextMatrix(gridRow, 3), Char())
                         vParLineeIVA_SPEDIZ(gridRow + 1) = FlexFA_SPEDIZ.TextMatrix(gridRow, 3)   'prendo il codice IVA dell'acquisito
                         If Val(vParLineeIVA_SPEDIZ(gridRow + 1)) = 0 Then              'non esiste il codice IVA
                             CSRig_SPEDIZ(gridRow + 1).Part4 = CType(FlexFA_SPEDIZ.TextMatrix(gridRow, 4), Char())
                         Else
-                            CSRig_SPEDIZ(gridRow + 1).Part4 = CType(AmountFormatter.ParseAmountText(FlexFA_SPEDIZ.TextMatrix(gridRow, 4)), Char())
+                            CSRig_SPEDIZ(gridRow + 1).Part4 = CType(AmountFormatter.NormalizeDecimalText(FlexFA_SPEDIZ.TextMatrix(gridRow, 4)), Char())
                         End If
                         If FlexFA_SPEDIZ.TextMatrix(gridRow, 6).Contains(Resources2.StringTable.GetString2(8578)) Then         'tipo det/ind
                             CSRig_SPEDIZ(gridRow + 1).Part5 = CType(Resources2.StringTable.GetString2(106), Char())        'centro di costo: costo
@@ -338,7 +338,7 @@ Namespace Invoicing6
                         invoiceTaxable = invoiceTaxable + Math.Round(Val(New String(CSRig(rowIndex).Part2)), 2)
                     Next rowIndex
 
-                    totale = Math.Round(Val(AmountFormatter.ParseAmountText(txtTotFattura.Text)), 2)              'importo carichi
+                    totale = Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)), 2)              'importo carichi
                     If totale < 0 Then
                         MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(491488),
                                        MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
@@ -391,7 +391,7 @@ Namespace Invoicing6
                     Next rowIndex
                     ' Read again and rounded here. Everything written from this point uses this
                     ' rounded figure.
-                    totaleDogana = Math.Round(Val(AmountFormatter.ParseAmountText(txtTotDogana.Text)), 2)
+                    totaleDogana = Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtTotDogana.Text)), 2)
                     If totaleDogana > AppState.Increment Then
                         MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(134112) & AppState.Increment,
                                           MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
@@ -436,7 +436,7 @@ Namespace Invoicing6
                         End If
                         shippingTaxable = shippingTaxable + Math.Round(Val(New String(CSRig_SPEDIZ(rowIndex).Part2)), 2)
                     Next rowIndex
-                    TOTSpedizione = Math.Round(Val(AmountFormatter.ParseAmountText(txtTotaleSpedizione.Text)), 2)
+                    TOTSpedizione = Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtTotaleSpedizione.Text)), 2)
                     If TOTSpedizione > AppState.Increment Then
                         MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(134112) & AppState.Increment,
                                           MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
@@ -938,7 +938,7 @@ Namespace Invoicing6
                                     ' Only the first slot is filled. The loop below skips empty
                                     ' descriptions, so one note line is written, and its amount is
                                     ' the typed invoice total without rounding.
-                                    noteAmounts(0) = Val(AmountFormatter.ParseAmountText(Me.txtTotFattura.Text))
+                                    noteAmounts(0) = Val(AmountFormatter.NormalizeDecimalText(Me.txtTotFattura.Text))
                                     noteAmounts(1) = 0
                                     noteAmounts(2) = 0
                                     noteAmounts(3) = 0

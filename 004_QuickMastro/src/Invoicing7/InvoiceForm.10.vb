@@ -129,23 +129,23 @@ Namespace Invoicing7
 
                                 Rows(nRowsNEW).Field6 = .TextMatrix(IndRiga, 3) 'gruppo provvigione
 
-                                Rows(nRowsNEW).Field3 = Formatting.AmountFormatter.FormatDecimals(.TextMatrix(IndRiga, 5), 2) 'Quantità
+                                Rows(nRowsNEW).Field3 = Formatting.AmountFormatter.RoundToDecimals(.TextMatrix(IndRiga, 5), 2) 'Quantità
                                 Rows(nRowsNEW).Field4 = .TextMatrix(IndRiga, 6) 'unita di misura
                                 RIGAS = Trim(.TextMatrix(IndRiga, 11))
                                 ' When column 11 starts with the marker, the stored amount is
                                 ' column 12 plus 500. For example, 12.30 is saved as 512.30.
                                 If Mid(RIGAS, 1, 1) = Resources2.StringTable.GetString2(106) Then
                                     'devo scrivere la riga totale!!!
-                                    RowAmounts(nRowsNEW) = CDec(500 + Val(Formatting.AmountFormatter.CleanNumber(.TextMatrix(IndRiga, 12)))) 'TOTALE
+                                    RowAmounts(nRowsNEW) = CDec(500 + Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(IndRiga, 12)))) 'TOTALE
                                 Else
-                                    RowAmounts(nRowsNEW) = CDec(Val(Formatting.AmountFormatter.CleanNumber(.TextMatrix(IndRiga, 11)))) 'TOTALE
+                                    RowAmounts(nRowsNEW) = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(IndRiga, 11)))) 'TOTALE
                                 End If
                                 RowVatCodes(nRowsNEW) = CShort(Val(.TextMatrix(IndRiga, 13)))
 
                                 ' A nonzero numeric unit field stores the cleaned price. Otherwise
                                 ' the price text is kept as typed, only trimmed.
                                 If Val(Rows(nRowsNEW).Field4) <> 0 Then
-                                    Rows(nRowsNEW).Field10 = Formatting.AmountFormatter.CleanNumber(.TextMatrix(IndRiga, 7)) 'PREZZO UNITARIO
+                                    Rows(nRowsNEW).Field10 = Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(IndRiga, 7)) 'PREZZO UNITARIO
                                 Else
                                     Rows(nRowsNEW).Field10 = Trim(.TextMatrix(IndRiga, 7)) 'PREZZO UNITARIO
                                 End If
@@ -156,7 +156,7 @@ Namespace Invoicing7
                                     Rows(nRowsNEW).Field7 = Resources2.StringTable.GetString2(16796)
                                 End If
 
-                                Rows(nRowsNEW).Field8 = Formatting.AmountFormatter.FormatDecimals(.TextMatrix(IndRiga, 4), CShort(SessionState.AppState.PaymentTermsDays)) 'Sconto 1
+                                Rows(nRowsNEW).Field8 = Formatting.AmountFormatter.RoundToDecimals(.TextMatrix(IndRiga, 4), CShort(SessionState.AppState.PaymentTermsDays)) 'Sconto 1
 
                                 If Val(.TextMatrix(IndRiga, 10)) = 0 Then
                                     Rows(nRowsNEW).Field11 = Resources2.StringTable.GetString2(1580)
@@ -183,10 +183,10 @@ Namespace Invoicing7
                         Return
                     End If
 
-                    TotFatturaImmaginario = CDec(Val(Formatting.AmountFormatter.CleanNumber(txtNetto.Text)))
+                    TotFatturaImmaginario = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text)))
 
                     Differenza = Math.Round(ControlloImp - TotFatturaImmaginario, 2).ToString(Resources2.StringTable.GetString2(1490))
-                    If ControlloImp <> 0 And Math.Round(ControlloImp, 2) <> Math.Round(Val(Formatting.AmountFormatter.CleanNumber(txtNetto.Text)), 2) And Math.Abs(Val(Differenza)) > 0.05 Then
+                    If ControlloImp <> 0 And Math.Round(ControlloImp, 2) <> Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Val(Differenza)) > 0.05 Then
                         Call MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(91918) & Differenza & Resources2.StringTable.GetString2(92044), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                         Esito = 99
                         Return
@@ -249,7 +249,7 @@ Namespace Invoicing7
                             Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(91262), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtIndirizzoDesti2.Text))
                             Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(91284), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtID_Desti.Text))
                             Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(94650), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtDataSpedizione.Text))
-                            TotQta = Val(Formatting.AmountFormatter.CleanNumber(TotalQuantityBox.Text)).ToString()
+                            TotQta = Val(Formatting.AmountFormatter.NormalizeDecimalText(TotalQuantityBox.Text)).ToString()
                             Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(94822), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(TotQta))
                             Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(56436), Val(txtChange_Val.Text))
                             Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(61138), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(55270)))
@@ -285,21 +285,21 @@ Namespace Invoicing7
                                         Mid(Rows(K).Field12 & Space(7), 1, 7)
                                     Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(29806) & NumRiga.ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringaRiga & Space(140)))
                                     Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(29994) & NumRiga.ToString(), CDbl(RowAmounts(K)))
-                                    Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(29026) & NumRiga.ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Formatting.AmountFormatter.FormatShortValue(RowVatCodes(K))))
+                                    Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(29026) & NumRiga.ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Formatting.AmountFormatter.IntToText(RowVatCodes(K))))
                                 End If
                             Next
 
                             'TOTALI
-                            Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(94910), Val(Formatting.AmountFormatter.CleanNumber(txtTotSconto.Text)))
+                            Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(94910), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))
                             Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(94932), _exchangeRate)
-                            Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(30010), Val(Formatting.AmountFormatter.CleanNumber(txtNonImponibile.Text)))
-                            Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(28908), Val(Formatting.AmountFormatter.CleanNumber(txtIVA.Text)))
-                            Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(30032), Val(Formatting.AmountFormatter.CleanNumber(txtImponibile.Text)))
-                            Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(30056), Val(Formatting.AmountFormatter.CleanNumber(txtTotFattura.Text)))
-                            Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(91512), Val(Formatting.AmountFormatter.CleanNumber(txtRitenuta.Text)))
-                            Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(91532), Val(Formatting.AmountFormatter.CleanNumber(txtContributi.Text)))
-                            Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(91556), Val(Formatting.AmountFormatter.CleanNumber(txtRivalsa.Text)))
-                            Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(91574), Val(Formatting.AmountFormatter.CleanNumber(txtNetto.Text)))
+                            Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(30010), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNonImponibile.Text)))
+                            Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(28908), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtIVA.Text)))
+                            Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(30032), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtImponibile.Text)))
+                            Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(30056), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)))
+                            Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(91512), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRitenuta.Text)))
+                            Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(91532), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtContributi.Text)))
+                            Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(91556), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRivalsa.Text)))
+                            Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(91574), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text)))
                             Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(91072), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtDataDoc.Text))
                             Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(29970), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtPIVA.Text))
                             Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(29946), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtCodFiscale.Text))

@@ -162,14 +162,14 @@ Partial Class InvoiceForm
                     ' Price is read from column 4 and reformatted with the decimal count taken
                     ' from PaymentTermsDays, so that setting drives price precision on both read
                     ' and write.
-                    price = CDec(Val(Formatting.AmountFormatter.NormalizeDecimals(.TextMatrix(row, 4), CShort(SessionState.AppState.PaymentTermsDays))))
-                    quantity = CDec(Val(Formatting.AmountFormatter.NormalizeNumber(.TextMatrix(row, 2))))
+                    price = CDec(Val(Formatting.AmountFormatter.RoundToDecimals(.TextMatrix(row, 4), CShort(SessionState.AppState.PaymentTermsDays))))
+                    quantity = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(row, 2))))
                     ' Column 6 is read twice: Val gives the VAT rate from its leading digits, and
                     ' the trimmed text is the code used for the exemption lookup. A code that
                     ' starts with a letter gives rate 0 and counts as non-taxable.
-                    vatRate = CDec(Val(Formatting.AmountFormatter.NormalizeNumber(.TextMatrix(row, 6))))
+                    vatRate = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(row, 6))))
                     vatCode = Trim(.TextMatrix(row, 6))
-                    multiplier = CDec(Val(Formatting.AmountFormatter.NormalizeNumber(.TextMatrix(row, 13))))
+                    multiplier = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(row, 13))))
                     ' Rows whose column 13 holds this marker add nothing to the quantity total.
                     ' Otherwise the quantity is scaled by the column 13 multiplier only when
                     ' BatchNote matches.

@@ -359,7 +359,7 @@ GestioneErrore:
                     Exit For
                 End If
 
-                importoRiga = Val(AmountFormatter.FormatDecimals(.TextMatrix(w6, 5), 2))
+                importoRiga = Val(AmountFormatter.RoundToDecimals(.TextMatrix(w6, 5), 2))
                 scontoRiga = Val(.TextMatrix(w6, 9))
                 If importoRiga > importoMassimo And scontoRiga = 0 Then
                     importoMassimo = importoRiga

@@ -42,7 +42,7 @@ Partial Friend Class InvoiceForm
             ' Rows with this code need a non-zero quantity unless their column 11 value is 100.
             ' The first such row that fails stops the save.
             If articleCode = Trim(StringTable.GetString2(31160)) Then
-                quantityText = Formatting.AmountFormatter.FormatDecimals(flexFatture.TextMatrix(rowIndex, 5), 2)
+                quantityText = Formatting.AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(rowIndex, 5), 2)
                 quantityText = Val(quantityText)
                 vatText = Val(flexFatture.TextMatrix(rowIndex, 11))
                 If quantityText = 0 And vatText <> 100 Then
@@ -87,7 +87,7 @@ Partial Friend Class InvoiceForm
                     Rows(rowCount).Field2 = .TextMatrix(gridRow, 1)
                     Rows(rowCount).Field12 = Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(gridRow, 2))
                     Rows(rowCount).Field6 = .TextMatrix(gridRow, 3)
-                    Rows(rowCount).Field3 = Formatting.AmountFormatter.FormatDecimals(.TextMatrix(gridRow, 5), 2)
+                    Rows(rowCount).Field3 = Formatting.AmountFormatter.RoundToDecimals(.TextMatrix(gridRow, 5), 2)
                     Rows(rowCount).Field4 = .TextMatrix(gridRow, 6)
                     vatCodeText = Trim(.TextMatrix(gridRow, 11))
                     ' A space is appended so an empty code still gives one character to compare.
@@ -107,7 +107,7 @@ Partial Friend Class InvoiceForm
                         Rows(rowCount).Field10 = Trim(.TextMatrix(gridRow, 7))
                     End If
 
-                    Rows(rowCount).Field8 = Formatting.AmountFormatter.FormatDecimals(.TextMatrix(gridRow, 4), SessionState.AppState.PaymentTermsDays)
+                    Rows(rowCount).Field8 = Formatting.AmountFormatter.RoundToDecimals(.TextMatrix(gridRow, 4), SessionState.AppState.PaymentTermsDays)
 
                     ' Columns 9 and 10 become flags: zero maps to one table string and any other
                     ' value to another. Each flag is written as a single character.
@@ -234,7 +234,7 @@ Partial Friend Class InvoiceForm
 
                     sx_Replace(StringTable.GetString2(29806) & lineNumber.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(lineText))
                     sx_PutDouble(StringTable.GetString2(29994) & lineNumber.ToString, RowAmounts(lineIndex))
-                    sx_Replace(StringTable.GetString2(29026) & lineNumber.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(Formatting.AmountFormatter.FormatVatCode(RowVatCodes(lineIndex))))
+                    sx_Replace(StringTable.GetString2(29026) & lineNumber.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(Formatting.AmountFormatter.IntToText(RowVatCodes(lineIndex))))
                 Next
                 sx_PutDouble(StringTable.GetString2(94910), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))
                 sx_PutDouble(StringTable.GetString2(94932), _exchangeRate)

@@ -91,14 +91,14 @@ Partial Friend Class InvoiceForm
                     r = r + 1
                     Rows(r).Field1 = flexFatture.TextMatrix(i, 0)
                     Rows(r).Field2 = flexFatture.TextMatrix(i, 1)
-                    Rows(r).Field12 = Formatting.AmountFormatter.ParseAmountText(flexFatture.TextMatrix(i, 2))
+                    Rows(r).Field12 = Formatting.AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(i, 2))
                     Rows(r).Field6 = flexFatture.TextMatrix(i, 3)
                     Rows(r).Field3 = Formatting.AmountFormatter.FormatAmountText(flexFatture.TextMatrix(i, 5), 2)
                     Rows(r).Field4 = flexFatture.TextMatrix(i, 6)
                     ' A non-zero Field4 means column 7 holds an amount to parse. Otherwise its
                     ' text is kept as is.
                     If Val(Rows(r).Field4) <> 0 Then
-                        Rows(r).Field10 = Formatting.AmountFormatter.ParseAmountText(flexFatture.TextMatrix(i, 7))
+                        Rows(r).Field10 = Formatting.AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(i, 7))
                     Else
                         Rows(r).Field10 = Trim(flexFatture.TextMatrix(i, 7))
                     End If

@@ -82,13 +82,13 @@ Partial Friend Class InvoiceForm
                             ' Unit prices are rounded to AppState.PaymentTermsDays decimals here,
                             ' in the loop below and when written back, so all three places must
                             ' use the same precision.
-                            valore = AmountFormatter.RoundAmountText(flexFatture.TextMatrix(lRow, 4), AppState.PaymentTermsDays)
+                            valore = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(lRow, 4), AppState.PaymentTermsDays)
                             valore = Val(valore)
                             DecimalFieldFormatter.FormatDecimalField(valore, valoreFmt, 15, AppState.PaymentTermsDays)
                             flexFatture.TextMatrix(lRow, 4) = valoreFmt
                         End If
                         If lCol = 5 Then
-                            valore = AmountFormatter.RoundAmountText(flexFatture.TextMatrix(lRow, 5), 2)
+                            valore = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(lRow, 5), 2)
                             valore = Val(valore)
                             DecimalFieldFormatter.FormatDecimalField(valore, valoreFmt, 15, 2)
                             flexFatture.TextMatrix(lRow, 5) = valoreFmt
@@ -97,7 +97,7 @@ Partial Friend Class InvoiceForm
                     ' Quantity rounding runs even on the excluded marker row, using the decimal
                     ' count configured for the current branch.
                     If lCol = 2 Then
-                        valore = AmountFormatter.RoundAmountText(flexFatture.TextMatrix(lRow, lCol), AppState.ColumnWeights(BranchId))
+                        valore = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(lRow, lCol), AppState.ColumnWeights(BranchId))
                         flexFatture.TextMatrix(lRow, lCol) = valore
                     End If
                 End If
@@ -156,10 +156,10 @@ Partial Friend Class InvoiceForm
                     NettoCol(r) = 0
                     Stringa1 = .TextMatrix(r, 0)
                     If Len(Trim(Stringa1)) > 0 Then
-                        prezzo = Val(AmountFormatter.RoundAmountText(.TextMatrix(r, 4), AppState.PaymentTermsDays))
+                        prezzo = Val(AmountFormatter.RoundToDecimals(.TextMatrix(r, 4), AppState.PaymentTermsDays))
                         qta = Val(AmountFormatter.NormalizeDecimalText((.TextMatrix(r, 2))))
                         testoCol3 = .TextMatrix(r, 3)
-                        Aliq = Val(AmountFormatter.ExtractNumericText(.TextMatrix(r, 6)))
+                        Aliq = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(r, 6)))
                         AliqueV = Trim(.TextMatrix(r, 6))
                         ImportoImponibilePerCalcoloIVA = UCase(Trim(.TextMatrix(r, 11)))
                         ' The line discount percent comes from column 12 when column 11 starts
@@ -167,7 +167,7 @@ Partial Friend Class InvoiceForm
                         If Mid(ImportoImponibilePerCalcoloIVA, 1, 1) = StringTable.GetString2(106) Then
                             Esen = Val(.TextMatrix(r, 12))
                         Else
-                            Esen = Val(AmountFormatter.ExtractNumericText(.TextMatrix(r, 11)))
+                            Esen = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(r, 11)))
                         End If
                         If qta = 0 Then
                             .TextMatrix(r, 13) = ""
@@ -180,7 +180,7 @@ Partial Friend Class InvoiceForm
                         End If
                         ' Column 13 holds a per-piece multiplier. When it equals the marker, the
                         ' multiplier is 1 and the row is left out of the quantity total.
-                        PezzoSvilup = Val(AmountFormatter.ExtractNumericText(.TextMatrix(r, 13)))
+                        PezzoSvilup = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(r, 13)))
                         If .TextMatrix(r, 13) = StringTable.GetString2(30566) Then PezzoSvilup = 1
                         If Trim(.TextMatrix(r, 13)) <> StringTable.GetString2(30566) Then
                             ' In this mode the quantity total counts pieces (qta times the
@@ -283,7 +283,7 @@ Partial Friend Class InvoiceForm
                             ImpOut = Fix(Aliq * importo * 10)
                             ImpOut = ImpOut / 10
                             ImpIvato = Math.Round(ImpOut / 100, 3)
-                            Iva = AppHelpers.RoundVat(ImpIvato)
+                            Iva = AppHelpers.RoundAmount(ImpIvato)
                             TotIva = TotIva + Iva
                             DecimalFieldFormatter.FormatDecimalField(Aliq, aliqTxt, 6, 2)
                             DecimalFieldFormatter.FormatDecimalField(Iva, ivaTxt, 15, 2)
@@ -323,7 +323,7 @@ Partial Friend Class InvoiceForm
                 For r = 0 To .RowCount - 1
                     If Len(Trim(.TextMatrix(r, 0))) > 0 Then
                         aliqTxt = .TextMatrix(r, 6)
-                        ImpBis1 = Val(AmountFormatter.RoundAmountText(.TextMatrix(r, 5), 2))
+                        ImpBis1 = Val(AmountFormatter.RoundToDecimals(.TextMatrix(r, 5), 2))
                         For xRow = 1 To 100
                             ' The first slot that matches or is empty takes the row. Groups form
                             ' on the exact column 6 text, so texts that differ only in spacing
@@ -359,7 +359,7 @@ Partial Friend Class InvoiceForm
                                 ImpOut = Fix(Val(mPosBis(xRow)) * impBis * 10)
                                 ImpOut = ImpOut / 10
                                 ImpIvato = Math.Round(ImpOut / 100, 3)
-                                mImpostaBis(xRow) = AppHelpers.RoundVat(ImpIvato)
+                                mImpostaBis(xRow) = AppHelpers.RoundAmount(ImpIvato)
                             End If
                             totNettoScont = totNettoScont + mImpostaBis(xRow)
                         End If

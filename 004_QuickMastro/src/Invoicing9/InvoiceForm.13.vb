@@ -122,10 +122,10 @@ Partial Friend Class InvoiceForm
 
                     If ExtraCode <> "" And Trim(cmbPagamento.Text) = "" Then SelectPaymentTerm()
 
-                    Dim TotXscad0 As Decimal = CDec(Val(Formatting.AmountFormatter.RemoveThousandSep(txtRataScad0.Text)))
-                    Dim TotXscad1 As Decimal = CDec(Val(Formatting.AmountFormatter.RemoveThousandSep(txtRataScad0.Text)))
-                    Dim TotXscad2 As Decimal = CDec(Val(Formatting.AmountFormatter.RemoveThousandSep(txtRataScad0.Text)))
-                    Dim TotXscad3 As Decimal = CDec(Val(Formatting.AmountFormatter.RemoveThousandSep(txtRataScad0.Text)))
+                    Dim TotXscad0 As Decimal = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)))
+                    Dim TotXscad1 As Decimal = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)))
+                    Dim TotXscad2 As Decimal = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)))
+                    Dim TotXscad3 As Decimal = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)))
 
                     ' Record fields with suffixes 1 to 4 feed installment controls 0 to 3.
                     For RecPointer = 1 To 4
@@ -166,7 +166,7 @@ Partial Friend Class InvoiceForm
 
                             ' The installment is ticked when it has a positive share or a positive
                             ' amount.
-                            If Val(Formatting.AmountFormatter.RemoveThousandSep(txtAliqRata0.Text)) > 0 Or TotXscad0 > 0 Then
+                            If Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata0.Text)) > 0 Or TotXscad0 > 0 Then
                                 chkScade0.Checked = True
                             Else
                                 chkScade0.Checked = False
@@ -180,7 +180,7 @@ Partial Friend Class InvoiceForm
                             TXTWork = sx_GetString(TXTTemp4).Trim
                             txtAliqRata1.Text = TXTWork
 
-                            If Val(Formatting.AmountFormatter.RemoveThousandSep(txtAliqRata1.Text)) > 0 Or TotXscad1 > 0 Then
+                            If Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata1.Text)) > 0 Or TotXscad1 > 0 Then
                                 chkScade1.Checked = True
                             Else
                                 chkScade1.Checked = False
@@ -194,7 +194,7 @@ Partial Friend Class InvoiceForm
                             TXTWork = sx_GetString(TXTTemp4).Trim
                             txtAliqRata2.Text = TXTWork
 
-                            If Val(Formatting.AmountFormatter.RemoveThousandSep(txtAliqRata2.Text)) > 0 Or TotXscad2 > 0 Then
+                            If Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata2.Text)) > 0 Or TotXscad2 > 0 Then
                                 chkScade2.Checked = True
                             Else
                                 chkScade2.Checked = False
@@ -208,7 +208,7 @@ Partial Friend Class InvoiceForm
                             TXTWork = sx_GetString(TXTTemp4).Trim
                             txtAliqRata3.Text = TXTWork
 
-                            If Val(Formatting.AmountFormatter.RemoveThousandSep(txtAliqRata3.Text)) > 0 Or TotXscad3 > 0 Then
+                            If Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata3.Text)) > 0 Or TotXscad3 > 0 Then
                                 chkScade3.Checked = True
                             Else
                                 chkScade3.Checked = False

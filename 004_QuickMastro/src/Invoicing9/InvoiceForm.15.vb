@@ -162,7 +162,7 @@ Partial Friend Class InvoiceForm
                             _invoiceRows(j).Field2 = .TextMatrix(i, 1)
                             _invoiceRows(j).Field12 = AmountFormatter.NormalizeDecimalText((.TextMatrix(i, 2)))
                             _invoiceRows(j).Field6 = .TextMatrix(i, 3)
-                            _invoiceRows(j).Field3 = AmountFormatter.FormatDecimals(.TextMatrix(i, 5), 2)
+                            _invoiceRows(j).Field3 = AmountFormatter.RoundToDecimals(.TextMatrix(i, 5), 2)
                             _invoiceRows(j).Field4 = .TextMatrix(i, 6)
                             Dim x9 As String
                             x9 = Trim(.TextMatrix(i, 11))
@@ -170,16 +170,16 @@ Partial Friend Class InvoiceForm
                                 ' When column 11 starts with the marker string, the stored amount
                                 ' becomes 500 plus the value in column 12. For example, "3" in
                                 ' column 12 stores 503. Otherwise column 11's own value is stored.
-                                AmountList(j) = CDec(500 + Val(AmountFormatter.StripFormatting(.TextMatrix(i, 12))))
+                                AmountList(j) = CDec(500 + Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(i, 12))))
                             Else
-                                AmountList(j) = CDec(Val(AmountFormatter.StripFormatting(.TextMatrix(i, 11))))
+                                AmountList(j) = CDec(Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(i, 11))))
                             End If
                             PackageCounts(j) = CShort(Val(.TextMatrix(i, 13)))
 
                             ' Column 7 is stripped of formatting only when Field4 is a nonzero
                             ' number. Otherwise its trimmed text is kept as it is.
                             If Val(_invoiceRows(j).Field4) <> 0 Then
-                                _invoiceRows(j).Field10 = AmountFormatter.StripFormatting(.TextMatrix(i, 7))
+                                _invoiceRows(j).Field10 = AmountFormatter.NormalizeDecimalText(.TextMatrix(i, 7))
                             Else
                                 _invoiceRows(j).Field10 = Trim(.TextMatrix(i, 7))
                             End If
@@ -190,7 +190,7 @@ Partial Friend Class InvoiceForm
                                 _invoiceRows(j).Field7 = StringTable.GetString2(16796)
                             End If
 
-                            _invoiceRows(j).Field8 = AmountFormatter.FormatDecimals(.TextMatrix(i, 4), CShort(AppState.PaymentTermsDays))
+                            _invoiceRows(j).Field8 = AmountFormatter.RoundToDecimals(.TextMatrix(i, 4), CShort(AppState.PaymentTermsDays))
                             If Val(.TextMatrix(i, 10)) = 0 Then
                                 _invoiceRows(j).Field11 = StringTable.GetString2(1580)
                             Else
@@ -217,23 +217,23 @@ Partial Friend Class InvoiceForm
                 Dim SommaScadenze As Decimal
                 SommaScadenze = 0
                 If chkScade0.Checked Then
-                    Valore = CDec(Val(AmountFormatter.StripFormatting(txtRataScad0.Text)))
+                    Valore = CDec(Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)))
                     SommaScadenze = SommaScadenze + Valore
                 End If
                 If chkScade1.Checked Then
-                    Valore = CDec(Val(AmountFormatter.StripFormatting(txtRataScad1.Text)))
+                    Valore = CDec(Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text)))
                     SommaScadenze = SommaScadenze + Valore
                 End If
                 If chkScade2.Checked Then
-                    Valore = CDec(Val(AmountFormatter.StripFormatting(txtRataScad2.Text)))
+                    Valore = CDec(Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text)))
                     SommaScadenze = SommaScadenze + Valore
                 End If
                 If chkScade3.Checked Then
-                    Valore = CDec(Val(AmountFormatter.StripFormatting(txtRataScad3.Text)))
+                    Valore = CDec(Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text)))
                     SommaScadenze = SommaScadenze + Valore
                 End If
                 Dim TotScad As Decimal
-                TotScad = CDec(Val(AmountFormatter.StripFormatting(txtNetto.Text)))
+                TotScad = CDec(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)))
                 Dim linConSca As Decimal
                 linConSca = SommaScadenze - TotScad
                 Dim linProScaRou As String
@@ -243,7 +243,7 @@ Partial Friend Class InvoiceForm
                 ' must exceed 0.05. For example, instalments of 100.03 against a net of 100.00 are
                 ' accepted, but 100.10 is rejected. With no instalment checked the sum is 0, and
                 ' the check is skipped.
-                If SommaScadenze <> 0 And Math.Round(SommaScadenze, 2) <> Math.Round(Val(AmountFormatter.StripFormatting(txtNetto.Text)), 2) And Math.Abs(Val(linProScaRou)) > 0.05 Then
+                If SommaScadenze <> 0 And Math.Round(SommaScadenze, 2) <> Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Val(linProScaRou)) > 0.05 Then
                     MsgBox(StringTable.GetString2(91918) & linProScaRou & StringTable.GetString2(92044), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                     IError = 99
                     Exit Sub
@@ -391,7 +391,7 @@ Partial Friend Class InvoiceForm
                         ApolloAPI.sx_PutDouble(StringTable.GetString2(94778), 0)
                         ApolloAPI.sx_PutDouble(StringTable.GetString2(94800), 0)
                         Dim Quta As String
-                        Quta = Val(AmountFormatter.StripFormatting(TotalQuantityBox2.Text)).ToString
+                        Quta = Val(AmountFormatter.NormalizeDecimalText(TotalQuantityBox2.Text)).ToString
                         ApolloAPI.sx_Replace(StringTable.GetString2(94822), 1024, ByteConverter.ToDefaultBytes(Quta))
                         ApolloAPI.sx_PutDouble(StringTable.GetString2(56436), Val(txtChange_Val.Text))
                         k = 1
@@ -406,21 +406,21 @@ Partial Friend Class InvoiceForm
                             If l = 0 Then
                                 If chkScade0.Checked Then
                                     ApolloAPI.sx_Replace(genScadVal, 1024, ByteConverter.ToDefaultBytes(txtScade0.Text))
-                                    ApolloAPI.sx_PutDouble(genScad, Val(AmountFormatter.StripFormatting(txtRataScad0.Text)))
+                                    ApolloAPI.sx_PutDouble(genScad, Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)))
                                     k = k + 1
                                 End If
                             End If
                             If l = 1 Then
                                 If chkScade1.Checked Then
                                     ApolloAPI.sx_Replace(genScadVal, 1024, ByteConverter.ToDefaultBytes(txtScade1.Text))
-                                    ApolloAPI.sx_PutDouble(genScad, Val(AmountFormatter.StripFormatting(txtRataScad1.Text)))
+                                    ApolloAPI.sx_PutDouble(genScad, Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text)))
                                     k = k + 1
                                 End If
                             End If
                             If l = 2 Then
                                 If chkScade2.Checked Then
                                     ApolloAPI.sx_Replace(genScadVal, 1024, ByteConverter.ToDefaultBytes(txtScade2.Text))
-                                    ApolloAPI.sx_PutDouble(genScad, Val(AmountFormatter.StripFormatting(txtRataScad2.Text)))
+                                    ApolloAPI.sx_PutDouble(genScad, Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text)))
                                     k = k + 1
                                 End If
 
@@ -428,7 +428,7 @@ Partial Friend Class InvoiceForm
                             If l = 3 Then
                                 If chkScade3.Checked Then
                                     ApolloAPI.sx_Replace(genScadVal, 1024, ByteConverter.ToDefaultBytes(txtScade3.Text))
-                                    ApolloAPI.sx_PutDouble(genScad, Val(AmountFormatter.StripFormatting(txtRataScad3.Text)))
+                                    ApolloAPI.sx_PutDouble(genScad, Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text)))
                                     k = k + 1
                                 End If
                             End If
@@ -475,7 +475,7 @@ Partial Friend Class InvoiceForm
                                 'CREA I RECORD DI CORPO ARTICOLI
                                 ApolloAPI.sx_Replace(StringTable.GetString2(29806) & CountLine1.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(d1 & Space(164)))
                                 ApolloAPI.sx_PutDouble(StringTable.GetString2(29994) & CountLine1.ToString, CDbl(AmountList(I1)))
-                                ApolloAPI.sx_Replace(StringTable.GetString2(29026) & CountLine1.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatCount(PackageCounts(I1))))
+                                ApolloAPI.sx_Replace(StringTable.GetString2(29026) & CountLine1.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.IntToText(PackageCounts(I1))))
 
                             End If
 
@@ -489,31 +489,31 @@ Partial Friend Class InvoiceForm
                         If idm = 0 Then idm = 1
                         ApolloAPI.sx_Replace(StringTable.GetString2(91334), 1024, ByteConverter.ToDefaultBytes(idm.ToString.Trim))
 
-                        ApolloAPI.sx_PutDouble(StringTable.GetString2(94910), Val(AmountFormatter.StripFormatting(txtTotSconto.Text)))
+                        ApolloAPI.sx_PutDouble(StringTable.GetString2(94910), Val(AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))
 
                         ApolloAPI.sx_PutDouble(StringTable.GetString2(94932), RoundingFactor)
 
-                        ApolloAPI.sx_PutDouble(StringTable.GetString2(30010), Val(AmountFormatter.StripFormatting(txtNonImponibile.Text)))
+                        ApolloAPI.sx_PutDouble(StringTable.GetString2(30010), Val(AmountFormatter.NormalizeDecimalText(txtNonImponibile.Text)))
 
-                        ApolloAPI.sx_PutDouble(StringTable.GetString2(28908), Val(AmountFormatter.StripFormatting(txtIVA.Text)))
+                        ApolloAPI.sx_PutDouble(StringTable.GetString2(28908), Val(AmountFormatter.NormalizeDecimalText(txtIVA.Text)))
 
-                        ApolloAPI.sx_PutDouble(StringTable.GetString2(30032), Val(AmountFormatter.StripFormatting(txtImponibile.Text)))
+                        ApolloAPI.sx_PutDouble(StringTable.GetString2(30032), Val(AmountFormatter.NormalizeDecimalText(txtImponibile.Text)))
 
-                        ApolloAPI.sx_PutDouble(StringTable.GetString2(30056), Val(AmountFormatter.StripFormatting(txtTotFattura.Text)))
+                        ApolloAPI.sx_PutDouble(StringTable.GetString2(30056), Val(AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)))
 
-                        ApolloAPI.sx_PutDouble(StringTable.GetString2(91512), Val(AmountFormatter.StripFormatting(txtRitenuta.Text)))
+                        ApolloAPI.sx_PutDouble(StringTable.GetString2(91512), Val(AmountFormatter.NormalizeDecimalText(txtRitenuta.Text)))
 
-                        ApolloAPI.sx_PutDouble(StringTable.GetString2(91532), Val(AmountFormatter.StripFormatting(txtContributi.Text)))
+                        ApolloAPI.sx_PutDouble(StringTable.GetString2(91532), Val(AmountFormatter.NormalizeDecimalText(txtContributi.Text)))
 
-                        ApolloAPI.sx_PutDouble(StringTable.GetString2(91556), Val(AmountFormatter.StripFormatting(txtRivalsa.Text)))
+                        ApolloAPI.sx_PutDouble(StringTable.GetString2(91556), Val(AmountFormatter.NormalizeDecimalText(txtRivalsa.Text)))
 
-                        ApolloAPI.sx_PutDouble(StringTable.GetString2(91574), Val(AmountFormatter.StripFormatting(txtNetto.Text)))
+                        ApolloAPI.sx_PutDouble(StringTable.GetString2(91574), Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)))
 
-                        ApolloAPI.sx_Replace(StringTable.GetString2(91588), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.StripFormatting(txtAliqRitAcc.Text)))
+                        ApolloAPI.sx_Replace(StringTable.GetString2(91588), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.NormalizeDecimalText(txtAliqRitAcc.Text)))
 
-                        ApolloAPI.sx_Replace(StringTable.GetString2(91606), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.StripFormatting(txtAliqRivalsa.Text)))
+                        ApolloAPI.sx_Replace(StringTable.GetString2(91606), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.NormalizeDecimalText(txtAliqRivalsa.Text)))
 
-                        ApolloAPI.sx_Replace(StringTable.GetString2(91624), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.StripFormatting(txtAliqContrib.Text)))
+                        ApolloAPI.sx_Replace(StringTable.GetString2(91624), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.NormalizeDecimalText(txtAliqContrib.Text)))
                         ApolloAPI.sx_Replace(StringTable.GetString2(91072), 1024, ByteConverter.ToDefaultBytes(txtDataDoc.Text))
                         ApolloAPI.sx_Replace(StringTable.GetString2(29970), 1024, ByteConverter.ToDefaultBytes(txtPIVA.Text))
                         ApolloAPI.sx_Replace(StringTable.GetString2(29946), 1024, ByteConverter.ToDefaultBytes(txtCodFiscale.Text))
@@ -551,9 +551,9 @@ Partial Friend Class InvoiceForm
                         ApolloAPI.sx_Replace(StringTable.GetString2(91736), 1024, ByteConverter.ToDefaultBytes(y))
                         ApolloAPI.sx_Replace(StringTable.GetString2(77498), 1024, ByteConverter.ToDefaultBytes(riga_det0))
 
-                        ApolloAPI.sx_PutDouble(StringTable.GetString2(77926), Val(AmountFormatter.StripFormatting(txtAliqRifContrib.Text)))
-                        ApolloAPI.sx_PutDouble(StringTable.GetString2(77950), Val(AmountFormatter.StripFormatting(txtAliqRifRivalsa.Text)))
-                        ApolloAPI.sx_PutDouble(StringTable.GetString2(77902), Val(AmountFormatter.StripFormatting(txtAliqRifRitenuta.Text)))
+                        ApolloAPI.sx_PutDouble(StringTable.GetString2(77926), Val(AmountFormatter.NormalizeDecimalText(txtAliqRifContrib.Text)))
+                        ApolloAPI.sx_PutDouble(StringTable.GetString2(77950), Val(AmountFormatter.NormalizeDecimalText(txtAliqRifRivalsa.Text)))
+                        ApolloAPI.sx_PutDouble(StringTable.GetString2(77902), Val(AmountFormatter.NormalizeDecimalText(txtAliqRifRitenuta.Text)))
 
                         ' Each header record is committed on its own before the next one is
                         ' appended.

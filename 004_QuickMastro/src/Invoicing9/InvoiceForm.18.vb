@@ -340,7 +340,7 @@ wrapErr:
                     IDPRMax = i
                     Exit For
                 End If
-                Prog = Val(AmountFormatter.RoundText(.TextMatrix(i, 5), 2))
+                Prog = Val(AmountFormatter.RoundToDecimals(.TextMatrix(i, 5), 2))
                 Cicli = Val(.TextMatrix(i, 9))
                 If Prog > Xx And Cicli = 0 Then
                     Xx = Prog

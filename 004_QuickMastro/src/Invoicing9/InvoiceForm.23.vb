@@ -38,7 +38,7 @@ Partial Friend Class InvoiceForm
         For row = 0 To flexFatture.RowCount - 1
             cam = Trim(flexFatture.TextMatrix(row, 0))
             If cam = Trim(Resources2.StringTable.GetString2(31160)) Then
-                appo1 = Formatting.AmountFormatter.FormatDecimals(flexFatture.TextMatrix(row, 5), 2)
+                appo1 = Formatting.AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(row, 5), 2)
                 appo1 = Val(appo1)
                 barre = Val(flexFatture.TextMatrix(row, 11))
                 If appo1 = 0 And barre <> 100 Then
@@ -94,7 +94,7 @@ Partial Friend Class InvoiceForm
                     _invoiceRows(nN).Field2 = .TextMatrix(col, 1)
                     _invoiceRows(nN).Field12 = Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(col, 2))
                     _invoiceRows(nN).Field6 = .TextMatrix(col, 3)
-                    _invoiceRows(nN).Field3 = Formatting.AmountFormatter.FormatDecimals(.TextMatrix(col, 5), 2)
+                    _invoiceRows(nN).Field3 = Formatting.AmountFormatter.RoundToDecimals(.TextMatrix(col, 5), 2)
                     '13/09/2012
                     _invoiceRows(nN).Field4 = .TextMatrix(col, 6)
                     appo1 = Trim(.TextMatrix(col, 11))
@@ -104,7 +104,7 @@ Partial Friend Class InvoiceForm
                     If UCase(Mid(appo1 & Space(1), 1, 1)) = Resources2.StringTable.GetString2(106) Then
                         AmountList(nN) = 500 + Val(.TextMatrix(col, 12))
                     Else
-                        AmountList(nN) = Val(Formatting.AmountFormatter.ToNumericText(.TextMatrix(col, 11)))
+                        AmountList(nN) = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(col, 11)))
                     End If
                     PackageCounts(nN) = Val(.TextMatrix(col, 13))
 
@@ -112,7 +112,7 @@ Partial Friend Class InvoiceForm
                     ' value; otherwise it is kept as trimmed text.
                     If Val(_invoiceRows(nN).Field4) <> 0 Then
 
-                        _invoiceRows(nN).Field10 = Formatting.AmountFormatter.ToNumericText(.TextMatrix(col, 7))
+                        _invoiceRows(nN).Field10 = Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(col, 7))
 
                     Else
 
@@ -122,7 +122,7 @@ Partial Friend Class InvoiceForm
 
                     ' The number of decimals for Field8 is taken from
                     ' SessionState.AppState.PaymentTermsDays, not fixed at two as for Field3.
-                    _invoiceRows(nN).Field8 = Formatting.AmountFormatter.FormatDecimals(.TextMatrix(col, 4), SessionState.AppState.PaymentTermsDays)
+                    _invoiceRows(nN).Field8 = Formatting.AmountFormatter.RoundToDecimals(.TextMatrix(col, 4), SessionState.AppState.PaymentTermsDays)
                     '13/09/2012
 
                     If Val(.TextMatrix(col, 9)) = 0 Then
@@ -163,13 +163,13 @@ Partial Friend Class InvoiceForm
         ' holds.
         For i = 0 To 3
             Dim appoSC As Decimal = 0
-            If i = 0 And chkScade0.Checked Then appoSC = Val(Formatting.AmountFormatter.ToNumericText(txtRataScad0.Text))
-            If i = 1 And chkScade1.Checked Then appoSC = Val(Formatting.AmountFormatter.ToNumericText(txtRataScad1.Text))
-            If i = 2 And chkScade2.Checked Then appoSC = Val(Formatting.AmountFormatter.ToNumericText(txtRataScad2.Text))
-            If i = 3 And chkScade3.Checked Then appoSC = Val(Formatting.AmountFormatter.ToNumericText(txtRataScad3.Text))
+            If i = 0 And chkScade0.Checked Then appoSC = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
+            If i = 1 And chkScade1.Checked Then appoSC = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad1.Text))
+            If i = 2 And chkScade2.Checked Then appoSC = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad2.Text))
+            If i = 3 And chkScade3.Checked Then appoSC = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad3.Text))
             vSomma += appoSC
         Next i
-        Dim VLDocPrimaRata As Decimal = Val(Formatting.AmountFormatter.ToNumericText(txtNetto.Text))
+        Dim VLDocPrimaRata As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text))
         Dim xDifferenza As String = Math.Round(vSomma - VLDocPrimaRata, 2).ToString()
 
         ' A mismatch is rejected only if all three conditions hold: at least one checked
@@ -177,7 +177,7 @@ Partial Friend Class InvoiceForm
         ' gap is over 0.05. Sum 100.03 against net 100.00 passes, sum 100.10 is refused. With no
         ' checked instalments the sum is 0 and the check is skipped.
         If (vSomma <> 0) _
-           And (Not (Math.Round(vSomma, 2) = Math.Round(Val(Formatting.AmountFormatter.ToNumericText(txtNetto.Text)), 2))) _
+           And (Not (Math.Round(vSomma, 2) = Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2))) _
            And (Math.Abs(Val(xDifferenza)) > 0.05) Then
             Dim msg As String = Resources2.StringTable.GetString2(91918) & xDifferenza _
                 & Resources2.StringTable.GetString2(92044)
@@ -295,10 +295,10 @@ Partial Friend Class InvoiceForm
                 sx_Replace(Resources2.StringTable.GetString2(85936), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Me.cmbVettore.Text))
                 sx_Replace(Resources2.StringTable.GetString2(90406), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Me.cmbPagamento.Text))
                 sx_Replace(Resources2.StringTable.GetString2(90428), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Me.txtCodPagamento.Text))
-                sx_PutDouble(Resources2.StringTable.GetString2(94734), Val(Formatting.AmountFormatter.ToNumericText(Me.txtRataScad0.Text)))
-                sx_PutDouble(Resources2.StringTable.GetString2(94756), Val(Formatting.AmountFormatter.ToNumericText(Me.txtRataScad1.Text)))
-                sx_PutDouble(Resources2.StringTable.GetString2(94778), Val(Formatting.AmountFormatter.ToNumericText(Me.txtRataScad2.Text)))
-                sx_PutDouble(Resources2.StringTable.GetString2(94800), Val(Formatting.AmountFormatter.ToNumericText(Me.txtRataScad3.Text)))
+                sx_PutDouble(Resources2.StringTable.GetString2(94734), Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtRataScad0.Text)))
+                sx_PutDouble(Resources2.StringTable.GetString2(94756), Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtRataScad1.Text)))
+                sx_PutDouble(Resources2.StringTable.GetString2(94778), Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtRataScad2.Text)))
+                sx_PutDouble(Resources2.StringTable.GetString2(94800), Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtRataScad3.Text)))
                 sx_Replace(Resources2.StringTable.GetString2(94670), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Space(8)))
                 sx_Replace(Resources2.StringTable.GetString2(94686), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Space(8)))
                 sx_Replace(Resources2.StringTable.GetString2(94702), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Space(8)))
@@ -316,22 +316,22 @@ Partial Friend Class InvoiceForm
                     Dim psca As String = Resources2.StringTable.GetString2(94842) & kak.ToString()
                     If j = 0 And chkScade0.Checked Then
                         sx_Replace(psca, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Me.txtScade0.Text))
-                        sx_PutDouble(pdata, Val(Formatting.AmountFormatter.ToNumericText(Me.txtRataScad0.Text)))
+                        sx_PutDouble(pdata, Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtRataScad0.Text)))
                         kak = kak + 1
                     End If
                     If j = 1 And chkScade1.Checked Then
                         sx_Replace(psca, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Me.txtScade1.Text))
-                        sx_PutDouble(pdata, Val(Formatting.AmountFormatter.ToNumericText(Me.txtRataScad1.Text)))
+                        sx_PutDouble(pdata, Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtRataScad1.Text)))
                         kak = kak + 1
                     End If
                     If j = 2 And chkScade2.Checked Then
                         sx_Replace(psca, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Me.txtScade2.Text))
-                        sx_PutDouble(pdata, Val(Formatting.AmountFormatter.ToNumericText(Me.txtRataScad2.Text)))
+                        sx_PutDouble(pdata, Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtRataScad2.Text)))
                         kak = kak + 1
                     End If
                     If j = 3 And chkScade3.Checked Then
                         sx_Replace(psca, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Me.txtScade3.Text))
-                        sx_PutDouble(pdata, Val(Formatting.AmountFormatter.ToNumericText(Me.txtRataScad3.Text)))
+                        sx_PutDouble(pdata, Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtRataScad3.Text)))
                         kak = kak + 1
                     End If
                 Next j
@@ -350,7 +350,7 @@ Partial Friend Class InvoiceForm
                 sx_Replace(Resources2.StringTable.GetString2(100106), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Me.txtRiferimento.Text))
                 '--------------------------------------------------------------------------------
                 Dim accTQ As String = ""
-                accTQ = Val(Formatting.AmountFormatter.ToNumericText(Me.TotalQuantityBox2.Text)).ToString
+                accTQ = Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.TotalQuantityBox2.Text)).ToString
                 sx_Replace(Resources2.StringTable.GetString2(94822), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(accTQ))
                 sx_PutDouble(Resources2.StringTable.GetString2(56436), Val(Me.txtChange_Val.Text))
                 For i = lData To lData + 15
@@ -379,7 +379,7 @@ Partial Friend Class InvoiceForm
 
                     sx_Replace((Resources2.StringTable.GetString2(29806)) & r.ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(a111))
                     sx_PutDouble(Resources2.StringTable.GetString2(29994) & r.ToString(), AmountList(i))
-                    sx_Replace(Resources2.StringTable.GetString2(29026) & r.ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Formatting.AmountFormatter.FormatQuantity(PackageCounts(i))))
+                    sx_Replace(Resources2.StringTable.GetString2(29026) & r.ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Formatting.AmountFormatter.IntToText(PackageCounts(i))))
 
                 Next i
 
@@ -392,16 +392,16 @@ Partial Friend Class InvoiceForm
                 End If
 
                 sx_Replace(Resources2.StringTable.GetString2(91334), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(lIva1.ToString().Trim()))
-                sx_PutDouble(Resources2.StringTable.GetString2(94910), Val(Formatting.AmountFormatter.ToNumericText(Me.txtTotSconto.Text)))
+                sx_PutDouble(Resources2.StringTable.GetString2(94910), Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtTotSconto.Text)))
                 sx_PutDouble(Resources2.StringTable.GetString2(94932), RoundingFactor)
-                sx_PutDouble(Resources2.StringTable.GetString2(30010), Val(Formatting.AmountFormatter.ToNumericText(Me.txtNonImponibile.Text)))
-                sx_PutDouble(Resources2.StringTable.GetString2(28908), Val(Formatting.AmountFormatter.ToNumericText(Me.txtIVA.Text)))
-                sx_PutDouble(Resources2.StringTable.GetString2(30032), Val(Formatting.AmountFormatter.ToNumericText(Me.txtImponibile.Text)))
-                sx_PutDouble(Resources2.StringTable.GetString2(30056), Val(Formatting.AmountFormatter.ToNumericText(Me.txtTotFattura.Text)))
-                sx_PutDouble(Resources2.StringTable.GetString2(91512), Val(Formatting.AmountFormatter.ToNumericText(Me.txtRitenuta.Text)))
-                sx_PutDouble(Resources2.StringTable.GetString2(91532), Val(Formatting.AmountFormatter.ToNumericText(Me.txtContributi.Text)))
-                sx_PutDouble(Resources2.StringTable.GetString2(91556), Val(Formatting.AmountFormatter.ToNumericText(Me.txtRivalsa.Text)))
-                sx_PutDouble(Resources2.StringTable.GetString2(91574), Val(Formatting.AmountFormatter.ToNumericText(Me.txtNetto.Text)))
+                sx_PutDouble(Resources2.StringTable.GetString2(30010), Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtNonImponibile.Text)))
+                sx_PutDouble(Resources2.StringTable.GetString2(28908), Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtIVA.Text)))
+                sx_PutDouble(Resources2.StringTable.GetString2(30032), Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtImponibile.Text)))
+                sx_PutDouble(Resources2.StringTable.GetString2(30056), Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtTotFattura.Text)))
+                sx_PutDouble(Resources2.StringTable.GetString2(91512), Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtRitenuta.Text)))
+                sx_PutDouble(Resources2.StringTable.GetString2(91532), Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtContributi.Text)))
+                sx_PutDouble(Resources2.StringTable.GetString2(91556), Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtRivalsa.Text)))
+                sx_PutDouble(Resources2.StringTable.GetString2(91574), Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtNetto.Text)))
                 sx_Replace(Resources2.StringTable.GetString2(91588), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Me.txtAliqRitAcc.Text))
                 sx_Replace(Resources2.StringTable.GetString2(91606), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Me.txtAliqRivalsa.Text))
                 sx_Replace(Resources2.StringTable.GetString2(91624), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Me.txtAliqContrib.Text))
@@ -455,9 +455,9 @@ Partial Friend Class InvoiceForm
                 sx_Replace(Resources2.StringTable.GetString2(91736), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(fle1))
                 sx_Replace(Resources2.StringTable.GetString2(77498), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(fleTrattCon))
 
-                sx_PutDouble(Resources2.StringTable.GetString2(77926), Val(Formatting.AmountFormatter.ToNumericText(Me.txtAliqRifContrib.Text)))
-                sx_PutDouble(Resources2.StringTable.GetString2(77950), Val(Formatting.AmountFormatter.ToNumericText(Me.txtAliqRifRivalsa.Text)))
-                sx_PutDouble(Resources2.StringTable.GetString2(77902), Val(Formatting.AmountFormatter.ToNumericText(Me.txtAliqRifRitenuta.Text)))
+                sx_PutDouble(Resources2.StringTable.GetString2(77926), Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtAliqRifContrib.Text)))
+                sx_PutDouble(Resources2.StringTable.GetString2(77950), Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtAliqRifRivalsa.Text)))
+                sx_PutDouble(Resources2.StringTable.GetString2(77902), Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.txtAliqRifRitenuta.Text)))
                 ' Each page record is committed on its own before the next one is appended.
                 sx_Commit()
                 lData = lData + 15
@@ -515,7 +515,7 @@ Partial Friend Class InvoiceForm
                 If Trim(app) <> "" And Trim(app) <> Trim(Resources2.StringTable.GetString2(31160)) _
                     And Trim(app) <> Trim(Resources2.StringTable.GetString2(30530)) Then
 
-                    appPrezzoTot = Val(Formatting.AmountFormatter.ToNumericText(.TextMatrix(i1, 2)))
+                    appPrezzoTot = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(i1, 2)))
                     Call sx_Select(Data.BatchRunner.ScanOffsetPrimary)
                     If sx_Seek(app) <> 0 Then
 

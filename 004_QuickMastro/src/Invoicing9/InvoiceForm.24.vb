@@ -139,7 +139,7 @@ Partial Friend Class InvoiceForm
                         ' the fixed-width field. For example, "AB12" becomes "AB12" followed by 11
                         ' spaces.
                         b_desc2 = Mid(Trim(mat(j, 0)) & Space(15), 1, 15)
-                        x_qt = Val(Formatting.AmountFormatter.NormalizeAmount(mat(j, 1)))
+                        x_qt = Val(Formatting.AmountFormatter.NormalizeDecimalText(mat(j, 1)))
 
                         ' A missing order record shows a message and skips only that line. The
                         ' remaining lines are still written.

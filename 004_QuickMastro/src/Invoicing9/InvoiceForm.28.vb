@@ -453,12 +453,12 @@ Partial Friend Class InvoiceForm
 
         Dim rata, netto As Decimal
         Dim perc3, perc1, perc0, perc2 As Decimal
-        netto = Val(AmountFormatter.NormalizeNumber(txtNetto.Text))
+        netto = Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text))
         If chkNoScadAliq.Checked = False Then
-            perc0 = Val(AmountFormatter.NormalizeNumber(txtAliqRata0.Text))
-            perc1 = Val(AmountFormatter.NormalizeNumber(txtAliqRata1.Text))
-            perc2 = Val(AmountFormatter.NormalizeNumber(txtAliqRata2.Text))
-            perc3 = Val(AmountFormatter.NormalizeNumber(txtAliqRata3.Text))
+            perc0 = Val(AmountFormatter.NormalizeDecimalText(txtAliqRata0.Text))
+            perc1 = Val(AmountFormatter.NormalizeDecimalText(txtAliqRata1.Text))
+            perc2 = Val(AmountFormatter.NormalizeDecimalText(txtAliqRata2.Text))
+            perc3 = Val(AmountFormatter.NormalizeDecimalText(txtAliqRata3.Text))
             Dim totPerc As Decimal
             totPerc = 0
 

@@ -24,14 +24,14 @@ Partial Friend Class InvoiceForm
         Dim i As Object
 
         ImpRata = 0
-        ttotnetto = CDec(Val(AmountFormatter.NormalizeNumber(txtNetto.Text)))
+        ttotnetto = CDec(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)))
         If chkNoScadAliq.Checked = False Then
             ' A zero net total skips the whole block, so the divisions below never see zero.
             If ttotnetto Then
-                ImpRata = ImpRata + Val(AmountFormatter.NormalizeNumber(txtRataScad0.Text))
-                ImpRata = ImpRata + Val(AmountFormatter.NormalizeNumber(txtRataScad1.Text))
-                ImpRata = ImpRata + Val(AmountFormatter.NormalizeNumber(txtRataScad2.Text))
-                ImpRata = ImpRata + Val(AmountFormatter.NormalizeNumber(txtRataScad3.Text))
+                ImpRata = ImpRata + Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
+                ImpRata = ImpRata + Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text))
+                ImpRata = ImpRata + Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text))
+                ImpRata = ImpRata + Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text))
                 ' When the four amounts exceed the net total, only the installment just edited is
                 ' reset to zero. The loop below rereads every text box, so the zeroed value is
                 ' what gets counted.
@@ -50,7 +50,7 @@ Partial Friend Class InvoiceForm
                 For i = 0 To 3
                     Dim Aliquota As Decimal = 0
                     If i = 0 Then
-                        ImpRata = CDec(Val(AmountFormatter.NormalizeNumber(txtRataScad0.Text)))
+                        ImpRata = CDec(Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)))
                         If ImpRata > 0 Then
                             Aliquota = Math.Round(ImpRata / ttotnetto, 4) * 100
                             txtAliqRata0.Text = AmountFormatter.FormatDecimal(Aliquota, 2)
@@ -59,7 +59,7 @@ Partial Friend Class InvoiceForm
                         End If
                     End If
                     If i = 1 Then
-                        ImpRata = CDec(Val(AmountFormatter.NormalizeNumber(txtRataScad1.Text)))
+                        ImpRata = CDec(Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text)))
                         If ImpRata > 0 Then
                             Aliquota = Math.Round(ImpRata / ttotnetto, 4) * 100
                             txtAliqRata1.Text = AmountFormatter.FormatDecimal(Aliquota, 2)
@@ -68,7 +68,7 @@ Partial Friend Class InvoiceForm
                         End If
                     End If
                     If i = 2 Then
-                        ImpRata = CDec(Val(AmountFormatter.NormalizeNumber(txtRataScad2.Text)))
+                        ImpRata = CDec(Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text)))
                         If ImpRata > 0 Then
                             Aliquota = Math.Round(ImpRata / ttotnetto, 4) * 100
                             txtAliqRata2.Text = AmountFormatter.FormatDecimal(Aliquota, 2)
@@ -77,7 +77,7 @@ Partial Friend Class InvoiceForm
                         End If
                     End If
                     If i = 3 Then
-                        ImpRata = CDec(Val(AmountFormatter.NormalizeNumber(txtRataScad3.Text)))
+                        ImpRata = CDec(Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text)))
                         If ImpRata > 0 Then
                             Aliquota = Math.Round(ImpRata / ttotnetto, 4) * 100
                             txtAliqRata3.Text = AmountFormatter.FormatDecimal(Aliquota, 2)
@@ -108,22 +108,22 @@ Partial Friend Class InvoiceForm
         ' due flag is ticked, and only when its amount is nonzero.
         If chkNoScadAliq.Checked = True Then
             If index = 0 Then
-                If Val(AmountFormatter.NormalizeNumber(txtRataScad0.Text)) Then
+                If Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)) Then
                     chkScade0.Checked = True
                 End If
             End If
             If index = 1 Then
-                If Val(AmountFormatter.NormalizeNumber(txtRataScad1.Text)) Then
+                If Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text)) Then
                     chkScade1.Checked = True
                 End If
             End If
             If index = 2 Then
-                If Val(AmountFormatter.NormalizeNumber(txtRataScad2.Text)) Then
+                If Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text)) Then
                     chkScade2.Checked = True
                 End If
             End If
             If index = 3 Then
-                If Val(AmountFormatter.NormalizeNumber(txtRataScad3.Text)) Then
+                If Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text)) Then
                     chkScade3.Checked = True
                 End If
             End If
@@ -132,25 +132,25 @@ Partial Friend Class InvoiceForm
 
     Private Sub FormatAliquot0(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txtAliqRata0.Validating
         Dim perc1 As Decimal
-        perc1 = Val(AmountFormatter.NormalizeNumber(txtAliqRata0.Text))
+        perc1 = Val(AmountFormatter.NormalizeDecimalText(txtAliqRata0.Text))
         txtAliqRata0.Text = AmountFormatter.FormatDecimal(perc1, 3)
         Call RecalculateInstallments(0)
     End Sub
     Private Sub FormatAliquot1(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txtAliqRata1.Validating
         Dim perc1 As Decimal
-        perc1 = Val(AmountFormatter.NormalizeNumber(txtAliqRata1.Text))
+        perc1 = Val(AmountFormatter.NormalizeDecimalText(txtAliqRata1.Text))
         txtAliqRata1.Text = AmountFormatter.FormatDecimal(perc1, 3)
         Call RecalculateInstallments(1)
     End Sub
     Private Sub FormatAliquot2(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txtAliqRata2.Validating
         Dim Perc As Decimal
-        Perc = Val(AmountFormatter.NormalizeNumber(txtAliqRata2.Text))
+        Perc = Val(AmountFormatter.NormalizeDecimalText(txtAliqRata2.Text))
         txtAliqRata2.Text = AmountFormatter.FormatDecimal(Perc, 3)
         Call RecalculateInstallments(2)
     End Sub
     Private Sub FormatAliquot3(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txtAliqRata3.Validating
         Dim perc1 As Decimal
-        perc1 = Val(AmountFormatter.NormalizeNumber(txtAliqRata3.Text))
+        perc1 = Val(AmountFormatter.NormalizeDecimalText(txtAliqRata3.Text))
         txtAliqRata3.Text = AmountFormatter.FormatDecimal(perc1, 3)
         Call RecalculateInstallments(3)
     End Sub

@@ -161,15 +161,15 @@ Partial Friend Class InvoiceForm
 
                 _invoiceRows(intIndex).Field1 = flexFatture.TextMatrix(i, 0)
                 _invoiceRows(intIndex).Field2 = flexFatture.TextMatrix(i, 1)
-                _invoiceRows(intIndex).Field12 = AmountFormatter.CleanNumber(flexFatture.TextMatrix(i, 2))
+                _invoiceRows(intIndex).Field12 = AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(i, 2))
                 _invoiceRows(intIndex).Field6 = flexFatture.TextMatrix(i, 3)
-                _invoiceRows(intIndex).Field3 = AmountFormatter.RoundToText(flexFatture.TextMatrix(i, 5), 2)
+                _invoiceRows(intIndex).Field3 = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(i, 5), 2)
                 _invoiceRows(intIndex).VatCode = flexFatture.TextMatrix(i, 6)
 
                 ' Column 7 is cleaned as a number only when the VAT code has a non-zero numeric
                 ' value. Otherwise it is kept as trimmed text.
                 If Val(_invoiceRows(intIndex).VatCode) <> 0 Then
-                    _invoiceRows(intIndex).Field10 = AmountFormatter.CleanNumber(flexFatture.TextMatrix(i, 7))
+                    _invoiceRows(intIndex).Field10 = AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(i, 7))
                 Else
                     _invoiceRows(intIndex).Field10 = Trim(flexFatture.TextMatrix(i, 7))
                 End If
@@ -181,7 +181,7 @@ Partial Friend Class InvoiceForm
                     _invoiceRows(intIndex).Field7 = StringTable.GetString2(16796)
                 End If
 
-                _invoiceRows(intIndex).Field8 = AmountFormatter.RoundToText(flexFatture.TextMatrix(i, 4), CShort(AppState.PaymentTermsDays))
+                _invoiceRows(intIndex).Field8 = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(i, 4), CShort(AppState.PaymentTermsDays))
 
                 If Val(flexFatture.TextMatrix(i, 10)) = 0 Then
                     _invoiceRows(intIndex).Field11 = StringTable.GetString2(1580)
@@ -215,30 +215,30 @@ Partial Friend Class InvoiceForm
 
         ' SCADENZA1
         If chkScade0.Checked Then
-            curImportoTotDoc = CDec(Val(AmountFormatter.CleanNumber(txtRataScad0.Text)))
+            curImportoTotDoc = CDec(Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)))
             curTotDoc = curTotDoc + curImportoTotDoc
         End If
 
         If chkScade1.Checked Then
-            curImportoTotDoc = CDec(Val(AmountFormatter.CleanNumber(txtRataScad1.Text)))
+            curImportoTotDoc = CDec(Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text)))
             curTotDoc = curTotDoc + curImportoTotDoc
         End If
 
         If chkScade2.Checked Then
-            curImportoTotDoc = CDec(Val(AmountFormatter.CleanNumber(txtRataScad2.Text)))
+            curImportoTotDoc = CDec(Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text)))
             curTotDoc = curTotDoc + curImportoTotDoc
         End If
 
         If chkScade3.Checked Then
-            curImportoTotDoc = CDec(Val(AmountFormatter.CleanNumber(txtRataScad3.Text)))
+            curImportoTotDoc = CDec(Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text)))
             curTotDoc = curTotDoc + curImportoTotDoc
         End If
 
         ' The check only runs when the ticked instalments add up to something other than zero, and
         ' then they must equal the net exactly; instalments of 100.00 against a net of 99.50
         ' report a difference of 0.50.
-        If curTotDoc <> 0 And Not (curTotDoc = Val(AmountFormatter.CleanNumber(txtNetto.Text))) Then
-            strResto = AmountFormatter.FormatDecimal(CDec(curTotDoc - Val(AmountFormatter.CleanNumber(txtNetto.Text))), 2)
+        If curTotDoc <> 0 And Not (curTotDoc = Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text))) Then
+            strResto = AmountFormatter.FormatDecimal(CDec(curTotDoc - Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text))), 2)
             MsgBox(StringTable.GetString2(91918) & strResto & StringTable.GetString2(92044), vbCritical, StringTable.GetString2(1720))
             intEscape = 99
             Exit Sub
@@ -379,7 +379,7 @@ Partial Friend Class InvoiceForm
 
         For i = 0 To flexFatture.RowCount - 1
 
-            strCodIva = AmountFormatter.RoundToText(flexFatture.TextMatrix(i, 5), 2)
+            strCodIva = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(i, 5), 2)
 
             strResto = Trim(flexFatture.TextMatrix(i, 6))
 

@@ -150,8 +150,8 @@ Partial Friend Class InvoiceForm
 
         ' Val reads only '.' as the decimal separator and stops at the first other character, so
         ' the text is normalised first. An empty box stores 0.
-        sx_PutDouble(Resources2.StringTable.GetString2(77926), Val(Formatting.AmountFormatter.NormalizeDecimal(txtAliqRifContrib.Text)))
-        sx_PutDouble(Resources2.StringTable.GetString2(77950), Val(Formatting.AmountFormatter.NormalizeDecimal(txtAliqRifRivalsa.Text)))
+        sx_PutDouble(Resources2.StringTable.GetString2(77926), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRifContrib.Text)))
+        sx_PutDouble(Resources2.StringTable.GetString2(77950), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRifRivalsa.Text)))
         sx_Close()
     End Sub
 

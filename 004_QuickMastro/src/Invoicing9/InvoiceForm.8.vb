@@ -199,17 +199,17 @@ Partial Friend Class InvoiceForm
 								DescVoce = .TextMatrix(i, 1) And _
 								AliqIva = .TextMatrix(i, 6) Then
 
-								CodIva = AmountFormatter.NormalizeAmount(.TextMatrix(i, 2))
+								CodIva = AmountFormatter.NormalizeDecimalText(.TextMatrix(i, 2))
 
 								TmpQt = AmountFormatter.RoundToDecimals((.TextMatrix(i, 5)), 2)
 
 								TmpDesc = .TextMatrix(i, 6)
 
-								TmpTotal = AmountFormatter.NormalizeAmount(.TextMatrix(i, 7))
+								TmpTotal = AmountFormatter.NormalizeDecimalText(.TextMatrix(i, 7))
 
 								TmpPr = Val(AmountFormatter.RoundToDecimals(.TextMatrix(i, 4), CShort(AppState.PaymentTermsDays)))
 
-								Dim Imponile As String = AmountFormatter.NormalizeAmount(.TextMatrix(BaseRow, 2))
+								Dim Imponile As String = AmountFormatter.NormalizeDecimalText(.TextMatrix(BaseRow, 2))
 
 								' Column 2 values are summed, e.g. 10.00 and 5.50 give 15.50.
 								Dim Xtotal As Decimal = Val(Imponile) + Val(CodIva)

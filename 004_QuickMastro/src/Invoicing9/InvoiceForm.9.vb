@@ -253,7 +253,7 @@ Namespace Invoicing9
                             Prezzo = Val(AmountFormatter.NoRound(.TextMatrix(cy, 4), AppState.PaymentTermsDays))
                             Quantita = Val(AmountFormatter.NormalizeDecimalText((.TextMatrix(cy, 2))))
                             Colonna3 = .TextMatrix(cy, 3)
-                            AliqRigaCorr = Val(AmountFormatter.CleanNumber(.TextMatrix(cy, 6)))
+                            AliqRigaCorr = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(cy, 6)))
                             CodIvaRiga = Trim(.TextMatrix(cy, 6))
 
                             CodSconto = UCase(Trim(.TextMatrix(cy, 11)))
@@ -262,7 +262,7 @@ Namespace Invoicing9
                             If Mid(CodSconto, 1, 1) = StringTable.GetString2(106) Then
                                 PercSconto = Val(.TextMatrix(cy, 12))
                             Else
-                                PercSconto = Val(AmountFormatter.CleanNumber(.TextMatrix(cy, 11)))
+                                PercSconto = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(cy, 11)))
                             End If
 
                             If Quantita = 0 Then
@@ -275,7 +275,7 @@ Namespace Invoicing9
                                 End If
                             End If
 
-                            FattoreQta = Val(AmountFormatter.CleanNumber(.TextMatrix(cy, 13)))
+                            FattoreQta = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(cy, 13)))
                             ' A factor equal to this marker counts as 1 and keeps the row out of
                             ' the quantity total.
                             If .TextMatrix(cy, 13) = StringTable.GetString2(30566) Then
