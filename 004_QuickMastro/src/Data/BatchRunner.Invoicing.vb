@@ -18,5 +18,42 @@ Partial Module BatchRunner
         If Not valid AndAlso showMessage Then QuickMastro.MsgBoxOverrides.MsgBox("Codice IBAN non valido.", MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
         Return valid
     End Function
+    ' Openers the invoice forms call that nothing defines: each opens the table of its own name (OpenNamedTable).
+    Public Function OpenLedgerArchive(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("OpenLedgerArchive", mode, askUser) > 0
+    End Function
+    Public Function OpenJournalArchive(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("OpenJournalArchive", mode, askUser) > 0
+    End Function
+    Public Function OpenStatusDb(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("OpenStatusDb", mode, askUser) > 0
+    End Function
+    Public Function OpenLinkTable(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("OpenLinkTable", mode, askUser) > 0
+    End Function
+    Public Function SetAreaWork(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("SetAreaWork", mode, askUser) > 0
+    End Function
+    Public Function Please_Wait_2(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("Please_Wait_2", mode, askUser) > 0
+    End Function
+    Public Function RunReminderBatch(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("RunReminderBatch", mode, askUser) > 0
+    End Function
+    Public Function RunIndexedBatch(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("RunIndexedBatch", mode, askUser) > 0
+    End Function
+    Public Function InietttacNC_NewFatt(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("InietttacNC_NewFatt", mode, askUser) > 0
+    End Function
+    Public Function ProcessRegister2Batch(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("ProcessRegister2Batch", mode, askUser) > 0
+    End Function
+    Public Function ProcessMovementsBatch(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("ProcessMovementsBatch", mode, askUser) > 0
+    End Function
+    Public Function RunCapture(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("RunCapture", mode, askUser) > 0
+    End Function
 End Module
 End Namespace

@@ -158,9 +158,9 @@ Namespace Invoicing10
                                 docMonth = Val(Mid(docDate, 4, 2))
                                 docYear = Val(Mid(docDate, 7, 4))
                                 inRange = 0
-                                Calculations.DateChecks.CheckDateRange(inRange, docYear, docMonth, docDay, startYear, startMonth, startDay, endYear, endMonth, endDay)
+                                Calculations.DateChecks.IsDatePartsInRange(inRange, docYear, docMonth, docDay, startYear, startMonth, startDay, endYear, endMonth, endDay)
 
-                                ' A record counts only when CheckDateRange sets inRange to 1 and
+                                ' A record counts only when IsDatePartsInRange sets inRange to 1 and
                                 ' the trimmed status matches.
                                 If inRange = 1 And status = GetString2(94598) Then
                                     ' Consecutive records with the same code are added only once.

@@ -172,10 +172,10 @@ Partial Friend Class InvoiceForm
                         iMM3 = Val(Mid(DATADOC, 4, 2))
                         iYY3 = Val(Mid(DATADOC, 7, 4))
                         Dim retConfr As Integer = 0
-                        ' A row is taken only when CONFRONTADATE returns 1, the cause is
+                        ' A row is taken only when IsDatePartsInRange returns 1, the cause is
                         ' tipo_doc_interno_step and CODCLI equals the trimmed customerCode. CODCLI
                         ' itself is not trimmed.
-                        Call Calculations.DateChecks.CONFRONTADATE(retConfr, iYY3, iMM3, iDD3, iYY1, iMM1, iDD1, iYY2, iMM2, iDD2)
+                        Call Calculations.DateChecks.IsDatePartsInRange(retConfr, iYY3, iMM3, iDD3, iYY1, iMM1, iDD1, iYY2, iMM2, iDD2)
                         If retConfr = 1 And CODCAUSALEDOC = tipo_doc_interno_step Then
                             If Trim(customerCode) = CODCLI Then
 

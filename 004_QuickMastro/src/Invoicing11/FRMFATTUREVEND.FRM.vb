@@ -17,7 +17,7 @@ Partial Friend Class InvoiceForm
 
 
 
-        ControlTheming.AppUtilities.ApplyFormLayout(Me, 0, 0, True)
+        ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 
     End Sub
 

@@ -396,9 +396,9 @@ Partial Friend Class InvoiceForm
                             anno_attuale = CInt(Val(Mid(dataRec, 7, 4)))
 
                             esito = 0
-                            Calculations.DateChecks.CheckDateInRange(esito, anno_attuale, mese_attuale, giorno_attuale, anno_iniz, mese_iniz, giorno_iniz, anno_fine, mese_fine, giorno_fine)
+                            Calculations.DateChecks.IsDatePartsInRange(esito, anno_attuale, mese_attuale, giorno_attuale, anno_iniz, mese_iniz, giorno_iniz, anno_fine, mese_fine, giorno_fine)
 
-                            ' Only records that CheckDateInRange marks with esito 1 and whose type
+                            ' Only records that IsDatePartsInRange marks with esito 1 and whose type
                             ' matches string 94598 are collected.
                             If esito = 1 And tipoRec = StringTable.GetString2(94598) Then
                                 ' Skips a record whose number repeats the one just stored.

@@ -142,11 +142,11 @@ Namespace Invoicing11
                             Cmese = CInt(Val(Mid(DataB, 4, 2)))
                             cnno = CInt(Val(Mid(DataB, 7, 4)))
 
-                            ' Reset before each call; a row is taken only when eseguedopo leaves
+                            ' Reset before each call; a row is taken only when IsDatePartsInRange leaves
                             ' dodo at 1.
                             dodo = 0
 
-                            DateChecks.eseguedopo(dodo, cnno, Cmese, [CDate], aanno, amese, adate, banno, bmese, bdate)
+                            DateChecks.IsDatePartsInRange(dodo, cnno, Cmese, [CDate], aanno, amese, adate, banno, bmese, bdate)
 
                             If dodo = 1 And fatturaxdb = StringTable.GetString2(94598) Then
 

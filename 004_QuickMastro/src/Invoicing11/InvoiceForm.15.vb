@@ -257,7 +257,7 @@ Partial Friend Class InvoiceForm
                             ' DomandaLettura is reset first because the call is expected to set
                             ' it. Only a value of 1, together with the matching TipoDatoCode, adds
                             ' the date.
-                            Call Calculations.DateChecks.CheckDateInRange(DomandaLettura, MnAnno, mmEsE, mgIORNO, cAnno, cMese, cGIorno, AA, mm, GG)
+                            Call Calculations.DateChecks.IsDatePartsInRange(DomandaLettura, MnAnno, mmEsE, mgIORNO, cAnno, cMese, cGIorno, AA, mm, GG)
 
                             If DomandaLettura = 1 And TipoDatoCode = StringTable.GetString2(94598) Then
                                 If Trim(TempDocProAco) = "" Or Trim(TempDocProAco) <> DtDoc Then

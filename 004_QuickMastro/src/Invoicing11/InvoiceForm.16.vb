@@ -170,7 +170,7 @@ Namespace Invoicing11
                                 docYear = CInt(Val(Mid(docDate, 7, 4)))
 
                                 inRange = 0
-                                Calculations.DateChecks.CheckDateInRange(inRange, docYear, docMonth, docDay, fromYear, fromMonth, fromDay, toYear, toMonth, toDay)
+                                Calculations.DateChecks.IsDatePartsInRange(inRange, docYear, docMonth, docDay, fromYear, fromMonth, fromDay, toYear, toMonth, toDay)
 
                                 ' A row must fall inside the range and have the expected document
                                 ' kind. Otherwise the outer loop moves on to the next row.

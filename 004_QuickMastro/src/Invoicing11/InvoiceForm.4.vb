@@ -114,7 +114,7 @@ Partial Class InvoiceForm
             cmdIOSS.Visible = True
             CeeLabel.Text = StringTable.GetString2(90498)
         End If
-        If Activation.LicenseChecks.LicenseEdition = StringTable.GetString2(90530) Then
+        If Activation.LicenseChecks.DocumentType = StringTable.GetString2(90530) Then
             ' On this licence edition, more than 5000 rows closes the form at once.
             If RowCount > 5000 Then
                 MsgBoxOverrides.MsgBox(StringTable.GetString2(90538) & Str(500) & StringTable.GetString2(90702), MsgBoxStyle.Critical, StringTable.GetString2(1720))

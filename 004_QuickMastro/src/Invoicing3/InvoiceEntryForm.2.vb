@@ -148,7 +148,7 @@ Partial Friend Class InvoiceEntryForm
     ''' focus.
     ''' </summary>
     Private Sub CheckMaxRowsOnActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
-        If Activation.LicenseChecks.LicenseMode = Resources2.StringTable.GetString2(232906) Then
+        If Activation.LicenseChecks.DocumentType = Resources2.StringTable.GetString2(232906) Then
             ' In the restricted licence mode, more than 50 records closes the form with ExitCode
             ' 27.
             If RecordCount > 50 Then

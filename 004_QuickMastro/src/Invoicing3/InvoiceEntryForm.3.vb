@@ -269,7 +269,7 @@ Partial Friend Class InvoiceEntryForm
         If Me.Width > 1500 Then
             Me.Width = 1500
         End If
-        objRect = AppUtilities.SetFormToCenter(Me, 0, 0, True) ' @ Sposta al centro form
+        objRect = AppUtilities.PositionForm(Me, 0, 0, True) ' @ Sposta al centro form
     End Sub
 
     Private Sub UpdateStatusBar()

@@ -37,5 +37,11 @@ Partial Friend Class InvoiceEntryForm
     Public WithEvents Label12 As System.Windows.Forms.Label
     Public WithEvents frameTotFattura As System.Windows.Forms.GroupBox
     Public WithEvents FlexTemp As UC_FLEXGRID.UC_DataGridView
+
+    ''' <summary>The designer layout is lost; the declared controls are built and placed by FormLayoutBuilder.</summary>
+    Private Sub InitializeComponent()
+        _components = New System.ComponentModel.Container()
+        Invoicing8.FormLayoutBuilder.Build(Me)
+    End Sub
 End Class
 End Namespace

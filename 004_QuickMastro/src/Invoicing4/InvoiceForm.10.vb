@@ -14,7 +14,7 @@ Partial Friend Class InvoiceForm
 			Case Is > 1500 : Me.Width = 1500
 		End Select
 		Dim rcForm As Rectangle
-		rcForm = AppUtilities.DimensioneForm(Me, 0, 0, True)
+		rcForm = AppUtilities.PositionForm(Me, 0, 0, True)
 	End Sub
 	Private Sub UpdateStatusBar()
 		Dim sControllo As String

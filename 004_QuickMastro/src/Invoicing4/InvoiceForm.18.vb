@@ -461,7 +461,7 @@ Partial Friend Class InvoiceForm
               lVetra = 0
 
 
-              Calculations.DateChecks.CheckDateRange(lVetra, lYY, lMM, lDD, sD, startDate, lDataMio, lDataA, eD, lDataTO)
+              Calculations.DateChecks.IsDatePartsInRange(lVetra, lYY, lMM, lDD, sD, startDate, lDataMio, lDataA, eD, lDataTO)
 
               If lVetra = 1 And nControllo = StringTable.GetString2(94598) Then
                 ' A record whose code equals the last one added is skipped before the list is

@@ -116,7 +116,7 @@ Lista:
                     Dim pulp As Integer = CInt(Val(Mid(leC, 7, 4)))
                     Dim Sa As Integer = 0
 
-                    DateChecks.CheckDates(Sa, pulp, PLS, cas, chio, chi, cgi, claca, clac, chef)
+                    DateChecks.IsDatePartsInRange(Sa, pulp, PLS, cas, chio, chi, cgi, claca, clac, chef)
                     If Sa = 1 And cliM = StringTable.GetString2(94598) Then
                         If Trim(accountCode) = stbLet Then
                             ' ckl holds the last key added, so a document spread over several rows

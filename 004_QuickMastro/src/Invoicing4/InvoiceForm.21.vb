@@ -390,7 +390,7 @@ Partial Friend Class InvoiceForm
                             ' document type adds the article.
                             r = 0
 
-                            Call DateChecks.CheckDateInRange(r, yFin, mFin, dFin, yDoc, mDoc, dDoc, yIni, mIni, dIni)
+                            Call DateChecks.IsDatePartsInRange(r, yFin, mFin, dFin, yDoc, mDoc, dDoc, yIni, mIni, dIni)
 
                             If r = 1 And sndoc = StringTable.GetString2(94598) Then
                                 ' sCodFatRetr skips the list scan when the same article repeats on

@@ -291,7 +291,7 @@ Partial Friend Class InvoiceForm
                             ' one through.
                             intOk = 0
 
-                            DateChecks.isx_entr3(intOk, t_yy, t_mm, t_day, t_s_yy, t_s_mm, t_s_day, t_e_yy, t_e_mm, t_e_day)
+                            DateChecks.IsDatePartsInRange(intOk, t_yy, t_mm, t_day, t_s_yy, t_s_mm, t_s_day, t_e_yy, t_e_mm, t_e_day)
 
                             If intOk = 1 And ckdata = StringTable.GetString2(94598) Then
 

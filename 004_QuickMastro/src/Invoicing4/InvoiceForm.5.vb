@@ -112,7 +112,7 @@ Partial Friend Class InvoiceForm
             CeeCodeLabel.Text = StringTable.GetString2(90498)
         End If
 
-        If Activation.LicenseChecks.LicenseMode = StringTable.GetString2(90530) Then
+        If Activation.LicenseChecks.DocumentType = StringTable.GetString2(90530) Then
             ' Under this license mode, more than 5000 lines closes the form with ExitCode 27 and
             ' IsCancelled set.
             If LineCount > 5000 Then

@@ -112,7 +112,7 @@ Partial Class InvoiceEntryForm
 
         'verifico se c'è commessa da cancellare
 
-        If BatchRunner.OpenHeaderArchive(StringTable.GetString2(70), True) Then
+        If BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then
             ' This sx_Seek is tested against 0 for "not found", while the call above is used as a
             ' Boolean.
             If sx_Seek(firstKey) = 0 Then
@@ -347,7 +347,7 @@ Partial Class InvoiceEntryForm
                 ' The analytic lookup runs only when AppState.IsPaged is set. Its key is firstKey
                 ' followed by ClientNote.
                 If AppState.IsPaged Then
-                    If BatchRunner.OpenAnalyticArchive(StringTable.GetString2(70), True) Then
+                    If BatchRunner.RunQuaternaryOrderPass(StringTable.GetString2(70), True) Then
                         sx_SetOrder(sx_TagArea(StringTable.GetString2(92264)))
                         rowText = firstKey & AppState.ClientNote
                         If sx_Seek(rowText) Then 'leggo destinazione

@@ -76,7 +76,7 @@ Partial Friend Class InvoiceEntryForm
 
         ConfigureGrids()
 
-        ControlTheming.AppUtilities.ApplyTheme(Me, Color.White, Nothing)
+        ControlTheming.AppUtilities.ApplyDefaultTheme(Me, Color.White, Nothing)
 
         ' Settings are read only when this call returns True. Otherwise DefaultCustomerCode stays
         ' "" and the other config values stay Nothing.

@@ -78,7 +78,7 @@ Partial Friend Class InvoiceEntryForm
         End If
 
         sMsg = ""
-        If BatchRunner.OpenJournalTable(StringTable.GetString2(70), True) Then
+        If BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then
             ' sx_Seek is compared with 0 for not found. Every exit closes all areas first so no
             ' table stays open.
             If sx_Seek(sFiltroOrdine) = 0 Then
@@ -305,7 +305,7 @@ Partial Friend Class InvoiceEntryForm
             End If
 
             If AppState.IsPaged Then
-                If BatchRunner.OpenWithholdingTable(StringTable.GetString2(70), True) Then
+                If BatchRunner.RunQuaternaryOrderPass(StringTable.GetString2(70), True) Then
                     sx_SetOrder(sx_TagArea(StringTable.GetString2(92264)))
                     ' The withholding key is the order key followed by AppState.ClientNote.
                     Dim sChiaveRit As String = sFiltroOrdine & AppState.ClientNote

@@ -62,7 +62,7 @@ Partial Friend Class InvoiceEntryForm
         If Trim(DocumentType) = Resources2.StringTable.GetString2(495560) And Len(Trim(DocumentType)) = 4 Then _currentRowIndex = 5
         SkipValidation = True
         ConfigureGrids()
-        AppUtilities.ApplyColors(Me, Color.White, Nothing)
+        AppUtilities.ApplyDefaultTheme(Me, Color.White, Nothing)
         ' Defaults are read only when this batch call returns True. Otherwise these fields stay
         ' unset.
         If BatchRunner.ProcessFifthBatch("", True) Then

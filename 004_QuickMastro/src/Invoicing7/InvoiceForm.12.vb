@@ -139,10 +139,10 @@ Partial Friend Class InvoiceForm
                         annoDoc = Val(Mid(dataVariazione, 7, 4))
                         esitoData = 0
 
-                        DateChecks.chk_data(esitoData, annoDoc, meseDoc, giornoDoc, annoInizio,
+                        DateChecks.IsDatePartsInRange(esitoData, annoDoc, meseDoc, giornoDoc, annoInizio,
                                  meseInizio, giornoInizio, annoFine, meseFine, giornoFine)
 
-                        ' A row counts only when chk_data sets esitoData to 1 and the trimmed
+                        ' A row counts only when IsDatePartsInRange sets esitoData to 1 and the trimmed
                         ' Data_Documento field reads "Aperto".
                         If esitoData = 1 And statoDocumento = "Aperto" Then
                             If Trim(codiceDocumento) <> codice Then

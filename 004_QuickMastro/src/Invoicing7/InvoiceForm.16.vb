@@ -135,7 +135,7 @@ Partial Friend Class InvoiceForm
                         Next aInd
                         If bValido = True Then
                             ' targetA0/targetA1 take the day (chars 1-2) and targetG0/targetG1 the
-                            ' year (chars 7-10), so each bound reaches DataBetween as year, month,
+                            ' year (chars 7-10), so each bound reaches IsDatePartsInRange as year, month,
                             ' day, the same order as intA0, intM0, intD0.
                             targetA0 = Val(Mid(tIniz, 1, 2))
                             targetM0 = Val(Mid(tIniz, 4, 2))
@@ -147,7 +147,7 @@ Partial Friend Class InvoiceForm
                             intM0 = Val(Mid(strDat, 4, 2))
                             intA0 = Val(Mid(strDat, 7, 4))
                             iRes = 0
-                            Calculations.DateChecks.DataBetween(iRes, intA0, intM0, intD0, targetG0, targetM0, targetA0, targetG1, targetM1, targetA1)
+                            Calculations.DateChecks.IsDatePartsInRange(iRes, intA0, intM0, intD0, targetG0, targetM0, targetA0, targetG1, targetM1, targetA1)
                             If iRes = 1 And strDatValida = Resources2.StringTable.GetString2(94598) Then
                                 ' sTempo holds the last number added, so consecutive records with
                                 ' the same number skip the slot scan.

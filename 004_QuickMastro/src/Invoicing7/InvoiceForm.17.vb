@@ -177,9 +177,9 @@ Namespace Invoicing7
                             Dim Dmiddle As Integer = Val(Mid(dataDOC, 4, 2))
                             Dim DRight As Integer = Val(Mid(dataDOC, 7, 4))
                             Dim issue As Integer = 0
-                            Calculations.DateChecks.CompareNowDate(issue, DRight, Dmiddle, DLeft, YRight, Ymiddle, YLeft, MaxYRight, MaxYmiddle, MaxYLeft)
+                            Calculations.DateChecks.IsDatePartsInRange(issue, DRight, Dmiddle, DLeft, YRight, Ymiddle, YLeft, MaxYRight, MaxYmiddle, MaxYLeft)
 
-                            ' Only rows for which CompareNowDate sets issue to 1 and whose field
+                            ' Only rows for which IsDatePartsInRange sets issue to 1 and whose field
                             ' equals the resource string are candidates.
                             If issue = 1 And assTXT = Resources2.StringTable.GetString2(94598) Then
 

@@ -278,7 +278,7 @@ Friend Partial Class InvoiceForm
     Private Sub CheckRowLimit(ByVal a As Object, ByVal c As System.EventArgs)
         ' The limit applies only to this license type. Exceeding 5000 rows closes the form with
         ' code 27.
-        If Activation.LicenseChecks.LicenseType = "StudioProfessionale" Then
+        If Activation.LicenseChecks.DocumentType = "StudioProfessionale" Then
             If RowCount > 5000 Then
                 QuickMastro.MsgBoxOverrides.MsgBox("Non è possibile inserire dati di magazzino senza l'abilitazione del modulo apposito!." & Str(500) & vbCrLf & "Contattare il rivenditore", MsgBoxStyle.Critical, "Avviso")
                 DialogResultCode = 27

@@ -15,7 +15,7 @@ Partial Class InvoiceForm
 			Me.Width = 1500
 		End If
 		Dim formBounds As Rectangle
-		formBounds = ControlTheming.AppUtilities.ApplyFormLayout(Me, 0, 0, True)
+		formBounds = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 	End Sub
 	
 	Private Sub UpdateStatusBar()

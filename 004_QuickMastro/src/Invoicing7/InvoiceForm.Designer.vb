@@ -54,5 +54,11 @@ Partial Class InvoiceForm
     Public WithEvents FrameDestinatario As System.Windows.Forms.Panel
     Public WithEvents _ssTabIntesta_TabPage1 As System.Windows.Forms.TabPage
     Public WithEvents ssTAB_FT_HEADER As System.Windows.Forms.TabControl
+
+    ''' <summary>The designer layout is lost; the declared controls are built and placed by FormLayoutBuilder.</summary>
+    Private Sub InitializeComponent()
+        _components = New System.ComponentModel.Container()
+        Invoicing8.FormLayoutBuilder.Build(Me)
+    End Sub
 End Class
 End Namespace

@@ -13,7 +13,7 @@ Partial Friend Class InvoiceForm
         ' Caps the width at 1500 so wide screens don't stretch the grid.
         If Me.Width > 1500 Then Me.Width = 1500
         Dim scr As Rectangle
-        scr = AppUtilities.SetFormSize(Me, 0, 0, True)
+        scr = AppUtilities.PositionForm(Me, 0, 0, True)
         With flexFatture
 
             .ColWidth(0) = 120

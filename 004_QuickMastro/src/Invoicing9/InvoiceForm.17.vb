@@ -461,11 +461,11 @@ Partial Friend Class InvoiceForm
                             rFiltMm = CInt(Val(Mid(cRitornoData, 4, 2)))
                             rFiltYy = CInt(Val(Mid(cRitornoData, 7, 4)))
 
-                            ' ts is cleared before each rGioJul call. Only ts = 1 together with
+                            ' ts is cleared before each IsDatePartsInRange call. Only ts = 1 together with
                             ' the matching type field admits the record.
                             ts = 0
 
-                            Call DateChecks.rGioJul(ts, rFiltYy, rFiltMm, rFiltDd, DataSele1, r2, r1, rKdateA1, rKdateM1, rKdateL1)
+                            Call DateChecks.IsDatePartsInRange(ts, rFiltYy, rFiltMm, rFiltDd, DataSele1, r2, r1, rKdateA1, rKdateM1, rKdateL1)
 
                             If ts = 1 And u2 = StringTable.GetString2(94598) Then
 

@@ -97,7 +97,7 @@ Partial Friend Class InvoiceForm
                         Gg = Val(Mid(DataDocFine, 1, 2)) : Mmf = Val(Mid(DataDocFine, 4, 2)) : Aaf = Val(Mid(DataDocFine, 7, 4))
                         '
                         DateEuro1 = Val(Mid(DataDoc, 7, 4)) : DateEuro2 = Val(Mid(DataDoc, 4, 2)) : DateEuro3 = Val(Mid(DataDoc, 1, 2))
-                        bb = 0 : DateChecks.aDueDateSuperioriDiff(bb, DateEuro1, DateEuro2, DateEuro3, Aa, Mm, Dd, Aaf, Mmf, Gg)
+                        bb = 0 : DateChecks.IsDatePartsInRange(bb, DateEuro1, DateEuro2, DateEuro3, Aa, Mm, Dd, Aaf, Mmf, Gg)
                         If bb = 1 And SerieDoc = "FTdiVE" Then
                             If Trim(NumDoc) = TipoDoc Then
                                 '

@@ -493,9 +493,9 @@ Partial Friend Class InvoiceForm
 
                             inRange = 0
 
-                            Call DateChecks.cmp_dat(inRange, aapre, mmpre, gginF, aain, mmin, ggin, aafin, mmfin, ggfin)
+                            Call DateChecks.IsDatePartsInRange(inRange, aapre, mmpre, gginF, aain, mmin, ggin, aafin, mmfin, ggfin)
 
-                            ' A record is collected only when cmp_dat sets inRange to 1 and the
+                            ' A record is collected only when IsDatePartsInRange sets inRange to 1 and the
                             ' prefix matches.
                             If inRange = 1 And WPREFISSO = StringTable.GetString2(94598) Then
 

@@ -278,7 +278,7 @@ L0:
 						rowYear = Val(Mid(docDate, 7, 4))
 						
 						inRange = 0
-						Calculations.DateChecks.CheckDateInRange(inRange, rowYear, rowMonth, rowDay, startYear, startMonth, startDay, endYear, endMonth, endDay)
+						Calculations.DateChecks.IsDatePartsInRange(inRange, rowYear, rowMonth, rowDay, startYear, startMonth, startDay, endYear, endMonth, endDay)
                         If inRange = 1 And status = Resources2.StringTable.GetString2(94598) Then
 							If Trim(clientCode) = rowClientCode Then
 								rowClient = rowClientCode

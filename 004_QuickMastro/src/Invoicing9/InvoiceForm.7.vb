@@ -185,7 +185,7 @@ Partial Friend Class InvoiceForm
         txCliente = txtCliente.Text
         txNumFT = InvoiceNumberBox.Text
 
-        Data.BatchRunner.OpenInvoiceRows(Resources2.StringTable.GetString2(70), True)
+        Data.BatchRunner.RunSecondaryScan2(Resources2.StringTable.GetString2(70), True)
         sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30080)))
         ' The seek key is the invoice number followed by the client text, both untrimmed.
         If sx_Seek(InvoiceNumberBox.Text & txCliente) <> 0 Then
