@@ -51,5 +51,11 @@ Partial Friend Class InvoiceForm
     Public WithEvents cmdCopyFT As System.Windows.Forms.Button
     Public WithEvents cmdSaveXML As System.Windows.Forms.Button
 #End Region
+
+    ''' <summary>The designer layout is lost; the declared controls are built and placed by FormLayoutBuilder.</summary>
+    Private Sub InitializeComponent()
+        _components = New System.ComponentModel.Container()
+        Invoicing8.FormLayoutBuilder.Build(Me)
+    End Sub
 End Class
 End Namespace

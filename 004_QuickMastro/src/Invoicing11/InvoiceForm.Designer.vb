@@ -249,5 +249,13 @@ Partial Friend Class InvoiceForm
     Private PreviousDocumentNumber As String
     Private IsClosing As Boolean
     Private HasPendingChanges As Boolean
+
+    Public WithEvents FlexTemp As UC_FLEXGRID.UC_DataGridView
+    Public WithEvents txtNumDoc As mrTextbox.mrTextbox
+    ''' <summary>The designer layout is lost; the declared controls are built and placed by FormLayoutBuilder.</summary>
+    Private Sub InitializeComponent()
+        _components = New System.ComponentModel.Container()
+        Invoicing8.FormLayoutBuilder.Build(Me)
+    End Sub
 End Class
 End Namespace

@@ -51,5 +51,11 @@ Partial Class InvoiceForm
     Public WithEvents txtAliqRifRivalsa As mrTextbox.mrTextbox
     Public WithEvents txtAliqRitAcc As mrTextbox.mrTextbox
     Public WithEvents txtAliqRifRitenuta As mrTextbox.mrTextbox
+
+    ''' <summary>The designer layout is lost; the declared controls are built and placed by FormLayoutBuilder.</summary>
+    Private Sub InitializeComponent()
+        _components = New System.ComponentModel.Container()
+        Invoicing8.FormLayoutBuilder.Build(Me)
+    End Sub
 End Class
 End Namespace

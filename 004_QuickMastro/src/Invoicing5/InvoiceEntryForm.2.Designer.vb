@@ -2342,5 +2342,22 @@ Partial Class InvoiceEntryForm
         Me.PerformLayout()
 
     End Sub
+    Public WithEvents Frame1 As System.Windows.Forms.GroupBox
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents _StatusBar1_Panel1 As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents _StatusBar1_Panel10 As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents _StatusBar1_Panel2 As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents _StatusBar1_Panel3 As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents _StatusBar1_Panel4 As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents _StatusBar1_Panel5 As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents _StatusBar1_Panel6 As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents _StatusBar1_Panel7 As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents _StatusBar1_Panel8 As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents _StatusBar1_Panel9 As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents mskProgress_0 As System.Windows.Forms.Label
+    Public WithEvents mskProgress_1 As System.Windows.Forms.Label
+    Public WithEvents mskProgress_2 As System.Windows.Forms.Label
+    Public WithEvents txtTypeDoc As System.Windows.Forms.Label
 End Class
 End Namespace

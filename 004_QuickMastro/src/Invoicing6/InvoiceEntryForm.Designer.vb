@@ -55,5 +55,11 @@ Partial Class InvoiceEntryForm
     Public WithEvents Label3 As System.Windows.Forms.Label
     Public WithEvents Label4 As System.Windows.Forms.Label
     Public WithEvents FrameData As System.Windows.Forms.GroupBox
+
+    ''' <summary>The designer layout is lost; the declared controls are built and placed by FormLayoutBuilder.</summary>
+    Private Sub InitializeComponent()
+        _components = New System.ComponentModel.Container()
+        Invoicing8.FormLayoutBuilder.Build(Me)
+    End Sub
 End Class
 End Namespace

@@ -52,5 +52,26 @@ Partial Friend Class InvoiceForm
     Public WithEvents Label80 As System.Windows.Forms.Label
     Public WithEvents ParametersPanel As System.Windows.Forms.Panel
     Public WithEvents ThirdTabPage As System.Windows.Forms.TabPage
+
+    Public WithEvents FrameAnnota As System.Windows.Forms.Panel
+    Public WithEvents FrameMulti As System.Windows.Forms.GroupBox
+    Public WithEvents FrameParametri As System.Windows.Forms.Panel
+    Public WithEvents chkIVAEsigDiff As System.Windows.Forms.CheckBox
+    Public WithEvents chkRivContrib As System.Windows.Forms.CheckBox
+    Public WithEvents chkRivIVA As System.Windows.Forms.CheckBox
+    Public WithEvents chkRivRit As System.Windows.Forms.CheckBox
+    Public WithEvents chkSplitPayment As System.Windows.Forms.CheckBox
+    Public WithEvents txtAliqIVA As mrTextbox.mrTextbox
+    Public WithEvents txtAliqRifRitenuta As mrTextbox.mrTextbox
+    Public WithEvents txtAliqRifRivalsa As mrTextbox.mrTextbox
+    Public WithEvents txtAliqRitAcc As mrTextbox.mrTextbox
+    Public WithEvents txtAliqRivalsa As mrTextbox.mrTextbox
+    Public WithEvents txtEsenzRivalsa As mrTextbox.mrTextbox
+    Public WithEvents txtNOTE2 As mrTextbox.mrTextbox
+    Public WithEvents txtNOTE3 As mrTextbox.mrTextbox
+    ''' <summary>The designer layout is lost; the declared controls are built and placed by FormLayoutBuilder.</summary>
+    Private Sub InitializeComponent()
+        Invoicing8.FormLayoutBuilder.Build(Me)
+    End Sub
 End Class
 End Namespace
