@@ -428,17 +428,17 @@ Namespace Invoicing12
             ' 6.
             dataDoc = Mid(DocumentDate, 1, 2) & Mid(DocumentDate, 4, 2) & Mid(DocumentDate, 7, 4)
             dataReg = Mid(RegistrationDate, 1, 2) & Mid(RegistrationDate, 4, 2) & Mid(RegistrationDate, 7, 4)
-            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToApolloValue(AmountFormatter.FormatNumberText(numOpFA)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToApolloValue(dataDoc))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToApolloValue(dataReg))
-            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToApolloValue(ContoDescrFA2))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134900), 1024, ToApolloValue(GetString2(276740)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134916), 1024, ToApolloValue(GetString2(360) & Space(2)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(320102), 1024, ToApolloValue(""))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToDefaultBytes(AmountFormatter.FormatNumberText(numOpFA)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToDefaultBytes(dataDoc))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToDefaultBytes(dataReg))
+            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToDefaultBytes(ContoDescrFA2))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134900), 1024, ToDefaultBytes(GetString2(276740)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134916), 1024, ToDefaultBytes(GetString2(360) & Space(2)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(320102), 1024, ToDefaultBytes(""))
             If Trim(TargetFile) = "" And _attachmentRemoved Then
-                Apollo.ApolloAPI.sx_Replace(GetString2(94606), 1024, ToApolloValue(""))
+                Apollo.ApolloAPI.sx_Replace(GetString2(94606), 1024, ToDefaultBytes(""))
             Else
-                Apollo.ApolloAPI.sx_Replace(GetString2(94606), 1024, ToApolloValue(d))
+                Apollo.ApolloAPI.sx_Replace(GetString2(94606), 1024, ToDefaultBytes(d))
             End If
             ' The header field is fixed width: account 7 + amount 9 + sign 1 = 17 characters. Each
             ' Mid(... & Space(n), 1, n) pads short text and silently cuts longer text.
@@ -446,7 +446,7 @@ Namespace Invoicing12
             totale = Math.Round(tde + tef, 2)
             x = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(totale, 9)) & Space(9), 1, 9)
             y = Mid(DotSeparator & Space(1), 1, 1)
-            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToApolloValue(s & x & y))
+            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToDefaultBytes(s & x & y))
             conto = New classConti
             With conto
                 .sCodice = s
@@ -464,8 +464,8 @@ Namespace Invoicing12
                 y = Mid(ColCharCod(r).Part6 & Space(1), 1, 1)
                 z = Mid(ColCharCod(r).Part7 & Space(14), 1, 14)
                 [as] = Mid(ColCharCod(r).Part5 & Space(1), 1, 1)
-                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToApolloValue(s & x & y & z & [as]))
-                Apollo.ApolloAPI.sx_Replace(GetString2(134940) & Trim(Str(r)), 1024, ToApolloValue(infoConto(r)))
+                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToDefaultBytes(s & x & y & z & [as]))
+                Apollo.ApolloAPI.sx_Replace(GetString2(134940) & Trim(Str(r)), 1024, ToDefaultBytes(infoConto(r)))
                 conto = New classConti
                 With conto
                     .sCodice = s
@@ -481,7 +481,7 @@ Namespace Invoicing12
             y = Mid(FirstColumnSeparator & Space(1), 1, 1)
             z = Mid(ContoDescrFA2 & Space(14), 1, 14)
             [as] = GetString2(360)
-            Apollo.ApolloAPI.sx_Replace(GetString2(134958), 1024, ToApolloValue(s & x & y & z & [as]))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134958), 1024, ToDefaultBytes(s & x & y & z & [as]))
             Apollo.ApolloAPI.sx_PutDouble(GetString2(490636), _pageIndex)
             conto = New classConti
             With conto
@@ -541,19 +541,19 @@ Namespace Invoicing12
             ' The VAT-register record takes its registration date from the VAT date, not from
             ' mskDataReg.
             dataReg = Mid(txtDataIVA.Text, 1, 2) & Mid(txtDataIVA.Text, 4, 2) & Mid(txtDataIVA.Text, 7, 4)
-            Apollo.ApolloAPI.sx_Replace(GetString2(135010), 1024, ToApolloValue(AmountFormatter.FormatNumber(protFA)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToApolloValue(AmountFormatter.FormatNumberText(numOpFA)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(135022), 1024, ToApolloValue(mskNumFT.Text))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToApolloValue(dataDoc))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToApolloValue(dataReg))
-            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToApolloValue(ContoDescrFA2))
-            Apollo.ApolloAPI.sx_Replace(GetString2(135036), 1024, ToApolloValue(meseIva))
-            Apollo.ApolloAPI.sx_Replace(GetString2(135108), 1024, ToApolloValue(annoIva))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135010), 1024, ToDefaultBytes(AmountFormatter.FormatNumber(protFA)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToDefaultBytes(AmountFormatter.FormatNumberText(numOpFA)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135022), 1024, ToDefaultBytes(mskNumFT.Text))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToDefaultBytes(dataDoc))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToDefaultBytes(dataReg))
+            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToDefaultBytes(ContoDescrFA2))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135036), 1024, ToDefaultBytes(meseIva))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135108), 1024, ToDefaultBytes(annoIva))
             s = Mid(mskConto.Text & Space(7), 1, 7)
             totale = Math.Round(tde + tef, 2)
             x = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(totale, 9)) & Space(9), 1, 9)
             y = Mid(DotSeparator & Space(1), 1, 1)
-            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToApolloValue(s & x & y))
+            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToDefaultBytes(s & x & y))
             For r = 1 To 9
                 s = Mid(ColCharCod(r).Part1 & Space(7), 1, 7)
                 x = Mid(Trim(AmountFormatter.FormatAmountText(ColCharCod(r).Part2, 9)) & Space(9), 1, 9)
@@ -571,8 +571,8 @@ Namespace Invoicing12
                 segno = Mid(ColCharCod(r).Part6 & Space(1), 1, 1)
                 descrizione = Mid(ColCharCod(r).Part7 & Space(14), 1, 14)
                 o = Mid(Trim(CtoCodeBI(r)) & Space(6), 1, 6)
-                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToApolloValue(s & x & y & z & [as] & segno & descrizione))
-                Apollo.ApolloAPI.sx_Replace(GetString2(30308) & Trim(Str(r)), 1024, ToApolloValue(o))
+                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToDefaultBytes(s & x & y & z & [as] & segno & descrizione))
+                Apollo.ApolloAPI.sx_Replace(GetString2(30308) & Trim(Str(r)), 1024, ToDefaultBytes(o))
             Next r
             Apollo.ApolloAPI.sx_Commit()
             Apollo.ApolloAPI.sx_Select(BatchRunner.Setting144)
@@ -606,18 +606,18 @@ Namespace Invoicing12
             Apollo.ApolloAPI.sx_AppendBlank()
             dataDoc = Mid(DocumentDate, 1, 2) & Mid(DocumentDate, 4, 2) & Mid(DocumentDate, 7, 4)
             dataReg = Mid(RegistrationDate, 1, 2) & Mid(RegistrationDate, 4, 2) & Mid(RegistrationDate, 7, 4)
-            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToApolloValue(AmountFormatter.FormatNumberText(numOpFA2)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToApolloValue(dataDoc))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToApolloValue(dataReg))
-            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToApolloValue(DescrOperazDarticolo))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134900), 1024, ToApolloValue(GetString2(276834)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134916), 1024, ToApolloValue(GetString2(58) & Space(2)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(320102), 1024, ToApolloValue(""))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToDefaultBytes(AmountFormatter.FormatNumberText(numOpFA2)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToDefaultBytes(dataDoc))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToDefaultBytes(dataReg))
+            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToDefaultBytes(DescrOperazDarticolo))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134900), 1024, ToDefaultBytes(GetString2(276834)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134916), 1024, ToDefaultBytes(GetString2(58) & Space(2)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(320102), 1024, ToDefaultBytes(""))
             s = Mid(txtCodFA2.Text & Space(7), 1, 7)
             totale = Math.Round(tij + tjk, 2)
             x = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(totale, 9)) & Space(9), 1, 9)
             y = Mid(SecondColumnSeparator & Space(1), 1, 1)
-            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToApolloValue(s & x & y))
+            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToDefaultBytes(s & x & y))
             conto = New classConti
             With conto
                 .sCodice = s
@@ -631,8 +631,8 @@ Namespace Invoicing12
                 y = Mid(ColCharCodFV(r).Part6 & Space(1), 1, 1)
                 z = Mid(ColCharCodFV(r).Part7 & Space(14), 1, 14)
                 [as] = Mid(ColCharCodFV(r).Part5 & Space(1), 1, 1)
-                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToApolloValue(s & x & y & z & [as]))
-                Apollo.ApolloAPI.sx_Replace(GetString2(134940) & Trim(Str(r)), 1024, ToApolloValue(infoConto2(r)))
+                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToDefaultBytes(s & x & y & z & [as]))
+                Apollo.ApolloAPI.sx_Replace(GetString2(134940) & Trim(Str(r)), 1024, ToDefaultBytes(infoConto2(r)))
                 conto = New classConti
                 With conto
                     .sCodice = s
@@ -647,7 +647,7 @@ Namespace Invoicing12
             y = Mid(ThirdColumnSeparator & Space(1), 1, 1)
             z = Mid(DescrOperazDarticolo & Space(14), 1, 14)
             [as] = GetString2(360)
-            Apollo.ApolloAPI.sx_Replace(GetString2(134958), 1024, ToApolloValue(s & x & y & z & [as]))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134958), 1024, ToDefaultBytes(s & x & y & z & [as]))
             Apollo.ApolloAPI.sx_PutDouble(GetString2(490636), _pageCount)
             conto = New classConti
             With conto
@@ -693,19 +693,19 @@ Namespace Invoicing12
             Apollo.ApolloAPI.sx_AppendBlank()
             dataDoc = Mid(DocumentDate, 1, 2) & Mid(DocumentDate, 4, 2) & Mid(DocumentDate, 7, 4)
             dataReg = Mid(txtDataIVA.Text, 1, 2) & Mid(txtDataIVA.Text, 4, 2) & Mid(txtDataIVA.Text, 7, 4)
-            Apollo.ApolloAPI.sx_Replace(GetString2(135010), 1024, ToApolloValue(AmountFormatter.FormatNumber(protFA2)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToApolloValue(AmountFormatter.FormatNumberText(numOpFA2)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(135022), 1024, ToApolloValue(mskNumFT.Text))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToApolloValue(dataDoc))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToApolloValue(dataReg))
-            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToApolloValue(DescrOperazDarticolo))
-            Apollo.ApolloAPI.sx_Replace(GetString2(135036), 1024, ToApolloValue(meseIva))
-            Apollo.ApolloAPI.sx_Replace(GetString2(135108), 1024, ToApolloValue(annoIva))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135010), 1024, ToDefaultBytes(AmountFormatter.FormatNumber(protFA2)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToDefaultBytes(AmountFormatter.FormatNumberText(numOpFA2)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135022), 1024, ToDefaultBytes(mskNumFT.Text))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToDefaultBytes(dataDoc))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToDefaultBytes(dataReg))
+            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToDefaultBytes(DescrOperazDarticolo))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135036), 1024, ToDefaultBytes(meseIva))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135108), 1024, ToDefaultBytes(annoIva))
             s = Mid(txtCodFA2.Text & Space(7), 1, 7)
             totale = Math.Round(tij + tjk, 2)
             x = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(totale, 9)) & Space(9), 1, 9)
             y = Mid(SecondColumnSeparator & Space(1), 1, 1)
-            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToApolloValue(s & x & y))
+            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToDefaultBytes(s & x & y))
             For r = 1 To 9
                 s = Mid(ColCharCodFV(r).Part1 & Space(7), 1, 7)
                 x = Mid(Trim(AmountFormatter.FormatAmountText(ColCharCodFV(r).Part2, 9)) & Space(9), 1, 9)
@@ -719,8 +719,8 @@ Namespace Invoicing12
                 segno = Mid(ColCharCodFV(r).Part6 & Space(1), 1, 1)
                 descrizione = Mid(ColCharCodFV(r).Part7 & Space(14), 1, 14)
                 o = Mid(Trim(CtoCodeSa(r)) & Space(6), 1, 6)
-                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToApolloValue(s & x & y & z & [as] & segno & descrizione))
-                Apollo.ApolloAPI.sx_Replace(GetString2(30308) & Trim(Str(r)), 1024, ToApolloValue(o))
+                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToDefaultBytes(s & x & y & z & [as] & segno & descrizione))
+                Apollo.ApolloAPI.sx_Replace(GetString2(30308) & Trim(Str(r)), 1024, ToDefaultBytes(o))
             Next r
             Apollo.ApolloAPI.sx_Commit()
             Apollo.ApolloAPI.sx_Select(BatchRunner.Setting144)
@@ -746,19 +746,19 @@ Namespace Invoicing12
             Apollo.ApolloAPI.sx_AppendBlank()
             dataDoc = Mid(DocumentDate, 1, 2) & Mid(DocumentDate, 4, 2) & Mid(DocumentDate, 7, 4)
             dataReg = Mid(RegistrationDate, 1, 2) & Mid(RegistrationDate, 4, 2) & Mid(RegistrationDate, 7, 4)
-            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToApolloValue(AmountFormatter.FormatNumberText(numOpFV)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToApolloValue(dataDoc))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToApolloValue(dataReg))
-            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToApolloValue(DeskFatt3V))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134900), 1024, ToApolloValue(GetString2(278786)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134916), 1024, ToApolloValue(GetString2(100) & Space(2)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToDefaultBytes(AmountFormatter.FormatNumberText(numOpFV)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToDefaultBytes(dataDoc))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToDefaultBytes(dataReg))
+            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToDefaultBytes(DeskFatt3V))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134900), 1024, ToDefaultBytes(GetString2(278786)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134916), 1024, ToDefaultBytes(GetString2(100) & Space(2)))
             ' Customer total e = tqb + tcd. It is written to both the journal header and the
             ' VAT-register header.
             e = Math.Round(tqb + tcd, 2)
             s = Mid(txtCodCliente.Text & Space(7), 1, 7)
             x = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(e, 9)) & Space(9), 1, 9)
             y = Mid(FourthColumnSeparator & Space(1), 1, 1)
-            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToApolloValue(s & x & y))
+            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToDefaultBytes(s & x & y))
             conto = New classConti
             With conto
                 .sCodice = s
@@ -772,8 +772,8 @@ Namespace Invoicing12
                 y = Mid(ColCharCodSo(r).Part6 & Space(1), 1, 1)
                 z = Mid(ColCharCodSo(r).Part7 & Space(14), 1, 14)
                 [as] = Mid(ColCharCodSo(r).Part5 & Space(1), 1, 1)
-                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToApolloValue(s & x & y & z & [as]))
-                Apollo.ApolloAPI.sx_Replace(GetString2(134940) & Trim(Str(r)), 1024, ToApolloValue(ColCharCodSo(r).Part7))
+                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToDefaultBytes(s & x & y & z & [as]))
+                Apollo.ApolloAPI.sx_Replace(GetString2(134940) & Trim(Str(r)), 1024, ToDefaultBytes(ColCharCodSo(r).Part7))
                 conto = New classConti
                 With conto
                     .sCodice = s
@@ -788,7 +788,7 @@ Namespace Invoicing12
             y = FifthColumnSeparator
             z = Mid(DeskFatt3V & Space(14), 1, 14)
             [as] = GetString2(360)
-            Apollo.ApolloAPI.sx_Replace(GetString2(489920), 1024, ToApolloValue(s & x & y & z & [as]))
+            Apollo.ApolloAPI.sx_Replace(GetString2(489920), 1024, ToDefaultBytes(s & x & y & z & [as]))
             Apollo.ApolloAPI.sx_PutDouble(GetString2(490636), _maxRowCount)
             p = 0
             ModeRouter.ApplyMode(ChoiceFa, p, GetString2(70))
@@ -825,18 +825,18 @@ Namespace Invoicing12
             Apollo.ApolloAPI.sx_AppendBlank()
             dataDoc = Mid(DocumentDate, 1, 2) & Mid(DocumentDate, 4, 2) & Mid(DocumentDate, 7, 4)
             dataReg = Mid(txtDataIVA.Text, 1, 2) & Mid(txtDataIVA.Text, 4, 2) & Mid(txtDataIVA.Text, 7, 4)
-            Apollo.ApolloAPI.sx_Replace(GetString2(135010), 1024, ToApolloValue(AmountFormatter.FormatNumber(protFV)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToApolloValue(AmountFormatter.FormatNumberText(numOpFV)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(135022), 1024, ToApolloValue(mskNumFT.Text))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToApolloValue(dataDoc))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToApolloValue(dataReg))
-            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToApolloValue(DeskFatt3V))
-            Apollo.ApolloAPI.sx_Replace(GetString2(135036), 1024, ToApolloValue(meseIva))
-            Apollo.ApolloAPI.sx_Replace(GetString2(135108), 1024, ToApolloValue(annoIva))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135010), 1024, ToDefaultBytes(AmountFormatter.FormatNumber(protFV)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToDefaultBytes(AmountFormatter.FormatNumberText(numOpFV)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135022), 1024, ToDefaultBytes(mskNumFT.Text))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToDefaultBytes(dataDoc))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToDefaultBytes(dataReg))
+            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToDefaultBytes(DeskFatt3V))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135036), 1024, ToDefaultBytes(meseIva))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135108), 1024, ToDefaultBytes(annoIva))
             s = Mid(txtCodCliente.Text & Space(7), 1, 7)
             x = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(e, 9)) & Space(9), 1, 9)
             y = Mid(FourthColumnSeparator & Space(1), 1, 1)
-            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToApolloValue(s & x & y))
+            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToDefaultBytes(s & x & y))
             For r = 1 To 9
                 s = Mid(ColCharCodSo(r).Part1 & Space(7), 1, 7)
                 x = Mid(Trim(AmountFormatter.FormatAmountText(ColCharCodSo(r).Part2, 9)) & Space(9), 1, 9)
@@ -850,8 +850,8 @@ Namespace Invoicing12
                 segno = Mid(ColCharCodSo(r).Part6 & Space(1), 1, 1)
                 descrizione = Mid(ColCharCodSo(r).Part7 & Space(14), 1, 14)
                 o = Mid(Trim(CtoCodeVe(r)) & Space(6), 1, 6)
-                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToApolloValue(s & x & y & z & [as] & segno & descrizione))
-                Apollo.ApolloAPI.sx_Replace(GetString2(30308) & Trim(Str(r)), 1024, ToApolloValue(o))
+                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToDefaultBytes(s & x & y & z & [as] & segno & descrizione))
+                Apollo.ApolloAPI.sx_Replace(GetString2(30308) & Trim(Str(r)), 1024, ToDefaultBytes(o))
             Next r
             Apollo.ApolloAPI.sx_Commit()
             Apollo.ApolloAPI.sx_Select(BatchRunner.Setting144)
@@ -891,12 +891,12 @@ Namespace Invoicing12
             Apollo.ApolloAPI.sx_AppendBlank()
             dataDoc = Mid(DocumentDate, 1, 2) & Mid(DocumentDate, 4, 2) & Mid(DocumentDate, 7, 4)
             dataReg = Mid(RegistrationDate, 1, 2) & Mid(RegistrationDate, 4, 2) & Mid(RegistrationDate, 7, 4)
-            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToApolloValue(AmountFormatter.FormatNumberText(numOpGC)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToApolloValue(dataDoc))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToApolloValue(dataReg))
-            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToApolloValue(descrGC))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134900), 1024, ToApolloValue(ContextCode))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134916), 1024, ToApolloValue(GetString2(360)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToDefaultBytes(AmountFormatter.FormatNumberText(numOpGC)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToDefaultBytes(dataDoc))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToDefaultBytes(dataReg))
+            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToDefaultBytes(descrGC))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134900), 1024, ToDefaultBytes(ContextCode))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134916), 1024, ToDefaultBytes(GetString2(360)))
             For r = 1 To 9
                 ' The transfer rows use field suffixes 0 to 8, unlike the 1 to 9 of the other
                 ' postings.
@@ -906,8 +906,8 @@ Namespace Invoicing12
                 y = Mid(CodConto(r).Part6 & Space(1), 1, 1)
                 z = Mid(CodConto(r).Part7 & Space(14), 1, 14)
                 [as] = Mid(CodConto(r).Part5 & Space(1), 1, 1)
-                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(riga)), 1024, ToApolloValue(s & x & y & z & [as]))
-                Apollo.ApolloAPI.sx_Replace(GetString2(134940) & Trim(Str(riga)), 1024, ToApolloValue(CodConto(r).Part7))
+                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(riga)), 1024, ToDefaultBytes(s & x & y & z & [as]))
+                Apollo.ApolloAPI.sx_Replace(GetString2(134940) & Trim(Str(riga)), 1024, ToDefaultBytes(CodConto(r).Part7))
                 conto = New classConti
                 With conto
                     .sCodice = s
@@ -919,7 +919,7 @@ Namespace Invoicing12
             ' The transfer record stores all four operation numbers, which links the postings to
             ' each other.
             Dim rifOperazioni As String = AmountFormatter.FormatNumberText(numOpFA) & GetString2(1474) & AmountFormatter.FormatNumberText(numOpFA2) & GetString2(1474) & AmountFormatter.FormatNumberText(numOpFV) & GetString2(1474) & AmountFormatter.FormatNumberText(numOpGC) & GetString2(501256)
-            Apollo.ApolloAPI.sx_Replace(GetString2(135248), 1024, ToApolloValue(rifOperazioni))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135248), 1024, ToDefaultBytes(rifOperazioni))
             Apollo.ApolloAPI.sx_PutDouble(GetString2(490636), 0)
             Apollo.ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
             Apollo.ApolloAPI.sx_Close()

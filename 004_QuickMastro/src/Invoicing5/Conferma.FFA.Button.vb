@@ -54,7 +54,7 @@ Namespace Invoicing5
                                     For clearRow = 0 To .RowCount - 1
                                         If Trim(.TextMatrix(clearRow, 3)) = "++" Then
                                             For clearCol = 0 To .ColumnCount - 1
-                                                .TextMatrix(clearRow, clearCol) = cs
+                                                .TextMatrix(clearRow, clearCol) = StringTable.GetString2(480)
                                             Next clearCol
                                         End If
                                     Next clearRow
@@ -74,13 +74,13 @@ Namespace Invoicing5
                                         oggcampo = FlexFA
                                         strCodice = Trim(UCase(oggcampo.TextMatrix(row, codeColumn)))
                                         strDescTmp = ""
-                                        If Mid(strCodice & Space(1), 1, 1) = PercentualeAiuto And Val(Mid(strCodice & Space(2), 2, 2)) > 0 Then
+                                        If Mid(strCodice & Space(1), 1, 1) = StringTable.GetString2(342) And Val(Mid(strCodice & Space(2), 2, 2)) > 0 Then
                                             'Controllo il codice di aiuto in tabella
                                             Dim strCodiceAiuto As String
                                             ' Up to five characters after the marker are looked
                                             ' up, with "/" replaced first.
                                             strCodiceAiuto = Mid(strCodice & Space(6), 2, 5)
-                                            strCodiceAiuto = Replace(strCodiceAiuto, "/", cs)
+                                            strCodiceAiuto = Replace(strCodiceAiuto, "/", StringTable.GetString2(480))
                                             Dim FormTrovaCodice As New VatRateForm
                                             FormTrovaCodice.Visible = False
                                             FormTrovaCodice.IsClosing = False
@@ -94,8 +94,8 @@ Namespace Invoicing5
                                             If FormTrovaCodice.SelectedDescription = "" Then
                                                 Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                                                 Apollo.ApolloAPI.sx_Close()
-                                                MsgBox("Codice " & strCodiceAiuto & " non presente in tabella !", MsgBoxStyle.Information, Messaggio)
-                                                FlexFA.TextMatrix(row, 3) = cs
+                                                MsgBox("Codice " & strCodiceAiuto & " non presente in tabella !", MsgBoxStyle.Information, StringTable.GetString2(1720))
+                                                FlexFA.TextMatrix(row, 3) = StringTable.GetString2(480)
                                                 FlexFA.NextCurrentCol = 3
                                                 IsBusy = False
                                                 IsLocked = False
@@ -110,7 +110,7 @@ Namespace Invoicing5
                                                 Dim MessageForm As New MessageDialog
                                                 MessageForm.lblTesto.Text = "Prima di Conferma : righe non più permesse"
                                                 MessageForm.ShowDialog()
-                                                FlexFA.TextMatrix(row - 1, 3) = cs
+                                                FlexFA.TextMatrix(row - 1, 3) = StringTable.GetString2(480)
                                                 FlexFA.NextCurrentCol = 3
                                                 IsBusy = False
                                                 IsLocked = False
@@ -122,7 +122,7 @@ Namespace Invoicing5
                                                 Dim MessageForm As New MessageDialog
                                                 MessageForm.lblTesto.Text = "Prima di Conferma : Percentuale non ammessa su acconto"
                                                 MessageForm.ShowDialog()
-                                                FlexFA.TextMatrix(row, 3) = cs
+                                                FlexFA.TextMatrix(row, 3) = StringTable.GetString2(480)
                                                 FlexFA.NextCurrentCol = 3
                                                 IsBusy = False
                                                 IsLocked = False
@@ -134,7 +134,7 @@ Namespace Invoicing5
                                                 Dim MessageForm As New MessageDialog
                                                 MessageForm.lblTesto.Text = "Tentativo di erosione imponibile Amazon>> Licenza SUSPEND"
                                                 MessageForm.ShowDialog()
-                                                FlexFA.TextMatrix(row, 3) = cs
+                                                FlexFA.TextMatrix(row, 3) = StringTable.GetString2(480)
                                                 FlexFA.NextCurrentCol = 3
                                                 IsBusy = False
                                                 IsLocked = False
@@ -146,7 +146,7 @@ Namespace Invoicing5
                                                 For scanRow As Integer = row To 0 Step -1
                                                     Dim stcx As String
                                                     stcx = Trim(UCase(FlexFA.TextMatrix(scanRow, 3)))
-                                                    If Mid(stcx & Space(1), 1, 1) = PercentualeAiuto And Val(Mid(stcx & Space(2), 2, 2)) > 0 Then
+                                                    If Mid(stcx & Space(1), 1, 1) = StringTable.GetString2(342) And Val(Mid(stcx & Space(2), 2, 2)) > 0 Then
                                                         qtxiva = qtxiva + 1
                                                     End If
                                                 Next
@@ -159,7 +159,7 @@ Namespace Invoicing5
                                                 ' and reuses row 8, overwriting it.
                                                 ordinamento = 9 - qtxiva
                                                 If ordinamento < 5 Then
-                                                    MsgBox("Numero Percentuali massime superata", MsgBoxStyle.Information, Messaggio)
+                                                    MsgBox("Numero Percentuali massime superata", MsgBoxStyle.Information, StringTable.GetString2(1720))
                                                     ordinamento = 8
                                                 Else
                                                     strDescTmp = Trim(FlexFA.TextMatrix(row, 0))
@@ -186,7 +186,7 @@ Namespace Invoicing5
                                             FlexFA.TextMatrix(ordinamento, 7) = "S"
                                             Dim imp As Decimal = Math.Round(0D, 2)
                                             Dim pinnnn As Decimal = Val(AmountFormatter.NormalizeDecimalText(oggcampo.TextMatrix(row, 2)))
-                                            If UCase(Mid(oggcampo.TextMatrix(row, 3), 1, 1)) = PercentualeAiuto Then
+                                            If UCase(Mid(oggcampo.TextMatrix(row, 3), 1, 1)) = StringTable.GetString2(342) Then
                                                 Dim ciak As Decimal
                                                 ciak = Val(Mid(oggcampo.TextMatrix(row, 3), 2, 2))
                                                 pinnnn = Val(AmountFormatter.NormalizeDecimalText(oggcampo.TextMatrix(row, 2)))
@@ -254,10 +254,10 @@ Namespace Invoicing5
                                             If Mid(strCodice & Space(1), 1, 3) <> "++" Then
                                                 Dim STCX1 As String
                                                 STCX1 = oggcampo.TextMatrix(row, 5)
-                                                If Mid(STCX1, 1, 4) = cs Then
-                                                    oggcampo.TextMatrix(row, 5) = cs
+                                                If Mid(STCX1, 1, 4) = StringTable.GetString2(480) Then
+                                                    oggcampo.TextMatrix(row, 5) = StringTable.GetString2(480)
                                                 End If
-                                                strCodice = Replace(strCodice, "/", cs)
+                                                strCodice = Replace(strCodice, "/", StringTable.GetString2(480))
                                                 Dim FormTrovaCodice As New VatRateForm
                                                 FormTrovaCodice.Visible = False
                                                 FormTrovaCodice.IsClosing = False
@@ -276,23 +276,23 @@ Namespace Invoicing5
                                                 totrovato = FormTrovaCodice.SelectedDescription
 
                                                 FormTrovaCodice.Close()
-                                                If UCase(Mid(oggcampo.TextMatrix(row, 3), 1, 1)) = FixedNumberCode Then
-                                                    MsgBox("Numero Fisso non ammesso su riga E." & vbCr & "Ammessa sola NN o %", MsgBoxStyle.Exclamation, Messaggio)
-                                                    FlexFA.TextMatrix(row, 3) = cs
-                                                    FlexFA.TextMatrix(row, 4) = cs   'tolgo il dato per eventuale inserimento nn imponibile
+                                                If UCase(Mid(oggcampo.TextMatrix(row, 3), 1, 1)) = StringTable.GetString2(46) Then
+                                                    MsgBox("Numero Fisso non ammesso su riga E." & vbCr & "Ammessa sola NN o %", MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
+                                                    FlexFA.TextMatrix(row, 3) = StringTable.GetString2(480)
+                                                    FlexFA.TextMatrix(row, 4) = StringTable.GetString2(480)   'tolgo il dato per eventuale inserimento nn imponibile
                                                 End If
                                                 ' This only warns; the code chosen is still kept.
                                                 If AppState.IsSecureMode And Mid(CurrentUser & Space(3), 1, 3) <> "20X" Then
-                                                    If Mid(dasubito, 1, 3) = PercentualeAiuto & "00" Then
+                                                    If Mid(dasubito, 1, 3) = StringTable.GetString2(342) & "00" Then
                                                         MsgBox("Percentuale " & dasubito & " non utilizzabile su acconto." & vbCr &
-                                                               PercentualeAiuto & "00 usata da ritenuta", MsgBoxStyle.Information, Messaggio)
+                                                               StringTable.GetString2(342) & "00 usata da ritenuta", MsgBoxStyle.Information, StringTable.GetString2(1720))
                                                     End If
                                                 End If
                                                 ' A fixed-number code from the lookup is dropped, so
                                                 ' column 3 is left empty and the VAT column gets an
                                                 ' empty description.
-                                                If Mid(dasubito, 1, 1) = FixedNumberCode Then
-                                                    MsgBox("Codice >> N. << non ammesso." & vbCr & "Usare Codice 99 oppure scegliere le perc.", MsgBoxStyle.Exclamation, Messaggio)
+                                                If Mid(dasubito, 1, 1) = StringTable.GetString2(46) Then
+                                                    MsgBox("Codice >> N. << non ammesso." & vbCr & "Usare Codice 99 oppure scegliere le perc.", MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                                                     dasubito = ""
                                                     totrovato = ""
                                                 End If
@@ -352,8 +352,8 @@ Namespace Invoicing5
                                             RecordLookup.FindRecord(cod1, numero, strDescrizione, True)
                                             FlexFV.TextMatrix(outRow, 1) = strDescrizione
                                         Else
-                                            FlexFV.TextMatrix(outRow, 0) = cs
-                                            FlexFV.TextMatrix(outRow, 1) = cs
+                                            FlexFV.TextMatrix(outRow, 0) = StringTable.GetString2(480)
+                                            FlexFV.TextMatrix(outRow, 1) = StringTable.GetString2(480)
                                         End If
                                         ' Totals are rounded to two places after every addition,
                                         ' so the document total needs no further rounding.
@@ -363,11 +363,11 @@ Namespace Invoicing5
                                         vatTotal = Math.Round(vatTotal + rowVat, 2)
                                         outRow = outRow + 1
                                     Else
-                                        FlexFV.TextMatrix(row, 1) = cs
+                                        FlexFV.TextMatrix(row, 1) = StringTable.GetString2(480)
                                         FlexFV.TextMatrix(row, 2) = "25.84"
-                                        FlexFV.TextMatrix(row, 3) = cs
+                                        FlexFV.TextMatrix(row, 3) = StringTable.GetString2(480)
                                         FlexFV.TextMatrix(row, 4) = "25.84"
-                                        FlexFV.TextMatrix(row, 5) = cs
+                                        FlexFV.TextMatrix(row, 5) = StringTable.GetString2(480)
                                         FlexFV.TextMatrix(row, 6) = FlexFA.TextMatrix(row, 6)
                                         FlexFA.TextMatrix(row, 5) = "TOGLIERE"
                                     End If
@@ -375,15 +375,15 @@ Namespace Invoicing5
                             Next
                             documentTotal = taxableTotal + vatTotal
                             txtTotMaskFV.Text = AmountFormatter.FormatDecimal(documentTotal, 2)
-                            ' All six total cells are cleared, then one column is filled. With
-                            ' FixedNumberCode the document total goes to column 3 and taxable and
+                            ' All six total cells are cleared, then one column is filled. With the
+                            ' GetString2(46) status the document total goes to column 3 and taxable and
                             ' VAT to column 2; otherwise the columns are swapped.
-                            FlexGC.TextMatrix(0, 2) = cs : FlexGC.TextMatrix(0, 3) = cs
-                            FlexGC.TextMatrix(1, 2) = cs : FlexGC.TextMatrix(2, 2) = cs
-                            FlexGC.TextMatrix(1, 3) = cs : FlexGC.TextMatrix(2, 3) = cs
+                            FlexGC.TextMatrix(0, 2) = StringTable.GetString2(480) : FlexGC.TextMatrix(0, 3) = StringTable.GetString2(480)
+                            FlexGC.TextMatrix(1, 2) = StringTable.GetString2(480) : FlexGC.TextMatrix(2, 2) = StringTable.GetString2(480)
+                            FlexGC.TextMatrix(1, 3) = StringTable.GetString2(480) : FlexGC.TextMatrix(2, 3) = StringTable.GetString2(480)
 
 
-                            If CurrentStatus = FixedNumberCode Then
+                            If CurrentStatus = StringTable.GetString2(46) Then
                                 FlexGC.TextMatrix(0, 3) = txtTotMaskFV.Text
                                 FlexGC.TextMatrix(1, 2) = AmountFormatter.FormatDecimal(taxableTotal, 2)
                                 FlexGC.TextMatrix(2, 2) = AmountFormatter.FormatDecimal(vatTotal, 2)

@@ -15,7 +15,7 @@ Partial Class InvoiceForm
         IsDirty = False
         IsCancelMode = False
 
-        Me.Text = gc_LNG_STRING_C(96962)
+        Me.Text = StringTable.GetString2(96962)
         'DETTAGLIO APERTO IN SOLA VISUALIZAZIONE A SEGUITO DI RICERCA (ANCHE IN SEGUITO A "PRIMO"")
 
         InvoiceNumberBox.Text = FormattedNumber
@@ -93,7 +93,7 @@ Partial Class InvoiceForm
         ssTAB_FT_HEADER.SelectTab(0)
         ssTAB_FT_CORPO.SelectTab(0)
 
-        Me.Text = gc_LNG_STRING_C(97016) + SearchMode.ToString
+        Me.Text = StringTable.GetString2(97016) + SearchMode.ToString
 
         cmdCancella.Visible = True
         FrameMulti.Visible = False
@@ -106,12 +106,12 @@ Partial Class InvoiceForm
         IsConfirmed = False
 
         ' Assumes the status strip has at least eight items, or indexing item 7 throws.
-        StatusBar1.Items(7).Text = gc_LNG_STRING_C(97100)
+        StatusBar1.Items(7).Text = StringTable.GetString2(97100)
         StatusBar1.Items(7).AutoSize = True
 
-        If ActionCode = gc_LNG_STRING_C(97136) Then Me.Text = gc_LNG_STRING_C(97146)
+        If ActionCode = StringTable.GetString2(97136) Then Me.Text = StringTable.GetString2(97146)
 
-        If ActionCode = gc_LNG_STRING_C(97196) Then Me.Text = gc_LNG_STRING_C(96962)
+        If ActionCode = StringTable.GetString2(97196) Then Me.Text = StringTable.GetString2(96962)
 
         InvoiceNumberBox.Text = FormattedNumber
 
@@ -168,7 +168,7 @@ Partial Class InvoiceForm
         fTemp = New QuickMastro.frm_FT_AskNumSingle
 
         fTemp.pubNUMREGISTRO = SearchMode
-        fTemp.pubTipoDOC = gc_LNG_STRING_C(50566)
+        fTemp.pubTipoDOC = StringTable.GetString2(50566)
 
         Call fTemp.ShowDialog()
 
@@ -234,10 +234,10 @@ Partial Class InvoiceForm
 
         frameAllegati.Visible = False
 
-        If SessionState.AppState.BatchNote = gc_LNG_STRING_C(30576) Then
-            QuantityLabel2.Text = gc_LNG_STRING_C(93750)
+        If SessionState.AppState.BatchNote = StringTable.GetString2(30576) Then
+            QuantityLabel2.Text = StringTable.GetString2(93750)
         Else
-            QuantityLabel2.Text = gc_LNG_STRING_C(93780)
+            QuantityLabel2.Text = StringTable.GetString2(93780)
         End If
 
 
@@ -247,13 +247,13 @@ Partial Class InvoiceForm
         ' Positions on the settings record whose number equals the register in SearchMode.
         Call sx_Go(Val(temp))
 
-        If sx_GetString(gc_LNG_STRING_C(77356)) = gc_LNG_STRING_C(16796) Then
+        If sx_GetString(StringTable.GetString2(77356)) = StringTable.GetString2(16796) Then
             HasDefaultListino = True
         Else
             HasDefaultListino = False
         End If
 
-        If sx_GetString(gc_LNG_STRING_C(47106)) = gc_LNG_STRING_C(16796) Then
+        If sx_GetString(StringTable.GetString2(47106)) = StringTable.GetString2(16796) Then
             chkRicercaEan.Checked = True
         Else
             chkRicercaEan.Checked = False
@@ -278,7 +278,7 @@ Partial Class InvoiceForm
         ' Record 1 holds the default payment code, whatever the register.
         sx_Go(1)
 
-        _defaultPaymentCode = sx_GetString(gc_LNG_STRING_C(93816))
+        _defaultPaymentCode = sx_GetString(StringTable.GetString2(93816))
 
 
         Call sx_Close()
@@ -290,32 +290,32 @@ Partial Class InvoiceForm
 
                 Case 1
 
-                    Data.BatchRunner.RunTertiaryScanWithRetry(gc_LNG_STRING_C(70), True)
+                    Data.BatchRunner.RunTertiaryScanWithRetry(StringTable.GetString2(70), True)
 
                 Case 2
 
-                    Data.BatchRunner.RunQuaternaryScanWithRetry(gc_LNG_STRING_C(70), True)
+                    Data.BatchRunner.RunQuaternaryScanWithRetry(StringTable.GetString2(70), True)
 
                 Case 3
 
-                    Data.BatchRunner.RunQuinaryScanWithRetry(gc_LNG_STRING_C(70), True)
+                    Data.BatchRunner.RunQuinaryScanWithRetry(StringTable.GetString2(70), True)
 
 
                 Case 4
 
-                    Data.BatchRunner.RunSenaryScanWithRetry(gc_LNG_STRING_C(70), True)
+                    Data.BatchRunner.RunSenaryScanWithRetry(StringTable.GetString2(70), True)
 
             End Select
 
             Call sx_GoBottom()
 
-            lastNumber = Trim(sx_GetString(gc_LNG_STRING_C(29616)))
+            lastNumber = Trim(sx_GetString(StringTable.GetString2(29616)))
 
             Call sx_Close()
 
             ' Val ignores surrounding blanks and yields 0 for an empty field, e.g. "  42" gives
             ' 42.
-            FormattedNumber = Val(lastNumber).ToString(gc_LNG_STRING_C(894))
+            FormattedNumber = Val(lastNumber).ToString(StringTable.GetString2(894))
 
             InvoiceNumberBox.Text = FormattedNumber
 
@@ -331,89 +331,89 @@ Partial Class InvoiceForm
         Call sx_Go(SearchMode)
 
         HasSpecialTax = False
-        If sx_GetString(gc_LNG_STRING_C(77336)) = gc_LNG_STRING_C(106) Then
+        If sx_GetString(StringTable.GetString2(77336)) = StringTable.GetString2(106) Then
             HasSpecialTax = True
         End If
 
-        If sx_GetString(gc_LNG_STRING_C(77380)) = gc_LNG_STRING_C(16796) Then
+        If sx_GetString(StringTable.GetString2(77380)) = StringTable.GetString2(16796) Then
             chkRivIVA.Checked = True
         Else
             chkRivIVA.Checked = False
         End If
 
-        If sx_GetString(gc_LNG_STRING_C(77402)) = gc_LNG_STRING_C(16796) Then
+        If sx_GetString(StringTable.GetString2(77402)) = StringTable.GetString2(16796) Then
             chkRivContrib.Checked = True
         Else
             chkRivContrib.Checked = False
         End If
 
-        If sx_GetString(gc_LNG_STRING_C(77426)) = gc_LNG_STRING_C(16796) Then
+        If sx_GetString(StringTable.GetString2(77426)) = StringTable.GetString2(16796) Then
             chkRivRit.Checked = True
         Else
             chkRivRit.Checked = False
         End If
 
         'CONTRIBUTI
-        If sx_GetString(gc_LNG_STRING_C(77450)) = gc_LNG_STRING_C(16796) Then
+        If sx_GetString(StringTable.GetString2(77450)) = StringTable.GetString2(16796) Then
             chkContrIVA.Checked = True
         Else
             chkContrIVA.Checked = False
         End If
 
-        If sx_GetString(gc_LNG_STRING_C(77474)) = gc_LNG_STRING_C(16796) Then
+        If sx_GetString(StringTable.GetString2(77474)) = StringTable.GetString2(16796) Then
             chkContriRit.Checked = True
         Else
             chkContriRit.Checked = False
         End If
 
         'scorporo
-        If sx_GetString(gc_LNG_STRING_C(77498)) = gc_LNG_STRING_C(16796) Then
+        If sx_GetString(StringTable.GetString2(77498)) = StringTable.GetString2(16796) Then
             chkTrattContrib.Checked = True
         Else
             chkTrattContrib.Checked = False
         End If
 
 
-        rivalsaRate = sx_GetDouble(gc_LNG_STRING_C(77522))
-        contribRate = sx_GetDouble(gc_LNG_STRING_C(77546))
-        withholdingRate = sx_GetDouble(gc_LNG_STRING_C(77546))
+        rivalsaRate = sx_GetDouble(StringTable.GetString2(77522))
+        contribRate = sx_GetDouble(StringTable.GetString2(77546))
+        withholdingRate = sx_GetDouble(StringTable.GetString2(77546))
 
-        vatText = (sx_GetString(gc_LNG_STRING_C(60770))).Trim
+        vatText = (sx_GetString(StringTable.GetString2(60770))).Trim
         vatRate = Val(vatText)
 
         txtAliqRivalsa.Text = Formatting.AmountFormatter.FormatDecimal(rivalsaRate, 2)
         txtAliqContrib.Text = Formatting.AmountFormatter.FormatDecimal(contribRate, 2)
 
-        withholdingRate = sx_GetDouble(gc_LNG_STRING_C(77570))
+        withholdingRate = sx_GetDouble(StringTable.GetString2(77570))
         txtAliqRitAcc.Text = Formatting.AmountFormatter.FormatDecimal(withholdingRate, 2)
 
 
-        lblRitAcc.Text = gc_LNG_STRING_C(672) + txtAliqRitAcc.Text + gc_LNG_STRING_C(93468)
+        lblRitAcc.Text = StringTable.GetString2(672) + txtAliqRitAcc.Text + StringTable.GetString2(93468)
 
 
         txtAliqIVA.Text = vatText
 
 
-        mskDeskContoExtra.Text = sx_GetString(gc_LNG_STRING_C(91086))
-        txtDataDoc.Text = sx_GetString(gc_LNG_STRING_C(29676))
+        mskDeskContoExtra.Text = sx_GetString(StringTable.GetString2(91086))
+        txtDataDoc.Text = sx_GetString(StringTable.GetString2(29676))
 
 
-        txtNOTE1.Text = sx_GetString(gc_LNG_STRING_C(29694)).Trim
-        txtNOTE2.Text = sx_GetString(gc_LNG_STRING_C(91306)).Trim
-        txtNOTE3.Text = sx_GetString(gc_LNG_STRING_C(91320)).Trim
+        txtNOTE1.Text = sx_GetString(StringTable.GetString2(29694)).Trim
+        txtNOTE2.Text = sx_GetString(StringTable.GetString2(91306)).Trim
+        txtNOTE3.Text = sx_GetString(StringTable.GetString2(91320)).Trim
 
-        txtCodFiscale.Text = sx_GetString(gc_LNG_STRING_C(29946)).Trim
-        txtPIVA.Text = sx_GetString(gc_LNG_STRING_C(29970)).Trim
-        PreviousInvoiceNumber = sx_GetString(gc_LNG_STRING_C(77656))
-        txtEsenzRivalsa.Text = sx_GetString(gc_LNG_STRING_C(77594)).Trim
+        txtCodFiscale.Text = sx_GetString(StringTable.GetString2(29946)).Trim
+        txtPIVA.Text = sx_GetString(StringTable.GetString2(29970)).Trim
+        PreviousInvoiceNumber = sx_GetString(StringTable.GetString2(77656))
+        txtEsenzRivalsa.Text = sx_GetString(StringTable.GetString2(77594)).Trim
 
-        ExtraCode = sx_GetString(gc_LNG_STRING_C(77766)).Trim
+        ExtraCode = sx_GetString(StringTable.GetString2(77766)).Trim
         Call sx_Close()
 
 
-        lblContributi.Text = gc_LNG_STRING_C(672) + txtAliqContrib.Text + gc_LNG_STRING_C(93468)
-        lblRitAcc.Text = gc_LNG_STRING_C(672) + txtAliqRitAcc.Text + gc_LNG_STRING_C(93468)
-        lblRivalsa.Text = gc_LNG_STRING_C(672) + txtAliqRivalsa.Text + gc_LNG_STRING_C(93468)
+        lblContributi.Text = StringTable.GetString2(672) + txtAliqContrib.Text + StringTable.GetString2(93468)
+        lblRitAcc.Text = StringTable.GetString2(672) + txtAliqRitAcc.Text + StringTable.GetString2(93468)
+        lblRivalsa.Text = StringTable.GetString2(672) + txtAliqRivalsa.Text + StringTable.GetString2(93468)
 
         ' The description is looked up only for a non-blank code; a nonzero sx_Seek result means
         ' the code was found, otherwise the description is blanked.
@@ -425,7 +425,7 @@ Partial Class InvoiceForm
             If sx_Seek(Trim(txtCodPagamento.Text)) <> 0 Then
 
 
-                txtDeskCodPagamento.Text = (sx_GetString(gc_LNG_STRING_C(44606))).Trim
+                txtDeskCodPagamento.Text = (sx_GetString(StringTable.GetString2(44606))).Trim
             Else
                 txtDeskCodPagamento.Text = ""
             End If
@@ -448,15 +448,15 @@ Partial Class InvoiceForm
         chkScade0.Checked = True
         ' Each label shows the days from the document date to a due date, e.g. 01/03 to 31/03
         ' gives 30. DateDiff parses both texts as dates and throws if either is not a date.
-        lblGiorni0.Text = gc_LNG_STRING_C(480) + DateDiff(DateInterval.Day, txtDataDoc.Text, txtScade0.Text).ToString + gc_LNG_STRING_C(93854)
-        lblGiorni1.Text = gc_LNG_STRING_C(480) + DateDiff(DateInterval.Day, txtDataDoc.Text, txtScade1.Text).ToString + gc_LNG_STRING_C(93854)
-        lblGiorni2.Text = gc_LNG_STRING_C(480) + DateDiff(DateInterval.Day, txtDataDoc.Text, txtScade2.Text).ToString + gc_LNG_STRING_C(93854)
-        lblGiorni3.Text = gc_LNG_STRING_C(480) + DateDiff(DateInterval.Day, txtDataDoc.Text, txtScade3.Text).ToString + gc_LNG_STRING_C(93854)
+        lblGiorni0.Text = StringTable.GetString2(480) + DateDiff(DateInterval.Day, txtDataDoc.Text, txtScade0.Text).ToString + StringTable.GetString2(93854)
+        lblGiorni1.Text = StringTable.GetString2(480) + DateDiff(DateInterval.Day, txtDataDoc.Text, txtScade1.Text).ToString + StringTable.GetString2(93854)
+        lblGiorni2.Text = StringTable.GetString2(480) + DateDiff(DateInterval.Day, txtDataDoc.Text, txtScade2.Text).ToString + StringTable.GetString2(93854)
+        lblGiorni3.Text = StringTable.GetString2(480) + DateDiff(DateInterval.Day, txtDataDoc.Text, txtScade3.Text).ToString + StringTable.GetString2(93854)
 
         cmbContoBancarioPG.Items.Clear()
 
 
-        Data.BatchRunner.RunUnorderedBatch(gc_LNG_STRING_C(70), True)
+        Data.BatchRunner.RunUnorderedBatch(StringTable.GetString2(70), True)
 
         ' Bank account rows are records 1 to 10. A record past the end is appended blank, so the
         ' combo always gets ten entries.
@@ -466,21 +466,21 @@ Partial Class InvoiceForm
                 sx_AppendBlank()
             End If
 
-            rowCode = sx_GetString(gc_LNG_STRING_C(9270)).Trim
-            rowSubCode = sx_GetString(gc_LNG_STRING_C(9280)).Trim
+            rowCode = sx_GetString(StringTable.GetString2(9270)).Trim
+            rowSubCode = sx_GetString(StringTable.GetString2(9280)).Trim
 
-            managementCode = sx_GetString(gc_LNG_STRING_C(93864)).Trim
+            managementCode = sx_GetString(StringTable.GetString2(93864)).Trim
 
-            masterAccount = CodeValues.DataHelper.DecodeField((sx_GetString(gc_LNG_STRING_C(9258))).Trim)
+            masterAccount = CodeValues.DataHelper.DecodeField((sx_GetString(StringTable.GetString2(9258))).Trim)
 
-            accountLabel = (sx_GetString(gc_LNG_STRING_C(85588))).Trim
+            accountLabel = (sx_GetString(StringTable.GetString2(85588))).Trim
 
 
-            bankValue = (sx_GetString(gc_LNG_STRING_C(93878))).Trim
+            bankValue = (sx_GetString(StringTable.GetString2(93878))).Trim
 
             ' Each entry reads as the two-digit-style row number, a separator, the decoded account
             ' and the bank value.
-            cmbContoBancarioPG.Items.Add((index + 1).ToString(gc_LNG_STRING_C(498)) + gc_LNG_STRING_C(93900) + masterAccount + gc_LNG_STRING_C(93922) + bankValue)
+            cmbContoBancarioPG.Items.Add((index + 1).ToString(StringTable.GetString2(498)) + StringTable.GetString2(93900) + masterAccount + StringTable.GetString2(93922) + bankValue)
 
         Next
 
