@@ -14,6 +14,16 @@ Namespace CollectionCodes
 Partial Class CollectionCodeForm
 #Region " Codice generato da Progettazione Windows "
 
+    ' Names the form uses that nothing declares. Field and key names hold their own names (as in
+    ' QuickMastro.ModConstant); the grid splits AddItem text at tabs; the lookup filters are
+    ' cleared to "" as the form's other lookup does.
+    Private Const StringaZero As String = ""
+    Private Const ColSepFlex As String = vbTab
+    Private Const StringaCarattereSeparatoreDecimali As String = ","
+    Private Const FONT1_AcaecieUtec As String = "Microsoft Sans Serif"
+    Private Const codunderart As String = "codunderart", restUnderArt As String = "restUnderArt", restarticolo As String = "restarticolo"
+    Private Const restIVA As String = "restIVA", restIncasso As String = "restIncasso", artDescrizione As String = "artDescrizione"
+
     Public Sub New()
         MyBase.New()
 
@@ -48,7 +58,7 @@ Partial Class CollectionCodeForm
         ' The dialog opens only when the direct lookup returns "" and CurrentDescription still
         ' holds the "N_SCARICO" marker set above. The result is read back from AppState
         ' afterwards.
-        If FrmRead.LookupItemCode(GetParam(1580)) = "" Then
+        If FrmRead.LookupItemCode(StringTable.GetString2(1580)) = "" Then
             If AppState.CurrentDescription = "N_SCARICO" Then Call FrmRead.ShowDialog(Me)
         End If
         Call FrmRead.Close()
@@ -86,7 +96,7 @@ Partial Class CollectionCodeForm
         Dim sCodArt As String, sCoIncasso As String
 
         ' If the batch does not start, nothing is written and no message appears.
-        If Not BatchRunner.RunTertiaryBatch(GetParam(70), True) Then
+        If Not BatchRunner.RunTertiaryBatch(StringTable.GetString2(70), True) Then
             Exit Sub
         End If
 
@@ -110,7 +120,7 @@ Partial Class CollectionCodeForm
         End With
 
         Call sx_Close()
-        QuickMastro.MsgBoxOverrides.MsgBox("Elaborazione Effettuata.", MsgBoxStyle.Information, xRm("APPLICATO"))
+        QuickMastro.MsgBoxOverrides.MsgBox("Elaborazione Effettuata.", MsgBoxStyle.Information, "APPLICATO")
     End Sub
 
     Private Sub FormResize()
@@ -244,9 +254,9 @@ Partial Class CollectionCodeForm
             AppState.LookupFilter6 = ""
             AppState.LookupFilter7 = ""
             AppState.LookupFilter8 = ""
-            FrmRead.ActionCode = GetParam(82)
+            FrmRead.ActionCode = StringTable.GetString2(82)
 
-            If FrmRead.LookupItemCode(GetParam(1580)) = "" Then
+            If FrmRead.LookupItemCode(StringTable.GetString2(1580)) = "" Then
                 If AppState.CurrentDescription = "N_SCARICO" Then Call FrmRead.ShowDialog(Me)
             End If
             Call FrmRead.Close()
@@ -292,7 +302,7 @@ Partial Class CollectionCodeForm
                         sCurrentTemplate = Trim(FlexConti.TextMatrix(nCurrentRowIndex, 1))
                         sCurrentAsset = FlexConti.TextMatrix(nCurrentRowIndex, 0)
 
-                        Call BatchRunner.RunTertiaryBatch(GetParam(70), True)
+                        Call BatchRunner.RunTertiaryBatch(StringTable.GetString2(70), True)
                         If sCurrentAsset <> "" Then
                             ' The key is built the same way as on save, with the article padded to
                             ' 50 characters, so only that article's record under codunderart is
@@ -303,11 +313,11 @@ Partial Class CollectionCodeForm
                             End If
                         End If
                         Call sx_Close()
-                        QuickMastro.MsgBoxOverrides.MsgBox("Elaborazione Effettuata.", MsgBoxStyle.Information, xRm("APPLICATO"))
+                        QuickMastro.MsgBoxOverrides.MsgBox("Elaborazione Effettuata.", MsgBoxStyle.Information, "APPLICATO")
                         ' The grid is reloaded so the removed record no longer shows.
                         Call CaricaGriglia()
                     Else
-                        QuickMastro.MsgBoxOverrides.MsgBox("Posizione non corretta.", MsgBoxStyle.Information, xRm("APPLICATO"))
+                        QuickMastro.MsgBoxOverrides.MsgBox("Posizione non corretta.", MsgBoxStyle.Information, "APPLICATO")
                     End If
                 Catch ex As Exception
                 End Try
