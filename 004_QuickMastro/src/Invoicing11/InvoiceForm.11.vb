@@ -46,7 +46,7 @@ Partial Friend Class InvoiceForm
                     Case 2
                         Call sx_Select(BatchRunner.Setting68)
                     Case 3
-                        Call sx_Select(BatchRunner.ForeignPersonsArea)
+                        Call sx_Select(BatchRunner.QuaternaryCursor)
                     Case 4
                         Call sx_Select(BatchRunner.ScanCursor)
                 End Select
@@ -83,7 +83,7 @@ Partial Friend Class InvoiceForm
                                 Case 2
                                     Call sx_Select(BatchRunner.Setting68)
                                 Case 3
-                                    Call sx_Select(BatchRunner.ForeignPersonsArea)
+                                    Call sx_Select(BatchRunner.QuaternaryCursor)
                                 Case 4
                                     Call sx_Select(BatchRunner.ScanCursor)
                             End Select
@@ -133,7 +133,7 @@ Partial Friend Class InvoiceForm
                         Case 2
                             Call sx_Select(BatchRunner.Setting68)
                         Case 3
-                            Call sx_Select(BatchRunner.ForeignPersonsArea)
+                            Call sx_Select(BatchRunner.QuaternaryCursor)
                         Case 4
                             Call sx_Select(BatchRunner.ScanCursor)
                     End Select

@@ -235,7 +235,7 @@ Partial Friend Class InvoiceForm
                     sx_Close()
 
                     codage = ""
-                    sx_Select(Data.BatchRunner.hAgenti)
+                    sx_Select(Data.BatchRunner.FirstPassCursor)
                     If sx_Seek(Agent) Then
                         codage = sx_GetString(Resources2.StringTable.GetString2(31548)).Trim
                     End If

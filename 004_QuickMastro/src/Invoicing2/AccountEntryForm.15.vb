@@ -7,6 +7,12 @@ Partial Class AccountEntryForm
     Inherits System.Windows.Forms.Form
 
 #Region "FormEventi"
+    ''' <summary>Opens the given account the way a typed search does (the invoice forms' edit-customer buttons call it).</summary>
+    Public Sub LoadAccount(ByVal code As String)
+        txtDescriConto.Text = code
+        SearchAccount()
+    End Sub
+
     Public Sub SearchAccount()
         ' Re-entrancy guard: a call made while a search is running returns at once. The flag is
         ' cleared before LoadAccountView and ResetForm run, so those may start a new search.

@@ -156,7 +156,7 @@ Partial Friend Class InvoiceEntryForm
                 Exit Sub
             End If
             Do
-                sx_Select(BatchRunner.InvoiceArea)
+                sx_Select(BatchRunner.PrimaryCursor)
                 sx_AppendBlank()
                 sx_Replace(GetString2(29616), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(invoiceNumber))
                 sx_Replace(GetString2(29632), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(AmountFormatter.FormatPaddedValue(recordNumber, 2)))

@@ -264,7 +264,7 @@ Partial Friend Class InvoiceForm
 
                 Dim Desk_Age As String = ""
                 '2023-06-15 - aggiglio ricerca descrizione datasource agenti
-                sx_Select(BatchRunner.AgentsArea)
+                sx_Select(BatchRunner.FirstPassCursor)
                 If sx_Seek(CodAge2) Then
                     Desk_Age = sx_GetString(StringTable.GetString2(31548)).Trim()
                 End If

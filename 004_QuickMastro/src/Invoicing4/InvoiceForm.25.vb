@@ -263,7 +263,7 @@ Partial Friend Class InvoiceForm
                         Case 2
                             Call sx_Select(Data.BatchRunner.Setting68)
                         Case 3
-                            Call sx_Select(Data.BatchRunner.ProvisionArea)
+                            Call sx_Select(Data.BatchRunner.QuaternaryCursor)
                         Case 4
                             Call sx_Select(Data.BatchRunner.ScanCursor)
                     End Select
@@ -321,7 +321,7 @@ Partial Friend Class InvoiceForm
                 Case 2
                     Call sx_Select(Data.BatchRunner.Setting68)
                 Case 3
-                    Call sx_Select(Data.BatchRunner.ProvisionArea)
+                    Call sx_Select(Data.BatchRunner.QuaternaryCursor)
                 Case 4
                     Call sx_Select(Data.BatchRunner.ScanCursor)
             End Select

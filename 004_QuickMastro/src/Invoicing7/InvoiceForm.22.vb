@@ -85,10 +85,10 @@ Partial Friend Class InvoiceForm
             End If
         End If
 
-        ' Print preview from F9 is available only in _cancelMode.
+        ' F9 confirms as the OK button does, only in _cancelMode.
         If KeyCode = Keys.F9 And _cancelMode Then
             eventArgs.Handled = True
-            Call OnPrintRequested(Nothing, Nothing)
+            Call OnSaveClick(Nothing, Nothing)
             Return
         End If
 

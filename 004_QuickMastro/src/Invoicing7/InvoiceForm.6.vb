@@ -31,19 +31,19 @@ Partial Friend Class InvoiceForm
                                 codice = Trim(.TextMatrix(riga, 0))
                                 descrizione = .TextMatrix(riga, 1)
                                 chiaveCol6 = .TextMatrix(riga, 6)
-                                prezzo = Val(FormatAmount(.TextMatrix(riga, 4), PaymentTermsDays))
+                                prezzo = Val(RoundToDecimals(.TextMatrix(riga, 4), PaymentTermsDays))
                                 priga = riga
                                 j = 1
                             Else
                                 ' Price is compared as a number after formatting; description and
                                 ' column 6 must match exactly, and only the code is trimmed.
-                                If (CDbl(prezzo) = Val(FormatAmount(.TextMatrix(riga, 4), PaymentTermsDays)) And codice = Trim(.TextMatrix(riga, 0)) And descrizione = .TextMatrix(riga, 1) And chiaveCol6 = .TextMatrix(riga, 6)) Then
-                                    qtaRiga = NormalizeAmount(.TextMatrix(riga, 2))
-                                    importo$ = FormatAmount(.TextMatrix(riga, 5), 2)
+                                If (CDbl(prezzo) = Val(RoundToDecimals(.TextMatrix(riga, 4), PaymentTermsDays)) And codice = Trim(.TextMatrix(riga, 0)) And descrizione = .TextMatrix(riga, 1) And chiaveCol6 = .TextMatrix(riga, 6)) Then
+                                    qtaRiga = NormalizeDecimalText(.TextMatrix(riga, 2))
+                                    importo$ = RoundToDecimals(.TextMatrix(riga, 5), 2)
                                     valoreCol6 = .TextMatrix(riga, 6)
-                                    valoreCol7 = NormalizeAmount(.TextMatrix(riga, 7))
-                                    prezzo = Val(FormatAmount(.TextMatrix(riga, 4), PaymentTermsDays))
-                                    qtaPrecedente = NormalizeAmount(.TextMatrix(priga, 2))
+                                    valoreCol7 = NormalizeDecimalText(.TextMatrix(riga, 7))
+                                    prezzo = Val(RoundToDecimals(.TextMatrix(riga, 4), PaymentTermsDays))
+                                    qtaPrecedente = NormalizeDecimalText(.TextMatrix(priga, 2))
                                     qtaTotale = Val(qtaPrecedente) + Val(qtaRiga)
                                     FormatDecimalField(qtaTotale, qtaFormattata, 15, ColumnWeights(BranchId))
                                     .TextMatrix(priga, 2) = Trim(qtaFormattata)

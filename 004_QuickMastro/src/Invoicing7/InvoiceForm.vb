@@ -123,7 +123,8 @@ Partial Class InvoiceForm
     Dim _isRefreshing As Boolean
     Dim _currentCustomer As String
     Dim _currentRecipient As String
-    Dim _currentAddress As String
+    Dim _currentAddress As String, _savedAddress As String
+    Dim ultimononnullo As Boolean
     Dim _currentDocument As String
     Dim _lookupCodes() As String
     Dim _lookupValues() As String

@@ -252,7 +252,7 @@ Partial Friend Class InvoiceForm
                 sx_Close()
 
                 Agente = ""
-                sx_Select(Data.BatchRunner.AgentWorkArea)
+                sx_Select(Data.BatchRunner.FirstPassCursor)
                 If sx_Seek(MastroAgente) Then
                     Agente = sx_GetString(Resources2.StringTable.GetString2(31548)).Trim
                 End If

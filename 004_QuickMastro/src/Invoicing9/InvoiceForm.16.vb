@@ -59,7 +59,7 @@ Partial Class InvoiceForm
                     Case 2
                         sx_Select(Data.BatchRunner.Setting68)
                     Case 3
-                        sx_Select(Data.BatchRunner.InvoiceArea)
+                        sx_Select(Data.BatchRunner.QuaternaryCursor)
                     Case 4
                         sx_Select(Data.BatchRunner.ScanCursor)
                 End Select
@@ -96,7 +96,7 @@ Partial Class InvoiceForm
                                     Case 2
                                         sx_Select(Data.BatchRunner.Setting68)
                                     Case 3
-                                        sx_Select(Data.BatchRunner.InvoiceArea)
+                                        sx_Select(Data.BatchRunner.QuaternaryCursor)
                                     Case 4
                                         sx_Select(Data.BatchRunner.ScanCursor)
                                 End Select
@@ -149,7 +149,7 @@ Partial Class InvoiceForm
                             Case 2
                                 sx_Select(Data.BatchRunner.Setting68)
                             Case 3
-                                sx_Select(Data.BatchRunner.InvoiceArea)
+                                sx_Select(Data.BatchRunner.QuaternaryCursor)
                             Case 4
                                 sx_Select(Data.BatchRunner.ScanCursor)
                         End Select

@@ -415,7 +415,7 @@ Partial Friend Class InvoiceForm
                             Case 2
                                 Call sx_Select(BatchRunner.Setting68)
                             Case 3
-                                Call sx_Select(BatchRunner.nNrOrd3)
+                                Call sx_Select(BatchRunner.QuaternaryCursor)
                             Case 4
                                 Call sx_Select(BatchRunner.ScanCursor)
                         End Select

@@ -84,7 +84,7 @@ Partial Friend Class InvoiceForm
                         Select Case SearchMode
                             Case 1 : Apollo.ApolloAPI.sx_Select(BatchRunner.QuinaryBatchIndex)
                             Case 2 : Apollo.ApolloAPI.sx_Select(BatchRunner.Setting68)
-                            Case 3 : Apollo.ApolloAPI.sx_Select(BatchRunner.DeliveryBatchIndex)
+                            Case 3 : Apollo.ApolloAPI.sx_Select(BatchRunner.QuaternaryCursor)
                             Case 4 : Apollo.ApolloAPI.sx_Select(BatchRunner.ScanCursor)
                         End Select
                         '

@@ -252,7 +252,7 @@ Partial Friend Class InvoiceForm
                             Case 2
                                 Call sx_Select(Data.BatchRunner.Setting68)
                             Case 3
-                                Call sx_Select(Data.BatchRunner.TertiaryArea)
+                                Call sx_Select(Data.BatchRunner.QuaternaryCursor)
                             Case 4
                                 Call sx_Select(Data.BatchRunner.ScanCursor)
                         End Select
@@ -303,7 +303,7 @@ Partial Friend Class InvoiceForm
                     Case 2
                         Call sx_Select(Data.BatchRunner.Setting68)
                     Case 3
-                        Call sx_Select(Data.BatchRunner.TertiaryArea)
+                        Call sx_Select(Data.BatchRunner.QuaternaryCursor)
                     Case 4
                         Call sx_Select(Data.BatchRunner.ScanCursor)
                 End Select
