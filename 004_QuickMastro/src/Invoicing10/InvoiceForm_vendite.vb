@@ -213,10 +213,10 @@ Partial Friend Class InvoiceForm
                         _invoiceRows(ArLine).Field12 = AmountFormatter.NormalizeDecimalText(.get_TextMatrix(K, 2))
                         _invoiceRows(ArLine).Field6 = .get_TextMatrix(K, 3)
                         _invoiceRows(ArLine).Field3 = AmountFormatter.RoundToDecimals(.get_TextMatrix(K, 5), 2)
-                        _invoiceRows(ArLine).VatRate = .get_TextMatrix(K, 6)
+                        _invoiceRows(ArLine).Field4 = .get_TextMatrix(K, 6)
                         ' The amount is cleaned as a number only when the VAT rate is non-zero;
                         ' otherwise the text is kept as typed, trimmed.
-                        If Val(_invoiceRows(ArLine).VatRate) <> 0 Then
+                        If Val(_invoiceRows(ArLine).Field4) <> 0 Then
                             _invoiceRows(ArLine).Field10 = AmountFormatter.NormalizeDecimalText(.get_TextMatrix(K, 7))
                         Else
                             _invoiceRows(ArLine).Field10 = Trim(.get_TextMatrix(K, 7))

@@ -120,9 +120,9 @@ Partial Friend Class InvoiceForm
                     Items(itemCount).Field12 = AmountFormatter.Formatta_Importo(.TextMatrix(rowIndex, 2))
                     Items(itemCount).Field6 = .TextMatrix(rowIndex, 3)
                     Items(itemCount).Field3 = AmountFormatter.Arrotonda(.TextMatrix(rowIndex, 5), 2)
-                    Items(itemCount).VatCode = .TextMatrix(rowIndex, 6)
+                    Items(itemCount).Field4 = .TextMatrix(rowIndex, 6)
 
-                    If Val(Items(itemCount).VatCode) <> 0 Then
+                    If Val(Items(itemCount).Field4) <> 0 Then
                         Items(itemCount).Field10 = AmountFormatter.Formatta_Importo(.TextMatrix(rowIndex, 7))
                     Else
                         Items(itemCount).Field10 = Trim(.TextMatrix(rowIndex, 7))

@@ -113,14 +113,14 @@ Partial Friend Class InvoiceForm
                     ' is not resized here, so it must already hold every coded row.
                     _invoiceRows(rowCount).Field1 = .TextMatrix(row, 0)
                     _invoiceRows(rowCount).Field2 = .TextMatrix(row, 1)
-                    _invoiceRows(rowCount).Field12 = UnformatAmount(.TextMatrix(row, 2))
+                    _invoiceRows(rowCount).Field12 = NormalizeDecimalText(.TextMatrix(row, 2))
                     _invoiceRows(rowCount).Field6 = .TextMatrix(row, 3)
-                    _invoiceRows(rowCount).Field3 = FormatWithDecimals(.TextMatrix(row, 5), 2)
-                    _invoiceRows(rowCount).VatCode = .TextMatrix(row, 6)
+                    _invoiceRows(rowCount).Field3 = RoundToDecimals(.TextMatrix(row, 5), 2)
+                    _invoiceRows(rowCount).Field4 = .TextMatrix(row, 6)
                     ' Only a numeric VAT code makes column 7 an amount. Otherwise the text is kept
                     ' as typed.
-                    If Val(_invoiceRows(rowCount).VatCode) <> 0 Then
-                        _invoiceRows(rowCount).Field10 = UnformatAmount(.TextMatrix(row, 7))
+                    If Val(_invoiceRows(rowCount).Field4) <> 0 Then
+                        _invoiceRows(rowCount).Field10 = NormalizeDecimalText(.TextMatrix(row, 7))
                     Else
                         _invoiceRows(rowCount).Field10 = Trim(.TextMatrix(row, 7))
                     End If
@@ -130,7 +130,7 @@ Partial Friend Class InvoiceForm
                         _invoiceRows(rowCount).Field7 = GetString2(16796)
                     End If
 
-                    _invoiceRows(rowCount).Field8 = FormatWithDecimals(.TextMatrix(row, 4), PaymentTermsDays)
+                    _invoiceRows(rowCount).Field8 = RoundToDecimals(.TextMatrix(row, 4), PaymentTermsDays)
                     If Val(.TextMatrix(row, 10)) = 0 Then
                         _invoiceRows(rowCount).Field11 = GetString2(1580)
                     Else
@@ -156,26 +156,26 @@ Partial Friend Class InvoiceForm
         Dim difference As String
         installmentTotal = 0
         If chkScade0.Checked = True Then
-            installment = Val(UnformatAmount(txtRataScad0.Text))
+            installment = Val(NormalizeDecimalText(txtRataScad0.Text))
             installmentTotal = installmentTotal + installment
         End If
         If chkScade1.Checked = True Then
-            installment = Val(UnformatAmount(txtRataScad1.Text))
+            installment = Val(NormalizeDecimalText(txtRataScad1.Text))
             installmentTotal = installmentTotal + installment
         End If
         If chkScade2.Checked = True Then
-            installment = Val(UnformatAmount(txtRataScad2.Text))
+            installment = Val(NormalizeDecimalText(txtRataScad2.Text))
             installmentTotal = installmentTotal + installment
         End If
         If chkScade3.Checked = True Then
-            installment = Val(UnformatAmount(txtRataScad3.Text))
+            installment = Val(NormalizeDecimalText(txtRataScad3.Text))
             installmentTotal = installmentTotal + installment
         End If
 
         ' A zero total skips the check. For example, instalments 600 + 400 against a net of 1020
         ' report -20.00.
-        If installmentTotal <> 0 And installmentTotal <> Val(UnformatAmount(txtNetto.Text)) Then
-            difference = FormatDecimal(CDec(installmentTotal - Val(UnformatAmount(txtNetto.Text))), 2)
+        If installmentTotal <> 0 And installmentTotal <> Val(NormalizeDecimalText(txtNetto.Text)) Then
+            difference = FormatDecimal(CDec(installmentTotal - Val(NormalizeDecimalText(txtNetto.Text))), 2)
             MsgBox(GetString2(91918) & difference & GetString2(92044), MsgBoxStyle.Critical, GetString2(1720))
             result = 99
         End If
@@ -279,7 +279,7 @@ Partial Friend Class InvoiceForm
         ' Unlike the row collection, this scan includes the last grid row. The row reported in the
         ' message is the zero-based grid index.
         For row = 0 To lastRow
-            amount = FormatWithDecimals(flexFatture.TextMatrix(row, 5), 2)
+            amount = RoundToDecimals(flexFatture.TextMatrix(row, 5), 2)
             vatCode = Trim(flexFatture.TextMatrix(row, 6))
             ' A row with an amount but no VAT code, or with the code from GetString2(1580), stops
             ' the save before anything is exported.

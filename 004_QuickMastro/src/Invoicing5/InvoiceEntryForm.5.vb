@@ -154,25 +154,25 @@ Partial Friend Class InvoiceEntryForm
         End If
         vParam.ShowDialog()
         aliquota = vParam.ResultText
-        AliquotaPerc = Val(NormalizeNumber(aliquota))
+        AliquotaPerc = Val(NormalizeDecimalText(aliquota))
         FlexFA.TextMatrix(Cell, 3) = FlexFA.TextMatrix(Cell, 3).ToUpper()
         ' The original row amount is kept here because column 2 is overwritten next, and the split
         ' below needs the full amount.
-        DescrColonna = Val(NormalizeNumber(FlexFA.TextMatrix(Cell, 2)))
+        DescrColonna = Val(NormalizeDecimalText(FlexFA.TextMatrix(Cell, 2)))
         ' The row amount in column 2 is replaced by its share at the chosen rate, rounded to 2
         ' places: 1000 at 40 gives 400.00.
-        RigaImposta = Math.Round(Val(NormalizeNumber(FlexFA.TextMatrix(Cell, 2))) * AliquotaPerc / 100, 2)
+        RigaImposta = Math.Round(Val(NormalizeDecimalText(FlexFA.TextMatrix(Cell, 2))) * AliquotaPerc / 100, 2)
         FlexFA.TextMatrix(Cell, 2) = FormatDecimal(RigaImposta, 2)
         RigaSplit = 0
         If Cell <> CellN Then
             'se l'aliquota di competenza e' uguale a quella dell'aliquota successiva mette anche quella sotto
             Dim AliquotaSenzaSegno, AliquotaSenzaSegAltra As Decimal
             AliquotaSenzaSegno = Val(Mid(FlexFA.TextMatrix(Cell, 3), 2, 2))
-            AliquotaSenzaSegAltra = Val(NormalizeNumber(FlexFA.TextMatrix(Cell + 1, 3)))
+            AliquotaSenzaSegAltra = Val(NormalizeDecimalText(FlexFA.TextMatrix(Cell + 1, 3)))
             ' And binds tighter than Or, so this reads: next amount is zero, or (same rate and
             ' that rate is nonzero). Both sides are always evaluated, so row Cell + 1 must exist
             ' whenever Cell differs from CellN.
-            If Val(NormalizeNumber(FlexFA.TextMatrix(Cell + 1, 2))) = 0 Or AliquotaSenzaSegno = AliquotaSenzaSegAltra And AliquotaSenzaSegno <> 0 Then
+            If Val(NormalizeDecimalText(FlexFA.TextMatrix(Cell + 1, 2))) = 0 Or AliquotaSenzaSegno = AliquotaSenzaSegAltra And AliquotaSenzaSegno <> 0 Then
                 Dim Percentuale, PercentualeRimanente As Decimal
                 PercentualeRimanente = 100 - AliquotaPerc
                 ' At a rate of 100 nothing is left over, so no split row is written.
@@ -199,7 +199,7 @@ Partial Friend Class InvoiceEntryForm
         If UCase(Mid(FlexFA.TextMatrix(Cell, 3), 1, 1)) = StringTable.GetString2(342) Then
             Dim Percentuale, Imponibile As Decimal
             Percentuale = Val(Mid(FlexFA.TextMatrix(Cell, 3), 2, 2))
-            Imponibile = Val(NormalizeNumber(FlexFA.TextMatrix(Cell, 2)))
+            Imponibile = Val(NormalizeDecimalText(FlexFA.TextMatrix(Cell, 2)))
             ' The rate is the two characters after the first one. For "U22" on 100 this is 22.000,
             ' then rounded by RoundAmount.
             RigaImponibile = CDbl(Math.Round(Percentuale / 100 * Imponibile, 3))
@@ -285,7 +285,7 @@ Partial Friend Class InvoiceEntryForm
 
         'autocancella nella prima nota
         'se non e' mai stato toccato ed esce senza dare il totale fattura , avvalora la variabile per la cancellazione automatica
-        If mskConto.Text.Trim() = "" And Val(NormalizeNumber(mskTotFattura.Text)) = 0 Then
+        If mskConto.Text.Trim() = "" And Val(NormalizeDecimalText(mskTotFattura.Text)) = 0 Then
             ExitCode = 27
             IsClosing = True
             Me.Close()

@@ -520,10 +520,10 @@ Partial Friend Class InvoiceForm
 
 		Dim nRata0, nRata1, nRata2, nRata3 As Decimal
 
-		nRata0 = Val(RoundAmountText(txtRataScad0.Text, 2))
-		nRata1 = Val(RoundAmountText(txtRataScad1.Text, 2))
-		nRata2 = Val(RoundAmountText(txtRataScad2.Text, 2))
-		nRata3 = Val(RoundAmountText(txtRataScad3.Text, 2))
+		nRata0 = Val(RoundToDecimals(txtRataScad0.Text, 2))
+		nRata1 = Val(RoundToDecimals(txtRataScad1.Text, 2))
+		nRata2 = Val(RoundToDecimals(txtRataScad2.Text, 2))
+		nRata3 = Val(RoundToDecimals(txtRataScad3.Text, 2))
 
 		' Each installment is shown as a percentage of the net amount read into CombancaUT. For
 		' example, 250 of 1000 gives 25.00. Zero installments are skipped and keep their previous

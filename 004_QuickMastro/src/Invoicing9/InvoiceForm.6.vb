@@ -164,11 +164,11 @@ Partial Friend Class InvoiceForm
                 _invoiceRows(intIndex).Field12 = AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(i, 2))
                 _invoiceRows(intIndex).Field6 = flexFatture.TextMatrix(i, 3)
                 _invoiceRows(intIndex).Field3 = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(i, 5), 2)
-                _invoiceRows(intIndex).VatCode = flexFatture.TextMatrix(i, 6)
+                _invoiceRows(intIndex).Field4 = flexFatture.TextMatrix(i, 6)
 
                 ' Column 7 is cleaned as a number only when the VAT code has a non-zero numeric
                 ' value. Otherwise it is kept as trimmed text.
-                If Val(_invoiceRows(intIndex).VatCode) <> 0 Then
+                If Val(_invoiceRows(intIndex).Field4) <> 0 Then
                     _invoiceRows(intIndex).Field10 = AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(i, 7))
                 Else
                     _invoiceRows(intIndex).Field10 = Trim(flexFatture.TextMatrix(i, 7))
