@@ -144,7 +144,7 @@ Partial Friend Class InvoiceForm
                                         If UCase(Mid(.TextMatrix(contaRigo, 3), 1, 1)) = StringTable.GetString2(342) Then
                                             'calcolo l'imponibile
                                             Dim perc As Decimal = Val(Mid(.TextMatrix(contaRigo, 3), 2, 2))
-                                            Dim imp_prec As Decimal = Val(Formatting.AmountFormatter.fnGetValore(.TextMatrix(contaRigo, 2)))
+                                            Dim imp_prec As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(contaRigo, 2)))
                                             ' The linked amount is perc percent of the edited
                                             ' row's taxable amount, rounded to 3 decimals and
                                             ' shown with 2. For example, 22 on 100.50 gives 22.11.
@@ -250,7 +250,7 @@ Partial Friend Class InvoiceForm
                                             ' The amount times the rate is truncated to one
                                             ' decimal, then divided by 100. For example, rate 22
                                             ' on 10.05 gives 221.1, then 2.211, shown as 2.21.
-                                            Dim gfdf As Decimal = CDec(Fix(Val(aliquota) * CDec(Val(Formatting.AmountFormatter.fnGetValore(.TextMatrix(contaRigo, 2)))) * 10)) / 10
+                                            Dim gfdf As Decimal = CDec(Fix(Val(aliquota) * CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(contaRigo, 2)))) * 10)) / 10
                                             Dim imp_iva As Decimal = CDbl(Math.Round(gfdf / 100, 3))
 
                                             .TextMatrix(contaRigo, 4) = Formatting.AmountFormatter.FormatDecimal(AmountTools.AppHelpers.RoundAmount(imp_iva), 2)
@@ -277,7 +277,7 @@ Partial Friend Class InvoiceForm
 
         ' Rows are matched by position across FlexFA, FlexFA2 and FlexFV.
         For Crg As Integer = 0 To FlexFA.RowCount - 1
-            Dim imponibile_riga As Decimal = Val(Formatting.AmountFormatter.fnGetValore(FlexFA2.TextMatrix(Crg, 2)))
+            Dim imponibile_riga As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(FlexFA2.TextMatrix(Crg, 2)))
             Dim aliquota_riga_string As String = Trim(UCase(FlexFA2.TextMatrix(Crg, 3)))
             Dim imposta_riga As Decimal = Decimal.Zero
 
@@ -369,16 +369,16 @@ Partial Friend Class InvoiceForm
         IvaDoc = 0
 
         For crgRiga As Integer = 0 To FlexFA.RowCount - 1
-            impDoc = Math.Round(Val(Formatting.AmountFormatter.fnGetValore(FlexFA.TextMatrix(crgRiga, 2))), 2)
-            iva = Math.Round(Val(Formatting.AmountFormatter.fnGetValore(FlexFA.TextMatrix(crgRiga, 4))), 2)               '  questa funzione serve a prendere il num puro dentro la casella anche se addizionali carattere strani verso sinistra
+            impDoc = Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(crgRiga, 2))), 2)
+            iva = Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(crgRiga, 4))), 2)               '  questa funzione serve a prendere il num puro dentro la casella anche se addizionali carattere strani verso sinistra
             IvaDoc = Math.Round(IvaDoc + impDoc + iva, 2)
         Next
 
         ' The FlexFA2 total is amount plus column 4 for every row, rounded to 2 decimals at each
         ' step.
         For crgRiga As Integer = 0 To FlexFA2.RowCount - 1
-            imp = Math.Round(Val(Formatting.AmountFormatter.fnGetValore(FlexFA2.TextMatrix(crgRiga, 2))), 2)
-            iva = Math.Round(Val(Formatting.AmountFormatter.fnGetValore(FlexFA2.TextMatrix(crgRiga, 4))), 2)
+            imp = Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(FlexFA2.TextMatrix(crgRiga, 2))), 2)
+            iva = Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(FlexFA2.TextMatrix(crgRiga, 4))), 2)
             tot = Math.Round(tot + imp + iva, 2)
         Next
         Me.txtTotFA2.Text = Formatting.AmountFormatter.FormatDecimal(tot, 2)

@@ -160,7 +160,7 @@ Partial Friend Class InvoiceForm
         ' restored.
         If Not IsLocked And UnloadMode = System.Windows.Forms.CloseReason.UserClosing And Not _isConfirmed Then
             If QuickMastro.MsgBoxOverrides.MsgBox("Vuoi veramente interrompere senza salvare?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
-                AppState.LastKeyCode = vbKeyEscape
+                AppState.LastKeyCode = Keys.Escape
             Else
                 e.Cancel = True
                 Exit Sub
@@ -444,13 +444,13 @@ err_ContaRigheAliquota2:
         ' Both paths set _isConfirmed, so ConfirmClosing does not ask again. The non-empty path
         ' also sets IsLocked.
         If (mskConto.Text.Trim() = "" And Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)) = 0) Then
-            _exitKeyCode = vbKeyEscape
+            _exitKeyCode = Keys.Escape
             _isConfirmed = True
             Me.Close()
             Exit Sub
         Else
             IsLocked = True
-            _exitKeyCode = vbKeyEscape
+            _exitKeyCode = Keys.Escape
             _isConfirmed = True
             Me.Close()
             Exit Sub

@@ -21,7 +21,7 @@ Partial Friend Class InvoiceForm
         ' Moves the modifier bits into the VB6 Shift range: Shift+F3 gives KeyData &H10072, so
         ' Shift is 1.
         Dim Shift As Short = eventArgs.KeyData \ &H10000
-        RefreshTotals()
+        RecalculateTotals()
     End Sub
 
     Private Sub HandleKeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
@@ -133,7 +133,7 @@ Fc:
                     frmConto.ShowDialog(Me)
                     ' Only Escape in the search form ends the loop. After each ledger view the
                     ' search reopens with an empty account.
-                    If frmConto.LastKeyCode <> 27 Then
+                    If frmConto.ExitKey <> 27 Then
                         If frmCerca.LoadLedger() Then
                             frmCerca.ShowDialog()
                         End If
@@ -241,7 +241,7 @@ Fc:
                 End With
             End If
 
-            RefreshTotals()
+            RecalculateTotals()
 
 
         Else
@@ -266,7 +266,7 @@ Fc:
                 End With
             End If
 
-            RefreshTotals()
+            RecalculateTotals()
         End If
 
     End Sub

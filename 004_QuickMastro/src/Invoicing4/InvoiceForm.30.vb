@@ -30,7 +30,7 @@ Partial Friend Class InvoiceForm
         Dim i As Integer
 
         dTot = 0.0
-        dImpTotale = Val(Esatto(txtNetto.Text))
+        dImpTotale = Val(NormalizeDecimalText(txtNetto.Text))
 
         If chkNoScadAliq.Checked = False Then
 
@@ -38,10 +38,10 @@ Partial Friend Class InvoiceForm
             ' A zero total skips everything, which keeps the divisions below from dividing by
             ' zero.
             If dImpTotale <> 0 Then
-                dTot = dTot + Val(Esatto(txtRataScad0.Text))
-                dTot = dTot + Val(Esatto(txtRataScad1.Text))
-                dTot = dTot + Val(Esatto(txtRataScad2.Text))
-                dTot = dTot + Val(Esatto(txtRataScad3.Text))
+                dTot = dTot + Val(NormalizeDecimalText(txtRataScad0.Text))
+                dTot = dTot + Val(NormalizeDecimalText(txtRataScad1.Text))
+                dTot = dTot + Val(NormalizeDecimalText(txtRataScad2.Text))
+                dTot = dTot + Val(NormalizeDecimalText(txtRataScad3.Text))
                 ' When the instalments exceed the total, only the instalment just edited is reset.
                 ' The loop below re-reads every field, so the reset value is counted.
                 If dTot > CDec(dImpTotale) Then
@@ -55,7 +55,7 @@ Partial Friend Class InvoiceForm
                 dmax = 0 : imax = 0 : dArrotTotale = 0
                 For i = 0 To 3
                     If i = 0 Then
-                        dTot = Val(Esatto(txtRataScad0.Text))
+                        dTot = Val(NormalizeDecimalText(txtRataScad0.Text))
                         If dTot > 0 Then
                             ' The ratio is rounded to 4 places before scaling, so the percentage
                             ' has 2 decimals, e.g. 333.33 / 1000 gives 0.3333, which becomes
@@ -67,7 +67,7 @@ Partial Friend Class InvoiceForm
                         End If
                     End If
                     If i = 1 Then
-                        dTot = Val(Esatto(txtRataScad1.Text))
+                        dTot = Val(NormalizeDecimalText(txtRataScad1.Text))
                         If dTot > 0 Then
                             dRata = Math.Round(dTot / dImpTotale, 4) * 100
                             txtAliqRata1.Text = FormatDecimal(dRata, 2)
@@ -76,7 +76,7 @@ Partial Friend Class InvoiceForm
                         End If
                     End If
                     If i = 2 Then
-                        dTot = Val(Esatto(txtRataScad2.Text))
+                        dTot = Val(NormalizeDecimalText(txtRataScad2.Text))
                         If dTot > 0 Then
                             dRata = Math.Round(dTot / dImpTotale, 4) * 100
                             txtAliqRata2.Text = FormatDecimal(dRata, 2)
@@ -85,7 +85,7 @@ Partial Friend Class InvoiceForm
                         End If
                     End If
                     If i = 3 Then
-                        dTot = Val(Esatto(txtRataScad3.Text))
+                        dTot = Val(NormalizeDecimalText(txtRataScad3.Text))
                         If dTot > 0 Then
                             dRata = Math.Round(dTot / dImpTotale, 4) * 100
                             txtAliqRata3.Text = FormatDecimal(dRata, 2)
@@ -119,22 +119,22 @@ Partial Friend Class InvoiceForm
         ' is set when its amount is nonzero, and it is never cleared here.
         If chkNoScadAliq.Checked = True Then
             If IndexRata = 0 Then
-                If Val(Esatto(txtRataScad0.Text)) <> 0 Then
+                If Val(NormalizeDecimalText(txtRataScad0.Text)) <> 0 Then
                     chkScade0.Checked = True
                 End If
             End If
             If IndexRata = 1 Then
-                If Val(Esatto(txtRataScad1.Text)) <> 0 Then
+                If Val(NormalizeDecimalText(txtRataScad1.Text)) <> 0 Then
                     chkScade1.Checked = True
                 End If
             End If
             If IndexRata = 2 Then
-                If Val(Esatto(txtRataScad2.Text)) <> 0 Then
+                If Val(NormalizeDecimalText(txtRataScad2.Text)) <> 0 Then
                     chkScade2.Checked = True
                 End If
             End If
             If IndexRata = 3 Then
-                If Val(Esatto(txtRataScad3.Text)) <> 0 Then
+                If Val(NormalizeDecimalText(txtRataScad3.Text)) <> 0 Then
                     chkScade3.Checked = True
                 End If
             End If
@@ -146,7 +146,7 @@ Partial Friend Class InvoiceForm
 
     Private Sub OnAliquotaRata0Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtAliqRata0.Validating
         Dim dAliq As Decimal
-        dAliq = Val(Esatto(txtAliqRata0.Text))
+        dAliq = Val(NormalizeDecimalText(txtAliqRata0.Text))
         ' The rate is normalised to three decimals before the instalments are recomputed from it.
         txtAliqRata0.Text = FormatDecimal(dAliq, 3)
         RecalculateInstallments(0)
@@ -155,21 +155,21 @@ Partial Friend Class InvoiceForm
 
     Private Sub OnAliquotaRata1Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtAliqRata1.Validating
         Dim dAliq As Decimal
-        dAliq = Val(Esatto(txtAliqRata1.Text))
+        dAliq = Val(NormalizeDecimalText(txtAliqRata1.Text))
         txtAliqRata1.Text = FormatDecimal(dAliq, 3)
         RecalculateInstallments(1)
     End Sub
 
     Private Sub OnAliquotaRata2Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtAliqRata2.Validating
         Dim dAliq As Decimal
-        dAliq = Val(Esatto(txtAliqRata2.Text))
+        dAliq = Val(NormalizeDecimalText(txtAliqRata2.Text))
         txtAliqRata2.Text = FormatDecimal(dAliq, 3)
         RecalculateInstallments(2)
     End Sub
 
     Private Sub OnAliquotaRata3Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtAliqRata3.Validating
         Dim dAliq As Decimal
-        dAliq = Val(Esatto(txtAliqRata3.Text))
+        dAliq = Val(NormalizeDecimalText(txtAliqRata3.Text))
         txtAliqRata3.Text = FormatDecimal(dAliq, 3)
         RecalculateInstallments(3)
     End Sub

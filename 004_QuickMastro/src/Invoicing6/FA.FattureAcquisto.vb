@@ -13,8 +13,8 @@ Partial Friend Class InvoiceEntryForm
         ' Reads the main grid by default. The customs and shipping keys switch the source to their
         ' own grid at the same row.
         testoCella = FlexFA.TextMatrix(indice, 0).Trim()
-        If key = clsUscita Then testoCella = FlexFA_DOGANA.TextMatrix(indice, 0).Trim()
-        If key = clsSpediz Then testoCella = FlexFA_SPEDIZ.TextMatrix(indice, 0).Trim()
+        If key = StringTable.GetString2(59232) Then testoCella = FlexFA_DOGANA.TextMatrix(indice, 0).Trim()
+        If key = StringTable.GetString2(59242) Then testoCella = FlexFA_SPEDIZ.TextMatrix(indice, 0).Trim()
 
 
         ricerca = testoCella
@@ -55,17 +55,17 @@ Partial Friend Class InvoiceEntryForm
 
         ' The key picks which grid receives the chosen code and description. Any other key leaves
         ' all three grids untouched.
-        If key = clsInserim Then
+        If key = StringTable.GetString2(59224) Then
             FlexFA.TextMatrix(indice, 0) = SessionState.AppState.CurrentCode
             FlexFA.TextMatrix(indice, 1) = SessionState.AppState.CurrentDescription
             FlexFA.Focus()
         End If
-        If key = clsUscita Then
+        If key = StringTable.GetString2(59232) Then
             FlexFA_DOGANA.TextMatrix(indice, 0) = SessionState.AppState.CurrentCode
             FlexFA_DOGANA.TextMatrix(indice, 1) = SessionState.AppState.CurrentDescription
             FlexFA_DOGANA.Focus()
         End If
-        If key = clsSpediz Then
+        If key = StringTable.GetString2(59242) Then
             FlexFA_SPEDIZ.TextMatrix(indice, 0) = SessionState.AppState.CurrentCode
             FlexFA_SPEDIZ.TextMatrix(indice, 1) = SessionState.AppState.CurrentDescription
             FlexFA_SPEDIZ.Focus()
@@ -167,13 +167,13 @@ fine:
                 Else
 
                     codiceTipo = Trim(DocumentType)
-                    ' With exactly four characters the code is clsInserim alone. Otherwise the
-                    ' fifth character is appended, so "ABCDX" gives clsInserim & "X". A shorter
+                    ' With exactly four characters the code is StringTable.GetString2(59224) alone. Otherwise the
+                    ' fifth character is appended, so "ABCDX" gives StringTable.GetString2(59224) & "X". A shorter
                     ' type adds nothing, and characters after the fifth are ignored.
                     If Len(codiceTipo) = 4 Then
-                        codiceTipo = clsInserim
+                        codiceTipo = StringTable.GetString2(59224)
                     Else
-                        codiceTipo = clsInserim & Mid(codiceTipo, 5, 1)
+                        codiceTipo = StringTable.GetString2(59224) & Mid(codiceTipo, 5, 1)
                     End If
 
                     Calculations.DateChecks.CheckRemoteCode(_registrationDate, esito, codiceTipo)

@@ -1,6 +1,8 @@
 Namespace Invoicing6
 Partial Class InvoiceEntryForm
     Inherits System.Windows.Forms.Form
+    ' The grids' font face (declared nowhere; the Windows Forms default face).
+    Private Const Font_Binary_Str As String = "Microsoft Sans Serif"
 
 
 

@@ -57,7 +57,7 @@ Partial Friend Class InvoiceEntryForm
 		    Exit Sub
 		End If
 		
-        Dim dim_importoF As Decimal = Val(CargaOk((txtTotDogana.Text)))
+        Dim dim_importoF As Decimal = Val(NormalizeDecimalText((txtTotDogana.Text)))
         Dim dim_importoSped As Decimal
         Dim dim_importoS As Decimal
         Dim dim_importoS_BENI As Decimal
@@ -74,8 +74,8 @@ Partial Friend Class InvoiceEntryForm
         dim_importoD_T = 0.0!
         dim_importoS_T = 0.0!
 		For z = 0 To FlexFA_DOGANA.RowCount - 1
-            dim_importoD_T += Val(CargaOk(FlexFA_DOGANA.get_TextMatrix(z, 2)))
-            dim_importoS_T += Val(CargaOk(FlexFA_DOGANA.get_TextMatrix(z, 4)))
+            dim_importoD_T += Val(NormalizeDecimalText(FlexFA_DOGANA.get_TextMatrix(z, 2)))
+            dim_importoS_T += Val(NormalizeDecimalText(FlexFA_DOGANA.get_TextMatrix(z, 4)))
 		Next 
 		Dim myClassVB As New DateFormatter
 		' The customs total must match, to the cent, the sum of columns 2 and 4 over every customs
@@ -87,19 +87,19 @@ Partial Friend Class InvoiceEntryForm
 		
         ' dim_importoS is reused for three different totals. Its value from the last assignment is
         ' what reaches the due-date form.
-        dim_importoS = Math.Round(Val(CargaOk((txtTotDogana.Text))), 2)
+        dim_importoS = Math.Round(Val(NormalizeDecimalText((txtTotDogana.Text))), 2)
 		If dim_importoS = 0 Then
 			QuickMastro.MsgBoxOverrides.MsgBox((StringTable.GetString2(497584)), MsgBoxStyle.Information + MsgBoxStyle.OKOnly, StringTable.GetString2(1720))
 			Exit Sub
 		End If
-		dim_importoS = Math.Round(Val(CargaOk((txtTotaleSpedizione.Text))), 2)
+		dim_importoS = Math.Round(Val(NormalizeDecimalText((txtTotaleSpedizione.Text))), 2)
 		If dim_importoS = 0 Then
 			QuickMastro.MsgBoxOverrides.MsgBox((StringTable.GetString2(497714)), MsgBoxStyle.Information + MsgBoxStyle.OKOnly, StringTable.GetString2(1720))
 			Exit Sub
 		End If
 		
 		' The invoice total must be positive. Zero and negative values get different messages.
-		dim_importoS = Math.Round(Val(CargaOk((txtTotFattura.Text))), 2)
+		dim_importoS = Math.Round(Val(NormalizeDecimalText((txtTotFattura.Text))), 2)
 		If dim_importoS = 0 Then
 			QuickMastro.MsgBoxOverrides.MsgBox((StringTable.GetString2(497714)), MsgBoxStyle.Information + MsgBoxStyle.OKOnly, StringTable.GetString2(1720))
 			Exit Sub
@@ -194,16 +194,16 @@ Partial Friend Class InvoiceEntryForm
 		' per andarci a lavorare più tranquillamente...
 		For intR = 0 To 8
 			rrASS(intR + 1).Part1 = CType(FlexFA.get_TextMatrix(intR, 0), Char())
-			rrASS(intR + 1).Part2 = CType(CargaOk(FlexFA.get_TextMatrix(intR, 2)), Char())
+			rrASS(intR + 1).Part2 = CType(NormalizeDecimalText(FlexFA.get_TextMatrix(intR, 2)), Char())
 			rrASS(intR + 1).Part3 = CType(FlexFA.get_TextMatrix(intR, 3), Char())
 			codiva(intR + 1) = FlexFA.get_TextMatrix(intR, 3)
 			
-			' Part4 is cleaned through CargaOk only when the VAT code is nonzero. Otherwise the
+			' Part4 is cleaned through NormalizeDecimalText only when the VAT code is nonzero. Otherwise the
 			' grid text is kept as is.
 			If Val(codiva(intR + 1)) = 0 Then
 				rrASS(intR + 1).Part4 = CType(FlexFA.get_TextMatrix(intR, 4), Char())
 			Else
-				NumCarString = CargaOk((FlexFA.get_TextMatrix(intR, 4)))
+				NumCarString = NormalizeDecimalText((FlexFA.get_TextMatrix(intR, 4)))
                 rrASS(intR + 1).Part4 = CType(NumCarString, Char())
 			End If
 			
@@ -217,14 +217,14 @@ Partial Friend Class InvoiceEntryForm
 		Next 
 		For intR = 0 To 8
 			rrASSDOG(intR + 1).Part1 = CType(FlexFA_DOGANA.get_TextMatrix(intR, 0), Char())
-			rrASSDOG(intR + 1).Part2 = CType(CargaOk(FlexFA_DOGANA.get_TextMatrix(intR, 2)), Char())
+			rrASSDOG(intR + 1).Part2 = CType(NormalizeDecimalText(FlexFA_DOGANA.get_TextMatrix(intR, 2)), Char())
 			rrASSDOG(intR + 1).Part3 = CType(FlexFA_DOGANA.get_TextMatrix(intR, 3), Char())
 			codivaEURO(intR + 1) = FlexFA_DOGANA.get_TextMatrix(intR, 3)
 			
 			If Val(codivaEURO(intR + 1)) = 0 Then
 				rrASSDOG(intR + 1).Part4 = CType(FlexFA_DOGANA.get_TextMatrix(intR, 4), Char())
 			Else
-				rrASSDOG(intR + 1).Part4 = CType(CargaOk((FlexFA_DOGANA.get_TextMatrix(intR, 4))), Char())
+				rrASSDOG(intR + 1).Part4 = CType(NormalizeDecimalText((FlexFA_DOGANA.get_TextMatrix(intR, 4))), Char())
 			End If
 			
 			If FlexFA_DOGANA.get_TextMatrix(intR, 6).Contains(StringTable.GetString2(8578)) Then
@@ -236,14 +236,14 @@ Partial Friend Class InvoiceEntryForm
         Next
         For intR = 0 To 8
             rrASSSPED(intR + 1).Part1 = CType(FlexFA_SPEDIZ.get_TextMatrix(intR, 0), Char())
-            rrASSSPED(intR + 1).Part2 = CType(CargaOk(FlexFA_SPEDIZ.get_TextMatrix(intR, 2)), Char())
+            rrASSSPED(intR + 1).Part2 = CType(NormalizeDecimalText(FlexFA_SPEDIZ.get_TextMatrix(intR, 2)), Char())
             rrASSSPED(intR + 1).Part3 = CType((FlexFA_SPEDIZ.get_TextMatrix(intR, 3)), Char())
             codivaEUROSPED(intR + 1) = FlexFA_SPEDIZ.get_TextMatrix(intR, 3)
 
             If Val(codivaEUROSPED(intR + 1)) = 0 Then
                 rrASSSPED(intR + 1).Part4 = CType(FlexFA_SPEDIZ.get_TextMatrix(intR, 4), Char())
             Else
-                rrASSSPED(intR + 1).Part4 = CType(CargaOk((FlexFA_SPEDIZ.get_TextMatrix(intR, 4))), Char())
+                rrASSSPED(intR + 1).Part4 = CType(NormalizeDecimalText((FlexFA_SPEDIZ.get_TextMatrix(intR, 4))), Char())
             End If
 
             If FlexFA_SPEDIZ.get_TextMatrix(intR, 6).Contains(StringTable.GetString2(8578)) Then
@@ -274,7 +274,7 @@ Partial Friend Class InvoiceEntryForm
 		Next
         ' The invoice total is read again and capped by AppState.Increment, as every row amount
         ' is.
-        dim_importoS = Math.Round(Val(CargaOk((txtTotFattura.Text))), 2)
+        dim_importoS = Math.Round(Val(NormalizeDecimalText((txtTotFattura.Text))), 2)
         If dim_importoS < 0 Then
             QuickMastro.MsgBoxOverrides.MsgBox((StringTable.GetString2(491488)), MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, StringTable.GetString2(1720))
             Exit Sub
@@ -316,7 +316,7 @@ Partial Friend Class InvoiceEntryForm
             End If
             dim_importoS_IVA = dim_importoS_IVA + Math.Round(Val(New String(rrASSDOG(z).Part2)), 2)
         Next
-        dim_importoF = Math.Round(Val(CargaOk((txtTotDogana.Text))), 2)
+        dim_importoF = Math.Round(Val(NormalizeDecimalText((txtTotDogana.Text))), 2)
         If dim_importoF > AppState.Increment Then
             QuickMastro.MsgBoxOverrides.MsgBox((StringTable.GetString2(134112) & AppState.Increment), MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, StringTable.GetString2(1720))
             Exit Sub
@@ -354,7 +354,7 @@ Partial Friend Class InvoiceEntryForm
             End If
             dim_importoS_IVA_totale_spedizione = dim_importoS_IVA_totale_spedizione + Math.Round(Val(New String(rrASSSPED(z).Part2)), 2)
         Next
-        dim_importoSped = Math.Round(Val(CargaOk((txtTotaleSpedizione.Text))), 2)
+        dim_importoSped = Math.Round(Val(NormalizeDecimalText((txtTotaleSpedizione.Text))), 2)
         If dim_importoSped > AppState.Increment Then
             QuickMastro.MsgBoxOverrides.MsgBox((StringTable.GetString2(134112) & AppState.Increment), MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, StringTable.GetString2(1720))
             Exit Sub
@@ -786,7 +786,7 @@ Partial Friend Class InvoiceEntryForm
             arDescrizioni(3) = ""
             ' Only the first slot carries an amount. Empty descriptions are skipped, so one due
             ' row is written, dated on the registration date.
-            arImporti(0) = Val(CargaOk(txtTotFattura.Text))
+            arImporti(0) = Val(NormalizeDecimalText(txtTotFattura.Text))
             arImporti(1) = 0
             arImporti(2) = 0
             arImporti(3) = 0

@@ -123,8 +123,8 @@ Partial Friend Class InvoiceEntryForm
 					objConto._resultRecord = objContoCorr
 					objConto.mskConto.Text = strHelp
 					Call objConto.ShowDialog(Me)
-					If objConto.iCode <> System.Windows.Forms.Keys.Escape Then
-						If objContoCorr.ShowAlert() Then
+					If objConto.ExitKey <> System.Windows.Forms.Keys.Escape Then
+						If objContoCorr.LoadLedger() Then
 							Call objContoCorr.ShowDialog()
 						End If
 					Else
