@@ -76,7 +76,7 @@ Partial Friend Class InvoiceForm
         For z = iNumAnni To 0 Step -1
             SessionState.AppState.ClientNote = (Val(aa) - z).ToString(FORMATONR3)
             SessionState.AppState.ArchiveKey = SessionState.AppState.ClientNote
-            DataFiles.FileSetup.rll_setfile()
+            FileServices.FileSetup.rll_setfile()
             ' Years whose archive file does not exist are skipped.
             If File.Exists(SessionState.AppState.ReportDestinationText) Then
                 If mode = apri_doc_vuoto Then
@@ -232,7 +232,7 @@ Partial Friend Class InvoiceForm
         SessionState.AppState.ClientNote = aa
         SessionState.AppState.ArchiveKey = SessionState.AppState.ClientNote
 
-        DataFiles.FileSetup.rll_setfile()
+        FileServices.FileSetup.rll_setfile()
         Exit Sub
 
 ER0:
