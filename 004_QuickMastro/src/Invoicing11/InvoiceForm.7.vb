@@ -108,13 +108,13 @@ Partial Friend Class InvoiceForm
                         ' before being reformatted, so later Val calls read the same value that is
                         ' shown.
                         If varNColonnaCorrente = 4 Then
-                            varAppoggio = AmountFormatter.TagliaValore(flexFatture.TextMatrix(varNRigaCorrente, 4), AppState.PaymentTermsDays)
+                            varAppoggio = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(varNRigaCorrente, 4), AppState.PaymentTermsDays)
                             varAppoggio = Val(varAppoggio)
                             DecimalFieldFormatter.FormatDecimalField(varAppoggio, varMask, 15, AppState.PaymentTermsDays)
                             flexFatture.TextMatrix(varNRigaCorrente, 4) = varMask
                         End If
                         If varNColonnaCorrente = 5 Then
-                            varAppoggio = AmountFormatter.TagliaValore(flexFatture.TextMatrix(varNRigaCorrente, 5), 2)
+                            varAppoggio = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(varNRigaCorrente, 5), 2)
                             varAppoggio = Val(varAppoggio)
                             DecimalFieldFormatter.FormatDecimalField(varAppoggio, varMask, 15, 2)
                             flexFatture.TextMatrix(varNRigaCorrente, 5) = varMask
@@ -124,7 +124,7 @@ Partial Friend Class InvoiceForm
                     ' Quantity is truncated for every edited row, including rows skipped by the
                     ' check above.
                     If varNColonnaCorrente = 2 Then
-                        varAppoggio = AmountFormatter.TagliaValore(flexFatture.TextMatrix(varNRigaCorrente, varNColonnaCorrente), AppState.ColumnWeights(ActionKind))
+                        varAppoggio = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(varNRigaCorrente, varNColonnaCorrente), AppState.ColumnWeights(ActionKind))
                         flexFatture.TextMatrix(varNRigaCorrente, varNColonnaCorrente) = varAppoggio
                     End If
                 End If
@@ -184,7 +184,7 @@ Partial Friend Class InvoiceForm
                     varArrayRiga(varI) = 0
                     varCaseXML = .TextMatrix(varI, 0)
                     If Len(Trim(varCaseXML)) > 0 Then
-                        varPrezzo = Val(AmountFormatter.TagliaValore(.TextMatrix(varI, 4), AppState.PaymentTermsDays))
+                        varPrezzo = Val(AmountFormatter.RoundToDecimals(.TextMatrix(varI, 4), AppState.PaymentTermsDays))
                         varAppoggio = .TextMatrix(varI, 2)
                         varQuantita = Val(AmountFormatter.NormalizeDecimalText(varAppoggio))
 
@@ -359,7 +359,7 @@ Partial Friend Class InvoiceForm
                 For varI = 0 To .RowCount - 1
                     If Len(Trim(.TextMatrix(varI, 0))) > 0 Then
                         varCodIva = .TextMatrix(varI, 6)
-                        varValoreIVA = Val(AmountFormatter.TagliaValore(.TextMatrix(varI, 5), 2))
+                        varValoreIVA = Val(AmountFormatter.RoundToDecimals(.TextMatrix(varI, 5), 2))
                         For varI2 = 1 To 100
                             If varCodIva = varCodiceIVA(varI2) Or varCodiceIVA(varI2) = "" Then
                                 varCodiceIVA(varI2) = varCodIva
@@ -441,11 +441,11 @@ Partial Friend Class InvoiceForm
             If chkNoScadAliq.Checked = False Then
                 Dim varAliqZ1 As Decimal, varAliqZ2 As Decimal, varAliqZ3 As Decimal
                 Dim varAliqZ4 As Decimal
-                varAliqZ1 = Val(AmountFormatter.TagliaValore(txtAliqRata0.Text, 2))
-                varAliqZ2 = Val(AmountFormatter.TagliaValore(txtAliqRata1.Text, 2))
+                varAliqZ1 = Val(AmountFormatter.RoundToDecimals(txtAliqRata0.Text, 2))
+                varAliqZ2 = Val(AmountFormatter.RoundToDecimals(txtAliqRata1.Text, 2))
 
-                varAliqZ3 = Val(AmountFormatter.TagliaValore(txtAliqRata2.Text, 2))
-                varAliqZ4 = Val(AmountFormatter.TagliaValore(txtAliqRata3.Text, 2))
+                varAliqZ3 = Val(AmountFormatter.RoundToDecimals(txtAliqRata2.Text, 2))
+                varAliqZ4 = Val(AmountFormatter.RoundToDecimals(txtAliqRata3.Text, 2))
 
                 If varAliqZ1 <> 0 Then
                     txtRataScad0.Text = AmountFormatter.FormatDecimal(Round((varNetto * varAliqZ1) / 100, 2), 2)

@@ -130,7 +130,7 @@ Namespace Invoicing4
                                 ' Truncates the price to the number of decimals held in
                                 ' AppState.PaymentTermsDays, which is the same count used for the
                                 ' price in the totals loop.
-                                decimale_str = AmountFormatter.tagliadecimali(flexFatture.TextMatrix(riga, 4), AppState.PaymentTermsDays)
+                                decimale_str = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(riga, 4), AppState.PaymentTermsDays)
                                 'Non ritorno il decimale perchè potrei generare delle differenze tra prezzo e prezzo in griglia
                                 decimale_str = Val(decimale_str)
                                 DecimalFieldFormatter.FormatDecimalField(decimale_str, AppoProcesso, 15, AppState.PaymentTermsDays)
@@ -138,7 +138,7 @@ Namespace Invoicing4
                             End If
 
                             If colonna = 5 Then
-                                decimale_str = AmountFormatter.tagliadecimali(flexFatture.TextMatrix(riga, 5), 2)
+                                decimale_str = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(riga, 5), 2)
                                 'Non ritorno il decimale perchè potrei generare delle differenze tra prezzo e prezzo in griglia
                                 decimale_str = Val(decimale_str)
                                 DecimalFieldFormatter.FormatDecimalField(decimale_str, AppoProcesso, 15, 2)
@@ -149,7 +149,7 @@ Namespace Invoicing4
                         If colonna = 2 Then
                             ' Truncates the quantity to the decimals configured for the current
                             ' ModeIndex.
-                            decimale_str = AmountFormatter.tagliadecimali(flexFatture.TextMatrix(riga, colonna), AppState.ColumnWeights(ModeIndex))
+                            decimale_str = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(riga, colonna), AppState.ColumnWeights(ModeIndex))
                             flexFatture.TextMatrix(riga, colonna) = decimale_str
                         End If
 
@@ -216,7 +216,7 @@ Namespace Invoicing4
                         IvaCodAliq(NumRig) = 0
                         rig = .TextMatrix(NumRig, 0)
                         If Len(Trim(rig)) > 0 Then
-                            Prezzo = Val(AmountFormatter.tagliadecimali(.TextMatrix(NumRig, 4), AppState.PaymentTermsDays))
+                            Prezzo = Val(AmountFormatter.RoundToDecimals(.TextMatrix(NumRig, 4), AppState.PaymentTermsDays))
                             qtaTesto = .TextMatrix(NumRig, 2)
                             QtaImp = Val(AmountFormatter.NormalizeDecimalText(qtaTesto))
                             descrRiga = .TextMatrix(NumRig, 3)
@@ -426,7 +426,7 @@ Namespace Invoicing4
                     For NumRig = 0 To .RowCount - 1
                         If Len(Trim(.TextMatrix(NumRig, 0))) > 0 Then
                             Dato = .TextMatrix(NumRig, 6)
-                            Imp = Val(AmountFormatter.tagliadecimali(.TextMatrix(NumRig, 5), 2))
+                            Imp = Val(AmountFormatter.RoundToDecimals(.TextMatrix(NumRig, 5), 2))
                             For NumIva = 1 To 100
                                 If Dato = V(NumIva) Or V(NumIva) = "" Then
                                     V(NumIva) = Dato
@@ -615,10 +615,10 @@ Namespace Invoicing4
                 lblRivalsa.Text = StringTable.GetString2(672) & txtAliqRivalsa.Text & StringTable.GetString2(93468)
 
                 If Not chkNoScadAliq.Checked Then
-                    Dim percRata0 As Decimal = Val(AmountFormatter.tagliadecimali(txtAliqRata0.Text, 2))
-                    Dim percRata1 As Decimal = Val(AmountFormatter.tagliadecimali(txtAliqRata1.Text, 2))
-                    Dim percRata2 As Decimal = Val(AmountFormatter.tagliadecimali(txtAliqRata2.Text, 2))
-                    Dim percRata3 As Decimal = Val(AmountFormatter.tagliadecimali(txtAliqRata3.Text, 2))
+                    Dim percRata0 As Decimal = Val(AmountFormatter.RoundToDecimals(txtAliqRata0.Text, 2))
+                    Dim percRata1 As Decimal = Val(AmountFormatter.RoundToDecimals(txtAliqRata1.Text, 2))
+                    Dim percRata2 As Decimal = Val(AmountFormatter.RoundToDecimals(txtAliqRata2.Text, 2))
+                    Dim percRata3 As Decimal = Val(AmountFormatter.RoundToDecimals(txtAliqRata3.Text, 2))
 
                     ' A non-zero percentage sets the amount, and a zero percentage is derived back
                     ' from an entered amount. For example, with Netto 1220, 30% gives 366.00 and

@@ -207,7 +207,7 @@ Namespace Invoicing5
                 gridRow = 0
                 Do While gridRow <= 8
                     purchaseRows(gridRow + 1).Part1 = CType(FlexFA.get_TextMatrix(gridRow, 0), Char())
-                    purchaseRows(gridRow + 1).Part2 = CType(AmountFormatter.RMVCCarattere(FlexFA.get_TextMatrix(gridRow, 2)), Char())
+                    purchaseRows(gridRow + 1).Part2 = CType(AmountFormatter.NormalizeDecimalText(FlexFA.get_TextMatrix(gridRow, 2)), Char())
                     purchaseRows(gridRow + 1).Part3 = CType(FlexFA.get_TextMatrix(gridRow, 3), Char())
                     purchaseVat(gridRow + 1) = FlexFA.get_TextMatrix(gridRow, 3)
 
@@ -217,7 +217,7 @@ Namespace Invoicing5
                         purchaseRows(gridRow + 1).Part4 = CType(FlexFA.get_TextMatrix(gridRow, 4), Char())
 
                     Else
-                        vatAmountText = AmountFormatter.RMVCCarattere(FlexFA.get_TextMatrix(gridRow, 4))
+                        vatAmountText = AmountFormatter.NormalizeDecimalText(FlexFA.get_TextMatrix(gridRow, 4))
                         purchaseRows(gridRow + 1).Part4 = CType(vatAmountText, Char())
                         ' Rows whose column 7 contains the marker go to markedTotal, and all
                         ' others go to unmarkedTotal. unmarkedTotal later feeds the ledger record
@@ -258,14 +258,14 @@ Namespace Invoicing5
                 gridRow = 0
                 Do While gridRow <= 8
                     salesRows(gridRow + 1).Part1 = CType(FlexFV.get_TextMatrix(gridRow, 0), Char())
-                    salesRows(gridRow + 1).Part2 = CType(AmountFormatter.RMVCCarattere(FlexFV.get_TextMatrix(gridRow, 2)), Char())
+                    salesRows(gridRow + 1).Part2 = CType(AmountFormatter.NormalizeDecimalText(FlexFV.get_TextMatrix(gridRow, 2)), Char())
                     salesRows(gridRow + 1).Part3 = CType(FlexFV.get_TextMatrix(gridRow, 3), Char())
                     salesVat(gridRow + 1) = FlexFV.get_TextMatrix(gridRow, 3)
 
                     If Val(salesVat(gridRow + 1)) = 0 Then
                         salesRows(gridRow + 1).Part4 = CType(FlexFV.get_TextMatrix(gridRow, 4), Char())
                     Else
-                        salesRows(gridRow + 1).Part4 = CType(AmountFormatter.RMVCCarattere(FlexFV.get_TextMatrix(gridRow, 4)), Char())
+                        salesRows(gridRow + 1).Part4 = CType(AmountFormatter.NormalizeDecimalText(FlexFV.get_TextMatrix(gridRow, 4)), Char())
                     End If
 
                     If FlexFV.get_TextMatrix(gridRow, 6).Contains(StringTable.GetString2(8578)) Then
@@ -304,7 +304,7 @@ Namespace Invoicing5
                 Next
                 ' A negative invoice total is rejected here, and a total above AppState.Increment
                 ' is rejected after the purchase rows are summed.
-                invoiceTotal = Round(Val(AmountFormatter.RMVCCarattere(Me.mskTotFattura.Text)), 2)
+                invoiceTotal = Round(Val(AmountFormatter.NormalizeDecimalText(Me.mskTotFattura.Text)), 2)
                 If invoiceTotal < 0 Then
                     MsgBoxOverrides.MsgBox(StringTable.GetString2(491488), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                     Exit Sub
@@ -343,7 +343,7 @@ Namespace Invoicing5
                     closeCode = popup.CloseCode
                     popup.Close()
 
-                    If closeCode = Keys.Escape Then
+                    If closeCode = System.Windows.Forms.Keys.Escape Then
 
                         If MsgBoxOverrides.MsgBox(StringTable.GetString2(60628), MsgBoxStyle.YesNo, StringTable.GetString2(324822)) = MsgBoxResult.Yes Then
                             sx_CloseAll()
@@ -354,7 +354,7 @@ Namespace Invoicing5
 
                     End If
 
-                    If Not closeCode = Keys.F7 Then
+                    If Not closeCode = System.Windows.Forms.Keys.F7 Then
                         Exit Sub
                     End If
 
@@ -366,8 +366,8 @@ Namespace Invoicing5
                 ' before anything is written.
                 For gridRow = 0 To Me.FlexGC.RowCount - 1
 
-                    Dim debitAmount As Decimal = Val(AmountFormatter.RMVCCarattere(FlexGC.get_TextMatrix(gridRow, 2)))
-                    Dim creditAmount As Decimal = Val(AmountFormatter.RMVCCarattere(FlexGC.get_TextMatrix(gridRow, 3)))
+                    Dim debitAmount As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.get_TextMatrix(gridRow, 2)))
+                    Dim creditAmount As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.get_TextMatrix(gridRow, 3)))
                     debitTotal = Round(debitTotal + debitAmount, 2)
                     creditTotal = Round(creditTotal + creditAmount, 3)
                 Next
@@ -776,8 +776,8 @@ Namespace Invoicing5
                 ' method.
                 gridRow = 0
                 Do While gridRow <= 8
-                    Dim debitText As String = AmountFormatter.RMVCCarattere(FlexGC.get_TextMatrix(gridRow, 2))
-                    Dim creditText As String = AmountFormatter.RMVCCarattere(FlexGC.get_TextMatrix(gridRow, 3))
+                    Dim debitText As String = AmountFormatter.NormalizeDecimalText(FlexGC.get_TextMatrix(gridRow, 2))
+                    Dim creditText As String = AmountFormatter.NormalizeDecimalText(FlexGC.get_TextMatrix(gridRow, 3))
                     paymentRows(gridRow + 1).Part1 = CType(FlexGC.get_TextMatrix(gridRow, 0), Char())
                     paymentRows(gridRow + 1).Part7 = CType(FlexGC.get_TextMatrix(gridRow, 4), Char())
                     If Not Val(creditText) = 0 Then
@@ -865,7 +865,7 @@ Namespace Invoicing5
                     noteLines(3) = ""
                     ' Only the first note line carries an amount, which is the unrounded invoice
                     ' total. Empty lines are skipped below.
-                    noteAmounts(0) = Val(AmountFormatter.RMVCCarattere(Me.mskTotFattura.Text))
+                    noteAmounts(0) = Val(AmountFormatter.NormalizeDecimalText(Me.mskTotFattura.Text))
                     noteAmounts(1) = 0
                     noteAmounts(2) = 0
                     noteAmounts(3) = 0
@@ -935,9 +935,9 @@ Namespace Invoicing5
                 ' marker.
                 If AppState.IsPaged Then
                     Dim paidAmount As Decimal
-                    paidAmount = Round(Val(AmountFormatter.RMVCCarattere(FlexGC.get_TextMatrix(2, 2))), 2)
+                    paidAmount = Round(Val(AmountFormatter.NormalizeDecimalText(FlexGC.get_TextMatrix(2, 2))), 2)
                     If CurrentStatus = StringTable.GetString2(64) Then
-                        paidAmount = Round(Val(AmountFormatter.RMVCCarattere(FlexGC.get_TextMatrix(2, 3))), 2)
+                        paidAmount = Round(Val(AmountFormatter.NormalizeDecimalText(FlexGC.get_TextMatrix(2, 3))), 2)
                     End If
                     Dim confirmDialog As PostingDialogs.PostingConfirmDialog
                     confirmDialog = New PostingDialogs.PostingConfirmDialog

@@ -118,7 +118,7 @@ Partial Friend Class InvoiceEntryForm
                 AppoData = Mid$(AppoData, 1, 1)
                 PurchaseVatCode = Mid$(AppoRatei, 1, 7)
                 Prefix = Mid$(AppoRatei, 17, 1)
-                Totfat = CDec(Val(AmountFormatter.Tronca(Mid$(AppoRatei, 8, 9))))
+                Totfat = CDec(Val(AmountFormatter.DecodeAmountText(Mid$(AppoRatei, 8, 9))))
                 For ctr = 0 To 9
                     AppoSt2 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(134940) & Trim(Str$(ctr)))
                     AppoRatei = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(113250) & ctr.ToString.Trim)
@@ -156,7 +156,7 @@ Partial Friend Class InvoiceEntryForm
                 SalesVatCode = Mid$(AppoRatei, 1, 7)
                 _operationDescription = Mid$(AppoRatei, 17, 1)
                 auxTipoSave = Mid$(AppoRatei, 1, 7)
-                Totfat = CDec(Val(AmountFormatter.Tronca(Mid$(AppoRatei, 8, 9))))
+                Totfat = CDec(Val(AmountFormatter.DecodeAmountText(Mid$(AppoRatei, 8, 9))))
                 auxPesoSave = Mid$(AppoRatei, 17, 1)
                 For ctr = 0 To 9
                     AppoSt2 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(134940) & Trim(Str$(ctr)))
@@ -195,7 +195,7 @@ Partial Friend Class InvoiceEntryForm
                         If tosearch.Trim <> "" Then
                             .TextMatrix(ctr, 0) = tosearch
                             AppoTypeView = Mid$(AppoRatei, 17, 1)
-                            AppoImporto = CDec(Val(AmountFormatter.Tronca(Mid$(AppoRatei, 8, 9))))
+                            AppoImporto = CDec(Val(AmountFormatter.DecodeAmountText(Mid$(AppoRatei, 8, 9))))
                             If AppoTypeView = StringTable.GetString2(64) Then
                                 .TextMatrix(ctr, 2) = AmountFormatter.FormatDecimal(AppoImporto, 2)
                             Else
@@ -289,7 +289,7 @@ Partial Friend Class InvoiceEntryForm
             If Trim(CurrentStatus) = "" Then
                 CurrentStatus = Mid$(AppoRatei, 30, 1)
             End If
-            mskTotFattura.Text = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.Tronca(Mid$(AppoRatei, 8, 9)))), 2)
+            mskTotFattura.Text = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.DecodeAmountText(Mid$(AppoRatei, 8, 9)))), 2)
             ' Slots 1-9 map to rows 0-8. The slot number, not the row, is appended to the field
             ' names.
             For ctr = 1 To 9
@@ -305,13 +305,13 @@ Partial Friend Class InvoiceEntryForm
                 With FlexFA
                     If codRata.Trim <> "" Then
                         .TextMatrix(indexRC, 0) = Mid$(AppoRatei, 1, 7)
-                        AppoVal = AmountFormatter.Tronca(Mid$(AppoRatei, 8, 9))
+                        AppoVal = AmountFormatter.DecodeAmountText(Mid$(AppoRatei, 8, 9))
                         .TextMatrix(indexRC, 2) = AmountFormatter.FormatDecimal(CDec(Val(AppoVal)), 2)
                         rifDoc = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135162) & Trim(Str$(ctr))).Trim
                         ' With a non-zero reference, characters 20-28 are treated as an amount and
                         ' formatted. Otherwise the nine raw characters are copied unchanged.
                         If Val(rifDoc) <> 0 Then
-                            AppoTot2 = AmountFormatter.Tronca(Mid$(AppoRatei, 20, 9))
+                            AppoTot2 = AmountFormatter.DecodeAmountText(Mid$(AppoRatei, 20, 9))
                             .TextMatrix(indexRC, 3) = rifDoc
                             .TextMatrix(indexRC, 4) = AmountFormatter.FormatDecimal(CDec(Val(AppoTot2)), 2)
                         Else
@@ -414,7 +414,7 @@ Partial Friend Class InvoiceEntryForm
             AppoRatei = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(318612))
             txtCodCliente.Text = Mid$(AppoRatei, 1, 7)
 
-            txtTotMaskFV.Text = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.Tronca(Mid$(AppoRatei, 8, 9)))), 2)
+            txtTotMaskFV.Text = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.DecodeAmountText(Mid$(AppoRatei, 8, 9)))), 2)
             For ctr = 1 To 9
 
                 ' Same slot-to-row mapping as the FlexFA loop. Empty slots here leave column 7
@@ -428,12 +428,12 @@ Partial Friend Class InvoiceEntryForm
                 With FlexFV
                     If codRata.Trim <> "" Then
                         .TextMatrix(erroIndex, 0) = Mid$(AppoRatei, 1, 7)
-                        AppoVal = AmountFormatter.Tronca(Mid$(AppoRatei, 8, 9))
+                        AppoVal = AmountFormatter.DecodeAmountText(Mid$(AppoRatei, 8, 9))
                         .TextMatrix(erroIndex, 2) = AmountFormatter.FormatDecimal(CDec(Val(AppoVal)), 2)
 
                         rifDoc = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135162) & Trim(Str$(ctr))).Trim
                         If Val(rifDoc) <> 0 Then
-                            AppoTot2 = AmountFormatter.Tronca(Mid$(AppoRatei, 20, 9))
+                            AppoTot2 = AmountFormatter.DecodeAmountText(Mid$(AppoRatei, 20, 9))
                             .TextMatrix(erroIndex, 3) = rifDoc
                             .TextMatrix(erroIndex, 4) = AmountFormatter.FormatDecimal(CDec(Val(AppoTot2)), 2)
                         Else

@@ -104,7 +104,7 @@ Partial Friend Class InvoiceEntryForm
                 If MsgBox(StringTable.GetString2(319120), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
                     ' Escape is left in the shared state so the caller treats the entry as
                     ' abandoned.
-                    AppState.LastKeyCode = Keys.Escape
+                    AppState.LastKeyCode = System.Windows.Forms.Keys.Escape
                 Else
                     eventArgs.Cancel = True
                     Exit Sub

@@ -133,7 +133,7 @@ DO_CHIAMA_ANACONTI:
 				LChiamaAnacontifrm.ShowDialog(CType(Me, IWin32Window))
 				' Only ESC in the search ends the loop; each other exit shows the ledger and
 				' reopens an empty search.
-				If LChiamaAnacontifrm.LastKey <> Keys.Escape Then
+				If LChiamaAnacontifrm.ExitKey <> System.Windows.Forms.Keys.Escape Then
 					If LSchedaConto.LoadRecord() Then
 						LSchedaConto.ShowDialog()
 					End If

@@ -18,9 +18,6 @@ Partial Friend Class InvoiceEntryForm
     Friend WithEvents _customerCodeBox As mrTextbox.mrTextbox
     Friend WithEvents _invoiceDescriptionBox As mrTextbox.mrTextbox
     Friend WithEvents _invoiceTotalMaskBox As mrTextbox.mrTextbox
-    Friend WithEvents _label28 As System.Windows.Forms.Label
-    Friend WithEvents _label26 As System.Windows.Forms.Label
-    Friend WithEvents _label13 As System.Windows.Forms.Label
     Friend WithEvents _invoiceFrame As System.Windows.Forms.GroupBox
     Friend WithEvents _helpButton As System.Windows.Forms.Button
     Friend WithEvents _accountDescriptionBox As mrTextbox.mrTextbox
@@ -29,7 +26,6 @@ Partial Friend Class InvoiceEntryForm
     Friend WithEvents _operationDescriptionBox As mrTextbox.mrTextbox
     Friend WithEvents _invoiceNumberBox As mrTextbox.mrTextbox
     Friend WithEvents _totalLabel As System.Windows.Forms.Label
-    Friend WithEvents _label6 As System.Windows.Forms.Label
     Friend WithEvents _invoiceNumberLabel As System.Windows.Forms.Label
     Friend WithEvents _accountLabel As System.Windows.Forms.Label
     Friend WithEvents _invoiceAccountsFrame As System.Windows.Forms.GroupBox
@@ -39,9 +35,7 @@ Partial Friend Class InvoiceEntryForm
     Friend WithEvents _cancelButton As System.Windows.Forms.Button
     Friend WithEvents _okButton As System.Windows.Forms.Button
     Friend WithEvents _vatPeriodLabel As System.Windows.Forms.Label
-    Friend WithEvents _frame5 As System.Windows.Forms.GroupBox
     Friend WithEvents _documentTypeLabel As System.Windows.Forms.Label
-    Friend WithEvents _frame2 As System.Windows.Forms.GroupBox
     Friend WithEvents _vatRegisterLabel1 As System.Windows.Forms.Label
     Friend WithEvents _vatProtocolLabel1 As System.Windows.Forms.Label
     Friend WithEvents _vatRegisterLabel0 As System.Windows.Forms.Label
@@ -53,8 +47,6 @@ Partial Friend Class InvoiceEntryForm
     Friend WithEvents _registerDateBox As mrTextbox.mrTextbox
     Friend WithEvents _vatDateBox As mrTextbox.mrTextbox
     Friend WithEvents _vatLabel As System.Windows.Forms.Label
-    Friend WithEvents _label3 As System.Windows.Forms.Label
-    Friend WithEvents _label4 As System.Windows.Forms.Label
     Friend WithEvents _dataFrame As System.Windows.Forms.GroupBox
     Friend WithEvents _statusPanel1 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents _statusPanel2 As System.Windows.Forms.ToolStripStatusLabel
@@ -71,16 +63,11 @@ Partial Friend Class InvoiceEntryForm
     Friend WithEvents _mskProgress1Label As System.Windows.Forms.Label
     Friend WithEvents _mskProgress0Label As System.Windows.Forms.Label
     Friend WithEvents _documentTypeDisplay As System.Windows.Forms.Label
-    Friend WithEvents _label1 As System.Windows.Forms.Label
-    Friend WithEvents _label2 As System.Windows.Forms.Label
-    Friend WithEvents _frame1 As System.Windows.Forms.GroupBox
     Friend WithEvents _invoiceAccountsGrid As UC_FLEXGRID.UC_DataGridView
     Friend WithEvents _gcGrid As UC_FLEXGRID.UC_DataGridView
     Friend WithEvents _invoiceGrid As UC_FLEXGRID.UC_DataGridView
     Friend WithEvents _deleteButton As System.Windows.Forms.Button
     Friend WithEvents _tabControl As System.Windows.Forms.TabControl
-    Friend WithEvents _tabPage1 As System.Windows.Forms.TabPage
-    Friend WithEvents _tabPage2 As System.Windows.Forms.TabPage
     Friend WithEvents _rateiCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents _vatNumberLabel As System.Windows.Forms.Label
     Friend WithEvents _rateiFrame As System.Windows.Forms.GroupBox
@@ -102,10 +89,8 @@ Partial Friend Class InvoiceEntryForm
     Friend WithEvents _showFteButton As System.Windows.Forms.Button
     Friend WithEvents _purchaseVatDescriptionBox As mrTextbox.mrTextbox
     Friend WithEvents _purchaseVatCodeBox As mrTextbox.mrTextbox
-    Friend WithEvents _label5 As System.Windows.Forms.Label
     Friend WithEvents _salesVatDescriptionBox As mrTextbox.mrTextbox
     Friend WithEvents _salesVatCodeBox As mrTextbox.mrTextbox
-    Friend WithEvents _label7 As System.Windows.Forms.Label
 
     Public CurrentNumber As String
     Public OperationMode As String

@@ -167,13 +167,13 @@ Namespace Invoicing9
                                 ' Prices keep AppState.PaymentTermsDays decimals, the same count
                                 ' the row loop uses to rewrite column 4. Amounts in column 5 keep
                                 ' two.
-                                AppoStr = AmountFormatter.NoRound(flexFatture.TextMatrix(Riga, 4), AppState.PaymentTermsDays)
+                                AppoStr = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(Riga, 4), AppState.PaymentTermsDays)
                                 AppoStr = Val(AppoStr)
                                 DecimalFieldFormatter.FormatDecimalField(AppoStr, AppoFmt, 15, AppState.PaymentTermsDays)
                                 flexFatture.TextMatrix(Riga, 4) = AppoFmt
                             End If
                             If Colonne = 5 Then
-                                AppoStr = AmountFormatter.NoRound(flexFatture.TextMatrix(Riga, 5), 2)
+                                AppoStr = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(Riga, 5), 2)
                                 AppoStr = Val(AppoStr)
                                 DecimalFieldFormatter.FormatDecimalField(AppoStr, AppoFmt, 15, 2)
                                 flexFatture.TextMatrix(Riga, 5) = AppoFmt
@@ -181,7 +181,7 @@ Namespace Invoicing9
                         End If
 
                         If Colonne = 2 Then
-                            AppoStr = AmountFormatter.NoRound(flexFatture.TextMatrix(Riga, Colonne), AppState.ColumnWeights(SearchMode))
+                            AppoStr = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(Riga, Colonne), AppState.ColumnWeights(SearchMode))
                             flexFatture.TextMatrix(Riga, Colonne) = AppoStr
                         End If
 
@@ -250,7 +250,7 @@ Namespace Invoicing9
                         AliqRighe(cy) = 0
                         CodiceRiga = .TextMatrix(cy, 0)
                         If Len(Trim(CodiceRiga)) > 0 Then
-                            Prezzo = Val(AmountFormatter.NoRound(.TextMatrix(cy, 4), AppState.PaymentTermsDays))
+                            Prezzo = Val(AmountFormatter.RoundToDecimals(.TextMatrix(cy, 4), AppState.PaymentTermsDays))
                             Quantita = Val(AmountFormatter.NormalizeDecimalText((.TextMatrix(cy, 2))))
                             Colonna3 = .TextMatrix(cy, 3)
                             AliqRigaCorr = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(cy, 6)))
@@ -438,7 +438,7 @@ Namespace Invoicing9
                             ' This reads back the formatted column 5 written in the row loop, so
                             ' the per-code sums use the two-decimal figures shown. It must stay
                             ' after that loop.
-                            ImpRiga = Val(AmountFormatter.NoRound(.TextMatrix(cy, 5), 2))
+                            ImpRiga = Val(AmountFormatter.RoundToDecimals(.TextMatrix(cy, 5), 2))
                             For idx = 1 To 100
                                 ' Slots fill in order from index 1, so the first empty slot marks
                                 ' the end of the list. The loops at 395 and 474 rely on this.
@@ -631,10 +631,10 @@ Namespace Invoicing9
 
                 'scadenze
                 If Not chkNoScadAliq.Checked Then
-                    Dim PercRata0 As Decimal = Val(AmountFormatter.NoRound(txtAliqRata0.Text, 2))
-                    Dim PercRata1 As Decimal = Val(AmountFormatter.NoRound(txtAliqRata1.Text, 2))
-                    Dim PercRata2 As Decimal = Val(AmountFormatter.NoRound(txtAliqRata2.Text, 2))
-                    Dim PercRata3 As Decimal = Val(AmountFormatter.NoRound(txtAliqRata3.Text, 2))
+                    Dim PercRata0 As Decimal = Val(AmountFormatter.RoundToDecimals(txtAliqRata0.Text, 2))
+                    Dim PercRata1 As Decimal = Val(AmountFormatter.RoundToDecimals(txtAliqRata1.Text, 2))
+                    Dim PercRata2 As Decimal = Val(AmountFormatter.RoundToDecimals(txtAliqRata2.Text, 2))
+                    Dim PercRata3 As Decimal = Val(AmountFormatter.RoundToDecimals(txtAliqRata3.Text, 2))
 
                     ' A percentage wins over a typed amount: 30% of a Netto of 1220 gives 366.00.
                     If PercRata0 <> 0 Then
