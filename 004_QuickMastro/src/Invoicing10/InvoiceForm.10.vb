@@ -94,8 +94,8 @@ Partial Class InvoiceForm
                 flexFatture.TextMatrix(riga, 0) = itm
                 flexFatture.TextMatrix(riga, 2) = CStr(qta)
                 flexFatture.TextMatrix(riga, 3) = unitaMisura
-                flexFatture.TextMatrix(riga, 4) = Formatting.AmountFormatter.GejoRTjn3rN(prezzo)
-                flexFatture.TextMatrix(riga, 5) = Formatting.AmountFormatter.GejoRTjn3rN(prezzo)
+                flexFatture.TextMatrix(riga, 4) = Formatting.AmountFormatter.FormatDecimal(prezzo)
+                flexFatture.TextMatrix(riga, 5) = Formatting.AmountFormatter.FormatDecimal(prezzo)
                 flexFatture.TextMatrix(riga, 6) = codIva
                 flexFatture.TextMatrix(riga, 11) = ""
                 flexFatture.TextMatrix(riga, 12) = ""

@@ -349,7 +349,7 @@ Partial Friend Class InvoiceForm
                     ' and must each be kept as they are.
                     ApolloAPI.sx_Replace(StringTable.GetString2(29806) & lineNumber.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(lineText))
                     ApolloAPI.sx_PutDouble(StringTable.GetString2(29994) & lineNumber.ToString(), CDbl(ItemQuantities(lineIndex)))
-                    ApolloAPI.sx_Replace(StringTable.GetString2(29026) & lineNumber.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatFlag(ItemFlags(lineIndex))))
+                    ApolloAPI.sx_Replace(StringTable.GetString2(29026) & lineNumber.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.IntToText(ItemFlags(lineIndex))))
                 End If
             Next lineIndex
             'Aggiornamento dei porti

@@ -117,13 +117,13 @@ Partial Friend Class InvoiceForm
 
                     Items(itemCount).Field1 = .TextMatrix(rowIndex, 0)
                     Items(itemCount).Field2 = .TextMatrix(rowIndex, 1)
-                    Items(itemCount).Field12 = AmountFormatter.Formatta_Importo(.TextMatrix(rowIndex, 2))
+                    Items(itemCount).Field12 = AmountFormatter.NormalizeDecimalText(.TextMatrix(rowIndex, 2))
                     Items(itemCount).Field6 = .TextMatrix(rowIndex, 3)
-                    Items(itemCount).Field3 = AmountFormatter.Arrotonda(.TextMatrix(rowIndex, 5), 2)
+                    Items(itemCount).Field3 = AmountFormatter.RoundToDecimals(.TextMatrix(rowIndex, 5), 2)
                     Items(itemCount).Field4 = .TextMatrix(rowIndex, 6)
 
                     If Val(Items(itemCount).Field4) <> 0 Then
-                        Items(itemCount).Field10 = AmountFormatter.Formatta_Importo(.TextMatrix(rowIndex, 7))
+                        Items(itemCount).Field10 = AmountFormatter.NormalizeDecimalText(.TextMatrix(rowIndex, 7))
                     Else
                         Items(itemCount).Field10 = Trim(.TextMatrix(rowIndex, 7))
                     End If
@@ -136,7 +136,7 @@ Partial Friend Class InvoiceForm
                         Items(itemCount).Field7 = GetString2(16796)
                     End If
 
-                    Items(itemCount).Field8 = AmountFormatter.Arrotonda(.TextMatrix(rowIndex, 4), AppState.PaymentTermsDays)
+                    Items(itemCount).Field8 = AmountFormatter.RoundToDecimals(.TextMatrix(rowIndex, 4), AppState.PaymentTermsDays)
 
                     If Val(.TextMatrix(rowIndex, 10)) = 0 Then
                         Items(itemCount).Field11 = GetString2(1580)
@@ -161,29 +161,29 @@ Partial Friend Class InvoiceForm
         instalmentsTotal = 0
 
         If chkScade0.Checked Then
-            instalment = Val(AmountFormatter.Formatta_Importo(txtRataScad0.Text))
+            instalment = Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
             instalmentsTotal = instalmentsTotal + instalment
         End If
 
         If chkScade1.Checked Then
-            instalment = Val(AmountFormatter.Formatta_Importo(txtRataScad1.Text))
+            instalment = Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text))
             instalmentsTotal = instalmentsTotal + instalment
         End If
 
         If chkScade2.Checked Then
-            instalment = Val(AmountFormatter.Formatta_Importo(txtRataScad2.Text))
+            instalment = Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text))
             instalmentsTotal = instalmentsTotal + instalment
         End If
 
         If chkScade3.Checked Then
-            instalment = Val(AmountFormatter.Formatta_Importo(txtRataScad3.Text))
+            instalment = Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text))
             instalmentsTotal = instalmentsTotal + instalment
         End If
 
         ' A total of zero skips the check, so unticked or zero instalments always pass. For
         ' example, instalments 500 + 700 against a net of 1220 report a difference of -20.00.
-        If instalmentsTotal <> 0 And instalmentsTotal <> Val(AmountFormatter.Formatta_Importo(txtNetto.Text)) Then
-            difference = AmountFormatter.FormatDecimal(instalmentsTotal - Val(AmountFormatter.Formatta_Importo(txtNetto.Text)), 2)
+        If instalmentsTotal <> 0 And instalmentsTotal <> Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)) Then
+            difference = AmountFormatter.FormatDecimal(instalmentsTotal - Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2)
             MsgBoxOverrides.MsgBox(GetString2(91918) & difference & GetString2(92044), MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, GetString2(1720))
             a = 99
             Exit Sub
@@ -304,7 +304,7 @@ Partial Friend Class InvoiceForm
 
         For rowIndex = 0 To flexFatture.RowCount - 1
 
-            amountText = AmountFormatter.Arrotonda(flexFatture.TextMatrix(rowIndex, 5), 2)
+            amountText = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(rowIndex, 5), 2)
             vatCode = Trim(flexFatture.TextMatrix(rowIndex, 6))
 
             ' Every row with a non-zero amount needs a VAT code other than blank or the

@@ -438,7 +438,7 @@ Partial Friend Class InvoiceForm
 
                                 Query.sx_Replace(StringTable.GetString2(29806) & lineIndex.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(rowRecord & Space(164)))
                                 Query.sx_PutDouble(StringTable.GetString2(29994) & lineIndex.ToString(), ItemQuantities(itemIndex))
-                                Query.sx_Replace(StringTable.GetString2(29026) & lineIndex.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatFlag(ItemFlags(itemIndex))))
+                                Query.sx_Replace(StringTable.GetString2(29026) & lineIndex.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.IntToText(ItemFlags(itemIndex))))
                             End If
 
                         Next

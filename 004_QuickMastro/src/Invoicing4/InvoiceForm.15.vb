@@ -454,7 +454,7 @@ Namespace Invoicing4
                                 sx_Replace("ORDPRENOT" + n1.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(lRigaTesto + Space(140)))
                                 sx_PutDouble("ORDPRENOTWP" + n1.ToString, Convert.ToDouble(_amounts(icx)))
 
-                                sx_Replace("ORDPRENOTTOTQ" + n1.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.QuantityToText(_quantities(icx))))
+                                sx_Replace("ORDPRENOTTOTQ" + n1.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.IntToText(_quantities(icx))))
                             End If
                         Next
 

@@ -371,7 +371,7 @@ Namespace Invoicing4
                             ' amount slot name on the next line uses the plain number.
                             Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(29806) & slotNumber.ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(lineText))
                             Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(29994) & slotNumber.ToString, _amounts(lineIndex))
-                            Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(29026) & slotNumber.ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Formatting.AmountFormatter.FormatUnitCode(_quantities(lineIndex))))
+                            Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(29026) & slotNumber.ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Formatting.AmountFormatter.IntToText(_quantities(lineIndex))))
                         End If
                     Next lineIndex
                     ' The zone number comes from the first two characters of the bank-account box.

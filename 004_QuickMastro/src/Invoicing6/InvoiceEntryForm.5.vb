@@ -109,13 +109,13 @@ Partial Friend Class InvoiceEntryForm
 
         ' A rate of 0 zeroes this row's amount. When the split applies, the whole amount moves to
         ' the next row.
-        TmpPercImp = Val(AmountFormatter.Decript(FrmSelAli.ResultText))
+        TmpPercImp = Val(AmountFormatter.NormalizeDecimalText(FrmSelAli.ResultText))
         FlexFA.TextMatrix(Row, 3) = FlexFA.TextMatrix(Row, 3).ToUpper()
 
-        TmpImp = Val(AmountFormatter.Decript(FlexFA.TextMatrix(Row, 2)))
+        TmpImp = Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(Row, 2)))
         ' This row keeps only its share of the amount: 1000.00 at 60% becomes 600.00, rounded to 2
         ' decimals.
-        TmpPerc = Math.Round(Val(AmountFormatter.Decript(FlexFA.TextMatrix(Row, 2))) * TmpPercImp / 100, 2)
+        TmpPerc = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(Row, 2))) * TmpPercImp / 100, 2)
 
         FlexFA.TextMatrix(Row, 2) = AmountFormatter.FormatDecimal(TmpPerc, 2)
         Dim DaRibaltare As Integer = 0
@@ -123,8 +123,8 @@ Partial Friend Class InvoiceEntryForm
         ' it has the same non-zero rate digits.
         If Row <> RowTot Then
             Dim tmpImportoAliq As Decimal = Val(Mid(FlexFA.TextMatrix(Row, 3), 2, 2))
-            Dim tmpImportoAliqSucc As Decimal = Val(AmountFormatter.Decript(FlexFA.TextMatrix(Row + 1, 3)))
-            If Val(AmountFormatter.Decript(FlexFA.TextMatrix(Row + 1, 2))) = 0 Or (tmpImportoAliq = tmpImportoAliqSucc And tmpImportoAliq <> 0) Then
+            Dim tmpImportoAliqSucc As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(Row + 1, 3)))
+            If Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(Row + 1, 2))) = 0 Or (tmpImportoAliq = tmpImportoAliqSucc And tmpImportoAliq <> 0) Then
 
                 ' The remaining percentage goes to the next row: at 60%, Diff is 40 and the next
                 ' row gets 1000.00 * 40 / 100 = 400.00.
@@ -160,7 +160,7 @@ Partial Friend Class InvoiceEntryForm
             Dim TmpAliq As Decimal
             Dim imp As Decimal
             TmpAliq = Val(Mid(FlexFA.TextMatrix(Row, 3), 2, 2))
-            imp = Val(AmountFormatter.Decript(FlexFA.TextMatrix(Row, 2)))
+            imp = Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(Row, 2)))
 
             ' The rate is read from characters 2-3, so "N22" on 500.00 gives 110.000 before
             ' Arrotonda5_10.
@@ -220,7 +220,7 @@ Partial Friend Class InvoiceEntryForm
         End If
 
         ' An empty account with a zero total counts as nothing entered.
-        If txtCodConto.Text.Trim = "" And Val(AmountFormatter.Decript(txtTotFattura.Text)) = 0 Then
+        If txtCodConto.Text.Trim = "" And Val(AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)) = 0 Then
             DialogResultCode = Keys.Escape
 
             IsClosing = True

@@ -329,7 +329,7 @@ wrapErr:
             Dim IDPRMax As Short
             ' Math.Round on a Decimal rounds halves to even: a net of 123.46 gives -0.46, a net of
             ' 122.50 gives -0.50 and a net of 123.50 gives 0.50.
-            Netto = Val(AmountFormatter.SeccTrim(txtNetto.Text)) : netto0 = System.Math.Round(Netto, 0) : Diff = System.Math.Round(netto0 - Netto, 2)
+            Netto = Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)) : netto0 = System.Math.Round(Netto, 0) : Diff = System.Math.Round(netto0 - Netto, 2)
 
             Dim Xx, Prog, Cicli As Decimal
             IDPRMax = 0 : Prog = 0 : Xx = -1
