@@ -88,19 +88,17 @@ Partial Friend Class InvoiceForm
         Dim frmLookup As New Global.AccountLookup.AccountLookupForm
 
         ' All filters are cleared so that values from an earlier search don't narrow this one.
-        With Global.SessionState.AppState
-            .CurrentCode = rcCodice
-            .CurrentDescription = StringTable.GetString2(30560)
-            .ExactMatch = False
-            .FilterCode = ""
-            .FilterBarcode = ""
-            .FilterShippingCode = ""
-            .FilterCompanyName = ""
-            .FilterCity = ""
-            .FilterState = ""
-            .FilterIsoCode = ""
-            .FilterFiscalCode = ""
-        End With
+            Global.SessionState.AppState.CurrentCode = rcCodice
+            Global.SessionState.AppState.CurrentDescription = StringTable.GetString2(30560)
+            Global.SessionState.AppState.ExactMatch = False
+            Global.SessionState.AppState.FilterCode = ""
+            Global.SessionState.AppState.FilterBarcode = ""
+            Global.SessionState.AppState.FilterShippingCode = ""
+            Global.SessionState.AppState.FilterCompanyName = ""
+            Global.SessionState.AppState.FilterCity = ""
+            Global.SessionState.AppState.FilterState = ""
+            Global.SessionState.AppState.FilterIsoCode = ""
+            Global.SessionState.AppState.FilterFiscalCode = ""
 
         frmLookup.ActionCode = StringTable.GetString2(58)
         If _hasAlternateLookup Then frmLookup.ActionCode = StringTable.GetString2(61580)
@@ -115,18 +113,16 @@ Partial Friend Class InvoiceForm
         End Select
 
         If Trim(szShared) <> "" Then
-            With Global.SessionState.AppState
-                .ExactMatch = False
+                Global.SessionState.AppState.ExactMatch = False
                 ' szShared must hold at least three characters, or Substring throws.
-                .FilterCode = szShared.Substring(0, 3)
-                .FilterBarcode = StringTable.GetString2(408)
-                .FilterShippingCode = StringTable.GetString2(408)
-                .FilterCompanyName = StringTable.GetString2(408)
-                .FilterCity = StringTable.GetString2(408)
-                .FilterState = StringTable.GetString2(408)
-                .FilterIsoCode = StringTable.GetString2(408)
-                .FilterFiscalCode = StringTable.GetString2(408)
-            End With
+                Global.SessionState.AppState.FilterCode = szShared.Substring(0, 3)
+                Global.SessionState.AppState.FilterBarcode = StringTable.GetString2(408)
+                Global.SessionState.AppState.FilterShippingCode = StringTable.GetString2(408)
+                Global.SessionState.AppState.FilterCompanyName = StringTable.GetString2(408)
+                Global.SessionState.AppState.FilterCity = StringTable.GetString2(408)
+                Global.SessionState.AppState.FilterState = StringTable.GetString2(408)
+                Global.SessionState.AppState.FilterIsoCode = StringTable.GetString2(408)
+                Global.SessionState.AppState.FilterFiscalCode = StringTable.GetString2(408)
         End If
 
         ' The dialog opens only when the direct lookup finds nothing and the description still

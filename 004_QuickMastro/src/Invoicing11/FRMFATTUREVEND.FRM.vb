@@ -260,7 +260,7 @@ Partial Friend Class InvoiceForm
 
             ' The record type for this ActionKind decides the layout. Types 4 and 0 show only
             ' description-style columns.
-            If SessionState.AppState.RecentFiles.Item(ActionKind) = 4 Or SessionState.AppState.RecentFiles.Item(ActionKind) = 0 Then
+            If SessionState.AppState.RecentFiles(ActionKind) = 4 Or SessionState.AppState.RecentFiles(ActionKind) = 0 Then
 
                 .ColHidden(2) = True
                 .ColHidden(3) = True

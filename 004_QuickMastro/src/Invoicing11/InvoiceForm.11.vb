@@ -292,19 +292,19 @@ Partial Friend Class InvoiceForm
         chkScade0.Checked = False
         ' The four due dates fall 30, 60, 90 and 120 days after the document date. If the text
         ' cannot be converted to a date, DateAdd throws.
-        txtScade0.Text = DateAdd(DateInterval.Day, 30, txtDataDoc.Text).ToString
+        txtScade0.Text = DateAdd(DateInterval.Day, 30, AmountTools.AppHelpers.ParseDate(txtDataDoc.Text)).ToString
         txtRataScad0.Text = GetString2(31134)
 
         chkScade1.Checked = False
-        txtScade1.Text = DateAdd(DateInterval.Day, 60, txtDataDoc.Text).ToString
+        txtScade1.Text = DateAdd(DateInterval.Day, 60, AmountTools.AppHelpers.ParseDate(txtDataDoc.Text)).ToString
         txtRataScad1.Text = GetString2(31134)
 
         chkScade2.Checked = False
-        txtScade2.Text = DateAdd(DateInterval.Day, 90, txtDataDoc.Text).ToString
+        txtScade2.Text = DateAdd(DateInterval.Day, 90, AmountTools.AppHelpers.ParseDate(txtDataDoc.Text)).ToString
         txtRataScad2.Text = GetString2(31134)
 
         chkScade3.Checked = False
-        txtScade3.Text = DateAdd(DateInterval.Day, 120, txtDataDoc.Text).ToString()
+        txtScade3.Text = DateAdd(DateInterval.Day, 120, AmountTools.AppHelpers.ParseDate(txtDataDoc.Text)).ToString()
         txtRataScad3.Text = GetString2(31134)
     End Sub
     ' ************************************* METODI INTERNI PROCEDURA **************************

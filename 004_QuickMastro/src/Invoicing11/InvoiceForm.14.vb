@@ -285,7 +285,7 @@ Partial Friend Class InvoiceForm
             For iContaRighe = 0 To .RowCount() - 1
                 ' Rows with an empty code are left untouched.
                 If Trim(.TextMatrix(iContaRighe, 0)) <> "" Then
-                    dValoreRiga = Val(AmountFormatter.ParseAmount(.TextMatrix(iContaRighe, 5), 2))
+                    dValoreRiga = Val(AmountFormatter.RoundToDecimals(.TextMatrix(iContaRighe, 5), 2))
                     cScontoRiga = Trim(.TextMatrix(iContaRighe, 11))
                     bOkSconto = False
                     ' When the box is checked, rows that already hold a discount in column 11 are

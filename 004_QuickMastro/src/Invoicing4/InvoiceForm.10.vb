@@ -200,7 +200,7 @@ Partial Friend Class InvoiceForm
 				' The hidden columns' widths are added to column 1 so the description takes their
 				' space; this relies on those widths being set above first, and the Short
 				' conversion throws OverflowException if the sum passes 32767.
-				.set_ColWidth(1) = CType(.get_ColWidth(1) + .get_ColWidth(2) + .get_ColWidth(3) + .get_ColWidth(4) + .get_ColWidth(7) + .get_ColWidth(11), Short)
+				.ColWidth(1) = CType(.get_ColWidth(1) + .get_ColWidth(2) + .get_ColWidth(3) + .get_ColWidth(4) + .get_ColWidth(7) + .get_ColWidth(11), Short)
 			End If
 		End With
 		FlexTemp.RowCount = 0

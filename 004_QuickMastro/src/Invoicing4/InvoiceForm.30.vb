@@ -299,7 +299,7 @@ Partial Friend Class InvoiceForm
 
     Private Sub OpenClientSearch(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnModCliente.Click
         Dim frmScheda As New Invoicing2.AccountEntryForm()
-        frmScheda.LoadCustomer(txtCliente.Text)
+        frmScheda.LoadAccount(txtCliente.Text)
         frmScheda.ShowDialog()
     End Sub
 

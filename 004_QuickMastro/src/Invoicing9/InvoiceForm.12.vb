@@ -64,19 +64,17 @@ Partial Friend Class InvoiceForm
             Mn = Replace(Mn, Resources2.StringTable.GetString2(1308), Resources2.StringTable.GetString2(480))
             Dim FT As New AccountLookup.AccountLookupForm
             ' Clears the filters so values from an earlier lookup do not carry over.
-            With SessionState.AppState
-                .CurrentCode = Mn
-                .CurrentDescription = Resources2.StringTable.GetString2(30560)
-                .FilterActive = False
-                .FilterPrefix = ""
-                .FilterValue1 = ""
-                .FilterValue2 = ""
-                .FilterValue3 = ""
-                .FilterValue4 = ""
-                .FilterValue5 = ""
-                .FilterValue6 = ""
-                .FilterValue7 = ""
-            End With
+                SessionState.AppState.CurrentCode = Mn
+                SessionState.AppState.CurrentDescription = Resources2.StringTable.GetString2(30560)
+                SessionState.AppState.FilterActive = False
+                SessionState.AppState.FilterPrefix = ""
+                SessionState.AppState.FilterValue1 = ""
+                SessionState.AppState.FilterValue2 = ""
+                SessionState.AppState.FilterValue3 = ""
+                SessionState.AppState.FilterValue4 = ""
+                SessionState.AppState.FilterValue5 = ""
+                SessionState.AppState.FilterValue6 = ""
+                SessionState.AppState.FilterValue7 = ""
             FT.ActionCode = Resources2.StringTable.GetString2(58)
             If HasSpecialTax Then
                 FT.ActionCode = Resources2.StringTable.GetString2(61580)

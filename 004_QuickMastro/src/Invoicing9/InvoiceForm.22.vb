@@ -448,10 +448,10 @@ Partial Class InvoiceForm
         chkScade0.Checked = True
         ' Each label shows the days from the document date to a due date, e.g. 01/03 to 31/03
         ' gives 30. DateDiff parses both texts as dates and throws if either is not a date.
-        lblGiorni0.Text = StringTable.GetString2(480) + DateDiff(DateInterval.Day, txtDataDoc.Text, txtScade0.Text).ToString + StringTable.GetString2(93854)
-        lblGiorni1.Text = StringTable.GetString2(480) + DateDiff(DateInterval.Day, txtDataDoc.Text, txtScade1.Text).ToString + StringTable.GetString2(93854)
-        lblGiorni2.Text = StringTable.GetString2(480) + DateDiff(DateInterval.Day, txtDataDoc.Text, txtScade2.Text).ToString + StringTable.GetString2(93854)
-        lblGiorni3.Text = StringTable.GetString2(480) + DateDiff(DateInterval.Day, txtDataDoc.Text, txtScade3.Text).ToString + StringTable.GetString2(93854)
+        lblGiorni0.Text = StringTable.GetString2(480) + DateDiff(DateInterval.Day, AmountTools.AppHelpers.ParseDate(txtDataDoc.Text), AmountTools.AppHelpers.ParseDate(txtScade0.Text)).ToString + StringTable.GetString2(93854)
+        lblGiorni1.Text = StringTable.GetString2(480) + DateDiff(DateInterval.Day, AmountTools.AppHelpers.ParseDate(txtDataDoc.Text), AmountTools.AppHelpers.ParseDate(txtScade1.Text)).ToString + StringTable.GetString2(93854)
+        lblGiorni2.Text = StringTable.GetString2(480) + DateDiff(DateInterval.Day, AmountTools.AppHelpers.ParseDate(txtDataDoc.Text), AmountTools.AppHelpers.ParseDate(txtScade2.Text)).ToString + StringTable.GetString2(93854)
+        lblGiorni3.Text = StringTable.GetString2(480) + DateDiff(DateInterval.Day, AmountTools.AppHelpers.ParseDate(txtDataDoc.Text), AmountTools.AppHelpers.ParseDate(txtScade3.Text)).ToString + StringTable.GetString2(93854)
 
         cmbContoBancarioPG.Items.Clear()
 

@@ -293,7 +293,7 @@ Partial Friend Class InvoiceForm
 
                 ' The date text comes from ToString under the current culture. The Mid checks here
                 ' and below read characters 7 to 10, which assumes a dd/mm/yyyy layout.
-                newdate1 = DateAdd(DateInterval.Month, m1, newdate).ToString
+                newdate1 = DateAdd(DateInterval.Month, m1, AmountTools.AppHelpers.ParseDate(newdate)).ToString
 
                 If Val(Mid(newdate1, 7, 4)) > Val(Mid(AppState.CurrencySymbol, 7, 4)) Then Exit For
 

@@ -306,7 +306,7 @@ A100:
 
     Private Sub OpenCustomerDialog(sender As Object, e As EventArgs) Handles btnModCliente.Click
         Dim customerForm As New Invoicing2.AccountEntryForm()
-        customerForm.SetCustomerCode(txtCliente.Text)
+        customerForm.LoadAccount(txtCliente.Text)
         customerForm.ShowDialog()
     End Sub
 

@@ -5,7 +5,7 @@ Namespace QuickMastro
 Partial Public Module ModConstant
     ' Message titles.
     Public Const NomeProgramma As String = "NomeProgramma", TitoloMsg As String = "TitoloMsg", ksMsgTitle As String = "ksMsgTitle", L86 As String = "L86"
-    Public Const mUtent As String = "mUtent", LETTERE_SUONI As String = "LETTERE_SUONI"
+    Public Const mUtent As String = "mUtent", LETTERE_SUONI As String = "LETTERE_SUONI", ksErrorTitle As String = "ksErrorTitle"
     Public Const LINGUA_attenzione As String = "LINGUA_attenzione", LNG_D30As As String = "LNG_D30As", strNomeOspedale As String = "strNomeOspedale"
     ' Messages of the date and row checks.
     Public Const MSG_INVALID_INSERT As String = "MSG_INVALID_INSERT", MSG_ERR_DATA As String = "MSG_ERR_DATA", MSG_ER_RD As String = "MSG_ER_RD"
@@ -13,6 +13,8 @@ Partial Public Module ModConstant
     Public Const MSG_REG_PRECED_SCAD As String = "MSG_REG_PRECED_SCAD", MSG_ALERT_ANNO_SUBITO_PRECEDENTE As String = "MSG_ALERT_ANNO_SUBITO_PRECEDENTE"
     Public Const LINGUA_messaggio_errore_data As String = "LINGUA_messaggio_errore_data", LINGUA_messaggio_errore_data2 As String = "LINGUA_messaggio_errore_data2"
     Public Const LNG_D07502 As String = "LNG_D07502", LNG_D27As As String = "LNG_D27As", L1992 As String = "L1992", L7044 As String = "L7044"
+    Public Const LNG_D07508 As String = "LNG_D07508", LNG_D07514 As String = "LNG_D07514"
+    Public Const DOCUMENTO_EXPORT_TITOLO_FT As String = "DOCUMENTO_EXPORT_TITOLO_FT", DOCUMENTO_EXPORT_MASTRO As String = "DOCUMENTO_EXPORT_MASTRO"
     ' Texts the article grid writes and compares (Invoicing10).
     Public Const L01 As String = "L01", L04 As String = "L04", L05 As String = "L05", L13 As String = "L13", L16 As String = "L16"
     Public Const L22 As String = "L22", L26 As String = "L26", L7092 As String = "L7092"
@@ -25,7 +27,10 @@ Partial Public Module ModConstant
     Public Const DOCUMENTO_EXPORT_MYCLOUD As String = "DOCUMENTO_EXPORT_MYCLOUD", DOCUMENTO_EXPORT_FILESYSTEM As String = "DOCUMENTO_EXPORT_FILESYSTEM"
     Public Const Fdoc_B As String = "Fdoc_B", Fdoc_ACCOPPA As String = "Fdoc_ACCOPPA", apri_doc_vuoto As String = "apri_doc_vuoto", ctr_edit As String = "ctr_edit"
     Public Const Fdoc_A As String = "Fdoc_A", Fdoc_D As String = "Fdoc_D", Fdoc_M As String = "Fdoc_M", tipo_doc_interno_step As String = "tipo_doc_interno_step"
-    Public Const Sp_Sconto As String = "Sp_Sconto", Blk As String = "Blk"
+    Public Const Sp_Sconto As String = "Sp_Sconto", Blk As String = "Blk", gsBOTH As String = "gsBOTH"
+    ' Order series and file-extension keys of the order import (Invoicing11).
+    Public Const REG_QMG_ORDINI As String = "REG_QMG_ORDINI", REG_QMG_ORDINI_GENERICI As String = "REG_QMG_ORDINI_GENERICI", REG_QMG_ORDINI_ESTENSIONE As String = "REG_QMG_ORDINI_ESTENSIONE"
+    Public Const REG_QMG_MYCLOUD_ORDINI As String = "REG_QMG_MYCLOUD_ORDINI", REG_QMG_MYFILESYSTEM_ORDINI As String = "REG_QMG_MYFILESYSTEM_ORDINI"
     Public Const CliTabFT As String = "CliTabFT", CliTabFTI As String = "CliTabFTI", CliNrDoc_PF As String = "CliNrDoc_PF", CliCodCU_F As String = "CliCodCU_F"
 End Module
 End Namespace
