@@ -76,7 +76,7 @@ Partial Friend Class InvoiceForm
         For z = iNumAnni To 0 Step -1
             SessionState.AppState.ClientNote = (Val(aa) - z).ToString(FORMATONR3)
             SessionState.AppState.ArchiveKey = SessionState.AppState.ClientNote
-            DataFiles.FileSetup.rll_setfile()
+            FileServices.FileSetup.rll_setfile()
             ' Years whose archive file does not exist are skipped.
             If File.Exists(SessionState.AppState.ReportDestinationText) Then
                 If mode = apri_doc_vuoto Then
@@ -172,10 +172,10 @@ Partial Friend Class InvoiceForm
                         iMM3 = Val(Mid(DATADOC, 4, 2))
                         iYY3 = Val(Mid(DATADOC, 7, 4))
                         Dim retConfr As Integer = 0
-                        ' A row is taken only when CONFRONTADATE returns 1, the cause is
+                        ' A row is taken only when IsDatePartsInRange returns 1, the cause is
                         ' tipo_doc_interno_step and CODCLI equals the trimmed customerCode. CODCLI
                         ' itself is not trimmed.
-                        Call Calculations.DateChecks.CONFRONTADATE(retConfr, iYY3, iMM3, iDD3, iYY1, iMM1, iDD1, iYY2, iMM2, iDD2)
+                        Call Calculations.DateChecks.IsDatePartsInRange(retConfr, iYY3, iMM3, iDD3, iYY1, iMM1, iDD1, iYY2, iMM2, iDD2)
                         If retConfr = 1 And CODCAUSALEDOC = tipo_doc_interno_step Then
                             If Trim(customerCode) = CODCLI Then
 
@@ -232,7 +232,7 @@ Partial Friend Class InvoiceForm
         SessionState.AppState.ClientNote = aa
         SessionState.AppState.ArchiveKey = SessionState.AppState.ClientNote
 
-        DataFiles.FileSetup.rll_setfile()
+        FileServices.FileSetup.rll_setfile()
         Exit Sub
 
 ER0:

@@ -112,7 +112,7 @@ Partial Class InvoiceEntryForm
 
         'verifico se c'è commessa da cancellare
 
-        If BatchRunner.OpenHeaderArchive(StringTable.GetString2(70), True) Then
+        If BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then
             ' This sx_Seek is tested against 0 for "not found", while the call above is used as a
             ' Boolean.
             If sx_Seek(firstKey) = 0 Then
@@ -166,7 +166,7 @@ Partial Class InvoiceEntryForm
                     ' debit/credit flag. Rows whose code is seven spaces are skipped.
                     .sCodice = Mid(rowText, 1, 7)
                     .sDareAvere = Mid(rowText, 17, 1)
-                    .dImporto = Val(AmountFormatter.ParseAmountText(Mid(rowText, 8, 9)))
+                    .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(rowText, 8, 9)))
                 End With
                 If el.sCodice <> Space(7) Then
                     lstConti.Add(el)
@@ -179,7 +179,7 @@ Partial Class InvoiceEntryForm
                     With el
                         .sCodice = Mid(rowText, 1, 7)
                         .sDareAvere = Mid(rowText, 17, 1)
-                        .dImporto = Val(AmountFormatter.ParseAmountText(Mid(rowText, 8, 9)))
+                        .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(rowText, 8, 9)))
                     End With
                     If el.sCodice <> Space(7) Then
                         lstConti.Add(el)
@@ -202,7 +202,7 @@ Partial Class InvoiceEntryForm
                 With el
                     .sCodice = Mid(rowText, 1, 7)
                     .sDareAvere = Mid(rowText, 17, 1)
-                    .dImporto = Val(AmountFormatter.ParseAmountText(Mid(rowText, 8, 9)))
+                    .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(rowText, 8, 9)))
                 End With
                 If el.sCodice <> Space(7) Then lstConti.Add(el)
                 For i As Integer = 0 To 9
@@ -211,7 +211,7 @@ Partial Class InvoiceEntryForm
                     With el
                         .sCodice = Mid(rowText, 1, 7)
                         .sDareAvere = Mid(rowText, 17, 1)
-                        .dImporto = Val(AmountFormatter.ParseAmountText(Mid(rowText, 8, 9)))
+                        .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(rowText, 8, 9)))
                     End With
                     If el.sCodice <> Space(7) Then lstConti.Add(el)
                 Next
@@ -232,7 +232,7 @@ Partial Class InvoiceEntryForm
                     With el
                         .sCodice = Mid(rowText, 1, 7)
                         .sDareAvere = Mid(rowText, 17, 1)
-                        .dImporto = Val(AmountFormatter.ParseAmountText(Mid(rowText, 8, 9)))
+                        .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(rowText, 8, 9)))
                     End With
                     If el.sCodice <> Space(7) Then lstConti.Add(el)
                 Next
@@ -347,7 +347,7 @@ Partial Class InvoiceEntryForm
                 ' The analytic lookup runs only when AppState.IsPaged is set. Its key is firstKey
                 ' followed by ClientNote.
                 If AppState.IsPaged Then
-                    If BatchRunner.OpenAnalyticArchive(StringTable.GetString2(70), True) Then
+                    If BatchRunner.RunQuaternaryOrderPass(StringTable.GetString2(70), True) Then
                         sx_SetOrder(sx_TagArea(StringTable.GetString2(92264)))
                         rowText = firstKey & AppState.ClientNote
                         If sx_Seek(rowText) Then 'leggo destinazione
