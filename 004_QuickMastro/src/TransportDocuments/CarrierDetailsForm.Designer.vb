@@ -1082,7 +1082,7 @@ Partial Class CarrierDetailsForm
         '
         Me._Label8_13.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_13.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_13, 13)
+        Me.Label8.SetOrAppend(Me._Label8_13, 13)
         Me._Label8_13.Location = New System.Drawing.Point(360, 216)
         Me._Label8_13.Name = StringTable.GetString2(338920)
         Me._Label8_13.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1094,7 +1094,7 @@ Partial Class CarrierDetailsForm
         '
         Me._Label8_14.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_14.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_14, 14)
+        Me.Label8.SetOrAppend(Me._Label8_14, 14)
         Me._Label8_14.Location = New System.Drawing.Point(328, 160)
         Me._Label8_14.Name = StringTable.GetString2(342620)
         Me._Label8_14.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1106,7 +1106,7 @@ Partial Class CarrierDetailsForm
         '
         Me._Label8_15.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_15.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_15, 15)
+        Me.Label8.SetOrAppend(Me._Label8_15, 15)
         Me._Label8_15.Location = New System.Drawing.Point(8, 216)
         Me._Label8_15.Name = StringTable.GetString2(342518)
         Me._Label8_15.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1118,7 +1118,7 @@ Partial Class CarrierDetailsForm
         '
         Me._Label8_16.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_16.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_16, 16)
+        Me.Label8.SetOrAppend(Me._Label8_16, 16)
         Me._Label8_16.Location = New System.Drawing.Point(512, 108)
         Me._Label8_16.Name = StringTable.GetString2(333998)
         Me._Label8_16.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1130,7 +1130,7 @@ Partial Class CarrierDetailsForm
         '
         Me._Label8_17.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_17.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_17, 17)
+        Me.Label8.SetOrAppend(Me._Label8_17, 17)
         Me._Label8_17.Location = New System.Drawing.Point(8, 160)
         Me._Label8_17.Name = StringTable.GetString2(333844)
         Me._Label8_17.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1208,7 +1208,7 @@ Partial Class CarrierDetailsForm
         '
         Me._Label8_28.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_28.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_28, 28)
+        Me.Label8.SetOrAppend(Me._Label8_28, 28)
         Me._Label8_28.Location = New System.Drawing.Point(456, 216)
         Me._Label8_28.Name = StringTable.GetString2(442718)
         Me._Label8_28.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1220,7 +1220,7 @@ Partial Class CarrierDetailsForm
         '
         Me._Label8_30.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_30.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_30, 30)
+        Me.Label8.SetOrAppend(Me._Label8_30, 30)
         Me._Label8_30.Location = New System.Drawing.Point(560, 216)
         Me._Label8_30.Name = StringTable.GetString2(302308)
         Me._Label8_30.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1232,7 +1232,7 @@ Partial Class CarrierDetailsForm
         '
         Me._Label8_31.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_31.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_31, 31)
+        Me.Label8.SetOrAppend(Me._Label8_31, 31)
         Me._Label8_31.Location = New System.Drawing.Point(8, 272)
         Me._Label8_31.Name = StringTable.GetString2(170586)
         Me._Label8_31.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1244,7 +1244,7 @@ Partial Class CarrierDetailsForm
         '
         Me._Label8_32.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_32.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_32, 32)
+        Me.Label8.SetOrAppend(Me._Label8_32, 32)
         Me._Label8_32.Location = New System.Drawing.Point(200, 272)
         Me._Label8_32.Name = StringTable.GetString2(71706)
         Me._Label8_32.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1256,7 +1256,7 @@ Partial Class CarrierDetailsForm
         '
         Me._Label8_33.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_33.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_33, 33)
+        Me.Label8.SetOrAppend(Me._Label8_33, 33)
         Me._Label8_33.Location = New System.Drawing.Point(8, 344)
         Me._Label8_33.Name = StringTable.GetString2(412400)
         Me._Label8_33.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1268,7 +1268,7 @@ Partial Class CarrierDetailsForm
         '
         Me._Label8_34.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_34.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_34, 34)
+        Me.Label8.SetOrAppend(Me._Label8_34, 34)
         Me._Label8_34.Location = New System.Drawing.Point(320, 272)
         Me._Label8_34.Name = StringTable.GetString2(434634)
         Me._Label8_34.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1280,7 +1280,7 @@ Partial Class CarrierDetailsForm
         '
         Me._Label8_35.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_35.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_35, 35)
+        Me.Label8.SetOrAppend(Me._Label8_35, 35)
         Me._Label8_35.Location = New System.Drawing.Point(321, 446)
         Me._Label8_35.Name = StringTable.GetString2(434736)
         Me._Label8_35.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1292,7 +1292,7 @@ Partial Class CarrierDetailsForm
         '
         Me._Label8_36.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_36.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_36, 36)
+        Me.Label8.SetOrAppend(Me._Label8_36, 36)
         Me._Label8_36.Location = New System.Drawing.Point(366, 400)
         Me._Label8_36.Name = StringTable.GetString2(411908)
         Me._Label8_36.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1304,7 +1304,7 @@ Partial Class CarrierDetailsForm
         '
         Me._Label8_37.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_37.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_37, 37)
+        Me.Label8.SetOrAppend(Me._Label8_37, 37)
         Me._Label8_37.Location = New System.Drawing.Point(8, 446)
         Me._Label8_37.Name = StringTable.GetString2(445390)
         Me._Label8_37.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1316,7 +1316,7 @@ Partial Class CarrierDetailsForm
         '
         Me._Label8_38.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_38.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_38, 38)
+        Me.Label8.SetOrAppend(Me._Label8_38, 38)
         Me._Label8_38.Location = New System.Drawing.Point(8, 400)
         Me._Label8_38.Name = StringTable.GetString2(445366)
         Me._Label8_38.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1328,7 +1328,7 @@ Partial Class CarrierDetailsForm
         '
         Me._Label8_39.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_39.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label8.SetIndex(Me._Label8_39, 39)
+        Me.Label8.SetOrAppend(Me._Label8_39, 39)
         Me._Label8_39.Location = New System.Drawing.Point(272, 400)
         Me._Label8_39.Name = StringTable.GetString2(444970)
         Me._Label8_39.RightToLeft = System.Windows.Forms.RightToLeft.No
