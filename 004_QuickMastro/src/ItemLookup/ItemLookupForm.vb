@@ -367,9 +367,9 @@ Friend Class ItemLookupForm
                 ' Rows are code + 15 spaces + second field. LoadMoreRows builds the same layout.
                 gg = Sottoconto + Space(15) + Conta
 
-                resi = AppHelpers.NormalizeAccountCode(Riga2)
+                resi = AppHelpers.NormalizeCode(Riga2)
 
-                ' A code that NormalizeAccountCode changes is only reported. The row is still
+                ' A code that NormalizeCode changes is only reported. The row is still
                 ' added.
                 If Trim(resi) <> Trim(Riga2) Then
                     MsgBox(Riga2 & " Incompatibilita'", MsgBoxStyle.Critical, "Ricerca")
