@@ -1,0 +1,86 @@
+Imports System.IO
+Imports Apollo
+
+' Part D (invoice entry, billing, sales and stock): jobs of its folders that are in the build.
+Public Class PartD_SalesTests
+
+    Private Shared Function NewTable(codes As String()) As String
+        Dim t As String = Path.Combine(Path.GetTempPath(), "partd" & Guid.NewGuid().ToString("N") & ".dbf")
+        ApolloAPI.sx_Use(t, "PARTD", 0, 3)
+        For Each c In codes
+            ApolloAPI.sx_AppendBlank()
+            ApolloAPI.sx_Replace("cod_tipo_doc_pre", 1024, c)
+            ApolloAPI.sx_Replace("descrizione", 1024, "TIPO " & c)
+        Next
+        ApolloAPI.sx_Commit()
+        ApolloAPI.sx_Close()
+        Return t
+    End Function
+
+    ' The print entry (Accounting2 OpenReportForm) opens DocumentTypeForm and reads SelectedDocType and
+    ' _resultCode: a type stored in the document-types table is offered and chosen by its code.
+    ' Stored BCA1x/BCA2x codes are left out (the built-in list has them).
+    <Fact>
+    Public Sub DocumentTypeFormOffersAndReturnsAStoredType()
+        SessionState.AppState.ReportValueColumn = NewTable({"ZZ   ", "BCA15"})
+        SessionState.AppState.ReportSummaryText = NewTable({})
+        Using s As New DocumentTypes.DocumentTypeForm
+            s.cTipoDoc.Text = "TIPO_STAMPA"
+            s.Show()
+            Assert.DoesNotContain(s.cTipoDoc.Items.Cast(Of String)(), Function(i) i.StartsWith("BCA15"))
+            s.cTipoDoc.Text = "zz"
+            s.cmdOK.PerformClick()
+            Assert.Equal("ZZ", s.SelectedDocType)
+            Assert.Equal(13S, s._resultCode)
+        End Using
+    End Sub
+
+    ' The IVA menu's payments report (frm_MenuIVA ExportTempReport) opens ReportFilterForm with
+    ' PaymentsMode and reads ExitCode, the dates and the flags after the payments button.
+    <Fact>
+    Public Sub ReportFilterFormReturnsThePaymentsRun()
+        Using f As New BillingReports.ReportFilterForm()
+            f.PaymentsMode = True
+            f.Show()
+            f.mskData1.Text = "01/02/2024"
+            f.mskData2.Text = "30/06/2024"
+            f.txtNumProgr.Text = "5"
+            f.cmdPagamenti.PerformClick()
+            Assert.Equal(13S, f.ExitCode)
+            Assert.Equal("01/02/2024", CStr(f.FirstDate))
+            Assert.Equal("30/06/2024", f.SecondDate)
+            Assert.Equal(5S, f.ProgressiveNumber)
+            ' Receipts-with-CO only applies to the receipts and single-register runs.
+            Assert.True(f.chkIncludeCO.Checked)
+            Assert.False(f.IncludeCo)
+            Assert.False(f.Visible)
+        End Using
+    End Sub
+
+    ' Excluding FVFA turns withholdings off and locks the box, so the run reports neither.
+    <Fact>
+    Public Sub ReportFilterFormExcludingFvfaDropsWithholdings()
+        Using f As New BillingReports.ReportFilterForm()
+            f.Show()
+            f.chkRitenute.CheckState = System.Windows.Forms.CheckState.Checked
+            f.chkEscludeFVFA.CheckState = System.Windows.Forms.CheckState.Checked
+            Assert.False(f.chkRitenute.Enabled)
+            f.mskData1.Text = "01/02/2024"
+            f.txtNumProgr.Text = "5"
+            f.cmdIncassi.PerformClick()
+            Assert.False(f.IncludeWithheld)
+            Assert.False(f.IncludeFvfa)
+            Assert.True(f.IncludeCo)
+        End Using
+    End Sub
+
+    ' Exit must report 3 so the IVA menu leaves its loop.
+    <Fact>
+    Public Sub ReportFilterFormExitReportsCancel()
+        Using f As New BillingReports.ReportFilterForm()
+            f.Show()
+            f.cmdExit.PerformClick()
+            Assert.Equal(3S, f.ExitCode)
+        End Using
+    End Sub
+End Class
