@@ -110,7 +110,7 @@ Module StockReportBuilder
 			progress.Refresh()
 		End If
 		BatchRunner.RunTertiaryCapture("", True)
-		BatchRunner.OpenReportTables("", True)
+		BatchRunner.OpenTables("", True)
 		For offset = 0 To lastOffset
 			register = firstRegister + offset
 			status = 0
@@ -211,16 +211,16 @@ Module StockReportBuilder
 									' period flag in 29, sign flag in 30. The tax is taken only
 									' when IsTaxableCode accepts the code; otherwise it is 0.
 									If Mid(rowData, 30, 1) = StringTable.GetString2(64) Then
-										taxableAmount = Val(AmountFormatter.ToNumericText(Mid(rowData, 8, 9)))
+										taxableAmount = Val(AmountFormatter.DecodeAmountText(Mid(rowData, 8, 9)))
 										taxAmount = 0
 										If AppHelpers.IsTaxableCode(taxCode) Then
-											taxAmount = Val(AmountFormatter.ToNumericText(Mid(rowData, 20, 9)))
+											taxAmount = Val(AmountFormatter.DecodeAmountText(Mid(rowData, 20, 9)))
 										End If
 									Else
-										taxableAmount = -1 * Val(AmountFormatter.ToNumericText(Mid(rowData, 8, 9)))
+										taxableAmount = -1 * Val(AmountFormatter.DecodeAmountText(Mid(rowData, 8, 9)))
 										taxAmount = 0
 										If AppHelpers.IsTaxableCode(taxCode) Then
-											taxAmount = -1 * Val(AmountFormatter.ToNumericText(Mid(rowData, 20, 9)))
+											taxAmount = -1 * Val(AmountFormatter.DecodeAmountText(Mid(rowData, 20, 9)))
 										End If
 									End If
 									If inRange = 1 Then
@@ -260,16 +260,16 @@ Module StockReportBuilder
 								If taxCodes(codeIndex) = Space(3) Then
 									taxCodes(codeIndex) = taxCode
 									If Mid(rowData, 30, 1) = StringTable.GetString2(64) Then
-										taxableAmount = Val(AmountFormatter.ToNumericText(Mid(rowData, 8, 9)))
+										taxableAmount = Val(AmountFormatter.DecodeAmountText(Mid(rowData, 8, 9)))
 										taxAmount = 0
 										If AppHelpers.IsTaxableCode(taxCode) Then
-											taxAmount = Val(AmountFormatter.ToNumericText(Mid(rowData, 20, 9)))
+											taxAmount = Val(AmountFormatter.DecodeAmountText(Mid(rowData, 20, 9)))
 										End If
 									Else
-										taxableAmount = -1 * Val(AmountFormatter.ToNumericText(Mid(rowData, 8, 9)))
+										taxableAmount = -1 * Val(AmountFormatter.DecodeAmountText(Mid(rowData, 8, 9)))
 										taxAmount = 0
 										If AppHelpers.IsTaxableCode(taxCode) Then
-											taxAmount = -1 * Val(AmountFormatter.ToNumericText(Mid(rowData, 20, 9)))
+											taxAmount = -1 * Val(AmountFormatter.DecodeAmountText(Mid(rowData, 20, 9)))
 										End If
 									End If
 									If inRange = 1 Then
@@ -319,16 +319,16 @@ Module StockReportBuilder
 							If register = 16 And inRange = 1 Then
 								If taxCode = taxCodes(codeIndex) Then
 									If Mid(rowData, 30, 1) = StringTable.GetString2(64) Then
-										taxableAmount = -1 * Val(AmountFormatter.ToNumericText(Mid(rowData, 8, 9)))
+										taxableAmount = -1 * Val(AmountFormatter.DecodeAmountText(Mid(rowData, 8, 9)))
 										taxAmount = 0
 										If AppHelpers.IsTaxableCode(taxCode) Then
-											taxAmount = -1 * Val(AmountFormatter.ToNumericText(Mid(rowData, 20, 9)))
+											taxAmount = -1 * Val(AmountFormatter.DecodeAmountText(Mid(rowData, 20, 9)))
 										End If
 									Else
-										taxableAmount = Val(AmountFormatter.ToNumericText(Mid(rowData, 8, 9)))
+										taxableAmount = Val(AmountFormatter.DecodeAmountText(Mid(rowData, 8, 9)))
 										taxAmount = 0
 										If AppHelpers.IsTaxableCode(taxCode) Then
-											taxAmount = Val(AmountFormatter.ToNumericText(Mid(rowData, 20, 9)))
+											taxAmount = Val(AmountFormatter.DecodeAmountText(Mid(rowData, 20, 9)))
 										End If
 									End If
 									baseTotals(codeIndex, 1) = baseTotals(codeIndex, 1) + taxableAmount
@@ -351,16 +351,16 @@ Module StockReportBuilder
 								If taxCodes(codeIndex) = Space(3) Then
 									taxCodes(codeIndex) = taxCode
 									If Mid(rowData, 30, 1) = StringTable.GetString2(64) Then
-										taxableAmount = -1 * Val(AmountFormatter.ToNumericText(Mid(rowData, 8, 9)))
+										taxableAmount = -1 * Val(AmountFormatter.DecodeAmountText(Mid(rowData, 8, 9)))
 										taxAmount = 0
 										If AppHelpers.IsTaxableCode(taxCode) Then
-											taxAmount = -1 * Val(AmountFormatter.ToNumericText(Mid(rowData, 20, 9)))
+											taxAmount = -1 * Val(AmountFormatter.DecodeAmountText(Mid(rowData, 20, 9)))
 										End If
 									Else
-										taxableAmount = Val(AmountFormatter.ToNumericText(Mid(rowData, 8, 9)))
+										taxableAmount = Val(AmountFormatter.DecodeAmountText(Mid(rowData, 8, 9)))
 										taxAmount = 0
 										If AppHelpers.IsTaxableCode(taxCode) Then
-											taxAmount = Val(AmountFormatter.ToNumericText(Mid(rowData, 20, 9)))
+											taxAmount = Val(AmountFormatter.DecodeAmountText(Mid(rowData, 20, 9)))
 										End If
 									End If
 									baseTotals(codeIndex, 1) = baseTotals(codeIndex, 1) + taxableAmount
