@@ -33,7 +33,7 @@ Partial Friend Class AgentMatchingForm
             Dim PercentProgressBar As Integer = 0
             Dim IntNumRecord As Integer
 
-            Apollo.ApolloAPI.sx_Select(BatchRunner.WorkArea)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
             IntNumRecord = Apollo.ApolloAPI.sx_Query("")
 
             Dim QueryClienti As String = Resources2.StringTable.GetString2(190752)
@@ -49,7 +49,7 @@ Partial Friend Class AgentMatchingForm
 
                 ' Every Apollo call acts on the current work area, so it is selected again before
                 ' the EOF test and before Skip.
-                Apollo.ApolloAPI.sx_Select(BatchRunner.WorkArea)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                 If Apollo.ApolloAPI.sx_Eof() Then Exit Do
                 ' Exiting on a zero count also keeps the percentage step from dividing by zero
                 ' when the filter matches no records.
@@ -94,7 +94,7 @@ Partial Friend Class AgentMatchingForm
 
                 End If
 
-                Apollo.ApolloAPI.sx_Select(BatchRunner.WorkArea)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                 Apollo.ApolloAPI.sx_Skip(1)
 
                 idx = idx + 1

@@ -398,9 +398,9 @@ Friend Class VatRegisterForm
 
                         ' hasdatareg is reset to 0 before this call, and only records left with
                         ' hasdatareg = 1 go on.
-                        Calculations.DateChecks.CheckDateRange(hasdatareg, CInt(AnnoDoc), CInt(DataDoc), CInt(Datareg), yDataDoc, mDataDoc, dDataDoc, YDataReg, MDataReg, DDataReg)
+                        Calculations.DateChecks.IsDatePartsInRange(hasdatareg, CInt(AnnoDoc), CInt(DataDoc), CInt(Datareg), yDataDoc, mDataDoc, dDataDoc, YDataReg, MDataReg, DDataReg)
 
-                        importo = CDec(Val(Formatting.AmountFormatter.ParseAmountText(Mid(CliDati, 8, 9))))
+                        importo = CDec(Val(Formatting.AmountFormatter.DecodeAmountText(Mid(CliDati, 8, 9))))
                         '
                         If hasdatareg = 1 Then
                             ' The amount filter applies only when the upper bound is above zero.
@@ -420,7 +420,7 @@ Friend Class VatRegisterForm
                         ' codes chosen for customers or suppliers are listed.
                         If hasdatareg = 1 And (WdataCorr = Trim(txtCliente.Text) Or Trim(txtCliente.Text) = "") And (ModificaNOFAE2 = cliforSel Or ModificaOperazione = cliforSel Or ModificaNOFAE = cliforSel Or Modifica9 = cliforSel) Then
                             Suff = Mid(CliDati, 17, 1)
-                            NumDoc = Ymyclass.Format(Val(Formatting.AmountFormatter.ParseAmountText(Mid(CliDati, 8, 9))), "###########0.00")
+                            NumDoc = Ymyclass.Format(Val(Formatting.AmountFormatter.DecodeAmountText(Mid(CliDati, 8, 9))), "###########0.00")
                             CliDati = ApolloAPI.sx_GetString(StringTable.GetString2(134958))
                             wDesc = ApolloAPI.sx_GetString(StringTable.GetString2(134916)).Trim()
                             NumOrd = CInt(ApolloAPI.sx_GetDouble(StringTable.GetString2(134974)))
@@ -428,7 +428,7 @@ Friend Class VatRegisterForm
                             wDesc = Mid(wDesc, 1, 1)
                             '
                             CorSS = Mid(CliDati, 1, 7)
-                            ImportoDoc = CDec(Val(Formatting.AmountFormatter.ParseAmountText(Mid(CliDati, 8, 9))))
+                            ImportoDoc = CDec(Val(Formatting.AmountFormatter.DecodeAmountText(Mid(CliDati, 8, 9))))
                             Suff2 = Mid(CliDati, 17, 1)
                             PrevCustName = ApolloAPI.sx_GetString(StringTable.GetString2(132866))
                             DesCli = PrevCustName
@@ -475,7 +475,7 @@ Friend Class VatRegisterForm
                                                 key = Trim(ApolloAPI.sx_GetString(StringTable.GetString2(134940) & Trim(Str(I))))
                                                 CliDati = ApolloAPI.sx_GetString(StringTable.GetString2(113250) & Trim(Str(I)))
                                                 idsave = ApolloAPI.sx_GetString(StringTable.GetString2(30308) & Trim(Str(I))).Trim()
-                                                ImportoRiga = CDec(Val(Formatting.AmountFormatter.ParseAmountText(Mid(CliDati, 20, 9))))
+                                                ImportoRiga = CDec(Val(Formatting.AmountFormatter.DecodeAmountText(Mid(CliDati, 20, 9))))
                                                 If Trim(wDesc) = StringTable.GetString2(100) Then
                                                     If Not key.Contains("Contropartita") Then
                                                         IvaBloccate = IvaBloccate + ImportoRiga
@@ -575,7 +575,7 @@ Friend Class VatRegisterForm
                                 If ApolloAPI.sx_Seek(key0) <> 0 Then
                                     Colonna = StringTable.GetString2(135150)
                                     CliDati = ApolloAPI.sx_GetString(Colonna)
-                                    AryTest = CDec(Val(Formatting.AmountFormatter.ParseAmountText(Mid(CliDati, 8, 9))))
+                                    AryTest = CDec(Val(Formatting.AmountFormatter.DecodeAmountText(Mid(CliDati, 8, 9))))
                                 End If
                                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("2"))
                                 ApolloAPI.sx_Go(Recn)

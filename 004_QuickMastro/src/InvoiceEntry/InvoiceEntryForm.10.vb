@@ -196,7 +196,7 @@ Partial Friend Class InvoiceEntryForm
         ' checked, because the checks read the arrays rather than the grids.
         For row = 0 To 8
             purchaseRows(row + 1).Part1 = FlexFA.TextMatrix(row, 0) '*** CODICE CONTO
-            purchaseRows(row + 1).Part2 = AmountFormatter.ToPlainNumber(FlexFA.TextMatrix(row, 2))
+            purchaseRows(row + 1).Part2 = AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(row, 2))
             purchaseRows(row + 1).Part3 = FlexFA.TextMatrix(row, 3)
 
             purchaseTaxable(row + 1) = FlexFA.TextMatrix(row, 3)
@@ -205,7 +205,7 @@ Partial Friend Class InvoiceEntryForm
             If Val(purchaseTaxable(row + 1)) = 0 Then
                 purchaseRows(row + 1).Part4 = FlexFA.TextMatrix(row, 4)
             Else
-                vatText = AmountFormatter.ToPlainNumber(FlexFA.TextMatrix(row, 4))
+                vatText = AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(row, 4))
                 purchaseRows(row + 1).Part4 = vatText
             End If
 
@@ -226,13 +226,13 @@ Partial Friend Class InvoiceEntryForm
 
         For row = 0 To 8
             salesRows(row + 1).Part1 = FlexFV.TextMatrix(row, 0)
-            salesRows(row + 1).Part2 = AmountFormatter.ToPlainNumber(FlexFV.TextMatrix(row, 2))
+            salesRows(row + 1).Part2 = AmountFormatter.NormalizeDecimalText(FlexFV.TextMatrix(row, 2))
             salesRows(row + 1).Part3 = FlexFV.TextMatrix(row, 3)
             salesTaxable(row + 1) = FlexFV.TextMatrix(row, 3)
             If Val(salesTaxable(row + 1)) = 0 Then
                 salesRows(row + 1).Part4 = FlexFV.TextMatrix(row, 4)
             Else
-                salesRows(row + 1).Part4 = AmountFormatter.ToPlainNumber(FlexFV.TextMatrix(row, 4))
+                salesRows(row + 1).Part4 = AmountFormatter.NormalizeDecimalText(FlexFV.TextMatrix(row, 4))
             End If
             If FlexFV.TextMatrix(row, 6).Contains(StringTable.GetString2(8578)) Then
                 salesRows(row + 1).Part5 = StringTable.GetString2(106)
@@ -271,7 +271,7 @@ Partial Friend Class InvoiceEntryForm
             salesTaxableTotal = salesTaxableTotal + Math.Round(Val(New String(salesRows(slot).Part2)), 2)
         Next slot
 
-        invoiceTotal = Math.Round(Val(AmountFormatter.ToPlainNumber(mskTotFattura.Text)), 2)
+        invoiceTotal = Math.Round(Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)), 2)
         '------------------------------
         ' SE LA FATTURA HA IMPORTO NEGATIVO
         '------------------------------
@@ -326,8 +326,8 @@ Partial Friend Class InvoiceEntryForm
         giroCredit = 0
 
         For row = 0 To 8
-            Dim debitAmount As Decimal = Val(AmountFormatter.ToPlainNumber(FlexGC.TextMatrix(row, 2)))
-            Dim creditAmount As Decimal = Val(AmountFormatter.ToPlainNumber(FlexGC.TextMatrix(row, 3)))
+            Dim debitAmount As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(row, 2)))
+            Dim creditAmount As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(row, 3)))
             giroDebit = Math.Round(giroDebit + debitAmount, 2)
             giroCredit = Math.Round(giroCredit + creditAmount, 3)
         Next row
@@ -752,8 +752,8 @@ Partial Friend Class InvoiceEntryForm
         giroDescription = StringTable.GetString2(504008) & mskDeskOp.Text
 
         For row = 0 To 8
-            Dim debitText As String = AmountFormatter.ToPlainNumber(FlexGC.TextMatrix(row, 2))
-            Dim creditText As String = AmountFormatter.ToPlainNumber(FlexGC.TextMatrix(row, 3))
+            Dim debitText As String = AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(row, 2))
+            Dim creditText As String = AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(row, 3))
             giroRows(row + 1).Part1 = FlexGC.TextMatrix(row, 0)
             giroRows(row + 1).Part7 = FlexGC.TextMatrix(row, 4)
             ' A row with a non-zero credit is written as credit only, and any other row as debit.
@@ -840,7 +840,7 @@ Partial Friend Class InvoiceEntryForm
             scheduleDescriptions(3) = ""
             ' Only the first schedule slot is filled. Slots with an empty description are skipped
             ' when writing.
-            scheduleAmounts(0) = CDec(Val(AmountFormatter.ToPlainNumber(mskTotFattura.Text)))
+            scheduleAmounts(0) = CDec(Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)))
             scheduleAmounts(1) = 0
             scheduleAmounts(2) = 0
             scheduleAmounts(3) = 0

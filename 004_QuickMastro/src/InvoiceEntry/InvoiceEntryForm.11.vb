@@ -184,7 +184,7 @@ Partial Friend Class InvoiceEntryForm
         'parammetri matrice
         For iCurRow = 0 To 8
             rowsFA(iCurRow + 1).Part1 = FlexFA.TextMatrix(iCurRow, 0)
-            rowsFA(iCurRow + 1).Part2 = AmountFormatter.ToNumericText(FlexFA.TextMatrix(iCurRow, 2))
+            rowsFA(iCurRow + 1).Part2 = AmountFormatter.DecodeAmountText(FlexFA.TextMatrix(iCurRow, 2))
             rowsFA(iCurRow + 1).Part3 = FlexFA.TextMatrix(iCurRow, 3)
             sCod(iCurRow + 1) = FlexFA.TextMatrix(iCurRow, 3)
             ' When column 3 reads as zero, the VAT text is kept as typed. Otherwise it is
@@ -192,7 +192,7 @@ Partial Friend Class InvoiceEntryForm
             If Val(sCod(iCurRow + 1)) = 0 Then
                 rowsFA(iCurRow + 1).Part4 = FlexFA.TextMatrix(iCurRow, 4)
             Else
-                sTemp = AmountFormatter.ToNumericText(FlexFA.TextMatrix(iCurRow, 4))
+                sTemp = AmountFormatter.DecodeAmountText(FlexFA.TextMatrix(iCurRow, 4))
                 rowsFA(iCurRow + 1).Part4 = sTemp
             End If
             If FlexFA.TextMatrix(iCurRow, 6).Contains(StringTable.GetString2(8578)) Then
@@ -210,13 +210,13 @@ Partial Friend Class InvoiceEntryForm
 
         For iCurRow = 0 To 8
             rowsFV(iCurRow + 1).Part1 = FlexFV.TextMatrix(iCurRow, 0)
-            rowsFV(iCurRow + 1).Part2 = AmountFormatter.ToNumericText(FlexFV.TextMatrix(iCurRow, 2))
+            rowsFV(iCurRow + 1).Part2 = AmountFormatter.DecodeAmountText(FlexFV.TextMatrix(iCurRow, 2))
             rowsFV(iCurRow + 1).Part3 = FlexFV.TextMatrix(iCurRow, 3)
             sCod1(iCurRow + 1) = FlexFV.TextMatrix(iCurRow, 3)
             If Val(sCod1(iCurRow + 1)) = 0 Then
                 rowsFV(iCurRow + 1).Part4 = FlexFV.TextMatrix(iCurRow, 4)
             Else
-                rowsFV(iCurRow + 1).Part4 = AmountFormatter.ToNumericText(FlexFV.TextMatrix(iCurRow, 4))
+                rowsFV(iCurRow + 1).Part4 = AmountFormatter.DecodeAmountText(FlexFV.TextMatrix(iCurRow, 4))
             End If
 
             If FlexFV.TextMatrix(iCurRow, 6).Contains(StringTable.GetString2(8578)) Then
@@ -254,7 +254,7 @@ Partial Friend Class InvoiceEntryForm
         Next
 
         'controllo del totale fattura cliente fornitore
-        dTot = Math.Round(Val(AmountFormatter.ToNumericText(mskTotFattura.Text)), 2)
+        dTot = Math.Round(Val(AmountFormatter.DecodeAmountText(mskTotFattura.Text)), 2)
         ' A negative invoice total is refused.
         If dTot < 0 Then
             MsgBoxOverrides.MsgBox(StringTable.GetString2(491488), vbExclamation, StringTable.GetString2(1720))
@@ -278,8 +278,8 @@ Partial Friend Class InvoiceEntryForm
         dTotDareGc = 0
         dTotAvereGc = 0
         For iCurRow = 0 To 8
-            Dim dDareGc As Decimal = Val(AmountFormatter.ToNumericText(FlexGC.TextMatrix(iCurRow, 2)))
-            Dim dAvereGc As Decimal = Val(AmountFormatter.ToNumericText(FlexGC.TextMatrix(iCurRow, 3)))
+            Dim dDareGc As Decimal = Val(AmountFormatter.DecodeAmountText(FlexGC.TextMatrix(iCurRow, 2)))
+            Dim dAvereGc As Decimal = Val(AmountFormatter.DecodeAmountText(FlexGC.TextMatrix(iCurRow, 3)))
             dTotDareGc = Math.Round(dTotDareGc + dDareGc, 2)
             dTotAvereGc = Math.Round(dTotAvereGc + dAvereGc, 3)
         Next
@@ -395,7 +395,7 @@ Partial Friend Class InvoiceEntryForm
         'righe contabile
         For i = 1 To 9
             sConto = Mid(New String(rowsFA(i).Part1) & Space(7), 1, 7)
-            sImpDare = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(rowsFA(i).Part2), 9)) & Space(9), 1, 9)
+            sImpDare = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(rowsFA(i).Part2), 9)) & Space(9), 1, 9)
             sDareAvere = Mid(New String(rowsFA(i).Part6) & Space(1), 1, 1)
             sCodAli = Mid(New String(rowsFA(i).Part7) & Space(14), 1, 14)
             sCodIva = Mid(New String(rowsFA(i).Part5) & Space(1), 1, 1)
@@ -506,7 +506,7 @@ Partial Friend Class InvoiceEntryForm
 
         For i = 1 To 9
             sConto = Mid(New String(rowsFA(i).Part1) & Space(7), 1, 7)
-            sImpDare = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(rowsFA(i).Part2), 9)) & Space(9), 1, 9)
+            sImpDare = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(rowsFA(i).Part2), 9)) & Space(9), 1, 9)
             ' The register record lays out its line differently from the movement: account 7,
             ' amount 9, Part3 in 3, VAT 9, flag 1, Part6 1, description 14. That is 44 characters,
             ' against 32 in the movement.
@@ -515,7 +515,7 @@ Partial Friend Class InvoiceEntryForm
             If Val(sCod(i)) = 0 And Val(New String(rowsFA(i).Part4)) = 0 Then
                 sCodAli = Mid(Trim(New String(rowsFA(i).Part4)) & Space(9), 1, 9)
             Else
-                sCodAli = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(rowsFA(i).Part4), 9)) & Space(9), 1, 9)
+                sCodAli = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(rowsFA(i).Part4), 9)) & Space(9), 1, 9)
             End If
 
             sCodIva = Mid(New String(rowsFA(i).Part5) & Space(1), 1, 1)
@@ -587,7 +587,7 @@ Partial Friend Class InvoiceEntryForm
         'righe contabile cliente/fornitore con imponibile
         For i = 1 To 9
             sConto = Mid(New String(rowsFV(i).Part1) & Space(7), 1, 7)
-            sImpDare = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(rowsFV(i).Part2), 9)) & Space(9), 1, 9)
+            sImpDare = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(rowsFV(i).Part2), 9)) & Space(9), 1, 9)
             sDareAvere = Mid(New String(rowsFV(i).Part6) & Space(1), 1, 1)
             sCodAli = Mid(New String(rowsFV(i).Part7) & Space(14), 1, 14)
             sCodIva = Mid(New String(rowsFV(i).Part5) & Space(1), 1, 1)
@@ -682,13 +682,13 @@ Partial Friend Class InvoiceEntryForm
 
         For i = 1 To 9
             sConto = Mid(New String(rowsFV(i).Part1) & Space(7), 1, 7)
-            sImpDare = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(rowsFV(i).Part2), 9)) & Space(9), 1, 9)
+            sImpDare = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(rowsFV(i).Part2), 9)) & Space(9), 1, 9)
             sDareAvere = Mid(Trim(New String(rowsFV(i).Part3)) & Space(3), 1, 3)
             'imposta
             If Val(sCod1(i)) = 0 And Val(New String(rowsFV(i).Part4)) = 0 Then
                 sCodAli = Mid(Trim(New String(rowsFV(i).Part4)) & Space(9), 1, 9)
             Else
-                sCodAli = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(rowsFV(i).Part4), 9)) & Space(9), 1, 9)
+                sCodAli = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(rowsFV(i).Part4), 9)) & Space(9), 1, 9)
             End If
 
             sCodIva = Mid(New String(rowsFV(i).Part5) & Space(1), 1, 1)
@@ -711,8 +711,8 @@ Partial Friend Class InvoiceEntryForm
         ' amount is posted with marker 64. A row with both columns filled therefore posts only its
         ' Avere amount.
         For iCurRow = 0 To 8
-            Dim cImponibileFT As String = AmountFormatter.ToNumericText(FlexGC.TextMatrix(iCurRow, 2))
-            Dim cContoDareAvere As String = AmountFormatter.ToNumericText(FlexGC.TextMatrix(iCurRow, 3))
+            Dim cImponibileFT As String = AmountFormatter.DecodeAmountText(FlexGC.TextMatrix(iCurRow, 2))
+            Dim cContoDareAvere As String = AmountFormatter.DecodeAmountText(FlexGC.TextMatrix(iCurRow, 3))
             rowsGC(iCurRow + 1).Part1 = FlexGC.TextMatrix(iCurRow, 0)
             rowsGC(iCurRow + 1).Part7 = FlexGC.TextMatrix(iCurRow, 4)
             If Val(cContoDareAvere) <> 0 Then
@@ -743,7 +743,7 @@ Partial Friend Class InvoiceEntryForm
             ' lines use 1 to 9.
             Dim oRiga As Object = i - 1
             sConto = Mid(New String(rowsGC(i).Part1) & Space(7), 1, 7)
-            sImpDare = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(rowsGC(i).Part2), 9)) & Space(9), 1, 9)
+            sImpDare = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(rowsGC(i).Part2), 9)) & Space(9), 1, 9)
             sDareAvere = Mid(New String(rowsGC(i).Part6) & Space(1), 1, 1)
             sCodAli = Mid(New String(rowsGC(i).Part7) & Space(14), 1, 14)
             sCodIva = Mid(New String(rowsGC(i).Part5) & Space(1), 1, 1)
@@ -811,7 +811,7 @@ Partial Friend Class InvoiceEntryForm
             sCliForBase(2) = ""
             sCliForBase(3) = ""
 
-            dCliForBase(0) = Val(AmountFormatter.ToNumericText(mskTotFattura.Text))
+            dCliForBase(0) = Val(AmountFormatter.DecodeAmountText(mskTotFattura.Text))
             dCliForBase(1) = 0
             dCliForBase(2) = 0
             dCliForBase(3) = 0

@@ -139,7 +139,7 @@ Namespace InvoiceEntry
                 With classContoPerDebug
                     .sCodice = Mid(sRigaConto, 1, 7)
                     .sDareAvere = Mid(sRigaConto, 17, 1)
-                    .dImporto = Val(Formatting.AmountFormatter.ParseAmountText(Mid(sRigaConto, 8, 9)))
+                    .dImporto = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(sRigaConto, 8, 9)))
                     If .sCodice <> Space(7) Then lstClassiContiDaSalvare.Add(classContoPerDebug)
                 End With
 
@@ -151,7 +151,7 @@ Namespace InvoiceEntry
                     With classContoPerDebug
                         .sCodice = Mid(sRigaConto, 1, 7)
                         .sDareAvere = Mid(sRigaConto, 17, 1)
-                        .dImporto = Val(Formatting.AmountFormatter.ParseAmountText(Mid(sRigaConto, 8, 9)))
+                        .dImporto = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(sRigaConto, 8, 9)))
                         If .sCodice <> Space(7) Then lstClassiContiDaSalvare.Add(classContoPerDebug)
                     End With
                 Next
@@ -178,7 +178,7 @@ Namespace InvoiceEntry
                 With classContoPerDebug
                     .sCodice = Mid(sRigaConto, 1, 7)
                     .sDareAvere = Mid(sRigaConto, 17, 1)
-                    .dImporto = Val(Formatting.AmountFormatter.ParseAmountText(Mid(sRigaConto, 8, 9)))
+                    .dImporto = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(sRigaConto, 8, 9)))
                     If .sCodice <> Space(7) Then lstClassiContiDaSalvare.Add(classContoPerDebug)
                 End With
 
@@ -188,7 +188,7 @@ Namespace InvoiceEntry
                     With classContoPerDebug
                         .sCodice = Mid(sRigaConto, 1, 7)
                         .sDareAvere = Mid(sRigaConto, 17, 1)
-                        .dImporto = Val(Formatting.AmountFormatter.ParseAmountText(Mid(sRigaConto, 8, 9)))
+                        .dImporto = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(sRigaConto, 8, 9)))
                         If .sCodice <> Space(7) Then lstClassiContiDaSalvare.Add(classContoPerDebug)
                     End With
                 Next
@@ -209,7 +209,7 @@ Namespace InvoiceEntry
                     With classContoPerDebug
                         .sCodice = Mid(sRigaConto, 1, 7)
                         .sDareAvere = Mid(sRigaConto, 17, 1)
-                        .dImporto = Val(Formatting.AmountFormatter.ParseAmountText(Mid(sRigaConto, 8, 9)))
+                        .dImporto = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(sRigaConto, 8, 9)))
                         If .sCodice <> Space(7) Then lstClassiContiDaSalvare.Add(classContoPerDebug)
                     End With
                 Next

@@ -106,7 +106,7 @@ Partial Class InvoiceEntryForm
                 ' below relies on these offsets.
                 _fiscalCode = Mid(wCodCliFor, 1, 7)
                 _decimalSeparator = Mid(wCodCliFor, 17, 1)
-                dTotImporto = CDec(Val(AmountFormatter.ElaboraImporto2(Mid(wCodCliFor, 8, 9))))
+                dTotImporto = CDec(Val(AmountFormatter.DecodeAmountText(Mid(wCodCliFor, 8, 9))))
 
                 ' Field 0 is read but never written. Field n goes to FlexFA row n−1 here, while
                 ' the sale loop below writes field n to FlexFV row n, so the two grids are offset
@@ -147,7 +147,7 @@ Partial Class InvoiceEntryForm
                 _altSeparator = Mid(wCodCliFor, 17, 1)
 
                 wCodCONTO2 = Mid(wCodCliFor, 1, 7)
-                dTotImporto = CDec(Val(AmountFormatter.ElaboraImporto2(Mid(wCodCliFor, 8, 9))))
+                dTotImporto = CDec(Val(AmountFormatter.DecodeAmountText(Mid(wCodCliFor, 8, 9))))
 
                 wPLAFOND2 = Mid(wCodCliFor, 17, 1)
                 '
@@ -191,7 +191,7 @@ Partial Class InvoiceEntryForm
                         If wConto3.Trim <> "" Then
                             .TextMatrix(nY1, 0) = wConto3
                             wSegno = Mid(wCodCliFor, 17, 1)
-                            wImporto = CDec(Val(AmountFormatter.ElaboraImporto2(Mid(wCodCliFor, 8, 9))))
+                            wImporto = CDec(Val(AmountFormatter.DecodeAmountText(Mid(wCodCliFor, 8, 9))))
                             ' The sign character at position 17 decides the column: a match goes
                             ' to column 2, anything else to column 3.
                             If wSegno = StringTable.GetString2(64) Then
@@ -290,7 +290,7 @@ Partial Class InvoiceEntryForm
             ' decides below whether frameElenchi is shown.
             If Trim(_deskState) = "" Then _deskState = Mid(wCodCliFor, 30, 1)
 
-            mskTotFattura.Text = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.ElaboraImporto2(Mid(wCodCliFor, 8, 9)))), 2)
+            mskTotFattura.Text = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.DecodeAmountText(Mid(wCodCliFor, 8, 9)))), 2)
 
             Dim nNroFatt As Short
             Dim wParzIva, wTextDescr, wImpContRR_Raw As String
@@ -309,7 +309,7 @@ Partial Class InvoiceEntryForm
                 With FlexFA
                     If wConto.Trim <> "" Then
                         .TextMatrix(nNroFatt, 0) = Mid(wCodCliFor, 1, 7)
-                        wImpRR = AmountFormatter.ElaboraImporto2(Mid(wCodCliFor, 8, 9))
+                        wImpRR = AmountFormatter.DecodeAmountText(Mid(wCodCliFor, 8, 9))
                         .TextMatrix(nNroFatt, 2) = AmountFormatter.FormatDecimal(CDec(Val(wImpRR)), 2)
 
                         wImpPagare = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135162) & Trim(Str(nY1))).Trim
@@ -319,7 +319,7 @@ Partial Class InvoiceEntryForm
                         ' amount formatting.
                         If Val(wImpPagare) <> 0 Then
 
-                            wImpContRR = AmountFormatter.ElaboraImporto2(Mid(wCodCliFor, 20, 9))
+                            wImpContRR = AmountFormatter.DecodeAmountText(Mid(wCodCliFor, 20, 9))
                             .TextMatrix(nNroFatt, 3) = wImpPagare
                             .TextMatrix(nNroFatt, 4) = AmountFormatter.FormatDecimal(CDec(Val(wImpContRR)), 2)
 
@@ -423,7 +423,7 @@ Partial Class InvoiceEntryForm
             wCodCliFor = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(318612))
 
             txtCodCliente.Text = Mid(wCodCliFor, 1, 7)
-            txtTotMaskFV.Text = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.ElaboraImporto2(Mid(wCodCliFor, 8, 9)))), 2)
+            txtTotMaskFV.Text = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.DecodeAmountText(Mid(wCodCliFor, 8, 9)))), 2)
 
             Dim nNroFattFV As Short
             Dim wParzIvaFV, wImpContRR_RawFV As String
@@ -440,14 +440,14 @@ Partial Class InvoiceEntryForm
                 With FlexFV
                     If wConto.Trim <> "" Then
                         .TextMatrix(nNroFattFV, 0) = Mid(wCodCliFor, 1, 7)
-                        wImpRR = AmountFormatter.ElaboraImporto2(Mid(wCodCliFor, 8, 9))
+                        wImpRR = AmountFormatter.DecodeAmountText(Mid(wCodCliFor, 8, 9))
                         .TextMatrix(nNroFattFV, 2) = AmountFormatter.FormatDecimal(CDec(Val(wImpRR)), 2)
 
                         wImpPagare = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135162) & Trim(Str(nY1))).Trim
 
                         If Val(wImpPagare) <> 0 Then
 
-                            wImpContRR = AmountFormatter.ElaboraImporto2(Mid(wCodCliFor, 20, 9))
+                            wImpContRR = AmountFormatter.DecodeAmountText(Mid(wCodCliFor, 20, 9))
                             .TextMatrix(nNroFattFV, 3) = wImpPagare
                             .TextMatrix(nNroFattFV, 4) = AmountFormatter.FormatDecimal(CDec(Val(wImpContRR)), 2)
 

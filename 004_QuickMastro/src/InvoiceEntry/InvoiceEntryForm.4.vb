@@ -122,19 +122,19 @@ Partial Friend Class InvoiceEntryForm
 			wForm.txtAliquota.Text = RowBuffer(row)
 		End If
 		wForm.ShowDialog()
-		wIVA = Val(AmountFormatter.NormalizeNumber(wForm.ResultText))
+		wIVA = Val(AmountFormatter.DecodeAmountText(wForm.ResultText))
 		FlexFA.set_TextMatrix(row, 3, FlexFA.get_TextMatrix(row, 3).ToUpper)
 		
-		Imp = Val(AmountFormatter.NormalizeNumber(FlexFA.get_TextMatrix(row, 2)))
-		Imposta = System.Math.Round(Val(AmountFormatter.NormalizeNumber(FlexFA.get_TextMatrix(row, 2))) * wIVA / 100, 2)
+		Imp = Val(AmountFormatter.DecodeAmountText(FlexFA.get_TextMatrix(row, 2)))
+		Imposta = System.Math.Round(Val(AmountFormatter.DecodeAmountText(FlexFA.get_TextMatrix(row, 2))) * wIVA / 100, 2)
 		FlexFA.set_TextMatrix(row, 2, AmountFormatter.FormatDecimal(Imposta, 2))
 		i = 0
 		If row <> targetRow Then
 			Dim Altro As Decimal = Val(Mid(FlexFA.get_TextMatrix(row, 3), 2, 2))
-			Dim AltroSucc As Decimal = Val(AmountFormatter.NormalizeNumber(FlexFA.get_TextMatrix(row + 1, 3)))
+			Dim AltroSucc As Decimal = Val(AmountFormatter.DecodeAmountText(FlexFA.get_TextMatrix(row + 1, 3)))
 			' And binds tighter than Or. The remainder is written when the next row's amount is
 			' zero, or when both rows carry the same nonzero value.
-			If Val(AmountFormatter.NormalizeNumber(FlexFA.get_TextMatrix(row + 1, 2))) = 0 Or Altro = AltroSucc And Altro <> 0 Then
+			If Val(AmountFormatter.DecodeAmountText(FlexFA.get_TextMatrix(row + 1, 2))) = 0 Or Altro = AltroSucc And Altro <> 0 Then
 				Mese = 100 - wIVA
 				' At a rate of 100 there is no remainder, so the next row is left alone.
 				If Mese <> 0 Then
@@ -152,7 +152,7 @@ Partial Friend Class InvoiceEntryForm
 		ImponibileNewApp = 0
 		If UCase(Mid(FlexFA.get_TextMatrix(row, 3), 1, 1)) = "A" Then
 			Prz = Val(Mid(FlexFA.get_TextMatrix(row, 3), 2, 2))
-			Imp = Val(AmountFormatter.NormalizeNumber(FlexFA.get_TextMatrix(row, 2)))
+			Imp = Val(AmountFormatter.DecodeAmountText(FlexFA.get_TextMatrix(row, 2)))
 			
 			' For an "A" code, characters 2-3 are a percentage of the amount now in column 2. For
 			' example, "A20" on 500 gives 100.000 before rounding.

@@ -206,7 +206,7 @@ Partial Friend Class InvoiceEntryForm
                                         ' applied to column 2. For example, 10 on 250.00 gives
                                         ' 25.000 before RoundAmount.
                                         Dim NumDimCMs As Decimal = Val(Mid(.TextMatrix(i, 3), 2, 2))
-                                        Dim CsptaFqt As Decimal = Val(AmountFormatter.NormalizeAmount(.TextMatrix(i, 2)))
+                                        Dim CsptaFqt As Decimal = Val(AmountFormatter.DecodeAmountText(.TextMatrix(i, 2)))
                                         Dim VDfu As Decimal = CDbl(Math.Round((NumDimCMs / 100) * CsptaFqt, 3))
                                         VDp = AppHelpers.RoundAmount(VDfu)
                                     End If
@@ -297,7 +297,7 @@ Partial Friend Class InvoiceEntryForm
                                             .TextMatrix(i, 4) = Mid(CmDes & Space(11), 1, 11).TrimEnd
                                         Else
 
-                                            Dim cmnFQt As Decimal = Val(AmountFormatter.NormalizeAmount(.TextMatrix(i, 2)))
+                                            Dim cmnFQt As Decimal = Val(AmountFormatter.DecodeAmountText(.TextMatrix(i, 2)))
                                             ' The amount is truncated, not rounded, to one decimal
                                             ' of rate times amount times ten, and only then
                                             ' divided by 100. For example, rate 22 and amount
@@ -335,7 +335,7 @@ Partial Friend Class InvoiceEntryForm
                             ' and FlexFV receives it without the key character.
                             If CCoDDese.StartsWith(StringTable.GetString2(342)) AndAlso CCoDDese.Length > 1 AndAlso Val(CCoDDese.Substring(1)) > 0 Then
                                 CCoDDese = CCoDDese.Substring(1)
-                                Dim cmsnnFQt As Decimal = Val(AmountFormatter.NormalizeAmount(FlexFA.TextMatrix(i, 2)))
+                                Dim cmsnnFQt As Decimal = Val(AmountFormatter.DecodeAmountText(FlexFA.TextMatrix(i, 2)))
                                 Dim cmsFQt As Decimal = Fix(Val(CCoDDese) * cmsnnFQt * 10)
                                 cmsFQt = cmsFQt / 10
                                 Dim CwCsc As Decimal = CDbl(Math.Round(cmsFQt / 100, 3))
@@ -367,14 +367,14 @@ Partial Friend Class InvoiceEntryForm
 
                             ' The _VU totals are summed from the FlexFV copies, while the other
                             ' pair is summed from FlexFA.
-                            VRv = Math.Round(Val(AmountFormatter.NormalizeAmount(FlexFV.TextMatrix(NewRighe, 2))), 2)
-                            VLv = Math.Round(Val(AmountFormatter.NormalizeAmount(FlexFV.TextMatrix(NewRighe, 4))), 2)
+                            VRv = Math.Round(Val(AmountFormatter.DecodeAmountText(FlexFV.TextMatrix(NewRighe, 2))), 2)
+                            VLv = Math.Round(Val(AmountFormatter.DecodeAmountText(FlexFV.TextMatrix(NewRighe, 4))), 2)
 
                             TotaleVEuro_VU = Math.Round(TotaleVEuro_VU + VRv, 2)
                             TotaleVLire_VU = Math.Round(TotaleVLire_VU + VLv, 2)
 
-                            ValEuro = Math.Round(Val(AmountFormatter.NormalizeAmount(FlexFA.TextMatrix(i, 2))), 2)
-                            ValLire = Math.Round(Val(AmountFormatter.NormalizeAmount(CWCodCostQt)), 2)
+                            ValEuro = Math.Round(Val(AmountFormatter.DecodeAmountText(FlexFA.TextMatrix(i, 2))), 2)
+                            ValLire = Math.Round(Val(AmountFormatter.DecodeAmountText(CWCodCostQt)), 2)
 
                             TotaleVEuro = Math.Round(TotaleVEuro + ValEuro, 2)
                             TotaleVLire = Math.Round(TotaleVLire + ValLire, 2)
@@ -433,8 +433,8 @@ Partial Friend Class InvoiceEntryForm
         ' RICALCOLO TUTTO ---------------------------------------------------
 
         For tRigFA = 0 To FlexFA.RowCount - 1
-            totFAS = Math.Round(Val(AmountFormatter.NormalizeAmount(FlexFA.TextMatrix(tRigFA, 2))), 2)
-            totFAC = Math.Round(Val(AmountFormatter.NormalizeAmount(FlexFA.TextMatrix(tRigFA, 4))), 2)
+            totFAS = Math.Round(Val(AmountFormatter.DecodeAmountText(FlexFA.TextMatrix(tRigFA, 2))), 2)
+            totFAC = Math.Round(Val(AmountFormatter.DecodeAmountText(FlexFA.TextMatrix(tRigFA, 4))), 2)
             totFA = Math.Round(totFA + totFAS + totFAC, 2)
         Next
         '-------------------------------------------------------------------

@@ -402,7 +402,7 @@ Partial Class InvoiceEntryForm
         Dim rowIndex As Integer
         Dim result As Short = 0
         For rowIndex = 0 To flexFatture.RowCount - 1
-            amountText = AmountFormatter.NormalizeAmount(flexFatture.TextMatrix(rowIndex, 5))
+            amountText = AmountFormatter.DecodeAmountText(flexFatture.TextMatrix(rowIndex, 5))
             storeText = Trim$(flexFatture.TextMatrix(rowIndex, 6))
         Next
         ' Result 1 saves the numbers, reloads and focuses the date field, 2 closes the form, and

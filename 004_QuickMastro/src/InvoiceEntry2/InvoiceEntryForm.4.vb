@@ -142,7 +142,7 @@ Partial Friend Class InvoiceEntryForm
                     qta = Val(AmountFormatter.NormalizeNumber(sTmp, AppState.PaymentTermsDays))
                     Prz = Val(AmountFormatter.NormalizeNumber(g.TextMatrix(i, 2), AppState.ColumnWeights(DocumentKind)))
                     SAliqI = g.TextMatrix(i, 3)
-                    sImp = CStr(Val(AmountFormatter.CleanNumber(g.TextMatrix(i, 6))))
+                    sImp = CStr(Val(AmountFormatter.NormalizeDecimalText(g.TextMatrix(i, 6))))
                     sImpsta = Trim(g.TextMatrix(i, 6))
                     ' Math.Round on Decimal rounds half to even. For quantity 3 and price 1.255 at
                     ' 2 decimals, 3.765 becomes 3.76, not 3.77. The decimals must be between 0 and

@@ -81,7 +81,7 @@ Partial Friend Class InvoiceEntryForm
 					' A nonzero Field4 turns column 7 into numeric text. Otherwise the column is
 					' kept as trimmed text.
 					If Val(_invoiceLines(lineCount).Field4) <> 0 Then
-						_invoiceLines(lineCount).Field10 = Formatting.AmountFormatter.ToNumericText(.TextMatrix(rowIndex, 7))
+						_invoiceLines(lineCount).Field10 = Formatting.AmountFormatter.DecodeAmountText(.TextMatrix(rowIndex, 7))
 					Else
 						_invoiceLines(lineCount).Field10 = Trim(.TextMatrix(rowIndex, 7))
 					End If
@@ -214,10 +214,10 @@ Partial Friend Class InvoiceEntryForm
 					' The code is padded to 13 characters, the same width as Field1, to form the
 					' seek key.
 					itemCode = Mid(Trim(.TextMatrix(gridRow, 0)) & Space(13), 1, 13)
-					price = Val(Formatting.AmountFormatter.ToNumericText((.TextMatrix(gridRow, 4))))
+					price = Val(Formatting.AmountFormatter.DecodeAmountText((.TextMatrix(gridRow, 4))))
 					quantity = 0
 					If (Trim(itemCode) <> "" And Trim(itemCode) <> Trim(Resources2.StringTable.GetString(31160))) And Trim(itemCode) <> Trim(Resources2.StringTable.GetString(30530)) Then
-						quantity = Val(Formatting.AmountFormatter.ToNumericText((.TextMatrix(gridRow, 2))))
+						quantity = Val(Formatting.AmountFormatter.DecodeAmountText((.TextMatrix(gridRow, 2))))
 						Call ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
 						If ApolloAPI.sx_Seek(itemCode) Then
 							If optFattura.Checked = True Then

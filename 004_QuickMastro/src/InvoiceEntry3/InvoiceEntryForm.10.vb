@@ -215,7 +215,7 @@ Partial Class InvoiceEntryForm
                                             End If
                                             If UCase(Mid(.TextMatrix(iRow, 3), 1, 1)) = StringTable.GetString2(342) Then
                                                 ratePerc = CDec(Val(Mid(.TextMatrix(iRow, 3), 2, 2)))
-                                                rateBase = CDec(Val(AmountFormatter.ToDotDecimal(.TextMatrix(iRow, 2))))
+                                                rateBase = CDec(Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(iRow, 2))))
                                                 ' The rate is applied to the row base and rounded to
                                                 ' 3 places before currency rounding. For example, 22
                                                 ' on 150.55 gives 33.121.
@@ -330,7 +330,7 @@ Partial Class InvoiceEntryForm
                                                 If Not AppHelpers.IsFormattedCode(selCode) Then
                                                     .TextMatrix(iRow, 4) = Mid(selDescr & Space(11), 1, 11).TrimEnd()
                                                 Else
-                                                    rowBase = CDec(Val(AmountFormatter.ToDotDecimal(.TextMatrix(iRow, 2))))
+                                                    rowBase = CDec(Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(iRow, 2))))
                                                     ' rate × base is cut, not rounded, to one decimal,
                                                     ' then divided by 100. For example, 4.5 × 10.01 =
                                                     ' 45.045, which is cut to 45.0 and gives 0.45.
@@ -374,8 +374,8 @@ Partial Class InvoiceEntryForm
             ' Only rows 0 to 8 count. Each cell is rounded to 2 places before it is added, and the
             ' running sum is rounded again. Empty cells read as 0.
             For rowIdx As Integer = 0 To 8
-                nImp = CDec(Math.Round(CDbl(nImp) + Math.Round(Val(AmountFormatter.ToDotDecimal(FlexConti.TextMatrix(rowIdx, 2))), 2), 2))
-                nIva = CDec(Math.Round(CDbl(nIva) + Math.Round(Val(AmountFormatter.ToDotDecimal(FlexConti.TextMatrix(rowIdx, 4))), 2), 2))
+                nImp = CDec(Math.Round(CDbl(nImp) + Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexConti.TextMatrix(rowIdx, 2))), 2), 2))
+                nIva = CDec(Math.Round(CDbl(nIva) + Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexConti.TextMatrix(rowIdx, 4))), 2), 2))
             Next
 
             lblTotImponibile.Text = CStr(nImp.ToString(StringTable.GetString2(1490), New Globalization.CultureInfo(StringTable.GetString2(318886))))

@@ -128,7 +128,7 @@ Partial Class InvoiceEntryForm
             With conto
                 .sCodice = Mid(myline, 1, 7)
                 .sDareAvere = Mid(myline, 17, 1)
-                .dImporto = Val(AmountFormatter.ParseAmountText(Mid(myline, 8, 9)))
+                .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(myline, 8, 9)))
                 ' A blank seven-space code marks an unused slot and is skipped. With the ten
                 ' numbered fields, at most 11 lines are collected.
                 If .sCodice <> Space(7) Then listaConti.Add(conto)
@@ -139,7 +139,7 @@ Partial Class InvoiceEntryForm
                 With conto
                     .sCodice = Mid(myline, 1, 7)
                     .sDareAvere = Mid(myline, 17, 1)
-                    .dImporto = Val(AmountFormatter.ParseAmountText(Mid(myline, 8, 9)))
+                    .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(myline, 8, 9)))
                     If .sCodice <> Space(7) Then listaConti.Add(conto)
                 End With
             Next

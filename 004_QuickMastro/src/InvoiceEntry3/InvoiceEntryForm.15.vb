@@ -150,12 +150,12 @@ Partial Friend Class InvoiceEntryForm
             ' The amount is the nine characters from position 8 of the field, e.g.
             ' "ABCDEFG123456789" gives "123456789".
             x = Mid(si, 8, 9)
-            Imp22 = CDec(Val(AmountFormatter.NormalizeNumber(x)))
+            Imp22 = CDec(Val(AmountFormatter.DecodeAmountText(x)))
 
             a0 = StringTable.GetString2(490806)
             si = sx_GetString(a0)
             x = Mid(si, 8, 9)
-            altreRitenute = CDec(Val(AmountFormatter.NormalizeNumber(x)))
+            altreRitenute = CDec(Val(AmountFormatter.DecodeAmountText(x)))
 
             txtRitAcconto.Text = AmountFormatter.FormatDecimal(Imp22, 2)
             txtRitAcconto.Visible = True

@@ -148,7 +148,7 @@ Partial Friend Class InvoiceEntryForm
         ' cCap is read three times. It is read unrounded here for the withholding checks and
         ' rounded in the next read. It is read unrounded again before the totals check, which does
         ' its own rounding.
-        cCap = CDec(Val(AmountFormatter.NormalizeAmountText(mskTotFattura.Text)))
+        cCap = CDec(Val(AmountFormatter.DecodeAmountText(mskTotFattura.Text)))
 
         cTotAcconto = 0
         cTotAltreRitenute = 0
@@ -157,9 +157,9 @@ Partial Friend Class InvoiceEntryForm
         ' starts with the configured three-character code. Otherwise all three stay 0.
         If AppState.IsVisibleTotals And Mid(mskDeskOp.Text, 1, 3) = StringTable.GetString2(483188) Then
 
-            cTotAcconto = CDec(Math.Round(Val(AmountFormatter.NormalizeAmountText(txtRitAcconto.Text)), 2))
-            cTotAltreRitenute = CDec(Math.Round(Val(AmountFormatter.NormalizeAmountText(txtAltreRitenute.Text)), 2))
-            cCompensoRit = CDec(Math.Round(Val(AmountFormatter.NormalizeAmountText(txtCompensoRitAccto.Text)), 2))
+            cTotAcconto = CDec(Math.Round(Val(AmountFormatter.DecodeAmountText(txtRitAcconto.Text)), 2))
+            cTotAltreRitenute = CDec(Math.Round(Val(AmountFormatter.DecodeAmountText(txtAltreRitenute.Text)), 2))
+            cCompensoRit = CDec(Math.Round(Val(AmountFormatter.DecodeAmountText(txtCompensoRitAccto.Text)), 2))
 
             ' The default button is Cancel, so pressing Enter aborts.
             If cCompensoRit <> 0 And (cTotAcconto = 0 And cTotAltreRitenute = 0) Then
@@ -206,7 +206,7 @@ Partial Friend Class InvoiceEntryForm
             Return False
         End If
 
-        cCap = CDec(Math.Round(Val(AmountFormatter.NormalizeAmountText(mskTotFattura.Text)), 2))
+        cCap = CDec(Math.Round(Val(AmountFormatter.DecodeAmountText(mskTotFattura.Text)), 2))
 
         If mskNumFT.Text = "" Then
             MsgBoxOverrides.MsgBox(StringTable.GetString2(491270), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
@@ -316,7 +316,7 @@ Partial Friend Class InvoiceEntryForm
                 infArrayCont(k).Part1 = "".ToCharArray
             End If
             infArrayCont(k).Part1 = FlexConti.TextMatrix(k - 1, 0).ToCharArray()
-            infArrayCont(k).Part2 = AmountFormatter.NormalizeAmountText(FlexConti.TextMatrix(k - 1, 2)).ToCharArray
+            infArrayCont(k).Part2 = AmountFormatter.DecodeAmountText(FlexConti.TextMatrix(k - 1, 2)).ToCharArray
             infArrayCont(k).Part3 = FlexConti.TextMatrix(k - 1, 3).ToCharArray
             tArCod(k) = FlexConti.TextMatrix(k - 1, 3)
             ' A row with a zero or non-numeric code keeps column 4 as raw text, and only coded
@@ -326,7 +326,7 @@ Partial Friend Class InvoiceEntryForm
                 infArrayCont(k).Part4 = FlexConti.TextMatrix(k - 1, 4).ToCharArray
             Else
                 tArCod(k) = FlexConti.TextMatrix(k - 1, 3)
-                infArrayCont(k).Part4 = AmountFormatter.NormalizeAmountText(FlexConti.TextMatrix(k - 1, 4)).ToCharArray
+                infArrayCont(k).Part4 = AmountFormatter.DecodeAmountText(FlexConti.TextMatrix(k - 1, 4)).ToCharArray
             End If
             If FlexConti.TextMatrix(k - 1, 6) = StringTable.GetString2(8578) Then
                 infArrayCont(k).Part5 = StringTable.GetString2(106).ToCharArray
@@ -340,7 +340,7 @@ Partial Friend Class InvoiceEntryForm
 
         ImpAttuale = 0
         IvaTot = 0
-        cCap = CDec(Val(AmountFormatter.NormalizeAmountText(mskTotFattura.Text)))
+        cCap = CDec(Val(AmountFormatter.DecodeAmountText(mskTotFattura.Text)))
         For i = 1 To 9
             ' AppState.Increment caps each row's column 2 amount and, below, the invoice total.
             If Math.Round(Val(New String(infArrayCont(i).Part2)), 2) > AppState.Increment Then
@@ -522,8 +522,8 @@ Partial Friend Class InvoiceEntryForm
 
         ' Ac is read from its text box on every save, while cCompensoRit stays 0 unless the
         ' withholding branch ran.
-        Dr = CDec(Math.Round(Val(AmountFormatter.NormalizeAmountText(txtCompensoRitAccto.Text)), 2))
-        Ac = CDec(Math.Round(Val(AmountFormatter.NormalizeAmountText(txtRitAcconto.Text)), 2))
+        Dr = CDec(Math.Round(Val(AmountFormatter.DecodeAmountText(txtCompensoRitAccto.Text)), 2))
+        Ac = CDec(Math.Round(Val(AmountFormatter.DecodeAmountText(txtRitAcconto.Text)), 2))
         nEsito = 0
         ModeRouter.ApplyMode(LastRecordIndex, nEsito, StringTable.GetString2(70))
         ' A result of 3 closes every table and aborts, and the journal header appended above is

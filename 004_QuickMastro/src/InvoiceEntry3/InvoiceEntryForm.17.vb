@@ -144,7 +144,7 @@ Namespace InvoiceEntry3
             Wrk_Totale_Risconto = 0
             Wrk_Totale_Rateo = 0
             Wrk_Tot_Iva_Indeduc_1 = 0
-            Wrk_TotaleDocumento = CDec(Val(AmountFormatter.RemoveDots(mskTotFattura.Text)))
+            Wrk_TotaleDocumento = CDec(Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)))
             If Wrk_TotaleDocumento < 0 Then
                 MsgBox(StringTable.GetString2(491488), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                 Exit Sub
@@ -271,7 +271,7 @@ Namespace InvoiceEntry3
                     End If
 
                     GridLoad(k).Part1 = FlexConti.get_TextMatrix(k - 1, 0)
-                    GridLoad(k).Part2 = AmountFormatter.RemoveDots(FlexConti.get_TextMatrix(k - 1, 2))
+                    GridLoad(k).Part2 = AmountFormatter.NormalizeDecimalText(FlexConti.get_TextMatrix(k - 1, 2))
                     GridLoad(k).Part3 = FlexConti.get_TextMatrix(k - 1, 3)
                     WrkConti(k) = FlexConti.get_TextMatrix(k - 1, 3)
 
@@ -283,7 +283,7 @@ Namespace InvoiceEntry3
 
                         WrkConti(k) = FlexConti.get_TextMatrix(k - 1, 3)
 
-                        GridLoad(k).Part4 = AmountFormatter.RemoveDots(FlexConti.get_TextMatrix(k - 1, 4))
+                        GridLoad(k).Part4 = AmountFormatter.NormalizeDecimalText(FlexConti.get_TextMatrix(k - 1, 4))
                     End If
 
                     If FlexConti.get_TextMatrix(k - 1, 6) = StringTable.GetString2(8578) Then
@@ -300,7 +300,7 @@ Namespace InvoiceEntry3
                 Wrk_Totale_DeTotale = 0
                 Wrk_totaleiva = 0
 
-                Wrk_TotaleDocumento = CDec(Val(AmountFormatter.RemoveDots(mskTotFattura.Text)))
+                Wrk_TotaleDocumento = CDec(Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)))
 
                 ' Every row's column 2 amount must not exceed AppState.Increment. Column 2 is
                 ' summed for every row. Column 4 is summed only for rows whose code is non-zero or
@@ -441,7 +441,7 @@ Namespace InvoiceEntry3
                         ' Each is 7 + 9 + 1 + 14 + 1 = 32 characters.
                         For x = 1 To 9
                             Wrk_Conto = Mid(New String(GridLoad(x).Part1) & Space(7), 1, 7)
-                            Wrk_Importo = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(GridLoad(x).Part2), 9)) & Space(9), 1, 9)
+                            Wrk_Importo = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(GridLoad(x).Part2), 9)) & Space(9), 1, 9)
                             Wrk_Segno = Mid(New String(GridLoad(x).Part6) & Space(1), 1, 1)
                             Wrk_Descr = Mid(New String(GridLoad(x).Part7) & Space(14), 1, 14)
                             Wrk_Flag = Mid(New String(GridLoad(x).Part5) & Space(1), 1, 1)
@@ -491,8 +491,8 @@ Namespace InvoiceEntry3
                     Else
                         Wrk_Mese = Mid(txtDataIVA.Text, 4, 2)
                     End If
-                    Wrk_CompensoRit = Math.Round(Val(AmountFormatter.RemoveDots(txtCompensoRitAccto.Text)), 2)
-                    Wrk_RitAcconto = Math.Round(Val(AmountFormatter.RemoveDots(txtRitAcconto.Text)), 2)
+                    Wrk_CompensoRit = Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtCompensoRitAccto.Text)), 2)
+                    Wrk_RitAcconto = Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtRitAcconto.Text)), 2)
                     ApolloAPI.sx_Select(BatchRunner.Setting144)
                     My_Data_RW = Mid(DocumentDate, 1, 2) & Mid(DocumentDate, 4, 2) & Mid(DocumentDate, 7, 4)
                     Wrk_Data_Reg = Mid(txtDataIVA.Text, 1, 2) & Mid(txtDataIVA.Text, 4, 2) & Mid(txtDataIVA.Text, 7, 4)
@@ -527,12 +527,12 @@ Namespace InvoiceEntry3
                     ' 6-character VAT code goes into its own numbered field.
                     For x = 1 To 9
                         Wrk_Conto = Mid(New String(GridLoad(x).Part1) & Space(7), 1, 7)
-                        Wrk_Importo = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(GridLoad(x).Part2), 9)) & Space(9), 1, 9)
+                        Wrk_Importo = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(GridLoad(x).Part2), 9)) & Space(9), 1, 9)
                         Wrk_Segno = Mid(Trim(New String(GridLoad(x).Part3)) & Space(3), 1, 3)
                         If Val(WrkConti(x)) = 0 And Val(New String(GridLoad(x).Part4)) = 0 Then
                             Wrk_Descr = Mid(Trim(New String(GridLoad(x).Part4)) & Space(9), 1, 9)
                         Else
-                            Wrk_Descr = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(GridLoad(x).Part4), 9)) & Space(9), 1, 9)
+                            Wrk_Descr = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(GridLoad(x).Part4), 9)) & Space(9), 1, 9)
                         End If
                         Wrk_Flag = Mid(New String(GridLoad(x).Part5) & Space(1), 1, 1)
                         Wrk_Segno2 = Mid(New String(GridLoad(x).Part6) & Space(1), 1, 1)
@@ -592,12 +592,12 @@ Namespace InvoiceEntry3
                             ApolloAPI.sx_Replace(StringTable.GetString2(489920), 1024, ByteConverter.ToDefaultBytes(Wrk_Conto & Wrk_Importo & Wrk_Segno & Wrk_Descr & Wrk_Flag))
                             For x = 1 To 9
                                 Wrk_Conto = Mid(New String(GridLoad(x).Part1) & Space(7), 1, 7)
-                                Wrk_Importo = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(GridLoad(x).Part2), 9)) & Space(9), 1, 9)
+                                Wrk_Importo = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(GridLoad(x).Part2), 9)) & Space(9), 1, 9)
                                 Wrk_Segno = Mid(Trim(New String(GridLoad(x).Part3)) & Space(3), 1, 3)
                                 If Val(WrkConti(x)) = 0 And Val(New String(GridLoad(x).Part4)) = 0 Then
                                     Wrk_Descr = Mid(Trim(New String(GridLoad(x).Part4)) & Space(9), 1, 9)
                                 Else
-                                    Wrk_Descr = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(GridLoad(x).Part4), 9)) & Space(9), 1, 9)
+                                    Wrk_Descr = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(GridLoad(x).Part4), 9)) & Space(9), 1, 9)
                                 End If
                                 Wrk_Flag = Mid(New String(GridLoad(x).Part5) & Space(1), 1, 1)
                                 Wrk_Segno2 = Mid(New String(GridLoad(x).Part6) & Space(1), 1, 1)

@@ -103,8 +103,8 @@ Partial Friend Class InvoiceEntryForm
                 ' Pads to 12 characters and then cuts to 12, so a short value is blank-filled and
                 ' a longer one is truncated.
                 a3 = Mid(Trim(rows(i).Part2) & Space(12), 1, 12)
-                a4 = Formatting.AmountFormatter.NormalizeAmount(FlexRatei.TextMatrix(i - 1, 6))
-                a5 = Formatting.AmountFormatter.NormalizeAmount(_previousAmounts(i))
+                a4 = Formatting.AmountFormatter.DecodeAmountText(FlexRatei.TextMatrix(i - 1, 6))
+                a5 = Formatting.AmountFormatter.DecodeAmountText(_previousAmounts(i))
                 a1 = Mid(rows(i).Part6, 1, 1)
                 ' Residual = total minus (a4 + a5), rounded to 2 places. For example, 100 - (30 +
                 ' 20) gives 50.00. Val stops at the first character it cannot read and only takes

@@ -42,7 +42,7 @@ Partial Friend Class InvoiceEntryForm
             ' Cancelling leaves the grid untouched, because nothing has been written to it before
             ' this point.
             If .ResultText = "ANNULLA" Then Exit Sub
-            percentriportata = Val(AmountFormatter.NumberToUS(.ResultText))
+            percentriportata = Val(AmountFormatter.NormalizeDecimalText(.ResultText))
             newIVA = 100 - percentriportata
         End With
         FlexConti.TextMatrix(riga, 3) = FlexConti.TextMatrix(riga, 3).ToUpper()
@@ -50,10 +50,10 @@ Partial Friend Class InvoiceEntryForm
         Dim prevImporto As Decimal
         ' The original amount is kept here because column 2 is overwritten just below, and the
         ' balancing row must take its share of the amount before the split.
-        prevImporto = Val(AmountFormatter.NumberToUS(FlexConti.TextMatrix(riga, 2)))
+        prevImporto = Val(AmountFormatter.NormalizeDecimalText(FlexConti.TextMatrix(riga, 2)))
         ' The row keeps (100 - entered %) of its amount. For example, 1000.00 with 40 entered
         ' leaves 600.00 here and puts 400.00 on the balancing row.
-        importo = Math.Round(Val(AmountFormatter.NumberToUS(FlexConti.TextMatrix(riga, 2))) * newIVA / 100, 2)
+        importo = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexConti.TextMatrix(riga, 2))) * newIVA / 100, 2)
 
         FlexConti.TextMatrix(riga, 2) = AmountFormatter.FormatDecimal(importo, 2)
 
@@ -63,11 +63,11 @@ Partial Friend Class InvoiceEntryForm
             Dim percRiga As Decimal
             Dim nextPerc As Decimal
             percRiga = Val(Mid(FlexConti.TextMatrix(riga, 3), 2, 2))
-            nextPerc = Val(AmountFormatter.NumberToUS(FlexConti.TextMatrix(riga + 1, 3)))
+            nextPerc = Val(AmountFormatter.NormalizeDecimalText(FlexConti.TextMatrix(riga + 1, 3)))
             ' If the next row already holds an amount or a code and is not "(-)", a blank row is
             ' inserted after this one. The first blank row further down is then removed, so the
             ' row count stays the same.
-            If (Val(AmountFormatter.NumberToUS(FlexConti.TextMatrix(riga + 1, 2))) <> 0 Or FlexConti.TextMatrix(riga + 1, 3).Trim <> "") And FlexConti.TextMatrix(riga + 1, 3).Trim <> "(-)" Then
+            If (Val(AmountFormatter.NormalizeDecimalText(FlexConti.TextMatrix(riga + 1, 2))) <> 0 Or FlexConti.TextMatrix(riga + 1, 3).Trim <> "") And FlexConti.TextMatrix(riga + 1, 3).Trim <> "(-)" Then
                 FlexConti.AddItem("", riga + 1)
                 For i As Integer = riga + 2 To FlexConti.RowCount - 1
                     If FlexConti.TextMatrix(i, 0).Trim = "" Then
@@ -78,7 +78,7 @@ Partial Friend Class InvoiceEntryForm
             End If
             ' The balancing row is filled only when it is empty or has the same nonzero percentage
             ' as this row.
-            If Val(AmountFormatter.NumberToUS(FlexConti.TextMatrix(riga + 1, 2))) = 0 Or (percRiga = nextPerc And percRiga <> 0) Then
+            If Val(AmountFormatter.NormalizeDecimalText(FlexConti.TextMatrix(riga + 1, 2))) = 0 Or (percRiga = nextPerc And percRiga <> 0) Then
                 ' This gives back the entered percentage, which is also the one used in the column
                 ' 5 text below.
                 percentriportata = 100 - newIVA
@@ -106,7 +106,7 @@ Partial Friend Class InvoiceEntryForm
         ' overwritten with 0.00.
         If UCase(Mid(FlexConti.TextMatrix(riga, 3), 1, 1)) = "E" Then
             percentuale = Val(Mid(FlexConti.TextMatrix(riga, 3), 2, 2))
-            importo = Val(AmountFormatter.NumberToUS(FlexConti.TextMatrix(riga, 2)))
+            importo = Val(AmountFormatter.NormalizeDecimalText(FlexConti.TextMatrix(riga, 2)))
             ' The amount is rounded to 3 decimals before AppHelpers.General3PerDue gives the final
             ' value.
             calcola = CDbl(Math.Round((percentuale / 100) * importo, 3))
@@ -211,7 +211,7 @@ Partial Friend Class InvoiceEntryForm
     End Function
 
     Private Sub HandleCancelClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
-        If mskConto.Text.Trim = "" And Val(AmountFormatter.NumberToUS(mskTotFattura.Text)) = 0 Then
+        If mskConto.Text.Trim = "" And Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)) = 0 Then
             ExitKeyCode = 27
             ClosedByEscape = True
             Me.Close()

@@ -257,7 +257,7 @@ Namespace InvoiceEntry3
                     CheckDigit = Mid$(riga, 17, 1)
                     If Trim$(CheckDigit) = "" Then CheckDigit = Mid$(riga, 30, 1)
 
-                    mskTotFattura.Text = AmountFormatter.FormatDecimal(Val(AmountFormatter.ParseAmountText(Mid$(riga, 8, 9))), 2)
+                    mskTotFattura.Text = AmountFormatter.FormatDecimal(Val(AmountFormatter.DecodeAmountText(Mid$(riga, 8, 9))), 2)
 
                     ' Fields 1 to 9 of the record map to grid rows 0 to 8. A blank account clears
                     ' the row.
@@ -273,13 +273,13 @@ Namespace InvoiceEntry3
                         If PP.Trim() <> "" Then
 
                             FlexConti.TextMatrix(indice, 0) = Mid$(riga, 1, 7)
-                            FlexConti.TextMatrix(indice, 2) = AmountFormatter.FormatDecimal(Val(AmountFormatter.ParseAmountText(Mid$(riga, 8, 9))), 2)
+                            FlexConti.TextMatrix(indice, 2) = AmountFormatter.FormatDecimal(Val(AmountFormatter.DecodeAmountText(Mid$(riga, 8, 9))), 2)
 
                             k = ApolloAPI.sx_GetString(StringTable.GetString2(30308) & Trim$(Str$(i))).Trim()
 
                             If Val(k) <> 0 Then
                                 FlexConti.TextMatrix(indice, 3) = k
-                                FlexConti.TextMatrix(indice, 4) = AmountFormatter.FormatDecimal(Val(AmountFormatter.ParseAmountText(Mid$(riga, 20, 9))), 2)
+                                FlexConti.TextMatrix(indice, 4) = AmountFormatter.FormatDecimal(Val(AmountFormatter.DecodeAmountText(Mid$(riga, 20, 9))), 2)
 
                             Else
 

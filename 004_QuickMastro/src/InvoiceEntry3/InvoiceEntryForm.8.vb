@@ -316,7 +316,7 @@ Partial Friend Class InvoiceEntryForm
             For t = 0 To 8
                 If Trim(LineDescriptions(CInt(t))) <> StringTable.GetString2(44978) Then
                     pippoN = FlexConti.TextMatrix(CInt(t), 2)
-                    SommaD = Val(AmountFormatter.NormalizeNumber(pippoN))
+                    SommaD = Val(AmountFormatter.DecodeAmountText(pippoN))
                     If SommaD < 0 Then
                         AreAmountsNonNegative = False
 
@@ -345,7 +345,7 @@ Partial Friend Class InvoiceEntryForm
 
                     Dim pippoN As String = FlexConti.TextMatrix(t, 2)
 
-                    Fec = CDec(Val(AmountFormatter.NormalizeNumber(pippoN)))
+                    Fec = CDec(Val(AmountFormatter.DecodeAmountText(pippoN)))
 
                     SommaC = SommaC + Fec
 

@@ -263,7 +263,7 @@ ErrExit:
 
         Private Sub ComputeTaxAmount(sender As Object, e As CancelEventArgs) Handles mskTotFattura.Validating
             'VALORIZZA TOTALE FATTURA
-            Dim decTotale As Decimal = Math.Round(Val(AmountFormatter.UnformatAmount(mskTotFattura.Text)), 2)
+            Dim decTotale As Decimal = Math.Round(Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)), 2)
             _cachedAmount = decTotale
             Dim iva As Decimal
 
@@ -279,7 +279,7 @@ ErrExit:
                     If aliquota <> 0 Then iva = Math.Round(_cachedAmount / (1 + (aliquota / 100)), 2) Else iva = _cachedAmount
                     ' The first-row amount is written only while it is zero, so an amount already
                     ' typed there is never overwritten.
-                    If Math.Round(Val(AmountFormatter.UnformatAmount(FlexConti.TextMatrix(0, 2))), 2) = 0 Then FlexConti.TextMatrix(0, 2) = AmountFormatter.FormatDecimal(iva, 2)
+                    If Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexConti.TextMatrix(0, 2))), 2) = 0 Then FlexConti.TextMatrix(0, 2) = AmountFormatter.FormatDecimal(iva, 2)
                 End If
             End If
             SSTabExtra.SelectedIndex = 0

@@ -163,10 +163,10 @@ Partial Friend Class InvoiceForm
                         SelectPaymentByName()
                     End If
 
-                    Dim RataImporto As Decimal = CDec(Val(AmountFormatter.NormalizeAmount(txtRataScad0.Text)))
-                    Dim RataImporto1 As Decimal = CDec(Val(AmountFormatter.NormalizeAmount(txtRataScad0.Text)))
-                    Dim RataImporto2 As Decimal = CDec(Val(AmountFormatter.NormalizeAmount(txtRataScad0.Text)))
-                    Dim RataImporto3 As Decimal = CDec(Val(AmountFormatter.NormalizeAmount(txtRataScad0.Text)))
+                    Dim RataImporto As Decimal = CDec(Val(AmountFormatter.DecodeAmountText(txtRataScad0.Text)))
+                    Dim RataImporto1 As Decimal = CDec(Val(AmountFormatter.DecodeAmountText(txtRataScad0.Text)))
+                    Dim RataImporto2 As Decimal = CDec(Val(AmountFormatter.DecodeAmountText(txtRataScad0.Text)))
+                    Dim RataImporto3 As Decimal = CDec(Val(AmountFormatter.DecodeAmountText(txtRataScad0.Text)))
 
                     For Index = 1 To 4
                         CampoRata = StringTable.GetString2(94318) + Trim(Index.ToString)
@@ -200,7 +200,7 @@ Partial Friend Class InvoiceForm
                             CampoAliquota = StringTable.GetString2(94338) + Trim(Index.ToString)
                             Aliquota = sx_GetString(CampoAliquota).Trim()
                             txtAliqRata0.Text = Aliquota
-                            If Val(AmountFormatter.NormalizeAmount(txtAliqRata0.Text)) > 0.0# Or RataImporto > 0 Then
+                            If Val(AmountFormatter.DecodeAmountText(txtAliqRata0.Text)) > 0.0# Or RataImporto > 0 Then
                                 chkScade0.Checked = True
                             Else
                                 chkScade0.Checked = False
@@ -213,7 +213,7 @@ Partial Friend Class InvoiceForm
                             CampoAliquota = StringTable.GetString2(94338) + Trim(Index.ToString)
                             Aliquota = sx_GetString(CampoAliquota).Trim()
                             txtAliqRata1.Text = Aliquota
-                            If Val(AmountFormatter.NormalizeAmount(txtAliqRata1.Text)) > 0.0# Or RataImporto1 > 0 Then
+                            If Val(AmountFormatter.DecodeAmountText(txtAliqRata1.Text)) > 0.0# Or RataImporto1 > 0 Then
                                 chkScade1.Checked = True
                             Else
                                 chkScade1.Checked = False
@@ -226,7 +226,7 @@ Partial Friend Class InvoiceForm
                             CampoAliquota = StringTable.GetString2(94338) + Trim(Index.ToString)
                             Aliquota = sx_GetString(CampoAliquota).Trim()
                             txtAliqRata2.Text = Aliquota
-                            If Val(AmountFormatter.NormalizeAmount(txtAliqRata2.Text)) > 0.0# Or RataImporto2 > 0 Then
+                            If Val(AmountFormatter.DecodeAmountText(txtAliqRata2.Text)) > 0.0# Or RataImporto2 > 0 Then
                                 chkScade2.Checked = True
                             Else
                                 chkScade2.Checked = False
@@ -239,7 +239,7 @@ Partial Friend Class InvoiceForm
                             CampoAliquota = StringTable.GetString2(94338) + Trim(Index.ToString)
                             Aliquota = sx_GetString(CampoAliquota).Trim()
                             txtAliqRata3.Text = Aliquota
-                            If Val(AmountFormatter.NormalizeAmount(txtAliqRata3.Text)) > 0.0# Or RataImporto3 > 0 Then
+                            If Val(AmountFormatter.DecodeAmountText(txtAliqRata3.Text)) > 0.0# Or RataImporto3 > 0 Then
                                 chkScade3.Checked = True
                             Else
                                 chkScade3.Checked = False

@@ -209,7 +209,7 @@ Namespace InvoiceEntry4
                                         nPrezzo = 0
                                     End If
                                 End If
-                                .TextMatrix(cms, 4) = AmountFormatter.ToInvariantAmount(Str(nPrezzo))
+                                .TextMatrix(cms, 4) = AmountFormatter.NormalizeDecimalText(Str(nPrezzo))
                             End If
                         Next
                         Call sx_Select(CShort(BatchRunner.Counter64))
@@ -252,9 +252,9 @@ Namespace InvoiceEntry4
                                 ' Rows whose type starts with this table value store their amount
                                 ' offset by 500. For example, column 12 holding 12.5 is stored as
                                 ' 512.5. Any reader of _rowAmounts must subtract the same offset.
-                                _rowAmounts(rowFilter._rowIndex) = 500 + Val(AmountFormatter.ToInvariantAmount(.TextMatrix(nRiga, 12)))
+                                _rowAmounts(rowFilter._rowIndex) = 500 + Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(nRiga, 12)))
                             Else
-                                _rowAmounts(rowFilter._rowIndex) = Val(AmountFormatter.ToInvariantAmount(.TextMatrix(nRiga, 11)))
+                                _rowAmounts(rowFilter._rowIndex) = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(nRiga, 11)))
                             End If
                             ' CShort raises OverflowException for package counts above 32767.
                             _rowPackageCounts(rowFilter._rowIndex) = CShort(Val(.TextMatrix(nRiga, 13)))
@@ -262,7 +262,7 @@ Namespace InvoiceEntry4
                             ' Column 7 is normalised as an amount only when Field4 is non-zero.
                             ' Otherwise it is kept as trimmed text.
                             If Val(_invoiceRows(rowFilter._rowIndex).Field4) <> 0 Then
-                                _invoiceRows(rowFilter._rowIndex).Field10 = AmountFormatter.ToInvariantAmount(.TextMatrix(nRiga, 7))
+                                _invoiceRows(rowFilter._rowIndex).Field10 = AmountFormatter.NormalizeDecimalText(.TextMatrix(nRiga, 7))
                             Else
                                 _invoiceRows(rowFilter._rowIndex).Field10 = Trim(.TextMatrix(nRiga, 7))
                             End If
@@ -305,31 +305,31 @@ Namespace InvoiceEntry4
 
                 nImp = 0
                 If chkScade0.Checked Then
-                    nImporto = Val(AmountFormatter.ToInvariantAmount(txtRataScad0.Text))
+                    nImporto = Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
                     nImp = nImp + nImporto
                 End If
                 If chkScade1.Checked Then
-                    nImporto = Val(AmountFormatter.ToInvariantAmount(txtRataScad1.Text))
+                    nImporto = Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text))
                     nImp = nImp + nImporto
                 End If
                 If chkScade2.Checked Then
-                    nImporto = Val(AmountFormatter.ToInvariantAmount(txtRataScad2.Text))
+                    nImporto = Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text))
                     nImp = nImp + nImporto
                 End If
                 If chkScade3.Checked Then
-                    nImporto = Val(AmountFormatter.ToInvariantAmount(txtRataScad3.Text))
+                    nImporto = Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text))
                     nImp = nImp + nImporto
                 End If
                 'Se scadenze diverse dal totale...
 
-                nNetto = Val(AmountFormatter.ToInvariantAmount(txtNetto.Text))
+                nNetto = Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text))
 
                 Diffc0 = Math.Round(nImp - nNetto, 2).ToString("0.00")
                 ' Blocks the save only when at least one instalment is non-zero and the rounded
                 ' difference from the net total exceeds 0.05. For example, instalments 100.00 +
                 ' 50.00 against a net of 150.04 give -0.04 and pass. Against 150.10 they give 0.10
                 ' and abort.
-                If nImp <> 0 And Math.Round(nImp, 2) <> Math.Round(Val(AmountFormatter.ToInvariantAmount(txtNetto.Text)), 2) And Math.Abs(Val(Diffc0)) > 0.05 Then
+                If nImp <> 0 And Math.Round(nImp, 2) <> Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Val(Diffc0)) > 0.05 Then
 
                     MsgBoxOverrides.MsgBox("Attenzione...scadenze diverse dal totale fattura imp.diff." & Diffc0 & "..." & vbCrLf & "Impossibile proseguire nell'elaborazione", MsgBoxStyle.Critical, My.Application.Info.Title)
                     a = 99
@@ -467,10 +467,10 @@ Namespace InvoiceEntry4
                         sx_Replace("ProData1", 1024, ByteConverter.ToDefaultBytes(cmbPagamento.Text))
                         sx_Replace("ProData2", 1024, ByteConverter.ToDefaultBytes(txtCodPagamento.Text))
 
-                        sx_PutDouble("ScadenzeTOT0", Val(AmountFormatter.ToInvariantAmount(txtRataScad0.Text)))
-                        sx_PutDouble("ScadenzeTOT1", Val(AmountFormatter.ToInvariantAmount(txtRataScad1.Text)))
-                        sx_PutDouble("ScadenzeTOT2", Val(AmountFormatter.ToInvariantAmount(txtRataScad2.Text)))
-                        sx_PutDouble("ScadenzeTOT3", Val(AmountFormatter.ToInvariantAmount(txtRataScad3.Text)))
+                        sx_PutDouble("ScadenzeTOT0", Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)))
+                        sx_PutDouble("ScadenzeTOT1", Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text)))
+                        sx_PutDouble("ScadenzeTOT2", Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text)))
+                        sx_PutDouble("ScadenzeTOT3", Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text)))
 
                         sx_Replace("Abi", 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(480)))
                         sx_Replace("Cab", 1024, ByteConverter.ToDefaultBytes(Space(8)))
@@ -483,7 +483,7 @@ Namespace InvoiceEntry4
                         sx_PutDouble("ScadenzeTOT2", 0)
                         sx_PutDouble("ScadenzeTOT3", 0)
 
-                        sQta = Val(AmountFormatter.ToInvariantAmount(txtTotQta.Text)).ToString()
+                        sQta = Val(AmountFormatter.NormalizeDecimalText(txtTotQta.Text)).ToString()
 
                         sx_Replace("Tot_Qta", 1024, ByteConverter.ToDefaultBytes(sQta))
                         sx_PutDouble(StringTable.GetString2(56436), Val(txtChange_Val.Text))
@@ -502,28 +502,28 @@ Namespace InvoiceEntry4
                             If kMM = 0 Then
                                 If chkScade0.Checked Then
                                     sx_Replace(e9, 1024, ByteConverter.ToDefaultBytes(txtScade0.Text))
-                                    sx_PutDouble(e8, Val(AmountFormatter.ToInvariantAmount(txtRataScad0.Text)))
+                                    sx_PutDouble(e8, Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)))
                                     nOrd = nOrd + 1
                                 End If
                             End If
                             If kMM = 1 Then
                                 If chkScade1.Checked Then
                                     sx_Replace(e9, 1024, ByteConverter.ToDefaultBytes(txtScade1.Text))
-                                    sx_PutDouble(e8, Val(AmountFormatter.ToInvariantAmount(txtRataScad1.Text)))
+                                    sx_PutDouble(e8, Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text)))
                                     nOrd = nOrd + 1
                                 End If
                             End If
                             If kMM = 2 Then
                                 If chkScade2.Checked Then
                                     sx_Replace(e9, 1024, ByteConverter.ToDefaultBytes(txtScade2.Text))
-                                    sx_PutDouble(e8, Val(AmountFormatter.ToInvariantAmount(txtRataScad2.Text)))
+                                    sx_PutDouble(e8, Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text)))
                                     nOrd = nOrd + 1
                                 End If
                             End If
                             If kMM = 3 Then
                                 If chkScade3.Checked Then
                                     sx_Replace(e9, 1024, ByteConverter.ToDefaultBytes(txtScade3.Text))
-                                    sx_PutDouble(e8, Val(AmountFormatter.ToInvariantAmount(txtRataScad3.Text)))
+                                    sx_PutDouble(e8, Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text)))
                                     nOrd = nOrd + 1
                                 End If
                             End If
@@ -574,22 +574,22 @@ Namespace InvoiceEntry4
                         If nAbbD = 0 Then nAbbD = 1
 
                         sx_Replace("GRP", 1024, ByteConverter.ToDefaultBytes(nAbbD.ToString().Trim()))
-                        sx_PutDouble("SALDPRE7", Val(AmountFormatter.ToInvariantAmount(txtTotSconto.Text)))
+                        sx_PutDouble("SALDPRE7", Val(AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))
                         sx_PutDouble("CampoBIT1", CDbl(_auxValue1))
 
-                        sx_PutDouble("NonImponibile", Val(AmountFormatter.ToInvariantAmount(txtNonImponibile.Text)))
-                        sx_PutDouble("Desk", Val(AmountFormatter.ToInvariantAmount(txtIVA.Text)))
-                        sx_PutDouble("Posizione0", Val(AmountFormatter.ToInvariantAmount(txtImponibile.Text)))
-                        sx_PutDouble("Posizione1", Val(AmountFormatter.ToInvariantAmount(txtTotFattura.Text)))
+                        sx_PutDouble("NonImponibile", Val(AmountFormatter.NormalizeDecimalText(txtNonImponibile.Text)))
+                        sx_PutDouble("Desk", Val(AmountFormatter.NormalizeDecimalText(txtIVA.Text)))
+                        sx_PutDouble("Posizione0", Val(AmountFormatter.NormalizeDecimalText(txtImponibile.Text)))
+                        sx_PutDouble("Posizione1", Val(AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)))
 
-                        sx_PutDouble("Posizione7", Val(AmountFormatter.ToInvariantAmount(txtRitenuta.Text)))
-                        sx_PutDouble("CampoBIT4", Val(AmountFormatter.ToInvariantAmount(txtContributi.Text)))
-                        sx_PutDouble("Posizione21", Val(AmountFormatter.ToInvariantAmount(txtRivalsa.Text)))
-                        sx_PutDouble("CampoBIT5", Val(AmountFormatter.ToInvariantAmount(txtNetto.Text)))
+                        sx_PutDouble("Posizione7", Val(AmountFormatter.NormalizeDecimalText(txtRitenuta.Text)))
+                        sx_PutDouble("CampoBIT4", Val(AmountFormatter.NormalizeDecimalText(txtContributi.Text)))
+                        sx_PutDouble("Posizione21", Val(AmountFormatter.NormalizeDecimalText(txtRivalsa.Text)))
+                        sx_PutDouble("CampoBIT5", Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)))
 
-                        sx_Replace("Condizione", 1024, ByteConverter.ToDefaultBytes(AmountFormatter.ToInvariantAmount(txtAliqRitAcc.Text)))
-                        sx_Replace("Condizione1", 1024, ByteConverter.ToDefaultBytes(AmountFormatter.ToInvariantAmount(txtAliqRivalsa.Text)))
-                        sx_Replace("Condizione2", 1024, ByteConverter.ToDefaultBytes(AmountFormatter.ToInvariantAmount(txtAliqContrib.Text)))
+                        sx_Replace("Condizione", 1024, ByteConverter.ToDefaultBytes(AmountFormatter.NormalizeDecimalText(txtAliqRitAcc.Text)))
+                        sx_Replace("Condizione1", 1024, ByteConverter.ToDefaultBytes(AmountFormatter.NormalizeDecimalText(txtAliqRivalsa.Text)))
+                        sx_Replace("Condizione2", 1024, ByteConverter.ToDefaultBytes(AmountFormatter.NormalizeDecimalText(txtAliqContrib.Text)))
 
                         sx_Replace("CampoTesto0", 1024, ByteConverter.ToDefaultBytes(txtDataDoc.Text))
                         sx_Replace("CampoTesto1", 1024, ByteConverter.ToDefaultBytes(txtPIVA.Text))
@@ -648,9 +648,9 @@ Namespace InvoiceEntry4
                         sx_Replace("CampoTESTO1", 1024, ByteConverter.ToDefaultBytes(sU0))
                         sx_Replace("CampoMEMO0", 1024, ByteConverter.ToDefaultBytes(sTr))
 
-                        sx_PutDouble("nVoceDoquAnalisi", Val(AmountFormatter.ToInvariantAmount(txtAliqRifContrib.Text)))
-                        sx_PutDouble("ContoAbbuoni6", Val(AmountFormatter.ToInvariantAmount(txtAliqRifRivalsa.Text)))
-                        sx_PutDouble("ScontoNFO3", Val(AmountFormatter.ToInvariantAmount(txtAliqRifRitenuta.Text)))
+                        sx_PutDouble("nVoceDoquAnalisi", Val(AmountFormatter.NormalizeDecimalText(txtAliqRifContrib.Text)))
+                        sx_PutDouble("ContoAbbuoni6", Val(AmountFormatter.NormalizeDecimalText(txtAliqRifRivalsa.Text)))
+                        sx_PutDouble("ScontoNFO3", Val(AmountFormatter.NormalizeDecimalText(txtAliqRifRitenuta.Text)))
                         sx_Commit()
                         FatImm = FatImm + 15
                         FCteg = FCteg + 1
@@ -709,19 +709,19 @@ Namespace InvoiceEntry4
 
                     Dim rzR(4) As Boolean
                     sDateScad(0) = txtScade0.Text
-                    nRate(0) = Val(AmountFormatter.ToInvariantAmount(txtRataScad0.Text))
+                    nRate(0) = Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
                     rzR(0) = chkScade0.Checked
 
                     sDateScad(1) = txtScade1.Text
-                    nRate(1) = Val(AmountFormatter.ToInvariantAmount(txtRataScad1.Text))
+                    nRate(1) = Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text))
                     rzR(1) = chkScade1.Checked
 
                     sDateScad(2) = txtScade2.Text
-                    nRate(2) = Val(AmountFormatter.ToInvariantAmount(txtRataScad2.Text))
+                    nRate(2) = Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text))
                     rzR(2) = chkScade2.Checked
 
                     sDateScad(3) = txtScade3.Text
-                    nRate(3) = Val(AmountFormatter.ToInvariantAmount(txtRataScad3.Text))
+                    nRate(3) = Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text))
                     rzR(3) = chkScade3.Checked
 
                     kMM = 0
@@ -804,7 +804,7 @@ Namespace InvoiceEntry4
                         dTotConta = 0
                         If Trim(sArt) <> "" And Trim(sArt) <> Trim(StringTable.GetString2(31160)) And Trim(sArt) <> Trim(StringTable.GetString2(30530)) Then
 
-                            dTotConta = Val(AmountFormatter.ToInvariantAmount(.TextMatrix(cms, 2)))
+                            dTotConta = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(cms, 2)))
                             Call sx_Select(BatchRunner.ScanOffsetPrimary)
                             If sx_Seek(sArt) Then
                                 If optFattura.Checked Then

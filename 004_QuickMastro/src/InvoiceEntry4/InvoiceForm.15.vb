@@ -87,7 +87,7 @@ Partial Friend Class InvoiceForm
                         ' matches the fixed-width field. For example, "AB12" becomes "AB12" plus
                         ' 11 spaces.
                         itemCode = Mid(Trim(items(itemIndex, 0)) & Space(15), 1, 15)
-                        amount = Val(AmountFormatter.NormalizeAmount(items(itemIndex, 1)))
+                        amount = Val(AmountFormatter.DecodeAmountText(items(itemIndex, 1)))
                         ' A code without a match here only raises a message. That line is skipped
                         ' and the remaining lines are still posted.
                         If Apollo.ApolloAPI.sx_Seek(itemCode & StringTable.GetString2(1194)) = 0 Then

@@ -143,7 +143,7 @@ Namespace InvoiceEntry4
 
                             dateResult = 0
                             ' Only a dateResult of 1 counts as inside the range.
-                            Calculations.DateChecks.CheckDateInRange(dateResult, docYear, docMonth, docDay, fromYear, fromMonth, fromDay, toYear, toMonth, toDay)
+                            Calculations.DateChecks.IsDatePartsInRange(dateResult, docYear, docMonth, docDay, fromYear, fromMonth, fromDay, toYear, toMonth, toDay)
                             If dateResult = 1 And status = StringTable.GetString2(94598) Then
                                 ' Consecutive records with the same code are handled once.
                                 If Trim(lastCode) = "" Or Trim(lastCode) <> code Then
@@ -296,7 +296,7 @@ lpNext:
                         docYear = Val(Mid(docDate, 7, 4))
 
                         dateResult = 0
-                        Calculations.DateChecks.CheckDateInRange(dateResult, docYear, docMonth, docDay, fromYear, fromMonth, fromDay, toYear, toMonth, toDay)
+                        Calculations.DateChecks.IsDatePartsInRange(dateResult, docYear, docMonth, docDay, fromYear, fromMonth, fromDay, toYear, toMonth, toDay)
                         If dateResult = 1 And status = StringTable.GetString2(94598) Then
                             ' The search code is trimmed, but the record's code is not.
                             If Trim(code) = docCode Then

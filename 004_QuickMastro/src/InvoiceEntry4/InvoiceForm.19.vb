@@ -215,7 +215,7 @@ fine:
 				End If
 			Next
 			
-			netAmount = Val(AmountFormatter.UnformatAmount(Me.txtNetto.Text))
+			netAmount = Val(AmountFormatter.NormalizeDecimalText(Me.txtNetto.Text))
 			' Math.Round on a Decimal rounds half to even. For example, 1234.56 gives a difference
 			' of 0.44, and 1234.50 rounds to 1234, giving -0.50.
 			roundedNet = System.Math.Round(netAmount, 0)

@@ -129,7 +129,7 @@ Namespace InvoiceEntry4
                                 NumDOC = CInt(Val(Mid(DataDOC, 4, 2)))
                                 AnnoDOC = CInt(Val(Mid(DataDOC, 7, 4)))
                                 Esito = 0
-                                Calculations.DateChecks.CheckDateInRange(Esito, AnnoDOC, NumDOC, GiornoDOC, AnnoINIZ, NumINIZ, GiornoINIZ, AnnoFIN, NumFIN, GiornoFIN)
+                                Calculations.DateChecks.IsDatePartsInRange(Esito, AnnoDOC, NumDOC, GiornoDOC, AnnoINIZ, NumINIZ, GiornoINIZ, AnnoFIN, NumFIN, GiornoFIN)
                                 ' A row is collected only when CheckDateInRange sets Esito to 1
                                 ' and its payment code equals the literal "<Sottoconto>".
                                 If Esito = 1 And AppSottoc = "<Sottoconto>" Then

@@ -161,7 +161,7 @@ Partial Friend Class InvoiceForm
                         Dmonth_doc = Val(Mid(Dfattura_Finale, 4, 2))
                         DYear_doc = Val(Mid(Dfattura_Finale, 7, 4))
                         Dim Data_Ok As Integer = 0
-                        DateChecks.CheckDateRange(Data_Ok, DYear_doc, Dmonth_doc, Dday_doc, Dyear_da_par, Dmonth, Dday, DYear_par, Dmonth_par, Dday_par)
+                        DateChecks.IsDatePartsInRange(Data_Ok, DYear_doc, Dmonth_doc, Dday_doc, Dyear_da_par, Dmonth, Dday, DYear_par, Dmonth_par, Dday_par)
                         If Data_Ok = 1 And Dfattura_Iniziale = StringTable.GetString2(94598) Then
                             If Trim(Facquisto) = Dnumero_fatt Then
                                 Dim DINUM_SALVATO As String

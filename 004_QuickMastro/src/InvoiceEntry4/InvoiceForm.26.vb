@@ -123,14 +123,14 @@ Partial Friend Class InvoiceForm
                 If UCase(Mid(discountCode & Space(1), 1, 1)) = GetString2(106) Then
                     _rowAmounts(_rowIndex) = 500 + Val(CStr(flexFatture.TextMatrix(RowIndex, 12)))
                 Else
-                    _rowAmounts(_rowIndex) = Val(AmountFormatter.CleanAmount(flexFatture.TextMatrix(RowIndex, 11)))
+                    _rowAmounts(_rowIndex) = Val(AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(RowIndex, 11)))
                 End If
 
                 _rowPackageCounts(_rowIndex) = Val(CStr(flexFatture.TextMatrix(RowIndex, 13)))
                 ' With a nonzero VAT code, column 7 is stored as a cleaned amount. Otherwise it is
                 ' kept as trimmed text.
                 If Val(_invoiceRows(_rowIndex).Field4) <> 0 Then
-                    _invoiceRows(_rowIndex).Field10 = AmountFormatter.CleanAmount(CStr(flexFatture.TextMatrix(RowIndex, 7)))
+                    _invoiceRows(_rowIndex).Field10 = AmountFormatter.NormalizeDecimalText(CStr(flexFatture.TextMatrix(RowIndex, 7)))
                 Else
                     _invoiceRows(_rowIndex).Field10 = Trim(CStr(flexFatture.TextMatrix(RowIndex, 7)))
 
@@ -187,10 +187,10 @@ Partial Friend Class InvoiceForm
         Do While k <= 3
             Dim TotT As Decimal = 0
 
-            If k = 0 And chkScade0.Checked = True Then TotT = Val(AmountFormatter.CleanAmount(txtRataScad0.Text))
-            If k = 1 And chkScade1.Checked = True Then TotT = Val(AmountFormatter.CleanAmount(txtRataScad1.Text))
-            If k = 2 And chkScade2.Checked = True Then TotT = Val(AmountFormatter.CleanAmount(txtRataScad2.Text))
-            If k = 3 And chkScade3.Checked = True Then TotT = Val(AmountFormatter.CleanAmount(txtRataScad3.Text))
+            If k = 0 And chkScade0.Checked = True Then TotT = Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
+            If k = 1 And chkScade1.Checked = True Then TotT = Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text))
+            If k = 2 And chkScade2.Checked = True Then TotT = Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text))
+            If k = 3 And chkScade3.Checked = True Then TotT = Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text))
 
             Totale_Scadenza += TotT
 
@@ -202,14 +202,14 @@ Partial Friend Class InvoiceForm
 
         ' The withholding amount is kept under one of two names depending on optENASARCO. Both are
         ' subtracted below, so the comparison base is the same either way.
-        Dim RitenutaAcconto As Decimal = Val(AmountFormatter.CleanAmount(txtContributi.Text))
+        Dim RitenutaAcconto As Decimal = Val(AmountFormatter.NormalizeDecimalText(txtContributi.Text))
         Dim RitenutaENASARCO As Decimal = 0
         If optENASARCO.Checked = True Then
             RitenutaENASARCO = RitenutaAcconto
             RitenutaAcconto = 0
         End If
 
-        Dim ImponibilePagInizio As Decimal = (Val(AmountFormatter.CleanAmount(txtNetto.Text)) - RitenutaAcconto - RitenutaENASARCO)
+        Dim ImponibilePagInizio As Decimal = (Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)) - RitenutaAcconto - RitenutaENASARCO)
 
         Dim ImponibilePag As String = Math.Round(Totale_Scadenza - ImponibilePagInizio, 2).ToString
 
@@ -217,7 +217,7 @@ Partial Friend Class InvoiceForm
         ' net exactly. Otherwise the gap from net minus withholding may be at most 0.05. Example:
         ' net 1000 with 40 withheld gives a base of 960. Installments of 960 pass, 1000 passes by
         ' matching net, and 990 is rejected with a gap of 30.
-        If Totale_Scadenza <> 0 And Math.Round(Totale_Scadenza, 2) <> Math.Round(Val(AmountFormatter.CleanAmount(txtNetto.Text)), 2) Then
+        If Totale_Scadenza <> 0 And Math.Round(Totale_Scadenza, 2) <> Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) Then
             If Math.Abs(Val(ImponibilePag)) > 0.05 Then
                 MsgBoxOverrides.MsgBox(GetString2(91918) & ImponibilePag & GetString2(92044), vbCritical, GetString2(1720))
                 result = 99
@@ -393,10 +393,10 @@ Partial Friend Class InvoiceForm
                 ' The four installment amounts are written and then zeroed, and the four date
                 ' fields are set to 8 spaces. The loop below then writes only the checked
                 ' installments.
-                sx_PutDouble(GetString2(94734), Val(AmountFormatter.CleanAmount(txtRataScad0.Text)))
-                sx_PutDouble(GetString2(94756), Val(AmountFormatter.CleanAmount(txtRataScad1.Text)))
-                sx_PutDouble(GetString2(94778), Val(AmountFormatter.CleanAmount(txtRataScad2.Text)))
-                sx_PutDouble(GetString2(94800), Val(AmountFormatter.CleanAmount(txtRataScad3.Text)))
+                sx_PutDouble(GetString2(94734), Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)))
+                sx_PutDouble(GetString2(94756), Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text)))
+                sx_PutDouble(GetString2(94778), Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text)))
+                sx_PutDouble(GetString2(94800), Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text)))
 
                 sx_Replace(GetString2(94670), 1024, ByteConverter.ToDefaultBytes(Space(8)))
                 sx_Replace(GetString2(94686), 1024, ByteConverter.ToDefaultBytes(Space(8)))
@@ -423,22 +423,22 @@ Partial Friend Class InvoiceForm
 
                     If k = 0 And chkScade0.Checked = True Then
                         sx_Replace(ccm, 1024, ByteConverter.ToDefaultBytes(txtScade0.Text))
-                        sx_PutDouble(c, Val(AmountFormatter.CleanAmount(txtRataScad0.Text)))
+                        sx_PutDouble(c, Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)))
                         installmentNo += 1
                     End If
                     If k = 1 And chkScade1.Checked = True Then
                         sx_Replace(ccm, 1024, ByteConverter.ToDefaultBytes(txtScade1.Text))
-                        sx_PutDouble(c, Val(AmountFormatter.CleanAmount(txtRataScad1.Text)))
+                        sx_PutDouble(c, Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text)))
                         installmentNo += 1
                     End If
                     If k = 2 And chkScade2.Checked = True Then
                         sx_Replace(ccm, 1024, ByteConverter.ToDefaultBytes(txtScade2.Text))
-                        sx_PutDouble(c, Val(AmountFormatter.CleanAmount(txtRataScad2.Text)))
+                        sx_PutDouble(c, Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text)))
                         installmentNo += 1
                     End If
                     If k = 3 And chkScade3.Checked = True Then
                         sx_Replace(ccm, 1024, ByteConverter.ToDefaultBytes(txtScade3.Text))
-                        sx_PutDouble(c, Val(AmountFormatter.CleanAmount(txtRataScad3.Text)))
+                        sx_PutDouble(c, Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text)))
                         installmentNo += 1
                     End If
 
@@ -466,7 +466,7 @@ Partial Friend Class InvoiceForm
                 sx_Replace(GetString2(45692), 1024, ByteConverter.ToDefaultBytes(txtPesoLordo.Text))
                 sx_Replace(GetString2(94864), 1024, ByteConverter.ToDefaultBytes(txtFirmaDestinatario.Text))
                 sx_Replace(GetString2(94888), 1024, ByteConverter.ToDefaultBytes(txtOraSpediz.Text))
-                Dim TotQTA As String = Val(AmountFormatter.CleanAmount(txtTotQta.Text)).ToString
+                Dim TotQTA As String = Val(AmountFormatter.NormalizeDecimalText(txtTotQta.Text)).ToString
 
                 sx_Replace(GetString2(94822), 1024, ByteConverter.ToDefaultBytes(TotQTA))
 
@@ -522,17 +522,17 @@ Partial Friend Class InvoiceForm
                 sx_Replace(GetString2(91334), 1024, ByteConverter.ToDefaultBytes(ll.ToString.Trim))
 
 
-                sx_PutDouble(GetString2(94910), Val(AmountFormatter.CleanAmount(txtTotSconto.Text))) 'lo sconto finale
+                sx_PutDouble(GetString2(94910), Val(AmountFormatter.NormalizeDecimalText(txtTotSconto.Text))) 'lo sconto finale
                 sx_PutDouble(GetString2(94932), _totalNet) 'Tot netto
-                sx_PutDouble(GetString2(30010), Val(AmountFormatter.CleanAmount(txtNonImponibile.Text)))
-                sx_PutDouble(GetString2(28908), (Val(AmountFormatter.CleanAmount(txtIVA.Text))))
-                sx_PutDouble(GetString2(30032), Val(AmountFormatter.CleanAmount(txtImponibile.Text)))
-                sx_PutDouble(GetString2(30056), Val(AmountFormatter.CleanAmount(txtTotFattura.Text)))
+                sx_PutDouble(GetString2(30010), Val(AmountFormatter.NormalizeDecimalText(txtNonImponibile.Text)))
+                sx_PutDouble(GetString2(28908), (Val(AmountFormatter.NormalizeDecimalText(txtIVA.Text))))
+                sx_PutDouble(GetString2(30032), Val(AmountFormatter.NormalizeDecimalText(txtImponibile.Text)))
+                sx_PutDouble(GetString2(30056), Val(AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)))
 
-                sx_PutDouble(GetString2(91512), Val(AmountFormatter.CleanAmount(txtRitenuta.Text)))
-                sx_PutDouble(GetString2(91532), Val(AmountFormatter.CleanAmount(txtContributi.Text)))
-                sx_PutDouble(GetString2(91556), (Val(AmountFormatter.CleanAmount(txtRivalsa.Text))))
-                sx_PutDouble(GetString2(91574), Val(AmountFormatter.CleanAmount(txtNetto.Text)))
+                sx_PutDouble(GetString2(91512), Val(AmountFormatter.NormalizeDecimalText(txtRitenuta.Text)))
+                sx_PutDouble(GetString2(91532), Val(AmountFormatter.NormalizeDecimalText(txtContributi.Text)))
+                sx_PutDouble(GetString2(91556), (Val(AmountFormatter.NormalizeDecimalText(txtRivalsa.Text))))
+                sx_PutDouble(GetString2(91574), Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)))
 
 
                 'QUESTI DUE VANNO MESSI NELL'ARCHIVIO FATTURE X POTER LE FARE STAMPARE
@@ -582,9 +582,9 @@ Partial Friend Class InvoiceForm
                 sx_Replace(GetString2(91736), 1024, ByteConverter.ToDefaultBytes(Rit))
 
                 sx_Replace(GetString2(77498), 1024, ByteConverter.ToDefaultBytes(cvi1))
-                sx_PutDouble(GetString2(77926), (Val(AmountFormatter.CleanAmount(txtAliqRifContrib.Text))))
-                sx_PutDouble(GetString2(77950), (Val(AmountFormatter.CleanAmount(txtAliqRifRivalsa.Text))))
-                sx_PutDouble(GetString2(77902), (Val(AmountFormatter.CleanAmount(txtAliqRifRitenuta.Text))))
+                sx_PutDouble(GetString2(77926), (Val(AmountFormatter.NormalizeDecimalText(txtAliqRifContrib.Text))))
+                sx_PutDouble(GetString2(77950), (Val(AmountFormatter.NormalizeDecimalText(txtAliqRifRivalsa.Text))))
+                sx_PutDouble(GetString2(77902), (Val(AmountFormatter.NormalizeDecimalText(txtAliqRifRitenuta.Text))))
 
                 ' Each record is committed before the next one is appended.
                 sx_Commit()
@@ -686,17 +686,17 @@ Partial Friend Class InvoiceForm
             Dim vceH(4) As Boolean
             vceH(0) = chkScade0.Checked
             VetScad(0) = txtScade0.Text.ToString
-            decArr(0) = Val(AmountFormatter.CleanAmount(txtRataScad0.Text))
+            decArr(0) = Val(AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
 
             vceH(1) = chkScade1.Checked
             VetScad(1) = txtScade1.Text.ToString
-            decArr(1) = Val(AmountFormatter.CleanAmount(txtRataScad1.Text))
+            decArr(1) = Val(AmountFormatter.NormalizeDecimalText(txtRataScad1.Text))
             vceH(2) = chkScade2.Checked
             VetScad(2) = txtScade2.Text.ToString
-            decArr(2) = Val(AmountFormatter.CleanAmount(txtRataScad2.Text))
+            decArr(2) = Val(AmountFormatter.NormalizeDecimalText(txtRataScad2.Text))
             vceH(3) = chkScade3.Checked
             VetScad(3) = txtScade3.Text.ToString
-            decArr(3) = Val(AmountFormatter.CleanAmount(txtRataScad3.Text))
+            decArr(3) = Val(AmountFormatter.NormalizeDecimalText(txtRataScad3.Text))
             Dim gai As Integer
             For gai = 0 To 3
                 If vceH(gai) = True Then
@@ -779,7 +779,7 @@ Partial Friend Class InvoiceForm
                 Dim del As Decimal = 0
                 If Trim(articleCode) <> "" And Trim(articleCode) <> Trim(CStr(GetString2(31160))) And Trim(articleCode) <> Trim(CStr(GetString2(30530))) Then
 
-                    del = Val(AmountFormatter.CleanAmount(.TextMatrix(j8, 2)))
+                    del = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(j8, 2)))
 
                     sx_Select(BatchRunner.ScanOffsetPrimary)
                     If sx_Seek(articleCode) <> 0 Then

@@ -348,7 +348,7 @@ Namespace InvoiceEntry4
 
                         _invoiceRows(intCounter).Field1 = .TextMatrix(j, 0)
                         _invoiceRows(intCounter).Field2 = .TextMatrix(j, 1)
-                        _invoiceRows(intCounter).Field12 = AmountFormatter.NormalizeNumber(.TextMatrix(j, 2))
+                        _invoiceRows(intCounter).Field12 = AmountFormatter.DecodeAmountText(.TextMatrix(j, 2))
                         _invoiceRows(intCounter).Field6 = .TextMatrix(j, 3)
                         _invoiceRows(intCounter).Field3 = AmountFormatter.FormatNumberString(.TextMatrix(j, 5), 2)
                         _invoiceRows(intCounter).VatCode = .TextMatrix(j, 6)
@@ -356,7 +356,7 @@ Namespace InvoiceEntry4
                         ' The column 7 value is normalized as a number only for a non-zero VAT
                         ' code. Otherwise the text is kept as typed, trimmed.
                         If Not (Val(_invoiceRows(intCounter).VatCode) = 0) Then
-                            _invoiceRows(intCounter).Field10 = AmountFormatter.NormalizeNumber(.TextMatrix(j, 7))
+                            _invoiceRows(intCounter).Field10 = AmountFormatter.DecodeAmountText(.TextMatrix(j, 7))
                         Else
                             _invoiceRows(intCounter).Field10 = Trim(.TextMatrix(j, 7))
                         End If
@@ -404,26 +404,26 @@ Namespace InvoiceEntry4
 
             ' Only installments whose due-date box is checked count toward the sum.
             If chkScade0.Checked Then
-                curRATA = CDec(Val(AmountFormatter.NormalizeNumber(txtRataScad0.Text)))
+                curRATA = CDec(Val(AmountFormatter.DecodeAmountText(txtRataScad0.Text)))
                 sngTotALManualSum = sngTotALManualSum + curRATA
             End If
 
             If chkScade1.Checked Then
-                curRATA = CDec(Val(AmountFormatter.NormalizeNumber(txtRataScad1.Text)))
+                curRATA = CDec(Val(AmountFormatter.DecodeAmountText(txtRataScad1.Text)))
                 sngTotALManualSum = sngTotALManualSum + curRATA
             End If
 
             If chkScade2.Checked Then
-                curRATA = CDec(Val(AmountFormatter.NormalizeNumber(txtRataScad2.Text)))
+                curRATA = CDec(Val(AmountFormatter.DecodeAmountText(txtRataScad2.Text)))
                 sngTotALManualSum = sngTotALManualSum + curRATA
             End If
 
             If chkScade3.Checked Then
-                curRATA = CDec(Val(AmountFormatter.NormalizeNumber(txtRataScad3.Text)))
+                curRATA = CDec(Val(AmountFormatter.DecodeAmountText(txtRataScad3.Text)))
                 sngTotALManualSum = sngTotALManualSum + curRATA
             End If
 
-            decContributi = CDec(Val(AmountFormatter.NormalizeNumber(txtContributi.Text)))
+            decContributi = CDec(Val(AmountFormatter.DecodeAmountText(txtContributi.Text)))
             decImportoENASARCO = 0
 
             If optENASARCO.Checked Then
@@ -434,8 +434,8 @@ Namespace InvoiceEntry4
             ' Example: installments of 600.00 and 400.00 against a net of 1000.50 report -0.50 and
             ' block the save.
             If sngTotALManualSum <> 0 And sngTotALManualSum <>
-               Val(AmountFormatter.NormalizeNumber(txtNetto.Text)) Then
-                strTmp = AmountFormatter.FormatDecimal(CDec(sngTotALManualSum - Val(AmountFormatter.NormalizeNumber(txtNetto.Text))), 2)
+               Val(AmountFormatter.DecodeAmountText(txtNetto.Text)) Then
+                strTmp = AmountFormatter.FormatDecimal(CDec(sngTotALManualSum - Val(AmountFormatter.DecodeAmountText(txtNetto.Text))), 2)
                 MsgBoxOverrides.MsgBox(StringTable.GetString2(91918) & strTmp & StringTable.GetString2(92044),
                         MsgBoxStyle.Critical,
                         StringTable.GetString2(1720))

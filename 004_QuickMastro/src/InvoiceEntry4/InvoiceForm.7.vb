@@ -278,12 +278,12 @@ Partial Friend Class InvoiceForm
                             ' value all match. For example, quantities 2 and 3 become 5 on row Y,
                             ' and the second row is removed.
                             If Valore2 = Valore And QArtArticolo = Trim(.TextMatrix(I, 0)) And QArtArticolo1 = .TextMatrix(I, 1) And QArtIVA = .TextMatrix(I, 6) Then
-                                ValoreStr1 = AmountFormatter.CleanNumber(.TextMatrix(I, 2))
+                                ValoreStr1 = AmountFormatter.NormalizeDecimalText(.TextMatrix(I, 2))
                                 ValoreStr7 = AmountFormatter.CleanDecimal(.TextMatrix(I, 5), 2)
                                 QArtIVA = .TextMatrix(I, 6)
-                                ValoreStr5 = AmountFormatter.CleanNumber(.TextMatrix(I, 7))
+                                ValoreStr5 = AmountFormatter.NormalizeDecimalText(.TextMatrix(I, 7))
                                 Valore2 = Val(AmountFormatter.CleanDecimal(.TextMatrix(I, 4), CShort(AppState.PaymentTermsDays)))
-                                ValoreStr2 = AmountFormatter.CleanNumber(.TextMatrix(Y, 2))
+                                ValoreStr2 = AmountFormatter.NormalizeDecimalText(.TextMatrix(Y, 2))
                                 Valore4 = Val(ValoreStr2) + Val(ValoreStr1)
                                 Call DecimalFieldFormatter.FormatDecimalField(Valore4, QArtImporto, 15, CShort(AppState.ColumnWeights(OperationMode)))
                                 .TextMatrix(Y, 2) = Trim(QArtImporto)

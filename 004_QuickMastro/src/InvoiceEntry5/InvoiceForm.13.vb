@@ -59,7 +59,7 @@ Partial Friend Class InvoiceForm
                     _invoiceRows(pagina).Field2 = .TextMatrix(_numeroRighe, 1)
                     _invoiceRows(pagina).Field12 = AmountFormatter.NormalizeDecimalText((Me.flexFatture.TextMatrix(_numeroRighe, 2)))
                     _invoiceRows(pagina).Field6 = .TextMatrix(_numeroRighe, 3)
-                    _invoiceRows(pagina).Field3 = AmountFormatter.ToDotDecimal(.TextMatrix(_numeroRighe, 5))
+                    _invoiceRows(pagina).Field3 = AmountFormatter.NormalizeDecimalText(.TextMatrix(_numeroRighe, 5))
                     _invoiceRows(pagina).Field4 = .TextMatrix(_numeroRighe, 6)
 
                     Dim tmpST As String
@@ -67,14 +67,14 @@ Partial Friend Class InvoiceForm
                     If Mid(tmpST, 1, 1) = StringTable.GetString2(106) Then
                         ' When column 11 starts with that marker, the amount comes from column 12
                         ' plus 500. For example, 3.5 in column 12 stores 503.5.
-                        _amounts(pagina) = 500.0# + Val(AmountFormatter.ToDotDecimal(.TextMatrix(_numeroRighe, 12)))
+                        _amounts(pagina) = 500.0# + Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(_numeroRighe, 12)))
                     Else
-                        _amounts(pagina) = Val(AmountFormatter.ToDotDecimal(.TextMatrix(_numeroRighe, 11)))
+                        _amounts(pagina) = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(_numeroRighe, 11)))
                     End If
                     _lineStatuses(pagina) = Val(.TextMatrix(_numeroRighe, 13))
 
                     If Val(_invoiceRows(pagina).Field4) <> 0 Then
-                        _invoiceRows(pagina).Field10 = AmountFormatter.ToDotDecimal(.TextMatrix(_numeroRighe, 7))
+                        _invoiceRows(pagina).Field10 = AmountFormatter.NormalizeDecimalText(.TextMatrix(_numeroRighe, 7))
                     Else
                         _invoiceRows(pagina).Field10 = Trim(.TextMatrix(_numeroRighe, 7))
                     End If
@@ -191,12 +191,12 @@ Partial Friend Class InvoiceForm
 
                     ApolloAPI.sx_Replace(StringTable.GetString2(29026) & xRiga.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatLineStatus(_lineStatuses(NumeroRiga))))
                 Next
-                ApolloAPI.sx_PutDouble(StringTable.GetString2(94910), Val(AmountFormatter.ToDotDecimal(txtTotSconto.Text)))
+                ApolloAPI.sx_PutDouble(StringTable.GetString2(94910), Val(AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))
                 ApolloAPI.sx_PutDouble(StringTable.GetString2(94932), LastTaxableTotal)
-                ApolloAPI.sx_PutDouble(StringTable.GetString2(30010), Val(AmountFormatter.ToDotDecimal(txtNonImponibile.Text)))
-                ApolloAPI.sx_PutDouble(StringTable.GetString2(28908), Val(AmountFormatter.ToDotDecimal(txtIVA.Text)))
-                ApolloAPI.sx_PutDouble(StringTable.GetString2(30032), Val(AmountFormatter.ToDotDecimal(txtImponibile.Text)))
-                ApolloAPI.sx_PutDouble(StringTable.GetString2(30056), Val(AmountFormatter.ToDotDecimal(txtTotFattura.Text)))
+                ApolloAPI.sx_PutDouble(StringTable.GetString2(30010), Val(AmountFormatter.NormalizeDecimalText(txtNonImponibile.Text)))
+                ApolloAPI.sx_PutDouble(StringTable.GetString2(28908), Val(AmountFormatter.NormalizeDecimalText(txtIVA.Text)))
+                ApolloAPI.sx_PutDouble(StringTable.GetString2(30032), Val(AmountFormatter.NormalizeDecimalText(txtImponibile.Text)))
+                ApolloAPI.sx_PutDouble(StringTable.GetString2(30056), Val(AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)))
                 ApolloAPI.sx_Replace(StringTable.GetString2(91072), 1024, ByteConverter.ToDefaultBytes(txtDataDoc.Text))
                 ApolloAPI.sx_Replace(StringTable.GetString2(29970), 1024, ByteConverter.ToDefaultBytes(txtPIVA.Text))
                 ApolloAPI.sx_Replace(StringTable.GetString2(29946), 1024, ByteConverter.ToDefaultBytes(txtCodFiscale.Text))
@@ -242,7 +242,7 @@ Partial Friend Class InvoiceForm
                 xImp = 0
                 ' Rows with a blank code or either of the two reserved codes do not change stock.
                 If Trim(xVk) <> "" And Trim(xVk) <> Trim(StringTable.GetString2(31160)) And Trim(xVk) <> Trim(StringTable.GetString2(30530)) Then
-                    xImp = Val(AmountFormatter.ToDotDecimal((.TextMatrix(_numRighe, 2))))
+                    xImp = Val(AmountFormatter.NormalizeDecimalText((.TextMatrix(_numRighe, 2))))
                     ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
                     ' An unknown item only raises a message. The document records are already
                     ' committed and the other rows are still processed.

@@ -61,22 +61,22 @@ Namespace InvoiceEntry5
                             _invoiceRows(rowCount).Field2 = .TextMatrix(row, 1)
                             _invoiceRows(rowCount).Field12 = Formatting.AmountFormatter.NormalizeDecimalText((.TextMatrix(row, 2)))
                             _invoiceRows(rowCount).Field6 = .TextMatrix(row, 3)
-                            _invoiceRows(rowCount).Field3 = Formatting.AmountFormatter.ToPointDecimal(.TextMatrix(row, 5))
+                            _invoiceRows(rowCount).Field3 = Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(row, 5))
                             _invoiceRows(rowCount).Field4 = .TextMatrix(row, 6)
                             typeText = Trim(.TextMatrix(row, 11))
                             ' If the first character of column 11 matches the resource string, the
                             ' amount is 500 plus the column 12 value. For example, 3 in column 12
                             ' stores 503. Otherwise the column 11 value is stored as is.
                             If Mid(typeText, 1, 1) = Resources2.StringTable.GetString2(106) Then
-                                _amounts(rowCount) = 500 + Val(Formatting.AmountFormatter.ToPointDecimal(.TextMatrix(row, 12)))
+                                _amounts(rowCount) = 500 + Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(row, 12)))
                             Else
-                                _amounts(rowCount) = Val(Formatting.AmountFormatter.ToPointDecimal(.TextMatrix(row, 11)))
+                                _amounts(rowCount) = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(row, 11)))
                             End If
                             _lineStatuses(rowCount) = CShort(Val(.TextMatrix(row, 13)))
                             ' Column 7 is normalised to a point decimal only when Field4 is a
                             ' nonzero number. Otherwise its trimmed text is kept.
                             If Val(_invoiceRows(rowCount).Field4) <> 0 Then
-                                _invoiceRows(rowCount).Field10 = Formatting.AmountFormatter.ToPointDecimal(.TextMatrix(row, 7))
+                                _invoiceRows(rowCount).Field10 = Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(row, 7))
                             Else
                                 _invoiceRows(rowCount).Field10 = Trim(.TextMatrix(row, 7))
                             End If
@@ -181,12 +181,12 @@ Namespace InvoiceEntry5
                                     sx_Replace(Resources2.StringTable.GetString2(29026) & lineNo.ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Formatting.AmountFormatter.FormatShort(_lineStatuses(k))))
                                 End If
                             Next
-                            sx_PutDouble(Resources2.StringTable.GetString2(94910), Val(Formatting.AmountFormatter.ToPointDecimal(txtTotSconto.Text)))
+                            sx_PutDouble(Resources2.StringTable.GetString2(94910), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))
                             sx_PutDouble(Resources2.StringTable.GetString2(94932), LastTaxableTotal)
-                            sx_PutDouble(Resources2.StringTable.GetString2(30010), Val(Formatting.AmountFormatter.ToPointDecimal(txtNonImponibile.Text)))
-                            sx_PutDouble(Resources2.StringTable.GetString2(28908), Val(Formatting.AmountFormatter.ToPointDecimal(txtIVA.Text)))
-                            sx_PutDouble(Resources2.StringTable.GetString2(30032), Val(Formatting.AmountFormatter.ToPointDecimal(txtImponibile.Text)))
-                            sx_PutDouble(Resources2.StringTable.GetString2(30056), Val(Formatting.AmountFormatter.ToPointDecimal(txtTotFattura.Text)))
+                            sx_PutDouble(Resources2.StringTable.GetString2(30010), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNonImponibile.Text)))
+                            sx_PutDouble(Resources2.StringTable.GetString2(28908), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtIVA.Text)))
+                            sx_PutDouble(Resources2.StringTable.GetString2(30032), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtImponibile.Text)))
+                            sx_PutDouble(Resources2.StringTable.GetString2(30056), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtTotFattura.Text)))
                             sx_Replace(Resources2.StringTable.GetString2(91072), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtDataDoc.Text))
                             sx_Replace(Resources2.StringTable.GetString2(29970), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtPIVA.Text))
                             sx_Replace(Resources2.StringTable.GetString2(29946), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtCodFiscale.Text))
@@ -221,7 +221,7 @@ Namespace InvoiceEntry5
                             ' Blank codes and the two codes from the resource strings carry no
                             ' quantity.
                             If Trim(articleCode) <> "" And Trim(articleCode) <> Trim(Resources2.StringTable.GetString2(31160)) And Trim(articleCode) <> Trim(Resources2.StringTable.GetString2(30530)) Then
-                                quantity = Val(Formatting.AmountFormatter.ToPointDecimal(.TextMatrix(rowIdx, 2)))
+                                quantity = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(rowIdx, 2)))
                                 sx_Select(Data.BatchRunner.ScanOffsetPrimary)
                                 If sx_Seek(articleCode) <> 0 Then
                                     ' Each registration number has its own counter field. For

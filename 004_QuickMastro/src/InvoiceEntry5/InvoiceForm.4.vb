@@ -103,12 +103,12 @@ Partial Class InvoiceForm
                             flexFatture.TextMatrix(r, C) = sVal
                         End If
                         If C = 5 Then
-                            vAlIvA = Val(AmountFormatter.NormalizeNumberText(flexFatture.TextMatrix(r, C)))
+                            vAlIvA = Val(AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(r, C)))
                             Call DecimalFieldFormatter.FormatDecimalField(vAlIvA, sVal, 15, 2)
                             flexFatture.TextMatrix(r, C) = sVal
                         End If
                         If C = 2 Then
-                            vAlIvA = Val(AmountFormatter.NormalizeNumberText(flexFatture.TextMatrix(r, C)))
+                            vAlIvA = Val(AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(r, C)))
                             sVal = AmountFormatter.FormatDecimal(vAlIvA, 2)
                             flexFatture.TextMatrix(r, C) = sVal
                         End If
@@ -150,7 +150,7 @@ Partial Class InvoiceForm
                         sTmp = .TextMatrix(i, 2)
                         dblQta = Val(AmountFormatter.NormalizeDecimalText(sTmp))
                         sQta = .TextMatrix(i, 3)
-                        cIva = Val(AmountFormatter.NormalizeNumberText(.TextMatrix(i, 6)))
+                        cIva = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(i, 6)))
                         sCatIVA = Trim(.TextMatrix(i, 6))
                         dIva = Val(.TextMatrix(i, 13))
                         sCheckSM = UCase(Trim(.TextMatrix(i, 11)))
@@ -160,7 +160,7 @@ Partial Class InvoiceForm
                         If Mid(sCheckSM, 1, 1) = StringTable.GetString2(106) Then
                             dSC3 = Val(.TextMatrix(i, 12))
                         Else
-                            dSC3 = Val(AmountFormatter.NormalizeNumberText(.TextMatrix(i, 11)))
+                            dSC3 = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(i, 11)))
                         End If
 
                         ' Rows whose column 0 holds the marker string have their quantity forced

@@ -104,13 +104,13 @@ Partial Friend Class InvoiceEntryForm
 
 						_invoiceRows(validRowCount).Field6 = .TextMatrix(rowIndex, 3)
 
-						_invoiceRows(validRowCount).Field3 = AmountFormatter.CleanAmount(.TextMatrix(rowIndex, 5))
+						_invoiceRows(validRowCount).Field3 = AmountFormatter.NormalizeDecimalText(.TextMatrix(rowIndex, 5))
 
 						_invoiceRows(validRowCount).VatCode = .TextMatrix(rowIndex, 6)
 						' Val gives 0 for a non-numeric code. In that case column 7 is kept as
 						' trimmed text instead of being cleaned as an amount.
 						If Val(_invoiceRows(validRowCount).VatCode) <> 0 Then
-							_invoiceRows(validRowCount).Field10 = AmountFormatter.CleanAmount(.TextMatrix(rowIndex, 7))
+							_invoiceRows(validRowCount).Field10 = AmountFormatter.NormalizeDecimalText(.TextMatrix(rowIndex, 7))
 						Else
 							_invoiceRows(validRowCount).Field10 = Trim(.TextMatrix(rowIndex, 7))
 						End If
@@ -276,7 +276,7 @@ Partial Friend Class InvoiceEntryForm
 			Dim rowIndex As Integer
 
 			For rowIndex = 0 To (flexFatture.RowCount - 1)
-				amountText = AmountFormatter.CleanAmount(flexFatture.TextMatrix(rowIndex, 5))
+				amountText = AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(rowIndex, 5))
 				vatCode = Trim(flexFatture.TextMatrix(rowIndex, 6))
 			Next
 			Call ExportInvoices(result)
@@ -383,7 +383,7 @@ Partial Friend Class InvoiceEntryForm
 						price = Val(AmountFormatter.ParseAmount(.TextMatrix(rowIndex, 4), AppState.PaymentTermsDays))
 						quantity = Val(AmountFormatter.ParseAmount(.TextMatrix(rowIndex, 2), AppState.ColumnWeights(CurrentIndex)))
 						unitText = .TextMatrix(rowIndex, 3)
-						Dim vatValueText As String = Val(AmountFormatter.CleanAmount(.TextMatrix(rowIndex, 6)))
+						Dim vatValueText As String = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(rowIndex, 6)))
 						vatCodeText = Trim(.TextMatrix(rowIndex, 6))
 						' The line total is rounded to PaymentTermsDays decimals using
 						' Math.Round's default, which rounds halves to even. For example, with 2

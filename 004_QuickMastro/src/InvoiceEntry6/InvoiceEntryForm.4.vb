@@ -54,7 +54,7 @@ Partial Friend Class InvoiceEntryForm
                     ' A non-zero Field4 stores column 7 as a normalized amount. Otherwise column 7
                     ' is kept as trimmed text.
                     If Val(_invoiceRows(rowCount).Field4) <> 0 Then
-                        _invoiceRows(rowCount).Field10 = AmountFormatter.NormalizeAmount(.TextMatrix(rowIndex, 7))
+                        _invoiceRows(rowCount).Field10 = AmountFormatter.DecodeAmountText(.TextMatrix(rowIndex, 7))
                     Else
                         _invoiceRows(rowCount).Field10 = Trim(.TextMatrix(rowIndex, 7))
                     End If
@@ -137,7 +137,7 @@ Partial Friend Class InvoiceEntryForm
                         lineText = Mid(_invoiceRows(lineIndex).Field1 & Space(13), 1, 13) & Mid(_invoiceRows(lineIndex).Field2 & Space(70), 1, 70) & Mid(_invoiceRows(lineIndex).Field3 & Space(16), 1, 16) & Mid(_invoiceRows(lineIndex).Field4 & Space(10), 1, 10) & Mid(_invoiceRows(lineIndex).Field5 & Space(5), 1, 5) & Mid(_invoiceRows(lineIndex).Field6 & Space(5), 1, 5) & Mid(_invoiceRows(lineIndex).Field7 & Space(1), 1, 1) & Mid(_invoiceRows(lineIndex).Field8 & Space(16), 1, 16) & Mid(_invoiceRows(lineIndex).Field10 & Space(16), 1, 16) & Mid(_invoiceRows(lineIndex).Field9 & Space(7), 1, 7) & Mid(_invoiceRows(lineIndex).Field11 & Space(1), 1, 1) & Mid(_invoiceRows(lineIndex).Field12 & Space(7), 1, 7)
                         sx_Replace(StringTable.GetString2(29806) & slotNumber.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(lineText & Space(140)))
                     Next lineIndex
-                    sx_PutDouble(StringTable.GetString2(61172), Val(AmountFormatter.NormalizeAmount(txtTotFattura.Text)))
+                    sx_PutDouble(StringTable.GetString2(61172), Val(AmountFormatter.DecodeAmountText(txtTotFattura.Text)))
 
                     sx_PutDouble(StringTable.GetString2(61190), Val(AmountFormatter.RoundToDecimals(txtTotQuantita.Text, CShort(AppState.ColumnWeights(CurrentIndex)))))
 
@@ -183,7 +183,7 @@ Partial Friend Class InvoiceEntryForm
                     ' The code is padded or cut to 13 characters, the same width as the code field
                     ' in the saved lines.
                     articleCode = Mid(Trim(.TextMatrix(gridRow, 0)) & Space(13), 1, 13)
-                    amount = Val(AmountFormatter.NormalizeAmount(.TextMatrix(gridRow, 4)))
+                    amount = Val(AmountFormatter.DecodeAmountText(.TextMatrix(gridRow, 4)))
                     quantity = 0
                     ' Blank rows and the two reserved codes are skipped, so they change no
                     ' article.

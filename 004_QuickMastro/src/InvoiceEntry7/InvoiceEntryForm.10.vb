@@ -158,7 +158,7 @@ Partial Friend Class InvoiceEntryForm
             ' Grid row n goes into slot n+1. Slot 0 and slot 10 of the 11-element arrays are never
             ' filled here.
             TBVAR(gridRow + 1).Part1 = FlexFA.TextMatrix(gridRow, 0)
-            TBVAR(gridRow + 1).Part2 = AmountFormatter.NormalizeAmount(FlexFA.TextMatrix(gridRow, 2))
+            TBVAR(gridRow + 1).Part2 = AmountFormatter.DecodeAmountText(FlexFA.TextMatrix(gridRow, 2))
             TBVAR(gridRow + 1).Part3 = FlexFA.TextMatrix(gridRow, 3)
             ArText(gridRow + 1) = FlexFA.TextMatrix(gridRow, 3)
             ' When column 3 holds a non-zero code, column 4 is normalised as an amount. Otherwise
@@ -166,7 +166,7 @@ Partial Friend Class InvoiceEntryForm
             If Val(ArText(gridRow + 1)) = 0 Then
                 TBVAR(gridRow + 1).Part4 = FlexFA.TextMatrix(gridRow, 4)
             Else
-                importoAvereTxt = AmountFormatter.NormalizeAmount(FlexFA.TextMatrix(gridRow, 4))
+                importoAvereTxt = AmountFormatter.DecodeAmountText(FlexFA.TextMatrix(gridRow, 4))
                 TBVAR(gridRow + 1).Part4 = importoAvereTxt
             End If
             If FlexFA.TextMatrix(gridRow, 6).Contains(StringTable.GetString2(8578)) Then
@@ -186,13 +186,13 @@ Partial Friend Class InvoiceEntryForm
 
         For gridRow = 0 To 8
             TBVARIV(gridRow + 1).Part1 = FlexFV.TextMatrix(gridRow, 0)
-            TBVARIV(gridRow + 1).Part2 = AmountFormatter.NormalizeAmount(FlexFV.TextMatrix(gridRow, 2))
+            TBVARIV(gridRow + 1).Part2 = AmountFormatter.DecodeAmountText(FlexFV.TextMatrix(gridRow, 2))
             TBVARIV(gridRow + 1).Part3 = FlexFV.TextMatrix(gridRow, 3)
             ArTextIV(gridRow + 1) = FlexFV.TextMatrix(gridRow, 3)
             If Val(ArTextIV(gridRow + 1)) = 0 Then
                 TBVARIV(gridRow + 1).Part4 = FlexFV.TextMatrix(gridRow, 4)
             Else
-                TBVARIV(gridRow + 1).Part4 = AmountFormatter.NormalizeAmount(FlexFV.TextMatrix(gridRow, 4))
+                TBVARIV(gridRow + 1).Part4 = AmountFormatter.DecodeAmountText(FlexFV.TextMatrix(gridRow, 4))
             End If
             If FlexFV.TextMatrix(gridRow, 6).Contains(StringTable.GetString2(8578)) Then
                 TBVARIV(gridRow + 1).Part5 = StringTable.GetString2(106)
@@ -227,7 +227,7 @@ Partial Friend Class InvoiceEntryForm
         Next row
         ' A negative invoice total is rejected before the purchase rows are checked. The upper
         ' limit on the total is checked afterwards.
-        totFT = Math.Round(Val(AmountFormatter.NormalizeAmount(mskTotFattura.Text)), 2)
+        totFT = Math.Round(Val(AmountFormatter.DecodeAmountText(mskTotFattura.Text)), 2)
         If totFT < 0 Then
             MsgBoxOverrides.MsgBox(StringTable.GetString2(491488), vbExclamation + vbOKOnly, StringTable.GetString2(1720))
             Exit Sub
@@ -275,8 +275,8 @@ Partial Friend Class InvoiceEntryForm
         Dim totDareGC As Decimal = 0
         Dim totAvereGC As Decimal = 0
         For gridRow = 0 To FlexGC.RowCount - 1
-            Dim DarePartita As Decimal = Val(AmountFormatter.NormalizeAmount(FlexGC.TextMatrix(gridRow, 2)))
-            Dim AverePartita As Decimal = Val(AmountFormatter.NormalizeAmount(FlexGC.TextMatrix(gridRow, 3)))
+            Dim DarePartita As Decimal = Val(AmountFormatter.DecodeAmountText(FlexGC.TextMatrix(gridRow, 2)))
+            Dim AverePartita As Decimal = Val(AmountFormatter.DecodeAmountText(FlexGC.TextMatrix(gridRow, 3)))
             totDareGC = Math.Round(totDareGC + DarePartita, 2)
             totAvereGC = Math.Round(totAvereGC + AverePartita, 3)
         Next gridRow
@@ -672,8 +672,8 @@ Partial Friend Class InvoiceEntryForm
         ' A non-zero credit amount wins and gets one flag. Otherwise the debit amount is used with
         ' the other flag.
         For gridRow = 0 To 8
-            Dim importoDareGC As String = AmountFormatter.NormalizeAmount(FlexGC.TextMatrix(gridRow, 2))
-            Dim importoAvereGC As String = AmountFormatter.NormalizeAmount(FlexGC.TextMatrix(gridRow, 3))
+            Dim importoDareGC As String = AmountFormatter.DecodeAmountText(FlexGC.TextMatrix(gridRow, 2))
+            Dim importoAvereGC As String = AmountFormatter.DecodeAmountText(FlexGC.TextMatrix(gridRow, 3))
             TBPART(gridRow + 1).Part1 = FlexGC.TextMatrix(gridRow, 0)
             TBPART(gridRow + 1).Part7 = FlexGC.TextMatrix(gridRow, 4)
             If Not Val(importoAvereGC) = 0 Then
@@ -748,7 +748,7 @@ Partial Friend Class InvoiceEntryForm
             descrizioni(1) = ""
             descrizioni(2) = ""
             descrizioni(3) = ""
-            importi(0) = Val(AmountFormatter.NormalizeAmount(mskTotFattura.Text))
+            importi(0) = Val(AmountFormatter.DecodeAmountText(mskTotFattura.Text))
             importi(1) = 0
             importi(2) = 0
             importi(3) = 0
@@ -826,8 +826,8 @@ Partial Friend Class InvoiceEntryForm
         If AppState.IsPaged Then
             ' The schedule amount comes from settlement grid row 1: the debit column, or the
             ' credit column when ModeFlag equals that string.
-            Dim importoScadenza As Decimal = Math.Round(Val(AmountFormatter.NormalizeAmount(FlexGC.TextMatrix(1, 2))), 2)
-            If ModeFlag = StringTable.GetString2(64) Then importoScadenza = Math.Round(Val(AmountFormatter.NormalizeAmount(FlexGC.TextMatrix(1, 3))), 2)
+            Dim importoScadenza As Decimal = Math.Round(Val(AmountFormatter.DecodeAmountText(FlexGC.TextMatrix(1, 2))), 2)
+            If ModeFlag = StringTable.GetString2(64) Then importoScadenza = Math.Round(Val(AmountFormatter.DecodeAmountText(FlexGC.TextMatrix(1, 3))), 2)
             Dim confermaDialog As New PostingConfirmDialog()
             confermaDialog.ShowDialog()
             ' ProxyPort 1 opens the editor with accounting disabled. ProxyPort 2 opens it with

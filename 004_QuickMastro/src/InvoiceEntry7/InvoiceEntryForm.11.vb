@@ -163,13 +163,13 @@ Partial Friend Class InvoiceEntryForm
         'appoggio il vettore dei sottoconti in un vettore più facile da gestire
         For IFA = 0 To 8
             tSottoConti(IFA + 1).Part1 = FlexFA.TextMatrix(IFA, 0)
-            tSottoConti(IFA + 1).Part2 = AmountFormatter.ToPlainNumber(FlexFA.TextMatrix(IFA, 2))
+            tSottoConti(IFA + 1).Part2 = AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(IFA, 2))
             tSottoConti(IFA + 1).Part3 = FlexFA.TextMatrix(IFA, 3)
             Elenco(IFA + 1) = FlexFA.TextMatrix(IFA, 3)
             If Val(Elenco(IFA + 1)) = 0 Then
                 tSottoConti(IFA + 1).Part4 = FlexFA.TextMatrix(IFA, 4)
             Else
-                sRiferimento = AmountFormatter.ToPlainNumber(FlexFA.TextMatrix(IFA, 4))
+                sRiferimento = AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(IFA, 4))
                 tSottoConti(IFA + 1).Part4 = sRiferimento
             End If
             If FlexFA.TextMatrix(IFA, 6).Contains(StringTable.GetString2(8578)) Then
@@ -186,14 +186,14 @@ Partial Friend Class InvoiceEntryForm
         Next IFA
         For IFA = 0 To 8
             tSottoContiV(IFA + 1).Part1 = FlexFV.TextMatrix(IFA, 0)
-            tSottoContiV(IFA + 1).Part2 = AmountFormatter.ToPlainNumber(FlexFV.TextMatrix(IFA, 2))
+            tSottoContiV(IFA + 1).Part2 = AmountFormatter.NormalizeDecimalText(FlexFV.TextMatrix(IFA, 2))
             tSottoContiV(IFA + 1).Part3 = FlexFV.TextMatrix(IFA, 3)
 
             ElencoV(IFA + 1) = FlexFV.TextMatrix(IFA, 3)
             If Val(ElencoV(IFA + 1)) = 0 Then
                 tSottoContiV(IFA + 1).Part4 = FlexFV.TextMatrix(IFA, 4)
             Else
-                tSottoContiV(IFA + 1).Part4 = AmountFormatter.ToPlainNumber(FlexFV.TextMatrix(IFA, 4))
+                tSottoContiV(IFA + 1).Part4 = AmountFormatter.NormalizeDecimalText(FlexFV.TextMatrix(IFA, 4))
             End If
             If FlexFV.TextMatrix(IFA, 6).Contains(StringTable.GetString2(8578)) Then
                 tSottoContiV(IFA + 1).Part5 = StringTable.GetString2(106)
@@ -227,7 +227,7 @@ Partial Friend Class InvoiceEntryForm
             ttvAV = ttvAV + Math.Round(Val(New String(tSottoContiV(wFa).Part2)), 2)
         Next
 
-        vNTF = Math.Round(Val(AmountFormatter.ToPlainNumber(mskTotFattura.Text)), 2)
+        vNTF = Math.Round(Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)), 2)
 
         ' A negative invoice total stops the posting before any archive is opened.
         If vNTF < 0 Then
@@ -251,8 +251,8 @@ Partial Friend Class InvoiceEntryForm
         sommaAVRG = Nothing
 
         For IFA = 0 To 8
-            Dim itemDarg As Decimal = Val(AmountFormatter.ToPlainNumber(FlexGC.TextMatrix(IFA, 2)))
-            Dim itemAvrg As Decimal = Val(AmountFormatter.ToPlainNumber(FlexGC.TextMatrix(IFA, 3)))
+            Dim itemDarg As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(IFA, 2)))
+            Dim itemAvrg As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(IFA, 3)))
             sommaDARG = Math.Round(sommaDARG + itemDarg, 2)
             sommaAVRG = Math.Round(sommaAVRG + itemAvrg, 3)
         Next
@@ -688,8 +688,8 @@ Partial Friend Class InvoiceEntryForm
         DesFatt = StringTable.GetString2(508698) & mskDeskOp.Text
 
         For IFA = 0 To 8
-            Dim sDare As String = AmountFormatter.ToPlainNumber(FlexGC.TextMatrix(IFA, 2))
-            Dim sAvere As String = AmountFormatter.ToPlainNumber(FlexGC.TextMatrix(IFA, 3))
+            Dim sDare As String = AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(IFA, 2))
+            Dim sAvere As String = AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(IFA, 3))
             tGiroConti(IFA + 1).Part1 = FlexGC.TextMatrix(IFA, 0)
             tGiroConti(IFA + 1).Part7 = FlexGC.TextMatrix(IFA, 4)
             ' A nonzero credit wins. Otherwise the debit text is written, even when it is zero.
@@ -779,7 +779,7 @@ Partial Friend Class InvoiceEntryForm
 
             tPrNotaCau(0) = mskDeskOp.Text & StringTable.GetString2(480) & sCausRateo
             tPrNotaCau(1) = "" : tPrNotaCau(2) = "" : tPrNotaCau(3) = ""
-            tPrNotaImp(0) = Val(AmountFormatter.ToPlainNumber(mskTotFattura.Text)) : tPrNotaImp(1) = 0 : tPrNotaImp(2) = 0 : tPrNotaImp(3) = 0
+            tPrNotaImp(0) = Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)) : tPrNotaImp(1) = 0 : tPrNotaImp(2) = 0 : tPrNotaImp(3) = 0
 
             Dim sData As String = mskDataReg.Text
             Dim sTypeDoc As String = StringTable.GetString2(28506)

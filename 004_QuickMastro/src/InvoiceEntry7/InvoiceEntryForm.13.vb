@@ -144,7 +144,7 @@ Partial Friend Class InvoiceEntryForm
                 ' added.
                 .sCodice = Mid(cRec, 1, 7)
                 .sDareAvere = Mid(cRec, 17, 1)
-                .dImporto = Val(AmountFormatter.GetImporto(Mid(cRec, 8, 9)))
+                .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(cRec, 8, 9)))
             End With
             '***Aggiunge alla registrazione contabile
             If vetCs.sCodice <> Space(7) Then vetC.Add(vetCs)
@@ -157,7 +157,7 @@ Partial Friend Class InvoiceEntryForm
                 With vetCs
                     .sCodice = Mid(cRec, 1, 7)
                     .sDareAvere = Mid(cRec, 17, 1)
-                    .dImporto = Val(AmountFormatter.GetImporto(Mid(cRec, 8, 9)))
+                    .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(cRec, 8, 9)))
                 End With
                 '***Aggiunge alla registrazione contabile
                 If vetCs.sCodice <> Space(7) Then vetC.Add(vetCs)
@@ -184,7 +184,7 @@ Partial Friend Class InvoiceEntryForm
             With vetCs
                 .sCodice = Mid(cRec, 1, 7)
                 .sDareAvere = Mid(cRec, 17, 1)
-                .dImporto = Val(AmountFormatter.GetImporto(Mid(cRec, 8, 9)))
+                .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(cRec, 8, 9)))
             End With
             '***Aggiunge alla registrazione contabile
             If vetCs.sCodice <> Space(7) Then vetC.Add(vetCs)
@@ -195,7 +195,7 @@ Partial Friend Class InvoiceEntryForm
                 With vetCs
                     .sCodice = Mid(cRec, 1, 7)
                     .sDareAvere = Mid(cRec, 17, 1)
-                    .dImporto = Val(AmountFormatter.GetImporto(Mid(cRec, 8, 9)))
+                    .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(cRec, 8, 9)))
                 End With
                 '***Aggiunge alla registrazione contabile
                 If vetCs.sCodice <> Space(7) Then vetC.Add(vetCs)
@@ -214,7 +214,7 @@ Partial Friend Class InvoiceEntryForm
                 With vetCs
                     .sCodice = Mid(cRec, 1, 7)
                     .sDareAvere = Mid(cRec, 17, 1)
-                    .dImporto = Val(AmountFormatter.GetImporto(Mid(cRec, 8, 9)))
+                    .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(cRec, 8, 9)))
                 End With
                 '***Aggiunge alla registrazione contabile
                 If vetCs.sCodice <> Space(7) Then vetC.Add(vetCs)

@@ -292,8 +292,8 @@ Partial Friend Class InvoiceEntryForm
             ' The amount is padded or cut to exactly 12 characters before it is stored.
             Dim l_importo As String = Mid(Trim(rates(i).Part2) & Space(12), 1, 12)
 
-            Dim l_incidente As String = AmountFormatter.UnformatAmount(FlexRatei.TextMatrix(i - 1, 6))
-            Dim l_bonifica As String = AmountFormatter.UnformatAmount(AttachmentPaths(i))
+            Dim l_incidente As String = AmountFormatter.NormalizeDecimalText(FlexRatei.TextMatrix(i - 1, 6))
+            Dim l_bonifica As String = AmountFormatter.NormalizeDecimalText(AttachmentPaths(i))
 
             Dim l_segno As String = Mid(rates(i).Part6, 1, 1) ' dare/avere
             ' The taxable amount is the line amount minus the incident and bonifica shares,

@@ -100,7 +100,7 @@ Partial Class InvoiceEntryForm
                 ' amount, 29 for a flag and 30 as a fallback flag.
                 CurrentIvaCodeAcq = Mid(cAli, 1, 7)
                 PreviousModeFlag = Mid(cAli, 17, 1)
-                nTotale = Val(AmountFormatter.UnpackAmount(Mid(cAli, 8, 9)))
+                nTotale = Val(AmountFormatter.DecodeAmountText(Mid(cAli, 8, 9)))
                 txtCodIVAACQ.Text = CurrentIvaCodeAcq
 
                 ' Suffix 0 is read, but only suffixes 1-9 reach the grid, in rows 0-8.
@@ -143,7 +143,7 @@ Partial Class InvoiceEntryForm
                 PaymentTerms = Mid(cAli, 17, 1)
                 txtCodIVAVEN.Text = CurrentIvaCodeVen
                 cCodIvaV = Mid(cAli, 1, 7)
-                nTotale = Val(AmountFormatter.UnpackAmount(Mid(cAli, 8, 9)))
+                nTotale = Val(AmountFormatter.DecodeAmountText(Mid(cAli, 8, 9)))
                 cFlagV = Mid(cAli, 17, 1)
 
                 For ni = 0 To 9
@@ -181,7 +181,7 @@ Partial Class InvoiceEntryForm
                         If cContoGC.Trim <> "" Then
                             .TextMatrix(ni, 0) = cContoGC
                             cSegnoGC = Mid(cAli, 17, 1)
-                            nImportoGC = Val(AmountFormatter.UnpackAmount(Mid(cAli, 8, 9)))
+                            nImportoGC = Val(AmountFormatter.DecodeAmountText(Mid(cAli, 8, 9)))
                             If cSegnoGC = StringTable.GetString2(64) Then
                                 .TextMatrix(ni, 2) = AmountFormatter.FormatDecimal(nImportoGC, 2)
                             Else
@@ -251,7 +251,7 @@ Partial Class InvoiceEntryForm
             ModeFlag = Mid(cAli, 17, 1)
             ' When character 17 is blank, the flag falls back to character 30.
             If Trim(ModeFlag) = "" Then ModeFlag = Mid(cAli, 30, 1)
-            mskTotFattura.Text = AmountFormatter.FormatDecimal(Val(AmountFormatter.UnpackAmount(Mid(cAli, 8, 9))), 2)
+            mskTotFattura.Text = AmountFormatter.FormatDecimal(Val(AmountFormatter.DecodeAmountText(Mid(cAli, 8, 9))), 2)
 
             ' Record suffixes 1-9 fill grid rows 0-8. The area is reselected on every pass, so
             ' field reads come from Setting144 whatever the lookup in the previous pass left
@@ -264,14 +264,14 @@ Partial Class InvoiceEntryForm
                 With FlexFA
                     If Not care.Trim = "" Then
                         .TextMatrix(nr, 0) = Mid(cAli, 1, 7)
-                        nImp1 = AmountFormatter.UnpackAmount(Mid(cAli, 8, 9))
+                        nImp1 = AmountFormatter.DecodeAmountText(Mid(cAli, 8, 9))
                         .TextMatrix(nr, 2) = AmountFormatter.FormatDecimal(Val(nImp1), 2)
                         SD1 = sx_GetString(StringTable.GetString2(135162) & Trim(Str(ni))).Trim
                         ' Val of a blank or non-numeric SD1 is 0. In that case the nine raw
                         ' characters are copied unformatted instead of being unpacked as an
                         ' amount.
                         If Val(SD1) Then
-                            imp2 = AmountFormatter.UnpackAmount(Mid(cAli, 20, 9))
+                            imp2 = AmountFormatter.DecodeAmountText(Mid(cAli, 20, 9))
                             .TextMatrix(nr, 3) = SD1
                             .TextMatrix(nr, 4) = AmountFormatter.FormatDecimal(Val(imp2), 2)
                         Else
@@ -352,7 +352,7 @@ Partial Class InvoiceEntryForm
 
             cAli = sx_GetString(StringTable.GetString2(318612))
             txtCodCliente.Text = Mid(cAli, 1, 7)
-            txtTotMaskFV.Text = AmountFormatter.FormatDecimal(Val(AmountFormatter.UnpackAmount(Mid(cAli, 8, 9))), 2)
+            txtTotMaskFV.Text = AmountFormatter.FormatDecimal(Val(AmountFormatter.DecodeAmountText(Mid(cAli, 8, 9))), 2)
 
             For ni = 1 To 9
                 Dim nr As Short = ni - 1
@@ -362,11 +362,11 @@ Partial Class InvoiceEntryForm
                 With FlexFV
                     If Not care.Trim = "" Then
                         .TextMatrix(nr, 0) = Mid(cAli, 1, 7)
-                        nImp1 = AmountFormatter.UnpackAmount(Mid(cAli, 8, 9))
+                        nImp1 = AmountFormatter.DecodeAmountText(Mid(cAli, 8, 9))
                         .TextMatrix(nr, 2) = AmountFormatter.FormatDecimal(Val(nImp1), 2)
                         SD1 = sx_GetString(StringTable.GetString2(135162) & Trim(Str(ni))).Trim
                         If Val(SD1) Then
-                            imp2 = AmountFormatter.UnpackAmount(Mid(cAli, 20, 9))
+                            imp2 = AmountFormatter.DecodeAmountText(Mid(cAli, 20, 9))
                             .TextMatrix(nr, 3) = SD1
                             .TextMatrix(nr, 4) = AmountFormatter.FormatDecimal(Val(imp2), 2)
                         Else

@@ -133,15 +133,15 @@ Partial Friend Class InvoiceEntryForm
         End If
 
         ' Val returns 0 for text it cannot parse, so a blank total reads as 0 rather than failing.
-        dTot = CDec(Val(AmountFormatter.ToInvariantNumber(mskTotFattura.Text)))
+        dTot = CDec(Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)))
         dRitAcc = 0
         liAltreRitenute = 0
         ' Withholding counts only while its field is visible; otherwise both amounts stay 0. Their
         ' sum may equal the total but not exceed it. For example, 200 + 50 against 1000 passes,
         ' while 900 + 200 against 1000 stops here.
         If txtRitAcconto.Visible Then
-            dRitAcc = CDec(Val(AmountFormatter.ToInvariantNumber(txtRitAcconto.Text)))
-            liAltreRitenute = CDec(Val(AmountFormatter.ToInvariantNumber(txtAltreRitenute.Text)))
+            dRitAcc = CDec(Val(AmountFormatter.NormalizeDecimalText(txtRitAcconto.Text)))
+            liAltreRitenute = CDec(Val(AmountFormatter.NormalizeDecimalText(txtAltreRitenute.Text)))
             If dRitAcc + liAltreRitenute > dTot Then
                 MsgBoxOverrides.MsgBox(StringTable.GetString2(491354), vbExclamation, StringTable.GetString2(1720))
                 Exit Sub
@@ -250,7 +250,7 @@ Partial Friend Class InvoiceEntryForm
                 '## Campo Conto
                 arrConto(j).Part1 = FlexConti.TextMatrix(j - 1, 0)
                 '## Campo Imponibile
-                arrConto(j).Part2 = AmountFormatter.ToInvariantNumber(FlexConti.TextMatrix(j - 1, 2))
+                arrConto(j).Part2 = AmountFormatter.NormalizeDecimalText(FlexConti.TextMatrix(j - 1, 2))
                 '## Campo Codice IVA
                 arrConto(j).Part3 = FlexConti.TextMatrix(j - 1, 3)
                 sCodIVAOld(j) = FlexConti.TextMatrix(j - 1, 3)
@@ -260,7 +260,7 @@ Partial Friend Class InvoiceEntryForm
                     arrConto(j).Part4 = FlexConti.TextMatrix(j - 1, 4)
                 Else
                     sCodIVAOld(j) = FlexConti.TextMatrix(j - 1, 3)
-                    arrConto(j).Part4 = AmountFormatter.ToInvariantNumber(FlexConti.TextMatrix(j - 1, 4))
+                    arrConto(j).Part4 = AmountFormatter.NormalizeDecimalText(FlexConti.TextMatrix(j - 1, 4))
                 End If
                 '## Campo Segno Contr.
                 If FlexConti.TextMatrix(j - 1, 6) = StringTable.GetString2(8578) Then
@@ -277,7 +277,7 @@ Partial Friend Class InvoiceEntryForm
             ' 0) give 22.00 and 150.00, so the total must be 172.00.
             dDareMastr = 0
             dAvereMastr = 0
-            dTot = CDec(Val(AmountFormatter.ToInvariantNumber(mskTotFattura.Text)))
+            dTot = CDec(Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)))
 
             For nCtr = 1 To 9
                 ' Each taxable amount is rounded to cents before it is compared with the
@@ -476,8 +476,8 @@ Partial Friend Class InvoiceEntryForm
             Else
                 sMeseIVA = Mid(txtDataIVA.Text, 4, 2)
             End If
-            dImpSoggRit = CDec(Math.Round(Val(AmountFormatter.ToInvariantNumber(txtImpSoggRitenuta.Text)), 2))
-            dRitAccRound = CDec(Math.Round(Val(AmountFormatter.ToInvariantNumber(txtRitAcconto.Text)), 2))
+            dImpSoggRit = CDec(Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtImpSoggRitenuta.Text)), 2))
+            dRitAccRound = CDec(Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtRitAcconto.Text)), 2))
             nMode = 0
             ' Mode 3 stops here after the journal record has already been committed, and nResult
             ' stays 0.
@@ -800,7 +800,7 @@ Partial Friend Class InvoiceEntryForm
             ' reported as 0. For example, total 1220, VAT 220 and withholding 200 give net 1020,
             ' or net 800 with VAT 0.
             If AppState.CacheMinutes = 4 Then
-                dImpSoggCert = CDec(Math.Round(Val(AmountFormatter.ToInvariantNumber(txtImpSoggRitenuta.Text)), 2))
+                dImpSoggCert = CDec(Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtImpSoggRitenuta.Text)), 2))
                 dTotRitCert = dRitAcc + liAltreRitenute
                 dAltreRitCert = liAltreRitenute
                 dRitAccCert = dRitAcc

@@ -78,12 +78,12 @@ Namespace InvoiceForms
                 ' nIva holds the parsed mskTotFattura text. The withholdings are checked only when
                 ' their boxes are visible, and together they must not exceed it. For example, a
                 ' total of 1000 with 200 and 900 is rejected.
-                nIva = CDec(Val(AmountFormatter.NormalizeNumber(mskTotFattura.Text)))
+                nIva = CDec(Val(AmountFormatter.DecodeAmountText(mskTotFattura.Text)))
                 RitAcconto = 0D
                 AltreRit = 0D
                 If txtRitAcconto.Visible Then
-                    RitAcconto = CDec(Val(AmountFormatter.NormalizeNumber(txtRitAcconto.Text)))
-                    AltreRit = CDec(Val(AmountFormatter.NormalizeNumber(txtAltreRitenute.Text)))
+                    RitAcconto = CDec(Val(AmountFormatter.DecodeAmountText(txtRitAcconto.Text)))
+                    AltreRit = CDec(Val(AmountFormatter.DecodeAmountText(txtAltreRitenute.Text)))
                     If RitAcconto + AltreRit > nIva Then
                         MsgBoxOverrides.MsgBox(StringTable.GetString2(491354), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                         Exit Sub
@@ -189,7 +189,7 @@ Namespace InvoiceForms
                                             Elenco(i).Part1 = "".ToCharArray
                                         End If
                                         Elenco(i).Part1 = FlexConti.TextMatrix(i - 1, 0).ToCharArray
-                                        Elenco(i).Part2 = AmountFormatter.NormalizeNumber(FlexConti.TextMatrix(i - 1, 2)).ToCharArray
+                                        Elenco(i).Part2 = AmountFormatter.DecodeAmountText(FlexConti.TextMatrix(i - 1, 2)).ToCharArray
                                         Elenco(i).Part3 = FlexConti.TextMatrix(i - 1, 3).ToCharArray
                                         ImponibileImposta(i) = FlexConti.TextMatrix(i - 1, 3)
 
@@ -200,7 +200,7 @@ Namespace InvoiceForms
                                             Elenco(i).Part4 = FlexConti.TextMatrix(i - 1, 4).ToCharArray
                                         Else
                                             ImponibileImposta(i) = FlexConti.TextMatrix(i - 1, 3)
-                                            Elenco(i).Part4 = AmountFormatter.NormalizeNumber(FlexConti.TextMatrix(i - 1, 4)).ToCharArray
+                                            Elenco(i).Part4 = AmountFormatter.DecodeAmountText(FlexConti.TextMatrix(i - 1, 4)).ToCharArray
                                         End If
 
                                         ' Part5 is a one-character flag taken from column 6.
@@ -214,7 +214,7 @@ Namespace InvoiceForms
                                     Next i
                                     Imposta = 0D
                                     nImponibile = 0D
-                                    nIva = CDec(Val(AmountFormatter.NormalizeNumber(mskTotFattura.Text)))
+                                    nIva = CDec(Val(AmountFormatter.DecodeAmountText(mskTotFattura.Text)))
                                     For i = 1 To 9
                                         ' Each line amount, rounded to 2 decimals, must not exceed
                                         ' AppState.Increment. The total is held to the same limit
@@ -418,8 +418,8 @@ Namespace InvoiceForms
                                         End If
                                         ' Both withholding values are rounded to 2 decimals before
                                         ' they are stored as doubles.
-                                        ImpSoggRit = CDec(Math.Round(Val(AmountFormatter.NormalizeNumber(txtImpSoggRitenuta.Text)), 2))
-                                        nRitAccRound = CDec(Math.Round(Val(AmountFormatter.NormalizeNumber(txtRitAcconto.Text)), 2))
+                                        ImpSoggRit = CDec(Math.Round(Val(AmountFormatter.DecodeAmountText(txtImpSoggRitenuta.Text)), 2))
+                                        nRitAccRound = CDec(Math.Round(Val(AmountFormatter.DecodeAmountText(txtRitAcconto.Text)), 2))
                                         ' The register record sought or appended on Setting144
                                         ' above is filled here, then committed and closed.
                                         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting144)
@@ -709,7 +709,7 @@ Namespace InvoiceForms
                                         TotaleRiga = nIva - (RitAcconto + AltreRit)
                                         ' Posting to the ledger runs only when CacheMinutes is 4.
                                         If SessionState.AppState.CacheMinutes = 4 Then
-                                            nImpSogg = CDec(Math.Round(Val(AmountFormatter.NormalizeNumber(txtImpSoggRitenuta.Text)), 2))
+                                            nImpSogg = CDec(Math.Round(Val(AmountFormatter.DecodeAmountText(txtImpSoggRitenuta.Text)), 2))
                                             nTotRit = RitAcconto + AltreRit
                                             nAltreRitPost = AltreRit
                                             nRitAccPost = RitAcconto

@@ -97,8 +97,8 @@ Partial Friend Class InvoiceEntryForm
                 ' The description is padded or cut to exactly 12 characters.
                 descr = Mid(Trim(New String(records(i).Part2)) & Space(12), 1, 12)
                 AliqIva = Mid(New String(records(i).Part6), 1, 1)
-                Bollo = AmountFormatter.NormalizeAmount(FlexRatei.TextMatrix(i - 1, 6))
-                descPag = AmountFormatter.NormalizeAmount(_gridRowLabels(i))
+                Bollo = AmountFormatter.DecodeAmountText(FlexRatei.TextMatrix(i - 1, 6))
+                descPag = AmountFormatter.DecodeAmountText(_gridRowLabels(i))
 
 
                 ' Row amount is the description value minus both amounts, rounded to two places.

@@ -41,14 +41,14 @@ Partial Friend Class InvoiceEntryForm
             .ShowDialog()
             ' ResultText is read only after the modal dialog closes; the rate is a percentage, so
             ' 22 means 22%.
-            ratePercent = Val(Formatting.AmountFormatter.NormalizeNumber(.ResultText))
+            ratePercent = Val(Formatting.AmountFormatter.DecodeAmountText(.ResultText))
         End With
         FlexConti.TextMatrix(LinGrid, 3) = FlexConti.TextMatrix(LinGrid, 3).ToUpper
         ' The full amount is kept before column 2 is overwritten, because the complement in the
         ' following loop needs it.
-        baseAmount = Val(Formatting.AmountFormatter.NormalizeNumber(FlexConti.TextMatrix(LinGrid, 2)))
+        baseAmount = Val(Formatting.AmountFormatter.DecodeAmountText(FlexConti.TextMatrix(LinGrid, 2)))
         ' Example: an amount of 1000.00 at 22 gives 220.00, which replaces the row amount.
-        Dim rateAmount As Decimal = Math.Round(Val(Formatting.AmountFormatter.NormalizeNumber(FlexConti.TextMatrix(LinGrid, 2))) * ratePercent / 100, 2)
+        Dim rateAmount As Decimal = Math.Round(Val(Formatting.AmountFormatter.DecodeAmountText(FlexConti.TextMatrix(LinGrid, 2))) * ratePercent / 100, 2)
         FlexConti.TextMatrix(LinGrid, 2) = Formatting.AmountFormatter.FormatDecimal(rateAmount, 2)
 
         Dim C As Decimal
@@ -60,8 +60,8 @@ Partial Friend Class InvoiceEntryForm
             ' Looks through rows below this one, up to row 7, for the first row that is empty or
             ' has a rate matching this row's code.
             For rowIndex = (LinGrid + 1) To 7
-                Dim totLinea As Decimal = Val(Formatting.AmountFormatter.NormalizeNumber(FlexConti.TextMatrix(rowIndex, 3)))
-                If Val(Formatting.AmountFormatter.NormalizeNumber(FlexConti.TextMatrix(rowIndex, 2))) = 0 Or aliquota = totLinea And aliquota <> 0 Then
+                Dim totLinea As Decimal = Val(Formatting.AmountFormatter.DecodeAmountText(FlexConti.TextMatrix(rowIndex, 3)))
+                If Val(Formatting.AmountFormatter.DecodeAmountText(FlexConti.TextMatrix(rowIndex, 2))) = 0 Or aliquota = totLinea And aliquota <> 0 Then
                     'calcolo altro importo
                     C = 100 - ratePercent
                     ' At a rate of 100 there is no remaining share, so no second row is filled.
@@ -105,7 +105,7 @@ Partial Friend Class InvoiceEntryForm
         ' Only codes starting with "E" produce a total; for any other code the last row gets 0.00.
         If UCase(Mid(FlexConti.TextMatrix(LinGrid, 3), 1, 1)) = "E" Then
             Dim percentuale As Decimal = Val(Mid(FlexConti.TextMatrix(LinGrid, 3), 2, 2))
-            rateAmount = Val(Formatting.AmountFormatter.NormalizeNumber(FlexConti.TextMatrix(LinGrid, 2)))
+            rateAmount = Val(Formatting.AmountFormatter.DecodeAmountText(FlexConti.TextMatrix(LinGrid, 2)))
 
             ' Example: code "E10" and amount 220.00 give 0.10 * 220.00 = 22.000 before rounding.
             Dim valoreTotPreArrot As Decimal = CDbl(Math.Round((percentuale / 100) * rateAmount, 3))
@@ -208,7 +208,7 @@ Partial Friend Class InvoiceEntryForm
         TrySeekDocument = Esito
     End Function
     Private Sub OnExitClick(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCancel.Click
-        If mskConto.Text.Trim = "" And Val(Formatting.AmountFormatter.NormalizeNumber(mskTotFattura.Text)) = 0 Then
+        If mskConto.Text.Trim = "" And Val(Formatting.AmountFormatter.DecodeAmountText(mskTotFattura.Text)) = 0 Then
             ClosingKeyCode = Keys.Escape
             ClosedWithEscape = True
             Me.Close()

@@ -17,7 +17,7 @@ Partial Friend Class InvoiceEntryForm
 
         originalText = mskTotFattura.Text
 
-        parsedTotal = Math.Round(Val(Formatting.AmountFormatter.UnformatAmount(mskTotFattura.Text)), 2)
+        parsedTotal = Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)), 2)
 
         _totalAmount = parsedTotal
 
@@ -68,7 +68,7 @@ Partial Friend Class InvoiceEntryForm
             If Not CanDeleteRow Then
                 ' The net amount goes into column 2 only while that cell is zero, so a net already
                 ' typed in is kept.
-                If Math.Round(Val(Formatting.AmountFormatter.UnformatAmount(FlexConti.TextMatrix(0, 2))), 2) = 0 Then
+                If Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(FlexConti.TextMatrix(0, 2))), 2) = 0 Then
                     FlexConti.TextMatrix(0, 2) = Formatting.AmountFormatter.FormatDecimal(netAmount, 2)
                 End If
             End If

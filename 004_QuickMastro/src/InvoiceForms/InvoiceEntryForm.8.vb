@@ -168,7 +168,7 @@ Partial Friend Class InvoiceEntryForm
                                             ' example, "C20" on 150.00 gives 30.000 before
                                             ' AppHelpers.RoundAmount.
                                             Dim ImportoDaCalcIva As Decimal = Val(Mid(griglia.TextMatrix(ctr, 3), 2, 2))
-                                            Dim BaseImponibilPercentuale As Decimal = Val(AmountFormatter.CleanAmount(griglia.TextMatrix(ctr, 2)))
+                                            Dim BaseImponibilPercentuale As Decimal = Val(AmountFormatter.NormalizeDecimalText(griglia.TextMatrix(ctr, 2)))
                                             Dim Calc As Decimal = CDbl(Math.Round(ImportoDaCalcIva / 100 * BaseImponibilPercentuale, 3))
                                             TotalePercIvato2 = AppHelpers.RoundAmount(Calc)
                                         End If
@@ -269,7 +269,7 @@ Partial Friend Class InvoiceEntryForm
                                             If Val(Newcodice) = 0 Then
                                                 griglia.TextMatrix(ctr, 4) = Mid(Newcodicere & Space(11), 1, 11).TrimEnd()
                                             Else
-                                                Dim ImportoRata As Decimal = Val(AmountFormatter.CleanAmount(griglia.TextMatrix(ctr, 2)))
+                                                Dim ImportoRata As Decimal = Val(AmountFormatter.NormalizeDecimalText(griglia.TextMatrix(ctr, 2)))
                                                 ' The tax is truncated to one decimal of rate ×
                                                 ' amount before dividing by 100. For example, 22 ×
                                                 ' 123.45 × 10 = 27159, then 2715.9, then 27.159,
@@ -296,8 +296,8 @@ Partial Friend Class InvoiceEntryForm
             ' The totals always cover rows 0 to 8, including the balancing row. Each cell is
             ' rounded to 2 decimals before it is added, so the totals match the displayed amounts.
             For ctr As Integer = 0 To 8
-                totimponibile = Math.Round(totimponibile + Math.Round(Val(AmountFormatter.CleanAmount(FlexConti.TextMatrix(ctr, 2))), 2), 2)
-                totimposta = Math.Round(totimposta + (Math.Round(Val(AmountFormatter.CleanAmount(FlexConti.TextMatrix(ctr, 4))), 2)), 2)
+                totimponibile = Math.Round(totimponibile + Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexConti.TextMatrix(ctr, 2))), 2), 2)
+                totimposta = Math.Round(totimposta + (Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexConti.TextMatrix(ctr, 4))), 2)), 2)
             Next
             ' Totals are shown in Italian currency format regardless of the machine's culture.
             lblTotImponibile.Text = totimponibile.ToString("c", New CultureInfo("it-IT"))

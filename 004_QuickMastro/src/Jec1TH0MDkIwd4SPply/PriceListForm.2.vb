@@ -224,7 +224,7 @@ Namespace Jec1TH0MDkIwd4SPply
                     CodeN = Apollo.ApolloAPI.sx_GetString("CODICE")
                     Dim sNomeX As String
                     sNomeX = Apollo.ApolloAPI.sx_GetString("RAGIONESOCIALE")
-                    Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.CustomerArea)
+                    Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
 
                     ' Every early exit closes all areas before the message, as the normal path
                     ' does at the end.
@@ -413,7 +413,7 @@ Namespace Jec1TH0MDkIwd4SPply
 
                     Cliente = ""
 
-                    Progressivo_X = Apollo.ApolloAPI.sx_Select(Data.BatchRunner.CustomerArea)
+                    Progressivo_X = Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
 
                     If Apollo.ApolloAPI.sx_Seek(B) = False Then
 

@@ -113,7 +113,7 @@ Partial Friend Class InvoiceEntryForm
 	End Function
 	
 	Private Sub CancelButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
-		If mskConto.Text.Trim = "" And Val(AmountFormatter.NormalizeAmount(mskTotFattura.Text)) = 0 Then
+		If mskConto.Text.Trim = "" And Val(AmountFormatter.DecodeAmountText(mskTotFattura.Text)) = 0 Then
 			LastKeyCode = System.Windows.Forms.Keys.Escape
 			CloseRequested = True
 			Me.Close()
@@ -436,7 +436,7 @@ Partial Friend Class InvoiceEntryForm
 		Dim rowIndex As Integer
 		
 		rowIndex = FlexConti.CurrentCell.RowIndex
-		grossAmount = Val(AmountFormatter.NormalizeAmount(FlexConti.TextMatrix(rowIndex, 3)))
+		grossAmount = Val(AmountFormatter.DecodeAmountText(FlexConti.TextMatrix(rowIndex, 3)))
 		
 		
 		' Zero, negative or unparsable gross amounts leave the net and VAT columns unchanged.
@@ -446,9 +446,9 @@ Partial Friend Class InvoiceEntryForm
 			If Mid(FlexConti.TextMatrix(rowIndex, 4), 1, 1) = "." Then
 				' The rate is rounded to two places after dividing by 100, so only whole
 				' percentage points survive exactly; a rate such as 10.5 does not stay 0.105.
-				vatRate = Math.Round(Val(AmountFormatter.NormalizeAmount(FlexConti.TextMatrix(rowIndex, 11))) / 100, 2)
+				vatRate = Math.Round(Val(AmountFormatter.DecodeAmountText(FlexConti.TextMatrix(rowIndex, 11))) / 100, 2)
 			Else
-				vatRate = Math.Round(Val(AmountFormatter.NormalizeAmount(FlexConti.TextMatrix(rowIndex, 4))) / 100, 2)
+				vatRate = Math.Round(Val(AmountFormatter.DecodeAmountText(FlexConti.TextMatrix(rowIndex, 4))) / 100, 2)
 			End If
 			' Net is gross divided by one plus the rate, rounded to cents. For example, gross
 			' 122.00 at rate 22 gives vatRate 0.22 and net 100.00.

@@ -320,7 +320,7 @@ Namespace MoxEClitGfq2SDslGdr
                 With cConti
                     .sCodice = Mid(sTmp, 1, 7)
                     .sDareAvere = Mid(sTmp, 17, 1)
-                    .dImporto = Val(AmountFormatter.NormalizeAmountText(Mid(sTmp, 8, 9)))
+                    .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(sTmp, 8, 9)))
                     ' A code of seven spaces marks an unused slot and is not collected for
                     ' reversal.
                     If .sCodice <> Space(7) Then cContiScritte.Add(cConti)
@@ -334,7 +334,7 @@ Namespace MoxEClitGfq2SDslGdr
                     With cConti
                         .sCodice = Mid(sTmp, 1, 7)
                         .sDareAvere = Mid(sTmp, 17, 1)
-                        .dImporto = Val(AmountFormatter.NormalizeAmountText(Mid(sTmp, 8, 9)))
+                        .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(sTmp, 8, 9)))
                         If .sCodice <> Space(7) Then cContiScritte.Add(cConti)
                     End With
                 Next

@@ -86,7 +86,7 @@ Partial Friend Class InvoiceEntryForm
 				txtCodIVA.Text = VatCode
 
 				strConf = Mid(str_1_conto, 8, 9)
-				Dim totfatt As Decimal = CDec(Val(AmountFormatter.DecodeAmount(strConf)))
+				Dim totfatt As Decimal = CDec(Val(AmountFormatter.DecodeAmountText(strConf)))
 				CategoryCode = Mid(str_1_conto, 17, 1)
 
 				Dim xVoce As Integer
@@ -178,7 +178,7 @@ Partial Friend Class InvoiceEntryForm
 			If Trim(AccountFlag) = "" Then
 				AccountFlag = Mid(pr_movic_IVA, 30, 1)
 			End If
-			mskTotFattura.Text = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.DecodeAmount(Mid(pr_movic_IVA, 8, 9)))), 2)
+			mskTotFattura.Text = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.DecodeAmountText(Mid(pr_movic_IVA, 8, 9)))), 2)
 
 
 			For nIndex As Integer = 1 To 9
@@ -194,7 +194,7 @@ Partial Friend Class InvoiceEntryForm
 
 					Me.FlexConti.TextMatrix(LocInd, 9) = Mid(pr_movic_IVA, 1, 7) 'Codice
 					strConf = Mid(pr_movic_IVA, 8, 9)
-					Dim ImponibileIva As String = AmountFormatter.DecodeAmount(strConf)
+					Dim ImponibileIva As String = AmountFormatter.DecodeAmountText(strConf)
 					Dim strtotIva As String = AmountFormatter.FormatDecimal(CDec(Val(ImponibileIva)), 2)
 					Me.FlexConti.TextMatrix(LocInd, 5) = AmountFormatter.FormatDecimal(CDec(Val(ImponibileIva)), 2)
 
@@ -209,7 +209,7 @@ Partial Friend Class InvoiceEntryForm
 						Me.FlexConti.TextMatrix(LocInd, 4) = Valore
 
 						Strimposta = Mid(pr_movic_IVA, 20, 9)
-						Dim StrImpostaTot As String = AmountFormatter.DecodeAmount(Strimposta)
+						Dim StrImpostaTot As String = AmountFormatter.DecodeAmountText(Strimposta)
 						Me.FlexConti.TextMatrix(LocInd, 6) = AmountFormatter.FormatDecimal(CDec(Val(StrImpostaTot)), 2)
 						VarImposteIVA = Val(StrImpostaTot)
 					Else

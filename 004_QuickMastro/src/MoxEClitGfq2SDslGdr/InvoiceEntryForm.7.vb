@@ -122,7 +122,7 @@ Namespace MoxEClitGfq2SDslGdr
 
                         ' Zero-amount rows are skipped and never set the batch dates. They can
                         ' still end a batch when their dates differ from it.
-                        If Val(AmountFormatter.NormalizeDecimal(.TextMatrix(lCont, 5))) <> 0 Then
+                        If Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(lCont, 5))) <> 0 Then
 
                             If sDataReg = "" Then
                                 sDataReg = Trim(.TextMatrix(lCont, 0))
@@ -135,7 +135,7 @@ Namespace MoxEClitGfq2SDslGdr
                             nRighe = nRighe + 1
 
                             arrRighe(nRighe).Part1 = .TextMatrix(lCont, 9)
-                            arrRighe(nRighe).Part2 = AmountFormatter.NormalizeDecimal(.TextMatrix(lCont, 5))
+                            arrRighe(nRighe).Part2 = AmountFormatter.NormalizeDecimalText(.TextMatrix(lCont, 5))
                             arrRighe(nRighe).Part3 = .TextMatrix(lCont, 4)
                             arrIva(nRighe) = .TextMatrix(lCont, 4)
 
@@ -144,7 +144,7 @@ Namespace MoxEClitGfq2SDslGdr
                             If Val(.TextMatrix(lCont, 4)) = 0 Then
                                 arrRighe(nRighe).Part4 = .TextMatrix(lCont, 6)
                             Else
-                                arrRighe(nRighe).Part4 = AmountFormatter.NormalizeDecimal(.TextMatrix(lCont, 6))
+                                arrRighe(nRighe).Part4 = AmountFormatter.NormalizeDecimalText(.TextMatrix(lCont, 6))
                             End If
 
                             If .TextMatrix(lCont, 7) = StringTable.GetString2(8578) Or .TextMatrix(lCont, 7) = StringTable.GetString2(16796) Then

@@ -217,7 +217,7 @@ Partial Friend Class InvoiceEntryForm
 
                         TotAlIva = .TextMatrix(RowSelected2, 4)
                         TotAlIvaDec = 0
-                        TotCapital = Val(AmountFormatter.CleanAmountText(.TextMatrix(RowSelected2, 5)))
+                        TotCapital = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(RowSelected2, 5)))
 
 
                         If Val(TotAlIva) > 0 Then
@@ -357,9 +357,9 @@ Partial Friend Class InvoiceEntryForm
                             ' With chkScorporo the base is the gross amount in column 3. Without
                             ' it, the base is the net amount in column 5.
                             If chkScorporo.Checked Then
-                                AppoggioBase = Val(AmountFormatter.CleanAmountText(.TextMatrix(RowSelected2, 3)))
+                                AppoggioBase = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(RowSelected2, 3)))
                             Else
-                                AppoggioBase = Val(AmountFormatter.CleanAmountText(.TextMatrix(RowSelected2, 5)))
+                                AppoggioBase = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(RowSelected2, 5)))
                             End If
 
                             Dim TotAlIva As Double

@@ -80,7 +80,7 @@ Namespace MoxEClitGfq2SDslGdr
                     sPercResto = Trim(Str(100 - Val(sTemp)))
 
                     nValore = Val(Mid(.TextMatrix(riga, 4) & Space(8), 3, 5))
-                    nTotale = Val(Formatting.AmountFormatter.NormalizeAmount(.TextMatrix(riga, 3)))
+                    nTotale = Val(Formatting.AmountFormatter.DecodeAmountText(.TextMatrix(riga, 3)))
 
                     Dim fmt As New QuickMastro.DateFormatter
 

@@ -156,7 +156,7 @@ Namespace OrderImport
                             ConsegnaLiquida = 0
                             ' The parts go in different orders for the filters and for the row
                             ' date, so keep this argument order matched to the slicing above.
-                            Call Calculations.DateChecks.CheckDateRange(ConsegnaLiquida, myd, mya2, myg2, myg, mya, myM, myg1, mya1, myM1)
+                            Call Calculations.DateChecks.IsDatePartsInRange(ConsegnaLiquida, myd, mya2, myg2, myg, mya, myM, myg1, mya1, myM1)
 
                             If ConsegnaLiquida = 1 Then
                                 Select Case ImportPhase

@@ -72,7 +72,7 @@ Partial Friend Class OrderMatchingForm
 
 
         ' Without the CONTPARTITE access, the button does nothing and shows no message.
-        If LicenseChecks.CheckAccess("CONTPARTITE", False) = True Then
+        If LicenseChecks.IsFieldEditable("CONTPARTITE", False) = True Then
 
 
             GridPrint = New UC_DataGridView
@@ -256,7 +256,7 @@ Partial Friend Class OrderMatchingForm
             BatchRunner.ProcessFirstBatch("CONPD", True)
             ApolloAPI.sx_GoTop()
             Do While True
-                ApolloAPI.sx_Select(BatchRunner.FirstBatchArea)
+                ApolloAPI.sx_Select(BatchRunner.LastIndexFirst)
                 If ApolloAPI.sx_Eof() <> 0 Then Exit Do
                 code = ApolloAPI.sx_GetString("CONTCODC")
                 field1 = ApolloAPI.sx_GetString("RICLEC")
@@ -281,7 +281,7 @@ Partial Friend Class OrderMatchingForm
                     End If
                     ApolloAPI.sx_Skip(1)
                 Loop
-                ApolloAPI.sx_Select(BatchRunner.FirstBatchArea)
+                ApolloAPI.sx_Select(BatchRunner.LastIndexFirst)
                 ApolloAPI.sx_Skip(1)
             Loop
             ApolloAPI.sx_CloseAll()
@@ -291,7 +291,7 @@ Partial Friend Class OrderMatchingForm
 
     Private Sub cmdXLS_Click(sender As Object, e As EventArgs) Handles cmdXLS.Click
 
-        If LicenseChecks.CheckAccess("CONTPARTITE", False) = True Then
+        If LicenseChecks.IsFieldEditable("CONTPARTITE", False) = True Then
             SaveFileDialog.DefaultExt = "csv files(*.CSV)|*.CSV"
             SaveFileDialog.Filter = "csv files(*.CSV)|*.CSV"
             ' The name takes characters 1-2, 4-5 and 7-10 of CurrentDateTimeText, which assumes

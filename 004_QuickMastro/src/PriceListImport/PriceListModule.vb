@@ -727,7 +727,7 @@ ErrorHandler:
                                             ' Line layout: account in chars 1-7, amount in 8-16
                                             ' and sign in char 17; the amount is rounded to 2
                                             ' decimals.
-                                            nImporto = Math.Round(Val(AmountFormatter.CleanAmount(Mid(cRigaConto, 8, 9))), 2)
+                                            nImporto = Math.Round(Val(AmountFormatter.NormalizeDecimalText(Mid(cRigaConto, 8, 9))), 2)
                                             If nCol = 0 Then
                                                 cDescAgg = Space(25)
                                             Else
@@ -776,7 +776,7 @@ ErrorHandler:
                                             cCodConto = Mid(cRigaConto, 1, 7)
                                             cSegno = Mid(cRigaConto, 17, 1)
                                             cSegnoOrig = cSegno
-                                            nImporto = Math.Round(Val(AmountFormatter.CleanAmount(Mid(cRigaConto, 8, 9))), 2)
+                                            nImporto = Math.Round(Val(AmountFormatter.NormalizeDecimalText(Mid(cRigaConto, 8, 9))), 2)
                                             cDescAgg = Space(14)
                                             ' The main line counts only with a non-zero amount.
                                             If Math.Abs(nImporto) > 0 Then nValido = 1
@@ -907,17 +907,17 @@ ErrorHandler:
                                     nNumRiga = CInt(sx_GetDouble(StringTable.GetString2(134974)))
                                     cTipoMov = Mid(cTipoMov, 1, 1)
                                     cContoA = Mid(cRigaConto, 1, 7)
-                                    nImpA = Val(AmountFormatter.CleanAmount(Mid(cRigaConto, 8, 9)))
+                                    nImpA = Val(AmountFormatter.NormalizeDecimalText(Mid(cRigaConto, 8, 9)))
                                     cSegnoA = Mid(cRigaConto, 17, 1)
                                     cRigaConto = sx_GetString(StringTable.GetString2(135150))
-                                    nImpB = Val(AmountFormatter.CleanAmount(Mid(cRigaConto, 8, 9)))
+                                    nImpB = Val(AmountFormatter.NormalizeDecimalText(Mid(cRigaConto, 8, 9)))
                                     cSegnoB = Mid(cRigaConto, 17, 1)
                                     cRifDoc = Mid(cDescDoc, 4, 10)
                                 Else
                                     cDescDoc = sx_GetString(StringTable.GetString2(132866))
                                     nImpA = CDbl(StringTable.GetString2(31134))
                                     cRigaConto = sx_GetString(StringTable.GetString2(135150))
-                                    nImpB = Val(AmountFormatter.CleanAmount(Mid(cRigaConto, 8, 9)))
+                                    nImpB = Val(AmountFormatter.NormalizeDecimalText(Mid(cRigaConto, 8, 9)))
                                     cSegnoB = Mid(cRigaConto, 17, 1)
                                     cRifDoc = ""
                                 End If

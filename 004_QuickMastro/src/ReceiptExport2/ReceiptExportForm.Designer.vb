@@ -134,7 +134,7 @@ Partial Class ReceiptExportForm
         Me._Label8_0.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_0.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._Label8_0.ForeColor = System.Drawing.Color.Black
-        Me.LabelControls.SetIndex(Me._Label8_0, CType(0, Short))
+        Me.LabelControls.SetOrAppend(Me._Label8_0, CType(0, Short))
         Me._Label8_0.Location = New System.Drawing.Point(16, 16)
         Me._Label8_0.Name = "_Label8_0"
         Me._Label8_0.RightToLeft = System.Windows.Forms.RightToLeft.No

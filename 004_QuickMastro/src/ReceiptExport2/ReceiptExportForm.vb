@@ -544,7 +544,7 @@ ErrorHandler: MsgBox(My.Application.Info.Title & " " & Err.Description, MsgBoxSt
 	Private Sub cmdCreaFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCreaFile.Click
 		' The permission check comes before anything else, so users without modify rights get no
 		' file.
-		If LicenseChecks.CanModify(My.Application.Info.Title, False) = False Then Exit Sub 'controllo se può modificare
+		If LicenseChecks.IsFieldEditable(My.Application.Info.Title, False) = False Then Exit Sub 'controllo se può modificare
 		If SelectedCount = 0 Then
 			MsgBox(myLabels.Str_NotSel & vbNewLine & "Per generare il file è necessario prima effettuare una ricerca", MsgBoxStyle.Information, My.Application.Info.Title)
 			Exit Sub

@@ -126,13 +126,13 @@ Namespace MoxEClitGfq2SDslGdr
                         End If
                         ' Rows with a zero column 5 are skipped, but they still end the batch
                         ' above if their column 0 or 1 differs.
-                        If Val(AmountFormatter.NormalizeAmountText(.TextMatrix(contabpack, 5))) <> 0 Then
+                        If Val(AmountFormatter.DecodeAmountText(.TextMatrix(contabpack, 5))) <> 0 Then
                             If cBarra = "" Then cBarra = Trim(.TextMatrix(contabpack, 0))
                             If subali = "" Then subali = Trim(.TextMatrix(contabpack, 1))
                             contiforn = contiforn + 1
                             ablo(contiforn).Part1 = (.TextMatrix(contabpack, 9)).ToCharArray()
                             ' conto
-                            ablo(contiforn).Part2 = AmountFormatter.NormalizeAmountText(.TextMatrix(contabpack, 5)).ToCharArray()
+                            ablo(contiforn).Part2 = AmountFormatter.DecodeAmountText(.TextMatrix(contabpack, 5)).ToCharArray()
                             ' avere
                             ablo(contiforn).Part3 = (.TextMatrix(contabpack, 4)).ToCharArray()
                             ' aliquota
@@ -140,7 +140,7 @@ Namespace MoxEClitGfq2SDslGdr
                             If Val(.TextMatrix(contabpack, 4)) = 0 Then
                                 ablo(contiforn).Part4 = (.TextMatrix(contabpack, 6)).ToCharArray()
                             Else
-                                ablo(contiforn).Part4 = AmountFormatter.NormalizeAmountText(.TextMatrix(contabpack, 6)).ToCharArray()
+                                ablo(contiforn).Part4 = AmountFormatter.DecodeAmountText(.TextMatrix(contabpack, 6)).ToCharArray()
                             End If
                             ' movimento
                             If .TextMatrix(contabpack, 7) = Chr(40) + Chr(47) Or .TextMatrix(contabpack, 7) = Chr(40) + Chr(32) + Chr(47) Then
@@ -301,7 +301,7 @@ Namespace MoxEClitGfq2SDslGdr
                         ' Each CONTOn here is 32 characters: 7 account, 9 amount, 1 side, 14
                         ' description, 1 "R" or space.
                         c_Account = Mid(New String(ablo(Conta).Part1) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32), 1, 7)
-                        c_Causale = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(ablo(Conta).Part2), 9)) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32), 1, 9)
+                        c_Causale = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(ablo(Conta).Part2), 9)) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32), 1, 9)
                         c_tipo_x_fattura = Mid(New String(ablo(Conta).Part6) + Chr(32), 1, 1)
 
                         c_ali = Mid((New String(ablo(Conta).Part5) + Chr(32)), 1, 1)
@@ -371,7 +371,7 @@ Namespace MoxEClitGfq2SDslGdr
                 ' CONTI
                 For Conta = 1 To 9
                     c_Account = Mid(New String(ablo(Conta).Part1) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32), 1, 7)
-                    c_Causale = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(ablo(Conta).Part2), 9)) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32), 1, 9)
+                    c_Causale = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(ablo(Conta).Part2), 9)) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32), 1, 9)
                     ' In this table the third part is the 3-character rate, not the side flag, so
                     ' each CONTOn is 44 characters long.
                     c_tipo_x_fattura = Mid(Trim(New String(ablo(Conta).Part3)) + Chr(32) + Chr(32) + Chr(32), 1, 3)
@@ -383,7 +383,7 @@ Namespace MoxEClitGfq2SDslGdr
                         c_ali = Mid(Trim(New String(ablo(Conta).Part4)) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32), 1, 9)
 
                     Else
-                        c_ali = Mid(Trim(AmountFormatter.FormatCheckAmountText(New String(ablo(Conta).Part4), 9)) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32), 1, 9)
+                        c_ali = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(ablo(Conta).Part4), 9)) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32) + Chr(32), 1, 9)
                     End If
                     c_subali = Mid(New String(ablo(Conta).Part5) + Chr(32), 1, 1)
 

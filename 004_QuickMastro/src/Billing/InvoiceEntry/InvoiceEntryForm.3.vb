@@ -97,14 +97,14 @@ Partial Friend Class InvoiceEntryForm
                             InvoiceLines(z).Field5 = Space(5)
                             InvoiceLines(z).Field1 = .TextMatrix(r, 0)
                             InvoiceLines(z).Field2 = .TextMatrix(r, 1)
-                            InvoiceLines(z).Field12 = AmountFormatter.NormalizeNumber(.TextMatrix(r, 2))
+                            InvoiceLines(z).Field12 = AmountFormatter.DecodeAmountText(.TextMatrix(r, 2))
                             InvoiceLines(z).Field6 = .TextMatrix(r, 3)
-                            InvoiceLines(z).Field3 = AmountFormatter.NormalizeNumber(.TextMatrix(r, 5))
+                            InvoiceLines(z).Field3 = AmountFormatter.DecodeAmountText(.TextMatrix(r, 5))
                             InvoiceLines(z).Field4 = .TextMatrix(r, 6)
                             ' Column 7 is normalised as a number only when column 6 is non-zero.
                             ' Otherwise it is kept as trimmed text.
                             If Val(InvoiceLines(z).Field4) <> 0 Then
-                                InvoiceLines(z).Field10 = AmountFormatter.NormalizeNumber(.TextMatrix(r, 7))
+                                InvoiceLines(z).Field10 = AmountFormatter.DecodeAmountText(.TextMatrix(r, 7))
                             Else
                                 InvoiceLines(z).Field10 = Trim(.TextMatrix(r, 7))
                             End If
@@ -228,7 +228,7 @@ Partial Friend Class InvoiceEntryForm
                         Next
                         ' The document total and the full line count z go on every record of the
                         ' document, not only on the first.
-                        Call sx_PutDouble(StringTable.GetString2(61172), Val(AmountFormatter.NormalizeNumber(txtTotFattura.Text)))
+                        Call sx_PutDouble(StringTable.GetString2(61172), Val(AmountFormatter.DecodeAmountText(txtTotFattura.Text)))
                         Call sx_PutDouble(StringTable.GetString2(29818), z)
                         Call sx_Replace(StringTable.GetString2(93306), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(480)))
                         Call sx_Commit()

@@ -218,13 +218,13 @@ Partial Friend Class InvoiceEntryForm
                             clx.Close()
                         End If
                         If col = 4 Or col = 5 Then
-                            valore = AmountFormatter.UnformatAmount(flexFatture.TextMatrix(riga, col))
+                            valore = AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(riga, col))
                             valore = Val(valore)
                             DecimalFieldFormatter.FormatDecimalField(valore, valoreFmt, 15, 2)
                             flexFatture.TextMatrix(riga, col) = valoreFmt
                         End If
                         If col = 2 Then
-                            valore = AmountFormatter.UnformatAmount(flexFatture.TextMatrix(riga, col))
+                            valore = AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(riga, col))
                             valoreFmt = AmountFormatter.FormatDecimal(CDec(Val(valore)), 2)
                             flexFatture.TextMatrix(riga, col) = valoreFmt
                         End If
@@ -241,9 +241,9 @@ Partial Friend Class InvoiceEntryForm
                 For p = 0 To .RowCount - 1
                     If Len(Trim(.TextMatrix(p, 0))) > 0 Then
                         quantita = CDec(Val(AmountFormatter.NormalizeAmount(.TextMatrix(p, 4), AppState.PaymentTermsDays)))
-                        prezzo = CDec(Val(AmountFormatter.UnformatAmount(.TextMatrix(p, 2))))
+                        prezzo = CDec(Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(p, 2))))
                         sconto = .TextMatrix(p, 3)
-                        codIva = CStr(Val(AmountFormatter.UnformatAmount(.TextMatrix(p, 6))))
+                        codIva = CStr(Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(p, 6))))
                         ' Decimal Math.Round rounds half to even, so 2.345 becomes 2.34. Example:
                         ' quantity 3 and price 12.349 give 37.047, which rounds to 37.05. With
                         ' rate 22 the VAT is 37.05 * 22 / 100 = 8.151, which rounds to 8.15.

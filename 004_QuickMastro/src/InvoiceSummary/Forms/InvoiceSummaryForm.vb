@@ -379,7 +379,7 @@ Ciclo1:
         ' CheckDateInRange leaves ConvFine at zero when the invoice date falls outside the period,
         ' and a zero drops the row.
         ConvFine = 0
-        DateChecks.CheckDateInRange(ConvFine, AnnoFat, MeseFat, GiornoFat, AnnoInizio, MeseInizio, GiornoInizio, AnnoFine, MeseFine, GiornoFine)
+        DateChecks.IsDatePartsInRange(ConvFine, AnnoFat, MeseFat, GiornoFat, AnnoInizio, MeseInizio, GiornoInizio, AnnoFine, MeseFine, GiornoFine)
         ' "A" keeps the row and "D" skips it. A DAVERE starting with "1", a date outside the
         ' period, or a numeroFat that differs from a non-empty filter each cause a skip.
         t = "A"
