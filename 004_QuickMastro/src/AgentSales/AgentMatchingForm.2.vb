@@ -91,7 +91,7 @@ Partial Friend Class AgentMatchingForm
                         .TextMatrix(i, 11) = Desc
                         iID = .TextMatrix(i, 1)
                         counter = counter + 1
-                        Call sx_Select(BatchRunner.DBaziende)
+                        Call sx_Select(BatchRunner.ThirdCursor2)
                         If sx_Seek(iID) Then
                             Indirizzo = sx_GetString(StringTable.GetString2(188290))
                             ' The customer field holds the agent code in its first 7 characters,
@@ -213,7 +213,7 @@ Partial Friend Class AgentMatchingForm
                     ' Tipo is the value passed by cmdAbbinaFT2, which stamps every row in range
                     ' again.
                     If Mid(NoteRiga, 1, 13) <> StringTable.GetString2(97962) Or Tipo = StringTable.GetString2(188614) Then
-                        Call sx_Select(BatchRunner.DBaziende)
+                        Call sx_Select(BatchRunner.ThirdCursor2)
                         If sx_Seek(Chiave) Then
                             ' Only the 7-character agent code is copied into the document. A
                             ' customer with a blank code leaves the document untouched.
@@ -317,7 +317,7 @@ Partial Friend Class AgentMatchingForm
                         Call sx_CloseAll() : Exit Sub
                     End If
 
-                    Call sx_Select(BatchRunner.DBaziende)
+                    Call sx_Select(BatchRunner.ThirdCursor2)
 
                     Appo = StringTable.GetString2(189062) & Agente & StringTable.GetString2(1978)
                     Call sx_SetFilter(Appo)
@@ -385,7 +385,7 @@ Partial Friend Class AgentMatchingForm
                             CodAge = ""
                             .TextMatrix(i, 10) = CodAge
                             .TextMatrix(i, 11) = ""
-                            Call sx_Select(BatchRunner.DBaziende)
+                            Call sx_Select(BatchRunner.ThirdCursor2)
                             If sx_Seek(iID) Then
                                 Indirizzo = sx_GetString(StringTable.GetString2(188290))
                                 ' An empty CodAge is padded to 7 spaces, which blanks the code and

@@ -155,19 +155,19 @@ Namespace ElectronicInvoiceImport
                     Dim intK As Int32 = ApolloAPI.sx_QueryRecCount()
                     If intK > 0 Then
                         Do While True
-                            ApolloAPI.sx_Select(BatchRunner.ViewArea)
+                            ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                             If ApolloAPI.sx_Eof() <> 0 Then Exit Do
                             Dim sFile As String = ApolloAPI.sx_GetString(StringTable.GetString2(103644))
                             ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                             ' sx_Seek returns 0 when the key is absent.
                             If ApolloAPI.sx_Seek(sFile) = 0 Then
-                                ApolloAPI.sx_Select(BatchRunner.ViewArea)
+                                ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                                 ApolloAPI.sx_Delete()
                             End If
-                            ApolloAPI.sx_Select(BatchRunner.ViewArea)
+                            ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                             ApolloAPI.sx_Skip(1)
                         Loop
-                        ApolloAPI.sx_Select(BatchRunner.ViewArea)
+                        ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                         ' Pack runs once after the walk, so every selected record is visited
                         ' before any of them is removed.
                         ApolloAPI.sx_Pack()
@@ -297,7 +297,7 @@ Namespace ElectronicInvoiceImport
                     ' Records are visited by physical record number rather than by Skip, so
                     ' rewriting the code field cannot move the walk within an index order.
                     Do While True
-                        ApolloAPI.sx_Select(BatchRunner.RegistryArea)
+                        ApolloAPI.sx_Select(BatchRunner.MainUseStatus)
                         ApolloAPI.sx_Go(CInt(nextRec))
                         If ApolloAPI.sx_Eof() <> 0 Then Exit Do
                         codice = ApolloAPI.sx_GetString(StringTable.GetString2(870062)).Trim
@@ -315,7 +315,7 @@ Namespace ElectronicInvoiceImport
                                 ApolloAPI.sx_Replace(StringTable.GetString2(870062), 1024, ByteConverter.ToDefaultBytes(firstFive))
                                 ApolloAPI.sx_Commit()
                             End If
-                            ApolloAPI.sx_Select(BatchRunner.RegistryArea)
+                            ApolloAPI.sx_Select(BatchRunner.MainUseStatus)
                         End If
                         nextRec += 1
                     Loop
@@ -344,7 +344,7 @@ Namespace ElectronicInvoiceImport
                 If startCode = "" Then
                     ' This default is the starting point when the registry has no records.
                     Dim lastCode As String = StringTable.GetString2(894)
-                    ApolloAPI.sx_Select(BatchRunner.RegistryArea)
+                    ApolloAPI.sx_Select(BatchRunner.MainUseStatus)
                     ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
                     ApolloAPI.sx_GoBottom()
                     If ApolloAPI.sx_Eof() = 0 Then
@@ -639,7 +639,7 @@ Namespace ElectronicInvoiceImport
                                         selez.Code = storedCode
                                         selez.NewCode = StringTable.GetString2(480)
                                         l.Add(selez)
-                                        ApolloAPI.sx_Select(BatchRunner.RegistryArea)
+                                        ApolloAPI.sx_Select(BatchRunner.MainUseStatus)
                                         Dim key As String = UCase(code1)
                                         If ApolloAPI.sx_Seek(key) <> 0 Then
                                             Dim prefix As String = ApolloAPI.sx_GetString(StringTable.GetString2(490636)).Trim
@@ -687,7 +687,7 @@ Namespace ElectronicInvoiceImport
                                             selez3.Code = code2
                                             selez3.NewCode = ""
                                             l.Add(selez3)
-                                            ApolloAPI.sx_Select(BatchRunner.RegistryArea)
+                                            ApolloAPI.sx_Select(BatchRunner.MainUseStatus)
                                             Dim key2 As String = StringTable.GetString2(949530) & UCase(code2)
                                             If ApolloAPI.sx_Seek(key2) <> 0 Then
                                                 ApolloAPI.sx_Select(BatchRunner.AltUseStatus)
@@ -758,7 +758,7 @@ Namespace ElectronicInvoiceImport
                 If BatchRunner.OpenFileWithRetry(StringTable.GetString2(70)) <> 0 Then
                     ApolloAPI.sx_GoTop()
                     Do While True
-                        ApolloAPI.sx_Select(BatchRunner.RegistryArea)
+                        ApolloAPI.sx_Select(BatchRunner.MainUseStatus)
                         If ApolloAPI.sx_Eof() <> 0 Then Exit Do
                         Dim tipo As String = ApolloAPI.sx_GetString(StringTable.GetString2(849686)).Trim
                         Dim numConto As String = ApolloAPI.sx_GetString(StringTable.GetString2(870062)).Trim
@@ -768,7 +768,7 @@ Namespace ElectronicInvoiceImport
                             If ApolloAPI.sx_Seek(numConto) = 0 Then
                                 ApolloAPI.sx_Delete()
                                 ApolloAPI.sx_Pack()
-                                ApolloAPI.sx_Select(BatchRunner.RegistryArea)
+                                ApolloAPI.sx_Select(BatchRunner.MainUseStatus)
                                 ApolloAPI.sx_Delete()
                                 ApolloAPI.sx_Pack()
                             ElseIf chiave.Length < 15 Then
@@ -795,7 +795,7 @@ Namespace ElectronicInvoiceImport
                                         Else
                                             nuovaChiave = codice
                                         End If
-                                        ApolloAPI.sx_Select(BatchRunner.RegistryArea)
+                                        ApolloAPI.sx_Select(BatchRunner.MainUseStatus)
                                         ApolloAPI.sx_Replace(StringTable.GetString2(113260), 1024, ByteConverter.ToDefaultBytes(prefisso & nuovaChiave))
                                     End If
                                 Catch ex As Exception
@@ -803,7 +803,7 @@ Namespace ElectronicInvoiceImport
                                 End Try
                             End If
                         End If
-                        ApolloAPI.sx_Select(BatchRunner.RegistryArea)
+                        ApolloAPI.sx_Select(BatchRunner.MainUseStatus)
                         ApolloAPI.sx_Skip(1)
                     Loop
                 End If
@@ -939,7 +939,7 @@ Namespace ElectronicInvoiceImport
             Dim PC_NumConto_Acquisito As String = datiAnagr.AccountCode
             Dim Maxrec As String = ""
 
-            ApolloAPI.sx_Select(BatchRunner.ViewArea)
+            ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
             Dim trovato As Boolean = False
@@ -986,7 +986,7 @@ Namespace ElectronicInvoiceImport
             ' VB gives And precedence over Or. The search runs when Maxrec is empty and either a
             ' VAT number without the excluded text or a tax code is present.
             If Maxrec = "" And (idCodice <> "" And Not idCodice.Contains(StringTable.GetString2(951260)) Or codFiscale <> "") Then
-                ApolloAPI.sx_Select(BatchRunner.ViewArea)
+                ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                 If idCodice <> "" And Not idCodice.Contains(StringTable.GetString2(951260)) Then
                     ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(596268)))
                     If ApolloAPI.sx_Seek(prefissoDitta & idCodice) <> 0 Then
@@ -1103,7 +1103,7 @@ Namespace ElectronicInvoiceImport
             End If
 
             Dim appended As Boolean = False
-            ApolloAPI.sx_Select(BatchRunner.ViewArea)
+            ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
             If Not accountFound Then
                 ApolloAPI.sx_AppendBlank()
@@ -1150,7 +1150,7 @@ Namespace ElectronicInvoiceImport
             datiAnagr.AccountCode = Maxrec
 
             If Not appended Then
-                ApolloAPI.sx_Select(BatchRunner.ViewArea)
+                ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                 ApolloAPI.sx_Close()
                 BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
             End If
@@ -1217,7 +1217,7 @@ Namespace ElectronicInvoiceImport
                                              , ByRef Codice As String _
                                              , Optional ByRef xxxID As String = "") As Boolean
 
-            ApolloAPI.sx_Select(BatchRunner.RegistryArea)
+            ApolloAPI.sx_Select(BatchRunner.MainUseStatus)
 
             Codice = ""
             Dim buffer As String = StringTable.GetString2(1217660) & AppHelpers.FormatQueryValue(strClientePEC) & StringTable.GetString2(151490)

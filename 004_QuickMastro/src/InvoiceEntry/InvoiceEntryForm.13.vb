@@ -329,7 +329,7 @@ Namespace InvoiceEntry
                 End If
 
                 If SessionState.AppState.IsPaged Then
-                    If Data.BatchRunner.UseTable3(GetString2(70), True) Then
+                    If Data.BatchRunner.RunQuaternaryOrderPass(GetString2(70), True) Then
 
                         Call Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(GetString2(92264)))
                         ' The key for this table is the MA code followed by ClientNote.

@@ -245,7 +245,7 @@ Partial Class InvoiceEntryForm
             End If
 
             If AppState.IsPaged Then
-                If BatchRunner.OpenPagedMovements(StringTable.GetString2(70), True) Then
+                If BatchRunner.RunQuaternaryOrderPass(StringTable.GetString2(70), True) Then
                     ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(92264)))
                     Dim sChiaveMov As String = AmountFormatter.FormatNumberText(AccountCode) & AppState.ClientNote
                     If ApolloAPI.sx_Seek(sChiaveMov) Then

@@ -292,7 +292,7 @@ Partial Friend Class InvoiceForm
                 Descr = ""
                 'Legge il nome dell'agente tramite codice
 
-                sx_Select(BatchRunner.AgentiArch)
+                sx_Select(BatchRunner.FirstPassCursor)
                 ' With no matching agent, Descr stays empty and the label shows only the prefix
                 ' and the code.
                 If sx_Seek(Codice0) Then

@@ -107,7 +107,7 @@ Namespace InvoiceEntry4
                             Case 2
                                 sx_Select(BatchRunner.Setting68)
                             Case 3
-                                sx_Select(BatchRunner.CreditNoteIndex)
+                                sx_Select(BatchRunner.QuaternaryCursor)
                             Case 4
                                 sx_Select(BatchRunner.ScanCursor)
                         End Select
@@ -271,7 +271,7 @@ lpNext:
                             Case 2
                                 sx_Select(BatchRunner.Setting68)
                             Case 3
-                                sx_Select(BatchRunner.CreditNoteIndex)
+                                sx_Select(BatchRunner.QuaternaryCursor)
                             Case 4
                                 sx_Select(BatchRunner.ScanCursor)
                         End Select

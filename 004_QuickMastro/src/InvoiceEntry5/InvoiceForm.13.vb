@@ -132,7 +132,7 @@ Partial Friend Class InvoiceForm
             ' One table record is appended per group of lines. Every record repeats the full
             ' header, totals and line count.
             Do
-                ApolloAPI.sx_Select(BatchRunner.InvoiceArea)
+                ApolloAPI.sx_Select(BatchRunner.PrimaryCursor)
                 ApolloAPI.sx_AppendBlank()
                 ApolloAPI.sx_Replace(StringTable.GetString2(29592), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(94598)))
                 ApolloAPI.sx_Replace(StringTable.GetString2(59744), 1024, ByteConverter.ToDefaultBytes(RegistrationNumber.ToString(StringTable.GetString2(1580))))

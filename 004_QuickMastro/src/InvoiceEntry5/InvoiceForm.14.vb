@@ -121,7 +121,7 @@ Namespace InvoiceEntry5
                             Exit Sub
                         End If
                         Do
-                            sx_Select(Data.BatchRunner.DocumentArea)
+                            sx_Select(Data.BatchRunner.PrimaryCursor)
                             sx_Replace(Resources2.StringTable.GetString2(29592), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(94598)))
                             sx_Replace(Resources2.StringTable.GetString2(59744), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(RegistrationNumber.ToString(Resources2.StringTable.GetString2(1580))))
                             sx_Replace(Resources2.StringTable.GetString2(29616), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(docNumber))

@@ -80,7 +80,7 @@ Partial Friend Class InvoiceEntryForm
         startRow = 1 : pageNumber = 1
         invoiceNumber = InvoiceNumberBox.Text
 
-        If BatchRunner.OpenArchive(StringTable.GetString2(70), True) Then
+        If BatchRunner.RunOrderOne(StringTable.GetString2(70), True) Then
             If rowCount > 0 Then
 
                 sx_Select(BatchRunner.ScanCursorOne)

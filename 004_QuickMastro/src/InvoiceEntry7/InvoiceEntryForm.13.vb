@@ -314,7 +314,7 @@ Partial Friend Class InvoiceEntryForm
             End If
 
             If AppState.IsPaged Then
-                If BatchRunner.UseNoticeTable(StringTable.GetString2(70), True) Then
+                If BatchRunner.RunQuaternaryOrderPass(StringTable.GetString2(70), True) Then
                     Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(92264)))
                     ' The notice record key is the header key followed by ClientNote.
                     Dim cChiave = chiTes & AppState.ClientNote

@@ -115,7 +115,7 @@ Partial Friend Class InvoiceEntryForm
                 ApolloAPI.sx_CloseAll()
                 Exit Sub
             Else
-                ApolloAPI.sx_Select(BatchRunner.DetailTable2)
+                ApolloAPI.sx_Select(BatchRunner.Setting144)
                 ApolloAPI.sx_GoBottom()
                 ' End of file right after GoBottom means the detail table has no rows. The next
                 ' number then comes from a stored starting counter, less 1, so the +1 below gives
@@ -137,7 +137,7 @@ Partial Friend Class InvoiceEntryForm
                             lastCount = Trim(Str(ApolloAPI.sx_GetInteger(StringTable.GetString2(453642)) - 1))
                     End Select
                     ApolloAPI.sx_Close()
-                    ApolloAPI.sx_Select(BatchRunner.DetailTable2)
+                    ApolloAPI.sx_Select(BatchRunner.Setting144)
                     ' This message is built only when the starting counter was used. It is shown
                     ' later, combined with the second message.
                     firstMessage = StringTable.GetString2(500568) & Trim(Str(Val(lastCount) + 1))
@@ -171,7 +171,7 @@ Partial Friend Class InvoiceEntryForm
                 ApolloAPI.sx_CloseAll()
                 Exit Sub
             Else
-                ApolloAPI.sx_Select(BatchRunner.DetailTable2)
+                ApolloAPI.sx_Select(BatchRunner.Setting144)
                 ApolloAPI.sx_GoBottom()
                 If ApolloAPI.sx_Eof() Then
                     Call BatchRunner.RunUnorderedBatch("", True)
@@ -188,13 +188,13 @@ Partial Friend Class InvoiceEntryForm
                             lastSupp = Trim(Str(ApolloAPI.sx_GetInteger(StringTable.GetString2(453722)) - 1))
                     End Select
                     ApolloAPI.sx_Close()
-                    ApolloAPI.sx_Select(BatchRunner.DetailTable2)
+                    ApolloAPI.sx_Select(BatchRunner.Setting144)
                     ApolloAPI.sx_Close()
                     secondMessage = StringTable.GetString2(500656) & Trim(Str(Val(lastSupp) + 1))
                 Else
                     Dim cmd As String = ApolloAPI.sx_GetString(StringTable.GetString2(135010))
                     lastSupp = AmountFormatter.NormalizeText(cmd)
-                    ApolloAPI.sx_Select(BatchRunner.DetailTable2)
+                    ApolloAPI.sx_Select(BatchRunner.Setting144)
                     ApolloAPI.sx_Close()
                 End If
                 ' ClientAddress receives the next immediate-invoice number.

@@ -338,7 +338,7 @@ Partial Friend Class InvoiceEntryForm
             _previousDocumentNumber = sNumOp
             AppState.LastRunStamp = mskDataReg.Text
 
-            If BatchRunner.OpenJournalTable(StringTable.GetString2(70), True) Then
+            If BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then
                 ' When editing, the number on the form is reused. If a record with that number
                 ' already exists in the journal, the save is refused and the pending-changes flag
                 ' is dropped.
@@ -654,7 +654,7 @@ Partial Friend Class InvoiceEntryForm
                 sContoRit = sConto
                 ' The withholding entry gets its own operation number, allocated the same way as
                 ' the main one.
-                If BatchRunner.OpenJournalTable(StringTable.GetString2(70), True) Then
+                If BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then
                     ApolloAPI.sx_GoBottom()
                     sLastNum = ApolloAPI.sx_GetString(StringTable.GetString2(134854))
                     sNumOp = AmountFormatter.NormalizeTextSafe(sLastNum)
@@ -905,7 +905,7 @@ Partial Friend Class InvoiceEntryForm
                         sRagSoc = ApolloAPI.sx_GetString(StringTable.GetString2(31548))
                         sTipoRit = ApolloAPI.sx_GetString(StringTable.GetString2(94182))
                     End If
-                    ApolloAPI.sx_Select(BatchRunner.AccountsArea)
+                    ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                     ApolloAPI.sx_Close()
                     ' The withholding form is offered only for accounts of type entry 106, and
                     ' only after a Yes.

@@ -240,7 +240,7 @@ Namespace MoxEClitGfq2SDslGdr
             cContiScritte = New List(Of classConti)
             cConti = New classConti
 
-            If BatchRunner.OpenArchive(StringTable.GetString2(70), True) Then
+            If BatchRunner.RunOrderOne(StringTable.GetString2(70), True) Then
                 If sx_Seek(AmountFormatter.FormatNumberText(ProgressText)) = 0 Then
                     sx_CloseAll()
                     MsgBox(StringTable.GetString2(319980) & ProgressText & StringTable.GetString2(320054), vbCritical, StringTable.GetString2(1720))

@@ -238,7 +238,7 @@ Namespace MoxEClitGfq2SDslGdr
                 ' Only on the first batch: the register number continues from the bottom record's
                 ' value.
                 If BatchRunner.LastIndexThird < 0 Then
-                    If Not BatchRunner.OpenJournalTable(StringTable.GetString2(70), True) Then
+                    If Not BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then
                         ApolloAPI.sx_CloseAll()
                         Me.Visible = False
                         CloseRequested = True

@@ -162,7 +162,7 @@ Namespace PriceListImport
 
                 fCodPag = False
 
-                sx_Select(BatchRunner.DetailCursor)
+                sx_Select(BatchRunner.ThirdCursor2)
                 sx_SetOrder(sx_TagArea(StringTable.GetString2(92264)))
 
                 ' The key is entry 16802 followed by the code padded or cut to 45 chars.
@@ -172,12 +172,12 @@ Namespace PriceListImport
                 ' result replaces the first, so such an account is reported unless cTmp itself is
                 ' found.
                 If Not fCodPag Or (cTmp <> "") Then
-                    sx_Select(BatchRunner.DetailCursor)
+                    sx_Select(BatchRunner.ThirdCursor2)
                     sx_SetOrder(sx_TagArea(StringTable.GetString2(46454)))
                     fCodPag = sx_Seek(StringTable.GetString2(16802) & Mid(cTmp & Space(21), 1, 21)) <> 0
                 End If
                 ' Restore the code order so the next iteration's first seek uses it.
-                sx_Select(BatchRunner.DetailCursor)
+                sx_Select(BatchRunner.ThirdCursor2)
                 sx_SetOrder(sx_TagArea(StringTable.GetString2(92264)))
 
                 If fCodPag = False Then
@@ -228,7 +228,7 @@ Namespace PriceListImport
                     nrectot = sx_RecCount()
                     nrecn = 1
                     Do While True
-                        sx_Select(BatchRunner.DetailCursor)
+                        sx_Select(BatchRunner.ThirdCursor2)
                         If sx_Eof() <> 0 Then Exit Do
                         cCodStcon = sx_GetString(StringTable.GetString2(103644))
                         cCodCli = Mid(sx_GetString(StringTable.GetString2(31548)) & Space(30), 1, 30)
@@ -384,12 +384,12 @@ Namespace PriceListImport
                         End If
                         ' The reference passes left another area selected, so the detail cursor is
                         ' reselected.
-                        sx_Select(BatchRunner.DetailCursor)
+                        sx_Select(BatchRunner.ThirdCursor2)
                         sx_Skip(1)
                         If sx_Eof() <> 0 Then Exit Do
                         nrecn += 1
                     Loop
-                    sx_Select(BatchRunner.DetailCursor)
+                    sx_Select(BatchRunner.ThirdCursor2)
                     sx_Close()
                 End If
 
@@ -626,7 +626,7 @@ ErrorHandler:
                         AppState.ArchiveKey = AppState.ClientNote
                         FileSetup.rll_setfile()
 
-                        BatchRunner.ProcessDetailBatch("", True)
+                        BatchRunner.ProcessThirdBatch("", True)
                         nRecTot = sx_RecCount()
                         nRecLetti = 0
                         nPerc = 0
@@ -738,7 +738,7 @@ ErrorHandler:
                                             ' the last lookup are reused.
                                             If cUltimoConto <> cCodConto Then
                                                 cUltimoConto = cCodConto
-                                                sx_Select(BatchRunner.DetailCursor)
+                                                sx_Select(BatchRunner.ThirdCursor2)
                                                 If sx_Seek(cCodConto) <> 0 Then
                                                     rCodCon = Trim(sx_GetString(StringTable.GetString2(31548)))
                                                     rDesCon = Trim(sx_GetString(StringTable.GetString2(31592)))
@@ -959,7 +959,7 @@ ErrorHandler:
                     cAnnoElab = Trim(Str(cAnnoNum))
                 Loop
 
-                sx_Select(BatchRunner.DetailCursor)
+                sx_Select(BatchRunner.ThirdCursor2)
                 sx_Close()
 
                 ' Restores the year key captured before the loop.

@@ -110,7 +110,7 @@ Module StockReportBuilder
 			progress.Refresh()
 		End If
 		BatchRunner.RunTertiaryCapture("", True)
-		BatchRunner.OpenTables("", True)
+		BatchRunner.ProcessThirdBatch("", True)
 		For offset = 0 To lastOffset
 			register = firstRegister + offset
 			status = 0
