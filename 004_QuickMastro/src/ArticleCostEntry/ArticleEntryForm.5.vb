@@ -31,7 +31,7 @@ Partial Friend Class ArticleEntryForm
         If NumColli > 9999 Then NumColli = 9999
         txtColli.Text = Str(NumColli)
         CodArticolo = Trim(txtCodArticolo.Text)
-        Importo = Val(AmountFormatter.FormatAmount(txtImporto.Text, AppState.PaymentTermsDays))
+        Importo = Val(AmountFormatter.RoundToDecimals(txtImporto.Text, AppState.PaymentTermsDays))
         CodAliquota = Trim(txtaliquota.Text)
         CodConta = Trim(txtCodConta.Text)
         CodCosto = Trim(txtCodCosto.Text)
@@ -39,9 +39,9 @@ Partial Friend Class ArticleEntryForm
         Colli = Trim(txtColli.Text)
         Pezzi = Trim(txtPezzi.Text)
         UnitaMisura = txtUnitaMisura.Text
-        PesoNetto = Val(AmountFormatter.FormatAmount(txtPesoNetto.Text, AppState.PaymentTermsDays + 1))
-        PesoLordo = Val(AmountFormatter.FormatAmount(txtPesoLordo.Text, AppState.PaymentTermsDays + 1))
-        Sottoscorta = Val(AmountFormatter.FormatAmount(txtSottoscorta.Text, 2))
+        PesoNetto = Val(AmountFormatter.RoundToDecimals(txtPesoNetto.Text, AppState.PaymentTermsDays + 1))
+        PesoLordo = Val(AmountFormatter.RoundToDecimals(txtPesoLordo.Text, AppState.PaymentTermsDays + 1))
+        Sottoscorta = Val(AmountFormatter.RoundToDecimals(txtSottoscorta.Text, 2))
         If CodArticolo = "" Then
             MsgBox(MSG400, MsgBoxStyle.Exclamation, AVVISO)
             TrySaveArticle = False

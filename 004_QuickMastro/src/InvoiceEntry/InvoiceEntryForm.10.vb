@@ -417,7 +417,7 @@ Partial Friend Class InvoiceEntryForm
         '*** MEMORIZZO I CONTI CONTENUTI NEL GRID
         For slot = 1 To 9
             accountCode = Mid(New String(purchaseRows(slot).Part1) & Space(7), 1, 7) 'CODICE CONTO
-            amountText = Mid(Trim(AmountFormatter.PadAmount(New String(purchaseRows(slot).Part2), 9)) & Space(9), 1, 9) 'IMPORTO
+            amountText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(purchaseRows(slot).Part2), 9)) & Space(9), 1, 9) 'IMPORTO
             sideText = Mid(New String(purchaseRows(slot).Part6) & Space(1), 1, 1) 'DARE AVERE
             descText = Mid(New String(purchaseRows(slot).Part7) & Space(14), 1, 14) 'DESCRIZIONE CONTO
             flagText = Mid(New String(purchaseRows(slot).Part5) & Space(1), 1, 1)
@@ -532,7 +532,7 @@ Partial Friend Class InvoiceEntryForm
 
         For slot = 1 To 9
             accountCode = Mid(New String(purchaseRows(slot).Part1) & Space(7), 1, 7) 'codice conto
-            amountText = Mid(Trim(AmountFormatter.PadAmount(New String(purchaseRows(slot).Part2), 9)) & Space(9), 1, 9) 'importo
+            amountText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(purchaseRows(slot).Part2), 9)) & Space(9), 1, 9) 'importo
             ' The register row is 7 + 9 + 3 + 9 + 1 + 1 + 14 characters. Only the first 3
             ' characters of the VAT code fit here, and the full code (6 characters) goes into its
             ' own field below.
@@ -543,7 +543,7 @@ Partial Friend Class InvoiceEntryForm
             If Val(purchaseTaxable(slot)) = 0 And Val(New String(purchaseRows(slot).Part4)) = 0 Then
                 descText = Mid(Trim(New String(purchaseRows(slot).Part4)) & Space(9), 1, 9)
             Else
-                descText = Mid(Trim(AmountFormatter.PadAmount(New String(purchaseRows(slot).Part4), 9)) & Space(9), 1, 9)
+                descText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(purchaseRows(slot).Part4), 9)) & Space(9), 1, 9)
             End If
 
             flagText = Mid(New String(purchaseRows(slot).Part5) & Space(1), 1, 1)
@@ -625,7 +625,7 @@ Partial Friend Class InvoiceEntryForm
 
         For slot = 1 To 9
             accountCode = Mid(New String(salesRows(slot).Part1) & Space(7), 1, 7)
-            amountText = Mid(Trim(AmountFormatter.PadAmount(New String(salesRows(slot).Part2), 9)) & Space(9), 1, 9)
+            amountText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(salesRows(slot).Part2), 9)) & Space(9), 1, 9)
             sideText = Mid(New String(salesRows(slot).Part6) & Space(1), 1, 1)
             descText = Mid(New String(salesRows(slot).Part7) & Space(14), 1, 14)
             flagText = Mid(New String(salesRows(slot).Part5) & Space(1), 1, 1)
@@ -709,13 +709,13 @@ Partial Friend Class InvoiceEntryForm
 
         For slot = 1 To 9
             accountCode = Mid(New String(salesRows(slot).Part1) & Space(7), 1, 7)
-            amountText = Mid(Trim(AmountFormatter.PadAmount(New String(salesRows(slot).Part2), 9)) & Space(9), 1, 9)
+            amountText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(salesRows(slot).Part2), 9)) & Space(9), 1, 9)
             sideText = Mid(Trim(New String(salesRows(slot).Part3)) & Space(3), 1, 3)
 
             If Val(salesTaxable(slot)) = 0 And Val(New String(salesRows(slot).Part4)) = 0 Then
                 descText = Mid(Trim(New String(salesRows(slot).Part4)) & Space(9), 1, 9)
             Else
-                descText = Mid(Trim(AmountFormatter.PadAmount(New String(salesRows(slot).Part4), 9)) & Space(9), 1, 9)
+                descText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(salesRows(slot).Part4), 9)) & Space(9), 1, 9)
             End If
 
             flagText = Mid(New String(salesRows(slot).Part5) & Space(1), 1, 1)
@@ -782,7 +782,7 @@ Partial Friend Class InvoiceEntryForm
 
         For slot = 1 To 9
             accountCode = Mid(New String(giroRows(slot).Part1) & Space(7), 1, 7)
-            amountText = Mid(Trim(AmountFormatter.PadAmount(New String(giroRows(slot).Part2), 9)) & Space(9), 1, 9)
+            amountText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(giroRows(slot).Part2), 9)) & Space(9), 1, 9)
             sideText = Mid(New String(giroRows(slot).Part6) & Space(1), 1, 1)
             descText = Mid(New String(giroRows(slot).Part7) & Space(14), 1, 14)
             flagText = Mid(New String(giroRows(slot).Part5) & Space(1), 1, 1)

@@ -82,8 +82,8 @@ Partial Friend Class InvoiceEntryForm
                         ' Editing column 5 derives column 4 as column 5 divided by the price in
                         ' column 2, rounded to 2 places. For example, 15 over a price of 100 gives
                         ' 0.15.
-                        importo_rif = Val(AmountFormatter.transValInESP(.TextMatrix(e.RowIndex, 5)))
-                        PrezzoSconto = Val(AmountFormatter.transValInESP(.TextMatrix(e.RowIndex, 2)))
+                        importo_rif = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(e.RowIndex, 5)))
+                        PrezzoSconto = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(e.RowIndex, 2)))
                         sPercent = Math.Round(Val(importo_rif) / PrezzoSconto, 2)
                         .TextMatrix(e.RowIndex, 4) = AmountFormatter.FormatDecimalPlaces(sPercent, 2)
                     End With
@@ -95,8 +95,8 @@ Partial Friend Class InvoiceEntryForm
                         ' Editing column 4 is the inverse: column 5 becomes column 4 times the
                         ' price, rounded to 2 places. For example, 0.15 times 100 gives 15.00.
                         ' This keeps both cells consistent whichever one the user edits.
-                        importo_rif = Val(AmountFormatter.transValInESP(.TextMatrix(e.RowIndex, 4)))
-                        PrezzoSconto = Val(AmountFormatter.transValInESP(.TextMatrix(e.RowIndex, 2)))
+                        importo_rif = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(e.RowIndex, 4)))
+                        PrezzoSconto = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(e.RowIndex, 2)))
                         sPercent = Math.Round(Val(importo_rif) * PrezzoSconto, 2)
                         .TextMatrix(e.RowIndex, 5) = AmountFormatter.FormatDecimalPlaces(sPercent, 2)
                     End With

@@ -170,18 +170,18 @@ Partial Friend Class InvoiceEntryForm
                     lineCount = lineCount + 1
                     _invoiceLines(lineCount).Field1 = (.TextMatrix(rowIndex, 0))
                     _invoiceLines(lineCount).Field2 = .TextMatrix(rowIndex, 1)
-                    _invoiceLines(lineCount).Field12 = AmountFormatter.GetNumberDefault(.TextMatrix(rowIndex, 2), CShort(AppState.ColumnWeights(DocumentKind)))
+                    _invoiceLines(lineCount).Field12 = AmountFormatter.RoundToDecimals(.TextMatrix(rowIndex, 2), CShort(AppState.ColumnWeights(DocumentKind)))
                     _invoiceLines(lineCount).Field6 = .TextMatrix(rowIndex, 3)
-                    _invoiceLines(lineCount).Field3 = AmountFormatter.ConvStringaToNumber(.TextMatrix(rowIndex, 5))
+                    _invoiceLines(lineCount).Field3 = AmountFormatter.NormalizeDecimalText(.TextMatrix(rowIndex, 5))
                     _invoiceLines(lineCount).ALIQ = .TextMatrix(rowIndex, 6)
                     ' A nonzero rate converts column 7 to a number; a zero or non-numeric rate
                     ' (Val gives 0) keeps the trimmed text.
                     If Val(_invoiceLines(lineCount).ALIQ) <> 0 Then
-                        _invoiceLines(lineCount).Field10 = AmountFormatter.ConvStringaToNumber(.TextMatrix(rowIndex, 7))
+                        _invoiceLines(lineCount).Field10 = AmountFormatter.NormalizeDecimalText(.TextMatrix(rowIndex, 7))
                     Else
                         _invoiceLines(lineCount).Field10 = Trim(.TextMatrix(rowIndex, 7))
                     End If
-                    _invoiceLines(lineCount).Field8 = AmountFormatter.GetNumberDefault(.TextMatrix(rowIndex, 4), CShort(AppState.PaymentTermsDays))
+                    _invoiceLines(lineCount).Field8 = AmountFormatter.RoundToDecimals(.TextMatrix(rowIndex, 4), CShort(AppState.PaymentTermsDays))
                     _invoiceLines(lineCount).Field9 = .TextMatrix(rowIndex, 8)
                 End If
                 rowIndex = rowIndex + 1

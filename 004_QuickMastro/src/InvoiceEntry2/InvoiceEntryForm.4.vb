@@ -102,14 +102,14 @@ Partial Friend Class InvoiceEntryForm
                             F.Close()
                         End If
                         If m_Col = 4 Then
-                            sTmp = AmountFormatter.NormalizeNumber(flexFatture.TextMatrix(m_Row, m_Col), AppState.PaymentTermsDays)
+                            sTmp = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(m_Row, m_Col), AppState.PaymentTermsDays)
                             dQta = Val(sTmp)
                             sTmp = AmountFormatter.FormatDecimalPlaces(dQta, AppState.PaymentTermsDays)
                             flexFatture.TextMatrix(m_Row, m_Col) = sTmp
 
                         End If
                         If m_Col = 5 Then
-                            sTmp = AmountFormatter.NormalizeNumber(flexFatture.TextMatrix(m_Row, m_Col), AppState.PaymentTermsDays)
+                            sTmp = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(m_Row, m_Col), AppState.PaymentTermsDays)
                             Prz = Val(sTmp)
 
                             sTmp = AmountFormatter.FormatDecimalPlaces(Prz, AppState.PaymentTermsDays)
@@ -117,7 +117,7 @@ Partial Friend Class InvoiceEntryForm
 
                         End If
                         If m_Col = 2 Then
-                            sTmp = AmountFormatter.NormalizeNumber(flexFatture.TextMatrix(m_Row, m_Col), AppState.ColumnWeights(DocumentKind))
+                            sTmp = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(m_Row, m_Col), AppState.ColumnWeights(DocumentKind))
                             imposta = Val(sTmp)
                             sTmp = AmountFormatter.FormatDecimalPlaces(imposta, AppState.ColumnWeights(DocumentKind))
                             flexFatture.TextMatrix(m_Row, m_Col) = sTmp
@@ -139,8 +139,8 @@ Partial Friend Class InvoiceEntryForm
             For i = 0 To g.RowCount - 1
                 If Len(Trim(g.TextMatrix(i, 0))) > 0 Then
                     sTmp = g.TextMatrix(i, 4)
-                    qta = Val(AmountFormatter.NormalizeNumber(sTmp, AppState.PaymentTermsDays))
-                    Prz = Val(AmountFormatter.NormalizeNumber(g.TextMatrix(i, 2), AppState.ColumnWeights(DocumentKind)))
+                    qta = Val(AmountFormatter.RoundToDecimals(sTmp, AppState.PaymentTermsDays))
+                    Prz = Val(AmountFormatter.RoundToDecimals(g.TextMatrix(i, 2), AppState.ColumnWeights(DocumentKind)))
                     SAliqI = g.TextMatrix(i, 3)
                     sImp = CStr(Val(AmountFormatter.NormalizeDecimalText(g.TextMatrix(i, 6))))
                     sImpsta = Trim(g.TextMatrix(i, 6))

@@ -74,9 +74,9 @@ Partial Friend Class InvoiceEntryForm
 					_invoiceLines(lineCount).Field11 = Space(1)
 					_invoiceLines(lineCount).Field1 = .TextMatrix(rowIndex, 0)
 					_invoiceLines(lineCount).Field2 = .TextMatrix(rowIndex, 1)
-					_invoiceLines(lineCount).Field12 = Formatting.AmountFormatter.FormatDecimals(.TextMatrix(rowIndex, 2), SessionState.AppState.ColumnWeights((DocumentKind)))
+					_invoiceLines(lineCount).Field12 = Formatting.AmountFormatter.RoundToDecimals(.TextMatrix(rowIndex, 2), SessionState.AppState.ColumnWeights((DocumentKind)))
 					_invoiceLines(lineCount).Field6 = .TextMatrix(rowIndex, 3)
-					_invoiceLines(lineCount).Field3 = Formatting.AmountFormatter.FormatDecimals(.TextMatrix(rowIndex, 5), SessionState.AppState.PaymentTermsDays)
+					_invoiceLines(lineCount).Field3 = Formatting.AmountFormatter.RoundToDecimals(.TextMatrix(rowIndex, 5), SessionState.AppState.PaymentTermsDays)
 					_invoiceLines(lineCount).Field4 = .TextMatrix(rowIndex, 6)
 					' A nonzero Field4 turns column 7 into numeric text. Otherwise the column is
 					' kept as trimmed text.
@@ -86,7 +86,7 @@ Partial Friend Class InvoiceEntryForm
 						_invoiceLines(lineCount).Field10 = Trim(.TextMatrix(rowIndex, 7))
 					End If
 
-					_invoiceLines(lineCount).Field8 = Formatting.AmountFormatter.FormatDecimals(.TextMatrix(rowIndex, 4), SessionState.AppState.PaymentTermsDays)
+					_invoiceLines(lineCount).Field8 = Formatting.AmountFormatter.RoundToDecimals(.TextMatrix(rowIndex, 4), SessionState.AppState.PaymentTermsDays)
 					_invoiceLines(lineCount).Field9 = .TextMatrix(rowIndex, 8)
 				End If
 				rowIndex = rowIndex + 1
@@ -177,8 +177,8 @@ Partial Friend Class InvoiceEntryForm
 							Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString(29806) & lineIndex.ToString(Resources2.StringTable.GetString(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(lineText & Space(164)))
 						End If
 					Next
-					Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString(61172), Val(Formatting.AmountFormatter.FormatDecimals(Me.txtTotFattura.Text, SessionState.AppState.PaymentTermsDays)))
-					Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString(61190), Val(Formatting.AmountFormatter.FormatDecimals(Me.txtTotQuantita.Text, SessionState.AppState.ColumnWeights((DocumentKind)))))
+					Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString(61172), Val(Formatting.AmountFormatter.RoundToDecimals(Me.txtTotFattura.Text, SessionState.AppState.PaymentTermsDays)))
+					Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString(61190), Val(Formatting.AmountFormatter.RoundToDecimals(Me.txtTotQuantita.Text, SessionState.AppState.ColumnWeights((DocumentKind)))))
 					' Every record carries the document's total line count and totals, not those
 					' of its own chunk.
 					Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString(29818), lineCount)
@@ -228,7 +228,7 @@ Partial Friend Class InvoiceEntryForm
 								Call ApolloAPI.sx_PutDouble(invoiceFieldName, System.Math.Round(currentInvoiced + quantity, decimals))
 								Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString(61236), price)
 							Else
-								price = Val(Formatting.AmountFormatter.FormatDecimals(.TextMatrix(gridRow, 4), SessionState.AppState.PaymentTermsDays))
+								price = Val(Formatting.AmountFormatter.RoundToDecimals(.TextMatrix(gridRow, 4), SessionState.AppState.PaymentTermsDays))
 								otherFieldName = Resources2.StringTable.GetString(61256) & Trim(DocumentKind)
 								currentOther = ApolloAPI.sx_GetDouble(otherFieldName)
 								Call ApolloAPI.sx_PutDouble(otherFieldName, System.Math.Round(currentOther + quantity, decimals))

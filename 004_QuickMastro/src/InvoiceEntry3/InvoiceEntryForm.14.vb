@@ -82,7 +82,7 @@ Partial Friend Class InvoiceEntryForm
                     ' and 17 the mode flag.
                     Account = Mid(UtCom, 1, 7)
                     gdNum = Mid(UtCom, 8, 9)
-                    SysTot = Val(Formatting.AmountFormatter.ConversionStr(gdNum))
+                    SysTot = Val(Formatting.AmountFormatter.DecodeAmountText(gdNum))
                     AlternateMode = Mid(UtCom, 17, 1)
                     ' Field 0 is read but not placed. Fields 1-9 go to grid rows 0-8, column 5.
                     For I = 0 To 9
@@ -182,7 +182,7 @@ Partial Friend Class InvoiceEntryForm
                 If Trim(CheckDigit) = "" Then
                     CheckDigit = Mid(SysScadenze, 30, 1)
                 End If
-                mskTotFattura.Text = Formatting.AmountFormatter.FormatDecimal(Val(Formatting.AmountFormatter.ConversionStr(Mid(SysScadenze, 8, 9))), 2)
+                mskTotFattura.Text = Formatting.AmountFormatter.FormatDecimal(Val(Formatting.AmountFormatter.DecodeAmountText(Mid(SysScadenze, 8, 9))), 2)
 
                 ' There are nine payment slots, filling grid rows 0-8. Each slot holds the account
                 ' in characters 1-7, an amount in 8-16, a second amount in 20-28, "S" for Oui in
@@ -195,7 +195,7 @@ Partial Friend Class InvoiceEntryForm
                     If SysMastro.Trim() <> "" Then
                         Me.FlexConti.set_TextMatrix(I - 1, 0, Mid(SysScadenze, 1, 7))
                         gdNum = Mid(SysScadenze, 8, 9)
-                        SysCambio = Formatting.AmountFormatter.ConversionStr(gdNum)
+                        SysCambio = Formatting.AmountFormatter.DecodeAmountText(gdNum)
                         Me.FlexConti.set_TextMatrix(I - 1, 2, Formatting.AmountFormatter.FormatDecimal(Val(SysCambio), 2))
                         Dim Campo As String = Apollo.ApolloAPI.sx_GetString("TipPag.DTASCA" + Trim(Str(I))).Trim
 
@@ -205,7 +205,7 @@ Partial Friend Class InvoiceEntryForm
                             Me.FlexConti.set_TextMatrix(I - 1, 3, Campo)
 
                             gdNum = Mid(SysScadenze, 20, 9)
-                            SysCambio = Formatting.AmountFormatter.ConversionStr(gdNum)
+                            SysCambio = Formatting.AmountFormatter.DecodeAmountText(gdNum)
                             FlexConti.set_TextMatrix(I - 1, 4, Formatting.AmountFormatter.FormatDecimal(Val(SysCambio), 2))
                         Else
                             Me.FlexConti.set_TextMatrix(I - 1, 3, Campo)
@@ -327,7 +327,7 @@ Partial Friend Class InvoiceEntryForm
                 ' The withholding amount is captured before RecalculateWithholding and compared
                 ' after it. A warning appears only when totals are visible and the two differ.
                 If SessionState.AppState.CacheMinutes = 4 Or SessionState.AppState.IsVisibleTotals Then
-                    SysCompenso = Val(Formatting.AmountFormatter.ConversionStrValue(txtCompensoRitAccto.Text))
+                    SysCompenso = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtCompensoRitAccto.Text))
                     Data.BatchRunner.RunTertiaryCapture("", True)
                     Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("IIVA2"))
                     For I = 0 To 8
@@ -354,7 +354,7 @@ Partial Friend Class InvoiceEntryForm
                     Apollo.ApolloAPI.sx_Close()
                     RecalculateWithholding()
 
-                    Dim SysCompensoCopy As Decimal = Val(Formatting.AmountFormatter.ConversionStrValue(txtCompensoRitAccto.Text))
+                    Dim SysCompensoCopy As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtCompensoRitAccto.Text))
                     If SessionState.AppState.IsVisibleTotals Then
                         If SysCompensoCopy <> SysCompenso Then
 

@@ -132,8 +132,8 @@ Namespace InvoiceEntry4
                         .TextMatrix(rowIndex, 0) = itemCode
                         .TextMatrix(rowIndex, 2) = lyMoltip
                         .TextMatrix(rowIndex, 3) = lsIva
-                        .TextMatrix(rowIndex, 4) = Formatting.AmountFormatter.FormatAmount(lyPrezzo)
-                        .TextMatrix(rowIndex, 5) = Formatting.AmountFormatter.FormatAmount(lyPrezzo)
+                        .TextMatrix(rowIndex, 4) = Formatting.AmountFormatter.FormatAmountText(lyPrezzo)
+                        .TextMatrix(rowIndex, 5) = Formatting.AmountFormatter.FormatAmountText(lyPrezzo)
                         .TextMatrix(rowIndex, 6) = lsCodIva
 
                         .TextMatrix(rowIndex, 11) = ""

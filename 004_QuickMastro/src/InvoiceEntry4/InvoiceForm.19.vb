@@ -234,7 +234,7 @@ fine:
 					freeRow = rowIndex
 					Exit For
 				End If
-				rowValue = Val(AmountFormatter.UnformatAmountDecimals(.TextMatrix(rowIndex, 5), 2))
+				rowValue = Val(AmountFormatter.RoundToDecimals(.TextMatrix(rowIndex, 5), 2))
 				rowFlag = Val(.TextMatrix(rowIndex, 9))
 				If rowValue > bestValue And rowFlag = 0 Then
 					bestValue = rowValue

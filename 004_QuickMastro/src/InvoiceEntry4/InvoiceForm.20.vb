@@ -329,7 +329,7 @@ Partial Friend Class InvoiceForm
         With flexFatture
             For iRow = 0 To .RowCount - 1
                 If Trim(.TextMatrix(iRow, 0)) <> "" Then
-                    nTempLordo = Val(AmountFormatter.NormalizeAmountText(.TextMatrix(iRow, 5), 2))
+                    nTempLordo = Val(AmountFormatter.RoundToDecimals(.TextMatrix(iRow, 5), 2))
 
                     sScontoRiga = Trim(.TextMatrix(iRow, 11))
                     bApplica = False

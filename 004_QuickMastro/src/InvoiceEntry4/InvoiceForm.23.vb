@@ -287,7 +287,7 @@ errHandler:
             Dim Dcod_contr As String
             DAQNTUL = Trim(flexFatture.TextMatrix(k, 0))
             Dnumero_fatt = Trim(flexFatture.TextMatrix(k, 1))
-            Dnumfatt_da_abb = AmountFormatter.FormatDecimals(flexFatture.TextMatrix(k, 5), 2)
+            Dnumfatt_da_abb = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(k, 5), 2)
             Dcod_contr = Trim(flexFatture.TextMatrix(k, 6))
             If Dcod_contr <> "" And DAQNTUL <> "" Then
                 ' _vatRateTable is scanned over keys 1 to 100; column 1 holds the code and column

@@ -30,7 +30,7 @@ Partial Friend Class InvoiceForm
             ' exactly 100.
             If rowCode = Trim(CStr(GetString2(31160))) Then
 
-                Dim priceText As String = AmountFormatter.FormatDecimals(CStr(flexFatture.TextMatrix(z, 5)), 2)
+                Dim priceText As String = AmountFormatter.RoundToDecimals(CStr(flexFatture.TextMatrix(z, 5)), 2)
                 priceText = Val(priceText)
                 Dim discountText As String = Val(flexFatture.TextMatrix(z, 11))
                 If priceText = 0 And discountText <> 100 Then
@@ -106,7 +106,7 @@ Partial Friend Class InvoiceForm
                 _invoiceRows(_rowIndex).Field2 = flexFatture.TextMatrix(RowIndex, 1)
                 _invoiceRows(_rowIndex).Field12 = AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(RowIndex, 2))
                 _invoiceRows(_rowIndex).Field6 = flexFatture.TextMatrix(RowIndex, 3)
-                _invoiceRows(_rowIndex).Field3 = AmountFormatter.FormatDecimals(CStr(flexFatture.TextMatrix(RowIndex, 5)), 2)
+                _invoiceRows(_rowIndex).Field3 = AmountFormatter.RoundToDecimals(CStr(flexFatture.TextMatrix(RowIndex, 5)), 2)
                 _invoiceRows(_rowIndex).Field4 = CStr(flexFatture.TextMatrix(RowIndex, 6))
                 Dim PosizioneIVA As Integer = _vatClasses.FindIndex(Function(x) x.sCodice = _invoiceRows(_rowIndex).Field4)
                 If PosizioneIVA >= 0 Then
@@ -137,7 +137,7 @@ Partial Friend Class InvoiceForm
                 End If
 
                 ' The number of decimals comes from AppState.PaymentTermsDays.
-                _invoiceRows(_rowIndex).Field8 = AmountFormatter.FormatDecimals(CStr(flexFatture.TextMatrix(RowIndex, 4)), AppState.PaymentTermsDays)
+                _invoiceRows(_rowIndex).Field8 = AmountFormatter.RoundToDecimals(CStr(flexFatture.TextMatrix(RowIndex, 4)), AppState.PaymentTermsDays)
 
                 ' Rows whose code starts with this prefix keep only code, description and flags.
                 ' Their amount and VAT fields are blanked after being filled above.

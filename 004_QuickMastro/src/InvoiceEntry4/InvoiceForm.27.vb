@@ -181,7 +181,7 @@ Namespace InvoiceEntry4
                             ' Pads or cuts the code to exactly 15 characters to match the index
                             ' key. For example, "AB12" becomes "AB12" followed by 11 spaces.
                             Dim saveInx As String = Mid(Trim(ArtU(nCTRL, 0)) & Space(15), 1, 15)
-                            Dim Quantita As Decimal = Val(Formatting.AmountFormatter.ParseNumber(ArtU(nCTRL, 1)))
+                            Dim Quantita As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(ArtU(nCTRL, 1)))
 
                             ' The item must exist before its document record is touched. A missing
                             ' item is reported and skipped, and the remaining rows still run.

@@ -547,10 +547,10 @@ Partial Friend Class InvoiceForm
         End If
         ' Amounts are read back from the instalment boxes, so the default text from empty slots
         ' takes part too.
-        Dim T0 As Decimal = Val(Formatting.AmountFormatter.StripAmountFormat(txtRataScad0.Text, 2))
-        Dim T1 As Decimal = Val(Formatting.AmountFormatter.StripAmountFormat(txtRataScad1.Text, 2))
-        Dim t2 As Decimal = Val(Formatting.AmountFormatter.StripAmountFormat(txtRataScad2.Text, 2))
-        Dim t3 As Decimal = Val(Formatting.AmountFormatter.StripAmountFormat(txtRataScad3.Text, 2))
+        Dim T0 As Decimal = Val(Formatting.AmountFormatter.RoundToDecimals(txtRataScad0.Text, 2))
+        Dim T1 As Decimal = Val(Formatting.AmountFormatter.RoundToDecimals(txtRataScad1.Text, 2))
+        Dim t2 As Decimal = Val(Formatting.AmountFormatter.RoundToDecimals(txtRataScad2.Text, 2))
+        Dim t3 As Decimal = Val(Formatting.AmountFormatter.RoundToDecimals(txtRataScad3.Text, 2))
 
         ' Each instalment is shown as a percentage of the net total. For example, 250 of 1000
         ' gives 25.00. Zero instalments leave their percentage box untouched.

@@ -333,7 +333,7 @@ Partial Friend Class InvoiceForm
             defVal_Sconto = Me.flexFatture.TextMatrix(idx, 7)
 
             '23/11/2010
-            Dim valPrezzo As Decimal = Val(AmountFormatter.Replace_VB6(defVal_Prezzo, 2))
+            Dim valPrezzo As Decimal = Val(AmountFormatter.RoundToDecimals(defVal_Prezzo, 2))
             If valPrezzo < 0 Then
                 defVal_Prezzo = ""
                 defVal_Sconto = ""
@@ -348,12 +348,12 @@ Partial Friend Class InvoiceForm
 
         ' With no positive price, it scans upward for the nearest row that has a code and a
         ' positive column 4, and takes that row's price, column 7 and description as defaults.
-        If Val(AmountFormatter.Replace_VB6(defVal_Prezzo, 2)) = 0 Then
+        If Val(AmountFormatter.RoundToDecimals(defVal_Prezzo, 2)) = 0 Then
             For i = idx To 0 Step -1
                 Dim tmpPrezzo As String = Me.flexFatture.TextMatrix(i, 0).Trim()
                 Dim tmpPrdzao As String = Me.flexFatture.TextMatrix(i, 4).Trim()
 
-                If Trim(tmpPrezzo) <> "" And Val(AmountFormatter.Replace_VB6(tmpPrdzao, 2)) > 0 Then
+                If Trim(tmpPrezzo) <> "" And Val(AmountFormatter.RoundToDecimals(tmpPrdzao, 2)) > 0 Then
                     defVal_Prezzo = tmpPrdzao
                     defVal_Sconto = Me.flexFatture.TextMatrix(i, 7)
                     defVal_Descr = Me.flexFatture.TextMatrix(i, 1).TrimEnd()

@@ -350,7 +350,7 @@ Namespace InvoiceEntry4
                         _invoiceRows(intCounter).Field2 = .TextMatrix(j, 1)
                         _invoiceRows(intCounter).Field12 = AmountFormatter.DecodeAmountText(.TextMatrix(j, 2))
                         _invoiceRows(intCounter).Field6 = .TextMatrix(j, 3)
-                        _invoiceRows(intCounter).Field3 = AmountFormatter.FormatNumberString(.TextMatrix(j, 5), 2)
+                        _invoiceRows(intCounter).Field3 = AmountFormatter.RoundToDecimals(.TextMatrix(j, 5), 2)
                         _invoiceRows(intCounter).VatCode = .TextMatrix(j, 6)
 
                         ' The column 7 value is normalized as a number only for a non-zero VAT
@@ -369,7 +369,7 @@ Namespace InvoiceEntry4
 
                         ' The decimal count for this column is taken from
                         ' AppState.PaymentTermsDays.
-                        _invoiceRows(intCounter).Field8 = AmountFormatter.FormatNumberString(.TextMatrix(j, 4), CShort(AppState.PaymentTermsDays))
+                        _invoiceRows(intCounter).Field8 = AmountFormatter.RoundToDecimals(.TextMatrix(j, 4), CShort(AppState.PaymentTermsDays))
 
                         _invoiceRows(intCounter).Field9 = .TextMatrix(j, 8)
 
@@ -529,7 +529,7 @@ Namespace InvoiceEntry4
 
             For I = 0 To flexFatture.RowCount - 1
 
-                strFattMailBox = AmountFormatter.FormatNumberString(flexFatture.TextMatrix(I, 5), 2)
+                strFattMailBox = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(I, 5), 2)
 
                 myRangeFormula = Trim(flexFatture.TextMatrix(I, 6))
 
@@ -547,7 +547,7 @@ Namespace InvoiceEntry4
                 If myRangeBBB = Trim(StringTable.GetString2(31160)) Then
 
                     decPercTerzi = CDec(Val(flexFatture.TextMatrix(I, 11)))
-                    curARR_matrix_Operate = CDec(Val(AmountFormatter.FormatNumberString(
+                    curARR_matrix_Operate = CDec(Val(AmountFormatter.RoundToDecimals(
                                                       flexFatture.TextMatrix(I, 5), 2)))
 
                     ' Rows of this group may have a zero amount only when column 11 holds 100.

@@ -319,8 +319,8 @@ Partial Friend Class InvoiceForm
         '-------------------------------
         'scrive i dati effettivi usati
         '-------------------------------
-        sx_PutDouble(FLD_Cli_AliqContrib, Val(Formatting.AmountFormatter.AliquotaContributiNew(txtAliqRifContrib.Text)))
-        sx_PutDouble(FLD_Cli_AliqRivalsa, Val(Formatting.AmountFormatter.AliquotaContributiNew(txtAliqRifRivalsa.Text)))
+        sx_PutDouble(FLD_Cli_AliqContrib, Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRifContrib.Text)))
+        sx_PutDouble(FLD_Cli_AliqRivalsa, Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRifRivalsa.Text)))
         sx_Close()
     End Sub
 

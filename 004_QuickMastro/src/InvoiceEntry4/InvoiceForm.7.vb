@@ -269,20 +269,20 @@ Partial Friend Class InvoiceForm
                             QArtArticolo = Trim(.TextMatrix(I, 0))
                             QArtArticolo1 = .TextMatrix(I, 1)
                             QArtIVA = .TextMatrix(I, 6)
-                            Valore2 = Val(AmountFormatter.CleanDecimal(.TextMatrix(I, 4), CShort(AppState.PaymentTermsDays)))
+                            Valore2 = Val(AmountFormatter.RoundToDecimals(.TextMatrix(I, 4), CShort(AppState.PaymentTermsDays)))
                             Y = I
                             Z = 1
                         Else
-                            Valore = Val(AmountFormatter.CleanDecimal(.TextMatrix(I, 4), CShort(AppState.PaymentTermsDays)))
+                            Valore = Val(AmountFormatter.RoundToDecimals(.TextMatrix(I, 4), CShort(AppState.PaymentTermsDays)))
                             ' Rows merge only when code, description, column 6 and the column 4
                             ' value all match. For example, quantities 2 and 3 become 5 on row Y,
                             ' and the second row is removed.
                             If Valore2 = Valore And QArtArticolo = Trim(.TextMatrix(I, 0)) And QArtArticolo1 = .TextMatrix(I, 1) And QArtIVA = .TextMatrix(I, 6) Then
                                 ValoreStr1 = AmountFormatter.NormalizeDecimalText(.TextMatrix(I, 2))
-                                ValoreStr7 = AmountFormatter.CleanDecimal(.TextMatrix(I, 5), 2)
+                                ValoreStr7 = AmountFormatter.RoundToDecimals(.TextMatrix(I, 5), 2)
                                 QArtIVA = .TextMatrix(I, 6)
                                 ValoreStr5 = AmountFormatter.NormalizeDecimalText(.TextMatrix(I, 7))
-                                Valore2 = Val(AmountFormatter.CleanDecimal(.TextMatrix(I, 4), CShort(AppState.PaymentTermsDays)))
+                                Valore2 = Val(AmountFormatter.RoundToDecimals(.TextMatrix(I, 4), CShort(AppState.PaymentTermsDays)))
                                 ValoreStr2 = AmountFormatter.NormalizeDecimalText(.TextMatrix(Y, 2))
                                 Valore4 = Val(ValoreStr2) + Val(ValoreStr1)
                                 Call DecimalFieldFormatter.FormatDecimalField(Valore4, QArtImporto, 15, CShort(AppState.ColumnWeights(OperationMode)))

@@ -146,14 +146,14 @@ Namespace InvoiceEntry4
                         If Acol = 4 Then
                             ' The price keeps AppState.PaymentTermsDays decimals, the same count
                             ' used at 228 and 382.
-                            sValore = AmountFormatter.TrimDecimals(flexFatture.TextMatrix(Arow, 4), AppState.PaymentTermsDays)
+                            sValore = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(Arow, 4), AppState.PaymentTermsDays)
                             sValore = CStr(Val(sValore))
                             DecimalFieldFormatter.FormatDecimalField(sValore, NAppvar1, 15, AppState.PaymentTermsDays)
                             flexFatture.TextMatrix(Arow, 4) = NAppvar1
                         End If
 
                         If Acol = 5 Then
-                            sValore = AmountFormatter.TrimDecimals(flexFatture.TextMatrix(Arow, 5), 2)
+                            sValore = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(Arow, 5), 2)
                             sValore = CStr(Val(sValore))
                             DecimalFieldFormatter.FormatDecimalField(sValore, NAppvar1, 15, 2)
                             flexFatture.TextMatrix(Arow, 5) = NAppvar1
@@ -163,7 +163,7 @@ Namespace InvoiceEntry4
                     ' This sits outside the comment-row check, so quantity trimming also applies
                     ' to comment rows.
                     If Acol = 2 Then
-                        sValore = AmountFormatter.TrimDecimals(flexFatture.TextMatrix(Arow, Acol), AppState.ColumnWeights(OperationMode))
+                        sValore = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(Arow, Acol), AppState.ColumnWeights(OperationMode))
                         flexFatture.TextMatrix(Arow, Acol) = sValore
                     End If
                 End If
@@ -237,13 +237,13 @@ Namespace InvoiceEntry4
                     'scarto le righe vuote...
                     If Len(Trim(SingRow)) > 0 Then
 
-                        PrezzoUnitario = CDec(Val(AmountFormatter.TrimDecimals(g1.TextMatrix(n, 4), AppState.PaymentTermsDays)))
+                        PrezzoUnitario = CDec(Val(AmountFormatter.RoundToDecimals(g1.TextMatrix(n, 4), AppState.PaymentTermsDays)))
 
                         sQuantita = g1.TextMatrix(n, 2)
                         Quantita = CDec(Val(AmountFormatter.NormalizeDecimalText(sQuantita)))
                         lotto = g1.TextMatrix(n, 3)
 
-                        AliqIVA = CDec(Val(AmountFormatter.QT_RipresentaQta_Replace(g1.TextMatrix(n, 6))))
+                        AliqIVA = CDec(Val(AmountFormatter.NormalizeDecimalText(g1.TextMatrix(n, 6))))
                         ivaCode = Trim(g1.TextMatrix(n, 6))
 
                         TipoSconto = UCase(Trim(g1.TextMatrix(n, 11)))
@@ -252,7 +252,7 @@ Namespace InvoiceEntry4
                         If Mid(TipoSconto, 1, 1) = StringTable.GetString2(106) Then
                             ScontoSuRigaPerc = CDec(Val(g1.TextMatrix(n, 12)))
                         Else
-                            ScontoSuRigaPerc = CDec(Val(AmountFormatter.QT_RipresentaQta_Replace(g1.TextMatrix(n, 11))))
+                            ScontoSuRigaPerc = CDec(Val(AmountFormatter.NormalizeDecimalText(g1.TextMatrix(n, 11))))
                         End If
 
                         ' With zero quantity, column 13 is cleared. For the code at 247, a
@@ -265,7 +265,7 @@ Namespace InvoiceEntry4
                             End If
                         End If
 
-                        SconUnit = CDec(Val(AmountFormatter.QT_RipresentaQta_Replace(g1.TextMatrix(n, 13))))
+                        SconUnit = CDec(Val(AmountFormatter.NormalizeDecimalText(g1.TextMatrix(n, 13))))
 
                         ' This column-13 value forces the factor to 1. The next check also keeps
                         ' such rows out of the quantity total.
@@ -445,7 +445,7 @@ Namespace InvoiceEntry4
                         _Tag = g1.TextMatrix(n, 6)
                         ' Column 5 is read back as text, so the rate totals use the 2-decimal
                         ' value written at 385 and not the unrounded row amount.
-                        ImportoRiga = CDec(Val(AmountFormatter.TrimDecimals(g1.TextMatrix(n, 5), 2)))
+                        ImportoRiga = CDec(Val(AmountFormatter.RoundToDecimals(g1.TextMatrix(n, 5), 2)))
                         k = 1
 
                         Do
@@ -672,10 +672,10 @@ Namespace InvoiceEntry4
                 Me.lblRivalsa.Text = StringTable.GetString2(672) + Me.txtAliqRivalsa.Text + "%"
 
                 If chkNoScadAliq.Checked = False Then
-                    Dim E1 As Decimal = CDec(Val(AmountFormatter.TrimDecimals(txtAliqRata0.Text, 2)))
-                    Dim E2 As Decimal = CDec(Val(AmountFormatter.TrimDecimals(txtAliqRata1.Text, 2)))
-                    Dim e3 As Decimal = CDec(Val(AmountFormatter.TrimDecimals(txtAliqRata2.Text, 2)))
-                    Dim E4 As Decimal = CDec(Val(AmountFormatter.TrimDecimals(txtAliqRata3.Text, 2)))
+                    Dim E1 As Decimal = CDec(Val(AmountFormatter.RoundToDecimals(txtAliqRata0.Text, 2)))
+                    Dim E2 As Decimal = CDec(Val(AmountFormatter.RoundToDecimals(txtAliqRata1.Text, 2)))
+                    Dim e3 As Decimal = CDec(Val(AmountFormatter.RoundToDecimals(txtAliqRata2.Text, 2)))
+                    Dim E4 As Decimal = CDec(Val(AmountFormatter.RoundToDecimals(txtAliqRata3.Text, 2)))
 
                     ' A nonzero percent gives the amount from the net. Otherwise, a typed amount
                     ' gives back the percent, and the zero-net check prevents a division by zero.

@@ -84,7 +84,7 @@ Partial Friend Class InvoiceForm
                     Else
                         _invoiceRows(pagina).Field7 = StringTable.GetString2(16796)
                     End If
-                    _invoiceRows(pagina).Field8 = AmountFormatter.FormatDecimals(.TextMatrix(_numeroRighe, 4), AppState.PaymentTermsDays)
+                    _invoiceRows(pagina).Field8 = AmountFormatter.RoundToDecimals(.TextMatrix(_numeroRighe, 4), AppState.PaymentTermsDays)
                     _invoiceRows(pagina).Field9 = .TextMatrix(_numeroRighe, 8)
                     If Val(.TextMatrix(_numeroRighe, 10)) = 0 Then
                         _invoiceRows(pagina).Field11 = StringTable.GetString2(1580)

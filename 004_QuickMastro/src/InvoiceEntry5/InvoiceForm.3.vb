@@ -132,16 +132,16 @@ Partial Friend Class InvoiceForm
                 ' dati testata documento
                 _invoiceRows(j).Field1 = riga.TextMatrix(i, 0)          'NUMERO PROTOCOLLO / COLLI
                 _invoiceRows(j).Field2 = riga.TextMatrix(i, 1)          'FATTURA DI
-                _invoiceRows(j).Field12 = AmountFormatter.FormatAmount(riga.TextMatrix(i, 2))          'CODICE CLIENTE
+                _invoiceRows(j).Field12 = AmountFormatter.FormatAmountText(riga.TextMatrix(i, 2))          'CODICE CLIENTE
 
                 _invoiceRows(j).Field6 = riga.TextMatrix(i, 3)          'RAGIONE SOCIALE
-                _invoiceRows(j).Field3 = AmountFormatter.FormatAmount(riga.TextMatrix(i, 5))          'CODICE ARTICOOLO
+                _invoiceRows(j).Field3 = AmountFormatter.FormatAmountText(riga.TextMatrix(i, 5))          'CODICE ARTICOOLO
 
                 _invoiceRows(j).ExchangeValue = riga.TextMatrix(i, 6)
 
                 'CAMBIO
                 If Val(_invoiceRows(j).ExchangeValue) <> 0 Then
-                    _invoiceRows(j).Field10 = AmountFormatter.FormatAmount(riga.TextMatrix(i, 7))          'PREZZO
+                    _invoiceRows(j).Field10 = AmountFormatter.FormatAmountText(riga.TextMatrix(i, 7))          'PREZZO
                 Else
                     _invoiceRows(j).Field10 = Trim$(riga.TextMatrix(i, 7))          'PREZZO
                 End If
@@ -195,7 +195,7 @@ Partial Friend Class InvoiceForm
         ' 2. verifica se aliquota iva è indicata su tutti gli articoli "non senza iva"
         For i = 0 To flexFatture.RowCount - 1
 
-            iva = AmountFormatter.FormatAmount(flexFatture.TextMatrix(i, 5))
+            iva = AmountFormatter.FormatAmountText(flexFatture.TextMatrix(i, 5))
             Dim addebitabolli As String = Trim(flexFatture.TextMatrix(i, 6))
 
             If Val(iva) <> 0 And (addebitabolli = "" Or addebitabolli = StringTable.GetString2(1580)) Then

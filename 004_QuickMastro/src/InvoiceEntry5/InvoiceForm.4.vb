@@ -98,7 +98,7 @@ Partial Class InvoiceForm
                         If C = 4 Then
                             ' The price uses AppState.PaymentTermsDays as its decimal count, the
                             ' same count used when the loop writes it back.
-                            vAlIvA = Val(AmountFormatter.NormalizeAmountText(flexFatture.TextMatrix(r, C), AppState.PaymentTermsDays))
+                            vAlIvA = Val(AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(r, C), AppState.PaymentTermsDays))
                             Call DecimalFieldFormatter.FormatDecimalField(vAlIvA, sVal, 15, AppState.PaymentTermsDays)
                             flexFatture.TextMatrix(r, C) = sVal
                         End If
@@ -146,7 +146,7 @@ Partial Class InvoiceForm
                 ' Rows with a blank column 0 are skipped entirely and never rewritten.
                 For i = 0 To .RowCount - 1
                     If Len(Trim(.TextMatrix(i, 0))) > 0 Then
-                        vAlIvA = Val(AmountFormatter.NormalizeAmountText(.TextMatrix(i, 4), AppState.PaymentTermsDays))
+                        vAlIvA = Val(AmountFormatter.RoundToDecimals(.TextMatrix(i, 4), AppState.PaymentTermsDays))
                         sTmp = .TextMatrix(i, 2)
                         dblQta = Val(AmountFormatter.NormalizeDecimalText(sTmp))
                         sQta = .TextMatrix(i, 3)

@@ -113,7 +113,7 @@ Namespace InvoiceEntry6
                                 ' Val reads only up to the first character it cannot parse, so a
                                 ' blank or text cell yields 0. The amount is first formatted using
                                 ' the column weight of the current index.
-                                Dim qta = CDec(Val(AmountFormatter.FormatAmount(items(currentRow, 1), CShort(AppState.ColumnWeights(CurrentIndex)))))
+                                Dim qta = CDec(Val(AmountFormatter.RoundToDecimals(items(currentRow, 1), CShort(AppState.ColumnWeights(CurrentIndex)))))
                                 ' An article missing from the article table is reported and
                                 ' skipped. The other items are still written.
                                 If Apollo.ApolloAPI.sx_Seek(art & StringTable.GetString(1194)) = False Then

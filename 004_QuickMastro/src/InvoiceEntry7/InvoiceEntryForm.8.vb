@@ -206,7 +206,7 @@ Partial Class InvoiceEntryForm
                                                 Dim pcnt As Decimal = System.Math.Round(Decimal.Zero, 2)
                                                 If UCase(Mid(.TextMatrix(k, 3), 1, 1)) = StringTable.GetString2(342) Then
                                                     Dim decAcc As Decimal = Val(Mid(.TextMatrix(k, 3), 2, 2))
-                                                    Dim decEuro As Decimal = Val(AmountFormatter.ArrotondaPrezzo(.TextMatrix(k, 2)))
+                                                    Dim decEuro As Decimal = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(k, 2)))
                                                     ' This differs from the formula for numeric codes:
                                                     ' here the rate times the price is rounded to three
                                                     ' decimals, not truncated. For example, 10 on 123.45
@@ -330,7 +330,7 @@ Partial Class InvoiceEntryForm
                                                 .TextMatrix(k, 4) = Mid((RecApolloDescrArt) & Space(11), 1, 11).TrimEnd
                                             Else
                                                 'determina il prezzo..
-                                                Dim decEuro As Decimal = Val(AmountFormatter.ArrotondaPrezzo(.TextMatrix(k, 2)))
+                                                Dim decEuro As Decimal = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(k, 2)))
                                                 ' A numeric code is read as a percentage of the
                                                 ' column 2 price. The product is truncated to one
                                                 ' decimal before dividing by 100. For example, code
@@ -358,7 +358,7 @@ Partial Class InvoiceEntryForm
                                 If descrizioneOrigine.StartsWith(StringTable.GetString2(342)) AndAlso descrizioneOrigine.Length > 1 AndAlso Val(descrizioneOrigine.Substring(1)) > 0 Then
                                     descrizioneOrigine = descrizioneOrigine.Substring(1)
                                     'Calcola e inserisce prezzo extra
-                                    Dim decEuro As Decimal = Val(AmountFormatter.ArrotondaPrezzo(FlexFA.TextMatrix(k, 2)))
+                                    Dim decEuro As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(k, 2)))
                                     ' This is the same truncating formula as the one used for
                                     ' numeric codes. The mirrored FlexFV row then gets the
                                     ' computed amount and the code without its prefix. Val reads
@@ -391,15 +391,15 @@ Partial Class InvoiceEntryForm
                                 End If
 
                                 'Calcola Formule
-                                newVal = Math.Round(Val(AmountFormatter.ArrotondaPrezzo(FlexFA.TextMatrix(k, 2))), 2)
-                                newValTA = Math.Round(Val(AmountFormatter.ArrotondaPrezzo(FlexFA.TextMatrix(k, 4))), 2)
+                                newVal = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(k, 2))), 2)
+                                newValTA = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(k, 4))), 2)
                                 Subtotale = Math.Round(Subtotale + newVal, 2)
                                 SubtotaleTA = Math.Round(SubtotaleTA + newValTA, 2)
                                 '
                                 Dim newVal3 As Decimal
                                 Dim newVal4 As Decimal
-                                newVal3 = Math.Round(Val(AmountFormatter.ArrotondaPrezzo(FlexFV.TextMatrix(pi, 2))), 2)
-                                newVal4 = Math.Round(Val(AmountFormatter.ArrotondaPrezzo(FlexFV.TextMatrix(pi, 4))), 2)
+                                newVal3 = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFV.TextMatrix(pi, 2))), 2)
+                                newVal4 = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFV.TextMatrix(pi, 4))), 2)
                                 SubtotaleV = Math.Round(SubtotaleV + newVal3, 2)
                                 SubtotaleVTA = Math.Round(SubtotaleVTA + newVal4, 2)
 
@@ -445,8 +445,8 @@ Partial Class InvoiceEntryForm
         ' work.
         dif = 0
         For k As Integer = 0 To FlexFA.RowCount - 1
-            oldVal = Math.Round(Val(AmountFormatter.ArrotondaPrezzo(FlexFA.TextMatrix(k, 2))), 2)
-            oldValTA = Math.Round(Val(AmountFormatter.ArrotondaPrezzo(FlexFA.TextMatrix(k, 4))), 2)
+            oldVal = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(k, 2))), 2)
+            oldValTA = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(k, 4))), 2)
             dif = Math.Round(dif + oldVal + oldValTA, 2)
         Next
         '

@@ -99,7 +99,7 @@ Partial Friend Class InvoiceEntryForm
                 ' Fixed layout of this field: characters 1-7 are the code, 8-16 the amount in
                 ' database form, and 17 is a one-character flag.
                 SelectedVatCode = Mid(zAppoStr0, 1, 7)
-                zTotDoc = CDec(Val(AmountFormatter.DbAmountToStandard(Mid(zAppoStr0, 8, 9))))
+                zTotDoc = CDec(Val(AmountFormatter.DecodeAmountText(Mid(zAppoStr0, 8, 9))))
                 CustomerFiscalCode = Mid(zAppoStr0, 17, 1)
                 ' Index 0 is read but discarded. Fields 1 to 9 fill column 5 of grid rows 0 to 8.
                 For k = 0 To 9
@@ -198,7 +198,7 @@ Partial Friend Class InvoiceEntryForm
             If Trim(CustomerPostalCode) = "" Then
                 CustomerPostalCode = Mid(zAppoStr0, 30, 1)
             End If
-            mskTotFattura.Text = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.DbAmountToStandard(Mid(zAppoStr0, 8, 9)))), 2)
+            mskTotFattura.Text = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.DecodeAmountText(Mid(zAppoStr0, 8, 9)))), 2)
             ' Row fields 1 to 9 map to grid rows 0 to 8. Per field, characters 1-7 are the
             ' account, 8-16 the amount, 20-28 the split amount, 29 the no-withholding flag and 30
             ' the row flag. A blank account clears the row.
@@ -209,7 +209,7 @@ Partial Friend Class InvoiceEntryForm
                 xContro1 = Mid(zAppoStr0, 1, 7)
                 If xContro1.Trim <> "" Then
                     FlexConti.TextMatrix(nRiga, 0) = Mid(zAppoStr0, 1, 7)
-                    xImportoStd = AmountFormatter.DbAmountToStandard(Mid(zAppoStr0, 8, 9))
+                    xImportoStd = AmountFormatter.DecodeAmountText(Mid(zAppoStr0, 8, 9))
                     FlexConti.TextMatrix(nRiga, 2) = AmountFormatter.FormatDecimal(CDec(Val(xImportoStd)), 2)
                     xSplit = sx_GetString(StringTable.GetString2(30308) & Trim(Str(k))).Trim
                     Dim xFlagNoRit, zImportoRaw As String
@@ -217,7 +217,7 @@ Partial Friend Class InvoiceEntryForm
                     ' nonzero. Otherwise the nine raw characters are copied unconverted.
                     If Val(xSplit) <> 0 Then
                         FlexConti.TextMatrix(nRiga, 3) = xSplit
-                        zAppoStr2 = AmountFormatter.DbAmountToStandard(Mid(zAppoStr0, 20, 9))
+                        zAppoStr2 = AmountFormatter.DecodeAmountText(Mid(zAppoStr0, 20, 9))
                         FlexConti.TextMatrix(nRiga, 4) = AmountFormatter.FormatDecimal(CDec(Val(zAppoStr2)), 2)
                     Else
                         FlexConti.TextMatrix(nRiga, 3) = xSplit

@@ -123,7 +123,7 @@ Partial Friend Class InvoiceEntryForm
                 ' column 7.
                 If Trim(RowNotes(riga)) <> StringTable.GetString2(44978) Then
                     ' Val returns 0 for text with no leading number, so such rows add nothing.
-                    importo = Val(AmountFormatter.GetNumeric1(FlexConti.get_TextMatrix(riga, 2)))
+                    importo = Val(AmountFormatter.NormalizeDecimalText(FlexConti.get_TextMatrix(riga, 2)))
                     TotaleSogg = TotaleSogg + importo
                     FlexConti.set_TextMatrix(riga, 7, "X")
                 Else

@@ -362,9 +362,9 @@ Friend Class ReceiptExportForm
 						Lines(rowNumber).Field6 = Trim(Mid(rowText, 115, 5))
 						Lines(rowNumber).Field8 = AmountFormatter.FormatDecimal(CDec(Val(Mid(rowText, 121, 16))), AppState.PaymentTermsDays)
 						Lines(rowNumber).Field9 = Trim(Mid(rowText, 153, 7))
-						unitPrice = CDec(Val(AmountFormatter.RoundAmountText(Lines(rowNumber).Field12, AppState.PaymentTermsDays))) 'prezzo unitario
-						lineAmount = CDec(Math.Round(Val(AmountFormatter.RoundAmountText(Lines(rowNumber).Field8, 3)), 3)) 'Imponibile riga
-						quantity = CDec(Math.Round(Val(AmountFormatter.RoundAmountText(Lines(rowNumber).Field3, 3)), 3)) 'quantita
+						unitPrice = CDec(Val(AmountFormatter.RoundToDecimals(Lines(rowNumber).Field12, AppState.PaymentTermsDays))) 'prezzo unitario
+						lineAmount = CDec(Math.Round(Val(AmountFormatter.RoundToDecimals(Lines(rowNumber).Field8, 3)), 3)) 'Imponibile riga
+						quantity = CDec(Math.Round(Val(AmountFormatter.RoundToDecimals(Lines(rowNumber).Field3, 3)), 3)) 'quantita
 						vatCode = Trim(Lines(rowNumber).VatField)
 						If Mid(vatCode, 1, 1) = "." Then
 							For vatIndex = 1 To VatCount

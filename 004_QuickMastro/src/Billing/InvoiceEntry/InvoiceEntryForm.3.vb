@@ -113,7 +113,7 @@ Partial Friend Class InvoiceEntryForm
                             Else
                                 InvoiceLines(z).Field7 = StringTable.GetString2(16796)
                             End If
-                            InvoiceLines(z).Field8 = AmountFormatter.FormatAmount(.TextMatrix(r, 4), AppState.PaymentTermsDays)
+                            InvoiceLines(z).Field8 = AmountFormatter.RoundToDecimals(.TextMatrix(r, 4), AppState.PaymentTermsDays)
                             InvoiceLines(z).Field9 = .TextMatrix(r, 8)
                             If Val(.TextMatrix(r, 10)) = 0 Then
                                 InvoiceLines(z).Field11 = StringTable.GetString2(1580)
