@@ -173,10 +173,10 @@ Partial Friend Class InvoiceEntryForm
                     _invoiceLines(lineCount).Field12 = AmountFormatter.RoundToDecimals(.TextMatrix(rowIndex, 2), CShort(AppState.ColumnWeights(DocumentKind)))
                     _invoiceLines(lineCount).Field6 = .TextMatrix(rowIndex, 3)
                     _invoiceLines(lineCount).Field3 = AmountFormatter.NormalizeDecimalText(.TextMatrix(rowIndex, 5))
-                    _invoiceLines(lineCount).ALIQ = .TextMatrix(rowIndex, 6)
+                    _invoiceLines(lineCount).Field4 = .TextMatrix(rowIndex, 6)
                     ' A nonzero rate converts column 7 to a number; a zero or non-numeric rate
                     ' (Val gives 0) keeps the trimmed text.
-                    If Val(_invoiceLines(lineCount).ALIQ) <> 0 Then
+                    If Val(_invoiceLines(lineCount).Field4) <> 0 Then
                         _invoiceLines(lineCount).Field10 = AmountFormatter.NormalizeDecimalText(.TextMatrix(rowIndex, 7))
                     Else
                         _invoiceLines(lineCount).Field10 = Trim(.TextMatrix(rowIndex, 7))

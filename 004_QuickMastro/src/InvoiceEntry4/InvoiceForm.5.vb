@@ -351,11 +351,11 @@ Namespace InvoiceEntry4
                         _invoiceRows(intCounter).Field12 = AmountFormatter.DecodeAmountText(.TextMatrix(j, 2))
                         _invoiceRows(intCounter).Field6 = .TextMatrix(j, 3)
                         _invoiceRows(intCounter).Field3 = AmountFormatter.RoundToDecimals(.TextMatrix(j, 5), 2)
-                        _invoiceRows(intCounter).VatCode = .TextMatrix(j, 6)
+                        _invoiceRows(intCounter).Field4 = .TextMatrix(j, 6)
 
                         ' The column 7 value is normalized as a number only for a non-zero VAT
                         ' code. Otherwise the text is kept as typed, trimmed.
-                        If Not (Val(_invoiceRows(intCounter).VatCode) = 0) Then
+                        If Not (Val(_invoiceRows(intCounter).Field4) = 0) Then
                             _invoiceRows(intCounter).Field10 = AmountFormatter.DecodeAmountText(.TextMatrix(j, 7))
                         Else
                             _invoiceRows(intCounter).Field10 = Trim(.TextMatrix(j, 7))

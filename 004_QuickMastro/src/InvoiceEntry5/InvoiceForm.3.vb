@@ -137,10 +137,10 @@ Partial Friend Class InvoiceForm
                 _invoiceRows(j).Field6 = riga.TextMatrix(i, 3)          'RAGIONE SOCIALE
                 _invoiceRows(j).Field3 = AmountFormatter.FormatAmountText(riga.TextMatrix(i, 5))          'CODICE ARTICOOLO
 
-                _invoiceRows(j).ExchangeValue = riga.TextMatrix(i, 6)
+                _invoiceRows(j).Field4 = riga.TextMatrix(i, 6)
 
                 'CAMBIO
-                If Val(_invoiceRows(j).ExchangeValue) <> 0 Then
+                If Val(_invoiceRows(j).Field4) <> 0 Then
                     _invoiceRows(j).Field10 = AmountFormatter.FormatAmountText(riga.TextMatrix(i, 7))          'PREZZO
                 Else
                     _invoiceRows(j).Field10 = Trim$(riga.TextMatrix(i, 7))          'PREZZO

@@ -100,22 +100,22 @@ Partial Friend Class InvoiceEntryForm
 
 						_invoiceRows(validRowCount).Field2 = .TextMatrix(rowIndex, 1)
 
-						_invoiceRows(validRowCount).Field12 = AmountFormatter.ParseAmount(.TextMatrix(rowIndex, 2), AppState.ColumnWeights(CurrentIndex))
+						_invoiceRows(validRowCount).Field12 = AmountFormatter.RoundToDecimals(.TextMatrix(rowIndex, 2), AppState.ColumnWeights(CurrentIndex))
 
 						_invoiceRows(validRowCount).Field6 = .TextMatrix(rowIndex, 3)
 
 						_invoiceRows(validRowCount).Field3 = AmountFormatter.NormalizeDecimalText(.TextMatrix(rowIndex, 5))
 
-						_invoiceRows(validRowCount).VatCode = .TextMatrix(rowIndex, 6)
+						_invoiceRows(validRowCount).Field4 = .TextMatrix(rowIndex, 6)
 						' Val gives 0 for a non-numeric code. In that case column 7 is kept as
 						' trimmed text instead of being cleaned as an amount.
-						If Val(_invoiceRows(validRowCount).VatCode) <> 0 Then
+						If Val(_invoiceRows(validRowCount).Field4) <> 0 Then
 							_invoiceRows(validRowCount).Field10 = AmountFormatter.NormalizeDecimalText(.TextMatrix(rowIndex, 7))
 						Else
 							_invoiceRows(validRowCount).Field10 = Trim(.TextMatrix(rowIndex, 7))
 						End If
 
-						_invoiceRows(validRowCount).Field8 = AmountFormatter.ParseAmount(.TextMatrix(rowIndex, 4), AppState.PaymentTermsDays)
+						_invoiceRows(validRowCount).Field8 = AmountFormatter.RoundToDecimals(.TextMatrix(rowIndex, 4), AppState.PaymentTermsDays)
 
 						_invoiceRows(validRowCount).Field9 = .TextMatrix(rowIndex, 8)
 					End If
@@ -349,7 +349,7 @@ Partial Friend Class InvoiceEntryForm
 						End If
 						If currentColumn = 4 Then
 							cellText = flexFatture.TextMatrix(currentRow, currentColumn)
-							cellText = AmountFormatter.ParseAmount(cellText, AppState.PaymentTermsDays)
+							cellText = AmountFormatter.RoundToDecimals(cellText, AppState.PaymentTermsDays)
 
 							lineTotal = Val(cellText)
 							formatted = AmountFormatter.FormatDecimalPlaces(lineTotal, AppState.PaymentTermsDays)
@@ -357,7 +357,7 @@ Partial Friend Class InvoiceEntryForm
 						End If
 						If currentColumn = 5 Then
 							cellText = flexFatture.TextMatrix(currentRow, currentColumn)
-							cellText = AmountFormatter.ParseAmount(cellText, AppState.PaymentTermsDays)
+							cellText = AmountFormatter.RoundToDecimals(cellText, AppState.PaymentTermsDays)
 
 							amount = Val(cellText)
 							formatted = AmountFormatter.FormatDecimalPlaces(amount, AppState.PaymentTermsDays)
@@ -365,7 +365,7 @@ Partial Friend Class InvoiceEntryForm
 						End If
 						If currentColumn = 2 Then
 							cellText = flexFatture.TextMatrix(currentRow, currentColumn)
-							cellText = AmountFormatter.ParseAmount(cellText, AppState.ColumnWeights(CurrentIndex))
+							cellText = AmountFormatter.RoundToDecimals(cellText, AppState.ColumnWeights(CurrentIndex))
 
 							quantity = Val(cellText)
 							formatted = AmountFormatter.FormatDecimalPlaces(quantity, AppState.ColumnWeights(CurrentIndex))
@@ -380,8 +380,8 @@ Partial Friend Class InvoiceEntryForm
 
 				For rowIndex = 0 To .RowCount - 1
 					If Len(Trim(.TextMatrix(rowIndex, 0))) > 0 Then
-						price = Val(AmountFormatter.ParseAmount(.TextMatrix(rowIndex, 4), AppState.PaymentTermsDays))
-						quantity = Val(AmountFormatter.ParseAmount(.TextMatrix(rowIndex, 2), AppState.ColumnWeights(CurrentIndex)))
+						price = Val(AmountFormatter.RoundToDecimals(.TextMatrix(rowIndex, 4), AppState.PaymentTermsDays))
+						quantity = Val(AmountFormatter.RoundToDecimals(.TextMatrix(rowIndex, 2), AppState.ColumnWeights(CurrentIndex)))
 						unitText = .TextMatrix(rowIndex, 3)
 						Dim vatValueText As String = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(rowIndex, 6)))
 						vatCodeText = Trim(.TextMatrix(rowIndex, 6))

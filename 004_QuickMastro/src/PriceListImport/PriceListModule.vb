@@ -129,7 +129,7 @@ Namespace PriceListImport
 
             Dim TmpCodpag As Short = 0
             Dim fCodPag As Boolean
-            Dim Frm5555 As New AccountIssuesForm
+            Dim Frm5555 As New HaDSgBCDc04P9bw3a8S.MessageListForm
 
             BatchRunner.ProcessTertiaryBatch4("", True)
             sx_SetOrder(sx_TagArea(StringTable.GetString2(46454)))
@@ -813,7 +813,7 @@ ErrorHandler:
                                     nMmMov = CInt(Val(Mid(cDataMov, 3, 2)))
                                     nAaMov = CInt(Val(Mid(cDataMov, 5, 4)))
                                     nInRange = 0
-                                    DateChecks.IsDateInRange(nInRange, nAaMov, nMmMov, nGgMov, nAaIni, nMmIni, nGgIni, nAaFin, nMmFin, nGgFin)
+                                    DateChecks.IsDatePartsInRange(nInRange, nAaMov, nMmMov, nGgMov, nAaIni, nMmIni, nGgIni, nAaFin, nMmFin, nGgFin)
                                     If nInRange = 0 Then
                                         nValido = 0
                                         Exit Do

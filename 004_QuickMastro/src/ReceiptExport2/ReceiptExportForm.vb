@@ -352,10 +352,10 @@ Friend Class ReceiptExportForm
 						' Only a non-zero value in columns 100-109 causes the amount in columns
 						' 137-152 to be reformatted. Otherwise both are copied as text.
 						If Val(Mid(rowText, 100, 10)) <> 0 Then
-							Lines(rowNumber).VatField = Mid(rowText, 100, 10)
+							Lines(rowNumber).Field4 = Mid(rowText, 100, 10)
 							Lines(rowNumber).Field10 = AmountFormatter.FormatDecimal(CDec(Val(Mid(rowText, 137, 16))), 2)
 						Else
-							Lines(rowNumber).VatField = Trim(Mid(rowText, 100, 10))
+							Lines(rowNumber).Field4 = Trim(Mid(rowText, 100, 10))
 							Lines(rowNumber).Field10 = Mid(rowText, 137, 16)
 						End If
 						Lines(rowNumber).Field12 = AmountFormatter.NormalizeDecimalText(CStr(Val(Mid(rowText, 161, 7))))
@@ -365,7 +365,7 @@ Friend Class ReceiptExportForm
 						unitPrice = CDec(Val(AmountFormatter.RoundToDecimals(Lines(rowNumber).Field12, AppState.PaymentTermsDays))) 'prezzo unitario
 						lineAmount = CDec(Math.Round(Val(AmountFormatter.RoundToDecimals(Lines(rowNumber).Field8, 3)), 3)) 'Imponibile riga
 						quantity = CDec(Math.Round(Val(AmountFormatter.RoundToDecimals(Lines(rowNumber).Field3, 3)), 3)) 'quantita
-						vatCode = Trim(Lines(rowNumber).VatField)
+						vatCode = Trim(Lines(rowNumber).Field4)
 						If Mid(vatCode, 1, 1) = "." Then
 							For vatIndex = 1 To VatCount
 								If VatCodes(vatIndex) = vatCode Then
@@ -376,9 +376,9 @@ Friend Class ReceiptExportForm
 						End If
 						'Non imponibile
 						exemptFlag = " "
-						If Mid(Lines(rowNumber).VatField, 1, 1) = "*" Then exemptFlag = myLabels.Str_No
-						If Mid(Lines(rowNumber).VatField, 1, 1) = "#" Then exemptFlag = "1"
-						If Mid(Lines(rowNumber).VatField, 1, 1) = "$" Then exemptFlag = "1"
+						If Mid(Lines(rowNumber).Field4, 1, 1) = "*" Then exemptFlag = myLabels.Str_No
+						If Mid(Lines(rowNumber).Field4, 1, 1) = "#" Then exemptFlag = "1"
+						If Mid(Lines(rowNumber).Field4, 1, 1) = "$" Then exemptFlag = "1"
 						'Non deducibile
 						nonDeductibleFlag = " "
 						nonRevenueFlag = " "
