@@ -292,7 +292,7 @@ Partial Friend Class InvoiceEntryForm
         ' empty, which also skips the save at the end.
         If System.IO.File.Exists(AttachmentPath2) Then
             If Trim(AttachmentPath2) <> "" Then
-                zippedFilePath = AppHelpers.NewAttachmentName()
+                zippedFilePath = AppHelpers.NextProgressiveNumber()
             End If
         End If
 

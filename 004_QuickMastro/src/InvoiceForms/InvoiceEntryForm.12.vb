@@ -330,7 +330,7 @@ Partial Friend Class InvoiceEntryForm
             ' The attachment name is reserved here, but the file is copied only after all postings
             ' succeed.
             If File.Exists(AllegatoPath) AndAlso Trim(AllegatoPath) <> "" Then
-                sAllegato = AppHelpers.NewAttachmentName()
+                sAllegato = AppHelpers.NextProgressiveNumber()
             End If
 
             ' This is still empty at this point. It is set again only when a new number is

@@ -287,7 +287,7 @@ Namespace InvoiceForms
                                         ' there. Otherwise the current name is reused, even if it
                                         ' is blank.
                                         If Trim(AttachmentName) = "" AndAlso IO.File.Exists(AllegatoPath) AndAlso Trim(AllegatoPath) <> "" Then
-                                            sTipoCassa = AmountTools.AppHelpers.NextAttachmentName()
+                                            sTipoCassa = AmountTools.AppHelpers.NextProgressiveNumber()
                                         Else
                                             sTipoCassa = AttachmentName
                                         End If

@@ -225,7 +225,7 @@ Namespace MoxEClitGfq2SDslGdr
                 ' Falls back to the archive's file name only when no attachment is set and
                 ' ArchivePath names an existing file.
                 If Trim(AttachmentName) = "" AndAlso System.IO.File.Exists(ArchivePath) AndAlso Trim(ArchivePath) <> "" Then
-                    s_ErroreRitorno2 = AppHelpers.GetArchiveFileName()
+                    s_ErroreRitorno2 = AppHelpers.NextProgressiveNumber()
                 Else
                     s_ErroreRitorno2 = AttachmentName
                 End If
