@@ -308,7 +308,7 @@ Partial Friend Class ImportForm
         End If
 
         If (a = StringTable.GetString2(565966)) Or (a = StringTable.GetString2(268038)) Then
-            LicenseVerifier.OpenArchives()
+            LicenseVerifier.RunProcess("")
             BatchRunner.RunOrderedPageBatch("", True)
             ExcelExport.LoadFileIntoGrid(EndpointTable(4, 0), flexTmp, True, _csvSeparator)
             With flexTmp
@@ -436,7 +436,7 @@ Partial Friend Class ImportForm
 ' leaves the result False.
 ESCI_SyncFlexGrids:
         If (CFC <> "") Then
-            frmCheckup.ShowReport(CFC, "", False)
+            My.Forms.frmCheckup.AddGridRow(CFC, "", False)
             Exit Function
         End If
         SyncFlexGrids = True

@@ -29,6 +29,7 @@ Partial Friend Class ImportForm
     Private Function BlankControlCharacters(Stringa As String) As String
         BlankControlCharacters = Stringa
         Dim sRitorno
+        Dim Carattere As String
         Dim BID = Space(Len(Stringa))
         If Stringa <> vbNullString Then
             ' The result keeps the input's length. Codes below 32 become spaces, so "A" & vbTab &

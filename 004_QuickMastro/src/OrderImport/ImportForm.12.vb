@@ -515,7 +515,7 @@ Partial Friend Class ImportForm
 					Next i
 				End With
 				
-				LicenseVerifier.Verify()
+				LicenseVerifier.RunProcess("")
 				BatchRunner.RunOrderedPageBatch("", True)
 				
 				'!*************** DdT
@@ -660,7 +660,7 @@ Partial Friend Class ImportForm
 			' Testo collects every problem from all four files. Any text at all turns the result
 			' into False after the message is shown.
 			If Testo <> "" Then
-				My.Forms.frmCheckup.xMsgBox(Testo, "", False)
+				My.Forms.frmCheckup.AddGridRow(Testo, "", False)
 				RunOrderImport = False
 				Exit Function
 			End If

@@ -73,7 +73,7 @@ Namespace OrderImport
 
         Private Sub ImportClients()
             'CARICAMENTO  CLIENTI
-            Connections.LicenseVerifier.PrepareSession()
+            Connections.LicenseVerifier.RunProcess("")
             Data.BatchRunner.RunOrderedPageBatch("", True)
             CsvSupport.ExcelExport.LoadFileIntoGrid(EndpointTable(4, 0), flexTmp, True, _csvSeparator)
 

@@ -162,8 +162,8 @@ Partial Friend Class ImportForm
                 ' both give 0 and are rejected.
                 If Val(LeftArt) = 0 And Len(LeftArt) > 0 Then
                     Apollo.ApolloAPI.sx_Close()
-                    MsgBox(xtraUtils.No_Trad(114015) & LeftArt &
-                            xtraUtils.No_Trad(123123), MsgBoxStyle.Critical, My.Resources.xPeapp)
+                    MsgBox(Resources2.StringTable.GetString2(114015) & LeftArt &
+                            Resources2.StringTable.GetString2(123123), MsgBoxStyle.Critical, My.Resources.xPeapp)
                     ProcessProducts = False
                     Exit Function
                 End If
@@ -351,12 +351,12 @@ Partial Friend Class ImportForm
                 If ordersImported > 0 Then
                     txtLastOrder.Text = _lastOrderId
                 End If
-                MsgBox(xtraUtils.No_Trad(565980) & Str(productCount) & xtraUtils.No_Trad(566038) & _
-                        Str(clientCount) & xtraUtils.No_Trad(566122) & Str(ordersImported) & _
-                        xtraUtils.No_Trad(566186), MsgBoxStyle.Information, My.Resources.xPeapp)
+                MsgBox(Resources2.StringTable.GetString2(565980) & Str(productCount) & Resources2.StringTable.GetString2(566038) & _
+                        Str(clientCount) & Resources2.StringTable.GetString2(566122) & Str(ordersImported) & _
+                        Resources2.StringTable.GetString2(566186), MsgBoxStyle.Information, My.Resources.xPeapp)
             End If
         Else
-            MsgBox(xtraUtils.No_Trad(566204), MsgBoxStyle.Critical, My.Resources.xPeapp)
+            MsgBox(Resources2.StringTable.GetString2(566204), MsgBoxStyle.Critical, My.Resources.xPeapp)
         End If
         RunImport = success
 
@@ -367,16 +367,16 @@ Partial Friend Class ImportForm
     ''' the next statement. The report dialog is still closed.
     ''' </summary>
     Private Sub OnStartImportClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdImporta.Click
-        Dim reportForm As HaDSgBCDc04P9bw3a8S.ReportDialog
+        Dim reportForm As HaDSgBCDc04P9bw3a8S.MessageListForm
         On Error GoTo ApriMenu_Err
         ' Import does not start until a default ledger code has been set.
         If PredefinedMastro = "" Then
-            MsgBox(xtraUtils.No_Trad(566264), MsgBoxStyle.Information, My.Resources.xPeapp)
+            MsgBox(Resources2.StringTable.GetString2(566264), MsgBoxStyle.Information, My.Resources.xPeapp)
             Exit Sub
         End If
-        reportForm = New HaDSgBCDc04P9bw3a8S.ReportDialog
-        Call reportForm.AddGridRow(No_Trad(566436), "", False)
-        Call reportForm.AddGridRow(No_Trad(566496), "", False)
+        reportForm = New HaDSgBCDc04P9bw3a8S.MessageListForm
+        Call reportForm.AddGridRow(Resources2.StringTable.GetString2(566436), "", False)
+        Call reportForm.AddGridRow(Resources2.StringTable.GetString2(566496), "", False)
         If RunImport() = True Then
             ' The journal zip is deleted only after a successful import. If it is already gone,
             ' the error handler reports it and continues.

@@ -139,7 +139,7 @@ Namespace OrderImport
 							' Values shorter than 11 characters are only reported; the search
 							' still runs with them.
 							If Len(FldNazione2) < 11 Then
-								frmCheckup.AddMessaggio(Resources2.StringTable.GetString2(567650) & Mid(FldNazione2 & Space(20), 1, 20) & Resources2.StringTable.GetString2(567704) & cN, "", False)
+								My.Forms.frmCheckup.AddGridRow(Resources2.StringTable.GetString2(567650) & Mid(FldNazione2 & Space(20), 1, 20) & Resources2.StringTable.GetString2(567704) & cN, "", False)
 							End If
 							Call ApolloAPI.sx_Select(Data.BatchRunner.PrimaryPosition)
 							FilNam = Resources2.StringTable.GetString2(567736) & Trim(UCase(FldNazione2)) & Resources2.StringTable.GetString2(1978)
@@ -185,7 +185,7 @@ Namespace OrderImport
 						' A seek result of 0 means not found. The account is reported and
 						' processing goes on with empty pNazionePiva and pCodUfficio.
 						If ApolloAPI.sx_Seek(nSottoConto) = 0 Then
-							frmCheckup.AddMessaggio(Resources2.StringTable.GetString2(131008) & nSottoConto & Resources2.StringTable.GetString2(131100), "", False)
+							My.Forms.frmCheckup.AddGridRow(Resources2.StringTable.GetString2(131008) & nSottoConto & Resources2.StringTable.GetString2(131100), "", False)
 						Else
 							pNazionePiva = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(131136)).Trim
 							pCodUfficio = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(131148)).Trim
@@ -198,7 +198,7 @@ Namespace OrderImport
 						' The missing master record is only reported here; the write step below
 						' appends it.
 						If t1 <= 0 Then
-							frmCheckup.AddMessaggio(Resources2.StringTable.GetString2(131008) & nSottoConto & Resources2.StringTable.GetString2(131160), "", False)
+							My.Forms.frmCheckup.AddGridRow(Resources2.StringTable.GetString2(131008) & nSottoConto & Resources2.StringTable.GetString2(131160), "", False)
 						End If
 					Else
 						'----------------------------------------------------------------------------------------

@@ -295,7 +295,7 @@ errCalc:
                 ' When no customer matches, the miss is logged for the checkup form and the
                 ' function returns False, leaving i unchanged.
                 If ris < 0 Then
-                    Call My.Forms.frmCheckup.AddCheckMessage(StringTable.GetString2(568138) & PartitaIvaDaLegge, "", False)
+                    Call My.Forms.frmCheckup.AddGridRow(StringTable.GetString2(568138) & PartitaIvaDaLegge, "", False)
                     Exit Function
                 End If
 
@@ -446,7 +446,7 @@ errCalc:
                                         ' The slot is still kept. Label, quantity, price and
                                         ' discount text stay filled, with no description, unit,
                                         ' line total or discount amount.
-                                        Call My.Forms.frmCheckup.AddCheckMessage(StringTable.GetString2(153032) & Labels(GiRiga) & StringTable.GetString2(153056), "", False)
+                                        Call My.Forms.frmCheckup.AddGridRow(StringTable.GetString2(153032) & Labels(GiRiga) & StringTable.GetString2(153056), "", False)
                                     End If
 
                                 End If

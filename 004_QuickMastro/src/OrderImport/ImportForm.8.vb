@@ -49,7 +49,7 @@ Namespace OrderImport
             ' records only. With the 20-record limit, 20 records may still be extended and 21 may
             ' not.
             nRecord = sx_RecCount()
-            If Not LicenseChecks.CheckFeature(StringTable.GetString2(568324), True) Then
+            If Not LicenseChecks.IsFieldEditable(StringTable.GetString2(568324), True) Then
                 If nRecord > 20 Then
                     MsgBoxOverrides.MsgBox(StringTable.GetString2(236458) & LicenseChecks.DetailText & StringTable.GetString2(568360), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                     sx_CloseAll()
@@ -58,7 +58,7 @@ Namespace OrderImport
             Else
                 ' Only this licence type has the 3000-record cap. Other licence types that have
                 ' the feature get no limit here.
-                If LicenseChecks.LicenseType = StringTable.GetString2(232906) Then
+                If LicenseChecks.DocumentType = StringTable.GetString2(232906) Then
                     If nRecord > 3000 Then
                         MsgBoxOverrides.MsgBox(StringTable.GetString2(236458) & LicenseChecks.DetailText & StringTable.GetString2(568498), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                         sx_CloseAll()
@@ -99,7 +99,7 @@ Namespace OrderImport
             Dim Inizio, Indice, j As Integer
             ' If the number already exists, a message is shown and nothing is appended.
             If sx_Seek(NumIncasso) <> 0 Then
-                My.Forms.frmCheckup.ShowMessage(StringTable.GetString2(153288) & NumIncasso, "", False)
+                My.Forms.frmCheckup.AddGridRow(StringTable.GetString2(153288) & NumIncasso, "", False)
                 Esito = CInt(StringTable.GetString2(61058))
             Else
                 Inizio = 0
@@ -180,7 +180,7 @@ Namespace OrderImport
                     Next
                     ' Totals are written on every record of the order, not only on the last one.
                     sx_PutDouble(StringTable.GetString2(30010), NegativeTotal)
-                    sx_PutDouble(StringTable.GetString2(28908), TaxAmount)
+                    sx_PutDouble(StringTable.GetString2(28908), DiscountTotal)
                     sx_PutDouble(StringTable.GetString2(30032), PositiveTotal)
                     sx_PutDouble(StringTable.GetString2(30056), GrandTotal)
                     sx_PutDouble(StringTable.GetString2(91512), 0)
@@ -189,7 +189,7 @@ Namespace OrderImport
                     sx_PutDouble(StringTable.GetString2(91574), GrandTotal)
                     sx_Replace(StringTable.GetString2(91588), 1024, ByteConverter.ToDefaultBytes(CStr(_totalAmount)))
                     sx_Replace(StringTable.GetString2(91606), 1024, ByteConverter.ToDefaultBytes(CStr(_balanceAmount)))
-                    sx_Replace(StringTable.GetString2(91624), 1024, ByteConverter.ToDefaultBytes(CStr(_paidAmount)))
+                    sx_Replace(StringTable.GetString2(91624), 1024, ByteConverter.ToDefaultBytes(CStr(_partialAmount)))
                     sx_Replace(StringTable.GetString2(91072), 1024, ByteConverter.ToDefaultBytes(ProductLabel))
                     sx_Replace(StringTable.GetString2(29970), 1024, ByteConverter.ToDefaultBytes(ClientName))
                     sx_Replace(StringTable.GetString2(29946), 1024, ByteConverter.ToDefaultBytes(ClientCity))
