@@ -555,7 +555,7 @@ Friend Class VatRegisterForm
                                         ' 0 is never filled, and an empty wtipo gives Val 0.
                                         CodModifica = Modifica(CInt(Val(wtipo)))
                                         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("2"))
-                                        CustName = AmountTools.AppHelpers.BuildLedgerKey(DesCli & Space(34), wtipo, CodModifica, SessionState.AppState.ClientNote)
+                                        CustName = AmountTools.AppHelpers.ResolveAccountCode(DesCli & Space(34), wtipo, CodModifica, SessionState.AppState.ClientNote)
                                         ' The key is padded or cut to exactly 34 characters.
                                         key0 = Mid(CustName & Space(34), 1, 34)
                                     End If

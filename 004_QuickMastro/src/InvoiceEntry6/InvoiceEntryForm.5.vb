@@ -187,7 +187,7 @@ Namespace InvoiceEntry6
 
             ' A blank first entry means nothing was loaded, and then nothing is applied.
             If Trim(distinctValues(0)) <> "" Then
-                DistinctValueReports.ApplyDistinctValues(distinctValues)
+                DistinctValueReports.Mondo_ImportaSaldo_sub(distinctValues)
             End If
             If BatchRunner.OpenTableForSeek(StringTable.GetString(70), True) = True Then
                 seekKey = Trim(CurrentIndex) & InvoiceNumberBox.Text

@@ -22,22 +22,22 @@ Namespace Billing.InvoiceEntry
                 ' The form is hidden while searching and shown again modally afterwards.
                 Me.Visible = False
 ' Target of the GoTo below. The search is shown again after each ledger view until the last key in
-' frmAskMastri is Escape (27).
+' the search dialog is Escape (27).
 w_edit:
                 Dim In_Ricerca As New AccountDialogs.DocumentSearchForm
                 Dim In_Richiesta As New LedgerViewer.LedgerForm
                 In_Ricerca._resultRecord = In_Richiesta
                 In_Ricerca.ShowDialog()
 
-                If My.Forms.frmAskMastri.pnUltimoTasto <> 27 Then
+                If In_Ricerca.ExitKey <> 27 Then
                     In_Ricerca.Visible = False
                     Dim w_edit As New LedgerViewer.LedgerForm
-                    If w_edit.ApriCodiciRiga Then
+                    If w_edit.LoadLedger() Then
                         w_edit.ShowDialog()
                     End If
                     GoTo w_edit
                 Else
-                    My.Forms.frmAskMastri = Nothing
+                    In_Ricerca = Nothing
                 End If
 
                 Me.ShowDialog()

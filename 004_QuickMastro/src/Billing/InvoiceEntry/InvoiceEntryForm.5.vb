@@ -133,7 +133,7 @@ Partial Friend Class InvoiceEntryForm
                         Dim Prezzo As Decimal = ApolloAPI.sx_GetDouble(StringTable.GetString2(28878))
                         Dim CodeArt As String = ApolloAPI.sx_GetString(StringTable.GetString2(30308)).Trim
                         Dim Decs As String = ApolloAPI.sx_GetString(StringTable.GetString2(31298))
-                        Dim Fornitore As String = AppHelpers.ApplicaFormatoDatoLettura(ApolloAPI.sx_GetString(StringTable.GetString2(31320)))
+                        Dim Fornitore As String = Formatting.AmountFormatter.NormalizeTextSafe(ApolloAPI.sx_GetString(StringTable.GetString2(31320)))
                         Dim Dettaglio As String = ApolloAPI.sx_GetString(StringTable.GetString2(31342))
                         ' Str keeps a leading space for values that are not negative, so 22
                         ' becomes " 22".

@@ -76,7 +76,7 @@ Partial Friend Class InvoiceEntryForm
             qtaOrd = CDec(sx_GetDouble(Resources2.StringTable.GetString2(28878)))
             unmiOrd = sx_GetString(Resources2.StringTable.GetString2(30308)).Trim
             icpOrd = sx_GetString(Resources2.StringTable.GetString2(31298))
-            prezzoOrd = AppHelpers.FormatAmount(sx_GetString(Resources2.StringTable.GetString2(31320)))
+            prezzoOrd = Formatting.AmountFormatter.NormalizeTextSafe(sx_GetString(Resources2.StringTable.GetString2(31320)))
             scontoOrd = sx_GetString(Resources2.StringTable.GetString2(31342))
             codivaOrd = sx_GetString(Resources2.StringTable.GetString2(29026))
             flagOrd = sx_GetString(Resources2.StringTable.GetString2(31190))
@@ -139,7 +139,7 @@ Partial Friend Class InvoiceEntryForm
                     qtaOrd = CDec(sx_GetDouble(Resources2.StringTable.GetString2(28878)))
                     unmiOrd = sx_GetString(Resources2.StringTable.GetString2(30308)).Trim
                     icpOrd = sx_GetString(Resources2.StringTable.GetString2(31298))
-                    prezzoOrd = AppHelpers.FormatAmount(sx_GetString(Resources2.StringTable.GetString2(31320)))
+                    prezzoOrd = Formatting.AmountFormatter.NormalizeTextSafe(sx_GetString(Resources2.StringTable.GetString2(31320)))
                     scontoOrd = sx_GetString(Resources2.StringTable.GetString2(31342))
                     codivaOrd = sx_GetString(Resources2.StringTable.GetString2(29026))
                     flagOrd = sx_GetString(Resources2.StringTable.GetString2(31190))

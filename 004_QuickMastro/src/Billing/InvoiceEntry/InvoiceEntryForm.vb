@@ -33,7 +33,7 @@ Partial Friend Class InvoiceEntryForm
             Me.Width = 1500
         End If
         Dim formBounds As System.Drawing.Rectangle
-        formBounds = ControlTheming.AppUtilities.SelezDateTodayFormFocus(Me, 0, 0, True)
+        formBounds = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     Private Sub OpenInfoDialog(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddArticolo.Click
@@ -240,7 +240,7 @@ Partial Friend Class InvoiceEntryForm
                 ' leaves column 7 untouched.
                 For p = 0 To .RowCount - 1
                     If Len(Trim(.TextMatrix(p, 0))) > 0 Then
-                        quantita = CDec(Val(AmountFormatter.NormalizeAmount(.TextMatrix(p, 4), AppState.PaymentTermsDays)))
+                        quantita = CDec(Val(AmountFormatter.RoundToDecimals(.TextMatrix(p, 4), AppState.PaymentTermsDays)))
                         prezzo = CDec(Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(p, 2))))
                         sconto = .TextMatrix(p, 3)
                         codIva = CStr(Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(p, 6))))

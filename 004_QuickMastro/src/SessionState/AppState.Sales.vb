@@ -1,0 +1,6 @@
+Namespace SessionState
+    ' AppState fields set by the sales/billing screens (part D) that no other file declares.
+    Partial Module AppState
+        Public SelectionType As String
+    End Module
+End Namespace
