@@ -395,7 +395,7 @@ Namespace InvoiceEntry4
                             tmp = Fix(AliqIVA * ImponibileRiga * 10)
                             tmp = tmp / 10
                             IvaArrotondata = Math.Round(tmp / 100, 3)
-                            IvaRiga = AppHelpers.RoundToCents(IvaArrotondata)
+                            IvaRiga = AppHelpers.RoundAmount(IvaArrotondata)
                             ImpIVAFattura = ImpIVAFattura + IvaRiga
                             DecimalFieldFormatter.FormatDecimalField(AliqIVA, _Tag, 6, 2)
                             DecimalFieldFormatter.FormatDecimalField(IvaRiga, Pflps, 15, 2)
@@ -492,7 +492,7 @@ Namespace InvoiceEntry4
                             tmp = Fix(Val(IVA2P(k)) * ImponibileAliquota * 10)
                             tmp = tmp / 10
                             IvaArrotondata = Math.Round(tmp / 100, 3)
-                            IVA2TOTImp(k) = AppHelpers.RoundToCents(IvaArrotondata)
+                            IVA2TOTImp(k) = AppHelpers.RoundAmount(IvaArrotondata)
                         End If
 
                         TotIva = TotIva + IVA2TOTImp(k)
@@ -619,7 +619,7 @@ Namespace InvoiceEntry4
                         tmp = Fix(PercIVA * Rag2 * 10)
                         tmp = tmp / 10
                         IvaArrotondata = Math.Round(tmp / 100, 3)
-                        IvaRicalcolata = AppHelpers.RoundToCents(IvaArrotondata)
+                        IvaRicalcolata = AppHelpers.RoundAmount(IvaArrotondata)
                         ImpIVAFattura = ImpIVAFattura + IvaRicalcolata
                     End If
                     ' Takes whichever base iAppImpLR last held: the withholding base when 486 ran,

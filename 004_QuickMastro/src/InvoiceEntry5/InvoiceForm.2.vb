@@ -62,7 +62,7 @@ Partial Friend Class InvoiceForm
         _isLoading = False
         Call ValidateInvoiceNumber()
         Call RecalculateTotals(True)
-        Call SetControlsEnabled(frameTotFattura, False)
+        Call AmountTools.AppHelpers.SetControlsEnabled(frameTotFattura, False)
 
         ' Item 0 keeps its text. Each other item is cleared on its own, so one failure does not
         ' stop the rest.
@@ -123,38 +123,6 @@ Partial Friend Class InvoiceForm
         Return RitSet
     End Function
 
-    ''' <summary>
-    ''' Only direct children of PassFrame are changed; controls inside nested containers keep their
-    ''' state. Any exception ends the loop silently, so later controls are left unchanged.
-    ''' </summary>
-    Public Sub SetControlsEnabled(ByRef PassFrame As Control, VisibleState As Boolean)
-        Try
-            Dim ignoraScrivibile As Boolean = False
-            If VisibleState = False Then ignoraScrivibile = True
-            For Each aControl As Control In PassFrame.Controls
-                Dim aControlType As Type = aControl.GetType
-
-                ' Types are matched on a substring of the upper-cased type name, so "CheckBox"
-                ' matches "CHECKBOX". Types that match none of the three are skipped.
-                If aControlType.Name.ToUpper.Contains("MRTEXTBOX") Then
-                    TryCast(aControl, mrTextbox.mrTextbox).Enabled = VisibleState
-                    ' The background is set to this light grey whether the control is being
-                    ' enabled or disabled.
-                    TryCast(aControl, mrTextbox.mrTextbox).BackColor = Color.FromArgb(250, 250, 250)
-                End If
-
-                If aControlType.Name.ToUpper.Contains("CHECKBOX") Then
-                    TryCast(aControl, CheckBox).Enabled = VisibleState
-                End If
-
-                If aControlType.Name.ToUpper.Contains("COMBOBOX") Then
-                    TryCast(aControl, ComboBox).Enabled = VisibleState
-                End If
-            Next
-        Catch ex As Exception
-
-        End Try
-    End Sub
 
     Private Sub LoadAddressTable()
         Dim tx5 As String

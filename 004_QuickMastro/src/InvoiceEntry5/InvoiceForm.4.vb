@@ -263,7 +263,7 @@ Partial Class InvoiceForm
                             provscSC1 = provscSC1 / 10
                             provsc = CDbl(myRound.Format(provscSC1 / 100, StringTable.GetString2(31146)))
 
-                            sWrkIVA = AppHelpers.RoundVatAmount(provsc)
+                            sWrkIVA = AppHelpers.RoundAmount(provsc)
                             dblTotalTableVAT = dblTotalTableVAT + sWrkIVA
                             Call DecimalFieldFormatter.FormatDecimalField(sWrkIVA, sWrkPercIVA, 15, 2)
 

@@ -167,7 +167,7 @@ Partial Friend Class InvoiceForm
         _currentRow = -1
         _previousColumnIndex = -1
 
-        SetControlsEnabled(frameTotFattura, False)
+        AmountTools.AppHelpers.SetControlsEnabled(frameTotFattura, False)
 
         LoadAddressTable()
 
@@ -232,7 +232,7 @@ Partial Friend Class InvoiceForm
         _currentRow = -1
         _previousColumnIndex = -1
 
-        SetControlsEnabled(frameTotFattura, False)
+        AmountTools.AppHelpers.SetControlsEnabled(frameTotFattura, False)
 
         LoadAddressTable()
 

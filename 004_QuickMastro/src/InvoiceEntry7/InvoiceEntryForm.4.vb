@@ -219,7 +219,7 @@ Partial Friend Class InvoiceEntryForm
             ' Rounded to three decimals before the currency rounding. At 22% on 600, this gives
             ' 132.000.
             rawVat = CDbl(Round(vatRate / 100 * amount, 3))
-            vatAmount = AppHelpers.RoundCurrency(rawVat)
+            vatAmount = AppHelpers.RoundAmount(rawVat)
         End If
 
         ' The tax row is always overwritten, with 0.00 when the row type does not match.

@@ -212,7 +212,7 @@ Partial Class InvoiceEntryForm
                                                     ' decimals, not truncated. For example, 10 on 123.45
                                                     ' gives 12.345.
                                                     Dim decPerc As Decimal = CDbl(Math.Round(decAcc / 100 * decEuro, 3))
-                                                    pcnt = AppHelpers.CalcolaPercentuale(decPerc)
+                                                    pcnt = AppHelpers.RoundAmount(decPerc)
                                                 End If
                                                 '
                                                 FlexFA.TextMatrix(righePiene, 2) = AmountFormatter.FormatDecimal(pcnt, 2)
@@ -340,7 +340,7 @@ Partial Class InvoiceEntryForm
                                                 Dim decPerc As Decimal = Fix(Val(RecApolloIdArt) * decEuro * 10)
                                                 decPerc = decPerc / 10
                                                 Dim ccc As Decimal = CDbl(Math.Round(decPerc / 100, 3))
-                                                Dim cccout As Decimal = AppHelpers.CalcolaPercentuale(ccc)
+                                                Dim cccout As Decimal = AppHelpers.RoundAmount(ccc)
                                                 .TextMatrix(k, 4) = AmountFormatter.FormatDecimal(cccout, 2)
                                             End If
                                         End If
@@ -366,7 +366,7 @@ Partial Class InvoiceEntryForm
                                     Dim decPerc As Decimal = Fix(Val(descrizioneOrigine) * decEuro * 10)
                                     decPerc = decPerc / 10
                                     Dim ccc As Decimal = CDbl(Math.Round(decPerc / 100, 3))
-                                    Dim cccout As Decimal = AppHelpers.CalcolaPercentuale(ccc)
+                                    Dim cccout As Decimal = AppHelpers.RoundAmount(ccc)
 
                                     valoreOrigine = AmountFormatter.FormatDecimal(cccout, 2)
                                 End If

@@ -121,7 +121,7 @@ TornaQua:
                 searchForm.ShowDialog(Me)
 
                 'La corrispondenza col piano dei conti potrebbe essere non trovato
-                Select Case searchForm.LastKeyCode
+                Select Case searchForm.ExitKey
                     ' Escape is the only way out of the search loop. Any other closing key shows
                     ' the ledger, if it loads, and reopens the search with an empty code.
                     Case 27

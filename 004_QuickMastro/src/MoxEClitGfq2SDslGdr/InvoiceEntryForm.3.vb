@@ -281,7 +281,7 @@ Partial Friend Class InvoiceEntryForm
                     searchForm._resultRecord = ledger
                     searchForm.mskConto.Text = oStartDoc
 					searchForm.ShowDialog(Me)
-					Select Case searchForm.LastKeyCode
+					Select Case searchForm.ExitKey
 						Case System.Windows.Forms.Keys.Escape
 							Exit Do
 						Case Else

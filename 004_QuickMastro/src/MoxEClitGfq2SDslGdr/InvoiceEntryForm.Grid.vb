@@ -229,7 +229,7 @@ Partial Friend Class InvoiceEntryForm
                             Appog6 = Val(TotAlIva) * TotCapital
                             ApDec = CDbl(myobj.Format((Appog6 / 100), "###,##0.00"))
 
-                            TotAlIvaDec = AppHelpers.TruncateToCents(ApDec)
+                            TotAlIvaDec = AppHelpers.RoundAmount(ApDec)
 
 
                             .TextMatrix(RowSelected2, 6) = AmountFormatter.FormatDecimal(TotAlIvaDec, 2)
@@ -377,7 +377,7 @@ Partial Friend Class InvoiceEntryForm
                             Appog6 = TotAlIva
                             ApDec = CDbl(myobj.Format((Appog6 / 100), "###,##0.00"))
 
-                            TotAlIvaDec = AppHelpers.TruncateToCents(ApDec)
+                            TotAlIvaDec = AppHelpers.RoundAmount(ApDec)
 
 
                             .TextMatrix(RowSelected2, 6) = AmountFormatter.FormatDecimal(TotAlIvaDec, 2)
