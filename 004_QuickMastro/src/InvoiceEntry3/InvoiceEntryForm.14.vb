@@ -407,7 +407,7 @@ Partial Friend Class InvoiceEntryForm
                 End If
                 UpdateRateRows()
                 cmdShowFTE.Visible = False
-                _city = LookupFilePath(SysProtIva)
+                _city = AmountTools.AppHelpers.LookupFilePath(SysProtIva)
                 ' The button shows only when a file path was found for the DTA_PROTO key.
                 If _city <> "" Then cmdShowFTE.Visible = True
                 Call CheckNumberingAndNotify()

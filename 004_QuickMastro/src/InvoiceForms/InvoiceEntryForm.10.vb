@@ -374,7 +374,7 @@ Partial Friend Class InvoiceEntryForm
             ' installments were loaded.
             UpdateRateGrid()
             cmdShowFTE.Visible = False
-            _pendingValue = AppHelpers.LookupName(xChiave)
+            _pendingValue = AppHelpers.LookupFilePath(xChiave)
             If _pendingValue <> "" Then cmdShowFTE.Visible = True
         End If
         ' Also reached when the first capture fails, which leaves the form empty but locked.
