@@ -923,7 +923,7 @@ Partial Friend Class InvoiceEntryForm
                                 ' it.
                                 .ExemptAmount = Math.Round(dRitAcc + liAltreRitenute, 2)
                                 .AccessCode = StringTable.GetString2(30576)
-                                .LoadData()
+                                .ShowNewRecord()
                                 .ShowDialog(Me)
                             End With
                         End If

@@ -326,7 +326,7 @@ Namespace InvoiceForms
                                             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(134866), 1024, ByteConverter.ToDefaultBytes(sSet_data_scad))
                                             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(134882), 1024, ByteConverter.ToDefaultBytes(sData_ora_agg))
                                             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(132866), 1024, ByteConverter.ToDefaultBytes(sDeskOp))
-                                            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(134900), 1024, ByteConverter.ToDefaultBytes(_deskConto))
+                                            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(134900), 1024, ByteConverter.ToDefaultBytes(mskDeskConto.Text))
                                             ' vCofisInt is written with two trailing spaces.
                                             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(134916), 1024, ByteConverter.ToDefaultBytes(vCofisInt & Space(2)))
                                             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(320102), 1024, ByteConverter.ToDefaultBytes(""))
@@ -723,7 +723,7 @@ Namespace InvoiceForms
                                                 nImpostaPost = 0D
                                                 TotaleRiga = nIva - ((RitAcconto + AltreRit) + Imposta)
                                             End If
-                                            ClinicLedger.LedgerOperations.PostRecord(StringTable.GetString2(493574), SessionState.AppState.ClientNote, AmountFormatter.FormatNumberText(_previousDocumentNumber), _deskConto, sConto, CustomerPostalCode, CDbl(TotaleRiga), CDbl(nImpostaPost), CDbl(nTotRit), CDbl(nImpSogg), CDbl(nAltreRitPost), CDbl(nRitAccPost), 0)
+                                            ClinicLedger.LedgerOperations.PostRecord(StringTable.GetString2(493574), SessionState.AppState.ClientNote, AmountFormatter.FormatNumberText(_previousDocumentNumber), mskDeskConto.Text, sConto, CustomerPostalCode, CDbl(TotaleRiga), CDbl(nImpostaPost), CDbl(nTotRit), CDbl(nImpSogg), CDbl(nAltreRitPost), CDbl(nRitAccPost), 0)
                                         End If
                                         ' All areas are closed before the balance update.
                                         Apollo.ApolloAPI.sx_CloseAll()

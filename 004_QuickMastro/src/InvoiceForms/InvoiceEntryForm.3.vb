@@ -173,9 +173,9 @@ Partial Friend Class InvoiceEntryForm
         End If
         Dim oInputDia As NumOpEmptyForms.ProgressDialog = New NumOpEmptyForms.ProgressDialog
         With oInputDia
-            .strInput = mskProgress.Text
+            .txtNumOp.Text = mskProgress.Text
             .ShowDialog()
-            rst = .strOutput
+            rst = .NumOp
         End With
         ' A zero or non-numeric dialog result is ignored, and the old progressive is kept.
         If Val(rst) <> 0 Then

@@ -128,7 +128,7 @@ TornaQua:
                         'Premuto escape
                     Case Else
                         'Scelta la corrispondenza del conto
-                        If ledger.LoadData() Then
+                        If ledger.LoadLedger() Then
                             ledger.ShowDialog()
                         End If
                         accountCode = ""
