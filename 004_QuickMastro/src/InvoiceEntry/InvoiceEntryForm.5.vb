@@ -135,8 +135,8 @@ ricerca_anagrafica:
                 frmRicerca.ShowDialog(Me)
                 ' Any exit other than Escape (27) shows the ledger, if it loads, and reopens an
                 ' empty search. Only Escape ends the loop.
-                If frmRicerca.ExitKeyCode <> 27 Then
-                    If frmScheda.LoadData() Then frmScheda.ShowDialog()
+                If frmRicerca.ExitKey <> 27 Then
+                    If frmScheda.LoadLedger() Then frmScheda.ShowDialog()
                     cClientePassatoX = ""
                     GoTo ricerca_anagrafica
                 End If

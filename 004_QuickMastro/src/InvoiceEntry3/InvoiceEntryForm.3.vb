@@ -183,9 +183,9 @@ Partial Friend Class InvoiceEntryForm
             Dim Read As New NumOpEmptyForms.ProgressDialog
 
             With Read
-                .InputValue = mskProgress.Text
+                .txtNumOp.Text = mskProgress.Text
                 .ShowDialog()
-                newValue = .ResultValue
+                newValue = .NumOp
             End With
 
             If Val(newValue) <> 0 Then

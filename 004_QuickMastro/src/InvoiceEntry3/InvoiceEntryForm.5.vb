@@ -113,8 +113,8 @@ RIMANDO:
 
                     ' Each search not closed with Escape (27) shows the ledger if the account
                     ' loads, then reopens an empty search. Only Escape ends the loop.
-                    If searchForm.LastKeyCode <> 27 Then
-                        If ledgerForm.LoadAccount() = True Then
+                    If searchForm.ExitKey <> 27 Then
+                        If ledgerForm.LoadLedger() = True Then
                             ledgerForm.ShowDialog()
                         End If
                         accountCode = ""

@@ -366,7 +366,7 @@ Partial Friend Class InvoiceEntryForm
         ricerca.chkDataProg.Checked = False
         ricerca.ShowDialog()
         ' 27 is the Escape key code. Leaving the search that way opens no ledger.
-        If ricerca._exitKeyCode <> 27 Then
+        If ricerca.ExitKey <> 27 Then
             With ricerca
                 ' Filters are cleared first so that only the values just chosen in the search
                 ' apply.

@@ -146,10 +146,10 @@ Namespace InvoiceEntry7
 						ricerca._resultRecord = ricercaConto
 						ricerca.mskConto.Text = tbF
 						ricerca.ShowDialog(Me)
-						If ricerca.ResultKey = 27 Then
+						If ricerca.ExitKey = 27 Then
 							Exit Do
 						Else
-							If ricercaConto.LoadData() Then
+							If ricercaConto.LoadLedger() Then
 								ricercaConto.ShowDialog()
 							End If
 						End If
