@@ -4,13 +4,15 @@ Imports Apollo
 ' Part D (invoice entry, billing, sales and stock): jobs of its folders that are in the build.
 Public Class PartD_SalesTests
 
-    Private Shared Function NewTable(codes As String()) As String
+    ' A table of the Apollo stand-in holding the given records (field, value, field, value, ...).
+    Private Shared Function NewTable(ParamArray records As String()()) As String
         Dim t As String = Path.Combine(Path.GetTempPath(), "partd" & Guid.NewGuid().ToString("N") & ".dbf")
         ApolloAPI.sx_Use(t, "PARTD", 0, 3)
-        For Each c In codes
+        For Each r In records
             ApolloAPI.sx_AppendBlank()
-            ApolloAPI.sx_Replace("cod_tipo_doc_pre", 1024, c)
-            ApolloAPI.sx_Replace("descrizione", 1024, "TIPO " & c)
+            For i = 0 To r.Length - 1 Step 2
+                ApolloAPI.sx_Replace(r(i), 1024, r(i + 1))
+            Next
         Next
         ApolloAPI.sx_Commit()
         ApolloAPI.sx_Close()
@@ -22,8 +24,8 @@ Public Class PartD_SalesTests
     ' Stored BCA1x/BCA2x codes are left out (the built-in list has them).
     <Fact>
     Public Sub DocumentTypeFormOffersAndReturnsAStoredType()
-        SessionState.AppState.ReportValueColumn = NewTable({"ZZ   ", "BCA15"})
-        SessionState.AppState.ReportSummaryText = NewTable({})
+        SessionState.AppState.ReportValueColumn = NewTable({"cod_tipo_doc_pre", "ZZ   ", "descrizione", "TIPO ZZ"}, {"cod_tipo_doc_pre", "BCA15"})
+        SessionState.AppState.ReportSummaryText = NewTable()
         Using s As New DocumentTypes.DocumentTypeForm
             s.cTipoDoc.Text = "TIPO_STAMPA"
             s.Show()
@@ -81,6 +83,27 @@ Public Class PartD_SalesTests
             f.Show()
             f.cmdExit.PerformClick()
             Assert.Equal(3S, f.ExitCode)
+        End Using
+    End Sub
+
+    ' The receipts report's CBI button (App.Receipts.ReportForm) opens ReceiptFileForm, reloads the
+    ' stored bank settings and hands it the grid: only rows marked "X" are taken and counted.
+    <Fact>
+    Public Sub ReceiptFileFormLoadsStoredSettingsAndTakesMarkedRows()
+        SessionState.AppState.ReportKeyColumn = NewTable({"U01.Z0945", "C01"})
+        SessionState.AppState.ReportExtraColumnAG = NewTable({"U01.PZ73C.TUD0H", "SIA01", "U01.PZ73C.PD6NS", ""})
+        Dim grid As New UC_FLEXGRID.UC_DataGridView With {.Cols = 23}
+        For Each mark In {"X", "", "X"}
+            grid.AddItem(mark & vbTab & String.Join(vbTab, Enumerable.Range(1, 22).Select(Function(c) If(c = 6, "12.50", If(c = 16, "W", "v" & c)))))
+        Next
+        Using f As New ReceiptExport.ReceiptFileForm
+            f.ReloadFromSession()
+            Assert.True(f.ImportGridRows(grid))
+            Assert.Equal("2", f.lblTotRicevute.Text)
+            Assert.Equal("SIA01", f.txtCodSIA_1.Text)
+            ' An empty stored currency becomes "E", one the file accepts.
+            Assert.Equal("E", f.txtCodDivisa_1.Text)
+            Assert.EndsWith("-C01", f.txtNumSupporto_1.Text)
         End Using
     End Sub
 End Class
