@@ -23,6 +23,11 @@ Partial Friend Class CertificationForm
         InitializeComponent()
     End Sub
 
+    ''' <summary>The designer layout is lost; the declared controls are built and placed by FormLayoutBuilder.</summary>
+    Private Sub InitializeComponent()
+        Invoicing8.FormLayoutBuilder.Build(Me)
+    End Sub
+
     Private Sub UpdateSubstituteSignature(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkFirmaComunicazione.CheckStateChanged
         If chkFirmaComunicazione.CheckState = CheckState.Checked Then
             ' Each part is trimmed and joined with a single space. Unchecking the box clears both
@@ -219,7 +224,7 @@ Partial Friend Class CertificationForm
         My.Forms.WorkerSelectionForm.Close()
         ' A cancelled dialog or a selection with no marked rows leaves the list empty, so nothing
         ' is processed.
-        If lista <> "" Then VisualizzazioneSelettiva(lista)
+        If lista <> "" Then GestioneLavorazioni(lista)
 
     End Sub
 
@@ -265,7 +270,7 @@ Partial Friend Class CertificationForm
         Me.Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 50
 
         Dim r As New Rectangle()
-        r = AppUtilities.SetFormSize(Me, 0, 0, True)
+        r = AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     Private Sub SaveRecordToApollo()
@@ -335,10 +340,10 @@ Partial Friend Class CertificationForm
 
     'Stampa l'UNICO
     Private Sub ValidateBeforeSubmit(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdStampaCU.Click
-        If LicenseChecks.AskYesNo("ATTENZIONE! STAMPARE ESEMPLARE INTEGRALE COMPRESIVO DI ALLEGATI?", False) Then
+        If LicenseChecks.AskConfirmation("ATTENZIONE! STAMPARE ESEMPLARE INTEGRALE COMPRESIVO DI ALLEGATI?", False) Then
             ' Export runs only after the user confirms and the grid has at least one row.
             If flexLavAutonomi.RowCount <= 0 Then
-                MsgBoxOverrides.MsgBox("ATTENZIONE! NON CI SONO DATI DA STAMPARE", MsgBoxStyle.Information, NomeProdotto)
+                MsgBoxOverrides.MsgBox("ATTENZIONE! NON CI SONO DATI DA STAMPARE", MsgBoxStyle.Information, StringTable.GetString2(1720))
                 Exit Sub
             End If
 
@@ -354,7 +359,7 @@ Partial Friend Class CertificationForm
         ' This only warns; it does not block processing when a code is present without the
         ' signature.
         If (txtCodFiscaleIntermediario.Text <> "") And (chkFirmaIntermediario.CheckState = CheckState.Unchecked) Then
-            MsgBoxOverrides.MsgBox("ATTENZIONE! Inserire anche la firma", MsgBoxStyle.Information, NomeProdotto)
+            MsgBoxOverrides.MsgBox("ATTENZIONE! Inserire anche la firma", MsgBoxStyle.Information, StringTable.GetString2(1720))
         End If
     End Sub
 
@@ -379,14 +384,14 @@ Partial Friend Class CertificationForm
                         txt = flexLavAutonomi.get_TextMatrix(r, 0) & " " & flexLavAutonomi.get_TextMatrix(r, 1)
                         Ritorno = MsgBoxOverrides.MsgBox("Attenzione: stai per cancellare" & " " & txt & vbCrLf & vbCrLf & _
                                     "Sei sicuro di voler continuare?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + _
-                                    MsgBoxStyle.DefaultButton2, NomeProdotto)
+                                    MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720))
                         If Ritorno = MsgBoxResult.Yes Then
                             flexLavAutonomi.RemoveItem(r)
                         Else
                             Exit Sub
                         End If
                     Else
-                        MsgBoxOverrides.MsgBox("Selezionare il rigo da cancellare...", MsgBoxStyle.Information, NomeProdotto)
+                        MsgBoxOverrides.MsgBox("Selezionare il rigo da cancellare...", MsgBoxStyle.Information, StringTable.GetString2(1720))
                     End If
                 End If
             End If
