@@ -37,7 +37,7 @@ Partial Friend Class InvoiceEntryForm
 
         InitializeComponent()
         'add any initialization after the InitializeComponent() call.
-        Call AppUtilities.PaintButton(Me, Nothing, Nothing)
+        Call AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
 
         Call AppHelpers.StyleStatusBar(StatusBar1)
 

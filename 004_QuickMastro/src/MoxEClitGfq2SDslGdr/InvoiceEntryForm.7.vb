@@ -230,7 +230,7 @@ Namespace MoxEClitGfq2SDslGdr
                 ' When the archive file is missing, sArchivio keeps its previous value, which is
                 ' empty on the first batch.
                 If File.Exists(ArchivePath) AndAlso Trim(ArchivePath) <> "" Then
-                    sArchivio = AppHelpers.ReadArchiveCode()
+                    sArchivio = AppHelpers.NextProgressiveNumber()
                 End If
 
                 AppState.LastRunStamp = sDataReg

@@ -30,7 +30,7 @@ Namespace MoxEClitGfq2SDslGdr
                     frmAliquota.Visible = False
                     frmAliquota.IsClosing = False
                     frmAliquota.SelectedCode = Trim$(sRigaAppoggio1)
-                    frmAliquota.SelectedDescription = EMPTY_FIELD
+                    frmAliquota.SelectedDescription = Resources2.StringTable.GetString2(30560)
                     frmAliquota.CurrentFilter = Trim(DocumentType)
                     frmAliquota.PopulateForm()
                     mSconto = sRigaAppoggio1
@@ -38,7 +38,7 @@ Namespace MoxEClitGfq2SDslGdr
                     ' If the lookup leaves the description unchanged, the code was not found. An
                     ' error is shown, but the split still goes ahead with the raw code and an
                     ' empty description.
-                    If frmAliquota.SelectedDescription = EMPTY_FIELD Then
+                    If frmAliquota.SelectedDescription = Resources2.StringTable.GetString2(30560) Then
                         QuickMastro.MsgBoxOverrides.MsgBox(MESSAGGIO_1_MsgBox & sRigaAppoggio1, MsgBoxStyle.Critical, MESSAGGIO_2_MsgBox)
                     Else
                         mSconto = frmAliquota.SelectedCode
@@ -52,12 +52,12 @@ Namespace MoxEClitGfq2SDslGdr
                     frmAliquota.Visible = False
                     frmAliquota.IsClosing = False
                     frmAliquota.SelectedCode = Trim$(sRigaAppoggio1)
-                    frmAliquota.SelectedDescription = EMPTY_FIELD
+                    frmAliquota.SelectedDescription = Resources2.StringTable.GetString2(30560)
                     frmAliquota.CurrentFilter = Trim(DocumentType)
                     frmAliquota.PopulateForm()
                     sSconto = sRigaAppoggio1
                     sTipoSconto = ""
-                    If frmAliquota.SelectedDescription = EMPTY_FIELD Then
+                    If frmAliquota.SelectedDescription = Resources2.StringTable.GetString2(30560) Then
                         QuickMastro.MsgBoxOverrides.MsgBox(MESSAGGIO_1_MsgBox & sRigaAppoggio1, MsgBoxStyle.Critical, MESSAGGIO_2_MsgBox)
                     Else
                         sSconto = frmAliquota.SelectedCode
@@ -147,11 +147,11 @@ Namespace MoxEClitGfq2SDslGdr
                     frmAliquota.Visible = False
                     frmAliquota.IsClosing = False
                     frmAliquota.SelectedCode = Trim$(sRigaAppoggio1)
-                    frmAliquota.SelectedDescription = EMPTY_FIELD
+                    frmAliquota.SelectedDescription = Resources2.StringTable.GetString2(30560)
                     frmAliquota.CurrentFilter = Trim(SC_TOT)
                     frmAliquota.PopulateForm()
                     sSconto = ""
-                    If frmAliquota.SelectedDescription = EMPTY_FIELD Then
+                    If frmAliquota.SelectedDescription = Resources2.StringTable.GetString2(30560) Then
                         QuickMastro.MsgBoxOverrides.MsgBox(MESSAGGIO_1_MsgBox & sRigaAppoggio1, MsgBoxStyle.Critical, MESSAGGIO_2_MsgBox)
                     Else
                         sSconto = Trim(frmAliquota.SelectedDescription)
@@ -285,13 +285,13 @@ Namespace MoxEClitGfq2SDslGdr
             With frmAliquota
                 .IsClosing = False
                 .SelectedCode = Trim$(sRigaAppoggio1)
-                .SelectedDescription = EMPTY_FIELD
+                .SelectedDescription = Resources2.StringTable.GetString2(30560)
                 .Visible = False
-                .CurrentFilter = EMPTY_FIELD
+                .CurrentFilter = Resources2.StringTable.GetString2(30560)
                 .PopulateForm()
                 ' The list is shown only when the silent lookup fails. The field always takes
                 ' SelectedCode afterwards.
-                If frmAliquota.SelectedDescription = EMPTY_FIELD Then
+                If frmAliquota.SelectedDescription = Resources2.StringTable.GetString2(30560) Then
                     frmAliquota.ShowDialog()
                 End If
                 txtAliqIVAPred.Text = frmAliquota.SelectedCode
