@@ -304,7 +304,7 @@ Partial Friend Class InvoiceEntryForm
         ' File.Exists("") is False, so an empty secondary path never reaches ReadDocumentText.
         ' Otherwise fu holds the attachment path itself.
         If Trim(AttachmentPath) = "" AndAlso File.Exists(AttachmentPath2) AndAlso Trim(AttachmentPath2) <> "" Then
-            fu = AppHelpers.ReadDocumentText()
+            fu = AppHelpers.NextProgressiveNumber()
         Else
             fu = AttachmentPath
         End If

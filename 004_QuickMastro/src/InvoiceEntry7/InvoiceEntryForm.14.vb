@@ -151,7 +151,7 @@ Partial Friend Class InvoiceEntryForm
                 If colIndex = 3 Or colIndex = 4 Then
                     If Mid(l_conto & Space(1), 1, 1) <> "#" Then
                         e.Cancel = True
-                        MsgBoxOverrides.MsgBox("Non modificabile. Di fatto non è una rata. Eventualmente elimina la riga e sostituiscila con una rata.", vbInformation, Napp.AppName)
+                        MsgBoxOverrides.MsgBox("Non modificabile. Di fatto non è una rata. Eventualmente elimina la riga e sostituiscila con una rata.", vbInformation, Activation.LicenseChecks.AppName)
                     End If
                 Else
                     e.Cancel = True
@@ -177,7 +177,7 @@ Partial Friend Class InvoiceEntryForm
                         End If
 
                         If Not IsDate(startText) Then
-                            MsgBoxOverrides.MsgBox("Imposta correttamente la data attuale rata", vbInformation, Napp.AppName)
+                            MsgBoxOverrides.MsgBox("Imposta correttamente la data attuale rata", vbInformation, Activation.LicenseChecks.AppName)
                             .TextMatrix(rowIndex, 3) = AppState.CurrencyCode
                         End If
                         ' The whole grid is rebuilt, not just the edited row, so every instalment
@@ -196,7 +196,7 @@ Partial Friend Class InvoiceEntryForm
                         End If
 
                         If Not IsDate(endText) Then
-                            MsgBoxOverrides.MsgBox("Imposta correttamente la data attuale rata", vbInformation, Napp.AppName)
+                            MsgBoxOverrides.MsgBox("Imposta correttamente la data attuale rata", vbInformation, Activation.LicenseChecks.AppName)
                             .TextMatrix(rowIndex, 4) = AppState.CurrencySymbol
                         End If
                         RecalculateRates()
@@ -254,7 +254,7 @@ Partial Friend Class InvoiceEntryForm
             ' An existing record with this number stops the save before any row is appended, and
             ' every open table is closed.
             MsgBoxOverrides.MsgBox("Dove: scrittura prima nota" & vbCrLf & vbCrLf & _
-                   "Partita già contabilizzata", vbInformation, Napp.AppName)
+                   "Partita già contabilizzata", vbInformation, Activation.LicenseChecks.AppName)
             sx_CloseAll()
             Exit Sub
         End If
@@ -362,7 +362,7 @@ Partial Friend Class InvoiceEntryForm
             sx_Close()
         Else
             sx_CloseAll()
-            MsgBoxOverrides.MsgBox("Partita " & AmountFormatter.NormalizeTextSafe(partitaCode) & " non trovata negli ammortamenti", vbCritical + vbOKOnly, Napp.AppName)
+            MsgBoxOverrides.MsgBox("Partita " & AmountFormatter.NormalizeTextSafe(partitaCode) & " non trovata negli ammortamenti", vbCritical + vbOKOnly, Activation.LicenseChecks.AppName)
         End If
     End Sub
     Private Sub OnTabIndexChanged(sender As Object, e As EventArgs) Handles TabControl1.SelectedIndexChanged
@@ -408,7 +408,7 @@ Partial Friend Class InvoiceEntryForm
         End If
     End Sub
     Private Sub EraseAttachment(sender As Object, e As EventArgs) Handles cmdEraseAllegato.Click
-        Dim answer = MsgBoxOverrides.MsgBox("Cancelli l'allegato?", vbYesNo + vbQuestion + vbDefaultButton2 + vbOKOnly, Napp.AppName)
+        Dim answer = MsgBoxOverrides.MsgBox("Cancelli l'allegato?", vbYesNo + vbQuestion + vbDefaultButton2 + vbOKOnly, Activation.LicenseChecks.AppName)
         If answer = vbYes Then
             AttachmentPath2 = ""
             IsAuthorized = True

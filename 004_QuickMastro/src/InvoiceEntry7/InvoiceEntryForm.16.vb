@@ -33,7 +33,7 @@ Partial Class InvoiceEntryForm
             SessionState.AppState.CurrentCode = Codice
             SessionState.AppState.CurrentDescription = Resources2.StringTable.GetString2(30560)
             ._allowEdit = False
-            ._blockNoGrid = False
+            ._showColumn3 = False
             ._showColumn9 = False
             ._showColumn11 = False
 

@@ -55,7 +55,7 @@ Partial Friend Class InvoiceEntryForm
 
         _isLoading = True
         InitializeFlexGrids()
-        AppUtilities.CambiaLightDarkMode(Me, Color.White, Nothing)
+        AppUtilities.AutoForeColorControls(Me, Color.White, Nothing)
     End Sub
 
     ''' <summary>

@@ -158,17 +158,17 @@ Partial Friend Class InvoiceEntryForm
 
         rateDialog.ShowDialog()
 
-        ratePercent = Val(Stringa(rateDialog.ResultText))
+        ratePercent = Val(AmountFormatter.NormalizeDecimalText(rateDialog.ResultText))
 
         FlexFA.TextMatrix(rowIndex, 3) = FlexFA.TextMatrix(rowIndex, 3).ToUpper
 
         ' The original amount is read before the amount column is overwritten, because the split
         ' below needs the full total.
-        taxableTotal = Val(Stringa(FlexFA.TextMatrix(rowIndex, 2)))
+        taxableTotal = Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(rowIndex, 2)))
 
         ' Math.Round rounds a midpoint to the even neighbour. With an amount of 1000 and a rate of
         ' 60, the row becomes 600.00.
-        amount = Round(Val(Stringa(FlexFA.TextMatrix(rowIndex, 2))) * ratePercent / 100, 2)
+        amount = Round(Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(rowIndex, 2))) * ratePercent / 100, 2)
         FlexFA.TextMatrix(rowIndex, 2) = AmountFormatter.FormatDecimal(amount, 2)
 
         rowSplit = False
@@ -178,11 +178,11 @@ Partial Friend Class InvoiceEntryForm
         If rowIndex <> vatRowIndex Then
             rowRate = Val(Mid(FlexFA.TextMatrix(rowIndex, 3), 2, 2))
 
-            nextRowRate = Val(Stringa(FlexFA.TextMatrix(rowIndex + 1, 3)))
+            nextRowRate = Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(rowIndex + 1, 3)))
 
             ' And binds tighter than Or, so the split happens when the next row's amount is zero,
             ' or when both rows share the same non-zero rate.
-            If Val(Stringa(FlexFA.TextMatrix(rowIndex + 1, 2))) = 0 _
+            If Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(rowIndex + 1, 2))) = 0 _
                   Or rowRate = nextRowRate And rowRate <> 0 Then
 
                 remainingPercent = 100 - ratePercent
@@ -215,7 +215,7 @@ Partial Friend Class InvoiceEntryForm
         If UCase(Mid(FlexFA.TextMatrix(rowIndex, 3), 1, 1)) = StringTable.GetString2(342) Then
             vatRate = Val(Mid(FlexFA.TextMatrix(rowIndex, 3), 2, 2))
 
-            amount = Val(Stringa(FlexFA.TextMatrix(rowIndex, 2)))
+            amount = Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(rowIndex, 2)))
             ' Rounded to three decimals before the currency rounding. At 22% on 600, this gives
             ' 132.000.
             rawVat = CDbl(Round(vatRate / 100 * amount, 3))
@@ -293,7 +293,7 @@ Uscita:
             IsConfirmed = True
             Me.Close()
         Else
-            If mskConto.Text.Trim = "" And Val(Stringa(mskTotFattura.Text)) = 0 Then
+            If mskConto.Text.Trim = "" And Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)) = 0 Then
                 LastKeyCode = 27
                 IsConfirmed = True
                 Me.Close()

@@ -268,7 +268,7 @@ Partial Friend Class InvoiceEntryForm
         AppState.CurrentCode = cmpL
         AppState.CurrentDescription = StringTable.GetString2(30560)
         edit._allowEdit = True
-        edit._lockSearch = True
+        edit._showColumn3 = True
         edit._showColumn9 = True
 
         edit._showColumn11 = True
