@@ -9,6 +9,15 @@ Partial Module AppHelpers
     End Function
 
     ''' <summary>
+    ''' Seek key of the withholding/ledger tag that joins its key fields (code, group, two more): the
+    ''' parts joined in order, as the tag's key expression joins the stored fields (InvoiceEntry3,
+    ''' ClinicLedger call it with the last two empty).
+    ''' </summary>
+    Public Function BuildLookupKey(ByVal code As String, ByVal group As String, ByVal part3 As String, ByVal part4 As String) As String
+        Return code & group & part3 & part4
+    End Function
+
+    ''' <summary>
     ''' Currency rounding of an amount the invoice forms work out to 3 decimals: 2 decimals, halves
     ''' away from zero (2.715 gives 2.72, -2.715 gives -2.72).
     ''' </summary>

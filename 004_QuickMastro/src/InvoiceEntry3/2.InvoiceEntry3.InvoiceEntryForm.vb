@@ -64,7 +64,7 @@ Partial Friend Class InvoiceEntryForm
             ' afterwards, the account was not found: the user is warned, the lookup code is kept
             ' and the description stays empty.
             If lookupForm.SelectedDescription = "000.00" Then
-                QuickMastro.MsgBoxOverrides.MsgBox("Conto non esistente " & cat1, MsgBoxStyle.Critical, NomeProdotto)
+                QuickMastro.MsgBoxOverrides.MsgBox("Conto non esistente " & cat1, MsgBoxStyle.Critical, Activation.LicenseChecks.AppName)
             Else
                 parte1A = lookupForm.SelectedCode
                 parte1B = Trim(lookupForm.SelectedDescription)
@@ -86,7 +86,7 @@ Partial Friend Class InvoiceEntryForm
             parte2A = cat1
             parte2B = ""
             If lookupForm.SelectedDescription = "000.00" Then
-                QuickMastro.MsgBoxOverrides.MsgBox("Conto non esistente " & cat1, MsgBoxStyle.Critical, NomeProdotto)
+                QuickMastro.MsgBoxOverrides.MsgBox("Conto non esistente " & cat1, MsgBoxStyle.Critical, Activation.LicenseChecks.AppName)
             Else
                 parte2A = lookupForm.SelectedCode
                 parte2B = Trim(lookupForm.SelectedDescription)
@@ -120,9 +120,9 @@ Partial Friend Class InvoiceEntryForm
 
             ' The gross amount is read from column 2 before column 2 is overwritten with the first
             ' half.
-            lordo = Val(AmountFormatter.GejoRTjn3rN(Me.FlexConti.get_TextMatrix(riga, 2)))
+            lordo = Val(AmountFormatter.NormalizeDecimalText(Me.FlexConti.get_TextMatrix(riga, 2)))
             importo1 = Math.Round(importo / 100 * lordo, 3)
-            importo1 = AppHelpers.DfwoSFsmWU6(importo1)
+            importo1 = AppHelpers.RoundAmount(importo1)
             ' The second row takes the remainder, not its own percentage, so the two halves always
             ' add up to the gross amount. For a gross of 200.00 at 30, the rows get 60.00 and
             ' 140.00.
@@ -175,7 +175,7 @@ Partial Friend Class InvoiceEntryForm
             lookupForm.PopulateForm()
             parte1B = ""
             If lookupForm.SelectedDescription = "000.00" Then
-                QuickMastro.MsgBoxOverrides.MsgBox("Conto non esistente " & cat1, MsgBoxStyle.Critical, NomeProdotto)
+                QuickMastro.MsgBoxOverrides.MsgBox("Conto non esistente " & cat1, MsgBoxStyle.Critical, Activation.LicenseChecks.AppName)
             Else
 
                 parte1B = Trim(lookupForm.SelectedDescription)
@@ -241,7 +241,7 @@ Partial Friend Class InvoiceEntryForm
 
             If chkSplitPayment.Checked <> splitRichiesto Then
                 QuickMastro.MsgBoxOverrides.MsgBox("Pagamento Split non corretto per questo tipo documento", MsgBoxStyle.Information,
-                       NomeProdotto)
+                       Activation.LicenseChecks.AppName)
             End If
         End If
     End Sub

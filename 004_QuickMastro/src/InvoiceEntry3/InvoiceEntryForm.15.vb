@@ -94,7 +94,7 @@ Partial Friend Class InvoiceEntryForm
             Newcod = fiscalCode & Space(2)
         Else
             sx_SetOrder(sx_TagArea(StringTable.GetString2(265860)))
-            Newcod = AppHelpers.BuildKey(CustomerCode, CodiceTributo, "", "")
+            Newcod = AppHelpers.BuildLookupKey(CustomerCode, CodiceTributo, "", "")
             ' The key is padded or cut to exactly 34 characters so the seek matches the index key
             ' length.
             Newcod = Mid(Newcod & Space(34), 1, 34)

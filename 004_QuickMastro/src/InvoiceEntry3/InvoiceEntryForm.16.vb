@@ -390,7 +390,7 @@ Partial Friend Class InvoiceEntryForm
         ' Attachment text is loaded before posting and saved back only after the records are
         ' written.
         If System.IO.File.Exists(AttachmentName2) AndAlso Trim(AttachmentName2) <> "" Then
-            cTestoRit = AppHelpers.LoadDocumentText()
+            cTestoRit = AppHelpers.NextProgressiveNumber()
         End If
         OperationNumber = sNumOp
         AppState.LastRunStamp = mskDataReg.Text

@@ -372,7 +372,7 @@ Namespace InvoiceEntry3
                     ' The document is read from AttachmentName2 only when AttachmentName is blank
                     ' and that file exists. Otherwise AttachmentName itself is kept.
                     If Trim(AttachmentName) = "" AndAlso File.Exists(AttachmentName2) AndAlso Trim(AttachmentName2) <> "" Then
-                        Dep_Contropartita = AppHelpers.LoadDocument()
+                        Dep_Contropartita = AppHelpers.NextProgressiveNumber()
                     Else
                         Dep_Contropartita = AttachmentName
                     End If

@@ -44,7 +44,7 @@ Namespace InvoiceEntry3
             MyBase.New()
             BuildControls()
 
-            AppUtilities.SetColoriBarra(Me, Color.Empty, Nothing)
+            AppUtilities.AutoForeColorControls(Me, Color.Empty, Nothing)
             AppHelpers.StyleStatusBar(StatusBar1)
 
             DocumentType2 = Chiave

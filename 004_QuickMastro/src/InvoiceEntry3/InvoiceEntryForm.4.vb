@@ -110,7 +110,7 @@ Partial Friend Class InvoiceEntryForm
             ' The amount is rounded to 3 decimals before AppHelpers.General3PerDue gives the final
             ' value.
             calcola = CDbl(Math.Round((percentuale / 100) * importo, 3))
-            calcolaArrotondato = AppHelpers.General3PerDue(calcola)
+            calcolaArrotondato = AppHelpers.RoundAmount(calcola)
         End If
 
         CalcolaDecimal = calcolaArrotondato

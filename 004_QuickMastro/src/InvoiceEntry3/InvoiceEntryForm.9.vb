@@ -77,7 +77,7 @@ Namespace InvoiceEntry3
                 Dim datDataIVA As Date = txtDataIVA.Text
                 ' The upper limit for the VAT date is the document date plus 15 days. For example,
                 ' a document dated 10/03 allows up to 25/03.
-                datUltgiornomese = DateAdd(DateInterval.Day, 15, mskDataDoc.Text)
+                datUltgiornomese = DateAdd(DateInterval.Day, 15, datDataFattura)
 
                 If HasPendingChanges = False Then
                     ' Here the VAT date was set some months after the registration date in

@@ -67,6 +67,7 @@ Partial Friend Class InvoiceEntryForm
     Private _taxAmount As Decimal
     Private _isLoaded As Boolean
     Private IsCeeVisible As Boolean
+    Private TBCANCELLA As Boolean, OperationNumber As String, ProgressCode As String
 
 End Class
 End Namespace
