@@ -964,7 +964,7 @@ Namespace ElectronicInvoiceImport
                 Dim qbuffer As String
                 Dim wbuffer As String = UCase(Trim(datiAnagr.CompanyName))
                 qbuffer = StringTable.GetString2(784280) & PROG.Prefix & StringTable.GetString2(151490)
-                qbuffer = qbuffer & StringTable.GetString2(151536) & AppHelpers.FormatQueryValue(wbuffer) & StringTable.GetString2(151490)
+                qbuffer = qbuffer & StringTable.GetString2(151536) & AppHelpers.EscapeQueryValue(wbuffer) & StringTable.GetString2(151490)
 
                 Dim intA As Int32 = ApolloAPI.sx_Query(qbuffer)
                 Dim intK As Int32 = ApolloAPI.sx_QueryRecCount()
@@ -1027,7 +1027,7 @@ Namespace ElectronicInvoiceImport
                 Dim qbuffer As String
                 Dim wbuffer As String = UCase(Trim(datiAnagr.CompanyName))
                 qbuffer = StringTable.GetString2(784280) & prefissoDitta & StringTable.GetString2(151490)
-                qbuffer = qbuffer & StringTable.GetString2(151536) & AppHelpers.FormatQueryValue(wbuffer) & StringTable.GetString2(151490)
+                qbuffer = qbuffer & StringTable.GetString2(151536) & AppHelpers.EscapeQueryValue(wbuffer) & StringTable.GetString2(151490)
 
                 Dim intA As Int32 = ApolloAPI.sx_Query(qbuffer)
                 Dim intK As Int32 = ApolloAPI.sx_QueryRecCount()
@@ -1043,7 +1043,7 @@ Namespace ElectronicInvoiceImport
                 Dim newFound As Boolean = False
                 ' accountFound takes newFound here. That value decides below whether records are
                 ' appended or existing ones are rewritten.
-                Maxrec = DocumentNumbering.AllocateAccountCode(PROG, newFound, False)
+                Maxrec = DocumentNumbering.GetNextDocumentNumber(PROG, newFound, False)
                 accountFound = newFound
             End If
 
@@ -1181,7 +1181,7 @@ Namespace ElectronicInvoiceImport
             ApolloAPI.sx_Select(BatchRunner.PrimaryResult)
 
             Codice = ""
-            Dim buffer As String = StringTable.GetString2(1217560) & AppHelpers.FormatQueryValue(strClientePEC) & StringTable.GetString2(151490)
+            Dim buffer As String = StringTable.GetString2(1217560) & AppHelpers.EscapeQueryValue(strClientePEC) & StringTable.GetString2(151490)
             Dim intA As Int32 = ApolloAPI.sx_Query(buffer)
             Dim intK As Int32 = ApolloAPI.sx_QueryRecCount()
             If intK > 0 Then
@@ -1189,7 +1189,7 @@ Namespace ElectronicInvoiceImport
                 Return True
             End If
 
-            buffer = StringTable.GetString2(1037542) & AppHelpers.FormatQueryValue(strClientePEC.ToUpper) & StringTable.GetString2(151490)
+            buffer = StringTable.GetString2(1037542) & AppHelpers.EscapeQueryValue(strClientePEC.ToUpper) & StringTable.GetString2(151490)
             intA = ApolloAPI.sx_Query(buffer)
             intK = ApolloAPI.sx_QueryRecCount()
             If intK > 0 Then
@@ -1197,7 +1197,7 @@ Namespace ElectronicInvoiceImport
                 Do While True
                     b += 1
                     Codice = (intK + b).ToString(StringTable.GetString2(498))
-                    buffer = StringTable.GetString2(1037542) & AppHelpers.FormatQueryValue(strClientePEC.ToUpper) & StringTable.GetString2(1217610) & Codice & StringTable.GetString2(616866)
+                    buffer = StringTable.GetString2(1037542) & AppHelpers.EscapeQueryValue(strClientePEC.ToUpper) & StringTable.GetString2(1217610) & Codice & StringTable.GetString2(616866)
                     Dim intA2 As Int32 = ApolloAPI.sx_Query(buffer)
                     Dim intK2 As Int32 = ApolloAPI.sx_QueryRecCount()
                     If intK2 = 0 Or b > 90 Then
@@ -1220,7 +1220,7 @@ Namespace ElectronicInvoiceImport
             ApolloAPI.sx_Select(BatchRunner.MainUseStatus)
 
             Codice = ""
-            Dim buffer As String = StringTable.GetString2(1217660) & AppHelpers.FormatQueryValue(strClientePEC) & StringTable.GetString2(151490)
+            Dim buffer As String = StringTable.GetString2(1217660) & AppHelpers.EscapeQueryValue(strClientePEC) & StringTable.GetString2(151490)
             Dim intA As Int32 = ApolloAPI.sx_Query(buffer)
             Dim intK As Int32 = ApolloAPI.sx_QueryRecCount()
             If intK > 0 Then
@@ -1229,7 +1229,7 @@ Namespace ElectronicInvoiceImport
                 Return True
             End If
 
-            buffer = StringTable.GetString2(1217708) & AppHelpers.FormatQueryValue(strClientePEC.ToUpper) & StringTable.GetString2(151490)
+            buffer = StringTable.GetString2(1217708) & AppHelpers.EscapeQueryValue(strClientePEC.ToUpper) & StringTable.GetString2(151490)
             intA = ApolloAPI.sx_Query(buffer)
             intK = ApolloAPI.sx_QueryRecCount()
             If intK > 0 Then
@@ -1237,7 +1237,7 @@ Namespace ElectronicInvoiceImport
                 Do While True
                     b += 1
                     Codice = (intK + b).ToString(StringTable.GetString2(498))
-                    buffer = StringTable.GetString2(1217708) & AppHelpers.FormatQueryValue(strClientePEC.ToUpper) & StringTable.GetString2(1217610) & Codice & StringTable.GetString2(616866)
+                    buffer = StringTable.GetString2(1217708) & AppHelpers.EscapeQueryValue(strClientePEC.ToUpper) & StringTable.GetString2(1217610) & Codice & StringTable.GetString2(616866)
                     Dim intA2 As Int32 = ApolloAPI.sx_Query(buffer)
                     Dim intK2 As Int32 = ApolloAPI.sx_QueryRecCount()
                     If intK2 = 0 Or b > 90 Then
