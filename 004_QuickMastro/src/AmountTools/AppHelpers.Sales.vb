@@ -18,14 +18,6 @@ Partial Module AppHelpers
     End Function
 
     ''' <summary>
-    ''' A value put inside a quoted literal of an engine query: apostrophes dropped, as the program's
-    ''' own query builders do (an xBase literal cannot hold its delimiter).
-    ''' </summary>
-    Public Function EscapeQueryValue(ByVal value As String) As String
-        Return Replace(value, "'", "")
-    End Function
-
-    ''' <summary>
     ''' Currency rounding of an amount the invoice forms work out to 3 decimals: 2 decimals, halves
     ''' away from zero (2.715 gives 2.72, -2.715 gives -2.72).
     ''' </summary>
