@@ -189,7 +189,7 @@ Partial Friend Class InvoiceForm
                     ApolloAPI.sx_Replace(StringTable.GetString2(29806) & xRiga.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(Risultato + Space(164)))
                     ApolloAPI.sx_PutDouble(StringTable.GetString2(29994) & CStr(xRiga), _amounts(NumeroRiga))
 
-                    ApolloAPI.sx_Replace(StringTable.GetString2(29026) & xRiga.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatLineStatus(_lineStatuses(NumeroRiga))))
+                    ApolloAPI.sx_Replace(StringTable.GetString2(29026) & xRiga.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.IntToText(_lineStatuses(NumeroRiga))))
                 Next
                 ApolloAPI.sx_PutDouble(StringTable.GetString2(94910), Val(AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))
                 ApolloAPI.sx_PutDouble(StringTable.GetString2(94932), LastTaxableTotal)

@@ -178,7 +178,7 @@ Namespace InvoiceEntry5
                                     ' The line is padded with 164 more spaces before the write.
                                     sx_Replace(Resources2.StringTable.GetString2(29806) & lineNo.ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(lineText & Space(164)))
                                     sx_PutDouble(Resources2.StringTable.GetString2(29994) & CStr(lineNo), _amounts(k))
-                                    sx_Replace(Resources2.StringTable.GetString2(29026) & lineNo.ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Formatting.AmountFormatter.FormatShort(_lineStatuses(k))))
+                                    sx_Replace(Resources2.StringTable.GetString2(29026) & lineNo.ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Formatting.AmountFormatter.IntToText(_lineStatuses(k))))
                                 End If
                             Next
                             sx_PutDouble(Resources2.StringTable.GetString2(94910), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))

@@ -24,6 +24,7 @@ Partial Friend Class InvoiceForm
     Dim _invoiceRows(1000) As Global.Accounting.RecordExporter.StringLayoutTwo
     Dim _amounts(1000) As Double
     Dim _lineStatuses(1000) As Short
+    Private Const vbEsc As String = ChrW(27)
     Dim _descriptions(1000) As String
     Dim _codes(1000) As String
     Dim _rowValues(3000) As String

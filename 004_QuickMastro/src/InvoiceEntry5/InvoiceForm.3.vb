@@ -155,7 +155,7 @@ Partial Friend Class InvoiceForm
 
                 ' CShort throws OverflowException when PaymentTermsDays is outside the Short
                 ' range.
-                _invoiceRows(j).Field8 = AmountFormatter.FormatPadded(riga.TextMatrix(i, 4), CShort(AppState.PaymentTermsDays))          'COD IVA
+                _invoiceRows(j).Field8 = AmountFormatter.RoundToDecimals(riga.TextMatrix(i, 4), CShort(AppState.PaymentTermsDays))          'COD IVA
                 _invoiceRows(j).Field9 = riga.TextMatrix(i, 8)          'DES IVA
 
                 'NON CALCOLARE IVA

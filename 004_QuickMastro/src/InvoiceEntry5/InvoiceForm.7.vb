@@ -160,7 +160,7 @@ Partial Friend Class InvoiceForm
       importoRiga = ApolloAPI.sx_GetDouble(StringTable.GetString2(28878))
       aliquotaIva = ApolloAPI.sx_GetString(StringTable.GetString2(30308)).Trim
       tipoRiga = ApolloAPI.sx_GetString(StringTable.GetString2(31298))
-      campoFormattato = AmountTools.AppHelpers.FormatField(ApolloAPI.sx_GetString(StringTable.GetString2(31320)))
+      campoFormattato = AmountTools.AppHelpers.CleanText(ApolloAPI.sx_GetString(StringTable.GetString2(31320)))
       Descrizione2 = ApolloAPI.sx_GetString(StringTable.GetString2(31342))
       riferimento = ApolloAPI.sx_GetString(StringTable.GetString2(29026))
       campoExtra = ApolloAPI.sx_GetString(StringTable.GetString2(31190))
@@ -218,7 +218,7 @@ Partial Friend Class InvoiceForm
           importoRiga = ApolloAPI.sx_GetDouble(StringTable.GetString2(28878))
           aliquotaIva = ApolloAPI.sx_GetString(StringTable.GetString2(30308)).Trim
           tipoRiga = ApolloAPI.sx_GetString(StringTable.GetString2(31298))
-          campoFormattato = AmountTools.AppHelpers.FormatField(ApolloAPI.sx_GetString(StringTable.GetString2(31320)))
+          campoFormattato = AmountTools.AppHelpers.CleanText(ApolloAPI.sx_GetString(StringTable.GetString2(31320)))
           Descrizione2 = ApolloAPI.sx_GetString(StringTable.GetString2(31342))
           riferimento = ApolloAPI.sx_GetString(StringTable.GetString2(29026))
           campoExtra = ApolloAPI.sx_GetString(StringTable.GetString2(31190))
