@@ -200,16 +200,16 @@ Partial Class InvoiceForm
         chkScade0.Checked = False
         ' DateAdd converts the text to a date, so a document date that cannot be parsed throws
         ' here. The default instalments fall at 30, 60, 90 and 120 days after the document date.
-        txtScade0.Text = DateAdd(DateInterval.Day, 30, txtDataDoc.Text).ToString
+        txtScade0.Text = DateAdd(DateInterval.Day, 30, CDate(txtDataDoc.Text)).ToString
         txtRataScad0.Text = StringTable.GetString2(31134)
         chkScade1.Checked = False
-        txtScade1.Text = DateAdd(DateInterval.Day, 60, txtDataDoc.Text).ToString
+        txtScade1.Text = DateAdd(DateInterval.Day, 60, CDate(txtDataDoc.Text)).ToString
         txtRataScad1.Text = StringTable.GetString2(31134)
         chkScade2.Checked = False
-        txtScade2.Text = DateAdd(DateInterval.Day, 90, txtDataDoc.Text).ToString
+        txtScade2.Text = DateAdd(DateInterval.Day, 90, CDate(txtDataDoc.Text)).ToString
         txtRataScad2.Text = StringTable.GetString2(31134)
         chkScade3.Checked = False
-        txtScade3.Text = DateAdd(DateInterval.Day, 120, txtDataDoc.Text).ToString
+        txtScade3.Text = DateAdd(DateInterval.Day, 120, CDate(txtDataDoc.Text)).ToString
         txtRataScad3.Text = StringTable.GetString2(31134)
 
     End Sub

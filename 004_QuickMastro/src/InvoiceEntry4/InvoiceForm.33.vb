@@ -18,13 +18,13 @@ Partial Class InvoiceForm
         Dim nettoFT As Decimal
         Dim ENASARCO As Decimal
 
-        IMPRIVC = Val(GetNumVal(txtContributi.Text))
+        IMPRIVC = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtContributi.Text))
 
         ENASARCO = 0
         If optENASARCO.Checked = True Then
             ENASARCO = IMPRIVC
         End If
-        nettoFT = Val(GetNumVal(txtNetto.Text))
+        nettoFT = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text))
 
 
         ' With chkNoScadAliq checked, percentages do not drive amounts at all.
@@ -35,10 +35,10 @@ Partial Class InvoiceForm
             Dim aliqRata2 As Decimal
             Dim aliqRata3 As Decimal
 
-            aliqRata0 = Val(GetNumVal(txtAliqRata0.Text))
-            aliqRata1 = Val(GetNumVal(txtAliqRata1.Text))
-            aliqRata2 = Val(GetNumVal(txtAliqRata2.Text))
-            aliqRata3 = Val(GetNumVal(txtAliqRata3.Text))
+            aliqRata0 = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata0.Text))
+            aliqRata1 = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata1.Text))
+            aliqRata2 = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata2.Text))
+            aliqRata3 = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata3.Text))
 
             Dim sommaAliq As Decimal = 0
 
@@ -186,16 +186,16 @@ Partial Class InvoiceForm
 
         sommaScade = 0
         Dim nettoFT As Decimal
-        nettoFT = Val(GetNumVal(txtNetto.Text))
+        nettoFT = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text))
         If Me.chkNoScadAliq.Checked = False Then
             ' A zero net skips the whole calculation, which also keeps the divisions below from
             ' dividing by zero.
             If nettoFT <> 0 Then
 
-                sommaScade = sommaScade + Val(GetNumVal(txtRataScad0.Text))
-                sommaScade = sommaScade + Val(GetNumVal(txtRataScad1.Text))
-                sommaScade = sommaScade + Val(GetNumVal(txtRataScad2.Text))
-                sommaScade = sommaScade + Val(GetNumVal(txtRataScad3.Text))
+                sommaScade = sommaScade + Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
+                sommaScade = sommaScade + Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad1.Text))
+                sommaScade = sommaScade + Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad2.Text))
+                sommaScade = sommaScade + Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad3.Text))
 
                 ' If the amounts exceed the net, only the edited installment is set to zero. The
                 ' percentages are then rebuilt from whatever amounts remain.
@@ -227,7 +227,7 @@ Partial Class InvoiceForm
                 For i = 0 To 3
                     newImp = 0
                     If i = 0 Then
-                        sommaScade = Val(GetNumVal(txtRataScad0.Text))
+                        sommaScade = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad0.Text))
                         ' A zero or negative amount always shows as 0%.
                         If sommaScade > 0 Then
 
@@ -242,7 +242,7 @@ Partial Class InvoiceForm
                     End If
 
                     If i = 1 Then
-                        sommaScade = Val(GetNumVal(txtRataScad1.Text))
+                        sommaScade = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad1.Text))
                         If sommaScade > 0 Then
 
                             newImp = Math.Round(sommaScade / nettoFT, 4) * 100
@@ -253,7 +253,7 @@ Partial Class InvoiceForm
                     End If
 
                     If i = 2 Then
-                        sommaScade = Val(GetNumVal(txtRataScad2.Text))
+                        sommaScade = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad2.Text))
                         If sommaScade > 0 Then
 
                             newImp = Math.Round(sommaScade / nettoFT, 4) * 100
@@ -264,7 +264,7 @@ Partial Class InvoiceForm
                     End If
 
                     If i = 3 Then
-                        sommaScade = Val(GetNumVal(txtRataScad3.Text))
+                        sommaScade = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad3.Text))
                         If sommaScade > 0 Then
 
                             newImp = Math.Round(sommaScade / nettoFT, 4) * 100
@@ -309,25 +309,25 @@ Partial Class InvoiceForm
         ' nonzero amount only ticks its due check box, and nothing here clears it.
         If Me.chkNoScadAliq.Checked = True Then
             If index = 0 Then
-                If Val(GetNumVal(txtRataScad0.Text)) <> 0 Then
+                If Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad0.Text)) <> 0 Then
                     chkScade0.Checked = True
                 End If
 
             End If
             If index = 1 Then
-                If Val(GetNumVal(txtRataScad1.Text)) <> 0 Then
+                If Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad1.Text)) <> 0 Then
                     chkScade1.Checked = True
                 End If
             End If
 
             If index = 2 Then
-                If Val(GetNumVal(txtRataScad2.Text)) <> 0 Then
+                If Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad2.Text)) <> 0 Then
                     chkScade2.Checked = True
                 End If
             End If
 
             If index = 3 Then
-                If Val(GetNumVal(txtRataScad3.Text)) <> 0 Then
+                If Val(Formatting.AmountFormatter.NormalizeDecimalText(txtRataScad3.Text)) <> 0 Then
                     chkScade3.Checked = True
                 End If
 
@@ -340,28 +340,28 @@ Partial Class InvoiceForm
     ''' </summary>
     Private Sub OnRate0Validating(sender As Object, e As CancelEventArgs) Handles txtAliqRata0.Validating
         Dim aliq As Decimal
-        aliq = Val(GetNumVal(txtAliqRata0.Text))
+        aliq = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata0.Text))
         Me.txtAliqRata0.Text = FormatDecimal(aliq, 3)
         RecalculateInstallmentAmounts(0)
     End Sub
 
     Private Sub OnRate1Validating(sender As Object, e As CancelEventArgs) Handles txtAliqRata1.Validating
         Dim aliq As Decimal
-        aliq = Val(GetNumVal(txtAliqRata1.Text))
+        aliq = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata1.Text))
         Me.txtAliqRata1.Text = FormatDecimal(aliq, 3)
         RecalculateInstallmentAmounts(1)
     End Sub
 
     Private Sub OnRate2Validating(sender As Object, e As CancelEventArgs) Handles txtAliqRata2.Validating
         Dim aliq As Decimal
-        aliq = Val(GetNumVal(txtAliqRata2.Text))
+        aliq = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata2.Text))
         Me.txtAliqRata2.Text = FormatDecimal(aliq, 3)
         RecalculateInstallmentAmounts(2)
     End Sub
 
     Private Sub OnRate3Validating(sender As Object, e As CancelEventArgs) Handles txtAliqRata3.Validating
         Dim aliq As Decimal
-        aliq = Val(GetNumVal(txtAliqRata3.Text))
+        aliq = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRata3.Text))
         Me.txtAliqRata3.Text = FormatDecimal(aliq, 3)
         RecalculateInstallmentAmounts(3)
     End Sub

@@ -170,9 +170,9 @@ Partial Friend Class InvoiceForm
             ' On an exact key match, group, description and code are overwritten, so saving again
             ' updates the payment code.
             If sx_Seek(StringTable.GetString2(79058) & UCase(Mid(cmbPagamento.Text & Space(50), 1, 50))) <> 0 Then
-                sx_Replace(StringTable.GetString2(31266), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(79058)))
-                sx_Replace(StringTable.GetString2(79066), 1024, ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
-                sx_Replace(StringTable.GetString2(93328), 1024, ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
+                sx_Replace(StringTable.GetString2(31266), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(79058)))
+                sx_Replace(StringTable.GetString2(79066), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
+                sx_Replace(StringTable.GetString2(93328), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
                 sx_Close()
 
                 'Aggiorna Lista Modalità Pagamento
@@ -189,9 +189,9 @@ Partial Friend Class InvoiceForm
             Do
                 If sx_Eof() Or sx_GetString(StringTable.GetString2(31266)).Trim <> StringTable.GetString2(79058) Then
                     sx_AppendBlank()
-                    sx_Replace(StringTable.GetString2(31266), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(79058)))
-                    sx_Replace(StringTable.GetString2(79066), 1024, ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
-                    sx_Replace(StringTable.GetString2(93328), 1024, ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
+                    sx_Replace(StringTable.GetString2(31266), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(79058)))
+                    sx_Replace(StringTable.GetString2(79066), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
+                    sx_Replace(StringTable.GetString2(93328), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
                     sx_Close()
 
                     Str01 = UCase(cmbPagamento.Text)
@@ -226,8 +226,8 @@ Partial Friend Class InvoiceForm
         Do
             If Not Esiste Or sx_Eof() Or sx_GetString(StringTable.GetString2(31266)).Trim() <> StringTable.GetString2(93348) Then
                 sx_AppendBlank()
-                sx_Replace(StringTable.GetString2(31266), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(93348)))
-                sx_Replace(StringTable.GetString2(79066), 1024, ByteConverter.ToDefaultBytes(Trim(cmbVettore.Text)))
+                sx_Replace(StringTable.GetString2(31266), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(93348)))
+                sx_Replace(StringTable.GetString2(79066), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(cmbVettore.Text)))
                 sx_Close()
 
                 Str01 = cmbVettore.Text
