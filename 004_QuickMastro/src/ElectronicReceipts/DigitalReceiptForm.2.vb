@@ -30,11 +30,6 @@ Partial Friend Class DigitalReceiptForm
     Private _receiptFilter As String = ""
     Public IsRefund As Boolean = False
 
-    Private Property txtPIN_SCODIG As System.Windows.Forms.TextBox
-    Private Property txtLOGIN_SCODIG As System.Windows.Forms.TextBox
-    Private Property txtPASSWORD_SCODIG As System.Windows.Forms.TextBox
-    Private Property txtPIVA_EMI_SCODIG As System.Windows.Forms.TextBox
-    Private Property txtImportoMax As System.Windows.Forms.TextBox
 
     Public Sub New()
 
