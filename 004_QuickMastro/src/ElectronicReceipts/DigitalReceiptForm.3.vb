@@ -22,7 +22,7 @@ Partial Friend Class DigitalReceiptForm
 			Exit Sub
 		End If
 
-		If Not Activation.LicenseChecks.IsFeatureEnabled(Resources2.StringTable.GetString2(236280), False) Then
+		If Not Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(236280), False) Then
 			Dim x As String
 			x = Resources2.StringTable.GetString2(236458) & Activation.LicenseChecks.DetailText & Resources2.StringTable.GetString2(236510)
 			MsgBox(x, 48, Resources2.StringTable.GetString2(1720))
@@ -153,7 +153,7 @@ Partial Friend Class DigitalReceiptForm
 
 			Dim jsonSettings = New JsonSerializerSettings
 			jsonSettings.NullValueHandling = NullValueHandling.Ignore
-			jsonSettings.Formatting = Formatting.Indented
+			jsonSettings.Formatting = Newtonsoft.Json.Formatting.Indented
 
 			Dim Vendita As QuickMastro.DocCommercialeAdE.Vendita
 

@@ -73,14 +73,14 @@ Partial Friend Class DigitalReceiptForm
 
         ' Val returns 0 for empty or non-numeric text, so those inputs are rejected here as well.
         If Val(txtImportoReso.Text) <= 0 Then
-            MsgBox("Devi indicare un importo maggiore di 0.", MsgBoxStyle.Exclamation, TITLE)
+            MsgBox("Devi indicare un importo maggiore di 0.", MsgBoxStyle.Exclamation, Activation.LicenseChecks.AppName)
             Exit Sub
         End If
 
         ' The original receipt number must be at least 17 characters after trimming. Longer values
         ' are passed through unchanged.
         If Trim(txtNumScontrinoPrec.Text).Length < 17 Then
-            MsgBox("Devi indicare il numero dello scontrino d'origine.", MsgBoxStyle.Critical, TITLE)
+            MsgBox("Devi indicare il numero dello scontrino d'origine.", MsgBoxStyle.Critical, Activation.LicenseChecks.AppName)
             Exit Sub
         End If
 
@@ -90,7 +90,7 @@ Partial Friend Class DigitalReceiptForm
         ' 4. The increment comes before the VAT and confirmation checks, so a failed check still
         ' uses up an attempt.
         If ReturnReceiptSubmission.ReceiptSubmitter.SubmissionCount > Val(txtTentativi.Text) Then
-            MsgBox("Numero di tentativi di inserimento credenziali superati.", MsgBoxStyle.Critical, TITLE)
+            MsgBox("Numero di tentativi di inserimento credenziali superati.", MsgBoxStyle.Critical, Activation.LicenseChecks.AppName)
             Exit Sub
         Else
             ReturnReceiptSubmission.ReceiptSubmitter.SubmissionCount += 1
@@ -98,7 +98,7 @@ Partial Friend Class DigitalReceiptForm
 
 
         If txtPIVA_Emi.Text.Trim <> txtPIVA_EMI_SCODIG.Text.Trim Then
-            MsgBox("La partita IVA sulle credenziali non corrisponde.  " & txtPIVA_Emi.Text & " <> " & txtPIVA_EMI_SCODIG.Text, MsgBoxStyle.Exclamation, TITLE)
+            MsgBox("La partita IVA sulle credenziali non corrisponde.  " & txtPIVA_Emi.Text & " <> " & txtPIVA_EMI_SCODIG.Text, MsgBoxStyle.Exclamation, Activation.LicenseChecks.AppName)
 
             IsConfirmed = False
             Exit Sub
@@ -108,7 +108,7 @@ Partial Friend Class DigitalReceiptForm
         ' Only the typed text is trimmed. On a mismatch the field is cleared and focused so it can
         ' be typed again.
         If _expectedPassword <> txtPSW_INVIO_SCODIG2.Text.Trim Then
-            MsgBox("Il testo indicato per la conferma di invio dello scontrino elettronico non corrisponde al nome del negoziante registrato.", MsgBoxStyle.Exclamation, TITLE)
+            MsgBox("Il testo indicato per la conferma di invio dello scontrino elettronico non corrisponde al nome del negoziante registrato.", MsgBoxStyle.Exclamation, Activation.LicenseChecks.AppName)
 
             txtPSW_INVIO_SCODIG2.Text = ""
             txtPSW_INVIO_SCODIG2.Focus()
@@ -122,7 +122,7 @@ Partial Friend Class DigitalReceiptForm
         ' Only a total strictly above the maximum is rejected. A total equal to the maximum
         ' passes.
         If z < w Then
-            MsgBox("L'importo dello scontrino non può superare il valore inserito in Parametri generali.", MsgBoxStyle.Exclamation, TITLE)
+            MsgBox("L'importo dello scontrino non può superare il valore inserito in Parametri generali.", MsgBoxStyle.Exclamation, Activation.LicenseChecks.AppName)
 
             IsConfirmed = False
             Exit Sub
@@ -157,7 +157,7 @@ Partial Friend Class DigitalReceiptForm
                 For i As Integer = 0 To esito.errori.Count - 1
                     msg2 &= esito.errori(i).codice & ", " & esito.errori(i).descrizione & vbNewLine
                 Next
-                MsgBox(msg2, MsgBoxStyle.Exclamation, TITLE)
+                MsgBox(msg2, MsgBoxStyle.Exclamation, Activation.LicenseChecks.AppName)
                 ReturnReceiptSubmission.ReceiptSubmitter.StartedAt = DateTime.Now
             Else
                 Dim fileLOG As String = SessionState.AppState.ApproverName & Support.Format(DateAndTime.Now, "YYMM") & ".txt"
@@ -182,11 +182,11 @@ Partial Friend Class DigitalReceiptForm
                     End If
                     DataFileTools.FileHelper.LOG_WRITEALL(fileLOG, msg)
                 Catch ex As Exception
-                    MsgBox(ex.Message, MsgBoxStyle.Exclamation, TITLE)
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation, Activation.LicenseChecks.AppName)
                 End Try
 
                 msg2 = "Esito ricezione: OK " & "IDPA: " & esito.idtrx & ", PROGRESSIVO: " & esito.progressivo
-                MsgBox(msg2, MsgBoxStyle.Information, TITLE & " - RICEVUTA OPERAZIONE")
+                MsgBox(msg2, MsgBoxStyle.Information, Activation.LicenseChecks.AppName & " - RICEVUTA OPERAZIONE")
             End If
         Next
 
@@ -214,21 +214,21 @@ Partial Friend Class DigitalReceiptForm
 
     Private Sub SubmitReturnWithoutAmountClick(sender As Object, e As MouseEventArgs) Handles cmdAnnulla.ClickButtonArea
         If Trim(txtNumScontrinoPrec.Text).Length < 17 Then
-            MsgBox("Devi indicare il numero dello scontrino d'origine.", MsgBoxStyle.Critical, TITLE)
+            MsgBox("Devi indicare il numero dello scontrino d'origine.", MsgBoxStyle.Critical, Activation.LicenseChecks.AppName)
             Exit Sub
         End If
 
         ' This uses the same counter and the same "check, then increment" order as the return
         ' handler, so returns and cancellations count against one shared limit.
         If ReturnReceiptSubmission.ReceiptSubmitter.SubmissionCount > Val(txtTentativi.Text) Then
-            MsgBox("Numero di tentativi di inserimento credenziali superati.", MsgBoxStyle.Critical, TITLE)
+            MsgBox("Numero di tentativi di inserimento credenziali superati.", MsgBoxStyle.Critical, Activation.LicenseChecks.AppName)
             Exit Sub
         Else
             ReturnReceiptSubmission.ReceiptSubmitter.SubmissionCount += 1
         End If
 
         If txtPIVA_Emi.Text.Trim <> txtPIVA_EMI_SCODIG.Text.Trim Then
-            MsgBox("La partita IVA sulle credenziali non corrisponde.  " & txtPIVA_Emi.Text & " <> " & txtPIVA_EMI_SCODIG.Text, MsgBoxStyle.Exclamation, TITLE)
+            MsgBox("La partita IVA sulle credenziali non corrisponde.  " & txtPIVA_Emi.Text & " <> " & txtPIVA_EMI_SCODIG.Text, MsgBoxStyle.Exclamation, Activation.LicenseChecks.AppName)
 
             IsConfirmed = False
             Exit Sub
@@ -236,7 +236,7 @@ Partial Friend Class DigitalReceiptForm
 
 
         If _expectedPassword <> txtPSW_INVIO_SCODIG2.Text.Trim Then
-            MsgBox("Il testo indicato per la conferma di invio dello scontrino elettronico non corrisponde al nome del negoziante registrato.", MsgBoxStyle.Exclamation, TITLE)
+            MsgBox("Il testo indicato per la conferma di invio dello scontrino elettronico non corrisponde al nome del negoziante registrato.", MsgBoxStyle.Exclamation, Activation.LicenseChecks.AppName)
 
             txtPSW_INVIO_SCODIG2.Text = ""
             txtPSW_INVIO_SCODIG2.Focus()
@@ -270,7 +270,7 @@ Partial Friend Class DigitalReceiptForm
                 For i As Integer = 0 To esito.errori.Count - 1
                     msg2 &= esito.errori(i).codice & ", " & esito.errori(i).descrizione & vbNewLine
                 Next
-                MsgBox(msg2, MsgBoxStyle.Exclamation, TITLE)
+                MsgBox(msg2, MsgBoxStyle.Exclamation, Activation.LicenseChecks.AppName)
             Else
                 Dim fileLOG As String = SessionState.AppState.ApproverName & Support.Format(DateAndTime.Now, "YYMM") & ".txt"
                 Dim msg As String = ""
@@ -287,12 +287,12 @@ Partial Friend Class DigitalReceiptForm
                     End If
                     DataFileTools.FileHelper.LOG_WRITEALL(fileLOG, msg)
                 Catch ex As Exception
-                    MsgBox(ex.Message, MsgBoxStyle.Exclamation, TITLE)
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation, Activation.LicenseChecks.AppName)
                 End Try
 
 
                 msg2 = "Esito ricezione: OK " & "IDPA: " & esito.idtrx & ", PROGRESSIVO: " & esito.progressivo
-                MsgBox(msg2, MsgBoxStyle.Information, TITLE & " - RICEVUTA OPERAZIONE")
+                MsgBox(msg2, MsgBoxStyle.Information, Activation.LicenseChecks.AppName & " - RICEVUTA OPERAZIONE")
                 ' Only a successful cancellation clears the original receipt number, so repeating
                 ' it means entering the number again.
                 txtNumScontrinoPrec.Text = ""
