@@ -59,7 +59,7 @@ Partial Friend Class InvoiceEntryForm
                     Dim ivaTot As Decimal = 0
                     Dim nscadenze As Integer = 0
                     IVALiq = 0
-                    RecordProcessor.Calcolarata(s1, s, docDateText, paymentText, Imponibile, scadenza, ivaTot, nscadenze, IVALiq)
+                    RecordProcessor.ComputeInstallmentShares(s1, s, docDateText, paymentText, Imponibile, scadenza, ivaTot, nscadenze, IVALiq)
                     FlexRatei.TextMatrix(riga, 6) = AmountFormatter.FormatDecimal(ivaTot, 2)
                     FlexRatei.TextMatrix(riga, 7) = Str(nscadenze)
                     _previousAmounts(riga + 1) = AmountFormatter.FormatDecimal(scadenza, 2)

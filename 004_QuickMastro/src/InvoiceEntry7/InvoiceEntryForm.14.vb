@@ -101,7 +101,7 @@ Partial Friend Class InvoiceEntryForm
                         Dim l_giorniNonInc As Integer = 0
 
                         l_dare = 0
-                        RecordProcessor.ComputeAccrual(l_dataInizioText, l_dataFineText, l_dataDoc, l_dataCorrente, l_totale, l_bonifica, l_incidente, l_giorniNonInc, l_dare)
+                        RecordProcessor.ComputeInstallmentShares(l_dataInizioText, l_dataFineText, l_dataDoc, l_dataCorrente, l_totale, l_bonifica, l_incidente, l_giorniNonInc, l_dare)
 
 
                         ' ----- aggiorna i risultati

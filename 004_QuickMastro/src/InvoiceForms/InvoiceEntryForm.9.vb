@@ -67,7 +67,7 @@ Partial Friend Class InvoiceEntryForm
             nInt = 0
             ' The values written below are whatever this call leaves in TotI, OldI, nGioni and
             ' nInt; all start at zero for each row.
-            Call RecordProcessor.CalculateInterest(StrD, StrDS, strDatadoc, strMod, dImp, TotI, OldI, nGioni, nInt)
+            Call RecordProcessor.ComputeInstallmentShares(StrD, StrDS, strDatadoc, strMod, dImp, TotI, OldI, nGioni, nInt)
 
             .TextMatrix(iRiga, 6) = AmountFormatter.FormatDecimal(OldI, 2)
             .TextMatrix(iRiga, 7) = Str(nGioni)
