@@ -196,7 +196,7 @@ Partial Friend Class InvoiceEntryForm
         ' checked, because the checks read the arrays rather than the grids.
         For row = 0 To 8
             purchaseRows(row + 1).Part1 = FlexFA.TextMatrix(row, 0) '*** CODICE CONTO
-            purchaseRows(row + 1).Part2 = AmountFormatter.ToPlainNumber(FlexFA.TextMatrix(row, 2))
+            purchaseRows(row + 1).Part2 = AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(row, 2))
             purchaseRows(row + 1).Part3 = FlexFA.TextMatrix(row, 3)
 
             purchaseTaxable(row + 1) = FlexFA.TextMatrix(row, 3)
@@ -205,7 +205,7 @@ Partial Friend Class InvoiceEntryForm
             If Val(purchaseTaxable(row + 1)) = 0 Then
                 purchaseRows(row + 1).Part4 = FlexFA.TextMatrix(row, 4)
             Else
-                vatText = AmountFormatter.ToPlainNumber(FlexFA.TextMatrix(row, 4))
+                vatText = AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(row, 4))
                 purchaseRows(row + 1).Part4 = vatText
             End If
 
@@ -226,13 +226,13 @@ Partial Friend Class InvoiceEntryForm
 
         For row = 0 To 8
             salesRows(row + 1).Part1 = FlexFV.TextMatrix(row, 0)
-            salesRows(row + 1).Part2 = AmountFormatter.ToPlainNumber(FlexFV.TextMatrix(row, 2))
+            salesRows(row + 1).Part2 = AmountFormatter.NormalizeDecimalText(FlexFV.TextMatrix(row, 2))
             salesRows(row + 1).Part3 = FlexFV.TextMatrix(row, 3)
             salesTaxable(row + 1) = FlexFV.TextMatrix(row, 3)
             If Val(salesTaxable(row + 1)) = 0 Then
                 salesRows(row + 1).Part4 = FlexFV.TextMatrix(row, 4)
             Else
-                salesRows(row + 1).Part4 = AmountFormatter.ToPlainNumber(FlexFV.TextMatrix(row, 4))
+                salesRows(row + 1).Part4 = AmountFormatter.NormalizeDecimalText(FlexFV.TextMatrix(row, 4))
             End If
             If FlexFV.TextMatrix(row, 6).Contains(StringTable.GetString2(8578)) Then
                 salesRows(row + 1).Part5 = StringTable.GetString2(106)
@@ -271,7 +271,7 @@ Partial Friend Class InvoiceEntryForm
             salesTaxableTotal = salesTaxableTotal + Math.Round(Val(New String(salesRows(slot).Part2)), 2)
         Next slot
 
-        invoiceTotal = Math.Round(Val(AmountFormatter.ToPlainNumber(mskTotFattura.Text)), 2)
+        invoiceTotal = Math.Round(Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)), 2)
         '------------------------------
         ' SE LA FATTURA HA IMPORTO NEGATIVO
         '------------------------------
@@ -326,8 +326,8 @@ Partial Friend Class InvoiceEntryForm
         giroCredit = 0
 
         For row = 0 To 8
-            Dim debitAmount As Decimal = Val(AmountFormatter.ToPlainNumber(FlexGC.TextMatrix(row, 2)))
-            Dim creditAmount As Decimal = Val(AmountFormatter.ToPlainNumber(FlexGC.TextMatrix(row, 3)))
+            Dim debitAmount As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(row, 2)))
+            Dim creditAmount As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(row, 3)))
             giroDebit = Math.Round(giroDebit + debitAmount, 2)
             giroCredit = Math.Round(giroCredit + creditAmount, 3)
         Next row
@@ -345,7 +345,7 @@ Partial Friend Class InvoiceEntryForm
         AppState.LastRunStamp = mskDataReg.Text
 
         ' If the journal table cannot be opened, the form closes with nothing written.
-        If Not BatchRunner.OpenJournalTable(StringTable.GetString2(70), True) Then
+        If Not BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then
             sx_CloseAll()
             Me.Visible = False
             Me.Close()
@@ -417,7 +417,7 @@ Partial Friend Class InvoiceEntryForm
         '*** MEMORIZZO I CONTI CONTENUTI NEL GRID
         For slot = 1 To 9
             accountCode = Mid(New String(purchaseRows(slot).Part1) & Space(7), 1, 7) 'CODICE CONTO
-            amountText = Mid(Trim(AmountFormatter.PadAmount(New String(purchaseRows(slot).Part2), 9)) & Space(9), 1, 9) 'IMPORTO
+            amountText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(purchaseRows(slot).Part2), 9)) & Space(9), 1, 9) 'IMPORTO
             sideText = Mid(New String(purchaseRows(slot).Part6) & Space(1), 1, 1) 'DARE AVERE
             descText = Mid(New String(purchaseRows(slot).Part7) & Space(14), 1, 14) 'DESCRIZIONE CONTO
             flagText = Mid(New String(purchaseRows(slot).Part5) & Space(1), 1, 1)
@@ -532,7 +532,7 @@ Partial Friend Class InvoiceEntryForm
 
         For slot = 1 To 9
             accountCode = Mid(New String(purchaseRows(slot).Part1) & Space(7), 1, 7) 'codice conto
-            amountText = Mid(Trim(AmountFormatter.PadAmount(New String(purchaseRows(slot).Part2), 9)) & Space(9), 1, 9) 'importo
+            amountText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(purchaseRows(slot).Part2), 9)) & Space(9), 1, 9) 'importo
             ' The register row is 7 + 9 + 3 + 9 + 1 + 1 + 14 characters. Only the first 3
             ' characters of the VAT code fit here, and the full code (6 characters) goes into its
             ' own field below.
@@ -543,7 +543,7 @@ Partial Friend Class InvoiceEntryForm
             If Val(purchaseTaxable(slot)) = 0 And Val(New String(purchaseRows(slot).Part4)) = 0 Then
                 descText = Mid(Trim(New String(purchaseRows(slot).Part4)) & Space(9), 1, 9)
             Else
-                descText = Mid(Trim(AmountFormatter.PadAmount(New String(purchaseRows(slot).Part4), 9)) & Space(9), 1, 9)
+                descText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(purchaseRows(slot).Part4), 9)) & Space(9), 1, 9)
             End If
 
             flagText = Mid(New String(purchaseRows(slot).Part5) & Space(1), 1, 1)
@@ -625,7 +625,7 @@ Partial Friend Class InvoiceEntryForm
 
         For slot = 1 To 9
             accountCode = Mid(New String(salesRows(slot).Part1) & Space(7), 1, 7)
-            amountText = Mid(Trim(AmountFormatter.PadAmount(New String(salesRows(slot).Part2), 9)) & Space(9), 1, 9)
+            amountText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(salesRows(slot).Part2), 9)) & Space(9), 1, 9)
             sideText = Mid(New String(salesRows(slot).Part6) & Space(1), 1, 1)
             descText = Mid(New String(salesRows(slot).Part7) & Space(14), 1, 14)
             flagText = Mid(New String(salesRows(slot).Part5) & Space(1), 1, 1)
@@ -709,13 +709,13 @@ Partial Friend Class InvoiceEntryForm
 
         For slot = 1 To 9
             accountCode = Mid(New String(salesRows(slot).Part1) & Space(7), 1, 7)
-            amountText = Mid(Trim(AmountFormatter.PadAmount(New String(salesRows(slot).Part2), 9)) & Space(9), 1, 9)
+            amountText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(salesRows(slot).Part2), 9)) & Space(9), 1, 9)
             sideText = Mid(Trim(New String(salesRows(slot).Part3)) & Space(3), 1, 3)
 
             If Val(salesTaxable(slot)) = 0 And Val(New String(salesRows(slot).Part4)) = 0 Then
                 descText = Mid(Trim(New String(salesRows(slot).Part4)) & Space(9), 1, 9)
             Else
-                descText = Mid(Trim(AmountFormatter.PadAmount(New String(salesRows(slot).Part4), 9)) & Space(9), 1, 9)
+                descText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(salesRows(slot).Part4), 9)) & Space(9), 1, 9)
             End If
 
             flagText = Mid(New String(salesRows(slot).Part5) & Space(1), 1, 1)
@@ -752,8 +752,8 @@ Partial Friend Class InvoiceEntryForm
         giroDescription = StringTable.GetString2(504008) & mskDeskOp.Text
 
         For row = 0 To 8
-            Dim debitText As String = AmountFormatter.ToPlainNumber(FlexGC.TextMatrix(row, 2))
-            Dim creditText As String = AmountFormatter.ToPlainNumber(FlexGC.TextMatrix(row, 3))
+            Dim debitText As String = AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(row, 2))
+            Dim creditText As String = AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(row, 3))
             giroRows(row + 1).Part1 = FlexGC.TextMatrix(row, 0)
             giroRows(row + 1).Part7 = FlexGC.TextMatrix(row, 4)
             ' A row with a non-zero credit is written as credit only, and any other row as debit.
@@ -782,7 +782,7 @@ Partial Friend Class InvoiceEntryForm
 
         For slot = 1 To 9
             accountCode = Mid(New String(giroRows(slot).Part1) & Space(7), 1, 7)
-            amountText = Mid(Trim(AmountFormatter.PadAmount(New String(giroRows(slot).Part2), 9)) & Space(9), 1, 9)
+            amountText = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(giroRows(slot).Part2), 9)) & Space(9), 1, 9)
             sideText = Mid(New String(giroRows(slot).Part6) & Space(1), 1, 1)
             descText = Mid(New String(giroRows(slot).Part7) & Space(14), 1, 14)
             flagText = Mid(New String(giroRows(slot).Part5) & Space(1), 1, 1)
@@ -840,7 +840,7 @@ Partial Friend Class InvoiceEntryForm
             scheduleDescriptions(3) = ""
             ' Only the first schedule slot is filled. Slots with an empty description are skipped
             ' when writing.
-            scheduleAmounts(0) = CDec(Val(AmountFormatter.ToPlainNumber(mskTotFattura.Text)))
+            scheduleAmounts(0) = CDec(Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)))
             scheduleAmounts(1) = 0
             scheduleAmounts(2) = 0
             scheduleAmounts(3) = 0

@@ -98,17 +98,17 @@ Partial Class InvoiceForm
                         If C = 4 Then
                             ' The price uses AppState.PaymentTermsDays as its decimal count, the
                             ' same count used when the loop writes it back.
-                            vAlIvA = Val(AmountFormatter.NormalizeAmountText(flexFatture.TextMatrix(r, C), AppState.PaymentTermsDays))
+                            vAlIvA = Val(AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(r, C), AppState.PaymentTermsDays))
                             Call DecimalFieldFormatter.FormatDecimalField(vAlIvA, sVal, 15, AppState.PaymentTermsDays)
                             flexFatture.TextMatrix(r, C) = sVal
                         End If
                         If C = 5 Then
-                            vAlIvA = Val(AmountFormatter.NormalizeNumberText(flexFatture.TextMatrix(r, C)))
+                            vAlIvA = Val(AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(r, C)))
                             Call DecimalFieldFormatter.FormatDecimalField(vAlIvA, sVal, 15, 2)
                             flexFatture.TextMatrix(r, C) = sVal
                         End If
                         If C = 2 Then
-                            vAlIvA = Val(AmountFormatter.NormalizeNumberText(flexFatture.TextMatrix(r, C)))
+                            vAlIvA = Val(AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(r, C)))
                             sVal = AmountFormatter.FormatDecimal(vAlIvA, 2)
                             flexFatture.TextMatrix(r, C) = sVal
                         End If
@@ -146,11 +146,11 @@ Partial Class InvoiceForm
                 ' Rows with a blank column 0 are skipped entirely and never rewritten.
                 For i = 0 To .RowCount - 1
                     If Len(Trim(.TextMatrix(i, 0))) > 0 Then
-                        vAlIvA = Val(AmountFormatter.NormalizeAmountText(.TextMatrix(i, 4), AppState.PaymentTermsDays))
+                        vAlIvA = Val(AmountFormatter.RoundToDecimals(.TextMatrix(i, 4), AppState.PaymentTermsDays))
                         sTmp = .TextMatrix(i, 2)
                         dblQta = Val(AmountFormatter.NormalizeDecimalText(sTmp))
                         sQta = .TextMatrix(i, 3)
-                        cIva = Val(AmountFormatter.NormalizeNumberText(.TextMatrix(i, 6)))
+                        cIva = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(i, 6)))
                         sCatIVA = Trim(.TextMatrix(i, 6))
                         dIva = Val(.TextMatrix(i, 13))
                         sCheckSM = UCase(Trim(.TextMatrix(i, 11)))
@@ -160,7 +160,7 @@ Partial Class InvoiceForm
                         If Mid(sCheckSM, 1, 1) = StringTable.GetString2(106) Then
                             dSC3 = Val(.TextMatrix(i, 12))
                         Else
-                            dSC3 = Val(AmountFormatter.NormalizeNumberText(.TextMatrix(i, 11)))
+                            dSC3 = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(i, 11)))
                         End If
 
                         ' Rows whose column 0 holds the marker string have their quantity forced
@@ -263,7 +263,7 @@ Partial Class InvoiceForm
                             provscSC1 = provscSC1 / 10
                             provsc = CDbl(myRound.Format(provscSC1 / 100, StringTable.GetString2(31146)))
 
-                            sWrkIVA = AppHelpers.RoundVatAmount(provsc)
+                            sWrkIVA = AppHelpers.RoundAmount(provsc)
                             dblTotalTableVAT = dblTotalTableVAT + sWrkIVA
                             Call DecimalFieldFormatter.FormatDecimalField(sWrkIVA, sWrkPercIVA, 15, 2)
 
