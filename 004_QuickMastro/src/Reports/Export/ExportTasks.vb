@@ -7,7 +7,7 @@ Imports ApolloFormatting
 Namespace Reports.Export
 Module ExportTasks
     ''' <summary>
-    ''' Rewrites the Setting28 table and then the wsArtCli table, each sorted by SortKey. An empty
+    ''' Rewrites the Setting28 table and then the FourthPassCursor table, each sorted by SortKey. An empty
     ''' table gives an empty list, so nothing is appended.
     ''' </summary>
     Sub ExportSortedRecords()
@@ -50,11 +50,11 @@ Module ExportTasks
             sx_PutDouble(StringTable.GetString2(599944), p.Amount)
         Next
         lista.Clear()
-        sx_Select(wsArtCli)
+        sx_Select(BatchRunner.FourthPassCursor)
         sx_GoTop()
         RecCount = sx_RecCount()
         While Not sx_Eof()
-            sx_Select(wsArtCli)
+            sx_Select(BatchRunner.FourthPassCursor)
             Dim ORD = sx_GetString(StringTable.GetString2(599924))
             Dim COD_ART = sx_GetString(StringTable.GetString2(599934))
             Dim QTA = sx_GetDouble(StringTable.GetString2(599944))
@@ -150,7 +150,7 @@ Module ExportTasks
     ''' bounds inclusive. Only that slice moves; entries at other first indexes are not reordered
     ''' with it. A range of zero or one element is left unchanged.
     ''' </summary>
-    Sub QuickSortColumn(ByRef arrayofstring, ByVal field As Short, ByVal lowerBoundary As Integer, ByVal upperBoundary As Integer)
+    Sub QuickSortColumn(ByRef arrayofstring As Object, ByVal field As Short, ByVal lowerBoundary As Integer, ByVal upperBoundary As Integer)
         Dim splitPoint As Integer
         If lowerBoundary < upperBoundary Then
             PartitionArrayAscending(lowerBoundary, upperBoundary, splitPoint, arrayofstring, field)
@@ -161,7 +161,7 @@ Module ExportTasks
     ''' <summary>
     ''' Sorts a one-dimensional array ascending between the inclusive bounds.
     ''' </summary>
-    Sub QuickSortRows(ByRef arrayofstring, ByVal lowerBoundary As Integer, ByVal upperBoundary As Integer)
+    Sub QuickSortRows(ByRef arrayofstring As Object, ByVal lowerBoundary As Integer, ByVal upperBoundary As Integer)
         Dim splitPoint As Integer
         If lowerBoundary < upperBoundary Then
             PartitionListAscending(lowerBoundary, upperBoundary, splitPoint, arrayofstring)
@@ -177,7 +177,7 @@ Module ExportTasks
     ''' giving 1,3,5,8 with splitPoint 2.
     ''' </summary>
     Private Sub PartitionArrayAscending(ByVal lowerBoundary As Integer,
-                                         ByVal upperBoundary As Integer, ByRef splitPoint As Integer, ByRef arrayOfStrings,
+                                         ByVal upperBoundary As Integer, ByRef splitPoint As Integer, ByRef arrayOfStrings As Object,
                                          field As Short)
         Dim splitVal As Object
         Dim lowPtr As Integer
@@ -207,7 +207,7 @@ Module ExportTasks
         splitPoint = highPtr
     End Sub
     Private Sub PartitionListAscending(ByVal lowerBoundary As Integer,
-                                       ByVal upperBoundary As Integer, ByRef splitPoint As Integer, ByRef arrayOfStrings)
+                                       ByVal upperBoundary As Integer, ByRef splitPoint As Integer, ByRef arrayOfStrings As Object)
         Dim splitVal As Object
         Dim lowPtr As Integer
         Dim highPtr As Integer
