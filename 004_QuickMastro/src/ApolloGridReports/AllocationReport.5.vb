@@ -8,16 +8,16 @@ Partial Module AllocationReport
     Public Sub UpdateProgress(intValore As Int16)
 
 
-        My.Forms.frm_StatusBar.labeltop.Text = "Attendere elaborazione in corso..."
-        My.Forms.frm_StatusBar.Text = "Attendere elaborazione in corso..."
+        My.Forms.ProgressForm.labeltop.Text = "Attendere elaborazione in corso..."
+        My.Forms.ProgressForm.Text = "Attendere elaborazione in corso..."
         ' Value must lie between the bar's Minimum and Maximum, or the assignment throws.
-        My.Forms.frm_StatusBar.ProgressBar.Value = intValore
+        My.Forms.ProgressForm.ProgressBar.Value = intValore
         ' Int truncates, and Str leaves a leading space for positive numbers: Value 50 of Maximum
         ' 200 shows " 25%".
-        My.Forms.frm_StatusBar.labelfondo.Text = Str(Int((My.Forms.frm_StatusBar.ProgressBar.Value / My.Forms.frm_StatusBar.ProgressBar.Maximum) * 100)) + "%"
-        My.Forms.frm_StatusBar.Show()
+        My.Forms.ProgressForm.labelfondo.Text = Str(Int((My.Forms.ProgressForm.ProgressBar.Value / My.Forms.ProgressForm.ProgressBar.Maximum) * 100)) + "%"
+        My.Forms.ProgressForm.Show()
         ' Refresh repaints at once, since the running job keeps the window from painting itself.
-        My.Forms.frm_StatusBar.Refresh()
+        My.Forms.ProgressForm.Refresh()
     End Sub
 
 

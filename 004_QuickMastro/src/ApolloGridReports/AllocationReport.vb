@@ -18,7 +18,7 @@ Partial Module AllocationReport
         If SessionState.AppState.IsSecureMode Then
             Call BuildStatementGrid(DataMovimenti, DbgSaldiClienti, SldRettificato, SldIniziale, BfwRtcAcuto, BfwIniz, PrevRtc, ProgRtcAcc, ProgPrvz, ProgBfwIniz, Chius, Cod_Art, Cod_Prt, FontSize)
         Else
-            Call BuildStandardGrid(DataMovimenti, DbgSaldiClienti, SldRettificato, SldIniziale, BfwRtcAcuto, BfwIniz, PrevRtc, ProgRtcAcc, ProgPrvz, ProgBfwIniz, Chius, Cod_Art, Cod_Prt, FontSize)
+            Call FillStatementRows(DataMovimenti, DbgSaldiClienti, SldRettificato, SldIniziale, BfwRtcAcuto, BfwIniz, PrevRtc, ProgRtcAcc, ProgPrvz, ProgBfwIniz, Chius, Cod_Art, Cod_Prt, FontSize)
         End If
     End Sub
     Sub LoadAmounts(ByVal Anno As Integer)

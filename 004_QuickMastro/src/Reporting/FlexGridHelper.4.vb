@@ -31,18 +31,18 @@ Partial Module FlexGridHelper
         Dim misDoc4 As Decimal = cfrDoc.FourthAmount
         ' The pattern groups thousands and keeps two to four decimals, e.g. 1234.5 becomes
         ' "1,234.50" and 1234.56789 becomes "1,234.5679".
-        Dim imptotStr As String = AppHelpers.FormatValue(misDoc2, "#,##0.00##")
-        Dim importStr As String = AppHelpers.FormatValue(misDoc3, "#,##0.00##")
-        Dim impPerc As String = AppHelpers.FormatValue(misDoc4, "#,##0.00##")
-        Dim timexStr As String = AppHelpers.FormatValue(timex, "#,##0.00##")
+        Dim imptotStr As String = QuickMastro.DateFormatter.Format(misDoc2, "#,##0.00##")
+        Dim importStr As String = QuickMastro.DateFormatter.Format(misDoc3, "#,##0.00##")
+        Dim impPerc As String = QuickMastro.DateFormatter.Format(misDoc4, "#,##0.00##")
+        Dim timexStr As String = QuickMastro.DateFormatter.Format(timex, "#,##0.00##")
         ' SecondAmount is unqualified, so it reads a member in the module's scope, not
         ' cfrDoc.SecondAmount (misDoc2).
-        Dim secondAmountStr As String = AppHelpers.FormatValue(SecondAmount, "#,##0.00##")
-        Dim imponibileStr As String = AppHelpers.FormatValue(imponibile, "#,##0.00##")
-        Dim imptotValueStr As String = AppHelpers.FormatValue(imptot, "#,##0.00##")
-        Dim accontoStr As String = AppHelpers.FormatValue(acconto, "#,##0.00##")
-        Dim TotDaListinoStr As String = AppHelpers.FormatValue(TotDaListino, "#,##0.00##")
-        Dim firstAmountStr As String = AppHelpers.FormatValue(FirstAmount, "#,##0.00##")
+        Dim secondAmountStr As String = QuickMastro.DateFormatter.Format(SecondAmount, "#,##0.00##")
+        Dim imponibileStr As String = QuickMastro.DateFormatter.Format(imponibile, "#,##0.00##")
+        Dim imptotValueStr As String = QuickMastro.DateFormatter.Format(imptot, "#,##0.00##")
+        Dim accontoStr As String = QuickMastro.DateFormatter.Format(acconto, "#,##0.00##")
+        Dim TotDaListinoStr As String = QuickMastro.DateFormatter.Format(TotDaListino, "#,##0.00##")
+        Dim firstAmountStr As String = QuickMastro.DateFormatter.Format(FirstAmount, "#,##0.00##")
 
 
         Dim totaleFinale As String = ""
@@ -50,24 +50,24 @@ Partial Module FlexGridHelper
         Dim totaleFinaleImp As String = ""
         Dim totaleFinaleImpS As String = ""
 
-        Dim TotaleFinaleIvato As String = AppHelpers.FormatValue(misDoc4, "#,##0.00##")
-        Dim desivaStr As String = AppHelpers.FormatValue(desiva, "#,##0.00##")
+        Dim TotaleFinaleIvato As String = QuickMastro.DateFormatter.Format(misDoc4, "#,##0.00##")
+        Dim desivaStr As String = QuickMastro.DateFormatter.Format(desiva, "#,##0.00##")
 
         Dim totDaListinoAc As String
         Dim totaleFinaleSaldo As String
 
         ' Only the sign of x matters from here on. x below zero fills C1 and the first of the two
         ' closing hidden rows; zero or above fills C2 and the second.
-        Dim x As Decimal = CDec(Val(AppHelpers.FormatValue(ct, "#,##0.00##")))
+        Dim x As Decimal = CDec(Val(QuickMastro.DateFormatter.Format(ct, "#,##0.00##")))
         If x < 0 Then
             ' Both operands go back through Val, so this works on the formatted text. E.g.
             ' TotaleFinaleIvato "100.00" and desivaStr "80.00" give 20 here, or -20 in the Else
             ' branch.
-            totDaListinoAc = AppHelpers.FormatValue(Val(TotaleFinaleIvato) - Val(desivaStr), "#,##0.00##")
+            totDaListinoAc = QuickMastro.DateFormatter.Format(Val(TotaleFinaleIvato) - Val(desivaStr), "#,##0.00##")
             totaleFinaleSaldo = ""
         Else
             totDaListinoAc = ""
-            totaleFinaleSaldo = AppHelpers.FormatValue(Val(desivaStr) - Val(TotaleFinaleIvato), "#,##0.00##")
+            totaleFinaleSaldo = QuickMastro.DateFormatter.Format(Val(desivaStr) - Val(TotaleFinaleIvato), "#,##0.00##")
         End If
 
 

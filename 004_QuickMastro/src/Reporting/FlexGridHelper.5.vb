@@ -57,11 +57,11 @@ Namespace Reporting
             ' left non-empty. Val returns Double, so the difference is taken in Double. For
             ' example, with a carico of 20 and a stock of 12.5, the surplus is 12.5 - 20 = -7.5.
             If stockAppValue < 0 Then
-                shortfallText = AmountTools.AppHelpers.FormatAmount(Val(giacenzaText) - Val(stockImpText), StringTable.GetString2(1197314))
+                shortfallText = QuickMastro.DateFormatter.Format(Val(giacenzaText) - Val(stockImpText), StringTable.GetString2(1197314))
                 surplusText = ""
             Else
                 shortfallText = ""
-                surplusText = AmountTools.AppHelpers.FormatAmount(Val(stockImpText) - Val(giacenzaText), StringTable.GetString2(1197314))
+                surplusText = QuickMastro.DateFormatter.Format(Val(stockImpText) - Val(giacenzaText), StringTable.GetString2(1197314))
             End If
 
             ' The record count below is read only after this call, so the padding reflects the

@@ -19,24 +19,24 @@ Partial Module FlexGridHelper
                            ByVal nAltriCosti As Decimal, ByRef Grigliadati As UC_FLEXGRID.UC_DataGridView, ByVal nTotImponibile As Decimal, ByVal nTotIVA As Decimal, ByVal nTotFatt As Decimal, ByVal nIvaFissata As Decimal)
 
         Dim sTesto As String
-        Dim mStip1 As String = QS(nTrasporto, StringTable.GetString2(1197314))
-        Dim mStip2 As String = QS(sPedSottostante, StringTable.GetString2(1197314))
-        Dim mStip3 As String = QS(sDDT, StringTable.GetString2(1197314))
-        Dim mStip4 As String = QS(nTotFatt, StringTable.GetString2(1197314))
-        Dim mstip5 As String = QS(SecondAmount, StringTable.GetString2(1197314))
-        Dim mStip6 As String = QS(nCostiGener, StringTable.GetString2(1197314))
-        Dim mstip7 As String = QS(nSpeseImballo, StringTable.GetString2(1197314))
-        Dim mstip8 As String = QS(nSpeseTelefoniche, StringTable.GetString2(1197314))
-        Dim mstip9 As String = QS(nSpeseIncasso, StringTable.GetString2(1197314))
-        Dim mstip10 As String = QS(FirstAmount, StringTable.GetString2(1197314))
-        Dim mstip15 As String = QS(sRAP, StringTable.GetString2(1197314))
-        Dim mstip16 As String = QS(sNoteAcc, StringTable.GetString2(1197314))
+        Dim mStip1 As String = QuickMastro.DateFormatter.Format(nTrasporto, StringTable.GetString2(1197314))
+        Dim mStip2 As String = QuickMastro.DateFormatter.Format(sPedSottostante, StringTable.GetString2(1197314))
+        Dim mStip3 As String = QuickMastro.DateFormatter.Format(sDDT, StringTable.GetString2(1197314))
+        Dim mStip4 As String = QuickMastro.DateFormatter.Format(nTotFatt, StringTable.GetString2(1197314))
+        Dim mstip5 As String = QuickMastro.DateFormatter.Format(SecondAmount, StringTable.GetString2(1197314))
+        Dim mStip6 As String = QuickMastro.DateFormatter.Format(nCostiGener, StringTable.GetString2(1197314))
+        Dim mstip7 As String = QuickMastro.DateFormatter.Format(nSpeseImballo, StringTable.GetString2(1197314))
+        Dim mstip8 As String = QuickMastro.DateFormatter.Format(nSpeseTelefoniche, StringTable.GetString2(1197314))
+        Dim mstip9 As String = QuickMastro.DateFormatter.Format(nSpeseIncasso, StringTable.GetString2(1197314))
+        Dim mstip10 As String = QuickMastro.DateFormatter.Format(FirstAmount, StringTable.GetString2(1197314))
+        Dim mstip15 As String = QuickMastro.DateFormatter.Format(sRAP, StringTable.GetString2(1197314))
+        Dim mstip16 As String = QuickMastro.DateFormatter.Format(sNoteAcc, StringTable.GetString2(1197314))
 
         Dim delta As Decimal
         ' Val reads only the leading numeric part and gives 0 for text without one. A delivery
         ' text with no leading number therefore gives delta 0 and takes the non-negative branch
         ' here and in the hidden rows.
-        delta = CDec(Val(QS(sConsegna, StringTable.GetString2(1197314))))
+        delta = CDec(Val(QuickMastro.DateFormatter.Format(sConsegna, StringTable.GetString2(1197314))))
         Dim piuprivato As String
         Dim pmancosconto As String
 
@@ -44,11 +44,11 @@ Partial Module FlexGridHelper
         ' non-negative. Example: if Val(mstip15) is 12 and Val(mstip16) is 5, a negative delta
         ' stores 7 in pmancosconto, otherwise piuprivato gets -7.
         If delta < 0 Then
-            pmancosconto = QS(Val(mstip15) - Val(mstip16), StringTable.GetString2(1197314))
+            pmancosconto = QuickMastro.DateFormatter.Format(Val(mstip15) - Val(mstip16), StringTable.GetString2(1197314))
             piuprivato = ""
         Else
             pmancosconto = ""
-            piuprivato = QS(Val(mstip16) - Val(mstip15), StringTable.GetString2(1197314))
+            piuprivato = QuickMastro.DateFormatter.Format(Val(mstip16) - Val(mstip15), StringTable.GetString2(1197314))
         End If
 
         Call Data.BatchRunner.ProcessSecondaryBatch(StringTable.GetString2(70), True)

@@ -32,8 +32,8 @@ Partial Module FlexGridHelper
         Dim cont2, totaleIvate, lordo, totImponibileProforma, pesoPrevEst, spesePrevEst, oroSpese, ben As String
 
         inAcconto = Str(baseAmount)
-        valorePrimo = Str(AmountTools.AppHelpers.ParseNumber(firstText))
-        valoreSecondo = Str(AmountTools.AppHelpers.ParseNumber(secondText))
+        valorePrimo = Str(Formatting.AmountFormatter.ParseAmount(firstText))
+        valoreSecondo = Str(Formatting.AmountFormatter.ParseAmount(secondText))
         impDaPagare = Str(amountDue)
         ' The stored difference and invoice total come from the module fields, not from the
         ' parameters.
@@ -47,20 +47,20 @@ Partial Module FlexGridHelper
         totaleIvate = ""
         lordo = ""
         totImponibileProforma = ""
-        pesoPrevEst = Str(AmountTools.AppHelpers.ParseNumber(estimatedText))
-        spesePrevEst = Str(AmountTools.AppHelpers.ParseNumber(actualText))
+        pesoPrevEst = Str(Formatting.AmountFormatter.ParseAmount(estimatedText))
+        spesePrevEst = Str(Formatting.AmountFormatter.ParseAmount(actualText))
 
         ' Only the sign of this value picks which of the two fields gets the figure. The other
         ' field is written as an empty string, so stale content in it is cleared. With estimated "
         ' 10" and actual " 12", the negative branch gives 10 - 12 = -2 and the other branch gives
         ' 12 - 10 = 2.
-        Dim differenza As Decimal = CDec(AmountTools.AppHelpers.ParseNumber(differenceText))
+        Dim differenza As Decimal = CDec(Formatting.AmountFormatter.ParseAmount(differenceText))
         If differenza < 0 Then
-            oroSpese = AmountTools.AppHelpers.FormatValue(Val(pesoPrevEst) - Val(spesePrevEst), StringTable.GetString2(1197314))
+            oroSpese = QuickMastro.DateFormatter.Format(Val(pesoPrevEst) - Val(spesePrevEst), StringTable.GetString2(1197314))
             ben = ""
         Else
             oroSpese = ""
-            ben = AmountTools.AppHelpers.FormatValue(Val(spesePrevEst) - Val(pesoPrevEst), StringTable.GetString2(1197314))
+            ben = QuickMastro.DateFormatter.Format(Val(spesePrevEst) - Val(pesoPrevEst), StringTable.GetString2(1197314))
         End If
 
         Dim ISU As New QuickMastro.DateFormatter

@@ -33,7 +33,7 @@ Partial Module FlexGridHelper
         cNumPag = "NumPag" & Mid(AppState.CurrentDateTimeText, 7, 4)
         BatchRunner.AcquirePrimaryHandle("")
         BatchRunner.RunTertiaryCapture("", True)
-        BatchRunner.cd_PrintText("", True)
+        BatchRunner.OpenTables("", True)
         tipodoc = "C"
 Stampa_altro_giornale:
         ' This is reset once per register, not per pass, so the section header appears once per
@@ -356,7 +356,7 @@ Stampa_altro_giornale:
             cEuroaItaliaIva = c_tmp2
         End If
 
-        linee_documento = InvoiceUtilities.ReadInvoiceLines(mvc, painr)
+        linee_documento = ElectronicInvoiceImport.InvoiceUtilities.ReadInvoiceLines(mvc, painr)
 
         sx_Select(BatchRunner.Setting144)
         c_app = c_mvc & vbTab & vbTab & vbTab & w_1 & vbTab & vbTab & vbTab & c_mc & vbTab & vbTab & vbTab & c_valuta & vbTab & vbTab & vbTab & c_data & vbTab & vbTab & vbTab & ncds & vbTab & vbTab & vbTab & d_pa & vbTab & vbTab & vbTab

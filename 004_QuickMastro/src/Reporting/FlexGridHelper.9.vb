@@ -4,14 +4,14 @@ Partial Module FlexGridHelper
 	
 	
     Public Sub UpdateStatusProgress(ByVal a As Short)
-        My.Forms.frm_StatusBar.labeltop.Text = ""
-        My.Forms.frm_StatusBar.Text = "Caricamento consulenti in corso..."
-        My.Forms.frm_StatusBar.ProgressBar.Value = a
+        My.Forms.ProgressForm.labeltop.Text = ""
+        My.Forms.ProgressForm.Text = "Caricamento consulenti in corso..."
+        My.Forms.ProgressForm.ProgressBar.Value = a
         ' Str puts a leading space before non-negative numbers and Int truncates, so Value 37 with
         ' Maximum 80 gives 46.25, shown as " 46%".
-        My.Forms.frm_StatusBar.labelfondo.Text = Str(Int(My.Forms.frm_StatusBar.ProgressBar.Value / My.Forms.frm_StatusBar.ProgressBar.Maximum * 100)) & "%"
-        My.Forms.frm_StatusBar.Show()
-        My.Forms.frm_StatusBar.Refresh()
+        My.Forms.ProgressForm.labelfondo.Text = Str(Int(My.Forms.ProgressForm.ProgressBar.Value / My.Forms.ProgressForm.ProgressBar.Maximum * 100)) & "%"
+        My.Forms.ProgressForm.Show()
+        My.Forms.ProgressForm.Refresh()
     End Sub
 	
     Public Sub PopulateGrid(ByRef a As UC_FLEXGRID.UC_DataGridView, ByVal c As String, ByVal d As Short, ByVal e As String, ByVal f As Boolean, ByVal g As Boolean, Optional ByVal i As Integer = -1)

@@ -18,6 +18,7 @@ Partial Module FlexGridHelper
     Private Section2Fee As Decimal
     Private Section3Amount As Decimal
     Private Section3Fee As Decimal
+    Private Const vb9 As String = vbTab
 #End Region
 
     Private Sub ResetGridReference(ByRef grid As UC_FLEXGRID.UC_DataGridView)
@@ -50,7 +51,7 @@ Partial Module FlexGridHelper
         If SessionState.AppState.IsSecureMode Or SessionState.AppState.IsReportLocked Then
             PopulateGrid(grid, sourceText, modeValue, extraText, firstFlag, secondFlag, selectedIndex)
         Else
-            PopulateGridStandard(grid, sourceText, modeValue, extraText, firstFlag, secondFlag, selectedIndex)
+            LoadGridRows(grid, sourceText, modeValue, extraText, firstFlag, secondFlag, selectedIndex)
         End If
     End Sub
 
