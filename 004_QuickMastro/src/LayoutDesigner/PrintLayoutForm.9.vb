@@ -140,9 +140,9 @@ Partial Friend Class PrintLayoutForm
 
                             Dim Colore2 As String
                             Colore2 = .TextMatrix(rr2, 8).Trim
-                            ' A match with ComoldS stores "LayoutMFT8"; anything else stores
+                            ' A match with StringTable.GetString2(8578) stores "LayoutMFT8"; anything else stores
                             ' "LayoutMFTEmpty".
-                            If Colore2 = ComoldS Then
+                            If Colore2 = StringTable.GetString2(8578) Then
                                 Call sx_Replace("Campo_Colore", 1024, ByteConverter.ToDefaultBytes("LayoutMFT8"))
                             Else
                                 Call sx_Replace("Campo_Colore", 1024, ByteConverter.ToDefaultBytes("LayoutMFTEmpty"))
@@ -159,7 +159,7 @@ Partial Friend Class PrintLayoutForm
 
 
                             Dim y2 As String = .TextMatrix(rr2, 10)
-                            If y2 = ComoldS Then
+                            If y2 = StringTable.GetString2(8578) Then
                                 Call sx_Replace("Campo_Barre", 1024, ByteConverter.ToDefaultBytes("LayoutMFT8"))
                             Else
                                 Call sx_Replace("Campo_Barre", 1024, ByteConverter.ToDefaultBytes("LayoutMFTEmpty"))

@@ -79,10 +79,10 @@ Partial Friend Class PrintPreviewForm
         Dim random_name_ContainerExcel As String = Path.GetTempFileName().ToUpper.Replace(StringTable.GetString2(931020), StringTable.GetString2(37214))
         ' The template is saved to a temp copy and reloaded from it. This method never writes the
         ' template file itself.
-        Dim ctnrl1 As ExcelFile = ExcelExport.GeneraDaFile(foglioStile)
+        Dim ctnrl1 As ExcelFile = ExcelExport.LoadExcelFile(foglioStile)
         ctnrl1.Save(random_name_ContainerExcel)
 
-        Dim targetExcel_Finale As ExcelFile = ExcelExport.GeneraDaFile(random_name_ContainerExcel)
+        Dim targetExcel_Finale As ExcelFile = ExcelExport.LoadExcelFile(random_name_ContainerExcel)
         ' From here on, a runtime error skips to the next statement instead of ending the method.
         ' A failing write leaves its cell as the template had it.
         On Error Resume Next
@@ -169,7 +169,7 @@ Partial Friend Class PrintPreviewForm
             WriteCell(_groupField, 101, StringTable.GetString2(514), StringTable.GetString2(514))
             WriteCell(_subtotalLabel, 102, StringTable.GetString2(514), StringTable.GetString2(514))
             WriteCell(_totalLabel, 103, StringTable.GetString2(514), StringTable.GetString2(514))
-            WriteCell(_reasonType, 104, StringTable.GetString2(514), StringTable.GetString2(514))
+            WriteCell(_discountLabel, 104, StringTable.GetString2(514), StringTable.GetString2(514))
             WriteCell(_taxLabel, 105, StringTable.GetString2(514), StringTable.GetString2(514))
             WriteCell(_statusNote, 106, StringTable.GetString2(514), StringTable.GetString2(514))
             WriteCell(_memoText, 107, StringTable.GetString2(514), StringTable.GetString2(514))
@@ -236,7 +236,7 @@ Partial Friend Class PrintPreviewForm
                     If _hasSpecialRecord Then
                         WriteCell(_statusNote, 106, StringTable.GetString2(514), StringTable.GetString2(514))
                     End If
-                    WriteCell(_tabDescription, 19, StringTable.GetString2(514), StringTable.GetString2(514))
+                    WriteCell(_currencyLabel, 19, StringTable.GetString2(514), StringTable.GetString2(514))
                     WriteCell(_printSession, 20, StringTable.GetString2(514), StringTable.GetString2(514))
                     WriteCell(_exportFormat, 21, StringTable.GetString2(514), StringTable.GetString2(514))
                     WriteCell(Phone, 26, StringTable.GetString2(514), StringTable.GetString2(514))
@@ -435,7 +435,7 @@ Partial Friend Class PrintPreviewForm
         ' copy.
         Dim d_r_f_t As String = Path.GetTempFileName().ToUpper.Replace(StringTable.GetString2(931020), StringTable.GetString2(37214))
         targetExcel_Finale.Save(d_r_f_t)
-        AppHelpers.ApriFileInApplicazioneAssociata(d_r_f_t, StringTable.GetString2(26292))
+        AppHelpers.ShellOpen(d_r_f_t, StringTable.GetString2(26292))
 
         Me.Close()
         Return True

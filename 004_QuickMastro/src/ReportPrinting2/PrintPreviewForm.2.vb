@@ -41,6 +41,7 @@ Partial Friend Class PrintPreviewForm
 	Private _columnTitles2(3) As String
 	Private _footnoteTop As String = ""
 	Private _defaultPrinterName As String = ""
+	Private _discountLabel, _currencyLabel As String
 	Private Aliases(1) As String
 	Private Lines(2) As String
 	Private Columns(3) As String
@@ -49,9 +50,6 @@ Partial Friend Class PrintPreviewForm
 	Private _printableDocument As QuickMastro.clsPrintableImageDocument = New QuickMastro.clsPrintableImageDocument()
 	Public _isCancelled As Boolean = False
 
-	<DllImport("winspool.drv", EntryPoint:="GetDefaultPrinter", CharSet:=CharSet.Auto, SetLastError:=True)>
-	Private Shared Function GetDefaultPrinter(ByVal psBuffer As String, ByRef plSize As Integer) As Boolean
-	End Function
 
 	''' <summary>
 	''' The first call passes no buffer to learn the needed length, which counts the terminating
@@ -123,7 +121,7 @@ Partial Friend Class PrintPreviewForm
 			DialogPdfFatt = False
 			' The flag passed to the export is True only when ReplaceMode equals this table entry.
 			If ReplaceMode = Resources2.StringTable.GetString2(366) Then DialogPdfFatt = True
-			CsvSupport.ExcelExport.IOyor6xcImt(ExtraAttachmentPath, 1, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, False, True, DialogPdfFatt, "")
+			CsvSupport.ExcelExport.PrintExcelFile(ExtraAttachmentPath, 1, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, False, True, DialogPdfFatt, "")
 		End If
 		Close()
 

@@ -137,7 +137,7 @@ Partial Friend Class PrintPreviewForm
         _printRows(z).Field1 = Resources2.StringTable.GetString2(30530)
         _printRows(z).Field2 = Resources2.StringTable.GetString2(928536)
         _printRows(z).Field3 = Resources2.StringTable.GetString2(690)
-        _printRows(z).ExtraField = Resources2.StringTable.GetString2(173948)
+        _printRows(z).Field4 = Resources2.StringTable.GetString2(173948)
         _printRows(z).Field12 = Resources2.StringTable.GetString2(16796)
         _printRows(z).Field6 = Resources2.StringTable.GetString2(903746)
         _printRows(z).Field8 = Resources2.StringTable.GetString2(690)
@@ -145,7 +145,7 @@ Partial Friend Class PrintPreviewForm
         ' Each layout carries its own factor, 2 for this one, then 5 and 10 for the next two.
         _rowFactors(z) = 2
         ' Cells are joined with the same separator entry, in the fixed order Field1, Field2,
-        ' Field12, Field8, Field6, Field3, ExtraField, Field10, then the two blank cells. This is
+        ' Field12, Field8, Field6, Field3, Field4, Field10, then the two blank cells. This is
         ' not numeric field order. Changing the order moves text into different grid columns, and
         ' so does changing the separator.
         FlexStampa.AddItem(_printRows(z).Field1 +
@@ -160,7 +160,7 @@ Partial Friend Class PrintPreviewForm
                            Resources2.StringTable.GetString2(11550) +
                            _printRows(z).Field3 +
                            Resources2.StringTable.GetString2(11550) +
-                           _printRows(z).ExtraField +
+                           _printRows(z).Field4 +
                            Resources2.StringTable.GetString2(11550) +
                            _printRows(z).Field10 +
                            Resources2.StringTable.GetString2(11550) +
@@ -173,7 +173,7 @@ Partial Friend Class PrintPreviewForm
         _printRows(z).Field1 = Resources2.StringTable.GetString2(30530)
         _printRows(z).Field2 = Resources2.StringTable.GetString2(928604)
         _printRows(z).Field3 = Resources2.StringTable.GetString2(928684)
-        _printRows(z).ExtraField = Resources2.StringTable.GetString2(177696)
+        _printRows(z).Field4 = Resources2.StringTable.GetString2(177696)
         _printRows(z).Field12 = Resources2.StringTable.GetString2(46092)
         _printRows(z).Field6 = Resources2.StringTable.GetString2(903746)
         _printRows(z).Field8 = Resources2.StringTable.GetString2(928694)
@@ -191,7 +191,7 @@ Partial Friend Class PrintPreviewForm
                            Resources2.StringTable.GetString2(11550) +
                            _printRows(z).Field3 +
                            Resources2.StringTable.GetString2(11550) +
-                           _printRows(z).ExtraField +
+                           _printRows(z).Field4 +
                            Resources2.StringTable.GetString2(11550) +
                            _printRows(z).Field10 +
                            Resources2.StringTable.GetString2(11550) +
@@ -204,7 +204,7 @@ Partial Friend Class PrintPreviewForm
         _printRows(z).Field1 = Resources2.StringTable.GetString2(30530)
         _printRows(z).Field2 = Resources2.StringTable.GetString2(928724)
         _printRows(z).Field3 = Resources2.StringTable.GetString2(928800)
-        _printRows(z).ExtraField = Resources2.StringTable.GetString2(772358)
+        _printRows(z).Field4 = Resources2.StringTable.GetString2(772358)
         _printRows(z).Field10 = Resources2.StringTable.GetString2(928810)
         _printRows(z).Field12 = Resources2.StringTable.GetString2(46092)
         _printRows(z).Field6 = Resources2.StringTable.GetString2(903746)
@@ -222,7 +222,7 @@ Partial Friend Class PrintPreviewForm
                            Resources2.StringTable.GetString2(11550) +
                            _printRows(z).Field3 +
                            Resources2.StringTable.GetString2(11550) +
-                           _printRows(z).ExtraField +
+                           _printRows(z).Field4 +
                            Resources2.StringTable.GetString2(11550) +
                            _printRows(z).Field10 +
                            Resources2.StringTable.GetString2(11550) +

@@ -8,7 +8,6 @@ Imports System.Math
 Imports Microsoft.VisualBasic
 Imports System.Data.OleDb
 Imports System.Object
-Imports System.String
 
 Imports System.Xml.Linq
 
@@ -53,7 +52,7 @@ Partial Friend Class PrintPreviewForm
         'RecordKey = ID
 
 
-        If ValidateAccess() Then
+        If CodeValues.DataHelper.CheckLicense() Then
 
 
             ' Each document type checks its own filter field: an empty field prints labels,

@@ -41,7 +41,7 @@ Partial Class PrintPreviewForm
         ' Nothing below runs unless the PDF save reports success. On failure the preview stays
         ' open and no email dialog appears. Annotations collected by PrintCell are handed to the
         ' save here.
-        If CsvSupport.ExcelExport.SaveImagesAsPdf(stemp8, _printableDocument.pubImages, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, oCol, pg0, Annotations) = True Then
+        If CsvSupport.ExcelExport.ExportImagesToPdf(stemp8, _printableDocument.pubImages, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, oCol, pg0, Annotations) = True Then
 
             Data.BatchRunner.RunUnorderedBatch("", True)
 

@@ -264,7 +264,7 @@ Partial Friend Class PrintPreviewForm
                     End If
                 End If
 
-                If Activation.LicenseChecks.LicenseStatus = "" Then
+                If Activation.LicenseChecks.DocumentType = "" Then
                     Dim font As New Font("", 16, FontStyle.Regular)
                     gutter.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
                     ' The rotation is undone right after drawing, so the fields printed later on

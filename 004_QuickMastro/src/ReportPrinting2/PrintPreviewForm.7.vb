@@ -17,7 +17,7 @@ Partial Friend Class PrintPreviewForm
         Me.Close()
     End Sub
 
-    Private Sub OnSaveClicked(sender As Object, e As EventArgs) Handles cmdPDF.Click
+    Private Sub OnSaveClicked(sender As Object, e As EventArgs) Handles PdfButton.Click
 
         If Not LicenseChecks.IsFieldEditable("Stai per generare un formato PDF: procedere?", False) Then Exit Sub
 
@@ -158,7 +158,7 @@ Partial Friend Class PrintPreviewForm
 
         ' The PDF is written only for OK with a non-blank file name.
         If result1 = DialogResult.OK And saveFileDialog1.FileName.Trim <> "" Then
-            If ExcelExport.CreatePDFNewImage(saveFileDialog1.FileName, _printableDocument.pubImages, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, margin, smallFont, Annotations) Then
+            If ExcelExport.ExportImagesToPdf(saveFileDialog1.FileName, _printableDocument.pubImages, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, margin, smallFont, Annotations) Then
                 Dim ImgFileDest As String = ""
 
                 If ExtraAttachmentPath <> "" Then

@@ -95,7 +95,7 @@ Partial Friend Class PrintPreviewForm
 
             _initialLoadPending = False
 
-            If WHAWZGO1ypJ() Then
+            If CodeValues.DataHelper.CheckLicense() Then
 
 
                 ' For each document type, an empty filter field means PrintLabels and any text
@@ -152,7 +152,7 @@ Partial Friend Class PrintPreviewForm
 
 
                 If ActionCode = StringTable.GetString2(54094) Then
-                    Call cmbTest_Click(Nothing, Nothing)
+                    Call OnPrintClicked(Nothing, Nothing)
                     Me.Close()
                 End If
 
@@ -191,7 +191,7 @@ Partial Friend Class PrintPreviewForm
                     Dim fitHeight As Boolean = True
                     ' The return value is not used, and the form closes whether or not the export
                     ' succeeds.
-                    If CsvSupport.ExcelExport.ExportImages(OutputPrefix & exportLine, _printableDocument.pubImages,
+                    If CsvSupport.ExcelExport.ExportImagesToPdf(OutputPrefix & exportLine, _printableDocument.pubImages,
                                                            False,
                                                            Nothing,
                                                            Nothing, Nothing, Nothing, Nothing, Nothing, False, exportMargin,

@@ -30,8 +30,8 @@ Partial Friend Class PrintPreviewForm
         Me.cmbPrinter = New System.Windows.Forms.ComboBox()
         Me.lblPrinter_FT = New System.Windows.Forms.Label()
         Me.PrintDocument1 = New System.Drawing.Printing.PrintDocument()
-        Me.SetPageSetupDialog(New System.Windows.Forms.PageSetupDialog())
-        Me.SetPrintDialog(New System.Windows.Forms.PrintDialog())
+        Me.PageSetupDialog1 = New System.Windows.Forms.PageSetupDialog()
+        Me.PrintDialog1 = New System.Windows.Forms.PrintDialog()
         CType(Me.FlexAllegati, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.PanelScrolling.SuspendLayout()
         CType(Me.PB_Stampa, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -381,7 +381,7 @@ Partial Friend Class PrintPreviewForm
         '
         'PrintDialog1
         '
-        Me.GetPrintDialog().UseEXDialog = True
+        Me.PrintDialog1.UseEXDialog = True
         '
         'PrintPreviewForm
         '

@@ -78,7 +78,7 @@ Partial Friend Class PrintPreviewForm
 
 #End Region
 
-    Public Annotations As List(Of classTestoPDF)
+    Public Annotations As List(Of QuickMastro.classTestoPDF)
 #Region "Variabili Pubbliche"
 
 
