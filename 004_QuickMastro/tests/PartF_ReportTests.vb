@@ -54,4 +54,35 @@ Public Class PartF_ReportTests
         End Using
         IO.File.Delete(t)
     End Sub
+    ' The stock-table rewrite the balance close runs (Reports.Export.ExportTasks): the table opened by
+    ' RunThirdPass and then the one opened by RunFourthPass2 are each rewritten in the order of the
+    ' first three characters of the order code followed by the article code.
+    <Fact>
+    Public Sub SortedExportRewritesBothTablesInKeyOrder()
+        Dim f As String() = {Resources2.StringTable.GetString2(599924), Resources2.StringTable.GetString2(599934), Resources2.StringTable.GetString2(599944)}
+        SessionState.AppState.ReportExtraColumnC = IO.Path.GetTempFileName()
+        SessionState.AppState.ReportExtraColumnD = IO.Path.GetTempFileName()
+        Data.BatchRunner.RunThirdPass(Resources2.StringTable.GetString2(70), False)
+        Data.BatchRunner.RunFourthPass2(Resources2.StringTable.GetString2(70), False)
+        Dim areas As Short() = {Data.BatchRunner.Setting28, Data.BatchRunner.FourthPassCursor}
+        For Each a In areas
+            Apollo.ApolloAPI.sx_Select(a)
+            For Each r In {({"ZZZ1", "B"}), ({"AAA9", "C"}), ({"ZZZ0", "A"})}
+                Apollo.ApolloAPI.sx_AppendBlank()
+                Apollo.ApolloAPI.sx_Replace(f(0), 1024, r(0)) : Apollo.ApolloAPI.sx_Replace(f(1), 1024, r(1))
+                Apollo.ApolloAPI.sx_PutDouble(f(2), 1)
+            Next
+        Next
+        Reports.Export.ExportTasks.ExportSortedRecords()
+        For Each a In areas
+            Apollo.ApolloAPI.sx_Select(a) : Apollo.ApolloAPI.sx_GoTop()
+            Dim got As New List(Of String)
+            While Not Apollo.ApolloAPI.sx_Eof()
+                got.Add(Apollo.ApolloAPI.sx_GetString(f(0)).Trim & Apollo.ApolloAPI.sx_GetString(f(1)).Trim)
+                Apollo.ApolloAPI.sx_Skip(1)
+            End While
+            Assert.Equal({"AAA9C", "ZZZ0A", "ZZZ1B"}, got.ToArray())
+        Next
+        Apollo.ApolloAPI.sx_CloseAll()
+    End Sub
 End Class
