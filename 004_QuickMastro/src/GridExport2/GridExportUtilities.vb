@@ -483,7 +483,7 @@ Namespace GridExport2
                                         If sNuovoCodice = sCandidato Then
                                             Apollo.ApolloAPI.sx_Select(qMovimenti)
                                             Apollo.ApolloAPI.sx_GetRecord(bRecord)
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.DetailArea)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                                             Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                                             ' nRecord is nonzero only when the candidate search
                                             ' stopped on a reusable record. That record is then
@@ -500,7 +500,7 @@ Namespace GridExport2
                                             If Apollo.ApolloAPI.sx_Seek(sCodiceMov) <> 0 Then
                                                 Apollo.ApolloAPI.sx_Select(qCollegati)
                                                 Apollo.ApolloAPI.sx_GetRecord(bRecord)
-                                                Apollo.ApolloAPI.sx_Select(BatchRunner.DetailArea)
+                                                Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                                                 Apollo.ApolloAPI.sx_AppendBlank()
                                                 Apollo.ApolloAPI.sx_PutRecord(bRecord)
                                                 Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(103644), 1024, ByteConverter.ToDefaultBytes(sNuovoCodice))
@@ -544,7 +544,7 @@ Namespace GridExport2
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
             Apollo.ApolloAPI.sx_Close()
-            Apollo.ApolloAPI.sx_Select(BatchRunner.DetailArea)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_Select(BatchRunner.Setting28)
             Apollo.ApolloAPI.sx_Close()
@@ -822,13 +822,13 @@ errori:
             nRinumerati = 0
             tablesCopied = 0
             Connections.LicenseVerifier.RunProcess("", False, False, False)
-            BatchRunner.RunReportBatch(StringTable.GetString2(70), True)
+            BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True)
             sIndice = AppState.ClientCode & AppState.ClientRegion & Trim(AppState.SpacerTwenty) & AppState.ButtonApproveText & AppState.ClientNote & StringTable.GetString2(177568)
             If Dir(sIndice) <> "" Then Kill(sIndice)
             Do
                 ' Retries until the number mapping opens or the user cancels; Cancel returns -1.
-                BatchRunner.MappingArea = BatchRunner.TryOpenUniqueFile(AppState.ReportExtraColumnD, StringTable.GetString2(70), StringTable.GetString2(1222418))
-                If BatchRunner.MappingArea <> 0 Then Exit Do
+                BatchRunner.FourthPassCursor = BatchRunner.TryOpenUniqueFile(AppState.ReportExtraColumnD, StringTable.GetString2(70), StringTable.GetString2(1222418))
+                If BatchRunner.FourthPassCursor <> 0 Then Exit Do
                 If MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) & AppState.ReportExtraColumnD, vbRetryCancel Or vbExclamation, StringTable.GetString2(1720)) = vbCancel Then
                     Apollo.ApolloAPI.sx_CloseAll()
                     Return nRisultato
@@ -1045,7 +1045,7 @@ errori:
                                             sVecchioNumero = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(134854))
                                             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(134854), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatNumberText(sNuovoNumero)))
                                             Apollo.ApolloAPI.sx_Commit()
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.MappingArea)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.FourthPassCursor)
                                             Apollo.ApolloAPI.sx_AppendBlank()
                                             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(599924), 1024, ByteConverter.ToDefaultBytes(sVecchioNumero))
                                             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(599934), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatNumberText(sNuovoNumero)))
@@ -1095,7 +1095,7 @@ errori:
                                     Apollo.ApolloAPI.sx_Select(qDocumenti)
                                     Apollo.ApolloAPI.sx_Skip(1)
                                 Loop
-                                Apollo.ApolloAPI.sx_Select(BatchRunner.MappingArea)
+                                Apollo.ApolloAPI.sx_Select(BatchRunner.FourthPassCursor)
                                 ' The number mapping is closed here; it is reopened with a new
                                 ' index only when bRegistri is set.
                                 Apollo.ApolloAPI.sx_Close()
@@ -1233,8 +1233,8 @@ errori:
                                     sIndice = AppState.ClientCode & AppState.ClientRegion & Trim(AppState.SpacerTwenty) & AppState.ButtonPostText & AppState.ClientNote & StringTable.GetString2(177568)
                                     If Dir(sIndice) <> "" Then Kill(sIndice)
                                     Do
-                                        BatchRunner.MappingArea = BatchRunner.TryOpenUniqueFile(AppState.ReportExtraColumnD, StringTable.GetString2(70), StringTable.GetString2(1222418))
-                                        If BatchRunner.MappingArea <> 0 Then Exit Do
+                                        BatchRunner.FourthPassCursor = BatchRunner.TryOpenUniqueFile(AppState.ReportExtraColumnD, StringTable.GetString2(70), StringTable.GetString2(1222418))
+                                        If BatchRunner.FourthPassCursor <> 0 Then Exit Do
                                         If MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) & AppState.ReportExtraColumnD, vbRetryCancel Or vbExclamation, StringTable.GetString2(1720)) = vbCancel Then
                                             Apollo.ApolloAPI.sx_CloseAll()
                                             frmProgBar.Close()
@@ -1263,7 +1263,7 @@ errori:
                                             If Apollo.ApolloAPI.sx_Eof() <> 0 Then Exit Do
                                             sVecchioNumero = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(322432)).Trim()
                                             If sVecchioNumero <> "" Then
-                                                Apollo.ApolloAPI.sx_Select(BatchRunner.MappingArea)
+                                                Apollo.ApolloAPI.sx_Select(BatchRunner.FourthPassCursor)
                                                 If Apollo.ApolloAPI.sx_Seek(sVecchioNumero) <> 0 Then
                                                     sNuovoCodice = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(1222582)).Trim()
                                                     Apollo.ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
@@ -1295,7 +1295,7 @@ errori:
                                             If copyGroup1 Then bCopia = True
                                         Case 2
                                             sSuffisso = AppState.ButtonGridText
-                                            BatchRunner.ProcessGridBatch(StringTable.GetString2(70), True)
+                                            BatchRunner.ProcessSecondaryBatch3(StringTable.GetString2(70), True)
                                             qDestinazione = BatchRunner.SecondaryCursor3
                                             If copyGroup2 Then bCopia = True
                                         Case 3
@@ -1407,7 +1407,7 @@ errori:
                                 BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
                                 Apollo.ApolloAPI.sx_GoTop()
                                 Do
-                                    Apollo.ApolloAPI.sx_Select(BatchRunner.DetailArea)
+                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                                     If Apollo.ApolloAPI.sx_Eof() <> 0 Then Exit Do
                                     sCodice = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31566)).Trim()
                                     If sCodice <> "" Then
@@ -1415,10 +1415,10 @@ errori:
                                         Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(31566), 1024, ByteConverter.ToDefaultBytes(sCodiceNuovo))
                                         Apollo.ApolloAPI.sx_Commit()
                                     End If
-                                    Apollo.ApolloAPI.sx_Select(BatchRunner.DetailArea)
+                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                                     Apollo.ApolloAPI.sx_Skip(1)
                                 Loop
-                                Apollo.ApolloAPI.sx_Select(BatchRunner.DetailArea)
+                                Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                                 Apollo.ApolloAPI.sx_Close()
                                 BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
                                 sAnno = VB.Right(cDocu, 2)
