@@ -159,7 +159,7 @@ Namespace App.Receipts
                         If segno = Resources2.StringTable.GetString2(8578) Then
                             nrStampati += 1
 
-                            ApolloAPI.sx_Select(BatchRunner.CustomerArea)
+                            ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                             If Not ApolloAPI.sx_Seek(codCli) Then
                                 If Resources2.StringTable.GetString2(127722) <> Trim(msgCodice) Then QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(207642) & msgDescrizione & msgCodice, MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
                                 cliCampo1 = ""
@@ -351,11 +351,11 @@ Namespace App.Receipts
                     ApolloAPI.sx_CloseAll()
 
                     ' Trasformazione dell'array in immagini
-                    .PageImages = New Image(img.Count) {}
+                    .aBMPDoc = New Image(img.Count) {}
 
                     indice = 1
                     For Each page As Bitmap In img
-                        .PageImages(indice) = page
+                        .aBMPDoc(indice) = page
                         indice += 1
                     Next
 

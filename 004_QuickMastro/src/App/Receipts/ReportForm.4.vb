@@ -174,7 +174,7 @@ Partial Friend Class ReportForm
                 Dim _cellularPhone As String, _PhysicPhone As String, _FaxNumber As String
                 Dim _mio_x_Nome As String, _mio_x_Cognome As String, _mio_x_CodeTit As String, _CodiceFiscale As String
 
-                Call ApolloAPI.sx_Select(BatchRunner.numcli)
+                Call ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                 ' When the customer is not found, its fields are blanked so that the row still
                 ' prints, with empty customer data.
                 If Not ApolloAPI.sx_Seek(IDCliente) Then
@@ -434,12 +434,12 @@ Partial Friend Class ReportForm
 
         ' pgs is sized to Count, which gives indices 0 to Count. Index 0 stays unused and pages go
         ' in from 1, so three pages give pgs(0..3) with pages in 1 to 3.
-        ReDim _pdf.pgs(_pag.Count)
+        ReDim _pdf.aBMPDoc(_pag.Count)
 
         Dim _indice As Integer = 1
 
         For Each _elem In _pag
-            _pdf.pgs(_indice) = _elem
+            _pdf.aBMPDoc(_indice) = _elem
             _indice = _indice + 1
         Next
 

@@ -271,7 +271,7 @@ Partial Friend Class ReportForm
 				sCodiceTMP = ""
 				sDescrizioneTMP = ""
 				sDenominazione = ""
-				Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.CustomerArea)
+				Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
 				lReturnTMP = Apollo.ApolloAPI.sx_Seek(Trim(sCodCliente))
 				' When the customer is not found, a message is shown for this row. The row is
 				' still added, with empty master-data fields.

@@ -139,14 +139,14 @@ Partial Friend Class ReportForm
             PhVari = flexGriglia.TextMatrix(RigaMovimento, 6)
             ' The amount is rounded to two decimals before it is added, so the total equals the
             ' sum of the formatted row amounts.
-            PZQtaProgrammata = Math.Round(AppHelpers.CDblEuropeo(PhVari), 2)
+            PZQtaProgrammata = Math.Round(Formatting.AmountFormatter.ParseAmount(PhVari), 2)
             PhSacco = flexGriglia.TextMatrix(RigaMovimento, 14)
             DataMovMCAS = flexGriglia.TextMatrix(RigaMovimento, 15)
             '-----------------------------------------------------------
             If Trim(flexGriglia.TextMatrix(RigaMovimento, 0)) = StringTable.GetString2(8578) Then
                 RecCarico = RecCarico + 1
                 '------------------------------------------------------
-                ApolloAPI.sx_Select(BatchRunner.OrderArea)
+                ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                 If (Not ApolloAPI.sx_Seek(ClienteCSelez)) <> 0 Then
                     If "Standard" <> Trim(DivisaCliente) Then
                         MsgBoxOverrides.MsgBox("Amount in :" & ImportoCliente & DivisaCliente, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))

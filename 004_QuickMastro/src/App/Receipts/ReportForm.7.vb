@@ -236,7 +236,7 @@ Partial Friend Class ReportForm
                     Codice_Squadra = ""
                     Codice_Agente = ""
 
-                    Call Apollo.ApolloAPI.sx_Select(BatchRunner.ContiCF)
+                    Call Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                     ' When the account is missing, a message is shown for that record, but the row
                     ' is still added.
                     If Apollo.ApolloAPI.sx_Seek(Trim(Codice_Soggetto)) <> 0 Then
