@@ -1,5 +1,8 @@
 Namespace LanUpcHhil4s3K5DlPU
     Partial Module GridReportHelpers
+        ' Cell separator of the grid rows (AddItem) and the face the grid is drawn in (as GridForms).
+        Private Const FiCol As String = vbTab
+        Private Const xpFontName As String = "Microsoft Sans Serif"
 
         ''' <summary>
         ''' Returns its argument unchanged. NoInlining keeps it as a separate call.
