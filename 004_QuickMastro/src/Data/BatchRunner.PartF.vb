@@ -3,6 +3,8 @@ Partial Module BatchRunner
     ' Openers called by the report folders (part F) that the first commit does not define; each
     ' opens the table of its own name the way the openers in BatchRunner.Openers.vb do, and
     ' leaves it selected.
+    ' Work area of the withholding file App.AccountingReports.ContiReportForm opens itself (sx_Use).
+    Public PositionArea As Integer
     Public Function Open_Fatture(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
         Return OpenNamedTable("Open_Fatture", mode, askUser) > 0
     End Function

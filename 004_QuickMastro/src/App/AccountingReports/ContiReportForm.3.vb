@@ -780,7 +780,7 @@ Partial Friend Class ContiReportForm
                     xDataCol = .TextMatrix(xConta, 12)
                     xCodTributo = UCase(.TextMatrix(xConta, 13))
                     xImpRit = .TextMatrix(xConta, 15)
-                    mRitenuta = Math.Round(AmountTools.AppHelpers.nInteger(xImpRit), 2)
+                    mRitenuta = Math.Round(Formatting.AmountFormatter.ParseAmount(xImpRit), 2)
                     TotRitenute = TotRitenute + mRitenuta
                 End If
                 xConta = xConta + 1

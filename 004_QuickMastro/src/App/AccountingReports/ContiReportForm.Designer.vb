@@ -70,7 +70,7 @@ Partial Friend Class ContiReportForm
 		Me.cmdPrint.BackColor = System.Drawing.Color.White
 		Me.cmdPrint.Cursor = System.Windows.Forms.Cursors.Default
 		Me.cmdPrint.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-		Me.cmdPrint.Font = New System.Drawing.Font(Language.GetFontOldVersion(26250), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.cmdPrint.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(26250), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.cmdPrint.ForeColor = System.Drawing.SystemColors.ControlText
 		Me.cmdPrint.Image = CType(resources.GetObject("cmdPrint.Image"), System.Drawing.Image)
 		Me.cmdPrint.Location = New System.Drawing.Point(51, 13)
@@ -103,7 +103,7 @@ Partial Friend Class ContiReportForm
 		Me.Frame1.Controls.Add(Me.lblCostoRicavo)
 		Me.Frame1.Controls.Add(Me.Label3)
 		Me.Frame1.Controls.Add(Me.Label4)
-		Me.Frame1.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.Frame1.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.Frame1.ForeColor = System.Drawing.Color.Black
 		Me.Frame1.Location = New System.Drawing.Point(196, 0)
 		Me.Frame1.Name = "Frame1"
@@ -120,7 +120,7 @@ Partial Friend Class ContiReportForm
 		Me.chkReg4.Checked = True
 		Me.chkReg4.CheckState = System.Windows.Forms.CheckState.Checked
 		Me.chkReg4.Cursor = System.Windows.Forms.Cursors.Default
-		Me.chkReg4.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.chkReg4.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.chkReg4.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.chkReg4.Location = New System.Drawing.Point(663, 40)
 		Me.chkReg4.Name = "chkReg4"
@@ -136,7 +136,7 @@ Partial Friend Class ContiReportForm
 		Me.chkReg3.Checked = True
 		Me.chkReg3.CheckState = System.Windows.Forms.CheckState.Checked
 		Me.chkReg3.Cursor = System.Windows.Forms.Cursors.Default
-		Me.chkReg3.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.chkReg3.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.chkReg3.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.chkReg3.Location = New System.Drawing.Point(663, 13)
 		Me.chkReg3.Name = "chkReg3"
@@ -152,7 +152,7 @@ Partial Friend Class ContiReportForm
 		Me.chkReg2.Checked = True
 		Me.chkReg2.CheckState = System.Windows.Forms.CheckState.Checked
 		Me.chkReg2.Cursor = System.Windows.Forms.Cursors.Default
-		Me.chkReg2.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.chkReg2.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.chkReg2.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.chkReg2.Location = New System.Drawing.Point(578, 40)
 		Me.chkReg2.Name = "chkReg2"
@@ -168,7 +168,7 @@ Partial Friend Class ContiReportForm
 		Me.chkReg1.Checked = True
 		Me.chkReg1.CheckState = System.Windows.Forms.CheckState.Checked
 		Me.chkReg1.Cursor = System.Windows.Forms.Cursors.Default
-		Me.chkReg1.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.chkReg1.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.chkReg1.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.chkReg1.Location = New System.Drawing.Point(578, 13)
 		Me.chkReg1.Name = "chkReg1"
@@ -182,7 +182,7 @@ Partial Friend Class ContiReportForm
 		'
 		Me.chkDataRegFT.BackColor = System.Drawing.Color.Transparent
 		Me.chkDataRegFT.Cursor = System.Windows.Forms.Cursors.Default
-		Me.chkDataRegFT.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.chkDataRegFT.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.chkDataRegFT.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.chkDataRegFT.Location = New System.Drawing.Point(251, 35)
 		Me.chkDataRegFT.Name = "chkDataRegFT"
@@ -198,7 +198,7 @@ Partial Friend Class ContiReportForm
 		Me.chkDataIncasso.Checked = True
 		Me.chkDataIncasso.CheckState = System.Windows.Forms.CheckState.Checked
 		Me.chkDataIncasso.Cursor = System.Windows.Forms.Cursors.Default
-		Me.chkDataIncasso.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.chkDataIncasso.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.chkDataIncasso.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.chkDataIncasso.Location = New System.Drawing.Point(251, 12)
 		Me.chkDataIncasso.Name = "chkDataIncasso"
@@ -213,7 +213,7 @@ Partial Friend Class ContiReportForm
 		Me.cmdFiltro.BackColor = System.Drawing.Color.White
 		Me.cmdFiltro.Cursor = System.Windows.Forms.Cursors.Default
 		Me.cmdFiltro.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-		Me.cmdFiltro.Font = New System.Drawing.Font(Language.GetFontOldVersion(26250), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.cmdFiltro.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(26250), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.cmdFiltro.ForeColor = System.Drawing.SystemColors.ControlText
 		Me.cmdFiltro.Image = CType(resources.GetObject("cmdFiltro.Image"), System.Drawing.Image)
 		Me.cmdFiltro.Location = New System.Drawing.Point(750, 13)
@@ -229,7 +229,7 @@ Partial Friend Class ContiReportForm
 		'
 		Me.optAcq.BackColor = System.Drawing.Color.Transparent
 		Me.optAcq.Cursor = System.Windows.Forms.Cursors.Default
-		Me.optAcq.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.optAcq.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.optAcq.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.optAcq.Location = New System.Drawing.Point(8, 40)
 		Me.optAcq.Name = "optAcq"
@@ -245,7 +245,7 @@ Partial Friend Class ContiReportForm
 		Me.optVen.BackColor = System.Drawing.Color.Transparent
 		Me.optVen.Checked = True
 		Me.optVen.Cursor = System.Windows.Forms.Cursors.Default
-		Me.optVen.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.optVen.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.optVen.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.optVen.Location = New System.Drawing.Point(8, 17)
 		Me.optVen.Name = "optVen"
@@ -438,7 +438,7 @@ Partial Friend Class ContiReportForm
 		'
 		Me.labelCliForni.BackColor = System.Drawing.Color.Transparent
 		Me.labelCliForni.Cursor = System.Windows.Forms.Cursors.Default
-		Me.labelCliForni.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.labelCliForni.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.labelCliForni.ForeColor = System.Drawing.Color.Black
 		Me.labelCliForni.Location = New System.Drawing.Point(392, 16)
 		Me.labelCliForni.Name = "labelCliForni"
@@ -452,7 +452,7 @@ Partial Friend Class ContiReportForm
 		'
 		Me.lblCostoRicavo.BackColor = System.Drawing.Color.Transparent
 		Me.lblCostoRicavo.Cursor = System.Windows.Forms.Cursors.Default
-		Me.lblCostoRicavo.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.lblCostoRicavo.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.lblCostoRicavo.ForeColor = System.Drawing.Color.Black
 		Me.lblCostoRicavo.Location = New System.Drawing.Point(400, 41)
 		Me.lblCostoRicavo.Name = "lblCostoRicavo"
@@ -466,7 +466,7 @@ Partial Friend Class ContiReportForm
 		'
 		Me.Label3.BackColor = System.Drawing.Color.Transparent
 		Me.Label3.Cursor = System.Windows.Forms.Cursors.Default
-		Me.Label3.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.Label3.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.Label3.ForeColor = System.Drawing.Color.Black
 		Me.Label3.Location = New System.Drawing.Point(136, 42)
 		Me.Label3.Name = "Label3"
@@ -480,7 +480,7 @@ Partial Friend Class ContiReportForm
 		'
 		Me.Label4.BackColor = System.Drawing.Color.Transparent
 		Me.Label4.Cursor = System.Windows.Forms.Cursors.Default
-		Me.Label4.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.Label4.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.Label4.ForeColor = System.Drawing.Color.Black
 		Me.Label4.Location = New System.Drawing.Point(128, 15)
 		Me.Label4.Name = "Label4"
@@ -512,7 +512,7 @@ Partial Friend Class ContiReportForm
 		'
 		Me.Label2.BackColor = System.Drawing.Color.Transparent
 		Me.Label2.Cursor = System.Windows.Forms.Cursors.Default
-		Me.Label2.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.Label2.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.Label2.ForeColor = System.Drawing.Color.Black
 		Me.Label2.Location = New System.Drawing.Point(8, 45)
 		Me.Label2.Name = "Label2"
@@ -525,7 +525,7 @@ Partial Friend Class ContiReportForm
 		'
 		Me.lblDeskRite.BackColor = System.Drawing.Color.Transparent
 		Me.lblDeskRite.Cursor = System.Windows.Forms.Cursors.Default
-		Me.lblDeskRite.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.lblDeskRite.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.lblDeskRite.ForeColor = System.Drawing.Color.Black
 		Me.lblDeskRite.Location = New System.Drawing.Point(224, 8)
 		Me.lblDeskRite.Name = "lblDeskRite"
@@ -540,7 +540,7 @@ Partial Friend Class ContiReportForm
 		Me.lblTotRitenute.BackColor = System.Drawing.SystemColors.Window
 		Me.lblTotRitenute.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
 		Me.lblTotRitenute.Cursor = System.Windows.Forms.Cursors.Default
-		Me.lblTotRitenute.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.lblTotRitenute.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.lblTotRitenute.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.lblTotRitenute.Location = New System.Drawing.Point(328, 19)
 		Me.lblTotRitenute.Name = "lblTotRitenute"
@@ -555,7 +555,7 @@ Partial Friend Class ContiReportForm
 		Me.lblTotCostiRic.BackColor = System.Drawing.SystemColors.Window
 		Me.lblTotCostiRic.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
 		Me.lblTotCostiRic.Cursor = System.Windows.Forms.Cursors.Default
-		Me.lblTotCostiRic.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.lblTotCostiRic.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.lblTotCostiRic.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.lblTotCostiRic.Location = New System.Drawing.Point(96, 10)
 		Me.lblTotCostiRic.Name = "lblTotCostiRic"
@@ -569,7 +569,7 @@ Partial Friend Class ContiReportForm
 		'
 		Me.lblDeskCostiRic.BackColor = System.Drawing.Color.Transparent
 		Me.lblDeskCostiRic.Cursor = System.Windows.Forms.Cursors.Default
-		Me.lblDeskCostiRic.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.lblDeskCostiRic.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.lblDeskCostiRic.ForeColor = System.Drawing.Color.Black
 		Me.lblDeskCostiRic.Location = New System.Drawing.Point(8, 11)
 		Me.lblDeskCostiRic.Name = "lblDeskCostiRic"
@@ -597,7 +597,7 @@ Partial Friend Class ContiReportForm
 		'
 		Me.lblDettaglio.BackColor = System.Drawing.Color.Transparent
 		Me.lblDettaglio.Cursor = System.Windows.Forms.Cursors.Default
-		Me.lblDettaglio.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.lblDettaglio.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.lblDettaglio.ForeColor = System.Drawing.Color.Black
 		Me.lblDettaglio.Location = New System.Drawing.Point(136, 10)
 		Me.lblDettaglio.Name = "lblDettaglio"
@@ -611,7 +611,7 @@ Partial Friend Class ContiReportForm
 		'
 		Me.Label1.BackColor = System.Drawing.Color.Transparent
 		Me.Label1.Cursor = System.Windows.Forms.Cursors.Default
-		Me.Label1.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.Label1.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.Label1.ForeColor = System.Drawing.Color.Black
 		Me.Label1.Location = New System.Drawing.Point(8, 16)
 		Me.Label1.Name = "Label1"
@@ -623,7 +623,7 @@ Partial Friend Class ContiReportForm
 		'
 		'StatusBar1
 		'
-		Me.StatusBar1.Font = New System.Drawing.Font(Language.GetFontOldVersion(26478), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.StatusBar1.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(26478), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.StatusBar1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me._StatusBar1_Panel1, Me._StatusBar1_Panel2, Me._StatusBar1_Panel3, Me._StatusBar1_Panel4, Me._StatusBar1_Panel5, Me._StatusBar1_Panel6, Me._StatusBar1_Panel7})
 		Me.StatusBar1.Location = New System.Drawing.Point(0, 639)
 		Me.StatusBar1.Name = "StatusBar1"
@@ -757,7 +757,7 @@ Partial Friend Class ContiReportForm
 		Me.cmdXLS.BackColor = System.Drawing.Color.White
 		Me.cmdXLS.Cursor = System.Windows.Forms.Cursors.Default
 		Me.cmdXLS.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-		Me.cmdXLS.Font = New System.Drawing.Font(Language.GetFontOldVersion(26250), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.cmdXLS.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(26250), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.cmdXLS.ForeColor = System.Drawing.SystemColors.ControlText
 		Me.cmdXLS.Image = CType(resources.GetObject("cmdXLS.Image"), System.Drawing.Image)
 		Me.cmdXLS.Location = New System.Drawing.Point(139, 13)
@@ -774,7 +774,7 @@ Partial Friend Class ContiReportForm
 		Me.cmdExit.BackColor = System.Drawing.Color.White
 		Me.cmdExit.Cursor = System.Windows.Forms.Cursors.Default
 		Me.cmdExit.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-		Me.cmdExit.Font = New System.Drawing.Font(Language.GetFontOldVersion(26250), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.cmdExit.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(26250), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.cmdExit.ForeColor = System.Drawing.SystemColors.ControlText
 		Me.cmdExit.Image = CType(resources.GetObject("cmdExit.Image"), System.Drawing.Image)
 		Me.cmdExit.Location = New System.Drawing.Point(6, 13)
@@ -805,7 +805,7 @@ Partial Friend Class ContiReportForm
 		'
 		Me.Label7.BackColor = System.Drawing.Color.Transparent
 		Me.Label7.Cursor = System.Windows.Forms.Cursors.Default
-		Me.Label7.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.Label7.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.Label7.ForeColor = System.Drawing.Color.Black
 		Me.Label7.Location = New System.Drawing.Point(8, 16)
 		Me.Label7.Name = "Label7"
@@ -819,7 +819,7 @@ Partial Friend Class ContiReportForm
 		Me.lblTrovate.BackColor = System.Drawing.SystemColors.Window
 		Me.lblTrovate.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
 		Me.lblTrovate.Cursor = System.Windows.Forms.Cursors.Default
-		Me.lblTrovate.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.lblTrovate.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.lblTrovate.ForeColor = System.Drawing.SystemColors.WindowText
 		Me.lblTrovate.Location = New System.Drawing.Point(32, 35)
 		Me.lblTrovate.Name = "lblTrovate"
@@ -865,7 +865,7 @@ Partial Friend Class ContiReportForm
 		Me.FlexConti.RowHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
 		DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
 		DataGridViewCellStyle1.BackColor = System.Drawing.SystemColors.Control
-		DataGridViewCellStyle1.Font = New System.Drawing.Font(Language.GetFontOldVersion(26478), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		DataGridViewCellStyle1.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(26478), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		DataGridViewCellStyle1.ForeColor = System.Drawing.SystemColors.Control
 		DataGridViewCellStyle1.SelectionBackColor = System.Drawing.SystemColors.Highlight
 		DataGridViewCellStyle1.SelectionForeColor = System.Drawing.SystemColors.HighlightText
@@ -895,7 +895,7 @@ Partial Friend Class ContiReportForm
 		'
 		Me.labelfondo.BackColor = System.Drawing.Color.Transparent
 		Me.labelfondo.Cursor = System.Windows.Forms.Cursors.Default
-		Me.labelfondo.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.labelfondo.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.labelfondo.ForeColor = System.Drawing.Color.Black
 		Me.labelfondo.Location = New System.Drawing.Point(8, 200)
 		Me.labelfondo.Name = "labelfondo"
@@ -909,7 +909,7 @@ Partial Friend Class ContiReportForm
 		'
 		Me.labeltop.BackColor = System.Drawing.Color.Transparent
 		Me.labeltop.Cursor = System.Windows.Forms.Cursors.Default
-		Me.labeltop.Font = New System.Drawing.Font(Language.GetFontOldVersion(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.labeltop.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(14926), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.labeltop.ForeColor = System.Drawing.Color.Black
 		Me.labeltop.Location = New System.Drawing.Point(8, 152)
 		Me.labeltop.Name = "labeltop"
@@ -936,7 +936,7 @@ Partial Friend Class ContiReportForm
 		Me.Controls.Add(Me.labeltop)
 		Me.Cursor = System.Windows.Forms.Cursors.Default
 		Me.DoubleBuffered = True
-		Me.Font = New System.Drawing.Font(Language.GetFontOldVersion(26478), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.Font = New System.Drawing.Font(Resources2.StringTable.GetString2(26478), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
 		Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
 		Me.KeyPreview = True
