@@ -1568,7 +1568,7 @@ FineScritture:
                         nGiornoRecord = CInt(Val(Mid(sDataProtocollo, 1, 2)))
                         nMeseRecord = CInt(Val(Mid(sDataProtocollo, 4, 2)))
                         nAnnoRecord = CInt(Val(Mid(sDataProtocollo, 7, 4)))
-                        Calculations.DateChecks.IsDateInRange(nDataValida, nAnnoRecord, nMeseRecord, nGiornoRecord, nAnnoIniziale, nMeseIniziale, nGiornoIniziale, nAnnoFinale, nMeseFinale, nGiornoFinale)
+                        Calculations.DateChecks.IsDatePartsInRange(nDataValida, nAnnoRecord, nMeseRecord, nGiornoRecord, nAnnoIniziale, nMeseIniziale, nGiornoIniziale, nAnnoFinale, nMeseFinale, nGiornoFinale)
                         If nDataValida <> 0 Then
                             sCodiceMastro = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(29664))
                             sTipoVoce = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(240000))

@@ -579,7 +579,7 @@ Partial Module GridRowBuilder
                 ' other mode, reached by seeking to lNuDoc, every record from there on is admitted
                 ' while its protocol, compared as a number, is not above ldatadocdc.
                 If lSerieDoc <> StringTable.GetString2(106) Then
-                    DateChecks.IsDateInRange(nInRange, nAaDoc, nMmDoc, nGgDoc, nAaIni, nMmIni, nGgIni, nAaFin, nMmFin, nGgFin)
+                    DateChecks.IsDatePartsInRange(nInRange, nAaDoc, nMmDoc, nGgDoc, nAaIni, nMmIni, nGgIni, nAaFin, nMmFin, nGgFin)
                 Else
                     If Val(lProtocollo) <= Val(ldatadocdc) Then nInRange = 1
                 End If
@@ -1336,7 +1336,7 @@ Partial Module GridRowBuilder
                         ' and 7-10, unlike the ddmmyyyy register records.
                         nMmDoc = CInt(Val(Mid(lDataRegRaw, 4, 2)))
                         nAaDoc = CInt(Val(Mid(lDataRegRaw, 7, 4)))
-                        DateChecks.IsDateInRange(nInRange, nAaDoc, nMmDoc, nGgDoc, nAaIni, nMmIni, nGgIni, nAaFin, nMmFin, nGgFin)
+                        DateChecks.IsDatePartsInRange(nInRange, nAaDoc, nMmDoc, nGgDoc, nAaIni, nMmIni, nGgIni, nAaFin, nMmFin, nGgFin)
                         If nInRange <> 0 Then
                             lRegN = ApolloAPI.sx_GetString(StringTable.GetString2(29664))
                             lTipoN = ApolloAPI.sx_GetString(StringTable.GetString2(240000))
@@ -1400,7 +1400,7 @@ Partial Module GridRowBuilder
                         nGgDoc = CInt(Val(Mid(lDataRegRaw, 1, 2)))
                         nMmDoc = CInt(Val(Mid(lDataRegRaw, 4, 2)))
                         nAaDoc = CInt(Val(Mid(lDataRegRaw, 7, 4)))
-                        DateChecks.IsDateInRange(nInRange, nAaDoc, nMmDoc, nGgDoc, nAaIni, nMmIni, nGgIni, nAaFin, nMmFin, nGgFin)
+                        DateChecks.IsDatePartsInRange(nInRange, nAaDoc, nMmDoc, nGgDoc, nAaIni, nMmIni, nGgIni, nAaFin, nMmFin, nGgFin)
                         If nInRange <> 0 Then
                             lRegN = ApolloAPI.sx_GetString(StringTable.GetString2(29664))
                             lTipoN = ApolloAPI.sx_GetString(StringTable.GetString2(240000))
