@@ -14,14 +14,14 @@ Partial Friend Class AccountingImportForm
         If chkRegIVA.CheckState = CheckState.Checked Then
             FrameRegistri.Enabled = True
             For i = 0 To 3
-                GetAcquisitionChecks()(i).CheckState = CheckState.Checked
-                GetSalesChecks()(i).CheckState = CheckState.Checked
+                CheckAcq(i).CheckState = CheckState.Checked
+                CheckVen(i).CheckState = CheckState.Checked
             Next
             CheckIncassi.CheckState = CheckState.Checked
         Else
             For i = 0 To 3
-                GetAcquisitionChecks()(i).CheckState = CheckState.Unchecked
-                GetSalesChecks()(i).CheckState = CheckState.Unchecked
+                CheckAcq(i).CheckState = CheckState.Unchecked
+                CheckVen(i).CheckState = CheckState.Unchecked
             Next
             CheckIncassi.CheckState = CheckState.Unchecked
             FrameRegistri.Enabled = False
@@ -73,7 +73,7 @@ Partial Friend Class AccountingImportForm
             ' ConError is reset once for the whole register loop, not for each register.
             ConError = 0
             For i = 0 To 3
-                If GetAcquisitionChecks()(i).CheckState = CheckState.Checked Then
+                If CheckAcq(i).CheckState = CheckState.Checked Then
                     If i = 0 Then
                         NomeFile = Resources2.StringTable.GetString2(59224)
                     Else
@@ -88,7 +88,7 @@ Partial Friend Class AccountingImportForm
                         Exit Sub
                     End If
                 End If
-                If GetSalesChecks()(i).CheckState = CheckState.Checked Then
+                If CheckVen(i).CheckState = CheckState.Checked Then
                     If i = 0 Then
                         NomeFile = Resources2.StringTable.GetString2(132828)
                     Else
@@ -179,16 +179,16 @@ Partial Friend Class AccountingImportForm
 
                             ' The invoice-type flags are read only when invoicing is checked.
                             ' Otherwise all four stay False even if ticked.
-                            If GetSalesInvoiceChecks()(0).CheckState = CheckState.Checked Then
+                            If CheckFtVen(0).CheckState = CheckState.Checked Then
                                 bFattAcc = True
                             End If
-                            If GetSalesInvoiceChecks()(1).CheckState = CheckState.Checked Then
+                            If CheckFtVen(1).CheckState = CheckState.Checked Then
                                 bFattDif = True
                             End If
-                            If GetSalesInvoiceChecks()(2).CheckState = CheckState.Checked Then
+                            If CheckFtVen(2).CheckState = CheckState.Checked Then
                                 bFattImm = True
                             End If
-                            If GetSalesInvoiceChecks()(3).CheckState = CheckState.Checked Then
+                            If CheckFtVen(3).CheckState = CheckState.Checked Then
                                 bFattProf = True
                             End If
                         End If
@@ -204,29 +204,29 @@ Partial Friend Class AccountingImportForm
                         If chkRegIVA.CheckState = CheckState.Checked Then
                             bPrimaNota = True
 
-                            If GetSalesChecks()(0).CheckState = CheckState.Checked Then
+                            If CheckVen(0).CheckState = CheckState.Checked Then
                                 bRegCor1 = True
                             End If
-                            If GetSalesChecks()(1).CheckState = CheckState.Checked Then
+                            If CheckVen(1).CheckState = CheckState.Checked Then
                                 bRegCor2 = True
                             End If
-                            If GetSalesChecks()(2).CheckState = CheckState.Checked Then
+                            If CheckVen(2).CheckState = CheckState.Checked Then
                                 bRegCor3 = True
                             End If
-                            If GetSalesChecks()(3).CheckState = CheckState.Checked Then
+                            If CheckVen(3).CheckState = CheckState.Checked Then
                                 bRegCor4 = True
                             End If
 
-                            If GetAcquisitionChecks()(0).CheckState = CheckState.Checked Then
+                            If CheckAcq(0).CheckState = CheckState.Checked Then
                                 bRegAcq1 = True
                             End If
-                            If GetAcquisitionChecks()(1).CheckState = CheckState.Checked Then
+                            If CheckAcq(1).CheckState = CheckState.Checked Then
                                 bRegAcq2 = True
                             End If
-                            If GetAcquisitionChecks()(2).CheckState = CheckState.Checked Then
+                            If CheckAcq(2).CheckState = CheckState.Checked Then
                                 bRegAcq3 = True
                             End If
-                            If GetAcquisitionChecks()(3).CheckState = CheckState.Checked Then
+                            If CheckAcq(3).CheckState = CheckState.Checked Then
                                 bRegAcq4 = True
                             End If
 
@@ -297,10 +297,10 @@ Partial Friend Class AccountingImportForm
         End If
         If chkRegIVA.CheckState = CheckState.Checked Then
             For j = 0 To 3
-                If GetSalesChecks()(j).CheckState = CheckState.Checked Then
+                If CheckVen(j).CheckState = CheckState.Checked Then
                     result = True
                 End If
-                If GetAcquisitionChecks()(j).CheckState = CheckState.Checked Then
+                If CheckAcq(j).CheckState = CheckState.Checked Then
                     result = True
                 End If
             Next j
@@ -393,8 +393,8 @@ Exit_Function:
 
         Dim k As Object
         For k = 0 To 3 Step 1
-            GetAcquisitionChecks()(k).CheckState = CheckState.Checked
-            GetSalesChecks()(k).CheckState = CheckState.Checked
+            CheckAcq(k).CheckState = CheckState.Checked
+            CheckVen(k).CheckState = CheckState.Checked
         Next k
         CheckIncassi.CheckState = CheckState.Checked
         FrameRegistri.Enabled = True

@@ -88,9 +88,9 @@ Namespace App.AccountingLedger
             Me._StatusBar1_Panel5 = New System.Windows.Forms.ToolStripStatusLabel()
             Me._StatusBar1_Panel7 = New System.Windows.Forms.ToolStripStatusLabel()
             Me._StatusBar1_Panel6 = New System.Windows.Forms.ToolStripStatusLabel()
-            Me.SetAcquisitionChecks(New Microsoft.VisualBasic.Compatibility.VB6.CheckBoxArray(Me._components))
-            Me.SetSalesInvoiceChecks(New Microsoft.VisualBasic.Compatibility.VB6.CheckBoxArray(Me._components))
-            Me.SetSalesChecks(New Microsoft.VisualBasic.Compatibility.VB6.CheckBoxArray(Me._components))
+            Me.CheckAcq = New Microsoft.VisualBasic.Compatibility.VB6.CheckBoxArray(Me._components)
+            Me.CheckFtVen = New Microsoft.VisualBasic.Compatibility.VB6.CheckBoxArray(Me._components)
+            Me.CheckVen = New Microsoft.VisualBasic.Compatibility.VB6.CheckBoxArray(Me._components)
             Me.Label17 = New System.Windows.Forms.Label()
             Me.SSTab1.SuspendLayout()
             Me._SSTab1_TabPage0.SuspendLayout()
@@ -105,9 +105,9 @@ Namespace App.AccountingLedger
             CType(Me.FlexGrid, System.ComponentModel.ISupportInitialize).BeginInit()
             CType(Me.flexSelezioni, System.ComponentModel.ISupportInitialize).BeginInit()
             Me.StatusBar1.SuspendLayout()
-            CType(Me.GetAcquisitionChecks(), System.ComponentModel.ISupportInitialize).BeginInit()
-            CType(Me.GetSalesInvoiceChecks(), System.ComponentModel.ISupportInitialize).BeginInit()
-            CType(Me.GetSalesChecks(), System.ComponentModel.ISupportInitialize).BeginInit()
+            CType(Me.CheckAcq, System.ComponentModel.ISupportInitialize).BeginInit()
+            CType(Me.CheckFtVen, System.ComponentModel.ISupportInitialize).BeginInit()
+            CType(Me.CheckVen, System.ComponentModel.ISupportInitialize).BeginInit()
             Me.SuspendLayout()
             '
             'cmdCheckPdC
@@ -204,7 +204,7 @@ Namespace App.AccountingLedger
             Me._CheckFtVen_3.BackColor = System.Drawing.Color.Transparent
             Me._CheckFtVen_3.Cursor = System.Windows.Forms.Cursors.Default
             Me._CheckFtVen_3.ForeColor = System.Drawing.SystemColors.ControlText
-            Me.GetSalesInvoiceChecks().SetIndex(Me._CheckFtVen_3, CType(3, Short))
+            Me.CheckFtVen.SetIndex(Me._CheckFtVen_3, CType(3, Short))
             Me._CheckFtVen_3.Location = New System.Drawing.Point(508, 13)
             Me._CheckFtVen_3.Name = Resources2.StringTable.GetString2(549098)
             Me._CheckFtVen_3.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -218,7 +218,7 @@ Namespace App.AccountingLedger
             Me._CheckFtVen_2.BackColor = System.Drawing.Color.Transparent
             Me._CheckFtVen_2.Cursor = System.Windows.Forms.Cursors.Default
             Me._CheckFtVen_2.ForeColor = System.Drawing.SystemColors.ControlText
-            Me.GetSalesInvoiceChecks().SetIndex(Me._CheckFtVen_2, CType(2, Short))
+            Me.CheckFtVen.SetIndex(Me._CheckFtVen_2, CType(2, Short))
             Me._CheckFtVen_2.Location = New System.Drawing.Point(348, 13)
             Me._CheckFtVen_2.Name = Resources2.StringTable.GetString2(549172)
             Me._CheckFtVen_2.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -232,7 +232,7 @@ Namespace App.AccountingLedger
             Me._CheckFtVen_1.BackColor = System.Drawing.Color.Transparent
             Me._CheckFtVen_1.Cursor = System.Windows.Forms.Cursors.Default
             Me._CheckFtVen_1.ForeColor = System.Drawing.SystemColors.ControlText
-            Me.GetSalesInvoiceChecks().SetIndex(Me._CheckFtVen_1, CType(1, Short))
+            Me.CheckFtVen.SetIndex(Me._CheckFtVen_1, CType(1, Short))
             Me._CheckFtVen_1.Location = New System.Drawing.Point(184, 13)
             Me._CheckFtVen_1.Name = Resources2.StringTable.GetString2(549246)
             Me._CheckFtVen_1.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -246,7 +246,7 @@ Namespace App.AccountingLedger
             Me._CheckFtVen_0.BackColor = System.Drawing.Color.Transparent
             Me._CheckFtVen_0.Cursor = System.Windows.Forms.Cursors.Default
             Me._CheckFtVen_0.ForeColor = System.Drawing.SystemColors.ControlText
-            Me.GetSalesInvoiceChecks().SetIndex(Me._CheckFtVen_0, CType(0, Short))
+            Me.CheckFtVen.SetIndex(Me._CheckFtVen_0, CType(0, Short))
             Me._CheckFtVen_0.Location = New System.Drawing.Point(8, 13)
             Me._CheckFtVen_0.Name = Resources2.StringTable.GetString2(549320)
             Me._CheckFtVen_0.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -485,7 +485,7 @@ Namespace App.AccountingLedger
             Me._CheckVen_3.BackColor = System.Drawing.Color.Transparent
             Me._CheckVen_3.Cursor = System.Windows.Forms.Cursors.Default
             Me._CheckVen_3.ForeColor = System.Drawing.SystemColors.ControlText
-            Me.GetSalesChecks().SetIndex(Me._CheckVen_3, CType(3, Short))
+            Me.CheckVen.SetIndex(Me._CheckVen_3, CType(3, Short))
             Me._CheckVen_3.Location = New System.Drawing.Point(432, 40)
             Me._CheckVen_3.Name = Resources2.StringTable.GetString2(550574)
             Me._CheckVen_3.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -499,7 +499,7 @@ Namespace App.AccountingLedger
             Me._CheckVen_2.BackColor = System.Drawing.Color.Transparent
             Me._CheckVen_2.Cursor = System.Windows.Forms.Cursors.Default
             Me._CheckVen_2.ForeColor = System.Drawing.SystemColors.ControlText
-            Me.GetSalesChecks().SetIndex(Me._CheckVen_2, CType(2, Short))
+            Me.CheckVen.SetIndex(Me._CheckVen_2, CType(2, Short))
             Me._CheckVen_2.Location = New System.Drawing.Point(296, 40)
             Me._CheckVen_2.Name = Resources2.StringTable.GetString2(550634)
             Me._CheckVen_2.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -513,7 +513,7 @@ Namespace App.AccountingLedger
             Me._CheckVen_1.BackColor = System.Drawing.Color.Transparent
             Me._CheckVen_1.Cursor = System.Windows.Forms.Cursors.Default
             Me._CheckVen_1.ForeColor = System.Drawing.SystemColors.ControlText
-            Me.GetSalesChecks().SetIndex(Me._CheckVen_1, CType(1, Short))
+            Me.CheckVen.SetIndex(Me._CheckVen_1, CType(1, Short))
             Me._CheckVen_1.Location = New System.Drawing.Point(152, 40)
             Me._CheckVen_1.Name = Resources2.StringTable.GetString2(550694)
             Me._CheckVen_1.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -527,7 +527,7 @@ Namespace App.AccountingLedger
             Me._CheckAcq_3.BackColor = System.Drawing.Color.Transparent
             Me._CheckAcq_3.Cursor = System.Windows.Forms.Cursors.Default
             Me._CheckAcq_3.ForeColor = System.Drawing.SystemColors.ControlText
-            Me.GetAcquisitionChecks().SetIndex(Me._CheckAcq_3, CType(3, Short))
+            Me.CheckAcq.SetIndex(Me._CheckAcq_3, CType(3, Short))
             Me._CheckAcq_3.Location = New System.Drawing.Point(432, 16)
             Me._CheckAcq_3.Name = Resources2.StringTable.GetString2(550754)
             Me._CheckAcq_3.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -541,7 +541,7 @@ Namespace App.AccountingLedger
             Me._CheckAcq_2.BackColor = System.Drawing.Color.Transparent
             Me._CheckAcq_2.Cursor = System.Windows.Forms.Cursors.Default
             Me._CheckAcq_2.ForeColor = System.Drawing.SystemColors.ControlText
-            Me.GetAcquisitionChecks().SetIndex(Me._CheckAcq_2, CType(2, Short))
+            Me.CheckAcq.SetIndex(Me._CheckAcq_2, CType(2, Short))
             Me._CheckAcq_2.Location = New System.Drawing.Point(296, 16)
             Me._CheckAcq_2.Name = Resources2.StringTable.GetString2(550816)
             Me._CheckAcq_2.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -555,7 +555,7 @@ Namespace App.AccountingLedger
             Me._CheckAcq_1.BackColor = System.Drawing.Color.Transparent
             Me._CheckAcq_1.Cursor = System.Windows.Forms.Cursors.Default
             Me._CheckAcq_1.ForeColor = System.Drawing.SystemColors.ControlText
-            Me.GetAcquisitionChecks().SetIndex(Me._CheckAcq_1, CType(1, Short))
+            Me.CheckAcq.SetIndex(Me._CheckAcq_1, CType(1, Short))
             Me._CheckAcq_1.Location = New System.Drawing.Point(152, 16)
             Me._CheckAcq_1.Name = Resources2.StringTable.GetString2(550878)
             Me._CheckAcq_1.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -569,7 +569,7 @@ Namespace App.AccountingLedger
             Me._CheckVen_0.BackColor = System.Drawing.Color.Transparent
             Me._CheckVen_0.Cursor = System.Windows.Forms.Cursors.Default
             Me._CheckVen_0.ForeColor = System.Drawing.SystemColors.ControlText
-            Me.GetSalesChecks().SetIndex(Me._CheckVen_0, CType(0, Short))
+            Me.CheckVen.SetIndex(Me._CheckVen_0, CType(0, Short))
             Me._CheckVen_0.Location = New System.Drawing.Point(8, 40)
             Me._CheckVen_0.Name = Resources2.StringTable.GetString2(550940)
             Me._CheckVen_0.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -583,7 +583,7 @@ Namespace App.AccountingLedger
             Me._CheckAcq_0.BackColor = System.Drawing.Color.Transparent
             Me._CheckAcq_0.Cursor = System.Windows.Forms.Cursors.Default
             Me._CheckAcq_0.ForeColor = System.Drawing.SystemColors.ControlText
-            Me.GetAcquisitionChecks().SetIndex(Me._CheckAcq_0, CType(0, Short))
+            Me.CheckAcq.SetIndex(Me._CheckAcq_0, CType(0, Short))
             Me._CheckAcq_0.Location = New System.Drawing.Point(8, 16)
             Me._CheckAcq_0.Name = Resources2.StringTable.GetString2(551000)
             Me._CheckAcq_0.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1479,9 +1479,9 @@ Namespace App.AccountingLedger
             CType(Me.flexSelezioni, System.ComponentModel.ISupportInitialize).EndInit()
             Me.StatusBar1.ResumeLayout(False)
             Me.StatusBar1.PerformLayout()
-            CType(Me.GetAcquisitionChecks(), System.ComponentModel.ISupportInitialize).EndInit()
-            CType(Me.GetSalesInvoiceChecks(), System.ComponentModel.ISupportInitialize).EndInit()
-            CType(Me.GetSalesChecks(), System.ComponentModel.ISupportInitialize).EndInit()
+            CType(Me.CheckAcq, System.ComponentModel.ISupportInitialize).EndInit()
+            CType(Me.CheckFtVen, System.ComponentModel.ISupportInitialize).EndInit()
+            CType(Me.CheckVen, System.ComponentModel.ISupportInitialize).EndInit()
             Me.ResumeLayout(False)
             Me.PerformLayout()
 

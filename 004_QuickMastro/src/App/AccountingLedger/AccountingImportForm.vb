@@ -352,11 +352,11 @@ Partial Friend Class AccountingImportForm
             frameFatturaz.Enabled = True
             For cont = 0 To 3
                 ' At least four invoice check boxes must be returned.
-                GetSalesInvoiceChecks()(cont).CheckState = CheckState.Checked
+                CheckFtVen(cont).CheckState = CheckState.Checked
             Next
         Else
             For cont = 0 To 3
-                GetSalesInvoiceChecks()(cont).CheckState = CheckState.Unchecked
+                CheckFtVen(cont).CheckState = CheckState.Unchecked
             Next
             frameFatturaz.Enabled = False
         End If
