@@ -595,7 +595,7 @@ Partial Class FiscalRepresentativeForm
         '
         Me._Label8_13.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_13.ForeColor = System.Drawing.Color.Black
-        Me.Label8.SetIndex(Me._Label8_13, CType(13, Short))
+        Me.Label8.SetOrAppend(Me._Label8_13, CType(13, Short))
         Me._Label8_13.Location = New System.Drawing.Point(373, 24)
         Me._Label8_13.Name = "_Label8_13"
         Me._Label8_13.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -607,7 +607,7 @@ Partial Class FiscalRepresentativeForm
         '
         Me._Label8_14.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_14.ForeColor = System.Drawing.Color.Black
-        Me.Label8.SetIndex(Me._Label8_14, CType(14, Short))
+        Me.Label8.SetOrAppend(Me._Label8_14, CType(14, Short))
         Me._Label8_14.Location = New System.Drawing.Point(11, 70)
         Me._Label8_14.Name = "_Label8_14"
         Me._Label8_14.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -619,7 +619,7 @@ Partial Class FiscalRepresentativeForm
         '
         Me._Label8_15.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_15.ForeColor = System.Drawing.Color.Black
-        Me.Label8.SetIndex(Me._Label8_15, CType(15, Short))
+        Me.Label8.SetOrAppend(Me._Label8_15, CType(15, Short))
         Me._Label8_15.Location = New System.Drawing.Point(11, 24)
         Me._Label8_15.Name = "_Label8_15"
         Me._Label8_15.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -631,7 +631,7 @@ Partial Class FiscalRepresentativeForm
         '
         Me._Label8_16.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_16.ForeColor = System.Drawing.Color.Black
-        Me.Label8.SetIndex(Me._Label8_16, CType(16, Short))
+        Me.Label8.SetOrAppend(Me._Label8_16, CType(16, Short))
         Me._Label8_16.Location = New System.Drawing.Point(264, 24)
         Me._Label8_16.Name = "_Label8_16"
         Me._Label8_16.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -643,7 +643,7 @@ Partial Class FiscalRepresentativeForm
         '
         Me._Label8_17.Cursor = System.Windows.Forms.Cursors.Default
         Me._Label8_17.ForeColor = System.Drawing.Color.Black
-        Me.Label8.SetIndex(Me._Label8_17, CType(17, Short))
+        Me.Label8.SetOrAppend(Me._Label8_17, CType(17, Short))
         Me._Label8_17.Location = New System.Drawing.Point(352, 70)
         Me._Label8_17.Name = "_Label8_17"
         Me._Label8_17.RightToLeft = System.Windows.Forms.RightToLeft.No

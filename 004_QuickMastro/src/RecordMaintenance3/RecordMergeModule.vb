@@ -11,7 +11,7 @@ Namespace RecordMaintenance3
 ''' </summary>
 Module RecordMergeModule
 ''' <summary>
-''' Runs the merge pass over Setting28, StockWorkArea, SecondCursor3 and PrimaryPageCursor in that
+''' Runs the merge pass over Setting28, FourthPassCursor, SecondCursor3 and PrimaryPageCursor in that
 ''' order, packing each table when its pass ends. Only the merge for the two accepted reference
 ''' types is applied here.
 ''' </summary>
@@ -140,7 +140,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
         ' its deleted records are still being removed.
         sx_Pack()
 
-        sx_Select(StockWorkArea)
+        sx_Select(FourthPassCursor)
 
         sx_GoTop()
 
@@ -149,9 +149,9 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
         ' that are left.
         tmp1 = sx_RecCount()
 
-        ' Same merge pass as for Setting28, applied to StockWorkArea.
+        ' Same merge pass as for Setting28, applied to FourthPassCursor.
         Do While Not sx_Eof()
-            sx_Select(StockWorkArea)
+            sx_Select(FourthPassCursor)
 
             CodiceIniziale = sx_GetString(Resources2.StringTable.GetString2(599924))
             DesrizioneIniziale = sx_GetString(Resources2.StringTable.GetString2(599934))
@@ -177,7 +177,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
 
                     Do
 
-                        sx_Select(StockWorkArea)
+                        sx_Select(FourthPassCursor)
                         sx_Delete()
                         sx_Skip(1)
 
@@ -193,7 +193,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
                         newQta = newQta + Qta
                     Loop
 
-                    sx_Select(StockWorkArea)
+                    sx_Select(FourthPassCursor)
 
                     tmp = sx_RecNo()
                     sx_AppendBlank()
@@ -207,7 +207,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
 
             End If
 
-            sx_Select(StockWorkArea)
+            sx_Select(FourthPassCursor)
             If Not RiordinaTutto Then sx_Skip(1)
 
             If sx_RecNo() > tmp1 Or sx_Eof() Then Exit Do
@@ -219,7 +219,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
         progress.Show()
         progress.Refresh()
 
-        sx_Select(StockWorkArea)
+        sx_Select(FourthPassCursor)
         sx_Pack()
 
         sx_Select(SecondCursor3)
@@ -493,16 +493,16 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
         sx_Pack()
 
 
-        sx_Select(StockWorkArea)
+        sx_Select(FourthPassCursor)
         sx_GoTop()
 
         CodStr = Space(tmplen)
 
         tmp1 = sx_RecCount()
 
-        ' Same prefix merge, applied to StockWorkArea.
+        ' Same prefix merge, applied to FourthPassCursor.
         Do While Not sx_Eof()
-            sx_Select(StockWorkArea)
+            sx_Select(FourthPassCursor)
 
             CodiceIniziale = sx_GetString(Resources2.StringTable.GetString2(599924))
             DesrizioneIniziale = sx_GetString(Resources2.StringTable.GetString2(599934))
@@ -527,7 +527,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
                 RiordinaTutto = False
 
                 Do
-                    sx_Select(StockWorkArea)
+                    sx_Select(FourthPassCursor)
                     sx_Delete()
                     sx_Skip(1)
                     If sx_RecNo() > tmp1 Or sx_Eof() Then Exit Do
@@ -540,7 +540,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
                     newQta = newQta + Qta
                 Loop
 
-                sx_Select(StockWorkArea)
+                sx_Select(FourthPassCursor)
                 tmp = sx_RecNo()
                 sx_AppendBlank()
                 sx_Replace(Resources2.StringTable.GetString2(599924), 1024, ToDefaultBytes(CodStr))
@@ -550,7 +550,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
 
             End If
 
-            sx_Select(StockWorkArea)
+            sx_Select(FourthPassCursor)
             If Not RiordinaTutto Then sx_Skip(1)
             If sx_RecNo() > tmp1 Or sx_Eof() Then Exit Do
         Loop
@@ -561,7 +561,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
         progress.Show()
         progress.Refresh()
 
-        sx_Select(StockWorkArea)
+        sx_Select(FourthPassCursor)
         sx_Pack()
 
         sx_Select(SecondCursor3)
