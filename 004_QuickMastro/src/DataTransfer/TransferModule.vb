@@ -177,7 +177,7 @@ Module TransferModule
             Myprogax.Refresh()
             Application.DoEvents()
 
-            LicenseVerifier.AbilitaScrittura()
+            LicenseVerifier.CREAIND3()
 
             BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
             Dim NumDBFCLI As String
