@@ -20,29 +20,29 @@ Namespace CompanyInfo
 
             ' Codes are stored in upper case. The REA and register-of-companies numbers below are
             ' stored exactly as typed.
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(104080), 1024, ByteConverter.ToDefaultBytes(UCase(txtCodFiscale.Text)))
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(104088), 1024, ByteConverter.ToDefaultBytes(UCase(txtPIVA.Text)))
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(314540), 1024, ByteConverter.ToDefaultBytes(UCase(txtCodAttivita.Text)))
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(251374), 1024, ByteConverter.ToDefaultBytes(txtREA.Text))
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(251402), 1024, ByteConverter.ToDefaultBytes(txtRegImprese.Text))
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415272), 1024, ByteConverter.ToDefaultBytes(UCase(txtCodiceCIAA.Text)))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(104080), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(txtCodFiscale.Text)))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(104088), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(txtPIVA.Text)))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(314540), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(txtCodAttivita.Text)))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(251374), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtREA.Text))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(251402), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtRegImprese.Text))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415272), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(txtCodiceCIAA.Text)))
 
             ''NUMERO ISCRIZIONE ALBO
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415292), 1024, ByteConverter.ToDefaultBytes(UCase(txtIscrizAlboCoop.Text)))
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415312), 1024, ByteConverter.ToDefaultBytes(UCase(txtFormaGiuridica.Text)))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415292), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(txtIscrizAlboCoop.Text)))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415312), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(txtFormaGiuridica.Text)))
 
             ' Each flag is stored as one of two table strings: 106 when checked and 360 when not.
             ' The three group flags below follow the same rule.
             If chk_SocioUnico.CheckState = CheckState.Checked Then
-                Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(251450), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(106)))
+                Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(251450), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(106)))
             Else
-                Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(251450), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(360)))
+                Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(251450), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(360)))
             End If
 
             If chk_InLiquidaz.CheckState = CheckState.Checked Then
-                Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(251470), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(106)))
+                Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(251470), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(106)))
             Else
-                Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(251470), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(360)))
+                Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(251470), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(360)))
             End If
 
             ' xAppartGruppo follows chkCoordEsterno and xInGruppo follows chkAppartGruppo. The
@@ -58,14 +58,14 @@ Namespace CompanyInfo
             If chkCapSocIntVers.CheckState = CheckState.Checked Then xAttergsub = StringTable.GetString2(106)
 
 
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415390), 1024, ByteConverter.ToDefaultBytes(UCase(xAttergsub)))
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415412), 1024, ByteConverter.ToDefaultBytes(UCase(xAppartGruppo)))
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415432), 1024, ByteConverter.ToDefaultBytes(UCase(xInGruppo)))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415390), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(xAttergsub)))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415412), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(xAppartGruppo)))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415432), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(xInGruppo)))
 
 
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415330), 1024, ByteConverter.ToDefaultBytes(UCase(txtDenomSocDirezione.Text)))
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415350), 1024, ByteConverter.ToDefaultBytes(UCase(txtDenomSocCapoGruppo.Text)))
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415368), 1024, ByteConverter.ToDefaultBytes(UCase(txtISOCapoGruppo.Text)))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415330), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(txtDenomSocDirezione.Text)))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415350), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(txtDenomSocCapoGruppo.Text)))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415368), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(txtISOCapoGruppo.Text)))
 
             ' Row 1 is committed before the cursor moves on, so its changes are stored separately
             ' from the row 2 changes.
@@ -82,7 +82,7 @@ Namespace CompanyInfo
             End If
             ' The capital value is written only when row 2 was reached.
             If Apollo.ApolloAPI.sx_Eof() = 0 Then
-                Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(251538), 1024, ByteConverter.ToDefaultBytes(UCase(txtCapitaleSociale.Text)))
+                Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(251538), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(txtCapitaleSociale.Text)))
                 Apollo.ApolloAPI.sx_Commit()
             End If
 
@@ -110,28 +110,28 @@ Namespace CompanyInfo
             ' Rows 2 to 5 reuse the field names that row 1 uses for group data, with other
             ' meanings, so what each field holds depends on the row number. Row 2 holds executives
             ' and middle managers, the auditor fee and the txtCompensoAmm value.
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415368), 1024, ByteConverter.ToDefaultBytes(Mid(xDirigenti, 1, 10) & Mid(xQuadri, 1, 10)))
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415350), 1024, ByteConverter.ToDefaultBytes(xCompenso))
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415330), 1024, ByteConverter.ToDefaultBytes(xTotaleComp))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415368), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Mid(xDirigenti, 1, 10) & Mid(xQuadri, 1, 10)))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415350), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(xCompenso))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415330), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(xTotaleComp))
 
             ''PERSONE IMPIEGATE GRUPPO IMPIEGATI
             Apollo.ApolloAPI.sx_Go(3)
             ' Row 3 holds employees and workers, the other-services fee and the txtCompensoSindaci
             ' value.
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415368), 1024, ByteConverter.ToDefaultBytes(Mid(xImpiegati, 1, 10) & Mid(xOperai, 1, 10)))
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415350), 1024, ByteConverter.ToDefaultBytes(xCompAlt))
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415330), 1024, ByteConverter.ToDefaultBytes(xTotaleComp2))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415368), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Mid(xImpiegati, 1, 10) & Mid(xOperai, 1, 10)))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415350), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(xCompAlt))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415330), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(xTotaleComp2))
 
             ''ALTRI DIPENDENTI 
             Apollo.ApolloAPI.sx_Go(4)
             ' Row 4 holds the other-staff count on its own and the consultancy fee.
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415368), 1024, ByteConverter.ToDefaultBytes(Mid(xAltriDip, 1, 10)))
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415350), 1024, ByteConverter.ToDefaultBytes(xServConsul))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415368), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Mid(xAltriDip, 1, 10)))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415350), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(xServConsul))
 
             ''ALTRI SERVIZI DIVERSI DALLA REVISIONE
             Apollo.ApolloAPI.sx_Go(5)
             ' Row 5 holds only the non-audit services fee.
-            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415350), 1024, ByteConverter.ToDefaultBytes(xAltriServDiv))
+            Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415350), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(xAltriServDiv))
 
             Apollo.ApolloAPI.sx_CloseAll()
         End Sub

@@ -497,7 +497,7 @@ Me.txtISOCapoGruppo.WhatType = 0
 Me._Label8_18.BackColor = System.Drawing.Color.Transparent
 Me._Label8_18.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_18.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_18, CType(18, Short))
+Me.Label8.SetOrAppend(Me._Label8_18, CType(18, Short))
 Me._Label8_18.Location = New System.Drawing.Point(8, 40)
 Me._Label8_18.Name = "_Label8_18"
 Me._Label8_18.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -510,7 +510,7 @@ Me._Label8_18.Text = "Denominazione (o Ragione Sociale) della società o dell'en
 Me._Label8_36.BackColor = System.Drawing.Color.Transparent
 Me._Label8_36.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_36.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_36, CType(36, Short))
+Me.Label8.SetOrAppend(Me._Label8_36, CType(36, Short))
 Me._Label8_36.Location = New System.Drawing.Point(8, 104)
 Me._Label8_36.Name = "_Label8_36"
 Me._Label8_36.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -523,7 +523,7 @@ Me._Label8_36.Text = "Denominazione (o Ragione Sociale) del capogruppo"
 Me._Label8_61.BackColor = System.Drawing.Color.Transparent
 Me._Label8_61.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_61.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_61, CType(61, Short))
+Me.Label8.SetOrAppend(Me._Label8_61, CType(61, Short))
 Me._Label8_61.Location = New System.Drawing.Point(8, 144)
 Me._Label8_61.Name = "_Label8_61"
 Me._Label8_61.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1202,7 +1202,7 @@ Me.txtCodAttivita.WhatType = 0
 Me._Label8_33.BackColor = System.Drawing.Color.Transparent
 Me._Label8_33.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_33.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_33, CType(33, Short))
+Me.Label8.SetOrAppend(Me._Label8_33, CType(33, Short))
 Me._Label8_33.Location = New System.Drawing.Point(144, 360)
 Me._Label8_33.Name = "_Label8_33"
 Me._Label8_33.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1227,7 +1227,7 @@ Me.LabelHELP.Text = "HELP"
 Me._Label8_0.BackColor = System.Drawing.Color.Transparent
 Me._Label8_0.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_0.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_0, CType(0, Short))
+Me.Label8.SetOrAppend(Me._Label8_0, CType(0, Short))
 Me._Label8_0.Location = New System.Drawing.Point(504, 344)
 Me._Label8_0.Name = "_Label8_0"
 Me._Label8_0.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1240,7 +1240,7 @@ Me._Label8_0.Text = "Lista Tabelle disponibili"
 Me._Label8_16.BackColor = System.Drawing.Color.Transparent
 Me._Label8_16.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_16.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_16, CType(16, Short))
+Me.Label8.SetOrAppend(Me._Label8_16, CType(16, Short))
 Me._Label8_16.Location = New System.Drawing.Point(8, 360)
 Me._Label8_16.Name = "_Label8_16"
 Me._Label8_16.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1253,7 +1253,7 @@ Me._Label8_16.Text = "Codice CIAA / ADE"
 Me._Label8_15.BackColor = System.Drawing.Color.Transparent
 Me._Label8_15.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_15.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_15, CType(15, Short))
+Me.Label8.SetOrAppend(Me._Label8_15, CType(15, Short))
 Me._Label8_15.Location = New System.Drawing.Point(360, 312)
 Me._Label8_15.Name = "_Label8_15"
 Me._Label8_15.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1266,7 +1266,7 @@ Me._Label8_15.Text = "Num. CC I.A.A."
 Me._Label8_60.BackColor = System.Drawing.Color.Transparent
 Me._Label8_60.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_60.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_60, CType(60, Short))
+Me.Label8.SetOrAppend(Me._Label8_60, CType(60, Short))
 Me._Label8_60.Location = New System.Drawing.Point(120, 312)
 Me._Label8_60.Name = "_Label8_60"
 Me._Label8_60.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1279,7 +1279,7 @@ Me._Label8_60.Text = "Codice I.A.A."
 Me._Label8_62.BackColor = System.Drawing.Color.Transparent
 Me._Label8_62.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_62.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_62, CType(62, Short))
+Me.Label8.SetOrAppend(Me._Label8_62, CType(62, Short))
 Me._Label8_62.Location = New System.Drawing.Point(208, 312)
 Me._Label8_62.Name = "_Label8_62"
 Me._Label8_62.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1292,7 +1292,7 @@ Me._Label8_62.Text = "Reg.Imprese (Tribunale)"
 Me._Label8_63.BackColor = System.Drawing.Color.Transparent
 Me._Label8_63.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_63.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_63, CType(63, Short))
+Me.Label8.SetOrAppend(Me._Label8_63, CType(63, Short))
 Me._Label8_63.Location = New System.Drawing.Point(8, 312)
 Me._Label8_63.Name = "_Label8_63"
 Me._Label8_63.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1305,7 +1305,7 @@ Me._Label8_63.Text = "Numero REA"
 Me._Label8_4.BackColor = System.Drawing.Color.Transparent
 Me._Label8_4.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_4.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_4, CType(4, Short))
+Me.Label8.SetOrAppend(Me._Label8_4, CType(4, Short))
 Me._Label8_4.Location = New System.Drawing.Point(208, 264)
 Me._Label8_4.Name = "_Label8_4"
 Me._Label8_4.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1318,7 +1318,7 @@ Me._Label8_4.Text = "Codice Fiscale"
 Me._Label8_5.BackColor = System.Drawing.Color.Transparent
 Me._Label8_5.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_5.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_5, CType(5, Short))
+Me.Label8.SetOrAppend(Me._Label8_5, CType(5, Short))
 Me._Label8_5.Location = New System.Drawing.Point(376, 264)
 Me._Label8_5.Name = "_Label8_5"
 Me._Label8_5.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1331,7 +1331,7 @@ Me._Label8_5.Text = "Partita I.V.A."
 Me._Label8_73.BackColor = System.Drawing.Color.Transparent
 Me._Label8_73.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_73.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_73, CType(73, Short))
+Me.Label8.SetOrAppend(Me._Label8_73, CType(73, Short))
 Me._Label8_73.Location = New System.Drawing.Point(8, 264)
 Me._Label8_73.Name = "_Label8_73"
 Me._Label8_73.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1344,7 +1344,7 @@ Me._Label8_73.Text = "Forma Giuridica della Società"
 Me._Label8_24.BackColor = System.Drawing.Color.Transparent
 Me._Label8_24.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_24.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_24, CType(24, Short))
+Me.Label8.SetOrAppend(Me._Label8_24, CType(24, Short))
 Me._Label8_24.Location = New System.Drawing.Point(472, 10)
 Me._Label8_24.Name = "_Label8_24"
 Me._Label8_24.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1358,7 +1358,7 @@ Me._Label8_24.TextAlign = System.Drawing.ContentAlignment.TopCenter
 Me._Label8_31.BackColor = System.Drawing.Color.Transparent
 Me._Label8_31.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_31.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_31, CType(31, Short))
+Me.Label8.SetOrAppend(Me._Label8_31, CType(31, Short))
 Me._Label8_31.Location = New System.Drawing.Point(56, 10)
 Me._Label8_31.Name = "_Label8_31"
 Me._Label8_31.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1372,7 +1372,7 @@ Me._Label8_31.TextAlign = System.Drawing.ContentAlignment.TopCenter
 Me._Label8_99.BackColor = System.Drawing.Color.Transparent
 Me._Label8_99.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_99.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_99, CType(99, Short))
+Me.Label8.SetOrAppend(Me._Label8_99, CType(99, Short))
 Me._Label8_99.Location = New System.Drawing.Point(8, 207)
 Me._Label8_99.Name = "_Label8_99"
 Me._Label8_99.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1617,7 +1617,7 @@ Me.txtAltriServiziDiversi.WhatType = 0
 Me._Label8_13.BackColor = System.Drawing.Color.Transparent
 Me._Label8_13.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_13.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_13, CType(13, Short))
+Me.Label8.SetOrAppend(Me._Label8_13, CType(13, Short))
 Me._Label8_13.Location = New System.Drawing.Point(8, 123)
 Me._Label8_13.Name = "_Label8_13"
 Me._Label8_13.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1631,7 +1631,7 @@ Me._Label8_13.TextAlign = System.Drawing.ContentAlignment.TopRight
 Me._Label8_12.BackColor = System.Drawing.Color.Transparent
 Me._Label8_12.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_12.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_12, CType(12, Short))
+Me.Label8.SetOrAppend(Me._Label8_12, CType(12, Short))
 Me._Label8_12.Location = New System.Drawing.Point(48, 91)
 Me._Label8_12.Name = "_Label8_12"
 Me._Label8_12.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1645,7 +1645,7 @@ Me._Label8_12.TextAlign = System.Drawing.ContentAlignment.TopRight
 Me._Label8_8.BackColor = System.Drawing.Color.Transparent
 Me._Label8_8.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_8.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_8, CType(8, Short))
+Me.Label8.SetOrAppend(Me._Label8_8, CType(8, Short))
 Me._Label8_8.Location = New System.Drawing.Point(8, 148)
 Me._Label8_8.Name = "_Label8_8"
 Me._Label8_8.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1659,7 +1659,7 @@ Me._Label8_8.TextAlign = System.Drawing.ContentAlignment.TopRight
 Me._Label8_7.BackColor = System.Drawing.Color.Transparent
 Me._Label8_7.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_7.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_7, CType(7, Short))
+Me.Label8.SetOrAppend(Me._Label8_7, CType(7, Short))
 Me._Label8_7.Location = New System.Drawing.Point(48, 59)
 Me._Label8_7.Name = "_Label8_7"
 Me._Label8_7.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1673,7 +1673,7 @@ Me._Label8_7.TextAlign = System.Drawing.ContentAlignment.TopRight
 Me._Label8_6.BackColor = System.Drawing.Color.Transparent
 Me._Label8_6.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_6.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_6, CType(6, Short))
+Me.Label8.SetOrAppend(Me._Label8_6, CType(6, Short))
 Me._Label8_6.Location = New System.Drawing.Point(48, 27)
 Me._Label8_6.Name = "_Label8_6"
 Me._Label8_6.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1817,7 +1817,7 @@ Me.txtTotaleCompensi.WhatType = 0
 Me._Label8_11.BackColor = System.Drawing.Color.Transparent
 Me._Label8_11.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_11.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_11, CType(11, Short))
+Me.Label8.SetOrAppend(Me._Label8_11, CType(11, Short))
 Me._Label8_11.Location = New System.Drawing.Point(40, 28)
 Me._Label8_11.Name = "_Label8_11"
 Me._Label8_11.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1831,7 +1831,7 @@ Me._Label8_11.TextAlign = System.Drawing.ContentAlignment.TopRight
 Me._Label8_10.BackColor = System.Drawing.Color.Transparent
 Me._Label8_10.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_10.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_10, CType(10, Short))
+Me.Label8.SetOrAppend(Me._Label8_10, CType(10, Short))
 Me._Label8_10.Location = New System.Drawing.Point(40, 60)
 Me._Label8_10.Name = "_Label8_10"
 Me._Label8_10.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -1845,7 +1845,7 @@ Me._Label8_10.TextAlign = System.Drawing.ContentAlignment.TopRight
 Me._Label8_9.BackColor = System.Drawing.Color.Transparent
 Me._Label8_9.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_9.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_9, CType(9, Short))
+Me.Label8.SetOrAppend(Me._Label8_9, CType(9, Short))
 Me._Label8_9.Location = New System.Drawing.Point(104, 92)
 Me._Label8_9.Name = "_Label8_9"
 Me._Label8_9.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -2106,7 +2106,7 @@ Me.txtTotDipendenti.WhatType = 0
 Me._Label8_23.BackColor = System.Drawing.Color.Transparent
 Me._Label8_23.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_23.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_23, CType(23, Short))
+Me.Label8.SetOrAppend(Me._Label8_23, CType(23, Short))
 Me._Label8_23.Location = New System.Drawing.Point(8, 187)
 Me._Label8_23.Name = "_Label8_23"
 Me._Label8_23.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -2120,7 +2120,7 @@ Me._Label8_23.TextAlign = System.Drawing.ContentAlignment.TopRight
 Me._Label8_22.BackColor = System.Drawing.Color.Transparent
 Me._Label8_22.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_22.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_22, CType(22, Short))
+Me.Label8.SetOrAppend(Me._Label8_22, CType(22, Short))
 Me._Label8_22.Location = New System.Drawing.Point(8, 155)
 Me._Label8_22.Name = "_Label8_22"
 Me._Label8_22.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -2134,7 +2134,7 @@ Me._Label8_22.TextAlign = System.Drawing.ContentAlignment.TopRight
 Me._Label8_21.BackColor = System.Drawing.Color.Transparent
 Me._Label8_21.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_21.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_21, CType(21, Short))
+Me.Label8.SetOrAppend(Me._Label8_21, CType(21, Short))
 Me._Label8_21.Location = New System.Drawing.Point(8, 123)
 Me._Label8_21.Name = "_Label8_21"
 Me._Label8_21.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -2148,7 +2148,7 @@ Me._Label8_21.TextAlign = System.Drawing.ContentAlignment.TopRight
 Me._Label8_3.BackColor = System.Drawing.Color.Transparent
 Me._Label8_3.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_3.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_3, CType(3, Short))
+Me.Label8.SetOrAppend(Me._Label8_3, CType(3, Short))
 Me._Label8_3.Location = New System.Drawing.Point(8, 91)
 Me._Label8_3.Name = "_Label8_3"
 Me._Label8_3.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -2162,7 +2162,7 @@ Me._Label8_3.TextAlign = System.Drawing.ContentAlignment.TopRight
 Me._Label8_2.BackColor = System.Drawing.Color.Transparent
 Me._Label8_2.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_2.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_2, CType(2, Short))
+Me.Label8.SetOrAppend(Me._Label8_2, CType(2, Short))
 Me._Label8_2.Location = New System.Drawing.Point(8, 59)
 Me._Label8_2.Name = "_Label8_2"
 Me._Label8_2.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -2176,7 +2176,7 @@ Me._Label8_2.TextAlign = System.Drawing.ContentAlignment.TopRight
 Me._Label8_1.BackColor = System.Drawing.Color.Transparent
 Me._Label8_1.Cursor = System.Windows.Forms.Cursors.Default
 Me._Label8_1.ForeColor = System.Drawing.SystemColors.ControlText
-Me.Label8.SetIndex(Me._Label8_1, CType(1, Short))
+Me.Label8.SetOrAppend(Me._Label8_1, CType(1, Short))
 Me._Label8_1.Location = New System.Drawing.Point(8, 27)
 Me._Label8_1.Name = "_Label8_1"
 Me._Label8_1.RightToLeft = System.Windows.Forms.RightToLeft.No

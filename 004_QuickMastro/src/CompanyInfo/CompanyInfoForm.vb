@@ -184,7 +184,6 @@ Partial Friend Class CompanyInfoForm
 
         txtCapitaleSociale.Text = AmountTools.AppHelpers.NormalizeNumericText(wKeyFis)
 
-        Call sb_ImmaginiNuovo()
 
     End Sub
 
