@@ -27,4 +27,36 @@ Public Class PartG_ToolsTests
             Assert.Equal(3, dlg.ResultCode)
         End Using
     End Sub
+
+    ' Company data (CompanyInfo.CompanyInfoForm, opened as the XBRL export opens it): OK stores the
+    ' codes upper-cased in record 1 and the staff counts as one fixed-width field in record 2, and a
+    ' new form reads them back; the caller reads ExitCode 0 and the copied counts.
+    <Fact>
+    Public Sub CompanyDataIsStoredAndReadBack()
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "partg" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Dim t As String = IO.Path.Combine(dir, "company.dbf")
+        Apollo.ApolloAPI.sx_Use(t, "T") : Apollo.ApolloAPI.sx_AppendBlank() : Apollo.ApolloAPI.sx_Commit() : Apollo.ApolloAPI.sx_CloseAll()
+        Dim saved = {SessionState.AppState.ReportKeyColumn, SessionState.AppState.ClientCode, SessionState.AppState.ClientNote}
+        SessionState.AppState.ReportKeyColumn = t
+        ' The leasing grid goes to <company folder><#415240><ClientNote><#37214>; the extension the
+        ' exporter checks for is hidden behind the placeholder, so the note carries it.
+        SessionState.AppState.ClientCode = dir & IO.Path.DirectorySeparatorChar
+        SessionState.AppState.ClientNote = ".csv"
+        Using f As New CompanyInfo.CompanyInfoForm()
+            f.Show()
+            f.txtCodFiscale.Text = "rssmra80a01h501u"
+            f.txtDirigenti.Text = "12"
+            f.txtQuadri.Text = "3"
+            f.cmdOK.PerformClick()
+            Assert.Equal(0, f.ExitCode)
+            Assert.Equal("12", f.Directors)
+        End Using
+        Using f As New CompanyInfo.CompanyInfoForm()
+            Assert.Equal("RSSMRA80A01H501U", f.txtCodFiscale.Text)
+            Assert.Equal({"12", "3"}, {f.txtDirigenti.Text, f.txtQuadri.Text})
+        End Using
+        SessionState.AppState.ReportKeyColumn = saved(0) : SessionState.AppState.ClientCode = saved(1) : SessionState.AppState.ClientNote = saved(2)
+        IO.Directory.Delete(dir, True)
+    End Sub
 End Class
