@@ -48,6 +48,9 @@ Partial Class EmailSenderForm
     Private _isLoaded As Boolean = False
     Public SavedSenderEmail As String = ""
     Public SavedCcAddress As String = ""
+    Public SavedBody As String = ""
+    Private _currentRecipient As String
+    Private _delayMs As Integer
     Public ExitCode As Integer = -1
     Private _pendingText As String = ""
     Public RetryCount As Long = 0
@@ -58,7 +61,6 @@ Partial Class EmailSenderForm
     Private _requestReceipt As Boolean = False
     Public IsComposing As Boolean = False
     Private _maxRecipients As Integer = 0
-    Private WithEvents _backgroundWorker As New System.ComponentModel.BackgroundWorker
     Public LookupKey As String = ""
 
     Public Sub New()

@@ -42,13 +42,10 @@ Partial Friend Class EmailSenderForm
 
         ' Sender and SMTP settings are all read from the first record of the settings table.
         Apollo.ApolloAPI.sx_Go(1)
-        EmailMittente = Apollo.ApolloAPI.sx_GetString(table.TB_IMPOSTAZIONI.email_invio).Trim
-        sCheckReturnReceipt = Apollo.ApolloAPI.sx_GetString(table.TB_IMPOSTAZIONI.bool_17).Trim
-        PasswordMittente = Apollo.ApolloAPI.sx_GetString(table.TB_IMPOSTAZIONI.fe_mtu_sender_email_password).Trim
         SenderEmail = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127638)).Trim
-        Me.textSMTPServer.Text = Apollo.ApolloAPI.sx_GetString(table.TB_IMPOSTAZIONI.fe_mtu_sender_email_SMTPServer).Trim
-        textSMTPUsername.Text = Apollo.ApolloAPI.sx_GetString(table.TB_IMPOSTAZIONI.fe_mtu_sender_email_SMTPusername).Trim
-        buffer = Apollo.ApolloAPI.sx_GetString(table.TB_IMPOSTAZIONI.fe_mtu_sender_email_SMTPpassword)
+        Me.textSMTPServer.Text = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(426052)).Trim
+        textSMTPUsername.Text = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(426090)).Trim
+        buffer = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(426070))
         ' The stored SMTP password is passed through DecodeFiscalCode before it is shown.
         textSMTPPassword.Text = Trim(CodeValues.DataHelper.DecodeFiscalCode(buffer, False))
         Apollo.ApolloAPI.sx_Close()
@@ -208,7 +205,7 @@ L0:
 
                 If Apollo.ApolloAPI.sx_Seek(sKey) Then
 
-                    tempEmail = Apollo.ApolloAPI.sx_GetString(table.QM_Customers.emailCompany).Trim
+                    tempEmail = Apollo.ApolloAPI.sx_GetString("PEM").Trim
 
                     ' If the company address is empty or not valid, another field of the same
                     ' record is used; a customer failing both checks is left out.

@@ -11,7 +11,7 @@ Partial Friend Class EmailSenderForm
 	Public bNoDoppioni As Boolean
 
 	Private _progressDialog As ProgressDialogs.ProgressForm
-	Private WithEvents My_BgWorker As System.ComponentModel.BackgroundWorker
+	Private WithEvents My_BgWorker As New System.ComponentModel.BackgroundWorker
 	Sub SetData()
 
 		OptBodyText.Checked = True

@@ -1,5 +1,5 @@
 Namespace EmailSender
-Partial Public Class EmailSenderForm
+Partial Friend Class EmailSenderForm
     Inherits Form
 
     ''' <summary>
@@ -49,9 +49,9 @@ Partial Public Class EmailSenderForm
         If rdbTLS.Checked Then System.Net.ServicePointManager.SecurityProtocol = System.Net.ServicePointManager.SecurityProtocol Or System.Net.SecurityProtocolType.Tls12
 
         Try
-            Me.GetBackgroundWorker().ReportProgress(1)
+            Me.My_BgWorker.ReportProgress(1)
             For Each CurrentMessage As GemBox.Email.MailMessage In Messages
-                Me.GetBackgroundWorker().ReportProgress(1)
+                Me.My_BgWorker.ReportProgress(1)
                 ' Keeps the window responsive and lets the counters repaint between sends.
                 Application.DoEvents()
 
@@ -93,7 +93,7 @@ Partial Public Class EmailSenderForm
 
                     ' Checked after the message is built but before connecting, so a stop leaves
                     ' that message unsent and unlogged.
-                    If Me.isStopRequested Then Exit For
+                    If Me._stopRequested Then Exit For
 
                     ' Each message opens its own connection, so a server error affects only that
                     ' message.

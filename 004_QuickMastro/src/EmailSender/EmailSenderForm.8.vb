@@ -27,7 +27,7 @@ Partial Friend Class EmailSenderForm
         Dim SubjectTemplate As String
         Dim BodyTemplate As String
 
-        _sendAborted = False
+        _stopRequested = False
 
         _progressDialog = New ProgressForm
 
@@ -52,7 +52,7 @@ Partial Friend Class EmailSenderForm
             ' When this feature is not enabled, the click does nothing and shows no message.
             If LicenseChecks.IsFieldEditable(StringTable.GetString2(1342950), False) Then
 
-                If IsMultipleSend Then
+                If IsRecipientList Then
                     IsToEmailEnabled = False
                 Else
                     IsToEmailEnabled = True
@@ -67,7 +67,7 @@ Partial Friend Class EmailSenderForm
                 End If
                 ' In single send mode an invalid To address always stops here. Choosing Cancel
                 ' also sets ExitCode 27 before leaving.
-                If (Not isEmail(Me.textToEmail.Text) And IsMultipleSend = False) Or (IsToEmailEnabled And _recipientCount = 0 And Not isEmail(Me.textToEmail.Text)) Then
+                If (Not isEmail(Me.textToEmail.Text) And IsRecipientList = False) Or (IsToEmailEnabled And _recipientCount = 0 And Not isEmail(Me.textToEmail.Text)) Then
                     If (MsgBoxOverrides.MsgBox("L'indirizzo di posta del destinatario non risulta corretto:" & Me.textToEmail.Text, MsgBoxStyle.OkCancel + MsgBoxStyle.Information, "Invio email")) = MsgBoxResult.Cancel Then
                         'msgbox e esc torna alla finestra di configurazione
                         ExitCode = 27
@@ -84,7 +84,7 @@ Partial Friend Class EmailSenderForm
 
                 'l'invio singolo può essere inviato direttamente senza richiedere conferma all'utente
                 'ma nel caso di invio cluster chiedo sempre conferma all'utente dopo aver analizzato il numero di destinatari presenti
-                If (IsMultipleSend And _recipientCount > 1) Then
+                If (IsRecipientList And _recipientCount > 1) Then
 
                     '0 = no --> esci senza invio
                     '1 = si --> continua ed invia
@@ -111,12 +111,12 @@ Partial Friend Class EmailSenderForm
 
                 ' Progress reporting and cancellation have to be enabled before RunWorkerAsync.
                 ' CancelAsync only asks a running worker to stop and does not wait for it.
-                GetBackgroundWorker().WorkerReportsProgress = True
-                GetBackgroundWorker().WorkerSupportsCancellation = True
+                My_BgWorker.WorkerReportsProgress = True
+                My_BgWorker.WorkerSupportsCancellation = True
 
-                If GetBackgroundWorker().IsBusy Then
-                    If GetBackgroundWorker().WorkerSupportsCancellation Then
-                        GetBackgroundWorker().CancelAsync()
+                If My_BgWorker.IsBusy Then
+                    If My_BgWorker.WorkerSupportsCancellation Then
+                        My_BgWorker.CancelAsync()
                     End If
                 End If
 
@@ -134,7 +134,7 @@ Partial Friend Class EmailSenderForm
                 Me._progressDialog.Show(Me)
                 Me._progressDialog.Refresh()
                 ' esegue in background mentre esegue il ciclo di scrittura
-                GetBackgroundWorker().RunWorkerAsync()
+                My_BgWorker.RunWorkerAsync()
                 ' The button stays disabled while the Await below returns control to the message
                 ' loop, which blocks a second click. It is enabled again after sending and in the
                 ' Catch.
@@ -152,7 +152,7 @@ Partial Friend Class EmailSenderForm
                 If IsToEmailEnabled And _recipientCount = 0 Then
                     _recipientCount = 1
                 End If
-                If IsMultipleSend And _recipientCount = 0 Then
+                If IsRecipientList And _recipientCount = 0 Then
                     _recipientCount = 1
                 End If
 
@@ -232,8 +232,8 @@ Partial Friend Class EmailSenderForm
                     End If
                     Iteration = Iteration + 1
 
-                    Message.ReplyTo.Add(New MailAddress(SenderName, SenderEmail))
-                    Message.From.Add(New MailAddress(SenderName, SenderEmail))
+                    Message.ReplyTo.Add(New MailAddress(SenderEmail, SenderName))
+                    Message.From.Add(New MailAddress(SenderEmail, SenderName))
 
                     '  **************************************************************
                     'Messaggio di ricevuta di lettura MDN disposition notification
@@ -244,11 +244,11 @@ Partial Friend Class EmailSenderForm
 
                     ' ********************************************************
                     ' attivo l'invio in batch raggruppato per email
-                    ' 1= spunta 'send multiplo' [IsMultipleSend]
+                    ' 1= spunta 'send multiplo' [IsRecipientList]
                     ' 2= spunta su 'uniche' dove per le email uguali fa un invio singolo
                     ' 3= invio non singolo ed è stata spuntata email uniche [IsToEmailEnabled]
 
-                    If IsMultipleSend And _recipientCount > 0 Then
+                    If IsRecipientList And _recipientCount > 0 Then
                         ' ****************************************************************
                         ' in RecipientAddresses(RowIndex) have the code of the anagraphic table (customer, supplier...)
                         RecipientId = RecipientAddresses(RowIndex)
@@ -422,15 +422,15 @@ Partial Friend Class EmailSenderForm
                 End If
 
                 Me.cmdSend.Enabled = True
-                If GetBackgroundWorker().IsBusy Then
-                    If GetBackgroundWorker().WorkerSupportsCancellation Then
-                        GetBackgroundWorker().CancelAsync()
+                If My_BgWorker.IsBusy Then
+                    If My_BgWorker.WorkerSupportsCancellation Then
+                        My_BgWorker.CancelAsync()
                     End If
                 End If
 
                 ' The sender, body and CC fields are saved and ExitCode is set to 0 before the
                 ' form closes.
-                If CloseAfterSend = True Then
+                If SendWithoutAsking = True Then
                     SavedSenderEmail = textSenderEmail.Text.TrimEnd()
                     SavedBody = textBody.Text.TrimEnd()
                     SavedCcAddress = txtCC.Text.TrimEnd()
@@ -463,9 +463,9 @@ Partial Friend Class EmailSenderForm
             ' Any failure cancels the worker, closes the progress dialog and all work areas, and
             ' enables the button again. Err.Description carries the message of the caught
             ' exception.
-            If GetBackgroundWorker().IsBusy Then
-                If GetBackgroundWorker().WorkerSupportsCancellation Then
-                    GetBackgroundWorker().CancelAsync()
+            If My_BgWorker.IsBusy Then
+                If My_BgWorker.WorkerSupportsCancellation Then
+                    My_BgWorker.CancelAsync()
                 End If
             End If
             Me._progressDialog.Close()

@@ -121,5 +121,11 @@ Partial Friend Class EmailSenderForm
     ''' NullReferenceException.
     ''' </summary>
     Public Deadlines As System.Collections.Generic.List(Of QuickMastro.Mod_VARIE_ETS.clsScadenzario)
+
+    ''' <summary>The designer layout is lost; the declared controls are built and placed by FormLayoutBuilder.</summary>
+    Private Sub InitializeComponent()
+        components = New System.ComponentModel.Container()
+        Invoicing8.FormLayoutBuilder.Build(Me)
+    End Sub
 End Class
 End Namespace
