@@ -344,7 +344,7 @@ Riesegui:
 		ContactIndex = 0
 		
 		textToEmail.Text = ""
-		txtBcc.Text = ""
+		BccTextBox.Text = ""
 
         txtCC.Text = ""
         Me.cmdListaDestinatari.Visible = True

@@ -12,7 +12,7 @@ Partial Friend Class BulkMailForm
         ' Sending counts as in progress while messages are still being processed or the completed
         ' plus failed counts are below the queued count. Val turns an empty label into 0.
         If (_processedCount > 0 Or VVVV < Val(lblEmailAccodate.Text)) Then
-            Dim XCNCVB = MsgBoxOverrides.MsgBox("ATTENZIONE! Invio ancora in corso ! Proseguo con l'uscita ?", vbQuestion + vbYesNo, SysTitle)
+            Dim XCNCVB = MsgBoxOverrides.MsgBox("ATTENZIONE! Invio ancora in corso ! Proseguo con l'uscita ?", vbQuestion + vbYesNo, StringTable.GetString2(1720))
             If (XCNCVB = MsgBoxResult.Yes) Then
                 ' The Apollo tables are closed before the form closes. Sending stops only through
                 ' the form closing.
@@ -92,7 +92,7 @@ Partial Friend Class BulkMailForm
         If (i >= 0) Then
             listAttachments.Items.RemoveAt(i)
         Else
-            MsgBoxOverrides.MsgBox("Selezionare un elemento da eliminare", vbInformation, SysTitle)
+            MsgBoxOverrides.MsgBox("Selezionare un elemento da eliminare", vbInformation, StringTable.GetString2(1720))
         End If
         Exit Sub
 
@@ -176,7 +176,7 @@ L0:
         Try
             Try
 
-                GetBgWorker().ReportProgress(1)
+                _backgroundWorker.ReportProgress(1)
 
                 Dim userName As String = Trim(Me.textSMTPUsername.Text)
                 Dim password As String = Trim(Me.textSMTPPassword.Text)
@@ -191,7 +191,7 @@ L0:
                 For Each email In emails
 
                     'Faccio progress
-                    GetBgWorker().ReportProgress(1)
+                    _backgroundWorker.ReportProgress(1)
                     Application.DoEvents()
 
                     Try
@@ -254,7 +254,7 @@ L0:
                 Next
 
             Catch ex As Exception
-                MsgBoxOverrides.MsgBox(ex.Message, vbCritical, SysTitle)
+                MsgBoxOverrides.MsgBox(ex.Message, vbCritical, StringTable.GetString2(1720))
             Finally
 
             End Try

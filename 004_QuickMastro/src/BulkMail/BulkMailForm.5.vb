@@ -76,17 +76,17 @@ Partial Friend Class BulkMailForm
 					Me.LastStatus = Me.textBody.Text
 				End If
 
-				Me.GetBgWorker.WorkerReportsProgress = True
-				Me.GetBgWorker.WorkerSupportsCancellation = True
+				Me._backgroundWorker.WorkerReportsProgress = True
+				Me._backgroundWorker.WorkerSupportsCancellation = True
 
 				' A worker left from an earlier run is asked to stop before the progress dialog is
 				' shown and the worker is restarted.
-				If Me.GetBgWorker.IsBusy = True Then
+				If Me._backgroundWorker.IsBusy = True Then
 					'Notify the worker thread that a cancel has been requested.
 					'The cancel will not actually happen until the thread in the
 					'DoWork checks the bw.CancellationPending flag.
-					If Me.GetBgWorker.WorkerSupportsCancellation = True Then
-						Me.GetBgWorker.CancelAsync()
+					If Me._backgroundWorker.WorkerSupportsCancellation = True Then
+						Me._backgroundWorker.CancelAsync()
 					End If
 				End If
 				Me._mailOptions.ShowInTaskbar = False
@@ -98,7 +98,7 @@ Partial Friend Class BulkMailForm
 
 				Me._mailOptions.Show(Me)
 				Me._mailOptions.Refresh()
-				Me.GetBgWorker.RunWorkerAsync()
+				Me._backgroundWorker.RunWorkerAsync()
 				' The button stays disabled across the Await below, so a second click cannot start
 				' another run. It is enabled again after sending and in the Catch.
 				Me.cmdSend.Enabled = False
@@ -216,8 +216,8 @@ Partial Friend Class BulkMailForm
 					_subjectText = Me.textSubject.Text.TrimEnd
 
 					_mailsBuilt = _mailsBuilt + 1
-					_currentMessage.ReplyTo.Add(New MailAddress(_senderName, _senderEmail))
-					_currentMessage.From.Add(New MailAddress(_senderName, _senderEmail))
+					_currentMessage.ReplyTo.Add(New MailAddress(_senderEmail, _senderName))
+					_currentMessage.From.Add(New MailAddress(_senderEmail, _senderName))
 
 					_currentMessage.Subject = _subjectText
 					Dim _formatter As New DateFormatter
@@ -336,12 +336,12 @@ Partial Friend Class BulkMailForm
 				End If
 
 				Me.cmdSend.Enabled = True
-				If Me.GetBgWorker.IsBusy = True Then
+				If Me._backgroundWorker.IsBusy = True Then
 					'Notify the worker thread that a cancel has been requested.
 					'The cancel will not actually happen until the thread in the
 					'DoWork checks the bw.CancellationPending flag.
-					If Me.GetBgWorker.WorkerSupportsCancellation = True Then
-						Me.GetBgWorker.CancelAsync()
+					If Me._backgroundWorker.WorkerSupportsCancellation = True Then
+						Me._backgroundWorker.CancelAsync()
 					End If
 				End If
 				Me._mailOptions.Close()
@@ -368,12 +368,12 @@ Partial Friend Class BulkMailForm
 					Me.lblEmailScartate.Text = StringTable.GetString(1580)
 				End If
 			Catch _lastException As Exception
-				If Me.GetBgWorker.IsBusy = True Then
+				If Me._backgroundWorker.IsBusy = True Then
 					'Notify the worker thread that a cancel has been requested.
 					'The cancel will not actually happen until the thread in the
 					'DoWork checks the bw.CancellationPending flag.
-					If Me.GetBgWorker.WorkerSupportsCancellation = True Then
-						Me.GetBgWorker.CancelAsync()
+					If Me._backgroundWorker.WorkerSupportsCancellation = True Then
+						Me._backgroundWorker.CancelAsync()
 					End If
 				End If
 				Me._mailOptions.Close()

@@ -64,5 +64,11 @@ Partial Friend Class BulkMailForm
     Private ContactFirstName As String
     Private ContactLastName As String
 
+    ''' <summary>The designer layout is lost; the declared controls are built and placed by FormLayoutBuilder.</summary>
+    Private Sub InitializeComponent()
+        _components = New System.ComponentModel.Container()
+        Invoicing8.FormLayoutBuilder.Build(Me)
+    End Sub
+
 End Class
 End Namespace
