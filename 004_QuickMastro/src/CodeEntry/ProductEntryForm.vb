@@ -27,7 +27,7 @@ Friend Class ProductEntryForm
         ' This check refuses to save a code shorter than 8 characters. The Validating handler only
         ' shows a warning and lets focus move on.
         If Trim(txtCodMatricola.Text) = "" Or Len(txtCodMatricola.Text) < 8 Then
-            MsgBox("Codice Matricola non congruente", MsgBoxStyle.Critical, gc.cDitta)
+            MsgBox("Codice Matricola non congruente", MsgBoxStyle.Critical, SessionState.AppState.CompanyName)
             Exit Sub
         End If
 
@@ -73,7 +73,7 @@ Friend Class ProductEntryForm
                     sx_Replace("CODUBICAZ", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(SessionState.AppState.ClientNote))
                     sx_Replace("NOMECOLLO", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(""))
 
-                    sx_Replace("CODUTE", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(gc.Codop))
+                    sx_Replace("CODUTE", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(SessionState.AppState.SqSoag5EgYe))
                     sx_PutDouble("IDUTE", 0)
                     sx_PutDouble("ID", Convert.ToDouble(mQta))
 
@@ -81,7 +81,7 @@ Friend Class ProductEntryForm
                     ' earlier units written.
                     sx_Commit()
                 Else
-                    MsgBox("Codice Matricola: " & mMatricolaMag, MsgBoxStyle.Exclamation, gc.cDitta)
+                    MsgBox("Codice Matricola: " & mMatricolaMag, MsgBoxStyle.Exclamation, SessionState.AppState.CompanyName)
                     KO = True
                     Exit For
                 End If
@@ -104,7 +104,7 @@ Friend Class ProductEntryForm
                             End If
                         Loop
                     Else
-                        MsgBox("Codice Prodotto Non Valido: ", MsgBoxStyle.Critical, gc.cDitta)
+                        MsgBox("Codice Prodotto Non Valido: ", MsgBoxStyle.Critical, SessionState.AppState.CompanyName)
                         KO = True
                         Exit For
                     End If
@@ -115,9 +115,9 @@ Friend Class ProductEntryForm
             ' continues from there.
             txtCodMatricola.Text = mMatricolaMag
             If KO Then
-                MsgBox("Unita' Logistiche non Integrale." & vbCrLf & "Verificare quali sono state caricate a magazzino!", MsgBoxStyle.Information, gc.cDitta)
+                MsgBox("Unita' Logistiche non Integrale." & vbCrLf & "Verificare quali sono state caricate a magazzino!", MsgBoxStyle.Information, SessionState.AppState.CompanyName)
             Else
-                MsgBox(Str(mNumColli) & " Unita' di Confezione Caricate a Magazzino", MsgBoxStyle.Information, gc.cDitta)
+                MsgBox(Str(mNumColli) & " Unita' di Confezione Caricate a Magazzino", MsgBoxStyle.Information, SessionState.AppState.CompanyName)
 
             End If
         End If
@@ -133,13 +133,13 @@ Friend Class ProductEntryForm
         SaveCheck = False
 
         If Trim(txtCodArticolo.Text) = "" Then
-            MsgBox("Codice Articolo Non Valido!", MsgBoxStyle.Critical, gc.cDitta)
+            MsgBox("Codice Articolo Non Valido!", MsgBoxStyle.Critical, SessionState.AppState.CompanyName)
             Exit Function
         End If
 
         ' The appended space keeps the first-character test valid when the code is empty.
         If Mid(Trim(txtCodMatricola.Text) & Space(1), 1, 1) = "*" Then
-            MsgBox("Codice Pallet Non Valido!" & vbCrLf & "Carattere '*' Non Ammesso", MsgBoxStyle.Critical, gc.cDitta)
+            MsgBox("Codice Pallet Non Valido!" & vbCrLf & "Carattere '*' Non Ammesso", MsgBoxStyle.Critical, SessionState.AppState.CompanyName)
             Exit Function
         End If
 
@@ -217,10 +217,10 @@ Friend Class ProductEntryForm
         If Me.Visible = True Then
             If Trim(txtCodMatricola.Text) <> "" Then
                 If Len(txtCodMatricola.Text) < 8 Then
-                    MsgBox("Codice Matricola non congruente", MsgBoxStyle.Critical, gc.cDitta)
+                    MsgBox("Codice Matricola non congruente", MsgBoxStyle.Critical, SessionState.AppState.CompanyName)
                 End If
                 If Mid(Trim(txtCodMatricola.Text) & Space(1), 1, 1) = "*" Then
-                    MsgBox("Codice Pallet Non Valido!" & vbCrLf & "Carattere '*' Non Ammesso", MsgBoxStyle.Critical, gc.cDitta)
+                    MsgBox("Codice Pallet Non Valido!" & vbCrLf & "Carattere '*' Non Ammesso", MsgBoxStyle.Critical, SessionState.AppState.CompanyName)
                 End If
             End If
         End If
@@ -234,7 +234,7 @@ Friend Class ProductEntryForm
                 txtNumColli.Text = "1"
             End If
             If Val(txtNumColli.Text) > 100 Then
-                If MsgBox("Sei sicuro di voler creare numero " & txtNumColli.Text, MsgBoxStyle.Question + MsgBoxStyle.YesNo, gc.cDitta) = MsgBoxResult.No Then
+                If MsgBox("Sei sicuro di voler creare numero " & txtNumColli.Text, MsgBoxStyle.Question + MsgBoxStyle.YesNo, SessionState.AppState.CompanyName) = MsgBoxResult.No Then
                     txtNumColli.Text = "1"
                 End If
             End If

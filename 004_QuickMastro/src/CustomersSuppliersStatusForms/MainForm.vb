@@ -26,7 +26,7 @@ Friend Class MainForm
         Call SetupScreen()
 
         ' The checkup runs before any grid is loaded whenever the stored value differs from "106".
-        If DatabaseMaintenance.ReadStoredValue() <> "106" Then CheckupSync.RunCheckup()
+        If DatabaseMaintenance.ReadStoredValue() <> "106" Then CheckupSync.ImportResults()
 
         Dim wait As New ProgressForm
 
