@@ -317,7 +317,7 @@ Partial Friend Class ImportForm
         Me.Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 80
         Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width - 60
         If Me.Width > 1400 Then Me.Width = 1400
-        Dim rAzsz As Rectangle : rAzsz = CenterForm(Me, 0, 0, True)
+        Dim rAzsz As Rectangle : rAzsz = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
 

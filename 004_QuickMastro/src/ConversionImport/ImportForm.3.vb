@@ -495,7 +495,7 @@ Inherits System.Windows.Forms.Form
             ' CheckDateRange sets inRange, and this code treats only 1 as inside the range.
             inRange = 0
 
-            DateChecks.CheckDateRange(inRange, recYear, recMonth, recDay, startYear, startMonth, startDay, endYear, endMonth, endDay)
+            DateChecks.IsDatePartsInRange(inRange, recYear, recMonth, recDay, startYear, startMonth, startDay, endYear, endMonth, endDay)
 
             ' Duplicate check: once this year's pass has added a row, each in-range record (every
             ' record, in the base year) is matched against existing rows by code in column 4 and

@@ -23,7 +23,7 @@ Partial Class ImportForm
             Found = 0
             For index = 0 To .RowCount - 1
                 ' Only rows whose column 0 holds the check character are collected.
-                If .TextMatrix(index, 0) = CHECK_CHAR Then
+                If .TextMatrix(index, 0) = Resources2.StringTable.GetString2(8578) Then
                     Found = Found + 1
                     ' The key is the trimmed column 4, four spaces, then column 14. For example
                     ' "A12" and "0003" give "A12    0003".
@@ -252,7 +252,7 @@ Partial Class ImportForm
 
                     If Not trovato Then
                         sx_Select(g)
-                        sx_Replace("CODICE", 1024, ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(94598)))
+                        sx_Replace("CODICE", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(94598)))
                         sx_Commit()
                         ' Each record rewritten with the marker code adds one to the count shown
                         ' at the end.
