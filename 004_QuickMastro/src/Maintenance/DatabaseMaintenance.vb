@@ -259,7 +259,7 @@ Module DatabaseMaintenance
             Fm_XSP164_Progr_Stato.Close()
 
             ReportProcessing.RecordProcessor.PurgeExpiredRecords()
-            RecordMaintenance2.RecordProcessor.PurgeStaleEntries()
+            RecordMaintenance2.RecordProcessor.PurgeExpiredRecords()
             ' The extra ledger cleanup and checkup grid refresh run only when CacheMinutes is 4.
             If AppState.CacheMinutes = 4 Then
                 LedgerOperations.PurgeOtherCodes()
