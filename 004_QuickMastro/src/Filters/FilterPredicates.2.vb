@@ -879,8 +879,8 @@ Partial Friend Module FilterPredicates
                         .AddItem("", -1)
                     End If
 
-                    S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(CDbl(oRec.Quantity), sImpo, 15, CShort(iQt2))
-                    S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(CDbl(oRec.UnitPrice), sImpo1, 15, CShort(iQt2))
+                    DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(oRec.Quantity), sImpo, 15, CShort(iQt2))
+                    DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(oRec.UnitPrice), sImpo1, 15, CShort(iQt2))
 
                     .TextMatrix(oCtrl, 0) = oRec.Code
                     .TextMatrix(oCtrl, 1) = oRec.SortKey
@@ -936,8 +936,8 @@ Partial Friend Module FilterPredicates
                                 oCtrl = oCtrl + 1
                                 .AddItem(StringTable.GetString2(480), oCtrl)
 
-                                S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(CDbl(oRec.Quantity), sImpo, 15, CShort(iQt2))
-                                S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(CDbl(oRec.UnitPrice), sImpo1, 15, CShort(iQt2))
+                                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(oRec.Quantity), sImpo, 15, CShort(iQt2))
+                                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(oRec.UnitPrice), sImpo1, 15, CShort(iQt2))
 
                                 .TextMatrix(oCtrl, 0) = oRec.SortKey
                                 .TextMatrix(oCtrl, 1) = oRec.Code
@@ -1000,8 +1000,8 @@ Partial Friend Module FilterPredicates
             Dim oCt2 As Integer = iSub01
 
             For Each oRec As Record In aDtl2
-                S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(CDbl(oRec.Quantity), sImpo, 15, CShort(iQt2))
-                S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(CDbl(oRec.UnitPrice), sImpo1, 15, CShort(iQt2))
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(oRec.Quantity), sImpo, 15, CShort(iQt2))
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(oRec.UnitPrice), sImpo1, 15, CShort(iQt2))
 
                 ' Rows are split by code prefix: this prefix and the one at 906 go to columns 5 to
                 ' 9 with oCt2, and the one at 893 goes to columns 0 to 4 with ct2. Both halves
@@ -1094,8 +1094,8 @@ Partial Friend Module FilterPredicates
                             If iCol = 0 And Trim(sDescQ) <> "" Then .AddItem(StringTable.GetString2(480), oCtrl)
                             If iCol = 5 And Trim(sDescR) <> "" Then .AddItem(StringTable.GetString2(480), oCtrl)
 
-                            S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(CDbl(oRec.Quantity), sImpo, 15, CShort(iQt2))
-                            S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(CDbl(oRec.UnitPrice), sImpo1, 15, CShort(iQt2))
+                            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(oRec.Quantity), sImpo, 15, CShort(iQt2))
+                            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(oRec.UnitPrice), sImpo1, 15, CShort(iQt2))
 
                             .TextMatrix(oCtrl, iCol) = oRec.SortKey
                             .TextMatrix(oCtrl, iCol + 1) = oRec.Code

@@ -7,6 +7,8 @@ Namespace Filters
 Partial Module FilterPredicates
 
     Partial Friend NotInheritable Class DelegateCache
+        ''' <summary>The one instance whose match methods the FindIndex calls take.</summary>
+        Friend Shared ReadOnly Instance As New DelegateCache
 
         ''' <summary>
         ''' Only the record's code is trimmed. The looked-up code is compared as returned, so it

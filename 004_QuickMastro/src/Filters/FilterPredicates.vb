@@ -389,18 +389,18 @@ Namespace Filters
             ' row is absent. The roll-up below skips -1, but the zeroing and the differences index
             ' the list directly. The layout must therefore contain all of these rows, or an
             ' exception is raised.
-            xi1 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode01)
-            xi2 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode02)
-            xi3 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode03)
-            xi4 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode04)
-            xi5 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode05)
-            xi6 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode06)
-            xi7 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode07)
-            xi8 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode08)
-            xi9 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode09)
-            xi10 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode10)
-            xi11 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode11)
-            xi12 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode12)
+            xi1 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode012)
+            xi2 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode022)
+            xi3 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode032)
+            xi4 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode042)
+            xi5 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode052)
+            xi6 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode062)
+            xi7 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode072)
+            xi8 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode082)
+            xi9 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode092)
+            xi10 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode102)
+            xi11 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode112)
+            xi12 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode122)
             xi13 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode012)
             xi14 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode022)
             xi15 = arrRigaStampaIntera.FindIndex(AddressOf DelegateCache.Instance.MatchesCode032)
@@ -609,8 +609,8 @@ Namespace Filters
             ccRgC2 = ccRg
             For Each xEle As Record In arrRigaStampaIntera
                 'scrittura dei dati
-                S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDoubleAlt(CDbl(xEle.Quantity), AppCing, 15, CShort(intComeApertura))
-                S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDoubleAlt(CDbl(xEle.UnitPrice), AppCong, 15, CShort(intComeApertura))
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDoubleAlt(CDbl(xEle.Quantity), AppCing, 15, CShort(intComeApertura))
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDoubleAlt(CDbl(xEle.UnitPrice), AppCong, 15, CShort(intComeApertura))
                 If ccRgC2 > dgv.RowCount - 1 Or ccRgC1 > dgv.RowCount - 1 Then dgv.AddItem(Resources2.StringTable.GetString2(480), -1)
                 If xEle.Code.StartsWith(Resources2.StringTable.GetString2(64)) Then
                     AppCong = Resources2.StringTable.GetString2(480) : AppCing = Resources2.StringTable.GetString2(480)
@@ -619,16 +619,16 @@ Namespace Filters
                         ' closing plus positive variation in the prior-year column. The three
                         ' tests are separate Ifs, so a code matching more than one takes the
                         ' values of the last.
-                        S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDoubleAlt(ImpegniApertura + ImpegniVariazione, AppCing, 15, CShort(intComeApertura))
-                        S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDoubleAlt(ImpegniChiusura + ImpegniVarPos, AppCong, 15, CShort(intComeApertura))
+                        DoubleFormatting.DoubleFieldFormatter.FormatFixedDoubleAlt(ImpegniApertura + ImpegniVariazione, AppCing, 15, CShort(intComeApertura))
+                        DoubleFormatting.DoubleFieldFormatter.FormatFixedDoubleAlt(ImpegniChiusura + ImpegniVarPos, AppCong, 15, CShort(intComeApertura))
                     End If
                     If xEle.Code.StartsWith(Resources2.StringTable.GetString2(1156326)) Then
-                        S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDoubleAlt(ImpegniApertura, AppCing, 15, CShort(intComeApertura))
-                        S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDoubleAlt(ImpegniChiusura, AppCong, 15, CShort(intComeApertura))
+                        DoubleFormatting.DoubleFieldFormatter.FormatFixedDoubleAlt(ImpegniApertura, AppCing, 15, CShort(intComeApertura))
+                        DoubleFormatting.DoubleFieldFormatter.FormatFixedDoubleAlt(ImpegniChiusura, AppCong, 15, CShort(intComeApertura))
                     End If
                     If xEle.Code.StartsWith(Resources2.StringTable.GetString2(1156346)) Then
-                        S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDoubleAlt(ImpegniVariazione, AppCing, 15, CShort(intComeApertura))
-                        S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDoubleAlt(ImpegniVarPos, AppCong, 15, CShort(intComeApertura))
+                        DoubleFormatting.DoubleFieldFormatter.FormatFixedDoubleAlt(ImpegniVariazione, AppCing, 15, CShort(intComeApertura))
+                        DoubleFormatting.DoubleFieldFormatter.FormatFixedDoubleAlt(ImpegniVarPos, AppCong, 15, CShort(intComeApertura))
                     End If
                     dgv.TextMatrix(ccRgC1, 0) = xEle.Code : dgv.TextMatrix(ccRgC1, 1) = xEle.SortKey : dgv.TextMatrix(ccRgC1, 2) = xEle.Note
                     dgv.TextMatrix(ccRgC1, 3) = AppCing : dgv.TextMatrix(ccRgC1, 4) = AppCong
@@ -719,8 +719,8 @@ Namespace Filters
                             ' already has a description; otherwise that empty row is reused.
                             If NumRaggr = 0 And Trim(avd1e) <> "" Then .AddItem(Resources2.StringTable.GetString2(480), POSI)
                             If NumRaggr = 5 And Trim(avd2e) <> "" Then .AddItem(Resources2.StringTable.GetString2(480), POSI)
-                            S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDoubleAlt(CDbl(xEle.Quantity), AppCing, 15, CShort(intComeApertura))
-                            S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDoubleAlt(CDbl(xEle.UnitPrice), AppCong, 15, CShort(intComeApertura))
+                            DoubleFormatting.DoubleFieldFormatter.FormatFixedDoubleAlt(CDbl(xEle.Quantity), AppCing, 15, CShort(intComeApertura))
+                            DoubleFormatting.DoubleFieldFormatter.FormatFixedDoubleAlt(CDbl(xEle.UnitPrice), AppCong, 15, CShort(intComeApertura))
                             .TextMatrix(POSI, NumRaggr) = xEle.SortKey
                             .TextMatrix(POSI, NumRaggr + 1) = xEle.Code
                             Dim tN As String = ""
