@@ -59,4 +59,40 @@ Public Class PartG_ToolsTests
         SessionState.AppState.ReportKeyColumn = saved(0) : SessionState.AppState.ClientCode = saved(1) : SessionState.AppState.ClientNote = saved(2)
         IO.Directory.Delete(dir, True)
     End Sub
+
+    ' Annotazioni (Annotations.AnnotationForm, opened as the IVA menu's btnAnnotazioni does): a line
+    ' added and saved is stored in the year's table and listed under its register with key 1; another
+    ' register does not list it.
+    <Fact>
+    Public Sub AnnotationIsStoredAndListedUnderItsRegister()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+        Dim st = SessionState.AppState.ClientCode
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "partg" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        SessionState.AppState.ClientCode = dir & IO.Path.DirectorySeparatorChar
+        SessionState.AppState.UnitOfMeasure = "COOPERATIVE"
+        SessionState.AppState.CurrencyCode = "01/01/2024"
+        ' The cooperative set-up keeps one annotation table per year: <company folder>...<ButtonCreateText>24.
+        Apollo.ApolloAPI.sx_Use(dir & IO.Path.DirectorySeparatorChar & SessionState.AppState.ClientRegion & SessionState.AppState.SpacerTwenty & SessionState.AppState.ButtonCreateText & "24", "T")
+        Apollo.ApolloAPI.sx_CloseAll()
+        Using f As New Annotations.AnnotationForm()
+            f.FiscalYear = Mid(SessionState.AppState.CurrencyCode, 7, 4)
+            f.PopulateAndShow()
+            f.cmbRegistro.SelectedIndex = 1
+            f.Show()
+            f.cmdAdd.PerformClick()
+            f.FlexAnnote.TextMatrix(0, 0) = "Scaffale"
+            f.FlexAnnote.TextMatrix(0, 1) = "5"
+            f.txtDataReg.Text = "15/08/2024"
+            f.cmdSave.PerformClick()
+            Dim g = f.FlexListAnnote
+            Assert.False(f.frmDetails.Visible)
+            Assert.Equal(1, g.RowCount)
+            Assert.Equal({"15/08/2024", "1", "Scaffale", "5"}, {g.TextMatrix(0, 1), g.TextMatrix(0, 2), g.TextMatrix(0, 3), g.TextMatrix(0, 4)})
+            f.cmbRegistro.SelectedIndex = 2
+            Assert.Equal(0, g.RowCount)
+        End Using
+        SessionState.AppState.ClientCode = st : SessionState.AppState.UnitOfMeasure = Nothing
+        IO.Directory.Delete(dir, True)
+    End Sub
 End Class

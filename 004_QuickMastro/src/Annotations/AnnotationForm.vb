@@ -632,7 +632,7 @@ Friend Class AnnotationForm
 
         'aggiorno il file delle frasi
 
-        sRegistro = cmbRegistro.SelectedIndex.ToString("@L")
+        sRegistro = cmbRegistro.SelectedIndex.ToString()
         nRow = FlexListAnnote.Row
         ' The key comes from the hidden column 2 of the list row selected when editing began. The
         ' list is disabled while the details are open, so that row cannot change in between.
@@ -728,12 +728,12 @@ Friend Class AnnotationForm
 
                 End If
 
-                sKey = nCount.ToString("@R")
+                sKey = nCount.ToString()
 
                 sx_AppendBlank()
                 sx_Replace("Sigla", 1024, ByteConverter.ToDefaultBytes(sDataReg))
                 sx_Replace("HKey", 1024, ByteConverter.ToDefaultBytes(sKey))
-                sx_Replace("SiglaReg", 1024, ByteConverter.ToDefaultBytes(cmbRegistro.SelectedIndex.ToString("@L")))
+                sx_Replace("SiglaReg", 1024, ByteConverter.ToDefaultBytes(cmbRegistro.SelectedIndex.ToString()))
                 sx_Replace("Frase", 1024, ByteConverter.ToDefaultBytes(myFrase))
                 ' SgCap tells the two annotation types apart. CarPstAnnotazioni lists a record
                 ' only when this text matches the selected type, so both strings must stay
