@@ -211,8 +211,8 @@ Friend Class AnnotationForm
         sx_Replace(StringTable.GetString2(135000), 1024, ByteConverter.ToDefaultBytes(AppState.CurrentDateTimeText))
         Dim db1 As String
         Dim db2 As String
-        db1 = Mid(AppState.CurrencyCode, 1, 6) & (Val(Mid(AppState.CurrencyCode, 7, 4)) - 1).ToString("@@@@")
-        db2 = Mid(AppState.CurrencySymbol, 1, 6) & (Val(Mid(AppState.CurrencySymbol, 7, 4)) - 1).ToString("@@@@")
+        db1 = Mid(AppState.CurrencyCode, 1, 6) & (Val(Mid(AppState.CurrencyCode, 7, 4)) - 1).ToString()
+        db2 = Mid(AppState.CurrencySymbol, 1, 6) & (Val(Mid(AppState.CurrencySymbol, 7, 4)) - 1).ToString()
         sx_Replace(StringTable.GetString2(425362), 1024, ByteConverter.ToDefaultBytes(db1))
         sx_Replace(StringTable.GetString2(425384), 1024, ByteConverter.ToDefaultBytes(db2))
         sx_Close()
@@ -286,7 +286,7 @@ errore:
 
     Private Sub txtAnno_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtAnno.Validating
         '*** U1807 ****
-        txtAnno.Text = Val(txtAnno.Text).ToString("@@@@")
+        txtAnno.Text = Val(txtAnno.Text).ToString()
         If Val(txtAnno.Text) = 0 Then
             txtAnno.Text = defaultYear
         End If
