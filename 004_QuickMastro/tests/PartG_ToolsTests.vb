@@ -61,8 +61,8 @@ Public Class PartG_ToolsTests
     End Sub
 
     ' Annotazioni (Annotations.AnnotationForm, opened as the IVA menu's btnAnnotazioni does): a line
-    ' added and saved is stored in the year's table and listed under its register with key 1; another
-    ' register does not list it.
+    ' added and saved is stored in the year's table and listed under its register with key 1, the next
+    ' one with key 2; another register does not list them.
     <Fact>
     Public Sub AnnotationIsStoredAndListedUnderItsRegister()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
@@ -89,6 +89,12 @@ Public Class PartG_ToolsTests
             Assert.False(f.frmDetails.Visible)
             Assert.Equal(1, g.RowCount)
             Assert.Equal({"15/08/2024", "1", "Scaffale", "5"}, {g.TextMatrix(0, 1), g.TextMatrix(0, 2), g.TextMatrix(0, 3), g.TextMatrix(0, 4)})
+            ' A further line continues the numbering after the last stored key.
+            f.cmdAdd.PerformClick()
+            f.FlexAnnote.TextMatrix(0, 0) = "Ripiano"
+            f.txtDataReg.Text = "16/08/2024"
+            f.cmdSave.PerformClick()
+            Assert.Equal({"2", "Ripiano"}, {g.TextMatrix(1, 2), g.TextMatrix(1, 3)})
             f.cmbRegistro.SelectedIndex = 2
             Assert.Equal(0, g.RowCount)
         End Using
