@@ -24,5 +24,13 @@ Partial Module AppHelpers
         Next
         Return If(ChrW(65 + t Mod 26) = c(15), "", "check character")
     End Function
+    ''' <summary>The text with each character a file name may not hold turned into "_" (used in a proposed export file name).</summary>
+    Public Function CleanFileName(ByVal name As String) As String
+        Dim result As String = If(name, "").Trim()
+        For Each c As Char In IO.Path.GetInvalidFileNameChars().Concat({"\"c, "/"c, ":"c, "*"c, "?"c, """"c, "<"c, ">"c, "|"c})
+            result = result.Replace(c, "_"c)
+        Next
+        Return result
+    End Function
 End Module
 End Namespace

@@ -48,10 +48,10 @@ Namespace LedgerBalances
         Private Sub ExportToExcel(sender As Object, e As System.EventArgs) Handles cmdPrint.Click
             ' When the feature is not allowed the handler does nothing, with no message from this
             ' code.
-            If LicenseChecks.CheckFeature(StringTable.GetString2(514536), False) Then
+            If LicenseChecks.IsFieldEditable(StringTable.GetString2(514536), False) Then
                 ' The subtitle fields come from the first record of TEMPGRID.PAS; the table is
                 ' closed once they are read.
-                BatchRunner.RunUnorderedBatch(Path_TEMP & "/TEMPGRID.PAS", True)
+                BatchRunner.RunUnorderedBatch(AppState.TempPath & "/TEMPGRID.PAS", True)
                 ApolloAPI.sx_Go(1)
                 Dim tabella As String = ApolloAPI.sx_GetString(StringTable.GetString2(79050)).Trim
                 Dim Cliente As String = ApolloAPI.sx_GetString(StringTable.GetString2(104080)).Trim
@@ -84,7 +84,7 @@ Namespace LedgerBalances
                     .ColumnHeadersHeight = 32
 
                     Dim ArrTIT(100) As Short
-                    BatchRunner.RunUnorderedBatch(Path_TEMP & "/TEMPGRID.PAS", True)
+                    BatchRunner.RunUnorderedBatch(AppState.TempPath & "/TEMPGRID.PAS", True)
                     ApolloAPI.sx_Go(1)
                     tabella = ApolloAPI.sx_GetString(StringTable.GetString2(79050)).Trim
                     Cliente = ApolloAPI.sx_GetString(StringTable.GetString2(104080)).Trim

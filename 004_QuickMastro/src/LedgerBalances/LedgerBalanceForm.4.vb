@@ -143,7 +143,7 @@ Partial Friend Class LedgerBalanceForm
 
     Private Sub ExportGridToFile(ByVal sender As Object, ByVal e As EventArgs) Handles ExportExcelButton.Click
         ' The export runs only if this check returns True.
-        If LicenseChecks.pubCheckFileUtenteSuFileSystem(GetString2(514536), False) = True Then
+        If LicenseChecks.IsFieldEditable(GetString2(514536), False) = True Then
             Dim saveDialog As New SaveFileDialog()
             saveDialog.FileName = AppState.DefaultFileName + GetString2(515872)
             saveDialog.Filter = GetString2(45016)

@@ -441,19 +441,19 @@ ripeti:
                                             clsSaldo.sCodice = sConto
                                             clsSaldo.sDareAvere = sDareAv
                                             clsSaldo.sNumProg = sNumProg
-                                            clsSaldo.dImporto = Math.Round(Val(AmountFormatter.Round_Decimal_Converted(Mid(sCausale, 8, 9))), 2)
+                                            clsSaldo.dImporto = Math.Round(Val(AmountFormatter.DecodeAmountText(Mid(sCausale, 8, 9))), 2)
                                             liqs.Add(clsSaldo)
                                         Else
                                             liqs(icl).sCodice = sConto
                                             liqs(icl).sNumProg = sNumProg
                                             If liqs(icl).sDareAvere = sDareAv Then
-                                                liqs(icl).dImporto += Math.Round(Val(AmountFormatter.Round_Decimal_Converted(Mid(sCausale, 8, 9))), 2)
+                                                liqs(icl).dImporto += Math.Round(Val(AmountFormatter.DecodeAmountText(Mid(sCausale, 8, 9))), 2)
                                             Else
-                                                If liqs(icl).dImporto > Math.Round(Val(AmountFormatter.Round_Decimal_Converted(Mid(sCausale, 8, 9))), 2) Then
-                                                    liqs(icl).dImporto -= Math.Round(Val(AmountFormatter.Round_Decimal_Converted(Mid(sCausale, 8, 9))), 2)
+                                                If liqs(icl).dImporto > Math.Round(Val(AmountFormatter.DecodeAmountText(Mid(sCausale, 8, 9))), 2) Then
+                                                    liqs(icl).dImporto -= Math.Round(Val(AmountFormatter.DecodeAmountText(Mid(sCausale, 8, 9))), 2)
                                                 Else
                                                     liqs(icl).sDareAvere = sDareAv
-                                                    liqs(icl).dImporto = Math.Round(Val(AmountFormatter.Round_Decimal_Converted(Mid(sCausale, 8, 9))), 2) - liqs(icl).dImporto
+                                                    liqs(icl).dImporto = Math.Round(Val(AmountFormatter.DecodeAmountText(Mid(sCausale, 8, 9))), 2) - liqs(icl).dImporto
                                                 End If
                                             End If
                                         End If

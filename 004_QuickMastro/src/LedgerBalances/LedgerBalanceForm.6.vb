@@ -181,7 +181,7 @@ Partial Friend Class LedgerBalanceForm
         ' When the grid is empty, a message is shown and the clipboard is left as it was.
         If FlexGridMastri.RowCount = 0 Then
 
-            MsgBoxOverrides.MsgBox("Nesuna riga stampata da copiare !", MsgBoxStyle.Exclamation, gTitMsgBox)
+            MsgBoxOverrides.MsgBox("Nesuna riga stampata da copiare !", MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
             Exit Sub
 
         End If
@@ -219,7 +219,7 @@ Partial Friend Class LedgerBalanceForm
         CopyToClipboard(sText)
 
         MsgBoxOverrides.MsgBox("Stampa Copiata negli Appunti" & Chr(13) & Chr(13) &
-            "Ora puoi incollarla nelle tue carte o in Excel", MsgBoxStyle.Information, gTitMsgBox)
+            "Ora puoi incollarla nelle tue carte o in Excel", MsgBoxStyle.Information, StringTable.GetString2(1720))
 
     End Sub
 

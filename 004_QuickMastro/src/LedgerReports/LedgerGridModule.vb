@@ -180,7 +180,7 @@ Namespace LedgerReports
             EsitoMode = 0
             DataInizioOrig = frm.FirstDate
             CodiceConto = frm.FirstAccount
-            CodiceFornitore = frm.SupplierCode
+            CodiceFornitore = frm.AccountCode
             DataInizio = frm.FirstDate
             DataFine = frm.LastDate
             ' Val reads only a leading number with a period as the decimal point and returns 0 for
@@ -235,7 +235,7 @@ Namespace LedgerReports
                 End If
             End If
             frm.Text = StringTable.GetString(1333134) & CodiceFornitore & StringTable.GetString(480) & NomeConto.TrimEnd() & StringTable.GetString(480) & cWhatPart & Space(6) & StringTable.GetString(764024) & DataInizio & StringTable.GetString(59918) & DataFine
-            frm.ValoreStringa = Trim(NomeConto)
+            frm.AccountName = Trim(NomeConto)
             frm.Frame.Text = CodiceFornitore & StringTable.GetString(480) & Trim(NomeConto)
             ' Balances are kept as a positive magnitude plus a sign string. For example, Dare 100
             ' and Avere 250 give 150 with the sign from StringTable 46.
@@ -304,7 +304,7 @@ Namespace LedgerReports
                         Call FileSetup.rll_setfile()
                         Dim NotaCorrente As String = AppState.ClientNote
 
-                        Call BatchRunner.RunMovementBatch("", True)
+                        Call BatchRunner.ProcessThirdBatch("", True)
                         If OrdineAlternativo Then
                             Call sx_SetOrder(sx_TagArea(StringTable.GetString(190076)))
                         Else
@@ -589,10 +589,10 @@ Namespace LedgerReports
                                         ' and character 30.
                                         contoA = Mid(valoreCampo, 1, 7)
                                         contoB = Mid(valoreCampo, 1, 7)
-                                        importo1 = AmountFormatter.FormatAmount(Mid(valoreCampo, 8, 9))
+                                        importo1 = AmountFormatter.FormatAmountText(Mid(valoreCampo, 8, 9))
                                         nomeCampo2 = StringTable.GetString(135162) & Trim(Str(indiceCampo))
                                         siglaRiga = sx_GetString(nomeCampo2).Trim()
-                                        importo2 = AmountFormatter.FormatAmount(Mid(valoreCampo, 20, 9))
+                                        importo2 = AmountFormatter.FormatAmountText(Mid(valoreCampo, 20, 9))
                                         segnoRiga = Mid(valoreCampo, 30, 1)
                                         ' This is an exact, case-sensitive match. Both sides are
                                         ' trimmed, FiltroSigla at 183. It only hides the row;
@@ -843,7 +843,7 @@ Namespace LedgerReports
             CodiceFornitore = Mid(CodiceBase & Space(7), 1, 7)
             ControOK3 = 0
             AnnoCorrente = Mid(AppState.CurrentDateTimeText, 7, 4)
-            CodiceFornitore = frm.SupplierCode
+            CodiceFornitore = frm.AccountCode
             DataInizio = frm.FirstDate
             DataFine = frm.LastDate
             Call BatchRunner.RunTertiaryCapture("", True)
@@ -870,7 +870,7 @@ Namespace LedgerReports
                 End If
             End If
             frm.Text = StringTable.GetString(1333186) & CodiceFornitore & StringTable.GetString(480) & Trim(NomeConto)
-            frm.ValoreStringa = Trim(NomeConto)
+            frm.AccountName = Trim(NomeConto)
             frm.Frame.Text = StringTable.GetString(1333270) & CodiceFornitore & StringTable.GetString(480) & Trim(NomeConto)
             SaldoIniziale = DareIniziale - AvereIniziale
             SaldoTotale = TotDare - TotAvere
@@ -916,7 +916,7 @@ Namespace LedgerReports
                     AppState.ArchiveYear = AppState.ClientNote
                     Call FileSetup.rll_setfile()
 
-                    Call BatchRunner.RunMovementBatch("", True)
+                    Call BatchRunner.ProcessThirdBatch("", True)
                     Call sx_SetOrder(sx_TagArea(StringTable.GetString(30080)))
                     ' Counts the whole file before the date query, so progress is relative to the
                     ' whole file.

@@ -11,29 +11,29 @@ Friend Class LedgerForm
     Public UseThemeColors As Boolean = False
     Public SubtitleFrom As String
     Public SubtitleTo As String
-    Public AccountType As String
+    Public FilterCode As String
     Public AccountCode As String
     Public AccountName As String
-    Public SearchKey As String
-    Public SearchFrom As String
-    Public SearchTo As String
-    Public ReturnValue As String
-    Public FixedMode As Boolean
+    Public FirstAccount As String
+    Public FirstDate As String
+    Public LastDate As String
+    Public FilterValue As String
+    Public AlternateOrder As Boolean
     Public UseTimeoutArchive As Boolean
     Public TimeoutArchive As String
-    Public SearchOption1 As Boolean
-    Public SearchOption2 As Boolean
-    Public SearchOption3 As Boolean
-    Public SearchOption4 As Boolean
-    Public SearchOption5 As Boolean
-    Public SearchOption6 As Boolean
-    Public SearchOption7 As Boolean
-    Public SearchOption8 As Boolean
-    Public SearchOption9 As Boolean
-    Public SearchOption10 As Boolean
-    Public SearchOption11 As Boolean
-    Public ExtraText1 As String
-    Public ExtraText2 As String
+    Public FilterCategory1 As Boolean
+    Public FilterCategory2 As Boolean
+    Public FilterCategory3 As Boolean
+    Public FilterCategory4 As Boolean
+    Public FilterCategory5 As Boolean
+    Public FilterCategory6 As Boolean
+    Public FilterCategory7 As Boolean
+    Public FilterCauseA As Boolean
+    Public FilterCauseB As Boolean
+    Public FilterCauseC As Boolean
+    Public ShowMaterial As Boolean
+    Public AmountFrom As String
+    Public AmountTo As String
     Private lastText As String
     Public ReturnedFromEntry As Boolean = False
     Private reloadPending As Boolean = True
@@ -45,15 +45,15 @@ Friend Class LedgerForm
         InitializeComponent()
         ControlTheming.AppUtilities.AutoForeColorControls(Me, Nothing, Nothing)
         AmountTools.AppHelpers.StyleStatusBar(StatusBar1)
-        SearchOption2 = False
-        SearchOption5 = False
-        SearchOption6 = False
-        SearchOption3 = False
-        SearchOption1 = False
-        SearchOption7 = False
-        SearchOption9 = False
-        SearchOption10 = False
-        SearchOption11 = False
+        FilterCategory2 = False
+        FilterCategory5 = False
+        FilterCategory6 = False
+        FilterCategory3 = False
+        FilterCategory1 = False
+        FilterCategory7 = False
+        FilterCauseB = False
+        FilterCauseC = False
+        ShowMaterial = False
         UseTimeoutArchive = False
         ' Columns 9 and 10 stay hidden and the grid stays invisible until a load has filled it.
         ' Cells can only be changed from code.

@@ -487,7 +487,7 @@ Partial Friend Class RegistrationForm
                             End If
                         Next
 
-                        BatchRunner.OpenEntryBatch("PRIMANOTA", True)
+                        BatchRunner.ChkFile("PRIMANOTA", True)
                         ApolloAPI.sx_GoBottom()
                         NumeroRecord = AmountFormatter.NormalizeTextSafe(ApolloAPI.sx_GetString("NUMREG"))
                         ' The new number follows NUMREG of the last record in the file. On
@@ -518,7 +518,7 @@ Partial Friend Class RegistrationForm
                             ' The amount is padded or cut to exactly 9 characters. The RIGA field
                             ' is therefore 7 code + 9 amount + 1 sign + 14 description + 1 state =
                             ' 32 characters.
-                            AppImporto = Mid(Trim(AmountFormatter.FormatFixedWidth(New String(wrecord2(ciclo).Part2), 9)) & Space(9), 1, 9)
+                            AppImporto = Mid(Trim(AmountTools.AppHelpers.FormatFixedWidth(New String(wrecord2(ciclo).Part2), 9)) & Space(9), 1, 9)
                             SegnoImporto = Mid(New String(wrecord2(ciclo).Part6), 1, 1)
                             AppDescri = Mid(New String(wrecord2(ciclo).Part7), 1, 14)
                             appStato = Mid(New String(wrecord2(ciclo).Part5), 1, 1)

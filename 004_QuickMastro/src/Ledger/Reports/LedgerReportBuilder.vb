@@ -216,11 +216,11 @@ Namespace Ledger.Reports
 
             ' Voci dello stato patrimoniale
             Data.BatchRunner.ProcessFirstBatch("", True)
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SheetCursor)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
             wierroz = 1
             contaTl = 1
             Do
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SheetCursor)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
                 Apollo.ApolloAPI.sx_Go(wierroz)
                 If Apollo.ApolloAPI.sx_Eof() <> 0 Then
                     Exit Do
@@ -244,7 +244,7 @@ Namespace Ledger.Reports
                 End If
                 wierroz = wierroz + 1
             Loop
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SheetCursor)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
             Apollo.ApolloAPI.sx_Close()
             numVociTl = contaTl - 1
             esitoScelta = 0
@@ -317,7 +317,7 @@ Namespace Ledger.Reports
                 ' the destination codes. Otherwise only a leading marker is stripped from the
                 ' second pair.
                 If Val(AppState.ClientNote) < 16 And Not AppState.IsBatchTracked Then
-                    App.Reports.CodeResolver.CONTABILITA_NAZIONALE______2012(codice, contoDare, contoAvere, contoDare2, contoAvere2)
+                    App.Reports.CodeResolver.ResolveCodePair(codice, contoDare, contoAvere, contoDare2, contoAvere2)
                 Else
                     If Mid(contoDare2, 1, 1) = StringTable.GetString2(396) Then
                         contoDare2 = Mid(contoDare2, 2, 8)
@@ -875,8 +875,8 @@ Namespace Ledger.Reports
                         importoC = Space(15)
                         importoP = Space(15)
                         primoCar = Mid(CStr(gl(indiceGl, 1)), 1, 1)
-                        S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(CDbl(gl(indiceGl, 3)), importoC, 15, CShort(decimali))
-                        S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(CDbl(gl(indiceGl, 4)), importoP, 15, CShort(decimali))
+                        DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(gl(indiceGl, 3)), importoC, 15, CShort(decimali))
+                        DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(gl(indiceGl, 4)), importoP, 15, CShort(decimali))
                         chiave = CStr(gl(indiceGl, 1))
                         descrAgg = CStr(gl(indiceGl, 6))
                         ' Fixed-width layout: positions 1–77 hold the description, 78–92 the
@@ -924,7 +924,7 @@ Namespace Ledger.Reports
                                 If Apollo.ApolloAPI.sx_Seek(codiceConto) <> 0 Then
                                     descrizione = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))
                                     importoC = Space(15)
-                                    S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(CDbl(importoRiga), importoC, 15, 2)
+                                    DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(importoRiga), importoC, 15, 2)
                                     ' 3 + 76 characters of description plus 15 spaces put the
                                     ' amount at positions 95–109, so it fills the third cell
                                     ' whole. The account code goes in a fourth cell. Detail
@@ -974,8 +974,8 @@ Namespace Ledger.Reports
                             importoC = Space(15)
                             importoP = Space(15)
                             primoCar = Mid(CStr(gl(indiceGl, 1)), 1, 1)
-                            S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(CDbl(gl(indiceGl, 3)), importoC, 15, CShort(decimali))
-                            S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(CDbl(gl(indiceGl, 4)), importoP, 15, CShort(decimali))
+                            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(gl(indiceGl, 3)), importoC, 15, CShort(decimali))
+                            DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(gl(indiceGl, 4)), importoP, 15, CShort(decimali))
                             chiave = CStr(gl(indiceGl, 1))
                             descrAgg = CStr(gl(indiceGl, 6))
                             rigaTesto = Mid(gl(indiceGl, 2) + Space(77), 1, 77) & Space(0) & importoC & Space(1) & importoP & Space(132)
@@ -1010,7 +1010,7 @@ Namespace Ledger.Reports
                                     If Apollo.ApolloAPI.sx_Seek(codiceConto) <> 0 Then
                                         descrizione = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))
                                         importoC = Space(15)
-                                        S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(CDbl(importoRiga), importoC, 15, 2)
+                                        DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(importoRiga), importoC, 15, 2)
                                         rigaTesto = Space(3) & Mid(descrizione & Space(77), 1, 76) & Space(15) & importoC & Space(132)
                                         grid.AddItem(Space(10) & Mid(rigaTesto, 1, 78) & StringTable.GetString2(11550) & Mid(rigaTesto, 79, 15) & StringTable.GetString2(11550) & Mid(rigaTesto, 95, 15) & StringTable.GetString2(11550) & codiceConto, -1)
                                         righeStampate = righeStampate + 1
@@ -1061,8 +1061,8 @@ Namespace Ledger.Reports
                 If Not (indiceTl > numVociTl) Then
                     importoC = Space(15)
                     importoP = Space(15)
-                    S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(CDbl(tl(indiceTl, 3)), importoC, 15, CShort(decimali))
-                    S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(CDbl(tl(indiceTl, 4)), importoP, 15, CShort(decimali))
+                    DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(tl(indiceTl, 3)), importoC, 15, CShort(decimali))
+                    DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(tl(indiceTl, 4)), importoP, 15, CShort(decimali))
                     chiave = CStr(tl(indiceTl, 1))
                     descrAgg = CStr(tl(indiceTl, 6))
                     rigaTesto = Mid(tl(indiceTl, 2) + Space(77), 1, 77) & Space(0) & importoC & Space(1) & importoP & Space(132)
@@ -1096,7 +1096,7 @@ Namespace Ledger.Reports
                             If Apollo.ApolloAPI.sx_Seek(codiceConto) <> 0 Then
                                 descrizione = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))
                                 importoC = Space(15)
-                                S10ScyHCnmHRoyoffFT.DoubleFieldFormatter.FormatFixedDouble(CDbl(importoRiga), importoC, 15, 2)
+                                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(importoRiga), importoC, 15, 2)
                                 ' 4 + 76 + 14 characters likewise place the amount at positions
                                 ' 95–109.
                                 rigaTesto = Space(4) & Mid(descrizione & Space(77), 1, 76) & Space(14) & importoC & Space(132)
