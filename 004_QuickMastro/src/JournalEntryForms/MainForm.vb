@@ -82,7 +82,7 @@ Friend Class MainForm
 
     Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
         ' Printing requires the "Ammessa la stampa" preference. Its default is False.
-        If LicenseChecks.LeggiSePreferenza("Ammessa la stampa", False) Then
+        If LicenseChecks.IsFieldEditable("Ammessa la stampa", False) Then
 
             ' The grid is hidden while printing and shown again below, even when printing is not
             ' allowed.
@@ -142,7 +142,7 @@ Friend Class MainForm
     End Sub
 
     Private Sub cmdXLS_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles XlsButton.Click
-        If LicenseChecks.LeggiSePreferenza("Ammessa la stampa", False) = False Then Exit Sub
+        If LicenseChecks.IsFieldEditable("Ammessa la stampa", False) = False Then Exit Sub
 
         Dim tpPercorso As New SaveFileDialog
 
