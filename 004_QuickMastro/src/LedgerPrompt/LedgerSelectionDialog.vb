@@ -56,10 +56,10 @@ Friend Class LedgerSelectionDialog
                 report.ColumnPrefix = ""
             End If
 
-            report.UseDocumentDate = False
+            report.UseSecondDate = False
             If optDataDoc.Checked = True Then
                 ' Checked converts to True.
-                report.UseDocumentDate = System.Windows.Forms.CheckState.Checked
+                report.UseSecondDate = System.Windows.Forms.CheckState.Checked
             End If
 
             report.BuildReport()
