@@ -30,7 +30,7 @@ Partial Class AccountingMainForm
         Dim paymentForm As New BankForms.MainForm
         paymentForm.LookupKey = ""
         paymentForm.LoadValues()
-        If Activation.LicenseChecks.IsModuleEnabled(Resources2.StringTable.GetString2(474518), False) Then
+        If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(474518), False) Then
             ' The installment row is filled only when the protocol or the date differs from these
             ' prefixes plus four characters taken from position 7 of the footer and closing texts.
             If Me.ProtocolNumber <> Resources2.StringTable.GetString2(273218) + Mid$(SessionState.AppState.DisplayFooterText, 7, 4) Or Me.DocumentDate <> Resources2.StringTable.GetString2(265356) + Mid$(SessionState.AppState.ClosingDateText, 7, 4) Then
@@ -191,7 +191,7 @@ Partial Class AccountingMainForm
                 Call FileMigration.FileMigrator.SwitchDataSet(Resources2.StringTable.GetString2(100), "", "")
             End If
             Dim existingNumber As String = ""
-            If Data.BatchRunner.OpenArchive(Resources2.StringTable.GetString2(70), True) = True Then
+            If Data.BatchRunner.OpenArchives(Resources2.StringTable.GetString2(70), True) = True Then
                 Call sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(265860)))
                 ' An entry already posted for this period is deleted, and the accounts are
                 ' rebalanced before the new one is prepared. Rerunning the settlement replaces the

@@ -52,7 +52,7 @@ Partial Class AccountingMainForm
                     ' The separator is stripped before parsing, and the value is rounded before
                     ' formatting. Every amount below follows this same trim, parse, round and
                     ' format sequence.
-                    parsedAmount = AppHelpers.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
+                    parsedAmount = Formatting.AmountFormatter.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
                     amount = AppHelpers.RoundAmount(parsedAmount)
                     ' All amounts use the same format string, so every figure in the statement has
                     ' the same layout.
@@ -61,70 +61,70 @@ Partial Class AccountingMainForm
                 rowIndex = .FindRow(StringTable.GetString2(788380), -1, 0, False, True)
                 If rowIndex > 0 Then
                     cellText = Trim(.TextMatrix(rowIndex, 1))
-                    parsedAmount = AppHelpers.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
+                    parsedAmount = Formatting.AmountFormatter.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
                     amount = AppHelpers.RoundAmount(parsedAmount)
                     amount2 = formatter.Format(amount, StringTable.GetString2(60344))
                 End If
                 rowIndex = .FindRow(StringTable.GetString2(788402), -1, 0, False, True)
                 If rowIndex > 0 Then
                     cellText = Trim(.TextMatrix(rowIndex, 1))
-                    parsedAmount = AppHelpers.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
+                    parsedAmount = Formatting.AmountFormatter.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
                     amount = AppHelpers.RoundAmount(parsedAmount)
                     amount3 = formatter.Format(amount, StringTable.GetString2(60344))
                 End If
                 rowIndex = .FindRow(StringTable.GetString2(788424), -1, 0, False, True)
                 If rowIndex > 0 Then
                     cellText = Trim(.TextMatrix(rowIndex, 1))
-                    parsedAmount = AppHelpers.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
+                    parsedAmount = Formatting.AmountFormatter.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
                     amount = AppHelpers.RoundAmount(parsedAmount)
                     amount4 = formatter.Format(amount, StringTable.GetString2(60344))
                 End If
                 rowIndex = .FindRow(StringTable.GetString2(788446), -1, 0, False, True)
                 If rowIndex > 0 Then
                     cellText = Trim(.TextMatrix(rowIndex, 1))
-                    parsedAmount = AppHelpers.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
+                    parsedAmount = Formatting.AmountFormatter.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
                     amount = AppHelpers.RoundAmount(parsedAmount)
                     amount5 = formatter.Format(amount, StringTable.GetString2(60344))
                 End If
                 rowIndex = .FindRow(StringTable.GetString2(788468), -1, 0, False, True)
                 If rowIndex > 0 Then
                     cellText = Trim(.TextMatrix(rowIndex, 1))
-                    parsedAmount = AppHelpers.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
+                    parsedAmount = Formatting.AmountFormatter.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
                     amount = AppHelpers.RoundAmount(parsedAmount)
                     amount6 = formatter.Format(amount, StringTable.GetString2(60344))
                 End If
                 rowIndex = .FindRow(StringTable.GetString2(788484), -1, 0, False, True)
                 If rowIndex > 0 Then
                     cellText = Trim(.TextMatrix(rowIndex, 1))
-                    parsedAmount = AppHelpers.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
+                    parsedAmount = Formatting.AmountFormatter.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
                     amount = AppHelpers.RoundAmount(parsedAmount)
                     amount7 = formatter.Format(amount, StringTable.GetString2(60344))
                 End If
                 rowIndex = .FindRow(StringTable.GetString2(788506), -1, 0, False, True)
                 If rowIndex > 0 Then
                     cellText = Trim(.TextMatrix(rowIndex, 1))
-                    parsedAmount = AppHelpers.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
+                    parsedAmount = Formatting.AmountFormatter.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
                     amount = AppHelpers.RoundAmount(parsedAmount)
                     amount8 = formatter.Format(amount, StringTable.GetString2(60344))
                 End If
                 rowIndex = .FindRow(StringTable.GetString2(788528), -1, 0, False, True)
                 If rowIndex > 0 Then
                     cellText = Trim(.TextMatrix(rowIndex, 1))
-                    parsedAmount = AppHelpers.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
+                    parsedAmount = Formatting.AmountFormatter.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
                     amount = AppHelpers.RoundAmount(parsedAmount)
                     amount9 = formatter.Format(amount, StringTable.GetString2(60344))
                 End If
                 rowIndex = .FindRow(StringTable.GetString2(788550), -1, 0, False, True)
                 If rowIndex > 0 Then
                     cellText = Trim(.TextMatrix(rowIndex, 1))
-                    parsedAmount = AppHelpers.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
+                    parsedAmount = Formatting.AmountFormatter.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
                     amount = AppHelpers.RoundAmount(parsedAmount)
                     amount10 = formatter.Format(amount, StringTable.GetString2(60344))
                 End If
                 rowIndex = .FindRow(StringTable.GetString2(788572), -1, 0, False, True)
                 If rowIndex > 0 Then
                     cellText = Trim(.TextMatrix(rowIndex, 1))
-                    parsedAmount = AppHelpers.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
+                    parsedAmount = Formatting.AmountFormatter.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
                     amount = AppHelpers.RoundAmount(parsedAmount)
                     ' The numeric value is kept alongside its text because the balance is computed
                     ' from numbers, not from the formatted strings.
@@ -134,7 +134,7 @@ Partial Class AccountingMainForm
                 rowIndex = .FindRow(StringTable.GetString2(788588), -1, 0, False, True)
                 If rowIndex > 0 Then
                     cellText = Trim(.TextMatrix(rowIndex, 1))
-                    parsedAmount = AppHelpers.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
+                    parsedAmount = Formatting.AmountFormatter.ParseAmount(AmountFormatter.RemoveDecimalSeparator(cellText))
                     amount = AppHelpers.RoundAmount(parsedAmount)
                     totalCredit = amount
                     totalCreditText = formatter.Format(amount, StringTable.GetString2(60344))

@@ -25,7 +25,7 @@ Partial Class AccountingMainForm
     Inherits System.Windows.Forms.Form
     
     Private Sub LoadRegionSummary()
-        Dim oBrw As MessageBrowser = New MessageBrowser
+        Dim oBrw As QuickMastro.DifferenceReportForm = New QuickMastro.DifferenceReportForm
         oBrw._useCenteredLayout = IsInitialized
         flexWork.RowCount = 0
         flexWork.ColumnCount = 18
@@ -193,11 +193,11 @@ Partial Class AccountingMainForm
                                 ' A marker at position 30 negates both quantities. The quantities
                                 ' are the 9 characters starting at positions 8 and 20.
                                 If Mid(SUNMIS, 30, 1) = StringTable.GetString2(64) Then
-                                    nKxp = -1 * Val(AmountFormatter.NormalizeAmount(Mid(SUNMIS, 8, 9)))
-                                    nXkp = -1 * Val(AmountFormatter.NormalizeAmount(Mid(SUNMIS, 20, 9)))
+                                    nKxp = -1 * Val(AmountFormatter.DecodeAmountText(Mid(SUNMIS, 8, 9)))
+                                    nXkp = -1 * Val(AmountFormatter.DecodeAmountText(Mid(SUNMIS, 20, 9)))
                                 Else
-                                    nKxp = Val(AmountFormatter.NormalizeAmount(Mid(SUNMIS, 8, 9)))
-                                    nXkp = Val(AmountFormatter.NormalizeAmount(Mid(SUNMIS, 20, 9)))
+                                    nKxp = Val(AmountFormatter.DecodeAmountText(Mid(SUNMIS, 8, 9)))
+                                    nXkp = Val(AmountFormatter.DecodeAmountText(Mid(SUNMIS, 20, 9)))
                                 End If
                                 If lSkip Then
                                     If Not lSKOC Then

@@ -207,7 +207,7 @@ Partial Friend Class AccountingMainForm
 
         ' The export runs only when this feature check returns True; otherwise it ends before any
         ' dialog is shown.
-        isEraseXLS = LicenseChecks.CheckFeature(StringTable.GetString2(787466), False)
+        isEraseXLS = LicenseChecks.IsFieldEditable(StringTable.GetString2(787466), False)
         If isEraseXLS Then
         Else
             Exit Sub

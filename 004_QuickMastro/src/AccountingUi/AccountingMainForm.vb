@@ -98,7 +98,7 @@ Partial Class AccountingMainForm
     Private Sub OnDetailButtonClick(sender As Object, e As EventArgs) Handles cmdComLiqPerXML.Click
         ' The grids are built and the declaration dialog opens only when this licence check
         ' passes. Otherwise the click does nothing.
-        If Activation.LicenseChecks.IsFunctionEnabled(Resources2.StringTable.GetString2(787170), False) Then
+        If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(787170), False) Then
             InitializeGrids()
             Dim F1 As New TrimesterForms.DeclarationForm
             F1.FirstText = ProtocolNumber
@@ -143,7 +143,7 @@ Partial Class AccountingMainForm
 
         ' Printing depends on the GN003 licence. Without it, nothing is printed and no message is
         ' shown.
-        If Activation.LicenseChecks.IsFunctionEnabled("GN003", False) Then
+        If Activation.LicenseChecks.IsFieldEditable("GN003", False) Then
             If SSTab1.SelectedIndex = 0 Then
                 pagina = SessionState.AppState.DefaultFileName & "_001.PRN"
                 ' Each tab prints its own grid, and the tab index is passed along with it.
@@ -212,7 +212,7 @@ Partial Class AccountingMainForm
         End If
 
         ' This uses the same GN003 licence gate as PrintCurrentTab.
-        If Activation.LicenseChecks.IsFunctionEnabled("GN003", False) Then
+        If Activation.LicenseChecks.IsFieldEditable("GN003", False) Then
             If SSTab1.SelectedIndex = 0 Then
                 pagina = SessionState.AppState.DefaultFileName & "_001.PRN"
                 Dim gridStampa As UC_FLEXGRID.UC_DataGridView = CloneGrid(FlexGrid, 0)

@@ -6,5 +6,11 @@ Partial Module BatchRunner
     Public Function ChkFile(name As String, Optional askUser As Boolean = True) As Boolean
         Return OpenNamedTable(name, "", askUser) > 0
     End Function
+    ''' <summary>Work area of the groups table RunSecondaryPageBatch opens (the VAT region summary seeks groups there).</summary>
+    Public GroupsTable As Integer
+    Public Function RunSecondaryPageBatch(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        GroupsTable = OpenNamedTable("RunSecondaryPageBatch", mode, askUser)
+        Return GroupsTable > 0
+    End Function
 End Module
 End Namespace

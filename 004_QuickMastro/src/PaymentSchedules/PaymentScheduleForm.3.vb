@@ -100,7 +100,7 @@ Partial Class PaymentScheduleForm
         DataRegistraz = CodePrefix
         ClienteSelez = AmountFormatter.NormalizeDecimalText(ClientDescription)
 
-        BatchRunner.OpenArchive("", True)
+        BatchRunner.OpenArchives("", True)
 
         Dim SQLClientePerchè As String
         SQLClientePerchè = StringTable.GetString2(681586) & CompanyCode & StringTable.GetString2(681610) & DocumentNumber & _
