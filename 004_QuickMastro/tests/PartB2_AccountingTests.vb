@@ -74,4 +74,25 @@ Public Class PartB2_AccountingTests
         End Using
         Assert.Equal(3, SessionState.AppState.ScaleFactorX)
     End Sub
+    ' The ledger balances gather the journal entries of a date range from the index table: each
+    ' filled code slot of an entry in range gives one row (a code once per entry); others are left.
+    <Fact>
+    Public Sub IndexRecordsListEachCodeOfTheEntriesInRange()
+        SessionState.AppState.ReportQuantityColumn = IO.Path.Combine(IO.Path.GetTempPath(), "b2_" & Guid.NewGuid().ToString("N") & ".dbf")
+        Apollo.ApolloAPI.sx_Use(SessionState.AppState.ReportQuantityColumn, "", 2, 3)
+        For Each e In {({"1020304", "", "4010101", "1020304"}, "15032024"), ({"2020202"}, "15032023")}
+            Apollo.ApolloAPI.sx_AppendBlank()
+            For i = 0 To 10
+                Apollo.ApolloAPI.sx_Replace("rec_str" & i, 1024, If(i < e.Item1.Length, e.Item1(i), "").PadRight(30))
+            Next
+            Apollo.ApolloAPI.sx_Replace("data_reg", 1024, e.Item2)
+            Apollo.ApolloAPI.sx_Replace("num_reg", 1024, "00012")
+        Next
+        Apollo.ApolloAPI.sx_Commit() : Apollo.ApolloAPI.sx_Close()
+        Dim rows As New List(Of QuickMastro.clsFaIndiciReturn)
+        Assert.True(IndexLookup.IndexQueries.LoadIndexRecords("01/01/2024", "31/12/2024", rows, False))
+        Assert.Equal({"1020304", "4010101"}, rows.Select(Function(r) r.sCodice))
+        Assert.Equal("24/03/15", rows(0).sData)
+        Assert.Equal("4010101240315" & "00012", rows(1).sOrdina)
+    End Sub
 End Class

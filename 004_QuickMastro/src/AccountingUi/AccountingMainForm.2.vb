@@ -207,7 +207,7 @@ Partial Class AccountingMainForm
                 End If
                 Dim entryForm As New AccountEntry.DeferredVatForm(Me)
                 With entryForm
-                    .InitializeEntry()
+                    .PrepareNewRecord()
                     ' Rows 0 and 1 post the sales amount and rows 2 and 3 post the purchase
                     ' amount. Each amount appears once in column 2 and once in column 3, so the
                     ' entry balances.
