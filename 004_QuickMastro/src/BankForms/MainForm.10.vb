@@ -101,36 +101,36 @@ Partial Friend Class MainForm
             ' Erario row layout, 1-based: code 1-6, instalment 7-14, year 15-18, debit 19-33,
             ' credit 34-48. Val stops at the first non-numeric character and yields 0 for a blank
             ' slice, so an empty amount shows as 0.00.
-            GetCodTrib()(index).Text = Mid(erarioRows(index), 1, 6)
+            txtCodTrib(index).Text = Mid(erarioRows(index), 1, 6)
             txtRate(index).Text = Mid(erarioRows(index), 7, 8)
             txtAnno(index).Text = Mid(erarioRows(index), 15, 4)
             txtDebito(index).Text = FormatDecimal(Val(Mid(erarioRows(index), 19, 15)), 2)
-            GetCredito()(index).Text = FormatDecimal(Val(Mid(erarioRows(index), 34, 15)), 2)
+            txtCredito(index).Text = FormatDecimal(Val(Mid(erarioRows(index), 34, 15)), 2)
 
         Next
 
         ' INPS layout: 1-5, 6-11, 12-31, 32-39, 40-47, debit 48-62, credit 63-77.
         For index = 0 To 3
 
-            GetRemarkBoxes()(index).Text = Mid(inpsRows(index), 1, 5)
-            GetAmountBoxes()(index).Text = Mid(inpsRows(index), 6, 6)
-            GetNoteBoxes()(index).Text = Mid(inpsRows(index), 12, 20)
-            GetCodeBoxes()(index).Text = Mid(inpsRows(index), 32, 8)
-            GetDateBoxes()(index).Text = Mid(inpsRows(index), 40, 8)
-            GetInpsDebito()(index).Text = FormatDecimal(Val(Mid(inpsRows(index), 48, 15)), 2)
-            GetInpsCredito()(index).Text = FormatDecimal(Val(Mid(inpsRows(index), 63, 15)), 2)
+            RemarkBoxes(index).Text = Mid(inpsRows(index), 1, 5)
+            AmountBoxes(index).Text = Mid(inpsRows(index), 6, 6)
+            NoteBoxes(index).Text = Mid(inpsRows(index), 12, 20)
+            CodeBoxes(index).Text = Mid(inpsRows(index), 32, 8)
+            DateBoxes(index).Text = Mid(inpsRows(index), 40, 8)
+            inpsDebito(index).Text = FormatDecimal(Val(Mid(inpsRows(index), 48, 15)), 2)
+            inpsCredito(index).Text = FormatDecimal(Val(Mid(inpsRows(index), 63, 15)), 2)
 
         Next
 
         ' Regioni layout: 1-5, 6-11, instalment 12-19, year 20-23, debit 24-38, credit 39-53.
         For index = 0 To 3
 
-            GetRegioniCodice()(index).Text = Mid(regioniRows(index), 1, 5)
-            GetRegioniTributo()(index).Text = Mid(regioniRows(index), 6, 6)
-            GetRegioniRateazione()(index).Text = Mid(regioniRows(index), 12, 8)
-            GetRegioniAnno()(index).Text = Mid(regioniRows(index), 20, 4)
-            GetRegioniDebito()(index).Text = FormatDecimal(Val(Mid(regioniRows(index), 24, 15)), 2)
-            GetRegioniCredito()(index).Text = FormatDecimal(Val(Mid(regioniRows(index), 39, 15)), 2)
+            regioniCodice(index).Text = Mid(regioniRows(index), 1, 5)
+            regioniTributo(index).Text = Mid(regioniRows(index), 6, 6)
+            regioniRateazione(index).Text = Mid(regioniRows(index), 12, 8)
+            regioniAnno(index).Text = Mid(regioniRows(index), 20, 4)
+            regioniDebito(index).Text = FormatDecimal(Val(Mid(regioniRows(index), 24, 15)), 2)
+            regioniCredito(index).Text = FormatDecimal(Val(Mid(regioniRows(index), 39, 15)), 2)
 
         Next
 
@@ -138,17 +138,17 @@ Partial Friend Class MainForm
         ' 20-27, 28-31, debit 32-46, credit 47-61.
         For index = 0 To 3
 
-            GetHandlingBoxes()(index).Text = Mid(entiLocaliRows(index), 1, 5)
-            GetSummaryBoxes()(index).Text = Mid(entiLocaliRows(index), 6, 1)
-            GetLedgerBoxes()(index).Text = Mid(entiLocaliRows(index), 7, 1)
-            GetTaxBoxes()(index).Text = Mid(entiLocaliRows(index), 8, 1)
-            GetExportBoxes()(index).Text = Mid(entiLocaliRows(index), 9, 1)
-            GetArchiveBoxes()(index).Text = Mid(entiLocaliRows(index), 10, 4)
-            GetImportBoxes()(index).Text = Mid(entiLocaliRows(index), 14, 6)
-            GetReportBoxes()(index).Text = Mid(entiLocaliRows(index), 20, 8)
-            GetShippingBoxes()(index).Text = Mid(entiLocaliRows(index), 28, 4)
-            GetReceiptBoxes()(index).Text = FormatDecimal(Val(Mid(entiLocaliRows(index), 32, 15)), 2)
-            GetInvoiceBoxes()(index).Text = FormatDecimal(Val(Mid(entiLocaliRows(index), 47, 15)), 2)
+            HandlingBoxes(index).Text = Mid(entiLocaliRows(index), 1, 5)
+            SummaryBoxes(index).Text = Mid(entiLocaliRows(index), 6, 1)
+            LedgerBoxes(index).Text = Mid(entiLocaliRows(index), 7, 1)
+            TaxBoxes(index).Text = Mid(entiLocaliRows(index), 8, 1)
+            ExportBoxes(index).Text = Mid(entiLocaliRows(index), 9, 1)
+            ArchiveBoxes(index).Text = Mid(entiLocaliRows(index), 10, 4)
+            ImportBoxes(index).Text = Mid(entiLocaliRows(index), 14, 6)
+            ReportBoxes(index).Text = Mid(entiLocaliRows(index), 20, 8)
+            ShippingBoxes(index).Text = Mid(entiLocaliRows(index), 28, 4)
+            ReceiptBoxes(index).Text = FormatDecimal(Val(Mid(entiLocaliRows(index), 32, 15)), 2)
+            InvoiceBoxes(index).Text = FormatDecimal(Val(Mid(entiLocaliRows(index), 47, 15)), 2)
 
         Next
 
@@ -156,27 +156,27 @@ Partial Friend Class MainForm
         ' 65-79.
         For index = 0 To 2
 
-            GetSortBoxes()(index).Text = Mid(inailRows(index), 1, 6)
-            GetInailNumero()(index).Text = Mid(inailRows(index), 7, 10)
-            GetSearchBoxes()(index).Text = Mid(inailRows(index), 17, 5)
-            GetInailRiferimento()(index).Text = Mid(inailRows(index), 22, 8)
-            GetFilterBoxes()(index).Text = Mid(inailRows(index), 30, 20)
-            GetInailDebito()(index).Text = FormatDecimal(Val(Mid(inailRows(index), 50, 15)), 2)
-            GetInailCredito()(index).Text = FormatDecimal(Val(Mid(inailRows(index), 65, 15)), 2)
+            SortBoxes(index).Text = Mid(inailRows(index), 1, 6)
+            inailNumero(index).Text = Mid(inailRows(index), 7, 10)
+            SearchBoxes(index).Text = Mid(inailRows(index), 17, 5)
+            inailRiferimento(index).Text = Mid(inailRows(index), 22, 8)
+            FilterBoxes(index).Text = Mid(inailRows(index), 30, 20)
+            inailDebito(index).Text = FormatDecimal(Val(Mid(inailRows(index), 50, 15)), 2)
+            inailCredito(index).Text = FormatDecimal(Val(Mid(inailRows(index), 65, 15)), 2)
 
         Next
 
         ' Altri enti layout: 1-6, 7-12, 13-20, 21-30, 31-38, 39-46, amounts 47-61 and 62-76.
         For index = 0 To 1
 
-            GetTotalBoxes()(index).Text = Mid(altriEntiRows(index), 1, 6)
-            GetStatusBoxes()(index).Text = Mid(altriEntiRows(index), 7, 6)
-            GetValueBoxes()(index).Text = Mid(altriEntiRows(index), 13, 8)
-            GetDiscountBoxes()(index).Text = Mid(altriEntiRows(index), 21, 10)
-            GetTitleBoxes()(index).Text = Mid(altriEntiRows(index), 31, 8)
-            GetNameBoxes()(index).Text = Mid(altriEntiRows(index), 39, 8)
-            GetPriceBoxes()(index).Text = FormatDecimal(Val(Mid(altriEntiRows(index), 47, 15)), 2)
-            GetQuantityBoxes()(index).Text = FormatDecimal(Val(Mid(altriEntiRows(index), 62, 15)), 2)
+            TotalBoxes(index).Text = Mid(altriEntiRows(index), 1, 6)
+            StatusBoxes(index).Text = Mid(altriEntiRows(index), 7, 6)
+            ValueBoxes(index).Text = Mid(altriEntiRows(index), 13, 8)
+            DiscountBoxes(index).Text = Mid(altriEntiRows(index), 21, 10)
+            TitleBoxes(index).Text = Mid(altriEntiRows(index), 31, 8)
+            NameBoxes(index).Text = Mid(altriEntiRows(index), 39, 8)
+            PriceBoxes(index).Text = FormatDecimal(Val(Mid(altriEntiRows(index), 47, 15)), 2)
+            QuantityBoxes(index).Text = FormatDecimal(Val(Mid(altriEntiRows(index), 62, 15)), 2)
 
         Next
 

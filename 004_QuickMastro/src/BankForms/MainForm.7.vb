@@ -30,7 +30,7 @@ Partial Friend Class MainForm
     ''' a printed slip always has its data stored first.
     ''' </summary>
     Private Sub OnFormLoad(a As Object, c As EventArgs) Handles btnStampa.Click
-        If LicenseChecks.IsModuleEnabled("ModuloF24", False) Then
+        If LicenseChecks.IsFieldEditable("ModuloF24", False) Then
             If ValidateInputs() Then
                 SaveRecords()
                 GenerateReport()
@@ -43,7 +43,7 @@ Partial Friend Class MainForm
     End Sub
 
     Private Sub OnRavvedimentoClick(a As Object, c As EventArgs) Handles cmdRavv.Click
-        If Not LicenseChecks.IsModuleEnabled("ModuloRavvedimento", False) Then Exit Sub
+        If Not LicenseChecks.IsFieldEditable("ModuloRavvedimento", False) Then Exit Sub
         RavvedimentoForm.ShowDialog()
 
         Dim codice As String
@@ -86,7 +86,7 @@ Partial Friend Class MainForm
                         SSTab1.SelectedIndex = 0 'tributi erariali
                         yy = -1
                         For i = 0 To 5
-                            If Trim(GetCodTrib()(i).Text) = "" Then
+                            If Trim(txtCodTrib(i).Text) = "" Then
                                 yy = i
                                 Exit For
                             End If
@@ -105,14 +105,14 @@ Partial Friend Class MainForm
 
                         ' Rows are written in order starting from the first empty code box; the
                         ' rows after it are not checked.
-                        GetCodTrib()(yy).Text = codice
+                        txtCodTrib(yy).Text = codice
                         txtRate(yy).Text = aliq
                         txtAnno(yy).Text = annoImp
                         txtDebito(yy).Text = AmountFormatter.FormatDecimal(imp1, 2)
 
                         If rata2 <> "" Then
                             yy = yy + 1
-                            GetCodTrib()(yy).Text = rata2
+                            txtCodTrib(yy).Text = rata2
                             txtRate(yy).Text = aliq2
                             txtAnno(yy).Text = annoImp
                             txtDebito(yy).Text = AmountFormatter.FormatDecimal(imp2, 2)
@@ -120,7 +120,7 @@ Partial Friend Class MainForm
 
                         If rata3 <> "" Then
                             yy = yy + 1
-                            GetCodTrib()(yy).Text = rata3
+                            txtCodTrib(yy).Text = rata3
                             txtRate(yy).Text = aliq3
                             txtAnno(yy).Text = annoImp
                             txtDebito(yy).Text = AmountFormatter.FormatDecimal(impAcc, 2)
@@ -131,7 +131,7 @@ Partial Friend Class MainForm
                         SSTab1.SelectedIndex = 2 'Regioni
                         yy = -1
                         For i = 0 To 5
-                            If Trim(GetRegioniTributo()(i).Text) = "" Then
+                            If Trim(regioniTributo(i).Text) = "" Then
                                 yy = i
                                 Exit For
                             End If
@@ -145,28 +145,28 @@ Partial Friend Class MainForm
                         End If
 
 
-                        GetRegioniCodice()(yy).Text = descr
-                        GetRegioniTributo()(yy).Text = codice
-                        GetRegioniRateazione()(yy).Text = aliq
-                        GetRegioniAnno()(yy).Text = annoImp
-                        GetRegioniDebito()(yy).Text = AmountFormatter.FormatDecimal(imp1, 2)
+                        regioniCodice(yy).Text = descr
+                        regioniTributo(yy).Text = codice
+                        regioniRateazione(yy).Text = aliq
+                        regioniAnno(yy).Text = annoImp
+                        regioniDebito(yy).Text = AmountFormatter.FormatDecimal(imp1, 2)
 
                         If rata2 <> "" Then
                             yy = yy + 1
-                            GetRegioniCodice()(yy).Text = descr
-                            GetRegioniTributo()(yy).Text = rata2
-                            GetRegioniRateazione()(yy).Text = aliq2
-                            GetRegioniAnno()(yy).Text = annoImp
-                            GetRegioniDebito()(yy).Text = AmountFormatter.FormatDecimal(imp2, 2)
+                            regioniCodice(yy).Text = descr
+                            regioniTributo(yy).Text = rata2
+                            regioniRateazione(yy).Text = aliq2
+                            regioniAnno(yy).Text = annoImp
+                            regioniDebito(yy).Text = AmountFormatter.FormatDecimal(imp2, 2)
                         End If
 
                         If rata3 <> "" Then
                             yy = yy + 1
-                            GetRegioniCodice()(yy).Text = descr
-                            GetRegioniTributo()(yy).Text = rata3
-                            GetRegioniRateazione()(yy).Text = aliq3
-                            GetRegioniAnno()(yy).Text = annoImp
-                            GetRegioniDebito()(yy).Text = AmountFormatter.FormatDecimal(impAcc, 2)
+                            regioniCodice(yy).Text = descr
+                            regioniTributo(yy).Text = rata3
+                            regioniRateazione(yy).Text = aliq3
+                            regioniAnno(yy).Text = annoImp
+                            regioniDebito(yy).Text = AmountFormatter.FormatDecimal(impAcc, 2)
                         End If
 
                     End If
@@ -175,7 +175,7 @@ Partial Friend Class MainForm
                         SSTab1.SelectedIndex = 2 'Regioni
                         yy = -1
                         For i = 0 To 5
-                            If Trim(GetImportBoxes()(i).Text) = "" Then
+                            If Trim(ImportBoxes(i).Text) = "" Then
                                 yy = i
                                 Exit For
                             End If
@@ -188,28 +188,28 @@ Partial Friend Class MainForm
                         End If
 
 
-                        GetHandlingBoxes()(yy).Text = descr
-                        GetImportBoxes()(yy).Text = codice
-                        GetReportBoxes()(yy).Text = aliq
-                        GetShippingBoxes()(yy).Text = annoImp
-                        GetReceiptBoxes()(yy).Text = AmountFormatter.FormatDecimal(imp1, 2)
+                        HandlingBoxes(yy).Text = descr
+                        ImportBoxes(yy).Text = codice
+                        ReportBoxes(yy).Text = aliq
+                        ShippingBoxes(yy).Text = annoImp
+                        ReceiptBoxes(yy).Text = AmountFormatter.FormatDecimal(imp1, 2)
 
                         If rata2 <> "" Then
                             yy = yy + 1
-                            GetHandlingBoxes()(yy).Text = descr
-                            GetImportBoxes()(yy).Text = rata2
-                            GetReportBoxes()(yy).Text = aliq2
-                            GetShippingBoxes()(yy).Text = annoImp
-                            GetReceiptBoxes()(yy).Text = AmountFormatter.FormatDecimal(imp2, 2)
+                            HandlingBoxes(yy).Text = descr
+                            ImportBoxes(yy).Text = rata2
+                            ReportBoxes(yy).Text = aliq2
+                            ShippingBoxes(yy).Text = annoImp
+                            ReceiptBoxes(yy).Text = AmountFormatter.FormatDecimal(imp2, 2)
                         End If
 
                         If rata3 <> "" Then
                             yy = yy + 1
-                            GetHandlingBoxes()(yy).Text = descr
-                            GetImportBoxes()(yy).Text = rata3
-                            GetReportBoxes()(yy).Text = aliq3
-                            GetShippingBoxes()(yy).Text = annoImp
-                            GetReceiptBoxes()(yy).Text = AmountFormatter.FormatDecimal(impAcc, 2)
+                            HandlingBoxes(yy).Text = descr
+                            ImportBoxes(yy).Text = rata3
+                            ReportBoxes(yy).Text = aliq3
+                            ShippingBoxes(yy).Text = annoImp
+                            ReceiptBoxes(yy).Text = AmountFormatter.FormatDecimal(impAcc, 2)
                         End If
 
                     End If
@@ -238,13 +238,13 @@ Partial Friend Class MainForm
     ''' </summary>
     Private Sub OnCodeFieldChanged(a As Object, c As EventArgs)
         Dim i As Short
-        i = GetInvoiceBoxes().GetIndex(a)
+        i = InvoiceBoxes.GetIndex(a)
         CalculateTotals()
     End Sub
 
     Private Sub OnRateFieldChanged(a As Object, c As EventArgs)
         Dim i As Short
-        i = GetReceiptBoxes().GetIndex(a)
+        i = ReceiptBoxes.GetIndex(a)
         CalculateTotals()
     End Sub
 
@@ -262,43 +262,43 @@ Partial Friend Class MainForm
 
     Private Sub OnAnnoFieldChanged(a As Object, c As EventArgs)
         Dim i As Short
-        i = GetInailCredito().GetIndex(a)
+        i = inailCredito.GetIndex(a)
         CalculateTotals()
     End Sub
 
     Private Sub OnDataFieldChanged(a As Object, c As EventArgs)
         Dim i As Short
-        i = GetInailDebito().GetIndex(a)
+        i = inailDebito.GetIndex(a)
         CalculateTotals()
     End Sub
 
     Private Sub OnDebitoFieldChanged(a As Object, c As EventArgs)
         Dim i As Short
-        i = GetInpsCredito().GetIndex(a)
+        i = inpsCredito.GetIndex(a)
         CalculateTotals()
     End Sub
 
     Private Sub OnRateTwoFieldChanged(a As Object, c As EventArgs)
         Dim i As Short
-        i = GetInpsDebito().GetIndex(a)
+        i = inpsDebito.GetIndex(a)
         CalculateTotals()
     End Sub
 
     Private Sub OnAnnoTwoFieldChanged(a As Object, c As EventArgs)
         Dim i As Short
-        i = GetRegioniCredito().GetIndex(a)
+        i = regioniCredito.GetIndex(a)
         CalculateTotals()
     End Sub
 
     Private Sub OnDebitoTwoFieldChanged(a As Object, c As EventArgs)
         Dim i As Short
-        i = GetRegioniDebito().GetIndex(a)
+        i = regioniDebito.GetIndex(a)
         CalculateTotals()
     End Sub
 
     Private Sub OnCodeTwoFieldChanged(a As Object, c As EventArgs)
         Dim i As Short
-        i = GetCredito().GetIndex(a)
+        i = txtCredito.GetIndex(a)
         CalculateTotals()
     End Sub
 
@@ -315,12 +315,12 @@ Partial Friend Class MainForm
     Public Sub FillInstallmentRow(a As Double, c As Double, d As String)
 
         ' The code is cleared first, so any d that no branch below matches leaves it empty.
-        GetCodTrib()(0).Text = ""
+        txtCodTrib(0).Text = ""
         If a > 0 Then
             txtDebito(0).Text = AmountFormatter.FormatDecimal(a + c, 2)
             ' The year is taken from characters 7 to 10 of today's text.
             txtAnno(0).Text = Mid(AppState.TodayText, 7, 4)
-            GetCodTrib()(0).Text = ""
+            txtCodTrib(0).Text = ""
             If Val(AppState.Periodicita) = 2 Then
                 ' With Periodicita 2, d from 10 to 12 leaves the debit and the year empty.
                 If Val(d) <= 12 And Val(d) >= 10 Then
@@ -333,16 +333,16 @@ Partial Friend Class MainForm
             ' 1687, 4 to 6 gives 1989, 7 to 9 gives 1001, and 10 to 12 gives an empty code.
             If Val(AppState.Periodicita) = 2 Then
                 If Val(d) <= 12 Then
-                    GetCodTrib()(0).Text = ""
+                    txtCodTrib(0).Text = ""
                 End If
                 If Val(d) <= 9 Then
-                    GetCodTrib()(0).Text = "1001"
+                    txtCodTrib(0).Text = "1001"
                 End If
                 If Val(d) <= 6 Then
-                    GetCodTrib()(0).Text = "1989"
+                    txtCodTrib(0).Text = "1989"
                 End If
                 If Val(d) <= 3 Then
-                    GetCodTrib()(0).Text = "1687"
+                    txtCodTrib(0).Text = "1687"
                 End If
 
             End If
@@ -352,29 +352,29 @@ Partial Friend Class MainForm
             If Val(AppState.Periodicita) = 1 Then
                 Select Case Val(d)
                     Case 1
-                        GetCodTrib()(0).Text = "0101"
+                        txtCodTrib(0).Text = "0101"
                     Case 2
-                        GetCodTrib()(0).Text = "0102"
+                        txtCodTrib(0).Text = "0102"
                     Case 3
-                        GetCodTrib()(0).Text = "0103"
+                        txtCodTrib(0).Text = "0103"
                     Case 4
-                        GetCodTrib()(0).Text = "0104"
+                        txtCodTrib(0).Text = "0104"
                     Case 5
-                        GetCodTrib()(0).Text = "0105"
+                        txtCodTrib(0).Text = "0105"
                     Case 6
-                        GetCodTrib()(0).Text = "0106"
+                        txtCodTrib(0).Text = "0106"
                     Case 7
-                        GetCodTrib()(0).Text = "0107"
+                        txtCodTrib(0).Text = "0107"
                     Case 8
-                        GetCodTrib()(0).Text = "0108"
+                        txtCodTrib(0).Text = "0108"
                     Case 9
-                        GetCodTrib()(0).Text = "0109"
+                        txtCodTrib(0).Text = "0109"
                     Case 10
-                        GetCodTrib()(0).Text = "0110"
+                        txtCodTrib(0).Text = "0110"
                     Case 11
-                        GetCodTrib()(0).Text = "0111"
+                        txtCodTrib(0).Text = "0111"
                     Case 12
-                        GetCodTrib()(0).Text = "0112"
+                        txtCodTrib(0).Text = "0112"
 
 
                 End Select
@@ -383,7 +383,7 @@ Partial Friend Class MainForm
 
         Else
             ' A zero amount also lands here and fills the credit box.
-            GetCredito()(0).Text = AmountFormatter.FormatDecimal(Math.Abs(a), 2)
+            txtCredito(0).Text = AmountFormatter.FormatDecimal(Math.Abs(a), 2)
 
         End If
         ' Totals are recalculated on both paths, so the slip total matches row 0.

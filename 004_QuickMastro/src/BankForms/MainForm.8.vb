@@ -34,38 +34,38 @@ Partial Friend Class MainForm
         For i = 0 To 5
             ' Val returns 0 for an empty box, so unfilled rows add nothing. Val also ignores the
             ' culture and stops at the first character it cannot read as a number.
-            TotSalA += Val(Formatting.AmountFormatter.NormalizeNumber(txtDebito(i).Text))
-            TotSalB += Val(Formatting.AmountFormatter.NormalizeNumber(GetCredito()(i).Text))
+            TotSalA += Val(Formatting.AmountFormatter.NormalizeDecimalText(txtDebito(i).Text))
+            TotSalB += Val(Formatting.AmountFormatter.NormalizeDecimalText(txtCredito(i).Text))
         Next
 
         'Popolamento sezione: INPS DIPENDENTI/PREVIDENZIALI
         For i = 0 To 3
-            TotSalC += Val(Formatting.AmountFormatter.NormalizeNumber(GetInpsDebito()(i).Text))
-            TotSalD += Val(Formatting.AmountFormatter.NormalizeNumber(GetInpsCredito()(i).Text))
+            TotSalC += Val(Formatting.AmountFormatter.NormalizeDecimalText(inpsDebito(i).Text))
+            TotSalD += Val(Formatting.AmountFormatter.NormalizeDecimalText(inpsCredito(i).Text))
         Next
 
         'Popolamento sezione: REGIONI/ENTI LOCALI/ALTRO.
         For i = 0 To 3
-            TotSalE += Val(Formatting.AmountFormatter.NormalizeNumber(GetRegioniDebito()(i).Text))
-            TotSalF += Val(Formatting.AmountFormatter.NormalizeNumber(GetRegioniCredito()(i).Text))
+            TotSalE += Val(Formatting.AmountFormatter.NormalizeDecimalText(regioniDebito(i).Text))
+            TotSalF += Val(Formatting.AmountFormatter.NormalizeDecimalText(regioniCredito(i).Text))
         Next
 
         ' Popolamento sezione: ENTI PRODUTTORI
         For i = 0 To 3
-            TotSalG += Val(Formatting.AmountFormatter.NormalizeNumber(GetReceiptBoxes()(i).Text))
-            TotSalH += Val(Formatting.AmountFormatter.NormalizeNumber(GetInvoiceBoxes()(i).Text))
+            TotSalG += Val(Formatting.AmountFormatter.NormalizeDecimalText(ReceiptBoxes(i).Text))
+            TotSalH += Val(Formatting.AmountFormatter.NormalizeDecimalText(InvoiceBoxes(i).Text))
         Next
 
         'Popolamento sezione: INAIL
         For i = 0 To 2
-            TotSalI += Val(Formatting.AmountFormatter.NormalizeNumber(GetInailDebito()(i).Text))
-            TotSalL += Val(Formatting.AmountFormatter.NormalizeNumber(GetInailCredito()(i).Text))
+            TotSalI += Val(Formatting.AmountFormatter.NormalizeDecimalText(inailDebito(i).Text))
+            TotSalL += Val(Formatting.AmountFormatter.NormalizeDecimalText(inailCredito(i).Text))
         Next
 
         'Popolamento sezione: ALTRO.
         For i = 0 To 1
-            TotSalM += Val(Formatting.AmountFormatter.NormalizeNumber(GetPriceBoxes()(i).Text))
-            TotSalN += Val(Formatting.AmountFormatter.NormalizeNumber(GetQuantityBoxes()(i).Text))
+            TotSalM += Val(Formatting.AmountFormatter.NormalizeDecimalText(PriceBoxes(i).Text))
+            TotSalN += Val(Formatting.AmountFormatter.NormalizeDecimalText(QuantityBoxes(i).Text))
         Next
 
         txtTotA.Text = Formatting.AmountFormatter.FormatDecimal(TotSalA, 2)
@@ -97,11 +97,11 @@ Partial Friend Class MainForm
         ' The final balance is rebuilt from the section balance texts written just above, not from
         ' the raw totals, so it always equals the sum of the rounded figures shown. Those texts
         ' must be set before this line.
-        Dim tmp As Decimal = (Val(Formatting.AmountFormatter.NormalizeNumber(erarioSaldo.Text)))
+        Dim tmp As Decimal = (Val(Formatting.AmountFormatter.NormalizeDecimalText(erarioSaldo.Text)))
 
         ' Example: section balances 150.10, -49.90 and 0 give 100.20. Sections left blank add
         ' zero.
-        SaldoFinale.Text = Formatting.AmountFormatter.FormatDecimal(Math.Round(tmp + Val(Formatting.AmountFormatter.NormalizeNumber(inpsSaldo.Text)) + Val(Formatting.AmountFormatter.NormalizeNumber(regioniSaldoEF.Text)) + Val(Formatting.AmountFormatter.NormalizeNumber(entiSaldoGH.Text)) + Val(Formatting.AmountFormatter.NormalizeNumber(inailSaldoIL.Text)) + Val(Formatting.AmountFormatter.NormalizeNumber(altriSaldoMN.Text)), 2), 2)
+        SaldoFinale.Text = Formatting.AmountFormatter.FormatDecimal(Math.Round(tmp + Val(Formatting.AmountFormatter.NormalizeDecimalText(inpsSaldo.Text)) + Val(Formatting.AmountFormatter.NormalizeDecimalText(regioniSaldoEF.Text)) + Val(Formatting.AmountFormatter.NormalizeDecimalText(entiSaldoGH.Text)) + Val(Formatting.AmountFormatter.NormalizeDecimalText(inailSaldoIL.Text)) + Val(Formatting.AmountFormatter.NormalizeDecimalText(altriSaldoMN.Text)), 2), 2)
     End Sub
 
     '«FUNZIONI CONTROLLO GENERAZIONE COMUNICAZIONE TELEMATICA»
@@ -118,8 +118,8 @@ Partial Friend Class MainForm
             ' The parentheses make this read as (debit or credit non-zero) And no code. Without
             ' them And would bind first. Or and And do not short-circuit, so both amounts are
             ' always parsed.
-            If (Val(Formatting.AmountFormatter.NormalizeNumber(txtDebito(r).Text)) <> 0 Or Val(Formatting.AmountFormatter.NormalizeNumber(GetCredito()(r).Text)) <> 0) _
-                    And Trim(GetCodTrib()(r).Text) = "" Then
+            If (Val(Formatting.AmountFormatter.NormalizeDecimalText(txtDebito(r).Text)) <> 0 Or Val(Formatting.AmountFormatter.NormalizeDecimalText(txtCredito(r).Text)) <> 0) _
+                    And Trim(txtCodTrib(r).Text) = "" Then
                 ' Only the first failing row is reported. The sections are checked in the same
                 ' order and row counts as in CalculateTotals.
                 QuickMastro.MsgBoxOverrides.MsgBox(My.Resources.en_Msg.TELEMATICA_NON_COMPILABILE_SCHEDA_ERARIO, MsgBoxStyle.Information, My.Resources.en_Msg.TITOLO_TELEMATICA)
@@ -128,47 +128,47 @@ Partial Friend Class MainForm
      Next
      'SEZ. INPS
      For r = 0 To 3
-            If (Val(Formatting.AmountFormatter.NormalizeNumber(GetInpsDebito()(r).Text)) <> 0 Or Val(Formatting.AmountFormatter.NormalizeNumber(GetInpsCredito()(r).Text)) <> 0) _
-               And Trim(GetRemarkBoxes()(r).Text) = "" Then
+            If (Val(Formatting.AmountFormatter.NormalizeDecimalText(inpsDebito(r).Text)) <> 0 Or Val(Formatting.AmountFormatter.NormalizeDecimalText(inpsCredito(r).Text)) <> 0) _
+               And Trim(RemarkBoxes(r).Text) = "" Then
                 QuickMastro.MsgBoxOverrides.MsgBox(My.Resources.en_Msg.TELEMATICA_NON_COMPILABILE_SCHEDA_INPS, MsgBoxStyle.Information, My.Resources.en_Msg.TITOLO_TELEMATICA)
                 Exit Function
             End If
      Next
      'SEZ.REGIONI.
      For r = 0 To 3
-            If (Val(Formatting.AmountFormatter.NormalizeNumber(GetRegioniDebito()(r).Text)) <> 0 Or Val(Formatting.AmountFormatter.NormalizeNumber(GetRegioniCredito()(r).Text)) <> 0) _
-                      And Trim(GetRegioniCodice()(r).Text) = "" Then
+            If (Val(Formatting.AmountFormatter.NormalizeDecimalText(regioniDebito(r).Text)) <> 0 Or Val(Formatting.AmountFormatter.NormalizeDecimalText(regioniCredito(r).Text)) <> 0) _
+                      And Trim(regioniCodice(r).Text) = "" Then
                 QuickMastro.MsgBoxOverrides.MsgBox(My.Resources.en_Msg.TELEMATICA_NON_COMPILABILE_SCHEDA_REGIONI, MsgBoxStyle.Information, My.Resources.en_Msg.TITOLO_TELEMATICA)
                 Exit Function
             End If
      Next
      'SEZ.ENTI PRODUTTORI.
      For r = 0 To 3
-            If (Val(Formatting.AmountFormatter.NormalizeNumber(GetReceiptBoxes()(r).Text)) <> 0 Or Val(Formatting.AmountFormatter.NormalizeNumber(GetInvoiceBoxes()(r).Text)) <> 0) _
-                                       And Trim(GetHandlingBoxes()(r).Text) = "" Then
+            If (Val(Formatting.AmountFormatter.NormalizeDecimalText(ReceiptBoxes(r).Text)) <> 0 Or Val(Formatting.AmountFormatter.NormalizeDecimalText(InvoiceBoxes(r).Text)) <> 0) _
+                                       And Trim(HandlingBoxes(r).Text) = "" Then
                 QuickMastro.MsgBoxOverrides.MsgBox(My.Resources.en_Msg.TELEMATICA_NON_COMPILABILE_SCHEDA_ENTI_PRODUTTORI, MsgBoxStyle.Information, My.Resources.en_Msg.TITOLO_TELEMATICA)
                 Exit Function
             End If
      Next
      'SEZ.INAIL.
      For r = 0 To 2
-            If (Val(Formatting.AmountFormatter.NormalizeNumber(GetInailDebito()(r).Text)) <> 0 Or Val(Formatting.AmountFormatter.NormalizeNumber(GetInailCredito()(r).Text)) <> 0) _
-                                                     And Trim(GetSortBoxes()(r).Text) = "" Then
+            If (Val(Formatting.AmountFormatter.NormalizeDecimalText(inailDebito(r).Text)) <> 0 Or Val(Formatting.AmountFormatter.NormalizeDecimalText(inailCredito(r).Text)) <> 0) _
+                                                     And Trim(SortBoxes(r).Text) = "" Then
                 QuickMastro.MsgBoxOverrides.MsgBox(My.Resources.en_Msg.TELEMATICA_NON_COMPILABILE_SCHEDA_INAIL, MsgBoxStyle.Information, My.Resources.en_Msg.TITOLO_TELEMATICA)
                 Exit Function
             End If
      Next
      'SEZ.ALTRO.
      For r = 0 To 1
-            If (Val(Formatting.AmountFormatter.NormalizeNumber(GetPriceBoxes()(r).Text)) <> 0 Or Val(Formatting.AmountFormatter.NormalizeNumber(GetQuantityBoxes()(r).Text)) <> 0) _
-               And Trim(GetStatusBoxes()(r).Text) = "" Then
+            If (Val(Formatting.AmountFormatter.NormalizeDecimalText(PriceBoxes(r).Text)) <> 0 Or Val(Formatting.AmountFormatter.NormalizeDecimalText(QuantityBoxes(r).Text)) <> 0) _
+               And Trim(StatusBoxes(r).Text) = "" Then
                 QuickMastro.MsgBoxOverrides.MsgBox(My.Resources.en_Msg.TELEMATICA_NON_COMPILABILE_SCHEDA_ALTRO, MsgBoxStyle.Information, My.Resources.en_Msg.TITOLO_TELEMATICA)
                 Exit Function
             End If
      Next
 
      'SALDO DEVE ESSERE OBBLIGATORIAMENTE >= 0.
-     If Val(Formatting.AmountFormatter.NormalizeNumber(SaldoFinale.Text)) < 0 Then
+     If Val(Formatting.AmountFormatter.NormalizeDecimalText(SaldoFinale.Text)) < 0 Then
          ' Only a strictly negative balance is rejected. A zero balance passes.
          QuickMastro.MsgBoxOverrides.MsgBox(My.Resources.en_Msg.TELEMATICA_SALDO_NEGATIVO_NON_GENERABILE, MsgBoxStyle.Information, My.Resources.en_Msg.TITOLO_TELEMATICA)
          Exit Function

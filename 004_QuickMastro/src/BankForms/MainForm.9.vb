@@ -25,79 +25,79 @@ Partial Friend Class MainForm
             ' of 6 becomes "12" plus four spaces, and longer text is truncated without warning.
             ' This row is 6+8+4+15+15 = 48 characters. Changing any width shifts every later
             ' column in the stored text.
-            TmpField(i) = Mid(Trim(GetCodTrib()(i).Text) + Space(6), 1, 6)
+            TmpField(i) = Mid(Trim(txtCodTrib(i).Text) + Space(6), 1, 6)
             TmpField(i) = TmpField(i) + Mid(Trim(txtRate(i).Text) + Space(8), 1, 8)
             TmpField(i) = TmpField(i) + Mid(Trim(txtAnno(i).Text) + Space(4), 1, 4)
-            ' Amounts pass through funVBToXML before padding, so the 15-character column holds the
+            ' Amounts pass through NormalizeDecimalText before padding, so the 15-character column holds the
             ' converted text, not the text as typed.
-            v = AmountFormatter.funVBToXML(CStr(txtDebito(i).Text))
+            v = AmountFormatter.NormalizeDecimalText(CStr(txtDebito(i).Text))
             TmpField(i) = TmpField(i) + Mid(Trim(CStr(v)) + Space(15), 1, 15)
-            v = AmountFormatter.funVBToXML(CStr(GetCredito()(i).Text))
+            v = AmountFormatter.NormalizeDecimalText(CStr(txtCredito(i).Text))
             TmpField(i) = TmpField(i) + Mid(Trim(CStr(v)) + Space(15), 1, 15)
         Next
         For i = 0 To 3
             ' Row layout is 5+6+20+8+8+15+15 = 77 characters, for four rows.
-            TmpErario(i) = Mid(Trim(GetRemarkBoxes()(i).Text) + Space(5), 1, 5)
-            TmpErario(i) = TmpErario(i) + Mid(Trim(GetAmountBoxes()(i).Text) + Space(6), 1, 6)
-            TmpErario(i) = TmpErario(i) + Mid(Trim(GetNoteBoxes()(i).Text) + Space(20), 1, 20)
-            TmpErario(i) = TmpErario(i) + Mid(Trim(GetCodeBoxes()(i).Text) + Space(8), 1, 8)
-            TmpErario(i) = TmpErario(i) + Mid(Trim(GetDateBoxes()(i).Text) + Space(8), 1, 8)
-            v = AmountFormatter.funVBToXML(CStr(GetInpsDebito()(i).Text))
+            TmpErario(i) = Mid(Trim(RemarkBoxes(i).Text) + Space(5), 1, 5)
+            TmpErario(i) = TmpErario(i) + Mid(Trim(AmountBoxes(i).Text) + Space(6), 1, 6)
+            TmpErario(i) = TmpErario(i) + Mid(Trim(NoteBoxes(i).Text) + Space(20), 1, 20)
+            TmpErario(i) = TmpErario(i) + Mid(Trim(CodeBoxes(i).Text) + Space(8), 1, 8)
+            TmpErario(i) = TmpErario(i) + Mid(Trim(DateBoxes(i).Text) + Space(8), 1, 8)
+            v = AmountFormatter.NormalizeDecimalText(CStr(inpsDebito(i).Text))
             TmpErario(i) = TmpErario(i) + Mid(Trim(CStr(v)) + Space(15), 1, 15)
-            v = AmountFormatter.funVBToXML(CStr(GetInpsCredito()(i).Text))
+            v = AmountFormatter.NormalizeDecimalText(CStr(inpsCredito(i).Text))
             TmpErario(i) = TmpErario(i) + Mid(Trim(CStr(v)) + Space(15), 1, 15)
         Next
         For i = 0 To 3
             ' Row layout is 5+6+8+4+15+15 = 53 characters, for four rows.
-            TmpInps(i) = Mid(Trim(GetRegioniCodice()(i).Text) + Space(5), 1, 5)
-            TmpInps(i) = TmpInps(i) + Mid(Trim(GetRegioniTributo()(i).Text) + Space(6), 1, 6)
-            TmpInps(i) = TmpInps(i) + Mid(Trim(GetRegioniRateazione()(i).Text) + Space(8), 1, 8)
-            TmpInps(i) = TmpInps(i) + Mid(Trim(GetRegioniAnno()(i).Text) + Space(4), 1, 4)
-            v = AmountFormatter.funVBToXML(CStr(GetRegioniDebito()(i).Text))
+            TmpInps(i) = Mid(Trim(regioniCodice(i).Text) + Space(5), 1, 5)
+            TmpInps(i) = TmpInps(i) + Mid(Trim(regioniTributo(i).Text) + Space(6), 1, 6)
+            TmpInps(i) = TmpInps(i) + Mid(Trim(regioniRateazione(i).Text) + Space(8), 1, 8)
+            TmpInps(i) = TmpInps(i) + Mid(Trim(regioniAnno(i).Text) + Space(4), 1, 4)
+            v = AmountFormatter.NormalizeDecimalText(CStr(regioniDebito(i).Text))
             TmpInps(i) = TmpInps(i) + Mid(Trim(CStr(v)) + Space(15), 1, 15)
-            v = AmountFormatter.funVBToXML(CStr(GetRegioniCredito()(i).Text))
+            v = AmountFormatter.NormalizeDecimalText(CStr(regioniCredito(i).Text))
             TmpInps(i) = TmpInps(i) + Mid(Trim(CStr(v)) + Space(15), 1, 15)
         Next
         For i = 0 To 3
             ' Row layout is 5+1+1+1+1+4+6+8+4+15+15 = 61 characters. The four one-character
             ' columns keep only the first character entered.
-            TmpRegione(i) = Mid(Trim(GetHandlingBoxes()(i).Text) + Space(5), 1, 5)
-            TmpRegione(i) = TmpRegione(i) + Mid(Trim(GetSummaryBoxes()(i).Text) + Space(1), 1, 1)
-            TmpRegione(i) = TmpRegione(i) + Mid(Trim(GetLedgerBoxes()(i).Text) + Space(1), 1, 1)
-            TmpRegione(i) = TmpRegione(i) + Mid(Trim(GetTaxBoxes()(i).Text) + Space(1), 1, 1)
-            TmpRegione(i) = TmpRegione(i) + Mid(Trim(GetExportBoxes()(i).Text) + Space(1), 1, 1)
-            TmpRegione(i) = TmpRegione(i) + Mid(Trim(GetArchiveBoxes()(i).Text) + Space(4), 1, 4)
-            TmpRegione(i) = TmpRegione(i) + Mid(Trim(GetImportBoxes()(i).Text) + Space(6), 1, 6)
-            TmpRegione(i) = TmpRegione(i) + Mid(Trim(GetReportBoxes()(i).Text) + Space(8), 1, 8)
-            TmpRegione(i) = TmpRegione(i) + Mid(Trim(GetShippingBoxes()(i).Text) + Space(4), 1, 4)
-            v = AmountFormatter.funVBToXML(CStr(GetReceiptBoxes()(i).Text))
+            TmpRegione(i) = Mid(Trim(HandlingBoxes(i).Text) + Space(5), 1, 5)
+            TmpRegione(i) = TmpRegione(i) + Mid(Trim(SummaryBoxes(i).Text) + Space(1), 1, 1)
+            TmpRegione(i) = TmpRegione(i) + Mid(Trim(LedgerBoxes(i).Text) + Space(1), 1, 1)
+            TmpRegione(i) = TmpRegione(i) + Mid(Trim(TaxBoxes(i).Text) + Space(1), 1, 1)
+            TmpRegione(i) = TmpRegione(i) + Mid(Trim(ExportBoxes(i).Text) + Space(1), 1, 1)
+            TmpRegione(i) = TmpRegione(i) + Mid(Trim(ArchiveBoxes(i).Text) + Space(4), 1, 4)
+            TmpRegione(i) = TmpRegione(i) + Mid(Trim(ImportBoxes(i).Text) + Space(6), 1, 6)
+            TmpRegione(i) = TmpRegione(i) + Mid(Trim(ReportBoxes(i).Text) + Space(8), 1, 8)
+            TmpRegione(i) = TmpRegione(i) + Mid(Trim(ShippingBoxes(i).Text) + Space(4), 1, 4)
+            v = AmountFormatter.NormalizeDecimalText(CStr(ReceiptBoxes(i).Text))
             TmpRegione(i) = TmpRegione(i) + Mid(Trim(CStr(v)) + Space(15), 1, 15)
-            v = AmountFormatter.funVBToXML(CStr(GetInvoiceBoxes()(i).Text))
+            v = AmountFormatter.NormalizeDecimalText(CStr(InvoiceBoxes(i).Text))
             TmpRegione(i) = TmpRegione(i) + Mid(Trim(CStr(v)) + Space(15), 1, 15)
         Next
         For i = 0 To 2
             ' Row layout is 6+10+5+8+20+15+15 = 79 characters, for three rows.
-            TmpEntiLoc(i) = Mid(Trim(GetSortBoxes()(i).Text) + Space(6), 1, 6)
-            TmpEntiLoc(i) = TmpEntiLoc(i) + Mid(Trim(GetInailNumero()(i).Text) + Space(10), 1, 10)
-            TmpEntiLoc(i) = TmpEntiLoc(i) + Mid(Trim(GetSearchBoxes()(i).Text) + Space(5), 1, 5)
-            TmpEntiLoc(i) = TmpEntiLoc(i) + Mid(Trim(GetInailRiferimento()(i).Text) + Space(8), 1, 8)
-            TmpEntiLoc(i) = TmpEntiLoc(i) + Mid(Trim(GetFilterBoxes()(i).Text) + Space(20), 1, 20)
-            v = AmountFormatter.funVBToXML(CStr(GetInailDebito()(i).Text))
+            TmpEntiLoc(i) = Mid(Trim(SortBoxes(i).Text) + Space(6), 1, 6)
+            TmpEntiLoc(i) = TmpEntiLoc(i) + Mid(Trim(inailNumero(i).Text) + Space(10), 1, 10)
+            TmpEntiLoc(i) = TmpEntiLoc(i) + Mid(Trim(SearchBoxes(i).Text) + Space(5), 1, 5)
+            TmpEntiLoc(i) = TmpEntiLoc(i) + Mid(Trim(inailRiferimento(i).Text) + Space(8), 1, 8)
+            TmpEntiLoc(i) = TmpEntiLoc(i) + Mid(Trim(FilterBoxes(i).Text) + Space(20), 1, 20)
+            v = AmountFormatter.NormalizeDecimalText(CStr(inailDebito(i).Text))
             TmpEntiLoc(i) = TmpEntiLoc(i) + Mid(Trim(CStr(v)) + Space(15), 1, 15)
-            v = AmountFormatter.funVBToXML(CStr(GetInailCredito()(i).Text))
+            v = AmountFormatter.NormalizeDecimalText(CStr(inailCredito(i).Text))
             TmpEntiLoc(i) = TmpEntiLoc(i) + Mid(Trim(CStr(v)) + Space(15), 1, 15)
         Next
         For i = 0 To 1
             ' Row layout is 6+6+8+10+8+8+15+15 = 76 characters, for two rows.
-            TmpINAIL(i) = Mid(Trim(GetTotalBoxes()(i).Text) + Space(6), 1, 6)
-            TmpINAIL(i) = TmpINAIL(i) + Mid(Trim(GetStatusBoxes()(i).Text) + Space(6), 1, 6)
-            TmpINAIL(i) = TmpINAIL(i) + Mid(Trim(GetValueBoxes()(i).Text) + Space(8), 1, 8)
-            TmpINAIL(i) = TmpINAIL(i) + Mid(Trim(GetDiscountBoxes()(i).Text) + Space(10), 1, 10)
-            TmpINAIL(i) = TmpINAIL(i) + Mid(Trim(GetTitleBoxes()(i).Text) + Space(8), 1, 8)
-            TmpINAIL(i) = TmpINAIL(i) + Mid(Trim(GetNameBoxes()(i).Text) + Space(8), 1, 8)
-            v = AmountFormatter.funVBToXML(CStr(GetPriceBoxes()(i).Text))
+            TmpINAIL(i) = Mid(Trim(TotalBoxes(i).Text) + Space(6), 1, 6)
+            TmpINAIL(i) = TmpINAIL(i) + Mid(Trim(StatusBoxes(i).Text) + Space(6), 1, 6)
+            TmpINAIL(i) = TmpINAIL(i) + Mid(Trim(ValueBoxes(i).Text) + Space(8), 1, 8)
+            TmpINAIL(i) = TmpINAIL(i) + Mid(Trim(DiscountBoxes(i).Text) + Space(10), 1, 10)
+            TmpINAIL(i) = TmpINAIL(i) + Mid(Trim(TitleBoxes(i).Text) + Space(8), 1, 8)
+            TmpINAIL(i) = TmpINAIL(i) + Mid(Trim(NameBoxes(i).Text) + Space(8), 1, 8)
+            v = AmountFormatter.NormalizeDecimalText(CStr(PriceBoxes(i).Text))
             TmpINAIL(i) = TmpINAIL(i) + Mid(Trim(CStr(v)) + Space(15), 1, 15)
-            v = AmountFormatter.funVBToXML(CStr(GetQuantityBoxes()(i).Text))
+            v = AmountFormatter.NormalizeDecimalText(CStr(QuantityBoxes(i).Text))
             TmpINAIL(i) = TmpINAIL(i) + Mid(Trim(CStr(v)) + Space(15), 1, 15)
         Next
         ' Nothing is written unless this returns True. Otherwise the packed rows are dropped and
@@ -171,19 +171,19 @@ Partial Friend Class MainForm
             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(476876), 1024, ByteConverter.ToDefaultBytes(TmpRegione(3)))
             ' Val reads a leading number with a period as the decimal separator and ignores
             ' anything after it. Empty input stores 0.
-            Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(476890), Val(AmountFormatter.funVBToXML(txtDetrazioneICI.Text)))
+            Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(476890), Val(AmountFormatter.NormalizeDecimalText(txtDetrazioneICI.Text)))
             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(476912), 1024, ByteConverter.ToDefaultBytes(TmpEntiLoc(0)))
             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(476930), 1024, ByteConverter.ToDefaultBytes(TmpEntiLoc(1)))
             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(476948), 1024, ByteConverter.ToDefaultBytes(TmpEntiLoc(2)))
             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(476966), 1024, ByteConverter.ToDefaultBytes(TmpINAIL(0)))
             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(476984), 1024, ByteConverter.ToDefaultBytes(TmpINAIL(1)))
-            Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(477002), Val(AmountFormatter.funVBToXML(erarioSaldo.Text)))
-            Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(477020), Val(AmountFormatter.funVBToXML(inpsSaldo.Text)))
-            Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(477038), Val(AmountFormatter.funVBToXML(regioniSaldoEF.Text)))
-            Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(477056), Val(AmountFormatter.funVBToXML(entiSaldoGH.Text)))
-            Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(477074), Val(AmountFormatter.funVBToXML(inailSaldoIL.Text)))
-            Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(477092), Val(AmountFormatter.funVBToXML(altriSaldoMN.Text)))
-            Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(477110), Val(AmountFormatter.funVBToXML(SaldoFinale.Text)))
+            Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(477002), Val(AmountFormatter.NormalizeDecimalText(erarioSaldo.Text)))
+            Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(477020), Val(AmountFormatter.NormalizeDecimalText(inpsSaldo.Text)))
+            Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(477038), Val(AmountFormatter.NormalizeDecimalText(regioniSaldoEF.Text)))
+            Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(477056), Val(AmountFormatter.NormalizeDecimalText(entiSaldoGH.Text)))
+            Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(477074), Val(AmountFormatter.NormalizeDecimalText(inailSaldoIL.Text)))
+            Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(477092), Val(AmountFormatter.NormalizeDecimalText(altriSaldoMN.Text)))
+            Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(477110), Val(AmountFormatter.NormalizeDecimalText(SaldoFinale.Text)))
             ' Changes are committed before the table is closed. Both calls happen only when the
             ' route sequence succeeded.
             Apollo.ApolloAPI.sx_Commit()
