@@ -173,7 +173,7 @@ Module LedgerReports2
                 AppState.ArchiveKey = AppState.ClientNote
                 FileSetup.rll_setfile()
                 BatchRunner.RunTertiaryCapture("", True)
-                BatchRunner.OpenAccountsFile("", True)
+                BatchRunner.OpenAccounts("", True)
 
                 TotRecord = sx_RecCount()
                 Contatore = 0
@@ -269,7 +269,7 @@ Module LedgerReports2
                                     Conto = Mid(CampoConto, 1, 7)
                                     Segno = Mid(CampoConto, 17, 1)
                                     SegnoOrig = Segno
-                                    Importo = Math.Round(Val(AmountFormatter.NormalizeNumber(Mid(CampoConto, 8, 9))), 2)
+                                    Importo = Math.Round(Val(AmountFormatter.DecodeAmountText(Mid(CampoConto, 8, 9))), 2)
                                     ' Slot 0 adds no extra text. Slots 1 to 9 append their own
                                     ' description field to the entry description.
                                     If IndiceSlot = 0 Then
@@ -301,7 +301,7 @@ Module LedgerReports2
                                     Conto = Mid(CampoConto, 1, 7)
                                     Segno = Mid(CampoConto, 17, 1)
                                     SegnoOrig = Segno
-                                    Importo = Math.Round(Val(AmountFormatter.NormalizeNumber(Mid(CampoConto, 8, 9))), 2)
+                                    Importo = Math.Round(Val(AmountFormatter.DecodeAmountText(Mid(CampoConto, 8, 9))), 2)
                                     DescrSlot = Space(14)
                                     ' The final slot counts only with a non-zero amount. Slots 0
                                     ' to 9 carry no such requirement.
@@ -346,7 +346,7 @@ Module LedgerReports2
                             MeseReg = CInt(Val(Mid(DataReg, 3, 2)))
                             AnnoReg = CInt(Val(Mid(DataReg, 5, 4)))
                             EsitoData = 0
-                            DateChecks.CheckDateInRange(EsitoData, AnnoReg, MeseReg, GiornoReg, AnnoDa, MeseDa, GiornoDa, AnnoA, MeseA, GiornoA)
+                            DateChecks.IsDatePartsInRange(EsitoData, AnnoReg, MeseReg, GiornoReg, AnnoDa, MeseDa, GiornoDa, AnnoA, MeseA, GiornoA)
                             If EsitoData = 0 Then
                                 Valido = 0
                                 Exit Do

@@ -218,7 +218,7 @@ Namespace AccrualReports
                 A1 = Val(Mid(DataK, 5, 4))
                 bel = 0
                 ' Only records for which CheckInPeriod sets bel to 1 are read further and counted.
-                Calculations.DateChecks.CheckInPeriod(bel, A1, M1, D1, A, M, D, A2, M2, D2)
+                Calculations.DateChecks.IsDatePartsInRange(bel, A1, M1, D1, A, M, D, A2, M2, D2)
 
                 If bel = 1 Then
                     ApolloAPI.sx_Select(Data.BatchRunner.Setting47)

@@ -88,7 +88,7 @@ Partial Friend Class AccrualsForm
 				' shown.
 				Visible = False
 				
-				If ledgerForm.PrepareLedger() Then ledgerForm.ShowDialog()
+				If ledgerForm.LoadLedger() Then ledgerForm.ShowDialog()
 				AppState.PendingCommand = GetString2(305036)
 				Me.Close()
 			End If
@@ -101,7 +101,7 @@ Partial Friend Class AccrualsForm
 		Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width
 		
 		If Me.Width > 1600 Then Me.Width = 1600
-		Call AdjustFormBounds(Me, 0, 0, True)
+		Call ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 		
 		With FlexRatei
 			.Height = FrameBottom.Top - .Top - 50

@@ -348,7 +348,7 @@ Namespace CashReports
                     operationCode = StringTable.GetString2(45662)
                     paymentType = StringTable.GetString2(480)
 
-                    RecordLoader.LoadNextRecord(dueDate, recordDate, description, amount, sign, accountCode, includeRecord, dadata, adata, recordLevel, itemCode, descriptionExtra, operationCode, paymentType)
+                    RecordLoader.MX_Estrai_Dati_Riga_Zero(dueDate, recordDate, description, amount, sign, accountCode, includeRecord, dadata, adata, recordLevel, itemCode, descriptionExtra, operationCode, paymentType)
 
                     description = Trim(description)
                     descriptionExtra = Trim(descriptionExtra)
@@ -746,7 +746,7 @@ Namespace CashReports
                         Apollo.ApolloAPI.sx_Select(BatchRunner.AlphaCursor)
                         savedRecNo = Apollo.ApolloAPI.sx_RecNo()
                         recordKey = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(132866))
-                        If LedgerOperations.TryReadLedgerTotal(operationCode, recordKey, ledgerAmount, accountCode) Then
+                        If LedgerOperations.TryReadLedgerAmountByPeriod(operationCode, recordKey, ledgerAmount, accountCode) Then
                             ledgerText = ledgerAmount.ToString("0.00")
                             totalLedger = totalLedger + ledgerAmount
                         End If
@@ -897,7 +897,7 @@ Namespace CashReports
                 ' Numeric category codes are shown rounded to two decimals. Non-numeric codes are
                 ' printed as stored.
                 If Val(categoryCode) <> 0 Then
-                    categoryText = AppHelpers.FormatQuantity(CStr(Math.Round(Val(categoryCode), 2)))
+                    categoryText = AppHelpers.FormatNumber(CStr(Math.Round(Val(categoryCode), 2)))
                 End If
 
                 flagsText = Trim(firstFlag)
@@ -978,7 +978,7 @@ EndOfRecords:
                 valueCell = categoryValues(catIndex).ToString("0.00")
                 If Val(categoryCodes(catIndex)) <> 0 Then
                     secondCell = categorySeconds(catIndex).ToString("0.00")
-                    categoryText = AppHelpers.FormatQuantity(CStr(Math.Round(Val(categoryCodes(catIndex)), 2)))
+                    categoryText = AppHelpers.FormatNumber(CStr(Math.Round(Val(categoryCodes(catIndex)), 2)))
                 Else
                     categoryText = categoryCodes(catIndex)
                     secondCell = Trim(categoryNotes(catIndex))
@@ -1027,7 +1027,7 @@ EndOfRecords:
                     secondCell = categorySeconds(catIndex).ToString("0.00")
                     sumValues = sumValues + categoryValues(catIndex)
                     sumSeconds = sumSeconds + categorySeconds(catIndex)
-                    categoryText = AppHelpers.FormatQuantity(CStr(Math.Round(Val(categoryCodes(catIndex)), 2)))
+                    categoryText = AppHelpers.FormatNumber(CStr(Math.Round(Val(categoryCodes(catIndex)), 2)))
                     rowIndex = dy_prn.AddItem(StringTable.GetString2(1188670) & vbTab & valueCell & vbTab & categoryText & vbTab & secondCell & vbTab, -1)
                     dy_prn.CellAlign(rowIndex, 8, rowIndex, 10) = DataGridViewContentAlignment.MiddleRight
                 End If

@@ -12,5 +12,8 @@ Partial Module BatchRunner
         GroupsTable = OpenNamedTable("RunSecondaryPageBatch", mode, askUser)
         Return GroupsTable > 0
     End Function
+    Public Function RunExtrasCapture(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("RunExtrasCapture", mode, askUser) > 0
+    End Function
 End Module
 End Namespace

@@ -478,13 +478,13 @@ gest:
             If Not ApolloAPI.sx_Eof() Then
                 Dim xStringReg, xContoCassa As String
 
-                RecordStore.RecordLoader.ReadMovementRecord(xDataDoc, xDataReg, xDescrizione, xImportoDec, xDareAvere, xNumReg, xIncludi, xDadataPrimaN, xAadataPrimaN, xXX, xContoCon, xnoteRiga, xCausaleRiga, xExtraCee)
+                RecordStore.RecordLoader.MX_Estrai_Dati_Riga_Zero(xDataDoc, xDataReg, xDescrizione, xImportoDec, xDareAvere, xNumReg, xIncludi, xDadataPrimaN, xAadataPrimaN, xXX, xContoCon, xnoteRiga, xCausaleRiga, xExtraCee)
                 ApolloAPI.sx_Select(Data.BatchRunner.AlphaCursor)
                 xdocNum = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(134854))
                 xCassa = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(318028))
                 xStringReg = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(135150))
                 If Mid(xStringReg, 1, 7) <> Space(7) Then
-                    xImportoDec = CDec(Val(Formatting.AmountFormatter.ParseAmountText(Mid(xStringReg, 8, 9))))
+                    xImportoDec = CDec(Val(Formatting.AmountFormatter.DecodeAmountText(Mid(xStringReg, 8, 9))))
                 End If
                 xDataReg = Mid(xDataReg, 1, 2) & Resources2.StringTable.GetString2(666) & Mid(xDataReg, 3, 2) & Resources2.StringTable.GetString2(666) & Mid(xDataReg, 5, 4)
                 xDataDoc = Mid(xDataDoc, 1, 2) & Resources2.StringTable.GetString2(666) & Mid(xDataDoc, 3, 2) & Resources2.StringTable.GetString2(666) & Mid(xDataDoc, 5, 4)

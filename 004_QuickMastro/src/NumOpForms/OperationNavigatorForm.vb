@@ -372,7 +372,7 @@ Friend Class OperationNavigatorForm
 							Dim Frm As New AccountEntry.DeferredVatForm(Me)
 							With Frm
 								.IsAccepted = True
-								.Prepare()
+								.PrepareNewRecord()
 								.DocumentSeries = txtNumOp.Text
 								.AccountCodePrefix = Comando2
 								.CustomerCode = OperationMode
@@ -456,7 +456,7 @@ Friend Class OperationNavigatorForm
 		Primo = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(318612))
 		' The field holds the type in characters 1-7 and the amount in characters 8-16.
 		StrTipo = Mid(Primo, 1, 7)
-		Coeff = Formatting.AmountFormatter.ExtractAmount(Mid(Primo, 8, 9))
+		Coeff = Formatting.AmountFormatter.DecodeAmountText(Mid(Primo, 8, 9))
 		' The table is closed here, so every field read has to come before this call.
 		Apollo.ApolloAPI.sx_Close()
 		LabelTipoDOC.Text = Resources2.StringTable.GetString2(99642) & rec & Resources2.StringTable.GetString2(270582)

@@ -709,7 +709,7 @@ ForceExit:
         lDataReg = "12"
         ' If the assets table cannot be opened, no asset is touched. The areas left open are
         ' closed by the caller's CloseAll.
-        If Data.BatchRunner.OpenAssetsTable("Riga", True) Then
+        If Data.BatchRunner.OpenAmortizationTable("Riga", True) Then
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("Tag4"))
             If Apollo.ApolloAPI.sx_Seek(lNumeReg & lDataReg) <> 0 Then
                 lSottoContoDesc = Apollo.ApolloAPI.sx_GetString("DARTRE")
