@@ -15,5 +15,7 @@ Partial Module BatchRunner
     Public Function RunExtrasCapture(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
         Return OpenNamedTable("RunExtrasCapture", mode, askUser) > 0
     End Function
+    ''' <summary>Work area of the other company's file the opening-balances report opens by name.</summary>
+    Public AreaDitta As Short
 End Module
 End Namespace

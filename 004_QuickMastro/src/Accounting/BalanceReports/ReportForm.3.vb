@@ -415,7 +415,7 @@ Namespace Accounting.BalanceReports
                                         WkRiga = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(113250) & Trim(Str(wIdx)))
                                         WkFlag30 = Mid(WkRiga, 30, 1)
                                         WkTesto = Mid(WkRiga, 8, 9)
-                                        WkImportoRiga = CDec(Val(Formatting.AmountFormatter.CleanAmount(WkTesto)))
+                                        WkImportoRiga = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(WkTesto)))
                                         If Mid(WkRiga, 1, 1) = Resources2.StringTable.GetString2(44972) Then WkTotRighe = WkTotRighe + WkImportoRiga
                                     Next
                                 End If
@@ -447,8 +447,8 @@ Namespace Accounting.BalanceReports
                                 SwInPeriodo = 0
                                 ' The registration date must fall in the period with both ends
                                 ' included.
-                                If DateTime.Compare(AmountTools.AppHelpers.ToDate(WkDataReg, False), AmountTools.AppHelpers.ToDate(WkDtroaZdo, False)) >= 0 _
-                                    And DateTime.Compare(AmountTools.AppHelpers.ToDate(WkDataReg, False), AmountTools.AppHelpers.ToDate(WkDtrocZdo, False)) <= 0 Then SwInPeriodo = 1
+                                If DateTime.Compare(AmountTools.AppHelpers.ParseDate(WkDataReg, False), AmountTools.AppHelpers.ParseDate(WkDtroaZdo, False)) >= 0 _
+                                    And DateTime.Compare(AmountTools.AppHelpers.ParseDate(WkDataReg, False), AmountTools.AppHelpers.ParseDate(WkDtrocZdo, False)) <= 0 Then SwInPeriodo = 1
 
                                 ' Each test below can only set the exclusion marker, never clear
                                 ' it. Any one failing filter drops the invoice.

@@ -41,7 +41,7 @@ Namespace Accounting.BalanceReports
 
                         ' A blank or non-numeric column 15 is replaced by a fixed table value
                         ' before the CDbl conversion below.
-                        If CodEff = "" Or Not AppHelpers.IsValidNumber(CodEff) Then
+                        If CodEff = "" Or Not IsNumeric(CodEff) Then
                             CodEff = StringTable.GetString2(1580)
                         End If
 

@@ -138,7 +138,7 @@ Partial Friend Class ReportForm
         If MsgBox("Rileggo i saldi anni precedenti" & vbCrLf & "??", vbYesNo + vbQuestion, StringTable.GetString2(1720)) = vbYes Then
             Dim num_rec As Integer
             ' The count shown at the end comes from this recalculation, not from the grid reload.
-            num_rec = ClinicLedger.LedgerOperations.CalcolaSaldiAPP()
+            num_rec = ClinicLedger.LedgerOperations.UpdatePriorBalances()
             Connections.LicenseVerifier.RunProcess(SessionState.AppState.ButtonFirstText, False, False, False)
             ' The search is rerun so the grid shows the balances just reloaded.
             Me.SearchButtonClick(Nothing, Nothing)
@@ -157,7 +157,7 @@ Partial Friend Class ReportForm
 
     Private Sub ImportFromApollo(sender As Object, e As EventArgs) Handles cmdPrint.Click
         ' Without the password nothing is printed and no message is shown.
-        If Activation.LicenseChecks.CheckPassword(StringTable.GetString2(520654), False) Then
+        If Activation.LicenseChecks.IsFieldEditable(StringTable.GetString2(520654), False) Then
             Data.BatchRunner.RunUnorderedBatch("", True)
             ' The first record is read and the table is closed before printing, so the letterhead
             ' uses that record only.
@@ -189,7 +189,7 @@ Partial Friend Class ReportForm
 
     Private Sub ExportGridToFile(sender As Object, e As EventArgs) Handles cmdXLS.Click
         ' This uses the same password as printing.
-        If Activation.LicenseChecks.CheckPassword(StringTable.GetString2(520654), False) Then
+        If Activation.LicenseChecks.IsFieldEditable(StringTable.GetString2(520654), False) Then
 
             'OK (password soddisfatta)
             Dim salva As New SaveFileDialog ' controllino per avere il nome package

@@ -54,7 +54,7 @@ Inherits System.Windows.Forms.Form
         N_Mastro4 = Trim(txtMastro4.Text)
 
 
-        _isBusy = LicenseChecks.rll_openfile("c4entry", True)
+        _isBusy = LicenseChecks.IsFieldEditable("c4entry", True)
 
 
         NAnno = Trim(cmdAnno.Text)
@@ -211,7 +211,7 @@ Inherits System.Windows.Forms.Form
 
                                 If numero Then
 
-                                    y = Val(AmountFormatter.DecodeAmount(Mid(tb4, 8, 9)))
+                                    y = Val(AmountFormatter.DecodeAmountText(Mid(tb4, 8, 9)))
 
                                     y2 = Mid(tb4, 17, 1)
                                     If y <> 0 Then

@@ -331,7 +331,7 @@ Friend Class TotalsForm
     ''' printed.
     ''' </summary>
     Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
-        If LicenseChecks.SecurityCheck("prevrpt", False) = True Then
+        If LicenseChecks.IsFieldEditable("prevrpt", False) = True Then
 
             BatchRunner.RunUnorderedBatch("", True)
             Apollo.ApolloAPI.sx_Go(1) 'apro l'archivio con un record qualsiasi
@@ -397,7 +397,7 @@ Friend Class TotalsForm
     ''' Exports only the grid on the active tab, after the same "prevrpt" check that printing uses.
     ''' </summary>
     Private Sub ExportXlsButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ExportXlsButton.Click
-        If LicenseChecks.SecurityCheck("prevrpt", False) Then
+        If LicenseChecks.IsFieldEditable("prevrpt", False) Then
 
             BatchRunner.RunUnorderedBatch("", True)
             Apollo.ApolloAPI.sx_Go(1) 'apro l'archivio con un record qualsiasi
@@ -672,9 +672,9 @@ Friend Class TotalsForm
 
         ' Each total is formatted to width 15 with 2 decimals. The result is always revenue minus
         ' cost.
-        DoubleFieldFormatter.FormatFixedDouble(CDbl(xRicavi), xRicaviEd, 15, 2)
-        DoubleFieldFormatter.FormatFixedDouble(CDbl(xCosti), xCostiEd, 15, 2)
-        DoubleFieldFormatter.FormatFixedDouble(CDbl(xRicavi - xCosti), xRisultatoEd, 15, 2)
+        DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(xRicavi), xRicaviEd, 15, 2)
+        DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(xCosti), xCostiEd, 15, 2)
+        DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(xRicavi - xCosti), xRisultatoEd, 15, 2)
 
         lblRicavi.Text = xRicaviEd
         lblCosti.Text = xCostiEd
@@ -687,9 +687,9 @@ Friend Class TotalsForm
         Dim xRisultatoEdFisc As String
 
 
-        DoubleFieldFormatter.FormatFixedDouble(CDbl(xRicaviNUM), xRicaviEdFisc, 15, 2)
-        DoubleFieldFormatter.FormatFixedDouble(CDbl(xCostiNUM), xCostiEdFisc, 15, 2)
-        DoubleFieldFormatter.FormatFixedDouble(CDbl(xRicaviNUM - xCostiNUM), xRisultatoEdFisc, 15, 2)
+        DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(xRicaviNUM), xRicaviEdFisc, 15, 2)
+        DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(xCostiNUM), xCostiEdFisc, 15, 2)
+        DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(CDbl(xRicaviNUM - xCostiNUM), xRisultatoEdFisc, 15, 2)
 
         lblRicaviFisc.Text = xRicaviEdFisc
         lblCostiFisc.Text = xCostiEdFisc
