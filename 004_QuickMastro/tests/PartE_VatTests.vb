@@ -154,4 +154,19 @@ Public Class PartE_VatTests
         Assert.Equal("Z9", sx_GetString("ScaleScaleZ"))
         sx_Close()
     End Sub
+
+    ' Penalty reduction (F24 archive's RavvedimentoForm): a payment late across the year end counts
+    ' the days of each year apart, and 31 days in all fall in the 30-90 day penalty band.
+    <Fact>
+    Public Sub PenaltyReductionSplitsTheLateDaysAtTheYearEnd()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+        Using f As New PenaltyReductionForms.RavvedimentoForm()
+            f.Show()
+            f.txtDataScadenza.Text = "16/12/2013" : f.txtDataRavv.Text = "15/01/2014" : f.txtImportoDaRavvedere.Text = "1000"
+            f.cmdElaboraRavv.PerformClick()
+            Assert.Equal("16", f.txtGiorniRavv1.Text)
+            Assert.Equal("15", f.txtGiorniRavv2.Text)
+            Assert.Equal("1.6700", f.txtAliqSanz.Text.Replace(",", "."))
+        End Using
+    End Sub
 End Class
