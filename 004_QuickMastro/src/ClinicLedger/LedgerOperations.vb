@@ -1297,7 +1297,7 @@ Namespace ClinicLedger
             headerLine4 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(104104)).Trim()
             headerLine5 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(104112)).Trim()
             Apollo.ApolloAPI.sx_Close()
-            DataImporter.PrepareImport()
+            DataImporter.UpdatePriceSequences()
             For slot = 1 To 80
                 slotCodes(slot) = Space(3)
                 slotValues(slot) = 0
