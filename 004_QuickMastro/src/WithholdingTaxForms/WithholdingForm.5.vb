@@ -28,7 +28,7 @@ Partial Friend Class WithholdingForm
             If AccessCode <> StringTable.GetString2(30576) Then
                 Me.Visible = False
                 Dim accountForm As New Invoicing2.AccountEntryForm
-                My.Forms.frmPC_NewConto.ShowDialog()
+                accountForm.ShowDialog()
                 PriceListImport.PriceListModule.ImportPriceList(False, False)
                 Me.Visible = True
             End If
@@ -154,14 +154,14 @@ Partial Friend Class WithholdingForm
         End If
         Frm.ShowDialog()
         If Frm.ResultKey = 0 Then
-            AppliedRate = Frm.SelectedAppliedRate
+            AppliedRate = Frm.SelectedFt
             TaxableAmount = Frm.SelectedBalance
             GrossAmount = Frm.SelectedRate
             PayeeName = Frm.SelectedCategory.TrimEnd
             PayeeCode = Frm.SelectedDescription
             InvoiceNumber = Frm.SelectedHiddenId
-            ApplySelectedPercipient()
-            ' PayeeName holds the selected category only for the ApplySelectedPercipient call and
+            ShowNewRecord()
+            ' PayeeName holds the selected category only for the ShowNewRecord call and
             ' is blank afterwards.
             PayeeName = ""
         End If
