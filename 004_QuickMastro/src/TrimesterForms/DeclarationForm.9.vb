@@ -94,9 +94,9 @@ Partial Friend Class DeclarationForm
 
             ' Slots run from 0 to 15. Slot 0 is never filled, slot 1 holds the front page, and
             ' period pages start at slot 2, so at most 14 period pages fit.
-            ReDim stampa.PageImages(15)
+            ReDim stampa.aBMPDoc(15)
 
-            stampa.PageImages(1) = cpi
+            stampa.aBMPDoc(1) = cpi
 
             ' The rotation is undone right after drawing, so any later drawing on this Graphics is
             ' not skewed. cpi is already stored in PageImages(1), so this text still ends up on
@@ -375,7 +375,7 @@ Partial Friend Class DeclarationForm
                         End If
                         ' The + 1 keeps slot 1 for the front page. The first period page goes to
                         ' slot 2.
-                        stampa.PageImages(contaModuli + 1) = immagine3_1
+                        stampa.aBMPDoc(contaModuli + 1) = immagine3_1
 
                         If Activation.LicenseChecks.DocumentType = StringTable.GetString2(690) Then
                             gr.RotateTransform(45.0F)
