@@ -260,7 +260,7 @@ Dim StrDoc As String = Trim(Descr) & GetString2(480)
       Or StrDoc = GetString2(506666) _
       Or StrDoc = GetString2(506678) _
       Or StrDoc = GetString2(506690) Then
-        With New VoucherEntry.InvoiceEntryForm(StrDoc)
+        With New MoxEClitGfq2SDslGdr.InvoiceEntryForm(StrDoc)
             .ProgressText = CodeDoc
             .DocumentType = StrDoc
             .ActionCode = GetString2(97196)
@@ -287,12 +287,12 @@ Dim StrDoc As String = Trim(Descr) & GetString2(480)
     ' the other branches, it always calls ShowDialog, with no flag check.
     If Tipo = 0 And StrDoc <> GetString2(684) Then
         With New AccountEntry.DeferredVatForm
-            ' IsClosing and ApplyLayout come before the field values are assigned. The
+            ' IsClosing and PrepareNewRecord come before the field values are assigned. The
             ' OpenFileWithOptions fallback uses the same order, with IsAccepted in place of
             ' IsClosing.
             .IsClosing = True
 
-            .ApplyLayout()
+            .PrepareNewRecord()
             .AccountCodePrefix = StrDoc
             .CustomerCode = GetString2(97196)
             .CompanyCode = CodeDoc
@@ -389,7 +389,7 @@ Dim StrDoc As String = GetString2(480)
             If Segnala Then
                 .SkipReload = BloccaTxt
                 .ShouldSubmit = True
-                .ActionCode = GetString2(97136)
+                .RequestMode = GetString2(97136)
 
                 .SetModCancella()
 
@@ -610,7 +610,7 @@ Dim StrDoc As String = GetString2(480)
             .DocumentType2 = StrDoc
             If Segnala Then
                 .IsNewDocument = BloccaTxt
-                .IsEmbedded = True
+                .AutoCloseAfterImport = True
                 .DocumentType = GetString2(97136)
 
                 .SetModCancella()
@@ -634,7 +634,7 @@ Dim StrDoc As String = GetString2(480)
     ' OpenDocumentLoop matches for this form fall through to the Tipo = 0 fallback.
     If StrDoc = GetString2(332382) Then
 
-        With New VoucherEntry.InvoiceEntryForm(StrDoc)
+        With New MoxEClitGfq2SDslGdr.InvoiceEntryForm(StrDoc)
 
             .ProgressText = StrCmd
             .DocumentType = StrDoc
@@ -668,14 +668,14 @@ Dim StrDoc As String = GetString2(480)
         With New AccountEntry.DeferredVatForm
             ' CompanyCode and DocumentSeries both take the looked-up code.
             .IsAccepted = True
-            .ApplyLayout()
+            .PrepareNewRecord()
 
             .CompanyCode = StrCmd
             .DocumentSeries = StrCmd
             .AccountCodePrefix = StrDoc
             If Segnala Then
                 .IsModified = BloccaTxt
-                .IsEmbedded = True
+                .AutoPostAndClose = True
                 .CustomerCode = GetString2(97136)
                 .SetModCancella()
 
@@ -801,7 +801,7 @@ Public Sub ShowSelectedDocument()
 
                                     If CodeDoc = GetString2(332382) Then
 
-                                        With New VoucherEntry.InvoiceEntryForm(CodeDoc)
+                                        With New MoxEClitGfq2SDslGdr.InvoiceEntryForm(CodeDoc)
                                             .DocumentType = CodeDoc
                                             .ActionCode = GetString2(135300)
                                             ' Start runs after DocumentType and ActionCode are
@@ -828,7 +828,7 @@ Public Sub ShowSelectedDocument()
 
                                             If CodeDoc = GetString2(317948) Then
                                                 With New AccountEntry.DeferredVatForm
-                                                    .ApplyLayout()
+                                                    .PrepareNewRecord()
                                                     .AccountCodePrefix = CodeDoc
                                                     .ShowDialog()
 
@@ -848,7 +848,7 @@ Public Sub ShowSelectedDocument()
                                                     If NumDoc = 0 Then
                                                         With New AccountEntry.DeferredVatForm
                                                             .AccountCodePrefix = CodeDoc
-                                                            .ApplyLayout()
+                                                            .PrepareNewRecord()
                                                             .ShowDialog()
                                                         End With
                                                     End If

@@ -161,7 +161,7 @@ Partial Friend Class InvoiceForm
                         Dmonth_doc = Val(Mid(Dfattura_Finale, 4, 2))
                         DYear_doc = Val(Mid(Dfattura_Finale, 7, 4))
                         Dim Data_Ok As Integer = 0
-                        DateChecks.CheckDateRange(Data_Ok, DYear_doc, Dmonth_doc, Dday_doc, Dyear_da_par, Dmonth, Dday, DYear_par, Dmonth_par, Dday_par)
+                        DateChecks.IsDatePartsInRange(Data_Ok, DYear_doc, Dmonth_doc, Dday_doc, Dyear_da_par, Dmonth, Dday, DYear_par, Dmonth_par, Dday_par)
                         If Data_Ok = 1 And Dfattura_Iniziale = StringTable.GetString2(94598) Then
                             If Trim(Facquisto) = Dnumero_fatt Then
                                 Dim DINUM_SALVATO As String
@@ -287,7 +287,7 @@ errHandler:
             Dim Dcod_contr As String
             DAQNTUL = Trim(flexFatture.TextMatrix(k, 0))
             Dnumero_fatt = Trim(flexFatture.TextMatrix(k, 1))
-            Dnumfatt_da_abb = AmountFormatter.FormatDecimals(flexFatture.TextMatrix(k, 5), 2)
+            Dnumfatt_da_abb = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(k, 5), 2)
             Dcod_contr = Trim(flexFatture.TextMatrix(k, 6))
             If Dcod_contr <> "" And DAQNTUL <> "" Then
                 ' _vatRateTable is scanned over keys 1 to 100; column 1 holds the code and column

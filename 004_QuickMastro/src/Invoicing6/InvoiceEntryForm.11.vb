@@ -78,7 +78,7 @@ Partial Friend Class InvoiceEntryForm
         End If
 
         sMsg = ""
-        If BatchRunner.OpenJournalTable(StringTable.GetString2(70), True) Then
+        If BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then
             ' sx_Seek is compared with 0 for not found. Every exit closes all areas first so no
             ' table stays open.
             If sx_Seek(sFiltroOrdine) = 0 Then
@@ -126,7 +126,7 @@ Partial Friend Class InvoiceEntryForm
             With Conti
                 .sCodice = Mid(sRecordPrimanota, 1, 7)
                 .sDareAvere = Mid(sRecordPrimanota, 17, 1)
-                .dImporto = Val(AmountFormatter.NormalizeAmount(Mid(sRecordPrimanota, 8, 9)))
+                .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(sRecordPrimanota, 8, 9)))
                 If .sCodice <> Space(7) Then
                     m_oContiPresenti.Add(Conti)
                 End If
@@ -140,7 +140,7 @@ Partial Friend Class InvoiceEntryForm
                 With Conti
                     .sCodice = Mid(sRecordPrimanota, 1, 7)
                     .sDareAvere = Mid(sRecordPrimanota, 17, 1)
-                    .dImporto = Val(AmountFormatter.NormalizeAmount(Mid(sRecordPrimanota, 8, 9)))
+                    .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(sRecordPrimanota, 8, 9)))
                     If .sCodice <> Space(7) Then
                         m_oContiPresenti.Add(Conti)
                     End If
@@ -167,7 +167,7 @@ Partial Friend Class InvoiceEntryForm
             With Conti
                 .sCodice = Mid(sRecordPrimanota, 1, 7)
                 .sDareAvere = Mid(sRecordPrimanota, 17, 1)
-                .dImporto = Val(AmountFormatter.NormalizeAmount(Mid(sRecordPrimanota, 8, 9)))
+                .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(sRecordPrimanota, 8, 9)))
                 If .sCodice <> Space(7) Then
                     m_oContiPresenti.Add(Conti)
                 End If
@@ -180,7 +180,7 @@ Partial Friend Class InvoiceEntryForm
                 With Conti
                     .sCodice = Mid(sRecordPrimanota, 1, 7)
                     .sDareAvere = Mid(sRecordPrimanota, 17, 1)
-                    .dImporto = Val(AmountFormatter.NormalizeAmount(Mid(sRecordPrimanota, 8, 9)))
+                    .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(sRecordPrimanota, 8, 9)))
                     If .sCodice <> Space(7) Then
                         m_oContiPresenti.Add(Conti)
                     End If
@@ -201,7 +201,7 @@ Partial Friend Class InvoiceEntryForm
                 With Conti
                     .sCodice = Mid(sRecordPrimanota, 1, 7)
                     .sDareAvere = Mid(sRecordPrimanota, 17, 1)
-                    .dImporto = Val(AmountFormatter.NormalizeAmount(Mid(sRecordPrimanota, 8, 9)))
+                    .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(sRecordPrimanota, 8, 9)))
                     If .sCodice <> Space(7) Then
                         m_oContiPresenti.Add(Conti)
                     End If
@@ -305,7 +305,7 @@ Partial Friend Class InvoiceEntryForm
             End If
 
             If AppState.IsPaged Then
-                If BatchRunner.OpenWithholdingTable(StringTable.GetString2(70), True) Then
+                If BatchRunner.RunQuaternaryOrderPass(StringTable.GetString2(70), True) Then
                     sx_SetOrder(sx_TagArea(StringTable.GetString2(92264)))
                     ' The withholding key is the order key followed by AppState.ClientNote.
                     Dim sChiaveRit As String = sFiltroOrdine & AppState.ClientNote

@@ -415,7 +415,7 @@ Partial Friend Class InvoiceForm
                             Case 2
                                 Call sx_Select(BatchRunner.Setting68)
                             Case 3
-                                Call sx_Select(BatchRunner.nNrOrd3)
+                                Call sx_Select(BatchRunner.QuaternaryCursor)
                             Case 4
                                 Call sx_Select(BatchRunner.ScanCursor)
                         End Select
@@ -461,11 +461,11 @@ Partial Friend Class InvoiceForm
                             rFiltMm = CInt(Val(Mid(cRitornoData, 4, 2)))
                             rFiltYy = CInt(Val(Mid(cRitornoData, 7, 4)))
 
-                            ' ts is cleared before each rGioJul call. Only ts = 1 together with
+                            ' ts is cleared before each IsDatePartsInRange call. Only ts = 1 together with
                             ' the matching type field admits the record.
                             ts = 0
 
-                            Call DateChecks.rGioJul(ts, rFiltYy, rFiltMm, rFiltDd, DataSele1, r2, r1, rKdateA1, rKdateM1, rKdateL1)
+                            Call DateChecks.IsDatePartsInRange(ts, rFiltYy, rFiltMm, rFiltDd, DataSele1, r2, r1, rKdateA1, rKdateM1, rKdateL1)
 
                             If ts = 1 And u2 = StringTable.GetString2(94598) Then
 

@@ -150,8 +150,8 @@ Partial Friend Class InvoiceForm
 
         ' Val reads only '.' as the decimal separator and stops at the first other character, so
         ' the text is normalised first. An empty box stores 0.
-        sx_PutDouble(Resources2.StringTable.GetString2(77926), Val(Formatting.AmountFormatter.NormalizeDecimal(txtAliqRifContrib.Text)))
-        sx_PutDouble(Resources2.StringTable.GetString2(77950), Val(Formatting.AmountFormatter.NormalizeDecimal(txtAliqRifRivalsa.Text)))
+        sx_PutDouble(Resources2.StringTable.GetString2(77926), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRifContrib.Text)))
+        sx_PutDouble(Resources2.StringTable.GetString2(77950), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRifRivalsa.Text)))
         sx_Close()
     End Sub
 
@@ -185,7 +185,7 @@ Partial Friend Class InvoiceForm
         txCliente = txtCliente.Text
         txNumFT = InvoiceNumberBox.Text
 
-        Data.BatchRunner.OpenInvoiceRows(Resources2.StringTable.GetString2(70), True)
+        Data.BatchRunner.RunSecondaryScan2(Resources2.StringTable.GetString2(70), True)
         sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30080)))
         ' The seek key is the invoice number followed by the client text, both untrimmed.
         If sx_Seek(InvoiceNumberBox.Text & txCliente) <> 0 Then
