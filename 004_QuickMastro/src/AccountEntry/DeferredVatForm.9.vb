@@ -262,7 +262,7 @@ Namespace AccountEntry
                             Dim dRisconto As Decimal = 0
                             Dim iGiorni As Integer = 0
                             dIva = 0
-                            Call RecordProcessor.ComputeAccrual(sRic, sEmi, sDataDoc, sDataReg, dDaRateizzare, dRateo, dRisconto, iGiorni, dIva)
+                            Call RecordProcessor.ComputeInstallmentShares(sRic, sEmi, sDataDoc, sDataReg, dDaRateizzare, dRateo, dRisconto, iGiorni, dIva)
                             .TextMatrix(j, 6) = AmountFormatter.FormatDecimal(dRisconto, 2)
                             .TextMatrix(j, 7) = Str(iGiorni)
                             Dim dQuota As Decimal = dRateo
