@@ -122,7 +122,7 @@ Partial Friend Class ArticleEntryForm
     Private Sub CloseWithoutSelection(a As Object, c As DataGridViewCellEventArgs) Handles FlexConti.CellDoubleClick
         If IsClosing Then Exit Sub
         _visibleRowCount = 0
-        StoreSelection()
+        SistemaTag()
         Me.Close()
     End Sub
     Private Sub ToggleServedStatus(a As Object, c As DataGridViewCellEventArgs) Handles FlexConti.CellClick
@@ -220,7 +220,7 @@ Partial Friend Class ArticleEntryForm
                 If Not IsClosing Then
                     c.Handled = True
                     _visibleRowCount = 0
-                    StoreSelection()
+                    SistemaTag()
                     Me.Close()
                     Exit Sub
                 End If
@@ -228,7 +228,7 @@ Partial Friend Class ArticleEntryForm
                 If frmGrigliaArticoli.Visible Then
                     c.Handled = True
                     _visibleRowCount = 27
-                    StoreSelection()
+                    SistemaTag()
                     Me.Close()
                 Else
                     c.Handled = True
@@ -256,7 +256,7 @@ Partial Friend Class ArticleEntryForm
                 If frmDetails.Visible Then
                     CancelEdit(Me.cmdSave, New System.EventArgs)
                 Else
-                    BeginModify(Me.cmdModify, New System.EventArgs)
+                    cmdModify_Click(Me.cmdModify, New System.EventArgs)
                 End If
                 Exit Sub
             Case Else

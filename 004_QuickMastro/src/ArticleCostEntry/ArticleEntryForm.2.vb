@@ -26,6 +26,11 @@ Partial Friend Class ArticleEntryForm
     Private _importDecimals As Integer = 2
     Private _currentRowIndex As Long = -1
 
+    ''' <summary>The designer layout is lost; the declared controls are built and placed by FormLayoutBuilder.</summary>
+    Private Sub InitializeComponent()
+        Invoicing8.FormLayoutBuilder.Build(Me)
+    End Sub
+
     Sub New()
 
         ' La chiamata è richiesta dalla finestra di progettazione.
@@ -71,7 +76,7 @@ Partial Friend Class ArticleEntryForm
             Me.Width = 1600
         End If
 
-        ControlTheming.AppUtilities.RilocatizzaForm(Me, 0, 0, True)
+        ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 
         frmDetails.Top = 0
 

@@ -235,7 +235,7 @@ Partial Friend Class ArticleEntryForm
 
     Private Sub CloseOnExit(sender As Object, e As EventArgs) Handles cmdExit.Click
         _visibleRowCount = 27
-        ComandiMenyModuliCambia()
+        SistemaTag()
         Me.Close()
     End Sub
 

@@ -201,7 +201,7 @@ Partial Friend Class ArticleEntryForm
             xCodArt = Space(3)
             nContaRighe = 1
             ' Counting starts at 1 and _recordCount takes that value, so the scan stops once
-            ' nContaRighe reaches 1 + _righePerPagina; with 20 per page the 20th added row ends
+            ' nContaRighe reaches 1 + pubMaxRows; with 20 per page the 20th added row ends
             ' the page.
             _recordCount = nContaRighe
             If pllcIdentificativo = StringTable.GetString2(16796) Then
@@ -434,7 +434,7 @@ Partial Friend Class ArticleEntryForm
                     End If
                 End If
                 '
-                If nContaRighe >= _recordCount + _righePerPagina Then
+                If nContaRighe >= _recordCount + pubMaxRows Then
                     Exit Do
                 End If
                 Call sx.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
@@ -481,7 +481,7 @@ Partial Friend Class ArticleEntryForm
             _isBusy = True
             If FlexConti.RowCount - 1 >= 0 Then FlexConti.Row = 0
             ' se ho usato incdecr di quanti ho aggiunto
-            nIncrDecr = _righePerPagina * (-1)
+            nIncrDecr = pubMaxRows * (-1)
             QMaxRow = FlexConti.Row
             Call LoadRows(nIncrDecr)
             FlexConti.Row = QMaxRow

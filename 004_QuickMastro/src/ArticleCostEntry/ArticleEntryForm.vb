@@ -62,6 +62,8 @@ Partial Friend Class ArticleEntryForm
     Private _lastRowIndex As Short
     Private CellEditInProgress As Boolean
     Private _recordCount As Integer, _currentRecordIndex As Integer
+    Private _filtroGruppoAttivo As String, _codiceEsenzione As String
+    Public RowsOffset As Integer
     Private SearchMode As Short
     Private _selectedColumn As Integer
     Private _isBusy As Boolean, TopBoundaryLocked As Boolean, BottomBoundaryLocked As Boolean
