@@ -351,9 +351,9 @@ Partial Friend Class ArticleEntryForm
     End Sub
 
     Private Sub RebuildIndex(sender As Object, e As EventArgs) Handles cmdGiacenze.Click
-        Call Ledger.Batch.AdjustmentBatch.GenerateArticles(False, "", "", "", True, True, True, True)
+        Call Ledger.Batch.AdjustmentBatch.RebuildBalances(False, "", "", "", True, True, True, True)
 
-        ' The message is shown whatever GenerateArticles did.
+        ' The message is shown whatever RebuildBalances did.
         RalveTra.MsgBoxOverrides.MsgBox(GetString2(44522), MsgBoxStyle.Information, GetString2(1720))
         SelectedCode = ""
         PopulateProductGrid()

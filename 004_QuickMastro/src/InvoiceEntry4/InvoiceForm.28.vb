@@ -214,7 +214,7 @@ Partial Friend Class InvoiceForm
         If OperationMode = 3 Then isMode3 = True
         If OperationMode = 4 Then isMode4 = True
         ' For modes 1–4 exactly one flag is True. Any other mode passes all four as False.
-        Ledger.Batch.AdjustmentBatch.RecalculateTotals(False, "", "", "", isMode1, isMode2, isMode3, isMode4)
+        Ledger.Batch.AdjustmentBatch.RebuildBalances(False, "", "", "", isMode1, isMode2, isMode3, isMode4)
 
         ' The key is mode text, year and trimmed number, matching the layout used by the area
         ' opened below.
