@@ -294,7 +294,7 @@ Partial Friend Class Form_Visual_Stampa_Anagrafica_Tabelle
             End If
         End If
 
-        If OkPrint Then AdjustmentBatch.RunAdjustments(True, "", "", "", True, True, True, True)
+        If OkPrint Then AdjustmentBatch.RebuildBalances(True, "", "", "", True, True, True, True)
 
         Dim theGrid As UC_FLEXGRID.UC_DataGridView = FlexGrid
         ImportOk = AppUtilities.ImportRecords(theGrid)

@@ -9,7 +9,7 @@ Partial Module FileDeployer
     ''' copied whatever profile "kind" names. Returns the number of files copied, or -1 when the
     ''' unit has no data folder or a file cannot be copied.
     ''' </summary>
-    Public Function DeployProfileFiles(unit As String, company As String, fromYear As String, toYear As String, kind As String, companyFolder As String) As Integer
+    Public Function DeployProfileFiles(unit As String, company As String, fromYear As String, toYear As String, Optional kind As String = "", Optional companyFolder As String = "") As Integer
         Dim source As String = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Trim(unit)
         Dim target As String = companyFolder & Resources2.StringTable.GetString2(424534) & toYear
         If Not Directory.Exists(source) Then Return -1

@@ -288,7 +288,7 @@ Partial Friend Class PriceListForm
 	
 	Private Sub ShowCompletionMessage(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdGiacenze.Click
 		
-		Ledger.Batch.AdjustmentBatch.AttendiStampaVideo(False, "", "", "", True, True, True, True)
+		Ledger.Batch.AdjustmentBatch.RebuildBalances(False, "", "", "", True, True, True, True)
 		
 		QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(192136), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
 		
