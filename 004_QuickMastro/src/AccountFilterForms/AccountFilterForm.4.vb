@@ -36,7 +36,7 @@ Partial Friend Class AccountFilterForm
             End If
         End With
     End Sub
-    Private Sub OnFlexKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnFlexKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles FlexConti.KeyDown
 
         If IsNavigating = True Then
             e.SuppressKeyPress = True
@@ -62,7 +62,7 @@ Partial Friend Class AccountFilterForm
                     IsNavigating = False
                     _pendingValue = False
                     AtEndReached = False
-                    LoadAccountGroup(StringTable.GetString2(16796)) 'servizio
+                    LoadAccounts(StringTable.GetString2(16796)) 'servizio
                     .Visible = True
                     .Focus()
                 End With
@@ -78,7 +78,7 @@ Partial Friend Class AccountFilterForm
                     IsNavigating = False
                     _pendingValue = False
                     AtEndReached = False
-                    LoadAccountGroup(StringTable.GetString2(16796)) '-servizio
+                    LoadAccounts(StringTable.GetString2(16796)) '-servizio
                     .Visible = True
                     .Focus()
                 End With
@@ -91,7 +91,7 @@ EsciFu:
         LoadSelectedRow()
         GoTo Fine
     End Sub
-    Private Sub FormClosingHandler(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub FormClosingHandler(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim StopClosing As Boolean = e.Cancel
         Select Case e.CloseReason
 
@@ -177,7 +177,7 @@ EsciFu:
                     Else
 
                         If TipoConto = StringTable.GetString2(58) Or TipoConto = StringTable.GetString2(330) Then
-                            ApolloAPI.sx_Select(BatchRunner.AccountDetailsArea)
+                            ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                             ApolloAPI.sx_Seek(ContoClientec)
                             If ApolloAPI.sx_Found() Then
                                 NoteConto = ApolloAPI.sx_GetString(StringTable.GetString2(31566))
@@ -219,7 +219,7 @@ EsciFu:
                 ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                 ApolloAPI.sx_Skip(1)
             Loop
-            ApolloAPI.sx_Select(BatchRunner.AccountDetailsArea)
+            ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
             ApolloAPI.sx_Close()
             SearchAccounts = True
         End If

@@ -139,7 +139,7 @@ Namespace InvoiceEntry
                 With classContoPerDebug
                     .sCodice = Mid(sRigaConto, 1, 7)
                     .sDareAvere = Mid(sRigaConto, 17, 1)
-                    .dImporto = Val(Formatting.AmountFormatter.ParseAmountText(Mid(sRigaConto, 8, 9)))
+                    .dImporto = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(sRigaConto, 8, 9)))
                     If .sCodice <> Space(7) Then lstClassiContiDaSalvare.Add(classContoPerDebug)
                 End With
 
@@ -151,7 +151,7 @@ Namespace InvoiceEntry
                     With classContoPerDebug
                         .sCodice = Mid(sRigaConto, 1, 7)
                         .sDareAvere = Mid(sRigaConto, 17, 1)
-                        .dImporto = Val(Formatting.AmountFormatter.ParseAmountText(Mid(sRigaConto, 8, 9)))
+                        .dImporto = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(sRigaConto, 8, 9)))
                         If .sCodice <> Space(7) Then lstClassiContiDaSalvare.Add(classContoPerDebug)
                     End With
                 Next
@@ -178,7 +178,7 @@ Namespace InvoiceEntry
                 With classContoPerDebug
                     .sCodice = Mid(sRigaConto, 1, 7)
                     .sDareAvere = Mid(sRigaConto, 17, 1)
-                    .dImporto = Val(Formatting.AmountFormatter.ParseAmountText(Mid(sRigaConto, 8, 9)))
+                    .dImporto = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(sRigaConto, 8, 9)))
                     If .sCodice <> Space(7) Then lstClassiContiDaSalvare.Add(classContoPerDebug)
                 End With
 
@@ -188,7 +188,7 @@ Namespace InvoiceEntry
                     With classContoPerDebug
                         .sCodice = Mid(sRigaConto, 1, 7)
                         .sDareAvere = Mid(sRigaConto, 17, 1)
-                        .dImporto = Val(Formatting.AmountFormatter.ParseAmountText(Mid(sRigaConto, 8, 9)))
+                        .dImporto = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(sRigaConto, 8, 9)))
                         If .sCodice <> Space(7) Then lstClassiContiDaSalvare.Add(classContoPerDebug)
                     End With
                 Next
@@ -209,7 +209,7 @@ Namespace InvoiceEntry
                     With classContoPerDebug
                         .sCodice = Mid(sRigaConto, 1, 7)
                         .sDareAvere = Mid(sRigaConto, 17, 1)
-                        .dImporto = Val(Formatting.AmountFormatter.ParseAmountText(Mid(sRigaConto, 8, 9)))
+                        .dImporto = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(sRigaConto, 8, 9)))
                         If .sCodice <> Space(7) Then lstClassiContiDaSalvare.Add(classContoPerDebug)
                     End With
                 Next
@@ -329,7 +329,7 @@ Namespace InvoiceEntry
                 End If
 
                 If SessionState.AppState.IsPaged Then
-                    If Data.BatchRunner.UseTable3(GetString2(70), True) Then
+                    If Data.BatchRunner.RunQuaternaryOrderPass(GetString2(70), True) Then
 
                         Call Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(GetString2(92264)))
                         ' The key for this table is the MA code followed by ClientNote.

@@ -77,7 +77,7 @@ Namespace InvoiceEntry3
                 Dim datDataIVA As Date = txtDataIVA.Text
                 ' The upper limit for the VAT date is the document date plus 15 days. For example,
                 ' a document dated 10/03 allows up to 25/03.
-                datUltgiornomese = DateAdd(DateInterval.Day, 15, mskDataDoc.Text)
+                datUltgiornomese = DateAdd(DateInterval.Day, 15, datDataFattura)
 
                 If HasPendingChanges = False Then
                     ' Here the VAT date was set some months after the registration date in
@@ -263,7 +263,7 @@ ErrExit:
 
         Private Sub ComputeTaxAmount(sender As Object, e As CancelEventArgs) Handles mskTotFattura.Validating
             'VALORIZZA TOTALE FATTURA
-            Dim decTotale As Decimal = Math.Round(Val(AmountFormatter.UnformatAmount(mskTotFattura.Text)), 2)
+            Dim decTotale As Decimal = Math.Round(Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)), 2)
             _cachedAmount = decTotale
             Dim iva As Decimal
 
@@ -279,7 +279,7 @@ ErrExit:
                     If aliquota <> 0 Then iva = Math.Round(_cachedAmount / (1 + (aliquota / 100)), 2) Else iva = _cachedAmount
                     ' The first-row amount is written only while it is zero, so an amount already
                     ' typed there is never overwritten.
-                    If Math.Round(Val(AmountFormatter.UnformatAmount(FlexConti.TextMatrix(0, 2))), 2) = 0 Then FlexConti.TextMatrix(0, 2) = AmountFormatter.FormatDecimal(iva, 2)
+                    If Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexConti.TextMatrix(0, 2))), 2) = 0 Then FlexConti.TextMatrix(0, 2) = AmountFormatter.FormatDecimal(iva, 2)
                 End If
             End If
             SSTabExtra.SelectedIndex = 0

@@ -170,9 +170,9 @@ Partial Friend Class InvoiceForm
             ' On an exact key match, group, description and code are overwritten, so saving again
             ' updates the payment code.
             If sx_Seek(StringTable.GetString2(79058) & UCase(Mid(cmbPagamento.Text & Space(50), 1, 50))) <> 0 Then
-                sx_Replace(StringTable.GetString2(31266), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(79058)))
-                sx_Replace(StringTable.GetString2(79066), 1024, ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
-                sx_Replace(StringTable.GetString2(93328), 1024, ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
+                sx_Replace(StringTable.GetString2(31266), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(79058)))
+                sx_Replace(StringTable.GetString2(79066), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
+                sx_Replace(StringTable.GetString2(93328), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
                 sx_Close()
 
                 'Aggiorna Lista Modalità Pagamento
@@ -189,9 +189,9 @@ Partial Friend Class InvoiceForm
             Do
                 If sx_Eof() Or sx_GetString(StringTable.GetString2(31266)).Trim <> StringTable.GetString2(79058) Then
                     sx_AppendBlank()
-                    sx_Replace(StringTable.GetString2(31266), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(79058)))
-                    sx_Replace(StringTable.GetString2(79066), 1024, ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
-                    sx_Replace(StringTable.GetString2(93328), 1024, ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
+                    sx_Replace(StringTable.GetString2(31266), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(79058)))
+                    sx_Replace(StringTable.GetString2(79066), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
+                    sx_Replace(StringTable.GetString2(93328), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
                     sx_Close()
 
                     Str01 = UCase(cmbPagamento.Text)
@@ -226,8 +226,8 @@ Partial Friend Class InvoiceForm
         Do
             If Not Esiste Or sx_Eof() Or sx_GetString(StringTable.GetString2(31266)).Trim() <> StringTable.GetString2(93348) Then
                 sx_AppendBlank()
-                sx_Replace(StringTable.GetString2(31266), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(93348)))
-                sx_Replace(StringTable.GetString2(79066), 1024, ByteConverter.ToDefaultBytes(Trim(cmbVettore.Text)))
+                sx_Replace(StringTable.GetString2(31266), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(93348)))
+                sx_Replace(StringTable.GetString2(79066), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(cmbVettore.Text)))
                 sx_Close()
 
                 Str01 = cmbVettore.Text
@@ -269,21 +269,21 @@ Partial Friend Class InvoiceForm
                             QArtArticolo = Trim(.TextMatrix(I, 0))
                             QArtArticolo1 = .TextMatrix(I, 1)
                             QArtIVA = .TextMatrix(I, 6)
-                            Valore2 = Val(AmountFormatter.CleanDecimal(.TextMatrix(I, 4), CShort(AppState.PaymentTermsDays)))
+                            Valore2 = Val(AmountFormatter.RoundToDecimals(.TextMatrix(I, 4), CShort(AppState.PaymentTermsDays)))
                             Y = I
                             Z = 1
                         Else
-                            Valore = Val(AmountFormatter.CleanDecimal(.TextMatrix(I, 4), CShort(AppState.PaymentTermsDays)))
+                            Valore = Val(AmountFormatter.RoundToDecimals(.TextMatrix(I, 4), CShort(AppState.PaymentTermsDays)))
                             ' Rows merge only when code, description, column 6 and the column 4
                             ' value all match. For example, quantities 2 and 3 become 5 on row Y,
                             ' and the second row is removed.
                             If Valore2 = Valore And QArtArticolo = Trim(.TextMatrix(I, 0)) And QArtArticolo1 = .TextMatrix(I, 1) And QArtIVA = .TextMatrix(I, 6) Then
-                                ValoreStr1 = AmountFormatter.CleanNumber(.TextMatrix(I, 2))
-                                ValoreStr7 = AmountFormatter.CleanDecimal(.TextMatrix(I, 5), 2)
+                                ValoreStr1 = AmountFormatter.NormalizeDecimalText(.TextMatrix(I, 2))
+                                ValoreStr7 = AmountFormatter.RoundToDecimals(.TextMatrix(I, 5), 2)
                                 QArtIVA = .TextMatrix(I, 6)
-                                ValoreStr5 = AmountFormatter.CleanNumber(.TextMatrix(I, 7))
-                                Valore2 = Val(AmountFormatter.CleanDecimal(.TextMatrix(I, 4), CShort(AppState.PaymentTermsDays)))
-                                ValoreStr2 = AmountFormatter.CleanNumber(.TextMatrix(Y, 2))
+                                ValoreStr5 = AmountFormatter.NormalizeDecimalText(.TextMatrix(I, 7))
+                                Valore2 = Val(AmountFormatter.RoundToDecimals(.TextMatrix(I, 4), CShort(AppState.PaymentTermsDays)))
+                                ValoreStr2 = AmountFormatter.NormalizeDecimalText(.TextMatrix(Y, 2))
                                 Valore4 = Val(ValoreStr2) + Val(ValoreStr1)
                                 Call DecimalFieldFormatter.FormatDecimalField(Valore4, QArtImporto, 15, CShort(AppState.ColumnWeights(OperationMode)))
                                 .TextMatrix(Y, 2) = Trim(QArtImporto)

@@ -101,7 +101,7 @@ Partial Friend Class InvoiceEntryForm
                         Dim l_giorniNonInc As Integer = 0
 
                         l_dare = 0
-                        RecordProcessor.ComputeAccrual(l_dataInizioText, l_dataFineText, l_dataDoc, l_dataCorrente, l_totale, l_bonifica, l_incidente, l_giorniNonInc, l_dare)
+                        RecordProcessor.ComputeInstallmentShares(l_dataInizioText, l_dataFineText, l_dataDoc, l_dataCorrente, l_totale, l_bonifica, l_incidente, l_giorniNonInc, l_dare)
 
 
                         ' ----- aggiorna i risultati
@@ -151,7 +151,7 @@ Partial Friend Class InvoiceEntryForm
                 If colIndex = 3 Or colIndex = 4 Then
                     If Mid(l_conto & Space(1), 1, 1) <> "#" Then
                         e.Cancel = True
-                        MsgBoxOverrides.MsgBox("Non modificabile. Di fatto non è una rata. Eventualmente elimina la riga e sostituiscila con una rata.", vbInformation, Napp.AppName)
+                        MsgBoxOverrides.MsgBox("Non modificabile. Di fatto non è una rata. Eventualmente elimina la riga e sostituiscila con una rata.", vbInformation, Activation.LicenseChecks.AppName)
                     End If
                 Else
                     e.Cancel = True
@@ -177,7 +177,7 @@ Partial Friend Class InvoiceEntryForm
                         End If
 
                         If Not IsDate(startText) Then
-                            MsgBoxOverrides.MsgBox("Imposta correttamente la data attuale rata", vbInformation, Napp.AppName)
+                            MsgBoxOverrides.MsgBox("Imposta correttamente la data attuale rata", vbInformation, Activation.LicenseChecks.AppName)
                             .TextMatrix(rowIndex, 3) = AppState.CurrencyCode
                         End If
                         ' The whole grid is rebuilt, not just the edited row, so every instalment
@@ -196,7 +196,7 @@ Partial Friend Class InvoiceEntryForm
                         End If
 
                         If Not IsDate(endText) Then
-                            MsgBoxOverrides.MsgBox("Imposta correttamente la data attuale rata", vbInformation, Napp.AppName)
+                            MsgBoxOverrides.MsgBox("Imposta correttamente la data attuale rata", vbInformation, Activation.LicenseChecks.AppName)
                             .TextMatrix(rowIndex, 4) = AppState.CurrencySymbol
                         End If
                         RecalculateRates()
@@ -254,7 +254,7 @@ Partial Friend Class InvoiceEntryForm
             ' An existing record with this number stops the save before any row is appended, and
             ' every open table is closed.
             MsgBoxOverrides.MsgBox("Dove: scrittura prima nota" & vbCrLf & vbCrLf & _
-                   "Partita già contabilizzata", vbInformation, Napp.AppName)
+                   "Partita già contabilizzata", vbInformation, Activation.LicenseChecks.AppName)
             sx_CloseAll()
             Exit Sub
         End If
@@ -292,8 +292,8 @@ Partial Friend Class InvoiceEntryForm
             ' The amount is padded or cut to exactly 12 characters before it is stored.
             Dim l_importo As String = Mid(Trim(rates(i).Part2) & Space(12), 1, 12)
 
-            Dim l_incidente As String = AmountFormatter.UnformatAmount(FlexRatei.TextMatrix(i - 1, 6))
-            Dim l_bonifica As String = AmountFormatter.UnformatAmount(AttachmentPaths(i))
+            Dim l_incidente As String = AmountFormatter.NormalizeDecimalText(FlexRatei.TextMatrix(i - 1, 6))
+            Dim l_bonifica As String = AmountFormatter.NormalizeDecimalText(AttachmentPaths(i))
 
             Dim l_segno As String = Mid(rates(i).Part6, 1, 1) ' dare/avere
             ' The taxable amount is the line amount minus the incident and bonifica shares,
@@ -362,7 +362,7 @@ Partial Friend Class InvoiceEntryForm
             sx_Close()
         Else
             sx_CloseAll()
-            MsgBoxOverrides.MsgBox("Partita " & AmountFormatter.NormalizeTextSafe(partitaCode) & " non trovata negli ammortamenti", vbCritical + vbOKOnly, Napp.AppName)
+            MsgBoxOverrides.MsgBox("Partita " & AmountFormatter.NormalizeTextSafe(partitaCode) & " non trovata negli ammortamenti", vbCritical + vbOKOnly, Activation.LicenseChecks.AppName)
         End If
     End Sub
     Private Sub OnTabIndexChanged(sender As Object, e As EventArgs) Handles TabControl1.SelectedIndexChanged
@@ -408,7 +408,7 @@ Partial Friend Class InvoiceEntryForm
         End If
     End Sub
     Private Sub EraseAttachment(sender As Object, e As EventArgs) Handles cmdEraseAllegato.Click
-        Dim answer = MsgBoxOverrides.MsgBox("Cancelli l'allegato?", vbYesNo + vbQuestion + vbDefaultButton2 + vbOKOnly, Napp.AppName)
+        Dim answer = MsgBoxOverrides.MsgBox("Cancelli l'allegato?", vbYesNo + vbQuestion + vbDefaultButton2 + vbOKOnly, Activation.LicenseChecks.AppName)
         If answer = vbYes Then
             AttachmentPath2 = ""
             IsAuthorized = True

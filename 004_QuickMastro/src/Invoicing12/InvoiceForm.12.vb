@@ -171,7 +171,7 @@ Namespace Invoicing12
             ' written.
             For indCol As Integer = 1 To 9 '230301
                 ColCharCod(indCol).Part1 = FlexFA.TextMatrix(indCol - 1, 0)
-                ColCharCod(indCol).Part2 = AmountFormatter.CleanNumber(FlexFA.TextMatrix(indCol - 1, 2)) '20200326
+                ColCharCod(indCol).Part2 = AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(indCol - 1, 2)) '20200326
                 ColCharCod(indCol).Part3 = FlexFA.TextMatrix(indCol - 1, 3)
                 CtoCodeBI(indCol) = FlexFA.TextMatrix(indCol - 1, 3)
                 ' Column 4 is cleaned as an amount only when column 3 holds a non-zero code.
@@ -179,7 +179,7 @@ Namespace Invoicing12
                 If Val(CtoCodeBI(indCol)) = 0 Then
                     ColCharCod(indCol).Part4 = FlexFA.TextMatrix(indCol - 1, 4)
                 Else
-                    Dim c4 As String = AmountFormatter.CleanNumber(FlexFA.TextMatrix(indCol - 1, 4))
+                    Dim c4 As String = AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(indCol - 1, 4))
                     ColCharCod(indCol).Part4 = c4
                     ' Column 7 splits the coded amounts between tot1 and tot2. Only tot2 is used
                     ' later, in the PostRecord call.
@@ -203,7 +203,7 @@ Namespace Invoicing12
 
             For indCol As Integer = 1 To 9 '230301
                 ColCharCodFV(indCol).Part1 = FlexFA2.TextMatrix(indCol - 1, 0)
-                ColCharCodFV(indCol).Part2 = AmountFormatter.CleanNumber(FlexFA2.TextMatrix(indCol - 1, 2)) '20200326
+                ColCharCodFV(indCol).Part2 = AmountFormatter.NormalizeDecimalText(FlexFA2.TextMatrix(indCol - 1, 2)) '20200326
                 ColCharCodFV(indCol).Part3 = FlexFA2.TextMatrix(indCol - 1, 3)
 
                 CtoCodeSa(indCol) = FlexFA2.TextMatrix(indCol - 1, 3)
@@ -211,7 +211,7 @@ Namespace Invoicing12
                     ColCharCodFV(indCol).Part4 = FlexFA2.TextMatrix(indCol - 1, 4)
 
                 Else '231218
-                    Dim c4 As String = AmountFormatter.CleanNumber(FlexFA2.TextMatrix(indCol - 1, 4))
+                    Dim c4 As String = AmountFormatter.NormalizeDecimalText(FlexFA2.TextMatrix(indCol - 1, 4))
                     ColCharCodFV(indCol).Part4 = c4
                 End If
                 If FlexFA2.TextMatrix(indCol - 1, 6).Contains(GetString2(8578)) Then
@@ -231,13 +231,13 @@ Namespace Invoicing12
             For indCol As Integer = 1 To 9 '230301
                 ColCharCodSo(indCol).Part1 = FlexFV.TextMatrix(indCol - 1, 0)
                 '20210929
-                ColCharCodSo(indCol).Part2 = AmountFormatter.CleanNumber(FlexFV.TextMatrix(indCol - 1, 2)) '20200326
+                ColCharCodSo(indCol).Part2 = AmountFormatter.NormalizeDecimalText(FlexFV.TextMatrix(indCol - 1, 2)) '20200326
                 ColCharCodSo(indCol).Part3 = FlexFV.TextMatrix(indCol - 1, 3)
                 CtoCodeVe(indCol) = FlexFV.TextMatrix(indCol - 1, 3)
                 If Val(CtoCodeVe(indCol)) = 0 Then
                     ColCharCodSo(indCol).Part4 = FlexFV.TextMatrix(indCol - 1, 4)
                 Else
-                    ColCharCodSo(indCol).Part4 = AmountFormatter.CleanNumber(FlexFV.TextMatrix(indCol - 1, 4))
+                    ColCharCodSo(indCol).Part4 = AmountFormatter.NormalizeDecimalText(FlexFV.TextMatrix(indCol - 1, 4))
                 End If
                 If FlexFV.TextMatrix(indCol - 1, 6).Contains(GetString2(8578)) Then
                     ColCharCodSo(indCol).Part5 = GetString2(106)
@@ -282,7 +282,7 @@ Namespace Invoicing12
                 r += 1
             Loop
             '20200526
-            Dim QWX As Decimal = Math.Round(Val(AmountFormatter.CleanNumber(mskTotFattura.Text)), 2)
+            Dim QWX As Decimal = Math.Round(Val(AmountFormatter.NormalizeDecimalText(mskTotFattura.Text)), 2)
             '
             If QWX < 0 Then
                 MsgBoxOverrides.MsgBox(GetString2(491488), MsgBoxStyle.Exclamation, GetString2(1720))
@@ -311,7 +311,7 @@ Namespace Invoicing12
                 r += 1
             Loop
             '20200526
-            Dim WXZ As Decimal = Math.Round(Val(AmountFormatter.CleanNumber(txtTotFA2.Text)), 2)
+            Dim WXZ As Decimal = Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtTotFA2.Text)), 2)
             '
 
             If WXZ < 0 Then
@@ -369,13 +369,13 @@ Namespace Invoicing12
             thi = 0
             r = 0
             Do While r <= 8
-                Dim dfgsSo As Decimal = Val(AmountFormatter.CleanNumber(FlexGC.TextMatrix(r, 2)))
-                Dim dfgsV As Decimal = Val(AmountFormatter.CleanNumber(FlexGC.TextMatrix(r, 3)))
+                Dim dfgsSo As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(r, 2)))
+                Dim dfgsV As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(r, 3)))
                 ' With chkNumAuto the columns are swapped. Equality is unaffected, but the
                 ' difference shown in the message changes sign.
                 If chkNumAuto Then
-                    dfgsSo = Val(AmountFormatter.CleanNumber(FlexGC.TextMatrix(r, 3)))
-                    dfgsV = Val(AmountFormatter.CleanNumber(FlexGC.TextMatrix(r, 2)))
+                    dfgsSo = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(r, 3)))
+                    dfgsV = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(r, 2)))
                 End If
                 tgh = Math.Round(tgh + dfgsSo, 2)
                 thi = Math.Round(thi + dfgsV, 2)
@@ -428,17 +428,17 @@ Namespace Invoicing12
             ' 6.
             dataDoc = Mid(DocumentDate, 1, 2) & Mid(DocumentDate, 4, 2) & Mid(DocumentDate, 7, 4)
             dataReg = Mid(RegistrationDate, 1, 2) & Mid(RegistrationDate, 4, 2) & Mid(RegistrationDate, 7, 4)
-            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToApolloValue(AmountFormatter.FormatNumberText(numOpFA)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToApolloValue(dataDoc))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToApolloValue(dataReg))
-            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToApolloValue(ContoDescrFA2))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134900), 1024, ToApolloValue(GetString2(276740)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134916), 1024, ToApolloValue(GetString2(360) & Space(2)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(320102), 1024, ToApolloValue(""))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToDefaultBytes(AmountFormatter.FormatNumberText(numOpFA)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToDefaultBytes(dataDoc))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToDefaultBytes(dataReg))
+            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToDefaultBytes(ContoDescrFA2))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134900), 1024, ToDefaultBytes(GetString2(276740)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134916), 1024, ToDefaultBytes(GetString2(360) & Space(2)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(320102), 1024, ToDefaultBytes(""))
             If Trim(TargetFile) = "" And _attachmentRemoved Then
-                Apollo.ApolloAPI.sx_Replace(GetString2(94606), 1024, ToApolloValue(""))
+                Apollo.ApolloAPI.sx_Replace(GetString2(94606), 1024, ToDefaultBytes(""))
             Else
-                Apollo.ApolloAPI.sx_Replace(GetString2(94606), 1024, ToApolloValue(d))
+                Apollo.ApolloAPI.sx_Replace(GetString2(94606), 1024, ToDefaultBytes(d))
             End If
             ' The header field is fixed width: account 7 + amount 9 + sign 1 = 17 characters. Each
             ' Mid(... & Space(n), 1, n) pads short text and silently cuts longer text.
@@ -446,7 +446,7 @@ Namespace Invoicing12
             totale = Math.Round(tde + tef, 2)
             x = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(totale, 9)) & Space(9), 1, 9)
             y = Mid(DotSeparator & Space(1), 1, 1)
-            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToApolloValue(s & x & y))
+            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToDefaultBytes(s & x & y))
             conto = New classConti
             With conto
                 .sCodice = s
@@ -464,8 +464,8 @@ Namespace Invoicing12
                 y = Mid(ColCharCod(r).Part6 & Space(1), 1, 1)
                 z = Mid(ColCharCod(r).Part7 & Space(14), 1, 14)
                 [as] = Mid(ColCharCod(r).Part5 & Space(1), 1, 1)
-                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToApolloValue(s & x & y & z & [as]))
-                Apollo.ApolloAPI.sx_Replace(GetString2(134940) & Trim(Str(r)), 1024, ToApolloValue(infoConto(r)))
+                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToDefaultBytes(s & x & y & z & [as]))
+                Apollo.ApolloAPI.sx_Replace(GetString2(134940) & Trim(Str(r)), 1024, ToDefaultBytes(infoConto(r)))
                 conto = New classConti
                 With conto
                     .sCodice = s
@@ -481,7 +481,7 @@ Namespace Invoicing12
             y = Mid(FirstColumnSeparator & Space(1), 1, 1)
             z = Mid(ContoDescrFA2 & Space(14), 1, 14)
             [as] = GetString2(360)
-            Apollo.ApolloAPI.sx_Replace(GetString2(134958), 1024, ToApolloValue(s & x & y & z & [as]))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134958), 1024, ToDefaultBytes(s & x & y & z & [as]))
             Apollo.ApolloAPI.sx_PutDouble(GetString2(490636), _pageIndex)
             conto = New classConti
             With conto
@@ -541,19 +541,19 @@ Namespace Invoicing12
             ' The VAT-register record takes its registration date from the VAT date, not from
             ' mskDataReg.
             dataReg = Mid(txtDataIVA.Text, 1, 2) & Mid(txtDataIVA.Text, 4, 2) & Mid(txtDataIVA.Text, 7, 4)
-            Apollo.ApolloAPI.sx_Replace(GetString2(135010), 1024, ToApolloValue(AmountFormatter.FormatNumber(protFA)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToApolloValue(AmountFormatter.FormatNumberText(numOpFA)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(135022), 1024, ToApolloValue(mskNumFT.Text))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToApolloValue(dataDoc))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToApolloValue(dataReg))
-            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToApolloValue(ContoDescrFA2))
-            Apollo.ApolloAPI.sx_Replace(GetString2(135036), 1024, ToApolloValue(meseIva))
-            Apollo.ApolloAPI.sx_Replace(GetString2(135108), 1024, ToApolloValue(annoIva))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135010), 1024, ToDefaultBytes(AmountFormatter.FormatNumber(protFA)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToDefaultBytes(AmountFormatter.FormatNumberText(numOpFA)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135022), 1024, ToDefaultBytes(mskNumFT.Text))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToDefaultBytes(dataDoc))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToDefaultBytes(dataReg))
+            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToDefaultBytes(ContoDescrFA2))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135036), 1024, ToDefaultBytes(meseIva))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135108), 1024, ToDefaultBytes(annoIva))
             s = Mid(mskConto.Text & Space(7), 1, 7)
             totale = Math.Round(tde + tef, 2)
             x = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(totale, 9)) & Space(9), 1, 9)
             y = Mid(DotSeparator & Space(1), 1, 1)
-            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToApolloValue(s & x & y))
+            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToDefaultBytes(s & x & y))
             For r = 1 To 9
                 s = Mid(ColCharCod(r).Part1 & Space(7), 1, 7)
                 x = Mid(Trim(AmountFormatter.FormatAmountText(ColCharCod(r).Part2, 9)) & Space(9), 1, 9)
@@ -571,8 +571,8 @@ Namespace Invoicing12
                 segno = Mid(ColCharCod(r).Part6 & Space(1), 1, 1)
                 descrizione = Mid(ColCharCod(r).Part7 & Space(14), 1, 14)
                 o = Mid(Trim(CtoCodeBI(r)) & Space(6), 1, 6)
-                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToApolloValue(s & x & y & z & [as] & segno & descrizione))
-                Apollo.ApolloAPI.sx_Replace(GetString2(30308) & Trim(Str(r)), 1024, ToApolloValue(o))
+                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToDefaultBytes(s & x & y & z & [as] & segno & descrizione))
+                Apollo.ApolloAPI.sx_Replace(GetString2(30308) & Trim(Str(r)), 1024, ToDefaultBytes(o))
             Next r
             Apollo.ApolloAPI.sx_Commit()
             Apollo.ApolloAPI.sx_Select(BatchRunner.Setting144)
@@ -606,18 +606,18 @@ Namespace Invoicing12
             Apollo.ApolloAPI.sx_AppendBlank()
             dataDoc = Mid(DocumentDate, 1, 2) & Mid(DocumentDate, 4, 2) & Mid(DocumentDate, 7, 4)
             dataReg = Mid(RegistrationDate, 1, 2) & Mid(RegistrationDate, 4, 2) & Mid(RegistrationDate, 7, 4)
-            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToApolloValue(AmountFormatter.FormatNumberText(numOpFA2)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToApolloValue(dataDoc))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToApolloValue(dataReg))
-            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToApolloValue(DescrOperazDarticolo))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134900), 1024, ToApolloValue(GetString2(276834)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134916), 1024, ToApolloValue(GetString2(58) & Space(2)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(320102), 1024, ToApolloValue(""))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToDefaultBytes(AmountFormatter.FormatNumberText(numOpFA2)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToDefaultBytes(dataDoc))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToDefaultBytes(dataReg))
+            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToDefaultBytes(DescrOperazDarticolo))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134900), 1024, ToDefaultBytes(GetString2(276834)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134916), 1024, ToDefaultBytes(GetString2(58) & Space(2)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(320102), 1024, ToDefaultBytes(""))
             s = Mid(txtCodFA2.Text & Space(7), 1, 7)
             totale = Math.Round(tij + tjk, 2)
             x = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(totale, 9)) & Space(9), 1, 9)
             y = Mid(SecondColumnSeparator & Space(1), 1, 1)
-            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToApolloValue(s & x & y))
+            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToDefaultBytes(s & x & y))
             conto = New classConti
             With conto
                 .sCodice = s
@@ -631,8 +631,8 @@ Namespace Invoicing12
                 y = Mid(ColCharCodFV(r).Part6 & Space(1), 1, 1)
                 z = Mid(ColCharCodFV(r).Part7 & Space(14), 1, 14)
                 [as] = Mid(ColCharCodFV(r).Part5 & Space(1), 1, 1)
-                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToApolloValue(s & x & y & z & [as]))
-                Apollo.ApolloAPI.sx_Replace(GetString2(134940) & Trim(Str(r)), 1024, ToApolloValue(infoConto2(r)))
+                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToDefaultBytes(s & x & y & z & [as]))
+                Apollo.ApolloAPI.sx_Replace(GetString2(134940) & Trim(Str(r)), 1024, ToDefaultBytes(infoConto2(r)))
                 conto = New classConti
                 With conto
                     .sCodice = s
@@ -647,7 +647,7 @@ Namespace Invoicing12
             y = Mid(ThirdColumnSeparator & Space(1), 1, 1)
             z = Mid(DescrOperazDarticolo & Space(14), 1, 14)
             [as] = GetString2(360)
-            Apollo.ApolloAPI.sx_Replace(GetString2(134958), 1024, ToApolloValue(s & x & y & z & [as]))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134958), 1024, ToDefaultBytes(s & x & y & z & [as]))
             Apollo.ApolloAPI.sx_PutDouble(GetString2(490636), _pageCount)
             conto = New classConti
             With conto
@@ -693,19 +693,19 @@ Namespace Invoicing12
             Apollo.ApolloAPI.sx_AppendBlank()
             dataDoc = Mid(DocumentDate, 1, 2) & Mid(DocumentDate, 4, 2) & Mid(DocumentDate, 7, 4)
             dataReg = Mid(txtDataIVA.Text, 1, 2) & Mid(txtDataIVA.Text, 4, 2) & Mid(txtDataIVA.Text, 7, 4)
-            Apollo.ApolloAPI.sx_Replace(GetString2(135010), 1024, ToApolloValue(AmountFormatter.FormatNumber(protFA2)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToApolloValue(AmountFormatter.FormatNumberText(numOpFA2)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(135022), 1024, ToApolloValue(mskNumFT.Text))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToApolloValue(dataDoc))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToApolloValue(dataReg))
-            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToApolloValue(DescrOperazDarticolo))
-            Apollo.ApolloAPI.sx_Replace(GetString2(135036), 1024, ToApolloValue(meseIva))
-            Apollo.ApolloAPI.sx_Replace(GetString2(135108), 1024, ToApolloValue(annoIva))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135010), 1024, ToDefaultBytes(AmountFormatter.FormatNumber(protFA2)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToDefaultBytes(AmountFormatter.FormatNumberText(numOpFA2)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135022), 1024, ToDefaultBytes(mskNumFT.Text))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToDefaultBytes(dataDoc))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToDefaultBytes(dataReg))
+            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToDefaultBytes(DescrOperazDarticolo))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135036), 1024, ToDefaultBytes(meseIva))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135108), 1024, ToDefaultBytes(annoIva))
             s = Mid(txtCodFA2.Text & Space(7), 1, 7)
             totale = Math.Round(tij + tjk, 2)
             x = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(totale, 9)) & Space(9), 1, 9)
             y = Mid(SecondColumnSeparator & Space(1), 1, 1)
-            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToApolloValue(s & x & y))
+            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToDefaultBytes(s & x & y))
             For r = 1 To 9
                 s = Mid(ColCharCodFV(r).Part1 & Space(7), 1, 7)
                 x = Mid(Trim(AmountFormatter.FormatAmountText(ColCharCodFV(r).Part2, 9)) & Space(9), 1, 9)
@@ -719,8 +719,8 @@ Namespace Invoicing12
                 segno = Mid(ColCharCodFV(r).Part6 & Space(1), 1, 1)
                 descrizione = Mid(ColCharCodFV(r).Part7 & Space(14), 1, 14)
                 o = Mid(Trim(CtoCodeSa(r)) & Space(6), 1, 6)
-                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToApolloValue(s & x & y & z & [as] & segno & descrizione))
-                Apollo.ApolloAPI.sx_Replace(GetString2(30308) & Trim(Str(r)), 1024, ToApolloValue(o))
+                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToDefaultBytes(s & x & y & z & [as] & segno & descrizione))
+                Apollo.ApolloAPI.sx_Replace(GetString2(30308) & Trim(Str(r)), 1024, ToDefaultBytes(o))
             Next r
             Apollo.ApolloAPI.sx_Commit()
             Apollo.ApolloAPI.sx_Select(BatchRunner.Setting144)
@@ -746,19 +746,19 @@ Namespace Invoicing12
             Apollo.ApolloAPI.sx_AppendBlank()
             dataDoc = Mid(DocumentDate, 1, 2) & Mid(DocumentDate, 4, 2) & Mid(DocumentDate, 7, 4)
             dataReg = Mid(RegistrationDate, 1, 2) & Mid(RegistrationDate, 4, 2) & Mid(RegistrationDate, 7, 4)
-            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToApolloValue(AmountFormatter.FormatNumberText(numOpFV)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToApolloValue(dataDoc))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToApolloValue(dataReg))
-            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToApolloValue(DeskFatt3V))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134900), 1024, ToApolloValue(GetString2(278786)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134916), 1024, ToApolloValue(GetString2(100) & Space(2)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToDefaultBytes(AmountFormatter.FormatNumberText(numOpFV)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToDefaultBytes(dataDoc))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToDefaultBytes(dataReg))
+            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToDefaultBytes(DeskFatt3V))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134900), 1024, ToDefaultBytes(GetString2(278786)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134916), 1024, ToDefaultBytes(GetString2(100) & Space(2)))
             ' Customer total e = tqb + tcd. It is written to both the journal header and the
             ' VAT-register header.
             e = Math.Round(tqb + tcd, 2)
             s = Mid(txtCodCliente.Text & Space(7), 1, 7)
             x = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(e, 9)) & Space(9), 1, 9)
             y = Mid(FourthColumnSeparator & Space(1), 1, 1)
-            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToApolloValue(s & x & y))
+            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToDefaultBytes(s & x & y))
             conto = New classConti
             With conto
                 .sCodice = s
@@ -772,8 +772,8 @@ Namespace Invoicing12
                 y = Mid(ColCharCodSo(r).Part6 & Space(1), 1, 1)
                 z = Mid(ColCharCodSo(r).Part7 & Space(14), 1, 14)
                 [as] = Mid(ColCharCodSo(r).Part5 & Space(1), 1, 1)
-                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToApolloValue(s & x & y & z & [as]))
-                Apollo.ApolloAPI.sx_Replace(GetString2(134940) & Trim(Str(r)), 1024, ToApolloValue(ColCharCodSo(r).Part7))
+                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToDefaultBytes(s & x & y & z & [as]))
+                Apollo.ApolloAPI.sx_Replace(GetString2(134940) & Trim(Str(r)), 1024, ToDefaultBytes(ColCharCodSo(r).Part7))
                 conto = New classConti
                 With conto
                     .sCodice = s
@@ -788,7 +788,7 @@ Namespace Invoicing12
             y = FifthColumnSeparator
             z = Mid(DeskFatt3V & Space(14), 1, 14)
             [as] = GetString2(360)
-            Apollo.ApolloAPI.sx_Replace(GetString2(489920), 1024, ToApolloValue(s & x & y & z & [as]))
+            Apollo.ApolloAPI.sx_Replace(GetString2(489920), 1024, ToDefaultBytes(s & x & y & z & [as]))
             Apollo.ApolloAPI.sx_PutDouble(GetString2(490636), _maxRowCount)
             p = 0
             ModeRouter.ApplyMode(ChoiceFa, p, GetString2(70))
@@ -825,18 +825,18 @@ Namespace Invoicing12
             Apollo.ApolloAPI.sx_AppendBlank()
             dataDoc = Mid(DocumentDate, 1, 2) & Mid(DocumentDate, 4, 2) & Mid(DocumentDate, 7, 4)
             dataReg = Mid(txtDataIVA.Text, 1, 2) & Mid(txtDataIVA.Text, 4, 2) & Mid(txtDataIVA.Text, 7, 4)
-            Apollo.ApolloAPI.sx_Replace(GetString2(135010), 1024, ToApolloValue(AmountFormatter.FormatNumber(protFV)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToApolloValue(AmountFormatter.FormatNumberText(numOpFV)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(135022), 1024, ToApolloValue(mskNumFT.Text))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToApolloValue(dataDoc))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToApolloValue(dataReg))
-            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToApolloValue(DeskFatt3V))
-            Apollo.ApolloAPI.sx_Replace(GetString2(135036), 1024, ToApolloValue(meseIva))
-            Apollo.ApolloAPI.sx_Replace(GetString2(135108), 1024, ToApolloValue(annoIva))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135010), 1024, ToDefaultBytes(AmountFormatter.FormatNumber(protFV)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToDefaultBytes(AmountFormatter.FormatNumberText(numOpFV)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135022), 1024, ToDefaultBytes(mskNumFT.Text))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToDefaultBytes(dataDoc))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToDefaultBytes(dataReg))
+            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToDefaultBytes(DeskFatt3V))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135036), 1024, ToDefaultBytes(meseIva))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135108), 1024, ToDefaultBytes(annoIva))
             s = Mid(txtCodCliente.Text & Space(7), 1, 7)
             x = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(e, 9)) & Space(9), 1, 9)
             y = Mid(FourthColumnSeparator & Space(1), 1, 1)
-            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToApolloValue(s & x & y))
+            Apollo.ApolloAPI.sx_Replace(GetString2(318612), 1024, ToDefaultBytes(s & x & y))
             For r = 1 To 9
                 s = Mid(ColCharCodSo(r).Part1 & Space(7), 1, 7)
                 x = Mid(Trim(AmountFormatter.FormatAmountText(ColCharCodSo(r).Part2, 9)) & Space(9), 1, 9)
@@ -850,8 +850,8 @@ Namespace Invoicing12
                 segno = Mid(ColCharCodSo(r).Part6 & Space(1), 1, 1)
                 descrizione = Mid(ColCharCodSo(r).Part7 & Space(14), 1, 14)
                 o = Mid(Trim(CtoCodeVe(r)) & Space(6), 1, 6)
-                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToApolloValue(s & x & y & z & [as] & segno & descrizione))
-                Apollo.ApolloAPI.sx_Replace(GetString2(30308) & Trim(Str(r)), 1024, ToApolloValue(o))
+                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(r)), 1024, ToDefaultBytes(s & x & y & z & [as] & segno & descrizione))
+                Apollo.ApolloAPI.sx_Replace(GetString2(30308) & Trim(Str(r)), 1024, ToDefaultBytes(o))
             Next r
             Apollo.ApolloAPI.sx_Commit()
             Apollo.ApolloAPI.sx_Select(BatchRunner.Setting144)
@@ -875,8 +875,8 @@ Namespace Invoicing12
             ' columns keeps only column 3.
             r = 0
             Do While r <= 8
-                Dim importoDare As String = AmountFormatter.CleanNumber(FlexGC.TextMatrix(r, 2))
-                Dim importoAvere As String = AmountFormatter.CleanNumber(FlexGC.TextMatrix(r, 3))
+                Dim importoDare As String = AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(r, 2))
+                Dim importoAvere As String = AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(r, 3))
                 CodConto(r + 1).Part1 = FlexGC.TextMatrix(r, 0)
                 CodConto(r + 1).Part7 = FlexGC.TextMatrix(r, 4)
                 If Val(importoAvere) <> 0 Then
@@ -891,12 +891,12 @@ Namespace Invoicing12
             Apollo.ApolloAPI.sx_AppendBlank()
             dataDoc = Mid(DocumentDate, 1, 2) & Mid(DocumentDate, 4, 2) & Mid(DocumentDate, 7, 4)
             dataReg = Mid(RegistrationDate, 1, 2) & Mid(RegistrationDate, 4, 2) & Mid(RegistrationDate, 7, 4)
-            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToApolloValue(AmountFormatter.FormatNumberText(numOpGC)))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToApolloValue(dataDoc))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToApolloValue(dataReg))
-            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToApolloValue(descrGC))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134900), 1024, ToApolloValue(ContextCode))
-            Apollo.ApolloAPI.sx_Replace(GetString2(134916), 1024, ToApolloValue(GetString2(360)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134854), 1024, ToDefaultBytes(AmountFormatter.FormatNumberText(numOpGC)))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134866), 1024, ToDefaultBytes(dataDoc))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134882), 1024, ToDefaultBytes(dataReg))
+            Apollo.ApolloAPI.sx_Replace(GetString2(132866), 1024, ToDefaultBytes(descrGC))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134900), 1024, ToDefaultBytes(ContextCode))
+            Apollo.ApolloAPI.sx_Replace(GetString2(134916), 1024, ToDefaultBytes(GetString2(360)))
             For r = 1 To 9
                 ' The transfer rows use field suffixes 0 to 8, unlike the 1 to 9 of the other
                 ' postings.
@@ -906,8 +906,8 @@ Namespace Invoicing12
                 y = Mid(CodConto(r).Part6 & Space(1), 1, 1)
                 z = Mid(CodConto(r).Part7 & Space(14), 1, 14)
                 [as] = Mid(CodConto(r).Part5 & Space(1), 1, 1)
-                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(riga)), 1024, ToApolloValue(s & x & y & z & [as]))
-                Apollo.ApolloAPI.sx_Replace(GetString2(134940) & Trim(Str(riga)), 1024, ToApolloValue(CodConto(r).Part7))
+                Apollo.ApolloAPI.sx_Replace(GetString2(113250) & Trim(Str(riga)), 1024, ToDefaultBytes(s & x & y & z & [as]))
+                Apollo.ApolloAPI.sx_Replace(GetString2(134940) & Trim(Str(riga)), 1024, ToDefaultBytes(CodConto(r).Part7))
                 conto = New classConti
                 With conto
                     .sCodice = s
@@ -919,7 +919,7 @@ Namespace Invoicing12
             ' The transfer record stores all four operation numbers, which links the postings to
             ' each other.
             Dim rifOperazioni As String = AmountFormatter.FormatNumberText(numOpFA) & GetString2(1474) & AmountFormatter.FormatNumberText(numOpFA2) & GetString2(1474) & AmountFormatter.FormatNumberText(numOpFV) & GetString2(1474) & AmountFormatter.FormatNumberText(numOpGC) & GetString2(501256)
-            Apollo.ApolloAPI.sx_Replace(GetString2(135248), 1024, ToApolloValue(rifOperazioni))
+            Apollo.ApolloAPI.sx_Replace(GetString2(135248), 1024, ToDefaultBytes(rifOperazioni))
             Apollo.ApolloAPI.sx_PutDouble(GetString2(490636), 0)
             Apollo.ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
             Apollo.ApolloAPI.sx_Close()
