@@ -11,6 +11,9 @@ Partial Module BatchRunner
     Public Function GoSubFindConto(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
         Return OpenNamedTable("GoSubFindConto", mode, askUser) > 0
     End Function
+    Public Function OpenCounterTable(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("OpenCounterTable", mode, askUser) > 0
+    End Function
     Public Function RunTableScan2(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
         Return OpenNamedTable("RunTableScan2", mode, askUser) > 0
     End Function

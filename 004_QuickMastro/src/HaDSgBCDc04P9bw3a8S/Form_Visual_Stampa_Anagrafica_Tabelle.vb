@@ -310,11 +310,11 @@ Partial Friend Class Form_Visual_Stampa_Anagrafica_Tabelle
 
         ' The same CacheMinutes value 4 skips the status panel update and selects LoadCheckupGrid
         ' below.
-        If AppState.CacheMinutes <> 4 Then AppUtilities.UpdateStatusPanel(False)
+        If AppState.CacheMinutes <> 4 Then AppUtilities.CheckOrderTypeRegisters(False)
 
         SyncRecords()
 
-        If AppUtilities.IsStatementEnabled() Then
+        If AppUtilities.HasBalanceDifferences() Then
             theGrid = FlexGrid
             AppUtilities.FillStatementGrid(theGrid)
         End If
