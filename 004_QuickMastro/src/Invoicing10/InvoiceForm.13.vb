@@ -206,7 +206,7 @@ Partial Class InvoiceForm
                             docMonth = Val(Mid(docDate, 4, 2)) 'mese
                             docYear = Val(Mid(docDate, 7, 4)) 'anno
                             inRange = 0
-                            Call CheckDateInRange(inRange, docYear, docMonth, docDay, fromYear, fromMonth, fromDay, untilYear, untilMonth, untilDay)
+                            Call Calculations.DateChecks.IsDatePartsInRange(inRange, docYear, docMonth, docDay, fromYear, fromMonth, fromDay, untilYear, untilMonth, untilDay)
                             ' Only inRange = 1 together with the delivered status counts.
                             If inRange = 1 And docStatus = GetString2(94598) Then 'se inclusa e consegnato
                                 ' Consecutive records of the same company skip the list search.
@@ -342,7 +342,7 @@ Partial Class InvoiceForm
 
                         'check su anni in comune tra 1 gennaio e dataref
                         inRange = 0
-                        Call CheckDateInRange(inRange, docYear, docMonth, docDay, fromYear, fromMonth, fromDay, untilYear, untilMonth, untilDay)
+                        Call Calculations.DateChecks.IsDatePartsInRange(inRange, docYear, docMonth, docDay, fromYear, fromMonth, fromDay, untilYear, untilMonth, untilDay)
 
                         If inRange = 1 And docStatus = GetString2(94598) Then 'se inclusa e consegnato
                             ' customer is trimmed but companyName is not, so the stored name must

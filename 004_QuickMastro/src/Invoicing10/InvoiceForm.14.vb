@@ -156,7 +156,7 @@ Partial Friend Class InvoiceForm
             For i = 0 To .RowCount - 1
                 ' An earlier rounding line is removed and totals refreshed first, so txtNetto does
                 ' not already include it.
-                If Trim(.TextMatrix(i, 0)) = Trim(Resources2.StringTable.GetString2(31160)) And Trim(.TextMatrix(i, 1)) = Trim(Resources2.StringTable.GetString2(96780)) Then .RemoveItem(i) : Call RefreshTotals(False) : Exit For
+                If Trim(.TextMatrix(i, 0)) = Trim(Resources2.StringTable.GetString2(31160)) And Trim(.TextMatrix(i, 1)) = Trim(Resources2.StringTable.GetString2(96780)) Then .RemoveItem(i) : Call RecalculateTotals(False) : Exit For
             Next i
 
             totNetto = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text))
@@ -209,7 +209,7 @@ Partial Friend Class InvoiceForm
         End With
 
         ' Totals are recomputed so the net includes the new rounding line.
-        Call RefreshTotals(False)
+        Call RecalculateTotals(False)
 
     End Sub
 End Class

@@ -251,7 +251,7 @@ Partial Friend Class InvoiceForm
         sx_Close()
         ultimaRiga = Riga - 1
         RefreshGridDetails()
-        UpdateGridTotals(False)
+        RecalculateTotals(False)
         Dim i9 As Integer
 
         ' Puts the cursor on the first empty row, or on row 0 if every row has a code.

@@ -155,7 +155,7 @@ Namespace Invoicing10
             ' A new attachment name is generated only when none is assigned yet and the file at
             ' _attachmentPath exists. Otherwise the current name is kept, even when it is empty.
             If Trim(AttachmentName) = "" AndAlso _attachmentPath <> "" AndAlso File.Exists(_attachmentPath) Then
-                NomeAllegato = AmountTools.AppHelpers.NewAttachmentName()
+                NomeAllegato = AmountTools.AppHelpers.NextProgressiveNumber()
             Else
                 NomeAllegato = AttachmentName
             End If

@@ -456,7 +456,7 @@ Namespace Invoicing10
 
                                 ' Leaving here skips the detail lines and totals of this record
                                 ' without a message. Control still reaches sx_Close,
-                                ' RefreshGridDetails and Visualizza_totali below.
+                                ' RefreshGridDetails and RecalculateTotals below.
                                 If man_col_t_ >= MAX_RIGHE_FATTURA Then
                                     Exit Do
                                 End If
@@ -571,7 +571,7 @@ Namespace Invoicing10
             ' man_col_t_ points one past the last written row.
             lastRow = man_col_t_ - 1
             RefreshGridDetails()
-            Visualizza_totali(False)
+            RecalculateTotals(False)
 
             ' The cursor is placed on the first empty row. If no row is empty, pav_tag stays 0 and
             ' the cursor goes to row 0.

@@ -138,7 +138,7 @@ Partial Class InvoiceForm
 
         sx_CloseAll()
 
-        UpdateTotals(False)
+        RecalculateTotals(False)
     End Sub
 
     ''' <summary>
@@ -205,7 +205,7 @@ Partial Class InvoiceForm
                 End If
             Loop
 
-            UpdateTotals(False)
+            RecalculateTotals(False)
 
             ' Restores the grid to 1480 rows after the removals.
             flexFatture.RowCount = 1480

@@ -388,7 +388,7 @@ Namespace Invoicing12
 
             ' A document id is created only when a non-blank TargetFile exists. Otherwise d stays
             ' empty and no document is saved at the end.
-            If File.Exists(TargetFile) AndAlso Trim(TargetFile) <> "" Then d = AppHelpers.CreateDocumentId()
+            If File.Exists(TargetFile) AndAlso Trim(TargetFile) <> "" Then d = AppHelpers.NextProgressiveNumber()
             AppState.LastRunStamp = mskDataReg.Text
             ' If the table cannot be opened, all tables are closed and the form is closed without
             ' posting.

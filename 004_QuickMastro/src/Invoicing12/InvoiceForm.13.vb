@@ -390,7 +390,7 @@ Namespace Invoicing12
             ' With no source file, a non-blank target file that exists on disk selects the default
             ' document instead.
             If Trim(SourceFile) = "" AndAlso System.IO.File.Exists(TargetFile) AndAlso Trim(TargetFile) <> "" Then
-                sDocumento = AmountTools.AppHelpers.GetDefaultDocument()
+                sDocumento = AmountTools.AppHelpers.NextProgressiveNumber()
             Else
                 sDocumento = SourceFile
             End If

@@ -185,7 +185,7 @@ Namespace Invoicing4
             If Trim(AttachmentFile) = "" Then
                 If _attachmentPath <> "" Then
                     If System.IO.File.Exists(_attachmentPath) Then
-                        attachmentCode = AmountTools.AppHelpers.GenerateAttachmentCode()
+                        attachmentCode = AmountTools.AppHelpers.NextProgressiveNumber()
                     Else
                         attachmentCode = AttachmentFile
                     End If

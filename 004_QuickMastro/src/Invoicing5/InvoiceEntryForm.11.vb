@@ -381,7 +381,7 @@ Namespace Invoicing5
                 ' A new archive name is generated only when the attachment file exists. The file
                 ' itself is copied only after all records are written.
                 If File.Exists(AttachmentPath) AndAlso Trim(AttachmentPath) <> "" Then
-                    attachmentName = AppHelpers.NewDocumentName()
+                    attachmentName = AppHelpers.NextProgressiveNumber()
                 End If
 
                 ' Set before any table is opened, so it keeps the new value even when the posting

@@ -326,7 +326,7 @@ Namespace Invoicing5
                         ' A new attachment name is built only when there is no previous attachment
                         ' and the current file exists. Otherwise the previous name is reused.
                         If Trim(PreviousAttachmentPath) = "" AndAlso File.Exists(AttachmentPath) AndAlso Trim(AttachmentPath) <> "" Then
-                            NomeFileCreato = AppHelpers.BuildAttachmentName()
+                            NomeFileCreato = AppHelpers.NextProgressiveNumber()
                         Else
                             NomeFileCreato = PreviousAttachmentPath
                         End If

@@ -40,6 +40,7 @@ Partial Friend Class InvoiceEntryForm
         Dim AppoRatei As String
         Dim NewData1 As String = ""
         Dim NewData As String = ""
+        Dim MaxGiorni As Integer
 
         ' Cleared first, so a load that stops early leaves no values from the previous invoice on
         ' screen.
@@ -613,7 +614,7 @@ Partial Friend Class InvoiceEntryForm
             Call ElencoRateiFATTU()
             Me.cmdShowFTE.Visible = False
             ' The button shows only when the lookup for codice_x returns a non-empty name.
-            LinkedJobCode = AppHelpers.LookupName(codice_x)
+            LinkedJobCode = AppHelpers.LookupFilePath(codice_x)
             If LinkedJobCode <> "" Then
                 Me.cmdShowFTE.Visible = True
 

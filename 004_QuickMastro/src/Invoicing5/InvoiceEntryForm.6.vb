@@ -134,7 +134,7 @@ DO_CHIAMA_ANACONTI:
 				' Only ESC in the search ends the loop; each other exit shows the ledger and
 				' reopens an empty search.
 				If LChiamaAnacontifrm.ExitKey <> System.Windows.Forms.Keys.Escape Then
-					If LSchedaConto.LoadRecord() Then
+					If LSchedaConto.LoadLedger() Then
 						LSchedaConto.ShowDialog()
 					End If
 				Else

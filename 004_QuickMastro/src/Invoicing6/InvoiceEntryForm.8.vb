@@ -380,7 +380,7 @@ Partial Friend Class InvoiceEntryForm
 
         ' sAttachmentId is set only for an existing, nonblank path. Otherwise Trim turns it into
         ' "" and the document is not saved.
-        If System.IO.File.Exists(_attachmentPath) AndAlso Trim(_attachmentPath) <> "" Then sAttachmentId = AmountTools.AppHelpers.NewDocumentId()
+        If System.IO.File.Exists(_attachmentPath) AndAlso Trim(_attachmentPath) <> "" Then sAttachmentId = AmountTools.AppHelpers.NextProgressiveNumber()
         AppState.LastRunStamp = mskDataReg.Text
         ' If the tables cannot be opened, the form closes and nothing is written.
         If Not Data.BatchRunner.OpenTables(StringTable.GetString2(70), True) Then

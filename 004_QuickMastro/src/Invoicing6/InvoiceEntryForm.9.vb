@@ -479,7 +479,7 @@ Namespace Invoicing6
                         ' exists at _attachmentPath. Otherwise notePath is the current name, and
                         ' when that is blank nothing is saved at the end.
                         If Trim(AttachmentName) = "" AndAlso System.IO.File.Exists(_attachmentPath) AndAlso Trim(_attachmentPath) <> "" Then
-                            notePath = AppHelpers.NewDocumentName()
+                            notePath = AppHelpers.NextProgressiveNumber()
                         Else
                             notePath = AttachmentName
                         End If

@@ -198,7 +198,7 @@ Partial Friend Class InvoiceForm
         ' file that is present on disk. Otherwise the current name is kept.
         If Trim(AttachmentName) = "" AndAlso ArticleFilter <> "" Then
             If File.Exists(ArticleFilter) = True Then
-                appo = AmountTools.AppHelpers.NewAttachmentName()
+                appo = AmountTools.AppHelpers.NextProgressiveNumber()
             Else
                 appo = AttachmentName
             End If
