@@ -398,7 +398,7 @@ L1:
         LoadDueDates()
         ' Refreshes due-date rows 0 to 3 against the new date.
         For i = 0 To 3
-            UpdateDueDateRow(CShort(i))
+            UpdateDueDate(CShort(i))
         Next
         txtDataDoc.Focus()
     End Sub

@@ -413,6 +413,19 @@ Partial Friend Class InvoiceForm
     End Sub
 
 
+    ''' <summary>
+    ''' Shows the days from the document date to due date k (0-3) in its label; a due date before
+    ''' the document date is moved to it (as the sibling invoice forms' UpdateDueDays do).
+    ''' </summary>
+    Private Sub UpdateDueDate(ByVal k As Integer)
+        Dim dueBox() As mrTextbox.mrTextbox = {txtScade0, txtScade1, txtScade2, txtScade3}
+        Dim dayLabel() As Label = {lblGiorni0, lblGiorni1, lblGiorni2, lblGiorni3}
+        Dim docDate As Date = AmountTools.AppHelpers.ParseDate(txtDataDoc.Text), due As Date = AmountTools.AppHelpers.ParseDate(dueBox(k).Text)
+        If docDate = Date.MinValue OrElse due = Date.MinValue Then Exit Sub
+        If due < docDate Then dueBox(k).Text = txtDataDoc.Text : due = docDate
+        dayLabel(k).Text = Resources2.StringTable.GetString2(480) & DateDiff(DateInterval.Day, docDate, due).ToString & Resources2.StringTable.GetString2(93854)
+    End Sub
+
     Private Sub DueDate1Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtScade1.Validating
 
 
