@@ -52,7 +52,7 @@ Partial Friend Class InvoiceForm
 
 
         Select Case Me.ActiveControl.Name
-            Case txtNota.Name
+            Case txtNOTE1.Name
                 StatusBar1.Items(6).Text = Resources2.StringTable.GetString2(54139)
             Case Else
                 StatusBar1.Items(6).Text = ""
@@ -60,7 +60,7 @@ Partial Friend Class InvoiceForm
 
 
         Select Case Me.ActiveControl.Name
-            Case txtNota2.Name
+            Case txtNOTE2.Name
                 StatusBar1.Items(7).Text = Resources2.StringTable.GetString2(91950)
             Case Else
                 StatusBar1.Items(7).Text = ""

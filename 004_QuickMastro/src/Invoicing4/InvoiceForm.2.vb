@@ -59,6 +59,7 @@ Partial Friend Class InvoiceForm
     ''' Short limits each quantity to the range -32768 to 32767.
     ''' </summary>
     Private _quantities(1480) As Short
+    Private DatiArticoliRiga(1480, 3) As String
     Public PaymentCodes(1480) As String
     Public PaymentNames(1480) As String
     Private _lineCodes(3000) As String
