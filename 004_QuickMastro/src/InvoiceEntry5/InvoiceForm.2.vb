@@ -24,6 +24,7 @@ Partial Friend Class InvoiceForm
     Dim _invoiceRows(1000) As Global.Accounting.RecordExporter.StringLayoutTwo
     Dim _amounts(1000) As Double
     Dim _lineStatuses(1000) As Short
+    Private Const vbEsc As String = ChrW(27)
     Dim _descriptions(1000) As String
     Dim _codes(1000) As String
     Dim _rowValues(3000) As String
@@ -62,7 +63,7 @@ Partial Friend Class InvoiceForm
         _isLoading = False
         Call ValidateInvoiceNumber()
         Call RecalculateTotals(True)
-        Call SetControlsEnabled(frameTotFattura, False)
+        Call AmountTools.AppHelpers.SetControlsEnabled(frameTotFattura, False)
 
         ' Item 0 keeps its text. Each other item is cleared on its own, so one failure does not
         ' stop the rest.
@@ -123,38 +124,6 @@ Partial Friend Class InvoiceForm
         Return RitSet
     End Function
 
-    ''' <summary>
-    ''' Only direct children of PassFrame are changed; controls inside nested containers keep their
-    ''' state. Any exception ends the loop silently, so later controls are left unchanged.
-    ''' </summary>
-    Public Sub SetControlsEnabled(ByRef PassFrame As Control, VisibleState As Boolean)
-        Try
-            Dim ignoraScrivibile As Boolean = False
-            If VisibleState = False Then ignoraScrivibile = True
-            For Each aControl As Control In PassFrame.Controls
-                Dim aControlType As Type = aControl.GetType
-
-                ' Types are matched on a substring of the upper-cased type name, so "CheckBox"
-                ' matches "CHECKBOX". Types that match none of the three are skipped.
-                If aControlType.Name.ToUpper.Contains("MRTEXTBOX") Then
-                    TryCast(aControl, mrTextbox.mrTextbox).Enabled = VisibleState
-                    ' The background is set to this light grey whether the control is being
-                    ' enabled or disabled.
-                    TryCast(aControl, mrTextbox.mrTextbox).BackColor = Color.FromArgb(250, 250, 250)
-                End If
-
-                If aControlType.Name.ToUpper.Contains("CHECKBOX") Then
-                    TryCast(aControl, CheckBox).Enabled = VisibleState
-                End If
-
-                If aControlType.Name.ToUpper.Contains("COMBOBOX") Then
-                    TryCast(aControl, ComboBox).Enabled = VisibleState
-                End If
-            Next
-        Catch ex As Exception
-
-        End Try
-    End Sub
 
     Private Sub LoadAddressTable()
         Dim tx5 As String

@@ -240,7 +240,7 @@ Namespace MoxEClitGfq2SDslGdr
             cContiScritte = New List(Of classConti)
             cConti = New classConti
 
-            If BatchRunner.OpenArchive(StringTable.GetString2(70), True) Then
+            If BatchRunner.RunOrderOne(StringTable.GetString2(70), True) Then
                 If sx_Seek(AmountFormatter.FormatNumberText(ProgressText)) = 0 Then
                     sx_CloseAll()
                     MsgBox(StringTable.GetString2(319980) & ProgressText & StringTable.GetString2(320054), vbCritical, StringTable.GetString2(1720))
@@ -320,7 +320,7 @@ Namespace MoxEClitGfq2SDslGdr
                 With cConti
                     .sCodice = Mid(sTmp, 1, 7)
                     .sDareAvere = Mid(sTmp, 17, 1)
-                    .dImporto = Val(AmountFormatter.NormalizeAmountText(Mid(sTmp, 8, 9)))
+                    .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(sTmp, 8, 9)))
                     ' A code of seven spaces marks an unused slot and is not collected for
                     ' reversal.
                     If .sCodice <> Space(7) Then cContiScritte.Add(cConti)
@@ -334,7 +334,7 @@ Namespace MoxEClitGfq2SDslGdr
                     With cConti
                         .sCodice = Mid(sTmp, 1, 7)
                         .sDareAvere = Mid(sTmp, 17, 1)
-                        .dImporto = Val(AmountFormatter.NormalizeAmountText(Mid(sTmp, 8, 9)))
+                        .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(sTmp, 8, 9)))
                         If .sCodice <> Space(7) Then cContiScritte.Add(cConti)
                     End With
                 Next
