@@ -614,7 +614,7 @@ Partial Friend Class InvoiceEntryForm
             Call ElencoRateiFATTU()
             Me.cmdShowFTE.Visible = False
             ' The button shows only when the lookup for codice_x returns a non-empty name.
-            LinkedJobCode = AppHelpers.LookupFilePath(codice_x)
+            Dim LinkedJobCode As String = AppHelpers.LookupFilePath(codice_x)
             If LinkedJobCode <> "" Then
                 Me.cmdShowFTE.Visible = True
 

@@ -101,7 +101,7 @@ Partial Friend Class InvoiceEntryForm
                     Exit Sub 'edit ok
                 Else
                     e.Cancel = True
-                    MsgBoxOverrides.MsgBox("Blocco: solo per conti CEE", MsgBoxStyle.Information, frmMenu5.cCAPTION_MESSAGE)
+                    MsgBoxOverrides.MsgBox("Blocco: solo per conti CEE", MsgBoxStyle.Information, StringTable.GetString2(1720))
                 End If
             Else
                 e.Cancel = True
@@ -127,7 +127,7 @@ Partial Friend Class InvoiceEntryForm
                         FlexRatei.TextMatrix(RR, 3) = msgS
                     End If
                     If Not IsDate(msgS) Then
-                        MsgBoxOverrides.MsgBox("Formato errato", MsgBoxStyle.Information, frmMenu5.cCAPTION_MESSAGE)
+                        MsgBoxOverrides.MsgBox("Formato errato", MsgBoxStyle.Information, StringTable.GetString2(1720))
                         FlexRatei.TextMatrix(RR, 3) = SessionState.AppState.CurrencyCode
                     End If
                     ' Recomputes the whole grid, so the new date at once changes the split of that
@@ -144,7 +144,7 @@ Partial Friend Class InvoiceEntryForm
                         FlexRatei.TextMatrix(RR, 4) = msgS
                     End If
                     If Not IsDate(msgS) Then
-                        MsgBoxOverrides.MsgBox("Formato errato", MsgBoxStyle.Information, frmMenu5.cCAPTION_MESSAGE)
+                        MsgBoxOverrides.MsgBox("Formato errato", MsgBoxStyle.Information, StringTable.GetString2(1720))
                         FlexRatei.TextMatrix(RR, 4) = SessionState.AppState.CurrencySymbol
                     End If
                     UpdateRateiGrid()
@@ -192,7 +192,7 @@ Partial Friend Class InvoiceEntryForm
         End If
         ' A key that is already taken writes nothing and closes every table.
         If sx_Seek(chiave) <> 0 Then
-            MsgBoxOverrides.MsgBox("Record già presente: non inserito", MsgBoxStyle.Information, frmMenu5.cCAPTION_MESSAGE)
+            MsgBoxOverrides.MsgBox("Record già presente: non inserito", MsgBoxStyle.Information, StringTable.GetString2(1720))
             sx_CloseAll()
             Exit Sub
         End If
@@ -281,7 +281,7 @@ Partial Friend Class InvoiceEntryForm
             sx_Close()
         Else
             sx_CloseAll()
-            MsgBoxOverrides.MsgBox("Record: " & Formatting.AmountFormatter.NormalizeTextSafe(recordId) & " non trovato", MsgBoxStyle.Critical, frmMenu5.cCAPTION_MESSAGE)
+            MsgBoxOverrides.MsgBox("Record: " & Formatting.AmountFormatter.NormalizeTextSafe(recordId) & " non trovato", MsgBoxStyle.Critical, StringTable.GetString2(1720))
         End If
     End Sub
 
@@ -329,7 +329,7 @@ Partial Friend Class InvoiceEntryForm
 
     Private Sub EraseAttachment(sender As Object, e As EventArgs) Handles cmdEraseAllegato.Click
         ' DefaultButton2 makes No the default answer, so pressing Enter keeps the attachment.
-        If MsgBoxOverrides.MsgBox("Cancellare il file allegato" & " ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, frmMenu5.cCAPTION_MESSAGE) = MsgBoxResult.Yes Then
+        If MsgBoxOverrides.MsgBox("Cancellare il file allegato" & " ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
             AttachmentPath = ""
             ' Only the new path is cleared. The flag records the removal, while
             ' PreviousAttachmentPath is left unchanged.
