@@ -252,7 +252,7 @@ Namespace Invoicing10
                 If ApolloAPI.sx_Seek(txtCliente.Text) <> 0 Then
                     CustomerAttachmentName = Trim(ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(93970)))
                     If CustomerAttachmentName <> "" Then
-                        CustomerAttachmentPath = AmountTools.AppHelpers.FindFilePath(CustomerAttachmentName)
+                        CustomerAttachmentPath = AmountTools.AppHelpers.LookupFilePath(CustomerAttachmentName)
                         btnAllegatoAnagrafica.Visible = True
                     Else
                         btnAllegatoAnagrafica.Visible = False

@@ -189,11 +189,11 @@ Partial Class InvoiceForm
                 ' Page markers become page breaks before splitting, while line feed markers are
                 ' dropped.
                 w = w.Replace(TextMarkers.PageMarker, TextMarkers.PageBreak)
-                Dim wRow() As String = w.Replace(TextMarkers.LineFeedMarker, "").Split(vbCrLf)
+                Dim wRow() As String = w.Replace(vbLf, "").Split(vbCrLf)
                 ' A single line longer than 70 characters is cut into 70-character pieces even
                 ' without explicit breaks.
                 If wRow.Length <= 1 And w.Length > 70 Then ' Check in ogni caso
-                    wRow = ControlTheming.AppUtilities.ExtractMatches(70, w)
+                    wRow = Formatting.AmountFormatter.WrapText(w, 70).ToArray()
                 End If
                 If wRow.Length > 1 Then
                     Dim first As Boolean = True

@@ -238,7 +238,7 @@ Partial Friend Class InvoiceForm
 
             If CustomerAttachmentName <> "" Then
                 If Trim(CustomerAttachmentName) <> "" Then
-                    CustomerAttachmentPath = Global.AmountTools.AppHelpers.FindFilePath(CustomerAttachmentName)
+                    CustomerAttachmentPath = Global.AmountTools.AppHelpers.LookupFilePath(CustomerAttachmentName)
                 End If
             End If
 

@@ -31,10 +31,10 @@ Namespace Invoicing3
                 ' per line.
                 ArrVet = Aliquota.Replace(vbLf, "").Split(vbCrLf)
 
-                ' A single line longer than 70 characters has no breaks, so ExtractMatches cuts it
+                ' A single line longer than 70 characters has no breaks, so WrapText cuts it
                 ' at a width of 70.
                 If ArrVet.Length <= 1 And Aliquota.Length > 70 Then
-                    ArrVet = ControlTheming.AppUtilities.ExtractMatches(70, Aliquota)
+                    ArrVet = Formatting.AmountFormatter.WrapText(CStr(Aliquota), 70).ToArray()
                 End If
 
                 If ArrVet.Length > 1 Then
