@@ -16,7 +16,7 @@ Partial Class AccountForm
         InitializeGrid()
     End Sub
 
-    Dim SkipReload As Boolean = False
+    Public SkipReload As Boolean = False
     Dim _configText As String = StringTable.GetString2(135300)
     Dim InitialRowCount As Integer = 60
     Dim Confirmed As Boolean = False

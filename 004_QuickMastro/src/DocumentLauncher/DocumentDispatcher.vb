@@ -212,7 +212,7 @@ Dim StrDoc As String = Trim(Descr) & GetString2(480)
 
         With New InvoiceForms.InvoiceEntryForm(StrDoc)
             .ProgressText = CodeDoc
-            .DocumentType = StrDoc
+            .DocTypeCode = StrDoc
             .ActionCode = GetString2(97196)
             .SetModCancella()
             .SoloVisualizza()
@@ -241,7 +241,7 @@ Dim StrDoc As String = Trim(Descr) & GetString2(480)
             .DocumentType = GetString2(97196)
             .SetModCancella()
             .SoloVisualizza()
-            If Not .IsCancelled Then _
+            If Not .TBCANCELLA Then _
                 .ShowDialog()
         End With
 
@@ -575,7 +575,7 @@ Dim StrDoc As String = GetString2(480)
         With New InvoiceForms.InvoiceEntryForm(StrDoc)
 
             .ProgressText = StrCmd
-            .DocumentType = StrDoc
+            .DocTypeCode = StrDoc
             If Segnala Then
                 .IsEditable = BloccaTxt
                 .ExcludeCompetence = True
@@ -622,7 +622,7 @@ Dim StrDoc As String = GetString2(480)
             If Not nTab Then _
                 .frameAvantiDietro.Visible = False
 
-            If Not .IsCancelled Then _
+            If Not .TBCANCELLA Then _
                 .ShowDialog()
 
         End With
@@ -738,7 +738,7 @@ Public Sub ShowSelectedDocument()
                     CodeDoc = GetString2(318600) Then
 
                     With New InvoiceForms.InvoiceEntryForm(CodeDoc)
-                        .DocumentType = CodeDoc
+                        .DocTypeCode = CodeDoc
                         .ActionCode = GetString2(135300)
                         .RefreshDisplay()
                         .ShowDialog()

@@ -282,7 +282,7 @@ Partial Friend Class InvoiceEntryForm
         If ordersForm.IsSearchPending And ordersForm.DialogResultCode <> 27 Then
             ' visualizzo articoli
             _isDirty = True
-            orderNumber = Val(ordersForm.SelectedOrderNumber)
+            orderNumber = Val(ordersForm.InvoiceYear)
             series = ordersForm.DocumentNumber
             FillInvoiceRows(ordersForm, orderNumber, docType, CaricaMessaggio(7286, 106), series)
             ordersForm.Close()

@@ -67,7 +67,8 @@ Partial Friend Class InvoiceEntryForm
     Private _taxAmount As Decimal
     Private _isLoaded As Boolean
     Private IsCeeVisible As Boolean
-    Private TBCANCELLA As Boolean, OperationNumber As String, ProgressCode As String
+    Public TBCANCELLA As Boolean
+    Private OperationNumber As String, ProgressCode As String
 
 End Class
 End Namespace

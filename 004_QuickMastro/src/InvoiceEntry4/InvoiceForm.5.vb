@@ -44,7 +44,7 @@ Namespace InvoiceEntry4
                 If .IsSearchPending And Not (.DialogResultCode = 27) Then
                     _isDefaultCausal = True
 
-                    intRecCausFT = CInt(Val(.SelectedCausalCode))
+                    intRecCausFT = CInt(Val(.InvoiceYear))
                     strSerie = .DocumentNumber
 
                     LoadInvoiceRows(objTipoAzioneVenditaUI, intRecCausFT, StringTable.GetString2(54286), StringTable.GetString2(106), strSerie)

@@ -27,7 +27,7 @@ Partial Friend Class InvoiceForm
         Dim DatiRiga As String
         Dim RowAttuale, Riga, IDriga, ColorLine As Integer
 
-        X.SetInvoiceFilter(txtCliente.Text, InvoiceNumberTextBox.Text)
+        X.ImportaDati(txtCliente.Text, InvoiceNumberTextBox.Text)
 
         X.FrameImport.Visible = True
         X.ShowDialog()

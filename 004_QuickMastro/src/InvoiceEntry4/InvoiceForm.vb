@@ -328,7 +328,7 @@ VAI:
             If PrimaNota.IsSearchPending And (PrimaNota.DialogResultCode <> Keys.Escape) Then
                 _hasPendingChanges = True
 
-                iX = Val(PrimaNota.Hf7j4i9GEN9)
+                iX = Val(PrimaNota.InvoiceYear)
 
                 AppoggioNumReg = PrimaNota.DocumentNumber
 

@@ -251,7 +251,7 @@ Namespace Invoicing10
 					' multi-selection loop runs.
 					If .IsSearchPending And Not (.DialogResultCode = 27) Then
 						_hasRecord = True
-						iNumDoc = CInt(Val(.SelectedNumber))
+						iNumDoc = CInt(Val(.InvoiceYear))
 						sSuffisso = .DocumentNumber
 						LoadInvoiceRows(FrmImporta, iNumDoc, sTipoDoc, GetString2(106), sSuffisso)
 						.Close()

@@ -15,7 +15,7 @@ Partial Class InvoiceForm
         Dim xVar As String, x As Integer, xCk As String
 
         importDialog = New AccountImport5.ImportForm
-        importDialog.SetDocument(txtCliente.Text, InvoiceNumberBox.Text)
+        importDialog.ImportaDati(txtCliente.Text, InvoiceNumberBox.Text)
         importDialog.FrameImport.Visible = True
         importDialog.ShowDialog()
         importDialog.Close()

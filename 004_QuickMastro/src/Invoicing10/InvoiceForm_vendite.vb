@@ -35,7 +35,7 @@ Partial Friend Class InvoiceForm
             ' every other exit walks the multi-selection lists instead.
             If F.IsSearchPending And F.DialogResultCode <> 27 Then
                 _isPrinted = True
-                Riga = Val(F.SelectedLine)
+                Riga = Val(F.InvoiceYear)
                 TipoOpe = F.DocumentNumber
                 LoadInvoiceRows(F, Riga, StringTable.GetString2(54286), StringTable.GetString2(106), TipoOpe)
                 F.Close()

@@ -448,7 +448,7 @@ Partial Friend Class InvoiceForm
                 If .IsSearchPending = True And Not .DialogResultCode = 27 Then
                     IsAttachmentChanged = True
 
-                    j = Val(.UserOrdine)
+                    j = Val(.InvoiceYear)
                     serie = .DocumentNumber
 
                     FillGridFromRecords(fDest, j, tipoDoc, REG_QMG_ORDINI, serie)

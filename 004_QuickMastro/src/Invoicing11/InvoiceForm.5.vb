@@ -40,7 +40,7 @@ Partial Friend Class InvoiceForm
         ' dialog is loaded straight into the grid.
         If selForm.IsSearchPending And selForm.DialogResultCode <> 27 Then
             IsCustomerChanged = True
-            docNumber = Val(selForm.SelectedNumber)
+            docNumber = Val(selForm.InvoiceYear)
             docSeries = selForm.DocumentNumber
             FillGridFromRecords(frmSel, docNumber, GetString2(54286), GetString2(106), docSeries)
             selForm.Close()

@@ -129,7 +129,7 @@ Partial Friend Class InvoiceForm
 		
 		Dim xUscita As New AccountImport5.ImportForm
 		
-		xUscita.apripromemoria(txtCliente.Text, InvoiceNumberTextBox.Text)
+		xUscita.ImportaDati(txtCliente.Text, InvoiceNumberTextBox.Text)
 		xUscita.FrameImport.Visible = True
 		xUscita.ShowDialog()
 		xUscita.Close()

@@ -470,7 +470,7 @@ Partial Friend Class InvoiceForm
                 ' the multi-selection loop and the summary message.
                 If .IsSearchPending And Not (.DialogResultCode = 27) Then
                     _allocationChanged = True
-                    Numero = CInt(Val(.SelectedNumber))
+                    Numero = CInt(Val(.InvoiceYear))
                     Serie = .DocumentNumber
                     ImportInvoiceRows(frmImporta, Numero, Tabella, StringTable.GetString2(106), Serie)
                     .Close()

@@ -35,7 +35,7 @@ Partial Friend Class InvoiceForm
 
         Dim frmProrata As New ImportForm
 
-        Call frmProrata.SetFattura(txtCliente.Text, _txtNumFT.Text)
+        Call frmProrata.ImportaDati(txtCliente.Text, _txtNumFT.Text)
 
         frmProrata.FrameImport.Visible = True
 

@@ -36,7 +36,7 @@ Partial Friend Class InvoiceForm
             If .IsSearchPending = True And .DialogResultCode <> 27 Then
                 _hasNewInstallments = True
 
-                Dim documentId As Integer = CInt(Val(.SelectedDocument))
+                Dim documentId As Integer = CInt(Val(.InvoiceYear))
                 Dim documentNumber As String = .DocumentNumber
 
                 ImportInvoiceRows(importDialog, documentId, GetString2(54286), GetString2(106), documentNumber)

@@ -169,7 +169,7 @@ Friend Partial Class InvoiceForm
                 ' check below.
                 If .IsSearchPending And Not (.DialogResultCode = 27) Then
                     _dataChanged = True
-                    NumDoc = CInt(Val(.SelectedNumber))
+                    NumDoc = CInt(Val(.InvoiceYear))
                     ValoreDoc = .DocumentNumber
                     AddInvoiceRows(Imp, NumDoc, TipoDoc, StringTable.GetString2(106), ValoreDoc)
                     .Close()

@@ -27,7 +27,7 @@ Partial Friend Class InvoiceForm
             ' A result code of 27 is used throughout this form as the cancel result.
             If .IsSearchPending = True And .DialogResultCode <> 27 Then
                 _hasImported = True
-                intok = Val(.pubResultCodice)
+                intok = Val(.InvoiceYear)
                 strRG = .DocumentNumber
                 AddInvoiceRows(FRP, intok, Resources2.StringTable.GetString2(55262), Resources2.StringTable.GetString2(106), strRG)
                 .Close()
@@ -268,7 +268,7 @@ Partial Friend Class InvoiceForm
         Dim i As Integer
 
         Dim FRP = New AccountImport5.ImportForm
-        FRP.LoadDocument(txtCliente.Text, InvoiceNumberTextBox.Text)
+        FRP.ImportaDati(txtCliente.Text, InvoiceNumberTextBox.Text)
         FRP.FrameImport.Visible = True
         FRP.ShowDialog()
         FRP.Close()

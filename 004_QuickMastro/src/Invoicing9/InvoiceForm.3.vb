@@ -429,7 +429,7 @@ Partial Friend Class InvoiceForm
                 ' multi-document loop or the count warning.
                 If .IsSearchPending And Not (.DialogResultCode = 27) Then
                     IsUpdating = True
-                    t = CInt(Val(.SelectedRowNumber))
+                    t = CInt(Val(.InvoiceYear))
                     u = .DocumentNumber
                     Call LoadInvoiceRows(y, t, r, "A", u)
                     .Close()

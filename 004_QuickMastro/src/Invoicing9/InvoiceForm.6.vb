@@ -66,7 +66,7 @@ Partial Friend Class InvoiceForm
 
             If .IsSearchPending And .DialogResultCode <> 27 Then
                 IsValid = True
-                intRigaDDT = CInt(Val(.pubNumDDT))
+                intRigaDDT = CInt(Val(.InvoiceYear))
                 strNumDDT = .DocumentNumber
                 LoadInvoiceRows(frmSceltaDDT, intRigaDDT, StringTable.GetString2(54286), StringTable.GetString2(106), strNumDDT)
 

@@ -176,7 +176,7 @@ Partial Friend Class InvoiceForm
         Dim lstNumFatt As String
         Dim txCliente, txNumFT As String
         Dim frmf As New AccountImport5.ImportForm
-        frmf.CaricaFiltroArticoli(txtCliente.Text, InvoiceNumberBox.Text)
+        frmf.ImportaDati(txtCliente.Text, InvoiceNumberBox.Text)
         frmf.FrameImport.Visible = True
         ' The dialog is modal, so reading starts only after the import dialog is closed.
         frmf.ShowDialog()

@@ -185,7 +185,7 @@ Friend Class OperationNavigatorForm
 										Frm.cmdCancella.Visible = 1
 									End If 
 									Frm.SetModCancella()
-									If Frm.HasFailed = False Then
+									If Frm.TBCANCELLA = False Then
 										If IsNonModal = False Then
 											Frm.ShowDialog(Me)
 										Else 
@@ -203,7 +203,7 @@ Friend Class OperationNavigatorForm
 									Hide()
 									Dim Frm As New InvoiceForms.InvoiceEntryForm(Comando2)
 									Frm.ProgressText = txtNumOp.Text
-									Frm.DocumentType = Comando2
+									Frm.DocTypeCode = Comando2
 									Frm.ActionCode = OperationMode
 									If OperationMode = Resources2.StringTable.GetString2(97136) Then
 										Frm.cmdCancella.Visible = 1
