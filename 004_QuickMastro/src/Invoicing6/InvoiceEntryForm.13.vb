@@ -72,7 +72,7 @@ Partial Friend Class InvoiceEntryForm
                         'DETRAZIONI:
                         Dim dblImportoDetrazione As Decimal = dblImponibile, dblImportoSoggAImponibile As Decimal = 0
                         Dim dblImportoNonSogg As Decimal = 0
-                        RecordProcessor.CalculateDeductions(strStDataReg, strStDataSpeseIncasso, strDataDoc, strDataScadenzaTit,
+                        RecordProcessor.ComputeInstallmentShares(strStDataReg, strStDataSpeseIncasso, strDataDoc, strDataScadenzaTit,
                                                             dblImportoDetrazione, dblImportoSoggAImponibile, dblImportoNonSogg,
                                                             lStepSpeseIncasso, dblSpeseIncasso)
 

@@ -143,7 +143,7 @@ Partial Friend Class InvoiceEntryForm
         AppState.CurrentCode = APINTEGRA
         AppState.CurrentDescription = "S"
         X._allowEdit = False
-        X.PrimoLancioSpesometro = False
+        X._showColumn3 = False
         X._showColumn9 = False
         X._showColumn11 = False
         ' The dialog opens only when LookupItemCode returns "" and CurrentDescription is still

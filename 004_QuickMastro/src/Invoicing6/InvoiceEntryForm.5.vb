@@ -163,9 +163,9 @@ Partial Friend Class InvoiceEntryForm
             imp = Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(Row, 2)))
 
             ' The rate is read from characters 2-3, so "N22" on 500.00 gives 110.000 before
-            ' Arrotonda5_10.
+            ' RoundAmount.
             TmpPerc = CDbl(Math.Round(TmpAliq / 100 * imp, 3))
-            TmpIva = AppHelpers.Arrotonda5_10(TmpPerc)
+            TmpIva = AppHelpers.RoundAmount(TmpPerc)
 
         End If
 
@@ -180,7 +180,7 @@ Partial Friend Class InvoiceEntryForm
 
     End Sub
 
-    Private Sub OnHelpClicked(sender As Object, e As System.EventArgs) Handles cmdHelp.Click
+    Private Sub OnHelpClicked(sender As Object, e As System.EventArgs) Handles HelpButton.Click
 
         Dim frmHelp As New frm_HELP
 

@@ -190,7 +190,7 @@ Partial Friend Class InvoiceEntryForm
             CurrentCode = Conto 'Immetto il parametro del testo della query
             CurrentDescription = "Clienti"
             ._allowEdit = True
-            .yEloquUk4jK = True
+            ._showColumn3 = True
             ._showColumn9 = True
             ._showColumn11 = True
             ' The search dialog opens only when the direct lookup returns nothing and the
@@ -201,7 +201,7 @@ Partial Friend Class InvoiceEntryForm
                 End If
             End If
             ' This is read before Close, while the lookup form is still open.
-            conto30 = EJkoBE2yGR6
+            conto30 = CurrentFiscalCode
             Call .Close()
 
         End With
@@ -216,7 +216,7 @@ Partial Friend Class InvoiceEntryForm
         ' The 30 spaces of padding make Mid always return 14 characters, even for a short code.
         Conto = mskDeskOp.Text & Space(30)
         mskDeskOp.Text = Mid(Conto, 1, 14) & sDeskMerce
-        lblPartitaIVA.Text = "PARTITA IVA: " & rc6oB6p254f & " - CODICE FISCALE: " & conto30 & " " & CurrentVat
+        lblPartitaIVA.Text = "PARTITA IVA: " & CurrentVatNumber & " - CODICE FISCALE: " & conto30 & " " & CurrentVat
         'INSERISCE CASELLARIO FATTURA
         CombinedAddress = conto30 & CurrentVat
         Dim tmpCodConto As String = FlexFA.TextMatrix(0, 0).Trim
