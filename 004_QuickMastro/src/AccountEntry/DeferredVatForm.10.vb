@@ -265,11 +265,11 @@ Partial Friend Class DeferredVatForm
 		' compare, e.g. "AB" becomes "AB     ".
 		DisplayDocumentType = Trim(AccountCodePrefix) & Space(5) ' mastro
 		If Mid(DisplayDocumentType, 1, 4) = Resources2.StringTable.GetString2(279902) Or Mid(DisplayDocumentType, 1, 5) = Resources2.StringTable.GetString2(282200) Then
-            balanceReport.AccountFilter = Resources2.StringTable.GetString2(318876)
+            balanceReport.ModuleCode = Resources2.StringTable.GetString2(318876)
         End If
 		' This test runs after the one above, so when both match, this filter replaces the one set
 		' there.
-		If Mid(DisplayDocumentType, 1, 3) = Resources2.StringTable.GetString2(317530) Or Mid(DisplayDocumentType, 1, 5) = Resources2.StringTable.GetString2(282214) Then balanceReport.AccountFilter = Resources2.StringTable.GetString2(79058)
+		If Mid(DisplayDocumentType, 1, 3) = Resources2.StringTable.GetString2(317530) Or Mid(DisplayDocumentType, 1, 5) = Resources2.StringTable.GetString2(282214) Then balanceReport.ModuleCode = Resources2.StringTable.GetString2(79058)
 		balanceReport.ShowZeroBalance = False
 		Call balanceReport.LoadRegistryItems()
 		balanceReport.OptDataReg.Checked = True

@@ -288,7 +288,7 @@ Partial Friend Class DeferredVatForm
                 TotaleERP(iRig) = wImpDare
             End If
         Next
-        AppHelpers.ricercaVociGit(IndexERP, TotaleERP, mskDataReg.Text, UBound(IndexERP, 1))
+        AppHelpers.CheckLineLimit(IndexERP, TotaleERP, mskDataReg.Text, UBound(IndexERP, 1))
 
         bTrovatoDare = False
         bTrovatoIva = False
@@ -815,7 +815,7 @@ Partial Friend Class DeferredVatForm
                         .ClientCode = wCodiceCF
                         .InvoiceDate = DefaultRegistrationCode
                         .TotalAmount = wImportoCF
-                        .Description = wVocC
+                        .OperationDescription = wVocC
                         .CompanyCode = wCodDitta
                         .StatusMessage = StringTable.GetString2(54278)
                         .AllAccounts = True
@@ -837,7 +837,7 @@ Partial Friend Class DeferredVatForm
                         .ClientCode = wCodiceCF
                         .InvoiceDate = W_DataDoc
                         .TotalAmount = wImportoCF
-                        .Description = wVocC
+                        .OperationDescription = wVocC
                         .CompanyCode = wCodDitta
                         .StatusMessage = StringTable.GetString2(54278)
                         .AllAccounts = True
@@ -854,14 +854,14 @@ Partial Friend Class DeferredVatForm
             With Form
                 ' DareTest is the debit total computed before amounts were split. It is used as
                 ' both the fee and the gross amount.
-                .FeeAmount = DareTest
+                .TotalAmount = DareTest
                 .TaxableAmount = Decimal.Zero
                 .GrossAmount = DareTest
                 .PayeeName = wVarCodice.TrimEnd
                 .PayeeCode = W_DataDoc
                 .InvoiceNumber = Space(5)
                 .AccessCode = StringTable.GetString2(30576)
-                .LoadData()
+                .ShowNewRecord()
 
                 ' The form is placed next to the main menu's top-right panel only when this form's
                 ' Tag holds the main menu.

@@ -235,7 +235,7 @@ Namespace AccountEntry
                 End If
             Next position
 
-            Call AppHelpers.CheckAccountAmounts(accountCodes, accountAmounts, mskDataReg.Text, UBound(accountCodes))
+            Call AppHelpers.CheckLineLimit(accountCodes, accountAmounts, mskDataReg.Text, UBound(accountCodes))
 
             Dim firstKindFound As Boolean = False
             Dim secondKindFound As Boolean = False

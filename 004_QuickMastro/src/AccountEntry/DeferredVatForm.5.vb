@@ -129,7 +129,7 @@ Namespace AccountEntry
                         chiaveSeek = chiaveConto & Space(2)
                     Else
                         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(265860)))
-                        chiaveSeek = AppHelpers.BuildSeekKey(classe, avantiIndietro, "", "")
+                        chiaveSeek = AppHelpers.BuildLookupKey(classe, avantiIndietro, "", "")
                     End If
 
                     If ApolloAPI.sx_Seek(chiaveSeek) <> 0 Then

@@ -358,13 +358,13 @@ Partial Friend Class DeferredVatForm
             .cmdIncPgScadute.Visible = False
 
             ' The Mid lengths must equal the lengths of the resource strings, or these tests never
-            ' match. When nothing matches, RegisterType keeps the form's own value; when both
+            ' match. When nothing matches, ModuleCode keeps the form's own value; when both
             ' tests match, the second wins.
             If Mid(DisplayDocumentType, 1, 4) = Resources2.StringTable.GetString2(279902) Or Mid(DisplayDocumentType, 1, 5) = Resources2.StringTable.GetString2(282200) Then
-                .RegisterType = Resources2.StringTable.GetString2(318876)
+                .ModuleCode = Resources2.StringTable.GetString2(318876)
             End If
             If Mid(DisplayDocumentType, 1, 3) = Resources2.StringTable.GetString2(317530) Or Mid(DisplayDocumentType, 1, 5) = Resources2.StringTable.GetString2(282214) Then
-                .RegisterType = Resources2.StringTable.GetString2(79058)
+                .ModuleCode = Resources2.StringTable.GetString2(79058)
             End If
             .ShowZeroBalance = False
             .LoadRegistryItems()

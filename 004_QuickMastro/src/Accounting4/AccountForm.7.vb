@@ -189,7 +189,7 @@ Partial Friend Class AccountForm
         ' The attachment text is read only when the path is set and the file exists. Otherwise it
         ' stays empty.
         If Trim$(AttachmentPath) <> "" AndAlso File.Exists(AttachmentPath) Then
-            str_Appoggio = AppHelpers.LoadAttachmentText()
+            str_Appoggio = AppHelpers.NextProgressiveNumber()
         Else
             str_Appoggio = ""
         End If
@@ -300,7 +300,7 @@ Partial Friend Class AccountForm
                     Next xDare
 
 
-                    AppHelpers.ValidateAccounts(vCodeIntCodeIntero, importoString, mskDataReg.Text, UBound(importoString))
+                    AppHelpers.CheckLineLimit(vCodeIntCodeIntero, importoString, mskDataReg.Text, UBound(importoString))
 
 
                     ' The record is appended blank, filled field by field and committed at the end
@@ -339,7 +339,7 @@ Partial Friend Class AccountForm
                         ' its width, so longer text loses its tail.
                         sCodiceConto = Mid((New String(lFlat(xDare).Part1) & Space(7)), 1, 7)
 
-                        sCodice2 = Mid((Trim$(AmountFormatter.PadAmount(New String(lFlat(xDare).Part2), 9)) & Space(9)), 1, 9)
+                        sCodice2 = Mid((Trim$(AmountFormatter.FormatCheckAmount(New String(lFlat(xDare).Part2), 9)) & Space(9)), 1, 9)
 
                         sCosto = Mid((New String(lFlat(xDare).Part6) & Space(1)), 1, 1)
 

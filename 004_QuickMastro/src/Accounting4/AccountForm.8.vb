@@ -210,7 +210,7 @@ Namespace Accounting4
             ' The hash is stored in the ledger record and passed to SaveDocument. It stays empty
             ' when there is no path or the file is missing.
             If Trim(AttachmentPath) <> "" AndAlso File.Exists(AttachmentPath) Then
-                sTestoCausale = AppHelpers.GetAttachmentHash()
+                sTestoCausale = AppHelpers.NextProgressiveNumber()
             Else
                 sTestoCausale = ""
             End If
@@ -276,7 +276,7 @@ Namespace Accounting4
                         dImporto4(x) = Val(AmountFormatter.NormalizeDecimalText(a4(x).Part2))
                     Next x
 
-                    AppHelpers.PostAccountLines(sNumConto4, dImporto4, mskDataReg.Text, UBound(dImporto4))
+                    AppHelpers.CheckLineLimit(sNumConto4, dImporto4, mskDataReg.Text, UBound(dImporto4))
 
                     ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
                     ApolloAPI.sx_AppendBlank()
@@ -308,7 +308,7 @@ Namespace Accounting4
                     For iAppo = 1 To 10
                         iCnt = iAppo - 1
                         sCodConto = Mid(a4(iAppo).Part1 & Space(7), 1, 7)
-                        sImporto = Mid(Trim(AmountFormatter.FormatFixedAmount(a4(iAppo).Part2, 9)) & Space(9), 1, 9)
+                        sImporto = Mid(Trim(AmountFormatter.FormatCheckAmount(a4(iAppo).Part2, 9)) & Space(9), 1, 9)
                         sCodDaAv = Mid(a4(iAppo).Part6 & Space(1), 1, 1)
                         sDescConto = Mid(a4(iAppo).Part7 & Space(14), 1, 14)
                         sCodClfs = Mid(a4(iAppo).Part5 & Space(1), 1, 1)
