@@ -267,7 +267,7 @@ Partial Friend Class InvoiceEntryForm
                 InitializeForm()
                 IsLoading = False
                 ReadProgressCode()
-                ResetDocumentFields()
+                ResetForm()
                 IsLoading = False
                 mskProgress.Text = ProgressText
                 mskDeskOp.Text = Resources2.StringTable.GetString2(483188) & Space(90)

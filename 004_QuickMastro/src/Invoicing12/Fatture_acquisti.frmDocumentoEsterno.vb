@@ -76,7 +76,7 @@ Partial Friend Class InvoiceForm
                         TRatei = 0
                         RateRiscontate = 0
                         RataMese = 0
-                        Call ReportProcessing.RecordProcessor.ComputeAccrual(stDataInizio, stDataFine, stDataDoc, stDataReg, ImpRatei, TRiscontiFatt, TRatei, RateRiscontate, RataMese)
+                        Call ReportProcessing.RecordProcessor.ComputeInstallmentShares(stDataInizio, stDataFine, stDataDoc, stDataReg, ImpRatei, TRiscontiFatt, TRatei, RateRiscontate, RataMese)
 
                         .set_TextMatrix(i, 6, AmountFormatter.FormatDecimal(TRatei, 2))
                         .set_TextMatrix(i, 7, Str(RateRiscontate))

@@ -59,7 +59,7 @@ Partial Friend Class InvoiceEntryForm
                     CurNumAtt = 0
                     xNumRate = 0
                     CurRata = 0
-                    ReportProcessing.RecordProcessor.EsGeneraRate_FT(xData, acc, StrInput, xSconto, CesCon, CurNumInt, CurNumAtt, xNumRate, CurRata)
+                    ReportProcessing.RecordProcessor.ComputeInstallmentShares(xData, acc, StrInput, xSconto, CesCon, CurNumInt, CurNumAtt, xNumRate, CurRata)
                     FlexRatei.TextMatrix(xyz, 6) = Formatting.AmountFormatter.FormatDecimal(CurNumAtt, 2)
                     FlexRatei.TextMatrix(xyz, 7) = Str(xNumRate)
                     InterestAmounts(xyz + 1) = Formatting.AmountFormatter.FormatDecimal(CurNumInt, 2)

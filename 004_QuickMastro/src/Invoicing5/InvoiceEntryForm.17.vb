@@ -347,7 +347,7 @@ ShowParentNote:
 
     Private Sub OnShowAttachmentClick(sender As Object, e As System.EventArgs) Handles cmdShowFTE.Click
         If System.IO.File.Exists(electronicInvoicePath) Then
-            AppHelpers.MMXoSIlHwLV(electronicInvoicePath, StringTable.GetString2(26292))
+            AppHelpers.ShellOpen(electronicInvoicePath, StringTable.GetString2(26292))
 
         Else
             MsgBox(StringTable.GetString2(489346) & electronicInvoicePath, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
@@ -542,7 +542,7 @@ ShowParentNote:
         AppState.CurrentDescription = StringTable.GetString2(30560)
 
         lookupForm._allowEdit = False
-        lookupForm.yEloquUk4jK = False
+        lookupForm._showColumn3 = False
         lookupForm._showColumn9 = False
         lookupForm._showColumn11 = False
 
