@@ -70,7 +70,7 @@ Namespace CashReports
             ' Keeps the caller's report type across the import refresh, so the filtering below
             ' uses the value that was passed in.
             Dim savedMode As Integer = itipopren
-            DataImporter.RefreshImport()
+            DataImporter.UpdatePriceSequences()
             itipopren = savedMode
 
             ' Category arrays run from index 0 to 80, and index 0 is never used. A code of three

@@ -301,7 +301,7 @@ Partial Friend Class Form_Visual_Stampa_Anagrafica_Tabelle
 
         If AppState.ReportOwnerText = "" Then
             theGrid = FlexGrid
-            OwnerOk = LedgerUtilities.CheckOwnerRecords(theGrid)
+            OwnerOk = LedgerUtilities.ValidateLinkedRecords(theGrid)
         End If
 
         NormalizeRecords()
@@ -330,7 +330,7 @@ Partial Friend Class Form_Visual_Stampa_Anagrafica_Tabelle
         GapsFound = FindNumberingGaps()
         CountersOk = CBool(ReadCounters())
 
-        If AppState.IsVisibleTotals And AppState.IsInventoryTracked Then RenewOk = LedgerUtilities.RenewRecords("")
+        If AppState.IsVisibleTotals And AppState.IsInventoryTracked Then RenewOk = LedgerUtilities.RecalculateBalances("")
 
         ' One finding row is enough here, while ShowGridDialog needs at least two.
         If Not (FlexGrid.RowCount - 1 < 0) Then

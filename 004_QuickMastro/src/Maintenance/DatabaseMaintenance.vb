@@ -360,7 +360,7 @@ Module DatabaseMaintenance
             ApolloAPI.sx_Close()
         End If
         ' This runs whether or not the purge above took place.
-        Ledger.Batch.AdjustmentBatch.RebuildAdjustments(True, "", "", "", True, True, True, True)
+        Ledger.Batch.AdjustmentBatch.RebuildBalances(True, "", "", "", True, True, True, True)
     End Sub
 
 End Module

@@ -568,7 +568,7 @@ Primanota6:
                 NewDocumento.LoadDocument(i)
                 NewDocumento.txtTipoDocumento.Text = StringTable.GetString2(106528)
                 NewDocumento.LayoutIndex = vLayout
-                NewDocumento.SyncDocumentNumber(i)
+                NewDocumento.LoadLayoutList(i)
                 NewDocumento.cmdDatiAzd.PerformClick()
                 NewDocumento.cmbLayout.SelectedIndex = vLayout
                 NewDocumento.ApplyLayoutFile(vFrom, vTo, False, i)
