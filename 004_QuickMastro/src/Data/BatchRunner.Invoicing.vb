@@ -55,5 +55,7 @@ Partial Module BatchRunner
     Public Function RunCapture(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
         Return OpenNamedTable("RunCapture", mode, askUser) > 0
     End Function
+    ''' <summary>Work area of the per-account instalment file the payment allocation opens itself (0 until opened).</summary>
+    Public InstallmentArea As Integer
 End Module
 End Namespace

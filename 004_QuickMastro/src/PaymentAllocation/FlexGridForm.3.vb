@@ -45,7 +45,7 @@ Partial Friend Class FlexGridForm
         End If
 
         ' The tertiary area is already open here, so it is closed before leaving.
-        If BatchRunner.OpenNumOp("", True) = False Then
+        If BatchRunner.ProcessThirdBatch("", True) = False Then
             ApolloAPI.sx_Select((BatchRunner.TertiaryPosition))
             ApolloAPI.sx_Close()
             LoadSettlement = False
@@ -85,7 +85,7 @@ Partial Friend Class FlexGridForm
 
                 RowCodes(R) = Mid(CODS, 1, 7)
                 xCodImpNd = Mid(CODS, 8, 9)
-                scod = AmountFormatter.UnpackAmount(xCodImpNd)
+                scod = AmountFormatter.DecodeAmountText(xCodImpNd)
                 ' Val returns 0 for text that does not start with a number, so an unreadable
                 ' amount counts as zero.
                 RowAmounts(R) = Math.Round(Val(scod), 2)
@@ -224,7 +224,7 @@ Partial Friend Class FlexGridForm
 
         ' With a pending document and nothing left to allocate, the rows are saved at once. The
         ' function then returns False even though it saved.
-        If PendingDocument <> "" And SeNCdettaglio() = True Then
+        If PendingDocument <> "" And ValidateTotals() = True Then
             If PendingAmount = 0 Then
 
                 SaveRows(Nothing, Nothing)
@@ -256,7 +256,7 @@ Partial Friend Class FlexGridForm
     End Function
 
     Private Sub SaveRows(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        If SeNCdettaglio() = False Then
+        If ValidateTotals() = False Then
             Exit Sub
         End If
 
