@@ -340,7 +340,7 @@ Partial Friend Class InvoiceEntryForm
         End If
         '----------------------------------------------------------
 
-        If IO.File.Exists(AttachmentName) AndAlso Trim(AttachmentName) <> "" Then attachmentText = AmountTools.AppHelpers.LoadAttachmentText()
+        If IO.File.Exists(AttachmentName) AndAlso Trim(AttachmentName) <> "" Then attachmentText = AmountTools.AppHelpers.NextProgressiveNumber()
 
         AppState.LastRunStamp = mskDataReg.Text
 

@@ -331,7 +331,7 @@ Partial Friend Class InvoiceEntryForm
         ' The note is loaded from file only when there is no search text and the attachment file
         ' exists.
         If Trim(SearchText) = "" AndAlso File.Exists(AttachmentName) AndAlso Trim(AttachmentName) <> "" Then
-            sNota = AmountTools.AppHelpers.LoadNote()
+            sNota = AmountTools.AppHelpers.NextProgressiveNumber()
         Else
             sNota = SearchText
         End If

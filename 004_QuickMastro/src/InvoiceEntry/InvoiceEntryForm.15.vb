@@ -84,7 +84,7 @@ Partial Friend Class InvoiceEntryForm
                             fine = CDate(testoData)
                         End If
                         ' These strings are built before the check below, so the start passed to
-                        ' RateiDaDateACodice is the one read from the cell, even when the check
+                        ' ComputeInstallmentShares is the one read from the cell, even when the check
                         ' resets the cell.
                         dataInizio = inizio.Day.ToString(FORMATOGIORNO) & SEPARATOREDATA & inizio.Month.ToString(FORMATOGIORNO) & SEPARATOREDATA & inizio.Year.ToString(FORMATOANNO)
                         dataFine = fine.Day.ToString(FORMATOGIORNO) & SEPARATOREDATA & fine.Month.ToString(FORMATOGIORNO) & SEPARATOREDATA & fine.Year.ToString(FORMATOANNO)
@@ -103,7 +103,7 @@ Partial Friend Class InvoiceEntryForm
                         sommaRatei = 0
                         numeroGiorni = 0
                         differenza = 0
-                        Call RecordProcessor.RateiDaDateACodice(dataInizio, dataFine, dataDoc, dataCorrente, imponibile, progressivo, sommaRatei, numeroGiorni, differenza)
+                        Call RecordProcessor.ComputeInstallmentShares(dataInizio, dataFine, dataDoc, dataCorrente, imponibile, progressivo, sommaRatei, numeroGiorni, differenza)
                         .TextMatrix(riga, 6) = AmountFormatter.FormatDecimal(sommaRatei, 2)
                         .TextMatrix(riga, 7) = Str(numeroGiorni)
                         ' AttachmentNames is offset by one from the grid: grid row riga is stored
@@ -336,8 +336,8 @@ Partial Friend Class InvoiceEntryForm
                 numDoc = Mid$(righe(riga).Part1, 1, 7)
                 ' The amount is padded or cut to exactly 12 characters.
                 importo = Mid$(Trim$(righe(riga).Part2) & Space(12), 1, 12)
-                ratei = AmountFormatter.mmItalia2(FlexRatei.TextMatrix(riga - 1, 6))
-                progressivoImp = AmountFormatter.mmItalia2(AttachmentNames(riga))
+                ratei = AmountFormatter.NormalizeDecimalText(FlexRatei.TextMatrix(riga - 1, 6))
+                progressivoImp = AmountFormatter.NormalizeDecimalText(AttachmentNames(riga))
 
                 evidenza = Mid(righe(riga).Part6, 1, 1)
 
