@@ -177,7 +177,7 @@ Partial Public Class frm_ETS_ComunicazErogazioni
                 If strVal.Length <= 13 Then
                     If strVal.Length = 13 Then strVal = strVal.Substring(2)
                     If strVal.Length = 11 Then
-                        If AmountTools.AppHelpers.CercaProvinciaDaPIva((strVal), "") > 0 Then strRes = "Partita IVA"
+                        If AmountTools.AppHelpers.CheckVatNumber((strVal), "IT") > 0 Then strRes = "Partita IVA"
 
                     Else
                         strRes = "L'identificativo non sembra essere un codice fiscale/Partita IVA"
@@ -203,7 +203,7 @@ Partial Public Class frm_ETS_ComunicazErogazioni
             ' Val reads '.' as the decimal separator whatever the culture and stops at the first
             ' invalid character, so "12,50" becomes 12. Str puts a leading space before
             ' non-negative results. Negative results are forced to "0".
-            Dim strRes2 = Str(Arrotonda(Val(strVal)))
+            Dim strRes2 = Str(AmountTools.AppHelpers.RoundAmount(Val(strVal)))
             If Val(strRes2) < 0 Then
                 strRes2 = "0"
             End If
@@ -254,7 +254,7 @@ Partial Public Class frm_ETS_ComunicazErogazioni
 
 
         If e.ColumnIndex = 3 Then
-            Dim strRes2 = Str(Arrotonda(Val(strVal)))
+            Dim strRes2 = Str(AmountTools.AppHelpers.RoundAmount(Val(strVal)))
             If Val(strRes2) < 0 Then
                 strRes2 = "0"
             End If

@@ -10,6 +10,10 @@ Imports Data
 Namespace QuickMastro
 Partial Public Class frm_FTE_DettaglioFA
     Inherits System.Windows.Forms.Form
+    ' The grid style name the grids below are set to (the plain single-line style the FTE grids use).
+    Private Enum SS
+        BasicLight = UC_FLEXGRID.UC_DataGridView.GridStyle.SingleStd
+    End Enum
 
     ''' <summary>
     ''' Must run after ConfigureContiGrid and ConfigureFarcGrids. It overrides the column 10 width

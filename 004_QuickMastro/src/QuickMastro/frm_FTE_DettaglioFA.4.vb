@@ -189,7 +189,7 @@ Partial Public Class frm_FTE_DettaglioFA
 					.SkipMatchedItems = False
 					.SelectedCode = DGW_CONTI.TextMatrix(e.RowIndex, 5).Trim.ToUpper
 					.PopulateForm()
-					If .AutoSelected = False Then
+					If .CodeFound = False Then
 						.ShowDialog(Me)
 						' Leaving the rate picker sets column 5 to "000" and returns before the
 						' invoice model is touched.
@@ -239,14 +239,14 @@ Partial Public Class frm_FTE_DettaglioFA
 
 			If AmountTools.AppHelpers.IsFormattedCode(sAliquotaIVA) = True Then
 
-				' The tax is truncated to tenths, divided by 100 and rounded through RoundVat.
+				' The tax is truncated to tenths, divided by 100 and rounded through RoundAmount.
 				' Example: rate 22 on 100 gives 22000, then 2200.0, then 22.000.
 				Dim nPrz = Fix(Val(sAliquotaIVA) * iPrezzo * 10)
 				nPrz = nPrz / 10
 
 				Dim npr2 = Math.Round(nPrz / 100, 3)
 
-				dIVA = AmountTools.AppHelpers.RoundVat(npr2)
+				dIVA = AmountTools.AppHelpers.RoundAmount(npr2)
 				xx = Str(dIVA).Trim
 				DGW_CONTI.TextMatrix(e.RowIndex, 7) = xx
 
