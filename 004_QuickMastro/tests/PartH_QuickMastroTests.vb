@@ -75,4 +75,48 @@ Public Class PartH_QuickMastroTests
         Assert.NotEqual("", x.ReadXML(file, False))
         Assert.False(x.IsFatturaOrdinaria)
     End Sub
+
+    ' Document number (invoice screens' "from quote" step, frm_FT_AskNumSingle): the quote register
+    ' opens on its last number; OK with a stored number reads that quote's simplified-invoice flag.
+    Private Shared Function NewAskNum() As QuickMastro.frm_FT_AskNumSingle
+        Dim t = IO.Path.Combine(IO.Path.GetTempPath(), "prev" & Guid.NewGuid().ToString("N") & ".dbf")
+        SessionState.AppState.ReportExtraColumnAE = t
+        Apollo.ApolloAPI.sx_Use(t, "T", 0, 3)
+        For Each r In {({"41", "NO"}), ({"42", "SI"})}
+            Apollo.ApolloAPI.sx_AppendBlank()
+            Apollo.ApolloAPI.sx_Replace("#29616", 1024, r(0))
+            Apollo.ApolloAPI.sx_Replace("#55384", 1024, r(1))
+        Next
+        Apollo.ApolloAPI.sx_Commit()
+        Apollo.ApolloAPI.sx_IndexTag(0, "#30350", "#29616")
+        Apollo.ApolloAPI.sx_CloseAll()
+        SessionState.AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Windows.Forms.Screen.PrimaryScreen}
+        SessionState.AppState.ScreenInfo = SessionState.AppState.MainMenuForm
+        Dim f As New QuickMastro.frm_FT_AskNumSingle With {.pubNUMREGISTRO = 1, .pubTipoDOC = "VE"}
+        f.Show()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub AskNumberShowsTheLastQuoteAndReadsTheChosenOne()
+        Dim f = NewAskNum()
+        Assert.Equal("42", f.txtNumOp.Text)
+        Assert.Equal("001", f.lblNumReg.Text)
+        f.txtNumOp.Text = "42"
+        f.cmdOK.PerformClick()
+        Assert.Equal(1, f.pubResult)
+        Assert.Equal("SI", f.pubIsSemplificata)
+    End Sub
+
+    ' A number that is no number keeps the dialog open as cancelled.
+    <Fact>
+    Public Sub AskNumberRefusesANonNumber()
+        Dim f = NewAskNum()
+        f.txtNumOp.Text = "abc"
+        f.cmdOK.PerformClick()
+        Assert.True(f.Visible)
+        Assert.Equal(2, f.pubResult)
+        Assert.Equal("NO", f.pubIsSemplificata)
+        f.Close()
+    End Sub
 End Class
