@@ -14,7 +14,7 @@ Partial Public Class ClassPrintGriglia
     Public pubFooterLeft As String = "", pubFooterMiddle As String = "", pubFooterRight As String = ""
     Public pubNumPageStartAt As Integer = 1
     Public PrintDocument1 As New PrintDocument
-    Private ReadOnly prvDataGridView1 As UC_DataGridView
+    Public ReadOnly prvDataGridView1 As UC_DataGridView
     Private ReadOnly prvFont As Font
     Private prvRow, prvPage As Integer
 
