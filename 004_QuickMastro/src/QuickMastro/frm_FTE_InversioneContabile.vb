@@ -18,7 +18,7 @@ Partial Public Class frm_FTE_InversioneContabile
     ''' This is also called with Nothing arguments after XML creation to reload the list; neither
     ''' argument is used.
     ''' </summary>
-    Private Sub CmdCerca_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CmdCerca_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFiltro.Click
 
         Call PrepareSearch()
         Call LoadData()
@@ -26,7 +26,7 @@ Partial Public Class frm_FTE_InversioneContabile
 
     End Sub
 
-    Private Sub PrintGrid(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PrintGrid(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
 
         Dim mKeyNome As String = ""
         Dim mKeyDalB As String = ""
@@ -117,7 +117,7 @@ Partial Public Class frm_FTE_InversioneContabile
         myPrinter.PrintDataGridView(flexTmp)
 
     End Sub
-    Private Sub OnGridCellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs)
+    Private Sub OnGridCellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles dgvGriglia.CellBeginEdit
         ' VB And/Or do not short-circuit and And binds tighter, so this reads (column is neither 0
         ' nor 25) Or header row Or last grid row. Only columns 0 and 25 of data rows stay
         ' editable, and the trailing row is never editable.
@@ -142,7 +142,7 @@ Partial Public Class frm_FTE_InversioneContabile
         End If
 
     End Sub
-    Private Sub ToggleRowSelection(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub ToggleRowSelection(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvGriglia.CellClick
 
         Dim mRow As Long
         Dim mcol As Integer
@@ -183,7 +183,7 @@ Partial Public Class frm_FTE_InversioneContabile
 
 
     End Sub
-    Private Sub CreateSelectedInvoices(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CreateSelectedInvoices(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdXML.Click
 
         ' A count of 1 means only the trailing row is present and there is no data to pick from.
         If dgvGriglia.RowCount - 1 < 1 Then
@@ -502,11 +502,11 @@ Partial Public Class frm_FTE_InversioneContabile
         End If
 
     End Sub
-    Private Sub ValidateStartDate(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub ValidateStartDate(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles mskData1.Validating
         ' Any conversion error jumps to L0 and resets the start date to the lower bound.
         On Error GoTo L0
 
-        If Trim(mskData1.Text) = "" Or Not IsDate(AmountTools.AppHelpers.xDate_ConvOk(mskData1.Text, False)) Then
+        If Trim(mskData1.Text) = "" Or Not IsDate(AmountTools.AppHelpers.NormalizeDateString(mskData1.Text, False)) Then
             mskData1.Text = SessionState.AppState.CurrencyCode
         End If
 
@@ -527,12 +527,12 @@ L0:
     End Sub
 
 
-    Private Sub ValidateEndDate(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub ValidateEndDate(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles mskData2.Validating
         On Error GoTo L0
 
         ' A blank or invalid end date becomes the upper bound, and then the same range clamp
         ' applies. Nothing here checks that the end date falls after the start date.
-        If Trim(mskData2.Text) = "" Or Not IsDate(AmountTools.AppHelpers.xDate_ConvOk(mskData2.Text, False)) Then
+        If Trim(mskData2.Text) = "" Or Not IsDate(AmountTools.AppHelpers.NormalizeDateString(mskData2.Text, False)) Then
             mskData2.Text = SessionState.AppState.CurrencySymbol
         End If
 
@@ -550,7 +550,7 @@ L0:
 
     End Sub
 
-    Private Sub ShowHelp(sender As Object, e As EventArgs)
+    Private Sub ShowHelp(sender As Object, e As EventArgs) Handles btnINFO.Click
         Dim clsH As New frm_HELP
 
         clsH.SetInfo("INKCONT")
@@ -559,7 +559,7 @@ L0:
 
     End Sub
 
-    Private Sub ExitToNext(sender As Object, e As EventArgs)
+    Private Sub ExitToNext(sender As Object, e As EventArgs) Handles cmdAnnulla.Click
         SessionState.AppState.NoteText = COMBOXDEF_NULL
 
         ' pubOpenNext is set before Close, so it can still be read once the form has closed.
@@ -569,7 +569,7 @@ L0:
 
     End Sub
 
-    Private Sub CopyXmlFilesToFolder(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CopyXmlFilesToFolder(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExportXML.Click
 
         If dgvGriglia.RowCount > 0 And dgvGriglia.Row < dgvGriglia.RowCount And dgvGriglia.Row >= 0 Then
 
@@ -698,7 +698,7 @@ L0:
     ''' Checking "only to send" clears both result filters, but checking chkEsitiRCNMC does not
     ''' clear it.
     ''' </summary>
-    Private Sub SoloDaInviareChanged(sender As Object, e As EventArgs)
+    Private Sub SoloDaInviareChanged(sender As Object, e As EventArgs) Handles chkSoloDaInviare.CheckedChanged
         If chkSoloDaInviare.Checked Then
             chkEsitiNS.Checked = False
             chkEsitiRCNMC.Checked = False
@@ -708,7 +708,7 @@ L0:
     ''' <summary>
     ''' Only chkEsitiNS clears "only to send" here.
     ''' </summary>
-    Private Sub EsitiNsChanged(sender As Object, e As EventArgs)
+    Private Sub EsitiNsChanged(sender As Object, e As EventArgs) Handles chkEsitiNS.CheckedChanged
         If chkEsitiNS.Checked Then
             chkSoloDaInviare.Checked = False
         End If

@@ -10,13 +10,13 @@ Partial Public Class frm_FTE_InversioneContabile
     ''' <summary>
     ''' Only checking this box clears the other one. Unchecking it leaves it as it is.
     ''' </summary>
-    Private Sub ClearSoloDaInviareWhenEsiti(sender As Object, e As EventArgs)
+    Private Sub ClearSoloDaInviareWhenEsiti(sender As Object, e As EventArgs) Handles chkEsitiRCNMC.CheckedChanged
         If chkEsitiRCNMC.Checked Then
             chkSoloDaInviare.Checked = False
         End If
     End Sub
 
-    Private Sub ExportGridToFile(sender As Object, e As EventArgs)
+    Private Sub ExportGridToFile(sender As Object, e As EventArgs) Handles cmdXLS.Click
         'Save in Excel
         Dim DialogoFiles As New SaveFileDialog
         ' Mid skips characters 3 and 6, so two digits, separator, two digits, separator, four
@@ -39,14 +39,14 @@ Partial Public Class frm_FTE_InversioneContabile
         Exit Sub
     End Sub
 
-    Private Sub HideSdiButtonInMdi(sender As Object, e As EventArgs)
+    Private Sub HideSdiButtonInMdi(sender As Object, e As EventArgs) Handles MyBase.Load
         If MdiParent IsNot Nothing = True Then
             cmdSDI.Visible = False
         End If
 
     End Sub
 
-    Private Sub SendCellToApollo(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub SendCellToApollo(sender As Object, e As DataGridViewCellEventArgs) Handles dgvGriglia.CellEndEdit
         If dgvGriglia.Visible = True And e.RowIndex >= 0 Then
             If e.ColumnIndex = 25 Then
                 Try
@@ -97,7 +97,7 @@ Partial Public Class frm_FTE_InversioneContabile
 
     End Sub
 
-    Private Sub HandleF7Toggle(sender As Object, e As KeyEventArgs)
+    Private Sub HandleF7Toggle(sender As Object, e As KeyEventArgs) Handles dgvGriglia.KeyDown
         If e.KeyCode = Keys.F7 Then
             Try
                 Dim rigaSelezionata As Integer = dgvGriglia.CurrentCell.RowIndex
