@@ -16,7 +16,7 @@ Partial Friend Class AccountingForm
 
     Private Sub PrintFilteredGrid(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
 
-        If Activation.LicenseChecks.UserPermission(ru_StampeLavoroFatture, False) = True Then
+        If Activation.LicenseChecks.IsFieldEditable(ru_StampeLavoroFatture, False) = True Then
             Dim oFinEsercizio, oiniesercizio, oCodAzienda, oRagSoc, oindirizzoLEG, ocap, ocitta, oprovincia, oNomeUtente As String
             Dim cont As Integer = 0
             Dim r As Integer

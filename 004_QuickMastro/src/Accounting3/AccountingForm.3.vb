@@ -384,7 +384,7 @@ Namespace Accounting3
                 dx = 0
                 ' Inclusive on both ends. A record outside the period is excluded at 379 even
                 ' though the query already filters by date.
-                If AmountTools.AppHelpers.ToDate(Data_Registrazione, False) >= AmountTools.AppHelpers.ToDate(daRicord, False) And AmountTools.AppHelpers.ToDate(Data_Registrazione, False) <= AmountTools.AppHelpers.ToDate(aRicord, False) Then
+                If AmountTools.AppHelpers.ParseDate(Data_Registrazione, False) >= AmountTools.AppHelpers.ParseDate(daRicord, False) And AmountTools.AppHelpers.ParseDate(Data_Registrazione, False) <= AmountTools.AppHelpers.ParseDate(aRicord, False) Then
                     dx = 1
                 End If
                 ' Escludi starts at the kept value, and each failed check sets the exclusion
@@ -584,7 +584,7 @@ Namespace Accounting3
                                 Dati_Riga = ApolloAPI.sx_GetString(StringTable.GetString2(134958))
                                 Codice_Riga = Mid(Dati_Riga, 1, 7)
                                 Codice_Cifrato = Mid(Dati_Riga, 8, 9)
-                                Importo_Decodificato = Formatting.AmountFormatter.DecodeAmount(Codice_Cifrato)
+                                Importo_Decodificato = Formatting.AmountFormatter.DecodeAmountText(Codice_Cifrato)
                             End If
                             ' Nine numbered fields, suffixes 0 to 8, are read. A blank code leaves
                             ' that slot empty. Position 17 holds the quantity flag.

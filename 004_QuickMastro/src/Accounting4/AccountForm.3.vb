@@ -280,13 +280,13 @@ Namespace Accounting4
                     ' position 8, and a one-character side flag at position 17.
                     gfldDataDocum = Mid(fieldText, 1, 7)
                     amountText = Mid(fieldText, 8, 9)
-                    docTotal = Val(AmountFormatter.ParseAmountText(amountText))
+                    docTotal = Val(AmountFormatter.DecodeAmountText(amountText))
                     gfldScad1 = Mid(fieldText, 17, 1)
 
                     fieldText = sx_GetString(StringTable.GetString2(134958))
                     gfldDataPagamento = Mid(fieldText, 1, 7)
                     amountText = Mid(fieldText, 8, 9)
-                    gfldImp1 = Val(AmountFormatter.ParseAmountText(amountText))
+                    gfldImp1 = Val(AmountFormatter.DecodeAmountText(amountText))
                     gfldScad2 = Mid(fieldText, 17, 1)
 
                     gfldDescrizione = sx_GetString(StringTable.GetString2(132866)).Trim
@@ -332,7 +332,7 @@ Namespace Accounting4
                         keypath = StringTable.GetString2(135150)
                         fieldText = sx_GetString(keypath)
                         amountText = Mid(fieldText, 8, 9)
-                        gridContoContoTotIva = Val(AmountFormatter.ParseAmountText(amountText))
+                        gridContoContoTotIva = Val(AmountFormatter.DecodeAmountText(amountText))
                     Else
                         LastSearchResult = 0
                     End If

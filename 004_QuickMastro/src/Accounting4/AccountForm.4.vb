@@ -91,12 +91,12 @@ Partial Friend Class AccountForm
             ' wb is fixed-width text. Characters 1-7 hold the code, 8-16 the quantity and 17 the
             ' sign flag.
             tb = Mid(wb, 1, 7)
-            needQuan = Val(AmountFormatter.CleanNumberText(Mid(wb, 8, 9)))
+            needQuan = Val(AmountFormatter.DecodeAmountText(Mid(wb, 8, 9)))
             needDare = Mid(wb, 17, 1)
 
             wb = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(134958))
             totCode = Mid(wb, 1, 7)
-            totQuan = Val(AmountFormatter.CleanNumberText(Mid(wb, 8, 9)))
+            totQuan = Val(AmountFormatter.DecodeAmountText(Mid(wb, 8, 9)))
             totSign = Mid(wb, 17, 1)
 
             description = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(132866)).Trim
@@ -142,7 +142,7 @@ Partial Friend Class AccountForm
             If Apollo.ApolloAPI.sx_Seek(Trim(searchKey)) <> 0 Then
                 fieldName = StringTable.GetString2(135150)
                 wb = Apollo.ApolloAPI.sx_GetString(fieldName)
-                foundQuan = Val(AmountFormatter.CleanNumberText(Mid(wb, 8, 9)))
+                foundQuan = Val(AmountFormatter.DecodeAmountText(Mid(wb, 8, 9)))
             Else
                 ' The literal "0" here marks that the last search found no record.
                 LastSearchResult = CStr(0)

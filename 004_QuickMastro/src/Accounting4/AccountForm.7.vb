@@ -33,7 +33,7 @@ Partial Friend Class AccountForm
 
 #End If
 
-        mskDeskOp.Text = AppHelpers.CleanText(mskDeskOp.Text)
+        mskDeskOp.Text = AppHelpers.SanitizeUpperText(mskDeskOp.Text)
 
         Dim sYear As String = StringTable.GetString2(279466)
         If Mid$(DocumentType & Space(1), 1, 1) = StringTable.GetString2(1474) Then sYear = DocumentType
@@ -339,7 +339,7 @@ Partial Friend Class AccountForm
                         ' its width, so longer text loses its tail.
                         sCodiceConto = Mid((New String(lFlat(xDare).Part1) & Space(7)), 1, 7)
 
-                        sCodice2 = Mid((Trim$(AmountFormatter.PadAmount(New String(lFlat(xDare).Part2), 9)) & Space(9)), 1, 9)
+                        sCodice2 = Mid((Trim$(AmountFormatter.FormatCheckAmount(New String(lFlat(xDare).Part2), 9)) & Space(9)), 1, 9)
 
                         sCosto = Mid((New String(lFlat(xDare).Part6) & Space(1)), 1, 1)
 

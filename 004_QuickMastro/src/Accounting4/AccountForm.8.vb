@@ -53,7 +53,7 @@ Namespace Accounting4
             Dim oConto As classConti
             Dim ContiSuScritture As Object = New List(Of classConti)
 
-            mskDeskOp.Text = AppHelpers.CleanText(mskDeskOp.Text)
+            mskDeskOp.Text = AppHelpers.SanitizeUpperText(mskDeskOp.Text)
 
             sDesOp = StringTable.GetString2(279466)
             ' Appending a space keeps Mid from seeing an empty string, so an empty DocumentType
@@ -308,7 +308,7 @@ Namespace Accounting4
                     For iAppo = 1 To 10
                         iCnt = iAppo - 1
                         sCodConto = Mid(a4(iAppo).Part1 & Space(7), 1, 7)
-                        sImporto = Mid(Trim(AmountFormatter.FormatFixedAmount(a4(iAppo).Part2, 9)) & Space(9), 1, 9)
+                        sImporto = Mid(Trim(AmountTools.AppHelpers.FormatFixedWidth(a4(iAppo).Part2, 9)) & Space(9), 1, 9)
                         sCodDaAv = Mid(a4(iAppo).Part6 & Space(1), 1, 1)
                         sDescConto = Mid(a4(iAppo).Part7 & Space(14), 1, 14)
                         sCodClfs = Mid(a4(iAppo).Part5 & Space(1), 1, 1)

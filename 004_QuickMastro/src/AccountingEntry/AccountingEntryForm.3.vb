@@ -109,7 +109,7 @@ Partial Friend Class AccountingEntryForm
                     ' Val returns 0 for a blank or non-numeric slice and reads only up to the
                     ' first character it cannot parse. A line with no amount therefore adds 0 to
                     ' the totals below.
-                    xImporto = Val(AmountFormatter.NormalizeNumber(Mid(xCC, 2, 10)))
+                    xImporto = Val(AmountFormatter.NormalizeDecimalText(Mid(xCC, 2, 10)))
                     xDA = Mid(xSegno, 2, 1)
                     xCondDescrPerCC = Mid(xDareAvere, 2, 1)
                     Dim xDescCC As String = Mid(xDeskAgg, 2, 14)

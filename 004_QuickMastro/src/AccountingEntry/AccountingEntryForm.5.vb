@@ -67,55 +67,55 @@ Partial Friend Class AccountingEntryForm
                     sCodice = Trim(_txtCodice_0.Text)
                     ' Val returns 0 when the text has no leading number, so an unreadable amount
                     ' is saved the same way as a zero amount.
-                    dImporto = Val(AmountFormatter.Lib_MoneyString(_txtImporto_0.Text))
+                    dImporto = Val(AmountFormatter.NormalizeDecimalText(_txtImporto_0.Text))
                     sDare = _txtDareAvere_0.Text.Trim
                     sDeskContr = _txtDeskAgg_0.Text.Trim
 
                 Case 1
                     sCodice = Trim(_txtCodice_1.Text)
-                    dImporto = Val(AmountFormatter.Lib_MoneyString(_txtImporto_1.Text))
+                    dImporto = Val(AmountFormatter.NormalizeDecimalText(_txtImporto_1.Text))
                     sDare = _txtDareAvere_1.Text.Trim
                     sDeskContr = _txtDeskAgg_1.Text.Trim
 
                 Case 2
                     sCodice = Trim(_txtCodice_2.Text)
-                    dImporto = Val(AmountFormatter.Lib_MoneyString(_txtImporto_2.Text))
+                    dImporto = Val(AmountFormatter.NormalizeDecimalText(_txtImporto_2.Text))
                     sDare = _txtDareAvere_2.Text.Trim
                     sDeskContr = _txtDeskAgg_2.Text.Trim
 
                 Case 3
                     sCodice = Trim(_txtCodice_3.Text)
-                    dImporto = Val(AmountFormatter.Lib_MoneyString(_txtImporto_3.Text))
+                    dImporto = Val(AmountFormatter.NormalizeDecimalText(_txtImporto_3.Text))
                     sDare = _txtDareAvere_3.Text.Trim
                     sDeskContr = _txtDeskAgg_3.Text.Trim
 
                 Case 4
                     sCodice = Trim(_txtCodice_4.Text)
-                    dImporto = Val(AmountFormatter.Lib_MoneyString(_txtImporto_4.Text))
+                    dImporto = Val(AmountFormatter.NormalizeDecimalText(_txtImporto_4.Text))
                     sDare = _txtDareAvere_4.Text.Trim
                     sDeskContr = _txtDeskAgg_4.Text.Trim
 
                 Case 5
                     sCodice = Trim(_txtCodice_5.Text)
-                    dImporto = Val(AmountFormatter.Lib_MoneyString(_txtImporto_5.Text))
+                    dImporto = Val(AmountFormatter.NormalizeDecimalText(_txtImporto_5.Text))
                     sDare = _txtDareAvere_5.Text.Trim
                     sDeskContr = _txtDeskAgg_5.Text.Trim
 
                 Case 6
                     sCodice = Trim(_txtCodice_6.Text)
-                    dImporto = Val(AmountFormatter.Lib_MoneyString(_txtImporto_6.Text))
+                    dImporto = Val(AmountFormatter.NormalizeDecimalText(_txtImporto_6.Text))
                     sDare = _txtDareAvere_6.Text.Trim
                     sDeskContr = _txtDeskAgg_6.Text.Trim
 
                 Case 7
                     sCodice = Trim(_txtCodice_7.Text)
-                    dImporto = Val(AmountFormatter.Lib_MoneyString(_txtImporto_7.Text))
+                    dImporto = Val(AmountFormatter.NormalizeDecimalText(_txtImporto_7.Text))
                     sDare = _txtDareAvere_7.Text.Trim
                     sDeskContr = _txtDeskAgg_7.Text.Trim
 
                 Case 8
                     sCodice = Trim(_txtCodice_8.Text)
-                    dImporto = Val(AmountFormatter.Lib_MoneyString(_txtImporto_8.Text))
+                    dImporto = Val(AmountFormatter.NormalizeDecimalText(_txtImporto_8.Text))
                     sDare = _txtDareAvere_8.Text.Trim
                     sDeskContr = _txtDeskAgg_8.Text.Trim
 

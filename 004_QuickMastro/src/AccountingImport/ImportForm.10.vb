@@ -283,9 +283,9 @@ Partial Friend Class ImportForm
 
                     ' The name is uppercased and cleaned, and column 3 is appended after a
                     ' separator when present.
-                    W_NomeCli = AppHelpers.CleanString(UCase(Trim(.TextMatrix(w_riga, _columnIndexes(2)))))
+                    W_NomeCli = AppHelpers.SanitizeUpperText(UCase(Trim(.TextMatrix(w_riga, _columnIndexes(2)))))
                     If _columnIndexes(3) > -1 Then
-                        W_NomeCli = W_NomeCli & StringTable.GetString2(480) & AppHelpers.CleanString(UCase(Trim(.TextMatrix(w_riga, _columnIndexes(3)))))
+                        W_NomeCli = W_NomeCli & StringTable.GetString2(480) & AppHelpers.SanitizeUpperText(UCase(Trim(.TextMatrix(w_riga, _columnIndexes(3)))))
                     End If
 
                     '
@@ -617,7 +617,7 @@ Partial Friend Class ImportForm
                     frmCheckColumnsMovimenti.AddGridRow(w_CodiceInterno_CS & StringTable.GetString2(480) & w_punto & StringTable.GetString2(480) & w_tipo_conto & StringTable.GetString2(480) & w_tipo_archivio & StringTable.GetString2(11550) & W_NomeCli, "", False)
 
                     If w_NuovoConto Then
-                        Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(44606), 1024, ByteConverter.ToDefaultBytes(AppHelpers.CleanString(UCase(W_NomeCli))))
+                        Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(44606), 1024, ByteConverter.ToDefaultBytes(AppHelpers.SanitizeUpperText(UCase(W_NomeCli))))
                         Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(127554), 0)
                         Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(127564), 0)
                         Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(127574), 0)
@@ -716,7 +716,7 @@ Partial Friend Class ImportForm
                             w_col22 = UCase(Trim(.TextMatrix(w_riga, _columnIndexes(22))))
                         End If
                         If _columnIndexes(10) > -1 Then
-                            w_col10 = AppHelpers.NormalizeDate(.TextMatrix(w_riga, _columnIndexes(10)))
+                            w_col10 = AppHelpers.NormalizeDateString(.TextMatrix(w_riga, _columnIndexes(10)))
                         End If
                         If _columnIndexes(23) > -1 Then
                             w_col23 = UCase(Trim(.TextMatrix(w_riga, _columnIndexes(23))))
@@ -737,7 +737,7 @@ Partial Friend Class ImportForm
                             w_col16 = UCase(Trim(.TextMatrix(w_riga, _columnIndexes(16))))
                         End If
                         If _columnIndexes(17) > -1 Then
-                            w_col17 = AppHelpers.NormalizeDate(.TextMatrix(w_riga, _columnIndexes(17)))
+                            w_col17 = AppHelpers.NormalizeDateString(.TextMatrix(w_riga, _columnIndexes(17)))
                         End If
                         If _columnIndexes(15) > -1 Then
                             w_col15 = UCase(Trim(.TextMatrix(w_riga, _columnIndexes(15))))

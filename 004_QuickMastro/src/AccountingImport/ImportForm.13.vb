@@ -303,9 +303,9 @@ CONTROTROVATOIMPOSTE:
             Conta = 0
             For i = RowIndex To FlexSource.RowCount - 1
                 If DataCorrente = "" Then
-                    DataCorrente = AmountTools.AppHelpers.NormalizeDateText(Trim(FlexSource.TextMatrix(i, _columnIndexes(1))))
+                    DataCorrente = AmountTools.AppHelpers.NormalizeDateString(Trim(FlexSource.TextMatrix(i, _columnIndexes(1))))
                     If _columnIndexes(2) > -1 Then
-                        DataSecondaria = AmountTools.AppHelpers.NormalizeDateText(Trim(FlexSource.TextMatrix(i, _columnIndexes(2))))
+                        DataSecondaria = AmountTools.AppHelpers.NormalizeDateString(Trim(FlexSource.TextMatrix(i, _columnIndexes(2))))
                         If DataCorrente = "" Then
                             Exit For
                         End If
@@ -342,7 +342,7 @@ CONTROTROVATOIMPOSTE:
                             Exit For
                         End If
                     End If
-                    DataRiga = AmountTools.AppHelpers.NormalizeDateText(Trim(FlexSource.TextMatrix(i, _columnIndexes(1))))
+                    DataRiga = AmountTools.AppHelpers.NormalizeDateString(Trim(FlexSource.TextMatrix(i, _columnIndexes(1))))
                     If DataCorrente <> DataRiga Or GruppoCorrente <> GruppoRiga Then
                         Exit For
                     End If

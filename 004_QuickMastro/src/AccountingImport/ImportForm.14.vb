@@ -50,11 +50,11 @@ Partial Friend Class ImportForm
         Dim [Myclass] As New DateFormatter
         'Controllo prima che la data documento sia corretta
         With FlexSource
-            Dt = AppHelpers.NormalizeDate(.TextMatrix(RifRiga1, _columnIndexes(1)))
+            Dt = AppHelpers.NormalizeDateString(.TextMatrix(RifRiga1, _columnIndexes(1)))
             ' The date check runs only when a document-date column exists. Otherwise the date from
             ' column 1 is used without checking.
             If _columnIndexes(2) > -1 Then
-                DataDoc = AppHelpers.NormalizeDate(.TextMatrix(RifRiga1, _columnIndexes(2)))
+                DataDoc = AppHelpers.NormalizeDateString(.TextMatrix(RifRiga1, _columnIndexes(2)))
                 DataDoc = [Myclass].Format(DataDoc, StringTable.GetString2(1090))
                 If Not IsDate(DataDoc) = True Then
                     MsgBoxOverrides.MsgBox(StringTable.GetString2(587644) & CStr(RifRiga1), vbInformation, StringTable.GetString2(1720))
@@ -228,7 +228,7 @@ Partial Friend Class ImportForm
                     ' and then cutting with Mid keeps every part at its exact width. For example,
                     ' "4010" becomes "4010" followed by three spaces.
                     Dim MerceSca = Mid(Leggi(k).Part1 & Space(7), 1, 7)
-                    Dim Imponibile = Mid(Trim(AmountFormatter.FormatAmount(Leggi(k).Part2, 9)) & Space(9), 1, 9)
+                    Dim Imponibile = Mid(Trim(AmountFormatter.FormatAmountText(Leggi(k).Part2, 9)) & Space(9), 1, 9)
                     Dim Esigibilita = Mid(Leggi(k).Part6 & Space(1), 1, 1)
                     Dim OrdineCliente = Mid(Leggi(k).Part7 & Space(14), 1, 14)
                     Dim Scorporo = Mid(Leggi(k).Part5 & Space(1), 1, 1)

@@ -227,7 +227,7 @@ Namespace AccountingImport
                     ' number, so Trim is needed to build field names such as prefix plus "3".
                     For do2Riga = 0 To 9
                         c1 = Mid(New String(Rows(do2Riga).AccountCode) & Space(7), 1, 7)
-                        c2 = Mid(Trim(AmountFormatter.PadAmount(New String(Rows(do2Riga).Amount), 9)) & Space(9), 1, 9)
+                        c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(do2Riga).Amount), 9)) & Space(9), 1, 9)
                         c3 = Mid(New String(Rows(do2Riga).Sign) & Space(1), 1, 1)
                         c4 = Mid(New String(Rows(do2Riga).Detail) & Space(14), 1, 14)
                         c5 = Mid(New String(Rows(do2Riga).Flag) & Space(1), 1, 1)
@@ -241,7 +241,7 @@ Namespace AccountingImport
                     ' Row 10 is stored in its own field. Its last character is a fixed value
                     ' instead of the row's Flag.
                     c1 = Mid(New String(Rows(10).AccountCode) & Space(7), 1, 7)
-                    c2 = Mid(Trim(AmountFormatter.PadAmount(New String(Rows(10).Amount), 9)) & Space(9), 1, 9)
+                    c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(10).Amount), 9)) & Space(9), 1, 9)
                     c3 = Mid(New String(Rows(10).Sign) & Space(1), 1, 1)
                     c4 = Mid(New String(Rows(10).Detail) & Space(14), 1, 14)
                     c5 = StringTable.GetString(360)
@@ -318,7 +318,7 @@ Namespace AccountingImport
                     ' In the journal entry, row 0 holds only account, amount and sign (17
                     ' characters). Rows 1 to 9 use a longer layout.
                     c1 = Mid(New String(Rows(0).AccountCode) & Space(7), 1, 7)
-                    c2 = Mid(Trim(AmountFormatter.PadAmount(New String(Rows(0).Amount), 9)) & Space(9), 1, 9)
+                    c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(0).Amount), 9)) & Space(9), 1, 9)
                     c3 = Mid(New String(Rows(0).Sign) & Space(1), 1, 1)
                     Apollo.ApolloAPI.sx_Replace(StringTable.GetString(135150), 1024, ByteConverter.ToDefaultBytes(c1 & c2 & c3))
 
@@ -326,7 +326,7 @@ Namespace AccountingImport
                     ' 9, flag 1, sign 1, detail 14. Row 10 is not written to the journal entry.
                     For do2Riga = 1 To 9
                         c1 = Mid(New String(Rows(do2Riga).AccountCode) & Space(7), 1, 7)
-                        c2 = Mid(Trim(AmountFormatter.PadAmount(New String(Rows(do2Riga).Amount), 9)) & Space(9), 1, 9)
+                        c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(do2Riga).Amount), 9)) & Space(9), 1, 9)
                         c3 = Mid(Trim(New String(Rows(do2Riga).VatCode)) & Space(3), 1, 3)
 
                         ' When both the document-line value and the tax are zero, the raw trimmed
@@ -334,7 +334,7 @@ Namespace AccountingImport
                         If Val(_documentLines(do2Riga)) = 0 And Val(New String(Rows(do2Riga).TaxAmount)) = 0 Then
                             c4 = Mid(Trim(New String(Rows(do2Riga).TaxAmount)) & Space(9), 1, 9)
                         Else
-                            c4 = Mid(Trim(AmountFormatter.PadAmount(New String(Rows(do2Riga).TaxAmount), 9)) & Space(9), 1, 9)
+                            c4 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(do2Riga).TaxAmount), 9)) & Space(9), 1, 9)
                         End If
 
                         c5 = Mid(New String(Rows(do2Riga).Flag) & Space(1), 1, 1)
@@ -380,12 +380,12 @@ Namespace AccountingImport
                         Apollo.ApolloAPI.sx_Replace(StringTable.GetString(135108), 1024, ByteConverter.ToDefaultBytes(nextScadenza2))
 
                         c1 = Mid(New String(Rows(0).AccountCode) & Space(7), 1, 7)
-                        c2 = Mid(Trim(AmountFormatter.PadAmount(New String(Rows(0).Amount), 9)) & Space(9), 1, 9)
+                        c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(0).Amount), 9)) & Space(9), 1, 9)
                         c3 = Mid(New String(Rows(0).Sign) & Space(1), 1, 1)
                         Apollo.ApolloAPI.sx_Replace(StringTable.GetString(135150), 1024, ByteConverter.ToDefaultBytes(c1 & c2 & c3))
 
                         c1 = Mid(New String(Rows(10).AccountCode) & Space(7), 1, 7)
-                        c2 = Mid(Trim(AmountFormatter.PadAmount(New String(Rows(10).Amount), 9)) & Space(9), 1, 9)
+                        c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(10).Amount), 9)) & Space(9), 1, 9)
                         c3 = Mid(New String(Rows(10).Sign) & Space(1), 1, 1)
                         c4 = Mid(New String(Rows(10).Detail) & Space(14), 1, 14)
                         c5 = StringTable.GetString(360)
@@ -393,13 +393,13 @@ Namespace AccountingImport
 
                         For do2Riga = 1 To 9
                             c1 = Mid(New String(Rows(do2Riga).AccountCode) & Space(7), 1, 7)
-                            c2 = Mid(Trim(AmountFormatter.PadAmount(New String(Rows(do2Riga).Amount), 9)) & Space(9), 1, 9)
+                            c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(do2Riga).Amount), 9)) & Space(9), 1, 9)
                             c3 = Mid(Trim(New String(Rows(do2Riga).VatCode)) & Space(3), 1, 3)
 
                             If Val(_documentLines(do2Riga)) = 0 And Val(New String(Rows(do2Riga).TaxAmount)) = 0 Then
                                 c4 = Mid(Trim(New String(Rows(do2Riga).TaxAmount)) & Space(9), 1, 9)
                             Else
-                                c4 = Mid(Trim(AmountFormatter.PadAmount(New String(Rows(do2Riga).TaxAmount), 9)) & Space(9), 1, 9)
+                                c4 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(do2Riga).TaxAmount), 9)) & Space(9), 1, 9)
                             End If
 
                             c5 = Mid(New String(Rows(do2Riga).Flag) & Space(1), 1, 1)

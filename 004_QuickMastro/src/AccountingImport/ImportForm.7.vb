@@ -296,7 +296,7 @@ ERRORE_DD:
 
         ' Both checks run before any mode-specific validation. A failure leaves the form exactly
         ' as it was.
-        If Not LicenseChecks.R3WoDZhVinn(StringTable.GetString2(585498), False) Then Exit Sub
+        If Not LicenseChecks.IsFieldEditable(StringTable.GetString2(585498), False) Then Exit Sub
 
         If CheckDuplicateHeaders(flexSourceHeader, StringTable.GetString2(585534)) Then Exit Sub
 

@@ -362,7 +362,7 @@ Partial Friend Class EntryImportForm
         ' Assigning Text moves the caret, so its position is saved here and put back after the
         ' uppercase conversion.
         Dim pos As Integer = combo.SelectionStart
-        combo.Text = AppHelpers.QUICKSTRING(combo.Text.ToUpper)
+        combo.Text = AppHelpers.SanitizeUpperText(combo.Text.ToUpper)
         combo.SelectionStart = pos
     End Sub
 

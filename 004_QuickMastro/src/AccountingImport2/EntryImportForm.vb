@@ -439,7 +439,7 @@ Partial Class EntryImportForm
     Private Sub SaveAfterConfirm(sender As Object, e As EventArgs) Handles cmdContabilizza.Click
         ' Posting passes three gates in order: the licence confirmation, the general confirmation,
         ' then the check for unassigned rows. Refusing any one of them posts nothing.
-        If LicenseChecks.Conferma(Resources2.StringTable.GetString2(544256), False) Then
+        If LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(544256), False) Then
             If MsgBox(Resources2.StringTable.GetString2(544302), MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "ATTENZIONE") = vbYes Then
                 If ConfirmUnassignedRows() Then
                     PostAccountingEntries()

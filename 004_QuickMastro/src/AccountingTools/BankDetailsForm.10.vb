@@ -246,7 +246,7 @@ EventExit:
 		
 		' Printing happens only after the password check passes. Company data is read from the
 		' first record, and the file is closed before the print starts.
-		If Activation.LicenseChecks.ControlloPassword(StringTable.GetString2(252476), False) Then
+		If Activation.LicenseChecks.IsFieldEditable(StringTable.GetString2(252476), False) Then
 			Call Data.BatchRunner.RunUnorderedBatch("", True)
 			Call sx_Go(1)
 			Dim w_RagioneSociale As String = sx_GetString(StringTable.GetString2(79050)).Trim

@@ -12,7 +12,7 @@ Partial Friend Class BankDetailsForm
 		Dim dl As DialogResult
 
 		' Leaves at once when the feature is not licensed.
-		If Activation.LicenseChecks.IsFeatureAllowed(Resources2.StringTable.GetString2(252476), False) = False Then Exit Sub
+		If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(252476), False) = False Then Exit Sub
 		dlg = New SaveFileDialog
 		' Takes characters 1-2, 4-5 and 7-10 of the date text, so "05/03/2024" appends 05032024.
 		dlg.FileName = SessionState.AppState.DefaultFileName & Resources2.StringTable.GetString2(453070) & Mid(SessionState.AppState.CurrentDateTimeText, 1, 2) & Mid(SessionState.AppState.CurrentDateTimeText, 4, 2) & Mid(SessionState.AppState.CurrentDateTimeText, 7, 4)

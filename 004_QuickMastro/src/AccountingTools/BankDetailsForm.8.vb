@@ -478,8 +478,8 @@ Partial Friend Class BankDetailsForm
 		End If
 		' Math.Round uses banker's rounding by default, so 0.125 becomes 0.12 and 0.375 becomes
 		' 0.38.
-		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(270480), Math.Round(Val(Formatting.AmountFormatter.ToNumberText(txtCreditoIVAPrec.Text)), 2))
-		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(270498), Math.Round(Val(Formatting.AmountFormatter.ToNumberText(txtCreditoDiCosto.Text)), 2))
+		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(270480), Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtCreditoIVAPrec.Text)), 2))
+		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(270498), Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtCreditoDiCosto.Text)), 2))
 		' The credits are committed before the table is closed.
 		Apollo.ApolloAPI.sx_Commit()
 		Apollo.ApolloAPI.sx_Close()

@@ -233,7 +233,7 @@ Partial Class OperationEntryForm
             End If
             sx_Replace("DatiAnagCli", 1024, ByteConverter.ToDefaultBytes(NumDoc))
             sTestoApp1 = Mid(sTestoApp, 1, 7)
-            TOper = Math.Round(Val(AmountFormatter.FormatAmount(Vetrecno(1, 2))), 2)
+            TOper = Math.Round(Val(AmountFormatter.FormatAmountText(Vetrecno(1, 2))), 2)
             ' The amount is rounded to 2 decimals, trimmed and padded or cut to exactly 9
             ' characters. 1234.5 gives "1234.5   ", and 1234567.89 is cut to "1234567.8".
             FSOper = Mid(Trim(Str(TOper)) & Space(9), 1, 9)
@@ -248,7 +248,7 @@ Partial Class OperationEntryForm
             DDataMovZero = Mid(Space(1), 1, 1)
             sx_Replace(StringTable.GetString2(135150), 1024, ByteConverter.ToDefaultBytes(sTestoApp1 & FSOper & keyapp & DDataCassa & DDataMovZero))
             sTestoApp1 = Mid(sDataUltimoGiornoMeseNumOp, 1, 7)
-            TOper = Math.Round(Val(AmountFormatter.FormatAmount(Vetrecno(1, 2))), 2)
+            TOper = Math.Round(Val(AmountFormatter.FormatAmountText(Vetrecno(1, 2))), 2)
             FSOper = Mid(Trim(Str(TOper)) & Space(9), 1, 9)
             keyapp = Mid(sPrefisso, 1, 1)
             DDataCassa = Mid(Vetrecno(1, 4) + Space(14), 1, 14)
@@ -291,11 +291,11 @@ Partial Class OperationEntryForm
                 ' amount.
                 If sPrefisso = StringTable.GetString2(46) Then
                     d = sx_GetDouble("ImporAp")
-                    d = d + Math.Round(Val(AmountFormatter.FormatAmount(Vetrecno(1, 2))), 2)
+                    d = d + Math.Round(Val(AmountFormatter.FormatAmountText(Vetrecno(1, 2))), 2)
                     sx_PutDouble("ImporAp", d)
                 Else
                     d = sx_GetDouble("ImporDare")
-                    d = d + Math.Round(Val(AmountFormatter.FormatAmount(Vetrecno(1, 2))), 2)
+                    d = d + Math.Round(Val(AmountFormatter.FormatAmountText(Vetrecno(1, 2))), 2)
                     sx_PutDouble("ImporDare", d)
                 End If
             End If
@@ -306,11 +306,11 @@ Partial Class OperationEntryForm
             Else
                 If sPrefisso = StringTable.GetString2(64) Then
                     d = sx_GetDouble("ImporAp")
-                    d = d + Math.Round(Val(AmountFormatter.FormatAmount(Vetrecno(1, 2))), 2)
+                    d = d + Math.Round(Val(AmountFormatter.FormatAmountText(Vetrecno(1, 2))), 2)
                     sx_PutDouble("ImporAp", d)
                 Else
                     d = sx_GetDouble("ImporDare")
-                    d = d + Math.Round(Val(AmountFormatter.FormatAmount(Vetrecno(1, 2))), 2)
+                    d = d + Math.Round(Val(AmountFormatter.FormatAmountText(Vetrecno(1, 2))), 2)
                     sx_PutDouble("ImporDare", d)
                 End If
             End If

@@ -262,13 +262,13 @@ Friend Class CostAccountForm
                                 unitCode = Trim(txtUnitaMisura.Text)
                                 ' Only non-empty boxes overwrite a field. Leaving a box blank
                                 ' keeps the stored value of that field on every record.
-                                If vatRate <> "" Then Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(30308), 1024, ApolloFormatting.ByteConverter.ToApolloValue(vatRate))
-                                If accountCode <> "" Then Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(31342), 1024, ApolloFormatting.ByteConverter.ToApolloValue(accountCode))
-                                If unitCode <> "" Then Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(31320), 1024, ApolloFormatting.ByteConverter.ToApolloValue(unitCode))
-                                If costCode <> "" Then Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(44780), 1024, ApolloFormatting.ByteConverter.ToApolloValue(costCode))
+                                If vatRate <> "" Then Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(30308), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(vatRate))
+                                If accountCode <> "" Then Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(31342), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(accountCode))
+                                If unitCode <> "" Then Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(31320), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(unitCode))
+                                If costCode <> "" Then Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(44780), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(costCode))
                                 ' The package count is also skipped when it equals the same
                                 ' string-table entry that RefreshGroupFilter passes as sTutto.
-                                If colli <> "" And colli <> Resources2.StringTable.GetString2(1580) Then Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(29026), 1024, ApolloFormatting.ByteConverter.ToApolloValue(colli))
+                                If colli <> "" And colli <> Resources2.StringTable.GetString2(1580) Then Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(29026), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(colli))
 
                                 ' Each record is committed before the skip moves off it.
                                 Apollo.ApolloAPI.sx_Commit()
@@ -455,14 +455,14 @@ Friend Class CostAccountForm
                 movAvere4 = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(46642))
                 ' Each period balance is debit minus credit. For example, 1500 - 400 = 1100,
                 ' formatted with the session amount format.
-                saldo1 = Formatting.AmountFormatter.FormatAmount(CDec(progDare1 - progAvere1), SessionState.AppState.AmountFormat)
-                saldo2 = Formatting.AmountFormatter.FormatAmount(CDec(progDare2 - progAvere2), SessionState.AppState.AmountFormat)
-                saldo3 = Formatting.AmountFormatter.FormatAmount(CDec(progDare3 - progAvere3), SessionState.AppState.AmountFormat)
-                saldo4 = Formatting.AmountFormatter.FormatAmount(CDec(progDare4 - progAvere4), SessionState.AppState.AmountFormat)
-                saldoMov1 = Formatting.AmountFormatter.FormatAmount(CDec(movDare1 - movAvere1), SessionState.AppState.AmountFormat)
-                saldoMov2 = Formatting.AmountFormatter.FormatAmount(CDec(movDare2 - movAvere2), SessionState.AppState.AmountFormat)
-                saldoMov3 = Formatting.AmountFormatter.FormatAmount(CDec(movDare3 - movAvere3), SessionState.AppState.AmountFormat)
-                saldoMov4 = Formatting.AmountFormatter.FormatAmount(CDec(movDare4 - movAvere4), SessionState.AppState.AmountFormat)
+                saldo1 = Formatting.AmountFormatter.FormatAmountText(CDec(progDare1 - progAvere1), SessionState.AppState.AmountFormat)
+                saldo2 = Formatting.AmountFormatter.FormatAmountText(CDec(progDare2 - progAvere2), SessionState.AppState.AmountFormat)
+                saldo3 = Formatting.AmountFormatter.FormatAmountText(CDec(progDare3 - progAvere3), SessionState.AppState.AmountFormat)
+                saldo4 = Formatting.AmountFormatter.FormatAmountText(CDec(progDare4 - progAvere4), SessionState.AppState.AmountFormat)
+                saldoMov1 = Formatting.AmountFormatter.FormatAmountText(CDec(movDare1 - movAvere1), SessionState.AppState.AmountFormat)
+                saldoMov2 = Formatting.AmountFormatter.FormatAmountText(CDec(movDare2 - movAvere2), SessionState.AppState.AmountFormat)
+                saldoMov3 = Formatting.AmountFormatter.FormatAmountText(CDec(movDare3 - movAvere3), SessionState.AppState.AmountFormat)
+                saldoMov4 = Formatting.AmountFormatter.FormatAmountText(CDec(movDare4 - movAvere4), SessionState.AppState.AmountFormat)
 
                 ' The general total is the sum of the four progressive balances plus the four
                 ' movement balances. For example, progressive 1100 + 0 + 0 + 0 and movement 200 -
@@ -470,7 +470,7 @@ Friend Class CostAccountForm
                 totMov = (movDare1 - movAvere1) + (movDare2 - movAvere2) + (movDare3 - movAvere3) + (movDare4 - movAvere4)
                 totProg = (progDare1 - progAvere1) + (progDare2 - progAvere2) + (progDare3 - progAvere3) + (progDare4 - progAvere4)
                 totGenerale = totProg + totMov
-                totFormat = Formatting.AmountFormatter.FormatAmount(CDec(totGenerale), SessionState.AppState.AmountFormat)
+                totFormat = Formatting.AmountFormatter.FormatAmountText(CDec(totGenerale), SessionState.AppState.AmountFormat)
 
                 If viewMode = 2 Then
                     chiaveVista = sCodGruppo
@@ -516,7 +516,7 @@ Friend Class CostAccountForm
                     Else
                         UnitaDiMisura = ""
                     End If
-                    quantita = Formatting.AmountFormatter.FormatAmount(CDec(quantitaRaw), SessionState.AppState.AmountFormat)
+                    quantita = Formatting.AmountFormatter.FormatAmountText(CDec(quantitaRaw), SessionState.AppState.AmountFormat)
                     ' Only the first record of each run of equal account codes gets the full line.
                     ' Later consecutive records with the same code get the shorter line with blank
                     ' fields. This grouping relies on the main table being read in account-code

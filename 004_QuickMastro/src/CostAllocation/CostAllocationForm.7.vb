@@ -27,7 +27,7 @@ Namespace CostAllocation
             Dim aggiunto As Boolean
             Dim centro As String
 
-            If Not Activation.LicenseChecks.IsFeatureEnabled(Resources2.StringTable.GetString2(779592), False) Then
+            If Not Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(779592), False) Then
                 Exit Sub
             End If
 
@@ -136,7 +136,7 @@ Namespace CostAllocation
             Dim aggiunto As Boolean
             Dim centro As String
 
-            If Not Activation.LicenseChecks.IsFeatureEnabled(Resources2.StringTable.GetString2(779592), False) Then
+            If Not Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(779592), False) Then
                 Exit Sub
             End If
 
@@ -247,7 +247,7 @@ Namespace CostAllocation
         Private Sub SyncAbbinaCheckbox(ByVal sender As Object, ByVal e As EventArgs) Handles chkAbbinaCCDeskAgg.Click
             If Me.Visible Then
                 ' If the feature is not enabled, the click is undone so the option stays off.
-                If Not Activation.LicenseChecks.IsFeatureEnabled(Resources2.StringTable.GetString2(779592), False) Then
+                If Not Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(779592), False) Then
                     chkAbbinaCCDeskAgg.Checked = False
                 End If
             End If

@@ -195,7 +195,7 @@ Partial Friend Class CostAllocationForm
     ''' </summary>
     Private Sub RunReconciliation(sender As Object, e As EventArgs) Handles btnCalcolaSuCosti_Ric.Click
         ' Without the module licence the click does nothing.
-        If LicenseChecks.RSN("MODULO_GESTIONALE", False) = False Then Exit Sub
+        If LicenseChecks.IsFieldEditable("MODULO_GESTIONALE", False) = False Then Exit Sub
 
         flexAbbinamentiRicavi.Visible = False : Refresh()
         Dim nNumClassi As Integer = 0
@@ -281,7 +281,7 @@ Partial Friend Class CostAllocationForm
         Dim sTabSel As String = SSTab.SelectedTab.Name
 
         ' Both conditions must hold; otherwise the click does nothing.
-        If LicenseChecks.RSN("MODULO_GESTIONALE", False) = True And LicenseChecks.TipoVisDoc <> "" Then
+        If LicenseChecks.IsFieldEditable("MODULO_GESTIONALE", False) = True And LicenseChecks.DocumentType <> "" Then
             Dim saveFile As New SaveFileDialog
             ' Takes characters 1-2, 4-5 and 7-10 of the date text, which for a day/month/year text
             ' yields the digits with no separators.

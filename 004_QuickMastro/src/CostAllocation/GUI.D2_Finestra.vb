@@ -131,7 +131,7 @@ Partial Friend Class CostAllocationForm
         End With
 
         ' Without the licensed module, this option is forced off whatever the designer set.
-        If Not Activation.LicenseChecks.HasModule(Resources2.StringTable.GetString2(779592), True) Then chkAbbinaCCDeskAgg.Checked = False
+        If Not Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(779592), True) Then chkAbbinaCCDeskAgg.Checked = False
     End Sub
 
 

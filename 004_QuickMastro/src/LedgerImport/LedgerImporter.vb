@@ -274,7 +274,7 @@ Namespace LedgerImport
                                         segno = Mid(campo, 17, 1)
                                         segnoorig = segno
                                         importostr = Mid(campo, 8, 9)
-                                        importo = CDec(Math.Round(Val(AmountFormatter.ParseAmountText(importostr)), 2))
+                                        importo = CDec(Math.Round(Val(AmountFormatter.DecodeAmountText(importostr)), 2))
                                         ' The first slot has a blank reference. The others take
                                         ' K$1_7_0.
                                         If indicecampo = 0 Then
@@ -319,7 +319,7 @@ Namespace LedgerImport
                                         segno = Mid(campo, 17, 1)
                                         segnoorig = segno
                                         importostr = Mid(campo, 8, 9)
-                                        importo = CDec(Math.Round(Val(AmountFormatter.ParseAmountText(importostr)), 2))
+                                        importo = CDec(Math.Round(Val(AmountFormatter.DecodeAmountText(importostr)), 2))
                                         riferimento = Space(14)
                                         If Math.Abs(importo) > 0 Then
                                             valido = 1
@@ -362,7 +362,7 @@ Namespace LedgerImport
                                 prpc2 = CInt(Val(Mid(datacompetenza, 5, 4)))
                                 esitodata = 0
                                 appoggio = esitodata
-                                DateChecks.IsDateInPeriod(appoggio, prpc2, prpc1, prpc0, mastro_a, mastro_g, mastro_m, prcf_a, prcf_g, prcf_m)
+                                DateChecks.IsDatePartsInRange(appoggio, prpc2, prpc1, prpc0, mastro_a, mastro_g, mastro_m, prcf_a, prcf_g, prcf_m)
                                 esitodata = CShort(appoggio)
                                 If esitodata = 0 Then
                                     valido = 0

@@ -36,7 +36,7 @@ Friend Class OperationSelectionForm
 		Dim Rec_Count As Integer
 		Dim d0 As Boolean
 		
-		d0 = Activation.LicenseChecks.RegLeggi("FILTRO_MODELLI", True)
+		d0 = Activation.LicenseChecks.IsFieldEditable("FILTRO_MODELLI", True)
 		rec = 1
 		
 		With cmbModello

@@ -85,7 +85,7 @@ Partial Friend Class FlexGridForm
 
                 RowCodes(R) = Mid(CODS, 1, 7)
                 xCodImpNd = Mid(CODS, 8, 9)
-                scod = AmountFormatter.UnpackAmount(xCodImpNd)
+                scod = AmountFormatter.DecodeAmountText(xCodImpNd)
                 ' Val returns 0 for text that does not start with a number, so an unreadable
                 ' amount counts as zero.
                 RowAmounts(R) = Math.Round(Val(scod), 2)

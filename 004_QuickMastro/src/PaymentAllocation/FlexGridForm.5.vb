@@ -166,7 +166,7 @@ Namespace PaymentAllocation
                                 ' the amount, and 17 the side. The instalment fields below use the
                                 ' same layout.
                                 headerAccount = Mid(fieldText, 1, 7)
-                                headerValue = Val(AmountFormatter.ParseAmountText(Mid(fieldText, 8, 9)))
+                                headerValue = Val(AmountFormatter.DecodeAmountText(Mid(fieldText, 8, 9)))
                                 includeHeader = True
                                 If Mid(typeCode & Space(1), 1, 1) = StringTable.GetString2(396) Or Mid(typeCode & Space(1), 1, 1) = StringTable.GetString2(100) Or Mid(typeCode & Space(1), 1, 1) = StringTable.GetString2(58) Then
                                     If Mid(documentKind & Space(4), 1, 4) <> StringTable.GetString2(332446) Or Mid(documentKind & Space(5), 1, 5) <> StringTable.GetString2(277586) Or Mid(documentKind & Space(5), 1, 5) <> StringTable.GetString2(277680) Or Mid(documentKind & Space(5), 1, 5) <> StringTable.GetString2(277774) Then
@@ -176,7 +176,7 @@ Namespace PaymentAllocation
                                 ' Padding to seven spaces makes an empty or short account count as
                                 ' blank, and a blank account adds no header row.
                                 If Mid(headerAccount & Space(7), 1, 7) <> Space(7) And includeHeader Then
-                                    headerAmount = Val(AmountFormatter.ParseAmountText(Mid(fieldText, 8, 9)))
+                                    headerAmount = Val(AmountFormatter.DecodeAmountText(Mid(fieldText, 8, 9)))
                                     side = Mid(fieldText, 17, 1)
                                     ' Amounts in the grid are always non-negative, because the
                                     ' sign moves into the side column. A negative header does not
@@ -342,7 +342,7 @@ Namespace PaymentAllocation
                                     ' An instalment slot with a blank account adds no row.
                                     If Mid(installmentAccount & Space(7), 1, 7) <> Space(7) Then
                                         side = Mid(fieldText, 17, 1)
-                                        installmentAmount = Val(AmountFormatter.ParseAmountText(Mid(fieldText, 8, 9)))
+                                        installmentAmount = Val(AmountFormatter.DecodeAmountText(Mid(fieldText, 8, 9)))
                                         If installmentAmount < 0 Then
                                             installmentAmount = Math.Abs(installmentAmount)
                                             If side = StringTable.GetString2(46) Then

@@ -90,7 +90,7 @@ Partial Friend Class PaymentScheduleForm
         Dim TOTSCAD As Decimal = 0 'aggiunto
         For i = 0 To flexScadenze.RowCount - 1 'aggiunto
             descr = flexScadenze.TextMatrix(i, 1) 'aggiunto
-            TOTSCAD = TOTSCAD + Math.Round(Val(AmountFormatter.NormalizeAmountText(descr)), 2) 'aggiunto
+            TOTSCAD = TOTSCAD + Math.Round(Val(AmountFormatter.NormalizeDecimalText(descr)), 2) 'aggiunto
         Next i 'aggiunto
         TOTSCAD = Math.Round(TotalAmount - TOTSCAD, 2) 'variata
 
@@ -244,7 +244,7 @@ Partial Friend Class PaymentScheduleForm
             '********************sch1
             For i = 0 To flexScadenze.RowCount - 1
                 scad = flexScadenze.TextMatrix(i, 1)
-                m_Importo = Val(AmountFormatter.NormalizeAmountText(scad))
+                m_Importo = Val(AmountFormatter.NormalizeDecimalText(scad))
                 If m_Importo <> 0 Then
 
                     Call sx_Select(BatchRunner.QuaternaryPageCursor)
@@ -256,7 +256,7 @@ Partial Friend Class PaymentScheduleForm
                         m_Importo = Math.Round(m_Importo * (-1), 2)
                         scad = AmountFormatter.FormatDecimalPlaces(m_Importo, 2)
                     Else
-                        scad = AmountFormatter.NormalizeAmountText(scad)
+                        scad = AmountFormatter.NormalizeDecimalText(scad)
                     End If
 
 
@@ -313,7 +313,7 @@ Partial Friend Class PaymentScheduleForm
 
                 For i = 0 To flexScadenze.RowCount - 1
                     scad = flexScadenze.TextMatrix(i, 1)
-                    m_Importo = Val(AmountFormatter.NormalizeAmountText(scad))
+                    m_Importo = Val(AmountFormatter.NormalizeDecimalText(scad))
                     If m_Importo <> 0 Then
 
 
@@ -325,7 +325,7 @@ Partial Friend Class PaymentScheduleForm
                             m_Importo = Math.Round(m_Importo * (-1), 2)
                             scad = AmountFormatter.FormatDecimalPlaces(m_Importo, 2)
                         Else
-                            scad = AmountFormatter.NormalizeAmountText(scad)
+                            scad = AmountFormatter.NormalizeDecimalText(scad)
                         End If
 
                         nscad = flexScadenze.TextMatrix(i, 0)

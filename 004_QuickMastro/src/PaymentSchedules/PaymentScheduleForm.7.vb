@@ -124,7 +124,7 @@ Namespace PaymentSchedules
                         If (accountType = Resources2.StringTable.GetString2(46)) Then chkFatNC.Checked = True Else chkFatNC.Checked = False
                     End If
 
-                    TotalAmount = Val(Formatting.AmountFormatter.ParseAmountText(Mid(keyRef, 8, 9)))
+                    TotalAmount = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(keyRef, 8, 9)))
                     txtTotale.Text = Formatting.AmountFormatter.FormatDecimal(Val(Formatting.AmountFormatter.NormalizeDecimalText(CStr(TotalAmount))), 2)
                 End If
 

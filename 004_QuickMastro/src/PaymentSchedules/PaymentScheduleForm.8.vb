@@ -62,14 +62,14 @@ Partial Friend Class PaymentScheduleForm
                     ' is capped at Increment and raised to MinimumAmount.
                     For i = 0 To 8
                         rigoScad = flexScadenze.TextMatrix(i, 1)
-                        If Val(AmountFormatter.fncGetNumeric(rigoScad)) > CDbl(AppState.Increment) Then
+                        If Val(AmountFormatter.NormalizeDecimalText(rigoScad)) > CDbl(AppState.Increment) Then
                             flexScadenze.TextMatrix(i, 1) = AmountFormatter.FormatDecimal(AppState.Increment, 2)
                         End If
-                        If Val(AmountFormatter.fncGetNumeric(rigoScad)) < CDbl(AppState.MinimumAmount) Then
+                        If Val(AmountFormatter.NormalizeDecimalText(rigoScad)) < CDbl(AppState.MinimumAmount) Then
                             rigoScad = CStr(AppState.MinimumAmount)
                             flexScadenze.TextMatrix(i, 1) = AmountFormatter.FormatDecimal(AppState.MinimumAmount, 2)
                         End If
-                        totScad += Math.Round(Val(AmountFormatter.fncGetNumeric(rigoScad)), 2)
+                        totScad += Math.Round(Val(AmountFormatter.NormalizeDecimalText(rigoScad)), 2)
                     Next
                     ' This goes negative when the instalments exceed the total.
                     ResidualAmount = TotalAmount - totScad
