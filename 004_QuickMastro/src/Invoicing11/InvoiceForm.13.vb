@@ -142,11 +142,11 @@ Namespace Invoicing11
                             Cmese = CInt(Val(Mid(DataB, 4, 2)))
                             cnno = CInt(Val(Mid(DataB, 7, 4)))
 
-                            ' Reset before each call; a row is taken only when eseguedopo leaves
+                            ' Reset before each call; a row is taken only when IsDatePartsInRange leaves
                             ' dodo at 1.
                             dodo = 0
 
-                            DateChecks.eseguedopo(dodo, cnno, Cmese, [CDate], aanno, amese, adate, banno, bmese, bdate)
+                            DateChecks.IsDatePartsInRange(dodo, cnno, Cmese, [CDate], aanno, amese, adate, banno, bmese, bdate)
 
                             If dodo = 1 And fatturaxdb = StringTable.GetString2(94598) Then
 
@@ -482,7 +482,7 @@ gesterr:
                     End If
                 Next
 
-                resNormale = Val(AmountFormatter.StripAmountFormatting(txtNetto.Text))
+                resNormale = Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text))
                 ' Math.Round on a Decimal rounds a midpoint to the even number: 12.50 gives 12,
                 ' 13.50 gives 14.
                 resAbb = Math.Round(resNormale, 0)
@@ -500,7 +500,7 @@ gesterr:
                     ' The rounding row goes into the first row with an empty code.
                     If Trim(.TextMatrix(i, 0)) = "" Then ripRiga = CShort(i) : Exit For
 
-                    valo = Val(AmountFormatter.RoundAmountText(.TextMatrix(i, 5), 2))
+                    valo = Val(AmountFormatter.RoundToDecimals(.TextMatrix(i, 5), 2))
                     prez = Val(.TextMatrix(i, 9))
                     If valo > ULTISTOSTORE And prez = 0 Then ULTISTOSTORE = valo
 

@@ -130,7 +130,7 @@ Namespace Invoicing4
                                 ' Truncates the price to the number of decimals held in
                                 ' AppState.PaymentTermsDays, which is the same count used for the
                                 ' price in the totals loop.
-                                decimale_str = AmountFormatter.tagliadecimali(flexFatture.TextMatrix(riga, 4), AppState.PaymentTermsDays)
+                                decimale_str = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(riga, 4), AppState.PaymentTermsDays)
                                 'Non ritorno il decimale perchè potrei generare delle differenze tra prezzo e prezzo in griglia
                                 decimale_str = Val(decimale_str)
                                 DecimalFieldFormatter.FormatDecimalField(decimale_str, AppoProcesso, 15, AppState.PaymentTermsDays)
@@ -138,7 +138,7 @@ Namespace Invoicing4
                             End If
 
                             If colonna = 5 Then
-                                decimale_str = AmountFormatter.tagliadecimali(flexFatture.TextMatrix(riga, 5), 2)
+                                decimale_str = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(riga, 5), 2)
                                 'Non ritorno il decimale perchè potrei generare delle differenze tra prezzo e prezzo in griglia
                                 decimale_str = Val(decimale_str)
                                 DecimalFieldFormatter.FormatDecimalField(decimale_str, AppoProcesso, 15, 2)
@@ -149,7 +149,7 @@ Namespace Invoicing4
                         If colonna = 2 Then
                             ' Truncates the quantity to the decimals configured for the current
                             ' ModeIndex.
-                            decimale_str = AmountFormatter.tagliadecimali(flexFatture.TextMatrix(riga, colonna), AppState.ColumnWeights(ModeIndex))
+                            decimale_str = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(riga, colonna), AppState.ColumnWeights(ModeIndex))
                             flexFatture.TextMatrix(riga, colonna) = decimale_str
                         End If
 
@@ -216,11 +216,11 @@ Namespace Invoicing4
                         IvaCodAliq(NumRig) = 0
                         rig = .TextMatrix(NumRig, 0)
                         If Len(Trim(rig)) > 0 Then
-                            Prezzo = Val(AmountFormatter.tagliadecimali(.TextMatrix(NumRig, 4), AppState.PaymentTermsDays))
+                            Prezzo = Val(AmountFormatter.RoundToDecimals(.TextMatrix(NumRig, 4), AppState.PaymentTermsDays))
                             qtaTesto = .TextMatrix(NumRig, 2)
                             QtaImp = Val(AmountFormatter.NormalizeDecimalText(qtaTesto))
                             descrRiga = .TextMatrix(NumRig, 3)
-                            PercIva = Val(AmountFormatter.CleanNumberText(.TextMatrix(NumRig, 6)))
+                            PercIva = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(NumRig, 6)))
                             CodiceIva = Trim(.TextMatrix(NumRig, 6))
 
                             AppoScalaIva = UCase(Trim(.TextMatrix(NumRig, 11)))
@@ -229,7 +229,7 @@ Namespace Invoicing4
                             If Mid(AppoScalaIva, 1, 1) = StringTable.GetString2(106) Then
                                 uIva = Val(.TextMatrix(NumRig, 12))
                             Else
-                                uIva = Val(AmountFormatter.CleanNumberText(.TextMatrix(NumRig, 11)))
+                                uIva = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(NumRig, 11)))
                             End If
 
                             ' With zero quantity, column 13 is cleared. For rows with this code, a
@@ -244,7 +244,7 @@ Namespace Invoicing4
                                 End If
                             End If
 
-                            decRigaIva = Val(AmountFormatter.CleanNumberText(.TextMatrix(NumRig, 13)))
+                            decRigaIva = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(NumRig, 13)))
 
                             ' A row marked this way uses a factor of 1 and adds nothing to the
                             ' total quantity.
@@ -369,7 +369,7 @@ Namespace Invoicing4
                                 decImporto = Fix(PercIva * IvaOrig * 10)
                                 decImporto = decImporto / 10
                                 appImposta = Math.Round(decImporto / 100, 3)
-                                ImpostaApp = AppHelpers.RoundTax(appImposta)
+                                ImpostaApp = AppHelpers.RoundAmount(appImposta)
                                 ' This running per-row sum is replaced further down by the
                                 ' per-rate total. Column 7 still shows each row's own tax.
                                 ivatot = ivatot + ImpostaApp
@@ -426,7 +426,7 @@ Namespace Invoicing4
                     For NumRig = 0 To .RowCount - 1
                         If Len(Trim(.TextMatrix(NumRig, 0))) > 0 Then
                             Dato = .TextMatrix(NumRig, 6)
-                            Imp = Val(AmountFormatter.tagliadecimali(.TextMatrix(NumRig, 5), 2))
+                            Imp = Val(AmountFormatter.RoundToDecimals(.TextMatrix(NumRig, 5), 2))
                             For NumIva = 1 To 100
                                 If Dato = V(NumIva) Or V(NumIva) = "" Then
                                     V(NumIva) = Dato
@@ -459,7 +459,7 @@ Namespace Invoicing4
                                 decImporto = Fix(Val(V(NumIva)) * ImpIva * 10)
                                 decImporto = decImporto / 10
                                 appImposta = Math.Round(decImporto / 100, 3)
-                                Y(NumIva) = AppHelpers.RoundTax(appImposta)
+                                Y(NumIva) = AppHelpers.RoundAmount(appImposta)
                             End If
                             riporto2 = riporto2 + Y(NumIva)
                         End If
@@ -566,7 +566,7 @@ Namespace Invoicing4
                         decImporto = Fix(AliquotaIva * ImponRicalc * 10)
                         decImporto = decImporto / 10
                         appImposta = Math.Round(decImporto / 100, 3)
-                        IvaRicalc = AppHelpers.RoundTax(appImposta)
+                        IvaRicalc = AppHelpers.RoundAmount(appImposta)
                         ivatot = ivatot + IvaRicalc
                     End If
                     ' This stores whichever base was computed last: withholding if set, otherwise
@@ -615,10 +615,10 @@ Namespace Invoicing4
                 lblRivalsa.Text = StringTable.GetString2(672) & txtAliqRivalsa.Text & StringTable.GetString2(93468)
 
                 If Not chkNoScadAliq.Checked Then
-                    Dim percRata0 As Decimal = Val(AmountFormatter.tagliadecimali(txtAliqRata0.Text, 2))
-                    Dim percRata1 As Decimal = Val(AmountFormatter.tagliadecimali(txtAliqRata1.Text, 2))
-                    Dim percRata2 As Decimal = Val(AmountFormatter.tagliadecimali(txtAliqRata2.Text, 2))
-                    Dim percRata3 As Decimal = Val(AmountFormatter.tagliadecimali(txtAliqRata3.Text, 2))
+                    Dim percRata0 As Decimal = Val(AmountFormatter.RoundToDecimals(txtAliqRata0.Text, 2))
+                    Dim percRata1 As Decimal = Val(AmountFormatter.RoundToDecimals(txtAliqRata1.Text, 2))
+                    Dim percRata2 As Decimal = Val(AmountFormatter.RoundToDecimals(txtAliqRata2.Text, 2))
+                    Dim percRata3 As Decimal = Val(AmountFormatter.RoundToDecimals(txtAliqRata3.Text, 2))
 
                     ' A non-zero percentage sets the amount, and a zero percentage is derived back
                     ' from an entered amount. For example, with Netto 1220, 30% gives 366.00 and

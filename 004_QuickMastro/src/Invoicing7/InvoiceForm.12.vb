@@ -139,10 +139,10 @@ Partial Friend Class InvoiceForm
                         annoDoc = Val(Mid(dataVariazione, 7, 4))
                         esitoData = 0
 
-                        DateChecks.chk_data(esitoData, annoDoc, meseDoc, giornoDoc, annoInizio,
+                        DateChecks.IsDatePartsInRange(esitoData, annoDoc, meseDoc, giornoDoc, annoInizio,
                                  meseInizio, giornoInizio, annoFine, meseFine, giornoFine)
 
-                        ' A row counts only when chk_data sets esitoData to 1 and the trimmed
+                        ' A row counts only when IsDatePartsInRange sets esitoData to 1 and the trimmed
                         ' Data_Documento field reads "Aperto".
                         If esitoData = 1 And statoDocumento = "Aperto" Then
                             If Trim(codiceDocumento) <> codice Then
@@ -359,7 +359,7 @@ GestioneErrore:
                     Exit For
                 End If
 
-                importoRiga = Val(AmountFormatter.FormatDecimals(.TextMatrix(w6, 5), 2))
+                importoRiga = Val(AmountFormatter.RoundToDecimals(.TextMatrix(w6, 5), 2))
                 scontoRiga = Val(.TextMatrix(w6, 9))
                 If importoRiga > importoMassimo And scontoRiga = 0 Then
                     importoMassimo = importoRiga
