@@ -139,7 +139,7 @@ Friend Class CostAccountForm
         FillGroupCombo()
         ' The table is opened only to count its records and is closed right away. The information
         ' message appears only when there are more than 8000 records.
-        Data.BatchRunner.TryOpenTable("", True)
+        Data.BatchRunner.OpenMainArea("", True)
         recordCount = Apollo.ApolloAPI.sx_RecCount()
         Apollo.ApolloAPI.sx_Close()
         If recordCount > 8000 Then MsgBoxOverrides.MsgBox(recordCount & Resources2.StringTable.GetString2(48686), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
@@ -236,7 +236,7 @@ Friend Class CostAccountForm
             ' file.
             If MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(48808), MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
                 updatedCount = 0
-                Data.BatchRunner.TryOpenTable(Resources2.StringTable.GetString2(70), True)
+                Data.BatchRunner.OpenMainArea(Resources2.StringTable.GetString2(70), True)
 
                 For rowIndex = 0 To FlexConti.RowCount - 1 Step 1
                     ' The grid key is trimmed, then padded or cut to exactly 13 characters so it
@@ -380,7 +380,7 @@ Friend Class CostAccountForm
         End If
         filterByGroup = bNoSearch
 
-        Data.BatchRunner.TryOpenTable("", True)
+        Data.BatchRunner.OpenMainArea("", True)
         Dim firstPass As Boolean = True
         Dim sNew As Boolean
         Dim nlLong, r As Short
@@ -510,7 +510,7 @@ Friend Class CostAccountForm
                 If filtroOk And Trim(pcontbilanc) <> "" Then
                     ' The unit of measure is looked up by the record's account in the account
                     ' area. It is left empty when no match is found.
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.AccountSelector)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
                     If Apollo.ApolloAPI.sx_Seek(adb) Then
                         UnitaDiMisura = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(46662)).Trim
                     Else

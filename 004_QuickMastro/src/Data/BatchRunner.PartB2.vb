@@ -17,5 +17,44 @@ Partial Module BatchRunner
     End Function
     ''' <summary>Work area of the other company's file the opening-balances report opens by name.</summary>
     Public AreaDitta As Short
+    ''' <summary>Work areas the accounting screens open themselves (sx_Use) and keep here between steps.</summary>
+    Public InstallmentArea As Integer, ArchiveArea As Integer = -1
+    ''' <summary>Work area of the cost-accounts table OpenMainArea opens (the screen reselects it after other openers).</summary>
+    Public MainArea As Integer
+    ''' <summary>Opens the cost-accounts table into MainArea (the screen calls it with the open mode, unlike the by-name TryOpenTable).</summary>
+    Public Function OpenMainArea(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        MainArea = OpenNamedTable("OpenMainArea", mode, askUser)
+        Return MainArea > 0
+    End Function
+    Public Function OpenSourceBatch(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("OpenSourceBatch", mode, askUser) > 0
+    End Function
+    Public Function OpenDocumentBatch(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("OpenDocumentBatch", mode, askUser) > 0
+    End Function
+    Public Function OpenCurrentArchive(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("OpenCurrentArchive", mode, askUser) > 0
+    End Function
+    Public Function OpenOperationsArchive(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("OpenOperationsArchive", mode, askUser) > 0
+    End Function
+    Public Function OpenOrderedWorkArea(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("OpenOrderedWorkArea", mode, askUser) > 0
+    End Function
+    Public Function GetOption(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("GetOption", mode, askUser) > 0
+    End Function
+    Public Function OpenRegistryFiles(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("OpenRegistryFiles", mode, askUser) > 0
+    End Function
+    Public Function OpenAlternateFiles(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("OpenAlternateFiles", mode, askUser) > 0
+    End Function
+    Public Function OpenVatPeriodTable(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("OpenVatPeriodTable", mode, askUser) > 0
+    End Function
+    Public Function OpenNumOp(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("OpenNumOp", mode, askUser) > 0
+    End Function
 End Module
 End Namespace
