@@ -324,7 +324,7 @@ Namespace Accounting4
                         searchKey = nRif & Space(2)
                     Else
                         sx_SetOrder(sx_TagArea(StringTable.GetString2(265860)))
-                        searchKey = AppHelpers.BuildRegisterKey(gfldDescrizione, ivdescri, "", "")
+                        searchKey = AppHelpers.BuildLookupKey(gfldDescrizione, ivdescri, "", "")
                     End If
                     ' When no record is found, gridContoContoTotIva stays 0 and the full document
                     ' total is used.

@@ -267,7 +267,7 @@ Partial Friend Class AccountForm
                 ' amount, and 17 is the sign.
                 _i_conto = Mid(_i_, 1, 7)
                 Dim segno As String = Mid(_i_, 17, 1)
-                Dim importo As Decimal = Val(AmountFormatter.CleanAmountText(Mid(_i_, 8, 9)))
+                Dim importo As Decimal = Val(AmountFormatter.NormalizeDecimalText(Mid(_i_, 8, 9)))
                 Dim codicecontoprimanota As String = _i_conto
                 ' Slots with a blank account are skipped, so the grid rows stay contiguous.
                 If Trim(_i_conto) <> "" Then
