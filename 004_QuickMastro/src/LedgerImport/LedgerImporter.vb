@@ -25,7 +25,7 @@ Namespace LedgerImport
             If primo > ultimo Then
                 ' On an empty range esito keeps the caller's value, because it is set to 0 only
                 ' after this check.
-                MsgBoxOverrides.MsgBox("Errore sul conto magico ,riprova", MsgBoxStyle.Exclamation, msgTitle)
+                MsgBoxOverrides.MsgBox("Errore sul conto magico ,riprova", MsgBoxStyle.Exclamation, AppState.ProductName)
                 Exit Sub
             End If
             esito = 0
@@ -184,7 +184,7 @@ Namespace LedgerImport
                     ' follow.
                     AppState.ClientNote = annobreve
                     AppState.ArchiveKey = AppState.ClientNote
-                    jWypVFbtFBbtGj4Wk6R.FileSetup.rll_setfile()
+                    FileServices.FileSetup.rll_setfile()
                     BatchRunner.RunOrderedPageBatch("", True)
                     BatchRunner.RunSecondaryCapture("", True) ' step data base riga 2 caricamento scadenzario 
 
@@ -515,7 +515,7 @@ Namespace LedgerImport
             ' Restores the archive key saved at 98, which was switched per year at 178.
             AppState.ClientNote = archiviosalvato
             AppState.ArchiveKey = AppState.ClientNote
-            jWypVFbtFBbtGj4Wk6R.FileSetup.rll_setfile()
+            FileServices.FileSetup.rll_setfile()
             modulo.Frame.Text = msg
             modulo.lblProgDare.Text = progdare.ToString("#,##0.00")
             modulo.lblProgAvere.Text = progavere.ToString("#,##0.00")
@@ -539,6 +539,19 @@ Namespace LedgerImport
 
         End Sub
 
+        ' The update's work folder (the company's "lavoro", as the run builds it below) and the
+        ' updates folder beside the program (where the run finds cvn.xls), with its separator.
+        Private ReadOnly Property directorylavoro As String
+            Get
+                Return AppState.ClientCode + AppState.ClientRegion + AppState.SpacerTwenty.Trim() + "/lavoro"
+            End Get
+        End Property
+        Private ReadOnly Property sysdiraggiornamenti As String
+            Get
+                Return Application.StartupPath + "\aggiornamenti\"
+            End Get
+        End Property
+
         ' cerca e carica le ditte nel catcond
         Public Function RunLedgerUpdate(ByRef cespiti As ur6nIdiDuvYDEtAZGCW.FixedAssets) As String
 
@@ -552,7 +565,7 @@ Namespace LedgerImport
             Dim percorsolibreria As String = appdir + "\aggiornamenti\cvn.xls"
 
             If Not IO.File.Exists(percorsolibreria) Then
-                MsgBoxOverrides.MsgBox("Libreria aggiornamenti " + appdir + "\aggiornamenti\cvn.xls", MsgBoxStyle.Critical, msgTitle)
+                MsgBoxOverrides.MsgBox("Libreria aggiornamenti " + appdir + "\aggiornamenti\cvn.xls", MsgBoxStyle.Critical, AppState.ProductName)
                 RunLedgerUpdate = "ERRORE"
                 Exit Function
             End If
@@ -611,7 +624,7 @@ Namespace LedgerImport
                     Else
                         ' A missing log asks the user. OK moves on to the next version. Cancel
                         ' stops the search and also skips the cleanup at 544.
-                        If MsgBoxOverrides.MsgBox("Ditta  " + versione + " non trovata, desideri visualizzare un messaggio di pcontabi. premi si per confermare e riprovare. annulla per bloccare le ricerche", MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical, msgTitle) = MsgBoxResult.Cancel Then
+                        If MsgBoxOverrides.MsgBox("Ditta  " + versione + " non trovata, desideri visualizzare un messaggio di pcontabi. premi si per confermare e riprovare. annulla per bloccare le ricerche", MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical, AppState.ProductName) = MsgBoxResult.Cancel Then
                             ucsc = True
                             Exit For
                         End If
@@ -712,7 +725,7 @@ Namespace LedgerImport
                                 Threading.Thread.Sleep(200)
                             Loop
                             If Not IO.File.Exists(fileagg) Then
-                                MsgBoxOverrides.MsgBox("Errore nella creazione del file aggiornamentoconti " + fileagg + " " + foglio, MsgBoxStyle.Exclamation, msgTitle)
+                                MsgBoxOverrides.MsgBox("Errore nella creazione del file aggiornamentoconti " + fileagg + " " + foglio, MsgBoxStyle.Exclamation, AppState.ProductName)
                                 Return False
 
                             End If
@@ -759,7 +772,7 @@ Namespace LedgerImport
                 Return True
             Catch ex As Exception
                 ' Any exception is shown and the function returns False.
-                MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Critical, msgTitle)
+                MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Critical, AppState.ProductName)
             End Try
             Return False
         End Function
