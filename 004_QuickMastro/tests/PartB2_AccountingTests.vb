@@ -95,4 +95,28 @@ Public Class PartB2_AccountingTests
         Assert.Equal("24/03/15", rows(0).sData)
         Assert.Equal("4010101240315" & "00012", rows(1).sOrdina)
     End Sub
+    ' The article screen's bulk-update button opens the cost-accounts list: one row per account of
+    ' the cost table whose description holds the filter text (case aside). The row's cells are
+    ' joined with a string-table separator, so only the row count can be read.
+    <Fact>
+    Public Sub CostAccountsListTheAccountsMatchingTheFilter()
+        Dim d As String = IO.Path.Combine(IO.Path.GetTempPath(), "b2_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(d)
+        SessionState.AppState.ClientCode = d & "/" : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = ""
+        SessionState.AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Windows.Forms.Screen.PrimaryScreen}
+        SessionState.AppState.ScreenInfo = SessionState.AppState.MainMenuForm
+        Apollo.ApolloAPI.sx_Use(IO.Path.Combine(d, "OpenMainArea.dbf"), "", 2, 3)
+        For Each r In {({"C01", "Gas forniture"}), ({"C02", "Affitti"}), ({"C03", "Gas cucina"})}
+            Apollo.ApolloAPI.sx_AppendBlank()
+            Apollo.ApolloAPI.sx_Replace("#31266", 1024, r(0))
+            Apollo.ApolloAPI.sx_Replace("#31282", 1024, r(1))
+        Next
+        Apollo.ApolloAPI.sx_Commit() : Apollo.ApolloAPI.sx_CloseAll()
+        Using frm As New CostAccounts.CostAccountForm()
+            frm.Show()
+            frm.txtFiltro.Text = "gas"
+            frm.cmdOk.PerformClick()
+            Assert.Equal(2, frm.FlexConti.RowCount)
+        End Using
+    End Sub
 End Class
