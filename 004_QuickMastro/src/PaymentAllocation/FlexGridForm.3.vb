@@ -224,7 +224,7 @@ Partial Friend Class FlexGridForm
 
         ' With a pending document and nothing left to allocate, the rows are saved at once. The
         ' function then returns False even though it saved.
-        If PendingDocument <> "" And SeNCdettaglio() = True Then
+        If PendingDocument <> "" And ValidateTotals() = True Then
             If PendingAmount = 0 Then
 
                 SaveRows(Nothing, Nothing)
@@ -256,7 +256,7 @@ Partial Friend Class FlexGridForm
     End Function
 
     Private Sub SaveRows(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        If SeNCdettaglio() = False Then
+        If ValidateTotals() = False Then
             Exit Sub
         End If
 
