@@ -13,16 +13,16 @@ Partial Friend Class BankDetailsForm
 		' Cancel is passed back unchanged, so an invalid date does not hold focus. The field is
 		' cleared instead. Empty text is left as typed.
 		Dim Cancel As Boolean = e.Cancel
-		Dim Index As Short = GetRevalidatedBoxes().GetIndex(sender)
-		Dim MyText As String = GetRevalidatedBoxes()(Index).Text
+		Dim Index As Short = txtDataBlockFV.GetIndex(sender)
+		Dim MyText As String = txtDataBlockFV(Index).Text
 		
 		If Trim(MyText) <> "" Then
 			Dim objFun As New DateFormatter
 			If IsDate(MyText) Then
-				GetRevalidatedBoxes()(Index).Text = objFun.Format(MyText, StringTable.GetString2(1090))
+				txtDataBlockFV(Index).Text = objFun.Format(MyText, StringTable.GetString2(1090))
 			Else
 				Call MsgBoxOverrides.MsgBox(StringTable.GetString2(460502), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
-				GetRevalidatedBoxes()(Index).Text = ""
+				txtDataBlockFV(Index).Text = ""
 			End If
 		End If
 		e.Cancel = Cancel

@@ -67,7 +67,7 @@ Partial Friend Class BankDetailsForm
 
 				' Rows with an empty description are not written.
 				If Cod <> "" Then
-					sx_Replace(GetString2(461170), 1024, ByteConverter.ToDefaultBytes(ApplicaCanone))
+					sx_Replace(GetString2(461170), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(ApplicaCanone))
 
 				End If
 			Next Riga

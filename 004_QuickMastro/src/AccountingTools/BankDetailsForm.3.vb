@@ -42,7 +42,7 @@ Partial Friend Class BankDetailsForm
             txtIVADiff.CtlEnabled = True
         Else
             txtIVADiff.CtlEnabled = False
-            txtIVADiff.Text = StringaLingua(1580)
+            txtIVADiff.Text = GetString2(1580)
         End If
 
     End Sub
@@ -87,8 +87,8 @@ Partial Friend Class BankDetailsForm
 
             ' The flat-rate scheme also resets the prorata and internal rate fields to string
             ' 1580.
-            txtProrata.Text = StringaLingua(1580)
-            txtAliqIntIVA.Text = StringaLingua(1580)
+            txtProrata.Text = GetString2(1580)
+            txtAliqIntIVA.Text = GetString2(1580)
 
         End If
 
@@ -121,7 +121,7 @@ Partial Friend Class BankDetailsForm
             ' silently.
             If rec_count <= 1 Then
             Else
-                MsgBoxOverrides.MsgBox(StringaLingua(450302), MsgBoxStyle.Critical, StringaLingua(1720))
+                MsgBoxOverrides.MsgBox(GetString2(450302), MsgBoxStyle.Critical, GetString2(1720))
             End If
 
 EXIT_CHK:
@@ -155,8 +155,8 @@ EXIT_CHK:
     Private Sub ResetFlexGridCells()
         'post 4.14.12
         With flexNETFNC
-            .TextMatrix(5, 2) = StringaLingua(8578) 'non specificata
-            .TextMatrix(7, 2) = StringaLingua(8578)
+            .TextMatrix(5, 2) = GetString2(8578) 'non specificata
+            .TextMatrix(7, 2) = GetString2(8578)
         End With
     End Sub
     ''' <summary>
@@ -220,7 +220,7 @@ EXIT_CHK:
             Else
                 If rec_count <= 1 Then
                 Else
-                    MsgBoxOverrides.MsgBox(StringaLingua(450302), MsgBoxStyle.Critical, StringaLingua(1720))
+                    MsgBoxOverrides.MsgBox(GetString2(450302), MsgBoxStyle.Critical, GetString2(1720))
                 End If
             End If
 
@@ -246,7 +246,7 @@ EXIT_CHK:
             sx_Close()
             If rec_count <= 1 Then 'include anche 10%..
             Else
-                MsgBoxOverrides.MsgBox(StringaLingua(450610), MsgBoxStyle.Critical, StringaLingua(1720))
+                MsgBoxOverrides.MsgBox(GetString2(450610), MsgBoxStyle.Critical, GetString2(1720))
             End If
         Else
             'blocco REG
@@ -268,7 +268,7 @@ EXIT_CHK:
 
             If rec_count <= 1 Then 'include 10%..
             Else
-                MsgBoxOverrides.MsgBox(StringaLingua(450610), MsgBoxStyle.Critical, StringaLingua(1720))
+                MsgBoxOverrides.MsgBox(GetString2(450610), MsgBoxStyle.Critical, GetString2(1720))
             End If
 
         Else
@@ -291,7 +291,7 @@ EXIT_CHK:
 
             If rec_count <= 1 Then 'INCLUDE ANCHE SPECIALE AGRITUR 10% ... 
             Else
-                MsgBoxOverrides.MsgBox(StringaLingua(450610), MsgBoxStyle.Critical, StringaLingua(1720))
+                MsgBoxOverrides.MsgBox(GetString2(450610), MsgBoxStyle.Critical, GetString2(1720))
             End If
         Else
             'blocco REG
@@ -334,7 +334,7 @@ EXIT_CHK:
 
                 If rec_count <= 1 Then
                 Else
-                    MsgBoxOverrides.MsgBox(StringaLingua(450302), MsgBoxStyle.Critical, StringaLingua(1720))
+                    MsgBoxOverrides.MsgBox(GetString2(450302), MsgBoxStyle.Critical, GetString2(1720))
                 End If
 
                 chkRegAgenzieViaggio.CheckState = CheckState.Unchecked
@@ -387,7 +387,7 @@ EXIT_CHK:
         'modificato per emulat documentazione online 4.8
         Dim frmChiamante As New frm_HELP
         ' Opens help as a modal dialog on the topic given by string 387480.
-        frmChiamante.SetInfo(StringaLingua(387480))
+        frmChiamante.SetInfo(GetString2(387480))
         frmChiamante.ShowDialog()
 
     End Sub
@@ -398,7 +398,7 @@ EXIT_CHK:
         Dim Index As Short = cmdOK.GetIndex(eventSender)
 
         'eventuale conferma usicta
-        If Not ValidateItemCode(StringaLingua(450780)) Then Exit Sub
+        If Not ValidateItemCode(GetString2(450780)) Then Exit Sub
 
         'salva dati
         Call SaveCompanyRecord()

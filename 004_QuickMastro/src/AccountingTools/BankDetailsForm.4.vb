@@ -129,8 +129,8 @@ Partial Friend Class BankDetailsForm
         txtIntestazione(4).Text = sx_GetString("ragionesoc4").Trim
         txtIntestazione(5).Text = sx_GetString("ragionesoc5").Trim
 
-        GetLegalRepresentativeBoxes()(0).Text = sx_GetString("titolare").Trim
-        GetLegalRepresentativeBoxes()(1).Text = sx_GetString("titocognome").Trim
+        txtRappLegale(0).Text = sx_GetString("titolare").Trim
+        txtRappLegale(1).Text = sx_GetString("titocognome").Trim
 
         sx_Close()
 

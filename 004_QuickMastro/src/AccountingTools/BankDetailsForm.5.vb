@@ -99,7 +99,7 @@ ErrorHandler:
         MsgBox(Err.Description, MsgBoxStyle.Critical, GetString2(1720))
     End Sub
     Private Sub HandleSaveAccountsClick(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim buttonIndex As Int16 = GetExtraButtons.GetIndex(sender)
+        Dim buttonIndex As Int16 = cmdSalvaAccessi.GetIndex(sender)
         Dim encodedFlags As String
         Dim encodedUser As String
         Dim encodedPasswordCell

@@ -295,8 +295,8 @@ Partial Friend Class BankDetailsForm
         Me.txtIntestazione(4).Text = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(308584)).Trim
         Me.txtIntestazione(5).Text = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(308594)).Trim
 
-        Me.GetLegalRepresentativeBoxes()(0).Text = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(308520)).Trim
-        Me.GetLegalRepresentativeBoxes()(1).Text = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(308532)).Trim
+        Me.txtRappLegale(0).Text = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(308520)).Trim
+        Me.txtRappLegale(1).Text = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(308532)).Trim
 
         txtAliqIndetra.Text = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(453462)).Trim
 
@@ -334,17 +334,17 @@ Partial Friend Class BankDetailsForm
 
         ' CStr formats the Double in the current culture with no fixed number of decimals, unlike
         ' the amounts formatted through AmountFormatter.
-        Me.GetAcquisitionVatBoxes()(0).Text = CStr(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(453582)))
-        Me.GetAcquisitionVatBoxes()(1).Text = CStr(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(453602)))
-        Me.GetAcquisitionVatBoxes()(2).Text = CStr(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(453622)))
-        Me.GetAcquisitionVatBoxes()(3).Text = CStr(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(453642)))
+        Me.txtProgAcqIVA(0).Text = CStr(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(453582)))
+        Me.txtProgAcqIVA(1).Text = CStr(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(453602)))
+        Me.txtProgAcqIVA(2).Text = CStr(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(453622)))
+        Me.txtProgAcqIVA(3).Text = CStr(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(453642)))
 
-        Me.GetSalesVatBoxes()(0).Text = CStr(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(453662)))
-        Me.GetSalesVatBoxes()(1).Text = CStr(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(453682)))
-        Me.GetSalesVatBoxes()(2).Text = CStr(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(453702)))
-        Me.GetSalesVatBoxes()(3).Text = CStr(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(453722)))
+        Me.txtProgVenIVA(0).Text = CStr(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(453662)))
+        Me.txtProgVenIVA(1).Text = CStr(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(453682)))
+        Me.txtProgVenIVA(2).Text = CStr(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(453702)))
+        Me.txtProgVenIVA(3).Text = CStr(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(453722)))
 
-        Me.GetCollectionVatBoxes()(0).Text = CStr(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(233818)))
+        Me.txtProgIncassiIVA(0).Text = CStr(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(233818)))
 
         TmpImporto = CDec(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(453742)))
 
@@ -794,8 +794,8 @@ Partial Friend Class BankDetailsForm
             ' The IBAN is stored encoded and decoded through DecodeField, unlike the other bank
             ' fields.
             txtIBAN(WkRiga).Text = DataHelper.DecodeField(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(9258)).Trim)
-            Me.GetFinancialInstituteBoxes()(WkRiga).Text = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(85588)).Trim
-            Me.GetAbiBoxes()(WkRiga).Text = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(93878)).Trim
+            Me.txtIstitutoFinanziario(WkRiga).Text = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(85588)).Trim
+            Me.txtABI(WkRiga).Text = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(93878)).Trim
         Next
 
         ' Closes every open table, including the one the bank rows were read from, before

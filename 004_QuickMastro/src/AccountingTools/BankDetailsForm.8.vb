@@ -181,8 +181,8 @@ Partial Friend Class BankDetailsForm
 		Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(308584), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtIntestazione(4).Text))
 		Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(308594), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtIntestazione(5).Text))
 		' The legal-representative array must have at least two boxes.
-		Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(308520), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(GetLegalRepresentativeBoxes()(0).Text))
-		Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(308532), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(GetLegalRepresentativeBoxes()(1).Text))
+		Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(308520), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtRappLegale(0).Text))
+		Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(308532), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtRappLegale(1).Text))
 		Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(453462), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtAliqIndetra.Text))
 		Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(453474), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtIVADiff.Text))
 		' These three values are trimmed and passed through EncodeWithMapper before storage.
@@ -191,15 +191,15 @@ Partial Friend Class BankDetailsForm
 		Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(453534), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(CodeValues.DataHelper.EncodeWithMapper(Trim(txtCodUtente.Text))))
 		Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(453558), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(CodeValues.DataHelper.EncodeWithMapper(Trim(txtCodLicenza.Text))))
 		' Numeric fields go through sx_PutDouble. Blank text stores 0.
-		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(453582), Val(GetAcquisitionVatBoxes()(0).Text))
-		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(453602), Val(GetAcquisitionVatBoxes()(1).Text))
-		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(453622), Val(GetAcquisitionVatBoxes()(2).Text))
-		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(453642), Val(GetAcquisitionVatBoxes()(3).Text))
-		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(453662), Val(GetSalesVatBoxes()(0).Text))
-		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(453682), Val(GetSalesVatBoxes()(1).Text))
-		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(453702), Val(GetSalesVatBoxes()(2).Text))
-		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(453722), Val(GetSalesVatBoxes()(3).Text))
-		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(233818), Val(GetCollectionVatBoxes()(0).Text))
+		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(453582), Val(txtProgAcqIVA(0).Text))
+		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(453602), Val(txtProgAcqIVA(1).Text))
+		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(453622), Val(txtProgAcqIVA(2).Text))
+		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(453642), Val(txtProgAcqIVA(3).Text))
+		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(453662), Val(txtProgVenIVA(0).Text))
+		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(453682), Val(txtProgVenIVA(1).Text))
+		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(453702), Val(txtProgVenIVA(2).Text))
+		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(453722), Val(txtProgVenIVA(3).Text))
+		Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(233818), Val(txtProgIncassiIVA(0).Text))
 		If chk_SocioUnico.CheckState = System.Windows.Forms.CheckState.Checked Then
 			Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(251450), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(106)))
 		Else
@@ -418,8 +418,8 @@ Partial Friend Class BankDetailsForm
 			' The IBAN is uppercased but not trimmed before EncodeField, unlike the other bank
 			' fields.
 			Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(9258), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(CodeValues.DataHelper.EncodeField(UCase(txtIBAN(mPrip2).Text))))
-			Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(93878), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(GetAbiBoxes()(mPrip2).Text)))
-			Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(85588), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(Trim(GetFinancialInstituteBoxes()(mPrip2).Text))))
+			Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(93878), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(txtABI(mPrip2).Text)))
+			Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(85588), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(Trim(txtIstitutoFinanziario(mPrip2).Text))))
 		Next
 		' The four special-regime flags share one field, one per record from 1 to 4.
 		Apollo.ApolloAPI.sx_Go(1)

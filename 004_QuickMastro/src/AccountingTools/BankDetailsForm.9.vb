@@ -370,15 +370,15 @@ Partial Friend Class BankDetailsForm
         wasCancelled = e.Cancel
         ' sender must be a TextBox, or CType throws InvalidCastException. Its position in
         ' GetValidatedBoxes picks the box that is read and rewritten.
-        index = GetValidatedBoxes().GetIndex(CType(sender, System.Windows.Forms.TextBox))
-        dateText = GetValidatedBoxes()(index).Text
+        index = txtDataBlockFA.GetIndex(CType(sender, System.Windows.Forms.TextBox))
+        dateText = txtDataBlockFA(index).Text
         Dim formatter As New DateFormatter
         If Trim(dateText) = "" Then
         ElseIf IsDate(dateText) = True Then
-            GetValidatedBoxes()(index).Text = formatter.Format(dateText, StringTable.GetString2(1090))
+            txtDataBlockFA(index).Text = formatter.Format(dateText, StringTable.GetString2(1090))
         Else
             MsgBoxOverrides.MsgBox(StringTable.GetString2(460502), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
-            GetValidatedBoxes()(index).Text = ""
+            txtDataBlockFA(index).Text = ""
         End If
         e.Cancel = wasCancelled
     End Sub

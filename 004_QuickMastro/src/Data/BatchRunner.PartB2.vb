@@ -56,5 +56,8 @@ Partial Module BatchRunner
     Public Function OpenNumOp(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
         Return OpenNamedTable("OpenNumOp", mode, askUser) > 0
     End Function
+    Public Function SP_DO_OPEN_SQLQuery(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Return OpenNamedTable("SP_DO_OPEN_SQLQuery", mode, askUser) > 0
+    End Function
 End Module
 End Namespace
