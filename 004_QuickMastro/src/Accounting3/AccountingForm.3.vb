@@ -245,8 +245,8 @@ Namespace Accounting3
 
             Data.BatchRunner.RunTertiaryCapture("", True)
             Data.BatchRunner.RunOrderedPageBatch("", True)
-            daRicord = PeriodStartText
-            aRicord = PeriodEndText
+            daRicord = StartDate
+            aRicord = EndDate
             giaDav = CInt(Val(Mid(daRicord, 1, 2)))
             meDav = CInt(Val(Mid(daRicord, 4, 2)))
             anDav = CInt(Val(Mid(daRicord, 7, 4)))
@@ -795,7 +795,7 @@ Namespace Accounting3
             FlexConti.Visible = True
 
             lblTotale.Text = Formatter.Format(Totale, StringTable.GetString2(60400))
-            SelectionTotal = Totale
+            SelectedTotal = Totale
 
             Me.Refresh()
 

@@ -335,7 +335,7 @@ Partial Friend Class AccountingForm
 
 
                             Dim TempCA2 As New AccountEntry.DeferredVatForm(Me)
-                            TempCA2.PrepareForm()
+                            TempCA2.PrepareNewRecord()
 
                             ' Only "VEN" gives CLI here, while the proforma branch below gives FOR
                             ' only for "ACQ".
@@ -356,7 +356,7 @@ Partial Friend Class AccountingForm
 
 
                             Dim TempCA As New AccountEntry.DeferredVatForm(Me)
-                            TempCA.PrepareForm()
+                            TempCA.PrepareNewRecord()
 
                             If OperationMode = "ACQ" Then
 

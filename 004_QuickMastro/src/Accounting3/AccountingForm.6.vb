@@ -81,9 +81,9 @@ Partial Friend Class AccountingForm
         End If
 
         If chkScadeAutomatico.Checked Then
-            ContabilizzazionePiuScadenze(True)
+            GenerateProforma(True)
         Else
-            ContabilizzazionePiuScadenze(False)
+            GenerateProforma(False)
         End If
         MsgBox(StringTable.GetString2(688434), MsgBoxStyle.Information, StringTable.GetString2(1720))
     End Sub
@@ -275,8 +275,8 @@ Partial Friend Class AccountingForm
                     Dim LedgerFrm As New LedgerForm
                     SearchFrm._resultRecord = LedgerFrm
                     SearchFrm.ShowDialog(Me)
-                    If SearchFrm.ExitCode <> 27 Then
-                        If LedgerFrm.LoadData() Then LedgerFrm.ShowDialog(Me)
+                    If SearchFrm.ExitKey <> 27 Then
+                        If LedgerFrm.LoadLedger() Then LedgerFrm.ShowDialog(Me)
                     Else
                         Exit Do
                     End If

@@ -31,7 +31,6 @@ Partial Friend Class EntryImportForm
     Dim totale As String
     Dim KKKdata, KKKregistro, dataord, datareg As String
     Dim yyyDay, yyyMonth, yyyYear, regGiorno, regMese, regAnno, giorno, mese, anno As Integer
-    Dim xx As String
     Dim KKKriga As String
     testata = Mid(contenuto, 1, 120)
     ConfigureGrids(StringTable.GetString2(543760))
@@ -84,7 +83,7 @@ Partial Friend Class EntryImportForm
         ' completed with a fixed prefix.
         regGiorno = Val(Mid(xxstampa, 1, 2)) : regMese = Val(Mid(xxstampa, 3, 2)) : regAnno = Val(StringTable.GetString2(59736) & Mid(xxstampa, 5, 4))
         Dim risultato As Short = 0
-        DateChecks.Check_data(risultato, regAnno, regMese, regGiorno, anno, mese, giorno, yyyYear, yyyMonth, yyyDay)
+        DateChecks.IsDatePartsInRange(risultato, regAnno, regMese, regGiorno, anno, mese, giorno, yyyYear, yyyMonth, yyyDay)
         If risultato = 1 Then
           ' The amount is converted after the decimal separator is removed. The two totals are
           ' never reset in this function, so they accumulate across calls.

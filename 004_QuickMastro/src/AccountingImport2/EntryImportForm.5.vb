@@ -189,12 +189,12 @@ Partial Friend Class EntryImportForm
                 End If
 
 
-                iAC(f).Part2 = AmountFormatter.NormalizeAccountCode(FlexEC.TextMatrix(xi, 5))
+                iAC(f).Part2 = AmountFormatter.NormalizeDecimalText(FlexEC.TextMatrix(xi, 5))
                 iAC(f).Part6 = segnoConto
 
                 '''''''''''''''''''''''''''''''''''
 
-                iAC(1).Part2 = AmountFormatter.NormalizeAccountCode(FlexEC.TextMatrix(xi, 5))
+                iAC(1).Part2 = AmountFormatter.NormalizeDecimalText(FlexEC.TextMatrix(xi, 5))
                 iAC(1).Part1 = txtCodBanca.Text
                 iAC(1).Part6 = qX
 
@@ -229,7 +229,7 @@ Partial Friend Class EntryImportForm
                 Dim lensibnrhH As String = "360"
 
                 ' PROVNUM is "360" unless CacheMinutes is 4, then "106".
-                If AppState.CacheMinutes = 4 Then lensibnrhH = "106"
+                If SessionState.AppState.CacheMinutes = 4 Then lensibnrhH = "106"
 
                 Apollo.ApolloAPI.sx_Replace("PROVNUM", 1024, ByteConverter.ToDefaultBytes(lensibnrhH))
 
@@ -270,7 +270,7 @@ Partial Friend Class EntryImportForm
                     Dim indiceProv As Integer = sibnrhH - 1
 
                     Dim Causale As String = Mid(New String(iAC(sibnrhH).Part1) & Space(7), 1, 7)
-                    Dim Conto As String = Mid(Trim(AmountFormatter.PadAccountCode(New String(iAC(sibnrhH).Part2), 9)) & Space(9), 1, 9)
+                    Dim Conto As String = Mid(Trim(AmountTools.AppHelpers.FormatFixedWidth(New String(iAC(sibnrhH).Part2), 9)) & Space(9), 1, 9)
                     Dim Dare_Avere As String
                     Dim Importo As String
                     Dim idFatture As String
@@ -305,14 +305,14 @@ Partial Friend Class EntryImportForm
                 Apollo.ApolloAPI.sx_Commit()
 
                 recDaAggiungere = recDaAggiungere + 1
-                ' Archive entries are collected only when AppState.IsReadOnly, one per posted
+                ' Archive entries are collected only when SessionState.AppState.IsReadOnly, one per posted
                 ' record keyed by KEY, and written after the tables close.
-                If AppState.IsReadOnly Then
+                If SessionState.AppState.IsReadOnly Then
 
                     Dim objDIE = New FileHelper.RecordEntry
                     objDIE.Title = KEY
                     objDIE.Detail = StringTable.GetString2(342)
-                    objDIE.Note = AppState.ArchiveDocumentType
+                    objDIE.Note = SessionState.AppState.ArchiveDocumentType
 
                     _modelRows.Add(objDIE)
                 End If
@@ -326,8 +326,8 @@ Partial Friend Class EntryImportForm
         Apollo.ApolloAPI.sx_CloseAll()
         frm.Close()
 
-        If AppState.IsReadOnly Then
-            FileHelper.ExportRecords(FileHelper.BuildStampedName(AppState.ArchiveKey), _modelRows)
+        If SessionState.AppState.IsReadOnly Then
+            FileHelper.ExportRecords(FileHelper.BuildStampedName(SessionState.AppState.ArchiveKey), _modelRows)
         End If
         BalanceProcessor.RebalanceAccounts()
 

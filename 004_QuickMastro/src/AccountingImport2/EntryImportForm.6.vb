@@ -83,7 +83,7 @@ Partial Friend Class EntryImportForm
     End Sub
     Private Sub ShowHelp(sender As System.Object, e As System.EventArgs) Handles btnHelp.Click
 
-        Dim fHelp As New RalveTra.frm_HELP
+        Dim fHelp As New QuickMastro.frm_HELP
         fHelp.SetInfo("MANUALE_CONTABILITA#AUTO_IMPORT_DJV")
         fHelp.ShowDialog()
 

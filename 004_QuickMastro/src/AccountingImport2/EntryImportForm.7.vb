@@ -10,14 +10,14 @@ Partial Friend Class EntryImportForm
     Private Sub LoadModelGrid(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
         Dim tipoModello As String = cmbTipoModello.Text.Trim
         If tipoModello = "" Then
-            QuickMastro.MsgBoxOverrides.MsgBox("Specificare il nome del file Modello da configurare!!!", MsgBoxStyle.Exclamation, ProgramName)
+            QuickMastro.MsgBoxOverrides.MsgBox("Specificare il nome del file Modello da configurare!!!", MsgBoxStyle.Exclamation, SessionState.AppState.ProductName)
             frameModelloConfig.Visible = False
             Exit Sub
         End If
 
         ' The template path is the client data folder plus the table and template subfolders, then
         ' the name. A name of FATTURE ends in "FATTURE_Template.xlsx".
-        _selectedFilter = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & SAR & CartellaDatiTabelle & SAR & CartellaModelliPrs & SAR & tipoModello & "_Template.xlsx"
+        _selectedFilter = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & _path_sep & CartellaDatiTabelle & _path_sep & CartellaModelliPrs & _path_sep & tipoModello & "_Template.xlsx"
         If File.Exists(_selectedFilter) Then
 
             Call ExcelExport.LoadFileIntoGrid(_selectedFilter, gridModelloBase, True, ";"c)
@@ -261,7 +261,7 @@ Partial Friend Class EntryImportForm
         gridModelloBase.TextMatrix(0, 0) = cmbInizioRiga.Text.Trim
         ' =====> REGISTRA IN FILE
         If ExcelExport.ExportGridToFile(_selectedFilter, gridModelloBase, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, 0, "", False, -1, 0) Then
-            QuickMastro.MsgBoxOverrides.MsgBox("Impostazioni memorizzate con successo!!!", MsgBoxStyle.Information, ProgramName)
+            QuickMastro.MsgBoxOverrides.MsgBox("Impostazioni memorizzate con successo!!!", MsgBoxStyle.Information, SessionState.AppState.ProductName)
             frameModelloConfig.Visible = False
             ' The lists are rebuilt so that a newly saved template appears in the combos.
             Call RefreshModelloLists()
@@ -281,10 +281,10 @@ Partial Friend Class EntryImportForm
 
     Private Sub DeleteModelloFile(sender As Object, e As EventArgs) Handles btnDeleteMod.Click
         ' The full path is shown so the user confirms exactly which file goes.
-        If QuickMastro.MsgBoxOverrides.MsgBox("Rimuovere questo file di Modello:" & vbCrLf & _selectedFilter, MsgBoxStyle.Question + MsgBoxStyle.YesNo, ProgramName) = MsgBoxResult.Yes Then
+        If QuickMastro.MsgBoxOverrides.MsgBox("Rimuovere questo file di Modello:" & vbCrLf & _selectedFilter, MsgBoxStyle.Question + MsgBoxStyle.YesNo, SessionState.AppState.ProductName) = MsgBoxResult.Yes Then
             If File.Exists(_selectedFilter) Then
                 File.Delete(_selectedFilter)
-                QuickMastro.MsgBoxOverrides.MsgBox("Modello di DocWord Eliminato con successo!!!", MsgBoxStyle.Information, ProgramName)
+                QuickMastro.MsgBoxOverrides.MsgBox("Modello di DocWord Eliminato con successo!!!", MsgBoxStyle.Information, SessionState.AppState.ProductName)
                 Call RefreshModelloLists()
 
             End If
@@ -326,7 +326,7 @@ Partial Friend Class EntryImportForm
             For Each sFile As String In myFiles
                 ' InStr is one-based and returns 0 when there is no match, so both positions must
                 ' be above zero before Substring is used.
-                Dim i1 As Integer = InStr(sFile.ToUpper, SAR & CartellaDatiTabelle & SAR & CartellaModelliPrs & SAR)
+                Dim i1 As Integer = InStr(sFile.ToUpper, _path_sep & CartellaDatiTabelle & _path_sep & CartellaModelliPrs & _path_sep)
                 Dim i2 As Integer = InStr(sFile.ToUpper, "_TEMPLATE.XLSX")
 
                 If i1>0 And i2>0 Then

@@ -11,5 +11,8 @@ Partial Public Module ModConstant
     Public Const SiglaProdotto As String = "SiglaProdotto"
     ' Message title and a refused export folder of the operation selection (unknown texts: each holds its own name).
     Public Const DGSistema As String = "DGSistema", StringaCUnità As String = "StringaCUnità"
+    ' Messages, title, version text and template folders of the entry import (unknown texts: each holds its own name).
+    Public Const MSG_14 As String = "MSG_14", MSG_33 As String = "MSG_33", MSG_89 As String = "MSG_89", MSG_90 As String = "MSG_90", MSG_92 As String = "MSG_92", MSG_152 As String = "MSG_152", MSG_TITLE As String = "MSG_TITLE"
+    Public Const appverNew As String = "appverNew", CartellaDatiTabelle As String = "CartellaDatiTabelle", CartellaModelliPrs As String = "CartellaModelliPrs"
 End Module
 End Namespace
