@@ -196,7 +196,7 @@ Partial Friend Class ImportForm
                 ApolloAPI.sx_AppendBlank()
 
                 Dim JournalCode As String = StringTable.GetString2(106)
-                ApolloAPI.sx_Replace(StringTable.GetString2(318028), 1024, ByteConverter.ToDefaultBytes(JournalCode))
+                ApolloAPI.sx_Replace(StringTable.GetString2(318028), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(JournalCode))
 
 
 
@@ -211,17 +211,17 @@ Partial Friend Class ImportForm
                 Dim Giorno As String = Mid(DataN, 4, 2)
                 Dim Anno As String = Mid(DataN, 7, 4)
                 Dim DataPrimaNota As String = Mese & Giorno & Anno
-                ApolloAPI.sx_Replace(StringTable.GetString2(134854), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatNumberText(NDoc)))
+                ApolloAPI.sx_Replace(StringTable.GetString2(134854), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(AmountFormatter.FormatNumberText(NDoc)))
 
-                ApolloAPI.sx_Replace(StringTable.GetString2(134866), 1024, ByteConverter.ToDefaultBytes(DataNota))
+                ApolloAPI.sx_Replace(StringTable.GetString2(134866), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(DataNota))
 
-                ApolloAPI.sx_Replace(StringTable.GetString2(134882), 1024, ByteConverter.ToDefaultBytes(DataPrimaNota))
+                ApolloAPI.sx_Replace(StringTable.GetString2(134882), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(DataPrimaNota))
 
 
-                ApolloAPI.sx_Replace(StringTable.GetString2(132866), 1024, ByteConverter.ToDefaultBytes(CodAnag))
+                ApolloAPI.sx_Replace(StringTable.GetString2(132866), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(CodAnag))
 
-                ApolloAPI.sx_Replace(StringTable.GetString2(134900), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(88)))
-                ApolloAPI.sx_Replace(StringTable.GetString2(134916), 1024, ByteConverter.ToDefaultBytes(OrdineClte & Space(2)))
+                ApolloAPI.sx_Replace(StringTable.GetString2(134900), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(88)))
+                ApolloAPI.sx_Replace(StringTable.GetString2(134916), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(OrdineClte & Space(2)))
                 For k = 1 To 9
                     kk = k - 1
                     ' Each line field is 7 + 9 + 1 + 14 + 1 = 32 characters. Padding with spaces
@@ -234,9 +234,9 @@ Partial Friend Class ImportForm
                     Dim Scorporo = Mid(Leggi(k).Part5 & Space(1), 1, 1)
                     ' Slots 1 to 9 go to fields with suffixes 0 to 8.
                     NArt = StringTable.GetString2(134930) & Trim(Str(kk))
-                    ApolloAPI.sx_Replace(NArt, 1024, ByteConverter.ToDefaultBytes(MerceSca & Imponibile & Esigibilita & OrdineCliente & Scorporo))
+                    ApolloAPI.sx_Replace(NArt, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(MerceSca & Imponibile & Esigibilita & OrdineCliente & Scorporo))
                     NArt = StringTable.GetString2(134940) & Trim(Str(kk))
-                    ApolloAPI.sx_Replace(NArt, 1024, ByteConverter.ToDefaultBytes(_lineNotes(k)))
+                    ApolloAPI.sx_Replace(NArt, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(_lineNotes(k)))
                 Next
 
                 ApolloAPI.sx_PutDouble(StringTable.GetString2(134974), 0)

@@ -145,7 +145,7 @@ Namespace AccountingImport
                 codConto = StringTable.GetString(360)
                 codConto = _accountDescription
                 ' impSpese1 is the document total, read from the amount of row 0.
-                impSpese1 = CDec(Val(New String(Rows(0).Amount)))
+                impSpese1 = CDec(Val(New String(Rows(0).Part2)))
                 ' When there is no net total, or column flag 20 is -1, the split is turned off and
                 ' both tax figures are zero.
                 If _netTotal = 0 Or _columnFlags(20) = -1 Then
@@ -172,7 +172,7 @@ Namespace AccountingImport
                 imponibile = impSpese2
                 ' The lookup key is the first 7 characters of row 0's account code. Writing it
                 ' here replaces the operator name assigned above.
-                matKey = Mid(New String(Rows(0).AccountCode), 1, 7)
+                matKey = Mid(New String(Rows(0).Part1), 1, 7)
 
                 BatchRunner.RunTertiaryCapture("", True)
                 RecordLookup.FindRecord(matKey, tb3, un2, True)
@@ -226,24 +226,24 @@ Namespace AccountingImport
                     ' 9, sign 1, detail 14, flag 1. Str puts a leading space before a positive
                     ' number, so Trim is needed to build field names such as prefix plus "3".
                     For do2Riga = 0 To 9
-                        c1 = Mid(New String(Rows(do2Riga).AccountCode) & Space(7), 1, 7)
-                        c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(do2Riga).Amount), 9)) & Space(9), 1, 9)
-                        c3 = Mid(New String(Rows(do2Riga).Sign) & Space(1), 1, 1)
-                        c4 = Mid(New String(Rows(do2Riga).Detail) & Space(14), 1, 14)
-                        c5 = Mid(New String(Rows(do2Riga).Flag) & Space(1), 1, 1)
+                        c1 = Mid(New String(Rows(do2Riga).Part1) & Space(7), 1, 7)
+                        c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(do2Riga).Part2), 9)) & Space(9), 1, 9)
+                        c3 = Mid(New String(Rows(do2Riga).Part6) & Space(1), 1, 1)
+                        c4 = Mid(New String(Rows(do2Riga).Part7) & Space(14), 1, 14)
+                        c5 = Mid(New String(Rows(do2Riga).Part5) & Space(1), 1, 1)
 
                         nomeCampo = StringTable.GetString(134930) & Trim(Str(do2Riga))
                         Apollo.ApolloAPI.sx_Replace(nomeCampo, 1024, ByteConverter.ToDefaultBytes(c1 & c2 & c3 & c4 & c5))
                         nomeImporto = StringTable.GetString(134940) & Trim(Str(do2Riga))
-                        Apollo.ApolloAPI.sx_Replace(nomeImporto, 1024, ByteConverter.ToDefaultBytes(New String(Rows(do2Riga).Detail)))
+                        Apollo.ApolloAPI.sx_Replace(nomeImporto, 1024, ByteConverter.ToDefaultBytes(New String(Rows(do2Riga).Part7)))
                     Next
 
                     ' Row 10 is stored in its own field. Its last character is a fixed value
                     ' instead of the row's Flag.
-                    c1 = Mid(New String(Rows(10).AccountCode) & Space(7), 1, 7)
-                    c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(10).Amount), 9)) & Space(9), 1, 9)
-                    c3 = Mid(New String(Rows(10).Sign) & Space(1), 1, 1)
-                    c4 = Mid(New String(Rows(10).Detail) & Space(14), 1, 14)
+                    c1 = Mid(New String(Rows(10).Part1) & Space(7), 1, 7)
+                    c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(10).Part2), 9)) & Space(9), 1, 9)
+                    c3 = Mid(New String(Rows(10).Part6) & Space(1), 1, 1)
+                    c4 = Mid(New String(Rows(10).Part7) & Space(14), 1, 14)
                     c5 = StringTable.GetString(360)
 
                     Apollo.ApolloAPI.sx_Replace(StringTable.GetString(134958), 1024, ByteConverter.ToDefaultBytes(c1 & c2 & c3 & c4 & c5))
@@ -317,29 +317,29 @@ Namespace AccountingImport
 
                     ' In the journal entry, row 0 holds only account, amount and sign (17
                     ' characters). Rows 1 to 9 use a longer layout.
-                    c1 = Mid(New String(Rows(0).AccountCode) & Space(7), 1, 7)
-                    c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(0).Amount), 9)) & Space(9), 1, 9)
-                    c3 = Mid(New String(Rows(0).Sign) & Space(1), 1, 1)
+                    c1 = Mid(New String(Rows(0).Part1) & Space(7), 1, 7)
+                    c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(0).Part2), 9)) & Space(9), 1, 9)
+                    c3 = Mid(New String(Rows(0).Part6) & Space(1), 1, 1)
                     Apollo.ApolloAPI.sx_Replace(StringTable.GetString(135150), 1024, ByteConverter.ToDefaultBytes(c1 & c2 & c3))
 
                     ' Rows 1 to 9 become 44-character lines: account 7, amount 9, VAT code 3, tax
                     ' 9, flag 1, sign 1, detail 14. Row 10 is not written to the journal entry.
                     For do2Riga = 1 To 9
-                        c1 = Mid(New String(Rows(do2Riga).AccountCode) & Space(7), 1, 7)
-                        c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(do2Riga).Amount), 9)) & Space(9), 1, 9)
-                        c3 = Mid(Trim(New String(Rows(do2Riga).VatCode)) & Space(3), 1, 3)
+                        c1 = Mid(New String(Rows(do2Riga).Part1) & Space(7), 1, 7)
+                        c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(do2Riga).Part2), 9)) & Space(9), 1, 9)
+                        c3 = Mid(Trim(New String(Rows(do2Riga).Part3)) & Space(3), 1, 3)
 
                         ' When both the document-line value and the tax are zero, the raw trimmed
                         ' tax text is stored instead of passing it through PadAmount.
-                        If Val(_documentLines(do2Riga)) = 0 And Val(New String(Rows(do2Riga).TaxAmount)) = 0 Then
-                            c4 = Mid(Trim(New String(Rows(do2Riga).TaxAmount)) & Space(9), 1, 9)
+                        If Val(_documentLines(do2Riga)) = 0 And Val(New String(Rows(do2Riga).Part4)) = 0 Then
+                            c4 = Mid(Trim(New String(Rows(do2Riga).Part4)) & Space(9), 1, 9)
                         Else
-                            c4 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(do2Riga).TaxAmount), 9)) & Space(9), 1, 9)
+                            c4 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(do2Riga).Part4), 9)) & Space(9), 1, 9)
                         End If
 
-                        c5 = Mid(New String(Rows(do2Riga).Flag) & Space(1), 1, 1)
-                        c6 = Mid(New String(Rows(do2Riga).Sign) & Space(1), 1, 1)
-                        c7 = Mid(New String(Rows(do2Riga).Detail) & Space(14), 1, 14)
+                        c5 = Mid(New String(Rows(do2Riga).Part5) & Space(1), 1, 1)
+                        c6 = Mid(New String(Rows(do2Riga).Part6) & Space(1), 1, 1)
+                        c7 = Mid(New String(Rows(do2Riga).Part7) & Space(14), 1, 14)
 
                         nomeCampo = StringTable.GetString(134930) & Trim(Str(do2Riga))
                         Apollo.ApolloAPI.sx_Replace(nomeCampo, 1024, ByteConverter.ToDefaultBytes(c1 & c2 & c3 & c4 & c5 & c6 & c7))
@@ -379,32 +379,32 @@ Namespace AccountingImport
                         nextScadenza2 = Mid(dateIn, 7, 4)
                         Apollo.ApolloAPI.sx_Replace(StringTable.GetString(135108), 1024, ByteConverter.ToDefaultBytes(nextScadenza2))
 
-                        c1 = Mid(New String(Rows(0).AccountCode) & Space(7), 1, 7)
-                        c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(0).Amount), 9)) & Space(9), 1, 9)
-                        c3 = Mid(New String(Rows(0).Sign) & Space(1), 1, 1)
+                        c1 = Mid(New String(Rows(0).Part1) & Space(7), 1, 7)
+                        c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(0).Part2), 9)) & Space(9), 1, 9)
+                        c3 = Mid(New String(Rows(0).Part6) & Space(1), 1, 1)
                         Apollo.ApolloAPI.sx_Replace(StringTable.GetString(135150), 1024, ByteConverter.ToDefaultBytes(c1 & c2 & c3))
 
-                        c1 = Mid(New String(Rows(10).AccountCode) & Space(7), 1, 7)
-                        c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(10).Amount), 9)) & Space(9), 1, 9)
-                        c3 = Mid(New String(Rows(10).Sign) & Space(1), 1, 1)
-                        c4 = Mid(New String(Rows(10).Detail) & Space(14), 1, 14)
+                        c1 = Mid(New String(Rows(10).Part1) & Space(7), 1, 7)
+                        c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(10).Part2), 9)) & Space(9), 1, 9)
+                        c3 = Mid(New String(Rows(10).Part6) & Space(1), 1, 1)
+                        c4 = Mid(New String(Rows(10).Part7) & Space(14), 1, 14)
                         c5 = StringTable.GetString(360)
                         Apollo.ApolloAPI.sx_Replace(StringTable.GetString(134958), 1024, ByteConverter.ToDefaultBytes(c1 & c2 & c3 & c4 & c5))
 
                         For do2Riga = 1 To 9
-                            c1 = Mid(New String(Rows(do2Riga).AccountCode) & Space(7), 1, 7)
-                            c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(do2Riga).Amount), 9)) & Space(9), 1, 9)
-                            c3 = Mid(Trim(New String(Rows(do2Riga).VatCode)) & Space(3), 1, 3)
+                            c1 = Mid(New String(Rows(do2Riga).Part1) & Space(7), 1, 7)
+                            c2 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(do2Riga).Part2), 9)) & Space(9), 1, 9)
+                            c3 = Mid(Trim(New String(Rows(do2Riga).Part3)) & Space(3), 1, 3)
 
-                            If Val(_documentLines(do2Riga)) = 0 And Val(New String(Rows(do2Riga).TaxAmount)) = 0 Then
-                                c4 = Mid(Trim(New String(Rows(do2Riga).TaxAmount)) & Space(9), 1, 9)
+                            If Val(_documentLines(do2Riga)) = 0 And Val(New String(Rows(do2Riga).Part4)) = 0 Then
+                                c4 = Mid(Trim(New String(Rows(do2Riga).Part4)) & Space(9), 1, 9)
                             Else
-                                c4 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(do2Riga).TaxAmount), 9)) & Space(9), 1, 9)
+                                c4 = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(Rows(do2Riga).Part4), 9)) & Space(9), 1, 9)
                             End If
 
-                            c5 = Mid(New String(Rows(do2Riga).Flag) & Space(1), 1, 1)
-                            c6 = Mid(New String(Rows(do2Riga).Sign) & Space(1), 1, 1)
-                            c7 = Mid(New String(Rows(do2Riga).Detail) & Space(14), 1, 14)
+                            c5 = Mid(New String(Rows(do2Riga).Part5) & Space(1), 1, 1)
+                            c6 = Mid(New String(Rows(do2Riga).Part6) & Space(1), 1, 1)
+                            c7 = Mid(New String(Rows(do2Riga).Part7) & Space(14), 1, 14)
 
                             nomeCampo = StringTable.GetString(134930) & Trim(Str(do2Riga))
                             Apollo.ApolloAPI.sx_Replace(nomeCampo, 1024, ByteConverter.ToDefaultBytes(c1 & c2 & c3 & c4 & c5 & c6 & c7))
@@ -429,13 +429,13 @@ Namespace AccountingImport
                     ' PostRecord and both giro entries run only when CacheMinutes equals 4.
                     If AppState.CacheMinutes = 4 Then
 
-                        matKey = Mid(New String(Rows(0).AccountCode) & Space(7), 1, 7)
-                        impSpese1 = CDec(Val(New String(Rows(0).Amount)))
-                        c8 = New String(Rows(0).Sign)
+                        matKey = Mid(New String(Rows(0).Part1) & Space(7), 1, 7)
+                        impSpese1 = CDec(Val(New String(Rows(0).Part2)))
+                        c8 = New String(Rows(0).Part6)
                         c9 = tipoDoc
                         ' The withholding amount comes from row 10 and is sent to PostRecord.
                         ' Earlier it was still 0 when totScorporoSpese was computed.
-                        ritenuta = CDec(Val(New String(Rows(10).Amount)))
+                        ritenuta = CDec(Val(New String(Rows(10).Part2)))
 
                         If optFA.Checked Then
                             ' On a purchase whose account description starts with either of these
@@ -453,7 +453,7 @@ Namespace AccountingImport
 
                             ' The sales giro needs row 0 to carry this sign value, the totals
                             ' setting to be on, and a tax amount to move.
-                            If optFV.Checked And New String(Rows(0).Sign) = StringTable.GetString(64) And AppState.IsVisibleTotals And (impSpese2 > 0 Or scorporoSpese > 0) Then
+                            If optFV.Checked And New String(Rows(0).Part6) = StringTable.GetString(64) And AppState.IsVisibleTotals And (impSpese2 > 0 Or scorporoSpese > 0) Then
                                 BatchRunner.OpenTempTable(StringTable.GetString(70), True)
                                 Apollo.ApolloAPI.sx_GoBottom()
                                 numRegTmp = Apollo.ApolloAPI.sx_GetString(StringTable.GetString(134854))
@@ -491,7 +491,7 @@ Namespace AccountingImport
                                 ' the account in AppState.BackupPath, using the two sign codes in
                                 ' this order. The purchase giro below writes the same pair with
                                 ' the codes swapped.
-                                c1 = Mid(New String(Rows(0).AccountCode) & Space(7), 1, 7)
+                                c1 = Mid(New String(Rows(0).Part1) & Space(7), 1, 7)
                                 c2 = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(impSpese2, 9)) & Space(9), 1, 9)
                                 c3 = StringTable.GetString(46)
                                 c4 = Space(14)
@@ -510,7 +510,7 @@ Namespace AccountingImport
                                 Apollo.ApolloAPI.sx_Replace(StringTable.GetString(135280), 1024, ByteConverter.ToDefaultBytes(""))
 
                                 If scorporoSpese > 0 Then
-                                    c1 = Mid(New String(Rows(0).AccountCode) & Space(7), 1, 7)
+                                    c1 = Mid(New String(Rows(0).Part1) & Space(7), 1, 7)
                                     c2 = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(scorporoSpese, 9)) & Space(9), 1, 9)
                                     c3 = StringTable.GetString(46)
                                 Else
@@ -548,7 +548,7 @@ Namespace AccountingImport
 
                             End If
 
-                            If optFA.Checked And New String(Rows(0).Sign) = StringTable.GetString(46) And (impSpese2 > 0 Or scorporoSpese > 0) Then
+                            If optFA.Checked And New String(Rows(0).Part6) = StringTable.GetString(46) And (impSpese2 > 0 Or scorporoSpese > 0) Then
 
                                 BatchRunner.OpenTempTable(StringTable.GetString(70), True)
                                 Apollo.ApolloAPI.sx_GoBottom()
@@ -590,7 +590,7 @@ Namespace AccountingImport
                                 Apollo.ApolloAPI.sx_Replace(StringTable.GetString(134900), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString(279772)))
                                 Apollo.ApolloAPI.sx_Replace(StringTable.GetString(134916), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString(360)))
 
-                                c1 = Mid(New String(Rows(0).AccountCode) & Space(7), 1, 7)
+                                c1 = Mid(New String(Rows(0).Part1) & Space(7), 1, 7)
                                 c2 = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(impSpese2, 9)) & Space(9), 1, 9)
                                 c3 = StringTable.GetString(64)
                                 c4 = Space(14)
@@ -611,7 +611,7 @@ Namespace AccountingImport
                                 Apollo.ApolloAPI.sx_Replace(StringTable.GetString(135280), 1024, ByteConverter.ToDefaultBytes(""))
 
                                 If scorporoSpese > 0 Then
-                                    c1 = Mid(New String(Rows(0).AccountCode) & Space(7), 1, 7)
+                                    c1 = Mid(New String(Rows(0).Part1) & Space(7), 1, 7)
                                     c2 = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(scorporoSpese, 9)) & Space(9), 1, 9)
                                     c3 = StringTable.GetString(64)
                                 Else
