@@ -33,7 +33,7 @@ Partial Friend Class AccountForm
 
 #End If
 
-        mskDeskOp.Text = AppHelpers.CleanText(mskDeskOp.Text)
+        mskDeskOp.Text = AppHelpers.SanitizeUpperText(mskDeskOp.Text)
 
         Dim sYear As String = StringTable.GetString2(279466)
         If Mid$(DocumentType & Space(1), 1, 1) = StringTable.GetString2(1474) Then sYear = DocumentType

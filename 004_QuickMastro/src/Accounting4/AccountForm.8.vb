@@ -53,7 +53,7 @@ Namespace Accounting4
             Dim oConto As classConti
             Dim ContiSuScritture As Object = New List(Of classConti)
 
-            mskDeskOp.Text = AppHelpers.CleanText(mskDeskOp.Text)
+            mskDeskOp.Text = AppHelpers.SanitizeUpperText(mskDeskOp.Text)
 
             sDesOp = StringTable.GetString2(279466)
             ' Appending a space keeps Mid from seeing an empty string, so an empty DocumentType
