@@ -18,7 +18,7 @@ Partial Module BatchRunner
     ''' <summary>Work area of the other company's file the opening-balances report opens by name.</summary>
     Public AreaDitta As Short
     ''' <summary>Work areas the accounting screens open themselves (sx_Use) and keep here between steps.</summary>
-    Public InstallmentArea As Integer, ArchiveArea As Integer = -1
+    Public ArchiveArea As Integer = -1
     ''' <summary>Work area of the cost-accounts table OpenMainArea opens (the screen reselects it after other openers).</summary>
     Public MainArea As Integer
     ''' <summary>Opens the cost-accounts table into MainArea (the screen calls it with the open mode, unlike the by-name TryOpenTable).</summary>
