@@ -51,11 +51,11 @@ Module GridImportHelper
 
         With uc
 
-            ' Row 0 is skipped. Only rows whose column 0 holds flexGridCheckAdd are processed, and
+            ' Row 0 is skipped. Only rows whose column 0 holds the mark (8578, as AccountCopyForm sets it) are processed, and
             ' x counts them for the final message.
             For i = 1 To .RowCount - 1
 
-                If Trim(.get_TextMatrix(i, 0)) = flexGridCheckAdd Then
+                If Trim(.get_TextMatrix(i, 0)) = StringTable.GetString2(8578) Then
 
                     x = x + 1
 
@@ -110,15 +110,15 @@ Module GridImportHelper
                         ' Only for "-" or an empty type is the client record copied as well.
                         If sTypeUpDown = "-" Or sTypeUpDown = "" Then
 
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ClientPosition)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
 
                             If sx_Seek(sIdAzienda) Then
 
-                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ClientPosition)
+                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
 
                                 sx_GetRecord(buffer)
 
-                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ClientPosition)
+                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
 
                                 sx_AppendBlank()
 

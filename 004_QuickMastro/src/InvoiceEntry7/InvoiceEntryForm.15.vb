@@ -369,28 +369,30 @@ Partial Friend Class InvoiceEntryForm
         If ricerca.ExitKey <> 27 Then
             With ricerca
                 ' Filters are cleared first so that only the values just chosen in the search
-                ' apply.
+                ' apply. Categories as LedgerGridModule tests them: 1 corrections, 2/3 sales/purchase
+                ' invoices, 4/6 receipts/payments, 5 other movements, 7 VAT protocols; the three
+                ' "only" boxes are the cause filters A-C; document date picks the alternate order.
                 mastrino.ClearFilters()
-                mastrino.SalesInvoices = ._salesInvoices
-                mastrino.PurchaseInvoices = ._purchaseInvoices
-                mastrino.Corrections = ._corrections
-                mastrino.Movements = ._movements
-                mastrino.Receipts = ._receipts
-                mastrino.Payments = ._payments
-                mastrino.VatProtected = ._vatProtected
-                mastrino.UseDocumentDate = ._documentDate
-                mastrino.GroupCode = ._groupText
+                mastrino.FilterCategory2 = ._salesInvoices
+                mastrino.FilterCategory3 = ._purchaseInvoices
+                mastrino.FilterCategory1 = ._corrections
+                mastrino.FilterCategory5 = ._movements
+                mastrino.FilterCategory4 = ._receipts
+                mastrino.FilterCategory6 = ._payments
+                mastrino.FilterCategory7 = ._vatProtected
+                mastrino.AlternateOrder = ._documentDate
+                mastrino.FirstAccount = ._groupText
                 mastrino.AccountCode = ._accountText
-                mastrino.DateFrom = ._dateFromText
-                mastrino.DateTo = ._dateToText
+                mastrino.FirstDate = ._dateFromText
+                mastrino.LastDate = ._dateToText
                 mastrino.AmountFrom = ._amountFromText
                 mastrino.AmountTo = ._amountToText
-                mastrino.VatRate = ._vatRateText
-                mastrino.EecOnly = ._eceOnly
-                mastrino.ExtraEuOnly = ._extraOnly
-                mastrino.ReverseChargeOnly = ._reverseChargeOnly
-                mastrino.DocumentType = ._docTypeText
-                mastrino.OpenedFromEntry = True
+                mastrino.FilterCode = ._vatRateText
+                mastrino.FilterCauseA = ._eceOnly
+                mastrino.FilterCauseB = ._extraOnly
+                mastrino.FilterCauseC = ._reverseChargeOnly
+                mastrino.FilterValue = ._docTypeText
+                mastrino.ReturnedFromEntry = True
                 fatVen = False
                 fatAcq = False
                 corr = False

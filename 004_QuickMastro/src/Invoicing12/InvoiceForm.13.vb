@@ -378,11 +378,11 @@ Namespace Invoicing12
                 End If
                 If retval <> Keys.F7 Then Exit Sub
             End If
-            ' SourceFile is emptied while ImportEntries runs and is put back afterwards, before
+            ' SourceFile is emptied while RefreshAssetTotals runs and is put back afterwards, before
             ' sDocumento is chosen from it.
             OldCausale = SourceFile
             SourceFile = ""
-            If Not ImportEntries(False) Then
+            If Not RefreshAssetTotals(False) Then
                 ApolloAPI.sx_CloseAll()
                 Exit Sub
             End If

@@ -18,8 +18,8 @@ Partial Friend Class InvoiceForm
 	End Sub
 
     Private Sub cmdCancella_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancella.Click
-        ' Records are exported only when ImportEntries(True) succeeds and IsReadOnly is True.
-        If ImportEntries(True) Then
+        ' Records are exported only when RefreshAssetTotals(True) succeeds and IsReadOnly is True.
+        If RefreshAssetTotals(True) Then
             If SessionState.AppState.IsReadOnly Then
                 Dim codok As Object
                 codok = DataFileTools.FileHelper.BuildStampedName(SessionState.AppState.ArchiveKey)

@@ -302,7 +302,7 @@ Partial Friend Class InvoiceForm
                 obj.ShowDialog(Me)
             End If
         End If
-        MatchCode = CurrentMatchCode
+        MatchCode = CurrentAccount
         obj.Close()
         mskConto.Text = CurrentCode
         ' Descriptions are cut to 30 characters. mskDeskOp keeps its first 14 characters and puts
