@@ -40,7 +40,7 @@ EventExitSub:
 		If _isLocked Then Exit Sub
 		
 		If AbortOnFailure Then
-			LiquidazioneKeyPressProc(bIsValid)
+			msJFCEAP1lS(bIsValid)
 		Else
 			SaveVatEntries(bIsValid)
 		End If

@@ -84,7 +84,7 @@ Namespace Invoicing5
             ' Part6 of purchaseRows and salesRows is read when the records are built, but nothing
             ' in this method assigns it. Its value comes only from this call or stays at its
             ' default. The grid loops below overwrite Part1 to Part5 and Part7.
-            FillSchedaDebitoCredito(purchaseRows, salesRows)
+            FillOutputVarsForLUD(purchaseRows, salesRows)
             EmptyPieGrid()
             RecordKey = ""
             Dim checkResult As Short
@@ -494,7 +494,7 @@ Namespace Invoicing5
                 detailText = Mid(operationText & Space(14), 1, 14)
                 dueText = StringTable.GetString2(360)
                 sx_Replace(StringTable.GetString2(134958), 1024, ByteConverter.ToDefaultBytes(accountCode & amountText & signText & detailText & dueText))
-                sx_PutDouble(StringTable.GetString2(490636), PurchasePeriodValue)
+                sx_PutDouble(StringTable.GetString2(490636), PeriodMinColumn)
                 account = New classConti()
 
                 With account
@@ -643,7 +643,7 @@ Namespace Invoicing5
                 clientTotal = Round(salesVatTotal + salesNetTotal, 2)
                 accountCode = Mid(Me.txtCodCliente.Text & Space(7), 1, 7)
                 amountText = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(clientTotal, 9)) & Space(9), 1, 9)
-                signText = Mid(ClientSign & Space(1), 1, 1)
+                signText = Mid(SecondaryPrefix & Space(1), 1, 1)
                 sx_Replace(StringTable.GetString2(318612), 1024, ByteConverter.ToDefaultBytes(accountCode & amountText & signText))
                 account = New classConti()
 
@@ -735,7 +735,7 @@ Namespace Invoicing5
 
                 accountCode = Mid(Me.txtCodCliente.Text & Space(7), 1, 7)
                 amountText = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(clientTotal, 9)) & Space(9), 1, 9)
-                signText = Mid(ClientSign & Space(1), 1, 1)
+                signText = Mid(SecondaryPrefix & Space(1), 1, 1)
                 sx_Replace(StringTable.GetString2(318612), 1024, ByteConverter.ToDefaultBytes(accountCode & amountText & signText))
 
                 For rowIndex = 1 To 9
@@ -856,8 +856,8 @@ Namespace Invoicing5
                     referenceText = ""
                     ' The reference note is appended only when its trimmed text is longer than 5
                     ' characters.
-                    If Trim(ReferenceNote) <> "" And Len(Trim(ReferenceNote)) > 5 Then
-                        referenceText = StringTable.GetString2(498102) & ReferenceNote
+                    If Trim(accountTaxInfo) <> "" And Len(Trim(accountTaxInfo)) > 5 Then
+                        referenceText = StringTable.GetString2(498102) & accountTaxInfo
                     End If
                     noteLines(0) = Me.mskDeskOp.Text & StringTable.GetString2(480) & referenceText
                     noteLines(1) = ""

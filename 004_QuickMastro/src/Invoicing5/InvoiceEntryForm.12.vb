@@ -55,7 +55,7 @@ Namespace Invoicing5
             Dim MatrAcquisti(9) As RecordExporter.FixedCharLayoutOne
             Dim MatrModelVendita(9) As RecordExporter.FixedCharLayoutOne
             Dim Str_Conti(9) As Object
-            MatrixVuota(MatrAcquisti, MatrModelVendita)
+            FillOutputVarsForLUD(MatrAcquisti, MatrModelVendita)
             resetvariabili()
             RecordKey = ""
             Dim iEsito As Short
@@ -408,7 +408,7 @@ Namespace Invoicing5
                     ApolloAPI.sx_Replace(StringTable.GetString2(489920), 1024, ByteConverter.ToDefaultBytes(NumConto & sQuery & contRegAcq & desIvaAcquisti & codDetra))
                     ' The stored register value plus HeaderRowHeight picks the numbering counter.
                     ' Only 17 to 20 are handled below; any other value leaves sMsgOut unchanged.
-                    ApolloAPI.sx_PutDouble(StringTable.GetString2(490636), AcquisitionRegister)
+                    ApolloAPI.sx_PutDouble(StringTable.GetString2(490636), PeriodMinColumn)
                     NuovoConto = New classConti
                     With NuovoConto
                         .sCodice = NumConto
@@ -418,7 +418,7 @@ Namespace Invoicing5
                     'PER EVITARE CHE ENTRI LA PRIMA RIGA VUOTA
                     If Not NuovoConto.sCodice.Trim = "" Then ElencoRegistrazioni.Add(NuovoConto)
                     '
-                    FirstSequence = AcquisitionRegister + AppState.HeaderRowHeight
+                    FirstSequence = PeriodMinColumn + AppState.HeaderRowHeight
                     sMsgOut3 = 0
                     ModeRouter.ApplyMode(FirstSequence, sMsgOut3, StringTable.GetString2(70))
                     ' Result 3 closes all tables and leaves the flag False, after the main-table
@@ -550,7 +550,7 @@ Namespace Invoicing5
                     ImpTotVendite = Math.Round(ImpostaVendite + ImponibileVendite, 2)
                     NumConto = Mid(txtCodCliente.Text & Space(7), 1, 7)
                     sQuery = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(ImpTotVendite, 9)) & Space(9), 1, 9)
-                    contRegAcq = Mid(CounterpartSign & Space(1), 1, 1)
+                    contRegAcq = Mid(SecondaryPrefix & Space(1), 1, 1)
                     ApolloAPI.sx_Replace(StringTable.GetString2(318612), 1024, ByteConverter.ToDefaultBytes(NumConto & sQuery & contRegAcq))
                     NuovoConto = New classConti
                     With NuovoConto
@@ -644,7 +644,7 @@ Namespace Invoicing5
                     ApolloAPI.sx_Replace(StringTable.GetString2(135108), 1024, ByteConverter.ToDefaultBytes(year_Ins))
                     NumConto = Mid(txtCodCliente.Text & Space(7), 1, 7)
                     sQuery = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(ImpTotVendite, 9)) & Space(9), 1, 9)
-                    contRegAcq = Mid(CounterpartSign & Space(1), 1, 1)
+                    contRegAcq = Mid(SecondaryPrefix & Space(1), 1, 1)
                     ' This record stores the client line in a different field from the one used in
                     ' the purchase register record.
                     ApolloAPI.sx_Replace(StringTable.GetString2(135150), 1024, ByteConverter.ToDefaultBytes(NumConto & sQuery & contRegAcq))
@@ -754,7 +754,7 @@ Namespace Invoicing5
                         sRiferimento = ""
                         ' The reference is added to the description only when it is longer than 5
                         ' characters.
-                        If Trim(ReferenceCode) <> "" And Len(Trim(ReferenceCode)) > 5 Then sRiferimento = StringTable.GetString2(498102) & ReferenceCode
+                        If Trim(accountTaxInfo) <> "" And Len(Trim(accountTaxInfo)) > 5 Then sRiferimento = StringTable.GetString2(498102) & accountTaxInfo
                         DescrElenco(0) = mskDeskOp.Text & StringTable.GetString2(480) & sRiferimento
                         DescrElenco(1) = ""
                         DescrElenco(2) = ""
