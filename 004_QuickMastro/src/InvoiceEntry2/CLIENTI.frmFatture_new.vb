@@ -268,7 +268,7 @@ Partial Friend Class InvoiceEntryForm
                 Dim frmSel As New GridSelectionForm
                 frmSel.ShowDialog()
                 If frmSel.Accepted Then
-                    lstArticoli = My.Forms.GridSelectionForm.GetNonBlankItems()
+                    lstArticoli = frmSel.GetNonBlankItems()
                     Try
                         iRiga = CShort(flexFatture.CurrentCell.RowIndex)
                         For i = 0 To lstArticoli.Count - 1

@@ -133,7 +133,7 @@ Partial Friend Class InvoiceEntryForm
     End Sub
     Private Sub ConfirmAndClose(sender As Object, e As EventArgs) Handles cmdCancel.Click
         ' Only a Yes answer closes the form.
-        If MsgBoxOverrides.MsgBox(CaricaMessaggio(6158, 0), MsgBoxStyle.YesNo Or MsgBoxStyle.Information, ProgShortName) = MsgBoxResult.Yes Then
+        If MsgBoxOverrides.MsgBox(CaricaMessaggio(6158, 0), MsgBoxStyle.YesNo Or MsgBoxStyle.Information, SessionState.AppState.ProductName) = MsgBoxResult.Yes Then
             _isBusy = True
             Me.Close()
         End If
@@ -188,7 +188,7 @@ Partial Friend Class InvoiceEntryForm
             Loop While rowIndex < .RowCount - 1
         End With
         If lineCount = 0 Then
-            MsgBoxOverrides.MsgBox(CaricaMessaggio(7198, 4), MsgBoxStyle.Critical, ProgShortName)
+            MsgBoxOverrides.MsgBox(CaricaMessaggio(7198, 4), MsgBoxStyle.Critical, SessionState.AppState.ProductName)
             result = 99
             Exit Sub
         Else
@@ -249,7 +249,7 @@ Partial Friend Class InvoiceEntryForm
             ' Checked after writing, so the last grid row can still be filled before the import
             ' stops.
             If targetRow > flexFatture.RowCount - 1 Then
-                MsgBoxOverrides.MsgBox("SUPERATO IL NUMERO DI RIGHE DEL DOC. NON POSSO ANDARE OLTRE. MAX= " + Str(flexFatture.RowCount - 1), vbCritical + vbOKOnly, ProgShortName)
+                MsgBoxOverrides.MsgBox("SUPERATO IL NUMERO DI RIGHE DEL DOC. NON POSSO ANDARE OLTRE. MAX= " + Str(flexFatture.RowCount - 1), vbCritical + vbOKOnly, SessionState.AppState.ProductName)
                 Exit For
             End If
         Next rowIndex
@@ -265,7 +265,7 @@ Partial Friend Class InvoiceEntryForm
         Dim orderNumber As Integer
         Dim ordersForm As ImportForm
         ' A supplier is required because the orders are loaded for that supplier code.
-        If Trim(txtFornitore.Text) = "" Then MsgBoxOverrides.MsgBox(CaricaMessaggio(7180, 4), vbInformation + vbOKOnly, ProgShortName) : Exit Sub
+        If Trim(txtFornitore.Text) = "" Then MsgBoxOverrides.MsgBox(CaricaMessaggio(7180, 4), vbInformation + vbOKOnly, SessionState.AppState.ProductName) : Exit Sub
         ordersForm = New ImportForm()
         ordersForm.OperationType = E_DGOEXT
         captionPart = CaricaMessaggio(7190, 0)
@@ -311,7 +311,7 @@ Partial Friend Class InvoiceEntryForm
                 End If
             Next
             ' chiudo la finestra ordini
-            frm_FT_LISTAFT.Close()
+            ordersForm.Close()
             flexFatture.Focus()
             ' Once any order is recorded, the document is forced to an invoice and the note option
             ' is locked.

@@ -296,7 +296,7 @@ Partial Friend Class InvoiceEntryForm
 
     Private Sub ConfigureGrid()
         With flexFatture
-            .SetGridStyle = DataGridView_GridStyleConstants.Legacy
+            .SetGridStyle = UC_FLEXGRID.UC_DataGridView.GridStyleConstants.ClassicStyle
             .ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             .RowCount = 0
             .Cols = 9

@@ -92,7 +92,7 @@ Partial Friend Class InvoiceEntryForm
 						' Pads or cuts the code to exactly 15 characters so it lines up with the
 						' key, e.g. "AB12" becomes "AB12" plus 11 spaces.
 						strCod = (Mid((Trim(aMov(i, 0)) & Space(15)), 1, 15))
-						quant = Val(Formatting.AmountFormatter.NumberFromPicture(aMov(i, 1)))
+						quant = Val(Formatting.AmountFormatter.NormalizeDecimalText(aMov(i, 1)))
                         If sx_Seek(strCod & Resources2.StringTable.GetString2(1194)) = 0 Then
                             ' An unknown article is reported and skipped; the remaining rows are
                             ' still written.
