@@ -15,7 +15,7 @@ Partial Friend Class InvoiceEntryForm
     Inherits System.Windows.Forms.Form
 
     Private Sub HandleRateFrameShown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkRatei.CheckedChanged
-        ScadenzeSetColWidth()
+        UpdateRateiGrid()
 
         ' Widths are recalculated on every toggle, but the grid is focused only when its panel
         ' shows.

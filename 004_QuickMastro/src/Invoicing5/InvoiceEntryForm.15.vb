@@ -611,7 +611,7 @@ Partial Friend Class InvoiceEntryForm
             End If
 
             ' Runs on every path that gets this far, with or without accrual data.
-            Call ElencoRateiFATTU()
+            Call UpdateRateiGrid()
             Me.cmdShowFTE.Visible = False
             ' The button shows only when the lookup for codice_x returns a non-empty name.
             Dim LinkedJobCode As String = AppHelpers.LookupFilePath(codice_x)
