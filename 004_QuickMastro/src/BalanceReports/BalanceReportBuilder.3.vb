@@ -36,7 +36,7 @@ Partial Module BalanceReportBuilder
         tmpDadev = DatabaseMaintenance.ReadStoredValue()
         tmpDadev = StringTable.GetString2(360)
         Dim flagRiporto As Boolean = False
-        rld_bilancio_2(a._FlexBilancio_2, cnt, tmpdPagO, tmpDadev, StringTable.GetString2(670910), StringTable.GetString2(738048),
+        BuildBalanceReport(a._FlexBilancio_2, cnt, tmpdPagO, tmpDadev, StringTable.GetString2(670910), StringTable.GetString2(738048),
                        Avu_riga_finale, tot_attivoDevA, tot_passivoDevA, tot_costiDevA, tot_ricaviDevA,
                        Dev_riga_iniziale, True, tmpDaCaps, a.EconomicOnlyChecked, Dev_riga_finale, flagRiporto)
         '
@@ -216,7 +216,7 @@ Partial Module BalanceReportBuilder
             a.CurrentUserName = AppState.CurrencyCode
             ' The last ten characters come from the grid 2 header cell when the first branch ran,
             ' and from AppState.CurrencySymbol otherwise.
-            a.CurrentPeriodDate = Right(tmpaPagO, 10)
+            a.EndDate = Right(tmpaPagO, 10)
             '
             Dim tmpTipoImportoDevS As List(Of EntryRecord) = New List(Of EntryRecord)
             Dim tmpTipoImportoDevE As List(Of EntryRecord) = New List(Of EntryRecord)
@@ -265,7 +265,7 @@ Partial Module BalanceReportBuilder
                     tmpDadev = DatabaseMaintenance.ReadStoredValue()
                     tmpDadev = StringTable.GetString2(360)
                     '
-                    rld_bilancio_2(flexDataTmp, cnt, tmpDPreseAtto, tmpDadev, StringTable.GetString2(670910), StringTable.GetString2(738048),
+                    BuildBalanceReport(flexDataTmp, cnt, tmpDPreseAtto, tmpDadev, StringTable.GetString2(670910), StringTable.GetString2(738048),
                                    Avu_riga_finale, tot_attivoDevA, tot_passivoDevA, tot_costiDevA, tot_ricaviDevA,
                                    Dev_riga_iniziale, False, tmpDaCaps, False, -1, False)
                 Catch OnpErr001 As Exception
@@ -462,7 +462,7 @@ Partial Module BalanceReportBuilder
                     '
                     'intestazione date
                     Dim xbData1Dev, xbData2Dev As String
-                    xbData1Dev = a.CurrentPeriodDate
+                    xbData1Dev = a.EndDate
                     ' The previous-year header takes the year from position 7 of
                     ' AppState.CurrencySymbol minus one, after the values have been restored. The
                     ' prefix comes from CurrencySymbol or, in the other mode, from the current

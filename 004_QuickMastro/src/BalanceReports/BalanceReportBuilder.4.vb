@@ -249,7 +249,7 @@ Partial Module BalanceReportBuilder
                 cm3.Region = (ApolloAPI.sx_GetString(StringTable.GetString2(1170236))).Trim
                 cm3.Comment = (ApolloAPI.sx_GetString(StringTable.GetString2(256386))).Trim
                 cm3.Status = (ApolloAPI.sx_GetString(StringTable.GetString2(256406))).Trim
-                cm3.Details = (ApolloAPI.sx_GetString(StringTable.GetString2(256428))).Trim
+                cm3.InternalCode = (ApolloAPI.sx_GetString(StringTable.GetString2(256428))).Trim
                 cm3.Notes = (ApolloAPI.sx_GetString(StringTable.GetString2(256444))).Trim
                 cm3.Tag = (ApolloAPI.sx_GetString(StringTable.GetString2(1170248))).Trim
 
@@ -271,7 +271,7 @@ Partial Module BalanceReportBuilder
             ApolloAPI.sx_GoTop()
 
             Do
-                ApolloAPI.sx_Select(BatchRunner.FirstBatchCursor)
+                ApolloAPI.sx_Select(BatchRunner.LastIndexFirst)
                 If ApolloAPI.sx_Eof() <> 0 Then Exit Do
                 cm3 = New CostCenterRow
                 cm3.ReferenceCode = (ApolloAPI.sx_GetString(StringTable.GetString2(256366))).Trim
@@ -280,7 +280,7 @@ Partial Module BalanceReportBuilder
                 cm3.Region = (ApolloAPI.sx_GetString(StringTable.GetString2(1170236))).Trim
                 cm3.Comment = (ApolloAPI.sx_GetString(StringTable.GetString2(256386))).Trim
                 cm3.Status = (ApolloAPI.sx_GetString(StringTable.GetString2(256406))).Trim
-                cm3.Details = (ApolloAPI.sx_GetString(StringTable.GetString2(256428))).Trim
+                cm3.InternalCode = (ApolloAPI.sx_GetString(StringTable.GetString2(256428))).Trim
                 cm3.Notes = (ApolloAPI.sx_GetString(StringTable.GetString2(256444))).Trim
                 cm3.Tag = (ApolloAPI.sx_GetString(StringTable.GetString2(1170248))).Trim
 

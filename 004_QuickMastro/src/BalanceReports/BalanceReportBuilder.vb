@@ -222,7 +222,7 @@ Namespace BalanceReports
                                     sx_AppendBlank()
                                     importo = daeg - aves
                                 Else
-                                    sx_Select(Data.BatchRunner.CreditCursor)
+                                    sx_Select(Data.BatchRunner.FourthPassCursor)
                                     sx_AppendBlank()
                                     importo = aves - daeg
                                 End If
@@ -334,7 +334,7 @@ Namespace BalanceReports
                         End If
                         data1 = numconto
                     End If
-                    sx_Select(Data.BatchRunner.CreditCursor)
+                    sx_Select(Data.BatchRunner.FourthPassCursor)
                     sx_Go(saldoav)
                     If sx_Eof() Or fase1 <> 0 Then
                         linea2 = Space(65)
@@ -479,7 +479,7 @@ Namespace BalanceReports
                 rowCount = grid.RowCount
                 sx_Select(Data.BatchRunner.Setting28)
                 sx_Close()
-                sx_Select(Data.BatchRunner.CreditCursor)
+                sx_Select(Data.BatchRunner.FourthPassCursor)
                 sx_Close()
                 progres.ProgressBar.Value = 14
                 progres.labelfondo.Text = Str(Int(progres.ProgressBar.Value / progres.ProgressBar.Maximum * 100)) + StringTable.GetString2(118050)

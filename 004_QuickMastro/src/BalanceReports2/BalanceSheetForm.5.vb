@@ -59,7 +59,7 @@ Partial Friend Class BalanceSheetForm
 
         ' TotMove is the denominator of every code's share below. Soggetto is also printed as it
         ' stands in the header row.
-        Dim TotMove As Decimal = AmountTools.AppHelpers.CdblEuro(Formatting.AmountFormatter.RemoveDecimalSeparator(Soggetto))
+        Dim TotMove As Decimal = Formatting.AmountFormatter.ParseDecimal(Formatting.AmountFormatter.RemoveDecimalSeparator(Soggetto))
 
         Dim RL As String
         ' RL is the side that counts as positive for this account. Detail amounts on the other
@@ -353,20 +353,20 @@ Partial Friend Class BalanceSheetForm
 
                     Dim dlg As New LedgerViewer.LedgerForm
 
-                    dlg.N_Conto = Conto
+                    dlg.FirstAccount = Conto
 
-                    dlg.DataDa = CurrentUserName
-                    dlg.DataAl = EndDate
+                    dlg.FirstDate = CurrentUserName
+                    dlg.LastDate = EndDate
 
                     ' The form is hidden while the ledger is open. If the ledger loads and the
                     ' user selects from it, the result is set and this form closes.
                     Me.Visible = False
 
-                    If dlg.MyLoadDati() Then
+                    If dlg.LoadLedger() Then
 
                         dlg.ShowDialog()
 
-                        If dlg.IsSelect Then
+                        If dlg.ReturnedFromEntry Then
 
                             SessionState.AppState.msgResult = Resources2.StringTable.GetString2(305036)
                             Me.Close()
@@ -406,18 +406,18 @@ Partial Friend Class BalanceSheetForm
 
                     Dim dlg As New LedgerViewer.LedgerForm
 
-                    dlg.N_Conto = Conto
+                    dlg.FirstAccount = Conto
 
-                    dlg.DataDa = CurrentUserName
-                    dlg.DataAl = EndDate
+                    dlg.FirstDate = CurrentUserName
+                    dlg.LastDate = EndDate
 
                     Me.Visible = False
 
-                    If dlg.MyLoadDati() Then
+                    If dlg.LoadLedger() Then
 
                         dlg.ShowDialog()
 
-                        If dlg.IsSelect Then
+                        If dlg.ReturnedFromEntry Then
 
                             SessionState.AppState.msgResult = Resources2.StringTable.GetString2(305036)
                             Me.Close()
@@ -457,18 +457,18 @@ Partial Friend Class BalanceSheetForm
 
                     Dim dlg As New LedgerViewer.LedgerForm
 
-                    dlg.N_Conto = Conto
+                    dlg.FirstAccount = Conto
 
-                    dlg.DataDa = CurrentUserName
-                    dlg.DataAl = EndDate
+                    dlg.FirstDate = CurrentUserName
+                    dlg.LastDate = EndDate
 
                     Me.Visible = False
 
-                    If dlg.MyLoadDati() Then
+                    If dlg.LoadLedger() Then
 
                         dlg.ShowDialog()
 
-                        If dlg.IsSelect Then
+                        If dlg.ReturnedFromEntry Then
 
                             SessionState.AppState.msgResult = Resources2.StringTable.GetString2(305036)
                             Me.Close()
@@ -508,18 +508,18 @@ Partial Friend Class BalanceSheetForm
 
                     Dim dlg As New LedgerViewer.LedgerForm
 
-                    dlg.N_Conto = Conto
+                    dlg.FirstAccount = Conto
 
-                    dlg.DataDa = CurrentUserName
-                    dlg.DataAl = EndDate
+                    dlg.FirstDate = CurrentUserName
+                    dlg.LastDate = EndDate
 
                     Me.Visible = False
 
-                    If dlg.MyLoadDati() Then
+                    If dlg.LoadLedger() Then
 
                         dlg.ShowDialog()
 
-                        If dlg.IsSelect Then
+                        If dlg.ReturnedFromEntry Then
 
                             SessionState.AppState.msgResult = Resources2.StringTable.GetString2(305036)
                             Me.Close()

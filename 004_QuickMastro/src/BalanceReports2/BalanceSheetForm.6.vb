@@ -22,17 +22,17 @@ Partial Friend Class BalanceSheetForm
                     cRighe = Trim(VB.Mid(.TextMatrix(.Row, .Col), 1, 7))
                     If Len(cRighe) = 7 And Val(cRighe) > 0 Then
                         Dim F As New LedgerForm
-                        F.NotaSelezionata = cRighe
-                        F.CodiceEnte = CurrentUserName
-                        F.Esercizio = FiscalYearDate
+                        F.FirstAccount = cRighe
+                        F.FirstDate = CurrentUserName
+                        F.LastDate = FiscalYearDate
                         ' This form stays hidden while the ledger dialog is open and is shown
                         ' again afterwards. If the dialog reports a change, the menu type is set
                         ' to the notes list and this form is closed.
                         Me.Visible = False
-                        If F.CheckInformazioneDisponibile Then
+                        If F.LoadLedger() Then
 
                             F.ShowDialog()
-                            If F.Modificato = True Then
+                            If F.ReturnedFromEntry = True Then
                                 AppState.TipoMenuSelezionato = Costanti.TipoMenuElencoNote
                                 Me.Close()
                             End If
@@ -57,14 +57,14 @@ Partial Friend Class BalanceSheetForm
                     cRighe = Trim(VB.Mid(.TextMatrix(.Row, .Col), 1, 7))
                     If Len(cRighe) = 7 And Val(cRighe) > 0 Then
                         Dim F As New LedgerForm
-                        F.NotaSelezionata = cRighe
-                        F.CodiceEnte = CurrentUserName
-                        F.Esercizio = FiscalYearDate
+                        F.FirstAccount = cRighe
+                        F.FirstDate = CurrentUserName
+                        F.LastDate = FiscalYearDate
                         Me.Visible = False
-                        If F.CheckInformazioneDisponibile Then
+                        If F.LoadLedger() Then
 
                             F.ShowDialog()
-                            If F.Modificato = True Then
+                            If F.ReturnedFromEntry = True Then
                                 AppState.TipoMenuSelezionato = Costanti.TipoMenuElencoNote
                                 Me.Close()
                             End If
@@ -149,12 +149,12 @@ Partial Friend Class BalanceSheetForm
 
     End Sub
 
-    Private Sub ExportFirstReport(ByVal sender As System.Object, ByVal eventArgs As System.EventArgs) Handles excelButton.Click
-        ExportToFile(excelButton.CodiceFiltroPerSalvataggio)
+    Private Sub ExportFirstReport(ByVal sender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdXLS.Click
+        ExportToFile("File Excel (*.xlsx)|*.xlsx")
     End Sub
 
-    Private Sub ExportSecondReport(ByVal sender As System.Object, ByVal eventArgs As System.EventArgs) Handles pdfButton2.Click
-        ExportToFile(pdfButton2.CodiceFiltroPerSalvataggio)
+    Private Sub ExportSecondReport(ByVal sender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPDF.Click
+        ExportToFile("File PDF (*.pdf)|*.pdf")
     End Sub
 
     Private Sub ExportToFile(ByVal fileFilter As String)

@@ -15,7 +15,7 @@ Partial Friend Class BalanceSheetForm
         Dim StatusText As String = ""
 
         ' If the table cannot be opened, nothing is printed and no message is shown.
-        If Activation.LicenseChecks.OpenTableNoMessage(FILE_CERCA_ANAGRAFICA, False) Then
+        If Global.Data.BatchRunner.ChkFile(FILE_CERCA_ANAGRAFICA, False) Then
 
             Global.Data.BatchRunner.RunUnorderedBatch("", True)
             Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.SecondCursor2)

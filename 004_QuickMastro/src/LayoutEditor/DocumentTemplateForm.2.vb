@@ -79,7 +79,7 @@ Partial Friend Class DocumentTemplateForm
         If chkXLS_FT.Checked Then
             TipoDocLeg = "TESTATADOC" & Trim$(pagina + 1)
         End If
-        BatchRunner.TrovaArea(StringTable.GetString2(70), True)
+        BatchRunner.OpenTables(StringTable.GetString2(70), True)
         sx_SetOrder(sx_TagArea("CONTENUTIPREV"))
         If sx_Seek(TipoDocLeg & StringTable.GetString2(67118)) Then
             ' The target block starts at the found record. With riga one less, riga + posizCorrr

@@ -186,7 +186,7 @@ Err_cmd:
 
         ' After the export, the display goes back to column 12 order and the row highlighting is
         ' reapplied.
-        flexLayout.Sort_Manuale({12})
+        flexLayout.Sort_Manuale({12}, ComponentModel.ListSortDirection.Ascending)
 
         HighlightRows()
 

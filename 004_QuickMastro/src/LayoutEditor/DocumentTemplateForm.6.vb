@@ -34,7 +34,7 @@ Partial Friend Class DocumentTemplateForm
         End If
         '
         If _companyName = GetString2(50556) Then
-            Call Data.BatchRunner.Date_Seduta(GetString2(70), True)
+            Call Data.BatchRunner.RunQuinaryScan2(GetString2(70), True)
             Obj = Me.flexLayout
         Else
             QuickMastro.MsgBoxOverrides.MsgBox(GetString2(178812), MsgBoxStyle.Information, GetString2(1720))

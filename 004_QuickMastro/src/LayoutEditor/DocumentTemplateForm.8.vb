@@ -32,7 +32,7 @@ Partial Friend Class DocumentTemplateForm
 
         'devo uscire e riaprire il file dato che la query legge i dato solo quando apro il file
 
-        Data.BatchRunner.OpenAll(Resources2.StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenTables(Resources2.StringTable.GetString2(70), True)
 
         sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30080)))
         Dim sxx As Integer = sx_Seek(SharedKey & Resources2.StringTable.GetString2(67118))
