@@ -161,7 +161,7 @@ Partial Friend Class PrintLayoutForm
         sx_Close()
 
         ' The grid is reloaded only after the table is closed.
-        Call ReloadLayout()
+        Call EVIDENZIA_PrZero()
         _isDirty = False
     End Sub
     Private Sub HideGrid(ByRef Cancel As Short)
@@ -170,14 +170,14 @@ Partial Friend Class PrintLayoutForm
     Private Sub HandleFormClosing(sender As Object, e As CancelEventArgs) Handles txtMargSx.Validating
         ' e.Cancel is restored as it arrived, so margin validation never keeps focus in the box.
         Dim Cancel As Boolean = e.Cancel
-        Call UpdateMargins()
+        Call SaveLayout()
         e.Cancel = Cancel
     End Sub
     Private Sub HandleGridCellActivity(sender As Object, e As DataGridViewCellEventArgs) Handles flexLayout.CellContentClick
     End Sub
     Private Sub HandleExitRequested(sender As Object, e As CancelEventArgs) Handles txtMargTop.Validating
         Dim Cancel As Boolean = e.Cancel
-        Call UpdateMargins()
+        Call SaveLayout()
         e.Cancel = Cancel
     End Sub
     Private Sub CopyTemplateFiles(sender As Object, e As EventArgs) Handles cmdSaveTMP.Click

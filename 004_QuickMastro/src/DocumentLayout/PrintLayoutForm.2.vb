@@ -29,7 +29,7 @@ Partial Friend Class PrintLayoutForm
 
         ' Add any initialization after the InitializeComponent() call.
 
-        InitializeLayoutForm()
+        FitToScreen()
 
         _dataFilePath = My.Application.Info.DirectoryPath & GetString2(172470)
         ' A directory ending in either suffix replaces the default path set just above.

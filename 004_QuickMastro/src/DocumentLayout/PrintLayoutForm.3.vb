@@ -214,7 +214,7 @@ Namespace DocumentLayout
 				File.Copy(sourceFile, destPath, True)
 				stage = 3
 
-				FitGrid(200, ngp)
+				CopyLayoutBlock(200, ngp)
 				stage = 4
 				destPath = BranchLabel
 				' Each slot also has a companion file, which is deleted so it does not outlive the
@@ -239,7 +239,7 @@ Namespace DocumentLayout
 
 				' RecentFiles is indexed by 1-based slot.
 				RecentFiles(ngp + 1) = cmbLayout.SelectedIndex
-				If CanImport() Then
+				If SaveLayout() Then
 					stage = 7
 					If layoutFile <> "" Then
 						If File.Exists(layoutFile) Then

@@ -96,7 +96,7 @@ Errorhandler:
 
 	End Sub
 
-	Private Sub ShowAboutMessage(ByVal a As System.Object, ByVal c As System.EventArgs) Handles cmdHelp.Click
+	Private Sub ShowAboutMessage(ByVal a As System.Object, ByVal c As System.EventArgs) Handles HelpButton.Click
 
 		Dim aTemp As String
 		aTemp = StringTable.GetString2(181336)
@@ -254,7 +254,7 @@ Errorhandler:
 
 		' The column-12 order is restored whether or not a file was written.
 		flexLayout.Sort_Manuale({12}, ComponentModel.ListSortDirection.Ascending, 0)
-		Stampa_Annulla()
+		EVIDENZIA_PrZero()
 	End Sub
 
 	Private Sub ImportCoordinates(Optional ByVal a As String = "")
@@ -367,7 +367,7 @@ Errorhandler:
 
 		myExit = False
 		' The confirmation appears only when ValidateLayout returns True.
-		If Not ValidateLayout() Then myExit = True
+		If Not SaveLayout() Then myExit = True
 
 		If Not myExit Then
 

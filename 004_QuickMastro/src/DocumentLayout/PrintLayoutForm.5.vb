@@ -289,7 +289,7 @@ Partial Friend Class PrintLayoutForm
         cmdRegistro3.Visible = False
         cmdRegistro4.Visible = False
 
-        MostraEditLayout()
+        ShowFormato()
 
         CopyTemplateFiles(cmdSaveTMP, New System.EventArgs)
 
@@ -304,7 +304,7 @@ Partial Friend Class PrintLayoutForm
         cmdRegistro3.Visible = False
         cmdRegistro4.Visible = False
 
-        MostraEditLayout()
+        ShowFormato()
 
         CopyTemplateFiles(cmdSaveTMP, New System.EventArgs)
 
@@ -318,7 +318,7 @@ Partial Friend Class PrintLayoutForm
         cmdRegistro1.Visible = False
         cmdRegistro4.Visible = False
 
-        MostraEditLayout()
+        ShowFormato()
 
         CopyTemplateFiles(cmdSaveTMP, New System.EventArgs)
 
@@ -333,7 +333,7 @@ Partial Friend Class PrintLayoutForm
         cmdRegistro3.Visible = False
         cmdRegistro1.Visible = False
 
-        MostraEditLayout()
+        ShowFormato()
 
         CopyTemplateFiles(cmdSaveTMP, New System.EventArgs)
 
@@ -371,7 +371,7 @@ Partial Friend Class PrintLayoutForm
 
             Connections.LicenseVerifier.RunProcess(SessionState.AppState.ButtonDetailsText, False, False, False)
 
-            MostraEditLayout()
+            ShowFormato()
 
             ' Kept False while the four registers are reapplied, then set True once the loop is
             ' done.

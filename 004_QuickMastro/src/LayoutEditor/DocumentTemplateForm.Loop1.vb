@@ -62,12 +62,13 @@ Partial Class DocumentTemplateForm
     Private Const br As String = " ", SelNameFields As String = "SELECT ", StrComa As String = ",", StrFrom As String = "FROM", StrWhere As String = "WHERE"
     Private ReadOnly PathDefault As String = Resources2.StringTable.GetString2(175884), SelectLayout As String = Resources2.StringTable.GetString2(54278)
     Private Const PathNotFound As String = "PathNotFound"
-    ' Reset/import of the layout archives: file names and messages are unknown, so each holds its own name.
-    Private Const DATABASE_LAYOUT As String = "DATABASE_LAYOUT", DATABASE_LAYOUT2 As String = "DATABASE_LAYOUT2", DATABASE_LAYOUT3 As String = "DATABASE_LAYOUT3",
-        DATABASE_LAYOUT_EmptyDB As String = "DATABASE_LAYOUT_EmptyDB", DATABASE_DELETED As String = "DATABASE_DELETED", DATABASE_TEMP As String = "DATABASE_TEMP",
-        DATABASE_SERVIZI As String = "DATABASE_SERVIZI", LNG_APPLICATION_TITLE As String = "LNG_APPLICATION_TITLE",
-        LNG_STRING_MSG_BOX_DATA_LAYOUT_HAS_BEEN_RESET As String = "LNG_STRING_MSG_BOX_DATA_LAYOUT_HAS_BEEN_RESET",
-        STRING_SPACE_FIELD As String = "STRING_SPACE_FIELD", STRING_SPACE_FIELD2 As String = "STRING_SPACE_FIELD2"
+    ' Layout reset: title, archive names and the done message as PrintLayoutForm's reset has them; the other
+    ' archive names are unknown, so each holds its own name.
+    Private ReadOnly LNG_APPLICATION_TITLE As String = Resources2.StringTable.GetString2(1720), DATABASE_DELETED As String = Resources2.StringTable.GetString2(177556),
+        DATABASE_LAYOUT As String = Resources2.StringTable.GetString2(177568), LNG_STRING_MSG_BOX_DATA_LAYOUT_HAS_BEEN_RESET As String = Resources2.StringTable.GetString2(108348)
+    Private Const DATABASE_LAYOUT2 As String = "DATABASE_LAYOUT2", DATABASE_LAYOUT3 As String = "DATABASE_LAYOUT3",
+        DATABASE_LAYOUT_EmptyDB As String = "DATABASE_LAYOUT_EmptyDB", DATABASE_TEMP As String = "DATABASE_TEMP", DATABASE_SERVIZI As String = "DATABASE_SERVIZI",
+        STRING_SPACE_FIELD As String = "R", STRING_SPACE_FIELD2 As String = "B"
     ' Image dialogs: PrintLayoutForm's logo and background dialogs use these texts.
     Private Const LNG_STRING_BMPFILTER As String = "Immagini (*.JPG;*.GIF;*.PNG)|*.JPG;*.GIF;*.PNG", LNG_STRING_MSG_BOX_DATA_LOGO_SELECT_IMAGE As String = "Selezionare il logo",
         LNG_STRING_MSG_BOX_DATA_BACKGROUND_SELECT_IMAGE As String = "Selezionare la immagine da utilizzare come sfondo",
