@@ -4,45 +4,46 @@ Partial Class DocumentTemplateForm
     ' (DocumentLayout.PrintLayoutForm) reads the same thing, the value is the one it reads there;
     ' the other texts are unknown, so each holds its own name.
     Private Class resxDataBase
-        Public Shared ReadOnly StrHelpSettaggi As String = Resources2.StringTable.GetString2(181336), StrHelpProgramName As String = Resources2.StringTable.GetString2(174976)
+        Public Shared ReadOnly StrHelpSettaggi As String = Resources2.StringTable.GetString2(181336),
+            StrHelpProgramName As String = Resources2.StringTable.GetString2(174976),
+            StrRemoveLogo As String = Resources2.StringTable.GetString2(174068),
+            StrRemoveLogoOK As String = Resources2.StringTable.GetString2(174144),
+            StrProgramName As String = Resources2.StringTable.GetString2(1720),
+            StrExportDiValoriError As String = Resources2.StringTable.GetString2(108348),
+            StrRemoveBackGrDesign As String = Resources2.StringTable.GetString2(175424),
+            StrRemoveBackGrDesignOK As String = Resources2.StringTable.GetString2(175508),
+            StrErrorProgramName As String = Resources2.StringTable.GetString2(2244),
+            StrSetOK As String = Resources2.StringTable.GetString2(76800),
+            StrNoBackGround As String = Resources2.StringTable.GetString2(175638),
+            StrOnlyRegistrazione As String = Resources2.StringTable.GetString2(176458),
+            StrFileTypeCSV As String = Resources2.StringTable.GetString2(175004),
+            StrExportDiValori As String = Resources2.StringTable.GetString2(175044),
+            StrBaseSheetMain As String = Resources2.StringTable.GetString2(54278),
+            StrBaseSheetComm1 As String = Resources2.StringTable.GetString2(176904),
+            StrBaseSheetComm1TMP As String = Resources2.StringTable.GetString2(176948),
+            StrBaseSheetComm2 As String = Resources2.StringTable.GetString2(177008),
+            StrBaseSheetComm2TMP As String = Resources2.StringTable.GetString2(177052),
+            StrBaseSheetComm3 As String = Resources2.StringTable.GetString2(177112),
+            StrBaseSheetComm3TMP As String = Resources2.StringTable.GetString2(177156),
+            StrBaseSheetComm4 As String = Resources2.StringTable.GetString2(177216),
+            StrBaseSheetComm4TMP As String = Resources2.StringTable.GetString2(177260),
+            StrBaseSheetRICEVUTE As String = Resources2.StringTable.GetString2(182014),
+            StrBaseSheetRICEVUTEPROF As String = Resources2.StringTable.GetString2(175948),
+            StrBaseSheetNOTULE As String = Resources2.StringTable.GetString2(176014),
+            StrBaseSheetNOTULEPROF As String = Resources2.StringTable.GetString2(176064),
+            StrBaseSheetFatture As String = Resources2.StringTable.GetString2(176130),
+            StrBaseSheetFattureProf As String = Resources2.StringTable.GetString2(176178),
+            StrBaseSheetServizi As String = Resources2.StringTable.GetString2(182064),
+            StrBaseSheetServiziProf As String = Resources2.StringTable.GetString2(176178),
+            StrBaseSheetREGISTRAZIONE As String = Resources2.StringTable.GetString2(176370),
+            StrBaseSheetREGISTRAZIONETMP As String = Resources2.StringTable.GetString2(176406),
+            StrBaseSheetContratto As String = Resources2.StringTable.GetString2(176642),
+            StrBaseSheetContrattoEmpty As String = Resources2.StringTable.GetString2(176676),
+            StrBaseSheetAllegato1 As String = Resources2.StringTable.GetString2(176728),
+            StrBaseSheetAllegato1Empty As String = Resources2.StringTable.GetString2(176764),
+            StrBaseSheetAllegato2 As String = Resources2.StringTable.GetString2(176816),
+            StrBaseSheetAllegato2Empty As String = Resources2.StringTable.GetString2(176852)
         Public Const StrBaseExpoGraficaCSV As String = "StrBaseExpoGraficaCSV"
-        Public Const StrBaseSheetAllegato1 As String = "StrBaseSheetAllegato1"
-        Public Const StrBaseSheetAllegato1Empty As String = "StrBaseSheetAllegato1Empty"
-        Public Const StrBaseSheetAllegato2 As String = "StrBaseSheetAllegato2"
-        Public Const StrBaseSheetAllegato2Empty As String = "StrBaseSheetAllegato2Empty"
-        Public Const StrBaseSheetComm1 As String = "StrBaseSheetComm1"
-        Public Const StrBaseSheetComm1TMP As String = "StrBaseSheetComm1TMP"
-        Public Const StrBaseSheetComm2 As String = "StrBaseSheetComm2"
-        Public Const StrBaseSheetComm2TMP As String = "StrBaseSheetComm2TMP"
-        Public Const StrBaseSheetComm3 As String = "StrBaseSheetComm3"
-        Public Const StrBaseSheetComm3TMP As String = "StrBaseSheetComm3TMP"
-        Public Const StrBaseSheetComm4 As String = "StrBaseSheetComm4"
-        Public Const StrBaseSheetComm4TMP As String = "StrBaseSheetComm4TMP"
-        Public Const StrBaseSheetContratto As String = "StrBaseSheetContratto"
-        Public Const StrBaseSheetContrattoEmpty As String = "StrBaseSheetContrattoEmpty"
-        Public Const StrBaseSheetFatture As String = "StrBaseSheetFatture"
-        Public Const StrBaseSheetFattureProf As String = "StrBaseSheetFattureProf"
-        Public Const StrBaseSheetMain As String = "StrBaseSheetMain"
-        Public Const StrBaseSheetNOTULE As String = "StrBaseSheetNOTULE"
-        Public Const StrBaseSheetNOTULEPROF As String = "StrBaseSheetNOTULEPROF"
-        Public Const StrBaseSheetREGISTRAZIONE As String = "StrBaseSheetREGISTRAZIONE"
-        Public Const StrBaseSheetREGISTRAZIONETMP As String = "StrBaseSheetREGISTRAZIONETMP"
-        Public Const StrBaseSheetRICEVUTE As String = "StrBaseSheetRICEVUTE"
-        Public Const StrBaseSheetRICEVUTEPROF As String = "StrBaseSheetRICEVUTEPROF"
-        Public Const StrBaseSheetServizi As String = "StrBaseSheetServizi"
-        Public Const StrBaseSheetServiziProf As String = "StrBaseSheetServiziProf"
-        Public Const StrErrorProgramName As String = "StrErrorProgramName"
-        Public Const StrExportDiValori As String = "StrExportDiValori"
-        Public Const StrExportDiValoriError As String = "StrExportDiValoriError"
-        Public Const StrFileTypeCSV As String = "StrFileTypeCSV"
-        Public Const StrNoBackGround As String = "StrNoBackGround"
-        Public Const StrOnlyRegistrazione As String = "StrOnlyRegistrazione"
-        Public Const StrProgramName As String = "StrProgramName"
-        Public Const StrRemoveBackGrDesign As String = "StrRemoveBackGrDesign"
-        Public Const StrRemoveBackGrDesignOK As String = "StrRemoveBackGrDesignOK"
-        Public Const StrRemoveLogo As String = "StrRemoveLogo"
-        Public Const StrRemoveLogoOK As String = "StrRemoveLogoOK"
-        Public Const StrSetOK As String = "StrSetOK"
     End Class
     ' Company-record field names (LoadHeaderFields reads the fields PrintLayoutForm.LoadHeaderFields reads, in the same order).
     Private Const CLN As String = ""
@@ -61,7 +62,7 @@ Partial Class DocumentTemplateForm
     End Class
     Private Const br As String = " ", SelNameFields As String = "SELECT ", StrComa As String = ",", StrFrom As String = "FROM", StrWhere As String = "WHERE"
     Private ReadOnly PathDefault As String = Resources2.StringTable.GetString2(175884), SelectLayout As String = Resources2.StringTable.GetString2(54278)
-    Private Const PathNotFound As String = "PathNotFound"
+    Private ReadOnly PathNotFound As String = Resources2.StringTable.GetString2(175618)
     ' Layout reset: title, archive names and the done message as PrintLayoutForm's reset has them; the other
     ' archive names are unknown, so each holds its own name.
     Private ReadOnly LNG_APPLICATION_TITLE As String = Resources2.StringTable.GetString2(1720), DATABASE_DELETED As String = Resources2.StringTable.GetString2(177556),
