@@ -1,5 +1,6 @@
 Imports System.IO
 Imports Apollo.ApolloAPI
+Imports System.Windows.Forms
 
 ' The shared core (issue 4) and the start behind the licence check (issue 5).
 <Collection("AppState")>
@@ -85,5 +86,80 @@ Public Class CoreTests
         Finally
             menu.Dispose()
         End Try
+    End Sub
+    ' Runs a menu entry; while its modal screens show, act() answers each new one (once, after the
+    ' timer tick returns) and the type names of those it took are returned. Message boxes are
+    ' answered with their first button (OK, Yes).
+    Private Shared Function RunEntry(entry As Action, act As Func(Of Form, Boolean)) As Collections.Generic.List(Of String)
+        Dim seen As New Collections.Generic.List(Of String), done As New Collections.Generic.HashSet(Of Form)
+        Using t As New Windows.Forms.Timer With {.Interval = 150}
+            AddHandler t.Tick, Sub()
+                                   For Each f As Form In Linq.Enumerable.ToList(Linq.Enumerable.Cast(Of Form)(Application.OpenForms))
+                                       If Not f.Visible OrElse Not f.Modal OrElse Not done.Add(f) Then Continue For
+                                       If f.GetType().Name.Contains("MessageBox") Then
+                                           f.BeginInvoke(Sub() Linq.Enumerable.First(Linq.Enumerable.OfType(Of Button)(f.Controls)).PerformClick())
+                                       Else
+                                           f.BeginInvoke(Sub() If act(f) Then seen.Add(f.GetType().FullName))
+                                       End If
+                                   Next
+                               End Sub
+            t.Start()
+            entry()
+        End Using
+        Return seen
+    End Function
+
+    ' Main menu: the VAT codes, backup and restore entries open their screens.
+    <Fact>
+    Public Sub MainMenuEntriesOpenTheirScreens()
+        ' The data folder holds one company folder (the restore screen lists them).
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "h004core" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(dir & "AZ1")
+        SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
+        Dim menu As New QuickMastro.frm__MainMenu()
+        Try
+            For Each pair In {(menu.GestioneCodiciIVAToolStripMenuItem, "App.VatDetails.VatRateForm"), (menu.BackupToolStripMenuItem, "BackupTool.BackupForm"), (menu.RipristinoArchiviToolStripMenuItem, "ArchiveExtractor.MainForm")}
+                Dim seen = RunEntry(AddressOf pair.Item1.PerformClick, Function(f) f.GetType().FullName = pair.Item2 AndAlso CloseForm(f))
+                Assert.Contains(pair.Item2, seen)
+            Next
+        Finally
+            menu.Dispose()
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    Private Shared Function CloseForm(f As Form) As Boolean
+        f.Close()
+        Return True
+    End Function
+
+    ' VAT page, VAT payments: with quarterly VAT the period list holds the four quarters; the
+    ' second opens the VA box for June (01/04-30/06); Exit on the next list ends the entry.
+    <Fact>
+    Public Sub VatPaymentsEntryOpensTheVaBoxForTheChosenQuarter()
+        SessionState.AppState.VatPeriodicity = "B" : SessionState.AppState.CurrencyCode = "01/01/2024"
+        SessionState.AppState.UnitOfMeasure = "N"
+        Dim page As New QuickMastro.frm_MenuIVA()
+        page.Show()
+        Dim chosen As PeriodSelection2.PeriodForm = Nothing, box As VatAdjustment.VatAdjustmentForm = Nothing, count As Integer
+        Dim seen = RunEntry(AddressOf page.btnVersamentiIVA.PerformClick,
+            Function(f)
+                Dim p = TryCast(f, PeriodSelection2.PeriodForm)
+                If p IsNot Nothing AndAlso chosen Is Nothing Then
+                    count = p.cmbPeriodo.Items.Count
+                    chosen = p : p.cmbPeriodo.SelectedIndex = 1 : p.cmdOK.PerformClick()
+                ElseIf p IsNot Nothing Then
+                    p.cmdExit.PerformClick()
+                ElseIf TypeOf f Is VatAdjustment.VatAdjustmentForm Then
+                    box = f : f.Close()
+                End If
+                Return True
+            End Function)
+        Assert.Equal(4, count)
+        Assert.Equal("30/06/2024", chosen.SelectedEnd)
+        Assert.Equal("01/04/2024", chosen.SelectedStart)
+        Assert.Equal("06", box.PeriodCode)
+        Assert.Equal("2024", box.FiscalCode)
+        page.Dispose()
     End Sub
 End Class

@@ -113,11 +113,11 @@ ERR_FRM:
         If Not IsLoaded Then
             If MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1109346), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
                 IsBusy = False
-                MyBgWorker.CancelAsync()
+                BgBackup?.CancelAsync()
                 ' DoEvents pumps pending messages after each cancel request. CancelAsync only asks
                 ' the workers to stop.
                 Application.DoEvents()
-                BgWorkerProgBar.CancelAsync()
+                BgWorkerProgBar?.CancelAsync()
                 Application.DoEvents()
                 Application.DoEvents()
                 MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(54382), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
