@@ -66,7 +66,7 @@ Namespace AccountEntry
                     With conto
                         .sCodice = Mid(sTmp, 1, 7)
                         .sDareAvere = Mid(sTmp, 17, 1)
-                        .dImporto = Val(AmountFormatter.ParseAmountText(Mid(sTmp, 8, 9)))
+                        .dImporto = Val(AmountFormatter.DecodeAmountText(Mid(sTmp, 8, 9)))
                         If .sCodice <> Space(7) Then col.Add(conto)
                     End With
                 Next n
@@ -262,7 +262,7 @@ Namespace AccountEntry
                             Dim dRisconto As Decimal = 0
                             Dim iGiorni As Integer = 0
                             dIva = 0
-                            Call RecordProcessor.ComputeAccrual(sRic, sEmi, sDataDoc, sDataReg, dDaRateizzare, dRateo, dRisconto, iGiorni, dIva)
+                            Call RecordProcessor.ComputeInstallmentShares(sRic, sEmi, sDataDoc, sDataReg, dDaRateizzare, dRateo, dRisconto, iGiorni, dIva)
                             .TextMatrix(j, 6) = AmountFormatter.FormatDecimal(dRisconto, 2)
                             .TextMatrix(j, 7) = Str(iGiorni)
                             Dim dQuota As Decimal = dRateo

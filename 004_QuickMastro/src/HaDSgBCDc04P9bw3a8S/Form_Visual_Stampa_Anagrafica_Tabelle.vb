@@ -294,14 +294,14 @@ Partial Friend Class Form_Visual_Stampa_Anagrafica_Tabelle
             End If
         End If
 
-        If OkPrint Then AdjustmentBatch.RunAdjustments(True, "", "", "", True, True, True, True)
+        If OkPrint Then AdjustmentBatch.RebuildBalances(True, "", "", "", True, True, True, True)
 
         Dim theGrid As UC_FLEXGRID.UC_DataGridView = FlexGrid
         ImportOk = AppUtilities.ImportRecords(theGrid)
 
         If AppState.ReportOwnerText = "" Then
             theGrid = FlexGrid
-            OwnerOk = LedgerUtilities.CheckOwnerRecords(theGrid)
+            OwnerOk = LedgerUtilities.ValidateLinkedRecords(theGrid)
         End If
 
         NormalizeRecords()
@@ -310,11 +310,11 @@ Partial Friend Class Form_Visual_Stampa_Anagrafica_Tabelle
 
         ' The same CacheMinutes value 4 skips the status panel update and selects LoadCheckupGrid
         ' below.
-        If AppState.CacheMinutes <> 4 Then AppUtilities.UpdateStatusPanel(False)
+        If AppState.CacheMinutes <> 4 Then AppUtilities.CheckOrderTypeRegisters(False)
 
         SyncRecords()
 
-        If AppUtilities.IsStatementEnabled() Then
+        If AppUtilities.HasBalanceDifferences() Then
             theGrid = FlexGrid
             AppUtilities.FillStatementGrid(theGrid)
         End If
@@ -330,7 +330,7 @@ Partial Friend Class Form_Visual_Stampa_Anagrafica_Tabelle
         GapsFound = FindNumberingGaps()
         CountersOk = CBool(ReadCounters())
 
-        If AppState.IsVisibleTotals And AppState.IsInventoryTracked Then RenewOk = LedgerUtilities.RenewRecords("")
+        If AppState.IsVisibleTotals And AppState.IsInventoryTracked Then RenewOk = LedgerUtilities.RecalculateBalances("")
 
         ' One finding row is enough here, while ShowGridDialog needs at least two.
         If Not (FlexGrid.RowCount - 1 < 0) Then

@@ -107,7 +107,7 @@ Namespace InvoiceEntry4
                             Case 2
                                 sx_Select(BatchRunner.Setting68)
                             Case 3
-                                sx_Select(BatchRunner.CreditNoteIndex)
+                                sx_Select(BatchRunner.QuaternaryCursor)
                             Case 4
                                 sx_Select(BatchRunner.ScanCursor)
                         End Select
@@ -143,7 +143,7 @@ Namespace InvoiceEntry4
 
                             dateResult = 0
                             ' Only a dateResult of 1 counts as inside the range.
-                            Calculations.DateChecks.CheckDateInRange(dateResult, docYear, docMonth, docDay, fromYear, fromMonth, fromDay, toYear, toMonth, toDay)
+                            Calculations.DateChecks.IsDatePartsInRange(dateResult, docYear, docMonth, docDay, fromYear, fromMonth, fromDay, toYear, toMonth, toDay)
                             If dateResult = 1 And status = StringTable.GetString2(94598) Then
                                 ' Consecutive records with the same code are handled once.
                                 If Trim(lastCode) = "" Or Trim(lastCode) <> code Then
@@ -271,7 +271,7 @@ lpNext:
                             Case 2
                                 sx_Select(BatchRunner.Setting68)
                             Case 3
-                                sx_Select(BatchRunner.CreditNoteIndex)
+                                sx_Select(BatchRunner.QuaternaryCursor)
                             Case 4
                                 sx_Select(BatchRunner.ScanCursor)
                         End Select
@@ -296,7 +296,7 @@ lpNext:
                         docYear = Val(Mid(docDate, 7, 4))
 
                         dateResult = 0
-                        Calculations.DateChecks.CheckDateInRange(dateResult, docYear, docMonth, docDay, fromYear, fromMonth, fromDay, toYear, toMonth, toDay)
+                        Calculations.DateChecks.IsDatePartsInRange(dateResult, docYear, docMonth, docDay, fromYear, fromMonth, fromDay, toYear, toMonth, toDay)
                         If dateResult = 1 And status = StringTable.GetString2(94598) Then
                             ' The search code is trimmed, but the record's code is not.
                             If Trim(code) = docCode Then

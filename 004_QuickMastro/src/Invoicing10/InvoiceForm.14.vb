@@ -156,10 +156,10 @@ Partial Friend Class InvoiceForm
             For i = 0 To .RowCount - 1
                 ' An earlier rounding line is removed and totals refreshed first, so txtNetto does
                 ' not already include it.
-                If Trim(.TextMatrix(i, 0)) = Trim(Resources2.StringTable.GetString2(31160)) And Trim(.TextMatrix(i, 1)) = Trim(Resources2.StringTable.GetString2(96780)) Then .RemoveItem(i) : Call RefreshTotals(False) : Exit For
+                If Trim(.TextMatrix(i, 0)) = Trim(Resources2.StringTable.GetString2(31160)) And Trim(.TextMatrix(i, 1)) = Trim(Resources2.StringTable.GetString2(96780)) Then .RemoveItem(i) : Call RecalculateTotals(False) : Exit For
             Next i
 
-            totNetto = Val(Formatting.AmountFormatter.StripFormatting(txtNetto.Text))
+            totNetto = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text))
 
             ' Math.Round rounds halves to even: 12.50 gives 12 and 13.50 gives 14. For 123.40,
             ' Arrot is -0.40.
@@ -209,7 +209,7 @@ Partial Friend Class InvoiceForm
         End With
 
         ' Totals are recomputed so the net includes the new rounding line.
-        Call RefreshTotals(False)
+        Call RecalculateTotals(False)
 
     End Sub
 End Class

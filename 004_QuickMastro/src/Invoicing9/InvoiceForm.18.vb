@@ -84,7 +84,7 @@ Partial Friend Class InvoiceForm
                         Select Case SearchMode
                             Case 1 : Apollo.ApolloAPI.sx_Select(BatchRunner.QuinaryBatchIndex)
                             Case 2 : Apollo.ApolloAPI.sx_Select(BatchRunner.Setting68)
-                            Case 3 : Apollo.ApolloAPI.sx_Select(BatchRunner.DeliveryBatchIndex)
+                            Case 3 : Apollo.ApolloAPI.sx_Select(BatchRunner.QuaternaryCursor)
                             Case 4 : Apollo.ApolloAPI.sx_Select(BatchRunner.ScanCursor)
                         End Select
                         '
@@ -97,7 +97,7 @@ Partial Friend Class InvoiceForm
                         Gg = Val(Mid(DataDocFine, 1, 2)) : Mmf = Val(Mid(DataDocFine, 4, 2)) : Aaf = Val(Mid(DataDocFine, 7, 4))
                         '
                         DateEuro1 = Val(Mid(DataDoc, 7, 4)) : DateEuro2 = Val(Mid(DataDoc, 4, 2)) : DateEuro3 = Val(Mid(DataDoc, 1, 2))
-                        bb = 0 : DateChecks.aDueDateSuperioriDiff(bb, DateEuro1, DateEuro2, DateEuro3, Aa, Mm, Dd, Aaf, Mmf, Gg)
+                        bb = 0 : DateChecks.IsDatePartsInRange(bb, DateEuro1, DateEuro2, DateEuro3, Aa, Mm, Dd, Aaf, Mmf, Gg)
                         If bb = 1 And SerieDoc = "FTdiVE" Then
                             If Trim(NumDoc) = TipoDoc Then
                                 '
@@ -329,7 +329,7 @@ wrapErr:
             Dim IDPRMax As Short
             ' Math.Round on a Decimal rounds halves to even: a net of 123.46 gives -0.46, a net of
             ' 122.50 gives -0.50 and a net of 123.50 gives 0.50.
-            Netto = Val(AmountFormatter.SeccTrim(txtNetto.Text)) : netto0 = System.Math.Round(Netto, 0) : Diff = System.Math.Round(netto0 - Netto, 2)
+            Netto = Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)) : netto0 = System.Math.Round(Netto, 0) : Diff = System.Math.Round(netto0 - Netto, 2)
 
             Dim Xx, Prog, Cicli As Decimal
             IDPRMax = 0 : Prog = 0 : Xx = -1
@@ -340,7 +340,7 @@ wrapErr:
                     IDPRMax = i
                     Exit For
                 End If
-                Prog = Val(AmountFormatter.RoundText(.TextMatrix(i, 5), 2))
+                Prog = Val(AmountFormatter.RoundToDecimals(.TextMatrix(i, 5), 2))
                 Cicli = Val(.TextMatrix(i, 9))
                 If Prog > Xx And Cicli = 0 Then
                     Xx = Prog

@@ -150,8 +150,8 @@ Partial Friend Class InvoiceForm
 
         ' Val reads only '.' as the decimal separator and stops at the first other character, so
         ' the text is normalised first. An empty box stores 0.
-        sx_PutDouble(Resources2.StringTable.GetString2(77926), Val(Formatting.AmountFormatter.NormalizeDecimal(txtAliqRifContrib.Text)))
-        sx_PutDouble(Resources2.StringTable.GetString2(77950), Val(Formatting.AmountFormatter.NormalizeDecimal(txtAliqRifRivalsa.Text)))
+        sx_PutDouble(Resources2.StringTable.GetString2(77926), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRifContrib.Text)))
+        sx_PutDouble(Resources2.StringTable.GetString2(77950), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqRifRivalsa.Text)))
         sx_Close()
     End Sub
 
@@ -176,7 +176,7 @@ Partial Friend Class InvoiceForm
         Dim lstNumFatt As String
         Dim txCliente, txNumFT As String
         Dim frmf As New AccountImport5.ImportForm
-        frmf.CaricaFiltroArticoli(txtCliente.Text, InvoiceNumberBox.Text)
+        frmf.ImportaDati(txtCliente.Text, InvoiceNumberBox.Text)
         frmf.FrameImport.Visible = True
         ' The dialog is modal, so reading starts only after the import dialog is closed.
         frmf.ShowDialog()
@@ -185,7 +185,7 @@ Partial Friend Class InvoiceForm
         txCliente = txtCliente.Text
         txNumFT = InvoiceNumberBox.Text
 
-        Data.BatchRunner.OpenInvoiceRows(Resources2.StringTable.GetString2(70), True)
+        Data.BatchRunner.RunSecondaryScan2(Resources2.StringTable.GetString2(70), True)
         sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30080)))
         ' The seek key is the invoice number followed by the client text, both untrimmed.
         If sx_Seek(InvoiceNumberBox.Text & txCliente) <> 0 Then

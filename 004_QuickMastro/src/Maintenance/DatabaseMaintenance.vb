@@ -259,7 +259,7 @@ Module DatabaseMaintenance
             Fm_XSP164_Progr_Stato.Close()
 
             ReportProcessing.RecordProcessor.PurgeExpiredRecords()
-            RecordMaintenance2.RecordProcessor.PurgeStaleEntries()
+            RecordMaintenance2.RecordProcessor.PurgeExpiredRecords()
             ' The extra ledger cleanup and checkup grid refresh run only when CacheMinutes is 4.
             If AppState.CacheMinutes = 4 Then
                 LedgerOperations.PurgeOtherCodes()
@@ -360,7 +360,7 @@ Module DatabaseMaintenance
             ApolloAPI.sx_Close()
         End If
         ' This runs whether or not the purge above took place.
-        Ledger.Batch.AdjustmentBatch.RebuildAdjustments(True, "", "", "", True, True, True, True)
+        Ledger.Batch.AdjustmentBatch.RebuildBalances(True, "", "", "", True, True, True, True)
     End Sub
 
 End Module

@@ -129,7 +129,7 @@ Namespace PriceListImport
 
             Dim TmpCodpag As Short = 0
             Dim fCodPag As Boolean
-            Dim Frm5555 As New AccountIssuesForm
+            Dim Frm5555 As New HaDSgBCDc04P9bw3a8S.MessageListForm
 
             BatchRunner.ProcessTertiaryBatch4("", True)
             sx_SetOrder(sx_TagArea(StringTable.GetString2(46454)))
@@ -162,7 +162,7 @@ Namespace PriceListImport
 
                 fCodPag = False
 
-                sx_Select(BatchRunner.DetailCursor)
+                sx_Select(BatchRunner.ThirdCursor2)
                 sx_SetOrder(sx_TagArea(StringTable.GetString2(92264)))
 
                 ' The key is entry 16802 followed by the code padded or cut to 45 chars.
@@ -172,12 +172,12 @@ Namespace PriceListImport
                 ' result replaces the first, so such an account is reported unless cTmp itself is
                 ' found.
                 If Not fCodPag Or (cTmp <> "") Then
-                    sx_Select(BatchRunner.DetailCursor)
+                    sx_Select(BatchRunner.ThirdCursor2)
                     sx_SetOrder(sx_TagArea(StringTable.GetString2(46454)))
                     fCodPag = sx_Seek(StringTable.GetString2(16802) & Mid(cTmp & Space(21), 1, 21)) <> 0
                 End If
                 ' Restore the code order so the next iteration's first seek uses it.
-                sx_Select(BatchRunner.DetailCursor)
+                sx_Select(BatchRunner.ThirdCursor2)
                 sx_SetOrder(sx_TagArea(StringTable.GetString2(92264)))
 
                 If fCodPag = False Then
@@ -228,7 +228,7 @@ Namespace PriceListImport
                     nrectot = sx_RecCount()
                     nrecn = 1
                     Do While True
-                        sx_Select(BatchRunner.DetailCursor)
+                        sx_Select(BatchRunner.ThirdCursor2)
                         If sx_Eof() <> 0 Then Exit Do
                         cCodStcon = sx_GetString(StringTable.GetString2(103644))
                         cCodCli = Mid(sx_GetString(StringTable.GetString2(31548)) & Space(30), 1, 30)
@@ -384,12 +384,12 @@ Namespace PriceListImport
                         End If
                         ' The reference passes left another area selected, so the detail cursor is
                         ' reselected.
-                        sx_Select(BatchRunner.DetailCursor)
+                        sx_Select(BatchRunner.ThirdCursor2)
                         sx_Skip(1)
                         If sx_Eof() <> 0 Then Exit Do
                         nrecn += 1
                     Loop
-                    sx_Select(BatchRunner.DetailCursor)
+                    sx_Select(BatchRunner.ThirdCursor2)
                     sx_Close()
                 End If
 
@@ -626,7 +626,7 @@ ErrorHandler:
                         AppState.ArchiveKey = AppState.ClientNote
                         FileSetup.rll_setfile()
 
-                        BatchRunner.ProcessDetailBatch("", True)
+                        BatchRunner.ProcessThirdBatch("", True)
                         nRecTot = sx_RecCount()
                         nRecLetti = 0
                         nPerc = 0
@@ -727,7 +727,7 @@ ErrorHandler:
                                             ' Line layout: account in chars 1-7, amount in 8-16
                                             ' and sign in char 17; the amount is rounded to 2
                                             ' decimals.
-                                            nImporto = Math.Round(Val(AmountFormatter.CleanAmount(Mid(cRigaConto, 8, 9))), 2)
+                                            nImporto = Math.Round(Val(AmountFormatter.NormalizeDecimalText(Mid(cRigaConto, 8, 9))), 2)
                                             If nCol = 0 Then
                                                 cDescAgg = Space(25)
                                             Else
@@ -738,7 +738,7 @@ ErrorHandler:
                                             ' the last lookup are reused.
                                             If cUltimoConto <> cCodConto Then
                                                 cUltimoConto = cCodConto
-                                                sx_Select(BatchRunner.DetailCursor)
+                                                sx_Select(BatchRunner.ThirdCursor2)
                                                 If sx_Seek(cCodConto) <> 0 Then
                                                     rCodCon = Trim(sx_GetString(StringTable.GetString2(31548)))
                                                     rDesCon = Trim(sx_GetString(StringTable.GetString2(31592)))
@@ -776,7 +776,7 @@ ErrorHandler:
                                             cCodConto = Mid(cRigaConto, 1, 7)
                                             cSegno = Mid(cRigaConto, 17, 1)
                                             cSegnoOrig = cSegno
-                                            nImporto = Math.Round(Val(AmountFormatter.CleanAmount(Mid(cRigaConto, 8, 9))), 2)
+                                            nImporto = Math.Round(Val(AmountFormatter.NormalizeDecimalText(Mid(cRigaConto, 8, 9))), 2)
                                             cDescAgg = Space(14)
                                             ' The main line counts only with a non-zero amount.
                                             If Math.Abs(nImporto) > 0 Then nValido = 1
@@ -813,7 +813,7 @@ ErrorHandler:
                                     nMmMov = CInt(Val(Mid(cDataMov, 3, 2)))
                                     nAaMov = CInt(Val(Mid(cDataMov, 5, 4)))
                                     nInRange = 0
-                                    DateChecks.IsDateInRange(nInRange, nAaMov, nMmMov, nGgMov, nAaIni, nMmIni, nGgIni, nAaFin, nMmFin, nGgFin)
+                                    DateChecks.IsDatePartsInRange(nInRange, nAaMov, nMmMov, nGgMov, nAaIni, nMmIni, nGgIni, nAaFin, nMmFin, nGgFin)
                                     If nInRange = 0 Then
                                         nValido = 0
                                         Exit Do
@@ -907,17 +907,17 @@ ErrorHandler:
                                     nNumRiga = CInt(sx_GetDouble(StringTable.GetString2(134974)))
                                     cTipoMov = Mid(cTipoMov, 1, 1)
                                     cContoA = Mid(cRigaConto, 1, 7)
-                                    nImpA = Val(AmountFormatter.CleanAmount(Mid(cRigaConto, 8, 9)))
+                                    nImpA = Val(AmountFormatter.NormalizeDecimalText(Mid(cRigaConto, 8, 9)))
                                     cSegnoA = Mid(cRigaConto, 17, 1)
                                     cRigaConto = sx_GetString(StringTable.GetString2(135150))
-                                    nImpB = Val(AmountFormatter.CleanAmount(Mid(cRigaConto, 8, 9)))
+                                    nImpB = Val(AmountFormatter.NormalizeDecimalText(Mid(cRigaConto, 8, 9)))
                                     cSegnoB = Mid(cRigaConto, 17, 1)
                                     cRifDoc = Mid(cDescDoc, 4, 10)
                                 Else
                                     cDescDoc = sx_GetString(StringTable.GetString2(132866))
                                     nImpA = CDbl(StringTable.GetString2(31134))
                                     cRigaConto = sx_GetString(StringTable.GetString2(135150))
-                                    nImpB = Val(AmountFormatter.CleanAmount(Mid(cRigaConto, 8, 9)))
+                                    nImpB = Val(AmountFormatter.NormalizeDecimalText(Mid(cRigaConto, 8, 9)))
                                     cSegnoB = Mid(cRigaConto, 17, 1)
                                     cRifDoc = ""
                                 End If
@@ -959,7 +959,7 @@ ErrorHandler:
                     cAnnoElab = Trim(Str(cAnnoNum))
                 Loop
 
-                sx_Select(BatchRunner.DetailCursor)
+                sx_Select(BatchRunner.ThirdCursor2)
                 sx_Close()
 
                 ' Restores the year key captured before the loop.

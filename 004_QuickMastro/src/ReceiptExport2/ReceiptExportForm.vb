@@ -352,20 +352,20 @@ Friend Class ReceiptExportForm
 						' Only a non-zero value in columns 100-109 causes the amount in columns
 						' 137-152 to be reformatted. Otherwise both are copied as text.
 						If Val(Mid(rowText, 100, 10)) <> 0 Then
-							Lines(rowNumber).VatField = Mid(rowText, 100, 10)
+							Lines(rowNumber).Field4 = Mid(rowText, 100, 10)
 							Lines(rowNumber).Field10 = AmountFormatter.FormatDecimal(CDec(Val(Mid(rowText, 137, 16))), 2)
 						Else
-							Lines(rowNumber).VatField = Trim(Mid(rowText, 100, 10))
+							Lines(rowNumber).Field4 = Trim(Mid(rowText, 100, 10))
 							Lines(rowNumber).Field10 = Mid(rowText, 137, 16)
 						End If
 						Lines(rowNumber).Field12 = AmountFormatter.NormalizeDecimalText(CStr(Val(Mid(rowText, 161, 7))))
 						Lines(rowNumber).Field6 = Trim(Mid(rowText, 115, 5))
 						Lines(rowNumber).Field8 = AmountFormatter.FormatDecimal(CDec(Val(Mid(rowText, 121, 16))), AppState.PaymentTermsDays)
 						Lines(rowNumber).Field9 = Trim(Mid(rowText, 153, 7))
-						unitPrice = CDec(Val(AmountFormatter.RoundAmountText(Lines(rowNumber).Field12, AppState.PaymentTermsDays))) 'prezzo unitario
-						lineAmount = CDec(Math.Round(Val(AmountFormatter.RoundAmountText(Lines(rowNumber).Field8, 3)), 3)) 'Imponibile riga
-						quantity = CDec(Math.Round(Val(AmountFormatter.RoundAmountText(Lines(rowNumber).Field3, 3)), 3)) 'quantita
-						vatCode = Trim(Lines(rowNumber).VatField)
+						unitPrice = CDec(Val(AmountFormatter.RoundToDecimals(Lines(rowNumber).Field12, AppState.PaymentTermsDays))) 'prezzo unitario
+						lineAmount = CDec(Math.Round(Val(AmountFormatter.RoundToDecimals(Lines(rowNumber).Field8, 3)), 3)) 'Imponibile riga
+						quantity = CDec(Math.Round(Val(AmountFormatter.RoundToDecimals(Lines(rowNumber).Field3, 3)), 3)) 'quantita
+						vatCode = Trim(Lines(rowNumber).Field4)
 						If Mid(vatCode, 1, 1) = "." Then
 							For vatIndex = 1 To VatCount
 								If VatCodes(vatIndex) = vatCode Then
@@ -376,9 +376,9 @@ Friend Class ReceiptExportForm
 						End If
 						'Non imponibile
 						exemptFlag = " "
-						If Mid(Lines(rowNumber).VatField, 1, 1) = "*" Then exemptFlag = myLabels.Str_No
-						If Mid(Lines(rowNumber).VatField, 1, 1) = "#" Then exemptFlag = "1"
-						If Mid(Lines(rowNumber).VatField, 1, 1) = "$" Then exemptFlag = "1"
+						If Mid(Lines(rowNumber).Field4, 1, 1) = "*" Then exemptFlag = myLabels.Str_No
+						If Mid(Lines(rowNumber).Field4, 1, 1) = "#" Then exemptFlag = "1"
+						If Mid(Lines(rowNumber).Field4, 1, 1) = "$" Then exemptFlag = "1"
 						'Non deducibile
 						nonDeductibleFlag = " "
 						nonRevenueFlag = " "
@@ -544,7 +544,7 @@ ErrorHandler: MsgBox(My.Application.Info.Title & " " & Err.Description, MsgBoxSt
 	Private Sub cmdCreaFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCreaFile.Click
 		' The permission check comes before anything else, so users without modify rights get no
 		' file.
-		If LicenseChecks.CanModify(My.Application.Info.Title, False) = False Then Exit Sub 'controllo se può modificare
+		If LicenseChecks.IsFieldEditable(My.Application.Info.Title, False) = False Then Exit Sub 'controllo se può modificare
 		If SelectedCount = 0 Then
 			MsgBox(myLabels.Str_NotSel & vbNewLine & "Per generare il file è necessario prima effettuare una ricerca", MsgBoxStyle.Information, My.Application.Info.Title)
 			Exit Sub
