@@ -139,6 +139,10 @@ Public Class CoreTests
     Public Sub VatPaymentsEntryOpensTheVaBoxForTheChosenQuarter()
         SessionState.AppState.VatPeriodicity = "B" : SessionState.AppState.CurrencyCode = "01/01/2024"
         SessionState.AppState.UnitOfMeasure = "N"
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "h004core" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(dir)
+        SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
+        FileServices.FileSetup.rll_setfile()
         Dim page As New QuickMastro.frm_MenuIVA()
         page.Show()
         Dim chosen As PeriodSelection2.PeriodForm = Nothing, box As VatAdjustment.VatAdjustmentForm = Nothing, count As Integer
@@ -161,5 +165,6 @@ Public Class CoreTests
         Assert.Equal("06", box.PeriodCode)
         Assert.Equal("2024", box.FiscalCode)
         page.Dispose()
+        Directory.Delete(dir, True)
     End Sub
 End Class
