@@ -700,17 +700,16 @@ Partial Friend Class MainForm
                         selectionCodes = ""
 
                         ' When selection codes are given, FilingType is cleared and the codes go
-                        ' to PrepareSelection instead.
+                        ' to GestioneLavorazioni instead.
                         If exportForm.SelectedAnagraficaCodes Is Nothing OrElse exportForm.SelectedAnagraficaCodes = "" Then
-                            .FilingType = exportForm.SelectedFilingType
+                            .FilingType = exportForm.Percipiente
                         Else
                             .FilingType = ""
                             selectionCodes = exportForm.SelectedAnagraficaCodes
                         End If
 
                         .FlagTwo = exportForm.AllPercipients
-                        .IntValue = exportForm.SelectedCount
-                        .PrintDate = exportForm.PrintDate
+                        .IntValue = exportForm.NumCertificaz
 
                         filePath = Trim(exportForm.SelectedFilePath)
 
@@ -719,7 +718,7 @@ Partial Friend Class MainForm
                             .cmdElaborazSelettiva.Visible = False
                             .LoadCertificationFile(filePath)
                         Else
-                            .PrepareSelection(selectionCodes)
+                            .GestioneLavorazioni(selectionCodes)
                         End If
 
                         certForm.ShowDialog()

@@ -424,7 +424,7 @@ L0:
 
             Ricerca.ShowDialog()
 
-            Select Case Ricerca.LastKeyCode
+            Select Case Ricerca.ExitKey
                 ' 27 is the Escape key code; any other way of closing runs the ledger with the
                 ' chosen filters.
                 Case 27

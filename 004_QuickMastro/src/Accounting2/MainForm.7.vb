@@ -288,9 +288,8 @@ RunInputWizard_Error:
         Dim dList As New LedgerReports.Dialogs.LedgerPrintForm
 
         IndexMastroStart = 0
-        ' The first pass covers every ledger. With 5 items the range is index 0 to 4. The count is
-        ' read from the default frmAskMALL instance, not from dList.
-        IndexMastroEnd = My.Forms.frmAskMALL.comboMastroEnd.Items.Count - 1
+        ' The first pass covers every ledger. With 5 items the range is index 0 to 4.
+        IndexMastroEnd = dList.comboMastroEnd.Items.Count - 1
 
 Inizio:
 

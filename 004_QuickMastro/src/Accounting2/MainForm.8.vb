@@ -29,7 +29,7 @@ Partial Friend Class MainForm
         ' Exit code 3 from the options dialog ends the loop. Escape from the settlement form also
         ' ends it. Any other result shows the options dialog again with a new settlement form.
         Do
-            Dim frmG As New VatSettlement.AccountingMainForm
+            Dim frmG As New AccountingUi.AccountingMainForm
             Dim fFatture As New Invoicing.PrintOptions.PrintOptionsForm
             fFatture.ShowDialog()
             Tmp = fFatture.ExitCode
@@ -228,7 +228,7 @@ Partial Friend Class MainForm
                 With FrmReg5Senza
                     .OpenedFromDetail = FrmRegContab5.IncludeBrogliaccio
                     .StartNumberText = FrmRegContab5.StartNumber
-                    ._filterTextFour = FrmRegContab5.FilterText
+                    ._filterTextFour = FrmRegContab5.EndNumber
                     ._flagTen = FrmRegContab5.IncludeNumRiga
                     ._flagSeven = FrmRegContab5.IncludeDeskAgg
                     .ShowHeaders = FrmRegContab5.IncludePageNumber
