@@ -530,28 +530,28 @@ Friend Class DocumentSearchForm
 
             If Not ExitKey = 27 Then
                 With _resultRecord
-                    .FilterValue1 = ""
-                    .FilterValue2 = ""
+                    .FilterValue = ""
+                    .FilterCode = ""
 
-                    .DateFrom = _dateFromText
-                    .DateTo = _dateToText
-                    .GroupCode = _groupText
+                    .FirstDate = _dateFromText
+                    .LastDate = _dateToText
+                    .FirstAccount = _groupText
                     .AccountCode = _accountText
 
-                    .SelectedCode = _selectedCode
+                    .AccountName = _selectedCode
                     .AmountFrom = _amountFromText
                     .AmountTo = _amountToText
-                    .IncludeCorrections = _corrections
-                    .IncludePurchaseInvoices = _purchaseInvoices
-                    .IncludeSalesInvoices = _salesInvoices
+                    .FilterCategory1 = _corrections
+                    .FilterCategory3 = _purchaseInvoices
+                    .FilterCategory2 = _salesInvoices
 
-                    .IncludeReceipts = _receipts
-                    .IncludeMovements = _movements
-                    .IncludePayments = _payments
-                    .UseVatProtocols = _vatProtected
-                    .UseDocumentDate = _documentDate
-                    .UpdateProgDate = _progDateSelected
-                    .ProgDateText = txtDataProg.Text
+                    .FilterCategory4 = _receipts
+                    .FilterCategory5 = _movements
+                    .FilterCategory6 = _payments
+                    .FilterCategory7 = _vatProtected
+                    .AlternateOrder = _documentDate
+                    .UseTimeoutArchive = _progDateSelected
+                    .TimeoutArchive = txtDataProg.Text
                 End With
             End If
 

@@ -194,11 +194,11 @@ Partial Friend Class DeferredVatForm
         End If
         If datSea.SelectedRows.Count > 0 Then
 
-            ' Only the first selected row decides the range and whether entries are imported or
-            ' posted.
-            tipC = datSea.SelectedRows.Item(0).TypeCode
-            d1 = datSea.SelectedRows.Item(0).DateFrom
-            d2 = datSea.SelectedRows.Item(0).DateTo
+            ' The search's customer/supplier option and date range decide whether entries are
+            ' imported or posted (the selected rows carry neither).
+            tipC = ExtraText
+            d1 = FilePath
+            d2 = FileName
 
             ' Padding to two characters lets a type code shorter than two characters still be
             ' compared.
