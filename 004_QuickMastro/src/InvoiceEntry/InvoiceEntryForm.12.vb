@@ -46,7 +46,7 @@ Partial Class InvoiceEntryForm
     End Sub
 
     Private Sub FocusGridIfVisible(sender As Object, e As EventArgs) Handles chkRatei.CheckedChanged
-        OvCFBROWimi()
+        UpdateAccruals()
         ' Focus moves only if the frame is visible after the call above.
         If frameRatei.Visible Then
             FlexRatei.Focus()

@@ -64,7 +64,7 @@ Partial Class InvoiceEntryForm
             ' If this pass does not run, DateText and DocumentDate keep LastRunStamp and
             ' NextDebitNumber/NextCreditNumber keep their previous values when they reach
             ' ApplyMode.
-            If BatchRunner.f_aiutoIMP_POTPA("", True) Then
+            If BatchRunner.ProcessThirdBatch("", True) Then
 
                 ' sx_Seek returns 0 when the key is not found. All areas are then closed and the
                 ' form is closed with HasErrors, IsPrinting and IsReadOnly set, so the caller can
@@ -137,10 +137,10 @@ Partial Class InvoiceEntryForm
                 wDataReg = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(134882))
                 w_DocLetto_2 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(134916))
 
-                nPROTC_IVA_AC_RR = Apollo.ApolloAPI.sx_GetInteger(StringTable.GetString2(490636))
+                SalesRateCount = Apollo.ApolloAPI.sx_GetInteger(StringTable.GetString2(490636))
 
                 w_DocLetto_2 = Mid(w_DocLetto_2, 1, 1)
-                NextCreditNumber = nPROTC_IVA_AC_RR + SessionState.AppState.HeaderRowHeight
+                NextCreditNumber = SalesRateCount + SessionState.AppState.HeaderRowHeight
                 wCodCliFor = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(489920))
 
                 _salesVatCode = Mid(wCodCliFor, 1, 7)
