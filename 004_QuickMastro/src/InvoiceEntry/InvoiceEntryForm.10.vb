@@ -75,8 +75,8 @@ Partial Friend Class InvoiceEntryForm
         '-------------------------------------------------
         ApplyCharFormatting(purchaseRows, salesRows)
 
-        ' Runs before any check, so a cancelled attempt also starts from reset state.
-        ResetState()
+        ' The accrual grid is refreshed before any check, so also when a check fails.
+        UpdateAccruals()
 
         _fileDescription = ""
 

@@ -72,7 +72,7 @@ Partial Friend Class InvoiceEntryForm
         Dim sCodClixFor(9) As Object
 
         Call ApplyCharFormatting(rowsFA, rowsFV)
-        Call ResetGrids()
+        Call UpdateAccruals()
         _fileDescription = ""
         Dim nCheck As Short
 

@@ -663,7 +663,7 @@ Partial Class InvoiceEntryForm
 
             End If
 
-            Call InitTipoDocOCR()
+            Call UpdateAccruals()
 
         End If
 

@@ -254,7 +254,7 @@ Partial Friend Class InvoiceEntryForm
                                     .TextMatrix(CmRowUnD, 0) = AppState.CurrentCode
                                     .TextMatrix(CmRowUnD, 1) = AppState.CurrentDescription
                                     ' Links the source row to its generated discount row.
-                                    LinkDetailRow(i, CmRowUnD)
+                                    GrdDetail_SelChange(i, CmRowUnD)
 
                                 Else
                                     ' Any other non-marker value in column 3 is treated as a VAT
@@ -438,7 +438,7 @@ Partial Friend Class InvoiceEntryForm
             totFA = Math.Round(totFA + totFAS + totFAC, 2)
         Next
         '-------------------------------------------------------------------
-        RefreshTotals()
+        UpdateAccruals()
         btnTotaleDinamico.Text = StringTable.GetString2(672) & AmountFormatter.FormatDecimal(totFA, 2) & StringTable.GetString2(678)
 
         IsProgressPending = False
