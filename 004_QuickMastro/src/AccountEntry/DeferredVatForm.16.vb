@@ -745,7 +745,7 @@ Partial Friend Class DeferredVatForm
                 wEmissione = True
             End If
 
-            If Not (LedgerUtilities.UpdateCustomerVendorList(ActiveVatCode, _keyPrefixes(0), wNumReg, wDataCompl, RoundingAmount, VatAmount, DebitAmount, wEmissione)) Then
+            If Not (LedgerUtilities.ApplyAllocation(ActiveVatCode, _keyPrefixes(0), wNumReg, wDataCompl, RoundingAmount, VatAmount, DebitAmount, wEmissione)) Then
                 MsgBox("Errore. Registrazione contabile non effettuata con l' elenchi clienti fornitori." & Chr(13) & "Impossibile stampare o andare in prima nota", vbInformation)
             End If
             bRicalcolo = LedgerUtilities.RecalculateBalances(New String(BUFINI_REG(1).Part1))

@@ -639,11 +639,11 @@ Namespace AccountEntry
                     If Mid(AuxiliaryCode, 1, 1) = "1" Then
                         ' referenceDate is in ddmmyyyy form, so characters 5-8 are the year. The
                         ' result is "2999" followed by that year, and yearShifted tells
-                        ' LinkReferenceDetail about the change.
+                        ' ApplyAllocation to close the row.
                         referenceDate = "2999" & Mid(referenceDate, 5, 4) : yearShifted = True
                     End If
                     ' A False result does not stop the save. It only shows the message.
-                    If LedgerUtilities.LinkReferenceDetail(ActiveVatCode, _keyPrefixes(0), referenceNumber, referenceDate, CollectedAmount, CreditAmount, DebitAmount, yearShifted) = False Then MsgBox(" * Attenzione questa scrittura non può avere dettaglio di riferimento." & vbCrLf & " Sarà presa in esame dalla prossima stampa.", vbInformation, vbNullString)
+                    If LedgerUtilities.ApplyAllocation(ActiveVatCode, _keyPrefixes(0), referenceNumber, referenceDate, CollectedAmount, CreditAmount, DebitAmount, yearShifted) = False Then MsgBox(" * Attenzione questa scrittura non può avere dettaglio di riferimento." & vbCrLf & " Sarà presa in esame dalla prossima stampa.", vbInformation, vbNullString)
                 End If
 
                 If (AppState.CacheMinutes = 4 Or AppState.IsSecureMode = True Or AppState.IsReportLocked = True) And (Mid(AccountCodePrefix & Space(3), 1, 3) = "3.8" Or Mid(AccountCodePrefix & Space(5), 1, 5) = "20.11" Or Mid(AccountCodePrefix & Space(4), 1, 4) = "18.0" Or Mid(AccountCodePrefix & Space(5), 1, 5) = "20.10") Then
