@@ -103,6 +103,7 @@ Public Class PartB2_AccountingTests
         Dim d As String = IO.Path.Combine(IO.Path.GetTempPath(), "b2_" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(d)
         SessionState.AppState.ClientCode = d & "/" : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = ""
+        FileServices.FileSetup.rll_setfile()
         SessionState.AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Windows.Forms.Screen.PrimaryScreen}
         SessionState.AppState.ScreenInfo = SessionState.AppState.MainMenuForm
         Apollo.ApolloAPI.sx_Use(IO.Path.Combine(d, "OpenMainArea.dbf"), "", 2, 3)
