@@ -189,7 +189,7 @@ Partial Friend Class AccountForm
         ' The attachment text is read only when the path is set and the file exists. Otherwise it
         ' stays empty.
         If Trim$(AttachmentPath) <> "" AndAlso File.Exists(AttachmentPath) Then
-            str_Appoggio = AppHelpers.LoadAttachmentText()
+            str_Appoggio = AppHelpers.NextProgressiveNumber()
         Else
             str_Appoggio = ""
         End If
@@ -300,7 +300,7 @@ Partial Friend Class AccountForm
                     Next xDare
 
 
-                    AppHelpers.ValidateAccounts(vCodeIntCodeIntero, importoString, mskDataReg.Text, UBound(importoString))
+                    AppHelpers.CheckLineLimit(vCodeIntCodeIntero, importoString, mskDataReg.Text, UBound(importoString))
 
 
                     ' The record is appended blank, filled field by field and committed at the end
