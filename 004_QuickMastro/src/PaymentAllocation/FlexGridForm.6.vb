@@ -8,9 +8,6 @@ Partial Class FlexGridForm
         End If
     End Sub
 
-    ' Edit mode of the allocation grid (no caller sets it, so an edit stays on its own row).
-    Public ModalitaEdit As Boolean
-
     Private Sub SyncMatchingRows(sender As Object, e As DataGridViewCellEventArgs) Handles FlexConti.CellEndEdit
         Dim maxrow As Integer
         Dim K As Integer

@@ -51,7 +51,6 @@ Partial Friend Class FlexGridForm
     ''' asked; answering No drops the credit notes and recomputes. It always sets PendingAmount.
     ''' </summary>
     Private Function ValidateTotals() As Boolean
-        Dim Riga As Integer
         ValidateTotals = True
         Dim TotalePagamenti As Decimal = 0
         Dim Totaleriga As Decimal = 0
@@ -157,7 +156,6 @@ Partial Friend Class FlexGridForm
     ''' Only credit-note rows add to the credit-note label.
     ''' </summary>
     Private Sub UpdateCreditNoteTotal()
-        Dim Riga As Integer
         Dim TotaleIncassatoNonPagato As Double = 0
         Dim TotaleNC As Double = 0
         With FlexConti
@@ -197,7 +195,6 @@ Partial Friend Class FlexGridForm
     ''' Column 12 is totalled over data rows without credit notes, and column 11 over all rows.
     ''' </summary>
     Private Sub UpdateGridTotals()
-        Dim Riga As Integer
         Dim Totaleriga As Double = 0.0
         Dim TotaleInincassoPagato As Double = 0.0
         Dim TotalePagato As Double = 0.0
