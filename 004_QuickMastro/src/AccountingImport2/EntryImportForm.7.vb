@@ -6,6 +6,10 @@ Imports SessionState
 Namespace AccountingImport2
 Partial Friend Class EntryImportForm
     Inherits System.Windows.Forms.Form
+    ' SetGridStyle value with no predefined look (8 has no branch in the grid): the grid keeps the colours and fonts set after it.
+    Private Enum vbGridPredefined
+        vbGridCustom = 8
+    End Enum
 
     Private Sub LoadModelGrid(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
         Dim tipoModello As String = cmbTipoModello.Text.Trim
