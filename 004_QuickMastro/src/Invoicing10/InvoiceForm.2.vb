@@ -9,10 +9,10 @@ Partial Friend Class InvoiceForm
     Dim SuppressInfoMessage As Boolean = False
     Dim _attachmentLockedByRegistry As Boolean = False
     Dim _attachmentLockedByPdf As Boolean = False
-    Dim CustomerCode As String = ""
+    Public CustomerCode As String = ""
     Dim IsPrintEnabled As Boolean = False
     Dim _isDefaultListino As Boolean = False
-    Dim InvoiceNumber As String = ""
+    Public InvoiceNumber As String = ""
     Dim ReferenceText As String = ""
     Dim _attachmentPath As String = ""
     Dim _lastSearchCode As String = ""

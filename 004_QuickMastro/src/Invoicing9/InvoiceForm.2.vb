@@ -63,10 +63,10 @@ Partial Friend Class InvoiceForm
     Private IsLoading As Boolean = False
     Private IsDirty As Boolean = False
     Private IsCancelMode As Boolean = False
-    Private ActionCode As String = ""
+    Public ActionCode As String = ""
     Private IsConfirmed As Boolean = False
     Private HasDefaultListino As Boolean = False
-    Private FormattedNumber As String = ""
+    Public FormattedNumber As String = ""
     Private ClientNote As String = ""
     Private IsEanMode As Boolean = False
     Private ArticleFilter As String = ""
@@ -80,7 +80,7 @@ Partial Friend Class InvoiceForm
     ''' </summary>
     Private ArticleRows(150, 10) As String
     Private PriceRows(1480, 3) As String
-    Private SearchMode As Integer = 1
+    Public SearchMode As Integer = 1
     Private ArticleCodes(3000) As String
     Private DescriptionList(300) As String
     Private UnitList(300) As String

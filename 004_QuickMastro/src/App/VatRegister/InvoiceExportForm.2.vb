@@ -81,7 +81,7 @@ Partial Friend Class InvoiceExportForm
                 wMessError = gridRegIVA.TextMatrix(N, 28).Trim
                 ' In check mode, any text in column 28 stops the whole run before anything is
                 ' sent.
-                If pCheck And AmountTools.AppHelpers.IsBlank(wMessError) = False Then
+                If pCheck And String.IsNullOrWhiteSpace(wMessError) = False Then
                     wCodClie = gridRegIVA.TextMatrix(N, 2)
                     wNum = gridRegIVA.TextMatrix(N, 3)
 
@@ -395,7 +395,7 @@ Partial Friend Class InvoiceExportForm
 
             ' An empty tax code is not checked.
             If wCodf <> "" Then
-                wCheck = AmountTools.AppHelpers.ValidateFiscalCode(wCodf, StringTable.GetString2(8586))
+                wCheck = AmountTools.AppHelpers.ControllaPIVACF(wCodf, StringTable.GetString2(8586))
                 If wCheck <> 0 Then
                     ' The number is padded or cut to 15 characters so the list columns line up.
                     wGridListVIEW.AddGridRow(wCodClie & StringTable.GetString2(480) & Mid(wNum & Space(15), 1, 15) & StringTable.GetString2(920158) & wPiva & StringTable.GetString2(480) & wCodf, "", False)
@@ -429,7 +429,7 @@ Partial Friend Class InvoiceExportForm
 
     End Sub
 
-    Private Sub OnEditRecordClicked(sender As System.Object, e As System.EventArgs) Handles cmdFileQUATAREN.Click
+    Private Sub OnEditRecordClicked(sender As System.Object, e As System.EventArgs) Handles cmdFileCONAD.Click
 
 
         ' Without this feature, the button does nothing.

@@ -242,7 +242,7 @@ Namespace App.VatRegister
                             SalesOrd.PartText += GetString2(2238)
                         End If
 
-                        sx_Select(BatchRunner.DocumentsArea)
+                        sx_Select(BatchRunner.ThirdCursor2)
 
                         ' When the seek fails, a message is shown but the row is still processed.
                         ' CalcFOR, D9, D10 and D8 then keep their earlier values.

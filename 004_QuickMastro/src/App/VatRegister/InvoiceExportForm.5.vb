@@ -77,7 +77,7 @@ Namespace App.VatRegister
             _dataValue1 = mskData1.Text
             _dataValue2 = mskData2.Text
 
-            If chkInevasi.CheckState = CheckState.Checked Then _onlyUnprocessed = True Else _onlyUnprocessed = False
+            If chkInevasi.CheckState = CheckState.Checked Then _optionFlag = True Else _optionFlag = False
             If chkSoloDocEvasi.Checked Then _showDetails = True Else _showDetails = False
 
             Dim ShowRitMode As Boolean = False
@@ -600,7 +600,7 @@ Namespace App.VatRegister
             ' gives 24. The scan loop then runs one pass per year in that range.
             annoInizio = CShort(Val(Mid(dataInizio, 9, 2)))
             annoFine = CShort(Val(Mid(dataFine, 9, 2)))
-            InitializeView()
+            ApriSchedaRicerca()
             ApplyColumnVisibility()
 
             fuoriPeriodo = False
@@ -787,7 +787,7 @@ Namespace App.VatRegister
                                 ' The two options work in opposite directions. The first keeps
                                 ' only records whose status matches StringTable entry 94598. The
                                 ' second drops those same records. With both set, nothing passes.
-                                If _onlyUnprocessed And statoEvasione <> StringTable.GetString2(94598) Then inPeriodo = 0
+                                If _optionFlag And statoEvasione <> StringTable.GetString2(94598) Then inPeriodo = 0
                                 If _showDetails And statoEvasione = StringTable.GetString2(94598) Then inPeriodo = 0
                                 ultimoInPeriodo = inPeriodo
                             Else
@@ -1060,7 +1060,7 @@ Namespace App.VatRegister
                                         Loop Until ApolloAPI.sx_Eof() <> 0
                                     End If
                                 End If
-                                ApolloAPI.sx_Select(BatchRunner.CustomerArea)
+                                ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                                 ' When the customer code is not found, a message is shown but
                                 ' loading continues. The customer fields then still hold whatever
                                 ' the last found customer set.

@@ -77,7 +77,7 @@ Partial Friend Class InvoiceExportForm
                 x.ActionKind = ActionMode2
                 x.DocumentType2 = numfat
                 x.CustomerAddress = "N"
-                x.CustomerCode = "0000"
+                x.CustomerName = "0000"
                 x.SoloVisualizza()
                 x.ShowDialog()
             End If
@@ -99,6 +99,7 @@ Partial Friend Class InvoiceExportForm
 
     Public Sub RunCheckup()
         Dim quanticambiati As Integer = 0
+        Dim frmCheckup As New HaDSgBCDc04P9bw3a8S.frmCheckup
         Dim rnd As New Random
         ' The random suffix runs from 0 to 49.
         Dim openResult As Integer = BatchRunner.TryOpenUniqueFile(AppState.ItemUnit, "", "CHECKXML" & rnd.Next(50).ToString)
@@ -113,9 +114,9 @@ Partial Friend Class InvoiceExportForm
             If fullname <> "" Then
                 ' Dir returns an empty string when the file is not found.
                 If Dir(fullname, FileAttribute.Normal) = "" Then
-                    frmCheckup.ScriviRiga("Cod:" & ValFile & " - Data:" & ValPath, "", False)
-                    frmCheckup.ScriviRiga("IlFile:" & fullname, "", False)
-                    frmCheckup.ScriviRiga("Non Esiste ancora", "", False)
+                    frmCheckup.AddGridRow("Cod:" & ValFile & " - Data:" & ValPath, "", False)
+                    frmCheckup.AddGridRow("IlFile:" & fullname, "", False)
+                    frmCheckup.AddGridRow("Non Esiste ancora", "", False)
                     quanticambiati += 1
                 End If
             End If
@@ -127,7 +128,7 @@ Partial Friend Class InvoiceExportForm
         If quanticambiati > 0 Then
             frmCheckup.ShowDialog()
         Else
-            MsgBox("Tutto è aggiornato.  Non c'era nessun nome che volesse cambiare", vbInformation, NOMEAPPLICA)
+            MsgBox("Tutto è aggiornato.  Non c'era nessun nome che volesse cambiare", vbInformation, Activation.LicenseChecks.AppName)
         End If
         frmCheckup.Close()
     End Sub
@@ -137,12 +138,12 @@ Partial Friend Class InvoiceExportForm
         NewCancel = e.Cancel
         ' Any error while normalising the date puts the fallback value in the field.
         On Error GoTo MyErrorCheck
-        mskData1.Text = CStr(AppHelpers.sx_CheckDateNum(mskData1.Text, False))
+        mskData1.Text = CStr(AppHelpers.NormalizeDateString(mskData1.Text, False))
         If Trim(mskData1.Text) = "" Or Not IsDate(mskData1.Text) Then mskData1.Text = AppState.CurrencyCode
         Dim dataVerifica As String = mskData1.Text.Trim()
         ' This is reached only when the fallback value itself is not a date.
         If Not IsDate(dataVerifica) Then
-            MsgBox("Data non riconosciuta " & dataVerifica, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, NOMEAPPLICA)
+            MsgBox("Data non riconosciuta " & dataVerifica, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, Activation.LicenseChecks.AppName)
             mskData1.Text = AppState.CurrencyCode
             Exit Sub
         End If
@@ -158,11 +159,11 @@ MyExit1:
         Dim NewCancel As Boolean
         NewCancel = e.Cancel
         On Error GoTo MyErrorCheck
-        mskData2.Text = CStr(AppHelpers.sx_CheckDateNum(mskData2.Text, False))
+        mskData2.Text = CStr(AppHelpers.NormalizeDateString(mskData2.Text, False))
         If Trim(mskData2.Text) = "" Or Not IsDate(mskData2.Text) Then mskData2.Text = AppState.CurrencySymbol
         Dim dataVerifica As String = mskData2.Text.Trim()
         If Not IsDate(dataVerifica) Then
-            MsgBox("Data non riconosciuta " & dataVerifica, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, NOMEAPPLICA)
+            MsgBox("Data non riconosciuta " & dataVerifica, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, Activation.LicenseChecks.AppName)
             mskData2.Text = AppState.CurrencyCode
             Exit Sub
         End If
@@ -279,7 +280,7 @@ MyExit1:
             If gridRegIVA.Cols >= 24 And Val(tipodoc) < 10 Then tipodoc = Trim(gridRegIVA.TextMatrix(RigaSec, 19))
             ' Only rows whose type equals AppState.ClientNote can be opened.
             If tipodoc <> AppState.ClientNote Then
-                MsgBox("La gestione è solo sulle fatture: " & tipodoc, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, NOMEAPPLICA)
+                MsgBox("La gestione è solo sulle fatture: " & tipodoc, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, Activation.LicenseChecks.AppName)
             Else
                 OpenRowDocument(e.RowIndex)
             End If
@@ -332,7 +333,7 @@ MyExit1:
             ' whatever the export returns.
             gridRegIVA.set_ColHidden(HiddenColumnIndex, True)
             If ExcelExport.ExportGridToFile(saveFileDialog1.FileName, gridRegIVA, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, 0, "", False, -1, 0) Then
-                If MsgBox("Excel creato, Apro ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, NOMEAPPLICA) = vbYes Then
+                If MsgBox("Excel creato, Apro ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, Activation.LicenseChecks.AppName) = vbYes Then
                     AppHelpers.OpenFileExternally(saveFileDialog1.FileName, "")
                 End If
             End If

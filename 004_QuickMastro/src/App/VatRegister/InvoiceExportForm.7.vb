@@ -61,7 +61,7 @@ Partial Friend Class InvoiceExportForm
             _isLoading = True
             ResizeToScreen()
 
-            Dim frmData As New frm_FT_AskDataReg
+            Dim frmData As New frm_AskDataPeriodo
             frmData.pubIsFromMenu = True
             frmData.ShowDialog()
             ' An empty ThemeName is taken as no date range, and the window closes.

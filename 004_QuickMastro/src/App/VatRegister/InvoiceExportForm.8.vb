@@ -107,7 +107,7 @@ Partial Friend Class InvoiceExportForm
                         ' records together. The loop stops at the first foreign record or at end
                         ' of file.
                         Do
-                            Apollo.ApolloAPI.sx_Select(CShort(Data.BatchRunner.AreaIndex))
+                            Apollo.ApolloAPI.sx_Select(CShort(Data.BatchRunner.MainUseStatus))
                             Dim vTipoDocAll As String = Trim(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(490636)))
                             Dim vNumDocAll As String = Trim(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(902670)))
                             Dim vNumPrg As String = Trim(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(393914)))
@@ -152,7 +152,7 @@ Partial Friend Class InvoiceExportForm
                         Apollo.ApolloAPI.sx_Close()
                     End If
                     ' The attachment area is closed even when no record was found.
-                    Apollo.ApolloAPI.sx_Select(CShort(Data.BatchRunner.AreaIndex))
+                    Apollo.ApolloAPI.sx_Select(CShort(Data.BatchRunner.MainUseStatus))
                     Apollo.ApolloAPI.sx_Close()
                     ' The file is deleted only after both tables are closed. A delete error is
                     ' ignored and the list is still reloaded.
@@ -333,7 +333,7 @@ Partial Friend Class InvoiceExportForm
                         QuitNOMsgBoxDone = True
 
                         Dim frm_InserimentoMov As New Invoicing4.InvoiceForm
-                        frm_InserimentoMov.RecordNumber = numProNota
+                        frm_InserimentoMov.InvoiceNumber = numProNota
                         frm_InserimentoMov.ModeIndex = ActionMode2
                         If frm_InserimentoMov.SetModCancella Then
                             frm_InserimentoMov.BringToFront()

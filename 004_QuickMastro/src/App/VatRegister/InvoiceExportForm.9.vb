@@ -145,7 +145,7 @@ Partial Friend Class InvoiceExportForm
         Dim varpathFileXml As String = frmXml1.CreazioneCumulativa("")
         If varpathFileXml <> "" Then
             If IO.File.Exists(varpathFileXml) Then
-                AmountTools.AppHelpers.OpenSavedFile(varpathFileXml, Resources2.StringTable.GetString2(26292))
+                AmountTools.AppHelpers.ShellOpen(varpathFileXml, Resources2.StringTable.GetString2(26292))
             End If
         End If
         Me.Visible = True
