@@ -21,10 +21,10 @@ Partial Friend Class AccountingForm
             Dim cont As Integer = 0
             Dim r As Integer
 
-            ' Hide every row whose column 0 is not c_CLIENTE, so only client rows print, and count
-            ' the client rows kept.
+            ' Hide every row whose column 0 is not checked ("-1"), so only selected rows print, and count
+            ' the selected rows kept.
             For r = 0 To FlexConti.RowCount - 1
-                If FlexConti.TextMatrix(r, 0) <> c_CLIENTE Then
+                If FlexConti.TextMatrix(r, 0) <> ChkFDest Then
                     FlexConti.RowHidden(r) = True
                 Else
                     cont += 1

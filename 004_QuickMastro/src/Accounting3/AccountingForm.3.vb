@@ -444,7 +444,7 @@ Namespace Accounting3
                     Indirizzo = ""
                     Approvazione = ""
                     Approvazione_Alt = ""
-                    ApolloAPI.sx_Select(Data.BatchRunner.AccountsArea)
+                    ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
                     If ApolloAPI.sx_Seek(Codice_Conto) <> 0 Then
                         Descrizione_Conto = ApolloAPI.sx_GetString(StringTable.GetString2(31548)).TrimEnd()
                         Descrizione_Conto2 = ApolloAPI.sx_GetString(StringTable.GetString2(31600)).TrimEnd()

@@ -303,7 +303,7 @@ Partial Friend Class AccountingForm
 
                         ' Any payments found send the row to the payment dialog instead of a
                         ' proforma.
-                        nPagamenti = RecordMaintenance.LedgerUtilities.CountPayments(DataDoc, ListTotanno(0))
+                        nPagamenti = RecordMaintenance.LedgerUtilities.CountMatchingRecords(DataDoc, ListTotanno(0))
 
                         ' Both outputs start as DataDoc. If the lookup leaves them unchanged, the
                         ' code is appended twice.

@@ -19,7 +19,7 @@ Partial Class CertificationForm
 
         ' The reset and grid setup must run before the loop, because the loop only appends rows.
         ' Without them, rows from a previously opened file would stay mixed in.
-        SpuntaTutto("")
+        ClearDependentFields()
         InitializeGrids()
 
         txtCodFiscRichiede_CT.Text = ""

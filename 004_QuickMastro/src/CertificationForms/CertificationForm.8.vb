@@ -477,7 +477,7 @@ Partial Friend Class CertificationForm
         ' at all.
         If sData <> "" Then
             sCHAR_RID = sCHAR_RID & StringTable.GetString2(354992)
-            sCHAR_RID = sCHAR_RID & getSegn(sData, 16)
+            sCHAR_RID = sCHAR_RID & RightAlignFixedWidth(sData, 16)
         End If
 
         'indirizzo estero
@@ -507,7 +507,7 @@ Partial Friend Class CertificationForm
         End If
         If sData <> "" Then
             sCHAR_RID = sCHAR_RID & StringTable.GetString2(355032)
-            sCHAR_RID = sCHAR_RID & getSegn(sData, 16)
+            sCHAR_RID = sCHAR_RID & RightAlignFixedWidth(sData, 16)
         End If
 
         'stato estero
@@ -524,7 +524,7 @@ Partial Friend Class CertificationForm
         End If
         If sData <> "" Then
             sCHAR_RID = sCHAR_RID & StringTable.GetString2(355072)
-            sCHAR_RID = sCHAR_RID & getSegn(sData, 16)
+            sCHAR_RID = sCHAR_RID & RightAlignFixedWidth(sData, 16)
         End If
 
         sData2 = Trim(txtData_ANA.Text)
@@ -544,7 +544,7 @@ Partial Friend Class CertificationForm
         End If
         If sData <> "" Then
             sCHAR_RID = sCHAR_RID & StringTable.GetString2(355112)
-            sCHAR_RID = sCHAR_RID & getSegn(sData, 16)
+            sCHAR_RID = sCHAR_RID & RightAlignFixedWidth(sData, 16)
         End If
 
         ' The variable body is padded to 1,889 characters. If it is already longer nothing is

@@ -23,7 +23,7 @@ Namespace CertificationForms
 
             ' The form and grids are reset before any line is read. Every value below is written
             ' over what these calls leave behind.
-            ResetForm("")
+            ClearDependentFields()
             InitializeGrids()
 
             ' This is cleared after the reset, and no record type here fills it.
