@@ -510,7 +510,7 @@ Partial Friend Class MainForm
                                     If part1.ToUpper = GetString2(1124642) Then
                                         ' This key can only switch the receipt on. A later entry
                                         ' with another value does not switch it back off.
-                                        ._requestReceipt = True
+                                        .RequestReadReceipt = True
                                     End If
                                 Case GetString2(1124238)
                                     .CurrentCode = part1

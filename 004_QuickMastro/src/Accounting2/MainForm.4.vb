@@ -75,7 +75,7 @@ Partial Class MainForm
                     Me.Enabled = False
 trova:
                     Dim f As New InvoiceForms.InvoiceEntryForm(selectedType)
-                    f.TipoSimulazione = selectedType
+                    f.DocTypeCode = selectedType
                     f.ActionCode = "TITLE_3F"
                     f.RefreshDisplay()
                     f.ShowDialog()
@@ -117,7 +117,7 @@ trova_gamma:
                     ' The table is cleared before the form opens. Unmatched types reach the same
                     ' form below, with the type as prefix.
                     Dim f As New AccountEntry.DeferredVatForm(Me)
-                    Call f.DelteTable()
+                    Call f.ResetForm()
                     f.AccountCodePrefix = selectedType
                     f.ShowDialog()
                     Me.Enabled = True
@@ -137,7 +137,7 @@ trova_gamma:
                 If v = 0 Then
                     Me.Enabled = False
                     Dim f As New AccountEntry.DeferredVatForm(Me)
-                    Call f.DelteTable()
+                    Call f.ResetForm()
                     f.AccountCodePrefix = selectedType
                     f.ShowDialog()
                     Me.Enabled = True

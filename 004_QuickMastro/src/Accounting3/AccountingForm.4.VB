@@ -123,7 +123,7 @@ Partial Friend Class AccountingForm
             Next
         End With
 
-        nOcc = LedgerUtilities.myIn(cCodPrec, aDareCap(0))
+        nOcc = LedgerUtilities.CountMatchingRecords(cCodPrec, aDareCap(0))
 
         If nOcc > 0 And Val(lblSelezioni.Text) > 1 Then
             MsgBoxOverrides.MsgBox("C'e' stato un problema durante il tentativo di contabilizzazione partite!" & vbCrLf & "Il piano conti di dare è già stato usato!", MsgBoxStyle.Information, "Attenzione")
@@ -152,7 +152,7 @@ Partial Friend Class AccountingForm
             If nOcc > 0 Then
 
                 Dim mMastro As New DeferredVatForm(Me)
-                mMastro.ClearFields()
+                mMastro.ResetForm()
 
                 If OperationMode = "C" Then
                     mMastro.mskDeskOp.Text = xDescrEstesa
@@ -168,7 +168,7 @@ Partial Friend Class AccountingForm
             Else
 
                 Dim mMastro As New DeferredVatForm(Me)
-                mMastro.ClearFields()
+                mMastro.ResetForm()
                 If OperationMode = "C" Then
                     mMastro.mskDeskOp.Text = "Fattura n. " & xDescrEstesa
                     cCodStatoDoc = "012192"

@@ -240,7 +240,7 @@ Partial Friend Class AccountingForm
                 ' afterwards, since new invoices may change the open items.
                 Me.Visible = False
                 Dim XFrm As New InvoiceForms.InvoiceEntryForm(StringTable.GetString2(59224) & Space(3))
-                XFrm.PrintTitle = StringTable.GetString2(59224) & Space(3)
+                XFrm.DocTypeCode = StringTable.GetString2(59224) & Space(3)
                 XFrm.ActionCode = StringTable.GetString2(135300)
                 XFrm.ShowDialog()
                 Me.Visible = True

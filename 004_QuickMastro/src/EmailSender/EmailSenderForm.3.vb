@@ -228,6 +228,7 @@ Partial Friend Class EmailSenderForm
 		' are gone.
 		SavedSenderEmail = textSenderEmail.Text
 		SavedCcAddress = txtCC.Text
+		SavedRecipients = textToEmail.Text
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 	End Sub
 

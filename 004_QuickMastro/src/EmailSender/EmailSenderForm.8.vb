@@ -434,6 +434,7 @@ Partial Friend Class EmailSenderForm
                     SavedSenderEmail = textSenderEmail.Text.TrimEnd()
                     SavedBody = textBody.Text.TrimEnd()
                     SavedCcAddress = txtCC.Text.TrimEnd()
+                    SavedRecipients = textToEmail.Text.TrimEnd()
                     ExitCode = 0
 
                     Me.Close()
