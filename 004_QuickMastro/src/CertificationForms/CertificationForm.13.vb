@@ -7,7 +7,7 @@ Namespace CertificationForms
         ''' pages for each registry grid row with a non-blank tax code and its matching
         ''' self-employment rows. Each matching row gets its own self-employment page. Rows whose
         ''' column 0 parses to 1 are preceded by a personal-data page. All drawing goes to the
-        ''' default instance of frmF24_Stampa.
+        ''' page viewer c.
         ''' </summary>
         Private Sub PrintF24Declaration(ByRef a As Integer, ByRef c As PageViewer.PageViewerForm)
             Dim ContaRigheF24, ContaCampi As Integer
@@ -253,9 +253,9 @@ Namespace CertificationForms
                 ' The cover page is created only when chkFrontespizio is checked. Otherwise the
                 ' first self-employment match at grid row 0 requests the new page instead (see
                 ' NuovaPagina).
-                My.Forms.frmF24_Stampa.AddPageImage(ContaRigheF24, False)
+                c.AddPageImage(ContaRigheF24, False)
 
-                With My.Forms.frmF24_Stampa
+                With c
 
                     ' One character per call, with y stepping 33 per character from index 1. The
                     ' first character lands at y 315 + 33 = 348, and a 16-character code ends at
@@ -314,7 +314,7 @@ Namespace CertificationForms
             '****************************************************
             'CICLO LE FLEX NEI CAPITOLI
             '****************************************************
-            With My.Forms.frmF24_Stampa
+            With c
 
                 ' An empty registry grid prints only the cover page, if one was requested. Each
                 ' row scans the whole self-employment grid, so a tax code repeated in the registry
