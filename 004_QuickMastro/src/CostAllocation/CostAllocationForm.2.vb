@@ -51,7 +51,7 @@ Namespace CostAllocation
 
             ' numRecBil and the four totals are read after this call. A numRecBil of -1 closes the
             ' form without any layout.
-            Me._accountBalances = BalanceReports.BalanceReportBuilder.BuildAccountBalances(Me.flexBilancioTmp, numRecBil, Resources2.StringTable.GetString2(480), strRis, Resources2.StringTable.GetString2(670910), Resources2.StringTable.GetString2(738048), intRigaIniEcon, sngAttivo, sngPassivo, sngCosti, sngRicavi,
+            Me._accountBalances = BalanceReports.BalanceReportBuilder.BuildBalanceReport(Me.flexBilancioTmp, numRecBil, Resources2.StringTable.GetString2(480), strRis, Resources2.StringTable.GetString2(670910), Resources2.StringTable.GetString2(738048), intRigaIniEcon, sngAttivo, sngPassivo, sngCosti, sngRicavi,
                                                             intRigaFinEcon, bolCentri, strSoloEconomico, Me.AggregateMode, -1, False)
 
             If chkAbbinaCCDeskAgg.Checked Then
@@ -146,16 +146,16 @@ Namespace CostAllocation
                 ' decimals. Each label must be set before the next call overwrites the buffer.
                 colRisultato = Space(16)
 
-                NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(sngAttivo, colRisultato, 15, 2)
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(sngAttivo, colRisultato, 15, 2)
                 Me.lblAttivo.Text = colRisultato
-                NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(sngPassivo, colRisultato, 15, 2)
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(sngPassivo, colRisultato, 15, 2)
                 Me.lblPassivo.Text = colRisultato
-                NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(sngCosti, colRisultato, 15, 2)
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(sngCosti, colRisultato, 15, 2)
                 Me.lblCosti.Text = colRisultato
-                NumberFormatting.DoubleFieldFormatter.FormatFixedDouble(sngRicavi, colRisultato, 15, 2)
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble(sngRicavi, colRisultato, 15, 2)
                 Me.lblRicavi.Text = colRisultato
 
-                NumberFormatting.DoubleFieldFormatter.FormatFixedDouble((sngAttivo - sngPassivo), colRisultato, 15, 2)
+                DoubleFormatting.DoubleFieldFormatter.FormatFixedDouble((sngAttivo - sngPassivo), colRisultato, 15, 2)
                 ' A zero result counts as non-negative and is shown in green.
                 If (sngAttivo - sngPassivo) < 0 Then
                     Me.lblRisultato.ForeColor = System.Drawing.Color.FromArgb(166, 0, 0)

@@ -57,9 +57,9 @@ Partial Friend Class CostAllocationForm
                 strDOTCP = strDOTCP & "|" & codiceVoce & "-" & riferimento
                 ' SourceIndex counts cost and revenue items separately, so both start at 0.
                 voce.SourceIndex = nVociCosto
-                voce.Classification = riclassifica.Trim
+                voce.ClassRef = riclassifica.Trim
                 voce.Code = codiceVoce
-                voce.Reference = riferimento.TrimEnd
+                voce.Description = riferimento.TrimEnd
                 voce.AllocationCode = codiceRipartizione
 
                 CostEntries.Add(voce)
@@ -82,9 +82,9 @@ Partial Friend Class CostAllocationForm
                     strDOTEE = strDOTEE & "|" & codiceVoce & "-" & riferimento
                 End If
                 voce.SourceIndex = nVociRicavo
-                voce.Classification = riclassifica
+                voce.ClassRef = riclassifica
                 voce.Code = codiceVoce
-                voce.Reference = riferimento.TrimEnd
+                voce.Description = riferimento.TrimEnd
                 voce.AllocationCode = codiceRipartizione
 
                 CostEntries.Add(voce)
@@ -102,9 +102,9 @@ Partial Friend Class CostAllocationForm
             If Mid(codiceVoce, 1, 1) <> CostPrefix And Mid(codiceVoce, 1, 1) <> RevenuePrefix Then
                 'Non è una voce di costo e nemmeno di ricavo
                 voce.SourceIndex = 0
-                voce.Classification = riclassifica
+                voce.ClassRef = riclassifica
                 voce.Code = codiceVoce
-                voce.Reference = riferimento.TrimEnd
+                voce.Description = riferimento.TrimEnd
                 voce.AllocationCode = codiceRipartizione
 
                 CostEntries.Add(voce)
@@ -200,8 +200,8 @@ Partial Friend Class CostAllocationForm
                     If voce.Code.StartsWith(CostPrefix) = True Then
                         Try
                             'Inserisco il codice voce di Costo
-                            .TextMatrix(i, 2) = String.Concat(voce.Code, "-", voce.Reference)
-                            If voce.Classification.Trim <> "" Then
+                            .TextMatrix(i, 2) = String.Concat(voce.Code, "-", voce.Description)
+                            If voce.ClassRef.Trim <> "" Then
                                 .TextMatrix(i, 1) = CheckedMark
                                 If voce.AllocationCode.Trim <> "" Then
                                     For idx = 0 To srtFlxSmCeEE.Length - 1
@@ -221,7 +221,7 @@ Partial Friend Class CostAllocationForm
                             End If
 
                         Catch ex As Exception
-                            MsgBox(ex.Message & Space(5) & "Voce Non utilizzata in Splafi: " & voce.Reference, MsgBoxStyle.Exclamation, CostCentresErrorTitle)
+                            MsgBox(ex.Message & Space(5) & "Voce Non utilizzata in Splafi: " & voce.Description, MsgBoxStyle.Exclamation, CostCentresErrorTitle)
                         End Try
                         ' Outside the Try, so a failed item still uses up its row and later items
                         ' keep their positions.
@@ -301,8 +301,8 @@ Partial Friend Class CostAllocationForm
                     If voce.Code.StartsWith(RevenuePrefix) = True Then
 
                         'Inserisco il codice voce di Ricavo
-                        .TextMatrix(i, 2) = String.Concat(voce.Code, "-", voce.Reference)
-                        If voce.Classification.Trim <> "" Then
+                        .TextMatrix(i, 2) = String.Concat(voce.Code, "-", voce.Description)
+                        If voce.ClassRef.Trim <> "" Then
                             .TextMatrix(i, 1) = CheckedMark
                         End If
                         i = i + 1
@@ -327,7 +327,7 @@ Partial Friend Class CostAllocationForm
                     'Inizializzo i totali per ogni voce
                     For k As Integer = 0 To CostEntries.Count - 1
                         CostEntries.Item(k).Actual = 0
-                        CostEntries.Item(k).DebitTotal = 0
+                        CostEntries.Item(k).MonthAmount = 0
                     Next
 
                     For Each saldo As KeyValuePair(Of String, strcFaSaldi) In _accountBalances
@@ -347,7 +347,7 @@ Partial Friend Class CostAllocationForm
                         End If
                         ' Amount3 + Amount8 accumulate into DebitTotal, and Amount4 + Amount9 into
                         ' Actual, across all accounts that share the prefix.
-                        CostEntries.Item(idxVoce).DebitTotal = CostEntries.Item(idxVoce).DebitTotal + Convert.ToDouble(saldo.Value.Amount3) + Convert.ToDouble(saldo.Value.Amount8)
+                        CostEntries.Item(idxVoce).MonthAmount = CostEntries.Item(idxVoce).MonthAmount + Convert.ToDouble(saldo.Value.Amount3) + Convert.ToDouble(saldo.Value.Amount8)
                         CostEntries.Item(idxVoce).Actual = CostEntries.Item(idxVoce).Actual + Convert.ToDouble(saldo.Value.Amount4) + Convert.ToDouble(saldo.Value.Amount9)
                     Next
 
@@ -421,12 +421,12 @@ Partial Friend Class CostAllocationForm
                 Dim colonna As Integer = FixedColumnCount
                 Try
                     For Each voce As AccountRow2 In CostEntries
-                        If voce.Classification = CostGroupCode Then
+                        If voce.ClassRef = CostGroupCode Then
                             ' Incremented before use, so the first group column is
                             ' FixedColumnCount + 1. This matches the alignment loop below.
                             colonna = colonna + 1
 
-                            .HeaderTextValue(colonna, String.Concat(voce.Code, " - ", voce.Reference))
+                            .HeaderTextValue(colonna, String.Concat(voce.Code, " - ", voce.Description))
                             .ColWidth(colonna) = 100
 
                         End If
@@ -436,12 +436,12 @@ Partial Friend Class CostAllocationForm
                     Dim riga As Integer = 0
                     Dim strVoce As String = ""
                     For Each voce As AccountRow2 In CostEntries
-                        If voce.Classification.Trim = "" And voce.Code.StartsWith(CostPrefix) Then
+                        If voce.ClassRef.Trim = "" And voce.Code.StartsWith(CostPrefix) Then
                             .Rows(riga).Cells(1).Value = voce.Code
-                            .Rows(riga).Cells(2).Value = voce.Reference.TrimEnd
+                            .Rows(riga).Cells(2).Value = voce.Description.TrimEnd
                             ' For costs the amount is DebitTotal − Actual, shown with two
                             ' decimals. For example, 1500 − 200 gives 1300.00.
-                            .Rows(riga).Cells(3).Value = FormatDecimalPlaces(voce.DebitTotal - voce.Actual, 2)
+                            .Rows(riga).Cells(3).Value = FormatDecimalPlaces(voce.MonthAmount - voce.Actual, 2)
 
                             riga = riga + 1
                         End If
@@ -529,10 +529,10 @@ Partial Friend Class CostAllocationForm
                     For Each voce As AccountRow2 In CostEntries
                         ' Revenue classification is stored untrimmed, the same way it was compared
                         ' when nRicaviColonne was counted.
-                        If voce.Classification = RevenueGroupCode Then
+                        If voce.ClassRef = RevenueGroupCode Then
                             colonna = colonna + 1
 
-                            .HeaderTextValue(colonna, String.Concat(voce.Code, " - ", voce.Reference))
+                            .HeaderTextValue(colonna, String.Concat(voce.Code, " - ", voce.Description))
                             .ColWidth(colonna) = 100
 
                         End If
@@ -542,12 +542,12 @@ Partial Friend Class CostAllocationForm
                     Dim riga As Integer = 0
                     Dim strVoce As String = ""
                     For Each voce As AccountRow2 In CostEntries
-                        If voce.Classification.Trim = "" And voce.Code.StartsWith(RevenuePrefix) Then
+                        If voce.ClassRef.Trim = "" And voce.Code.StartsWith(RevenuePrefix) Then
                             .Rows(riga).Cells(1).Value = voce.Code
-                            .Rows(riga).Cells(2).Value = voce.Reference.TrimEnd
+                            .Rows(riga).Cells(2).Value = voce.Description.TrimEnd
                             ' Revenue uses the opposite sign: Actual − DebitTotal. With the same
                             ' figures as the cost example, this gives −1300.00.
-                            .Rows(riga).Cells(3).Value = FormatDecimalPlaces(voce.Actual - voce.DebitTotal, 2)
+                            .Rows(riga).Cells(3).Value = FormatDecimalPlaces(voce.Actual - voce.MonthAmount, 2)
 
                             riga = riga + 1
                         End If

@@ -283,10 +283,10 @@ Namespace CostAllocation
 
             ' Unchecking a select-all box raises its CheckedChanged handler, which resets column 0
             ' of that grid to "@". So switching tabs clears a previous select-all.
-            If (SSTab.SelectedTab.Name = tabCosti.Name) Then
+            If (SSTab.SelectedTab.Name = TabPage1Abbinamenti.Name) Then
                 chkSelTuttoCosti.Checked = False
             End If
-            If (SSTab.SelectedTab.Name = tabRicavi.Name) Then
+            If (SSTab.SelectedTab.Name = TabPageRicavi.Name) Then
                 chkSelTuttoRicavi.Checked = False
             End If
         End Sub

@@ -20,6 +20,11 @@ Partial Friend Class CostAllocationForm
         Public Amount As Double = 0
         Public Share As Double = 0
         Public Adjustment As Double = 0
+        Public AllocationCode As String = ""
+        Public Kind As String = ""
+        Public Note As String = ""
+        Public ProgContabile As String = ""
+        Public AppCodice As String = ""
 
     End Class
 

@@ -38,7 +38,7 @@ Partial Friend Class CostAllocationForm
         Try
             NomeFileLog = ""
 
-            If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(387252), False) And Activation.LicenseChecks.UserLevel <> Resources2.StringTable.GetString2(690) Then
+            If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(387252), False) And SessionState.AppState.UserLevel <> Resources2.StringTable.GetString2(690) Then
 
                 Call Data.BatchRunner.RunUnorderedBatch("", True)
                 Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondCursor2)
@@ -105,7 +105,7 @@ ndm1:
                 Else
                     Select Case i
                         Case 1
-                            TPG.Clone(Me._balanceGrid)
+                            TPG.Clone(Me.flexBilancio)
                         Case 2
                             TPG.Clone(Me.flexBilancioCentri)
                             MostraColonneBlnCentri = True
