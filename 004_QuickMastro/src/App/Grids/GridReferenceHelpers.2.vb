@@ -134,13 +134,13 @@ Namespace App.Grids
             BatchRunner.RunSecondaryCapture("", True)
             BatchRunner.RunOrderedPageBatch("", True)
             BatchRunner.RunTertiaryCapture("", True)
-            BatchRunner.RunFifthBatch("", True)
+            BatchRunner.ProcessFifthBatch("", True)
 
             ' A shared field may be passed by reference as reportType, so its value is saved
             ' before the import and put back afterwards. The rest of the method then works with
             ' the report type it was called with.
             Dim savedReportType As Integer = reportType
-            DataImporter.RunImport()
+            DataImporter.UpdatePriceSequences()
             reportType = savedReportType
 
             ' Slot arrays are used from index 1 to 9, and group arrays from 1 to 79. Index 0 is
@@ -746,7 +746,7 @@ Namespace App.Grids
                                             ' when the seek finds it. The main area is selected
                                             ' again afterwards because the slot row below and the
                                             ' record skip at the end of the loop work on it.
-                                            ApolloAPI.sx_Select(BatchRunner.BankArea)
+                                            ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                                             If ApolloAPI.sx_Seek(bankAccount) <> 0 Then
                                                 bankField1 = ApolloAPI.sx_GetString(StringTable.GetString2(31592)).TrimEnd()
                                                 bankField2 = ApolloAPI.sx_GetString(StringTable.GetString2(31600)).TrimEnd()

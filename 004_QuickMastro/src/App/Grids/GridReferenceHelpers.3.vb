@@ -95,7 +95,7 @@ Partial Module GridReferenceHelpers
         BatchRunner.RunTertiaryCapture("", True)
         BatchRunner.RunSecondaryCapture("", True)
 
-        DataImporter.PrepareImport()
+        DataImporter.UpdatePriceSequences()
 
         Dim flex_appo As UC_FLEXGRID.UC_DataGridView
         flex_appo = f.FlexTmp

@@ -110,7 +110,7 @@ Partial Module GridReferenceHelpers
         Call Data.BatchRunner.RunOrderedPageBatch("", True)
         Call Data.BatchRunner.RunTertiaryCapture("", True)
         Call Data.BatchRunner.PrepareTables("", True)
-        Call DataImport2.DataImporter.RefreshImport()
+        Call DataImport2.DataImporter.UpdatePriceSequences()
 
         ' The three grids share one 15-column layout, and the row text built later fills them in
         ' this order: 0 hidden, 1 ValDataReg, 2 ValDataDoc, 3 ValacqDAL, 4 ValacqAL, 5 D_IVA, 6
