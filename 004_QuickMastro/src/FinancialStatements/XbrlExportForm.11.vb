@@ -11,11 +11,11 @@ Namespace FinancialStatements
 Partial Friend Class XbrlExportForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub HandleExportSecondaryClick(sender As System.Object, e As System.EventArgs) Handles cmdPDF.Click
+    Private Sub HandleExportSecondaryClick(sender As System.Object, e As System.EventArgs) Handles PdfExportButton.Click
         ExportTabToFile(StringTable.GetString2(737996))
     End Sub
 
-    Private Sub HandleExportPrimaryClick(sender As System.Object, e As System.EventArgs) Handles cmdXLS.Click
+    Private Sub HandleExportPrimaryClick(sender As System.Object, e As System.EventArgs) Handles XlsExportButton.Click
         ExportTabToFile(StringTable.GetString2(45016))
     End Sub
 

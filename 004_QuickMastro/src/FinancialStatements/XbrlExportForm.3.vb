@@ -31,7 +31,7 @@ Partial Friend Class XbrlExportForm
                     MsgBox(StringTable.GetString2(733690), vbCritical, StringTable.GetString2(1720))
                     Exit Sub
                 End If
-                If DataMaintenance.DatabaseMaintenance.CheckTemplateRecord() = StringTable.GetString2(106) Then
+                If DataMaintenance.DatabaseMaintenance.CheckCategoryAccess() = StringTable.GetString2(106) Then
                     MsgBox("TEMPLATE XBRL OUT MANCANTI - RiMetterlo in SUPPORTO o contattare l'assistenza", vbCritical, StringTable.GetString2(1720))
                     Exit Sub
                 End If
