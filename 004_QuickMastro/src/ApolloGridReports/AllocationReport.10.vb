@@ -23,6 +23,57 @@ Partial Module AllocationReport
         Public Description As String = ""
     End Class
 
+    ''' <summary>Account code of an entry, as the grouping table gives it.</summary>
+    Private Class AccountKey
+        Public Code As String = ""
+    End Class
+
+    ''' <summary>An entry slot's department (VAT code) under its account.</summary>
+    Private Class DepartmentKey
+        Public Account As New AccountKey
+        Public Department As String = ""
+    End Class
+
+    ''' <summary>Grouping key of one slot: lines are summed by department, account and period.</summary>
+    Private Class ItemFilter
+        Public Group As DepartmentKey
+        Public Period As String = ""
+        Public Key As String = ""
+        Public Function MatchesItemKey(item As AmountTools.AppHelpers.ContractItem) As Boolean
+            Return item.Code = Key
+        End Function
+        Public Function MatchesEntry(line As ReportLine) As Boolean
+            Return line.Department = Group.Department AndAlso line.Account = Group.Account.Code AndAlso line.Period = Period
+        End Function
+    End Class
+
+    ''' <summary>Lines of the same account and department are merged into one report row.</summary>
+    Private Class AccountPairFilter
+        Public Reference As ReportLine
+        Public Function MatchesAccountPair(line As ReportLine) As Boolean
+            Return line.Account = Reference.Account AndAlso line.Department = Reference.Department
+        End Function
+    End Class
+
+    ''' <summary>Orders lines by account, then department, so each account's lines are adjacent.</summary>
+    Private Class AccountComparer
+        Public Shared ReadOnly [Default] As New AccountComparer
+        Public Function CompareAccountsInOrder(x As ReportLine, y As ReportLine) As Integer
+            Dim r As Integer = String.CompareOrdinal(x.Account, y.Account)
+            If r = 0 Then r = String.CompareOrdinal(x.Department, y.Department)
+            Return r
+        End Function
+    End Class
+
+    ''' <summary>Name of a master account (code 79034, description 79042 of the table RunSecondaryCapture opens); "" when missing.</summary>
+    Private Function LookupAccountName(code As String) As String
+        Dim name As String = ""
+        If Not Global.Data.BatchRunner.RunSecondaryCapture("", True) Then Return ""
+        If Apollo.ApolloAPI.sx_Seek(code) Then name = Trim(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(79042)))
+        Apollo.ApolloAPI.sx_Close()
+        Return name
+    End Function
+
     Public Class ResultRow
         Public Code As String
         Public FirstValue As Decimal

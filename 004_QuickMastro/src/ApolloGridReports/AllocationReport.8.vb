@@ -28,7 +28,7 @@ Partial Module AllocationReport
 
         cListaArticoli = AmountTools.AppHelpers.LoadContractItems()
         Data.BatchRunner.RunOrderedPageBatch("", True)
-        Data.BatchRunner.OpenReportTables("", True)
+        Data.BatchRunner.RunSecondaryPageBatch("", True)
 
 
         Dim cElencoPerStampa As New List(Of String)
@@ -129,7 +129,7 @@ Partial Module AllocationReport
                 End If
 
                 If EsisteDB = Resources2.StringTable.GetString2(360) Then
-                    sx_Select(Data.BatchRunner.ArticleArea)
+                    sx_Select(Data.BatchRunner.GroupsTable)
                     ' If the article is not found, cArticolo keeps its initial resource string, so
                     ' those entries are grouped under that value. A nonempty parent article is
                     ' listed for the highlighted section, and it also replaces the final balance
@@ -184,7 +184,7 @@ Partial Module AllocationReport
                                         MontoAvere = 0
                                         ' The credit amount is read only when cPartita1 is a
                                         ' numeric code; otherwise MontoAvere stays 0.
-                                        If AmountTools.AppHelpers.IsNumericCode(cPartita1) Then
+                                        If AmountTools.AppHelpers.IsTaxableCode(cPartita1) Then
 
                                             cImporto1 = Mid$(SingolaPartita, 20, 9)
                                             MontoAvere = Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
@@ -195,7 +195,7 @@ Partial Module AllocationReport
                                         cImporto1 = Mid$(SingolaPartita, 8, 9)
                                         MontoDare = sgnDouble * Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         MontoAvere = 0
-                                        If AmountTools.AppHelpers.IsNumericCode(cPartita1) Then
+                                        If AmountTools.AppHelpers.IsTaxableCode(cPartita1) Then
 
                                             sgnDouble = -1
                                             cImporto1 = Mid$(SingolaPartita, 20, 9)
@@ -222,7 +222,7 @@ Partial Module AllocationReport
                                         cImporto1 = Mid$(SingolaPartita, 8, 9)
                                         MontoDare = Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         MontoAvere = 0
-                                        If AmountTools.AppHelpers.IsNumericCode(cPartita1) Then
+                                        If AmountTools.AppHelpers.IsTaxableCode(cPartita1) Then
                                             cImporto1 = Mid$(SingolaPartita, 20, 9)
                                             MontoAvere = Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         End If
@@ -232,7 +232,7 @@ Partial Module AllocationReport
                                         cImporto1 = Mid$(SingolaPartita, 8, 9)
                                         MontoDare = sgnDouble * Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         MontoAvere = 0
-                                        If AmountTools.AppHelpers.IsNumericCode(cPartita1) Then
+                                        If AmountTools.AppHelpers.IsTaxableCode(cPartita1) Then
                                             sgnDouble = -1
                                             cImporto1 = Mid$(SingolaPartita, 20, 9)
                                             MontoAvere = sgnDouble * Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
@@ -258,7 +258,7 @@ Partial Module AllocationReport
                                         cImporto1 = Mid$(SingolaPartita, 8, 9)
                                         MontoDare = sgnDouble * Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         MontoAvere = 0
-                                        If AmountTools.AppHelpers.IsNumericCode(cPartita1) Then
+                                        If AmountTools.AppHelpers.IsTaxableCode(cPartita1) Then
                                             sgnDouble = -1
                                             cImporto1 = Mid$(SingolaPartita, 20, 9)
                                             MontoAvere = sgnDouble * Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
@@ -267,7 +267,7 @@ Partial Module AllocationReport
                                         cImporto1 = Mid$(SingolaPartita, 8, 9)
                                         MontoDare = Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         MontoAvere = 0
-                                        If AmountTools.AppHelpers.IsNumericCode(cPartita1) Then
+                                        If AmountTools.AppHelpers.IsTaxableCode(cPartita1) Then
                                             cImporto1 = Mid$(SingolaPartita, 20, 9)
                                             MontoAvere = Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         End If
@@ -291,7 +291,7 @@ Partial Module AllocationReport
                                         cImporto1 = Mid$(SingolaPartita, 8, 9)
                                         MontoDare = sgnDouble * Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         MontoAvere = 0
-                                        If AmountTools.AppHelpers.IsNumericCode(cPartita1) Then
+                                        If AmountTools.AppHelpers.IsTaxableCode(cPartita1) Then
                                             sgnDouble = -1
                                             cImporto1 = Mid$(SingolaPartita, 20, 9)
                                             MontoAvere = sgnDouble * Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
@@ -301,7 +301,7 @@ Partial Module AllocationReport
                                         cImporto1 = Mid$(SingolaPartita, 8, 9)
                                         MontoDare = Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         MontoAvere = 0
-                                        If AmountTools.AppHelpers.IsNumericCode(cPartita1) Then
+                                        If AmountTools.AppHelpers.IsTaxableCode(cPartita1) Then
                                             cImporto1 = Mid$(SingolaPartita, 20, 9)
                                             MontoAvere = Val(Formatting.AmountFormatter.DecodeAmountText(cImporto1))
                                         End If
@@ -332,7 +332,7 @@ PassaAlProssimo:
             i = i + 1
         End While
 
-        sx_Select(Data.BatchRunner.ArticleArea)
+        sx_Select(Data.BatchRunner.GroupsTable)
         sx_Close()
         sx_Select(Data.BatchRunner.LastIndexThird)
         sx_Close()
@@ -468,7 +468,7 @@ PassaAlProssimo:
             ' half to even, so "7.125" shows as 7.12.
             If Val(regPrecedente.Department) <> 0 Then
                 Dim sacAV As String = (Math.Round((Val(regPrecedente.Department)), 2))
-                scadenza = AmountTools.AppHelpers.FormatAmount(sacAV)
+                scadenza = Formatting.AmountFormatter.FormatAmountText(sacAV)
             End If
 
             gr.AddItem(regPrecedente.Account & Resources2.StringTable.GetString2(11550) & stringaRicerca & Resources2.StringTable.GetString2(11550) & imgF1 & Resources2.StringTable.GetString2(11550) & scadenza & Resources2.StringTable.GetString2(11550) & imgF2 & Resources2.StringTable.GetString2(11550) & imgF3 & Resources2.StringTable.GetString2(11550) & scadenza & Resources2.StringTable.GetString2(11550) & imgF4)

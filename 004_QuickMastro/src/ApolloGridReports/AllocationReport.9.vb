@@ -33,7 +33,7 @@ Namespace ApolloGridReports
             Dim lVettFiltriC As List(Of String) = New List(Of String)
 
             BatchRunner.RunOrderedPageBatch("", True)
-            BatchRunner.RunAccountBatch("", True)
+            BatchRunner.RunSecondaryPageBatch("", True)
 
             Dim lsValPrint(10) As String
 
@@ -178,7 +178,7 @@ Namespace ApolloGridReports
                             ' empty, contribute amounts.
                             If lsValue = "" Then
 
-                                sx_Select(BatchRunner.AccountTable)
+                                sx_Select(BatchRunner.GroupsTable)
 
                                 ' If the account lookup fails, p.Code stays empty and the lines
                                 ' are grouped under an empty account.
@@ -236,7 +236,7 @@ Namespace ApolloGridReports
 
                                         If nIndexVett >= 0 Then
 
-                                            pi.Period = lVettRic(nIndexVett).PeriodCode
+                                            pi.Period = lVettRic(nIndexVett).Period
 
                                         End If
 
@@ -270,7 +270,7 @@ Namespace ApolloGridReports
 
                                                     dblDareTemp = Nothing
 
-                                                    If AppHelpers.IsDepartmentCode(lspi.Department) Then
+                                                    If AppHelpers.IsTaxableCode(lspi.Department) Then
 
                                                         lsApp = Mid(ls2s, 20, 9)
 
@@ -290,7 +290,7 @@ Namespace ApolloGridReports
 
                                                     dblDareTemp = Nothing
 
-                                                    If AppHelpers.IsDepartmentCode(lspi.Department) Then
+                                                    If AppHelpers.IsTaxableCode(lspi.Department) Then
 
                                                         Dim dblTemp1 As Double = -1
 
@@ -332,7 +332,7 @@ Namespace ApolloGridReports
 
                                                 p2.Account = lspi.Account.Code
 
-                                                p2.PeriodType = pi.Period
+                                                p2.Period = pi.Period
 
                                                 p2.Description = lsCausale
 
@@ -345,7 +345,7 @@ Namespace ApolloGridReports
 
                                                     dblDareTemp = Nothing
 
-                                                    If AppHelpers.IsDepartmentCode(lspi.Department) Then
+                                                    If AppHelpers.IsTaxableCode(lspi.Department) Then
 
                                                         lsApp = Mid(ls2s, 20, 9)
 
@@ -364,7 +364,7 @@ Namespace ApolloGridReports
 
                                                     dblDareTemp = Nothing
 
-                                                    If AppHelpers.IsDepartmentCode(lspi.Department) Then
+                                                    If AppHelpers.IsTaxableCode(lspi.Department) Then
 
                                                         Dim dblTemp1 As Double = -1
 
@@ -402,7 +402,7 @@ Namespace ApolloGridReports
                                         If (rbTot > 20 And rbTot < 25) And lsTemp = 1 Then
 
 
-                                            Dim lsOld As Integer = lVettDB.FindIndex(AddressOf pi.MatchesEntryCopy)
+                                            Dim lsOld As Integer = lVettDB.FindIndex(AddressOf pi.MatchesEntry)
 
                                             If lsOld >= 0 Then
 
@@ -416,7 +416,7 @@ Namespace ApolloGridReports
 
                                                     dblDareTemp = Nothing
 
-                                                    If AppHelpers.IsDepartmentCode(lspi.Department) Then
+                                                    If AppHelpers.IsTaxableCode(lspi.Department) Then
 
                                                         Dim dblTemp1 As Double = -1
 
@@ -436,7 +436,7 @@ Namespace ApolloGridReports
 
                                                     dblDareTemp = Nothing
 
-                                                    If AppHelpers.IsDepartmentCode(lspi.Department) Then
+                                                    If AppHelpers.IsTaxableCode(lspi.Department) Then
 
                                                         lsApp = Mid(ls2s, 20, 9)
 
@@ -459,7 +459,7 @@ Namespace ApolloGridReports
 
                                                 p2.Department = lspi.Department
                                                 p2.Account = lspi.Account.Code
-                                                p2.PeriodType = pi.Period
+                                                p2.Period = pi.Period
                                                 p2.Description = lsCausale
 
                                                 If Strings.Mid(ls2s, 30, 1) = Chr(42) + Chr(1) Then
@@ -473,7 +473,7 @@ Namespace ApolloGridReports
                                                     dblDareTemp = Nothing
 
 
-                                                    If AppHelpers.IsDepartmentCode(lspi.Department) Then
+                                                    If AppHelpers.IsTaxableCode(lspi.Department) Then
 
                                                         Dim dblTemp1 As Double = -1
 
@@ -488,7 +488,7 @@ Namespace ApolloGridReports
                                                     dblAvereTemp = Val(AmountFormatter.DecodeAmountText(lsApp))
                                                     dblDareTemp = Nothing
 
-                                                    If AppHelpers.IsDepartmentCode(lspi.Department) Then
+                                                    If AppHelpers.IsTaxableCode(lspi.Department) Then
 
                                                         lsApp = Mid(ls2s, 20, 9)
 
@@ -535,7 +535,7 @@ Namespace ApolloGridReports
 
 
             ' The lookup tables stay open across all passes and are closed once here.
-            sx_Select(BatchRunner.AccountTable)
+            sx_Select(BatchRunner.GroupsTable)
 
             sx_Close()
 
@@ -609,7 +609,7 @@ Namespace ApolloGridReports
 
                     ' Period type "8" amounts go into the Balance and Adjustment columns; every
                     ' other period type goes into Debit and Credit.
-                    If lVettDB(lsInd4).PeriodType = "8" Then
+                    If lVettDB(lsInd4).Period = "8" Then
 
                         lVettDBSkip(lsInd2).Balance = lVettDBSkip(lsInd2).Debit + lVettDB(lsInd4).Debit
 
@@ -631,7 +631,7 @@ Namespace ApolloGridReports
                     pSkip.Account = lVettDB(lsInd4).Account
                     pSkip.Description = lVettDB(lsInd4).Description
 
-                    If lVettDB(lsInd4).PeriodType = "8" Then
+                    If lVettDB(lsInd4).Period = "8" Then
 
                         pSkip.Balance = lVettDB(lsInd4).Debit
 
@@ -743,7 +743,7 @@ Namespace ApolloGridReports
 
                 Dim lsCodiceSottoCod = lVettSkip.Department
 
-                cNMastro = GetAccountDescription(lVettSkip.Account)
+                cNMastro = LookupAccountName(lVettSkip.Account)
 
                 ' Comparing with Nothing is a test against 0. Rows with any nonzero adjustment are
                 ' listed among the exclusions.
@@ -767,7 +767,7 @@ Namespace ApolloGridReports
 
                     Dim lsTEMPDOUBLE As String = Math.Round(Val(lVettSkip.Department), 2)
 
-                    lsCodiceSottoCod = AppHelpers.FormatDepartment(lsTEMPDOUBLE)
+                    lsCodiceSottoCod = Formatting.AmountFormatter.FormatAmountText(lsTEMPDOUBLE)
 
                 End If
 

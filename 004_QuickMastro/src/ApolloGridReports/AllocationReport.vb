@@ -9,6 +9,59 @@ Partial Module AllocationReport
     Public Amounts(100, 2) As Decimal
     Public RowCodes(100) As String
     Public ReportReady As Boolean
+
+    Private Const AmountFormat As String = "#,##0.00"
+    Private Const _gsdm_Sep_ As String = vbTab
+    Private Const _gsdm_MovVuoto_ As String = ""
+    Private Const _gsdm_MovVuotoTxtAlignLeft_ As String = vbTab
+
+    ''' <summary>
+    ''' The standard builder (the secure one calls it once per part of a split period): scans the
+    ''' nine register passes (modes HeaderRowHeight + 1 to + 9, as the other builders) for entries
+    ''' dated daela..data, sums their nine slots by VAT code (LoadAmounts), writes the per-code rows
+    ''' and total (BuildSummary), and returns the VAT of codes that net positive (sales) in DTot2 and
+    ''' of those that net negative (purchases) in DTot3, their bases in DTot4/DTot5 and the balance
+    ''' in DTot1. Then the marker row (GetString2(1199920)) and the balance row after it, which the
+    ''' split path cuts off.
+    ''' </summary>
+    Private Sub FillStatementRows(ByRef Grd As UC_DataGridView, partita As String, ByRef DTot1 As Decimal, ByRef DTot2 As Decimal, ByRef DTot3 As Decimal, ByRef DTot4 As Decimal, ByRef DTot5 As Decimal, ByRef DTot6 As Decimal, ByRef DTot7 As Decimal, ByRef DTot8 As Decimal, ByVal Rateo As Boolean, daela As String, data As String, Mode As Integer)
+        Array.Clear(Amounts, 0, Amounts.Length)
+        Array.Clear(RowCodes, 0, RowCodes.Length)
+        If Grd.ColumnCount < 7 Then Grd.ColumnCount = 7
+        For pass As Integer = 0 To 8
+            Dim modo As Integer = SessionState.AppState.HeaderRowHeight + 1 + pass
+            Dim esci As Integer = 0
+            ModeRouting.ModeRouter.ApplyMode(modo, esci, "")
+            If esci = 3 Then
+                Apollo.ApolloAPI.sx_CloseAll()
+                Exit Sub
+            End If
+            Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.Setting144)
+            Apollo.ApolloAPI.sx_GoTop()
+            Do While Apollo.ApolloAPI.sx_Eof() = 0
+                Dim ok As Integer = 0
+                Calculations.DateChecks.IsDateInRange(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(134882)), daela, data, ok)
+                If ok = 1 Then LoadAmounts(modo)
+                Apollo.ApolloAPI.sx_Skip(1)
+            Loop
+            Apollo.ApolloAPI.sx_Close()
+        Next pass
+        BuildSummary(Grd)
+        For cnt As Integer = 1 To 99
+            If Val(RowCodes(cnt)) <> 0 Then
+                If Amounts(cnt, 2) >= 0 Then
+                    DTot2 += Amounts(cnt, 2)
+                    DTot4 += Amounts(cnt, 1)
+                Else
+                    DTot3 -= Amounts(cnt, 2)
+                    DTot5 -= Amounts(cnt, 1)
+                End If
+            End If
+        Next cnt
+        DTot1 = DTot2 - DTot3
+        Grd.AddItem(Resources2.StringTable.GetString2(1199920), -1)
+        Grd.AddItem(_gsdm_MovVuotoTxtAlignLeft_ & Format$(DTot2, AmountFormat) & _gsdm_Sep_ & Format$(DTot3, AmountFormat) & _gsdm_Sep_ & _gsdm_Sep_ & _gsdm_Sep_ & Format$(DTot1, AmountFormat), -1)
+    End Sub
     ''' <summary>
     ''' Both builders receive the same arguments. Secure mode alone decides which grid is built.
     ''' </summary>
@@ -48,13 +101,13 @@ Partial Module AllocationReport
                             If Mid$(RecordSet, 30, 1) = "A" Then
                                 Importo = CDec(Val(AmountFormatter.ParseAmount(Mid$(RecordSet, 8, 9))))
                                 ValUnit = 0
-                                If AppHelpers.HasUnitAmount(NPrevenDig) Then
+                                If AppHelpers.IsTaxableCode(NPrevenDig) Then
                                     ValUnit = CDec(Val(AmountFormatter.ParseAmount(Mid$(RecordSet, 20, 9))))
                                 End If
                             Else
                                 Importo = CDec(-1 * Val(AmountFormatter.ParseAmount(Mid$(RecordSet, 8, 9))))
                                 ValUnit = 0
-                                If AppHelpers.HasUnitAmount(NPrevenDig) Then
+                                If AppHelpers.IsTaxableCode(NPrevenDig) Then
                                     ValUnit = CDec(-1 * Val(AmountFormatter.ParseAmount(Mid$(RecordSet, 20, 9))))
                                 End If
                             End If
@@ -69,13 +122,13 @@ Partial Module AllocationReport
                             If Mid$(RecordSet, 30, 1) = "A" Then
                                 Importo = CDec(Val(AmountFormatter.ParseAmount(Mid$(RecordSet, 8, 9))))
                                 ValUnit = 0
-                                If AppHelpers.HasUnitAmount(NPrevenDig) Then
+                                If AppHelpers.IsTaxableCode(NPrevenDig) Then
                                     ValUnit = CDec(Val(AmountFormatter.ParseAmount(Mid$(RecordSet, 20, 9))))
                                 End If
                             Else
                                 Importo = CDec(-1 * Val(AmountFormatter.ParseAmount(Mid$(RecordSet, 8, 9))))
                                 ValUnit = 0
-                                If AppHelpers.HasUnitAmount(NPrevenDig) Then
+                                If AppHelpers.IsTaxableCode(NPrevenDig) Then
                                     ValUnit = CDec(-1 * Val(AmountFormatter.ParseAmount(Mid$(RecordSet, 20, 9))))
                                 End If
                             End If
