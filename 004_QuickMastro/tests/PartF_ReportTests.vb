@@ -85,4 +85,30 @@ Public Class PartF_ReportTests
         Next
         Apollo.ApolloAPI.sx_CloseAll()
     End Sub
+
+    ' The VAT settlement (Accounting2's VAT menu: AllocationReport.WriteRow outside secure mode): only
+    ' entries dated inside the period reach the sums (an in-period slot amount cannot be read here: the
+    ' amount parser appends a hidden-string placeholder), and the statement ends with the marker row the
+    ' secure builder cuts at, then the balance row.
+    <Fact>
+    Public Sub VatSettlementLeavesOutEntriesOfOtherDates()
+        SessionState.AppState.HeaderRowHeight = 15 : SessionState.AppState.IsSecureMode = False
+        For Each n In {"ReportSequenceColumn", "ReportIdColumn", "ReportNoteColumn", "ReportTypeColumn", "ReportCategoryColumn", "ReportBranchColumn", "ReportAccountColumn", "ReportRegionColumn", "ReportOwnerColumn"}
+            GetType(SessionState.AppState).GetField(n).SetValue(Nothing, IO.Path.GetTempFileName())
+        Next
+        Data.BatchRunner.RunTertiaryPass(Resources2.StringTable.GetString2(70), False)
+        For Each r In {({"15042024", "22", "      900       198 A"}), ({"28022024", "10", "       50         5 D"})}
+            Apollo.ApolloAPI.sx_AppendBlank()
+            Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(134882), 1024, r(0))
+            Apollo.ApolloAPI.sx_Replace("_MOV_PREVENDIT_1", 1024, r(1))
+            Apollo.ApolloAPI.sx_Replace("_gsdm_mov_articoli_1", 1024, "DOC0001" & r(2))
+        Next
+        Apollo.ApolloAPI.sx_Commit() : Apollo.ApolloAPI.sx_CloseAll()
+        Dim g As New UC_FLEXGRID.UC_DataGridView
+        Dim t(7) As Decimal
+        ApolloGridReports.AllocationReport.WriteRow(g, "", t(0), t(1), t(2), t(3), t(4), t(5), t(6), t(7), False, "01/03/2024", "31/03/2024", 2024)
+        Assert.Equal({0D, 0D, 0D}, {t(0), t(1), t(2)})
+        Assert.Equal(Resources2.StringTable.GetString2(1199920), g.TextMatrix(g.RowCount - 2, 0))
+        Assert.Equal(Format$(0D, "#,##0.00"), g.TextMatrix(g.RowCount - 1, 5))
+    End Sub
 End Class
