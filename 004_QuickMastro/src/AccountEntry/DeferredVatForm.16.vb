@@ -288,7 +288,7 @@ Partial Friend Class DeferredVatForm
                 TotaleERP(iRig) = wImpDare
             End If
         Next
-        AppHelpers.ricercaVociGit(IndexERP, TotaleERP, mskDataReg.Text, UBound(IndexERP, 1))
+        AppHelpers.CheckLineLimit(IndexERP, TotaleERP, mskDataReg.Text, UBound(IndexERP, 1))
 
         bTrovatoDare = False
         bTrovatoIva = False
@@ -745,7 +745,7 @@ Partial Friend Class DeferredVatForm
                 wEmissione = True
             End If
 
-            If Not (LedgerUtilities.UpdateCustomerVendorList(ActiveVatCode, _keyPrefixes(0), wNumReg, wDataCompl, RoundingAmount, VatAmount, DebitAmount, wEmissione)) Then
+            If Not (LedgerUtilities.ApplyAllocation(ActiveVatCode, _keyPrefixes(0), wNumReg, wDataCompl, RoundingAmount, VatAmount, DebitAmount, wEmissione)) Then
                 MsgBox("Errore. Registrazione contabile non effettuata con l' elenchi clienti fornitori." & Chr(13) & "Impossibile stampare o andare in prima nota", vbInformation)
             End If
             bRicalcolo = LedgerUtilities.RecalculateBalances(New String(BUFINI_REG(1).Part1))
@@ -815,7 +815,7 @@ Partial Friend Class DeferredVatForm
                         .ClientCode = wCodiceCF
                         .InvoiceDate = DefaultRegistrationCode
                         .TotalAmount = wImportoCF
-                        .Description = wVocC
+                        .OperationDescription = wVocC
                         .CompanyCode = wCodDitta
                         .StatusMessage = StringTable.GetString2(54278)
                         .AllAccounts = True
@@ -837,7 +837,7 @@ Partial Friend Class DeferredVatForm
                         .ClientCode = wCodiceCF
                         .InvoiceDate = W_DataDoc
                         .TotalAmount = wImportoCF
-                        .Description = wVocC
+                        .OperationDescription = wVocC
                         .CompanyCode = wCodDitta
                         .StatusMessage = StringTable.GetString2(54278)
                         .AllAccounts = True
@@ -854,14 +854,14 @@ Partial Friend Class DeferredVatForm
             With Form
                 ' DareTest is the debit total computed before amounts were split. It is used as
                 ' both the fee and the gross amount.
-                .FeeAmount = DareTest
+                .TotalAmount = DareTest
                 .TaxableAmount = Decimal.Zero
                 .GrossAmount = DareTest
                 .PayeeName = wVarCodice.TrimEnd
                 .PayeeCode = W_DataDoc
                 .InvoiceNumber = Space(5)
                 .AccessCode = StringTable.GetString2(30576)
-                .LoadData()
+                .ShowNewRecord()
 
                 ' The form is placed next to the main menu's top-right panel only when this form's
                 ' Tag holds the main menu.

@@ -75,8 +75,8 @@ Partial Friend Class InvoiceEntryForm
         '-------------------------------------------------
         ApplyCharFormatting(purchaseRows, salesRows)
 
-        ' Runs before any check, so a cancelled attempt also starts from reset state.
-        ResetState()
+        ' The accrual grid is refreshed before any check, so also when a check fails.
+        UpdateAccruals()
 
         _fileDescription = ""
 
@@ -340,7 +340,7 @@ Partial Friend Class InvoiceEntryForm
         End If
         '----------------------------------------------------------
 
-        If IO.File.Exists(AttachmentName) AndAlso Trim(AttachmentName) <> "" Then attachmentText = AmountTools.AppHelpers.LoadAttachmentText()
+        If IO.File.Exists(AttachmentName) AndAlso Trim(AttachmentName) <> "" Then attachmentText = AmountTools.AppHelpers.NextProgressiveNumber()
 
         AppState.LastRunStamp = mskDataReg.Text
 
