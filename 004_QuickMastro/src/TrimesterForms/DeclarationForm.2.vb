@@ -65,7 +65,7 @@ Partial Friend Class DeclarationForm
         ' ****  Testata  ***
         '*******************
 
-        txtCodPaese.Text = SaveData.datigen.DatiLastSaveFileCurr.codfisc & "-" & Session.CodiceFiscaleDittaWS
+        txtCodPaese.Text = StringTable.GetString2(8586)
         txtIdentificativoSogg.Text = txtCodFiscaleContrib.Text
         txtTipologiaFile.Text = "1"
         txtProgressivoUnivoco.Text = sProgressivoUnivoco
