@@ -50,11 +50,11 @@ Partial Friend Class ImportForm
         Dim [Myclass] As New DateFormatter
         'Controllo prima che la data documento sia corretta
         With FlexSource
-            Dt = AppHelpers.NormalizeDate(.TextMatrix(RifRiga1, _columnIndexes(1)))
+            Dt = AppHelpers.NormalizeDateString(.TextMatrix(RifRiga1, _columnIndexes(1)))
             ' The date check runs only when a document-date column exists. Otherwise the date from
             ' column 1 is used without checking.
             If _columnIndexes(2) > -1 Then
-                DataDoc = AppHelpers.NormalizeDate(.TextMatrix(RifRiga1, _columnIndexes(2)))
+                DataDoc = AppHelpers.NormalizeDateString(.TextMatrix(RifRiga1, _columnIndexes(2)))
                 DataDoc = [Myclass].Format(DataDoc, StringTable.GetString2(1090))
                 If Not IsDate(DataDoc) = True Then
                     MsgBoxOverrides.MsgBox(StringTable.GetString2(587644) & CStr(RifRiga1), vbInformation, StringTable.GetString2(1720))
@@ -196,7 +196,7 @@ Partial Friend Class ImportForm
                 ApolloAPI.sx_AppendBlank()
 
                 Dim JournalCode As String = StringTable.GetString2(106)
-                ApolloAPI.sx_Replace(StringTable.GetString2(318028), 1024, ByteConverter.ToDefaultBytes(JournalCode))
+                ApolloAPI.sx_Replace(StringTable.GetString2(318028), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(JournalCode))
 
 
 
@@ -211,32 +211,32 @@ Partial Friend Class ImportForm
                 Dim Giorno As String = Mid(DataN, 4, 2)
                 Dim Anno As String = Mid(DataN, 7, 4)
                 Dim DataPrimaNota As String = Mese & Giorno & Anno
-                ApolloAPI.sx_Replace(StringTable.GetString2(134854), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatNumberText(NDoc)))
+                ApolloAPI.sx_Replace(StringTable.GetString2(134854), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(AmountFormatter.FormatNumberText(NDoc)))
 
-                ApolloAPI.sx_Replace(StringTable.GetString2(134866), 1024, ByteConverter.ToDefaultBytes(DataNota))
+                ApolloAPI.sx_Replace(StringTable.GetString2(134866), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(DataNota))
 
-                ApolloAPI.sx_Replace(StringTable.GetString2(134882), 1024, ByteConverter.ToDefaultBytes(DataPrimaNota))
+                ApolloAPI.sx_Replace(StringTable.GetString2(134882), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(DataPrimaNota))
 
 
-                ApolloAPI.sx_Replace(StringTable.GetString2(132866), 1024, ByteConverter.ToDefaultBytes(CodAnag))
+                ApolloAPI.sx_Replace(StringTable.GetString2(132866), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(CodAnag))
 
-                ApolloAPI.sx_Replace(StringTable.GetString2(134900), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(88)))
-                ApolloAPI.sx_Replace(StringTable.GetString2(134916), 1024, ByteConverter.ToDefaultBytes(OrdineClte & Space(2)))
+                ApolloAPI.sx_Replace(StringTable.GetString2(134900), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(88)))
+                ApolloAPI.sx_Replace(StringTable.GetString2(134916), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(OrdineClte & Space(2)))
                 For k = 1 To 9
                     kk = k - 1
                     ' Each line field is 7 + 9 + 1 + 14 + 1 = 32 characters. Padding with spaces
                     ' and then cutting with Mid keeps every part at its exact width. For example,
                     ' "4010" becomes "4010" followed by three spaces.
                     Dim MerceSca = Mid(Leggi(k).Part1 & Space(7), 1, 7)
-                    Dim Imponibile = Mid(Trim(AmountFormatter.FormatAmount(Leggi(k).Part2, 9)) & Space(9), 1, 9)
+                    Dim Imponibile = Mid(Trim(AmountFormatter.FormatAmountText(Leggi(k).Part2, 9)) & Space(9), 1, 9)
                     Dim Esigibilita = Mid(Leggi(k).Part6 & Space(1), 1, 1)
                     Dim OrdineCliente = Mid(Leggi(k).Part7 & Space(14), 1, 14)
                     Dim Scorporo = Mid(Leggi(k).Part5 & Space(1), 1, 1)
                     ' Slots 1 to 9 go to fields with suffixes 0 to 8.
                     NArt = StringTable.GetString2(134930) & Trim(Str(kk))
-                    ApolloAPI.sx_Replace(NArt, 1024, ByteConverter.ToDefaultBytes(MerceSca & Imponibile & Esigibilita & OrdineCliente & Scorporo))
+                    ApolloAPI.sx_Replace(NArt, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(MerceSca & Imponibile & Esigibilita & OrdineCliente & Scorporo))
                     NArt = StringTable.GetString2(134940) & Trim(Str(kk))
-                    ApolloAPI.sx_Replace(NArt, 1024, ByteConverter.ToDefaultBytes(_lineNotes(k)))
+                    ApolloAPI.sx_Replace(NArt, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(_lineNotes(k)))
                 Next
 
                 ApolloAPI.sx_PutDouble(StringTable.GetString2(134974), 0)
