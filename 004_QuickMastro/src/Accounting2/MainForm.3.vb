@@ -860,7 +860,7 @@ Partial Friend Class MainForm
         If AppState.Arguments(1).StartsWith(GetString2(1125506)) Then
             AppState.ListCommand = GetString2(173948)
 
-            Dim exportDataForm As New frm_EsportaDati
+            Dim exportDataForm As New ClientSupplierExport.ExportForm
             exportDataForm.ShowDialog(Me)
             Call AppHelpers.ExitApplication(False, "")
         End If
@@ -880,7 +880,7 @@ Partial Friend Class MainForm
         If AppState.Arguments(1).StartsWith(GetString2(1125604)) Then
             AppState.ListCommand = GetString2(173948)
             Dim accountEntry As New AccountEntryForm
-            accountEntry.SetSelectionData("")
+            accountEntry.LoadAccount("")
             accountEntry.ShowDialog(Me)
             Call AppHelpers.ExitApplication(False, "")
         End If

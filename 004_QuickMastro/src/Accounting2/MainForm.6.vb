@@ -432,25 +432,25 @@ L0:
                     Exit Do
                 Case Else
                     With Ricerca
-                        Mast.SalesInvoices = ._salesInvoices
-                        Mast.PurchaseInvoices = ._purchaseInvoices
-                        Mast.Corrections = ._corrections
-                        Mast.Movements = ._movements
-                        Mast.Receipts = ._receipts
-                        Mast.Payments = ._payments
-                        Mast.VatProtected = ._vatProtected
-                        Mast.DocumentDate = ._documentDate
-                        Mast.GroupText = ._groupText
-                        Mast.AccountText = ._accountText
-                        Mast.DateFromText = ._dateFromText
-                        Mast.DateToText = ._dateToText
-                        Mast.AmountFromText = ._amountFromText
-                        Mast.AmountToText = ._amountToText
-                        Mast.VatRateText = ._vatRateText
-                        Mast.EceOnly = ._eceOnly
-                        Mast.ExtraOnly = ._extraOnly
-                        Mast.ReverseChargeOnly = ._reverseChargeOnly
-                        Mast.DocTypeText = ._docTypeText
+                        Mast.FilterCategory2 = ._salesInvoices
+                        Mast.FilterCategory3 = ._purchaseInvoices
+                        Mast.FilterCategory1 = ._corrections
+                        Mast.FilterCategory5 = ._movements
+                        Mast.FilterCategory4 = ._receipts
+                        Mast.FilterCategory6 = ._payments
+                        Mast.FilterCategory7 = ._vatProtected
+                        Mast.AlternateOrder = ._documentDate
+                        Mast.FirstAccount = ._groupText
+                        Mast.AccountCode = ._accountText
+                        Mast.FirstDate = ._dateFromText
+                        Mast.LastDate = ._dateToText
+                        Mast.AmountFrom = ._amountFromText
+                        Mast.AmountTo = ._amountToText
+                        Mast.FilterCode = ._vatRateText
+                        Mast.FilterCauseA = ._eceOnly
+                        Mast.FilterCauseB = ._extraOnly
+                        Mast.FilterCauseC = ._reverseChargeOnly
+                        Mast.FilterValue = ._docTypeText
 
                         ' Flags are cleared before being set from the search, so a filter unticked
                         ' this time is not carried into the next pass.

@@ -141,7 +141,7 @@ Rifaccio:
 
             If mU = 1 Then
                 appo.SSTabCEE.TabPages(4).Visible = False 'tolgo la parte delle classificazioni
-                d = ReportGrid.ReportBuilder.CARICO_file_puntamento_BILANCIO_SPECIFICO(appo.FlexPrint, StringTable.GetString2(480), True, False)
+                d = ReportGrid.ReportBuilder.BuildBalanceGrid(appo.FlexPrint, StringTable.GetString2(480), True, False)
                 ' On -1 the form is closed and control falls through. The later mode blocks do not
                 ' match this mU, so EndStep is reached.
                 If Val(d) <> -1 Then
@@ -170,7 +170,7 @@ Rifaccio:
                 appo.SSTabCEE.TabPages(3).Visible = True
                 appo.SSTabCEE.TabPages(4).Visible = False 'nascondo la pagina delle classificazione
 
-                d = ReportGrid.ReportBuilder.CARICO_file_puntamento_BILANCIO_SPECIFICO(appo.flexOrdinario, StringTable.GetString2(480), False, False)
+                d = ReportGrid.ReportBuilder.BuildBalanceGrid(appo.flexOrdinario, StringTable.GetString2(480), False, False)
                 d = App.Reports.CodeResolver.BuildReport(appo.FlexPrint, StringTable.GetString2(480), False)
                 If Val(d) <> -1 Then
                     BalanceReports.BalanceReportBuilder.ValidateRecords()
@@ -192,7 +192,7 @@ Rifaccio:
             If mU = 3 Then
                 appo.SSTabCEE.TabPages(3).Visible = True
                 appo.SSTabCEE.TabPages(4).Visible = False 'nascondo la pagina delle classificazione
-                d = ReportGrid.ReportBuilder.CARICO_file_puntamento_BILANCIO_SPECIFICO(appo.flexOrdinario, StringTable.GetString2(480), False, False)
+                d = ReportGrid.ReportBuilder.BuildBalanceGrid(appo.flexOrdinario, StringTable.GetString2(480), False, False)
                 d = App.Reports.CodeResolver.ValidateGridEntries(appo.FlexPrint, StringTable.GetString2(480), False)
                 If Val(d) <> -1 Then
                     BalanceReports.BalanceReportBuilder.ValidateRecords()
@@ -226,7 +226,7 @@ RunInputWizard_Error:
             Resume
         End If
 
-        My.Forms.frm_BilanciCee_v3.Close()
+        My.Forms.XbrlExportForm.Close()
 
 
     End Sub
@@ -248,7 +248,7 @@ RunInputWizard_Error:
     Private Sub OpenExportData(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnEsportaDati.Click
         BeginStep()
 
-        Dim f As New frm_EsportaDati
+        Dim f As New ClientSupplierExport.ExportForm
         f.ShowDialog(Me)
         EndStep()
     End Sub

@@ -173,7 +173,7 @@ Partial Friend Class MainForm
 
         Dim oFrmAnag As New Invoicing2.AccountEntryForm
         ' Same registry form as the plain button, opened with an empty list filter.
-        oFrmAnag.SetListFilter("")
+        oFrmAnag.LoadAccount("")
 
         oFrmAnag.ShowDialog(Me)
 
