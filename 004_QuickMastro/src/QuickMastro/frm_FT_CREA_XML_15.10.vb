@@ -299,7 +299,7 @@ Partial Public Class frm_FT_CREA_XML_15
             Dim streamPDF As String
             ' The content comes from _fileBytes, not from the named file, so those bytes must
             ' already hold that file.
-            streamPDF = EncodeAttachment(_fileBytes)
+            streamPDF = ConvertFileToBase64(_fileBytes)
             FatturaElettr_Body_Attach.Attachment = streamPDF
 
             FatturaElettr_Body.Allegati.Add(FatturaElettr_Body_Attach)

@@ -424,7 +424,7 @@ Partial Public Class frm_FT_CREA_XML_15
                         ' A zero, empty or non-numeric rate adds no tax.
                         If Val(pwAliquotaIVA) > 0 Then
                             nTotale = (Val(pwAliquotaIVA) * Val(pwImponibileImporto_2_2_1_11)) / 100
-                            nIva = AmountTools.AppHelpers.zCint2(nTotale)
+                            nIva = AmountTools.AppHelpers.RoundAmount(nTotale)
                             pwTotDoc = pwTotDoc + nIva
                         End If
 

@@ -136,7 +136,7 @@ Partial Public Class frm_FT_CREA_XML_15
                                 ' positive rates this running total is replaced by the
                                 ' recomputation below.
                                 Imposta_D = Val(aliq_ric) * Val(imp) / 100
-                                imposta = CDbl(AppHelpers.DecNum(CDec(Imposta_D)))
+                                imposta = CDbl(AppHelpers.RoundAmount(CDec(Imposta_D)))
                                 _gridObjects(i, 2) = AppHelpers.FormatNumber(Str(imposta + Val(_gridObjects(i, 2))))
                             Else
                                 _gridObjects(i, 2) = StringC2
@@ -197,7 +197,7 @@ Partial Public Class frm_FT_CREA_XML_15
                         _gridObjects(i, 4) = StringC2
                         Continue For
                     End If
-                    _gridObjects(i, 2) = AppHelpers.FormatNumber(Str(AppHelpers.DecNum(CDec(impo_))))
+                    _gridObjects(i, 2) = AppHelpers.FormatNumber(Str(AppHelpers.RoundAmount(CDec(impo_))))
                 End If
 
             End If

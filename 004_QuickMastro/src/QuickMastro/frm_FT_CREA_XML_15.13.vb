@@ -4,7 +4,7 @@ Namespace QuickMastro
 Partial Public Class frm_FT_CREA_XML_15
     Inherits Form
 
-    Private Async Sub SaveAttachmentClick(sender As Object, e As MouseEventArgs)
+    Private Sub SaveAttachmentClick(sender As Object, e As MouseEventArgs)
 
         Try
 
@@ -20,7 +20,7 @@ Partial Public Class frm_FT_CREA_XML_15
                 'incorporo il file PDF
                 System.IO.File.WriteAllBytes(NomeFilePDF, _fileBytes)
 
-                Await AmountTools.AppHelpers.OpenDocumentAsync(NomeFilePDF, "PDF")
+                AmountTools.AppHelpers.OpenFileExternally(NomeFilePDF)
 
             Else
 
@@ -38,13 +38,13 @@ Partial Public Class frm_FT_CREA_XML_15
 
     End Sub
 
-    Private Async Sub LoadUrlFileClick(sender As Object, e As MouseEventArgs)
+    Private Sub LoadUrlFileClick(sender As Object, e As MouseEventArgs)
 
         If Trim(txtURLFile.Text) <> "" Then
 
             If File.Exists(txtURLFile.Text) Then
 
-                Await AmountTools.AppHelpers.OpenDocumentAsync(txtURLFile.Text, "PDF")
+                AmountTools.AppHelpers.OpenFileExternally(txtURLFile.Text)
 
             Else
 

@@ -73,7 +73,7 @@ Partial Public Class frm_FT_CREA_XML_15
         ' then copied even when blank, while NumeroCivico and Nazione are skipped when blank.
         If Trim(_textValue18) <> "" Then
             ftXML.FatturaElettronicaHeader.CedentePrestatore.StabileOrganizzazione.Indirizzo = _textValue18
-            If Trim(SO_NumCivico) <> "" Then ftXML.FatturaElettronicaHeader.CedentePrestatore.StabileOrganizzazione.NumeroCivico = SO_NumCivico
+            If Trim(_textValue19) <> "" Then ftXML.FatturaElettronicaHeader.CedentePrestatore.StabileOrganizzazione.NumeroCivico = _textValue19
             ftXML.FatturaElettronicaHeader.CedentePrestatore.StabileOrganizzazione.CAP = _textValue20
             ftXML.FatturaElettronicaHeader.CedentePrestatore.StabileOrganizzazione.Comune = _textValue21
             ftXML.FatturaElettronicaHeader.CedentePrestatore.StabileOrganizzazione.Provincia = _textValue22
@@ -496,7 +496,7 @@ Partial Public Class frm_FT_CREA_XML_15
                 If Trim(_textValue55) <> "" Then fatturaBody.DatiGenerali.DatiTrasporto.IndirizzoResa.CAP = _textValue55
                 If Trim(_textValue56) <> "" Then fatturaBody.DatiGenerali.DatiTrasporto.IndirizzoResa.Comune = _textValue56
                 If Trim(_textValue57) <> "" Then fatturaBody.DatiGenerali.DatiTrasporto.IndirizzoResa.Provincia = _textValue57
-                If Trim(IR_Nazione) <> "" Then fatturaBody.DatiGenerali.DatiTrasporto.IndirizzoResa.Nazione = IR_Nazione
+                If Trim(_textValue58) <> "" Then fatturaBody.DatiGenerali.DatiTrasporto.IndirizzoResa.Nazione = _textValue58
             End If
             If Trim(_textValue52) <> "" Then
                 Dim dataOra As String = _textValue52

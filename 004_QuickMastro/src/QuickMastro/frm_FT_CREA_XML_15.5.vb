@@ -384,7 +384,7 @@ Partial Public Class frm_FT_CREA_XML_15
         Dim Argomento As String
 
         Argomento = UCase(ArgOriginale)
-        Argomento = AmountTools.AppHelpers.eliminaCarInvalidiStringaInput(Argomento)
+        Argomento = AmountTools.AppHelpers.CleanText(Argomento)
         UpperCaseCleaned = Argomento
 
 

@@ -201,7 +201,7 @@ L0:
                 ' A blank progressive number gets the next one, converted to key code. The
                 ' 5-character check below applies to it too.
                 If Trim(txt_DatiTrasm_Progressivo.Text) = "" Then
-                    nextNumber = GetNextProgressivo()
+                    nextNumber = AmountTools.AppHelpers.NextProgressiveNumber()
                     txt_DatiTrasm_Progressivo.Text = ElectronicInvoiceImport.InvoiceUtilities.ConvertToKeyCode(nextNumber)
                 End If
                 If Not txt_DatiTrasm_Progressivo.Text.Trim().Length = 5 Then

@@ -78,7 +78,7 @@ Partial Public Class frm_FT_CREA_XML_15
                     '   Se la fatture è stata già cancellata
                     If xFT_NUM_FATT_ORIG.StartsWith("*") Then
                         MsgBox("*** PROGRESSIVO " & NumProgressiveFTXML1 & " GIA' USATO IN ELIMINATI ****", MsgBoxStyle.Critical, MSG_TITLE_ERROR)
-                        Dim xValue As String = GetNextProgressive()
+                        Dim xValue As String = AppHelpers.NextProgressiveNumber()
                         txt_DatiTrasm_Progressivo.Text = InvoiceUtilities.ConvertToKeyCode(xValue)
                         Return ""
                     Else
@@ -86,7 +86,7 @@ Partial Public Class frm_FT_CREA_XML_15
                         ' different number lets the user choose whether to reuse the progressive.
                         If xFT_NUM_FATT_ORIG <> xNumFattura Then
                             If MsgBox("*** PROGRESSIVO " & NumProgressiveFTXML1 & " GIA' USATO IN FT N." & xFT_NUM_FATT_ORIG & " del " & xNumRegistro & " ****" & vbCrLf & "Vuoi continuare lo stesso?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.Question, MSG_TITLE_ERROR) = MsgBoxResult.No Then
-                                Dim xValue As String = GetNextProgressive()
+                                Dim xValue As String = AppHelpers.NextProgressiveNumber()
                                 txt_DatiTrasm_Progressivo.Text = InvoiceUtilities.ConvertToKeyCode(xValue)
                                 Return ""
                             End If
@@ -116,7 +116,7 @@ Partial Public Class frm_FT_CREA_XML_15
                         sx_Close()
 
                         MsgBox("*** PROGRESSIVO " & xFT_NUM_FATT_ORIG & " GIA' USATO NEL REGISTRO ***", MsgBoxStyle.Critical, MSG_TITLE_ERROR)
-                        Dim xValue As String = GetNextProgressive()
+                        Dim xValue As String = AppHelpers.NextProgressiveNumber()
                         txt_DatiTrasm_Progressivo.Text = InvoiceUtilities.ConvertToKeyCode(xValue)
                         Return ""
 

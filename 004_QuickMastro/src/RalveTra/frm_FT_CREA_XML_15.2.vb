@@ -54,7 +54,7 @@ Partial Public Class frm_FT_CREA_XML_15
                     ' Dots are dropped as thousands separators before Val, so "1.234" reads as
                     ' 1234. A decimal point typed with a dot is lost the same way.
                     vValori = Val(vStr.Replace(".", ""))
-                    vStr = Formatting.AmountFormatter.FormatNumber(vValori, CShort(_columnIndexes(pubNUMREGISTRO)))
+                    vStr = Formatting.AmountFormatter.FormatCheckAmountDecimal(vValori, CShort(_columnIndexes(pubNUMREGISTRO)))
 
                 End If
 

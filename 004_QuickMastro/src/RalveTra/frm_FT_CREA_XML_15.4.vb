@@ -76,7 +76,7 @@ Partial Public Class frm_FT_CREA_XML_15
                                 ' 150 this gives 22 * 150 / 100 = 33, rounded, then added to the
                                 ' slot's running column 2.
                                 Dim cns21 As Double = Val(ValIVA1) * Val(AliqWE) / 100
-                                Dim cns22 As Double = CDbl(AppHelpers.ArrotondaD(CDec(cns21)))
+                                Dim cns22 As Double = CDbl(AppHelpers.RoundAmount(CDec(cns21)))
                                 _gridObjects(Matr08, 2) = AppHelpers.FormatNumber(Str(cns22 + Val(_gridObjects(Matr08, 2))))
                             Else
                                 _gridObjects(Matr08, 2) = Resources2.StringTable.GetString2(31134)
@@ -126,7 +126,7 @@ Partial Public Class frm_FT_CREA_XML_15
                             _gridObjects(indx1, 3) = Resources2.StringTable.GetString2(480)
                             _gridObjects(indx1, 4) = Resources2.StringTable.GetString2(480)
                         Else
-                            _gridObjects(indx1, 2) = AppHelpers.FormatNumber(Str(AppHelpers.ArrotondaD(CDec(ValCalc))))
+                            _gridObjects(indx1, 2) = AppHelpers.FormatNumber(Str(AppHelpers.RoundAmount(CDec(ValCalc))))
                         End If
                     End If
                 End If
@@ -326,7 +326,7 @@ Partial Public Class frm_FT_CREA_XML_15
                         cns21 = cns21 / 10
                         Dim ValCalc As Double = cns21 / 100
 
-                        ValIVA = AppHelpers.FormatPaddedNumber(Str(AppHelpers.ArrotondaD(CDec(ValCalc))), 2)
+                        ValIVA = AppHelpers.FormatPaddedNumber(Str(AppHelpers.RoundAmount(CDec(ValCalc))), 2)
                     Else
                         ValIVA = Resources2.StringTable.GetString2(31134)
                     End If
