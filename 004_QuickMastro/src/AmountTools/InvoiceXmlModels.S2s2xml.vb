@@ -355,13 +355,26 @@ Namespace QuickMastro
         ''' <summary>Reads the e-invoice file into doc; "" when read, else the reason.</summary>
         Function ReadFile(doc As Object, fileName As String, ByRef isSimplified As Boolean) As String
             Try
-                Dim root = XDocument.Load(fileName).Root
+                Dim root = LoadRoot(fileName)
                 isSimplified = root.Name.LocalName = "FatturaElettronicaSemplificata" OrElse
                     root.Descendants().Any(Function(e) e.Name.LocalName = "FormatoTrasmissione" AndAlso e.Value.Trim.StartsWith("FSM"))
                 ReadRoot(doc, root)
                 Return ""
             Catch ex As Exception
                 Return ex.Message
+            End Try
+        End Function
+
+        ''' <summary>The document's root; a file whose root start tag was replaced by other text (the writers
+        ''' put a prefix before the header) is read from its header to its last body.</summary>
+        Private Function LoadRoot(fileName As String) As XElement
+            Try
+                Return XDocument.Load(fileName).Root
+            Catch ex As XmlException
+                Dim text As String = IO.File.ReadAllText(fileName)
+                Dim i As Integer = text.IndexOf("<FatturaElettronicaHeader"), j As Integer = text.LastIndexOf("</FatturaElettronicaBody>")
+                If i < 0 OrElse j < i Then Throw
+                Return XElement.Parse("<FatturaElettronica>" & text.Substring(i, j - i + "</FatturaElettronicaBody>".Length) & "</FatturaElettronica>")
             End Try
         End Function
 

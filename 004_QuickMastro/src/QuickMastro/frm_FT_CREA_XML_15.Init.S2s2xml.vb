@@ -1,0 +1,106 @@
+' The e-invoice creation screen's lost designer part: a plain InitializeComponent that creates every control
+' the form declares (its WithEvents fields), puts the input controls on the tab page their names belong to,
+' each after a label naming it, and joins the handlers whose Handles clauses were lost to their controls.
+Imports System.Reflection
+Imports System.Runtime.CompilerServices
+
+Namespace QuickMastro
+Partial Public Class frm_FT_CREA_XML_15
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    Private Sub InitializeComponent()
+        _components = New System.ComponentModel.Container()
+        CommonDialogOpen = New OpenFileDialog()
+        Dim made As New List(Of Control)
+        For Each f In GetType(frm_FT_CREA_XML_15).GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
+            Dim a = f.GetCustomAttribute(Of AccessedThroughPropertyAttribute)()
+            If a Is Nothing OrElse Not GetType(Control).IsAssignableFrom(f.FieldType) Then Continue For
+            Dim c = DirectCast(Activator.CreateInstance(f.FieldType), Control)
+            c.Name = a.PropertyName
+            GetType(frm_FT_CREA_XML_15).GetProperty(a.PropertyName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(Me, c)
+            made.Add(c)
+        Next
+        ssTabFatture.Dock = DockStyle.Fill
+        Dim pages As TabPage() = {_ssTabFatture_TabPage0, tabINTESTAZIONE, tabDATI_GENERALI, tabDatiBeniServizi, _ssTabFatture_Pagamento, _ssTabFatture_DatiOrdContratti, _ssTabFatture_Trasporto}
+        Dim flows As New Dictionary(Of TabPage, FlowLayoutPanel)
+        For Each p In pages
+            p.Text = p.Name.Replace("_ssTabFatture_", "")
+            flows(p) = New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoScroll = True}
+            p.Controls.Add(flows(p))
+            ssTabFatture.TabPages.Add(p)
+        Next
+        Dim commands As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .AutoSize = True}
+        For Each c In made
+            If TypeOf c Is Label OrElse TypeOf c Is GroupBox OrElse TypeOf c Is Panel OrElse TypeOf c Is TabPage OrElse TypeOf c Is TabControl Then Continue For
+            Dim target As Control = flows(PageOf(c.Name, pages))
+            If TypeOf c Is ButtonBase AndAlso Not TypeOf c Is CheckBox AndAlso Not TypeOf c Is RadioButton AndAlso PageOf(c.Name, pages) Is _ssTabFatture_TabPage0 Then target = commands
+            If TypeOf c Is DataGridView Then c.Size = New Size(900, 180) Else target.Controls.Add(New Label With {.Text = c.Name, .AutoSize = True})
+            If TypeOf c Is ButtonBase Then c.Text = c.Name : c.AutoSize = True
+            target.Controls.Add(c)
+        Next
+        Controls.Add(ssTabFatture)
+        Controls.Add(commands)
+        ClientSize = New Size(1000, 700)
+        Text = "XML"
+
+        AddHandler cmdCreaXML.ClickButtonArea, AddressOf OnGenerateClick
+        AddHandler btnCreaFornitura.ClickButtonArea, AddressOf OnGenerateAndCreateClick
+        AddHandler cmdCreaXML_MANUALE.ClickButtonArea, AddressOf ExportXmlFile
+        AddHandler cmdAddRigaScadenze.ClickButtonArea, AddressOf AddScadenzaHeader
+        AddHandler cmdSbloccaNumDoc.ClickButtonArea, AddressOf EnableNumDoc
+        AddHandler cmdShowAllegato.ClickButtonArea, AddressOf SaveAttachmentClick
+        AddHandler cmdLinkShow.ClickButtonArea, AddressOf LoadUrlFileClick
+        AddHandler btnAggiungiScontrino.ClickButtonArea, AddressOf ApplyDefaultLineCodes
+        For Each v In New(Control, System.ComponentModel.CancelEventHandler)() {
+                (txt_CedPre_CodFiscale, AddressOf UpperCaseCodFiscale), (txt_CedPre_CognomeContrib, AddressOf UpperCaseCognome),
+                (txt_CedPre_Comune, AddressOf UpperCaseComune), (txt_CedPre_DenominazContrib, AddressOf UpperCaseDenominazione),
+                (txt_CedPre_IdPaese, AddressOf UpperCaseIdPaese), (txt_CedPre_Indirizzo, AddressOf UpperCaseIndirizzo),
+                (txt_CedPre_Nazione, AddressOf UpperCaseNazione), (txt_CedPre_NomeContrib, AddressOf UpperCaseNome),
+                (txt_CedPre_CapitaleSociale, AddressOf ValidateCapitaleSociale), (txt_CedPre_Prov, AddressOf ValidateCedentePreProv),
+                (txt_CedPre_ProvREA, AddressOf ValidateCedentePreProvRea), (txt_Cess_CodFiscale, AddressOf ValidateCessCodiceFiscale),
+                (txt_Cess_CodPaese, AddressOf ValidateCessCodicePaese), (txt_Cess_Cognome, AddressOf ValidateCessCognome),
+                (txt_Cess_Comune, AddressOf ValidateCessComune), (txt_Cess_Denominaz, AddressOf ValidateCessDenominazione),
+                (txt_Cess_Indirizzo, AddressOf ValidateCessIndirizzo), (txt_Cess_Nazione, AddressOf ValidateCessNazione),
+                (txt_Cess_Nome, AddressOf ValidateCessNome), (txt_Cess_Prov, AddressOf ValidateCessProvincia),
+                (txt_DatiGen_AliqContrib, AddressOf FormatDatiGenAliqContrib), (txt_DatiGen_AliqIVACon, AddressOf LookupAliquotaIva),
+                (txt_DatiGen_Arrotonda, AddressOf FormatDatiGenArrotonda), (txt_DatiGen_Causale, AddressOf ValidateDatiGenCausale),
+                (txt_DatiGen_DataDoc, AddressOf FormatDataDocumento), (txt_DatiGen_DataFTPrinc, AddressOf FormatDataFTPrincipale),
+                (txt_DatiGen_ImpBollo, AddressOf FormatDatiGenImpBollo), (txt_DatiGen_ImpContrib, AddressOf FormatDatiGenImpContrib),
+                (txt_DatiGen_ImponibContrib, AddressOf FormatDatiGenImponibContrib), (txt_DatiGen_RifFaseSAL, AddressOf FormatDatiGenRifFaseSAL),
+                (txt_DatiGen_Totale, AddressOf FormatDatiGenTotale), (txt_DatiVeicoli_DataImm, AddressOf FormatDataImmatricolazione),
+                (txt_DatiVeicoli_TotPercorso, AddressOf FormatTotPercorso), (txt_DatiTrasm_CodicePaese, AddressOf ValidateDatiTrasmCodicePaese),
+                (txt_DatiGen_NumDoc, AddressOf ValidateDocNumber), (txt_DatiTrasm_Progressivo, AddressOf OnTransmissionProgressiveChanged),
+                (cmb_DatiTrasm_CodUfficioAmm, AddressOf ValidateOnFormClosingAgain)}
+            AddHandler v.Item1.Validating, v.Item2
+        Next
+        AddHandler FormClosing, AddressOf ValidateOnFormClosing
+        AddHandler Shown, AddressOf HideImportButton
+        AddHandler flexDatiRitenute.CellEndEdit, AddressOf ValidateRitenuteCell
+        AddHandler flexLinee.CellEndEdit, AddressOf LinesCellEdited
+        AddHandler FlexRicezione.CellEndEdit, AddressOf ReceiptCellEdited
+        AddHandler flexOrdAcq.CellEndEdit, AddressOf PurchaseOrderCellEdited
+        AddHandler flexScontoMagg.CellEndEdit, AddressOf DiscountCellEdited
+        AddHandler flexScadenze.CellValidating, AddressOf ValidateDueDateCell
+        AddHandler cmb_TipoDocumento.SelectedIndexChanged, AddressOf OnTipoDocumentoChanged
+        AddHandler cmb_DatiTrasm_RegimeFiscale.SelectedIndexChanged, AddressOf OnRegimeFiscaleChanged
+        AddHandler cmb_DatiTrasm_CodUfficioAmm.SelectedIndexChanged, AddressOf CheckOfficeCodeWarning
+        AddHandler chkAccorpaDescrizioni.CheckedChanged, AddressOf ExportToSpreadsheet
+        AddHandler RB_CodContoArticoliInXML.CheckedChanged, AddressOf ExportToSpreadsheet
+        AddHandler RB_CodArticoliInXML.CheckedChanged, AddressOf ExportToSpreadsheet
+    End Sub
+
+    ''' <summary>The tab page a control belongs on, by the part of the invoice its name tells.</summary>
+    Private Function PageOf(name As String, pages As TabPage()) As TabPage
+        Dim n As String = name.ToLowerInvariant()
+        If n Like "*cedpre*" OrElse n Like "*cess*" OrElse n Like "*rappresentante*" OrElse n Like "*stabile*" OrElse n Like "*sogg*emitt*" OrElse n Like "btnricerca*" OrElse n Like "cmdstab*" Then Return pages(1)
+        If n Like "*ordacq*" OrElse n Like "*contratto*" OrElse n Like "*convenzione*" OrElse n Like "*ricezione*" OrElse n Like "*collegate*" OrElse n Like "*ddt*" Then Return pages(5)
+        If n Like "*datigen*" OrElse n Like "*tipodocumento*" OrElse n Like "*bollo*" OrElse n Like "*ritenute*" OrElse n Like "*rigarit*" OrElse n Like "*scontomagg*" OrElse n Like "*annotazioni*" OrElse n Like "*rettific*" OrElse n Like "*veicoli*" Then Return pages(2)
+        If n Like "*linee*" OrElse n Like "flexiva" OrElse n Like "cmdaddrighe" OrElse n Like "cmdaliqiva" OrElse n Like "*scontrino*" OrElse n Like "rb_*" OrElse n Like "*accorpa*" Then Return pages(3)
+        If n Like "*scadenze*" OrElse n Like "*datipag*" OrElse n Like "*allegat*" Then Return pages(4)
+        If n Like "*trasporto*" Then Return pages(6)
+        Return pages(0)
+    End Function
+End Class
+End Namespace
