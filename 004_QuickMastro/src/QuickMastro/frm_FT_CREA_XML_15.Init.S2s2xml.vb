@@ -1,6 +1,7 @@
 ' The e-invoice creation screen's lost designer part: a plain InitializeComponent that creates every control
 ' the form declares (its WithEvents fields), puts the input controls on the tab page their names belong to,
-' each after a label naming it, and joins the handlers whose Handles clauses were lost to their controls.
+' each after a label naming it, and joins the handlers whose Handles clauses were lost to their controls;
+' the plain buttons (exit, attach/remove file, new/editable progressive, add rows) get their one-line jobs.
 Imports System.Reflection
 Imports System.Runtime.CompilerServices
 
@@ -53,6 +54,23 @@ Partial Public Class frm_FT_CREA_XML_15
         AddHandler cmdShowAllegato.ClickButtonArea, AddressOf SaveAttachmentClick
         AddHandler cmdLinkShow.ClickButtonArea, AddressOf LoadUrlFileClick
         AddHandler btnAggiungiScontrino.ClickButtonArea, AddressOf ApplyDefaultLineCodes
+        AddHandler cmdEXIT.ClickButtonArea, Sub(s, e) Close()
+        AddHandler cmdAllegaFile.ClickButtonArea, Sub(s, e)
+                                                      If CommonDialogOpen.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                                                      _fileBytes = IO.File.ReadAllBytes(CommonDialogOpen.FileName)
+                                                      txt_Allegato_NomeFile.Text = IO.Path.GetFileName(CommonDialogOpen.FileName)
+                                                  End Sub
+        AddHandler cmdRemoveAllegato.ClickButtonArea, Sub(s, e) ClearAfterSave()
+        AddHandler cmdStabOrgCESSIONARIO.ClickButtonArea, Sub(s, e)
+                                                              SaveCessionarioToExtracess()
+                                                              frm_FT_EXTRACESS_XML.ShowDialog(Me)
+                                                              LoadCessionarioFromExtracess()
+                                                          End Sub
+        AddHandler cmdNewProg.ClickButtonArea, Sub(s, e) txt_DatiTrasm_Progressivo.Text = ElectronicInvoiceImport.InvoiceUtilities.ConvertToKeyCode(AmountTools.AppHelpers.NextProgressiveNumber())
+        AddHandler cmdModProgFT.ClickButtonArea, Sub(s, e) txt_DatiTrasm_Progressivo.ReadOnly = False
+        AddHandler cmdAddRighe.ClickButtonArea, Sub(s, e) flexLinee.AddItem("", -1)
+        AddHandler CmdAddRigheDDT.ClickButtonArea, Sub(s, e) flexDDT.AddItem("", -1)
+        AddHandler cmdAddRigaRIT.ClickButtonArea, Sub(s, e) flexDatiRitenute.AddItem("", -1)
         For Each v In New(Control, System.ComponentModel.CancelEventHandler)() {
                 (txt_CedPre_CodFiscale, AddressOf UpperCaseCodFiscale), (txt_CedPre_CognomeContrib, AddressOf UpperCaseCognome),
                 (txt_CedPre_Comune, AddressOf UpperCaseComune), (txt_CedPre_DenominazContrib, AddressOf UpperCaseDenominazione),
