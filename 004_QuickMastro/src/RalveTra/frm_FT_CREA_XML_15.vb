@@ -15,7 +15,7 @@ Partial Public Class frm_FT_CREA_XML_15
         ' text, so an empty total passes. The limit is exclusive: 400 passes and 400.01 fails.
         ' This check and the corrected-date check below show a message box even when pubMassiva is
         ' True, and they add nothing to the batch log.
-        If Val(Formatting.AmountFormatter.NormalizeAmount(txt_DatiGen_Totale.Text)) > 400 Then
+        If Val(Formatting.AmountFormatter.NormalizeDecimalText(txt_DatiGen_Totale.Text)) > 400 Then
             MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(238844), vbExclamation, Resources2.StringTable.GetString2(1720))
             ValidateDocument = False
             Exit Function
