@@ -23,6 +23,19 @@ Partial Public Class frm_FT_CREA_XML_15
             GetType(frm_FT_CREA_XML_15).GetProperty(a.PropertyName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(Me, c)
             made.Add(c)
         Next
+        ' Column counts: one past the highest column the screen's code reads or writes in each grid.
+        For Each g In New(UC_FLEXGRID.UC_DataGridView, Integer)() {(flexLinee, 23), (flexScadenze, 21), (flexIVA, 8), (flexDatiRitenute, 4),
+                (flexScontoMagg, 3), (flexDDT, 3), (flexOrdAcq, 7), (flexContratto, 7), (flexConvenzione, 7), (FlexRicezione, 7), (FlexCollegate, 7)}
+            g.Item1.ColumCount = g.Item2
+        Next
+        ' Code lists of the e-invoice format; the screen matches an entry by its first four characters
+        ' and keeps entry 0 blank.
+        For Each l In New(ComboBox, String)() {(cmb_TipoDocumento, "TD01 TD02 TD03 TD04 TD05 TD06 TD07 TD08 TD09 TD16 TD17 TD18 TD19 TD20 TD21 TD22 TD23 TD24 TD25 TD26 TD27 TD28"),
+                (cmb_DatiTrasm_RegimeFiscale, "RF01 RF02 RF04 RF05 RF06 RF07 RF08 RF09 RF10 RF11 RF12 RF13 RF14 RF15 RF16 RF17 RF18 RF19"),
+                (cmb_DatiPag_CondPagamento, "TP01 TP02 TP03"), (cmb_DatiGen_TipoCassaPrev, String.Join(" ", Enumerable.Range(1, 22).Select(Function(n) "TC" & n.ToString("00"))))}
+            l.Item1.Items.Add("")
+            l.Item1.Items.AddRange(l.Item2.Split(" "c))
+        Next
         ssTabFatture.Dock = DockStyle.Fill
         Dim pages As TabPage() = {_ssTabFatture_TabPage0, tabINTESTAZIONE, tabDATI_GENERALI, tabDatiBeniServizi, _ssTabFatture_Pagamento, _ssTabFatture_DatiOrdContratti, _ssTabFatture_Trasporto}
         Dim flows As New Dictionary(Of TabPage, FlowLayoutPanel)
