@@ -22,19 +22,19 @@ Partial Public Class frm_FTE_DettaglioFV
         ' Cleared first, so it is empty until one of the two headers supplies the account.
         pubCodCliente = ""
         Dim LB_Avviso As String
-        LB_Avviso = MyMUL.msgMUL(1580)
+        LB_Avviso = Resources2.StringTable.GetString2(1580)
 
-        DOC_TYPE = MyMUL.msgMUL(132828)
+        DOC_TYPE = Resources2.StringTable.GetString2(132828)
 
         If pubiRegNum > 1 Then
-            DOC_TYPE = MyMUL.msgMUL(132828) & pubiRegNum.ToString
+            DOC_TYPE = Resources2.StringTable.GetString2(132828) & pubiRegNum.ToString
         End If
 
         If pubCallerForm.listaFATTURE(pubiIdxFT).IsFAI Then
-            DOC_TYPE = MyMUL.msgMUL(507494)
+            DOC_TYPE = Resources2.StringTable.GetString2(507494)
 
             If pubiRegNum > 1 Then
-                DOC_TYPE = MyMUL.msgMUL(507494) & pubiRegNum.ToString
+                DOC_TYPE = Resources2.StringTable.GetString2(507494) & pubiRegNum.ToString
             End If
         End If
 
@@ -42,10 +42,10 @@ Partial Public Class frm_FTE_DettaglioFV
         ' above 1 is appended without a separator, e.g. number 2 gives the text followed by "2";
         ' numbers 0 and 1 add nothing.
         If pubCallerForm.listaFATTURE(pubiIdxFT).IsFARC Then
-            DOC_TYPE = MyMUL.msgMUL(499734)
+            DOC_TYPE = Resources2.StringTable.GetString2(499734)
 
             If pubiRegNum > 1 Then
-                DOC_TYPE = MyMUL.msgMUL(499734) & pubiRegNum.ToString
+                DOC_TYPE = Resources2.StringTable.GetString2(499734) & pubiRegNum.ToString
             End If
         End If
 
@@ -154,62 +154,62 @@ Partial Public Class frm_FTE_DettaglioFV
             DataDoc = pubCallerForm.listaFATTURE(pubiIdxFT).FTE_SEMP.FatturaElettronicaBody(pubiIdxBody).DatiGenerali.DatiGeneraliDocumento.Data
             Causali = ""
 
-            ModalitaPag = MyMUL.msgMUL(852606)
+            ModalitaPag = Resources2.StringTable.GetString2(852606)
             ImportoPagamento = Totale
-            CondizioniPag = MyMUL.msgMUL(852630)
+            CondizioniPag = Resources2.StringTable.GetString2(852630)
             IBAN = ""
             DataScadPag = Trim(DataDoc)
         End If
 
         ' A mode not listed below keeps this default text, which is the same one the first case
         ' maps to.
-        Dim ModalitaPagamento As String = MyMUL.msgMUL(233176)
+        Dim ModalitaPagamento As String = Resources2.StringTable.GetString2(233176)
 
         Select Case ModalitaPag
-            Case MyMUL.msgMUL(852606)
-                ModalitaPagamento = MyMUL.msgMUL(233176)
-            Case MyMUL.msgMUL(852642)
-                ModalitaPagamento = MyMUL.msgMUL(852894)
-            Case MyMUL.msgMUL(852654)
-                ModalitaPagamento = MyMUL.msgMUL(852912)
-            Case MyMUL.msgMUL(852666)
-                ModalitaPagamento = MyMUL.msgMUL(852950)
-            Case MyMUL.msgMUL(852678)
-                ModalitaPagamento = MyMUL.msgMUL(153088)
-            Case MyMUL.msgMUL(852690)
-                ModalitaPagamento = MyMUL.msgMUL(853004)
-            Case MyMUL.msgMUL(852702)
-                ModalitaPagamento = MyMUL.msgMUL(853040)
-            Case MyMUL.msgMUL(852714)
-                ModalitaPagamento = MyMUL.msgMUL(853082)
-            Case MyMUL.msgMUL(852726)
-                ModalitaPagamento = MyMUL.msgMUL(853122)
-            Case MyMUL.msgMUL(852738)
-                ModalitaPagamento = MyMUL.msgMUL(853132)
-            Case MyMUL.msgMUL(852750)
-                ModalitaPagamento = MyMUL.msgMUL(853156)
-            Case MyMUL.msgMUL(852762)
-                ModalitaPagamento = MyMUL.msgMUL(207618)
-            Case MyMUL.msgMUL(852774)
-                ModalitaPagamento = MyMUL.msgMUL(853180)
-            Case MyMUL.msgMUL(852786)
-                ModalitaPagamento = MyMUL.msgMUL(853190)
-            Case MyMUL.msgMUL(852798)
-                ModalitaPagamento = MyMUL.msgMUL(853226)
-            Case MyMUL.msgMUL(852810)
-                ModalitaPagamento = MyMUL.msgMUL(853316)
-            Case MyMUL.msgMUL(852822)
-                ModalitaPagamento = MyMUL.msgMUL(853366)
-            Case MyMUL.msgMUL(852834)
-                ModalitaPagamento = MyMUL.msgMUL(853414)
-            Case MyMUL.msgMUL(852846)
-                ModalitaPagamento = MyMUL.msgMUL(853470)
-            Case MyMUL.msgMUL(852858)
-                ModalitaPagamento = MyMUL.msgMUL(853508)
-            Case MyMUL.msgMUL(852870)
-                ModalitaPagamento = MyMUL.msgMUL(853556)
-            Case MyMUL.msgMUL(852882)
-                ModalitaPagamento = MyMUL.msgMUL(853602)
+            Case Resources2.StringTable.GetString2(852606)
+                ModalitaPagamento = Resources2.StringTable.GetString2(233176)
+            Case Resources2.StringTable.GetString2(852642)
+                ModalitaPagamento = Resources2.StringTable.GetString2(852894)
+            Case Resources2.StringTable.GetString2(852654)
+                ModalitaPagamento = Resources2.StringTable.GetString2(852912)
+            Case Resources2.StringTable.GetString2(852666)
+                ModalitaPagamento = Resources2.StringTable.GetString2(852950)
+            Case Resources2.StringTable.GetString2(852678)
+                ModalitaPagamento = Resources2.StringTable.GetString2(153088)
+            Case Resources2.StringTable.GetString2(852690)
+                ModalitaPagamento = Resources2.StringTable.GetString2(853004)
+            Case Resources2.StringTable.GetString2(852702)
+                ModalitaPagamento = Resources2.StringTable.GetString2(853040)
+            Case Resources2.StringTable.GetString2(852714)
+                ModalitaPagamento = Resources2.StringTable.GetString2(853082)
+            Case Resources2.StringTable.GetString2(852726)
+                ModalitaPagamento = Resources2.StringTable.GetString2(853122)
+            Case Resources2.StringTable.GetString2(852738)
+                ModalitaPagamento = Resources2.StringTable.GetString2(853132)
+            Case Resources2.StringTable.GetString2(852750)
+                ModalitaPagamento = Resources2.StringTable.GetString2(853156)
+            Case Resources2.StringTable.GetString2(852762)
+                ModalitaPagamento = Resources2.StringTable.GetString2(207618)
+            Case Resources2.StringTable.GetString2(852774)
+                ModalitaPagamento = Resources2.StringTable.GetString2(853180)
+            Case Resources2.StringTable.GetString2(852786)
+                ModalitaPagamento = Resources2.StringTable.GetString2(853190)
+            Case Resources2.StringTable.GetString2(852798)
+                ModalitaPagamento = Resources2.StringTable.GetString2(853226)
+            Case Resources2.StringTable.GetString2(852810)
+                ModalitaPagamento = Resources2.StringTable.GetString2(853316)
+            Case Resources2.StringTable.GetString2(852822)
+                ModalitaPagamento = Resources2.StringTable.GetString2(853366)
+            Case Resources2.StringTable.GetString2(852834)
+                ModalitaPagamento = Resources2.StringTable.GetString2(853414)
+            Case Resources2.StringTable.GetString2(852846)
+                ModalitaPagamento = Resources2.StringTable.GetString2(853470)
+            Case Resources2.StringTable.GetString2(852858)
+                ModalitaPagamento = Resources2.StringTable.GetString2(853508)
+            Case Resources2.StringTable.GetString2(852870)
+                ModalitaPagamento = Resources2.StringTable.GetString2(853556)
+            Case Resources2.StringTable.GetString2(852882)
+                ModalitaPagamento = Resources2.StringTable.GetString2(853602)
         End Select
 
         txtIBAN.Text = IBAN
@@ -300,15 +300,15 @@ Partial Public Class frm_FTE_DettaglioFV
                     ' The warning is reset for each row so that a flagged row does not pass its
                     ' warning to the next one. The test uses the nature after the code lookup
                     ' above, so a nature filled in from listaCodIVA can also raise the warning.
-                    LB_Avviso = MyMUL.msgMUL(1580)
+                    LB_Avviso = Resources2.StringTable.GetString2(1580)
                     If pubCallerForm.listaFATTURE(pubiIdxFT).IsFARC Then
-                        If RowAliquotaIVA.Nature.Contains(MyMUL.msgMUL(8570)) Then
-                            LB_Avviso = MyMUL.msgMUL(8578)
+                        If RowAliquotaIVA.Nature.Contains(Resources2.StringTable.GetString2(8570)) Then
+                            LB_Avviso = Resources2.StringTable.GetString2(8578)
                         End If
                     End If
                     If pubCallerForm.listaFATTURE(pubiIdxFT).IsFAI Then
-                        If RowAliquotaIVA.Nature.Contains(MyMUL.msgMUL(360)) Then
-                            LB_Avviso = MyMUL.msgMUL(8578)
+                        If RowAliquotaIVA.Nature.Contains(Resources2.StringTable.GetString2(360)) Then
+                            LB_Avviso = Resources2.StringTable.GetString2(8578)
                         End If
                     End If
 
@@ -409,7 +409,7 @@ Partial Public Class frm_FTE_DettaglioFV
                     RowAliquotaIVA = New NatureVatCodeFilter(RowAliquotaIVA)
 
                     RowAliquotaIVA.Nature = RowIVA.Natura
-                    Dim EsigibilitaIVA As String = MyMUL.msgMUL(342)
+                    Dim EsigibilitaIVA As String = Resources2.StringTable.GetString2(342)
                     Dim Ventilazione As String = RowIVA.xxxVentilazione
                     Dim CodConto As String = RowIVA.xxxCodConto
                     Dim Importo As String = RowIVA.Importo
@@ -448,15 +448,15 @@ Partial Public Class frm_FTE_DettaglioFV
 
                     End If
 
-                    LB_Avviso = MyMUL.msgMUL(1580)
+                    LB_Avviso = Resources2.StringTable.GetString2(1580)
                     If pubCallerForm.listaFATTURE(pubiIdxFT).IsFARC Then
-                        If RowAliquotaIVA.Nature.Contains(MyMUL.msgMUL(8570)) Then
-                            LB_Avviso = MyMUL.msgMUL(8578)
+                        If RowAliquotaIVA.Nature.Contains(Resources2.StringTable.GetString2(8570)) Then
+                            LB_Avviso = Resources2.StringTable.GetString2(8578)
                         End If
                     End If
                     If pubCallerForm.listaFATTURE(pubiIdxFT).IsFAI Then
-                        If RowAliquotaIVA.Nature.Contains(MyMUL.msgMUL(360)) Then
-                            LB_Avviso = MyMUL.msgMUL(8578)
+                        If RowAliquotaIVA.Nature.Contains(Resources2.StringTable.GetString2(360)) Then
+                            LB_Avviso = Resources2.StringTable.GetString2(8578)
                         End If
                     End If
 
@@ -521,9 +521,9 @@ Partial Public Class frm_FTE_DettaglioFV
 
         Me.RefreshVatGrids()
 
-        LabelNumero.Text = MyMUL.msgMUL(853672)
+        LabelNumero.Text = Resources2.StringTable.GetString2(853672)
         If pubCallerForm.listaFATTURE(pubiIdxFT).IsNotaDiCredito Then
-            LabelNumero.Text = MyMUL.msgMUL(853708)
+            LabelNumero.Text = Resources2.StringTable.GetString2(853708)
         End If
 
         ' The checkbox reflects whether the invoice already carries a non-deductible VAT code.

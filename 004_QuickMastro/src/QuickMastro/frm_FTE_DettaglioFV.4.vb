@@ -336,7 +336,7 @@ Partial Public Class frm_FTE_DettaglioFV
         ' With more than 8 rows every edit is refused, including edits to the columns allowed
         ' above.
         If DGW_CONTI.RowCount > 8 Then
-            MsgBox("Disponibili massimo 8 codici conto!", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, TITOLO_MSGBOX)
+            MsgBox("Disponibili massimo 8 codici conto!", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, AppState.MessageBoxTitle)
             e.Cancel = True
             Exit Sub
         End If
@@ -395,7 +395,7 @@ Partial Public Class frm_FTE_DettaglioFV
                       vbNewLine &
                       "N.B.: la presente limitazione ha unicamente lo scopo di prevenire eventuali errori dovuti ad errate scelte dell'operatore di Reverse Charge." & vbNewLine &
                       "Nel caso di fatture che riportano un elevato numero di codici DESK, conviene pertanto creare due fatture distinte.",
-                      vbCritical + vbRetryCancel, TITOLO_MSGBOX) = vbRetry Then
+                      vbCritical + vbRetryCancel, AppState.MessageBoxTitle) = vbRetry Then
                 ' False is returned only when the user picks Retry. Cancel, or a count within the
                 ' limit, returns True.
                 Return False
@@ -504,7 +504,7 @@ Partial Public Class frm_FTE_DettaglioFV
             ' The code is still saved; the message only reports that its first character differs
             ' from glbPDCPI.
             If Not AppState.CurrentCode.Substring(0, 1) = glbPDCPI Then
-                MsgBox("Codice Conto ricercato ma non visualizzato nel pivot!", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, TITOLO_MSGBOX)
+                MsgBox("Codice Conto ricercato ma non visualizzato nel pivot!", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, AppState.MessageBoxTitle)
             End If
         End If
 

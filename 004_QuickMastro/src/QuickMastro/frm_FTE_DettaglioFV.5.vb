@@ -176,7 +176,7 @@ Partial Public Class frm_FTE_DettaglioFV
                 dblCalc_1 = Fix(Val(strAliqInde) * dblImpo_FTE * 10) / 10
                 Dim dblCalc_2 As Double = Math.Round(((dblCalc_1) / (100)), 3)
 
-                dblImpo_IND = CDbl(AmountTools.AppHelpers.RoundCurrency(CDec(dblCalc_2)))
+                dblImpo_IND = CDbl(AmountTools.AppHelpers.RoundAmount(CDec(dblCalc_2)))
                 ' Str always uses '.' as the decimal separator, so Val at 139 and 287 reads this
                 ' value back correctly.
                 strImpo_IND = Str(dblImpo_IND).Trim

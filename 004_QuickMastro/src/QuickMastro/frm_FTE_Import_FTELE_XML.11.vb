@@ -17,7 +17,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         LoadContiPredefinitiFA()
 
 
-        MsgBox(msg0176, MsgBoxStyle.Information, msgTitle)
+        MsgBox(msg0176, MsgBoxStyle.Information, SessionState.AppState.MessageBoxTitle)
 
 
     End Sub
@@ -164,7 +164,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             ModeRouter.ApplyMode(vRetIdxTBL, vIdx_3, "")
         Else
 
-            MsgBox(msgLeggereDalCliente & vCodice, MsgBoxStyle.Critical, msgTitle)
+            MsgBox(msgLeggereDalCliente & vCodice, MsgBoxStyle.Critical, SessionState.AppState.MessageBoxTitle)
             Return vRitorno   'se non trovo la tabella -> esco
         End If
 

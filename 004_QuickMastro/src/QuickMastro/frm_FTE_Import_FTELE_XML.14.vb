@@ -144,7 +144,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             fldCode = Mid(_textTwenty, 1, 7)
             ' Amounts are cut or space-padded to exactly nine characters, so the code (7), amount
             ' (9) and flag (1) sit at fixed offsets.
-            fldAmount = Mid(Trim(Formatting.AmountFormatter.Input_to_MONEY(Str(tot_doc), 9)) & Space(9), 1, 9)
+            fldAmount = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(tot_doc), 9)) & Space(9), 1, 9)
             fldFlag = Mid(segno_tot, 1, 1)
             ApolloAPI.sx_Replace(StringTable.GetString2(135150), 1024, ByteConverter.ToDefaultBytes(fldCode & fldAmount & fldFlag))
 
@@ -158,7 +158,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
                 If Trim(fldCode) <> "" Then
 
-                    fldAmount = Mid(Trim(Formatting.AmountFormatter.Input_to_MONEY(New String(pers_DESC(rowA).Part2), 9)) & Space(9), 1, 9)
+                    fldAmount = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(New String(pers_DESC(rowA).Part2), 9)) & Space(9), 1, 9)
                     fldFlag = Mid(New String(pers_DESC(rowA).Part6), 1, 1)
                     fldRef = Mid(New String(pers_DESC(rowA).Part7), 1, 14)
                     fldStatus = Mid(New String(pers_DESC(rowA).Part5), 1, 1)
@@ -191,7 +191,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             Next
 
             fldCode = Mid(conto_cassa, 1, 7)
-            fldAmount = Mid(Trim(Formatting.AmountFormatter.Input_to_MONEY(Str(tot_iva), 9)) & Space(9), 1, 9)
+            fldAmount = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(tot_iva), 9)) & Space(9), 1, 9)
             fldFlag = Mid(segno_cassa, 1, 1)
             fldRef = Mid(des_mov, 1, 14)
             fldStatus = StringTable.GetString2(360)
@@ -227,7 +227,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
             ' The payment registration reverses the sign of the invoice total.
             fldCode = Mid(_textTwenty, 1, 7)
-            fldAmount = Mid(Trim(Formatting.AmountFormatter.Input_to_MONEY(Str(tot_doc), 9)) & Space(9), 1, 9)
+            fldAmount = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(tot_doc), 9)) & Space(9), 1, 9)
             If segno_tot = StringTable.GetString2(64) Then
                 fldFlag = StringTable.GetString2(46)
             Else
@@ -240,13 +240,13 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             ' fldRef and fldStatus still hold the blank reference and status set for the total
             ' line. The taxable and VAT lines reuse them.
             fldCode = Mid(_textTwentyTwo, 1, 7)
-            fldAmount = Mid(Trim(Formatting.AmountFormatter.Input_to_MONEY(Str(tot_imp), 9)) & Space(9), 1, 9)
+            fldAmount = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(tot_imp), 9)) & Space(9), 1, 9)
             fldFlag = segno_tot
             ApolloAPI.sx_Replace(StringTable.GetString2(135268), 1024, ByteConverter.ToDefaultBytes(fldCode & fldAmount & fldFlag & fldRef & fldStatus))
 
             ' fldFlag still holds segno_tot from the taxable line.
             fldCode = Mid(prot_int_vIVA, 1, 7)
-            fldAmount = Mid(Trim(Formatting.AmountFormatter.Input_to_MONEY(Str(tot_iva), 9)) & Space(9), 1, 9)
+            fldAmount = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(tot_iva), 9)) & Space(9), 1, 9)
             ApolloAPI.sx_Replace(StringTable.GetString2(589642), 1024, ByteConverter.ToDefaultBytes(fldCode & fldAmount & fldFlag & fldRef & fldStatus))
 
             ' Links both registration numbers and the document reference in one field.
@@ -307,7 +307,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             ApolloAPI.sx_Replace(StringTable.GetString2(490652), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(480)))
 
             fldCode = Mid(_textTwenty, 1, 7)
-            fldAmount = Mid(Trim(Formatting.AmountFormatter.Input_to_MONEY(Str(tot_doc), 9)) & Space(9), 1, 9)
+            fldAmount = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(tot_doc), 9)) & Space(9), 1, 9)
             fldFlag = Mid(segno_tot, 1, 1)
             ApolloAPI.sx_Replace(StringTable.GetString2(135150), 1024, ByteConverter.ToDefaultBytes(fldCode & fldAmount & fldFlag))
 
@@ -319,7 +319,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
                 If Trim(fldCode) <> "" Then
 
-                    fldAmount = Mid(Trim(Formatting.AmountFormatter.Input_to_MONEY(New String(pers_DESC(rowB).Part2), 9)) & Space(9), 1, 9)
+                    fldAmount = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(New String(pers_DESC(rowB).Part2), 9)) & Space(9), 1, 9)
                     fldFlag = Mid(Trim(New String(pers_DESC(rowB).Part3)) & Space(3), 1, 3)
 
                     ' When both the deposit and the amount are zero, the trimmed raw text is
@@ -327,7 +327,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                     If Val(cauzioni(rowB)) = 0 And Val(New String(pers_DESC(rowB).Part4)) = 0 Then
                         fldRef = Mid(Trim(New String(pers_DESC(rowB).Part4)) & Space(9), 1, 9)
                     Else
-                        fldRef = Mid(Trim(Formatting.AmountFormatter.Input_to_MONEY(New String(pers_DESC(rowB).Part4), 9)) & Space(9), 1, 9)
+                        fldRef = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(New String(pers_DESC(rowB).Part4), 9)) & Space(9), 1, 9)
                     End If
 
                     fldStatus = Mid(New String(pers_DESC(rowB).Part5), 1, 1)

@@ -16,7 +16,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         Dim PartitaIvaCorrente = "DPC"
         Dim docAggTivi = False
         Dim codice = ""
-        For riga = 0 To DGWLista.RowCount - 1
+        For riga As Integer = 0 To DGWLista.RowCount - 1
 
             codice = DGWLista.TextMatrix(riga, 0).Trim
             ' Only rows whose first column reads "DPC" are considered; every other row is passed

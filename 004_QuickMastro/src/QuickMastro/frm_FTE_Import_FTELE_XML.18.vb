@@ -113,7 +113,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             frmCodIVAdisab.IsClosing = False
             frmCodIVAdisab.SelectedCode = "%"
             frmCodIVAdisab.PopulateForm()
-            If frmCodIVAdisab.InterruptLoad = False Then
+            If frmCodIVAdisab.CodeFound = False Then
                 frmCodIVAdisab.ShowDialog(Me)
             End If
             dt.Code = frmCodIVAdisab.SelectedCode

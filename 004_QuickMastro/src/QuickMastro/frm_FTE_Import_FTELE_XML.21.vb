@@ -15,7 +15,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         ' the filter is set again.
         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
         Apollo.ApolloAPI.sx_SetFilter(Resources2.StringTable.GetString2(1003150))
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryPosition)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryArea)
         Apollo.ApolloAPI.sx_SetFilter(Resources2.StringTable.GetString2(1003150))
         If clientData.FirstName Is Nothing Then clientData.FirstName = ""
         If clientData.LastName Is Nothing Then clientData.LastName = ""
@@ -58,7 +58,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         _entryTwo = _entryListTwo(regpred)
         b_ = ""
         Dim PreCodCliMastro As String = clientData.CustomerCode, coNome As String = ""
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryPosition)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryArea)
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
         Dim chiama30616 As Boolean = False
         If PreCodCliMastro <> "" AndAlso (Not PreCodCliMastro Is Nothing) Then
@@ -66,11 +66,11 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             ' is used as is.
             If Apollo.ApolloAPI.sx_Seek(PreCodCliMastro) = 0 Then
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(596268)))
-                If Apollo.ApolloAPI.sx_Seek(_entryTwo.MastroPrefix & clientData.VatNumber.Trim) = 0 Or clientData.VatNumber.Trim = "" Then
+                If Apollo.ApolloAPI.sx_Seek(_entryTwo.Prefix & clientData.VatNumber.Trim) = 0 Or clientData.VatNumber.Trim = "" Then
                     ' Fiscal codes of 5 characters or fewer skip the query and go straight to the
                     ' name search.
                     If clientData.FiscalCode.Trim.Length > 5 Then
-                        Dim sQ As String = Resources2.StringTable.GetString2(1017252) & _entryTwo.MastroPrefix &
+                        Dim sQ As String = Resources2.StringTable.GetString2(1017252) & _entryTwo.Prefix &
                             Resources2.StringTable.GetString2(1017296) & AmountTools.AppHelpers.EscapeQueryValue(clientData.FiscalCode.Trim.ToUpper) & Resources2.StringTable.GetString2(616866)
                         Dim q As Integer = Apollo.ApolloAPI.sx_Query(sQ)
                         Dim s As Integer = Apollo.ApolloAPI.sx_QueryRecCount
@@ -91,7 +91,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         ' c_Rag holds the trimmed VAT number and c_Ind the trimmed, upper-cased fiscal code.
         Dim c_Rag As String = Trim(clientData.VatNumber)
         Dim c_Ind As String = Trim(clientData.FiscalCode).ToUpper
-        Dim cPreCod As String = _entryTwo.MastroPrefix
+        Dim cPreCod As String = _entryTwo.Prefix
         ' MastroPrefix must have at least one character, or Substring throws.
         Dim cTipo As String = cPreCod.Substring(0, 1)
         If chiama30616 = True Then
@@ -100,7 +100,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             Dim q As Integer, or1 As String = UCase(Trim(clientData.CompanyName))
             Dim s As Integer, sQ As String
             ' First search: ledger records with this prefix and the upper-cased company name.
-            sQ = Resources2.StringTable.GetString2(784280) & _entryTwo.MastroPrefix & Resources2.StringTable.GetString2(151490)
+            sQ = Resources2.StringTable.GetString2(784280) & _entryTwo.Prefix & Resources2.StringTable.GetString2(151490)
             sQ += Resources2.StringTable.GetString2(151536) & AmountTools.AppHelpers.EscapeQueryValue(or1) & Resources2.StringTable.GetString2(151490)
             q = Apollo.ApolloAPI.sx_Query(sQ)
             s = Apollo.ApolloAPI.sx_QueryRecCount
@@ -110,7 +110,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 If chkRicercaClientiNeiMastri.Checked = True Then
                     If c_Rag <> "" Or c_Ind <> "" Then
                         'cerca rag. e ind.
-                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryPosition)
+                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryArea)
                         Dim _orderTagName As String = ""
                         ' With both numbers present, one query must match both. With only one,
                         ' each is sought alone, VAT first.
@@ -161,7 +161,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             q = Apollo.ApolloAPI.sx_Query(sQ)
             Apollo.ApolloAPI.sx_SetFilter(Resources2.StringTable.GetString2(1003150))
 
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryPosition)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryArea)
             sQ = ""
             q = Apollo.ApolloAPI.sx_Query(sQ)
             Apollo.ApolloAPI.sx_SetFilter(Resources2.StringTable.GetString2(1003150))
@@ -176,7 +176,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 (c_Ind.Trim = "" And c_Rag.Trim = "") Then
                 'vado al ive.e vedo se c'e gia (questo a prescindere dall'opzione "ricerca clienti anche nei mastri")
                 Dim or1 As String = UCase(Trim(clientData.CompanyName))
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryPosition)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryArea)
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
                 Dim sQ As String, q As Integer, s As Integer
                 sQ = Resources2.StringTable.GetString2(1017354) & AmountTools.AppHelpers.EscapeQueryValue(or1) & Resources2.StringTable.GetString2(151490)
@@ -192,7 +192,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 q = Apollo.ApolloAPI.sx_Query(sQ)
                 Apollo.ApolloAPI.sx_SetFilter(Resources2.StringTable.GetString2(1003150))
             Else
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryPosition)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryArea)
                 Dim _orderTagName As String = ""
                 If c_Rag <> "" Then
                     Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(596268)))
@@ -239,7 +239,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             Dim trovCF As Boolean = False
             ' After the call, ESISTECOD follows trovCF. When it is True, the new code is treated
             ' as existing: it is sought instead of appended.
-            coNome = Ledger.Numbering.DocumentNumbering.NewClientCode(_entryTwo, trovCF, False)
+            coNome = Ledger.Numbering.DocumentNumbering.GetNextDocumentNumber(_entryTwo, trovCF, False)
             ESISTECOD = trovCF
         End If
 
@@ -274,14 +274,14 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         Dim cRagSoc As String = clientData.CompanyName.ToUpper
         Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(127532), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(coNome)) 'Codice Cliente
         Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(44606), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(cRagSoc)) 'Ragione Sociale
-        Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(127542), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(_entryTwo.RegisterCode)) 'Sigla Registro consigliata
+        Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(127542), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(_entryTwo.StationCode)) 'Sigla Registro consigliata
         ' Register numbers and registry names are written only for new codes. Existing codes keep
         ' their own.
         If ESISTECOD = False Then
-            Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(131688), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(_entryTwo.Register1)) 'NUM. Registro 1 consigliato
-            Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(131700), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(_entryTwo.Register2)) 'NUM. Registro 2 consigliato
-            Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(254324), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(_entryTwo.RegistryName1)) 'R.Sociale ANAG1
-            Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(254346), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(_entryTwo.RegistryName2)) 'R.Sociale ANAG2
+            Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(131688), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(_entryTwo.OwnerCode)) 'NUM. Registro 1 consigliato
+            Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(131700), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(_entryTwo.RegionCode)) 'NUM. Registro 2 consigliato
+            Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(254324), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(_entryTwo.BranchCode)) 'R.Sociale ANAG1
+            Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(254346), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(_entryTwo.DepartmentCode)) 'R.Sociale ANAG2
         End If
         Apollo.ApolloAPI.sx_Commit()
         If acc Then
@@ -306,7 +306,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                     cRagSoc.Contains(Resources2.StringTable.GetString2(155352)) Then g_ = Resources2.StringTable.GetString2(46092) 'PA vuota e privato standard
         End If
         Dim scritto As Boolean = False
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryPosition)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryArea)
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
         ' A code that exists in the ledger but not in the registry still gets a new registry
         ' record appended.

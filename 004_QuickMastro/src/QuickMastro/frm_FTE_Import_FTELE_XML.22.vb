@@ -10,7 +10,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         Dim xRis As String = ""
         pRagioneSoc = ""
         pCodiceCliente = ""
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.HeaderArea)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryArea)
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(596268)))
         Dim xKey = ""
         If pLastID_CIF = "" Then pLastID_CIF = Resources2.StringTable.GetString2(8586)

@@ -350,7 +350,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                     PanelProgressBar.Visible = False
 
 
-                    DataImport2.DataImporter.Reload()
+                    DataImport2.DataImporter.UpdatePriceSequences()
 
                     Dim nRetValue As Integer = 0
                     Dim sAttivita As String = SessionState.AppState.CurrencySymbol

@@ -157,14 +157,14 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                     Dim NumerazioneRegIVA As String = Resources2.StringTable.GetString2(360)
                     Dim NumDoc As Double = 0
                     Dim BoxNumImponibile As String
-                    BoxNumImponibile = obj.Index.ToString
+                    BoxNumImponibile = obj.RecordId.ToString
 
 
                     'qui devo vedere se l'importo delle fatture del SDI è a zero
                     'se è cosí lo salto (in funzione della CHECKBOX)
                     Dim regSaltaRigaZero As Boolean = True
                     If obj.GetLines() IsNot Nothing Then
-                        For Each row In obj.GetLines()
+                        For Each row As InvoiceLoader.InvoiceLine In obj.GetLines()
 
                             Dim rimposta As Decimal
                             rimposta = 0
@@ -187,12 +187,12 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                     End If
 
                     ' This assumes each invoice's Index equals its position in the list.
-                    InvoiceLoader.Invoices(obj.Index).Total = NumDoc
+                    InvoiceLoader.Invoices(obj.RecordId).Amount = NumDoc
 
                     If regSaltaRigaZero = True Then
 
                         Dim indiceRiga As Integer = 0
-                        For Each row In obj.GetLines()
+                        For Each row As InvoiceLoader.InvoiceLine In obj.GetLines()
 
                             Dim NumericRate As String
 

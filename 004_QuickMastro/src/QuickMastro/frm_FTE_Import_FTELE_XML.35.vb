@@ -197,23 +197,23 @@ Namespace QuickMastro
             ' that rows from the previous receipt cannot leak into this one. I_CASSA has 51 slots
             ' and shares this index, so _vatRecordArrayTwo must not have more than 51.
             For ix As Integer = 0 To UBound(_vatRecordArrayTwo)
-                _vatRecordArrayTwo(ix).AccountCode = Space(7)
-                _vatRecordArrayTwo(ix).Reference = Space(20)
-                _vatRecordArrayTwo(ix).Flag = Resources2.StringTable.GetString2(360)
-                _vatRecordArrayTwo(ix).TaxableAmount = Space(10)
-                _vatRecordArrayTwo(ix).TaxAmount = Space(10)
-                _vatRecordArrayTwo(ix).VatCode = Space(6)
-                _vatRecordArrayTwo(ix).Sign = Cr
+                _vatRecordArrayTwo(ix).bytCODCON = Space(7)
+                _vatRecordArrayTwo(ix).bytDESCRI = Space(20)
+                _vatRecordArrayTwo(ix).bytNATIVA = Resources2.StringTable.GetString2(360)
+                _vatRecordArrayTwo(ix).bytIMPON = Space(10)
+                _vatRecordArrayTwo(ix).bytIVA = Space(10)
+                _vatRecordArrayTwo(ix).bytTIPREG = Space(6)
+                _vatRecordArrayTwo(ix).bytPROTPR = Cr
                 I_CASSA(ix) = Space(10)
                 _stringArrayTwo(ix) = Space(6)
 
-                _vatRecordArrayOne(ix).AccountCode = Space(7)
-                _vatRecordArrayOne(ix).Reference = Space(20)
-                _vatRecordArrayOne(ix).Flag = Resources2.StringTable.GetString2(360)
-                _vatRecordArrayOne(ix).TaxableAmount = Space(10)
-                _vatRecordArrayOne(ix).TaxAmount = Space(10)
-                _vatRecordArrayOne(ix).VatCode = Space(6)
-                _vatRecordArrayOne(ix).Sign = Cr
+                _vatRecordArrayOne(ix).bytCODCON = Space(7)
+                _vatRecordArrayOne(ix).bytDESCRI = Space(20)
+                _vatRecordArrayOne(ix).bytNATIVA = Resources2.StringTable.GetString2(360)
+                _vatRecordArrayOne(ix).bytIMPON = Space(10)
+                _vatRecordArrayOne(ix).bytIVA = Space(10)
+                _vatRecordArrayOne(ix).bytTIPREG = Space(6)
+                _vatRecordArrayOne(ix).bytPROTPR = Cr
 
                 _stringArrayOne(ix) = Space(6)
             Next
@@ -273,14 +273,14 @@ Namespace QuickMastro
                     Else
 
                         Mis = Mis + 1
-                        _vatRecordArrayTwo(Mis).AccountCode = tabnum
-                        _vatRecordArrayTwo(Mis).Reference = idDisp
+                        _vatRecordArrayTwo(Mis).bytCODCON = tabnum
+                        _vatRecordArrayTwo(Mis).bytDESCRI = idDisp
                         I_CASSA(Mis) = idDisp
-                        _vatRecordArrayTwo(Mis).Flag = cpF0
-                        _vatRecordArrayTwo(Mis).TaxableAmount = Str(Val(marcaIncasso))
-                        _vatRecordArrayTwo(Mis).TaxAmount = Str(Val(impIncasso))
-                        _vatRecordArrayTwo(Mis).VatCode = Mid(rowSnapshot.CodeValue & Space(6), 1, 6)
-                        _vatRecordArrayTwo(Mis).Sign = Cr
+                        _vatRecordArrayTwo(Mis).bytNATIVA = cpF0
+                        _vatRecordArrayTwo(Mis).bytIMPON = Str(Val(marcaIncasso))
+                        _vatRecordArrayTwo(Mis).bytIVA = Str(Val(impIncasso))
+                        _vatRecordArrayTwo(Mis).bytTIPREG = Mid(rowSnapshot.CodeValue & Space(6), 1, 6)
+                        _vatRecordArrayTwo(Mis).bytPROTPR = Cr
 
                         ' Codes that are not in numeric form, or that are zero, are matched as
                         ' text. When a match is found, the row takes that entry's VatCode and its
@@ -288,22 +288,22 @@ Namespace QuickMastro
                         If Not AmountTools.AppHelpers.IsFormattedCode(rowSnapshot.CodeValue) Or Val(rowSnapshot.CodeValue) = 0 Then
                             Dim objcodIVA As VatCodeEntry = listaCodIVA.Find(AddressOf rowSnapshot.MatchesCodeValue)
                             If Not objcodIVA.VatCode Is Nothing Then
-                                _vatRecordArrayTwo(Mis).VatCode = objcodIVA.VatCode
-                                _vatRecordArrayTwo(Mis).TaxAmount = objcodIVA.deskIVA
+                                _vatRecordArrayTwo(Mis).bytTIPREG = objcodIVA.VatCode
+                                _vatRecordArrayTwo(Mis).bytIVA = objcodIVA.deskIVA
                             End If
                         Else
                             ' A numeric code with no entry in listaCodIVA is kept in plain number
                             ' form. Example: "004" is stored as "4".
                             Dim objcodIVAF As VatCodeEntry = listaCodIVA.Find(AddressOf rowSnapshot.MatchesNumericCodeValue)
                             If Not objcodIVAF.VatCode Is Nothing Then
-                                _vatRecordArrayTwo(Mis).VatCode = objcodIVAF.VatCode
+                                _vatRecordArrayTwo(Mis).bytTIPREG = objcodIVAF.VatCode
                             Else
-                                _vatRecordArrayTwo(Mis).VatCode = Str(Val(rowSnapshot.CodeValue)).Trim
+                                _vatRecordArrayTwo(Mis).bytTIPREG = Str(Val(rowSnapshot.CodeValue)).Trim
                             End If
                         End If
 
-                        _stringArrayTwo(Mis) = _vatRecordArrayTwo(Mis).VatCode
-                        _vatRecordArrayTwo(Mis).Sign = Cr
+                        _stringArrayTwo(Mis) = _vatRecordArrayTwo(Mis).bytTIPREG
+                        _vatRecordArrayTwo(Mis).bytPROTPR = Cr
                     End If
 
                     indRigaFattura = indRigaFattura + 1
@@ -315,7 +315,7 @@ Namespace QuickMastro
             numRigHHHHH = 0
             ' This finds the highest slot with an account, not a count of rows.
             For c As Integer = 1 To UBound(_vatRecordArrayTwo)
-                If Trim(_vatRecordArrayTwo(c).AccountCode) <> "" Then
+                If Trim(_vatRecordArrayTwo(c).bytCODCON) <> "" Then
                     numRigHHHHH = c
                 End If
             Next
@@ -412,7 +412,7 @@ Namespace QuickMastro
 
             ' The first VAT row must have an account of at least 7 characters, because lines keep
             ' only the first 7.
-            If Trim(_vatRecordArrayTwo(1).AccountCode) = "" Or Len(Trim(_vatRecordArrayTwo(1).AccountCode)) < 7 Then
+            If Trim(_vatRecordArrayTwo(1).bytCODCON) = "" Or Len(Trim(_vatRecordArrayTwo(1).bytCODCON)) < 7 Then
                 MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1019174) & desc, vbExclamation, "ERRORE")
                 Return Resources2.StringTable.GetString2(1002764)
             End If
@@ -430,7 +430,7 @@ Namespace QuickMastro
             ' Each taxable amount, and the grid total below, must not exceed
             ' SessionState.AppState.Increment.
             For cql As Integer = 1 To 9
-                If Math.Round(Val(_vatRecordArrayTwo(cql).TaxableAmount), 2) > Convert.ToDouble(SessionState.AppState.Increment) Then
+                If Math.Round(Val(_vatRecordArrayTwo(cql).bytIMPON), 2) > Convert.ToDouble(SessionState.AppState.Increment) Then
                     MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(134112) & CStr(SessionState.AppState.Increment) &
                         Resources2.StringTable.GetString2(1866) & desc, vbExclamation, "ERRORE")
                     Return Resources2.StringTable.GetString2(1002764)
@@ -438,10 +438,10 @@ Namespace QuickMastro
                 ' Only rows with a numeric, non-zero VAT code add to the tax total. Every slot
                 ' adds to the taxable total, and blank slots count as 0.
                 If Val(_stringArrayTwo(cql)) <> 0 Then
-                    Dim impostaRiga As Double = Math.Round(Val(_vatRecordArrayTwo(cql).TaxAmount), 2)
+                    Dim impostaRiga As Double = Math.Round(Val(_vatRecordArrayTwo(cql).bytIVA), 2)
                     totaleIva = Math.Round(totaleIva + impostaRiga, 2)
                 End If
-                totaleImponibile += Math.Round(Val(_vatRecordArrayTwo(cql).TaxableAmount), 2)
+                totaleImponibile += Math.Round(Val(_vatRecordArrayTwo(cql).bytIMPON), 2)
             Next
 
             If ImponibiliEstraDi > Convert.ToDouble(SessionState.AppState.Increment) Then
@@ -519,12 +519,12 @@ Namespace QuickMastro
 
             Dim imponibileRiga, nomeCampoCassa As String
             For cqw As Integer = 1 To 9
-                imponibileRiga = _vatRecordArrayTwo(cqw).TaxableAmount
-                partConto = Mid(_vatRecordArrayTwo(cqw).AccountCode, 1, 7)
-                partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(_vatRecordArrayTwo(cqw).TaxableAmount, 9)) & Space(9), 1, 9)
-                partSegno = Mid(_vatRecordArrayTwo(cqw).Sign, 1, 1)
-                partRif = Mid(_vatRecordArrayTwo(cqw).Reference, 1, 14)
-                partFlag = Mid(_vatRecordArrayTwo(cqw).Flag, 1, 1)
+                imponibileRiga = _vatRecordArrayTwo(cqw).bytIMPON
+                partConto = Mid(_vatRecordArrayTwo(cqw).bytCODCON, 1, 7)
+                partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(_vatRecordArrayTwo(cqw).bytIMPON, 9)) & Space(9), 1, 9)
+                partSegno = Mid(_vatRecordArrayTwo(cqw).bytPROTPR, 1, 1)
+                partRif = Mid(_vatRecordArrayTwo(cqw).bytDESCRI, 1, 14)
+                partFlag = Mid(_vatRecordArrayTwo(cqw).bytNATIVA, 1, 1)
                 nomeCampo = Resources2.StringTable.GetString2(134930) & Trim(Str(cqw))
                 ' Row layout is account 7, amount 9, sign 1, reference 14 and flag 1, which makes
                 ' 32 characters. The matching cash field takes the row's device ID.
@@ -581,7 +581,7 @@ Namespace QuickMastro
                     partConto = Mid(wCodiceElettr, 1, 7)
                     partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importo), 9)) & Space(9), 1, 9)
                     partSegno = Mid(Dc, 1, 1)
-                    partRif = Mid(_vatRecordArrayTwo(rigaExtra).Reference, 1, 14)
+                    partRif = Mid(_vatRecordArrayTwo(rigaExtra).bytDESCRI, 1, 14)
                     partFlag = Resources2.StringTable.GetString2(360)
                     ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(113250) & rigaExtra.ToString.Trim, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(partConto & partImporto & partSegno & partRif & partFlag))
                     campoCassaElettr = Resources2.StringTable.GetString2(134940) & rigaExtra.ToString.Trim
@@ -608,7 +608,7 @@ Namespace QuickMastro
                     partConto = Mid(wCodiceTicket, 1, 7)
                     partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importo), 9)) & Space(9), 1, 9)
                     partSegno = Mid(Dc, 1, 1)
-                    partRif = Mid(_vatRecordArrayTwo(rigaExtra).Reference, 1, 14)
+                    partRif = Mid(_vatRecordArrayTwo(rigaExtra).bytDESCRI, 1, 14)
                     partFlag = Resources2.StringTable.GetString2(360)
                     ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(113250) & rigaExtra.ToString.Trim, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(partConto & partImporto & partSegno & partRif & partFlag))
                     campoCassaTicket = Resources2.StringTable.GetString2(134940) & rigaExtra.ToString.Trim
@@ -665,20 +665,20 @@ Namespace QuickMastro
             ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(135150), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(partConto & partImporto & partSegno))
 
             For crn As Integer = 1 To 9
-                partConto = Mid(_vatRecordArrayTwo(crn).AccountCode, 1, 7)
-                partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(_vatRecordArrayTwo(crn).TaxableAmount, 9)) & Space(9), 1, 9)
-                partSegno = Mid(Trim(_vatRecordArrayTwo(crn).VatCode) & Space(3), 1, 3)
+                partConto = Mid(_vatRecordArrayTwo(crn).bytCODCON, 1, 7)
+                partImporto = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(_vatRecordArrayTwo(crn).bytIMPON, 9)) & Space(9), 1, 9)
+                partSegno = Mid(Trim(_vatRecordArrayTwo(crn).bytTIPREG) & Space(3), 1, 3)
                 ' For rows whose VAT code is not numeric, TaxAmount can hold the deskIVA text set
                 ' during the lookup. That text is written as it stands rather than formatted as an
                 ' amount.
-                If Val(_stringArrayTwo(crn)) = 0 And Val(_vatRecordArrayTwo(crn).TaxAmount) = 0 Then
-                    partRif = Mid(Trim(_vatRecordArrayTwo(crn).TaxAmount) & Space(9), 1, 9)
+                If Val(_stringArrayTwo(crn)) = 0 And Val(_vatRecordArrayTwo(crn).bytIVA) = 0 Then
+                    partRif = Mid(Trim(_vatRecordArrayTwo(crn).bytIVA) & Space(9), 1, 9)
                 Else
-                    partRif = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(_vatRecordArrayTwo(crn).TaxAmount, 9)) & Space(9), 1, 9)
+                    partRif = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(_vatRecordArrayTwo(crn).bytIVA, 9)) & Space(9), 1, 9)
                 End If
-                partFlag = Mid(_vatRecordArrayTwo(crn).Flag, 1, 1)
-                partSegnoRiga = Mid(_vatRecordArrayTwo(crn).Sign, 1, 1)
-                partRifRiga = Mid(_vatRecordArrayTwo(crn).Reference, 1, 14)
+                partFlag = Mid(_vatRecordArrayTwo(crn).bytNATIVA, 1, 1)
+                partSegnoRiga = Mid(_vatRecordArrayTwo(crn).bytPROTPR, 1, 1)
+                partRifRiga = Mid(_vatRecordArrayTwo(crn).bytDESCRI, 1, 14)
                 nomeCampo = Resources2.StringTable.GetString2(134930) & Trim(Str(crn))
                 ' Protocol row layout is account 7, amount 9, VAT code 3, tax 9, flag 1, sign 1
                 ' and reference 14, which makes 44 characters. The full 6-character code goes into

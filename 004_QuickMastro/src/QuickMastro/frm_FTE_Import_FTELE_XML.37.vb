@@ -16,7 +16,7 @@ Namespace QuickMastro
             Dim importoRiga As Double = Val(DGWLista.TextMatrix(riga, BaseColumn + 21))
             Dim aliquotaRiga As Double = Val(DGWLista.TextMatrix(riga, BaseColumn + 22))
             Dim imponibileRiga As Double = Val(DGWLista.TextMatrix(riga, BaseColumn + 12))
-            Dim totaleImponibile As Double = Math.Round(FiscalDocuments.InvoiceLoader.Invoices(indiceFattura).TaxableTotal, 2)
+            Dim totaleImponibile As Double = Math.Round(FiscalDocuments.InvoiceLoader.Invoices(indiceFattura).Amount, 2)
             Dim importoContanti As Double = Val(DGWLista.TextMatrix(riga, BaseColumn + 23))
             Dim importoElettronico As Double = Val(DGWLista.TextMatrix(riga, BaseColumn + 24))
             Dim importoTicket As Double = Val(DGWLista.TextMatrix(riga, BaseColumn + 25))
@@ -107,25 +107,25 @@ Namespace QuickMastro
             ' Pulisco l'array prima dell'importazione
             ' ------------------------------------------
             For i As Integer = 0 To UBound(_vatRecordArrayTwo)
-                _vatRecordArrayTwo(i).codPart = Space(7)
-                _vatRecordArrayTwo(i).descrPart = Space(20)
-                _vatRecordArrayTwo(i).descr = Resources2.StringTable.GetString2(360)
-                _vatRecordArrayTwo(i).importo = Space(10)
-                _vatRecordArrayTwo(i).percIVA = Space(10)
-                _vatRecordArrayTwo(i).codIVA = Space(6)
-                _vatRecordArrayTwo(i).tipoRigo = tipoRiga
+                _vatRecordArrayTwo(i).bytCODCON = Space(7)
+                _vatRecordArrayTwo(i).bytDESCRI = Space(20)
+                _vatRecordArrayTwo(i).bytNATIVA = Resources2.StringTable.GetString2(360)
+                _vatRecordArrayTwo(i).bytIMPON = Space(10)
+                _vatRecordArrayTwo(i).bytIVA = Space(10)
+                _vatRecordArrayTwo(i).bytTIPREG = Space(6)
+                _vatRecordArrayTwo(i).bytPROTPR = tipoRiga
                 ' arti has indices 0 to 50, so this loop needs the record and string arrays to
                 ' have no more than 51 slots. The other three arrays need at least as many slots
                 ' as _vatRecordArrayTwo.
                 arti(i) = Space(10)
                 _stringArrayTwo(i) = Space(6)
-                _vatRecordArrayOne(i).codPart = Space(7)
-                _vatRecordArrayOne(i).descrPart = Space(20)
-                _vatRecordArrayOne(i).descr = Resources2.StringTable.GetString2(360)
-                _vatRecordArrayOne(i).importo = Space(10)
-                _vatRecordArrayOne(i).percIVA = Space(10)
-                _vatRecordArrayOne(i).codIVA = Space(6)
-                _vatRecordArrayOne(i).tipoRigo = tipoRiga
+                _vatRecordArrayOne(i).bytCODCON = Space(7)
+                _vatRecordArrayOne(i).bytDESCRI = Space(20)
+                _vatRecordArrayOne(i).bytNATIVA = Resources2.StringTable.GetString2(360)
+                _vatRecordArrayOne(i).bytIMPON = Space(10)
+                _vatRecordArrayOne(i).bytIVA = Space(10)
+                _vatRecordArrayOne(i).bytTIPREG = Space(6)
+                _vatRecordArrayOne(i).bytPROTPR = tipoRiga
                 _stringArrayOne(i) = Space(6)
             Next i
 
@@ -185,14 +185,14 @@ Namespace QuickMastro
                     Else
                         rigaNum = rigaNum + 1
 
-                        _vatRecordArrayTwo(rigaNum).codPart = codPartRow
-                        _vatRecordArrayTwo(rigaNum).descrPart = rifDocumento
+                        _vatRecordArrayTwo(rigaNum).bytCODCON = codPartRow
+                        _vatRecordArrayTwo(rigaNum).bytDESCRI = rifDocumento
                         arti(rigaNum) = rifDocumento
-                        _vatRecordArrayTwo(rigaNum).descr = descrRow
-                        _vatRecordArrayTwo(rigaNum).importo = Str(Val(importoRow))
-                        _vatRecordArrayTwo(rigaNum).percIVA = Str(Val(percIVARow))
-                        _vatRecordArrayTwo(rigaNum).codIVA = Mid(matcher.IvaValue & Space(6), 1, 6)
-                        _vatRecordArrayTwo(rigaNum).tipoRigo = tipoRiga
+                        _vatRecordArrayTwo(rigaNum).bytNATIVA = descrRow
+                        _vatRecordArrayTwo(rigaNum).bytIMPON = Str(Val(importoRow))
+                        _vatRecordArrayTwo(rigaNum).bytIVA = Str(Val(percIVARow))
+                        _vatRecordArrayTwo(rigaNum).bytTIPREG = Mid(matcher.IvaValue & Space(6), 1, 6)
+                        _vatRecordArrayTwo(rigaNum).bytPROTPR = tipoRiga
 
                         ' A code that is not in the formatted form, or is numerically zero, is
                         ' looked up by text, and a match replaces both code and percIVA. Otherwise
@@ -202,22 +202,22 @@ Namespace QuickMastro
                         If Not AmountTools.AppHelpers.IsFormattedCode(matcher.IvaValue) Or Val(matcher.IvaValue) = 0 Then
                             Dim stt As VatCodeEntry = listaCodIVA.Find(AddressOf matcher.MatchesIvaValue)
                             If stt.VatCode IsNot Nothing Then
-                                _vatRecordArrayTwo(rigaNum).codIVA = stt.VatCode
-                                _vatRecordArrayTwo(rigaNum).percIVA = stt.deskIVA
+                                _vatRecordArrayTwo(rigaNum).bytTIPREG = stt.VatCode
+                                _vatRecordArrayTwo(rigaNum).bytIVA = stt.deskIVA
                             End If
                         Else
                             Dim ppp As VatCodeEntry = listaCodIVA.Find(AddressOf matcher.MatchesNumericIvaValue)
                             If ppp.VatCode IsNot Nothing Then
-                                _vatRecordArrayTwo(rigaNum).codIVA = ppp.VatCode
+                                _vatRecordArrayTwo(rigaNum).bytTIPREG = ppp.VatCode
                             Else
-                                _vatRecordArrayTwo(rigaNum).codIVA = Str(Val(matcher.IvaValue)).Trim
+                                _vatRecordArrayTwo(rigaNum).bytTIPREG = Str(Val(matcher.IvaValue)).Trim
                             End If
                         End If
 
                         ' This copy of the final code decides below whether percIVA is totalled.
                         ' It is also written to its own register field.
-                        _stringArrayTwo(rigaNum) = New String(_vatRecordArrayTwo(rigaNum).codIVA)
-                        _vatRecordArrayTwo(rigaNum).tipoRigo = tipoRiga
+                        _stringArrayTwo(rigaNum) = New String(_vatRecordArrayTwo(rigaNum).bytTIPREG)
+                        _vatRecordArrayTwo(rigaNum).bytPROTPR = tipoRiga
                     End If
                     ascd = ascd + 1
                 Loop
@@ -229,7 +229,7 @@ Namespace QuickMastro
             For iac As Integer = 1 To UBound(_vatRecordArrayTwo)
                 ' ultimaRiga is the highest slot with a non-blank sub-account. Rows kept with an
                 ' empty code do not count.
-                If Trim(New String(_vatRecordArrayTwo(iac).codPart)) <> "" Then ultimaRiga = iac
+                If Trim(New String(_vatRecordArrayTwo(iac).bytCODCON)) <> "" Then ultimaRiga = iac
             Next
 
             ' Only slots 1 to 9 are written and totalled below, and each non-zero payment type
@@ -338,7 +338,7 @@ Namespace QuickMastro
             End If
 
             ' Only slot 1 is checked. After the import loop it holds the first kept row.
-            If Trim(New String(_vatRecordArrayTwo(1).codPart)) = "" Or Len(Trim(New String(_vatRecordArrayTwo(1).codPart))) < 7 Then
+            If Trim(New String(_vatRecordArrayTwo(1).bytCODCON)) = "" Or Len(Trim(New String(_vatRecordArrayTwo(1).bytCODCON))) < 7 Then
                 MsgBox(Resources2.StringTable.GetString2(1019174) & clieFor, MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
                 Return Resources2.StringTable.GetString2(1002764)
             End If
@@ -371,17 +371,17 @@ Namespace QuickMastro
             ' TotFatt2 = 150 and a total of 183. percIVA is counted only when the slot's VAT code
             ' is numerically non-zero.
             For i As Integer = 1 To 9
-                If Math.Round(Val(New String(_vatRecordArrayTwo(i).importo)), 2) > SessionState.AppState.Increment Then
+                If Math.Round(Val(New String(_vatRecordArrayTwo(i).bytIMPON)), 2) > SessionState.AppState.Increment Then
                     MsgBox(Resources2.StringTable.GetString2(134112) & SessionState.AppState.Increment & Resources2.StringTable.GetString2(1866) & clieFor, MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
                     Return Resources2.StringTable.GetString2(1002764)
                 End If
 
                 If Val(_stringArrayTwo(i)) <> 0 Then
-                    Dim appCalcoli As Double = Math.Round(Val(New String(_vatRecordArrayTwo(i).percIVA)), 2)
+                    Dim appCalcoli As Double = Math.Round(Val(New String(_vatRecordArrayTwo(i).bytIVA)), 2)
                     TotFatt1 = Math.Round(TotFatt1 + appCalcoli, 2)
                 End If
 
-                TotFatt2 = TotFatt2 + Math.Round(Val(New String(_vatRecordArrayTwo(i).importo)), 2)
+                TotFatt2 = TotFatt2 + Math.Round(Val(New String(_vatRecordArrayTwo(i).bytIMPON)), 2)
             Next i
 
             ' At this point TotaleFat still holds the grid's taxable amount from column +12. The
@@ -480,12 +480,12 @@ Namespace QuickMastro
             ' Each row field is account 7, amount 9, row type 1, reference 14 and descr 1: 32
             ' characters. The field name takes the slot number as its suffix.
             For i As Integer = 1 To 9
-                Dim importoRecord As String = New String(_vatRecordArrayTwo(i).importo)
-                aplSubcod1 = Mid(New String(_vatRecordArrayTwo(i).codPart), 1, 7)
-                importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(New String(_vatRecordArrayTwo(i).importo), 9)) & Space(9), 1, 9)
-                aplCodIva1 = Mid(New String(_vatRecordArrayTwo(i).tipoRigo), 1, 1)
-                codIVAN1 = Mid(New String(_vatRecordArrayTwo(i).descrPart), 1, 14)
-                codIVANN1 = Mid(New String(_vatRecordArrayTwo(i).descr), 1, 1)
+                Dim importoRecord As String = New String(_vatRecordArrayTwo(i).bytIMPON)
+                aplSubcod1 = Mid(New String(_vatRecordArrayTwo(i).bytCODCON), 1, 7)
+                importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(New String(_vatRecordArrayTwo(i).bytIMPON), 9)) & Space(9), 1, 9)
+                aplCodIva1 = Mid(New String(_vatRecordArrayTwo(i).bytPROTPR), 1, 1)
+                codIVAN1 = Mid(New String(_vatRecordArrayTwo(i).bytDESCRI), 1, 14)
+                codIVANN1 = Mid(New String(_vatRecordArrayTwo(i).bytNATIVA), 1, 1)
                 CodiceRigoIva = Resources2.StringTable.GetString2(134930) & Trim(Str(i))
                 Apollo.ApolloAPI.sx_Replace(CodiceRigoIva, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(aplSubcod1 & importoFormattato & aplCodIva1 & codIVAN1 & codIVANN1))
                 Dim campoRigoIva As String = Resources2.StringTable.GetString2(134940) & Trim(Str(i))
@@ -551,7 +551,7 @@ Namespace QuickMastro
                     aplCodIva1 = Mid(segno, 1, 1)
                     ' posRigoCliente has already been advanced, so the description takes the
                     ' receipt reference of the slot with the same index.
-                    codIVAN1 = Mid(New String(_vatRecordArrayTwo(posRigoCliente).descrPart), 1, 14)
+                    codIVAN1 = Mid(New String(_vatRecordArrayTwo(posRigoCliente).bytDESCRI), 1, 14)
                     codIVANN1 = Resources2.StringTable.GetString2(360)
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(113250) & posRigoCliente.ToString.Trim, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(aplSubcod1 & importoFormattato & aplCodIva1 & codIVAN1 & codIVANN1))
                     campoRigoIva = Resources2.StringTable.GetString2(134940) & posRigoCliente.ToString.Trim
@@ -579,7 +579,7 @@ Namespace QuickMastro
                     aplSubcod1 = Mid(codCaus3, 1, 7)
                     importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(Str(importoCalcolato), 9)) & Space(9), 1, 9)
                     aplCodIva1 = Mid(segno, 1, 1)
-                    codIVAN1 = Mid(New String(_vatRecordArrayTwo(posRigoCliente).descrPart), 1, 14)
+                    codIVAN1 = Mid(New String(_vatRecordArrayTwo(posRigoCliente).bytDESCRI), 1, 14)
                     codIVANN1 = Resources2.StringTable.GetString2(360)
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(113250) & posRigoCliente.ToString.Trim, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(aplSubcod1 & importoFormattato & aplCodIva1 & codIVAN1 & codIVANN1))
                     campoRigoIva = Resources2.StringTable.GetString2(134940) & posRigoCliente.ToString.Trim
@@ -646,17 +646,17 @@ Namespace QuickMastro
             ' and reference 14. When both code and percIVA are numerically zero, percIVA is copied
             ' raw instead of formatted.
             For z As Integer = 1 To 9
-                aplSubcod1 = Mid(New String(_vatRecordArrayTwo(z).codPart), 1, 7)
-                importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(New String(_vatRecordArrayTwo(z).importo), 9)) & Space(9), 1, 9)
-                aplCodIva1 = Mid(Trim(New String(_vatRecordArrayTwo(z).codIVA)) & Space(3), 1, 3)
-                If Val(_stringArrayTwo(z)) = 0 And Val(New String(_vatRecordArrayTwo(z).percIVA)) = 0 Then
-                    codIVAN1 = Mid(Trim(New String(_vatRecordArrayTwo(z).percIVA)) & Space(9), 1, 9)
+                aplSubcod1 = Mid(New String(_vatRecordArrayTwo(z).bytCODCON), 1, 7)
+                importoFormattato = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(New String(_vatRecordArrayTwo(z).bytIMPON), 9)) & Space(9), 1, 9)
+                aplCodIva1 = Mid(Trim(New String(_vatRecordArrayTwo(z).bytTIPREG)) & Space(3), 1, 3)
+                If Val(_stringArrayTwo(z)) = 0 And Val(New String(_vatRecordArrayTwo(z).bytIVA)) = 0 Then
+                    codIVAN1 = Mid(Trim(New String(_vatRecordArrayTwo(z).bytIVA)) & Space(9), 1, 9)
                 Else
-                    codIVAN1 = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(New String(_vatRecordArrayTwo(z).percIVA), 9)) & Space(9), 1, 9)
+                    codIVAN1 = Mid(Trim(Formatting.AmountFormatter.FormatAmountText(New String(_vatRecordArrayTwo(z).bytIVA), 9)) & Space(9), 1, 9)
                 End If
-                codIVANN1 = Mid(New String(_vatRecordArrayTwo(z).descr), 1, 1)
-                codIVANNP = Mid(New String(_vatRecordArrayTwo(z).tipoRigo), 1, 1)
-                descrIvaPartitario = Mid(New String(_vatRecordArrayTwo(z).descrPart), 1, 14)
+                codIVANN1 = Mid(New String(_vatRecordArrayTwo(z).bytNATIVA), 1, 1)
+                codIVANNP = Mid(New String(_vatRecordArrayTwo(z).bytPROTPR), 1, 1)
+                descrIvaPartitario = Mid(New String(_vatRecordArrayTwo(z).bytDESCRI), 1, 14)
                 CodiceRigoIva = Resources2.StringTable.GetString2(134930) & Trim(Str(z))
                 Apollo.ApolloAPI.sx_Replace(CodiceRigoIva, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(aplSubcod1 & importoFormattato & aplCodIva1 & codIVAN1 & codIVANN1 & codIVANNP & descrIvaPartitario))
                 Dim campoCodIva As String = Resources2.StringTable.GetString2(135162) & Trim(Str(z))

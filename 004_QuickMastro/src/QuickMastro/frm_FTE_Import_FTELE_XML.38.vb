@@ -8,6 +8,18 @@ Namespace QuickMastro
 Partial Public Class frm_FTE_Import_FTELE_XML
     Inherits Form
 
+    ''' <summary>One VAT/journal row of a registration, fixed-width text fields (account 7, description 20, ...).</summary>
+    Structure VatRowRecord
+        Dim bytCODCON As String
+        Dim bytDESCRI As String
+        Dim bytNATIVA As String
+        Dim bytIMPON As String
+        Dim bytIVA As String
+        Dim bytTIPREG As String
+        Dim bytPROTPR As String
+        Dim bytESIGIVA As String
+    End Structure
+
     Structure VatCodeEntry
         Dim VatCode As String
         Dim deskIVA As String

@@ -259,7 +259,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                         PanelProgressBar.Visible = False
                         Me.Refresh()
 
-                        DataImport2.DataImporter.LeggiPrivilegiUsers()
+                        DataImport2.DataImporter.UpdatePriceSequences()
 
                         Dim LL As Integer = 0
                         Dim messa2 As String = AppState.CurrencySymbol

@@ -35,7 +35,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
         Apollo.ApolloAPI.sx_SetFilter(GetString2(1003150))
 
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdPartiesArea)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryArea)
         Apollo.ApolloAPI.sx_SetFilter(GetString2(1003150))
 
 
@@ -48,7 +48,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         'Verifichiamo se il fornitore esiste già
         Dim chiave_fornitore_originale As String = datiCorrentiFattura.AccountKey
         Dim chiaveAnagrafica As String = ""
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdPartiesArea)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryArea)
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(GetString2(30350)))
         Dim aggPrevisionale As Boolean = False
 
@@ -66,7 +66,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(GetString2(30080)))
             Dim ricerca_SA As String = Strings.UCase(Strings.Trim(datiCorrentiFattura.CompanyName))
             Dim tquery As String = GetString2(784280) & _currentRecord.Prefix & GetString2(151490)
-            tquery &= GetString2(151536) & AmountTools.AppHelpers.QuoteSql(ricerca_SA) & GetString2(151490)
+            tquery &= GetString2(151536) & AmountTools.AppHelpers.EscapeQueryValue(ricerca_SA) & GetString2(151490)
             Dim res As Integer = Apollo.ApolloAPI.sx_Query(tquery)
             Dim rec As Integer = Apollo.ApolloAPI.sx_QueryRecCount
             If rec > 0 Then
@@ -97,7 +97,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             trovato = True
         Else
             If Not sgl = "" Or Not piva = "" Then
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdPartiesArea)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryArea)
                 Dim tipo_match As String = ""
                 ' With both numbers present, one query matches both, with quotes doubled.
                 ' Otherwise the VAT number is tried, then the fiscal code. A prefix starting with
@@ -149,7 +149,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(GetString2(30080)))
                 Dim ricerca_SA As String = Strings.UCase(Strings.Trim(datiCorrentiFattura.CompanyName))
                 Dim tquery As String = GetString2(784280) & tipoSottocodice & GetString2(151490)
-                tquery &= GetString2(151536) & AmountTools.AppHelpers.QuoteSql(ricerca_SA) & GetString2(151490)
+                tquery &= GetString2(151536) & AmountTools.AppHelpers.EscapeQueryValue(ricerca_SA) & GetString2(151490)
                 Dim res As Integer = Apollo.ApolloAPI.sx_Query(tquery)
                 Dim rec As Integer = Apollo.ApolloAPI.sx_QueryRecCount
                 If rec > 0 Then
@@ -169,7 +169,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         If trovato = False Then
             Dim trovatoNumerazione As Boolean = False
             Dim ricercaCancellati As Boolean = chkRicercaContiCancellati.Checked
-            chiaveAnagrafica = Ledger.Numbering.DocumentNumbering.FindFreeAccountKey(_currentRecord, trovatoNumerazione, ricercaCancellati)
+            chiaveAnagrafica = Ledger.Numbering.DocumentNumbering.GetNextDocumentNumber(_currentRecord, trovatoNumerazione, ricercaCancellati)
             trovato = trovatoNumerazione
         End If
 
@@ -227,7 +227,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             If (ricerca_SA2.Contains(GetString2(155290)) Or ricerca_SA2.Contains(GetString2(155304)) Or ricerca_SA2.Contains(GetString2(155314)) Or ricerca_SA2.Contains(GetString2(155324)) Or ricerca_SA2.Contains(GetString2(155338)) Or ricerca_SA2.Contains(GetString2(155352))) Then chiaveAnagrafica_Gestionali = GetString2(46092)
         End If
         Dim saTrovatoCFeCiva As Boolean = False
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdPartiesArea)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryArea)
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(GetString2(30350)))
         ' saTrovatoCFeCiva is True only when a third-party record is appended here, either for a
         ' new account or for a key missing from this area.

@@ -275,10 +275,10 @@ Partial Class frm_FTE_Import_FTELE_XML
     Public prvAskOnce As Boolean
 
     Private _counterSeven As Integer
-    Private _vatRecordArrayOne As Accounting.RecordExporter.FixedCharLayoutOne()
-    Private _stringArrayOne As String()
-    Private _vatRecordArrayTwo As Accounting.RecordExporter.FixedCharLayoutOne()
-    Private _stringArrayTwo As String()
+    Private _vatRecordArrayOne(50) As VatRowRecord
+    Private _stringArrayOne(50) As String
+    Private _vatRecordArrayTwo(50) As VatRowRecord
+    Private _stringArrayTwo(50) As String
     Private _stringArrayThree As String()
     Private _stringArrayFour As String()
     Private _stringArrayFive As String()

@@ -370,7 +370,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                                     Dim dIMPOSTA As Double = Fix(Val(line.AliquotaIVA) * Val(line.ImponibileImporto) * 10)
                                     dIMPOSTA = dIMPOSTA / 10
                                     Dim dIMPOSTA_ARROT As Double = Math.Round(dIMPOSTA / 100, 3)
-                                    line.Imposta = Str(AmountTools.AppHelpers.ArrotondamentoCOMM(dIMPOSTA_ARROT)).Trim
+                                    line.Imposta = Str(AmountTools.AppHelpers.RoundAmount(dIMPOSTA_ARROT)).Trim
                                     idRIG_SOTT = nNumRig
                                     Exit For
                                 End If
@@ -395,7 +395,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 Dim IMPOSTA_STORNO As Double = Fix(Val(sALIQIVA_NO_RIT) * nVAL_STORNO * 10)
                 IMPOSTA_STORNO = IMPOSTA_STORNO / 10
                 Dim IMPONIBILE_STORNO As Double = Math.Round(IMPOSTA_STORNO / 100, 3)
-                nRIT_STORNO = AmountTools.AppHelpers.ArrotondamentoCOMM(IMPONIBILE_STORNO)
+                nRIT_STORNO = AmountTools.AppHelpers.RoundAmount(IMPONIBILE_STORNO)
                 ix_RIT = ix_RIT + 1
                 ix = ix + 1
                 _vatRecordArrayTwo(ix).bytCODCON = sCODCONBILJ
@@ -550,7 +550,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                         ' nRIGA_IV.
                         Dim nIMP As Double = Val(New String(_vatRecordArrayTwo(ix).bytIMPON))
                         Dim nIVA_CALC As Double = Format(nPERC_sALIQIVA / 100 * nIMP, Resources2.StringTable.GetString2(31146))
-                        nIVA_INDETR2 = AmountTools.AppHelpers.ArrotondamentoCOMM(nIVA_CALC)
+                        nIVA_INDETR2 = AmountTools.AppHelpers.RoundAmount(nIVA_CALC)
                     End If
                     Dim IMPONIBILE_INDETRAIBILE As Double = nIVA_INDETR2
 
@@ -577,7 +577,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                         Dim nIMP_CALC As Double = Fix(Val(sALIQIVA) * nIVA_INDETR * 10)
                         nIMP_CALC = nIMP_CALC / 10
                         Dim nIMP_ARROT As Double = Math.Round(nIMP_CALC / 100, 3)
-                        Dim nIVA_RIENTRO As Double = AmountTools.AppHelpers.ArrotondamentoCOMM(nIMP_ARROT)
+                        Dim nIVA_RIENTRO As Double = AmountTools.AppHelpers.RoundAmount(nIMP_ARROT)
                         _vatRecordArrayTwo(DIRIGA).bytIVA = Str(nIVA_RIENTRO)
                         ' This skips the extra row so the next summary line does not overwrite it.
                         ' ix_RIT is not advanced, so _vatRecordArrayOne keeps one row per summary
@@ -1427,7 +1427,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                                     ' reopened by the batch calls after it.
                                     Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
                                     Apollo.ApolloAPI.sx_Close()
-                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScheduleArea)
+                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryArea)
                                     Apollo.ApolloAPI.sx_Close()
                                     Dim frmSaldo As New PaymentAllocation.FlexGridForm
                                     frmSaldo.DocumentType = sTIPO_REG_INCASSO
@@ -1483,7 +1483,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             ' The invoice is matched by the list entry's IDPROG_RECORD, not by the IDPROG_RECORD
             ' parameter.
             Dim sNUM_FATTURA_RICERCA As String = sNUMERO_FATTURA
-            Apollo.ApolloAPI.sx_Select(CShort(Data.BatchRunner.InvoiceArea))
+            Apollo.ApolloAPI.sx_Select(CShort(Data.BatchRunner.UseStatus))
             ' Single quotes are doubled inside the query literal.
             Dim sSQL_QUERY As String = Resources2.StringTable.GetString2(1019592) & sNUMERO_ANAGRAFICA & Resources2.StringTable.GetString2(1019618) & sNUM_FATTURA_RICERCA.Replace("'", "''") & Resources2.StringTable.GetString2(1019684) & sCOD_DITTA_RICERCA & Resources2.StringTable.GetString2(100984)
             Dim ret As Integer = Apollo.ApolloAPI.sx_Query(sSQL_QUERY)
