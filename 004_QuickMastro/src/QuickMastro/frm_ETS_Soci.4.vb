@@ -98,7 +98,7 @@ Partial Public Class frm_ETS_Soci
 
         ' If this fails nothing is written, the tables are not closed and the initial error value
         ' is returned.
-        If BatchRunner.RunInitialBatch(nome_Tabella_ETSANA, True) Then
+        If BatchRunner.RunSecondaryTagSync(nome_Tabella_ETSANA, True) Then
             Dim wk_importo_quota_str As String
 
             Dim WK_CODANA As String = ""

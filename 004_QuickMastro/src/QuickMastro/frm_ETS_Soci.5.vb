@@ -198,7 +198,7 @@ Partial Public Class frm_ETS_Soci
     Private Sub OnPrintGridClick(sender As Object, e As MouseEventArgs)
 
         '----------> Verifica di sicurezza
-        If vbr_ETS_Check_AccessoRestricted("Stampa griglia") = False Then Exit Sub
+        If Activation.LicenseChecks.IsFieldEditable("Stampa griglia", False) = False Then Exit Sub
 
         Dim header As Boolean
         header = True
@@ -301,7 +301,7 @@ Partial Public Class frm_ETS_Soci
 
         If BatchRunner.RunPrimaryTagSync(CUR_DIR_FILEDATI, True) = True Then
 
-            If BatchRunner.sx_OpenDbf(CUR_DIR_FILEDATI, True) Then
+            If BatchRunner.ProcessSecondaryBatch(CUR_DIR_FILEDATI, True) Then
                 For i = start To quant
                     ' The ID is formatted with FMT_CODANA to match the key form used by the seek
                     ' and the note key.
@@ -309,7 +309,7 @@ Partial Public Class frm_ETS_Soci
                     Dim Allegato1 As String = ""
                     Dim Allegato2 As String = ""
 
-                    sx_Select(BatchRunner.TABNAME_ETS_MENSILITA)
+                    sx_Select(BatchRunner.SecondaryBatchIndex)
                     sx_SetOrder(sx_TagArea(KEY_ID_ANAGRAFICA))
                     If sx_Seek(SearchID) Then
                         ' The values are read before sx_Delete because the record is gone

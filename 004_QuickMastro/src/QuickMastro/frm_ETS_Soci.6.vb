@@ -29,11 +29,11 @@ Partial Public Class frm_ETS_Soci
     Private Sub RegistraSocio_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         ' When this condition holds, only an information message is shown; no permission check,
         ' validation or save takes place.
-        If _accessLevel > SessionState.AppState.SessionTimeoutSeconds And Activation.LicenseChecks.LicenseMode = Resources2.StringTable.GetString2(349654) Then
+        If _accessLevel > SessionState.AppState.SessionTimeoutSeconds And Activation.LicenseChecks.DocumentType = Resources2.StringTable.GetString2(349654) Then
             MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(801000), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
         Else
             ' A missing permission leaves the handler without any message of its own.
-            If Not Activation.LicenseChecks.CheckPermission(Resources2.StringTable.GetString2(801192), False) Then Exit Sub
+            If Not Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(801192), False) Then Exit Sub
             If ValidateForm() Then
                 ' Registra returns an empty string on success and the error text otherwise, which
                 ' is shown as-is.
@@ -56,7 +56,7 @@ Partial Public Class frm_ETS_Soci
         Dim strIn As String = txtCodFatturante.Text.Trim
         ' Input that passes isCodiceAnagrafico is searched as a code; anything else is searched as
         ' a surname.
-        If AmountTools.AppHelpers.isCodiceAnagrafico(strIn) Then
+        If AmountTools.AppHelpers.IsCodiceAnagrafica(strIn) Then
             'è un codice anagrafico
             frm.pubCodAna = strIn
         Else
@@ -85,7 +85,7 @@ Partial Public Class frm_ETS_Soci
             Dim strCodAnagraficoFiglio As String = gridFigli.TextMatrix(e.RowIndex, 0).Trim
             ' Rows whose first cell is not a 9-character code, such as blank rows, are ignored.
             If strCodAnagraficoFiglio.Length <> 9 Then Exit Sub
-            If Not AmountTools.AppHelpers.isCodiceAnagrafico(strCodAnagraficoFiglio) Then Exit Sub
+            If Not AmountTools.AppHelpers.IsCodiceAnagrafica(strCodAnagraficoFiglio) Then Exit Sub
 
             ' The link is deleted first and the grid row is removed only after this call returns.
             Mod_VARIE_ETS.rll_CancellaAnaFiglio(strCodAnagraficoFiglio, pubCodAna)

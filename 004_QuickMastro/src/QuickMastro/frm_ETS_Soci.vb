@@ -67,7 +67,7 @@ Partial Public Class frm_ETS_Soci
       lListaAbbonamenti = New List(Of Mod_VARIE_ETS.clsAbbonamenti)
       ' Plans are read only when the catalogue query succeeds, and the cursor is closed only in
       ' that case.
-      If Global.Data.BatchRunner.GetCatalogoABBONAMENTI("", True) Then
+      If Global.Data.BatchRunner.RunQuaternaryTagSync("", True) Then
          Do Until Apollo.ApolloAPI.sx_Eof() <> 0
             Dim strCodice As String = Apollo.ApolloAPI.sx_GetString("CODICE")
             Dim tipologia As String = Apollo.ApolloAPI.sx_GetString("TIPOLOGIA")

@@ -8,14 +8,14 @@ Partial Public Class frm_ETS_Tesserati
     Private Sub SaveMembershipClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Dim pubErrore As String
 
-        If _accessLevel > SessionState.AppState.SessionTimeoutSeconds And Activation.LicenseChecks.pubFunzione = Resources2.StringTable.GetString2(349654) Then
+        If _accessLevel > SessionState.AppState.SessionTimeoutSeconds And Activation.LicenseChecks.DocumentType = Resources2.StringTable.GetString2(349654) Then
             MsgBox("Autorizzazione negata", MsgBoxStyle.Information, Me.Text)
             Exit Sub
         End If
 
         ' Confirmation is asked before validation, so a confirmed save can still stop on a
         ' validation message.
-        If Not Activation.LicenseChecks.RichiestaConferma("Vuoi veramente salvare il record ??", False) Then Exit Sub
+        If Not Activation.LicenseChecks.AskConfirmation("Vuoi veramente salvare il record ??", False) Then Exit Sub
 
         If ValidateInput() Then
 
@@ -55,7 +55,7 @@ Partial Public Class frm_ETS_Tesserati
             Return False
         End If
         If txtCodiceFiscale.enabled Then
-            pubErrore = AmountTools.AppHelpers.ValidaCodiceFiscale(txtCodiceFiscale.Text.Trim)
+            pubErrore = AmountTools.AppHelpers.PIVACFtoAscii(txtCodiceFiscale.Text.Trim)
             If pubErrore <> "" Then
                 ' An invalid tax code is only a warning: OK continues and Cancel stops the save.
                 If MsgBox(pubErrore & "  Vuoi continuare ??", MsgBoxStyle.Exclamation + MsgBoxStyle.OkCancel, Me.Text) = MsgBoxResult.Cancel Then
@@ -67,7 +67,7 @@ Partial Public Class frm_ETS_Tesserati
         ' The homonym check runs only for new records not yet linked to an anagraphic code.
         If pubIsNewRecord Then
             If pubCodAna = "" Then
-                If Data.BatchRunner.FGLM_GetCodiceFiscale_Da_UTF8("", True) = True Then
+                If Data.BatchRunner.RunSecondaryTagSync("", True) = True Then
                     Dim pubRET_CODANA As String = ""
                     Dim pubCognome As String = ""
                     Dim pubNome As String = ""

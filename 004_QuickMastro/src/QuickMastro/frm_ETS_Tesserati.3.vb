@@ -149,7 +149,7 @@ Partial Public Class frm_ETS_Tesserati
 
         If pubIsNewRecord Then
 
-            Call sx_Select(Data.BatchRunner.CLIFOR_Anagrafica)
+            Call sx_Select(Data.BatchRunner.Setting126)
 
             ' An empty result means no matching person was found, so a new personal record is
             ' appended below.
@@ -159,7 +159,7 @@ Partial Public Class frm_ETS_Tesserati
 
             If ANA_CODANA = "" Then
 
-                Call sx_Select(Data.BatchRunner.CLIFOR_Anagrafica)
+                Call sx_Select(Data.BatchRunner.Setting126)
 
                 sx_GoBottom()
 
@@ -324,7 +324,7 @@ Partial Public Class frm_ETS_Tesserati
             sx_Replace("TESS_UDF1", 1024, ByteConverter.ToDefaultBytes(EMailList))
             sx_Replace("TESS_UDF2", 1024, ByteConverter.ToDefaultBytes(SMS))
 
-            Call sx_Select(Data.BatchRunner.CLIFOR_Anagrafica)
+            Call sx_Select(Data.BatchRunner.Setting126)
 
             sx_SetOrder(sx_TagArea("ORD01"))
 

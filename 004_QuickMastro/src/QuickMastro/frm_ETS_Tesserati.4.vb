@@ -176,7 +176,7 @@ Partial Public Class frm_ETS_Tesserati
 
     Private Sub PrintList(sender As Object, e As MouseEventArgs)
         ' Printing requires the AbilOpt05 authorisation.
-        If Activation.LicenseChecks.ChechAuth(AbilOpt05, False) = False Then Exit Sub
+        If Activation.LicenseChecks.IsFieldEditable(AbilOpt05, False) = False Then Exit Sub
         Dim grigiato As Boolean = False
         Dim inibito As Integer = 0
         Dim objPrintElenco As New ClassPrintGriglia(gridLista, grigiato, Nothing, inibito, "")

@@ -81,7 +81,7 @@ Partial Public Class frm_ETS_Tesserati
         ' entry: subscription at index n matches combo item n.
         _subscriptionList.Add(clsNull)
 
-        If DataAccess.BatchRunner.DB_Select("", True) Then
+        If Data.BatchRunner.RunQuaternaryTagSync("", True) Then
 
             Dim strCodice As String
             Dim strDescrizione As String
