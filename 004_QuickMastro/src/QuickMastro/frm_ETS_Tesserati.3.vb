@@ -119,6 +119,7 @@ Partial Public Class frm_ETS_Tesserati
         Dim MemoMsgDoc1 = ""
         Dim MemoMsgDoc2 = ""
 
+        OpenTables()
         Call sx_Select(Data.BatchRunner.Setting125)
 
         If pubIsNewRecord Then
