@@ -145,9 +145,9 @@ Partial Public Module Mod_VARIE_ETS
     End Sub
 
     ''' <summary>
-    ''' The due dates (dd/MM/yyyy) of the instalments of a payment mode, from the first on start:
-    ''' "nM" n monthly, "nT" n quarterly, "nS" n weekly, "nG" a single one on start, a plain n a single
-    ''' one n days after start. An empty or zero rule gives no dates.
+    ''' The due dates (dd/MM/yyyy) of the instalments of a payment mode, by the units the configuration
+    ''' screen allows, from the first on start: "nM" n monthly, "nS" n quarterly, "nG" a single one on
+    ''' start, a plain n a single one n days after start. An empty or zero rule gives no dates.
     ''' </summary>
     Public Function rll_ETS_RitornaScadenze(start As String, regola As String) As List(Of String)
         Dim result As New List(Of String)
@@ -160,10 +160,8 @@ Partial Public Module Mod_VARIE_ETS
             Dim d As Date
             If r.EndsWith("M") Then
                 d = d0.AddMonths(i)
-            ElseIf r.EndsWith("T") Then
-                d = d0.AddMonths(3 * i)
             ElseIf r.EndsWith("S") Then
-                d = d0.AddDays(7 * i)
+                d = d0.AddMonths(3 * i)
             ElseIf r.EndsWith("G") Then
                 d = d0 : n = 1
             Else
@@ -267,11 +265,22 @@ Partial Public Module Mod_VARIE_ETS
         CloseArea(Global.Data.BatchRunner.Setting134)
     End Sub
 
-    ''' <summary>Deletes the notes stored under key (notes table, area Setting125, open); the selected area stays.</summary>
+    ''' <summary>
+    ''' Deletes the notes stored under key (notes table, area Setting125, open), whichever key field the
+    ''' screen wrote it in (#801900, or CHIAVE / CODANA / PRG as the member, card-holder and import
+    ''' screens write it); the selected area stays.
+    ''' </summary>
     Public Sub rll_ETS_DELETE_NOTE(key As String)
         If Global.Data.BatchRunner.Setting125 = 0 OrElse sx_WorkArea(Global.Data.BatchRunner.Setting125) = 0 Then Exit Sub
         Dim prev As Integer = sx_Select(Global.Data.BatchRunner.Setting125)
-        DeleteWhere(F_NOTE_KEY, key)
+        sx_GoTop()
+        Do Until sx_Eof()
+            For Each f As String In {F_NOTE_KEY, "CHIAVE", "CODANA", "PRG"}
+                If Fld(f) <> "" AndAlso Fld(f) = key.Trim Then sx_Delete() : Exit For
+            Next
+            sx_Skip(1)
+        Loop
+        sx_Pack()
         sx_Select(prev)
     End Sub
 

@@ -217,6 +217,37 @@ Partial Public Class frm_ETS_Soci
         sx_Close()
     End Sub
 
+    Private _eventsJoined As Boolean
+
+    ''' <summary>Joins the form's handlers, whose Handles clauses were lost, to their controls when it first loads.</summary>
+    Protected Overrides Sub OnLoad(e As EventArgs)
+        If Not _eventsJoined Then
+            _eventsJoined = True
+            AddHandler btnSalva.ClickButtonArea, AddressOf RegistraSocio_MouseClick
+            AddHandler btnAnnulla.ClickButtonArea, AddressOf AnnullaToolStripMenuItem_MouseDown
+            AddHandler btnExit.ClickButtonArea, AddressOf CloseButtonClick
+            AddHandler btnStampa.ClickButtonArea, AddressOf OnPrintGridClick
+            AddHandler btnFiltra.ClickButtonArea, Sub(s, a) LoadData()
+            AddHandler cmdCercaCF.ClickButtonArea, AddressOf SearchPersonByFiscalCode
+            AddHandler btnCreaCodFiscale.ClickButtonArea, AddressOf GenerateFiscalCode
+            AddHandler btnCertificato1.ClickButtonArea, AddressOf OnBrowseAttachment1Click
+            AddHandler btnCertificato2.ClickButtonArea, AddressOf OnBrowseAttachment2Click
+            AddHandler btnShowAlleg1.ClickButtonArea, AddressOf OnOpenAttachment1Click
+            AddHandler btnShowAlleg2.ClickButtonArea, AddressOf OnOpenAttachment2Click
+            AddHandler btnDeleteRecords.ClickButtonArea, AddressOf DeleteIdRange
+            AddHandler chkPromemoria1.CheckedChanged, AddressOf OnReminder1CheckedChanged
+            AddHandler chkPromemoria2.CheckedChanged, AddressOf OnReminder2CheckedChanged
+            AddHandler txtCodiceFiscale.Validated, AddressOf OnFiscalCodeValidated
+            AddHandler cmbTipologia.SelectedIndexChanged, AddressOf UpdateQuotaFromSubscriptionType
+            AddHandler DTP_ScadQuota.Validated, AddressOf EnsureDueDateNotBeforeStart
+            AddHandler TabControlMenu.SelectedIndexChanged, AddressOf OnMenuTabChanged
+            AddHandler TabControlMenu.Deselecting, AddressOf OnMenuTabDeselecting
+            AddHandler Me.Activated, AddressOf OnFirstActivated
+            AddHandler Me.KeyPress, AddressOf HideOnEscapeKey
+        End If
+        MyBase.OnLoad(e)
+    End Sub
+
     ''' <summary>The EDIT button of a list row opens that member.</summary>
     Private Sub gridLista_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridLista.CellClick
         If e.RowIndex >= 0 AndAlso e.ColumnIndex = HiddenColumnIndex Then ModificaRecord(gridLista.TextMatrix(e.RowIndex, 2 + _listaDataFirstColumn))

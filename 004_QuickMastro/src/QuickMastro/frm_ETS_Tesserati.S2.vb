@@ -4,13 +4,14 @@ Imports Apollo.ApolloAPI
 
 Namespace QuickMastro
 Partial Public Class frm_ETS_Tesserati
-    ' Message title, duration units ("3M" three months ...), archive keys, formats and values the routines use.
+    ' Message title, duration units as the configuration screen writes them ("3M" months, "2S" quarters,
+    ' "9G" days), archive keys, formats and values the routines use.
     Private ReadOnly Property pub_prjName As String = Resources2.StringTable.GetString2(1720)
     Private Const pub_TimeUnitaMisuraGiorni As String = "G"
     Private Const pub_TimeUnitaMisuraMesi As String = "M"
-    Private Const pub_TimeUnitaMisuraTrimestre As String = "T"
+    Private Const pub_TimeUnitaMisuraTrimestre As String = "S"
     Private Const CodArchivioTesseratiDB As String = "TESSERATI"
-    Private Const CodArchivioTesseratiNoteDB As String = "T"
+    Private Const CodArchivioTesseratiNoteDB As String = pub_TimeUnitaMisuraTrimestre ' the prefix DeleteIdRange deletes notes by
     Private Const PathSep As String = "\"
     Private Const NumTesserePlacchettiFormat As String = "00000000"
     Private Const AnagClientiCodCliForFormat As String = "000000000"
