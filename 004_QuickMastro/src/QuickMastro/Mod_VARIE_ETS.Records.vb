@@ -11,9 +11,6 @@ Imports ApolloFormatting
 Namespace QuickMastro
 Partial Public Module Mod_VARIE_ETS
     Private ReadOnly Property F_CODANA As String = StringTable.GetString2(772640)
-    Private ReadOnly Property F_COGNOME As String = StringTable.GetString2(460622)
-    Private ReadOnly Property F_NOME As String = StringTable.GetString2(460640)
-    Private ReadOnly Property F_CODFIS As String = StringTable.GetString2(772846)
     Private ReadOnly Property F_ABB_COD As String = StringTable.GetString2(802548)
     Private ReadOnly Property F_ABB_TIPO As String = StringTable.GetString2(802564)
     Private ReadOnly Property F_ABB_TOT As String = StringTable.GetString2(110704)
@@ -34,6 +31,28 @@ Partial Public Module Mod_VARIE_ETS
             Return SessionState.AppState.PathSeparatorPrefix & Trim(SessionState.AppState.CurrentFolder) & "\Allegati_ETS"
         End Get
     End Property
+
+    ' The member table's fields under each name the screens write them: the import under its
+    ' string-table keys, the member screen and the card-holder screen under names of their own.
+    Private ReadOnly AnaNames As New Dictionary(Of String, String()) From {
+        {"CODANA", {StringTable.GetString2(772640), "CODANA"}},
+        {"COGNOME", {StringTable.GetString2(460622), "COGNOME", "ANCOG"}},
+        {"NOME", {StringTable.GetString2(460640), "NOME", "ANNOM"}},
+        {"CODFIS", {StringTable.GetString2(772846), "CODFIS", "ANCODFISC"}},
+        {"DOB", {StringTable.GetString2(800692), "DTNASC", "ANDTNS"}},
+        {"COB", {StringTable.GetString2(800702), "COMNA", "ANLKNS"}},
+        {"SOB", {StringTable.GetString2(801762), "SIGLA", "ANSUNS"}},
+        {"POB", {StringTable.GetString2(801772), "LUONA", "ANPRNS"}},
+        {"PARENTS", {"CAMPO1", "CAMPO2", "CAMPO3", "CAMPO4", "ANMEMO11", "ANMEMO16", "ANMEMO17", "ANMEMO18"}}}
+
+    ''' <summary>A field of the current member record (CODANA, COGNOME, NOME, CODFIS, DOB, COB, SOB, POB), whichever name it was written under.</summary>
+    Friend Function EtsAnaGet(name As String) As String
+        For Each f As String In AnaNames(name)
+            Dim v As String = sx_GetString(f).Trim
+            If v <> "" Then Return v
+        Next
+        Return ""
+    End Function
 
     Private Function Fld(name As String) As String
         Return sx_GetString(name).Trim
@@ -65,9 +84,9 @@ Partial Public Module Mod_VARIE_ETS
         sx_GoTop()
         Do Until sx_Eof()
             If Not sx_Deleted() Then
-                If codAna.Trim <> "" AndAlso Fld(F_CODANA) = codAna.Trim Then Return codAna.Trim
-                If byFis = "" AndAlso codFis.Trim <> "" AndAlso Fld(F_CODFIS).ToUpper = codFis.Trim.ToUpper Then byFis = Fld(F_CODANA)
-                If cognome.Trim <> "" AndAlso Fld(F_COGNOME).ToUpper = cognome.Trim.ToUpper AndAlso Fld(F_NOME).ToUpper = nome.Trim.ToUpper Then omonimi += 1
+                If codAna.Trim <> "" AndAlso EtsAnaGet("CODANA") = codAna.Trim Then Return codAna.Trim
+                If byFis = "" AndAlso codFis.Trim <> "" AndAlso EtsAnaGet("CODFIS").ToUpper = codFis.Trim.ToUpper Then byFis = EtsAnaGet("CODANA")
+                If cognome.Trim <> "" AndAlso EtsAnaGet("COGNOME").ToUpper = cognome.Trim.ToUpper AndAlso EtsAnaGet("NOME").ToUpper = nome.Trim.ToUpper Then omonimi += 1
             End If
             sx_Skip(1)
         Loop
@@ -321,12 +340,16 @@ Partial Public Module Mod_VARIE_ETS
         If IO.File.Exists(full) Then Process.Start(full)
     End Sub
 
-    ''' <summary>Unlinks child codFiglio from parent codGenitore: the parent codes in the child's member record (CAMPO1-4) are cleared.</summary>
+    ''' <summary>Unlinks child codFiglio from parent codGenitore: the parent codes in the child's member record are cleared.</summary>
     Public Sub rll_CancellaAnaFiglio(codFiglio As String, codGenitore As String)
         Dim opened As Boolean = OpenIfClosed(Global.Data.BatchRunner.Setting126, AddressOf Global.Data.BatchRunner.RunSecondaryTagSync)
         Dim prev As Integer = sx_Select(Global.Data.BatchRunner.Setting126)
-        If GoToCode(F_CODANA, codFiglio) Then
-            For Each f As String In {"CAMPO1", "CAMPO2", "CAMPO3", "CAMPO4"}
+        sx_GoTop()
+        Do Until sx_Eof() OrElse (Not sx_Deleted() AndAlso EtsAnaGet("CODANA") = codFiglio.Trim)
+            sx_Skip(1)
+        Loop
+        If Not sx_Eof() Then
+            For Each f As String In AnaNames("PARENTS")
                 If Fld(f) = codGenitore.Trim Then Put(f, "")
             Next
         End If

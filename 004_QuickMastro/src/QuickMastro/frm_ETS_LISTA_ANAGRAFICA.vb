@@ -25,7 +25,8 @@ Public Class frm_ETS_LISTA_ANAGRAFICA
     Friend WithEvents gridLista As DataGridView
 
     ' Member-table fields shown, in column order: code, surname, name, tax code, birth date, birth town, country, province.
-    Private ReadOnly _fields As Integer() = {772640, 460622, 460640, 772846, 800692, 800702, 801762, 801772}
+    Private ReadOnly _fields As String() = {"CODANA", "COGNOME", "NOME", "CODFIS", "DOB", "COB", "SOB", "POB"}
+    Private ReadOnly _headers As Integer() = {772640, 460622, 460640, 772846, 800692, 800702, 801762, 801772}
 
     Public Sub New()
         InitializeComponent()
@@ -35,7 +36,7 @@ Public Class frm_ETS_LISTA_ANAGRAFICA
         gridLista = New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False,
             .AllowUserToDeleteRows = False, .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .MultiSelect = False,
             .RowHeadersVisible = False}
-        For Each f As Integer In _fields
+        For Each f As Integer In _headers
             gridLista.Columns.Add("c" & f, StringTable.GetString2(f))
         Next
         ClientSize = New Size(760, 360)
@@ -55,7 +56,7 @@ Public Class frm_ETS_LISTA_ANAGRAFICA
         sx_GoTop()
         Do Until sx_Eof()
             If Not sx_Deleted() Then
-                Dim v As String() = _fields.Select(Function(f) sx_GetString(StringTable.GetString2(f)).Trim).ToArray()
+                Dim v As String() = _fields.Select(Function(f) Mod_VARIE_ETS.EtsAnaGet(f)).ToArray()
                 If Matches(v(0), v(3), v(1), v(2)) Then gridLista.Rows.Add(v)
             End If
             sx_Skip(1)

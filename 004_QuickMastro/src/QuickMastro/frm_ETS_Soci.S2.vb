@@ -75,9 +75,8 @@ Partial Public Class frm_ETS_Soci
         DTPAllegato1.Visible = False : DTPAllegato2.Visible = False
         btnShowAlleg1.Visible = False : btnShowAlleg2.Visible = False
         rbMaschio.Checked = True
-        gridGenitori.RowCount = 4
-        For r As Integer = 0 To 3
-            For c As Integer = 0 To 3
+        For r As Integer = 0 To gridGenitori.RowCount - 1
+            For c As Integer = 0 To Math.Min(3, gridGenitori.ColumnCount - 1)
                 gridGenitori.TextMatrix(r, c) = ""
             Next
         Next
@@ -135,7 +134,7 @@ Partial Public Class frm_ETS_Soci
                 If sx_GetString("SESSO").Trim = "F" Then RBFemmina.Checked = True Else rbMaschio.Checked = True
                 txtCodUCI.Text = sx_GetString("CODUCI").Trim
                 txtCodiceFCI.Text = sx_GetString("CODFCI").Trim
-                For r As Integer = 0 To 3
+                For r As Integer = 0 To Math.Min(3, gridGenitori.RowCount - 1)
                     gridGenitori.TextMatrix(r, 0) = sx_GetString("CAMPO" & (r + 1)).Trim
                 Next
                 txtCAMPO1.Text = sx_GetString("CAMPO5").Trim
