@@ -74,12 +74,12 @@ Partial Public Class frm_ETS_Cariche
         ' The error text is preset and cleared only once an office record has been written, so an
         ' empty return always means the save went through.
         Dim pmError As String = StringTable.GetString2(157486)
-        If CKF(StringTable.GetString2(70), True) = True Then
+        If RunTertiaryTagSync(StringTable.GetString2(70), True) = True Then
 
             Dim lcErrAllegato1 As String = ""
             Dim lcErrAllegato2 As String = ""
             Dim lcCodAna As String = ""
-            If APRI(StringTable.GetString2(70), True) = True Then
+            If RunSecondaryTagSync(StringTable.GetString2(70), True) = True Then
                 If RunPrimaryTagSync(StringTable.GetString2(70), True) = True Then
 
                     sx_SetOrder(sx_TagArea("TAG1"))
@@ -91,12 +91,12 @@ Partial Public Class frm_ETS_Cariche
                     ' may replace it.
                     If pubCodAna <> "" Then lcCodAna = pubCodAna
                     If pubIsNewRecord = True Then
-                        sx_Select(rcpANA)
+                        sx_Select(Setting126)
                         lcCodAna = rll_ETSANA_SEEK_CODANA(lcCodAna, lcCodiceFiscale, lcCognome, lcNome, lcNumero)
                         sx_SetOrder(sx_TagArea("TAG1"))
 
                         If lcCodAna = "" Then
-                            sx_Select(rcpANA)
+                            sx_Select(Setting126)
                             sx_GoBottom()
                             Dim lcUltimoCodAna As String = sx_GetString("FIELD_ID")
                             ' The new person code is the key of the last record in TAG1 order plus
@@ -192,7 +192,7 @@ Partial Public Class frm_ETS_Cariche
                         sx_Replace("FIELD_NOM1", 1024, ByteConverter.ToDefaultBytes(lcPromemoria1))
                         sx_Replace("FIELD_NOM2", 1024, ByteConverter.ToDefaultBytes(lcPromemoria2))
 
-                        sx_Select(rcpANA)
+                        sx_Select(Setting126)
                         sx_SetOrder(sx_TagArea("TAG1"))
                         If sx_Seek(lcCodAna) <> 0 Then
                             sx_Replace("FIELD_DNS", 1024, ByteConverter.ToDefaultBytes(lcDOB))

@@ -12,31 +12,31 @@ Partial Public Class frm_ETS_Cariche
     Friend WithEvents DTP_InizioIscrizione As mrTextbox.mrTextbox
 
     Private Sub SanitizeSobText(sender As Object, e As EventArgs)
-        txtSOB.Text = Mod_VARIE_ETS.rll_ReplaceInvalideChar(txtSOB.Text)
+        txtSOB.Text = AmountTools.AppHelpers.EscapeQueryValue(txtSOB.Text)
     End Sub
 
     Private Sub SanitizeCobText(sender As Object, e As EventArgs)
-        txtCOB.Text = Mod_VARIE_ETS.rll_ReplaceInvalideChar(txtCOB.Text)
+        txtCOB.Text = AmountTools.AppHelpers.EscapeQueryValue(txtCOB.Text)
     End Sub
 
     Private Sub SanitizePobText(sender As Object, e As EventArgs)
-        txtPOB.Text = Mod_VARIE_ETS.rll_ReplaceInvalideChar(txtPOB.Text)
+        txtPOB.Text = AmountTools.AppHelpers.EscapeQueryValue(txtPOB.Text)
     End Sub
 
     Private Sub SanitizeIndirizzoText(sender As Object, e As EventArgs)
-        txtIndirizzo.Text = Mod_VARIE_ETS.rll_ReplaceInvalideChar(txtIndirizzo.Text)
+        txtIndirizzo.Text = AmountTools.AppHelpers.EscapeQueryValue(txtIndirizzo.Text)
     End Sub
 
     Private Sub SanitizeCittaText(sender As Object, e As EventArgs)
-        txtCitta.Text = Mod_VARIE_ETS.rll_ReplaceInvalideChar(txtCitta.Text)
+        txtCitta.Text = AmountTools.AppHelpers.EscapeQueryValue(txtCitta.Text)
     End Sub
 
     Private Sub SanitizeProvinciaText(sender As Object, e As EventArgs)
-        txtProvincia.Text = Mod_VARIE_ETS.rll_ReplaceInvalideChar(txtProvincia.Text)
+        txtProvincia.Text = AmountTools.AppHelpers.EscapeQueryValue(txtProvincia.Text)
     End Sub
 
     Private Sub SanitizeStatoText(sender As Object, e As EventArgs)
-        txtStato.Text = Mod_VARIE_ETS.rll_ReplaceInvalideChar(txtStato.Text)
+        txtStato.Text = AmountTools.AppHelpers.EscapeQueryValue(txtStato.Text)
     End Sub
 
     ''' <summary>
@@ -94,7 +94,7 @@ Partial Public Class frm_ETS_Cariche
 
         ' A disabled tax-code field is not checked at all.
         If txtCodiceFiscale.Enabled Then
-            Dim pMSGERR As String = AmountTools.AppHelpers.vnf_CheckCodiceFiscale(txtCodiceFiscale.Text.Trim)
+            Dim pMSGERR As String = AmountTools.AppHelpers.CheckFiscalCode(txtCodiceFiscale.Text.Trim)
             If pMSGERR <> "" Then
                 ' A bad tax code is only a warning: OK goes on with the save, Cancel stops it.
                 If MsgBox(pMSGERR & Resources2.StringTable.GetString2(801458), MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then Return False

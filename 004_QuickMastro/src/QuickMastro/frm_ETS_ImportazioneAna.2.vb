@@ -113,7 +113,7 @@ Partial Public Class frm_ETS_ImportazioneAna
         Next
 
         ' Serializza il dizionario in una stringa JSON
-        Dim jsonString As String = JsonConvert.SerializeObject(_comboSelections, Formatting.Indented)
+        Dim jsonString As String = JsonConvert.SerializeObject(_comboSelections, Newtonsoft.Json.Formatting.Indented)
 
         ' Scrivi la stringa JSON nel file
         File.WriteAllText(_settingsFilePath, jsonString)

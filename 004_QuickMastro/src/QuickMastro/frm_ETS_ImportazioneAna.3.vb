@@ -48,7 +48,7 @@ Partial Public Class frm_ETS_ImportazioneAna
 
             ' Each nested step must succeed before any row is written. If a later step fails, no
             ' rows are processed, but the areas are still closed and the message reports 0.
-            If Data.BatchRunner.OpenBatch(cETSANA, True) = True Then
+            If Data.BatchRunner.RunSecondaryTagSync(cETSANA, True) = True Then
 
                 If Data.BatchRunner.SyncThirdStream(cETSANA, True) = True Then
 
@@ -57,7 +57,7 @@ Partial Public Class frm_ETS_ImportazioneAna
                     ' With an empty license type, the import is limited to 30 records as counted
                     ' by sx_RecCount. When the limit is exceeded, everything is closed and the
                     ' method exits before any write.
-                    If Activation.LicenseChecks.LicenseType = "" Then
+                    If Activation.LicenseChecks.DocumentType = "" Then
                         If abz > 30 Then
                             MsgBox("La versione di QuickMastro in uso può elaborare al massimo circa 30 righe, " & vbCrLf & "quindi occorre ridurre il numero delle righe importate.", vbInformation, NomeProgramma)
                             sx_CloseAll()
@@ -364,7 +364,7 @@ Partial Public Class frm_ETS_ImportazioneAna
                                         stCODQUOTA = rll_ETS_AppendNewCodAbbonamento()
                                     End If
 
-                                    sx_Select(Data.BatchRunner.AnagraficaArea)
+                                    sx_Select(Data.BatchRunner.Setting126)
                                     ' An empty result means no matching member was found, and a
                                     ' new one is appended below.
                                     stCODANA = rll_ETSANA_SEEK_CODANA(stCODANA, stCODFIS, stCOGNOME_RAGS, stNOME, WhoNewCodice)
@@ -374,7 +374,7 @@ Partial Public Class frm_ETS_ImportazioneAna
                                     If stCODANA = "" Then
                                         '--------
                                         'APRO
-                                        sx_Select(Data.BatchRunner.AnagraficaArea)
+                                        sx_Select(Data.BatchRunner.Setting126)
                                         sx_GoBottom()
                                         'IMPOSTO
                                         Dim mCODANA As String = sx_GetString(f_ETSANA_CODANA)
@@ -492,7 +492,7 @@ Partial Public Class frm_ETS_ImportazioneAna
                                         sx_Replace(f_ETSCOD_DTSCADENZAQUOTA, 1024, ToDefaultBytes(stDTVALIDSCADENZAQUOTA))
 
                                         'APRO
-                                        sx_Select(Data.BatchRunner.AnagraficaArea)
+                                        sx_Select(Data.BatchRunner.Setting126)
                                         sx_SetOrder(sx_TagArea("CHIAVE"))
 
                                         ' This runs for both new and existing members. Birth data,

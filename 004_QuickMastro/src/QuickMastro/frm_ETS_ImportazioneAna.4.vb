@@ -35,11 +35,11 @@ Partial Public Class frm_ETS_ImportazioneAna
 
 		' If any of these three checks fails, no row is imported, but the tables are still closed
 		' and a count of 0 is shown.
-		If Global.Data.BatchRunner.CheckPrimaryTable(Resources2.StringTable.GetString2(70), True) Then
-			If Global.Data.BatchRunner.ProcessPrimaryBatch(Resources2.StringTable.GetString2(70), True) Then
+		If Global.Data.BatchRunner.RunSecondaryTagSync(Resources2.StringTable.GetString2(70), True) Then
+			If Global.Data.BatchRunner.SyncThirdStream(Resources2.StringTable.GetString2(70), True) Then
 				Dim RowCount As Integer = Apollo.ApolloAPI.sx_RecCount()
 
-				If Activation.LicenseChecks.ManagementMode = Resources2.StringTable.GetString2(349654) Then
+				If Activation.LicenseChecks.DocumentType = Resources2.StringTable.GetString2(349654) Then
 					' In this management mode, a file with more than 30 records stops before any
 					' row is written. The tables are closed here because this exit skips the
 					' shared close at the end.
@@ -251,7 +251,7 @@ Partial Public Class frm_ETS_ImportazioneAna
 							End If
 						End If
 
-						Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.CircoliTable)
+						Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.Setting126)
 						' The lookup matches on tax code, surname and name. An empty result means
 						' no registry record matched, and a new one is created below.
 						CircoloDestinazione = Mod_VARIE_ETS.rll_ETSANA_SEEK_CODANA(CircoloDestinazione, CodFiscale, Cognome, Nome, IdClienteFatt)
@@ -260,7 +260,7 @@ Partial Public Class frm_ETS_ImportazioneAna
 						Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("CIRCOLI"))
 						If CircoloDestinazione = "" Then
 							'non trovato un circolo, provo a crearlo
-							Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.CircoliTable)
+							Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.Setting126)
 							' The new code is the last code in CIRCOLI order plus one, padded to
 							' four digits. For example, "0041" gives "0042", and an empty field
 							' gives Val 0, so "0001". After 9999 the code grows to five digits.
@@ -286,7 +286,7 @@ Partial Public Class frm_ETS_ImportazioneAna
 						End If
 
 						'**** Aggiornamento anagrafica collegata al Socio/Circolo (link)
-						Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.AssociatiTable)
+						Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.Setting124)
 						Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("CIRCOLI"))
 						' On an empty link table the first link code is "0001" and no search is
 						' made.
@@ -332,7 +332,7 @@ Partial Public Class frm_ETS_ImportazioneAna
 							' The writes go to the link record positioned by the append or seek
 							' above. Email is overwritten only when the row has one, while the
 							' other contact fields are overwritten even when blank.
-							Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.AssociatiTable)
+							Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.Setting124)
 							Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(132142), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Telefono))
 							If EMAIL.Trim() <> "" Then
 								Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(132118), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(EMAIL))
@@ -349,7 +349,7 @@ Partial Public Class frm_ETS_ImportazioneAna
 							' The registry record is sought again so birth data, sex and flags are
 							' updated for matched records as well. For new records this repeats
 							' the values written at creation.
-							Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.CircoliTable)
+							Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.Setting126)
 							Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("CIRCOLI"))
 							If Apollo.ApolloAPI.sx_Seek(CircoloDestinazione) <> 0 Then
 								Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(800692), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(DOB))

@@ -49,14 +49,14 @@ Partial Public Class frm_ETS_ImportazioneAna
         Dim NuoviIns As Integer = 0
         With gridLista
             Dim ETSx1 As String = "ETS_ANA"
-            If SQLOpenDB(Cn_Env.Alias_DB_ETS, True) = True Then
-                If SQLOpenTable(Cn_Env.Alias_DB_ETS, True) = True Then
+            If RunSecondaryTagSync(cETSANA, True) = True Then
+                If RunQuaternaryTagSync(cETSANA, True) = True Then
 
                     Dim NumRec As Integer = sx_RecCount()
                     ' In the demo edition more than 30 existing records aborts and closes the
                     ' tables; exactly 30 or fewer only shows a warning, and the loop itself never
                     ' checks the limit.
-                    If strTipoProgramma = "-demo-" Then
+                    If DocumentType = "-demo-" Then
                         If NumRec > 30 Then
                             MsgBox("Limitazione per VERSIONE DEMO [30 Record]", vbInformation, m_Exe)
                             sx_CloseAll()
@@ -68,7 +68,7 @@ Partial Public Class frm_ETS_ImportazioneAna
                         End If
                     End If
 
-                    If RunPrimaryTagSync(Cn_Env.Alias_DB_ETS, True) = True Then
+                    If RunPrimaryTagSync(cETSANA, True) = True Then
                         sx_SetOrder(sx_TagArea("ABC"))
 
                         Dim CheckRec As Boolean = False
@@ -215,14 +215,14 @@ Partial Public Class frm_ETS_ImportazioneAna
                                 If Note_Valore_Memo_4 <> "" Then ETS_Note = String.Concat(ETS_Note, Note_Valore_Memo_4, vbNewLine)
                             End If
 
-                            sx_Select(BatchRunner.ETS_ANA)
+                            sx_Select(BatchRunner.Setting126)
                             ' An empty result means no matching person exists yet and a new
                             ' registry record is created below.
                             ETSPRGSoci = rll_ETSANA_SEEK_CODANA(ETSPRGSoci, ETS_CodFiscale, ETS_Cognome, ETS_Nome, ETS_CodArea)
                             sx_SetOrder(sx_TagArea("ABC"))
 
                             If ETSPRGSoci = "" Then
-                                sx_Select(BatchRunner.ETS_ANA)
+                                sx_Select(BatchRunner.Setting126)
                                 ' The new PRG is the PRG of the last record under the ABC order,
                                 ' plus one, padded to seven digits: "0000041" gives "0000042", and
                                 ' an empty field gives "0000001".
@@ -310,7 +310,7 @@ Partial Public Class frm_ETS_ImportazioneAna
                                 sx_Replace("DT_FINE", 1024, ToDefaultBytes(ETS_DTFINE))
                                 sx_Replace("COD_AREA", 1024, ToDefaultBytes(ETS_Contratto))
 
-                                sx_Select(BatchRunner.ETS_ANA)
+                                sx_Select(BatchRunner.Setting126)
                                 sx_SetOrder(sx_TagArea("ABC"))
                                 ' Birth data and sex are rewritten on existing people as well, so
                                 ' a re-import overwrites them.

@@ -43,12 +43,12 @@ Partial Public Class frm_ETS_ImportazioneAna
             ' nothing is closed and this routine shows no message. When a later one fails, the
             ' areas are still closed and the completion message reports the count reached, which
             ' is 0 if no row ran.
-            If BatchRunner.FormatoTESSERA(StringTable.GetString2(70), True) Then
-                If BatchRunner.CONTROLLO_PRIMA_NOTA(StringTable.GetString2(70), True) Then
+            If BatchRunner.SyncThirdStream(StringTable.GetString2(70), True) Then
+                If BatchRunner.RunSecondaryTagSync(StringTable.GetString2(70), True) Then
                     Dim TotRecECO As Integer = API.sx_RecCount()
                     ' Demo licences stop when the currently selected area has more than 30
                     ' records, closing all areas before leaving.
-                    If LicenseChecks.ETS_versione = "DEMO" Then
+                    If LicenseChecks.DocumentType = "DEMO" Then
                         If TotRecECO > 30 Then
                             MsgBox("Attenzione, tutte le registrazioni che superano circa 30 record, vengono TRONCATE!", vbInformation, "Attenzione...")
                             API.sx_CloseAll()
@@ -211,14 +211,14 @@ Partial Public Class frm_ETS_ImportazioneAna
 
                                     ' The lookup uses tax code, surname and name, and an empty
                                     ' result is treated as a new member.
-                                    API.sx_Select(BatchRunner.AreaAnagrafiche)
+                                    API.sx_Select(BatchRunner.Setting126)
                                     rlCODANA = rll_ETSANA_SEEK_CODANA(rlCODANA, rlCODFIS, rlCOGNOME, rlNOME, RecNOTAEC)
                                     ' The order must be CODANA before the GoBottom below, so the
                                     ' last record holds the highest member code and the new code
                                     ' follows it.
                                     API.sx_SetOrder(API.sx_TagArea("CODANA"))
                                     If rlCODANA = "" Then
-                                        API.sx_Select(BatchRunner.AreaAnagrafiche)
+                                        API.sx_Select(BatchRunner.Setting126)
                                         API.sx_GoBottom()
                                         Dim cR As String = API.sx_GetString("@codice")
                                         ' The next code is the last one plus one, formatted with
@@ -247,7 +247,7 @@ Partial Public Class frm_ETS_ImportazioneAna
 
                                     'procedo con gli aggiornamenti
                                     '-------------------------------------------------------------
-                                    API.sx_Select(BatchRunner.AreaAbbonamenti)
+                                    API.sx_Select(BatchRunner.Setting124)
                                     API.sx_SetOrder(API.sx_TagArea("CODANA"))
                                     ' With no subscriptions yet, the first one gets code 1
                                     ' directly.
@@ -298,7 +298,7 @@ Partial Public Class frm_ETS_ImportazioneAna
                                         ' Counts every row processed, whether its member was new
                                         ' or existing.
                                         TotAna += 1
-                                        API.sx_Select(BatchRunner.AreaAbbonamenti)
+                                        API.sx_Select(BatchRunner.Setting124)
                                         If Val(rlCODABB) = 0 Then rlABBONAMENTO = ""
                                         API.sx_Replace(StringTable.GetString2(772656), 1024, ByteConverter.ToDefaultBytes(rlABBONAMENTO))
                                         API.sx_Replace("@tel", 1024, ByteConverter.ToDefaultBytes(rlTEL))
@@ -320,7 +320,7 @@ Partial Public Class frm_ETS_ImportazioneAna
                                         ' and children for members that already existed. Surname,
                                         ' name and tax code are written only when a member is
                                         ' created.
-                                        API.sx_Select(BatchRunner.AreaAnagrafiche)
+                                        API.sx_Select(BatchRunner.Setting126)
                                         API.sx_SetOrder(API.sx_TagArea("CODANA"))
                                         If API.sx_Seek(rlCODANA) <> 0 Then
                                             API.sx_Replace("@dob", 1024, ByteConverter.ToDefaultBytes(rlDOB))

@@ -110,7 +110,7 @@ Partial Public Class frm_ETS_Istruttori
     End Sub
 
     Private Sub GridLista_MouseClick(ByVal sender As Object, ByVal e As MouseEventArgs)
-        If Not Activation.LicenseChecks.CheckPermission(Resources2.StringTable.GetString2(802590), False) Then Exit Sub
+        If Not Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(802590), False) Then Exit Sub
         Dim P_PRINT As New ClassPrintGriglia(gridLista, False, Nothing, 0, "")
         P_PRINT.prvDataGridView1.ColumnHeadersDefaultCellStyle.BackColor = Color.WhiteSmoke
         P_PRINT.prvDataGridView1.ColumnHeadersDefaultCellStyle.ForeColor = Color.FromArgb(64, 64, 64)
