@@ -197,20 +197,20 @@ Partial Public Class frm_Bilanci_ETS
             Dim xFrm As New LedgerViewer.LedgerForm
 
             With xFrm
-                .pubVariableOutText = bVarOutText
-                .pubConformita = SessionState.AppState.CurrencyCode
-                .pubDataBilancio = pubDataBilancio
+                .FirstAccount = bVarOutText
+                .FirstDate = SessionState.AppState.CurrencyCode
+                .LastDate = pubDataBilancio
                 ' This form stays hidden while the ledger is loaded and shown, and is made visible
                 ' again afterwards.
                 Me.Visible = False
                 ' When Load_Registri_Movimenti returns False, the ledger dialog is not shown.
-                Dim bVarOutConfirmed As Boolean = .Load_Registri_Movimenti()
+                Dim bVarOutConfirmed As Boolean = .LoadLedger()
                 If bVarOutConfirmed = True Then
-                    .pubIsFromMenu = pubIsFromMenu
+                    .UseThemeColors = pubIsFromMenu
                     .ShowDialog()
                     ' When the ledger form reports Esci, the exit value is stored for the menu and
                     ' this form closes too.
-                    If .Esci = True Then
+                    If .ReturnedFromEntry = True Then
                         SessionState.AppState.FromMenuValue = Resources2.StringTable.GetString2(305036)
                         Me.Close()
                     End If
