@@ -52,7 +52,7 @@ Partial Public Class ClassPrintGriglia
         Dim cols = prvDataGridView1.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList()
         Dim total As Single = Math.Max(1, cols.Sum(Function(c) c.Width))
         g.DrawString(pubHeaderLeft, prvFont, Brushes.Black, m.Left, m.Top - 2 * lineH)
-        g.DrawString(pubHeaderMiddle, prvFont, Brushes.Black, m.Left + CInt(pubHeaderMiddle_Align) * (m.Width - g.MeasureString(pubHeaderMiddle, prvFont).Width) / 2, m.Top - 2 * lineH)
+        g.DrawString(pubHeaderMiddle, prvFont, Brushes.Black, m.Left + m.Width / 2.0F - g.MeasureString(pubHeaderMiddle, prvFont).Width / 2, m.Top - 2 * lineH)
         Dim y As Single = m.Top
         Dim x As Single = m.Left
         For Each c In cols
