@@ -8,7 +8,7 @@ Partial Friend Class AgentMatchingForm
 
         '*** RIABILITO I PULSANTI DELLA MAIN PER PERMETTERE L'EDIT DELLA TABELLA IVA ****
 
-        My.Forms.frmIVA.Enabled = True
+        frameAgenti.Enabled = True
 
         cmdAdd.Enabled = True
         cmdExit.Enabled = True

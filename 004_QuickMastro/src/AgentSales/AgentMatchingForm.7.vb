@@ -143,7 +143,7 @@ Partial Friend Class AgentMatchingForm
 
 
             ' Reselected on every pass because the agent seek and query below switch to
-            ' gHPcTesAge.
+            ' ThirdCursor2.
             sx_Select(BatchRunner.FirstPassCursor)
 
             toAppendIfUspa = sx_GetString("Codice").Trim()
@@ -172,7 +172,7 @@ Partial Friend Class AgentMatchingForm
 
             NomeAgente = ""
 
-            sx_Select(BatchRunner.gHPcTesAge)
+            sx_Select(BatchRunner.ThirdCursor2)
 
             sx_SetOrder(sx_TagArea("RskAaTAz"))
             ' Clears any filter, so the seek can reach every agent record.
@@ -220,7 +220,7 @@ Partial Friend Class AgentMatchingForm
 
             Stringa = ""
 
-            sx_Select(BatchRunner.gHPcTesAge)
+            sx_Select(BatchRunner.ThirdCursor2)
 
             toRead = FrmPCTes.gHPcTesXANtsAG & toAppendIfUspa & ".|2"
 
@@ -297,7 +297,7 @@ Partial Friend Class AgentMatchingForm
 
 NextReadQuery:
 
-            ' The inner query moved gHPcTesAge, so the outer cursor must be selected again before
+            ' The inner query moved ThirdCursor2, so the outer cursor must be selected again before
             ' skipping.
             sx_Select(BatchRunner.FirstPassCursor)
 

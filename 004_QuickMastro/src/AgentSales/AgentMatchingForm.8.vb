@@ -323,7 +323,7 @@ Partial Friend Class AgentMatchingForm
                     e.Cancel = False
 
                     Dim GF3 As New ProductLookupForm
-                    GF3.InitialCode = ss1
+                    GF3.vNomeAziDaCercare = ss1
                     GF3.ShowDialog()
 
                     ' The sale is written only when the code changed and the lookup did not end

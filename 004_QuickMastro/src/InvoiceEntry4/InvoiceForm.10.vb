@@ -41,7 +41,7 @@ Partial Class InvoiceForm
         cmbListino.SelectedIndex = 0
 
         _customerCodePrefix = ""
-        AlxDoyyxQg()
+        LoadVatRecords()
         _agentCode = ""
         _attachmentPath = ""
         cmdEraseAllegato.Visible = False
@@ -191,7 +191,7 @@ Partial Class InvoiceForm
             Case 1
                 Data.BatchRunner.ProcessQuaternaryBatch3("", True)
             Case 2
-                Data.BatchRunner.swVoLzdItle("", True)
+                Data.BatchRunner.ProcessSecondaryBatch("", True)
             Case 3
                 Data.BatchRunner.ProcessTertiaryBatch("", True)
             Case 4
@@ -296,10 +296,10 @@ Partial Class InvoiceForm
         ' The chosen code is written back to the active control, even when it is unchanged.
         ActiveControl.Text = Conto
         oExec.Close()
-        ' The flag must be cleared before AlxDoyyxQg runs, or the handlers it triggers would be
+        ' The flag must be cleared before LoadVatRecords runs, or the handlers it triggers would be
         ' skipped.
         SkipDateValidation = False
-        AlxDoyyxQg()
+        LoadVatRecords()
     End Sub
 #End Region
 #Region "DETTAGLI"
@@ -362,7 +362,7 @@ Partial Class InvoiceForm
         ' Nothing is done when no customer is entered.
         If Cliente <> "" Then
 
-            Data.BatchRunner.ur4oL6DEMH8(StringTable.GetString2(70), True)
+            Data.BatchRunner.ProcessMovementsBatch(StringTable.GetString2(70), True)
 
             ' Seeks the customer through the index tag and then walks forward in that index order.
             sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))

@@ -318,7 +318,7 @@ Partial Friend Class InvoiceForm
 
         If _selectedNote <> vbNullString Then
             If Trim(_selectedNote) <> vbNullString Then
-                _exportPath = AppHelpers.FindFilePath(_selectedNote)
+                _exportPath = AppHelpers.LookupFilePath(_selectedNote)
             End If
         End If
 

@@ -86,7 +86,7 @@ Namespace InvoiceEntry4
                     lsCodIva = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(30308)).Trim
                     lsTipoPar = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31298))
 
-                    lsIva = AmountTools.AppHelpers.FormatVatRate(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31320)))
+                    lsIva = AmountTools.AppHelpers.CleanText(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31320)))
 
                     lsLiquid = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31342))
 
@@ -209,7 +209,7 @@ Namespace InvoiceEntry4
                                 lsCodIva = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(30308)).Trim
                                 lsTipoPar = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31298))
 
-                                lsIva = AmountTools.AppHelpers.FormatVatRate(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31320)))
+                                lsIva = AmountTools.AppHelpers.CleanText(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31320)))
 
                                 lsLiquid = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31342))
 

@@ -354,7 +354,7 @@ Namespace InvoiceEntry4
                 If bcv <> "" Then bcv = Mid(bcv, 1, 2) & Mid(bcv, 4, 2) & Mid(bcv, 7, 4)
 
                 If Trim(_agentCode) <> "" AndAlso System.IO.File.Exists(_agentCode) Then
-                    comodo6 = AppHelpers.LoadLogoData()
+                    comodo6 = AppHelpers.NextProgressiveNumber()
                 Else
                     comodo6 = ""
                 End If
@@ -564,7 +564,7 @@ Namespace InvoiceEntry4
                                 xpx = Mid(_invoiceRows(mIw).Field1 & Space(13), 1, 13) & Mid(_invoiceRows(mIw).Field2 & Space(70), 1, 70) & Mid(_invoiceRows(mIw).Field3 & Space(16), 1, 16) & Mid(_invoiceRows(mIw).Field4 & Space(10), 1, 10) & Mid(_invoiceRows(mIw).Field5 & Space(5), 1, 5) & Mid(_invoiceRows(mIw).Field6 & Space(5), 1, 5) & Mid(_invoiceRows(mIw).Field7 & Space(1), 1, 1) & Mid(_invoiceRows(mIw).Field8 & Space(16), 1, 16) & Mid(_invoiceRows(mIw).Field10 & Space(16), 1, 16) & Mid(_invoiceRows(mIw).Field9 & Space(7), 1, 7) & Mid(_invoiceRows(mIw).Field11 & Space(1), 1, 1) & Mid(_invoiceRows(mIw).Field12 & Space(7), 1, 7)
                                 Call sx_Replace("Articolo_" & nPos.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(xpx & Space(140)))
                                 Call sx_PutDouble("Prz_0" & nPos.ToString(), CDbl(_rowAmounts(mIw)))
-                                Call sx_Replace("NumR_" & nPos.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatShortValue(_rowPackageCounts(mIw))))
+                                Call sx_Replace("NumR_" & nPos.ToString(StringTable.GetString2(498)), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.IntToText(_rowPackageCounts(mIw))))
                             End If
                         Next
 
@@ -575,7 +575,7 @@ Namespace InvoiceEntry4
 
                         sx_Replace("GRP", 1024, ByteConverter.ToDefaultBytes(nAbbD.ToString().Trim()))
                         sx_PutDouble("SALDPRE7", Val(AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))
-                        sx_PutDouble("CampoBIT1", CDbl(_auxValue1))
+                        sx_PutDouble("CampoBIT1", CDbl(_exchangeRate))
 
                         sx_PutDouble("NonImponibile", Val(AmountFormatter.NormalizeDecimalText(txtNonImponibile.Text)))
                         sx_PutDouble("Desk", Val(AmountFormatter.NormalizeDecimalText(txtIVA.Text)))
@@ -604,7 +604,7 @@ Namespace InvoiceEntry4
 
                         sx_PutDouble("SALDPRE0", CDbl(_grandTotal))
                         sx_PutDouble("SALDPRE1", CDbl(_totalReimbursement))
-                        sx_PutDouble("CampoBIT14", CDbl(_auxTotal))
+                        sx_PutDouble("CampoBIT14", CDbl(_totalContributions))
 
                         sx_Replace("Condizione4", 1024, ByteConverter.ToDefaultBytes(txtAliqIVA.Text))
 

@@ -278,7 +278,7 @@ Partial Class InvoiceForm
         ' In a single-line If every statement after Then is conditional, so the label text changes
         ' only together with the button. This handler never hides cmdIOSS again once shown.
         If CeeVisible Then cmdIOSS.Visible = True : CeeLabel.Text = Resources2.StringTable.GetString2(90498)
-        If Activation.LicenseChecks.LicenseEdition = Resources2.StringTable.GetString2(108170) Then
+        If Activation.LicenseChecks.DocumentType = Resources2.StringTable.GetString2(108170) Then
             ' Restricted editions allow up to 500 records; at 501 the form sets exit code 27,
             ' marks Aborted and closes.
             If _recordCount > 500 Then
@@ -289,12 +289,12 @@ Partial Class InvoiceForm
     End Sub
 
     ''' <summary>
-    ''' This handles txtAliqIVA.Validating. e.Cancel is written back unchanged, so ValidateVatRate
+    ''' This handles txtAliqIVA.Validating. e.Cancel is written back unchanged, so LookupVatCode
     ''' cannot keep focus in the field through this handler.
     ''' </summary>
     Private Overloads Sub OnFormClosing(pSender As Object, e As CancelEventArgs) Handles txtAliqIVA.Validating
         Dim Cancel As Boolean = e.Cancel
-        ValidateVatRate()
+        LookupVatCode()
         e.Cancel = Cancel
     End Sub
 

@@ -159,7 +159,7 @@ Partial Friend Class InvoiceForm
                             vStoCosto = sx_GetDouble(StringTable.GetString2(28878))
                             vArtCodIVADef = sx_GetString(StringTable.GetString2(30308)).Trim
                             vArtIVA = sx_GetString(StringTable.GetString2(31298))
-                            sCodICF = AppHelpers.CIFRA_ARTICOLO(sx_GetString(StringTable.GetString2(31320)))
+                            sCodICF = AppHelpers.CleanText(sx_GetString(StringTable.GetString2(31320)))
                             DtScad = sx_GetString(StringTable.GetString2(31342))
                             ' Str puts a leading space before non-negative numbers, so 5 becomes "
                             ' 5"; negatives are replaced below.

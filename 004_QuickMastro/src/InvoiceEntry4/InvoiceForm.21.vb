@@ -292,7 +292,7 @@ Partial Friend Class InvoiceForm
                     ' article. "512.00" gives 12.
                     If Val(SconArt) > 500 Then
                         StScArt = (Val(SconArt) - 500)
-                        wcod = AppHelpers.LookupArticleCode(StScArt)
+                        wcod = Formatting.AmountFormatter.FormatDecimal(StScArt)
                         ' The seek runs in the QuaternaryCursor area, so that area must be
                         ' selected after the lookup call.
                         Call Apollo.ApolloAPI.sx_Select(BatchRunner.QuaternaryCursor)

@@ -24,7 +24,7 @@ Partial Friend Class InvoiceForm
             .SelectedIndex = 0
 
         End With
-        AbilAllegati()
+        LoadVatRecords()
         Me.frameAllegati.Visible = False
         If SessionState.AppState.BatchNote = StringTable.GetString2(30576) Then
             QuantityLabel.Text = StringTable.GetString2(93750)

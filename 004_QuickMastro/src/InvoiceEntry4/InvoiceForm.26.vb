@@ -74,7 +74,7 @@ Partial Friend Class InvoiceForm
         ' This runs before the rows are checked and written, so the intent-declaration update
         ' stays in place even if a later check rejects the save with 99.
         If _clientCode <> "" Or txtDichiarazioneIntento.Text.Trim <> "" Then
-            AppUtilities.UpdateIntentDeclaration(txtCliente.Text, InvoiceNumberTextBox.Text, OperationMode, AppState.ClientNote, "")
+            AppUtilities.RemoveMatchingRecords(txtCliente.Text, InvoiceNumberTextBox.Text, OperationMode, AppState.ClientNote, "")
         End If
 
         Dim IVAImponSplit As Decimal = 0
@@ -108,7 +108,7 @@ Partial Friend Class InvoiceForm
                 _invoiceRows(_rowIndex).Field6 = flexFatture.TextMatrix(RowIndex, 3)
                 _invoiceRows(_rowIndex).Field3 = AmountFormatter.RoundToDecimals(CStr(flexFatture.TextMatrix(RowIndex, 5)), 2)
                 _invoiceRows(_rowIndex).Field4 = CStr(flexFatture.TextMatrix(RowIndex, 6))
-                Dim PosizioneIVA As Integer = _vatClasses.FindIndex(Function(x) x.sCodice = _invoiceRows(_rowIndex).Field4)
+                Dim PosizioneIVA As Integer = _vatClasses.FindIndex(Function(x) x.sCodIVA = _invoiceRows(_rowIndex).Field4)
                 If PosizioneIVA >= 0 Then
                     ' Taxable amounts of rows whose VAT class has the split nature add up here.
                     ' ValidateInvoice receives the sum only when an intent declaration is present.
@@ -269,7 +269,7 @@ Partial Friend Class InvoiceForm
         ' file.
         If Trim(_attachmentFile) = "" And _agentCode <> "" Then
             If IO.File.Exists(_agentCode) Then
-                Cnfg = AppHelpers.CreateAttachmentName
+                Cnfg = AppHelpers.NextProgressiveNumber()
             Else
                 Cnfg = _attachmentFile
             End If
@@ -506,7 +506,7 @@ Partial Friend Class InvoiceForm
 
 
                         sx_PutDouble(GetString2(29994) & ry.ToString, _rowAmounts(jr))
-                        sx_Replace(GetString2(29026) & ry.ToString(GetString2(498)), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatCount(_rowPackageCounts(jr)))) 'facoltativo
+                        sx_Replace(GetString2(29026) & ry.ToString(GetString2(498)), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.IntToText(_rowPackageCounts(jr)))) 'facoltativo
                     End If
 
                 Next
@@ -523,7 +523,7 @@ Partial Friend Class InvoiceForm
 
 
                 sx_PutDouble(GetString2(94910), Val(AmountFormatter.NormalizeDecimalText(txtTotSconto.Text))) 'lo sconto finale
-                sx_PutDouble(GetString2(94932), _totalNet) 'Tot netto
+                sx_PutDouble(GetString2(94932), _exchangeRate) 'Tot netto
                 sx_PutDouble(GetString2(30010), Val(AmountFormatter.NormalizeDecimalText(txtNonImponibile.Text)))
                 sx_PutDouble(GetString2(28908), (Val(AmountFormatter.NormalizeDecimalText(txtIVA.Text))))
                 sx_PutDouble(GetString2(30032), Val(AmountFormatter.NormalizeDecimalText(txtImponibile.Text)))
@@ -551,7 +551,7 @@ Partial Friend Class InvoiceForm
                 sx_PutDouble(GetString2(91688), (_totalVat))
                 sx_PutDouble(GetString2(94956), (_grandTotal))
                 sx_PutDouble(GetString2(94980), (_totalReimbursement))
-                sx_PutDouble(GetString2(95004), (_totalAdditional))
+                sx_PutDouble(GetString2(95004), (_totalContributions))
                 'serve per poter raggruppare per aliquota
                 sx_Replace(GetString2(91646), 1024, ByteConverter.ToDefaultBytes(txtAliqIVA.Text))
                 ' Stores the total row count of the document, not the number of rows in this

@@ -10,7 +10,7 @@ Namespace InvoiceEntry4
             Dim Ok As Boolean = False
             Dim frm As New QuickMastro.frm_FT_DicIntento
             Dim RagioneSociale As String = txtCliente.Text.Trim
-            Dim DichiarazioneClientiSN As String = AmountTools.AppHelpers.LettoreSnNoNulli(txtDichiarazioneIntento.Text.Trim)
+            Dim DichiarazioneClientiSN As String = AmountTools.AppHelpers.CleanText(txtDichiarazioneIntento.Text.Trim)
             Dim ImportoMax As String = Formatting.AmountFormatter.NormalizeDecimalText(txtDichiaraImportoMax.Text.Trim)
             Dim dataDichiarazione As String = txtDataDichiarazione.Text.Trim
             Dim ScadenzaDichiarazione As String = txtScadenzaDichiarazione.Text.Trim
@@ -112,7 +112,7 @@ Namespace InvoiceEntry4
             ' Slot 0 is still blank when no record matched and LoadDistinctValues left the array
             ' unchanged.
             If Trim(ArticoliAssociatiAlDocumento(0)) <> "" Then
-                Call AmountReconciliation.DistinctValueReports.UpdateDistinctValues(ArticoliAssociatiAlDocumento)
+                Call AmountReconciliation.DistinctValueReports.Mondo_ImportaSaldo_sub(ArticoliAssociatiAlDocumento)
             End If
 
 

@@ -32,7 +32,7 @@ Partial Friend Class InvoiceForm
         docDate = txtDataDoc.Text
         ' Any non-empty message means the document is open elsewhere, and the deletion stops
         ' before anything changes.
-        lockMessage = Lookup.ScheduleHelper.CheckDocumentInUse(docNumber, modeText, lockCount, docDate)
+        lockMessage = Lookup.ScheduleHelper.LookupDescriptionByYear(docNumber, modeText, lockCount, docDate)
         If lockMessage <> "" Then
             QuickMastro.MsgBoxOverrides.MsgBox(Localization.StringTable.GetString(112688), MsgBoxStyle.Critical, Localization.StringTable.GetString(1720))
             Exit Sub
@@ -115,7 +115,7 @@ Partial Friend Class InvoiceForm
         sx_Close()
         invoiceNumber = InvoiceNumberTextBox.Text
         ExtractDistinctEntries(invoiceNumber, SessionState.AppState.ClientNote, OperationMode.ToString(Localization.StringTable.GetString(1580)))
-        If _clientCode <> "" Or txtDichiarazioneIntento.Text.Trim <> "" Then ControlTheming.AppUtilities.UpdateIntentDeclaration(txtCliente.Text, InvoiceNumberTextBox.Text, OperationMode, SessionState.AppState.ClientNote, "")
+        If _clientCode <> "" Or txtDichiarazioneIntento.Text.Trim <> "" Then ControlTheming.AppUtilities.RemoveMatchingRecords(txtCliente.Text, InvoiceNumberTextBox.Text, OperationMode, SessionState.AppState.ClientNote, "")
         ' The year is captured here because both loops overwrite ClientNote and ArchiveYear. They
         ' are restored after the second loop. For "2024" the loops visit 2023, then 2024. A
         ' non-numeric year makes CInt throw.
@@ -125,7 +125,7 @@ Partial Friend Class InvoiceForm
         For yearIndex = CInt(Val(yearText) - 1) To CInt(yearText)
             SessionState.AppState.ClientNote = yearIndex.ToString(Localization.StringTable.GetString(498))
             SessionState.AppState.ArchiveYear = SessionState.AppState.ClientNote
-            FileHandling.FileSetup.rll_setfile()
+            FileServices.FileSetup.rll_setfile()
             ' A year whose file is missing is skipped.
             If System.IO.File.Exists(SessionState.AppState.ReportDestinationText) Then
                 Select Case OperationMode
@@ -171,7 +171,7 @@ Partial Friend Class InvoiceForm
         For yearIndex = CInt(Val(yearText) - 1) To CInt(yearText)
             SessionState.AppState.ClientNote = yearIndex.ToString(Localization.StringTable.GetString(498))
             SessionState.AppState.ArchiveYear = SessionState.AppState.ClientNote
-            FileHandling.FileSetup.rll_setfile()
+            FileServices.FileSetup.rll_setfile()
             If System.IO.File.Exists(SessionState.AppState.ReportDestinationText) Then
                 areaIndex = Lookup.ScheduleHelper.ResolveActionCode(Localization.StringTable.GetString(50548), OperationMode, Localization.StringTable.GetString(390))
                 ' -1 means no area could be resolved, and the rest of the deletion is abandoned.
@@ -204,7 +204,7 @@ Partial Friend Class InvoiceForm
         ' Puts the current year back so the totals and later deletions work on its files.
         SessionState.AppState.ClientNote = yearText
         SessionState.AppState.ArchiveYear = SessionState.AppState.ClientNote
-        FileHandling.FileSetup.rll_setfile()
+        FileServices.FileSetup.rll_setfile()
         Dim isMode1 As Boolean = False
         Dim isMode2 As Boolean = False
         Dim isMode3 As Boolean = False
@@ -287,9 +287,9 @@ Partial Friend Class InvoiceForm
         End If
         sx_Close()
 
-        ' A blank first slot means no orders were collected, and ClearOrders is not called.
+        ' A blank first slot means no orders were collected, and Mondo_ImportaSaldo_sub is not called.
         If Trim(arrNumOrdini(0)) <> "" Then
-            Call AmountReconciliation.DistinctValueReports.ClearOrders(arrNumOrdini)
+            Call AmountReconciliation.DistinctValueReports.Mondo_ImportaSaldo_sub(arrNumOrdini)
         End If
     End Sub
 

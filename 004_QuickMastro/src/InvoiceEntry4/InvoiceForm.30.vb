@@ -450,7 +450,7 @@ Partial Friend Class InvoiceForm
         If sx_Seek(txtCliente.Text) Then
             _selectedNote = Trim$(sx_GetString("_Filename"))
             If _selectedNote <> "" Then
-                _exportPath = AmountTools.AppHelpers.FindFilePath(_selectedNote)
+                _exportPath = AmountTools.AppHelpers.LookupFilePath(_selectedNote)
                 btnAllegatoAnagrafica.Visible = True
             Else
                 btnAllegatoAnagrafica.Visible = False
@@ -481,7 +481,7 @@ Partial Friend Class InvoiceForm
                     ' shown.
                     If Val(mPartita) > 500 Then
                         Dim NUM_PARTITA As Decimal = Val(mPartita) - 500
-                        Dim mNumero_Partita_MX As String = AmountTools.AppHelpers.BuildPartitaKey(NUM_PARTITA)
+                        Dim mNumero_Partita_MX As String = Formatting.AmountFormatter.FormatDecimal(NUM_PARTITA)
 
                         sx_Select(Data.BatchRunner.QuaternaryCursor)
                         ' When the partita is missing, an error is shown and column 11 is blanked.

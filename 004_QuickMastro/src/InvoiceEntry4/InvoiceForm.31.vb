@@ -221,7 +221,7 @@ Partial Friend Class InvoiceForm
             flexFatture.TextMatrix(eventArgs.RowIndex, eventArgs.ColumnIndex) = _Text_1
             grid.TextMatrix(eventArgs.RowIndex, eventArgs.ColumnIndex + 1) = _Text_2
 
-            UpdateRowVatData()
+            LoadVatRecords()
 
 
             App = 1

@@ -162,7 +162,7 @@ Partial Class InvoiceForm
 
     Private Sub OnEditCustomerClick(sender As Object, e As EventArgs) Handles btnModCliente.Click
         Dim frmCliente As New AccountEntryForm
-        frmCliente.LoadCustomer(txtCliente.Text)
+        frmCliente.LoadAccount(txtCliente.Text)
         frmCliente.ShowDialog()
     End Sub
 

@@ -64,6 +64,7 @@ Namespace InvoiceEntry4
             Dim sXcollead As String
             Dim Arow As Integer
             Dim Acol As Integer
+            Dim AliqIVA, ImpDatoBaseImponibile, Euro95 As Decimal
 
             Dim _ScontoIva As String = "" ''ANOMALIA SCONTO IVA
             If chkIVAEsigDiff.Checked Then _ScontoIva += "-IVA esigibile successivamente" ''ANOMALIA SCONTO IVA
@@ -140,7 +141,7 @@ Namespace InvoiceEntry4
                             flexFatture.TextMatrix(Arow, Acol) = sCodice
                             g1.TextMatrix(Arow, Acol + 1) = sDescrIva
                             w.Close()
-                            RefreshRowVat()
+                            LoadVatRecords()
                         End If
 
                         If Acol = 4 Then

@@ -18,7 +18,7 @@ Partial Friend Class InvoiceForm
             Case Is > 1500 : Me.Width = 1500
         End Select
 
-        AppUtilities.CenterMe(Me, 0, 0, True)
+        AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
     Private Sub UpdateStatusBar()

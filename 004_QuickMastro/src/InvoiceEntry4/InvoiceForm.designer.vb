@@ -66,5 +66,10 @@ Partial Class InvoiceForm
   Dim _attachmentName As String
   Dim CeeVisible As Boolean
   Dim _searchText As String
+  ''' <summary>The designer layout is lost; the declared controls are built and placed by FormLayoutBuilder.</summary>
+  Private Sub InitializeComponent()
+    _components = New System.ComponentModel.Container()
+    Invoicing8.FormLayoutBuilder.Build(Me)
+  End Sub
 End Class
 End Namespace

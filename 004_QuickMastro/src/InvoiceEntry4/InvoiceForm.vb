@@ -104,7 +104,7 @@ VAI:
             Case 1
                 Call BatchRunner.ProcessQuaternaryBatch3(StringTable.GetString2(70), True)
             Case 2
-                Call BatchRunner.swVoLzdItle(StringTable.GetString2(70), True)
+                Call BatchRunner.ProcessSecondaryBatch(StringTable.GetString2(70), True)
             Case 3
                 Call BatchRunner.ProcessTertiaryBatch(StringTable.GetString2(70), True)
             Case 4
@@ -177,7 +177,7 @@ VAI:
             Case 1
                 Call BatchRunner.ProcessQuaternaryBatch3("", True)
             Case 2
-                Call BatchRunner.swVoLzdItle("", True)
+                Call BatchRunner.ProcessSecondaryBatch("", True)
             Case 3
                 Call BatchRunner.ProcessTertiaryBatch("", True)
             Case 4

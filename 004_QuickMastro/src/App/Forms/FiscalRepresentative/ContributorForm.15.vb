@@ -72,7 +72,7 @@ Partial Friend Class ContributorForm
 
             .PopulateRegisterCombo(CShort(registerIndex))
 
-            .LoadCustomer(clientCode, secondaryCode)
+            .SearchRegisters(clientCode, secondaryCode)
 
             .ShowDialog()
 
