@@ -372,7 +372,7 @@ Partial Friend Class InvoiceForm
 
         k.ShowDialog()
         Dim newDescr As String = k.pubReturn
-        If newDescr <> "ESC" Then
+        If newDescr <> "null" Then
 
             '22/09/2009
             'Popolo la prima riga VUOTA che trovo
