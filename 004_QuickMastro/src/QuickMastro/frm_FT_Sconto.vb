@@ -32,7 +32,7 @@ Public Class frm_FT_Sconto
         CancelButton = cmdCancel
     End Sub
 
-    Private Sub OnLoad(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub FormLoaded(sender As Object, e As EventArgs) Handles Me.Load
         pubReturn = "null"
         lblImposta.Text = If(Trim(pubImposta) = "", "", "IVA " & Trim(pubImposta))
     End Sub
