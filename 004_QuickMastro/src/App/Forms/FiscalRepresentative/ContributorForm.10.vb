@@ -22,7 +22,7 @@ Partial Friend Class ContributorForm
             If Asc(CampoTmp) >= 65 And Asc(CampoTmp) <= 90 Then bLettera = True : Exit For
         Next i
         If bLettera = True Then
-            CheckCodeFormat = AmountTools.AppHelpers.ValidazioneCodFiscale(bStr)
+            CheckCodeFormat = AmountTools.AppHelpers.CheckFiscalCode(bStr)
         Else
             ' The first-digit check runs after this one, so its message replaces this one when
             ' both apply.

@@ -78,7 +78,7 @@ Partial Friend Class ContributorForm
 
         Dim pcLOca As Object = ""
         Dim pcPROCa As String = ""
-        sx_Select(BatchRunner.ProgramsCursor)
+        sx_Select(BatchRunner.ThirdCursor2)
         ' A zero result means the customer is not on the programs cursor.
         If sx_Seek(customerCode) = 0 Then
             MsgBoxOverrides.MsgBox(StringTable.GetString2(207642) & customerCode, vbExclamation, StringTable.GetString2(1720))

@@ -410,7 +410,7 @@ Namespace App.Forms.FiscalRepresentative
                                 ' Besides real tax codes, codes starting with this character also
                                 ' take the tax column. They are then replaced by the linked code
                                 ' stored for the record with the same key.
-                                If AppHelpers.IsTaxCode(lineCodes(idx)) Or Mid(lineCodes(idx), 1, 1) = StringTable.GetString2(46) Then
+                                If AppHelpers.IsTaxableCode(lineCodes(idx)) Or Mid(lineCodes(idx), 1, 1) = StringTable.GetString2(46) Then
                                     lineTaxes(idx) = Val(AmountFormatter.DecodeAmountText(Mid(memoText, 20, 9)))
 
                                     If Mid(lineCodes(idx), 1, 1) = StringTable.GetString2(46) Then
@@ -1105,7 +1105,7 @@ Namespace App.Forms.FiscalRepresentative
 
                                 ' Only real tax codes take the tax column here, and this branch
                                 ' does no remapping through docTable.
-                                If AppHelpers.IsTaxCode(lineCodes(idx)) Then
+                                If AppHelpers.IsTaxableCode(lineCodes(idx)) Then
                                     lineTaxes(idx) = Val(AmountFormatter.DecodeAmountText(Mid(memoText, 20, 9)))
                                 Else
                                     lineTaxes(idx) = StringTable.GetString2(1580)

@@ -338,7 +338,7 @@ Partial Friend Class ContributorForm
         End If
     End Sub
 
-    Private Sub OnHelpClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdHelp.Click
+    Private Sub OnHelpClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles HelpButton.Click
         Dim helpForm As QuickMastro.frm_HELP
 
         helpForm = New QuickMastro.frm_HELP

@@ -183,7 +183,7 @@ Partial Friend Class ContributorForm
     mskData2.Text = Resources2.StringTable.GetString2(265356) + Mid(AppState.DisplayFooterText, 7, 4)
 
   End Sub
-  Private Sub OnRefreshClicked(sender As Object, e As EventArgs) Handles cmdXLS.Click
+  Private Sub OnRefreshClicked(sender As Object, e As EventArgs) Handles ExportXlsButton.Click
 
     ExportActiveGridToFile()
 

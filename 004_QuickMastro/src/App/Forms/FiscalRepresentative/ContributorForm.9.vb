@@ -88,7 +88,7 @@ Partial Class ContributorForm
             Next
 
             If daModif = True Then
-                ComNoteEsitoCFContr = AppHelpers.RimuoviLettereDaCFContr(CodEsito)
+                ComNoteEsitoCFContr = AppHelpers.CheckFiscalCode(CodEsito)
                 If ComNoteEsitoCFContr <> "" Then
                     ' DefaultButton2 makes Cancel the default button, so pressing Enter aborts
                     ' with 99.
@@ -258,9 +258,9 @@ Partial Class ContributorForm
                             End If
                             ComNoteEsito = ""
                             CodFiscale = CodFiscalCC
-                            ' Every party is sought in BatchRunner.AreaFornitori, whichever grid
+                            ' Every party is sought in BatchRunner.ThirdCursor2, whichever grid
                             ' it came from.
-                            Apollo.ApolloAPI.sx_Select(BatchRunner.AreaFornitori)
+                            Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                             ' A failed seek only warns. The field reads and checks below still
                             ' run.
                             If Apollo.ApolloAPI.sx_Seek(CodFiscale) = 0 Then MsgBox(StringTable.GetString2(207642) & CodFiscale, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
@@ -275,7 +275,7 @@ Partial Class ContributorForm
                             ' The fiscal checks use the grid's code without country, not a value
                             ' read from the archive.
                             CodFiscalGG = CodFiscSenzaPaese
-                            ComNoteEsito &= VerificaDatiFiscali(CodFiscalGG, RagSoc, TipoSoggetto)
+                            ComNoteEsito &= ControllaDenominazione(CodFiscalGG, RagSoc, TipoSoggetto)
                             ' Parties whose archive country is not IT skip the province and CAP
                             ' checks entirely.
                             If PaeseFor <> "IT" Then
@@ -389,7 +389,7 @@ Partial Class ContributorForm
                             End If
                             ComNoteEsito = ""
                             CodFiscale = CodFiscalCC
-                            Apollo.ApolloAPI.sx_Select(BatchRunner.AreaFornitori)
+                            Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                             If Apollo.ApolloAPI.sx_Seek(CodFiscale) = 0 Then MsgBox(StringTable.GetString2(207642) & CodFiscale, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                             RagSoc = NormalizeText(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31548)), -1)
                             Citta = NormalizeText(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31608)), 60)
@@ -400,7 +400,7 @@ Partial Class ContributorForm
                             TipoSoggetto = UCase(Trim(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(94174))))
                             PaeseFor = NormalizeText(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31582)), -1)
                             CodFiscalGG = CodFiscSenzaPaese
-                            ComNoteEsito &= VerificaDatiFiscali(CodFiscalGG, RagSoc, TipoSoggetto)
+                            ComNoteEsito &= ControllaDenominazione(CodFiscalGG, RagSoc, TipoSoggetto)
                             If PaeseFor <> "IT" Then
                                 Provincia = ""
                                 Cap = ""
@@ -488,7 +488,7 @@ Partial Class ContributorForm
                                 End If
                                 ComNoteEsito = ""
                                 CodFiscale = codiceCC
-                                Apollo.ApolloAPI.sx_Select(BatchRunner.AreaFornitori)
+                                Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                                 If Apollo.ApolloAPI.sx_Seek(CodFiscale) = 0 Then MsgBox(StringTable.GetString2(207642) & CodFiscale, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                                 RagSoc = NormalizeText(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31548)), -1)
                                 Citta = NormalizeText(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31608)), 60)
@@ -499,7 +499,7 @@ Partial Class ContributorForm
                                 TipoSoggetto = UCase(Trim(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(94174))))
                                 PaeseFor = NormalizeText(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31582)), -1)
                                 CodFiscalGG = CodSottoStringa
-                                ComNoteEsito &= VerificaDatiFiscali(CodFiscalGG, RagSoc, TipoSoggetto)
+                                ComNoteEsito &= ControllaDenominazione(CodFiscalGG, RagSoc, TipoSoggetto)
                                 If PaeseFor <> "IT" Then
                                     Provincia = ""
                                     Cap = ""
@@ -579,7 +579,7 @@ Partial Class ContributorForm
                                 End If
                                 ComNoteEsito = ""
                                 CodFiscale = codiceCC
-                                Apollo.ApolloAPI.sx_Select(BatchRunner.AreaFornitori)
+                                Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                                 If Apollo.ApolloAPI.sx_Seek(CodFiscale) = 0 Then MsgBox(StringTable.GetString2(207642) & CodFiscale, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                                 RagSoc = NormalizeText(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31548)), -1)
                                 Citta = NormalizeText(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31608)), 60)
@@ -590,7 +590,7 @@ Partial Class ContributorForm
                                 TipoSoggetto = UCase(Trim(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(94174))))
                                 PaeseFor = NormalizeText(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31582)), -1)
                                 CodFiscalGG = CodSottoStringa
-                                ComNoteEsito &= VerificaDatiFiscali(CodFiscalGG, RagSoc, TipoSoggetto)
+                                ComNoteEsito &= ControllaDenominazione(CodFiscalGG, RagSoc, TipoSoggetto)
                                 If PaeseFor <> "IT" Then
                                     Provincia = ""
                                     Cap = ""

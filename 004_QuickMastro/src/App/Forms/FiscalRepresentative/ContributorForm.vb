@@ -134,11 +134,7 @@ Partial Friend Class ContributorForm
     Friend WithEvents _detailLabel0 As Label
     Friend WithEvents _sectionLabel50 As Label
     Friend WithEvents _sectionLabel3 As Label
-    Friend WithEvents _label72 As Label
-    Friend WithEvents _label4 As Label
-    Friend WithEvents _label12 As Label
     Friend WithEvents _reasonLabel As Label
-    Friend WithEvents _label2 As Label
     Friend WithEvents _anagraficaFrame As GroupBox
     Friend WithEvents _entratelFileButton As Button
     Friend WithEvents _intermediaryInfoLabel2 As Label
@@ -148,9 +144,6 @@ Partial Friend Class ContributorForm
     Friend WithEvents _createAnnullaXmlButton As Button
     Friend WithEvents _fileIdBox As mrTextbox.mrTextbox
     Friend WithEvents _contentTypeLabel As Label
-    Friend WithEvents _label11 As Label
-    Friend WithEvents _label9 As Label
-    Friend WithEvents _label5 As Label
     Friend WithEvents _fileIdFrame As GroupBox
     Friend WithEvents _annullaGrid As UC_FLEXGRID.UC_DataGridView
     Friend WithEvents _sstabPage7 As TabPage
@@ -164,7 +157,6 @@ Partial Friend Class ContributorForm
     Friend WithEvents _statusPanel7 As ToolStripStatusLabel
     Friend WithEvents _statusPanel8 As ToolStripStatusLabel
     Friend WithEvents _statusBar As StatusStrip
-    Friend WithEvents _progressBar As ProgressBar
     Friend WithEvents _topLabel As Label
     Friend WithEvents _barFrame As GroupBox
     Friend WithEvents _infoLabel8 As FormControls.ControlCollections.LabelCollection
