@@ -58,7 +58,7 @@ Partial Public Class LabelPrintForm
 
         bmp.Save(StringaServer)
 
-        Global.AmountTools.AppHelpers.OpenFile(StringaServer, "link:strGIsBan|lnkGib_Stampa_PVS_903")
+        Global.AmountTools.AppHelpers.OpenFileExternally(StringaServer, "link:strGIsBan|lnkGib_Stampa_PVS_903")
     End Sub
 
 

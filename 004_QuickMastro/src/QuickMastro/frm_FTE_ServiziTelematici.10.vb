@@ -5,10 +5,10 @@ Partial Public Class frm_FTE_ServiziTelematici
     Inherits System.Windows.Forms.Form
 
     Private Async Sub StartPasswordChange(NewPassword As String)
-        BeginWait()
+        MostraAttesa()
 
         Dim PingResult As strcPingResult = Await clsGlobalProxy.ChangePassword(NewPassword)
-        EndWait()
+        NascondiAttesa()
         If PingResult.errorCode > 0 Then
             Dim ErrorMessage As String = PingResult.Message
             ' When the third character is a dash, the first three characters are dropped, so
@@ -39,11 +39,11 @@ Partial Public Class frm_FTE_ServiziTelematici
                     OpenDocument(Cell10Text, ArchivePath)
                 Else
                     WebView1.NavigateToString("")
-                    If Args.ColumnIndex > 0 Then ShowRowPreview(Args.RowIndex)
+                    If Args.ColumnIndex > 0 Then ShowPreview(Args.RowIndex)
                 End If
 
             Else
-                If Args.ColumnIndex = SelectColumnIndex Then Exit Sub
+                If Args.ColumnIndex = TextColumnIndex Then Exit Sub
 
                 ' Separate If blocks, not ElseIf, so each column index is tested on its own.
                 If Args.ColumnIndex = SelectedIndex Then

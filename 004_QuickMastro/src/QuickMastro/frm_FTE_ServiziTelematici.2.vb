@@ -16,7 +16,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 
 		Me.txtLogin.Text = clsGlobalProxy.Login
 
-		dtaAAA = DataSistema(AppState.KeyInput, False)
+		dtaAAA = AmountTools.AppHelpers.ParseDate(AppState.KeyInput, False)
 		' The start date defaults to 15 days before the system date.
 		Me.DateTimePickerStart.Value = dtaAAA.AddDays(-15)
 
@@ -48,7 +48,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 		If Me.IsConnected = True Then
 			Me.Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 30
 			Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width - 10
-			CentraFormMDI(Me, 0, 0, True)
+			ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 			' Integer division gives the position. For example, with Top 40, Height 400 and bar
 			' height 60: (40 + 340) / 2 = 190.
 			Me.PanelProgressBar.Top = (Me.panelGriglia.Top + (Me.panelGriglia.Height - Me.PanelProgressBar.Height)) / 2
@@ -126,7 +126,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 		Else
 
 			Dim myd As Date
-			myd = DataSistema(AppState.KeyInput, False)
+			myd = AmountTools.AppHelpers.ParseDate(AppState.KeyInput, False)
 
 			If Me.IsBusy = True Then
 				' Month 1-12 maps to child index 0-11 (March goes to 2). IsBusy True picks

@@ -29,7 +29,7 @@ Partial Public Class frm_FTE_ServiziTelematici
                             If Apollo.ApolloAPI.sx_Seek(codice) <> 0 Then
                                 Dim codice_vecchio As String = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(921680)).Trim()
                                 Dim descr_vecchia As String = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(240000)).Trim()
-                                Apollo.ApolloAPI.sx_Select(CShort(Data.BatchRunner.TargetHandle))
+                                Apollo.ApolloAPI.sx_Select(CShort(Data.BatchRunner.MainUseStatus))
                                 ' If either seek misses, the record is skipped and nothing is
                                 ' written.
                                 If Apollo.ApolloAPI.sx_Seek(codice_vecchio) <> 0 Then

@@ -237,10 +237,10 @@ Partial Public Class frm_FTE_ServiziTelematici
     Private Sub btnAllineaDati_Click(sender As Object, e As EventArgs)
         ' DefaultButton2 makes No the default, so pressing Enter does not start the realignment.
         If MsgBox(Resources2.StringTable.GetString2(1041790), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
-            ' RestoreDBF shows its own count and reloads the grid before RefreshLinkedRecords
+            ' RestoreDBF shows its own count and reloads the grid before RewriteMatchedRecords
             ' runs, so two messages appear.
             RestoreDBF()
-            RefreshLinkedRecords()
+            RewriteMatchedRecords()
             MsgBox(Resources2.StringTable.GetString2(37076), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
         End If
     End Sub

@@ -51,7 +51,6 @@ Partial Public Class frm_FTE_ServiziTelematici
         StampaGriglia.prvDataGridView1.Font = StampaGriglia.prvDataGridView1.DefaultCellStyle.Font()
 
         StampaGriglia.pubHeaderLeft = TitoloStampa
-        StampaGriglia.pubHeaderLeft_Align = StringAlignment.Near
 
         StampaGriglia.Print(True)
 

@@ -94,7 +94,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
                             .TextMatrix(Y, X + 1) = DESC
 
 
-                            RefreshRowTotals()
+                            RecalculateInvoiceTotals()
 
                         End If
 
@@ -103,7 +103,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
 
                             ' Column 4 uses the decimal count from PaymentTermsDays. Val turns
                             ' non-numeric text into 0.
-                            TMP = Formatting.AmountFormatter.ParseAmount(flexFatture.TextMatrix(Y, X), CShort(SessionState.AppState.PaymentTermsDays))
+                            TMP = Formatting.AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(Y, X), CShort(SessionState.AppState.PaymentTermsDays))
                             TMP = CStr(Val(TMP))
 
                             Calculation.DecimalFieldFormatter.FormatDecimalField(TMP, strCalcolo, 15, CShort(SessionState.AppState.PaymentTermsDays))
@@ -155,7 +155,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
                     ' Rows with an empty first column add nothing to any total.
                     If Len(Trim(.TextMatrix(row, 0))) > 0 Then
 
-                        Dim PREZZOperqty As Decimal = CDec(Val(Formatting.AmountFormatter.ParseAmount(.TextMatrix(row, 4), CShort(SessionState.AppState.PaymentTermsDays))))
+                        Dim PREZZOperqty As Decimal = CDec(Val(Formatting.AmountFormatter.RoundToDecimals(.TextMatrix(row, 4), CShort(SessionState.AppState.PaymentTermsDays))))
                         Dim ImpUnitario As Decimal
                         Dim STRUNMIS As String
                         Dim DDT As String

@@ -77,10 +77,10 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
         Global.Data.BatchRunner.RunPrimaryScan("", True)
         If sx_Seek(CLI) <> 0 Then
             UNITA = sx_GetString(StringTable.GetString2(31190)).Trim
-            ' Articles whose unit starts with 31202 are filled by RecuperaArticolo, and the
+            ' Articles whose unit starts with 31202 are filled by AddArticleWithComponents, and the
             ' component loop is skipped.
             If Mid(UNITA, 1, 2) = StringTable.GetString2(31202) Then
-                Call RecuperaArticolo(CLI, RIGA2, RIGA)
+                Call AddArticleWithComponents(CLI, RIGA2, RIGA)
             Else
 
                 ' Writes one grid row per component record, starting at RIGA. It stops on the

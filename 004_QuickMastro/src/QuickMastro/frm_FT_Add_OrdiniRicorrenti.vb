@@ -139,7 +139,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
                             _invoiceRows(conta).Field10 = Trim(.TextMatrix(riga, 7))
                         End If
 
-                        _invoiceRows(conta).Field8 = Formatting.AmountFormatter.FormatWithDecimals(.TextMatrix(riga, 4), CShort(SessionState.AppState.PaymentTermsDays))
+                        _invoiceRows(conta).Field8 = Formatting.AmountFormatter.RoundToDecimals(.TextMatrix(riga, 4), CShort(SessionState.AppState.PaymentTermsDays))
 
                         If Val(.TextMatrix(riga, 9)) = 0 Then
                             _invoiceRows(conta).Field7 = Resources2.StringTable.GetString2(1580)

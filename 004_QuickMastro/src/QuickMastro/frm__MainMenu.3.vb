@@ -98,11 +98,10 @@ Partial Public Class frm__MainMenu
             If frmMovimenti.result <> 27 Then
                 Dim frmMastro As New LedgerViewer.LedgerForm
                 frmMastro.AccountCode = frmMovimenti.Mastri_Conto
-                frmMastro.StartDate = frmMovimenti.Mastri_Data1
-                frmMastro.EndDate = frmMovimenti.Mastri_Data2
+                frmMastro.FirstDate = frmMovimenti.Mastri_Data1
+                frmMastro.LastDate = frmMovimenti.Mastri_Data2
                 ' When LoadLedger fails, nothing is shown and the prompt comes back.
                 If frmMastro.LoadLedger() Then
-                    frmMastro.ShowAsDialog = True
                     frmMastro.ShowDialog()
                 End If
             Else

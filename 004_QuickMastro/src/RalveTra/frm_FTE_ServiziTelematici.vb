@@ -29,7 +29,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 				.Dock = DockStyle.Fill
 
 				'TIPO GRIGLIA
-				.SetGridStyle = cls_FlexCell.FlexCell_StyleEnum.FlexCellCustom
+				.SetGridStyle = UC_FLEXGRID.UC_DataGridView.GridStyle.SingleStd
 
 				'CREA LE COLONNE
 
@@ -407,7 +407,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 		Dim frmGenera As New frm_FTE_GeneraFornitura
 		frmGenera.ShowDialog(Me)
 
-		Dim datFornitura As Date = AmountTools.AppHelpers.ToDate(SessionState.AppState.KeyInput, False)
+		Dim datFornitura As Date = AmountTools.AppHelpers.ParseDate(SessionState.AppState.KeyInput, False)
 		' Months are 1-based and nodes are 0-based, so a March date selects node index 2. This
 		' expects one node per month under the first root's first child.
 		TreeViewForniture.SelectedNode = TreeViewForniture.Nodes(0).Nodes(0).Nodes(datFornitura.Month - 1)

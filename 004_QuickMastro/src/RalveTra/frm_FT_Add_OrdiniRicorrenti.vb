@@ -149,7 +149,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
                 flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex) = V_CODART
                 .TextMatrix(e.RowIndex, e.ColumnIndex + 1) = appo
 
-                aggiorna_costo_con_iva()
+                RecalculateInvoiceTotals()
                 IsInitializing = False
             End If
 
@@ -231,7 +231,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
             If (e.ColumnIndex = 14) Or e.ColumnIndex = 15 Or
         e.ColumnIndex = 17 Or e.ColumnIndex = 18 Then
                 V_STR = .TextMatrix(e.RowIndex, e.ColumnIndex)
-                V_CODART = AmountTools.AppHelpers.pubFix_Nume(V_STR)
+                V_CODART = AmountTools.AppHelpers.SanitizeUpperText(V_STR)
 
                 flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex) = V_CODART
 
