@@ -28,6 +28,9 @@ Partial Friend Class DigitalReceiptForm
     Private _loginName As String = ""
 
     Private _receiptFilter As String = ""
+    ' The mark the send path (SendReceiptClick) takes out of the total, and its log column separator.
+    Private ReadOnly _espTotale As String = Resources2.StringTable.GetString2(584)
+    Private ReadOnly SEP As String = Resources2.StringTable.GetString2(11550)
     Public IsRefund As Boolean = False
 
 

@@ -114,38 +114,38 @@ Partial Friend Class DigitalReceiptForm
 				.flagDocCommPerRegalo = False,
 				.progressivoCollegato = "",
 				.dataOra = DateAndTime.Now.Day.ToString(Resources2.StringTable.GetString2(498)) & Resources2.StringTable.GetString2(666) & DateAndTime.Now.Month.ToString(Resources2.StringTable.GetString2(498)) & Resources2.StringTable.GetString2(666) & DateAndTime.Now.Year.ToString(Resources2.StringTable.GetString2(486)),
-				.importoTotaleIva = Math.Round(Sale.importoTotaleIva, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture),
+				.importoTotaleIva = Math.Round(Sale.VatAmount, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture),
 				.scontoTotale = Math.Round(Sale.scontoTotale, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture),
-				.totaleImponibile = Math.Round(Sale.totaleImponibile, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture),
+				.totaleImponibile = Math.Round(Sale.TaxableAmount, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture),
 				.scontoTotaleLordo = Math.Round(Sale.scontoTotaleLordo, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture),
-				.ammontareComplessivo = Math.Round(Sale.ammontareComplessivo, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture),
+				.ammontareComplessivo = Math.Round(Sale.TotalAmount, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture),
 				.importoDetraibileDeducibile = Math.Round(Sale.importoDetraibileDeducibile, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture),
 				.scontoAbbuono = Math.Round(Sale.scontoAbbuono, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture),
 				.totaleNonRiscosso = 0.ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture)
 			}
 
 			DD.documentoCommerciale.elementoContabile = New List(Of QuickMastro.DocCommercialeAdE.ElementiContabili)()
-			For Each S As InvoiceModels.InvoiceLine In Sale.articoli
+			For Each S As InvoiceModels.InvoiceLine In Sale.Lines
 
 				' Unit price is the taxable amount spread over the quantity. For example, 10 over
 				' 3 gives 3.33333333.
-				Dim pu = Math.Round(S.Imponibile / S.Qta, 8)
+				Dim pu = Math.Round(S.TaxableAmount / S.Quantity, 8)
 
 				Dim Elemento = New QuickMastro.DocCommercialeAdE.ElementiContabili
 				Elemento.idElementoContabile = ""
 				Elemento.resiPregressi = 0
 				Elemento.reso = 0
-				Elemento.quantita = S.Qta
-				Elemento.descrizioneProdotto = S.Descrizione
-				Elemento.prezzoLordo = Math.Round(S.ImpPrezzoPubblicoCFr, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture)
+				Elemento.quantita = S.Quantity
+				Elemento.descrizioneProdotto = S.Description
+				Elemento.prezzoLordo = Math.Round(S.PriceWithTax, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture)
 				Elemento.prezzoUnitario = Math.Round(pu, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture)
-				Elemento.scontoUnitario = Math.Round(S.ScontiSingoli, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture)
-				Elemento.scontoLordo = Math.Round(S.ScontiInCascata, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture)
-				Elemento.aliquotaIVA = S.AliquotaIVA
-				Elemento.importoIVA = Math.Round(S.ImpportoIVA, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture)
-				Elemento.imponibile = Math.Round(S.Imponibile, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture)
-				Elemento.imponibileNetto = Math.Round(S.ImportoAdjustment, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture)
-				Elemento.totale = Math.Round(S.ImpTotale, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture)
+				Elemento.scontoUnitario = Math.Round(S.DiscountAmount, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture)
+				Elemento.scontoLordo = Math.Round(S.DiscountPercent, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture)
+				Elemento.aliquotaIVA = S.VatCode
+				Elemento.importoIVA = Math.Round(S.TaxAmount, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture)
+				Elemento.imponibile = Math.Round(S.TaxableAmount, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture)
+				Elemento.imponibileNetto = Math.Round(S.NetAmount, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture)
+				Elemento.totale = Math.Round(S.LineTotal, 8).ToString(Resources2.StringTable.GetString2(237178), Globalization.CultureInfo.InvariantCulture)
 				Elemento.omaggio = Resources2.StringTable.GetString2(360)
 				DD.documentoCommerciale.elementoContabile.Add(Elemento)
 			Next
@@ -161,12 +161,12 @@ Partial Friend Class DigitalReceiptForm
 			DD.documentoCommerciale.vendita = New List(Of QuickMastro.DocCommercialeAdE.Vendita)()
 			Vendita = New QuickMastro.DocCommercialeAdE.Vendita
 			Vendita.tipo = Resources2.StringTable.GetString2(237258)
-			Vendita.importo = CDec(Sale.pagatoContanti)
+			Vendita.importo = CDec(Sale.CashAmount)
 			DD.documentoCommerciale.vendita.Add(Vendita)
 
 			Vendita = New QuickMastro.DocCommercialeAdE.Vendita
 			Vendita.tipo = Resources2.StringTable.GetString2(237266)
-			Vendita.importo = CDec(Sale.pagatoElettronico)
+			Vendita.importo = CDec(Sale.ElectronicAmount)
 			DD.documentoCommerciale.vendita.Add(Vendita)
 
 			Vendita = New QuickMastro.DocCommercialeAdE.Vendita

@@ -19,7 +19,7 @@ Partial Friend Class DigitalReceiptForm
     Private Sub RefreshTotal(sender As Object, e As EventArgs)
         ' In return mode the total field is left as it is, so refreshing does not overwrite it.
         If IsRefund = False Then
-            If Sale IsNot Nothing Then txtTotale.Text = Sale.TotalGrossAmount.ToString("0.00")
+            If Sale IsNot Nothing Then txtTotale.Text = Sale.TotalAmount.ToString("0.00")
         End If
     End Sub
 

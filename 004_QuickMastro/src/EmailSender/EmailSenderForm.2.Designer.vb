@@ -60,7 +60,7 @@ Partial Class EmailSenderForm
     Public CurrentCode As String = ""
     Private _requestReceipt As Boolean = False
     Public IsComposing As Boolean = False
-    Private _maxRecipients As Integer = 0
+    Friend _maxRecipients As Integer = 0
     Public LookupKey As String = ""
 
     Public Sub New()

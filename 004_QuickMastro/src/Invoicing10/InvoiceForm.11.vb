@@ -231,7 +231,7 @@ Namespace Invoicing10
                     Dim note As String
 
                     If Trim(_attachmentPath) <> "" AndAlso File.Exists(_attachmentPath) Then
-                        note = AmountTools.AppHelpers.LoadDocument()
+                        note = AmountTools.AppHelpers.NextProgressiveNumber()
                     Else
                         note = ""
                     End If

@@ -186,7 +186,7 @@ Private Function LoadInvoiceRows(_iRiga As Short, _bl_FromButton As Boolean) As 
             Quant = ApolloAPI.sx_GetDouble(StringTable.GetString2(28878))
             CL = ApolloAPI.sx_GetString(StringTable.GetString2(30308)).Trim
             Cod = ApolloAPI.sx_GetString(StringTable.GetString2(31298))
-            NumBoll = AmountTools.AppHelpers.FormatField(ApolloAPI.sx_GetString(StringTable.GetString2(31320)))
+            NumBoll = Formatting.AmountFormatter.NormalizeTextSafe(ApolloAPI.sx_GetString(StringTable.GetString2(31320)))
             Descr = ApolloAPI.sx_GetString(StringTable.GetString2(31342))
 
             ' PREZZO NETTO RIFERITO ALLE RIGHE DELLA FATTURA AL CLIENTE

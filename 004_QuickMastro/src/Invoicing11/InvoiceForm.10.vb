@@ -74,7 +74,7 @@ Partial Friend Class InvoiceForm
             Prezzo = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(28878))
             CodIva = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(30308)).Trim
             Tipo = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31298))
-            Importo = AmountTools.AppHelpers.FormatAmount(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31320)))
+            Importo = Formatting.AmountFormatter.NormalizeTextSafe(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31320)))
             Note = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31342))
             Natura = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(29026))
             CodPag = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31190))
@@ -163,7 +163,7 @@ Partial Friend Class InvoiceForm
                     Prezzo = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(28878))
                     CodIva = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(30308)).Trim
                     Tipo = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31298))
-                    Importo = AmountTools.AppHelpers.FormatAmount(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31320)))
+                    Importo = Formatting.AmountFormatter.NormalizeTextSafe(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31320)))
                     Note = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31342))
                     Natura = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(29026))
                     CodPag = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31190))

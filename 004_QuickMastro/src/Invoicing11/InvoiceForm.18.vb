@@ -173,7 +173,7 @@ Partial Friend Class InvoiceForm
         'Apri il file delle fatture TEMPORANEO...
         If Trim(TemporaryNote) = "" And _attachmentPath <> "" Then
             If System.IO.File.Exists(_attachmentPath) Then
-                invoiceFile = AppHelpers.CreateTemporaryFileName()
+                invoiceFile = AppHelpers.NextProgressiveNumber()
             Else
                 invoiceFile = TemporaryNote
             End If

@@ -301,11 +301,11 @@ Partial Friend Class InvoiceForm
                             varTotImponibile = varTotImponibile + varImportoRigaIva
                             ' The rate times the amount is truncated to one decimal before
                             ' dividing by 100. For example, 22 × 123.45 = 2715.9, then 27.159,
-                            ' which is passed to total_iva.
+                            ' which is passed to RoundAmount.
                             varImportoRiga = Fix(varAliquotaIVA * varImportoRigaIva * 10)
                             varImportoRiga = varImportoRiga / 10
                             varPerIva = Round(varImportoRiga / 100, 3)
-                            varIVAFATTURA = AppHelpers.total_iva(varPerIva)
+                            varIVAFATTURA = AppHelpers.RoundAmount(varPerIva)
                             varTotRateIva = varTotRateIva + varIVAFATTURA
 
                             DecimalFieldFormatter.FormatDecimalField(varAliquotaIVA, varCodIva, 6, 2)
@@ -387,7 +387,7 @@ Partial Friend Class InvoiceForm
                             varImportoRiga = Fix(Val(varCodiceIVA(varI2)) * varImponibile * 10)
                             varImportoRiga = varImportoRiga / 10
                             varPerIva = Round(varImportoRiga / 100, 3)
-                            varImpostaRowCol(varI2) = AppHelpers.total_iva(varPerIva)
+                            varImpostaRowCol(varI2) = AppHelpers.RoundAmount(varPerIva)
                         End If
                         varTotaleIvaRiga = varTotaleIvaRiga + varImpostaRowCol(varI2)
                     End If

@@ -226,7 +226,7 @@ Partial Friend Class InvoiceForm
                 ' *** Conversione e tenuta cambio ( se tabella del cambio presente e configurata
                 ' ***********************************************************************
                 If Trim(_attachmentPath) <> "" AndAlso File.Exists(_attachmentPath) = True Then
-                    attachmentData = AppHelpers.ReadAttachmentData()
+                    attachmentData = AppHelpers.NextProgressiveNumber()
                 Else
                     attachmentData = ""
                 End If

@@ -92,7 +92,7 @@ Namespace Invoicing3
                 If ResolveExitCode() <> 0 Then Exit Sub
 
                 If DocumentNumber = "" And LastReference <> "" Then
-                    QuickMastro.MsgBoxOverrides.MsgBox("Attenzione Hai modificato la data documento." + vbCrLf + "Riconferma tutto per rigenerare il QrCode", MsgBoxStyle.Information, EnvironnmentEngine.AppName)
+                    QuickMastro.MsgBoxOverrides.MsgBox("Attenzione Hai modificato la data documento." + vbCrLf + "Riconferma tutto per rigenerare il QrCode", MsgBoxStyle.Information, Activation.LicenseChecks.AppName)
                     Exit Sub
                 End If
             Else
@@ -212,13 +212,13 @@ Namespace Invoicing3
             If f.IsConfirmed Then
                 ' Storing and posting happen only for an existing document number and only after
                 ' the receipt dialog is confirmed.
-                If DocumentNumber <> "" AndAlso Global.Data.BatchRunner.RunPrimaryPass(DbTables.Receipts, True) Then
+                If DocumentNumber <> "" AndAlso Global.Data.BatchRunner.RunPrimaryPass(StringTable.GetString2(70), True) Then
                     If sx_Seek(DocumentNumber) Then
                         Dim cKey As String
                         ' Records sharing the document key follow the seek position, so the loop
                         ' stops at the first record with a different key.
                         Do
-                            cKey = sx_GetString(ApolloFormatting.FieldNames.DocumentKey).Trim
+                            cKey = sx_GetString("NUM_REC_PP").Trim
                             If cKey = DocumentNumber.Trim Then
                                 sx_Replace(Formatting.ReceiptFields.TransactionId, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(f.LastTransactionId))
                                 sx_Replace(Formatting.ReceiptFields.ProgressiveNumber, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(f.LastProgressiveNumber))
@@ -236,7 +236,7 @@ Namespace Invoicing3
 
                     ' The document reference is written only when posting succeeds.
                     If Contabilizza(txtDataDoc.Text, f.LastTransactionId, f.LastProgressiveNumber, txtnote.Text.TrimEnd(), sTotFatt, sTotCassa, sTotElett, sIVA, Articolo) Then
-                        sx_Select(Global.Data.BatchRunner.WorkArea)
+                        sx_Select(Global.Data.BatchRunner.PrimaryCursor)
                         If sx_Seek(DocumentNumber) Then
                             sx_Replace(ReceiptReferenceField, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(DocumentNumber))
                         End If

@@ -74,7 +74,7 @@ Partial Friend Class InvoiceEntryForm
                 campo_6 = sx_GetString(Resources2.StringTable.GetString2(30308)).Trim() 'campo_6 -- Qta
                 campo_7 = sx_GetString(Resources2.StringTable.GetString2(31298)) 'campo_7 -- Unita
 
-                campo_9 = AmountTools.AppHelpers.ToPlainText(sx_GetString(Resources2.StringTable.GetString2(31320)))
+                campo_9 = Formatting.AmountFormatter.NormalizeTextSafe(sx_GetString(Resources2.StringTable.GetString2(31320)))
 
                 campo_13_temp = sx_GetString(Resources2.StringTable.GetString2(31342))
                 campo_2 = sx_GetString(Resources2.StringTable.GetString2(29026))
@@ -140,7 +140,7 @@ Partial Friend Class InvoiceEntryForm
                         campo_6 = sx_GetString(Resources2.StringTable.GetString2(30308)).Trim() 'campo_6 -- Qta
                         campo_7 = sx_GetString(Resources2.StringTable.GetString2(31298)) 'campo_7 -- Unita
 
-                        campo_9 = AmountTools.AppHelpers.ToPlainText(sx_GetString(Resources2.StringTable.GetString2(31320)))
+                        campo_9 = Formatting.AmountFormatter.NormalizeTextSafe(sx_GetString(Resources2.StringTable.GetString2(31320)))
 
                         campo_13_temp = sx_GetString(Resources2.StringTable.GetString2(31342))
                         campo_2 = sx_GetString(Resources2.StringTable.GetString2(29026))

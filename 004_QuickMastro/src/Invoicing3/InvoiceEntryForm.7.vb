@@ -222,7 +222,7 @@ Partial Class InvoiceEntryForm
                                 dblUm = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(28878))
                                 strTipoOp = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(30308)).Trim
                                 strDesrc = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31298))
-                                strAppValTmp = AmountTools.AppHelpers.CleanString(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31320)))
+                                strAppValTmp = Formatting.AmountFormatter.NormalizeTextSafe(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31320)))
                                 strAppPrec = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31342))
 
                                 ' Str puts a leading space before non-negative numbers, so "3"
@@ -388,7 +388,7 @@ Partial Class InvoiceEntryForm
 
                         dblDeltaPr = Val(strCodFinUsca) - 500
 
-                        strOpScartoCod = AmountTools.AppHelpers.GetScrapCode(dblDeltaPr)
+                        strOpScartoCod = AmountTools.AppHelpers.MyPutKey_ConV2_1(dblDeltaPr)
 
                         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuaternaryCursor)
                         If Apollo.ApolloAPI.sx_Seek(strOpScartoCod) Then

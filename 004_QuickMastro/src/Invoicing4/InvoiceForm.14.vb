@@ -61,7 +61,7 @@ Namespace Invoicing4
                 adbl_PrzTrOr = sx_GetDouble(Resources2.StringTable.GetString2(28878))
                 astr_CodIvaTrOr = sx_GetString(Resources2.StringTable.GetString2(30308)).Trim
                 astr_TipoImpBollo = sx_GetString(Resources2.StringTable.GetString2(31298))
-                astr_Sconto = AmountTools.AppHelpers.FormatDiscount(sx_GetString(Resources2.StringTable.GetString2(31320)))
+                astr_Sconto = Formatting.AmountFormatter.NormalizeTextSafe(sx_GetString(Resources2.StringTable.GetString2(31320)))
                 astr_DataRif = sx_GetString(Resources2.StringTable.GetString2(31342))
                 astr_Descrive = sx_GetString(Resources2.StringTable.GetString2(29026))
                 astr_RifEsterno = sx_GetString(Resources2.StringTable.GetString2(31190))
@@ -166,7 +166,7 @@ Namespace Invoicing4
                         adbl_PrzTrOr = sx_GetDouble(Resources2.StringTable.GetString2(28878))
                         astr_CodIvaTrOr = sx_GetString(Resources2.StringTable.GetString2(30308)).Trim
                         astr_TipoImpBollo = sx_GetString(Resources2.StringTable.GetString2(31298))
-                        astr_Sconto = AmountTools.AppHelpers.FormatDiscount(sx_GetString(Resources2.StringTable.GetString2(31320)))
+                        astr_Sconto = Formatting.AmountFormatter.NormalizeTextSafe(sx_GetString(Resources2.StringTable.GetString2(31320)))
                         astr_DataRif = sx_GetString(Resources2.StringTable.GetString2(31342))
                         astr_Descrive = sx_GetString(Resources2.StringTable.GetString2(29026))
                         astr_RifEsterno = sx_GetString(Resources2.StringTable.GetString2(31190))

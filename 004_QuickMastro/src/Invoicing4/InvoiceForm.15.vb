@@ -236,7 +236,7 @@ Namespace Invoicing4
                 ' The standard text is loaded only if the attachment file exists. It is written
                 ' back further down whenever the path is not blank.
                 If Trim(_attachmentPath) <> "" AndAlso System.IO.File.Exists(_attachmentPath) Then
-                    vst_TESTOIN = AppHelpers.LoadStandardText()
+                    vst_TESTOIN = AppHelpers.NextProgressiveNumber()
                 Else
                     vst_TESTOIN = ""
                 End If

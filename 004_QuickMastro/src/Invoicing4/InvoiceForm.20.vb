@@ -229,7 +229,7 @@ Partial Friend Class InvoiceForm
                                 Prezzo = Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(28878))
                                 CodIva = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(30308)).Trim()
                                 sAltro = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31298))
-                                sLotto = AppHelpers.CleanField(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31320)))
+                                sLotto = Formatting.AmountFormatter.NormalizeTextSafe(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31320)))
                                 lDist = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31342))
                                 ' Str puts a leading space before non-negative numbers, so the
                                 ' quantity text starts with a blank.

@@ -76,7 +76,7 @@ Restart:
         LnPrz = sx_GetDouble(StringTable.GetString2(28878))
         s14 = sx_GetString(StringTable.GetString2(30308)).Trim
         DiffIVA = sx_GetString(StringTable.GetString2(31298))
-        TmpPrz = AmountTools.AppHelpers.FormatAmount(sx_GetString(StringTable.GetString2(31320)))
+        TmpPrz = Formatting.AmountFormatter.NormalizeTextSafe(sx_GetString(StringTable.GetString2(31320)))
         descr = sx_GetString(StringTable.GetString2(31342))
         FatType = sx_GetString(StringTable.GetString2(29026))
         LinkCode = sx_GetString(StringTable.GetString2(31190))
@@ -162,7 +162,7 @@ BtnBt5511:
             LnPrz = sx_GetDouble(StringTable.GetString2(28878))
             s14 = sx_GetString(StringTable.GetString2(30308)).Trim
             DiffIVA = sx_GetString(StringTable.GetString2(31298))
-            TmpPrz = AmountTools.AppHelpers.FormatAmount(sx_GetString(StringTable.GetString2(31320)))
+            TmpPrz = Formatting.AmountFormatter.NormalizeTextSafe(sx_GetString(StringTable.GetString2(31320)))
             descr = sx_GetString(StringTable.GetString2(31342))
             FatType = sx_GetString(StringTable.GetString2(29026))
             LinkCode = sx_GetString(StringTable.GetString2(31190))

@@ -147,7 +147,7 @@ Partial Friend Class InvoiceForm
                             Dim PrezzoF1 As Decimal = CDec(sx_GetDouble(StringTable.GetString2(28878)))
                             Dim ScontiF1 As String = sx_GetString(StringTable.GetString2(30308)).Trim
                             Dim UnitF1 As String = sx_GetString(StringTable.GetString2(31298))
-                            Dim AliquotaF1 As String = AppHelpers.FormatRate(sx_GetString(StringTable.GetString2(31320)))
+                            Dim AliquotaF1 As String = Formatting.AmountFormatter.NormalizeTextSafe(sx_GetString(StringTable.GetString2(31320)))
                             Dim CodIvaF1 As String = sx_GetString(StringTable.GetString2(31342))
                             Dim DisponF1 As String = Str(Val(sx_GetString(StringTable.GetString2(29026))))
                             Cod2 = sx_GetString(StringTable.GetString2(31190))

@@ -252,7 +252,7 @@ Partial Friend Class InvoiceForm
 
                 '---------------- Apertura del Database
                 If Trim(ArticleFilter) <> "" AndAlso File.Exists(ArticleFilter) Then
-                    CliOrd = AppHelpers.LoadDocument()
+                    CliOrd = AppHelpers.NextProgressiveNumber()
                 Else
                     CliOrd = ""
                 End If

@@ -135,7 +135,7 @@ Partial Friend Class InvoiceForm
                             sngPrezzo = sx_GetDouble(GetString2(28878))
                             strIva = sx_GetString(GetString2(30308)).Trim()
                             codAlt = sx_GetString(GetString2(31298))
-                            strUMart = CleanField(sx_GetString(GetString2(31320)))
+                            strUMart = Formatting.AmountFormatter.NormalizeTextSafe(sx_GetString(GetString2(31320)))
                             uMis = sx_GetString(GetString2(31342))
                             ' Str adds a leading space to non-negative numbers, and a negative
                             ' quantity is replaced on the next step.

@@ -251,7 +251,7 @@ Partial Friend Class InvoiceForm
                     If Val(vDescont) > 500 Then
                         dnsconto = Val(vDescont) - 500
 
-                        snumfat = AppHelpers.FormatLookupKey(dnsconto)
+                        snumfat = AppHelpers.MyPutKey_ConV2_1(dnsconto)
 
                         ' The cursor is reselected before each seek.
                         sx_Select(BatchRunner.QuaternaryCursor)
