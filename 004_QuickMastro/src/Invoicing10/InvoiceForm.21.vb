@@ -57,7 +57,7 @@ Partial Friend Class InvoiceForm
         ApolloAPI.sx_Close()
         Call AmountReconciliation.DistinctValueReports.LoadDistinctValues(tipodoc, tipo, numdoc, codcl, V)
         ' Distinct values are saved only when at least one code was collected.
-        If Trim(V(0)) <> "" Then Call AmountReconciliation.DistinctValueReports.SaveDistinctValues(V)
+        If Trim(V(0)) <> "" Then Call AmountReconciliation.DistinctValueReports.Mondo_ImportaSaldo_sub(V)
 
 
         'genera fatture dai documenti

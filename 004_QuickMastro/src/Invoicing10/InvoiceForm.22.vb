@@ -218,7 +218,7 @@ Partial Friend Class InvoiceForm
                 If ActionMode = 2 Then flOF = True
                 If ActionMode = 3 Then flOCL = True
                 If ActionMode = 4 Then flOFL = True
-                Ledger.Batch.AdjustmentBatch.UpdateDocumentCounters(False, "", "", "", flOC, flOF, flOCL, flOFL)
+                Ledger.Batch.AdjustmentBatch.RebuildBalances(False, "", "", "", flOC, flOF, flOCL, flOFL)
 
                 Dim chiave As String
                 ' The key is the mode digit, then ClientNote, then the trimmed number. Mode 2,
@@ -285,7 +285,7 @@ Partial Friend Class InvoiceForm
         sx_Close()
         ' An empty ri(0) means no row matched, so no report is made.
         If Trim(ri(0)) <> "" Then
-            AmountReconciliation.DistinctValueReports.ProcessDistinctRows(ri)
+            AmountReconciliation.DistinctValueReports.Mondo_ImportaSaldo_sub(ri)
         End If
     End Sub
 

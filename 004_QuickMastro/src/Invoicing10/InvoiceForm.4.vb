@@ -217,7 +217,7 @@ Partial Friend Class InvoiceForm
     End Sub
 
     Private Sub CheckRowLimit(sender As System.Object, e As System.EventArgs)
-        If Activation.LicenseChecks.TypeOfMsg = Global.Resources2.StringTable.GetString2(108170) Then
+        If Activation.LicenseChecks.DocumentType = Global.Resources2.StringTable.GetString2(108170) Then
             ' The 500-record limit applies only when the license message type matches.
             If RecordCount > 500 Then
                 QuickMastro.MsgBoxOverrides.MsgBox(Global.Resources2.StringTable.GetString2(108178) + Str(500) + Global.Resources2.StringTable.GetString2(90702), MsgBoxStyle.Critical, Global.Resources2.StringTable.GetString2(1720))

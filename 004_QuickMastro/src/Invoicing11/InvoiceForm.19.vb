@@ -47,7 +47,7 @@ Partial Friend Class InvoiceForm
         ' docType is still Nothing here; it is only set from the option buttons further down.
         AmountReconciliation.DistinctValueReports.LoadDistinctValues(docType, rangeEnd, periodCode, rangeStart, keys)
         ' Nothing is stored when no record matched, since keys(0) keeps its initial empty value.
-        If Trim(keys(0)) <> "" Then AmountReconciliation.DistinctValueReports.StoreDistinctValues(keys)
+        If Trim(keys(0)) <> "" Then AmountReconciliation.DistinctValueReports.Mondo_ImportaSaldo_sub(keys)
 
         Dim items(1000, 4) As String
         With flexFatture

@@ -17,6 +17,7 @@ Partial Friend Class InvoiceForm
 	Public WithEvents cmdAzzera As System.Windows.Forms.Button
 	Public WithEvents cmdAddArticolo As System.Windows.Forms.Button
 	Public WithEvents cmdRiordina As System.Windows.Forms.Button
+	Public WithEvents cmdCopyFT As System.Windows.Forms.Button
 	Public WithEvents flexFatture As UC_FLEXGRID.UC_DataGridView
 	Public WithEvents _SSTab_TabPage0 As System.Windows.Forms.TabPage
 	Public WithEvents txtNOTE1 As mrTextbox.mrTextbox

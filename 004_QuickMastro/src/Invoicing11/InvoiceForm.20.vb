@@ -213,7 +213,7 @@ Partial Friend Class InvoiceForm
         If ActionKind = 2 Then isKind2 = True
         If ActionKind = 3 Then isKind3 = True
         If ActionKind = 4 Then isKind4 = True
-        Call Ledger.Batch.AdjustmentBatch.rll_vendi(False, "", "", "", isKind1, isKind2, isKind3, isKind4)
+        Call Ledger.Batch.AdjustmentBatch.RebuildBalances(False, "", "", "", isKind1, isKind2, isKind3, isKind4)
 
         If Trim(TemporaryNote) <> "" Then
             _attachmentPath = ""
@@ -273,7 +273,7 @@ Partial Friend Class InvoiceForm
         sx_Close()
         ' When nothing was collected, values(0) stays empty and no report runs.
         If Trim(values(0)) <> "" Then
-            Call AmountReconciliation.DistinctValueReports.ProcessDistinctValues(values)
+            Call AmountReconciliation.DistinctValueReports.Mondo_ImportaSaldo_sub(values)
         End If
 
     End Sub

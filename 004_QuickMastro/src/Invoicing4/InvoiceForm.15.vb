@@ -552,7 +552,7 @@ Namespace Invoicing4
                 End If
 
                 If _hasSurcharge Then
-                    ApplySurchargeUpdates()
+                    ReverseDocumentQuantities()
                 End If
 
                 With flexFatture
@@ -635,6 +635,18 @@ Namespace Invoicing4
             AppState.LastRunStamp = (txtDataDoc.Text)
             txtDataDoc.Focus()
 
+        End Sub
+
+        ''' <summary>
+        ''' Links the quotes and orders grids to the invoice just written, keyed on its number plus
+        ''' string 330, as ExportInvoices does after writing a document.
+        ''' </summary>
+        Private Sub txtFT_RicavaNumeroFattura(ByVal invoiceNumber As String)
+            Dim docKey As String = invoiceNumber & StringTable.GetString2(330)
+            Lookup.ScheduleHelper.UpdateRecordsByKey(ModeIndex, docKey)
+            Lookup.ScheduleHelper.SaveGridItems(ModeIndex, docKey, (flexPreventivi))
+            Lookup.ScheduleHelper.UpdateRecordsByCode(ModeIndex, docKey)
+            Lookup.ScheduleHelper.SaveGridRecords(ModeIndex, docKey, (flexOrdini))
         End Sub
     End Class
 End Namespace

@@ -463,7 +463,7 @@ Namespace Invoicing4
             ' Withholding and surcharge updates run only after the document records are written
             ' and closed.
             If _hasWithholding Then ApplyBalanceUpdates()
-            If _hasSurcharge Then ApplySurcharges()
+            If _hasSurcharge Then ReverseDocumentQuantities()
 
             With flexFatture
                 Data.BatchRunner.RunPrimaryScan(Resources2.StringTable.GetString2(70), True)

@@ -64,7 +64,7 @@ Partial Friend Class InvoiceForm
 
         Call AmountReconciliation.DistinctValueReports.LoadDistinctValues(taxLabel, documentYear, headerCode, documentNumber, docTypes)
 
-        If Trim(docTypes(0)) <> "" Then Call AmountReconciliation.DistinctValueReports.ReportDistinctValues(docTypes)
+        If Trim(docTypes(0)) <> "" Then Call AmountReconciliation.DistinctValueReports.Mondo_ImportaSaldo_sub(docTypes)
 
         Dim tb(,) As String
 

@@ -210,7 +210,7 @@ Partial Friend Class InvoiceForm
 		If ModeIndex = 3 Then SE = True
 		If ModeIndex = 4 Then NO = True
 		
-		Ledger.Batch.AdjustmentBatch.ApplyAdjustments(False, "", "", "", EU, EC, SE, NO)
+		Ledger.Batch.AdjustmentBatch.RebuildBalances(False, "", "", "", EU, EC, SE, NO)
 		If Trim(AttachmentFile) <> "" Then
 			_attachmentPath = ""
 			AmountTools.AppHelpers.SaveDocument(_attachmentPath, AttachmentFile)
@@ -272,7 +272,7 @@ Partial Friend Class InvoiceForm
 		
 		
 		If Trim(AZT(0)) <> "" Then
-			AmountReconciliation.DistinctValueReports.ProcessDistinctValues(AZT)
+			AmountReconciliation.DistinctValueReports.Mondo_ImportaSaldo_sub(AZT)
 		End If
 		
 		

@@ -103,7 +103,7 @@ Partial Friend Class InvoiceForm
         ' different year, at end of file, or once lp_i1 reaches 1465.
         Do
             LK_anno = Trim(Sx_GetString(Resources2.StringTable.GetString2(29616)))
-            If LK_anno = _currentYear And lp_i1 < 1465 Then
+            If LK_anno = Trim(_txtNumFT.Text) And lp_i1 < 1465 Then
                 txtChange_Val.Text = Str(Sx_GetDouble(Resources2.StringTable.GetString2(56436)))
                 ' A stored exchange rate of zero is replaced by the default text so the field
                 ' never shows 0.
@@ -601,8 +601,8 @@ Partial Friend Class InvoiceForm
 
         LoadRecipients()
 
-        ' The orders and quotes grids are keyed on the current year plus a fixed suffix.
-        LK_strHold = _currentYear & Resources2.StringTable.GetString2(330)
+        ' The orders and quotes grids are keyed on the invoice number plus a fixed suffix.
+        LK_strHold = Trim(_txtNumFT.Text) & Resources2.StringTable.GetString2(330)
 
         Lookup.ScheduleHelper.LoadGridRows(ModeIndex, LK_strHold, flexOrdini)
         Lookup.ScheduleHelper.FillGridRows(ModeIndex, LK_strHold, flexPreventivi)

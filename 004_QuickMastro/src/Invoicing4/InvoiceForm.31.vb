@@ -27,11 +27,11 @@ Partial Friend Class InvoiceForm
 
         sTipoPag = Mid$(cmbPagamento.Text, 1, 43)
         Data.BatchRunner.RunTertiaryBatch("", True)
-        If ApolloAPI.sx_Seek(oData2.KEY_SC_PAGAMENTI_SCADENZIARIO) Then
+        If ApolloAPI.sx_Seek("Codici") Then
             nPos = 0
             ' Stops at end of file or at the first record whose key no longer matches the seeked
             ' key.
-            Do Until ApolloAPI.sx_Eof() Or ApolloAPI.sx_GetString(5).Trim <> oData2.KEY_SC_PAGAMENTI_SCADENZIARIO
+            Do Until ApolloAPI.sx_Eof() Or ApolloAPI.sx_GetString(5).Trim <> "Codici"
                 sCodice = ApolloAPI.sx_GetString(6).Trim
                 If sCodice = Trim$(sTipoPag) Then
                     nDurata = Val(ApolloAPI.sx_GetString(18))

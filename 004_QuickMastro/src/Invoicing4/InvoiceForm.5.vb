@@ -235,7 +235,7 @@ Partial Friend Class InvoiceForm
     Private Sub UpdateInvoiceRecords()
         ' View-only forms never write schedule records.
         If IsViewOnly = False Then
-            Call SetupFields()
+            Call ClearLedgerInvoiceNumber()
             Dim mKey As String = ""
             If _allocationChanged Then
                 ' Both allocation record actions use the same key, made from the invoice number.

@@ -381,7 +381,7 @@ Partial Friend Class InvoiceForm
                 ' Notes are appended, not replaced, with separator 480, and this runs once per
                 ' matching record. A document spanning three records appends its notes three times
                 ' to whatever the boxes already held.
-                If preserveHeaderFields = False Then
+                If IsDeleteMode = False Then
                     ' note testata
                     txtNOTE1.Text = Trim(txtNOTE1.Text & StringTable.GetString2(480) & Trim(ApolloAPI.sx_GetString(StringTable.GetString2(29694))))
                     txtNOTE2.Text = Trim(txtNOTE2.Text & StringTable.GetString2(480) & Trim(ApolloAPI.sx_GetString(StringTable.GetString2(91306))))

@@ -298,7 +298,7 @@ Partial Friend Class InvoiceForm
         End If
 
         If exportResult = 1 And _isPending = False Then
-            ResetDocument()
+            ClearLedgerInvoiceNumber()
             SaveRatesToRecord()
             InitializeForm()
             If Me.Visible = True Then
@@ -313,7 +313,7 @@ Partial Friend Class InvoiceForm
 
         ' Result 2 discards the document and closes the form as cancelled.
         If exportResult = 2 Then
-            ResetDocument()
+            ClearLedgerInvoiceNumber()
             ExitCode = 27
             IsCancelled = True
             Me.Close()

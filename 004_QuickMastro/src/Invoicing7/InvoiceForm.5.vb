@@ -158,7 +158,7 @@ Partial Friend Class InvoiceForm
         Call SaveInvoice2(intK)
         ' Only a result of 1 from SaveInvoice2 lets the cancellation continue.
         If intK = 1 Then
-            Call PrepareCancellation()
+            Call LoadInvoice()
         Else
             Exit Function
         End If

@@ -95,7 +95,7 @@ Partial Class InvoiceForm
             CeeLabel2.Text = ""
         End If
 
-        If Activation.LicenseChecks.CountryCode = "DE" Then
+        If Activation.LicenseChecks.DocumentType = "DE" Then
             If ItemCount > 5000 Then
                 QuickMastro.MsgBoxOverrides.MsgBox("Attenzione! Plafond superiore a " & Str(500) & "€" & vbCr & vbCr & ". Verificare il limite massimo previsto per le DI e l'elenco in uso.", MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                 ExitCode = 27
@@ -237,6 +237,12 @@ Partial Class InvoiceForm
 
         RecalculateInstallments(0)
 
+    End Sub
+
+    ''' <summary>Shows instalment index's percentage (txtAliqRata0-3) to 3 decimals, as its Validating handler does; a blank one stays blank.</summary>
+    Private Sub UpdateInstallment(ByVal index As Short)
+        Dim box As Control = {txtAliqRata0, txtAliqRata1, txtAliqRata2, txtAliqRata3}(index)
+        If box.Text.Trim <> "" Then box.Text = Formatting.AmountFormatter.FormatDecimal(Val(Formatting.AmountFormatter.NormalizeDecimalText(box.Text)), 3)
     End Sub
 
     Private Sub LoadDueDates()

@@ -77,7 +77,7 @@ Partial Friend Class InvoiceForm
             nettoUnit = sx_GetDouble(GetString2(28878))
             ivaPred = sx_GetString(GetString2(30308)).Trim
             predTsn = sx_GetString(GetString2(31298))
-            tipoFatt = stripPrefix(sx_GetString(GetString2(31320)))
+            tipoFatt = Formatting.AmountFormatter.NormalizeTextSafe(sx_GetString(GetString2(31320)))
             faPed = sx_GetString(GetString2(31342))
             lisArt = sx_GetString(GetString2(29026))
             dataDoc = sx_GetString(GetString2(31190))
@@ -166,7 +166,7 @@ Partial Friend Class InvoiceForm
                     nettoUnit = sx_GetDouble(GetString2(28878))
                     ivaPred = sx_GetString(GetString2(30308)).Trim
                     predTsn = sx_GetString(GetString2(31298))
-                    tipoFatt = stripPrefix(sx_GetString(GetString2(31320)))
+                    tipoFatt = Formatting.AmountFormatter.NormalizeTextSafe(sx_GetString(GetString2(31320)))
                     faPed = sx_GetString(GetString2(31342))
                     lisArt = sx_GetString(GetString2(29026))
                     dataDoc = sx_GetString(GetString2(31190))

@@ -603,9 +603,9 @@ Partial Friend Class InvoiceForm
                     ApolloAPI.sx_Close()
                 End If
 
-                ' The print preview is offered only for new documents, and only when ConfirmExport
+                ' The print preview is offered only for new documents, and only when KeepOriginalNumber
                 ' is set. It opens the number shown in the box.
-                If Not IsEditingRow And ConfirmExport Then
+                If Not IsEditingRow And KeepOriginalNumber Then
                     If MsgBox(StringTable.GetString2(95024) & CodiceDoc, MsgBoxStyle.YesNo + MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
                         Dim frisobc As New PrintPreviewForm
                         frisobc.Category = SearchMode

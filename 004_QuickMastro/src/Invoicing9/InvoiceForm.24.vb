@@ -76,7 +76,7 @@ Partial Friend Class InvoiceForm
 
 
         If Trim(matX(0)) <> "" Then
-            Call AmountReconciliation.DistinctValueReports.ProcessDistinctValues(matX)
+            Call AmountReconciliation.DistinctValueReports.Mondo_ImportaSaldo_sub(matX)
         End If
 
         ReDim mat(1000, 4)

@@ -202,7 +202,7 @@ Partial Friend Class InvoiceForm
 			rot = True
 		End If
 		' Exactly one flag follows SearchMode. A mode outside 1 to 4 passes all four as False.
-		Ledger.Batch.AdjustmentBatch.RunAdjustment(False, "", "", "", kx, pd, pt, rot)
+		Ledger.Batch.AdjustmentBatch.RebuildBalances(False, "", "", "", kx, pd, pt, rot)
 		If Trim(AttachmentName) <> "" Then
 			ArticleFilter = ""
 			AmountTools.AppHelpers.SaveDocument(ArticleFilter, AttachmentName)
@@ -254,7 +254,7 @@ Partial Friend Class InvoiceForm
 		End If
 		Apollo.ApolloAPI.sx_Close()
 		If Trim(docList(0)) <> "" Then
-			AmountReconciliation.DistinctValueReports.ProcessDocuments(docList)
+			AmountReconciliation.DistinctValueReports.Mondo_ImportaSaldo_sub(docList)
 		End If
 	End Sub
 

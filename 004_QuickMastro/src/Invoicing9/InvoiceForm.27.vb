@@ -13,13 +13,13 @@ Partial Friend Class InvoiceForm
 
         If e.CloseReason = CloseReason.UserClosing Then
             If SelectedRowIndex = -1 AndAlso Not IsCancelledExit Then
-                SaveGridLayout()
+                ClearInvoiceRecords()
                 ' With _isBusy set, edits committed during closing skip the guarded column
                 ' handling in HandleCellEdited.
                 _isBusy = True
             Else
 
-                SaveGridLayout()
+                ClearInvoiceRecords()
                 _isBusy = True
 
             End If

@@ -246,7 +246,7 @@ Partial Friend Class InvoiceForm
                 Exit Sub
             Else
                 If MsgBox(StringTable.GetString2(97992), MsgBoxStyle.OkCancel Or MsgBoxStyle.Information, StringTable.GetString2(1720)) = MsgBoxResult.Ok Then
-                    Call DiscardChanges()
+                    Call ClearInvoiceRecords()
                     ExitCode = 27
                     IsCancelledExit = True
                     Me.Close()

@@ -69,6 +69,11 @@ Partial Friend Class InvoiceForm
     Public WithEvents txtEsenzRivalsa As mrTextbox.mrTextbox
     Public WithEvents txtNOTE2 As mrTextbox.mrTextbox
     Public WithEvents txtNOTE3 As mrTextbox.mrTextbox
+    Public WithEvents cmdMatricola As System.Windows.Forms.Button
+    Public WithEvents cmdAzzera As System.Windows.Forms.Button
+    Public WithEvents cmdAddArticolo As System.Windows.Forms.Button
+    Public WithEvents cmdRiordina As System.Windows.Forms.Button
+    Public WithEvents cmdCopyFT As System.Windows.Forms.Button
     ''' <summary>The designer layout is lost; the declared controls are built and placed by FormLayoutBuilder.</summary>
     Private Sub InitializeComponent()
         Invoicing8.FormLayoutBuilder.Build(Me)
