@@ -154,7 +154,7 @@ Namespace Invoicing10
                                 _invoiceRows(rowIndex).Field6 = .TextMatrix(gridRow, 3)
                                 _invoiceRows(rowIndex).Field3 = AmountFormatter.RoundToDecimals(.TextMatrix(gridRow, 5), 2)
                                 _invoiceRows(rowIndex).Field4 = .TextMatrix(gridRow, 6)
-                                Dim vatIndex As Integer = _vatRates.FindIndex(Function(vat As classIVA) vat.CodeIva = _invoiceRows(rowIndex).Field4)
+                                Dim vatIndex As Integer = _vatRates.FindIndex(Function(vat As classIVA) vat.sCodIVA = _invoiceRows(rowIndex).Field4)
                                 If vatIndex >= 0 Then
                                     If _vatRates(vatIndex).sNatura = "" Then
                                         taxFreeTotal += Val(_invoiceRows(rowIndex).Field3)

@@ -150,11 +150,11 @@ Private Function LoadInvoiceRows(_iRiga As Short, _bl_FromButton As Boolean) As 
 
         CodArticolo = ApolloAPI.sx_GetString(StringTable.GetString2(31190)).Trim
 
-        ' Codes whose article code starts with string 31202 are loaded by ImportInvoiceRows and
+        ' Codes whose article code starts with string 31202 are loaded by importaBUON_FT and
         ' skip the loop below.
         If Mid(CodArticolo, 1, 2) = StringTable.GetString2(31202) Then
 
-            Call ImportInvoiceRows(CodiceScelto, wRiga, _iRiga, vuoto)
+            Call importaBUON_FT(CodiceScelto, wRiga, _iRiga, vuoto)
 
             GoTo next_I
 

@@ -105,7 +105,7 @@ Partial Friend Class InvoiceForm
                 mm1 = dateFrom
                 mm2 = dateTo
                 Dim SQL As String
-                SQL = select_per_attraversamento
+                SQL = StringTable.GetString2(96322)
 
                 Dim numOpenQuery As Integer
                 numOpenQuery = sx_Query(SQL)
@@ -285,7 +285,7 @@ ER0:
         ' Cleared before ValidateInput so that the loaded customer is checked.
         _suppressWarnings = False
         ValidateInput()
-        isnewDoc(True)
+        RecalculateTotals(True)
 
         _attachmentPath = ""
         If Trim(AttachmentName) = "" Then
@@ -412,7 +412,7 @@ ER0:
         LoadInvoice()
         _suppressWarnings = False
         If Not ValidateInput() Then SetModCancella = False : Exit Function
-        isnewDoc(True)
+        RecalculateTotals(True)
         Dim tmpImp As Integer = 0
         ValidateAndBuildRows(tmpImp)
 

@@ -74,7 +74,7 @@ Partial Friend Class InvoiceForm
 
         ConfigureInvoiceGrid()
 
-        SetupFormControls()
+        FitToScreen()
         ResetForm()
 
         Data.BatchRunner.ProcessFifthBatch("", True)

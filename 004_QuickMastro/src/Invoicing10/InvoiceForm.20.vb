@@ -44,7 +44,7 @@ Namespace Invoicing10
                 End If
             Next
 
-            Call ProtectGridTestata(False)
+            Call RecalculateTotals(False)
 
             If Trim(txtCliente.Text) = "" Then
                 QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(29288), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))

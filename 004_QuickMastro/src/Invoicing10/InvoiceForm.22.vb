@@ -21,7 +21,7 @@ Partial Friend Class InvoiceForm
             Dim dataDoc As String
 
             dataDoc = txtDataDoc.Text
-            Err_Tran = Lookup.ScheduleHelper.ValidateDocument(numero, tipo, codErr, dataDoc)
+            Err_Tran = Lookup.ScheduleHelper.CheckDocumentInUse(numero, tipo, codErr, dataDoc)
             If Err_Tran <> "" Then
                 MsgBoxOverrides.MsgBox(Err_Tran, MsgBoxStyle.Critical, "ATTENZIONE !!!")
                 Exit Sub

@@ -76,12 +76,12 @@ Partial Class InvoiceForm
             flexFatture.TextMatrix(nRow, 5) = wStrPrice
             flexFatture.TextMatrix(nRow, 6) = wIvaCod
             flexFatture.CurrentCell = flexFatture.Item(1, nRow)
-            frm_DefPagamento(False) ' Ricalcola Pagamento e Spese...
+            RecalculateTotals(False) ' Ricalcola Pagamento e Spese...
         End If
     End Sub
 
     Private Sub OnMainActionClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles flexFatture.Enter
-        PrepareGridEditing()
+        UpdateStatusBar()
     End Sub
 
     Private Sub ValidateDocumentDate(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtDataDoc.Validating

@@ -222,7 +222,7 @@ Partial Friend Class InvoiceForm
 		'carica configurazione griglia
 		Call ConfigureInvoiceGrid()
 		'ridefinisci pagamenti standard per visualizzazione su DataGrid
-		Call LoadStandardPayments()
+		Call FitToScreen()
 		'visualizza tipo documento nel titolo
 		Call ResetForm()
 		'sbianca Dati Cliente
