@@ -271,7 +271,7 @@ Partial Friend Class InvoiceEntryForm
         captionPart = CaricaMessaggio(7190, 0)
         docType = E_DGOEXT
         ordersForm._selectAllEnabled = True
-        ordersForm.DialogFilter = InvoiceNumberBox.Text + Chr(Asc(Right("00000" + Str(CalvivioBD.IndiceSocieta), 5)) + 7)
+        ordersForm.DialogFilter = InvoiceNumberBox.Text & Resources2.StringTable.GetString2(330)
         ordersForm.SequenceNumber = DocumentKind
         ordersForm.SelectedCode = Me.Name
         ordersForm.LoadCustomerGrid(Trim(txtFornitore.Text))

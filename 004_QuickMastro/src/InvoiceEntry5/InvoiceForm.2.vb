@@ -291,13 +291,13 @@ Partial Friend Class InvoiceForm
             With fList
                 If rx1 = 1 Then
                     .OperationType = "YES"
-                    Kroaz = PulisciX(gainXflexSconto)
+                    Kroaz = My.Resources.str95
                     vShowN = "YES"
                     ._selectAllEnabled = True
                 End If
                 If rx1 = 2 Then
                     .OperationType = "NO"
-                    Kroaz = PulisciX(gainXflexNoSconto)
+                    Kroaz = My.Resources.str96
                     vShowN = "NO"
                     ._selectAllEnabled = True
                 End If

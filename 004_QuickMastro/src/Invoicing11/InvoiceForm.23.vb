@@ -235,7 +235,7 @@ Partial Friend Class InvoiceForm
                 .Row = iUltima
                 .Col = 1
             Else
-                MsgBox(AllowTranslate("I dati cercati non sono stati trovati."), MsgBoxStyle.Critical, "Errore")
+                MsgBox("I dati cercati non sono stati trovati.", MsgBoxStyle.Critical, "Errore")
             End If
             .Refresh()
 

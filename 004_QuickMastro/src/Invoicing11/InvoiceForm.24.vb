@@ -22,8 +22,8 @@ Partial Friend Class InvoiceForm
         Dim dataElab As String = "" & SessionState.AppState.ClientNote
         ' Date parts are cut by fixed position, so ClientNote must be laid out as dd?mm?yyyy:
         ' "05/03/2024" yields "05", "03" and "2024".
-        Dim dat As String = LCase(sVarItPath & "FE") & Mid$(dataElab, 1, 2) & LCase(sVarItPath & "FE") & Mid$(dataElab, 4, 2) & LCase(sVarItPath & "FE") & Mid(dataElab, 7, 4) & LCase(sVarItPath & "FE")
-        str2 = LCase(sVarItPath & "CI") & dat & LCase(sVarItPath & "CI")
+        Dim dat As String = StringTable.GetString2(1978) & Mid$(dataElab, 1, 2) & StringTable.GetString2(684) & Mid$(dataElab, 4, 2) & StringTable.GetString2(684) & Mid(dataElab, 7, 4) & StringTable.GetString2(1978)
+        str2 = StringTable.GetString2(54522) & dat & StringTable.GetString2(54702)
 
         Apollo.ApolloAPI.sx_SetFilter(str2)
         Dim queryCount As Integer = Apollo.ApolloAPI.sx_Query(str2)

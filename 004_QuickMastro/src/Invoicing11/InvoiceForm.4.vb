@@ -251,7 +251,7 @@ Partial Class InvoiceForm
                 End If
 
                 RecRead = RecRead + 1
-                next_query = sx_Skip(1)
+                sx_Skip(1)
             Loop
         End If
         sx_Close()

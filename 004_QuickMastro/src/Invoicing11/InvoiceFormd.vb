@@ -48,6 +48,9 @@ Namespace Invoicing11
 Partial Class InvoiceForm
     Inherits Form
 
+    ''' <summary>Field 90972 of the settings record LoadInvoice reads for a quote (type 54278).</summary>
+    Private ArticleReference As String = ""
+
     ''' <summary>
     ''' This fills the invoice form from the given year's archive for invoiceNumber and
     ''' documentType. It exits with a message when year is blank or zero, when an archive file is
