@@ -369,12 +369,12 @@ Namespace Accounting3
                 Numero_Record = ApolloAPI.sx_RecNo()
 
                 ' Conferma stays at its default 0 in this method, so the first record in this
-                ' state ends the load after the prompt. Cancel also runs UpdateApolloRecords
+                ' state ends the load after the prompt. Cancel also runs ProcessRecords
                 ' before leaving.
                 If Stato = StringTable.GetString2(45954) And Conferma = 0 Then
                     ApolloAPI.sx_CloseAll()
                     If QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(679450), MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical, "") = MsgBoxResult.Cancel Then
-                        ControlTheming.AppUtilities.UpdateApolloRecords()
+                        ControlTheming.AppUtilities.ProcessRecords()
                     End If
                     Me.Enabled = True
                     FlexConti.Visible = True

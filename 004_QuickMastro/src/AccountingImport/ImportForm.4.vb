@@ -332,7 +332,7 @@ Partial Friend Class ImportForm
                         If r > .RowCount - 1 Then Exit For
                         ImportatoRiveduta = False
                         ' The filter date comes from the column found as lColumnNumeroRegistro.
-                        DataMovimento = fStr(Trim(FlexSource.TextMatrix(r, lColumnNumeroRegistro)))
+                        DataMovimento = Trim(FlexSource.TextMatrix(r, lColumnNumeroRegistro))
                         DataDocumento = DataMovimento
 
                         ' A row whose date cell is empty or not a date bypasses the date filter
@@ -355,7 +355,7 @@ Partial Friend Class ImportForm
                             End If
 
                             If lColumnDataRegistrazione > -1 Then
-                                DataDocumento = fStr(Trim(FlexSource.TextMatrix(r, lColumnDataRegistrazione)))
+                                DataDocumento = Trim(FlexSource.TextMatrix(r, lColumnDataRegistrazione))
                                 If DataDocumento <> "" And IsDate(DataDocumento) Then
                                     If Len(DataDocumento.Trim()) = 8 Then
 
@@ -371,7 +371,7 @@ Partial Friend Class ImportForm
                             modale = 0
 
                             'Verifico la prima data
-                            VerificaCoerenzaNumeroDate(modale, AnnoProtocolloIVA, AnnoProtocollo, meseProtocollo, AAa, MMa, GGa,
+                            Calculations.DateChecks.IsDatePartsInRange(modale, AnnoProtocolloIVA, AnnoProtocollo, meseProtocollo, AAa, MMa, GGa,
                                                        AAb, MMb, GGb)
                             If modale <> 1 Then
                                 ' Deleting row r shifts the next row into index r. Setting r to r
@@ -883,7 +883,7 @@ Partial Friend Class ImportForm
                             AnnoProtocolloIVA = Val(Mid(ValoreCampoCur, 7, 4))                    'Anno
                             .TextMatrix(r, lColumnNumeroRegistro) = ValoreCampoCur
                             modale = 0
-                            VerificaCoerenzaNumeroDate(modale, AnnoProtocolloIVA, AnnoProtocollo, meseProtocollo, AAa, MMa, GGa,
+                            Calculations.DateChecks.IsDatePartsInRange(modale, AnnoProtocolloIVA, AnnoProtocollo, meseProtocollo, AAa, MMa, GGa,
                                                        AAb, MMb, GGb)
 
                             If modale <> 1 Then
@@ -1039,13 +1039,13 @@ Partial Friend Class ImportForm
                 If optFA.Checked = True Or optFV.Checked = True Then
                     For cnt As Integer = 0 To _detailRows.Count - 1
                         newRow = flexCodIVA.AddItem(GetString2(480), -1)
-                        ' GridRow records which flexCodIVA row belongs to each detail entry, so
+                        ' LineNumber records which flexCodIVA row belongs to each detail entry, so
                         ' later code can map back to it.
-                        _detailRows.Item(cnt).GridRow = newRow
+                        _detailRows.Item(cnt).LineNumber = newRow
 
 
                         flexCodIVA.Rows(newRow).HeaderCell.Value =
-                            CStr(_detailRows.Item(cnt).Code & GetString2(480) & _detailRows.Item(cnt).Description)
+                            CStr(_detailRows.Item(cnt).AccountCode & GetString2(480) & _detailRows.Item(cnt).Description)
                     Next
 
                     ' newRow points to the first of nine trailing rows. This call and the eight
@@ -1112,8 +1112,8 @@ Partial Friend Class ImportForm
             End If
         End If
 
-        ' ImpostaSubCfg runs for every import type that gets past the checks above.
-        ImpostaSubCfg()
+        ' RestorePreviousMappings runs for every import type that gets past the checks above.
+        RestorePreviousMappings()
 
         flexAbbinamento.RowHeadersWidth = 300
         flexCodIVA.RowHeadersWidth = 180

@@ -110,7 +110,7 @@ Partial Friend Class EntryImportForm
         If cmbTipoFile.SelectedIndex = 1 Then If Not LoadEcFile() Then Exit Sub
         If cmbTipoFile.SelectedIndex = 2 Then If Not LoadCsvFile() Then Exit Sub
         If cmbTipoFile.SelectedIndex = 3 Then If Not LoadImportFile() Then Exit Sub
-        If cmbTipoFile.Text.StartsWith(StringTable.GetString2(1474)) Then If Not LoadAccountsFile() Then Exit Sub
+        If cmbTipoFile.Text.StartsWith(StringTable.GetString2(1474)) Then If Not ImportBankStatement() Then Exit Sub
 
 
         LoadFilterList(-1)

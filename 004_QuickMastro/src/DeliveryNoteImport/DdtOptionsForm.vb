@@ -40,11 +40,11 @@ Friend Class DdtOptionsForm
         lRet = 1
         NumDoc = 0
         ' An empty mode takes the plain import path; any other value, even one not "Ordine" or
-        ' "DDT", is passed to Calcola_DDT_A_Fatt_Dif unchanged.
+        ' "DDT", is passed to CollectDocumentNumbers unchanged.
         If _documentMode = "" Then
             NumDoc = rInfo.ImportDocuments(numddt, numddt2, vNumFat)
         Else
-            NumDoc = rInfo.Calcola_DDT_A_Fatt_Dif(_documentMode, numddt, numddt2, vNumFat)
+            NumDoc = rInfo.CollectDocumentNumbers(_documentMode, numddt, numddt2, vNumFat)
         End If
         rInfo.Close()
         ' This default wording also covers an empty or unrecognised mode.
