@@ -103,7 +103,7 @@ Partial Friend Class InvoiceForm
         ' different year, at end of file, or once lp_i1 reaches 1465.
         Do
             LK_anno = Trim(Sx_GetString(Resources2.StringTable.GetString2(29616)))
-            If LK_anno = _currentYear And lp_i1 < 1465 Then
+            If LK_anno = Trim(_txtNumFT.Text) And lp_i1 < 1465 Then
                 txtChange_Val.Text = Str(Sx_GetDouble(Resources2.StringTable.GetString2(56436)))
                 ' A stored exchange rate of zero is replaced by the default text so the field
                 ' never shows 0.
@@ -512,11 +512,11 @@ Partial Friend Class InvoiceForm
                 If Trim(.TextMatrix(lp_x, 0)) <> "" Then
                     lk_articolo = Trim(.TextMatrix(lp_x, 11))           'TxtCodMastro (oldiva)
                     ' Column 11 values above 500 encode a sub-account number as value minus 500;
-                    ' for example, 512 gives 12, which is passed to GetSubCode. Rows at or below
+                    ' for example, 512 gives 12, which is passed to MyPutKey_ConV2_1. Rows at or below
                     ' 500 keep columns 11 and 12 unchanged.
                     If (Val(lk_articolo) > 500) Then
                         lp_importo_def = (Val(lk_articolo) - 500)
-                        SottoCodice = AmountTools.AppHelpers.GetSubCode(lp_importo_def)
+                        SottoCodice = AmountTools.AppHelpers.MyPutKey_ConV2_1(lp_importo_def)
 
                         'Trovato il conto 2 riferito ad una sottovoce
                         Sx_Select(Data.BatchRunner.QuaternaryCursor)
@@ -601,8 +601,8 @@ Partial Friend Class InvoiceForm
 
         LoadRecipients()
 
-        ' The orders and quotes grids are keyed on the current year plus a fixed suffix.
-        LK_strHold = _currentYear & Resources2.StringTable.GetString2(330)
+        ' The orders and quotes grids are keyed on the invoice number plus a fixed suffix.
+        LK_strHold = Trim(_txtNumFT.Text) & Resources2.StringTable.GetString2(330)
 
         Lookup.ScheduleHelper.LoadGridRows(ModeIndex, LK_strHold, flexOrdini)
         Lookup.ScheduleHelper.FillGridRows(ModeIndex, LK_strHold, flexPreventivi)
