@@ -121,7 +121,7 @@ Partial Friend Class AccountCodeForm
             If Me.chkEscludi600.Checked = True Then PerditeDbase = ",CD_CR='600'"
             If Me.chkEscludi700.Checked = True Then UtiliDbase = ",CD_CR='700'"
 
-            Z = DbfExport.DbfExporter.ExportDocument(DataReg1, DataDoc1, msgWorker, Descrizione1, Descrizione2, tot1500, annoEs1, PerditeDbase, UtiliDbase)
+            Z = DbfExport.DbfExporter.CreateSummaryDocument(DataReg1, DataDoc1, msgWorker, Descrizione1, Descrizione2, tot1500, annoEs1, PerditeDbase, UtiliDbase)
 
             frmAttesa.Close()
             ' -1 means the export failed. The form closes without the report grid. Any other value

@@ -183,7 +183,7 @@ Partial Friend Class ImportForm
             ' Val turns a non-numeric invoice number into 0. The appended space makes a
             ' one-character registry give two characters, and longer registries are cut to two.
             _textValue10 = LedgerOperations.BuildPeriodTag(codauxless, Val(_lastInvoiceNumber).ToString(Resources2.StringTable.GetString2(894)), Mid(_selectedRegistry & Space(1), 1, 2), _textValue2)
-            _lineReference = LedgerOperations.BuildLineReference(_currentCode, codauxless, Val(_lastInvoiceNumber).ToString(Resources2.StringTable.GetString2(894)), Mid(_selectedRegistry & Space(1), 1, 2), _textValue2)
+            _lineReference = LedgerOperations.BuildPeriodTagWithPrefix(_currentCode, codauxless, Val(_lastInvoiceNumber).ToString(Resources2.StringTable.GetString2(894)), Mid(_selectedRegistry & Space(1), 1, 2), _textValue2)
 
             totaleFattura = Val(.TextMatrix(a, 5)) 'VP_p_costo
 

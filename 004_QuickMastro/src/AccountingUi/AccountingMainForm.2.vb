@@ -317,7 +317,7 @@ Partial Class AccountingMainForm
         Me.Visible = False
         Dim reportForm As New BalanceReports3.BalanceReportForm
         reportForm.cmdIncassoPG.Visible = False
-        reportForm.FilterText = ""
+        reportForm.ModuleCode = ""
         reportForm.ShowZeroBalance = True
         reportForm.LoadRegistryItems()
         reportForm.chkFTSaldate.CheckState = System.Windows.Forms.CheckState.Checked

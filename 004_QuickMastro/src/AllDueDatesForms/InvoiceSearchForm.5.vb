@@ -377,7 +377,7 @@ Partial Friend Class InvoiceSearchForm
 
                             Dim dsxcs As DeferredVatForm = New DeferredVatForm(Me)
 
-                            dsxcs.PrepareForm()
+                            dsxcs.PrepareNewRecord()
                             If ExportPath = StringTable.GetString2(330) Then
                                 dsxcs.mskDeskOp.Text = StringaNota
                                 ModuloPag = StringTable.GetString2(282214)
@@ -394,7 +394,7 @@ Partial Friend Class InvoiceSearchForm
                         Else
 
                             Dim dsxcs As DeferredVatForm = New DeferredVatForm(Me)
-                            dsxcs.PrepareForm()
+                            dsxcs.PrepareNewRecord()
                             If ExportPath = StringTable.GetString2(58) Then
                                 dsxcs.mskDeskOp.Text = StringTable.GetString2(318322) & StringaNota
                                 TipoModulo = StringTable.GetString2(282200)

@@ -19,7 +19,7 @@ Partial Friend Class InvoiceSearchForm
                 ' once ShowDialog returns.
                 Me.Visible = False
                 Dim Quanti As New InvoiceForms.InvoiceEntryForm(Resources2.StringTable.GetString2(59224) & Space(3))
-                Quanti.TitleText = Resources2.StringTable.GetString2(59224) & Space(3)
+                Quanti.DocTypeCode = Resources2.StringTable.GetString2(59224) & Space(3)
                 Quanti.ActionCode = Resources2.StringTable.GetString2(135300)
                 Quanti.ShowDialog()
                 Me.Visible = True

@@ -107,7 +107,7 @@ Partial Friend Class BalanceReportForm
             ' also gives 0.
             IncassoParziale = Val(Mid$(gridRegIVA.TextMatrix(row, 5) & Space(1), 1, 1))
             Dim f As New DeferredVatForm(Me)
-            f.PrepareForm()
+            f.PrepareNewRecord()
             f.AccountCodePrefix = StringTable.GetString2(79058)
             ' Partial-collection codes 6 to 9 switch the dialog to the other account prefix.
             If IncassoParziale >= 6 And IncassoParziale <= 9 Then

@@ -71,7 +71,7 @@ Partial Friend Class BalanceReportForm
                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("BS_CONTIP"))
                 sChiave = sConto + Space(2)
             Else
-                sChiave = AmountTools.AppHelpers.ComposeAccountKey(Trim(sCodRes), sRango, "", nLivelloMastro)
+                sChiave = AmountTools.AppHelpers.BuildLookupKey(Trim(sCodRes), sRango, "", nLivelloMastro)
 
                 ApolloAPI.sx_Select(Data.BatchRunner.LastIndexThird)
                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("BS_CONTI"))

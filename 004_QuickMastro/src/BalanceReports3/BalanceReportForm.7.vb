@@ -8,7 +8,7 @@ Partial Friend Class BalanceReportForm
     Inherits Form
 
 
-    Private Sub ExportToFile(sender As Object, e As EventArgs) Handles cmdXLS.Click
+    Private Sub ExportToFile(sender As Object, e As EventArgs) Handles XlsButton.Click
 
         ' Any error below is ignored and execution resumes at the next statement, so a failed
         ' dialog or export shows no message.
@@ -67,7 +67,7 @@ Partial Friend Class BalanceReportForm
     ''' Exports the selected tab's grid as PDF (third argument True), with the company footer and
     ''' the title padding.
     ''' </summary>
-    Private Sub ImportFromFile(sender As Object, e As EventArgs) Handles cmdPDF.Click
+    Private Sub ImportFromFile(sender As Object, e As EventArgs) Handles PdfButton.Click
 
         Dim dlg1 = New SaveFileDialog
         dlg1.FileName = AppState.DefaultFileName + "\gridReg" + Mid(AppState.CurrentDateTimeText, 1, 2) + Mid(AppState.CurrentDateTimeText, 4, 2) + Mid(AppState.CurrentDateTimeText, 7, 4)

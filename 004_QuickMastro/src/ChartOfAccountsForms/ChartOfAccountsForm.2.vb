@@ -10,7 +10,7 @@ Partial Friend Class ChartOfAccountsForm
 		' Only here does a super user get a Yes/No prompt, and No aborts the save. String 106 is
 		' also the value ProcessRegistration writes into the record and DefaultTimeText.
 		If AppState.ReportOwnerText = StringTable.GetString2(106) Then
-            If RecordMaintenance.LedgerUtilities.CheckSuperUser() = True Then
+            If RecordMaintenance.LedgerUtilities.HasExpiredRecords() = True Then
                 If QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(376082), MsgBoxStyle.YesNo + MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.No Then Exit Sub
             End If
 		End If

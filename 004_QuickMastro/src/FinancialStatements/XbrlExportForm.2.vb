@@ -312,14 +312,13 @@ Err_ELIMINA:
             FileName = AppState.ErrorDialogTitle
         End If
 
-        ' FileName only decides whether the browser opens at all. The browser itself is given
-        ' path_Regioni_Prov_Comuni.
+        ' The browser is given the XBRL file of the current mode.
         If Dir(CStr(FileName)) = "" Then
             MsgBoxOverrides.MsgBox("Il file XBRL non esiste.", MsgBoxStyle.Information, NewBilancio.Comune.Nome)
         Else
 
             Dim Location As String
-            Location = path_Regioni_Prov_Comuni
+            Location = CStr(FileName)
             Dim XBRL_Controllo As New frm_ShowWebBrowser
             XBRL_Controllo.SetURL(Location)
             XBRL_Controllo.ShowDialog()

@@ -76,7 +76,7 @@ Partial Friend Class XbrlExportForm
                     .PadTableData(_cellValues)
                 End With
 
-                frmConfigNIXBRL.Close()
+                element1.Close()
             End If
             If T = 0 Then
 

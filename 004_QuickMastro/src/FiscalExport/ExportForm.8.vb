@@ -391,8 +391,8 @@ errElment:
     Private Sub OnExportClick(a As Object, c As EventArgs) Handles cmdXLS.Click
         Dim NomeFileOfficeExcell As String
 
-        ' Export is offered only when the TEMP0100 table exists.
-        If Activation.LicenseChecks.TableExists("TEMP0100", False) = True Then
+        ' Export is offered only when the licence enables TEMP0100.
+        If Activation.LicenseChecks.IsFieldEditable("TEMP0100", False) = True Then
             Dim _NomeFilexls As SaveFileDialog = New SaveFileDialog
             ' Takes characters 1-2, 4-5 and 7-10 of the date text, so "dd/mm/yyyy" adds "ddmmyyyy"
             ' to the name.

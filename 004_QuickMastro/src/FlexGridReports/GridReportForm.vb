@@ -92,7 +92,7 @@ Friend Class GridReportForm
     Private Sub OpenDetail(ByVal StopParam As Integer)
         Dim NewID As String = FlexGridPerci.TextMatrix(StopParam, 10)
         Dim frmDocAnalisiOrdine As New WithholdingForm
-        frmDocAnalisiOrdine.SetDocLineaID(Val(NewID))
+        frmDocAnalisiOrdine.ShowRecord(Val(NewID))
         frmDocAnalisiOrdine.ShowDialog()
         ' The grid is reloaded because the detail dialog may have changed the record.
         Call RefreshGrid()
@@ -470,7 +470,7 @@ Friend Class GridReportForm
                 frmDetailDocLin.StartPosition = FormStartPosition.CenterScreen
                 ' CShort throws OverflowException for a record number above 32767. Val of an empty
                 ' cell gives 0.
-                frmDetailDocLin.LoadDocLinea(CShort(Val(NewID)))
+                frmDetailDocLin.ShowMultipleLookup(CShort(Val(NewID)))
                 frmDetailDocLin.ShowDialog()
 
                 Dim frm As New PercipientForm

@@ -182,7 +182,7 @@ Namespace GridReports
             ' QualeMastro is saved before the reset and restored after it, so the value passed in
             ' is the one used below.
             iMastroSalvato = QualeMastro
-            DataImport2.DataImporter.ResetTotals()
+            DataImport2.DataImporter.UpdatePriceSequences()
             QualeMastro = iMastroSalvato
 
             'Azzero
@@ -477,7 +477,7 @@ Namespace GridReports
                     sSottocontoFase = Resources2.StringTable.GetString2(45662)
                     sLibero2 = Resources2.StringTable.GetString2(480)
 
-                    RecordStore.RecordLoader.ReadCurrentRecord(sDataScrittura, sDataProtocollo, sDescrizione, cImporto, sTipoConto, sTipoRegistrazione, nFase, gsmsDataInizialeFormatted, gsmsDataFinaleFomatted, nTipoRiga, sCausCont, sChiaveRichiestaProtocollo, sSottocontoFase, sLibero2)
+                    RecordStore.RecordLoader.MX_Estrai_Dati_Riga_Zero(sDataScrittura, sDataProtocollo, sDescrizione, cImporto, sTipoConto, sTipoRegistrazione, nFase, gsmsDataInizialeFormatted, gsmsDataFinaleFomatted, nTipoRiga, sCausCont, sChiaveRichiestaProtocollo, sSottocontoFase, sLibero2)
 
                     sDescrizione = Trim(sDescrizione)
                     sChiaveRichiestaProtocollo = Trim(sChiaveRichiestaProtocollo)
@@ -940,7 +940,7 @@ Namespace GridReports
                         ApolloAPI.sx_Select(Data.BatchRunner.AlphaCursor)
                         nRecNo = ApolloAPI.sx_RecNo()
                         sChiaveRegistrazione = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(132866))
-                        If ClinicLedger.LedgerOperations.TryReadLedgerAmountByType(sSottocontoFase, sChiaveRegistrazione, cImportoLibro, sTipoRegistrazione) Then
+                        If ClinicLedger.LedgerOperations.TryReadLedgerAmountByPeriod(sSottocontoFase, sChiaveRegistrazione, cImportoLibro, sTipoRegistrazione) Then
                             sImportoLibro = cls.Format(cImportoLibro, Resources2.StringTable.GetString2(60400))
                             xTotaleLibro = xTotaleLibro + cImportoLibro
                         End If
@@ -1115,7 +1115,7 @@ Namespace GridReports
                     If nIndice = 1 Then
                         sBancaCodice = ""
                         sBancaConto = ""
-                        ApolloAPI.sx_Select(Data.BatchRunner.CausalDetailArea)
+                        ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
                         If ApolloAPI.sx_Seek(sCausCont) <> 0 Then
                             sBancaCodice = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31592)).TrimEnd()
                             sBancaConto = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31600)).TrimEnd()

@@ -224,10 +224,10 @@ Partial Module GridRowBuilder
         BatchRunner.RunOrderedPageBatch("", True)
         BatchRunner.RunTertiaryCapture("", True)
         BatchRunner.RunAuxiliaryBatch("", True)
-        ' nRegIVA is saved before RefreshData and put back afterwards, so it still holds the
+        ' nRegIVA is saved before UpdatePriceSequences and put back afterwards, so it still holds the
         ' caller's register when the report is built.
         nSalva = nRegIVA
-        DataImporter.RefreshData()
+        DataImporter.UpdatePriceSequences()
         nRegIVA = nSalva
 
         ' Per-line arrays use indexes 1-9 and per-code arrays 1-80. Index 0 is never used, and the
@@ -586,7 +586,7 @@ Partial Module GridRowBuilder
                 If nInRange = 1 Then
                     lDesConto1 = ""
                     lDesConto2 = ""
-                    ApolloAPI.sx_Select(BatchRunner.AccountTable)
+                    ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                     If ApolloAPI.sx_Seek(lConto) <> 0 Then
                         lDesConto1 = ApolloAPI.sx_GetString(StringTable.GetString2(31592)).TrimEnd()
                         lDesConto2 = ApolloAPI.sx_GetString(StringTable.GetString2(31600)).TrimEnd()

@@ -53,6 +53,7 @@ Partial Public Class ClassPrintGriglia
         Dim total As Single = Math.Max(1, cols.Sum(Function(c) c.Width))
         g.DrawString(pubHeaderLeft, prvFont, Brushes.Black, m.Left, m.Top - 2 * lineH)
         g.DrawString(pubHeaderMiddle, prvFont, Brushes.Black, m.Left + m.Width / 2.0F - g.MeasureString(pubHeaderMiddle, prvFont).Width / 2, m.Top - 2 * lineH)
+        If pubShowNumPage_TopRight Then g.DrawString(CStr(prvPage), prvFont, Brushes.Black, m.Right - g.MeasureString(CStr(prvPage), prvFont).Width, m.Top - 2 * lineH)
         Dim y As Single = m.Top
         Dim x As Single = m.Left
         For Each c In cols

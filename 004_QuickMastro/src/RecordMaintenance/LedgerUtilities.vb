@@ -585,7 +585,9 @@ Module LedgerUtilities
                 ' The partial amount is computed only when totals are visible or the account type
                 ' starts with the given two characters. Otherwise the result stays 0.
                 If AppState.IsVisibleTotals Or Mid(contoRiga, 1, 2) = StringTable.GetString2(59224) Then
-                    importoParziale = My.Forms.frmListaFattIVAdiff.CalculatePartialAmount(contoRiga, codiceBanca, riferimento, codiceAnagrafica)
+                    Using listaFattIVAdiff As New BalanceReports3.BalanceReportForm
+                        importoParziale = listaFattIVAdiff.LookupAmount(contoRiga, codiceBanca, riferimento, codiceAnagrafica)
+                    End Using
                 End If
             Else
                 QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(617934) & chiaveRicerca & StringTable.GetString2(617986) & codiceAnagrafica & StringTable.GetString2(1866) & messaggioExtra, MsgBoxStyle.Exclamation, StringTable.GetString2(2244))

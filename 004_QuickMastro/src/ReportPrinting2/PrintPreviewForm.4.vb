@@ -174,7 +174,7 @@ Partial Friend Class PrintPreviewForm
         Dim x As New EmailSender.EmailSenderForm
         x.SetData()
 
-        x.LockFields = True
+        x.SendWithoutAsking = True
 
         With x       'InsertEmail
 
@@ -212,7 +212,7 @@ Partial Friend Class PrintPreviewForm
             .textSMTPServer.Enabled = False
 
 
-            .LockFields = True
+            .SendWithoutAsking = True
 
 
             .helpFatturazione.Visible = True
@@ -236,7 +236,7 @@ Partial Friend Class PrintPreviewForm
 
             With x       'InsertEmail
                 prpFromEmail = .SavedSenderEmail
-                prpTestoEMail = .SavedBodyText
+                prpTestoEMail = .SavedBody
                 prpListaCC = .SavedCcAddress
 
             End With

@@ -89,7 +89,7 @@ Partial Friend Class TaxRateForm 'PredocVisualizza
         ' skipped and the range passed is 1 to 0.
         myCounter = myCounter - 1
         ' nTab is passed at its default of 0.
-        Call LedgerImporter.Riempi_Array_Progressivi(nTab, myPair, 1, myCounter, Me)
+        Call LedgerImporter.LoadLedgerMovements(nTab, myPair, 1, myCounter, Me)
         FlexConti.Visible = True
         If FlexConti.RowCount - 1 < 0 Then
             MsgBox("Non esistono predocumenti in questo sistema", MsgBoxStyle.Information, "Prima Nota") : Exit Sub

@@ -256,7 +256,7 @@ Partial Friend Class WithholdingPaymentForm
             wTypeDoc = "T"
             Dim Form As New DeferredVatForm(Me)
             With Form
-                .FrmZoomOpenPublic()
+                .PrepareNewRecord()
                 .frameListaFT.Visible = False
                 .CustomerId = wRispoX
                 ' The same amount goes in column 2 of row 0 and column 3 of row 1.

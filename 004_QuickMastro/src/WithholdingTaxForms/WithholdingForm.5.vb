@@ -372,9 +372,9 @@ Partial Friend Class WithholdingForm
                 strNewCode = codice
                 Dim strDiminuito As String
 
-                strDiminuito = AmountTools.AppHelpers.ReduceCode(codiceFornitore)
+                strDiminuito = AmountTools.AppHelpers.NormalizeCode(codiceFornitore)
 
-                ' bRaggFatt limits the warning to the first code that ReduceCode alters in each
+                ' bRaggFatt limits the warning to the first code that NormalizeCode alters in each
                 ' load.
                 If Trim(strDiminuito) <> Trim(codiceFornitore) And bRaggFatt = False Then
                     bRaggFatt = True

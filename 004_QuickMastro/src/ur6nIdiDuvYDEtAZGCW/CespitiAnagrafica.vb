@@ -250,7 +250,7 @@ Err.Clear()
 
                 FormatGrid(flexCespiti, False)
 
-                ProcessSheet(ReturnedString)
+                ComputeAssetTotals(ReturnedString)
 
                 ExcelExport.WriteGridToWorksheet(AppState.DefaultFile, ReturnedString, flexCespiti, True, 0, True)
 

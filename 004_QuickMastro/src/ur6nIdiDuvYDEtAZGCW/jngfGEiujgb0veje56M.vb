@@ -118,8 +118,8 @@ Partial Friend Class FixedAssets
 
     Private Sub ReleaseSession(sender As Object, e As FormClosingEventArgs)
         If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-            SessionHost.SpreadsheetCacheModule.Instance.SetFile("")
-            SessionHost.SpreadsheetCacheModule.Instance.Shutdown()
+            SessionHost.SpreadsheetCacheModule.Instance.ExportAllFiles("")
+            SessionHost.SpreadsheetCacheModule.Instance.ReleaseAll()
             ' Setting Instance to Nothing makes later calls skip the release.
             SessionHost.SpreadsheetCacheModule.Instance = Nothing
         End If
