@@ -117,9 +117,9 @@ Partial Friend Class AccountCodeForm
             Dim PerditeDbase As String = ""
             Dim UtiliDbase As String = ""
 
-            ' Each string starts with a comma. It stays empty when its box is unchecked.
-            If Me.chkEscludi600.Checked = True Then PerditeDbase = ",CD_CR='600'"
-            If Me.chkEscludi700.Checked = True Then UtiliDbase = ",CD_CR='700'"
+            ' Account prefix whose amounts the export leaves out; empty when its box is unchecked.
+            If Me.chkEscludi600.Checked = True Then PerditeDbase = "600"
+            If Me.chkEscludi700.Checked = True Then UtiliDbase = "700"
 
             Z = DbfExport.DbfExporter.CreateSummaryDocument(DataReg1, DataDoc1, msgWorker, Descrizione1, Descrizione2, tot1500, annoEs1, PerditeDbase, UtiliDbase)
 

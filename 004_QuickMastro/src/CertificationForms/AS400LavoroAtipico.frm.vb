@@ -25,7 +25,7 @@ Partial Class CertificationForm
 			.ColumnHeadersDefaultCellStyle.Font = New Font(StringTable.GetString2(26250), iTextSize)
 			.RowHeadersDefaultCellStyle.Font = New Font(StringTable.GetString2(26250), iTextSize)
 			.GridColor = Color.LightGray
-			.SetGridStyle = uc_DVGRID.GridStyleType.Office
+			.SetGridStyle = UC_FLEXGRID.UC_DataGridView.GridStyle.SingleStd
 
 			.AllowUserToOrderColumns = False
 			.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
