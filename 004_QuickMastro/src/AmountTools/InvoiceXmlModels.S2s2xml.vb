@@ -25,7 +25,7 @@ Namespace QuickMastro
             Return Nothing
         End Function
         Private Sub ReadXmlImpl(reader As XmlReader) Implements IXmlSerializable.ReadXml
-            FatturaXmlIO.ReadRoot(Me, XElement.Load(reader.ReadSubtree()))
+            FatturaXmlIO.ReadRoot(Me, DirectCast(XNode.ReadFrom(reader), XElement))
         End Sub
         Private Sub WriteXmlImpl(writer As XmlWriter) Implements IXmlSerializable.WriteXml
             FatturaXmlIO.WriteRoot(Me, writer)
@@ -224,7 +224,7 @@ Namespace QuickMastro
             Return Nothing
         End Function
         Private Sub ReadXmlImpl(reader As XmlReader) Implements IXmlSerializable.ReadXml
-            FatturaXmlIO.ReadRoot(Me, XElement.Load(reader.ReadSubtree()))
+            FatturaXmlIO.ReadRoot(Me, DirectCast(XNode.ReadFrom(reader), XElement))
         End Sub
         Private Sub WriteXmlImpl(writer As XmlWriter) Implements IXmlSerializable.WriteXml
             FatturaXmlIO.WriteRoot(Me, writer)
