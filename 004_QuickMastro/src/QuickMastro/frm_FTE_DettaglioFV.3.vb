@@ -281,13 +281,13 @@ Partial Public Class frm_FTE_DettaglioFV
                     If Not AppHelpers.IsFormattedCode(RowAliquotaIVA.VatCode) Or Val(RowAliquotaIVA.VatCode) = 0 Then
                         Dim StIVA As frm_FTE_Import_FTELE_XML.VatCodeEntry
                         StIVA = pubCallerForm.listaCodIVA.Find(AddressOf RowAliquotaIVA.MatchesVatCode)
-                        If StIVA.codIVA IsNot Nothing Then
+                        If StIVA.VatCode IsNot Nothing Then
 
                             DeskIVA = StIVA.deskIVA
                         Else
                             StIVA = pubCallerForm.listaCodIVA.Find(AddressOf RowAliquotaIVA.MatchesNature)
-                            If StIVA.codIVA IsNot Nothing Then
-                                RowAliquotaIVA.VatCode = StIVA.codIVA
+                            If StIVA.VatCode IsNot Nothing Then
+                                RowAliquotaIVA.VatCode = StIVA.VatCode
                                 DeskIVA = StIVA.deskIVA
                                 RowAliquotaIVA.Nature = StIVA.natura
 
@@ -430,7 +430,7 @@ Partial Public Class frm_FTE_DettaglioFV
                     If Not AppHelpers.IsFormattedCode(RowAliquotaIVA.VatCode) Or Val(RowAliquotaIVA.VatCode) = 0 Then
                         Dim StIVA As frm_FTE_Import_FTELE_XML.VatCodeEntry
                         StIVA = pubCallerForm.listaCodIVA.Find(AddressOf RowAliquotaIVA.MatchesVatCode)
-                        If StIVA.codIVA IsNot Nothing Then
+                        If StIVA.VatCode IsNot Nothing Then
 
                             DeskIVA = StIVA.deskIVA
                             RowAliquotaIVA.Nature = StIVA.natura
@@ -438,8 +438,8 @@ Partial Public Class frm_FTE_DettaglioFV
                         Else
 
                             StIVA = pubCallerForm.listaCodIVA.Find(AddressOf RowAliquotaIVA.MatchesNature)
-                            If StIVA.codIVA IsNot Nothing Then
-                                RowAliquotaIVA.VatCode = StIVA.codIVA
+                            If StIVA.VatCode IsNot Nothing Then
+                                RowAliquotaIVA.VatCode = StIVA.VatCode
                                 DeskIVA = StIVA.deskIVA
                                 RowAliquotaIVA.Nature = StIVA.natura
                             End If

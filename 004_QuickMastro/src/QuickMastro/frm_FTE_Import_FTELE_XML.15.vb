@@ -1133,7 +1133,7 @@ Namespace QuickMastro
                                             End If
 
                                             If listaFATTURE(invoiceIndex).IsFAI Then WriteFatturaRecords(invoiceIndex, bodyIndex, documentDate, registrationDate, competenceDate, registerIndex, registerType, isCreditNote, documentNumber, competenceMonth, supplierAccount, supplierName, documentTotal, totalVat, rows, rowRates, rowDescriptions, protocolNumber)
-                                            If listaFATTURE(invoiceIndex).IsFARC Then WriteFarcRecords(invoiceIndex, bodyIndex, documentDate, registrationDate, competenceDate, registerIndex, registerType, isCreditNote, documentNumber, competenceMonth, supplierAccount, supplierName, documentTotal, totalVat, rows, rowRates, rowDescriptions, protocolNumber)
+                                            If listaFATTURE(invoiceIndex).IsFARC Then WriteFatturaRecords(invoiceIndex, bodyIndex, documentDate, registrationDate, competenceDate, registerIndex, registerType, isCreditNote, documentNumber, competenceMonth, supplierAccount, supplierName, documentTotal, totalVat, rows, rowRates, rowDescriptions, protocolNumber)
                                             If listaFATTURE(invoiceIndex).IsFAES Then ExportFatturaRecords(invoiceIndex, bodyIndex, documentDate, registrationDate, competenceDate, registerIndex, registerType, isCreditNote, documentNumber, competenceMonth, supplierAccount, supplierName, documentTotal, totalVat, rows, rowRates, rowDescriptions, protocolNumber)
 
                                             If registerType = StringTable.GetString2(64) Then

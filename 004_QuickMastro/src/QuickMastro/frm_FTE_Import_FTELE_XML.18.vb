@@ -292,7 +292,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
     Private Sub OnOpenPredefinedClick(sender As Object, e As EventArgs)
         Dim _Fmod As New DateEntry.DateEntryForm
         _Fmod.ShowDialog(Me)
-        frmDBListAliqIVA_PredForFV()
+        LoadAliquotGrid()
     End Sub
 
     Private Sub OnRegisterPredefinedClick(sender As Object, e As EventArgs)

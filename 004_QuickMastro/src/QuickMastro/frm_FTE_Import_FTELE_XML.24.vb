@@ -42,8 +42,8 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 .RowCount = 0
                 .Cols = 9
                 .IsNewTable = True
-                .Font = New System.Drawing.Font(mdlGrafica.fgKDFground, 7, System.Drawing.FontStyle.Bold)
-                .DefaultCellStyle.Font = New System.Drawing.Font(mdlGrafica.fgKDFground, 7, System.Drawing.FontStyle.Regular)
+                .Font = New System.Drawing.Font(Me.Font.Name, 7, System.Drawing.FontStyle.Bold)
+                .DefaultCellStyle.Font = New System.Drawing.Font(Me.Font.Name, 7, System.Drawing.FontStyle.Regular)
                 .HeaderTextValue(0, What("Aliq.IVA"))
                 .HeaderTextValue(1, What("Natura"))
                 .HeaderTextValue(2, What("Cod."))
@@ -306,7 +306,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 txtCodRicavoPred_CO2.Text = "" Or txtCodIncasso2.Text = "" Or
                 txtCodIncasso3.Text = "" Then
 
-                MsgBox(What("Definire tutti i conti in 'Corrispettivi'"), MsgBoxStyle.Critical, ModTwain.gstrNS)
+                MsgBox(What("Definire tutti i conti in 'Corrispettivi'"), MsgBoxStyle.Critical, SessionState.AppState.MessageBoxTitle)
 
                 Me.tabControlMain.SelectedIndex = 3
 
@@ -321,7 +321,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             ElseIf txtCodIncaElettr1.Text = "" Or txtCodIncaElettr2.Text = "" Or
                 txtCodIncaElettr3.Text = "" Or txtCodIncaElettr4.Text = "" Then
 
-                MsgBox(What("Definire tutti i conti in 'Incas. Elettr.'"), MsgBoxStyle.Critical, ModTwain.gstrNS)
+                MsgBox(What("Definire tutti i conti in 'Incas. Elettr.'"), MsgBoxStyle.Critical, SessionState.AppState.MessageBoxTitle)
 
                 Me.tabControlMain.SelectedIndex = 5
 
@@ -334,7 +334,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             ElseIf txtCodIncaTicket1.Text = "" Or txtCodIncaTicket2.Text = "" Or
                    txtCodIncaTicket3.Text = "" Or txtCodIncaTicket4.Text = "" Then
 
-                MsgBox(What("Definire tutti i conti in 'Incas. A mezzo Ticket'"), MsgBoxStyle.Critical, ModTwain.gstrNS)
+                MsgBox(What("Definire tutti i conti in 'Incas. A mezzo Ticket'"), MsgBoxStyle.Critical, SessionState.AppState.MessageBoxTitle)
 
                 ' Both the electronic and ticket groups send the user to tab 5.
                 Me.tabControlMain.SelectedIndex = 5

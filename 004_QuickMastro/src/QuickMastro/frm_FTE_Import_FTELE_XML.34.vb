@@ -275,7 +275,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
 
                                 'cerco il codice IVA partendo dalla percentuale ...
-                                Dim codPercentuale As VatCodeEntry = listaCodIVA.Find(Function(x) x.aliquotaIVA = NumericRate)
+                                Dim codPercentuale As VatCodeEntry = listaCodIVA.Find(Function(x) x.deskIVA = NumericRate)
                                 If codPercentuale.VatCode IsNot Nothing Then
                                     ' From here the VAT detail holds the VAT code's value instead
                                     ' of the percentage, while NumericRate still holds the

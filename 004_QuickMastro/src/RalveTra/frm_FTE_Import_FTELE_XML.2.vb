@@ -452,7 +452,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 ' resource values or not a formatted code. Any other formatted code is accepted as
                 ' is and summed per code into listaCodAcc.
                 If Not (codIVA <> Resources2.StringTable.GetString2(31134) AndAlso codIVA <> Resources2.StringTable.GetString2(1464) AndAlso codIVA <> Resources2.StringTable.GetString2(1580)) OrElse Not AmountTools.AppHelpers.IsFormattedCode(line.AliquotaIVA) Then
-                    Dim istanzaIVA As VatCodeEntry = listaCodIVA.Find(Function(x) x.percIVA = line.AliquotaIVA.Trim)
+                    Dim istanzaIVA As VatCodeEntry = listaCodIVA.Find(Function(x) x.deskIVA = line.AliquotaIVA.Trim)
                     ' On a match, the row's code becomes the table's VatCode, and both arrays' VAT
                     ' field takes the entry's deskIVA text in place of the amount.
                     If istanzaIVA.VatCode IsNot Nothing Then
@@ -795,7 +795,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                         ' The bank code is set in this order: txtCodIncassi, then the payment-mode
                         ' mapping, then the IBAN mapping. A matched IBAN therefore wins.
                         If _importItemList.Count > 0 And myCod <> "" Then
-                            Dim myCodLIST As Integer = _importItemList.FindIndex(Function(x) x.CODICE_TROVATO = myCod)
+                            Dim myCodLIST As Integer = _importItemList.FindIndex(Function(x) x.SourceCode = myCod)
                             If Not myCodLIST < 0 Then DETT.BankCode = _importItemList(myCodLIST).MappedBankCode
                         End If
 
