@@ -23,7 +23,7 @@ Partial Public Module Mod_VARIE_ETS
     Private ReadOnly Property F_RATA_DATA As String = StringTable.GetString2(803954)
     Private ReadOnly Property F_RATA_IMP As String = StringTable.GetString2(28878)
     Private ReadOnly Property F_NOTE_KEY As String = StringTable.GetString2(801900)
-    Private ReadOnly Property CodeFormat As String = StringTable.GetString2(356452)
+    Private Const CodeFormat As String = "000000000" ' subscription and instalment numbers, as wide as the member codes
 
     ''' <summary>Folder of the ETS attachments of the current company.</summary>
     Public ReadOnly Property EtsAllegatiDir As String
@@ -119,12 +119,12 @@ Partial Public Module Mod_VARIE_ETS
         OpenIfClosed(Global.Data.BatchRunner.Setting132, AddressOf Global.Data.BatchRunner.ProcessTertiaryBatch2)
         OpenIfClosed(Global.Data.BatchRunner.Setting134, AddressOf Global.Data.BatchRunner.ProcessQuinaryBatch)
         Dim prev As Integer = sx_Select(Global.Data.BatchRunner.Setting132)
-        Dim dScad As String = scadenza.ToString("dd/MM/yyyy")
+        Dim dScad As String = scadenza.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
         If Not GoToCode(F_ABB_COD, codQuota) Then sx_AppendBlank() : Put(F_ABB_COD, codQuota)
         Put(F_CODANA, codAna)
         Put(F_ABB_TIPO, (tipologia & Space(3)).Substring(0, 3).Trim)
         Put(F_ABB_TOT, Str(importo))
-        Put(F_ABB_INI, Today.ToString("dd/MM/yyyy"))
+        Put(F_ABB_INI, Today.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture))
         Put(F_ABB_END, dScad)
         Put(F_ABB_NOTE, nota)
         sx_Select(Global.Data.BatchRunner.Setting134)
@@ -186,7 +186,7 @@ Partial Public Module Mod_VARIE_ETS
             Else
                 d = d0.AddDays(n) : n = 1
             End If
-            result.Add(d.ToString("dd/MM/yyyy"))
+            result.Add(d.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture))
             If n = 1 Then Exit For
         Next
         Return result
