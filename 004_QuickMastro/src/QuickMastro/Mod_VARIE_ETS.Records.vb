@@ -4,6 +4,7 @@
 '  - subscriptions: area Setting132 (ProcessTertiaryBatch2), instalments: area Setting134
 '    (ProcessQuinaryBatch), with the field keys SaveNewSubscription writes;
 '  - notes: area Setting125 (RunPrimaryTagSync), keyed by field #801900;
+'  - instructors' events: area Setting133 (ProcessQuaternaryBatch2), keyed by EventID;
 '  - attachments: files under EtsAllegatiDir, one folder per archive key.
 Imports Apollo.ApolloAPI
 Imports ApolloFormatting
@@ -338,6 +339,25 @@ Partial Public Module Mod_VARIE_ETS
     Public Sub rll_ETS_APRI_ALLEGATO(path As String, isPicked As Boolean)
         Dim full As String = If(isPicked, path, AllegatoPath(path))
         If IO.File.Exists(full) Then Process.Start(full)
+    End Sub
+
+    ''' <summary>The next event number of the instructors' event table (the selected area): the highest EventID plus one.</summary>
+    Public Function rll_ETS_NextNumEvento() As String
+        Dim max As Double = 0
+        sx_GoTop()
+        Do Until sx_Eof()
+            If Not sx_Deleted() Then max = Math.Max(max, Val(Fld("EventID")))
+            sx_Skip(1)
+        Loop
+        Return (max + 1).ToString(CodeFormat)
+    End Function
+
+    ''' <summary>Deletes event codEvento from the instructors' event table (area Setting133).</summary>
+    Public Sub rll_ETS_CancellaEvento(codEvento As String)
+        If codEvento.Trim = "" OrElse Not Global.Data.BatchRunner.ProcessQuaternaryBatch2(StringTable.GetString2(70), True) Then Exit Sub
+        sx_Select(Global.Data.BatchRunner.Setting133)
+        DeleteWhere("EventID", codEvento)
+        CloseArea(Global.Data.BatchRunner.Setting133)
     End Sub
 
     ''' <summary>Unlinks child codFiglio from parent codGenitore: the parent codes in the child's member record are cleared.</summary>
