@@ -4,6 +4,7 @@
 '  - subscriptions: area Setting132 (ProcessTertiaryBatch2), instalments: area Setting134
 '    (ProcessQuinaryBatch), with the field keys SaveNewSubscription writes;
 '  - notes: area Setting125 (RunPrimaryTagSync), keyed by field #801900;
+'  - instructors' events: area Setting133 (ProcessQuaternaryBatch2), keyed by EventID;
 '  - attachments: files under EtsAllegatiDir, one folder per archive key.
 Imports Apollo.ApolloAPI
 Imports ApolloFormatting
@@ -23,7 +24,7 @@ Partial Public Module Mod_VARIE_ETS
     Private ReadOnly Property F_RATA_DATA As String = StringTable.GetString2(803954)
     Private ReadOnly Property F_RATA_IMP As String = StringTable.GetString2(28878)
     Private ReadOnly Property F_NOTE_KEY As String = StringTable.GetString2(801900)
-    Private ReadOnly Property CodeFormat As String = StringTable.GetString2(356452)
+    Private Const CodeFormat As String = "000000000" ' subscription and instalment numbers, as wide as the member codes
 
     ''' <summary>Folder of the ETS attachments of the current company.</summary>
     Public ReadOnly Property EtsAllegatiDir As String
@@ -119,12 +120,12 @@ Partial Public Module Mod_VARIE_ETS
         OpenIfClosed(Global.Data.BatchRunner.Setting132, AddressOf Global.Data.BatchRunner.ProcessTertiaryBatch2)
         OpenIfClosed(Global.Data.BatchRunner.Setting134, AddressOf Global.Data.BatchRunner.ProcessQuinaryBatch)
         Dim prev As Integer = sx_Select(Global.Data.BatchRunner.Setting132)
-        Dim dScad As String = scadenza.ToString("dd/MM/yyyy")
+        Dim dScad As String = scadenza.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
         If Not GoToCode(F_ABB_COD, codQuota) Then sx_AppendBlank() : Put(F_ABB_COD, codQuota)
         Put(F_CODANA, codAna)
         Put(F_ABB_TIPO, (tipologia & Space(3)).Substring(0, 3).Trim)
         Put(F_ABB_TOT, Str(importo))
-        Put(F_ABB_INI, Today.ToString("dd/MM/yyyy"))
+        Put(F_ABB_INI, Today.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture))
         Put(F_ABB_END, dScad)
         Put(F_ABB_NOTE, nota)
         sx_Select(Global.Data.BatchRunner.Setting134)
@@ -186,7 +187,7 @@ Partial Public Module Mod_VARIE_ETS
             Else
                 d = d0.AddDays(n) : n = 1
             End If
-            result.Add(d.ToString("dd/MM/yyyy"))
+            result.Add(d.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture))
             If n = 1 Then Exit For
         Next
         Return result
@@ -338,6 +339,25 @@ Partial Public Module Mod_VARIE_ETS
     Public Sub rll_ETS_APRI_ALLEGATO(path As String, isPicked As Boolean)
         Dim full As String = If(isPicked, path, AllegatoPath(path))
         If IO.File.Exists(full) Then Process.Start(full)
+    End Sub
+
+    ''' <summary>The next event number of the instructors' event table (the selected area): the highest EventID plus one.</summary>
+    Public Function rll_ETS_NextNumEvento() As String
+        Dim max As Double = 0
+        sx_GoTop()
+        Do Until sx_Eof()
+            If Not sx_Deleted() Then max = Math.Max(max, Val(Fld("EventID")))
+            sx_Skip(1)
+        Loop
+        Return (max + 1).ToString(CodeFormat)
+    End Function
+
+    ''' <summary>Deletes event codEvento from the instructors' event table (area Setting133).</summary>
+    Public Sub rll_ETS_CancellaEvento(codEvento As String)
+        If codEvento.Trim = "" OrElse Not Global.Data.BatchRunner.ProcessQuaternaryBatch2(StringTable.GetString2(70), True) Then Exit Sub
+        sx_Select(Global.Data.BatchRunner.Setting133)
+        DeleteWhere("EventID", codEvento)
+        CloseArea(Global.Data.BatchRunner.Setting133)
     End Sub
 
     ''' <summary>Unlinks child codFiglio from parent codGenitore: the parent codes in the child's member record are cleared.</summary>
