@@ -36,6 +36,23 @@ Partial Public Class frm_ETS_AltriDonatori
     Private ReadOnly m_sSCADENZA As String = StringTable.GetString2(803954)
     Private ReadOnly m_sTOTALE_RATA As String = StringTable.GetString2(28878)
 
+    Public Sub New()
+        InitializeComponent()
+        AddHandler btnCreaCodFiscale.MouseClick, AddressOf OnGenerateFiscalCodeClick
+        AddHandler btnSalvaAbbonamento.MouseClick, AddressOf OnSaveClick
+        AddHandler VisibleChanged, AddressOf OnVisibleChangedRefresh
+        AddHandler Shown, AddressOf OnShownRefresh
+        AddHandler txtTotaleNewAbb.TextChanged, AddressOf OnTotalTextChanged
+        AddHandler cmbModPagamento.SelectedIndexChanged, AddressOf OnInstallmentCountChanged
+        AddHandler txtSingolaRataNewAbb.Leave, AddressOf OnInstallmentLeave
+        AddHandler btnExit.MouseClick, AddressOf OnCloseClick
+        AddHandler KeyPress, AddressOf OnEscapeKeyPress
+        KeyPreview = True
+        pubIsNewRecord = True
+        pubCodAna = ""
+        pubCODALTRI = ""
+    End Sub
+
     ''' <summary>Loads donor strCodice (its record and its registry record) into the detail tab.</summary>
     Private Sub ModificaRecord(strCodice As String)
         pubIsNewRecord = False
@@ -76,7 +93,7 @@ Partial Public Class frm_ETS_AltriDonatori
         _deletedSubscriptions = New List(Of Mod_VARIE_ETS.clsAbbonamenti)
         cmbListaAbbonamenti.Items.Clear()
         cmbModPagamento.Items.Clear()
-        If SyncFirstStream("", True) Then
+        If RunQuaternaryTagSync("", True) Then
             sx_GoTop()
             Do While sx_Eof() = 0
                 Dim codice As String = sx_GetString(StringTable.GetString2(31266)).Trim

@@ -6,6 +6,36 @@ Imports Resources2
 
 Namespace QuickMastro
 Partial Public Class frm_ETS_Cariche
+    Public Sub New()
+        InitializeComponent()
+        AddHandler btnSalva.MouseClick, AddressOf SaveButtonClick
+        AddHandler btnFiltra.MouseClick, AddressOf Ricarica_MouseClick
+        AddHandler txtSOB.Leave, AddressOf SanitizeSobText
+        AddHandler txtCOB.Leave, AddressOf SanitizeCobText
+        AddHandler txtPOB.Leave, AddressOf SanitizePobText
+        AddHandler txtIndirizzo.Leave, AddressOf SanitizeIndirizzoText
+        AddHandler txtCitta.Leave, AddressOf SanitizeCittaText
+        AddHandler txtProvincia.Leave, AddressOf SanitizeProvinciaText
+        AddHandler txtStato.Leave, AddressOf SanitizeStatoText
+        AddHandler txtCodiceFiscale.Validating, AddressOf StripNonAlphanumericFiscalCode
+        AddHandler gridLista.CellDoubleClick, Sub(s As Object, e As DataGridViewCellEventArgs)
+                                                  If e.RowIndex >= 0 Then ModificaRecord(gridLista.TextMatrix(e.RowIndex, 0).Trim)
+                                              End Sub
+        AddHandler btnExit.MouseClick, Sub() Close()
+        pubIsNewRecord = True
+        pubCodAna = ""
+        pubCODCARICA = ""
+        If RunQuaternaryTagSync("", False) Then
+            sx_GoTop()
+            Do While sx_Eof() = 0
+                If sx_GetString(StringTable.GetString2(240000)).Contains(StringTable.GetString2(807406)) Then cmbTipologia.Items.Add(sx_GetString(StringTable.GetString2(31266)).Trim & " " & sx_GetString(StringTable.GetString2(31282)).Trim)
+                sx_Skip(1)
+            Loop
+            sx_Close()
+        End If
+        LoadData()
+    End Sub
+
     Private Shared Function DateOrToday(text As String) As Date
         Dim d As Date
         Return If(Date.TryParseExact(text.Trim, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, d), d, Today)

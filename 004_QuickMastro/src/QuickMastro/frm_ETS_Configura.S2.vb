@@ -40,7 +40,7 @@ Partial Public Class frm_ETS_Configura
     ''' its kind), the mail settings (records 1 and 2), the five e-mail templates and the receipt layout.
     ''' With confirm, a message tells the user when it is done.</summary>
     Private Sub Registra(confirm As Boolean)
-        If Data.BatchRunner.SyncFirstStream(StringTable.GetString2(70), True) Then
+        If Data.BatchRunner.RunQuaternaryTagSync(StringTable.GetString2(70), True) Then
             sx_Zap()
             Dim simple() As Object = {562218, gridProfessioni, 820404, gridIstruttori, 820414, gridSponsor, 800074, gridAltri, 807406, gridCariche}
             For g As Integer = 0 To simple.Length - 1 Step 2

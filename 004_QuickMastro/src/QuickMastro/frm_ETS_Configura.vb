@@ -19,7 +19,7 @@ Partial Class frm_ETS_Configura
         ' First pass over the records collects only the payment-method entries. If the batch
         ' cannot be run, the list keeps just its starting text and the drop-down offers no payment
         ' methods.
-        If Data.BatchRunner.SyncFirstStream("", True) Then
+        If Data.BatchRunner.RunQuaternaryTagSync("", True) Then
             sx_CloseIndexes()
             Dim XX As Integer = 1
 
@@ -709,7 +709,7 @@ Partial Class frm_ETS_Configura
 
         ' Second pass runs the batch again from the start, because the first pass closed it. If
         ' the batch fails here, every grid stays with no rows and no blank rows.
-        If Data.BatchRunner.SyncFirstStream("", True) Then
+        If Data.BatchRunner.RunQuaternaryTagSync("", True) Then
             Dim Descr, Prov, VirtualeRif As String
             Dim taxid As String
             Dim quota As Double

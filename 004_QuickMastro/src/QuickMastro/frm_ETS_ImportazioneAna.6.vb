@@ -50,7 +50,7 @@ Partial Public Class frm_ETS_ImportazioneAna
         With gridLista
             Dim ETSx1 As String = "ETS_ANA"
             If RunSecondaryTagSync(cETSANA, True) = True Then
-                If RunQuaternaryTagSync(cETSANA, True) = True Then
+                If SyncThirdStream(cETSANA, True) = True Then
 
                     Dim NumRec As Integer = sx_RecCount()
                     ' In the demo edition more than 30 existing records aborts and closes the
@@ -249,7 +249,7 @@ Partial Public Class frm_ETS_ImportazioneAna
 
                             ' The membership record is keyed by the person's PRG; an empty table
                             ' starts its own numbering at 0000001.
-                            sx_Select(BatchRunner.Setting128)
+                            sx_Select(BatchRunner.Setting124)
                             sx_SetOrder(sx_TagArea("ABC"))
                             If sx_RecCount() = 0 Then
                                 ETSrisu = (1).ToString("0000000")
@@ -296,7 +296,7 @@ Partial Public Class frm_ETS_ImportazioneAna
 
                                 ' The record positioned above, new or found, is the one these
                                 ' writes land on.
-                                sx_Select(BatchRunner.Setting128)
+                                sx_Select(BatchRunner.Setting124)
                                 sx_Replace("TEL_NUM", 1024, ToDefaultBytes(ETS_Telefono))
                                 ' Email is written only when present, so an existing address is
                                 ' kept when the column is blank.

@@ -41,6 +41,54 @@ Partial Public Class frm_ETS_ImportazioneAna
     Private ReadOnly f_ETSCOD_NOTE As String = Resources2.StringTable.GetString2(801918)
     Private ReadOnly f_ETSCOD_MEMO As String = Resources2.StringTable.GetString2(240000)
 
+    Public Sub New()
+        InitializeComponent()
+        _settingsFilePath = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ETS_ImportazioneAna.json")
+        _comboSelections = New Dictionary(Of String, Integer)
+        ' One import per archive: members, cardholders, other donors, instructors.
+        AddHandler btnImportaSoci.MouseClick, AddressOf ImportListRows
+        AddHandler btnImportaTes.MouseClick, AddressOf ImportAnagraficaMouseClick
+        AddHandler btnImportaAltri.MouseClick, AddressOf ImportRecordsMouseDown
+        AddHandler cmdImportaIstruttori.MouseClick, AddressOf ImportButtonMouseClick
+        AddHandler btnFiltra.MouseClick, AddressOf LoadFileClick
+        AddHandler btnAnnulla.MouseClick, AddressOf HideOnMouseClick
+        AddHandler KeyPress, AddressOf TabIdx_KeyPress
+        KeyPreview = True
+        ' Instructor kinds for the instructors' import, cardholder subscription types for the rows' type cell.
+        If Data.BatchRunner.RunQuaternaryTagSync("", False) Then
+            Apollo.ApolloAPI.sx_GoTop()
+            Do While Apollo.ApolloAPI.sx_Eof() = 0
+                Dim kind As String = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(240000))
+                Dim item As New Mod_VARIE_ETS.clsAbbonamenti With {.strCodice = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31266)).Trim, .strDesk = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31282)).Trim}
+                If kind.Contains(Resources2.StringTable.GetString2(820404)) Then cmbTipologiaIstruttore.Items.Add(item.strCodice & " " & item.strDesk)
+                If kind.Contains(Resources2.StringTable.GetString2(820424)) Then lstABBONAMENTI.Add(item)
+                Apollo.ApolloAPI.sx_Skip(1)
+            Loop
+            Apollo.ApolloAPI.sx_Close()
+        End If
+    End Sub
+
+    ''' <summary>Reads the chosen text/CSV/worksheet file into the grid (with the separator typed, ";" when
+    ''' none), then offers its columns in every mapping combo (item 0 = no column, item n = column n-1) and
+    ''' restores the mapping saved last time.</summary>
+    Private Sub LoadFileClick(sender As Object, e As MouseEventArgs)
+        Using fd As New OpenFileDialog With {.Filter = "CSV / Excel|*.csv;*.txt;*.xls;*.xlsx|Tutti i file|*.*"}
+            If fd.ShowDialog() <> DialogResult.OK Then Exit Sub
+            Dim sep As Char = If(txtSeparatore.Text.Trim <> "", txtSeparatore.Text.Trim()(0), ";"c)
+            If Not CsvSupport.ExcelExport.LoadFileIntoGrid(fd.FileName, gridLista, False, sep) Then Exit Sub
+        End Using
+        Dim heads As New List(Of String) From {""}
+        For c As Integer = 0 To gridLista.ColumnCount - 1
+            heads.Add((c + 1).ToString & " - " & If(gridLista.RowCount > 0, gridLista.TextMatrix(0, c).Trim, ""))
+        Next
+        For Each cb In GroupBoxCB.Controls.OfType(Of ComboBox)().Where(Function(x) x IsNot cmbTipologiaIstruttore)
+            cb.Items.Clear()
+            cb.Items.AddRange(heads.ToArray())
+            cb.SelectedIndex = 0
+        Next
+        LoadComboSelections()
+    End Sub
+
     ''' <summary>Subscription types a row's type cell is matched against (code first, then description).</summary>
     Private lstABBONAMENTI As New List(Of Mod_VARIE_ETS.clsAbbonamenti)
 

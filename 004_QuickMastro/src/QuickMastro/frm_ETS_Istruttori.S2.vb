@@ -16,5 +16,21 @@ Partial Public Class frm_ETS_Istruttori
     Private ReadOnly Txt_08a7764893d643a8a4aa6bf7b9d05128 As String = StringTable.GetString2(801508)
     ''' <summary>Row colours of the events grid, by the index stored in Colore (cmbEventColor's index).</summary>
     Private Shared ReadOnly ETS_COLORS As String() = {"White", "LightYellow", "LightGreen", "LightBlue", "LightPink", "Orange", "LightGray", "Khaki"}
+    Public Sub New()
+        InitializeComponent()
+        cmbEventColor.Items.AddRange(ETS_COLORS)
+        AddHandler cmbEventColor.DrawItem, AddressOf cmbEventColor_DrawItem
+        AddHandler chkEventoSettimanale.CheckedChanged, AddressOf ToggleWeekdayPanel
+        AddHandler btnSalvaEvento.MouseClick, AddressOf SaveEvent
+        AddHandler gridEventi.CellContentClick, AddressOf GridEventi_CellContentClick
+        AddHandler btnStampa.MouseClick, AddressOf GridLista_MouseClick
+        AddHandler DTP_EventoOra_INI.ValueChanged, AddressOf DTP_EventoOra_INI_ValueChanged
+        AddHandler MouseDoubleClick, AddressOf Form_MouseDoubleClick
+        AddHandler KeyPress, AddressOf Form_KeyPress
+        KeyPreview = True
+        pubIsNewRecord = True
+        pubCodAna = ""
+    End Sub
+
 End Class
 End Namespace

@@ -36,6 +36,61 @@ Partial Public Class frm_ETS_Sponsor
     Private ReadOnly FINETTA As String = StringTable.GetString2(1308)
     Private ReadOnly msg_Avviso As String = StringTable.GetString2(1720)
 
+    Public Sub New()
+        InitializeComponent()
+        AddHandler gridLista.CellDoubleClick, AddressOf OnGridCellDoubleClick
+        AddHandler TabControlMenu.SelectedIndexChanged, AddressOf OnTabSelectedIndexChanged
+        AddHandler btnEliminaRecord.MouseClick, AddressOf OnDeleteClick
+        AddHandler cmdCercaCF.MouseClick, AddressOf OnSearchClick
+        AddHandler chkRecesso.CheckedChanged, AddressOf OnWithdrawnCheckedChanged
+        AddHandler chkPromemoria1.CheckedChanged, AddressOf OnReminder1CheckedChanged
+        AddHandler chkPromemoria2.CheckedChanged, AddressOf OnReminder2CheckedChanged
+        AddHandler btnCertificato1.MouseClick, AddressOf OnSelectFile1Click
+        AddHandler btnCertificato2.MouseClick, AddressOf OnSelectFile2Click
+        AddHandler btnShowAlleg1.MouseClick, AddressOf OnOpenFile1Click
+        AddHandler btnShowAlleg2.MouseClick, AddressOf OnOpenFile2Click
+        AddHandler txtCodiceFiscale.Leave, AddressOf OnFiscalCodeLeave
+        AddHandler btnStampa.MouseClick, AddressOf OnPrintClick
+        AddHandler btnSalvaAbbonamento.MouseClick, AddressOf OnSaveClick
+        AddHandler cmbModPagamento.SelectedIndexChanged, AddressOf OnPaymentModeChanged
+        AddHandler cmbListaAbbonamenti.SelectedIndexChanged, AddressOf OnSubscriptionListChanged
+        AddHandler txtSingolaRataNewAbb.Leave, AddressOf OnInstallmentsChanged
+        AddHandler gridAbbonamenti.CellClick, AddressOf OnGridCellClicked
+        AddHandler btnFiltra.MouseClick, Sub() LoadData()
+        AddHandler btnAnnulla.MouseClick, AddressOf cmdConferma_Click
+        AddHandler btnExit.MouseClick, Sub() Close()
+        LoadCatalogue()
+        ResetForm()
+        pubIsNewRecord = True
+        LoadData()
+    End Sub
+
+    ''' <summary>Sponsor kinds (the type and subscription lists) and payment methods, from the ETS catalogue.</summary>
+    Private Sub LoadCatalogue()
+        _subscriptions = New List(Of Mod_VARIE_ETS.clsAbbonamenti)
+        listModalitaPagamento = New List(Of Mod_VARIE_ETS.clsAbbonamenti)
+        If RunQuaternaryTagSync("", False) Then
+            sx_GoTop()
+            Do While sx_Eof() = 0
+                Dim item As New Mod_VARIE_ETS.clsAbbonamenti With {.strCodice = sx_GetString(StringTable.GetString2(31266)).Trim, .strDesk = sx_GetString(StringTable.GetString2(31282)).Trim,
+                    .dImporto = Val(sx_GetString(StringTable.GetString2(28878))), .sGiorni = sx_GetString(StringTable.GetString2(800060)).Trim}
+                Dim kind As String = sx_GetString(StringTable.GetString2(240000))
+                If kind.Contains(StringTable.GetString2(820414)) Then
+                    _subscriptions.Add(item)
+                    cmbListaAbbonamenti.Items.Add(item.strCodice & " " & item.strDesk)
+                    cmbTipologia.Items.Add(item.strCodice & " " & item.strDesk)
+                End If
+                If kind.Contains(StringTable.GetString2(800084)) Then
+                    item.iIndice = item.strCodice
+                    listModalitaPagamento.Add(item)
+                    cmbModPagamento.Items.Add(item.strCodice & " " & item.strDesk)
+                End If
+                sx_Skip(1)
+            Loop
+            sx_Close()
+        End If
+    End Sub
+
     ''' <summary>Empties the detail tab: identity, contacts, dates, reminders, attachments and note.</summary>
     Private Sub ResetForm()
         RegistryCode = ""
