@@ -153,12 +153,12 @@ Namespace QuickMastro
                     SerieClientiFornit = ElectronicInvoiceImport.InvoiceUtilities.BuildCodeInfo("", False)
                 End If
                 ' The records below require a series code, so without one nothing is written.
-                If SerieClientiFornit.SeriesCode.Trim = "" Then
+                If SerieClientiFornit.KeyCode.Trim = "" Then
                     ApolloAPI.sx_CloseAll()
                     MsgBox(Resources2.StringTable.GetString2(948946), vbCritical, gDittaNome)
                     Return (False)
                 End If
-                ApolloAPI.sx_Select(CShort(Data.BatchRunner.CounterArea))
+                ApolloAPI.sx_Select(CShort(Data.BatchRunner.MainUseStatus))
                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30080)))
                 Dim pathZip As String = ""
 
@@ -261,7 +261,7 @@ Namespace QuickMastro
                 ApolloAPI.sx_AppendBlank()
                 ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(113424), 1024, ByteConverter.ToDefaultBytes(sPRMaxNumFiles))
                 ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(134974), 1024, ByteConverter.ToDefaultBytes(pubNUMREGISTRO.ToString(Resources2.StringTable.GetString2(1580))))
-                ApolloAPI.sx_Replace("79", 1024, ByteConverter.ToDefaultBytes(SerieClientiFornit.SeriesCode))
+                ApolloAPI.sx_Replace("79", 1024, ByteConverter.ToDefaultBytes(SerieClientiFornit.KeyCode))
                 ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(850150), 1024, ByteConverter.ToDefaultBytes(nomefornitura))
                 'IMPOSTO IL CAMPO DATA DI SISTEMA
                 ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(949372), 1024, ByteConverter.ToDefaultBytes(strDataServer))
@@ -280,7 +280,7 @@ Namespace QuickMastro
                         'GESTIONE STRUMENTO --->PER CORRETTO FUNZ.
                         ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(113424), 1024, ByteConverter.ToDefaultBytes(sPRMaxNumFiles))
                         ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(490636), 1024, ByteConverter.ToDefaultBytes(pubNUMREGISTRO.ToString(Resources2.StringTable.GetString2(1580))))
-                        ApolloAPI.sx_Replace("79", 1024, ByteConverter.ToDefaultBytes(SerieClientiFornit.SeriesCode))
+                        ApolloAPI.sx_Replace("79", 1024, ByteConverter.ToDefaultBytes(SerieClientiFornit.KeyCode))
                         ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(949428), 1024, ByteConverter.ToDefaultBytes(fileP7mpath))
 
                         'IMPOSTO IL CAMPO DATA DI SISTEMA
@@ -298,7 +298,7 @@ Namespace QuickMastro
                 ApolloAPI.sx_Close()
 
                 'AGGIORNAMENTO ROWCOUNT
-                ApolloAPI.sx_Select(CShort(Data.BatchRunner.CounterArea))
+                ApolloAPI.sx_Select(CShort(Data.BatchRunner.MainUseStatus))
                 ' Indexes are closed before querying. Each selected invoice row matching its
                 ' NPROGUNI is marked with the batch progressive.
                 ApolloAPI.sx_CloseIndexes()
@@ -324,7 +324,7 @@ Namespace QuickMastro
                 ' This summary record in the counter area holds the batch name, date, time and
                 ' progressive.
                 ApolloAPI.sx_AppendBlank()
-                ApolloAPI.sx_Replace("79", 1024, ByteConverter.ToDefaultBytes(SerieClientiFornit.SeriesCode))
+                ApolloAPI.sx_Replace("79", 1024, ByteConverter.ToDefaultBytes(SerieClientiFornit.KeyCode))
                 ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(134974), 1024, ByteConverter.ToDefaultBytes(pubNUMREGISTRO.ToString(Resources2.StringTable.GetString2(1580))))
 
                 'BILANCIO SYSTEMA CHIUSO

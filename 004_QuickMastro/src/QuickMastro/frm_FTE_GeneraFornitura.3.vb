@@ -109,7 +109,7 @@ Partial Public Class frm_FTE_GeneraFornitura
                     Dim mNomeFilePdf As String = dgwLISTA.TextMatrix(e.RowIndex, 16).Trim
 
                     If IO.File.Exists(mNomeFilePdf) Then
-                        ApriImmagine(mNomeFilePdf, "")
+                        AmountTools.AppHelpers.OpenFileExternally(mNomeFilePdf, "")
                     Else
                         MsgBox("Impossibile trovare il file " + mNomeFilePdf, MsgBoxStyle.Critical, ApplicationName)
                     End If

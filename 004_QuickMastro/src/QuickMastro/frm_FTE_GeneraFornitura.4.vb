@@ -7,9 +7,8 @@ Partial Public Class frm_FTE_GeneraFornitura
     Private Sub OnSaveFileClicked(sender As Object, e As EventArgs)
 
         Dim SFD1 As New SaveFileDialog
-        ' Takes characters 1-2, 4-5 and 7-10 of the issue date, so a separated day, month and
-        ' four-digit year become eight digits; shorter text just yields fewer characters.
-        SFD1.FileName = mdNOME_CLIENTE & frmFTE_SCHEDA_CLIENTE.txtGIORNO_DEL_MESE_FATTURAZIONE.Text & Mid(txtDATA_EMISSIONE.Text, 1, 2) & Mid(txtDATA_EMISSIONE.Text, 4, 2) & Mid(txtDATA_EMISSIONE.Text, 7, 4)
+        ' The supply name followed by today's date as eight digits (ddMMyyyy).
+        SFD1.FileName = txtNomeFornitura.Text.Trim & Now.ToString("ddMMyyyy")
         SFD1.Filter = Resources2.StringTable.GetString2(45016)
         SFD1.Title = Resources2.StringTable.GetString2(16970)
         On Error Resume Next
