@@ -291,12 +291,12 @@ Partial Friend Class InvoiceForm
 
                         ' A value in column 11 above 500 is a coded entry, not an amount. The part
                         ' above 500 is the article number to look up, so 512 becomes 12 before
-                        ' MyPutKey_ConV2_1. A value of exactly 500 stays an amount.
+                        ' FormatDecimal. A value of exactly 500 stays an amount.
                         If Val(Prezzo_Totale) > 500 Then
 
                             Newcodice_ = Val(Prezzo_Totale) - 500
 
-                            strDesk = AppHelpers.MyPutKey_ConV2_1(Newcodice_)
+                            strDesk = Formatting.AmountFormatter.FormatDecimal(Newcodice_)
 
                             ApolloAPI.sx_Select(BatchRunner.QuaternaryCursor)
                             If ApolloAPI.sx_Seek(strDesk) = 0 Then

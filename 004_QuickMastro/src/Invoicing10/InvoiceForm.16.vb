@@ -325,7 +325,7 @@ Partial Friend Class InvoiceForm
                     ' built from 3.
                     If Val(newO) > 500 Then
                         numSucc = Val(newO) - 500
-                        sucChiave = AmountTools.AppHelpers.MyPutKey_ConV2_1(numSucc)
+                        sucChiave = Formatting.AmountFormatter.FormatDecimal(numSucc)
                         ' The cursor is selected before each seek so that the seek runs against
                         ' this area.
                         sx_Select(Data.BatchRunner.QuaternaryCursor)

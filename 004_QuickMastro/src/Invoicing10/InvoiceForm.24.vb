@@ -283,10 +283,10 @@ Namespace Invoicing10
                             strImportoDescr = Trim(.TextMatrix(i, 11))
 
                             ' Only values above 500 are looked up. The key is built from the value
-                            ' minus 500, so 512 gives MyPutKey_ConV2_1(12).
+                            ' minus 500, so 512 gives FormatDecimal(12).
                             If Val(strImportoDescr) > 500 Then
                                 nCost = Val(strImportoDescr) - 500
-                                strImportoDescr = AmountTools.AppHelpers.MyPutKey_ConV2_1(nCost)
+                                strImportoDescr = Formatting.AmountFormatter.FormatDecimal(nCost)
 
                                 Dim strGetCapitoloFromNewMastro As String
 

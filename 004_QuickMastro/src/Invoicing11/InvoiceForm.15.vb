@@ -58,7 +58,7 @@ Partial Friend Class InvoiceForm
 					' becomes the lookup key. Rows with 500 or less keep their value.
 					If Val(DaPagare) > 500 Then
 						d = Val(DaPagare) - 500
-						vSigla = AmountTools.AppHelpers.MyPutKey_ConV2_1(d)
+						vSigla = Formatting.AmountFormatter.FormatDecimal(d)
 						'cerca il record
                         sx_Select(Data.BatchRunner.QuaternaryCursor)
 						' A seek result of 0 means no record was found. The user is warned, and a

@@ -341,7 +341,7 @@ Partial Friend Class InvoiceForm
                         ' and column 12 by the code type.
                         If Val(quantityText) > 500 Then
                             articleNumber = Val(quantityText) - 500
-                            articleKey = AppHelpers.MyPutKey_ConV2_1(articleNumber)
+                            articleKey = Formatting.AmountFormatter.FormatDecimal(articleNumber)
                             ' The area is reselected on each row so every seek runs against the
                             ' article table.
                             ApolloAPI.sx_Select(BatchRunner.QuaternaryCursor)

@@ -298,7 +298,7 @@ Partial Friend Class InvoiceForm
                         ' and the account is looked up by the resulting key.
                         Dim dbl As Decimal = CDec(Val(ftImporto) - 500)
                         Dim importoText As String = CStr(dbl)
-                        Dim ver As String = AmountTools.AppHelpers.MyPutKey_ConV2_1(importoText)
+                        Dim ver As String = Formatting.AmountFormatter.FormatDecimal(importoText)
                         dbl = CDec(importoText)
 
                         Dim sMastri As String = ver

@@ -248,7 +248,7 @@ Partial Friend Class InvoiceEntryForm
                     If Val(amountText) > 500 Then
                         amount = Val(amountText) - 500
                         Dim amountKeyText As String = amount
-                        Dim lookupResult As String = AppHelpers.MyPutKey_ConV2_1(amountKeyText)
+                        Dim lookupResult As String = Formatting.AmountFormatter.FormatDecimal(amountKeyText)
                         amount = amountKeyText
                         lookupKey = lookupResult
                         sx_Select(BatchRunner.QuaternaryCursor)

@@ -388,7 +388,7 @@ Partial Class InvoiceEntryForm
 
                         dblDeltaPr = Val(strCodFinUsca) - 500
 
-                        strOpScartoCod = AmountTools.AppHelpers.MyPutKey_ConV2_1(dblDeltaPr)
+                        strOpScartoCod = Formatting.AmountFormatter.FormatDecimal(dblDeltaPr)
 
                         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuaternaryCursor)
                         If Apollo.ApolloAPI.sx_Seek(strOpScartoCod) Then

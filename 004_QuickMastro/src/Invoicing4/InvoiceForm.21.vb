@@ -204,7 +204,7 @@ Partial Friend Class InvoiceForm
                     ' Lower values stay as they are.
                     If Val(sStr) > 500 Then
                         nCodice = Val(sStr) - 500
-                        sScontoPadre = AppHelpers.MyPutKey_ConV2_1(nCodice)
+                        sScontoPadre = Formatting.AmountFormatter.FormatDecimal(nCodice)
                         Call sx_Select(BatchRunner.QuaternaryCursor)
                         ' A missing discount is reported, and the row gets the fallback code text
                         ' instead.

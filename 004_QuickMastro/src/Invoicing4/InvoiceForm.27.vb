@@ -512,11 +512,11 @@ Partial Friend Class InvoiceForm
                 If Trim(.TextMatrix(lp_x, 0)) <> "" Then
                     lk_articolo = Trim(.TextMatrix(lp_x, 11))           'TxtCodMastro (oldiva)
                     ' Column 11 values above 500 encode a sub-account number as value minus 500;
-                    ' for example, 512 gives 12, which is passed to MyPutKey_ConV2_1. Rows at or below
+                    ' for example, 512 gives 12, which is passed to FormatDecimal. Rows at or below
                     ' 500 keep columns 11 and 12 unchanged.
                     If (Val(lk_articolo) > 500) Then
                         lp_importo_def = (Val(lk_articolo) - 500)
-                        SottoCodice = AmountTools.AppHelpers.MyPutKey_ConV2_1(lp_importo_def)
+                        SottoCodice = Formatting.AmountFormatter.FormatDecimal(lp_importo_def)
 
                         'Trovato il conto 2 riferito ad una sottovoce
                         Sx_Select(Data.BatchRunner.QuaternaryCursor)

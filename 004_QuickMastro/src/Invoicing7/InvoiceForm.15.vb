@@ -323,11 +323,11 @@ Namespace Invoicing7
                     If Trim(.TextMatrix(rj, 0)) <> "" Then
                         riferimento$ = Trim(.TextMatrix(rj, 11))
                         ' Values above 500 in column 11 hold a code offset by 500, not a price.
-                        ' For example, "512.00" gives prezzo 12, and MyPutKey_ConV2_1 turns that into
+                        ' For example, "512.00" gives prezzo 12, and FormatDecimal turns that into
                         ' the key to seek. Rows at 500 or below keep column 11 unchanged.
                         If Val(riferimento$) > 500 Then
                             prezzo = Val(riferimento$) - 500
-                            rt = AmountTools.AppHelpers.MyPutKey_ConV2_1(prezzo)
+                            rt = Formatting.AmountFormatter.FormatDecimal(prezzo)
                             riferimento$ = rt
                             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuaternaryCursor)
                             If Apollo.ApolloAPI.sx_Seek(riferimento$) = 0 Then

@@ -242,7 +242,7 @@ Partial Friend Class InvoiceForm
                         ' as 0 and is skipped.
                         If Val(vVal) > 500 Then
                             Impo = CDec(Val(vVal) - 500)
-                            vSearchKey = AppHelpers.MyPutKey_ConV2_1(Impo)
+                            vSearchKey = Formatting.AmountFormatter.FormatDecimal(Impo)
                             ' Seek works on the selected area, so the quaternary cursor is
                             ' selected again before each lookup.
                             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuaternaryCursor)

@@ -251,7 +251,7 @@ Partial Friend Class InvoiceForm
                     If Val(vDescont) > 500 Then
                         dnsconto = Val(vDescont) - 500
 
-                        snumfat = AppHelpers.MyPutKey_ConV2_1(dnsconto)
+                        snumfat = Formatting.AmountFormatter.FormatDecimal(dnsconto)
 
                         ' The cursor is reselected before each seek.
                         sx_Select(BatchRunner.QuaternaryCursor)

@@ -463,7 +463,7 @@ Partial Friend Class InvoiceForm
 				'in cValuta hanno inserito il conto per sbaglio
 				If Val(cValuta) > 500 Then
 					cDirectAliq = Val(cValuta) - 500
-					cBusta = AmountTools.AppHelpers.MyPutKey_ConV2_1(cDirectAliq)
+					cBusta = Formatting.AmountFormatter.FormatDecimal(cDirectAliq)
 					sx_Select(Data.BatchRunner.QuaternaryCursor)
 					If sx_Seek(cBusta) = 0 Then
 						QuickMastro.MsgBoxOverrides.MsgBox(GetString2(30088) & Str(cDirectAliq), MsgBoxStyle.Critical, GetString2(1720))

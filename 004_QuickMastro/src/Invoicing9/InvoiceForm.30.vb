@@ -274,12 +274,12 @@ A100:
                     Dim wsc14 As String
                     wsc14 = Trim(.TextMatrix(i, 11))
                     ' Column 11 values above 500 are lookup references, and the key is the value
-                    ' minus 500. For example, 503 seeks MyPutKey_ConV2_1(3) in the quaternary cursor.
+                    ' minus 500. For example, 503 seeks FormatDecimal(3) in the quaternary cursor.
                     If Val(wsc14) > 500 Then
 
                         Dim fix501 As Decimal
                         fix501 = Val(wsc14) - 500
-                        Dim fix502 As String = AmountTools.AppHelpers.MyPutKey_ConV2_1(fix501)
+                        Dim fix502 As String = Formatting.AmountFormatter.FormatDecimal(fix501)
                         Dim vcode As String = fix502
                         ApolloAPI.sx_Select(Data.BatchRunner.QuaternaryCursor)
                         ' A zero result from sx_Seek means no match, so the row gets the fallback
