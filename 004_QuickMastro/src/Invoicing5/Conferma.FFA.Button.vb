@@ -409,7 +409,7 @@ Namespace Invoicing5
                 lineVat = Math.Round(Val(AmountFormatter.NormalizeDecimalText(FlexFA.TextMatrix(tp, 4))), 2) ' iva
                 grandTotal = Math.Round(grandTotal + lineTaxable + lineVat, 2)
             Next
-            CalcolaImponibileAccessorioCommessa()
+            UpdateRateiGrid()
             Me.btnTotaleDinamico.Text = "Sto.Fatt." & AmountFormatter.FormatDecimal(grandTotal, 2) & " € "
             IsBusy = False
             ' True is returned whenever execution gets here, even when nothing was processed.

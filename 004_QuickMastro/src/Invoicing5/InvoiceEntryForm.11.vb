@@ -85,7 +85,7 @@ Namespace Invoicing5
             ' in this method assigns it. Its value comes only from this call or stays at its
             ' default. The grid loops below overwrite Part1 to Part5 and Part7.
             FillOutputVarsForLUD(purchaseRows, salesRows)
-            EmptyPieGrid()
+            UpdateRateiGrid()
             RecordKey = ""
             Dim checkResult As Short
             If mskNumFT.Text = "" Then

@@ -56,7 +56,7 @@ Namespace Invoicing5
             Dim MatrModelVendita(9) As RecordExporter.FixedCharLayoutOne
             Dim Str_Conti(9) As Object
             FillOutputVarsForLUD(MatrAcquisti, MatrModelVendita)
-            resetvariabili()
+            UpdateRateiGrid()
             RecordKey = ""
             Dim iEsito As Short
             '
