@@ -1,5 +1,4 @@
 Imports Apollo.ApolloAPI
-Imports Resources2
 
 Namespace Invoicing7
 Partial Friend Class InvoiceForm
