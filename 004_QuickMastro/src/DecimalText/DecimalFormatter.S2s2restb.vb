@@ -1,19 +1,23 @@
 Namespace DecimalText
 Partial Module DecimalFormatter
     ''' <summary>
-    ''' Fills data (rows from 1, columns 1 and 2) from the statement grid for the XBRL export: one row
-    ''' per grid line whose code (column 5) has at least 10 characters, column 1 the code and column 2
-    ''' the line's amount (column 1). The rows after the last one filled are blanked, so readers stop
+    ''' Fills data (rows from 1, columns 1 and 2) from the statement grid for the XBRL export. Each
+    ''' grid line whose code (column 5, sheet in characters 1-5, cell in 7-10) has at least 10
+    ''' characters gives two rows: its code with the current amount (column 1), and the code of the
+    ''' next cell (first cell character moved up by one, as the export's code rewrites do) with the
+    ''' previous amount (column 2). The rows after the last one filled are blanked, so readers stop
     ''' there.
     ''' </summary>
     Public Sub LoadGridData(ByVal grid As UC_FLEXGRID.UC_DataGridView, ByRef data(,) As String, ByVal mode As String)
         Dim n As Integer = 0
         For r As Integer = 0 To grid.RowCount - 1
             Dim code As String = If(grid.ColumnCount > 5, Trim(grid.TextMatrix(r, 5)), "")
-            If Len(code) > 9 AndAlso n < UBound(data, 1) Then
-                n += 1
-                data(n, 1) = code
-                data(n, 2) = Trim(grid.TextMatrix(r, 1))
+            If Len(code) > 9 AndAlso n + 1 < UBound(data, 1) Then
+                data(n + 1, 1) = code
+                data(n + 1, 2) = Trim(grid.TextMatrix(r, 1))
+                data(n + 2, 1) = Mid(code, 1, 6) & Chr(Asc(Mid(code, 7, 1)) + 1) & Mid(code, 8)
+                data(n + 2, 2) = Trim(grid.TextMatrix(r, 2))
+                n += 2
             End If
         Next
         For r As Integer = n + 1 To UBound(data, 1)

@@ -10,10 +10,10 @@ Friend Class CompanyRecord
 End Class
 
 Partial Friend Class ExportForm
-    ''' <summary>Current company: its data folder (client code + region) and VAT number, read when asked.</summary>
+    ''' <summary>Current company: its folder (client code + region + company folder) and VAT number, read when asked.</summary>
     Private ReadOnly Property rec_ditte As CompanyRecord
         Get
-            Return New CompanyRecord With {.pathDitta = AmountTools.AppHelpers.GetDataFolder(), .PartitaIVA = If(Trim(txtPIVAProp.Text) <> "", Trim(txtPIVAProp.Text), SessionState.AppState.VatNumber)}
+            Return New CompanyRecord With {.pathDitta = AmountTools.AppHelpers.GetDataFolder() & Trim(SessionState.AppState.SpacerTwenty), .PartitaIVA = If(Trim(txtPIVAProp.Text) <> "", Trim(txtPIVAProp.Text), SessionState.AppState.VatNumber)}
         End Get
     End Property
 
