@@ -3,10 +3,6 @@ Partial Module BatchRunner
     ' Openers the report builders call that the first commit neither defines nor names the file of:
     ' each opens the table of its own name the way OpenNamedTable does and leaves it selected.
     ''' <summary>Also leaves its work area in LastIndexThird, where ReportBuilder selects it.</summary>
-    Public Function RunDetailPass(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
-        LastIndexThird = CShort(OpenNamedTable("RunDetailPass", mode, askUser))
-        Return LastIndexThird > 0
-    End Function
     Public Function RunAnnotationBatch(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
         Return OpenNamedTable("RunAnnotationBatch", mode, askUser) > 0
     End Function

@@ -85,7 +85,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 
                                                 Dim curx As New InvoiceUtilities.RecordRef
                                                 curx.RecordNumber = sx_RecNo()
-                                                curx.Reference = Resources2.StringTable.GetString2(480)
+                                                curx.NewCode = Resources2.StringTable.GetString2(480)
                                                 lst.Add(curx)
 
                                             End If
@@ -133,7 +133,7 @@ Partial Public Class frm_FTE_ServiziTelematici
                                 ' A marked entry may have been deleted later in the same scan, and
                                 ' is then left alone.
                                 If sx_Deleted() = 0 Then
-                                    sx_Replace(Resources2.StringTable.GetString2(113442), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(tmp.Reference))
+                                    sx_Replace(Resources2.StringTable.GetString2(113442), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(tmp.NewCode))
                                     sx_Commit()
                                 End If
 
@@ -194,7 +194,7 @@ Partial Public Class frm_FTE_ServiziTelematici
                                     If cont > 0 Then
 
                                         cX.Code = (curNomeAnt.Substring(0, cont)) & Resources2.StringTable.GetString2(246420)
-                                        cX.Reference = curProgr_Anti
+                                        cX.NewCode = curProgr_Anti
                                         cX.Description = curTipoF
                                         cX.Status = curSerRic
                                         cX.Comment = curProgr_AAMMCOMM
@@ -250,7 +250,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 
                                     ' When either lookup fails, the defaults above are written and
                                     ' the two generated values are used.
-                                    If sx_Seek(tmp.Reference) Then
+                                    If sx_Seek(tmp.NewCode) Then
 
                                         Dim sPa As String = sx_GetString(Resources2.StringTable.GetString2(921680))
 
@@ -288,7 +288,7 @@ Partial Public Class frm_FTE_ServiziTelematici
                                         sAAMMCOMM = lastProgr_Antenna_Dispositivo.ToString(Resources2.StringTable.GetString2(103462))
                                     End If
 
-                                    sx_Replace(Resources2.StringTable.GetString2(113442), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(tmp.Reference))
+                                    sx_Replace(Resources2.StringTable.GetString2(113442), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(tmp.NewCode))
                                     sx_Replace(Resources2.StringTable.GetString2(949428), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(tmp.Code))
                                     sx_Replace(Resources2.StringTable.GetString2(490636), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(sSerRic))
                                     sx_Replace(Resources2.StringTable.GetString2(921698), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(tmp.Description))

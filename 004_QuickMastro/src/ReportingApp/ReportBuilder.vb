@@ -155,7 +155,7 @@ Namespace ReportingApp
                     flags(index) = StringTable.GetString2(360)
                 Next
 
-                BatchRunner.RunDetailPass("", True)
+                BatchRunner.ProcessThirdBatch("", True)
                 ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
                 ApolloAPI.sx_GoTop()
                 ' The body runs once before the first Eof test, so the first record is read even
