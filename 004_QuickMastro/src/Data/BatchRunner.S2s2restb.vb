@@ -2,7 +2,6 @@ Namespace Data
 Partial Module BatchRunner
     ' Openers the report builders call that the first commit neither defines nor names the file of:
     ' each opens the table of its own name the way OpenNamedTable does and leaves it selected.
-    ''' <summary>Also leaves its work area in LastIndexThird, where ReportBuilder selects it.</summary>
     Public Function RunAnnotationBatch(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
         Return OpenNamedTable("RunAnnotationBatch", mode, askUser) > 0
     End Function
