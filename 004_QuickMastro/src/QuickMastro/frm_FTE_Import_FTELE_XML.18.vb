@@ -272,9 +272,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
     End Sub
 
     Private Sub OnImportClick(sender As Object, e As EventArgs)
-        ' The import runs only when ImportFV returns True, and chkEsitoBlank is set before it
+        ' The import runs only when ImportFteXmlBatch returns True, and chkEsitoBlank is set before it
         ' starts.
-        If ImportFV() Then
+        If ImportFteXmlBatch() Then
             chkEsitoBlank.Checked = True
             StartImport()
         End If
