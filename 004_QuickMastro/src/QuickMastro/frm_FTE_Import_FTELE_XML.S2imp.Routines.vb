@@ -77,10 +77,26 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         If filtroPIVA <> "" AndAlso Not (pivaCess & "").ToUpper.Contains(filtroPIVA) AndAlso Not (cfCess & "").ToUpper.Contains(filtroPIVA) Then Exit Sub
         If ragSoc = "" Then ragSoc = cliRagSoc
         ft.IDPROG_RECORD = codiceCliente
-        ft.NUMOP = registro
-        ft.Index = listaFATTURE.Count
-        listaFATTURE.Add(ft)
+        AddInvoice(ft)
         percorso = fileXML
+    End Sub
+
+    ''' <summary>Adds a read invoice to listaFATTURE, numbering it, its bodies and summary rows as the grid rows refer to them.</summary>
+    Private Sub AddInvoice(ft As clsFTE_XML)
+        ft.Index = listaFATTURE.Count
+        If ft.IsFatturaOrdinaria Then
+            For b As Integer = 0 To ft.FTE_ORD.FatturaElettronicaBody.Count - 1
+                ft.FTE_ORD.FatturaElettronicaBody(b).Index = b
+                For j As Integer = 0 To ft.FTE_ORD.FatturaElettronicaBody(b).DatiBeniServizi.DatiRiepilogo.Count - 1
+                    ft.FTE_ORD.FatturaElettronicaBody(b).DatiBeniServizi.DatiRiepilogo(j).Index = j
+                Next
+            Next
+        Else
+            For b As Integer = 0 To ft.FTE_SEMP.FatturaElettronicaBody.Count - 1
+                ft.FTE_SEMP.FatturaElettronicaBody(b).Index = b
+            Next
+        End If
+        listaFATTURE.Add(ft)
     End Sub
 
     ''' <summary>Receipts mode: reads one daily-receipts file into listaCORRISPETTIVI.</summary>
@@ -118,6 +134,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
     ''' <summary>Purchase mode: the received invoices of the documents table, one grid row per body
     ''' (supplier account at BaseColumn+9 and name at BaseColumn+21, as the posting reads them).</summary>
     Private Sub LoadDataFA()
+        ConfigureImportGrid("")
         ResetCountProgr()
         If Data.BatchRunner.AcquirePrimaryHandle("") <> 0 Then
             sx_GoTop()
@@ -127,8 +144,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                     Dim ft As New clsFTE_XML
                     If ft.ReadXML(fileXML, False) = "" Then
                         ft.IDPROG_RECORD = sx_GetString("Iddoc").TrimEnd
-                        ft.Index = listaFATTURE.Count
-                        listaFATTURE.Add(ft)
+                        AddInvoice(ft)
                     End If
                 End If
                 sx_Skip(1)
