@@ -73,7 +73,7 @@ Public Class PartF_ReportTests
                 Apollo.ApolloAPI.sx_PutDouble(f(2), 1)
             Next
         Next
-        Reports.Export.ExportTasks.ExportSortedRecords()
+        Global.Reports.Export.ExportTasks.ExportSortedRecords()
         For Each a In areas
             Apollo.ApolloAPI.sx_Select(a) : Apollo.ApolloAPI.sx_GoTop()
             Dim got As New List(Of String)
