@@ -90,7 +90,7 @@ Public Class CoreTests
     ' Runs a menu entry; while its modal screens show, act() answers each new one (once, after the
     ' timer tick returns) and the type names of those it took are returned. Message boxes are
     ' answered with their first button (OK, Yes).
-    Private Shared Function RunEntry(entry As Action, act As Func(Of Form, Boolean)) As Collections.Generic.List(Of String)
+    Friend Shared Function RunEntry(entry As Action, act As Func(Of Form, Boolean)) As Collections.Generic.List(Of String)
         Dim seen As New Collections.Generic.List(Of String), done As New Collections.Generic.HashSet(Of Form)
         Using t As New Windows.Forms.Timer With {.Interval = 150}
             AddHandler t.Tick, Sub()
@@ -128,7 +128,7 @@ Public Class CoreTests
         End Try
     End Sub
 
-    Private Shared Function CloseForm(f As Form) As Boolean
+    Friend Shared Function CloseForm(f As Form) As Boolean
         f.Close()
         Return True
     End Function
