@@ -5,7 +5,6 @@ Namespace BalanceReports2
 Partial Friend Class BalanceSheetForm
     Inherits Form
 
-    Friend WithEvents balanceGrid As UC_FLEXGRID.UC_DataGridView
     Public Aut_Stampa As String
     Public ContiOffChecked As Boolean = False
     Public EconomicOnlyChecked As Boolean = False
@@ -283,7 +282,7 @@ Partial Friend Class BalanceSheetForm
             .ColumnHeadersDefaultCellStyle.Font = New Font(Resources2.StringTable.GetString2(26250), FS)
             .RowHeadersDefaultCellStyle.Font = New Font(Resources2.StringTable.GetString2(26250), FS)
         End With
-        With Me.balanceGrid
+        With Me.flexBilancio
             .AllowUserToOrderColumns = False
             .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
             .AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.None

@@ -1,6 +1,6 @@
 Namespace FinancialStatements
     ' The form's designer part is missing: InitializeComponent below creates the controls its files declare
-    ' and places them (tabs of grids, a button row, a status bar). HDcT is the grid font name, whose hidden
+    ' and places them (tabs of grids, a button row, a status bar); ResizeFormAndGrids sizes the grids. HDcT is the grid font name, whose hidden
     ' text is unknown: a placeholder naming the key.
     Partial Friend Class XbrlExportForm
         Private Const HDcT As String = "#HDcT"
@@ -16,12 +16,12 @@ Namespace FinancialStatements
             TabPage_RiclassificatoOLD = New TabPage() With {.Name = "TabPage_RiclassificatoOLD"}
             TabPage_IndiciOLD = New TabPage() With {.Name = "TabPage_IndiciOLD"}
             SSTabCEE.TabPages.AddRange({TabPage_BilancioCEE, TabPage_Ordinario, TabPage_NotaIntegrativa, TabPage_IndiciBilancio, TabPage_RiclassificatoOLD, TabPage_IndiciOLD})
-            FlexPrint = New UC_FLEXGRID.UC_DataGridView() With {.Dock = DockStyle.Fill, .Name = "FlexPrint"}
-            flexOrdinario = New UC_FLEXGRID.UC_DataGridView() With {.Dock = DockStyle.Fill, .Name = "flexOrdinario"}
+            FlexPrint = New UC_FLEXGRID.UC_DataGridView() With {.Name = "FlexPrint"}
+            flexOrdinario = New UC_FLEXGRID.UC_DataGridView() With {.Name = "flexOrdinario"}
             FlexNotaIntegrativa = New UC_FLEXGRID.UC_DataGridView() With {.Dock = DockStyle.Fill, .Name = "FlexNotaIntegrativa"}
-            dgwRendiconto = New UC_FLEXGRID.UC_DataGridView() With {.Dock = DockStyle.Fill, .Name = "dgwRendiconto"}
-            flexRiclassi = New UC_FLEXGRID.UC_DataGridView() With {.Dock = DockStyle.Fill, .Name = "flexRiclassi"}
-            flexIndici = New UC_FLEXGRID.UC_DataGridView() With {.Dock = DockStyle.Fill, .Name = "flexIndici"}
+            dgwRendiconto = New UC_FLEXGRID.UC_DataGridView() With {.Name = "dgwRendiconto"}
+            flexRiclassi = New UC_FLEXGRID.UC_DataGridView() With {.Name = "flexRiclassi"}
+            flexIndici = New UC_FLEXGRID.UC_DataGridView() With {.Name = "flexIndici"}
             flexTarget = New UC_FLEXGRID.UC_DataGridView() With {.Visible = False, .Name = "flexTarget"}
             lblALERT = New Label() With {.Dock = DockStyle.Top, .AutoSize = False}
             Label3 = New Label() With {.Dock = DockStyle.Top} : lblRicla1 = New Label() With {.Dock = DockStyle.Top} : lblRicla2 = New Label() With {.Dock = DockStyle.Top}
