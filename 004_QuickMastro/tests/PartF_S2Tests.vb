@@ -159,4 +159,42 @@ Public Class PartF_S2Tests
         Assert.Empty(Directory.GetDirectories(dir))
         f.Dispose() : Apollo.ApolloAPI.sx_CloseAll()
     End Sub
+
+    ' Ledger book (MainForm.RunPrintLoop): with one ledger on file, Video in the ledger dialog goes
+    ' on (exit code 0) with that ledger as the range and the report form opens with its ledger
+    ' grid; Cancel ends the loop (27).
+    <Fact>
+    Public Sub LedgerBookVideoOpensTheReportAndCancelEndsTheLoop()
+        Dim dir = NewData()
+        Data.BatchRunner.RunSecondaryCapture("", True)
+        Apollo.ApolloAPI.sx_AppendBlank()
+        Apollo.ApolloAPI.sx_Replace("Livello1", 1024, "01") : Apollo.ApolloAPI.sx_Replace("DescrCont", 1024, "CASSA") : Apollo.ApolloAPI.sx_Replace("Prg", 1024, "10")
+        Apollo.ApolloAPI.sx_Commit() : Apollo.ApolloAPI.sx_CloseAll()
+        Dim codes As New List(Of Integer), range As String = "", cols As Integer
+        Dim seen = CoreTests.RunEntry(Sub()
+                                          For pass = 1 To 2
+                                              Dim dList As New LedgerReports.Dialogs.LedgerPrintForm
+                                              Dim m As New GridReports2.ReportForm
+                                              dList.comboMastroStart.SelectedIndex = 0 : dList.comboMastroEnd.SelectedIndex = 0
+                                              dList.ShowDialog()
+                                              codes.Add(dList._exitCode)
+                                              If dList._exitCode = 27 Then Exit For
+                                              range = dList._startLedger & "-" & dList._endLedger
+                                              m.FilterText = dList._startLedger : m.GroupName = dList._endLedger : m.Visible = False
+                                              m.LoadReport(dList._alphabeticFlag)
+                                              cols = m.FlexGridMastri.ColumnCount
+                                              m.ShowDialog()
+                                          Next
+                                      End Sub,
+                                      Function(f)
+                                          Dim d = TryCast(f, LedgerReports.Dialogs.LedgerPrintForm)
+                                          If d Is Nothing Then f.Close() Else If codes.Count = 0 Then d.cmdVideo.PerformClick() Else d.cmdCancel.PerformClick()
+                                          Return True
+                                      End Function)
+        Assert.Equal({0, 27}, codes.ToArray())
+        Assert.Equal("01 -01 ", range)
+        Assert.Equal(12, cols)
+        Assert.Contains("GridReports2.ReportForm", seen)
+        Apollo.ApolloAPI.sx_CloseAll()
+    End Sub
 End Class

@@ -186,12 +186,12 @@ Partial Friend Class LedgerPrintForm
     Private Sub LedgerPrintForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim Cancel As Boolean = e.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = e.CloseReason
-        ' Close from code also reports UserClosing, so every close through this path returns exit
-        ' code 27.
-        Me.Visible = False
-        If UnloadMode = System.Windows.Forms.CloseReason.UserClosing Then
+        ' A close while shown returns exit code 27; the close that ends the dialog after Print or
+        ' Video hid it (Mono raises one) keeps the code they set.
+        If UnloadMode = System.Windows.Forms.CloseReason.UserClosing And Me.Visible Then
             _exitCode = 27
         End If
+        Me.Visible = False
         e.Cancel = Cancel
     End Sub
 
