@@ -252,7 +252,7 @@ Friend Class PrintOptionsForm
 		Dim cancel As Boolean = eventArgs.Cancel
 		Dim unloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
 		' Closing from the window frame counts as cancel. eventArgs.Cancel is left as received.
-		If unloadMode = System.Windows.Forms.CloseReason.UserClosing Then _exitCode = 3
+		If unloadMode = System.Windows.Forms.CloseReason.UserClosing And Me.Visible Then _exitCode = 3
 		eventArgs.Cancel = cancel
 	End Sub
 

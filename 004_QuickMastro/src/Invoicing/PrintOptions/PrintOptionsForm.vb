@@ -217,7 +217,7 @@ Friend Class PrintOptionsForm
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
         ' Closing with the window's X gives the same code as Annulla. The Cancel flag is passed
         ' back unchanged.
-        If UnloadMode = System.Windows.Forms.CloseReason.UserClosing Then Me.ExitCode = 3
+        If UnloadMode = System.Windows.Forms.CloseReason.UserClosing And Me.Visible Then Me.ExitCode = 3
         eventArgs.Cancel = Cancel
 	End Sub
 	

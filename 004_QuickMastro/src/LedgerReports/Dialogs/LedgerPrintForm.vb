@@ -188,10 +188,10 @@ Partial Friend Class LedgerPrintForm
         Dim UnloadMode As System.Windows.Forms.CloseReason = e.CloseReason
         ' Close from code also reports UserClosing, so every close through this path returns exit
         ' code 27.
-        Me.Visible = False
-        If UnloadMode = System.Windows.Forms.CloseReason.UserClosing Then
+        If UnloadMode = System.Windows.Forms.CloseReason.UserClosing And Me.Visible Then
             _exitCode = 27
         End If
+        Me.Visible = False
         e.Cancel = Cancel
     End Sub
 
