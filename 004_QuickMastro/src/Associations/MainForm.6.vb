@@ -6,7 +6,7 @@ Namespace Associations
 Partial Class MainForm
     Inherits Form
 
-    Private Sub OnFormLoad(sender As System.Object, e As System.EventArgs)
+    Private Sub OnFormLoad(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Dim FileCheckSum As String
         With FlexGrid
             .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None

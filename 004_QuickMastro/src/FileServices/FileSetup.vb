@@ -25,7 +25,8 @@ Public Module FileSetup
         , "ReportSectionColumn", "ReportSequenceColumn", "ReportSortText", "ReportSourceTable", "ReportTertiaryTable", "ReportTextColumn" _
         , "ReportTypeColumn", "ReportValueColumn", "SecondFileName", "SecondTablePath", "SecondaryScanSource", "SecondaryTablePath" _
         , "SenaryScanSource", "SkuHeaderTableName", "StatusLockFile", "TabSerieLockFile", "TertiaryScanSource", "TertiaryTablePath" _
-        , "ThirdTablePath"}
+        , "ThirdTablePath", "ReportExtraColumnAQ", "ReportExtraColumnT", "ReportExtraColumnY" _
+        , "CountryName", "EmailAddress", "FaxNumber", "PhoneNumber", "ReportStatusColumn", "ReportSummaryText", "StateName"}
 
     Public Sub rll_setfile()
         Dim folder As String = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & SessionState.AppState.SpacerTwenty

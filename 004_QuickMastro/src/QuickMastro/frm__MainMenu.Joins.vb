@@ -1,0 +1,103 @@
+Namespace QuickMastro
+''' <summary>The main menu's entries joined to their jobs the way the old launcher (Accounting2.MainForm)
+''' or the screen's other callers open them. Screens that return to the home page when they close
+''' (MdiParent) open as a page of the main window.</summary>
+Partial Public Class frm__MainMenu
+
+    ''' <summary>The company card (first settings), as the company list's cmdCreaAzienda.</summary>
+    Private Sub OpenCompanyCard(ByVal sender As Object, ByVal e As EventArgs) Handles CreazioneAziendaToolStripMenuItem.Click
+        If EsisteTaskAttivo() Then Exit Sub
+        Dim f As New VatDeclarationForms.VatOptionsForm
+        f.AccessCode = ("Impostazioni iniziali")
+        pubActiveForm = f
+        ImpostaActiveForm(CreazioneAziendaToolStripMenuItem.Text)
+    End Sub
+
+    ''' <summary>Working year of the company with its opening (AnnotationEntry).</summary>
+    Private Sub OpenYearCreation(ByVal sender As Object, ByVal e As EventArgs) Handles Menu_CreazioneEsercizioPrecedente.Click
+        If EsisteTaskAttivo() Then Exit Sub
+        pubActiveForm = New AnnotationEntry.AnnotationForm
+        ImpostaActiveForm(Menu_CreazioneEsercizioPrecedente.Text)
+    End Sub
+
+    Private Sub OpenCompanyCleanup(ByVal sender As Object, ByVal e As EventArgs) Handles CancellaAziendaToolStripMenuItem.Click
+        If EsisteTaskAttivo() Then Exit Sub
+        Dim f As New YearDataCleanup.CleanupForm
+        f.ShowDialog(Me)
+    End Sub
+
+    ''' <summary>Empties the company's archives (the model company), once confirmed; the settings are read again.</summary>
+    Private Sub ResetCompanyArchives(ByVal sender As Object, ByVal e As EventArgs) Handles AzzeramentoArchiviContabiliToolStripMenuItem.Click
+        If EsisteTaskAttivo() Then Exit Sub
+        If MsgBoxOverrides.MsgBox(AzzeramentoArchiviContabiliToolStripMenuItem.Text & " ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, Resources2.StringTable.GetString2(1720)) <> MsgBoxResult.Yes Then Exit Sub
+        Global.Maintenance2.DatabaseMaintenance.ResetCompanyTables()
+        BackGroundStart()
+    End Sub
+
+    ''' <summary>Closing postings of the year and their removal (reversible), AccountCodes.</summary>
+    Private Sub OpenYearClosing(ByVal sender As Object, ByVal e As EventArgs) Handles ChiusuraContabileDellesercizioscritturaDiChiusuraToolStripMenuItem1.Click, AnnullareLeScrittureContabiliDiChiusuraToolStripMenuItem1.Click
+        If EsisteTaskAttivo() Then Exit Sub
+        Dim f As New AccountCodes.AccountCodeForm
+        f.ShowDialog(Me)
+    End Sub
+
+    ''' <summary>Accruals and deferrals (ratei e risconti) of the year.</summary>
+    Private Sub OpenAccruals(ByVal sender As Object, ByVal e As EventArgs) Handles TSMI_ElaborazRimozioneDelleScrittureAutomaticheDeiRATEI.Click, TSMI_ElaborazRimozioneDelleScrittureAutomaticheDeiRISCONTI.Click
+        If EsisteTaskAttivo() Then Exit Sub
+        Dim f As New AccrualReports.AccrualsForm
+        f.ShowDialog(Me)
+    End Sub
+
+    ''' <summary>As the working-date dialog's btnDisattivaAttiva: the licence is given up and the licence dialog
+    ''' shown; the program ends either way.</summary>
+    Private Sub DeactivateSoftware(ByVal sender As Object, ByVal e As EventArgs) Handles DisattivazioneSoftwareToolStripMenuItem.Click
+        Dim settings As New AppSettings : settings.Load()
+        Dim tsMEssaggio As String = scEsci
+        If AmountTools.AppHelpers.DecryptText(settings.GetProperty("tag")) = Activation.LicenseChecks.ActivationUrl Then tsMEssaggio = LocalizedStrings.ResourceStrings.LookupValue02
+        If MsgBoxOverrides.MsgBox(tsMEssaggio, MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2) = MsgBoxResult.Yes Then
+            ControlTheming.AppUtilities.ClearFolder() : Dim fanalcomp As New LicensingMAIN() : fanalcomp.ShowDialog()
+            If fanalcomp.pubIsActivationValid = False Then End
+            AmountTools.AppHelpers.ExitApplication(False, "") : End
+        End If
+    End Sub
+
+    ''' <summary>Third-party fees with withholding: the form opens on a new record.</summary>
+    Private Sub OpenWithholding(ByVal sender As Object, ByVal e As MouseEventArgs) Handles btnCompensiTerzi.ClickButtonArea
+        If EsisteTaskAttivo() Then Exit Sub
+        Dim f As New WithholdingTaxForms.WithholdingForm
+        f.ShowDialog(Me)
+    End Sub
+
+    ''' <summary>Sales documents, as the old launcher's btnRegVenditeFatturazione.</summary>
+    Private Sub OpenSalesDocuments(ByVal sender As Object, ByVal e As MouseEventArgs) Handles btnDocVendita.ClickButtonArea
+        If EsisteTaskAttivo() Then Exit Sub
+        Dim f As New Global.App.VatRegister.InvoiceExportForm
+        f._vatNumberFilter = SessionState.AppState.DisplayFooterText
+        f.DateStamp = SessionState.AppState.PeriodEndText
+        f._exportFileName = Resources2.StringTable.GetString2(54278)
+        f.ActionMode2 = 1
+        f.SetReportMode(Resources2.StringTable.GetString2(54278))
+        f.ShowDialog(Me)
+    End Sub
+
+    Private Sub OpenEts(ByVal sender As Object, ByVal e As MouseEventArgs) Handles btnETS.ClickButtonArea
+        If EsisteTaskAttivo() Then Exit Sub
+        Dim frmC As New frm_ETS
+        frmC.ShowDialog(Me)
+    End Sub
+
+    ''' <summary>Electronic invoice services (the old launcher's cmdSDI).</summary>
+    Private Sub OpenInvoiceServices(ByVal sender As Object, ByVal e As MouseEventArgs) Handles btnUtilitaFT.ClickButtonArea
+        If EsisteTaskAttivo() Then Exit Sub
+        Dim f As New frm_FTE_ServiziTelematici
+        f.ShowDialog(Me)
+    End Sub
+
+    Private Sub OpenChartOfAccounts(ByVal sender As Object, ByVal e As MouseEventArgs) Handles btnPdCAnagrafiche.ClickButtonArea
+        If EsisteTaskAttivo() Then Exit Sub
+        Dim f As New ChartOfAccountsForms.ChartOfAccountsForm
+        f.ShowDialog(Me)
+    End Sub
+
+End Class
+End Namespace
