@@ -533,7 +533,7 @@ Partial Friend Class AccountOperationsForm
 
         Apollo.ApolloAPI.sx_CloseAll()
 
-        GridLibGio.AddItems(listaRef, -1)
+        GridLibGio.AddItems(listaRef.ConvertAll(Function(r) r.Replace("¤", vbTab)), -1)
 
         ' The checkbox decides column 4 visibility here, overriding the _flagFour setting made
         ' earlier.
