@@ -416,7 +416,7 @@ Partial Friend Class AgentMatchingForm
         If e.ColumnIndex <> 0 Then e.Cancel = True
     End Sub
 
-    Private Sub ReloadIfDirty(sender As System.Object, e As System.EventArgs)
+    Private Sub ReloadIfDirty(sender As System.Object, e As System.EventArgs) Handles MyBase.Activated
         If _isDirty Then
             AdjustFormSize()
 

@@ -81,16 +81,16 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same steps as ProcessPrimaryBatch, for the secondary table path and Setting131. Keep the
+    ''' Same steps as ProcessPrimaryBatch, for the secondary table path and SecondaryCursor. Keep the
     ''' five routines in step when changing one.
     ''' </summary>
     Public Function ProcessSecondaryBatch2(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
 
         Try
-            Setting131 = Nothing
+            SecondaryCursor = Nothing
             Dim retryCount As Integer = 0
             If mode = StringTable.GetString2(70) Then
-                Do While TryLockFileForAppend(AppState.SecondaryTablePath, Setting131, StringTable.GetString2(1266918), "", 0)
+                Do While TryLockFileForAppend(AppState.SecondaryTablePath, SecondaryCursor, StringTable.GetString2(1266918), "", 0)
                     retryCount = retryCount + 1
                     If retryCount > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) + AppState.SecondaryTablePath + StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -106,7 +106,7 @@ Partial Module BatchRunner
                     End If
                 Loop
             Else
-                Do While TryLockFileForRead(AppState.SecondaryTablePath, Setting131, StringTable.GetString2(1266918), "", 0)
+                Do While TryLockFileForRead(AppState.SecondaryTablePath, SecondaryCursor, StringTable.GetString2(1266918), "", 0)
                     retryCount = retryCount + 1
                     If retryCount > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) + AppState.SecondaryTablePath + StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -125,9 +125,9 @@ Partial Module BatchRunner
 
             sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
         Catch ex As Exception
-            If Setting131 > 0 Then
+            If SecondaryCursor > 0 Then
                 sx_Close()
-                Setting131 = Nothing
+                SecondaryCursor = Nothing
             End If
             Return False
         End Try
