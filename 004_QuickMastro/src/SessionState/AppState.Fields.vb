@@ -4,7 +4,7 @@ Namespace SessionState
     Partial Module AppState
         Public ColumnUnits(500) As String
         Public DateList(500) As String
-        Public AccountCategory, AccountCode3, AccountCode4, AccountingDate, AccountKind, AccountPrefix1, AccountPrefix2, AccountPrefix3 As String
+        Public AccountCategory, AccountCode3, AccountCode4, AccountingDate, AccountKind, AccountPrefix1, AccountPrefix2, AccountPrefix3, CounterFormat As String
         Public AccountPrefix4, AccountPrefix5, AccountPrefix6, AccountPrefix7, AccountPrefix8, AccountRegistryCode, AccountTypeFilter, ActiveCompanyFlag As String
         Public ActiveSection, AddressFilter, AGmoBTwhZVJ, AliasFilter, AmountFilter, AnalisiEsercizioStr, APPSTOCK, aqCoBCO51nI As String
         Public AqloBwd4WrS, ArchiveBaseName, ArchiveCode, ArchiveFolderName, ArchiveFolderText, ArchivePrefix, ArchiveTablePath, ArchiveYear As String
@@ -86,7 +86,7 @@ Namespace SessionState
         Public BankPrefix, BGloBecS1DI, blnSmartClient, BranchCode, BranchName, Campo1, CHIAVE2RITORNATA, ClosingDateText As Object
         Public Codice1_2, Codice_Controllo_IVA, CodiceViaggi, CollectionStatus, ColumnHeader1, ColumnHeader2, ColumnHeader3, ColumnHeader4 As Object
         Public ColumnHeader5, ColumnHeader6, ColumnHeader7, ColumnHeader8, CompanyAddress1, CompanyFiscalCode, CompanyLevel, CompanyPhone As Object
-        Public ContractName, ContributionDescription3, ContributionDescription4, CopySemaphore, CostCenterName, CounterFormat, CounterStart, cSTRuturaSelezionata As Object
+        Public ContractName, ContributionDescription3, ContributionDescription4, CopySemaphore, CostCenterName, CounterStart, cSTRuturaSelezionata As Object
         Public CurrentFax, CurrentField3, CurrentFolder, CurrentPostalCode, CurrentPrice, CurrentServiceText, CurrentSize, CurrentSubService As Object
         Public CurrentTagCount, CurrentType, CurrentUserName, CustomerLedger3, CustomerLedger4, CustomerPrefix, DateFrom, DateTo As Object
         Public DefaultType, DeliveryNote, Descrizione_Classe, DESKGRID, DESKGRIDCONTO, DocComFiltrati, DocumentKind, DocumentMode As Object
