@@ -42,6 +42,7 @@ Partial Friend Class MainForm
         AppState.MainMenuForm = New frm__MainMenu()
         ' The menu opens on the monitor under the cursor, the one the user launched from.
         AppState.MainMenuForm.pubMainScreen = Screen.FromPoint(Cursor.Position)
+        AppState.ScreenInfo = AppState.MainMenuForm
         Me.Location = Screen.FromPoint(Cursor.Position).Bounds.Location
         ApolloAPI.sx_SetDeleted(-1)
 

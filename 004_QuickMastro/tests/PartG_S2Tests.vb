@@ -1,0 +1,146 @@
+Imports System.IO
+Imports Apollo.ApolloAPI
+Imports System.Windows.Forms
+
+' Part G, round 2: data tools and maintenance jobs as the program starts them.
+<Collection("AppState")>
+Public Class PartG_S2Tests
+    Private Shared Function NewDataFolder(company As String) As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "h004g2" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(dir)
+        SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = company
+        FileServices.FileSetup.rll_setfile()
+        Return dir
+    End Function
+
+    ' Start job of Accounting2.MainForm (RemoveDeletedRecords, run as its handler runs it; the form
+    ' itself cannot be built under a test host): every table of the company folder is packed, so
+    ' the rows marked deleted are gone for good.
+    <Fact>
+    Public Sub RemoveDeletedRecordsStartJobPacksTheCompanyTables()
+        Dim dir = NewDataFolder("AZ1" & Path.DirectorySeparatorChar)
+        Directory.CreateDirectory(dir & "AZ1")
+        Dim table = dir & "AZ1" & Path.DirectorySeparatorChar & "moves.dbf"
+        sx_Use(table, "T")
+        For Each code In {"A", "B", "C"}
+            sx_AppendBlank() : sx_Replace("CODE", 1024, code)
+        Next
+        sx_Go(2) : sx_Delete() : sx_Commit() : sx_CloseAll()
+        Dim main = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(Accounting2.MainForm))
+        GC.SuppressFinalize(main)
+        Try
+            GetType(Accounting2.MainForm).GetMethod("RemoveDeletedRecords", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, Nothing)
+            sx_Use(table, "T")
+            Assert.Equal(2, sx_RecCount())
+            sx_Go(2)
+            Assert.Equal("C", sx_GetString("CODE").Trim)
+        Finally
+            sx_CloseAll()
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    ' Company data deletion (YearDataCleanup.CleanupForm), years up to a chosen one: the company's
+    ' year folders up to that year go, a later year's folder and the company folder (it still has
+    ' its control file) stay.
+    <Fact>
+    Public Sub YearCleanupRemovesTheYearsUpToTheChosenOne()
+        Dim dir = NewDataFolder("AZ1")
+        ' The company folder is <company><#313882>; a year's folder <company folder><#1134640><yy>.
+        Dim company = dir & "AZ1#313882"
+        For Each y In {"23", "24", "25"}
+            Directory.CreateDirectory(company & "#1134640" & y)
+            File.WriteAllText(company & "#1134640" & y & Path.DirectorySeparatorChar & "x.dbf", "x")
+        Next
+        File.WriteAllText(company & "#313946", "")
+        Dim f As New YearDataCleanup.CleanupForm()
+        f.OptCancellaFinoAl.Checked = True
+        Try
+            Dim seen = CoreTests.RunEntry(Sub() f.ShowDialog(),
+                Function(w)
+                    If w IsNot f Then Return CoreTests.CloseForm(w)
+                    f.txtAnnoFinoAl.Text = "2024"
+                    f.lblAzienda.Text = "AZ1"
+                    f.cmdCancella.PerformClick()
+                    Return True
+                End Function)
+            Assert.Contains("Dialogs.MessageDialog", seen)
+            Assert.False(Directory.Exists(company & "#113464024"))
+            Assert.False(Directory.Exists(company & "#113464023"))
+            Assert.True(Directory.Exists(company & "#113464025"))
+        Finally
+            f.Dispose()
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    ' The summary export (DbfExport, run by the account codes form's year close) stops with -1
+    ' and writes no copy when the company's source table is missing.
+    <Fact>
+    Public Sub DbfSummaryExportWithoutItsSourceTableReturnsMinusOne()
+        Dim dir = NewDataFolder("AZ1")
+        Try
+            Dim r As Integer
+            CoreTests.RunEntry(Sub() r = DbfExport.DbfExporter.CreateSummaryDocument("01/01/2024", "31/12/2024", "1", "", "", "", "C9"), AddressOf CoreTests.CloseForm)
+            Assert.Equal(-1, r)
+            Assert.False(File.Exists(dir & "AZ1" & SessionState.AppState.ButtonCalculateText & SessionState.AppState.ClientNote & "#90252"))
+        Finally
+            sx_CloseAll()
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    ' Worker selection (opened by the certificate export's selective run): Apply ticks the rows
+    ' whose number lies in the range, bounds included, and unticks the rest; OK confirms.
+    <Fact>
+    Public Sub WorkerSelectionApplyTicksTheRowsInTheRange()
+        SessionState.AppState.MainMenuForm = New QuickMastro.frm__MainMenu()
+        SessionState.AppState.MainMenuForm.pubMainScreen = Screen.PrimaryScreen
+        SessionState.AppState.ScreenInfo = SessionState.AppState.MainMenuForm
+        Using f As New WorkerSelection.WorkerSelectionForm()
+            f.Show()
+            With f.flexAnagrafica
+                .Cols = 3 : .RowCount = 4
+                For i = 0 To 3
+                    .TextMatrix(i, 1) = CStr(i + 1)
+                Next
+                f.txtStart.Text = "2" : f.txtEnd.Text = "3"
+                f.cmdApplica.PerformClick()
+                Assert.Equal({"o", "x", "x", "o"}, {.TextMatrix(0, 0), .TextMatrix(1, 0), .TextMatrix(2, 0), .TextMatrix(3, 0)})
+            End With
+            f.cmdOK.PerformClick()
+            Assert.True(f.Confirmed)
+            Assert.False(f.Visible)
+        End Using
+        SessionState.AppState.MainMenuForm.Dispose()
+    End Sub
+    ' Inventory book (IVA menu, btnLibroInventari): the menu opens FixedAssetAnnotations.AnnotationForm
+    ' on the sales register type of the working year, which lists that year's stored sales lines
+    ' and not the lines of another register. (Saving a line parses amounts: hidden-string formats.)
+    <Fact>
+    Public Sub InventoryBookEntryListsTheYearsSalesRegisterLines()
+        Dim dir = NewDataFolder("AZ1")
+        SessionState.AppState.CurrencyCode = "01/01/2024" : SessionState.AppState.UnitOfMeasure = ""
+        sx_Use(dir & "AZ1" & SessionState.AppState.ButtonCreateText & "24", "T")
+        For Each r In {({"VE", "Magazzino"}), ({"PA", "Cassa"})}
+            sx_AppendBlank() : sx_Replace("STATUS", 1024, "#598860") : sx_Replace("TPREG", 1024, r(0)) : sx_Replace("INDEST", 1024, r(1))
+        Next
+        sx_Commit() : sx_CloseAll()
+        Dim menu As New QuickMastro.frm__MainMenu() With {.pubMainScreen = Screen.PrimaryScreen}
+        SessionState.AppState.MainMenuForm = menu
+        Dim page As New QuickMastro.frm_MenuIVA()
+        Try
+            page.Show()
+            page.btnLibroInventari.PerformClick()
+            Dim f = Linq.Enumerable.Single(Linq.Enumerable.OfType(Of FixedAssetAnnotations.AnnotationForm)(Application.OpenForms))
+            Assert.Equal("2024", f.ContextCode)
+            Assert.Equal(1, f.FlexListAnnote.RowCount)
+            Assert.Contains("Magazzino", f.FlexListAnnote.TextMatrix(0, 0))
+            f.Close()
+        Finally
+            page.Dispose() : menu.Dispose()
+            sx_CloseAll()
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+End Class
