@@ -46,8 +46,8 @@ Partial Public Class frm_ETS_Soci
       InitializeComponent()
 
       ' Aggiungere le eventuali istruzioni di inizializzazione dopo la chiamata a InitializeComponent().
-      DTP_InizioIscrizione.MinDate = Date.Parse("")
-      DTP_FineIscrizione.MinDate = Date.Parse("")
+      DTP_InizioIscrizione.MinDate = DateTimePicker.MinimumDateTime
+      DTP_FineIscrizione.MinDate = DateTimePicker.MinimumDateTime
 
       With Me.cmbTipologiaFiltro.Items
          .Clear()
