@@ -143,4 +143,34 @@ Public Class PartH_S2Tests
             book.Close()
         End Using
     End Sub
+    ' ETS statements (frm_ETS "Bilancio ETS", ShowBalanceSheet): without the company's journal Elabora
+    ' builds no statement and tells the caller not to show the screen.
+    <Fact>
+    Public Sub EtsStatementsAreNotBuiltWithoutAJournal()
+        NewCompany()
+        Using f As New QuickMastro.frm_Bilanci_ETS
+            Dim built As Boolean = True
+            CoreTests.RunEntry(Sub() built = f.Elabora(False, True), Function(x) False)
+            Assert.False(built)
+            Assert.Equal(0, f.FlexSP.RowCount)
+        End Using
+    End Sub
+
+    ' ETS catalogue, subscription duration column: a number of days is capped at one day ("1G"),
+    ' months and years keep their number.
+    <Fact>
+    Public Sub EtsSubscriptionDurationCapsDaysAtOne()
+        NewCompany()
+        Using c As New QuickMastro.frm_ETS_Configura
+            CoreTests.RunEntry(AddressOf c.LoadTabelle, Function(x) False)
+            Dim endEdit = GetType(DataGridView).GetMethod("OnCellEndEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim results As New List(Of String)
+            For Each typed In {"5g", "3m", "2s"}
+                c.gridListaAbbonamenti.TextMatrix(0, 6) = typed
+                endEdit.Invoke(c.gridListaAbbonamenti, {New DataGridViewCellEventArgs(6, 0)})
+                results.Add(c.gridListaAbbonamenti.TextMatrix(0, 6))
+            Next
+            Assert.Equal({"1G", "3M", "2S"}, results)
+        End Using
+    End Sub
 End Class
