@@ -32,14 +32,15 @@ Public Class PartH_S2Tests
         Dim dir = NewCompany()
         Using menu As New QuickMastro.frm_ETS()
             menu.Show()
-            Dim seen As New List(Of String)
+            Dim seen As New List(Of String), opened As New HashSet(Of Form)
             For Each b In menu.Controls.OfType(Of Button)().ToList()
                 If b.Text = "Tesserati" OrElse b.Text = "Bilancio ETS" Then Continue For
-                Try
-                    seen.AddRange(CoreTests.RunEntry(AddressOf b.PerformClick, AddressOf CoreTests.CloseForm))
-                Catch ex As Exception
-                    seen.Add("FAIL " & b.Text & ": " & ex.ToString())
-                End Try
+                seen.AddRange(CoreTests.RunEntry(AddressOf b.PerformClick, Function(f) opened.Add(f) AndAlso CoreTests.CloseForm(f)))
+            Next
+            ' The menu leaves its closed screens undisposed; they go here without validating again.
+            For Each f In opened
+                f.AutoValidate = AutoValidate.Disable
+                CoreTests.RunEntry(AddressOf f.Dispose, AddressOf CoreTests.CloseForm)
             Next
             For Each screen In {"Configura", "Soci", "Cariche", "Istruttori", "Sponsor", "AltriDonatori", "ComunicazErogazioni", "ImportazioneAna"}
                 Assert.Contains("QuickMastro.frm_ETS_" & screen, seen)
