@@ -116,6 +116,7 @@ Public Class CoreTests
         Dim dir As String = Path.Combine(Path.GetTempPath(), "h004core" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
         Directory.CreateDirectory(dir & "AZ1")
         SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
+        FileServices.FileSetup.rll_setfile()
         Dim menu As New QuickMastro.frm__MainMenu()
         Try
             For Each pair In {(menu.GestioneCodiciIVAToolStripMenuItem, "App.VatDetails.VatRateForm"), (menu.BackupToolStripMenuItem, "BackupTool.BackupForm"), (menu.RipristinoArchiviToolStripMenuItem, "ArchiveExtractor.MainForm")}
