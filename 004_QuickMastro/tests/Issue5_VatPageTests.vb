@@ -10,7 +10,10 @@ Public Class Issue5_VatPageTests
     Implements IDisposable
 
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004iva" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
-    Private ReadOnly page As QuickMastro.frm_MenuIVA
+    Private ReadOnly page As QuickMastro.frm_MenuIVA, menu As QuickMastro.frm__MainMenu = SessionState.AppState.MainMenuForm
+
+    ' The program's state text (table paths, dates, modes) as the test found it, put back after it.
+    Private ReadOnly saved = GetType(SessionState.AppState).GetFields().Where(Function(f) f.FieldType Is GetType(String) AndAlso Not f.IsLiteral AndAlso Not f.IsInitOnly).Select(Function(f) (f, f.GetValue(Nothing))).ToList()
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
@@ -28,6 +31,8 @@ Public Class Issue5_VatPageTests
     Public Sub Dispose() Implements IDisposable.Dispose
         page.Dispose()
         SessionState.AppState.MainMenuForm.Dispose()
+        SessionState.AppState.MainMenuForm = menu
+        For Each v In saved : v.Item1.SetValue(Nothing, v.Item2) : Next
         Apollo.ApolloAPI.sx_CloseAll()
         Directory.Delete(dir, True)
     End Sub
