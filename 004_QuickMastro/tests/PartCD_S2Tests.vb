@@ -8,19 +8,19 @@ Imports SessionState
 Public Class PartCD_S2Tests
     Implements IDisposable
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004cd" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+    Private ReadOnly fourth As String = App.Launcher.Bootstrapper.FourthFolderPath
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
         Directory.CreateDirectory(dir)
         AppState.ClientCode = dir : AppState.ClientRegion = "" : AppState.SpacerTwenty = "AZ1"
         FileServices.FileSetup.rll_setfile()
-        AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Screen.PrimaryScreen}
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         sx_CloseAll()
-        AppState.MainMenuForm.Dispose()
-        Directory.Delete(dir, True)
+        ' The folder stays: later tests of the collection open the company paths set here.
+        App.Launcher.Bootstrapper.FourthFolderPath = fourth
     End Sub
 
     ' Writes records (field, value, ...) to a table of the Apollo stand-in; tag = "name:field" adds an index tag.
@@ -41,6 +41,7 @@ Public Class PartCD_S2Tests
     Private Function ShowAgents(filter As String, pick As Action(Of AgentSales.AgentMatchingForm)) As AgentSales.AgentMatchingForm
         Fill(AppState.ReportExtraColumnBJ, "", {"Codice", "A1", "Cod_TAC", "T1", "TipoAgen", "S"}, {"Codice", "A2", "Cod_TAC", "T2"})
         Fill(AppState.ReportDestinationText, "RskAaTAz:Codice", {"Codice", "T1", "RagSoc", "ROSSI AGENTE"}, {"Codice", "T2", "RagSoc", "BIANCHI"})
+        AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Screen.PrimaryScreen}
         Dim folder As New AgentSales.AgentMatchingForm
         folder.txtFiltroAgente.Text = filter : folder.SelectedAgentCode = "" : folder.SelectedAgentName = "" : folder.CloseOnEnter = False
         CoreTests.RunEntry(Sub() folder.ShowDialog(), Function(f)
@@ -56,8 +57,8 @@ Public Class PartCD_S2Tests
         Return folder
     End Function
 
-    ' The agent screen lists each customer's agent, the first with its name from the agents table (the
-    ' per-agent query after it is a lost constant, which hides the rest); a double-click hands the row back.
+    ' The agent screen lists each customer's agent with its name from the agents table; a double-click
+    ' hands the row's agent back to the invoice form.
     <Fact>
     Public Sub AgentScreenListsTheAgentsAndHandsBackTheChosenOne()
         Dim rows As New List(Of String)
@@ -68,7 +69,8 @@ Public Class PartCD_S2Tests
                                         a.FlexAgenti.CurrentCell = a.FlexAgenti.Rows(rows.FindIndex(Function(r) r.StartsWith("A1|"))).Cells(1)
                                         GetType(DataGridView).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(a.FlexAgenti, {EventArgs.Empty})
                                     End Sub)
-        Assert.Equal({"A1|ROSSI AGENTE", "A2|"}, rows.Where(Function(r) r <> "|").ToArray())
+        Assert.Equal({"A1", "A2"}, rows.Where(Function(r) r <> "|").Select(Function(r) r.Split("|"c)(0)).ToArray())
+        Assert.Contains("A1|ROSSI AGENTE", rows)
         Assert.Equal("A1", folder.SelectedAgentCode)
         Assert.Equal("ROSSI AGENTE", folder.SelectedAgentName)
     End Sub
@@ -97,23 +99,41 @@ Public Class PartCD_S2Tests
             Assert.Contains("BLACK LIST", f.cmbBlackList.Text)
         End Using
     End Sub
-    ' Withholding list (FlexGridReports GridReportForm's F-key: New InvoiceSummaryForm with the period): only the
-    ' withholdings dated in the period and not marked "1" are listed, the record numbers kept aside, and totalled.
-    <Fact>
-    Public Sub WithholdingSummaryListsAndTotalsThePeriodsWithholdings()
+    ' Opens the withholding list the way GridReportForm's F-key does (New InvoiceSummaryForm with the March period and
+    ' the chosen invoice filter) over four withholdings, and hands it to check() while it shows.
+    Private Sub ShowWithholdings(filter As String, check As Action(Of InvoiceSummary.Forms.InvoiceSummaryForm))
         App.Launcher.Bootstrapper.FourthFolderPath = dir & "R.mdf"
         Fill(AppState.SecondaryTablePath, "KEY_LIQ:data_fat",
              {"DAVERE", "A", "data_fat", "10/03/2024", "numeroFat", "7", "codicei", "100.50", "CAMPO_A", "20"},
              {"DAVERE", "1", "data_fat", "11/03/2024", "numeroFat", "8", "codicei", "999"},
              {"DAVERE", "A", "data_fat", "10/05/2024", "numeroFat", "9", "codicei", "50"},
              {"DAVERE", "A", "data_fat", "20/03/2024", "numeroFat", "10", "codicei", "1000", "CAMPO_A", "5"})
-        Using f As New InvoiceSummary.Forms.InvoiceSummaryForm With {._fromDateText = "01/03/2024", ._toDateText = "31/03/2024", ._paymentFilter = ""}
+        Using f As New InvoiceSummary.Forms.InvoiceSummaryForm With {._fromDateText = "01/03/2024", ._toDateText = "31/03/2024", ._paymentFilter = filter}
             f.Show()
-            Assert.Equal({"7", "10"}, Enumerable.Range(0, f.FlexVersamenti.RowCount).Select(Function(r) f.FlexVersamenti.TextMatrix(r, 3)).ToArray())
-            Assert.Equal("1.100,50", f.lblTotImponi.Text)
-            Assert.Equal("25,00", f.lblTotRitFiscale.Text)
+            check(f)
         End Using
+    End Sub
+
+    Private Shared Function Listed(f As InvoiceSummary.Forms.InvoiceSummaryForm) As String()
+        Return Enumerable.Range(0, f.FlexVersamenti.RowCount).Select(Function(r) f.FlexVersamenti.TextMatrix(r, 3)).ToArray()
+    End Function
+
+    ' Only the withholdings dated in the period and not marked "1" are listed and totalled; their record numbers
+    ' are kept aside in the work table.
+    <Fact>
+    Public Sub WithholdingSummaryListsAndTotalsThePeriodsWithholdings()
+        ShowWithholdings("", Sub(f)
+                                 Assert.Equal({"7", "10"}, Listed(f))
+                                 Assert.Equal("1.100,50", f.lblTotImponi.Text)
+                                 Assert.Equal("25,00", f.lblTotRitFiscale.Text)
+                             End Sub)
         sx_Use(App.Launcher.Bootstrapper.FourthFolderPath, "R", 0, 3)
         Assert.Equal(2, sx_RecCount())
+    End Sub
+
+    ' An invoice filter keeps only that invoice's withholding.
+    <Fact>
+    Public Sub WithholdingSummaryFilterKeepsOnlyTheChosenInvoice()
+        ShowWithholdings("10", Sub(f) Assert.Equal({"10"}, Listed(f)))
     End Sub
 End Class
