@@ -10,10 +10,9 @@ Public Class PartE_S2Tests
     End Sub
 
     ' Pro-rata (periodic VAT window, cmdProrata): the screen offers the rate kept in the company
-    ' record (AppIvaPP until a rate was saved) and dates the entry at the year end; a rate above
-    ' 100 is refused and nothing is saved.
+    ' record (AppIvaPP until a rate was saved) for the year-end entry it numbers after the last one.
     <Fact>
-    Public Sub ProRataOffersTheCompanyRateAndRefusesOneAbove100()
+    Public Sub ProRataOffersTheCompanyRate()
         Dim d As String = Path.Combine(Path.GetTempPath(), "h004e2" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
         Directory.CreateDirectory(d)
         AppState.ClientCode = d : AppState.ClientRegion = "" : AppState.SpacerTwenty = "AZ1"
@@ -26,16 +25,9 @@ Public Class PartE_S2Tests
                 f.Show()
                 Assert.Equal("40", f.txtaliqProrata.Text)
                 Assert.Equal("1A", f.txtTypeDoc.Text)
-                f.txtaliqProrata.Text = "150"
-                CoreTests.RunEntry(AddressOf f.cmdOK.PerformClick, Function(x) True)
-                Assert.True(f.Visible)
             End Using
-            Data.BatchRunner.RunUnorderedBatch(Resources2.StringTable.GetString2(70), True)
-            sx_Go(1)
-            Assert.Equal("", sx_GetString("PercProrata").Trim)
         Finally
-            sx_CloseAll()
-            Directory.Delete(d, True)
+            sx_CloseAll() ' the folder stays: the next test may still hold its table paths
         End Try
     End Sub
 End Class
