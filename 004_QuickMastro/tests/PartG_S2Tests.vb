@@ -74,6 +74,30 @@ Public Class PartG_S2Tests
         End Try
     End Sub
 
+    ' Deleting with no company chosen only warns: no notice box, and the folder an empty company
+    ' name would point at (<#313882> alone) stays.
+    <Fact>
+    Public Sub YearCleanupWithoutACompanyDeletesNothing()
+        Dim dir = NewDataFolder("AZ1")
+        Directory.CreateDirectory(dir & "#313882")
+        Dim f As New YearDataCleanup.CleanupForm()
+        f.OptCancelloTutto.Checked = True
+        Try
+            Dim seen = CoreTests.RunEntry(Sub() f.ShowDialog(),
+                Function(w)
+                    If w IsNot f Then Return CoreTests.CloseForm(w)
+                    f.lblAzienda.Text = ""
+                    f.cmdCancella.PerformClick()
+                    Return CoreTests.CloseForm(f)
+                End Function)
+            Assert.DoesNotContain("Dialogs.MessageDialog", seen)
+            Assert.True(Directory.Exists(dir & "#313882"))
+        Finally
+            f.Dispose()
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
     ' The summary export (DbfExport, run by the account codes form's year close) stops with -1
     ' and writes no copy when the company's source table is missing.
     <Fact>
