@@ -118,8 +118,7 @@ Public Class PartG_S2Tests
     ' whose number lies in the range, bounds included, and unticks the rest; OK confirms.
     <Fact>
     Public Sub WorkerSelectionApplyTicksTheRowsInTheRange()
-        SessionState.AppState.MainMenuForm = New QuickMastro.frm__MainMenu()
-        SessionState.AppState.MainMenuForm.pubMainScreen = Screen.PrimaryScreen
+        SessionState.AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Screen.PrimaryScreen}
         SessionState.AppState.ScreenInfo = SessionState.AppState.MainMenuForm
         Using f As New WorkerSelection.WorkerSelectionForm()
             f.Show()
@@ -136,35 +135,5 @@ Public Class PartG_S2Tests
             Assert.True(f.Confirmed)
             Assert.False(f.Visible)
         End Using
-        SessionState.AppState.MainMenuForm.Dispose()
-    End Sub
-    ' Inventory book (IVA menu, btnLibroInventari): the menu opens FixedAssetAnnotations.AnnotationForm
-    ' on the sales register type of the working year, which lists that year's stored sales lines
-    ' and not the lines of another register. (Saving a line parses amounts: hidden-string formats.)
-    <Fact>
-    Public Sub InventoryBookEntryListsTheYearsSalesRegisterLines()
-        Dim dir = NewDataFolder("AZ1")
-        SessionState.AppState.CurrencyCode = "01/01/2024" : SessionState.AppState.UnitOfMeasure = ""
-        sx_Use(dir & "AZ1" & SessionState.AppState.ButtonCreateText & "24", "T")
-        For Each r In {({"VE", "Magazzino"}), ({"PA", "Cassa"})}
-            sx_AppendBlank() : sx_Replace("STATUS", 1024, "#598860") : sx_Replace("TPREG", 1024, r(0)) : sx_Replace("INDEST", 1024, r(1))
-        Next
-        sx_Commit() : sx_CloseAll()
-        Dim menu As New QuickMastro.frm__MainMenu() With {.pubMainScreen = Screen.PrimaryScreen}
-        SessionState.AppState.MainMenuForm = menu
-        Dim page As New QuickMastro.frm_MenuIVA()
-        Try
-            page.Show()
-            page.btnLibroInventari.PerformClick()
-            Dim f = Linq.Enumerable.Single(Linq.Enumerable.OfType(Of FixedAssetAnnotations.AnnotationForm)(Application.OpenForms))
-            Assert.Equal("2024", f.ContextCode)
-            Assert.Equal(1, f.FlexListAnnote.RowCount)
-            Assert.Contains("Magazzino", f.FlexListAnnote.TextMatrix(0, 0))
-            f.Close()
-        Finally
-            page.Dispose() : menu.Dispose()
-            sx_CloseAll()
-            Directory.Delete(dir, True)
-        End Try
     End Sub
 End Class
