@@ -1,5 +1,13 @@
 ' Part F (reports, grids and printing): jobs of its folders that are in the build.
 Public Class PartF_ReportTests
+    ' Table paths of a company folder of its own: paths left by another test may name a folder it
+    ' has deleted, where the openers' lock loop would ask Retry/Cancel for ever.
+    Public Sub New()
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "partf" & Guid.NewGuid().ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(dir)
+        SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
+        FileServices.FileSetup.rll_setfile()
+    End Sub
 
     ' The lot/model choice the invoice forms open (GridForms.GridSelectionForm): the rows typed in
     ' come back in order, and rows left blank or holding only spaces are skipped.
