@@ -61,7 +61,7 @@ Partial Friend Class DeclarationForm
         QuickMastro.MsgBoxOverrides.MsgBox(DDDD & TestoFinale, MsgBoxStyle.Critical, Resources2.StringTable.GetString2(2244))
     End Sub
 
-    Private Sub OnFormLoadSelectVatPeriod(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnFormLoadSelectVatPeriod(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = Resources2.StringTable.GetString2(759806) & SessionState.AppState.CurrencyCode & Resources2.StringTable.GetString2(59918) & SessionState.AppState.CurrencySymbol & Resources2.StringTable.GetString2(282298)
 
         Dim myObject As New QuickMastro.frmAskPeriodoLiqIVA
