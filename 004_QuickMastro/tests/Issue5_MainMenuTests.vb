@@ -38,7 +38,8 @@ Public Class Issue5_MainMenuTests
                 (Sub() Click(menu.btnDocVendita), "App.VatRegister.InvoiceExportForm"),
                 (Sub() Click(menu.btnETS), "QuickMastro.frm_ETS"),
                 (Sub() Click(menu.btnUtilitaFT), "QuickMastro.frm_FTE_ServiziTelematici"),
-                (Sub() Click(menu.btnPdCAnagrafiche), "ChartOfAccountsForms.ChartOfAccountsForm")}
+                (Sub() Click(menu.btnPdCAnagrafiche), "ChartOfAccountsForms.ChartOfAccountsForm"),
+                (Sub() Click(menu.btnFornitoriMagazzino), "VatRegisters2.VatRegisterForm")}
             For Each entry In entries
                 Dim seen = CoreTests.RunEntry(entry.Item1, AddressOf CoreTests.CloseForm)
                 Dim page = menu.MdiChildren.FirstOrDefault(Function(c) c.GetType().FullName = entry.Item2)

@@ -99,5 +99,25 @@ Partial Public Class frm__MainMenu
         f.ShowDialog(Me)
     End Sub
 
+    ''' <summary>Balance sheets, as the old launcher's btnBilancio: behind its licence-days checks, a new
+    ''' sheet each pass while the sheet asks to be made again.</summary>
+    Private Sub OpenBalanceSheets(ByVal sender As Object, ByVal e As MouseEventArgs) Handles btnBilanci.ClickButtonArea
+        If EsisteTaskAttivo() Then Exit Sub
+        If Not ApolloChecks.ApolloValidator.ValidateItemCode(Resources2.StringTable.GetString2(1056248)) Then Exit Sub
+        If Not ApolloChecks.ApolloValidator.ValidateItemCode(Resources2.StringTable.GetString2(461254)) Then Exit Sub
+        Do
+            Dim f As New BalanceReports2.BalanceSheetForm
+            BalanceReports.BalanceReportBuilder.BuildBalanceReport(f)
+            f.ShowDialog(Me)
+        Loop While SessionState.AppState.RepeatFlag = Resources2.StringTable.GetString2(305036)
+    End Sub
+
+    ''' <summary>The warehouse register, as the old launcher's btnRegistroMagazzino.</summary>
+    Private Sub OpenWarehouseRegister(ByVal sender As Object, ByVal e As MouseEventArgs) Handles btnFornitoriMagazzino.ClickButtonArea
+        If EsisteTaskAttivo() Then Exit Sub
+        Dim f As New VatRegisters2.VatRegisterForm
+        f.ShowDialog(Me)
+    End Sub
+
 End Class
 End Namespace
