@@ -79,4 +79,21 @@ Public Class Issue5_MainMenuTests
             Directory.Delete(dir, True)
         End Try
     End Sub
+
+    ' Resetting the customer and supplier accounts (once confirmed) empties the accounts table.
+    <Fact>
+    Public Sub ResetAccountsEntryEmptiesTheAccountsTable()
+        Dim menu As New QuickMastro.frm__MainMenu()
+        Try
+            Data.BatchRunner.RunOrderedPageBatch(GetString2(70), False)
+            For i = 1 To 2 : sx_AppendBlank() : sx_Replace("CODE", 1024, "C" & i) : Next
+            sx_Commit() : sx_CloseAll()
+            CoreTests.RunEntry(AddressOf menu.AzzeramentoContiClientiEFornitoriToolStripMenuItem.PerformClick, AddressOf CoreTests.CloseForm)
+            Data.BatchRunner.RunOrderedPageBatch(GetString2(70), False)
+            Assert.Equal(0, sx_RecCount())
+        Finally
+            menu.Dispose()
+            sx_CloseAll()
+        End Try
+    End Sub
 End Class

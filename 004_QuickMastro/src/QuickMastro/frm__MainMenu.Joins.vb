@@ -34,6 +34,13 @@ Partial Public Class frm__MainMenu
         BackGroundStart()
     End Sub
 
+    ''' <summary>Empties the customer and supplier accounts (Maintenance2's ResetRecordTable), once confirmed.</summary>
+    Private Sub ResetClientSupplierAccounts(ByVal sender As Object, ByVal e As EventArgs) Handles AzzeramentoContiClientiEFornitoriToolStripMenuItem.Click
+        If EsisteTaskAttivo() Then Exit Sub
+        If MsgBoxOverrides.MsgBox(AzzeramentoContiClientiEFornitoriToolStripMenuItem.Text & " ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, Resources2.StringTable.GetString2(1720)) <> MsgBoxResult.Yes Then Exit Sub
+        Global.Maintenance2.DatabaseMaintenance.ResetRecordTable()
+    End Sub
+
     ''' <summary>Closing postings of the year and their removal (reversible), AccountCodes.</summary>
     Private Sub OpenYearClosing(ByVal sender As Object, ByVal e As EventArgs) Handles ChiusuraContabileDellesercizioscritturaDiChiusuraToolStripMenuItem1.Click, AnnullareLeScrittureContabiliDiChiusuraToolStripMenuItem1.Click
         If EsisteTaskAttivo() Then Exit Sub
