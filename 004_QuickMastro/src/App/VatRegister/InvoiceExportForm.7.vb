@@ -53,7 +53,7 @@ Partial Friend Class InvoiceExportForm
         End If
     End Sub
 
-    Private Sub OnFormActivated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub OnFormActivated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
 
         ' The flag is set before the date dialog opens, so activations caused by closing that
         ' dialog do not repeat this setup.

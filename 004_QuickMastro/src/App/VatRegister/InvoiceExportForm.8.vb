@@ -8,7 +8,7 @@ Partial Friend Class InvoiceExportForm
     ''' F6 withdraws an exported invoice and its attachment, F9 moves an entry to another account,
     ''' and F10 opens the row's document for editing. All three ignore the last grid row.
     ''' </summary>
-    Private Sub gridRegIVA_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub gridRegIVA_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles gridRegIVA.KeyDown
         Dim nRiga As Integer
         Dim codCli0, data0, numMovimento, causaleSto As String
         Dim sottoContoDare As String = ""
