@@ -19,7 +19,6 @@ Partial Public Module Mod_VARIE_ETS
     Private ReadOnly Property F_ABB_END As String = StringTable.GetString2(322466)
     Private ReadOnly Property F_ABB_NOTE As String = StringTable.GetString2(122798)
     Private ReadOnly Property F_ABB_PAY As String = StringTable.GetString2(803900)
-    Private ReadOnly Property F_ABB_KIND As String = StringTable.GetString2(803916)
     Private ReadOnly Property F_RATA_SEQ As String = StringTable.GetString2(803934)
     Private ReadOnly Property F_RATA_DATA As String = StringTable.GetString2(803954)
     Private ReadOnly Property F_RATA_IMP As String = StringTable.GetString2(28878)
