@@ -30,6 +30,8 @@ Public Class Issue5_MainMenuTests
             Dim entries As New Collections.Generic.List(Of (Action, String)) From {
                 (AddressOf menu.CreazioneAziendaToolStripMenuItem.PerformClick, "VatDeclarationForms.VatOptionsForm"),
                 (AddressOf menu.Menu_CreazioneEsercizioPrecedente.PerformClick, "AnnotationEntry.AnnotationForm"),
+                (AddressOf menu.AperturaContabileToolStripMenuItem.PerformClick, "DocumentTypes.DocumentTypeForm"),
+                (AddressOf menu.InserimentoDeiSaldiDiAperturaToolStripMenuItem.PerformClick, "DocumentTypes.DocumentTypeForm"),
                 (AddressOf menu.ChiusuraContabileDellesercizioscritturaDiChiusuraToolStripMenuItem1.PerformClick, "AccountCodes.AccountCodeForm"),
                 (AddressOf menu.AnnullareLeScrittureContabiliDiChiusuraToolStripMenuItem1.PerformClick, "AccountCodes.AccountCodeForm"),
                 (AddressOf menu.TSMI_ElaborazRimozioneDelleScrittureAutomaticheDeiRATEI.PerformClick, "AccrualReports.AccrualsForm"),

@@ -136,4 +136,30 @@ Public Class PartCD_S2Tests
     Public Sub WithholdingSummaryFilterKeepsOnlyTheChosenInvoice()
         ShowWithholdings("10", Sub(f) Assert.Equal({"10"}, Listed(f)))
     End Sub
+    ' Registrazioni contabili: the type picker lists the company's document types; the ALFA type opens its
+    ' entry form with that type, whose Cancel ends it (it is not made again); the next picker, closed, ends the entry.
+    <Fact>
+    Public Sub RegistrationsEntryOpensTheChosenTypesRegistration()
+        Data.BatchRunner.RunOrderedGroupBatch(Resources2.StringTable.GetString2(70), False)
+        sx_AppendBlank() : sx_Replace("cod_tipo_doc_pre", 1024, "ALFA") : sx_Commit() : sx_CloseAll()
+        Dim menu As New QuickMastro.frm__MainMenu(), type As String = Nothing, pickers As Integer
+        Try
+            CoreTests.RunEntry(Sub() menu.btnRegistrazioni.GetType().GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(menu.btnRegistrazioni, {EventArgs.Empty}),
+                Function(f)
+                    Dim picker = TryCast(f, DocumentTypes.DocumentTypeForm)
+                    pickers += If(picker Is Nothing, 0, 1)
+                    If picker IsNot Nothing AndAlso pickers = 1 Then
+                        picker.cTipoDoc.SelectedIndex = picker.cTipoDoc.FindString("ALFA") : picker.cmdOK.PerformClick()
+                    Else
+                        Dim entry = TryCast(f, InvoiceForms.InvoiceEntryForm)
+                        If entry Is Nothing Then f.Close() Else type &= entry.DocTypeCode : entry.cmdCancel.PerformClick()
+                    End If
+                    Return True
+                End Function)
+            Assert.Equal(2, pickers)
+            Assert.Equal("ALFA", type)
+        Finally
+            menu.Dispose()
+        End Try
+    End Sub
 End Class

@@ -450,7 +450,7 @@ Partial Friend Class MainForm
                     End If
                 Next
 
-                OpenReportForm(Trim(reportName) & GetString2(480))
+                AppState.MainMenuForm.OpenReportForm(Trim(reportName) & GetString2(480))
 
                 Call AppHelpers.ExitApplication(False, "")
             End If

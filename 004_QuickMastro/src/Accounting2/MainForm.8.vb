@@ -196,7 +196,7 @@ Partial Friend Class MainForm
         RunStartupChecks()
     End Sub
     Private Sub OnLogoutClick(sender As Object, e As EventArgs) Handles cmdInsRegistrazione.Click
-        OpenReportForm("")
+        SessionState.AppState.MainMenuForm.OpenReportForm("")
     End Sub
 
     Private Sub OnEditInvoiceLinesClick(sender As Object, e As EventArgs) Handles cmdLibroGiornale.Click

@@ -315,7 +315,7 @@ Partial Friend Class InvoiceEntryForm
         End If
 
     End Sub
-    Private Sub OnFormClosingConfirm(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub OnFormClosingConfirm(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim sngCancel As CloseReason = e.CloseReason
         ClosingKeyCode = 27
         IsReadOnly = True

@@ -8,7 +8,7 @@ Partial Friend Class InvoiceEntryForm
 
     Public WithEvents cmdOK As System.Windows.Forms.Button
 
-    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim keyCode As Short = e.KeyCode
         ' Modifier bits sit above the key code in KeyData, so this gives Shift = 1, Control = 2,
         ' Alt = 4, summed when combined.
