@@ -80,8 +80,6 @@ namespace ReceiptService
             }) { IsBackground = true }.Start();
         }
 
-        public void Stop() => listener.Close();
-
         void Handle(HttpListenerContext ctx)
         {
             int status = 200;

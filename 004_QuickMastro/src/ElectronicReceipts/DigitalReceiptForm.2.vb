@@ -59,7 +59,7 @@ Partial Friend Class DigitalReceiptForm
             If stmp_FIND = stmp_ATTUALE Then INDICE = i
         Next
 
-        cmbPrintersSCO.SelectedIndex = INDICE
+        If cmbPrintersSCO.Items.Count > 0 Then cmbPrintersSCO.SelectedIndex = INDICE
 
         ' Fits the form to the bottom of the group box, plus a 40-pixel margin.
         Me.Height = gbScontrinoDigitale.Height + gbScontrinoDigitale.Top + 40

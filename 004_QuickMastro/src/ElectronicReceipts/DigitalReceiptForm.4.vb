@@ -16,7 +16,7 @@ Partial Friend Class DigitalReceiptForm
     Public Sub ApplyMessage(sDENOMINAZIONE As String)
     End Sub
 
-    Private Sub RefreshTotal(sender As Object, e As EventArgs)
+    Private Sub RefreshTotal(sender As Object, e As EventArgs) Handles Me.Load
         ' In return mode the total field is left as it is, so refreshing does not overwrite it.
         If IsRefund = False Then
             If Sale IsNot Nothing Then txtTotale.Text = Sale.TotalAmount.ToString("0.00")
@@ -142,9 +142,9 @@ Partial Friend Class DigitalReceiptForm
         ' regardless of culture.
         Dim dataEmi As String = Date.Now.Day.ToString("00") & "/" & Date.Now.Month.ToString("00") & "/" & Date.Now.Year.ToString("0000")
 
-        ' Dots are removed before Val, so "1.250" becomes 1250. Val always reads "." as the
-        ' decimal point, ignores the locale and stops at the first character it can't parse.
-        Dim importoReso As Decimal = Val(txtImportoReso.Text.Replace(".", ""))
+        ' The box's decimal sign is "." and Val always reads "." as the decimal point, so "5.50"
+        ' is 5.50. Val ignores the locale and stops at the first character it can't parse.
+        Dim importoReso As Decimal = Val(txtImportoReso.Text)
         Dim numScontrinoPrec As String = txtNumScontrinoPrec.Text.Trim
         Dim numTraPrec As String = ""
         Dim dscs As List(Of Esiti.Esito) = ReturnReceiptSubmission.ReceiptSubmitter.SubmitResoDocument(dc, txtLOGIN_SCODIG.Text, txtPASSWORD_SCODIG.Text, txtPIN_SCODIG.Text, pivaCedente, importoReso, numScontrinoPrec, dataEmi)
@@ -193,9 +193,9 @@ Partial Friend Class DigitalReceiptForm
     End Sub
 
     Private Sub FormatAmountOnValidated(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtImportoReso.Validating
-        Dim importoReso As Decimal = Val(txtImportoReso.Text.Replace(".", ""))
+        Dim importoReso As Decimal = Val(txtImportoReso.Text)
         ' Str always writes "." as the decimal point and puts a leading space before positive
-        ' numbers, which Trim removes. For example, "1.250" becomes "1250".
+        ' numbers, which Trim removes. For example, "5.50" becomes "5.5".
         txtImportoReso.Text = Str(importoReso).Trim
     End Sub
 
@@ -257,7 +257,7 @@ Partial Friend Class DigitalReceiptForm
 
         ' There is no amount check in this path. Whatever the amount field holds, including 0, is
         ' passed on.
-        Dim importoReso As Decimal = Val(txtImportoReso.Text.Replace(".", ""))
+        Dim importoReso As Decimal = Val(txtImportoReso.Text)
         Dim numScontrinoPrec As String = txtNumScontrinoPrec.Text.Trim
         Dim numTraPrec As String = ""
         Dim dscs As List(Of Esiti.Esito) = ReturnReceiptSubmission.ReceiptSubmitter.SubmitResoDocumentAlt(dc, txtLOGIN_SCODIG.Text, txtPASSWORD_SCODIG.Text, txtPIN_SCODIG.Text, pivaCedente, importoReso, numScontrinoPrec, dataEmi)
