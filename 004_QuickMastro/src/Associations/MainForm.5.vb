@@ -62,7 +62,7 @@ Namespace Associations
             Dim ElencoMesi3azi(1000) As String
             _exitState = 0
             Dim l As Integer
-            Dim stipath As String = SessionState.AppState.RootPath & SessionState.AppState.SubFolder & Mid(SessionState.AppState.DateText, 7, 4) & Resources2.StringTable.GetString2(477956)
+            Dim stipath As String = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Mid(SessionState.AppState.CurrentDateTimeText, 7, 4) & Resources2.StringTable.GetString2(477956)
             Dim OkRag As Integer
             Dim AziOk As Integer
             Dim righe As Integer
@@ -74,9 +74,9 @@ Namespace Associations
             End If
 
             ' The checkbox is shown only for years 2009 to 2016, taken from characters 7-10 of
-            ' DateText.
-            If Val(Mid(SessionState.AppState.DateText, 7, 4)) > 2008 And
-                Val(Mid(SessionState.AppState.DateText, 7, 4)) < 2017 Then
+            ' CurrentDateTimeText.
+            If Val(Mid(SessionState.AppState.CurrentDateTimeText, 7, 4)) > 2008 And
+                Val(Mid(SessionState.AppState.CurrentDateTimeText, 7, 4)) < 2017 Then
                 chkXBRL.Visible = True
             Else
                 chkXBRL.Visible = False
@@ -87,7 +87,7 @@ Namespace Associations
 Modificata:
             ' _displayMode stays 0 from here until the grid is filled.
             _displayMode = 0
-            Frame1.Text = "Contabilità " & Mid(SessionState.AppState.DateText, 7, 4)
+            Frame1.Text = "Contabilità " & Mid(SessionState.AppState.CurrentDateTimeText, 7, 4)
             OkRag = 0
             AziOk = 0
             righe = 0
@@ -95,7 +95,7 @@ Modificata:
 ' values into the new scan, and righe keeps adding up on each pass.
 ModoTerzaLiv:
             FlexGrid.Clear()
-            Maschera = SessionState.AppState.RootPath & SessionState.AppState.SubFolder & Resources2.StringTable.GetString2(314112)
+            Maschera = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Resources2.StringTable.GetString2(314112)
             ' With vbDirectory, Dir returns both files and folders that match the mask. The loop
             ' filters them and ends on the empty string.
             Direc = Dir(Maschera, vbDirectory)
@@ -106,7 +106,7 @@ ModoTerzaLiv:
                     Dim Att As Integer
                     ' Only entries that contain a Datigen.cf2 directory pass. Period file names
                     ' are built from that folder, PathSeparator, the month and ".cf2".
-                    Att = GetAttr(SessionState.AppState.RootPath & SessionState.AppState.SubFolder & Direc & "\Datigen.cf2")
+                    Att = GetAttr(SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Direc & "\Datigen.cf2")
                     If (Att And vbDirectory) = (vbDirectory) Then
                         Neg = True
                         righe = righe + 1
@@ -141,8 +141,8 @@ ModoTerzaLiv:
             Loop
             ' The marker counts only if its current-month file exists.
             If AziOk = 1 Then
-                mese = Mid(SessionState.AppState.DateText, 9, 2)
-                NomeFile = SessionState.AppState.RootPath & SessionState.AppState.SubFolder & Trim(ElencoMesi3azi(OkRag)) & "\Datigen.cf2" & SessionState.AppState.PathSeparator & mese & ".cf2"
+                mese = Mid(SessionState.AppState.CurrentDateTimeText, 9, 2)
+                NomeFile = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Trim(ElencoMesi3azi(OkRag)) & "\Datigen.cf2" & SessionState.AppState.ReportBodyText & mese & ".cf2"
                 If Not System.IO.File.Exists(NomeFile) Then
                     AziOk = 0
                 End If
@@ -158,14 +158,14 @@ ModoTerzaLiv:
             End If
             az7 = 1
             Indice = 1
-            DataFile = SessionState.AppState.DateText
+            DataFile = SessionState.AppState.CurrentDateTimeText
             Do
                 If Trim(ElencoMesi3azi(az7)) <> "" Then
                     Descrizione = "Associazioni"
-                    mese = Mid(SessionState.AppState.DateText, 9, 2)
+                    mese = Mid(SessionState.AppState.CurrentDateTimeText, 9, 2)
                     mese_prec = (Val(mese) - 1).ToString(Resources2.StringTable.GetString2(498))
-                    NomeFile = SessionState.AppState.RootPath & SessionState.AppState.SubFolder & Trim(ElencoMesi3azi(az7)) & "\Datigen.cf2" & SessionState.AppState.PathSeparator & mese & ".cf2"
-                    NomeFilePrec = SessionState.AppState.RootPath & SessionState.AppState.SubFolder & Trim(ElencoMesi3azi(az7)) & "\Datigen.cf2" & SessionState.AppState.PathSeparator & mese_prec & ".cf2"
+                    NomeFile = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Trim(ElencoMesi3azi(az7)) & "\Datigen.cf2" & SessionState.AppState.ReportBodyText & mese & ".cf2"
+                    NomeFilePrec = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Trim(ElencoMesi3azi(az7)) & "\Datigen.cf2" & SessionState.AppState.ReportBodyText & mese_prec & ".cf2"
                     OkPeriodo = 0
                     SessionState.AppState.ActionMode = Resources2.StringTable.GetString2(360)
                     If System.IO.File.Exists(NomeFile) Then
@@ -203,8 +203,8 @@ ModoTerzaLiv:
                     If OkPeriodo = 0 And SessionState.AppState.ActionMode = Resources2.StringTable.GetString2(360) Then
                         ' Val("01") - 1 gives 0, and Val("12") + 1 at the next-month step gives
                         ' 13. Neither wraps to another year.
-                        mese = (Val(Mid(SessionState.AppState.DateText, 9, 2)) - 1).ToString(Resources2.StringTable.GetString2(498))
-                        NomeFile = SessionState.AppState.RootPath & SessionState.AppState.SubFolder & Trim(ElencoMesi3azi(az7)) & "\Datigen.cf2" & SessionState.AppState.PathSeparator & mese & ".cf2"
+                        mese = (Val(Mid(SessionState.AppState.CurrentDateTimeText, 9, 2)) - 1).ToString(Resources2.StringTable.GetString2(498))
+                        NomeFile = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Trim(ElencoMesi3azi(az7)) & "\Datigen.cf2" & SessionState.AppState.ReportBodyText & mese & ".cf2"
                         If ElencoMesi3azi(az7) IsNot Nothing AndAlso System.IO.File.Exists(NomeFile) Then
                             Esito = Data.BatchRunner.TryOpenUniqueFile(NomeFile, "", Resources2.StringTable.GetString2(396))
                             If Esito > 0 Then
@@ -226,8 +226,8 @@ ModoTerzaLiv:
                             End If
                         End If
                         If OkPeriodo = 0 Then
-                            mese = (Val(Mid(SessionState.AppState.DateText, 9, 2)) + 1).ToString(Resources2.StringTable.GetString2(498))
-                            NomeFile = SessionState.AppState.RootPath & SessionState.AppState.SubFolder & Trim(ElencoMesi3azi(az7)) & "\Datigen.cf2" & SessionState.AppState.PathSeparator & mese & ".cf2"
+                            mese = (Val(Mid(SessionState.AppState.CurrentDateTimeText, 9, 2)) + 1).ToString(Resources2.StringTable.GetString2(498))
+                            NomeFile = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Trim(ElencoMesi3azi(az7)) & "\Datigen.cf2" & SessionState.AppState.ReportBodyText & mese & ".cf2"
                             If System.IO.File.Exists(NomeFile) Then
                                 Esito = Data.BatchRunner.TryOpenUniqueFile(NomeFile, "", Resources2.StringTable.GetString2(396))
                                 ' This step does not reread ActionMode. It accepts on a valid date
@@ -249,7 +249,7 @@ ModoTerzaLiv:
                     ' the last entry processed.
                     AziCorrente = 0
                     If OkPeriodo = 1 Then
-                        NomeFile = SessionState.AppState.RootPath & SessionState.AppState.SubFolder & Trim(ElencoMesi3azi(az7)) & "\Datigen.cf2" & SessionState.AppState.ReportBodyText & mese & ".cf2"
+                        NomeFile = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Trim(ElencoMesi3azi(az7)) & "\Datigen.cf2" & SessionState.AppState.ReportBodyText & mese & ".cf2"
                         If System.IO.File.Exists(NomeFile) Then
                             Esito = Data.BatchRunner.TryOpenUniqueFile(NomeFile, "", Resources2.StringTable.GetString2(396))
                             If Esito = 0 Then
@@ -307,7 +307,7 @@ ModoTerzaLiv:
                 End If
                 az7 = az7 + 1
             Loop Until az7 > l Or Indice > SessionState.AppState.MaxCompanies + AziOk
-            mese = Mid(SessionState.AppState.DateText, 9, 2)
+            mese = Mid(SessionState.AppState.CurrentDateTimeText, 9, 2)
             MeseAnt = (Val(mese) - 1).ToString(Resources2.StringTable.GetString2(498))
             TotDir = l
             ' From here on, l counts accepted companies. TotDir keeps the number of scanned
@@ -317,7 +317,7 @@ ModoTerzaLiv:
                 ' The warning appears only when folders other than the marker were found. With
                 ' none, the choice dialog opens directly.
                 If righe - AziOk > 0 Then
-                    QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(552576) & UCase(SessionState.AppState.RootPath) & Resources2.StringTable.GetString2(697540) & mese & Resources2.StringTable.GetString2(697620) & MeseAnt & Resources2.StringTable.GetString2(697708) & MeseAnt & Resources2.StringTable.GetString2(697796) & mese & Resources2.StringTable.GetString2(697866), MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
+                    QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(552576) & UCase(SessionState.AppState.ClientCode) & Resources2.StringTable.GetString2(697540) & mese & Resources2.StringTable.GetString2(697620) & MeseAnt & Resources2.StringTable.GetString2(697708) & MeseAnt & Resources2.StringTable.GetString2(697796) & mese & Resources2.StringTable.GetString2(697866), MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
                 End If
                 Dim frmScelta As New ChoiceDialog.ChoiceDialogForm()
                 frmScelta.ResetText()
@@ -327,14 +327,14 @@ ModoTerzaLiv:
                 Risposta = frmScelta.Result
                 If Risposta = 4 Then
                     Dim frmData As New DateEntry.DateEntryForm()
-                    frmData.mskData.Text = SessionState.AppState.DateText
+                    frmData.mskData.Text = SessionState.AppState.CurrentDateTimeText
                     frmData.ShowDialog()
                     frmData.Close()
-                    ' CheckDigits and ArchiveKey follow characters 9-10 of the new date only when
+                    ' ClientNote and ArchiveKey follow characters 9-10 of the new date only when
                     ' those characters changed.
-                    If Mid(SessionState.AppState.DateText, 9, 2) <> SessionState.AppState.CheckDigits Then
-                        SessionState.AppState.CheckDigits = Mid(SessionState.AppState.DateText, 9, 2)
-                        SessionState.AppState.ArchiveKey = SessionState.AppState.CheckDigits
+                    If Mid(SessionState.AppState.CurrentDateTimeText, 9, 2) <> SessionState.AppState.ClientNote Then
+                        SessionState.AppState.ClientNote = Mid(SessionState.AppState.CurrentDateTimeText, 9, 2)
+                        SessionState.AppState.ArchiveKey = SessionState.AppState.ClientNote
                     End If
                     Activation2.ActivationHelper.ComputeExpiryDates()
                     GoTo Modificata
@@ -366,7 +366,7 @@ ModoTerzaLiv:
             Else
                 If AziCorrente = 1 Then
                     If righe = 1 Then
-                        QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(698232) & Mid(SessionState.AppState.DateText, 7, 4) & Resources2.StringTable.GetString2(698268) & Trim(ElencoMesi3azi(OkRag)) & Resources2.StringTable.GetString2(698360), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
+                        QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(698232) & Mid(SessionState.AppState.CurrentDateTimeText, 7, 4) & Resources2.StringTable.GetString2(698268) & Trim(ElencoMesi3azi(OkRag)) & Resources2.StringTable.GetString2(698360), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
                     End If
                 End If
             End If
@@ -388,7 +388,7 @@ ModoTerzaLiv:
                 ElencoMesi(Indice, 2) = ElencoMesi3(Indice)
                 posca = Len(RigheElencoMesi(Indice))
                 NomeAzi = Mid(RigheElencoMesi(Indice), 1, posca - 3)
-                PercorsoFile = SessionState.AppState.RootPath & SessionState.AppState.SubFolder & NomeAzi & "\Datigen.cf2" & SessionState.AppState.ReportBodyText & mese & ".cf2"
+                PercorsoFile = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & NomeAzi & "\Datigen.cf2" & SessionState.AppState.ReportBodyText & mese & ".cf2"
                 ' If the file cannot be opened, CapToponimo and TestoToponimo keep the previous
                 ' company's values, which are empty for the first company.
                 CheckAzi = Data.BatchRunner.TryOpenUniqueFile(PercorsoFile, "", Resources2.StringTable.GetString2(396))
@@ -484,7 +484,7 @@ ModoTerzaLiv:
             FlexGrid.Row = 0
             FlexGrid.Col = 0
 
-            StatusBarSelAzi.Items(1).Text = "Azienda in gestione:" & UCase(SessionState.AppState.RootPath)
+            StatusBarSelAzi.Items(1).Text = "Azienda in gestione:" & UCase(SessionState.AppState.ClientCode)
             lblAssociazioni.ForeColor = System.Drawing.Color.White
             lblDitta.ForeColor = System.Drawing.Color.White
             lblProfessionisti.ForeColor = System.Drawing.Color.White

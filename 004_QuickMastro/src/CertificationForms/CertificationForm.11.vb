@@ -54,7 +54,7 @@ Partial Class CertificationForm
             ' types below is ignored.
             strTipoRecord = Mid(line, 1, 1)
 
-            If strTipoRecord = ".RB900000" Then
+            If strTipoRecord = Resources2.StringTable.GetString2(46) Then
 
                 strDatiRichiedente = Trim(Mid(line, 16, 5))
 
@@ -66,7 +66,7 @@ Partial Class CertificationForm
 
             End If
 
-            If strTipoRecord = ".RB000000" Then
+            If strTipoRecord = Resources2.StringTable.GetString2(52) Then
 
                 ' All positions are 1-based Mid offsets into a fixed-width line. Mid returns a
                 ' shorter or empty string past the end of the line, so a truncated line gives
@@ -134,7 +134,7 @@ Partial Class CertificationForm
 
             End If
 
-            If strTipoRecord = ".RC000000" Then
+            If strTipoRecord = Resources2.StringTable.GetString2(64) Then
 
                 txtProtSostituire.Text = Trim(Mid(line, 47, 17))                'Protocollo da sostituire
                 txtProtocolloDocumento.Text = Trim(Mid(line, 64, 6))            'Progressivo del documento  
@@ -217,7 +217,7 @@ Partial Class CertificationForm
 
             End If
 
-            If strTipoRecord = ".RC100000" Then
+            If strTipoRecord = Resources2.StringTable.GetString2(76) Then
 
                 Dim Altri_Agg_Anno_Cor, Altri_Agg_tipo_agg, Altri_Agg_CodFiscale, Altri_Agg_COGNOME, Dummy_STR As String
                 Dim CODICE_FISCALE_ENTE, COD_FIS_CHI_COM, ID_SERVIZIO, DATA_INIZIO, Altri_Agg_Importo, Retr_imposta_estera, Trattenuta_iva, Licenza_riproduzione, Indennita_sostitutiva As String

@@ -29,9 +29,6 @@ Partial Module BatchRunner
     Public Function OpenSourceBatch(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
         Return OpenNamedTable("OpenSourceBatch", mode, askUser) > 0
     End Function
-    Public Function OpenDocumentBatch(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
-        Return OpenNamedTable("OpenDocumentBatch", mode, askUser) > 0
-    End Function
     Public Function OpenCurrentArchive(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
         Return OpenNamedTable("OpenCurrentArchive", mode, askUser) > 0
     End Function

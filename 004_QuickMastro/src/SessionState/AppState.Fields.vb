@@ -25,7 +25,7 @@ Namespace SessionState
         Public CurrentPassword, CurrentPhone, CurrentProductCode, CurrentProtocol, CurrentProvince, CurrentQuantity, CurrentRate, CurrentScanText As String
         Public CurrentSearchText, CurrentSeason, CurrentService, CurrentSupplier, CurrentTaxCode, CurrentTaxId, CurrentTextBody, CurrentVatNumber As String
         Public CurrentVatRate, CurrentYearText, CurrentZipCode, CustomerAddress, CustomerCity, CustomerLocality, CustomerProvince, CustomerRecipientCode As String
-        Public CustomerTaxCode, CustomerVatNumber, DatabasePath, DataScadenza, DateText, DdtFilePrefix4, DdtHeaderTableName, DeductibleRateText As String
+        Public CustomerTaxCode, CustomerVatNumber, DatabasePath, DataScadenza, DdtFilePrefix4, DdtHeaderTableName, DeductibleRateText As String
         Public DefaultFlag, DefaultLedger3, DefaultLedger4, DefaultRate, DefaultRateCode, DefaultRateText, DefaultRegister, DefaultSide As String
         Public DeletedDatabasePath, DeliveryMode, DescriptionCaption, DescriptionColumn, DescriptionsFolderName, DescriptionsTablePath, descriptionVatCode, Descrizione1 As String
         Public Descrizione2, Descrizione3, Descrizione4, Descrizione5, Descrizione6, Descrizione7, Descrizione8, DescrizioneContoGen As String
@@ -54,7 +54,7 @@ Namespace SessionState
         Public MastroFilter8, MastroParam1, MCAMBIO_COD, MessageText18, MessageText31, MessageText44, MessageText56, MessageText57 As String
         Public MessageText71, MessageText72, MessageText75, MessageText83, MessageText99, MovementBodyTableName, MovementDescription, MovementNote As String
         Public MovementNumber, mpxoafpm0rq, mZERO0BLANCK, NextNumeroLockFile, NK4oaz7pf54, NoteCaption, NotesTableFile, NumeroDecimali As String
-        Public OpzIVAEserc, OrderFilePrefix4, PaddingSn, Partita_IVA, PathSegmentD, PathSegmentE, PathSeparator, PaymentTablePath As String
+        Public OpzIVAEserc, OrderFilePrefix4, PaddingSn, Partita_IVA, PathSegmentD, PathSegmentE, PaymentTablePath As String
         Public PeriodDescription, PeriodStartText, PeriodSuffixText, PeriodYearText, PhoneFilter, PREFAGG, PREFEST, PREFFIS As String
         Public PreviousMessage, ProformaPathText, ProgramVersion, ProgrCli_Searched, ProgressivoGestCassaLockFile, ProvinceFilter, psTipoRegistro, pubConto_Annotazioni As String
         Public pubConto_AtNome, pubConto_BbAvere, pubConto_BbDare, pubConto_BbNuovo, pubConto_BbPartenza, PubConto_CCAvere, pubConto_CCDare, pubConto_CCPartenza As String
@@ -62,7 +62,7 @@ Namespace SessionState
         Public QeroBnjgT5S, QuantityCaption, QuaternaryScanSource, QuinaryScanSource, QuotationCode, RateFilter, RatesTableName, ReceiptNote As String
         Public Register3Code, Register4Code, RegisterDate, RegisterMode, RegistrationLimitText, Regola1_RI, Regola3_CL, Regola3_CO As String
         Public Regola4_CL, Regola4_CO, ReportAccountColumn, ReportCode, ReportMessage, ReportSectionColumn, ReturnField1, ReturnField2 As String
-        Public ReturnField3, ReturnField4, ReturnField5, ReturnField6, ReturnField7, ReturnField8, RootPath, SalesNote As String
+        Public ReturnField3, ReturnField4, ReturnField5, ReturnField6, ReturnField7, ReturnField8, SalesNote As String
         Public SalesRegisterTitle, sBSMnuAlphaVisible, sBSMnuApriVisible, sBSMnuBreVisible, sBSMnuCodeVisible, sBSMnuDestroyVisible, sBSMnuDetailVisible, sBSMnuFindVisible As String
         Public sBSMnuVisVisible, sbWoBBKmDZE, SDRicVoceCap, SDRicVoceCodFisc, SDRicVoceDenom, SDRicVoceInd, SDRicVoceParIva, SDRicVoceTitleCiv As String
         Public SDRicVoceTitleEnd, SDRicVoceTitleRic, SearchField1, SearchField2, SearchField3, SearchField4, SearchField5, SearchField6 As String
@@ -71,7 +71,7 @@ Namespace SessionState
         Public SearchFlag7, SearchFlag8, SearchTable1, SearchTable2, SearchTable3, SearchTable4, SearchTable5, SearchTable6 As String
         Public SearchTable7, SearchTable8, SearchText, SecondaryCode, SecondaryScanSource, SecondaryTablePath, SecondFileName, SecondTablePath As String
         Public SelectedClassification, SelectedColumn, SelectedExtraCode, SelectionResult, SenaryScanSource, SessionNote, ShortCaption, SkuHeaderTableName As String
-        Public StatusBarSubTitle, StatusBarTitle, StatusLockFile, StrCodiceSql, strSqlToExecute, SubFolder, SummaryTablePath, TabSerieLockFile As String
+        Public StatusBarSubTitle, StatusBarTitle, StatusLockFile, StrCodiceSql, strSqlToExecute, SummaryTablePath, TabSerieLockFile As String
         Public TabulationSetting, TaxCaption, TaxCodeFilter, TemplateConfigPath, TemplatePrefix, TertiaryScanSource, TestoFiltro, ThirdCode As String
         Public ThirdTablePath, Tipo_Aggr, TipoFattura, TipoMastriVb, TmpDirOUT, TransferNote, TravelArchiveName, txtMastroReg3 As String
         Public txtMastroReg4, Type_ContrNN, UnitCaption, uProMemo1, uProMemo2, uProMemo3, uProMemo4, uProMemo5 As String

@@ -1,0 +1,89 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Apollo.ApolloAPI
+Imports SessionState
+
+' Session 3: jobs that stopped at run time on a value read under another name, mended in place.
+<Collection("AppState")>
+Public Class S3_MendTests
+    Implements IDisposable
+    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "s3m_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+    Private Shared ReadOnly G As Func(Of Integer, String) = Function(n) Resources2.StringTable.GetString2(n)
+
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+        Directory.CreateDirectory(_dir)
+        AppState.ClientCode = _dir : AppState.ClientRegion = "" : AppState.SpacerTwenty = "AZ1"
+        FileServices.FileSetup.rll_setfile()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        sx_CloseAll()
+        Try : Directory.Delete(_dir, True) : Catch : End Try
+    End Sub
+
+    ' Appends one record (field, value pairs) to a table through the Apollo stand-in.
+    Private Shared Sub Fill(table As String, ParamArray rec() As String)
+        sx_Use(table, "F", 0, 3)
+        sx_AppendBlank()
+        For i = 0 To rec.Length - 1 Step 2
+            sx_Replace(rec(i), 1024, rec(i + 1))
+        Next
+        sx_Commit()
+        sx_CloseAll()
+    End Sub
+
+    ' Main menu, company list: the scan reads the data folder and the working date the program
+    ' keeps (ClientCode/ClientRegion, CurrentDateTimeText); a company folder with its file for the
+    ' year (characters 9-10 of the date) is listed in the grid with that year.
+    <Fact>
+    Public Sub CompanyListListsTheCompanyOfTheDataFolder()
+        AppState.CurrentDateTimeText = "15/03/2024"
+        Dim company As String = _dir & G(314112) ' the folder mask of the scan names the folder
+        Directory.CreateDirectory(company & "\Datigen.cf2")
+        Fill(company & "\Datigen.cf2" & AppState.ReportBodyText & "24.cf2", G(552558), "1")
+        Dim cell As String = Nothing
+        Dim menu As New QuickMastro.frm__MainMenu()
+        Try
+            ' The list is answered once its Load has filled the grid (Load shows a message box first).
+            CoreTests.RunEntry(AddressOf menu.ListaAziendeToolStripMenuItem.PerformClick,
+                Function(f)
+                    Dim list = TryCast(f, Associations.MainForm)
+                    If list Is Nothing Then Return CoreTests.CloseForm(f) ' the no-company choice: none expected
+                    Dim t As New Timer With {.Interval = 200}
+                    AddHandler t.Tick, Sub()
+                                           If list.FlexGrid.RowCount = 0 Then Return
+                                           t.Dispose() : cell = list.FlexGrid.TextMatrix(0, 0) : list.Close()
+                                       End Sub
+                    t.Start()
+                    Return True
+                End Function)
+        Finally
+            menu.Dispose()
+        End Try
+        Assert.StartsWith(UCase(Left(G(314112), 3)), cell)
+        Assert.EndsWith("24", cell)
+    End Sub
+
+    ' Cash desk posting, opened as the due-date dialog opens it (row number of the movement): the
+    ' operation type of the movement is sought in the document table in its own index order, and
+    ' the next document number follows the table's last one.
+    <Fact>
+    Public Sub CashDeskPostingFindsTheOperationTypeAndProposesTheNextNumber()
+        Fill(_dir & "AZ1OpenSourceBatch.dbf", "TipOpe", "G01", "NumOp", "10", "Cli_For", "X")
+        Fill(AppState.ReportQuantityColumn, "CODE", "G01", "RagSoc", "Rossi", "ClaBancheA", "1", "NumDoc", "41")
+        sx_Use(AppState.ReportQuantityColumn, "F", 0, 3)
+        sx_IndexTag(0, G(30350), "CODE")
+        sx_CloseAll()
+        Dim frmOp As New CashDeskEntry.OperationEntryForm
+        frmOp._rowNumber = 1
+        Dim number As String = Nothing
+        CoreTests.RunEntry(Sub() frmOp.ShowDialog(),
+            Function(f)
+                number = frmOp.txtNumOp.Text
+                frmOp.Dispose()
+                Return True
+            End Function)
+        Assert.Equal("42", number)
+    End Sub
+End Class
