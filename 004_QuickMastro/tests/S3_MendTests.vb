@@ -33,6 +33,19 @@ Public Class S3_MendTests
         sx_CloseAll()
     End Sub
 
+    ' A screen whose Load shows message boxes is taken by RunEntry while Load still runs: once
+    ' ready() holds (Load done), read() takes the result and the screen is disposed (its closing
+    ' question is not asked).
+    Private Shared Function AnswerWhen(f As Form, ready As Func(Of Boolean), read As Action) As Boolean
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               If Not ready() Then Return
+                               t.Dispose() : read() : f.Dispose()
+                           End Sub
+        t.Start()
+        Return True
+    End Function
+
     ' Main menu, company list: the scan reads the data folder and the working date the program
     ' keeps (ClientCode/ClientRegion, CurrentDateTimeText); a company folder with its file for the
     ' year (characters 9-10 of the date) is listed in the grid with that year.
@@ -45,18 +58,11 @@ Public Class S3_MendTests
         Dim cell As String = Nothing
         Dim menu As New QuickMastro.frm__MainMenu()
         Try
-            ' The list is answered once its Load has filled the grid (Load shows a message box first).
             CoreTests.RunEntry(AddressOf menu.ListaAziendeToolStripMenuItem.PerformClick,
                 Function(f)
                     Dim list = TryCast(f, Associations.MainForm)
                     If list Is Nothing Then Return CoreTests.CloseForm(f) ' the no-company choice: none expected
-                    Dim t As New Timer With {.Interval = 200}
-                    AddHandler t.Tick, Sub()
-                                           If list.FlexGrid.RowCount = 0 Then Return
-                                           t.Dispose() : cell = list.FlexGrid.TextMatrix(0, 0) : list.Close()
-                                       End Sub
-                    t.Start()
-                    Return True
+                    Return AnswerWhen(f, Function() list.FlexGrid.RowCount > 0, Sub() cell = list.FlexGrid.TextMatrix(0, 0))
                 End Function)
         Finally
             menu.Dispose()
@@ -78,12 +84,7 @@ Public Class S3_MendTests
         Dim frmOp As New CashDeskEntry.OperationEntryForm
         frmOp._rowNumber = 1
         Dim number As String = Nothing
-        CoreTests.RunEntry(Sub() frmOp.ShowDialog(),
-            Function(f)
-                number = frmOp.txtNumOp.Text
-                frmOp.Dispose()
-                Return True
-            End Function)
+        CoreTests.RunEntry(Sub() frmOp.ShowDialog(), Function(f) AnswerWhen(f, Function() frmOp.txtNumOp.Text <> "", Sub() number = frmOp.txtNumOp.Text))
         Assert.Equal("42", number)
     End Sub
 End Class
