@@ -15,8 +15,8 @@ Friend Class ChoiceDialogForm
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Result = 1
-        ' Hide keeps the instance alive so the caller can read Result. It does not raise
-        ' FormClosing, so the chosen number is not overwritten.
+        ' Hide keeps the instance alive so the caller can read Result; the form is no longer
+        ' visible when FormClosing follows, so the chosen number is not overwritten.
         Me.Hide()
     End Sub
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
@@ -140,8 +140,9 @@ Friend Class ChoiceDialogForm
     Private Sub ChoiceDialogForm_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         Dim cancelValue As Boolean = e.Cancel
         Dim reason As CloseReason = e.CloseReason
-        ' Only a user close resets Result. Closes for other reasons keep the last value.
-        If reason = CloseReason.UserClosing Then
+        ' Only a user close of the shown form resets Result (Mono also raises this when a button
+        ' has hidden it). Closes for other reasons keep the last value.
+        If reason = CloseReason.UserClosing AndAlso Visible Then
             Result = 27
         End If
         e.Cancel = cancelValue

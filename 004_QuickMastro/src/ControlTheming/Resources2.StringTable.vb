@@ -144,12 +144,9 @@ Partial Module AppUtilities
                         End If
                         CType(yyy, CButtonLib.CButton).BackColor = Color.Transparent
                     End If
-                    For Each ctrlform As Control In a.Controls
                         ' The button's current ForeColor becomes c and d is omitted, so inside the
-                        ' button d falls back to SilverColor. Because the call sits in a loop over
-                        ' a.Controls, it runs once per control of a.
+                        ' button d falls back to SilverColor.
                         AutoForeColorControls(ctrl, ctrl.ForeColor)
-                    Next
                 End If
                 If TypeOf ctrl Is GroupBox Then
                     If EqLorlobmor(Colore, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(Colore, 175) = False And EqLorlobmor(c, 175) = False Then
@@ -157,12 +154,9 @@ Partial Module AppUtilities
                     Else
                         ctrl.ForeColor = c
                     End If
-                    For Each ctrlform As Control In a.Controls
                         ' d is not passed on, so the nested level falls back to SilverColor and
-                        ' not to the caller's background. The call repeats once per control in
-                        ' a.Controls.
+                        ' not to the caller's background.
                         AutoForeColorControls(ctrl, c)
-                    Next
                 End If
                 If TypeOf ctrl Is Panel Then
                     If EqLorlobmor(Colore, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(Colore, 175) = False And EqLorlobmor(c, 175) = False Then
@@ -170,9 +164,7 @@ Partial Module AppUtilities
                     Else
                         ctrl.ForeColor = c
                     End If
-                    For Each ctrlform As Control In a.Controls
                         AutoForeColorControls(ctrl, c)
-                    Next
                 End If
                 If TypeOf ctrl Is TabControl Then
                     If EqLorlobmor(Colore, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(Colore, 175) = False And EqLorlobmor(c, 175) = False Then
@@ -180,9 +172,7 @@ Partial Module AppUtilities
                     Else
                         ctrl.ForeColor = c
                     End If
-                    For Each ctrlform As Control In a.Controls
                         AutoForeColorControls(ctrl, c)
-                    Next
                 End If
             End If
         Next
@@ -317,12 +307,9 @@ Partial Module AppUtilities
                     Else
                         ctrl.ForeColor = c
                     End If
-                    For Each ctrlform As Control In a.Controls
                         ' e is not passed on, so buttons inside nested containers always get the
-                        ' default 130,130,130 border. The call runs once per control in
-                        ' a.Controls, not once in all.
+                        ' default 130,130,130 border.
                         ApplyButtonTheme(ctrl, c, d)
-                    Next
                 End If
                 If TypeOf ctrl Is Panel Then
                     If EqLorlobmor(cca, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(cca, 175) = False And EqLorlobmor(c, 175) = False Then
@@ -330,9 +317,7 @@ Partial Module AppUtilities
                     Else
                         ctrl.ForeColor = c
                     End If
-                    For Each ctrlform As Control In a.Controls
                         ApplyButtonTheme(ctrl, c, d)
-                    Next
                 End If
                 If TypeOf ctrl Is TabControl Then
                     If EqLorlobmor(cca, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(cca, 175) = False And EqLorlobmor(c, 175) = False Then
@@ -340,9 +325,7 @@ Partial Module AppUtilities
                     Else
                         ctrl.ForeColor = c
                     End If
-                    For Each ctrlform As Control In a.Controls
                         ApplyButtonTheme(ctrl, c, d)
-                    Next
                 End If
 
             End If
@@ -491,13 +474,10 @@ Partial Module AppUtilities
                     Else
                         ctrl.ForeColor = c
                     End If
-                    For Each ctrlform As Control In a.Controls
                         ' Nested containers are handled by ApplyButtonTheme, not by this method,
                         ' and d is not passed. Their buttons therefore get the DarkGrayColor fill
-                        ' and the 130,130,130 border rather than WhiteColor. The call runs once
-                        ' per control in a.Controls.
+                        ' and the 130,130,130 border rather than WhiteColor.
                         ApplyButtonTheme(ctrl, c)
-                    Next
                 End If
                 If TypeOf ctrl Is Panel Then
                     If EqLorlobmor(cca, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(cca, 175) = False And EqLorlobmor(c, 175) = False Then
@@ -505,9 +485,7 @@ Partial Module AppUtilities
                     Else
                         ctrl.ForeColor = c
                     End If
-                    For Each ctrlform As Control In a.Controls
                         ApplyButtonTheme(ctrl, c)
-                    Next
                 End If
                 If TypeOf ctrl Is TabControl Then
                     If EqLorlobmor(cca, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(cca, 175) = False And EqLorlobmor(c, 175) = False Then
@@ -515,9 +493,7 @@ Partial Module AppUtilities
                     Else
                         ctrl.ForeColor = c
                     End If
-                    For Each ctrlform As Control In a.Controls
                         ApplyButtonTheme(ctrl, c)
-                    Next
                 End If
 
             End If
