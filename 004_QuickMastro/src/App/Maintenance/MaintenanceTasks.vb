@@ -83,21 +83,21 @@ Namespace App.Maintenance
             End If
 
 L0:
-            PathDest = Bootstrapper.FirstFolderPath
+            PathDest = Bootstrapper.FirstFolderFile
             ' Loops back with no pause until BatchRunner.IsFileLocked reports the file free, so
             ' the call stays here for as long as the lock is held.
             If BatchRunner.IsFileLocked(PathDest, False) = True Then GoTo L0
             ' A zero from sx_Use means the table did not open. The user is told, indexing for this
             ' table is skipped and the run moves on to the next table.
-            If ApolloAPI.sx_Use(Bootstrapper.FirstFolderPath, StringTable.GetString2(1317906), 2, 3) = 0 Then
-                MsgBoxOverrides.MsgBox(StringTable.GetString2(37632) & Bootstrapper.FirstFolderPath, MsgBoxStyle.OkOnly, "")
+            If ApolloAPI.sx_Use(Bootstrapper.FirstFolderFile, StringTable.GetString2(1317906), 2, 3) = 0 Then
+                MsgBoxOverrides.MsgBox(StringTable.GetString2(37632) & Bootstrapper.FirstFolderFile, MsgBoxStyle.OkOnly, "")
             Else
                 'crea tag
-                StringFileDest = Bootstrapper.FirstFolderPath
+                StringFileDest = Bootstrapper.FirstFolderFile
 
                 Esito1 = ApolloAPI.sx_IndexTag(StringFileDest, StringTable.GetString2(30350), StringTable.GetString2(720114), 0, 0, "")
                 If Esito1 = 0 Then
-                    MsgBoxOverrides.MsgBox(StringTable.GetString2(561372) & Bootstrapper.FirstFolderPath, MsgBoxStyle.OkOnly, "")
+                    MsgBoxOverrides.MsgBox(StringTable.GetString2(561372) & Bootstrapper.FirstFolderFile, MsgBoxStyle.OkOnly, "")
                 End If
                 Call ApolloAPI.sx_Close()
             End If
