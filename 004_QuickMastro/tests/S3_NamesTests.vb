@@ -23,18 +23,24 @@ Public Class S3_NamesTests
         SessionState.AppState.CurrencyCode = "01/01/2024" : SessionState.AppState.CurrencySymbol = "31/12/2024"
         SessionState.AppState.UnitOfMeasure = "N" : SessionState.AppState.CurrentFile = "NEW-x"
         FileServices.FileSetup.rll_setfile()
-        App.Launcher.Bootstrapper.InitializePaths()
-        SessionState.AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Screen.PrimaryScreen}
-        Dim f As New App.NumberingDialog.NumberingForm
-        f.Show()
-        CoreTests.RunEntry(AddressOf f.OkBtn.PerformClick, AddressOf CoreTests.CloseForm)
-        Assert.True(f.IsDisposed)
-        Assert.Equal("AZ1", SessionState.AppState.SpacerTwenty)
-        Assert.True(File.Exists(dir & "NEWtemp_Q.mdf"))
-        Apollo.ApolloAPI.sx_Use(dir & "AZ1temp_U.mdf", "m2m", 2, 3)
-        Apollo.ApolloAPI.sx_GoBottom()
-        Assert.Equal("0001", Apollo.ApolloAPI.sx_GetString("m2m_Conto").Trim)
-        Assert.Equal("20250101", Apollo.ApolloAPI.sx_GetString("m2m_DaData").Trim)
-        Apollo.ApolloAPI.sx_CloseAll() : f.Dispose() : Directory.Delete(dir, True)
+        ' The working-file paths are shared: the other tests get back the ones they had.
+        Dim saved = GetType(App.Launcher.Bootstrapper).GetFields().Select(Function(x) (x, x.GetValue(Nothing))).ToList()
+        Try
+            App.Launcher.Bootstrapper.InitializePaths()
+            SessionState.AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Screen.PrimaryScreen}
+            Dim f As New App.NumberingDialog.NumberingForm
+            f.Show()
+            CoreTests.RunEntry(AddressOf f.OkBtn.PerformClick, AddressOf CoreTests.CloseForm)
+            Assert.True(f.IsDisposed)
+            Assert.Equal("AZ1", SessionState.AppState.SpacerTwenty)
+            Assert.True(File.Exists(dir & "NEWtemp_Q.mdf"))
+            Apollo.ApolloAPI.sx_Use(dir & "AZ1temp_U.mdf", "m2m", 2, 3)
+            Apollo.ApolloAPI.sx_GoBottom()
+            Assert.Equal("0001", Apollo.ApolloAPI.sx_GetString("m2m_Conto").Trim)
+            Assert.Equal("20250101", Apollo.ApolloAPI.sx_GetString("m2m_DaData").Trim)
+        Finally
+            Apollo.ApolloAPI.sx_CloseAll() : Directory.Delete(dir, True)
+            saved.ForEach(Sub(v) v.x.SetValue(Nothing, v.Item2))
+        End Try
     End Sub
 End Class
