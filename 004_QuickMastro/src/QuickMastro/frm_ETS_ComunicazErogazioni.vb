@@ -145,17 +145,17 @@ Partial Public Class frm_ETS_ComunicazErogazioni
         Me.Visible = False
     End Sub
 
-    Private Sub OnAnnoRiferimentoLeave(sender As Object, e As EventArgs)
+    Private Sub OnAnnoRiferimentoLeave(sender As Object, e As EventArgs) Handles txtAnnoRiferimento.Leave
         ' "24" becomes "0024", non-numeric text becomes "0000", and a fractional value is rounded
         ' by the format.
         Me.txtAnnoRiferimento.Text = Val(Me.txtAnnoRiferimento.Text).ToString("0000")
     End Sub
 
-    Private Sub OnResetErogazioniClick(sender As Object, e As EventArgs)
+    Private Sub OnResetErogazioniClick(sender As Object, e As EventArgs) Handles btnRegistraErogazioni.Click
         ResetGridRows(1)
     End Sub
 
-    Private Sub OnResetRimborsiClick(sender As Object, e As EventArgs)
+    Private Sub OnResetRimborsiClick(sender As Object, e As EventArgs) Handles btrRegistraRimborsi.Click
         ResetGridRows(2)
     End Sub
 
@@ -215,7 +215,7 @@ Partial Public Class frm_ETS_ComunicazErogazioni
     End Sub
 
 
-    Private Sub OnRimborsiCellEndEdit(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub OnRimborsiCellEndEdit(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles flexRimborsi.CellEndEdit
         Dim strVal As String
         Dim strRes As String
 
@@ -266,11 +266,11 @@ Partial Public Class frm_ETS_ComunicazErogazioni
     End Sub
 
 
-    Private Sub OnDeleteRimborsiClick(sender As Object, e As EventArgs)
+    Private Sub OnDeleteRimborsiClick(sender As Object, e As EventArgs) Handles btnCancellaRimborsi.Click
         RemoveMarkedRows(2)
     End Sub
 
-    Private Sub OnDeleteErogazioniClick(sender As Object, e As EventArgs)
+    Private Sub OnDeleteErogazioniClick(sender As Object, e As EventArgs) Handles btnDelErogazioni.Click
         RemoveMarkedRows(1)
     End Sub
 
@@ -354,19 +354,19 @@ Partial Public Class frm_ETS_ComunicazErogazioni
     End Sub
 
 
-    Private Sub OnAddErogazioniRowsClick(sender As Object, e As EventArgs)
+    Private Sub OnAddErogazioniRowsClick(sender As Object, e As EventArgs) Handles btnAddRowsErogati.Click
 
         ' Appends ten blank rows for manual entry.
         Me.flexErogazioni.RowCount += 10
     End Sub
 
-    Private Sub OnAddRimborsiRowsClick(sender As Object, e As EventArgs)
+    Private Sub OnAddRimborsiRowsClick(sender As Object, e As EventArgs) Handles btnAddRowsRimborsi.Click
 
         Me.flexRimborsi.RowCount += 10
 
     End Sub
 
-    Private Sub OnCheckAllRimborsiClick(sender As Object, e As EventArgs)
+    Private Sub OnCheckAllRimborsiClick(sender As Object, e As EventArgs) Handles btnSelezTuttiRimborsi.Click
         With Me.flexRimborsi
             For i = 0 To .RowCount - 1
                 .TextMatrix(i, 0) = "X"
@@ -374,7 +374,7 @@ Partial Public Class frm_ETS_ComunicazErogazioni
         End With
     End Sub
 
-    Private Sub OnUncheckAllRimborsiClick(sender As Object, e As EventArgs)
+    Private Sub OnUncheckAllRimborsiClick(sender As Object, e As EventArgs) Handles btnDeSelezTuttiRimborsi.Click
         With Me.flexRimborsi
             For i = 0 To .RowCount - 1
                 .TextMatrix(i, 0) = ""
@@ -382,7 +382,7 @@ Partial Public Class frm_ETS_ComunicazErogazioni
         End With
     End Sub
 
-    Private Sub OnCheckAllErogazioniClick(sender As Object, e As EventArgs)
+    Private Sub OnCheckAllErogazioniClick(sender As Object, e As EventArgs) Handles btnSelezTuttiErogazioni.Click
         With Me.flexErogazioni
             For i = 0 To .RowCount - 1
                 .TextMatrix(i, 0) = "X"
@@ -390,7 +390,7 @@ Partial Public Class frm_ETS_ComunicazErogazioni
         End With
     End Sub
 
-    Private Sub OnUncheckAllErogazioniClick(sender As Object, e As EventArgs)
+    Private Sub OnUncheckAllErogazioniClick(sender As Object, e As EventArgs) Handles btnDeSelezTuttiErogazioni.Click
         With Me.flexErogazioni
             For i = 0 To .RowCount - 1
                 .TextMatrix(i, 0) = ""
@@ -398,16 +398,16 @@ Partial Public Class frm_ETS_ComunicazErogazioni
         End With
     End Sub
 
-    Private Sub OnImportoErogatiValidating(sender As Object, e As CancelEventArgs)
+    Private Sub OnImportoErogatiValidating(sender As Object, e As CancelEventArgs) Handles txtImportoErogati.Validating
         ' Str adds a leading space, so "1500" becomes " 1500" and empty text becomes " 0".
         Me.txtImportoErogati.Text = Str(Val(Me.txtImportoErogati.Text))
     End Sub
 
-    Private Sub OnImportoRimborsiValidating(sender As Object, e As CancelEventArgs)
+    Private Sub OnImportoRimborsiValidating(sender As Object, e As CancelEventArgs) Handles txtImportoRimborsi.Validating
         Me.txtImportoRimborsi.Text = Str(Val(Me.txtImportoRimborsi.Text))
     End Sub
 
-    Private Sub OnMarkExceedingErogazioniClick(sender As Object, e As EventArgs)
+    Private Sub OnMarkExceedingErogazioniClick(sender As Object, e As EventArgs) Handles btnMaggioreErogati.Click
         ' Val returns a Double, which is converted to Decimal here.
         Dim impMax As Decimal = Val(Me.txtImportoErogati.Text)
         Dim Count As Integer = 0

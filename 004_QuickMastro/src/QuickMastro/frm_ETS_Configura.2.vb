@@ -439,7 +439,7 @@ Partial Public Class frm_ETS_Configura
         End If
     End Sub
 
-    Private Sub OnExportBitmapClick(sender As Object, e As MouseEventArgs)
+    Private Sub OnExportBitmapClick(sender As Object, e As MouseEventArgs) Handles cmdResetModRic.MouseClick
         ' This runs outside the Try, so an exception from it is not shown in the message box
         ' below.
         Call SetGrigliaRic(True)

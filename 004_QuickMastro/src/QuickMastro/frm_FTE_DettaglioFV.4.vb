@@ -318,7 +318,7 @@ Partial Public Class frm_FTE_DettaglioFV
 
     End Sub
 
-    Private Sub ContiGridCellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs)
+    Private Sub ContiGridCellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles DGW_CONTI.CellBeginEdit
 
         ' Description, quantity and unit are never editable here.
         If e.ColumnIndex = 1 Or e.ColumnIndex = 2 Or e.ColumnIndex = 3 Then e.Cancel = True : Exit Sub

@@ -447,7 +447,7 @@ Partial Public Class frm_FTE_DettaglioFV
 
     End Sub
 
-    Private Sub OnContiCellEndEdit(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub OnContiCellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DGW_CONTI.CellEndEdit
         Dim iCol As Integer = e.ColumnIndex
         Dim iRow As Integer = e.RowIndex
         ' This write of column 10 is followed by the truncated write at 461, which is the one that

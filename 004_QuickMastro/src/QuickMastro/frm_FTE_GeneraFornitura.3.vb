@@ -23,7 +23,7 @@ Partial Public Class frm_FTE_GeneraFornitura
     ''' Columns 7, 8, 9, 11 and 16 are shown and hidden together, so both branches must list the
     ''' same columns.
     ''' </summary>
-    Private Sub ToggleAnalyticColumns(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToggleAnalyticColumns(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAnalitico.CheckedChanged
 
         With dgwLISTA
             If chkAnalitico.Checked = True Then
@@ -209,7 +209,7 @@ Partial Public Class frm_FTE_GeneraFornitura
         ResetView()
     End Sub
 
-    Private Sub OpenRegistrationHelp(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OpenRegistrationHelp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOpenFolderXML.Click
         MsgBox("Gestione non abilitata", MsgBoxStyle.Critical, ApplicationName)
         Dim cADESSNUM As String = "ADESS_" + Format(pubNUMREGISTRO, "X")
         ' ShipToAddress must end with a path separator, because the folder name is appended

@@ -4,7 +4,7 @@ Namespace QuickMastro
 Partial Public Class frm_FTE_GeneraFornitura
     Inherits System.Windows.Forms.Form
 
-    Private Sub OnSaveFileClicked(sender As Object, e As EventArgs)
+    Private Sub OnSaveFileClicked(sender As Object, e As EventArgs) Handles cmdXLS.Click
 
         Dim SFD1 As New SaveFileDialog
         ' The supply name followed by today's date as eight digits (ddMMyyyy).

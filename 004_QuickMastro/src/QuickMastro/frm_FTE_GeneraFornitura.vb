@@ -19,7 +19,7 @@ Partial Public Class frm_FTE_GeneraFornitura
     ''' Recolours a row from its tick cell in column 0. Only runs while both the grid and the form
     ''' are visible.
     ''' </summary>
-    Private Sub HighlightCheckedRow(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub HighlightCheckedRow(sender As Object, e As DataGridViewCellEventArgs) Handles dgwLISTA.CellValueChanged
         If dgwLISTA.Visible = True And Me.Visible = True Then
             Dim RowIndex As Integer = e.RowIndex
             Dim ColumnIndex As Integer = e.ColumnIndex

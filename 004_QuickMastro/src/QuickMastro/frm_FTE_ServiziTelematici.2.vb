@@ -140,7 +140,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 			CaricaForniture(Me.TreeViewForniture.SelectedNode)
 		End If
 	End Sub
-	Private Sub HandleTreeNodeDraw(sender As Object, e As DrawTreeNodeEventArgs)
+	Private Sub HandleTreeNodeDraw(sender As Object, e As DrawTreeNodeEventArgs) Handles TreeViewForniture.DrawNode
 
 		'' Draw the background and node text for a selected node. 
 		If (e.State And TreeNodeStates.Selected) <> 0 Then

@@ -8,7 +8,7 @@ Partial Public Class frm_FTE_ServiziTelematici
     ''' Cancella i dati e i file XML delle righe selezionate
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub ScaricaFILEXML(sender As Object, e As EventArgs)
+    Private Sub ScaricaFILEXML(sender As Object, e As EventArgs) Handles btnDeleteSel.Click
 
         If MsgBox(Resources2.StringTable.GetString2(1041364), vbYesNo + Microsoft.VisualBasic.vbQuestion, Resources2.StringTable.GetString2(1720)) = vbYes Then
 
@@ -234,7 +234,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 
     End Sub
 
-    Private Sub btnAllineaDati_Click(sender As Object, e As EventArgs)
+    Private Sub btnAllineaDati_Click(sender As Object, e As EventArgs) Handles btnRipristinoArchivi.Click
         ' DefaultButton2 makes No the default, so pressing Enter does not start the realignment.
         If MsgBox(Resources2.StringTable.GetString2(1041790), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
             ' RestoreDBF shows its own count and reloads the grid before RewriteMatchedRecords
@@ -282,7 +282,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 
     End Sub
 
-    Private Sub OpenExportForm(sender As Object, e As EventArgs)
+    Private Sub OpenExportForm(sender As Object, e As EventArgs) Handles cmdExportXML.Click
         Dim ffrm As New frm_ExportFTE
         ' The export form gets the archive type, the date range and the four register filters from
         ' this window, then opens modally with this window as owner.

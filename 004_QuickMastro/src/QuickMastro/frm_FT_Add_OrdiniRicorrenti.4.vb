@@ -353,7 +353,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
     ''' row without a code; column 1 is editable only on special-prefix rows; columns 2 and 13 are
     ''' locked on rows marked in column 13.
     ''' </summary>
-    Private Sub flexFatture_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs)
+    Private Sub flexFatture_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles flexFatture.CellBeginEdit
         Dim cod_articolo As String = Trim(flexFatture.TextMatrix(e.RowIndex, 0))
 
         If e.ColumnIndex > 2 And (cod_articolo.StartsWith(Resources2.StringTable.GetString2(31160)) Or cod_articolo.StartsWith(Resources2.StringTable.GetString2(30530))) Then

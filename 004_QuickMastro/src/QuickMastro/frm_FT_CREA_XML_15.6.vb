@@ -197,7 +197,7 @@ Partial Public Class frm_FT_CREA_XML_15
         End If
     End Sub
 
-    Private Sub RecalculateTotalsOnValidate(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub RecalculateTotalsOnValidate(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_DatiGen_NaturaAliqIVA.Validating
         Call BuildInvoiceRows()
     End Sub
 

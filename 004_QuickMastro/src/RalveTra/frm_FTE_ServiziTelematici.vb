@@ -219,7 +219,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 		End Try
 	End Sub
 
-	Private Sub btnChiudi_Click(ByVal sender As Object, ByVal e As EventArgs)
+	Private Sub btnChiudi_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdExit.Click
 		Me.Close()
 	End Sub
 
@@ -402,7 +402,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 	End Sub
 
 
-	Private Sub btnNuovo_Click(ByVal sender As Object, ByVal e As EventArgs)
+	Private Sub btnNuovo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnGeneraFornitura.Click
 		'NUOVO
 		Dim frmGenera As New frm_FTE_GeneraFornitura
 		frmGenera.ShowDialog(Me)

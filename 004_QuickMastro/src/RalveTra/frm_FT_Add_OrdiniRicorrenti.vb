@@ -8,7 +8,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
     Public WithEvents txtCliente As mrTextbox.mrTextbox
 
 #Region "GRID_EVENTS"
-    Private Sub HandleFatturaCellEdit(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub HandleFatturaCellEdit(sender As Object, e As DataGridViewCellEventArgs) Handles flexFatture.CellEndEdit
 
         Dim c_CODICE As Integer
         Dim c_DESC As Integer
@@ -288,7 +288,7 @@ GOTONEXTCOL:
     End Sub
 #End Region
 #Region "CLIENTE"
-    Private Sub onTxtClienteLEave(sender As Object, e As EventArgs)
+    Private Sub onTxtClienteLEave(sender As Object, e As EventArgs) Handles txtCliente.Leave
         ' Trims the customer text when the field loses focus.
         DirectCast(txtCliente, TextBox).Text = DirectCast(txtCliente, TextBox).Text.Trim()
     End Sub

@@ -297,7 +297,7 @@ ProssimaSezione:
     ''' <summary>
     ''' With an empty list, the grid can only be changed from code.
     ''' </summary>
-    Private Sub OnCespitiListShown(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnCespitiListShown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         If cmbCespiti.Items.Count > 0 Then
             Me.cmbCespiti.SelectedIndex = 0
             RefreshCombo("")

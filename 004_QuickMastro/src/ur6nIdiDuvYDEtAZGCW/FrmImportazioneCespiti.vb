@@ -239,7 +239,7 @@ Partial Friend Class FixedAssets
     ''' Closing saves unless _closeRequested is already set. Set it before closing to close without
     ''' saving.
     ''' </summary>
-    Private Sub HandleFormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub HandleFormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         If _closeRequested = False Then
             cmdSalva()
         End If

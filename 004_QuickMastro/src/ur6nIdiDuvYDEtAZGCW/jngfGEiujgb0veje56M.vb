@@ -116,7 +116,7 @@ Partial Friend Class FixedAssets
         QuickMastro.MsgBoxOverrides.MsgBox(message & vbCrLf & amount.ToString(Resources2.StringTable.GetString2(1490)) & vbCrLf & Formatting.AmountFormatter.FormatDecimal(amount, 2), MsgBoxStyle.OkOnly, "")
     End Sub
 
-    Private Sub ReleaseSession(sender As Object, e As FormClosingEventArgs)
+    Private Sub ReleaseSession(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
             SessionHost.SpreadsheetCacheModule.Instance.ExportAllFiles("")
             SessionHost.SpreadsheetCacheModule.Instance.ReleaseAll()
