@@ -308,7 +308,7 @@ Partial Friend Class ArticleEntryForm
     ''' Reads the amount decimals from the record numbered DecimalPlaces; cmdModify_Click formats
     ''' txtImporto with this value.
     ''' </summary>
-    Private Sub LoadImportDecimals(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+    Private Sub LoadImportDecimals(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Load
         BatchRunner.RunTertiaryScan2("", True)
         sx_Go(DecimalPlaces)
         _importDecimals = sx_GetInteger(StringResources.GetString(45150))

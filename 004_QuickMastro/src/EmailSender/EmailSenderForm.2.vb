@@ -119,7 +119,7 @@ Partial Friend Class EmailSenderForm
 
     End Sub
 
-    Private Sub OnAddAttachmentClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnAddAttachmentClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAllegato.Click
         Dim orddom As New OpenFileDialog
 
         ' Any error jumps to L0, so a failure leaves the list unchanged and shows nothing.
@@ -140,7 +140,7 @@ L0:
 
     End Sub
 
-    Private Sub OnEditSettingsClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnEditSettingsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDestinatario.Click
 
         Call EditSmtpSettings()
 
@@ -179,7 +179,7 @@ L0:
 
     End Sub
 
-    Private Sub OnRecipientsChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRecipientsChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEmailsToBCC.Click
 
         Dim i As Short
         Dim tempEmail As String

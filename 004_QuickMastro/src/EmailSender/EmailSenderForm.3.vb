@@ -247,7 +247,7 @@ Partial Friend Class EmailSenderForm
 		End Select
 	End Sub
 
-	Private Sub OnSelectRecipientsClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub OnSelectRecipientsClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdListaDestinatari.Click
 		Dim oScript As New QuickMastro.DateFormatter
 		AppState.CurrentCode = ""
 		AppState.CurrentDescription = StringTable.GetString2(30560)

@@ -241,7 +241,7 @@ L0:
             AppHelpers.ShowShellExecuteError()
         End Sub
 
-        Private Sub OnSubjectLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Private Sub OnSubjectLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles textSubject.Leave
             DirectCast(textSubject, System.Windows.Forms.TextBox).Text = DirectCast(textSubject, System.Windows.Forms.TextBox).Text.TrimStart()
             DirectCast(textSubject, System.Windows.Forms.TextBoxBase).SelectionStart = 0
         End Sub

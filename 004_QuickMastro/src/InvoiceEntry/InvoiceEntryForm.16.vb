@@ -2,7 +2,7 @@ Namespace InvoiceEntry
 Partial Friend Class InvoiceEntryForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub OnFormResizeLayout(a As Object, c As EventArgs)
+    Private Sub OnFormResizeLayout(a As Object, c As EventArgs) Handles MyBase.Activated
 
         Call UpdateStatusBar()
 

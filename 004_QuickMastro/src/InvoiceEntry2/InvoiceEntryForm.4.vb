@@ -225,7 +225,7 @@ Partial Friend Class InvoiceEntryForm
         UpdateStatusBar()
     End Sub
 
-    Private Sub OnGridKeyPress2(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+    Private Sub OnGridKeyPress2(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles MyBase.KeyPress
         Dim nKey As Short = Asc(e.KeyChar)
         If nKey = System.Windows.Forms.Keys.Escape Then
             If MsgBox(StringTable.GetString2(60628), MsgBoxStyle.YesNo, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
@@ -237,7 +237,7 @@ Partial Friend Class InvoiceEntryForm
     End Sub
 
 
-    Private Sub OnKeyUpUpdateStatus(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnKeyUpUpdateStatus(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
         Dim nKey As Short = e.KeyCode
         Dim nShift As Short = e.KeyData \ &H10000
 

@@ -270,7 +270,7 @@ Partial Friend Class InvoiceForm
         End Select
     End Sub
 
-    Private Sub OnKeyPressConfirmExit(a As Object, c As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub OnKeyPressConfirmExit(a As Object, c As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         Dim KeyAscii As Short = Asc(c.KeyChar)
 
         If KeyAscii = 27 Then
@@ -285,7 +285,7 @@ Partial Friend Class InvoiceForm
         End If
     End Sub
 
-    Private Sub TraceKeyDown(a As Object, c As System.Windows.Forms.KeyEventArgs)
+    Private Sub TraceKeyDown(a As Object, c As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
         Dim KeyCode As Short = c.KeyCode
         ' Modifier bits divided by &H10000 give Shift=1, Control=2 and Alt=4. For example,
         ' Shift+Control gives 3.

@@ -258,7 +258,7 @@ Partial Friend Class InvoiceEntryForm
     Private Sub OnLoadNoOp(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdVebCam.Click
 
     End Sub
-    Private Sub OnKeyDownHandled(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnKeyDownHandled(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
         Dim KeyCodeConstants As Short = e.KeyCode
         ' Integer division by &H10000 moves the modifier bits down. Shift gives 1, Control 2 and
         ' Alt 4.

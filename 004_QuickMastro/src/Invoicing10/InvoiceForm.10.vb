@@ -199,7 +199,7 @@ Partial Class InvoiceForm
         End If
     End Sub
 
-    Private Sub AttivaChiediSeriale(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub AttivaChiediSeriale(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Activated
         ' The flag is cleared after the prompt so later events do not ask again until it is set
         ' anew.
         If flgChiediSeriale Then

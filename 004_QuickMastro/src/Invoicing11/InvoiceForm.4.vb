@@ -98,7 +98,7 @@ Partial Class InvoiceForm
         Call AmountTools.AppHelpers.ShellOpen("", PreviousDocumentNumber)
     End Sub
 
-    Private Sub ApplyFormState(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ApplyFormState(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
 
         ' IsNew is recomputed on every call from the application flag that belongs to this
         ' document kind.

@@ -98,7 +98,7 @@ Partial Friend Class AccountEntryForm
     End Sub
 
 
-    Private Sub ValidateRecipientCode(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub ValidateRecipientCode(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles cmbFTECodDestinatario.Validating
         Dim cancel As Boolean = e.Cancel
         Dim CodDest As String
         CodDest = Trim(cmbFTECodDestinatario.Text)

@@ -370,7 +370,7 @@ Berr:  'ROUTINE LOCALE di errore...
         RecalculateTotals(False)
     End Sub
 
-    Private Sub OnLeaveRecalcSecond(eventSender As System.Object, eventArgs As System.EventArgs)
+    Private Sub OnLeaveRecalcSecond(eventSender As System.Object, eventArgs As System.EventArgs) Handles txtAliqRifContrib.TextChanged
         If Visible = False Then Exit Sub
         RecalculateTotals(False)
     End Sub
@@ -398,7 +398,7 @@ Berr:  'ROUTINE LOCALE di errore...
         lblRivalsa.Text = StringTable.GetString2(672) & txtAliqRivalsa.Text & StringTable.GetString2(93468)
         RecalculateTotals(False)
     End Sub
-    Private Sub OnContributionRateChanged(eventSender As System.Object, eventArgs As System.EventArgs)
+    Private Sub OnContributionRateChanged(eventSender As System.Object, eventArgs As System.EventArgs) Handles txtAliqContrib.TextChanged
         If Visible = False Then Exit Sub
         lblContributi.Text = StringTable.GetString2(672) & txtAliqContrib.Text & StringTable.GetString2(93468)
         RecalculateTotals(False)

@@ -12,7 +12,7 @@ Partial Friend Class InvoiceForm
     ''' hold. _suppressValidation is set afterwards, so the column 1, 3, 6 and 11 checks are skipped
     ''' for any edit that ends later.
     ''' </summary>
-    Private Sub OnInvoiceFormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub OnInvoiceFormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
         If UnloadMode = CloseReason.UserClosing Then
             If ExitCode = -1 AndAlso Not IsCancelled Then

@@ -98,7 +98,7 @@ Partial Friend Class InvoiceForm
         AmountTools.AppHelpers.ShellOpen("", DocumentKey)
     End Sub
 
-    Private Sub UpdateDocumentControls(sender As Object, e As System.EventArgs)
+    Private Sub UpdateDocumentControls(sender As Object, e As System.EventArgs) Handles MyBase.Activated
         _isDeliveryNoteMode = False
         ' Any single mode whose flag is set turns delivery-note mode on. This routine never hides
         ' cmdIOSS again.

@@ -111,7 +111,7 @@ Partial Friend Class InvoiceEntryForm
     ''' <summary>
     ''' RefreshProgressDisplay runs only on the first tick. SkipValidation is reset on every tick.
     ''' </summary>
-    Private Sub HandleRefreshTimer(sender As Object, e As System.EventArgs)
+    Private Sub HandleRefreshTimer(sender As Object, e As System.EventArgs) Handles MyBase.Activated
 
         If _isFirstPass Then
             _isFirstPass = False

@@ -332,7 +332,7 @@ Partial Friend Class InvoiceEntryForm
     End Sub
 
 
-    Private Sub HandleShortcutKey(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleShortcutKey(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
         Dim KeyCode As Short = e.KeyCode
         ' This moves the modifier bits down: Shift gives 1, Control 2, Alt 4.
         Dim Shift As Short = e.KeyData \ &H10000

@@ -81,7 +81,7 @@ Partial Class InvoiceForm
         AmountTools.AppHelpers.ShellOpen("", ImportFileName)
     End Sub
 
-    Private Sub ValidateTaxSettings(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ValidateTaxSettings(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
 
         IsSearchActive = False
 

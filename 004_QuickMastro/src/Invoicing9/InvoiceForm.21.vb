@@ -347,7 +347,7 @@ L1:
         ' leave them unchanged.
         If Me.Visible Then RecalculateTotals(False)
     End Sub
-    Private Sub ResetOnChangeTwo(sender As Object, e As EventArgs)
+    Private Sub ResetOnChangeTwo(sender As Object, e As EventArgs) Handles txtAliqRifContrib.TextChanged
         If Me.Visible Then RecalculateTotals(False)
     End Sub
     Private Sub ResetOnChangeThree(sender As Object, e As EventArgs) Handles txtAliqRifRitenuta.TextChanged
@@ -364,7 +364,7 @@ L1:
     Private Sub UpdateRecoveryLabel(sender As Object, e As EventArgs) Handles txtAliqRivalsa.TextChanged
         If Me.Visible Then lblRivalsa.Text = Resources2.StringTable.GetString2(672) & txtAliqRivalsa.Text & Resources2.StringTable.GetString2(93468) : RecalculateTotals(False)
     End Sub
-    Private Sub UpdateContributionLabel(sender As Object, e As EventArgs)
+    Private Sub UpdateContributionLabel(sender As Object, e As EventArgs) Handles txtAliqContrib.TextChanged
         If Me.Visible Then lblContributi.Text = Resources2.StringTable.GetString2(672) & txtAliqContrib.Text & Resources2.StringTable.GetString2(93468) : RecalculateTotals(False)
     End Sub
     Private Sub ValidateDocumentDate(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtAliqRitAcc.Validating

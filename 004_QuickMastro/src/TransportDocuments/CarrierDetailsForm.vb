@@ -37,7 +37,7 @@ Partial Friend Class CarrierDetailsForm
         End With
     End Sub
 
-    Private Sub txt_DatiVettore_CAPResa_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_CAPResa_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_CAPResa.Validating
         Dim Cancel As Boolean = e.Cancel
 
         ' Val reads only the leading numeric part and gives 0 for text with none. "123" becomes
@@ -47,7 +47,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_CausTrasp_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_CausTrasp_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_CausTrasp.Validating
         Dim Cancel As Boolean = e.Cancel
 
         txt_DatiVettore_CausTrasp.Text = ToUpperText(txt_DatiVettore_CausTrasp.Text)
@@ -56,7 +56,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_CodFiscale_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_CodFiscale_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_CodFiscale.Validating
         Dim Cancel As Boolean = e.Cancel
 
         txt_DatiVettore_CodFiscale.Text = ToUpperText(txt_DatiVettore_CodFiscale.Text)
@@ -65,7 +65,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_CodIdFisc_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_CodIdFisc_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_CodIdFisc.Validating
         Dim Cancel As Boolean = e.Cancel
 
         txt_DatiVettore_CodIdFisc.Text = ToUpperText(txt_DatiVettore_CodIdFisc.Text)
@@ -74,7 +74,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_Cognome_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_Cognome_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_Cognome.Validating
         Dim Cancel As Boolean = e.Cancel
 
         txt_DatiVettore_Cognome.Text = ToUpperText(txt_DatiVettore_Cognome.Text)
@@ -86,7 +86,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_ComunResa_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_ComunResa_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_ComunResa.Validating
         Dim Cancel As Boolean = e.Cancel
 
         txt_DatiVettore_ComunResa.Text = ToUpperText(txt_DatiVettore_ComunResa.Text)
@@ -95,7 +95,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_DataConsegna_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_DataConsegna_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_DataConsegna.Validating
         Dim Cancel As Boolean = e.Cancel
 
         Dim s_DateAgg As String
@@ -129,7 +129,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_DataRitiro_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_DataRitiro_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_DataRitiro.Validating
         Dim Cancel As Boolean = e.Cancel
 
         Dim s_DateAgg As String
@@ -160,7 +160,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_Denominaz_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_Denominaz_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_Denominaz.Validating
         Dim Cancel As Boolean = e.Cancel
 
         txt_DatiVettore_Denominaz.Text = ToUpperText(txt_DatiVettore_Denominaz.Text)
@@ -175,7 +175,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_IdPaese_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_IdPaese_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_IdPaese.Validating
         Dim Cancel As Boolean = e.Cancel
 
         txt_DatiVettore_IdPaese.Text = ToUpperText(txt_DatiVettore_IdPaese.Text)
@@ -184,7 +184,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_IndiResa_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_IndiResa_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_IndiResa.Validating
         Dim Cancel As Boolean = e.Cancel
 
         txt_DatiVettore_IndiResa.Text = ToUpperText(txt_DatiVettore_IndiResa.Text)
@@ -193,7 +193,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_MezzoTrasporto_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_MezzoTrasporto_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_MezzoTrasporto.Validating
         Dim Cancel As Boolean = e.Cancel
 
         txt_DatiVettore_MezzoTrasporto.Text = ToUpperText(txt_DatiVettore_MezzoTrasporto.Text)
@@ -202,7 +202,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_NazResa_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_NazResa_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_NazResa.Validating
         Dim Cancel As Boolean = e.Cancel
 
         txt_DatiVettore_NazResa.Text = ToUpperText(txt_DatiVettore_NazResa.Text)
@@ -211,7 +211,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_Nome_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_Nome_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_Nome.Validating
         Dim Cancel As Boolean = e.Cancel
 
         txt_DatiVettore_Nome.Text = ToUpperText(txt_DatiVettore_Nome.Text)
@@ -222,7 +222,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_NumCivResa_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_NumCivResa_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_NumCivResa.Validating
         Dim Cancel As Boolean = e.Cancel
 
         txt_DatiVettore_NumCivResa.Text = ToUpperText(txt_DatiVettore_NumCivResa.Text)
@@ -231,7 +231,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_NumColli_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_NumColli_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_NumColli.Validating
         Dim Cancel As Boolean = e.Cancel
 
         ' The format pads to at least five digits but never cuts. "7" becomes "00007" and
@@ -241,7 +241,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_NumLicGuida_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_NumLicGuida_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_NumLicGuida.Validating
         Dim Cancel As Boolean = e.Cancel
 
         txt_DatiVettore_NumLicGuida.Text = ToUpperText(txt_DatiVettore_NumLicGuida.Text)
@@ -250,7 +250,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_PesoLordo_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_PesoLordo_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_PesoLordo.Validating
         Dim Cancel As Boolean = e.Cancel
 
         ' Blank weight text is left alone. Only non-blank text is reformatted.
@@ -261,7 +261,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_PesoNetto_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_PesoNetto_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_PesoNetto.Validating
         Dim Cancel As Boolean = e.Cancel
 
         If Trim(txt_DatiVettore_PesoNetto.Text) <> "" Then
@@ -271,7 +271,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_Descrizione_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_Descrizione_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_Descrizione.Validating
         Dim Cancel As Boolean = e.Cancel
 
         txt_DatiVettore_Descrizione.Text = ToUpperText(txt_DatiVettore_Descrizione.Text)
@@ -280,7 +280,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_ProvResa_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_ProvResa_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_ProvResa.Validating
         Dim Cancel As Boolean = e.Cancel
 
         txt_DatiVettore_ProvResa.Text = ToUpperText(txt_DatiVettore_ProvResa.Text)
@@ -289,7 +289,7 @@ Partial Friend Class CarrierDetailsForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_DatiVettore_UniMis_Validating(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txt_DatiVettore_UniMis_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DatiVettore_UniMis.Validating
         Dim Cancel As Boolean = e.Cancel
 
         txt_DatiVettore_UniMis.Text = ToUpperText(txt_DatiVettore_UniMis.Text)

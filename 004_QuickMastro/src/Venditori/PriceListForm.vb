@@ -221,7 +221,7 @@ Partial Friend Class PriceListForm
 	End Sub
 
 	'=====================================================
-	Private Sub UpdateCustomPriceVisibility(ByVal a As System.Object, ByVal c As System.EventArgs)
+	Private Sub UpdateCustomPriceVisibility(ByVal a As System.Object, ByVal c As System.EventArgs) Handles OptListini.CheckedChanged, OptClientiPrezzi.CheckedChanged, OptGruppoClienti.CheckedChanged, OptCliente_.CheckedChanged, _opt_MASTROCLIENTE.CheckedChanged
 		' Only the option being checked acts, so the unchecked one's event changes nothing. The
 		' custom price box is shown only for the customer option.
 		If a.Checked Then
