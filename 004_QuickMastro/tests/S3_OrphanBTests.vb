@@ -1,0 +1,71 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Apollo.ApolloAPI
+Imports SessionState
+
+' Session 3: event handlers of the first commit that nothing joined, now joined to their controls.
+<Collection("AppState")>
+Public Class S3_OrphanBTests
+    Implements IDisposable
+    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "s3ob_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+        Directory.CreateDirectory(_dir)
+        AppState.ClientCode = _dir : AppState.ClientRegion = "" : AppState.SpacerTwenty = "AZ1"
+        FileServices.FileSetup.rll_setfile()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        sx_CloseAll()
+        Try : Directory.Delete(_dir, True) : Catch : End Try
+    End Sub
+
+    ' Focus enters the box and leaves it for the next one, so its Leave and Validating run.
+    Private Shared Sub TypeAndLeave(box As Control, text As String, [next] As Control)
+        box.Focus() : box.Text = text : [next].Focus()
+        Application.DoEvents()
+    End Sub
+
+    ' E-mail window, opened as the home page's e-mail button opens it (New, InvioMultiNoAllegatoPredef,
+    ' ShowDialog): the To-Bcc button moves the typed address into Bcc and empties To; leaving the
+    ' subject drops its leading blanks.
+    <Fact>
+    Public Sub EmailToBccButtonMovesTheAddressAndSubjectLosesLeadingBlanks()
+        Dim bcc As String = Nothing, toText As String = Nothing, subject As String = Nothing
+        CoreTests.RunEntry(Sub()
+                               Dim frm As New EmailSender.EmailSenderForm
+                               If frm.InvioMultiNoAllegatoPredef() = False Then Exit Sub
+                               frm.ShowDialog()
+                           End Sub,
+            Function(f)
+                Dim m = CType(f, EmailSender.EmailSenderForm)
+                m.textToEmail.Text = "rossi@example.it"
+                m.cmdEmailsToBCC.PerformClick()
+                bcc = m.txtBcc.Text : toText = m.textToEmail.Text
+                TypeAndLeave(m.textSubject, "   Fattura 7", m.textBody)
+                subject = m.textSubject.Text
+                Return CoreTests.CloseForm(f)
+            End Function)
+        Assert.Equal("rossi@example.it", bcc)
+        Assert.Equal("", toText)
+        Assert.Equal("Fattura 7", subject)
+    End Sub
+
+    ' Carrier details (no screen of the tree opens it; made as a form is): leaving a box upper-cases
+    ' it, pads the delivery postcode to five digits, and a surname clears the company name.
+    <Fact>
+    Public Sub CarrierDetailsBoxesAreFormattedWhenLeft()
+        Using f As New TransportDocuments.CarrierDetailsForm
+            f.Show()
+            f.txt_DatiVettore_Denominaz.Text = "TRASPORTI SRL"
+            TypeAndLeave(f.txt_DatiVettore_CAPResa, "123", f.txt_DatiVettore_Cognome)
+            TypeAndLeave(f.txt_DatiVettore_Cognome, "rossi", f.txt_DatiVettore_ComunResa)
+            TypeAndLeave(f.txt_DatiVettore_ComunResa, "milano", f.txt_DatiVettore_Nome)
+            Assert.Equal("00123", f.txt_DatiVettore_CAPResa.Text)
+            Assert.Equal("ROSSI", f.txt_DatiVettore_Cognome.Text)
+            Assert.Equal("", f.txt_DatiVettore_Denominaz.Text)
+            Assert.Equal("MILANO", f.txt_DatiVettore_ComunResa.Text)
+        End Using
+    End Sub
+End Class
