@@ -52,6 +52,20 @@ Public Class S3_OrphanBTests
         Assert.Equal("Fattura 7", subject)
     End Sub
 
+    ' Price list search (no screen of the tree opens it; made as a form is): the custom-price box
+    ' shows only while the customer option is the chosen one, as entering the customer box makes it.
+    <Fact>
+    Public Sub PriceListCustomPriceBoxFollowsTheCustomerOption()
+        Using f As New Jec1TH0MDkIwd4SPply.PriceListForm
+            f.Show()
+            f.OptCliente_.Checked = True
+            Dim shown As Boolean = f.chkCustomPrice.Visible
+            f.OptListini.Checked = True
+            Assert.True(shown)
+            Assert.False(f.chkCustomPrice.Visible)
+        End Using
+    End Sub
+
     ' Carrier details (no screen of the tree opens it; made as a form is): leaving a box upper-cases
     ' it, pads the delivery postcode to five digits, and a surname clears the company name.
     <Fact>
