@@ -126,6 +126,7 @@ Partial Friend Class EmailSenderForm
     Private Sub InitializeComponent()
         components = New System.ComponentModel.Container()
         Invoicing8.FormLayoutBuilder.Build(Me)
+        AttachmentDialog = New System.Windows.Forms.OpenFileDialog()
     End Sub
 End Class
 End Namespace
