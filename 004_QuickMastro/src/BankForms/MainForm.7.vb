@@ -236,13 +236,13 @@ Partial Friend Class MainForm
     ''' <summary>
     ''' Each change handler recalculates all totals on every edit. The index it reads is not used.
     ''' </summary>
-    Private Sub OnCodeFieldChanged(a As Object, c As EventArgs)
+    Private Sub OnCodeFieldChanged(a As Object, c As EventArgs) Handles InvoiceBoxes.TextChanged
         Dim i As Short
         i = InvoiceBoxes.GetIndex(a)
         CalculateTotals()
     End Sub
 
-    Private Sub OnRateFieldChanged(a As Object, c As EventArgs)
+    Private Sub OnRateFieldChanged(a As Object, c As EventArgs) Handles ReceiptBoxes.TextChanged
         Dim i As Short
         i = ReceiptBoxes.GetIndex(a)
         CalculateTotals()
@@ -260,43 +260,43 @@ Partial Friend Class MainForm
 
     End Sub
 
-    Private Sub OnAnnoFieldChanged(a As Object, c As EventArgs)
+    Private Sub OnAnnoFieldChanged(a As Object, c As EventArgs) Handles inailCredito.TextChanged
         Dim i As Short
         i = inailCredito.GetIndex(a)
         CalculateTotals()
     End Sub
 
-    Private Sub OnDataFieldChanged(a As Object, c As EventArgs)
+    Private Sub OnDataFieldChanged(a As Object, c As EventArgs) Handles inailDebito.TextChanged
         Dim i As Short
         i = inailDebito.GetIndex(a)
         CalculateTotals()
     End Sub
 
-    Private Sub OnDebitoFieldChanged(a As Object, c As EventArgs)
+    Private Sub OnDebitoFieldChanged(a As Object, c As EventArgs) Handles inpsCredito.TextChanged
         Dim i As Short
         i = inpsCredito.GetIndex(a)
         CalculateTotals()
     End Sub
 
-    Private Sub OnRateTwoFieldChanged(a As Object, c As EventArgs)
+    Private Sub OnRateTwoFieldChanged(a As Object, c As EventArgs) Handles inpsDebito.TextChanged
         Dim i As Short
         i = inpsDebito.GetIndex(a)
         CalculateTotals()
     End Sub
 
-    Private Sub OnAnnoTwoFieldChanged(a As Object, c As EventArgs)
+    Private Sub OnAnnoTwoFieldChanged(a As Object, c As EventArgs) Handles regioniCredito.TextChanged
         Dim i As Short
         i = regioniCredito.GetIndex(a)
         CalculateTotals()
     End Sub
 
-    Private Sub OnDebitoTwoFieldChanged(a As Object, c As EventArgs)
+    Private Sub OnDebitoTwoFieldChanged(a As Object, c As EventArgs) Handles regioniDebito.TextChanged
         Dim i As Short
         i = regioniDebito.GetIndex(a)
         CalculateTotals()
     End Sub
 
-    Private Sub OnCodeTwoFieldChanged(a As Object, c As EventArgs)
+    Private Sub OnCodeTwoFieldChanged(a As Object, c As EventArgs) Handles txtCredito.TextChanged
         Dim i As Short
         i = txtCredito.GetIndex(a)
         CalculateTotals()
