@@ -213,7 +213,7 @@ Partial Friend Class AccountCodeForm
 #Region "Navigazione nei Campi"
 
 
-    Private Sub HandleMainKeyDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleMainKeyDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim KeyCode As Short = e.KeyCode
         ' The high word of KeyData holds the modifiers: 1 for Shift, 2 for Control, 4 for Alt,
         ' combined by addition.

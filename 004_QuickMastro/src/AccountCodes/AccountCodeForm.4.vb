@@ -341,7 +341,7 @@ Partial Friend Class AccountCodeForm
     End Sub
 #End Region
 
-    Private Sub CenterFormOnLoad(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CenterFormOnLoad(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 

@@ -271,7 +271,7 @@ Private Sub BrowseOrdersFile(ByVal sender As System.Object, ByVal e As System.Ev
     ValidateFilePaths()
 End Sub
 
-Private Sub OnKeyPressCloseOnEscape(ByVal Sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+Private Sub OnKeyPressCloseOnEscape(ByVal Sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
     Dim Tastino As Short = Asc(e.KeyChar)
     If Tastino = Keys.Escape Then Me.Close()
     e.KeyChar = Chr(Tastino)

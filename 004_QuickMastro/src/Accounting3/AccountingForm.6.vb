@@ -222,12 +222,12 @@ Partial Friend Class AccountingForm
         End If
     End Sub
 
-    Private Sub RefreshOnActivated(sender As Object, e As EventArgs)
+    Private Sub RefreshOnActivated(sender As Object, e As EventArgs) Handles MyBase.Activated
         ResizeToScreen()
         If MdiParent IsNot Nothing Then MdiParent.Refresh()
     End Sub
 
-    Private Sub OnKeyDownShortcut(eventSender As Object, eventArgs As KeyEventArgs)
+    Private Sub OnKeyDownShortcut(eventSender As Object, eventArgs As KeyEventArgs) Handles MyBase.KeyDown
         ' Every key press overwrites ExitCode with its key code, not only Escape.
         ExitCode = CShort(eventArgs.KeyCode)
         Select Case eventArgs.KeyCode

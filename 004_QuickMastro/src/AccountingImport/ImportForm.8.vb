@@ -336,7 +336,7 @@ Partial Class ImportForm
         MapSourceCodes = True
     End Function
 
-    Private Sub OnResetButtonClick(ByVal os As Object, ByVal e As System.EventArgs)
+    Private Sub OnResetButtonClick(ByVal os As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ResetFormDefaults()
     End Sub
 

@@ -98,7 +98,7 @@ Partial Friend Class BankDetailsForm
 ErrorHandler:
         MsgBox(Err.Description, MsgBoxStyle.Critical, GetString2(1720))
     End Sub
-    Private Sub HandleSaveAccountsClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleSaveAccountsClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSalvaAccessi.Click
         Dim buttonIndex As Int16 = cmdSalvaAccessi.GetIndex(sender)
         Dim encodedFlags As String
         Dim encodedUser As String

@@ -30,7 +30,7 @@ Partial Friend Class BankDetailsForm
         Apollo.ApolloAPI.sx_Close()
     End Sub
 
-    Private Sub PopulateComboBoxes(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub PopulateComboBoxes(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Dim combo As System.Windows.Forms.ComboBox
 
         ' Each entry takes its index from the order of these adds, so inserting or reordering
@@ -363,7 +363,7 @@ Partial Friend Class BankDetailsForm
     End Sub
 
 
-    Private Sub ValidateGridDate(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub ValidateGridDate(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txtDataBlockFA.Validating
         Dim wasCancelled As Boolean
         Dim index As Short
         Dim dateText As String

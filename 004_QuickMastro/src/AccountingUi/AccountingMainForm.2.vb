@@ -348,7 +348,7 @@ Partial Class AccountingMainForm
 
     End Sub
 
-    Private Sub OnKeyPressEscapeClose(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub OnKeyPressEscapeClose(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         Dim keyCode As Short
 
         keyCode = Asc(e.KeyChar)

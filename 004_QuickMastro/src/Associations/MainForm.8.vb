@@ -132,7 +132,7 @@ Partial Class MainForm
 
     End Sub
 
-    Private Sub CloseHostWindow(ByVal a As Object, ByVal c As EventArgs)
+    Private Sub CloseHostWindow(ByVal a As Object, ByVal c As EventArgs) Handles MyBase.Activated
         ' Set before Close, so the Enter handler is enabled even if Close throws.
         _exitState = 77
         Try

@@ -18,7 +18,7 @@ Namespace BackupTool
 Partial Friend Class BackupForm
     Inherits Form
 
-    Private Sub WorkerDoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub WorkerDoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles MyBgWorker.DoWork
         Do
             For iProgress As Integer = 1 To 100
                 If MyBgWorker.CancellationPending Then

@@ -409,7 +409,7 @@ nextP:
 
     End Sub
 
-    Private Sub UpdateFormTitle(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateFormTitle(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.Text = "Certificazioni Uniche Intermediario: " & Me.LastSequence
 

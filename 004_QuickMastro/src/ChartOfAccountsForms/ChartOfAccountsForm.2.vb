@@ -272,7 +272,7 @@ Partial Friend Class ChartOfAccountsForm
 		
 	End Sub
 	
-	Private Sub ResetDataRegText(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub ResetDataRegText(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		_closeConfirmed = False
 		txtDataReg.Text = AppState.CurrencySymbol
 	End Sub
@@ -313,7 +313,7 @@ usc:
 		QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(377102) & Err.Description, MsgBoxStyle.Information, StringTable.GetString2(1720))
 	End Sub
 	
-	Private Sub ConfirmOnClose(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub ConfirmOnClose(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
 		If _closeConfirmed = False Then
 			If _closeConfirmed = False Then
 				' Cancel closes without saving, while OK checks the Apollo session and then saves.

@@ -482,7 +482,7 @@ Namespace CostAllocation
         ''' before the balance report is built. RefreshGrids' result then picks the tab, 0 giving
         ''' tab 2 and anything else tab 1.
         ''' </summary>
-        Private Sub OnRefreshAndSelectTab(sender As Object, e As EventArgs)
+        Private Sub OnRefreshAndSelectTab(sender As Object, e As EventArgs) Handles MyBase.Load
 
             Call ResizeLayout()
 
@@ -515,7 +515,7 @@ Namespace CostAllocation
 
         End Sub
 
-        Private Sub flexBilancio_KeyPress1(sender As Object, e As KeyPressEventArgs)
+        Private Sub flexBilancio_KeyPress1(sender As Object, e As KeyPressEventArgs) Handles flexBilancio.KeyPress
 
             Dim KeyAscii As Short = Asc(e.KeyChar)
 

@@ -187,7 +187,7 @@ Partial Friend Class DocumentTemplateForm
     End Sub
 
 
-    Private Sub HandleFormExit(sender As Object, e As CancelEventArgs)
+    Private Sub HandleFormExit(sender As Object, e As CancelEventArgs) Handles MyBase.Closing
         Dim Cancel As Boolean = e.Cancel
         SaveSettings()
         e.Cancel = Cancel

@@ -338,7 +338,7 @@ Partial Friend Class InvoiceEntryForm
         Call UpdateStatusBar()
     End Sub
 
-    Private Sub SendStatusBarKeys(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+    Private Sub SendStatusBarKeys(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles _StatusBar1_Panel1.Click, _StatusBar1_Panel2.Click, _StatusBar1_Panel3.Click, _StatusBar1_Panel4.Click, _StatusBar1_Panel5.Click, _StatusBar1_Panel6.Click, _StatusBar1_Panel7.Click, _StatusBar1_Panel8.Click, _StatusBar1_Panel9.Click, _StatusBar1_Panel10.Click, _StatusBar1_Panel11.Click, _StatusBar1_Panel12.Click, _StatusBar1_Panel13.Click, _StatusBar1_Panel14.Click
         Dim Item As ToolStripStatusLabel = CType(eventSender, ToolStripStatusLabel)
         ' Padding to three characters keeps Mid valid on short or empty label text.
         Dim strChar As String = UCase(Mid(Item.Text & Space(3), 1, 3))

@@ -73,7 +73,7 @@ Namespace MoxEClitGfq2SDslGdr
             End If
         End Function
 
-        Private Sub OnGridEnter(sender As Object, e As EventArgs)
+        Private Sub OnGridEnter(sender As Object, e As EventArgs) Handles FlexConti.Enter
             UpdateStatusBar()
             ' A Static local in an instance method is kept per form instance, so Start runs at
             ' most once for each form.

@@ -95,7 +95,7 @@ Partial Friend Class PaymentScheduleForm
         txtNumOp.Focus()
     End Sub
 
-    Private Sub PaymentScheduleForm_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub PaymentScheduleForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         Select Case e.CloseReason
             Case CloseReason.UserClosing
                 If IsCancelled Then Exit Select

@@ -28,7 +28,7 @@ Friend Class FiscalRepresentativeForm
 
         End If
     End Sub
-    Private Sub txt_RappFisc_CodFiscale_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_RappFisc_CodFiscale_Validating(sender As Object, e As CancelEventArgs) Handles txt_RappFisc_CodFiscale.Validating
         ' e.Cancel is kept and written back unchanged, so these handlers only reformat the text
         ' and never keep focus in the box.
         Dim Cancel As Boolean = e.Cancel
@@ -102,7 +102,7 @@ Friend Class FiscalRepresentativeForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_SoggEmi_CodFiscale_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_SoggEmi_CodFiscale_Validating(sender As Object, e As CancelEventArgs) Handles txt_SoggEmi_CodFiscale.Validating
         Dim Cancel As Boolean = e.Cancel
         With txt_SoggEmi_CodFiscale
             .Text = AllCaps(.Text)
@@ -110,7 +110,7 @@ Friend Class FiscalRepresentativeForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_SoggEmi_CodId_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_SoggEmi_CodId_Validating(sender As Object, e As CancelEventArgs) Handles txt_SoggEmi_CodId.Validating
         Dim Cancel As Boolean = e.Cancel
         With txt_SoggEmi_CodId
             .Text = AllCaps(.Text)
@@ -118,7 +118,7 @@ Friend Class FiscalRepresentativeForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_SoggEmi_Cognome_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_SoggEmi_Cognome_Validating(sender As Object, e As CancelEventArgs) Handles txt_SoggEmi_Cognome.Validating
         Dim Cancel As Boolean = e.Cancel
         With txt_SoggEmi_Cognome
 
@@ -134,7 +134,7 @@ Friend Class FiscalRepresentativeForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_SoggEmi_Denominaz_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_SoggEmi_Denominaz_Validating(sender As Object, e As CancelEventArgs) Handles txt_SoggEmi_Denominaz.Validating
         Dim Cancel As Boolean = e.Cancel
         With txt_SoggEmi_Denominaz
 
@@ -151,7 +151,7 @@ Friend Class FiscalRepresentativeForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_SoggEmi_Nome_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_SoggEmi_Nome_Validating(sender As Object, e As CancelEventArgs) Handles txt_SoggEmi_Nome.Validating
         Dim Cancel As Boolean = e.Cancel
         With txt_SoggEmi_Nome
             .Text = AllCaps(.Text)
@@ -159,7 +159,7 @@ Friend Class FiscalRepresentativeForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_SoggEmi_Paese_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_SoggEmi_Paese_Validating(sender As Object, e As CancelEventArgs) Handles txt_SoggEmi_Paese.Validating
         Dim Cancel As Boolean = e.Cancel
         With txt_SoggEmi_Paese
             .Text = AllCaps(.Text)

@@ -226,7 +226,7 @@ Partial Friend Class VatOptionsForm
 
     End Sub
 
-    Private Sub HandleShortcutKeys(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleShortcutKeys(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim iKeyCode As Short = e.KeyCode
         Dim iShift As Short = (e.KeyData \ &H10000)
         If iKeyCode = Keys.F10 Then

@@ -306,7 +306,7 @@ Partial Friend Class PriceListForm
         End Select
     End Sub
 
-    Private Sub OnFunctionKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub OnFunctionKeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         AppState.LastKeyCode = e.KeyCode
         Select Case e.KeyCode
             Case Keys.F2

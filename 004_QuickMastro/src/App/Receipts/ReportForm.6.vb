@@ -254,7 +254,7 @@ Partial Friend Class ReportForm
         Call ShowSelectedDetail()
     End Sub
 
-    Private Sub CloseOnEscape(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub CloseOnEscape(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         Dim Keyascii As Integer = Asc(eventArgs.KeyChar)
         Select Case Keyascii
             Case 27 'tasto esc

@@ -130,7 +130,7 @@ Partial Friend Class InvoiceExportForm
         Exit Sub
     End Sub
 
-    Private Sub OnKeyPressed(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub OnKeyPressed(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         Dim keyascii As Short = CShort(Asc(e.KeyChar))
         ' 27 is Esc, which closes the window.
         If keyascii = 27 Then Close()

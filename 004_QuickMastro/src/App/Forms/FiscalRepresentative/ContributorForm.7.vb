@@ -193,7 +193,7 @@ Partial Friend Class ContributorForm
   ''' F2 to F7 arrive as KeyCode 113 to 118 and each sorts ascending by one fixed column. Other
   ''' keys, and tabs other than 0, 2 and 4, leave the grids unchanged.
   ''' </summary>
-  Private Sub SortGridByFunctionKey(sender As Object, e As KeyEventArgs)
+  Private Sub SortGridByFunctionKey(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
     Dim KeyCode As Short = CShort(e.KeyCode)
     ' KeyData carries the modifier keys in its high bits, so dividing by &H10000 gives 1 for
     ' Shift, 2 for Ctrl and 4 for Alt, summed when several are held.
