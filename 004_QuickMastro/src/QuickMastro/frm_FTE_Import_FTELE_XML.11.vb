@@ -8,7 +8,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
     Public WithEvents cmbNumReg As System.Windows.Forms.ComboBox
 
 
-    Private Sub OnSetupAccountsClicked(sender As Object, e As EventArgs)
+    Private Sub OnSetupAccountsClicked(sender As Object, e As EventArgs) Handles btnSavePredefinitiFA.Click
 
         RegistraContiPredefinitiFA()
 
@@ -132,7 +132,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         End If
     End Sub
 
-    Private Sub OnOpenOptionsClicked(sender As Object, e As EventArgs)
+    Private Sub OnOpenOptionsClicked(sender As Object, e As EventArgs) Handles btnAliqIVA.Click
         OpenImportOptions()
     End Sub
 

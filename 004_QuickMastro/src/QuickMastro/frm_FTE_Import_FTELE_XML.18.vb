@@ -78,7 +78,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             sx_CloseAll()
         End If
     End Sub
-    Private Sub OnVatGridCellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub OnVatGridCellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGW_ABB_ALIQIVA.CellClick
         ' Row 0 never opens the picker, and only column 2 does.
         If e.RowIndex > 0 And DGW_ABB_ALIQIVA.Visible = True And Me.Visible Then
             If e.ColumnIndex = 2 Then
@@ -144,13 +144,13 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             e.Cancel = True
         End If
     End Sub
-    Private Sub DGW_ABB_ALIQIVA_CellEndEdit(sender As Object, e As DataGridViewCellCancelEventArgs)
+    Private Sub DGW_ABB_ALIQIVA_CellEndEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles DGW_ABB_ALIQIVA.CellBeginEdit
         ' Columns 2 and up are cancelled; 0 and 1 stay editable.
         If Not e.ColumnIndex < 2 Then
             e.Cancel = True
         End If
     End Sub
-    Private Sub OnIbanGridCellChanged(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub OnIbanGridCellChanged(sender As Object, e As DataGridViewCellEventArgs) Handles gridIBAN.CellValueChanged
         Dim col As Integer = e.ColumnIndex
         Dim rig As Integer = e.RowIndex
         ' Column 0 is stored upper-cased and trimmed.
@@ -170,7 +170,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             End If
         End If
     End Sub
-    Private Sub OnCodiceValoreCellChanged(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub OnCodiceValoreCellChanged(sender As Object, e As DataGridViewCellEventArgs) Handles gridCodiceValore.CellValueChanged
         Dim col As Integer = e.ColumnIndex
         Dim rig As Integer = e.RowIndex
         If e.ColumnIndex = 0 Then
@@ -218,7 +218,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         GRD.TextMatrix(R, c) = SessionState.AppState.CurrentCode
         GRD.TextMatrix(R, c + 1) = SessionState.AppState.CurrentDescription
     End Sub
-    Private Sub OnModPagCellChanged(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub OnModPagCellChanged(sender As Object, e As DataGridViewCellEventArgs) Handles gridModPag.CellValueChanged
         Dim col As Integer = e.ColumnIndex
         Dim rig As Integer = e.RowIndex
         If e.ColumnIndex = 1 Then
@@ -256,7 +256,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         GRD.TextMatrix(R, c) = SessionState.AppState.CurrentCode
         GRD.TextMatrix(R, c + 1) = SessionState.AppState.CurrentDescription
     End Sub
-    Private Sub OnAbbModIncCellChanged(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub OnAbbModIncCellChanged(sender As Object, e As DataGridViewCellEventArgs) Handles gridAbbModInc.CellValueChanged
         Dim col As Integer = e.ColumnIndex
         Dim rig As Integer = e.RowIndex
         If e.ColumnIndex = 1 Then
@@ -289,20 +289,20 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         MsgBox(Resources2.StringTable.GetString2(76800), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
     End Sub
 
-    Private Sub OnOpenPredefinedClick(sender As Object, e As EventArgs)
+    Private Sub OnOpenPredefinedClick(sender As Object, e As EventArgs) Handles btnAbbAliqIVAAut.Click
         Dim _Fmod As New DateEntry.DateEntryForm
         _Fmod.ShowDialog(Me)
         LoadAliquotGrid()
     End Sub
 
-    Private Sub OnRegisterPredefinedClick(sender As Object, e As EventArgs)
+    Private Sub OnRegisterPredefinedClick(sender As Object, e As EventArgs) Handles btnSavePredefinitiFV.Click
         ' Saved first, then reloaded so the grids show what was stored.
         RegistraContiPredefinitiFV()
         LoadContiPredefinitiFV()
         MsgBox(Resources2.StringTable.GetString2(76800), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
     End Sub
 
-    Private Sub CheckMissingVatCode(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub CheckMissingVatCode(sender As Object, e As DataGridViewCellEventArgs) Handles DGWLista.CellClick
         If e.ColumnIndex = 0 And e.RowIndex >= 0 Then
             If Not pubIsDocCommOnline Then
                 ' Not binds tighter than Or, so this reads (Not pubIsCorrispettivi) Or

@@ -258,7 +258,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
     ''' <summary>
     ''' Only column 1 can be edited.
     ''' </summary>
-    Private Sub OnGridCellBeginEditCheck(sender As Object, e As DataGridViewCellCancelEventArgs)
+    Private Sub OnGridCellBeginEditCheck(sender As Object, e As DataGridViewCellCancelEventArgs) Handles gridModPag.CellBeginEdit, gridAbbModInc.CellBeginEdit
         If e.ColumnIndex <> 1 Then
             e.Cancel = True
         End If
@@ -267,7 +267,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
     ''' <summary>
     ''' Only columns 0 and 1 can be edited.
     ''' </summary>
-    Private Sub OnGridReadOnlyColumns(sender As Object, e As DataGridViewCellCancelEventArgs)
+    Private Sub OnGridReadOnlyColumns(sender As Object, e As DataGridViewCellCancelEventArgs) Handles gridIBAN.CellBeginEdit, gridCodiceValore.CellBeginEdit
         If e.ColumnIndex > 1 Then
             e.Cancel = True
         End If
@@ -276,7 +276,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
     ''' <summary>
     ''' Only columns 1, 3, 5 and 7 can be edited.
     ''' </summary>
-    Private Sub OnGridEditableColumnsOnly(sender As Object, e As DataGridViewCellCancelEventArgs)
+    Private Sub OnGridEditableColumnsOnly(sender As Object, e As DataGridViewCellCancelEventArgs) Handles gridAliqRicaviCO.CellBeginEdit
         If e.ColumnIndex <> 1 And e.ColumnIndex <> 3 And e.ColumnIndex <> 5 And e.ColumnIndex <> 7 Then e.Cancel = True
     End Sub
 

@@ -6,7 +6,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
     ''' Account codes sit in columns 1, 3, 5 and 7, each with its description in the next column, so
     ''' the grid needs columns up to 8.
     ''' </summary>
-    Private Sub GridAliqCostiCellChanged(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub GridAliqCostiCellChanged(sender As Object, e As DataGridViewCellEventArgs) Handles gridAliqCosti.CellValueChanged
         Dim lColumn As Integer = e.ColumnIndex
         Dim lRow As Integer = e.RowIndex
 
@@ -65,13 +65,13 @@ Partial Public Class frm_FTE_Import_FTELE_XML
     ''' <summary>
     ''' Only the account code columns are editable; descriptions are filled in by the lookup.
     ''' </summary>
-    Private Sub CancelCostiCellEditing(sender As Object, e As DataGridViewCellCancelEventArgs)
+    Private Sub CancelCostiCellEditing(sender As Object, e As DataGridViewCellCancelEventArgs) Handles gridAliqCosti.CellBeginEdit
         If Not e.ColumnIndex = 1 And Not e.ColumnIndex = 3 And Not e.ColumnIndex = 5 And Not e.ColumnIndex = 7 Then
             e.Cancel = True
         End If
     End Sub
 
-    Private Sub GridAliqRicaviCellChanged(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub GridAliqRicaviCellChanged(sender As Object, e As DataGridViewCellEventArgs) Handles gridAliqRicavi.CellValueChanged
         Dim lColumn As Integer = e.ColumnIndex
         Dim lRow As Integer = e.RowIndex
 
@@ -122,13 +122,13 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         GridX.TextMatrix(lRow, lColumn + 1) = SessionState.AppState.CurrentDescription
     End Sub
 
-    Private Sub CancelRicaviCellEditing(sender As Object, e As DataGridViewCellCancelEventArgs)
+    Private Sub CancelRicaviCellEditing(sender As Object, e As DataGridViewCellCancelEventArgs) Handles gridAliqRicavi.CellBeginEdit
         If Not e.ColumnIndex = 1 And Not e.ColumnIndex = 3 And Not e.ColumnIndex = 5 And Not e.ColumnIndex = 7 Then
             e.Cancel = True
         End If
     End Sub
 
-    Private Sub GridAliqRicaviCOCellChanged(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub GridAliqRicaviCOCellChanged(sender As Object, e As DataGridViewCellEventArgs) Handles gridAliqRicaviCO.CellValueChanged
         Dim lColumn As Integer = e.ColumnIndex
         Dim lRow As Integer = e.RowIndex
 

@@ -268,7 +268,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
     End Sub
 
-    Private Sub OnCancelClick2(sender As Object, e As EventArgs)
+    Private Sub OnCancelClick2(sender As Object, e As EventArgs) Handles btnImportFA.Click
 
         If ImportFteFiles() Then ImportXmlByDateRange()
     End Sub

@@ -478,7 +478,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
     End Function
 
-    Private Sub OnRegisterPredefinedAccountsClick(sender As Object, e As EventArgs)
+    Private Sub OnRegisterPredefinedAccountsClick(sender As Object, e As EventArgs) Handles btnRegistraContiPredefinitiCO.Click
 
 
         RegistraContiPredefinitiCO()
