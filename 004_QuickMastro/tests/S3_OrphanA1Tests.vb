@@ -1,0 +1,48 @@
+Imports System.Windows.Forms
+Imports UC_FLEXGRID
+
+' Session 3, orphan handlers (list A1): the e-invoice import's set-up grids, joined to their grids'
+' events. The form is created as Accounting2.MainForm's import entry does (New); its lost layout
+' never creates the grids, so each test gives the form the grid its layout held.
+<Collection("AppState")>
+Public Class S3_OrphanA1Tests
+
+    Private Shared Function Grid(f As Form, cols As Integer, rows As Integer) As UC_DataGridView
+        Dim g As New UC_DataGridView With {.Cols = cols, .RowCount = rows}
+        f.Controls.Add(g)
+        Return g
+    End Function
+
+    ' Payment-mode accounts: an account code emptied in the grid marks its description "#".
+    <Fact>
+    Public Sub PaymentModeGridMarksAnEmptiedCode()
+        Dim f As New QuickMastro.frm_FTE_Import_FTELE_XML
+        Try
+            Dim g = Grid(f, 3, 2)
+            g.TextMatrix(0, 1) = "4010" : g.TextMatrix(0, 2) = "Banca"
+            f.gridModPag = g
+            f.Show()
+            g.Rows(0).Cells(1).Value = "" ' as an edit that clears the cell commits it
+            Assert.Equal("#", g.TextMatrix(0, 2))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ' Cost accounts per VAT rate: only the code columns (1, 3, 5, 7) open for editing; the
+    ' descriptions the lookup writes do not.
+    <Fact>
+    Public Sub CostGridOpensOnlyCodeColumnsForEditing()
+        Dim f As New QuickMastro.frm_FTE_Import_FTELE_XML
+        Try
+            f.gridAliqCosti = Grid(f, 9, 1)
+            f.Show()
+            f.gridAliqCosti.CurrentCell = f.gridAliqCosti.Rows(0).Cells(2)
+            Assert.False(f.gridAliqCosti.BeginEdit(False))
+            f.gridAliqCosti.CurrentCell = f.gridAliqCosti.Rows(0).Cells(3)
+            Assert.True(f.gridAliqCosti.BeginEdit(False))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+End Class
