@@ -243,7 +243,7 @@ Namespace AgentSales
             End With
         End Sub
 
-        Private Sub OnFormKeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+        Private Sub OnFormKeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
             Dim numkey As Short = e.KeyCode
             Dim shiftKey As Short = e.KeyData \ &H10000
             Dim row = Nothing

@@ -212,7 +212,7 @@ Partial Friend Class ArticleEntryForm
     ''' Enter closes with 0 and Escape with 27, the values in the form's existing close-flag
     ''' comment; Escape cancels the edit when the article grid frame is hidden.
     ''' </summary>
-    Private Sub HandleKeyDown(a As Object, c As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleKeyDown(a As Object, c As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim d As Integer
         Dim e As String
         Select Case c.KeyCode
@@ -292,7 +292,7 @@ Partial Friend Class ArticleEntryForm
             .ColHidden(21) = d
         End With
     End Sub
-    Private Sub OnFormShown(a As Object, c As System.EventArgs)
+    Private Sub OnFormShown(a As Object, c As System.EventArgs) Handles MyBase.Shown
         ' At least one decimal place is kept.
         If Me.DecimalPlaces < 1 Then Me.DecimalPlaces = 1
         lblHelpDecimale1.Text = "1 cifra decimale lista DETTAGLIATI: " & AppState.PaymentTermsDays

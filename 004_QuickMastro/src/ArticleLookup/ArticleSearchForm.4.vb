@@ -155,7 +155,7 @@ Partial Friend Class ArticleSearchForm
     Private Sub OnConfirmClick(ByVal cmdMultiOK_Click As Object, ByVal e As System.EventArgs) Handles cmdMultiOK.Click
         Call LoadSelectedRows()
     End Sub
-    Private Sub OnFormClosing(ByVal cmdAnnul_Click As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub OnFormClosing(ByVal cmdAnnul_Click As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         Dim Cancel As Boolean = e.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = e.CloseReason

@@ -242,7 +242,7 @@ L0:
 
     End Sub
 
-    Private Sub OnRemoveAttachmentClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRemoveAttachmentClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEraseAllegato.Click
         Dim i As Short
 
         i = listAttachments.SelectedIndex

@@ -223,7 +223,7 @@ Partial Friend Class EmailSenderForm
 	End Sub
 
 
-	Private Sub OnFormClosed(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs)
+	Private Sub OnFormClosed(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 		' These values are copied on close so the caller can still read them after the controls
 		' are gone.
 		SavedSenderEmail = textSenderEmail.Text
@@ -232,7 +232,7 @@ Partial Friend Class EmailSenderForm
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 	End Sub
 
-	Private Sub OnFormClosing(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs)
+	Private Sub OnFormClosing(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 		Select Case eventArgs.CloseReason
 			Case System.Windows.Forms.CloseReason.UserClosing
 				' ExitCode stays -1 until something sets it. A user close with no code yet becomes

@@ -12,7 +12,7 @@ Namespace EmailSender
 
         Public UKK1gnl9LNG As Boolean
 
-        Private Sub OnFormKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Private Sub OnFormKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
             Dim keyCode As Short = CShort(e.KeyCode)
             Dim shift As Short = CShort(e.KeyData \ &H10000)
             ' Key code 27 is Escape, and the form closes only if the user confirms.

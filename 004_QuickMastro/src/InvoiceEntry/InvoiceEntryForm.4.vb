@@ -61,7 +61,7 @@ Partial Friend Class InvoiceEntryForm
 		HELP.Close()
 	End Sub
 	
-	Private Sub ConfirmClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs)
+	Private Sub ConfirmClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 		Dim Cancel As Boolean = eventArgs.Cancel
 		Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
 		' The prompt appears only for a user close of an editable window that is not already
@@ -250,7 +250,7 @@ Partial Friend Class InvoiceEntryForm
 		eventArgs.Cancel = Cancel
 	End Sub
 	
-	Private Sub HandleKeyDown2(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+	Private Sub HandleKeyDown2(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 		Dim wRowCol, wKeyCode As Short
 		
 		wKeyCode = e.KeyCode

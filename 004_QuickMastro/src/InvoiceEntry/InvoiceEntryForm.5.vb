@@ -8,7 +8,7 @@ Partial Friend Class InvoiceEntryForm
 #Region "Variables Locales"
 #End Region
 
-    Private Sub HandleKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub HandleKeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         Dim KeyCode As Short = CShort(e.KeyCode)
         ' The modifier flags sit above the low 16 bits of KeyData, so this yields Shift = 1,
         ' Control = 2 and Alt = 4, combined as bits.

@@ -286,7 +286,7 @@ Partial Friend Class InvoiceEntryForm
 
 
 
-    Private Sub OnFormLoad2(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnFormLoad2(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         _importCancelled = False
         ' Group items are loaded before the invoice data and grid are set up.
         LoadGroupItems()

@@ -189,7 +189,7 @@ Partial Friend Class InvoiceEntryForm
     End Function
 
 
-    Private Sub HandleFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HandleFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LoadedText = ""
         IsCeeVisible = False
         ' IsCeeVisible is set when an AppState flag is on and the document type has the matching
@@ -465,7 +465,7 @@ Partial Friend Class InvoiceEntryForm
         Call UpdateStatusBar()
     End Sub
 
-    Private Sub HandleDocumentTypeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HandleDocumentTypeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTypeDoc.TextChanged
         LoadedText = ""
         IsCeeVisible = False
         If AppState.IsLandscape And txtTypeDoc.Text.StartsWith("13") Then

@@ -272,7 +272,7 @@ Partial Friend Class InvoiceEntryForm
         End With
     End Sub
 
-    Private Sub HandleKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim KeyCode As Short = e.KeyCode
         ' Keys.Shift, Control and Alt are &H10000, &H20000 and &H40000, so dividing gives 1, 2 and
         ' 4 as the modifier bits.
@@ -383,7 +383,7 @@ Partial Friend Class InvoiceEntryForm
     End Sub
 
 
-    Private Sub OnFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub OnFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim reason As System.Windows.Forms.CloseReason = e.CloseReason
 
         ' Set on every close attempt, even one that is later cancelled.

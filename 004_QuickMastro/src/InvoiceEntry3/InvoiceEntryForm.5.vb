@@ -3,7 +3,7 @@ Partial Friend Class InvoiceEntryForm
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub OnFormKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub OnFormKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
         Dim pressedKey As Short
         Dim shiftState As Short
         Dim hasError As Integer

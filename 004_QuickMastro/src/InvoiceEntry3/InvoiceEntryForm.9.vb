@@ -16,7 +16,7 @@ Namespace InvoiceEntry3
         Dim _cachedAmount As Decimal
         Dim _cachedIsEnabled As Boolean
 
-        Private Sub OnFormActivated(sender As Object, e As EventArgs)
+        Private Sub OnFormActivated(sender As Object, e As EventArgs) Handles MyBase.Activated
             UpdateStatusBar()
 
             ' While loading, RefreshDisplay runs at most once, because _cachedIsEnabled stays true

@@ -269,7 +269,7 @@ Partial Class InvoiceForm
         AmountTools.AppHelpers.ShellOpen("", _searchText)
     End Sub
 
-    Private Sub OnFormActivated(pSender As Object, e As EventArgs)
+    Private Sub OnFormActivated(pSender As Object, e As EventArgs) Handles MyBase.Activated
         CeeVisible = False
         If SessionState.AppState.IsLandscape And OperationMode = 1 Then CeeVisible = True
         If SessionState.AppState.ShowPageNumbers And OperationMode = 2 Then CeeVisible = True

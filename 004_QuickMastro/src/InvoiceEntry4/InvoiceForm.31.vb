@@ -53,7 +53,7 @@ Partial Friend Class InvoiceForm
         End With
     End Sub
 
-    Private Sub HandleFormClosing(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         If eventArgs.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
             If _exitCode = -1 AndAlso Aborted = False Then
                 SendInvoiceReports()

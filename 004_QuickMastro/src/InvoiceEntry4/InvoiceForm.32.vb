@@ -14,7 +14,7 @@ Partial Friend Class InvoiceForm
     ''' while the active control's name is FLEXARTICOLI or blank. Each handled key exits, so a press
     ''' triggers at most one action.
     ''' </summary>
-    Private Sub HandleKeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleKeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
         Dim KeyCode As Integer = eventArgs.KeyCode
 

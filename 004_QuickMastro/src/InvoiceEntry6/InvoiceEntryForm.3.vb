@@ -13,7 +13,7 @@ Partial Friend Class InvoiceEntryForm
         If KeyAscii = 0 Then e.Handled = True
     End Sub
 
-    Private Sub HandleKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub HandleKeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         Dim KeyCode As Short = e.KeyCode
         Dim Shift As Short = e.KeyData \ &H10000
 

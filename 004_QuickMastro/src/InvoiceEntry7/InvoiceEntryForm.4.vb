@@ -78,7 +78,7 @@ Partial Friend Class InvoiceEntryForm
     End Sub
 
 
-    Private Sub ConfirmClose(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub ConfirmClose(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' The incoming Cancel value is put back unless the user refuses to close.
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
@@ -364,7 +364,7 @@ Uscita:
     End Sub
 
 
-    Private Sub HandleKeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleKeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
 
         Dim KeyCode As Short = eventArgs.KeyCode

@@ -15,7 +15,7 @@ Namespace InvoiceEntry7
 	Partial Friend Class InvoiceEntryForm
 		Inherits Form
 
-		Private Sub OnFormKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+		Private Sub OnFormKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
 			Dim keyCode, shiftState As Short
 			keyCode = CShort(e.KeyCode)
 			' Modifier keys sit in the high 16 bits of KeyData, so dividing by 65536 gives

@@ -93,7 +93,7 @@ Partial Friend Class InvoiceEntryForm
         Call RecalculateGrid(False, 0)
     End Sub
 
-    Private Sub HandleFormShown(a As Object, c As EventArgs)
+    Private Sub HandleFormShown(a As Object, c As EventArgs) Handles MyBase.Shown
         UpdateStatusBar()
 
         ' The automatic load runs only once, and only when neither delete nor clear mode is set.

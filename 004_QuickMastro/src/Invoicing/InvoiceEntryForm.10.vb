@@ -3,7 +3,7 @@ Partial Friend Class InvoiceEntryForm
     Inherits Form
 
 
-    Private Sub HandleFormLoad(sender As Object, e As EventArgs)
+    Private Sub HandleFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
         If Me.ApplyRates Then
             ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.blnSmartClient, SessionState.AppState.ItemCount, False)
             Me.BackColor = SessionState.AppState.HeaderColor

@@ -14,7 +14,7 @@ Namespace Invoicing
 Partial Friend Class InvoiceEntryForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub HandleFormKeyDown(sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleFormKeyDown(sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim KeyCode As Short = CShort(e.KeyCode)
         Dim Shift As Short = CShort((e.KeyData \ &H10000))
 
@@ -81,7 +81,7 @@ Partial Friend Class InvoiceEntryForm
 
     End Sub
 
-    Private Sub HandleFormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim UnloadMode As System.Windows.Forms.CloseReason = e.CloseReason
         ExitKeyCode = CShort(System.Windows.Forms.Keys.Escape)
         ' Only user-initiated closes not already flagged ask for confirmation, and answering No

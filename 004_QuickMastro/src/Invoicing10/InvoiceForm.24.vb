@@ -339,7 +339,7 @@ Namespace Invoicing10
         ''' </summary>
         Private Sub HandleFormClosing(
                 ByVal sender As Object,
-                ByVal e As System.Windows.Forms.FormClosingEventArgs)
+                ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
             If e.CloseReason = CloseReason.UserClosing Then
                 If ClosingMode = -1 AndAlso IsAborted = False Then

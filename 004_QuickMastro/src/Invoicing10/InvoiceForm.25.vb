@@ -290,7 +290,7 @@ Partial Friend Class InvoiceForm
     ''' Enter, Escape, F10, F2, F9 and F4 act from any control. The remaining keys act only when the
     ''' grid is active or no control name is set.
     ''' </summary>
-    Private Sub HandleFormKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub HandleFormKeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         Dim UControlName As String
         Dim CurrentCol As Integer
         Dim currentRow As Integer

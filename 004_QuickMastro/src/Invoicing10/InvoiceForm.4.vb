@@ -216,7 +216,7 @@ Partial Friend Class InvoiceForm
         AmountTools.AppHelpers.ShellOpen("", cod_Cliente)
     End Sub
 
-    Private Sub CheckRowLimit(sender As System.Object, e As System.EventArgs)
+    Private Sub CheckRowLimit(sender As System.Object, e As System.EventArgs) Handles MyBase.Activated
         If Activation.LicenseChecks.DocumentType = Global.Resources2.StringTable.GetString2(108170) Then
             ' The 500-record limit applies only when the license message type matches.
             If RecordCount > 500 Then

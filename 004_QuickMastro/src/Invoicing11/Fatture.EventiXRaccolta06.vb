@@ -2,7 +2,7 @@ Namespace Invoicing11
 Partial Friend Class InvoiceForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub HandleKeyDown2(ByVal a As Object, ByVal c As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleKeyDown2(ByVal a As Object, ByVal c As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim dd As String
         With Me
             If c.KeyCode = Keys.Enter And .ActiveControl.Name = "txtCliente" Then

@@ -152,7 +152,7 @@ Partial Friend Class InvoiceForm
 	End Sub
 
 
-    Private Sub ConfirmClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub ConfirmClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim Cancel As Boolean = e.Cancel
         Dim UnloadMode As CloseReason = e.CloseReason
         ' The prompt appears only for a user close on a form that is neither locked nor already

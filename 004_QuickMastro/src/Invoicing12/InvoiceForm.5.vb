@@ -16,7 +16,7 @@ Partial Friend Class InvoiceForm
         eventArgs.Cancel = Cancel
     End Sub
 
-    Private Sub HandleKeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleKeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
         Dim KeyAscii As Short = eventArgs.KeyCode
         ' Moves the modifier bits into the VB6 Shift range: Shift+F3 gives KeyData &H10072, so
         ' Shift is 1.
@@ -24,7 +24,7 @@ Partial Friend Class InvoiceForm
         RecalculateTotals()
     End Sub
 
-    Private Sub HandleKeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleKeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         ' Records every key, including Escape, before any branch handles it.

@@ -115,7 +115,7 @@ Partial Friend Class AccountEntryForm
         lblCCBancaCli.Text = Resources2.StringTable.GetString2(656274) & mskGruppo.Text & mskMastro.Text & txtConto.Text & Resources2.StringTable.GetString2(656332)
     End Sub
 
-    Private Sub OnFormKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnFormKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' The values compared below are Windows key codes: 27 Esc, 112 F1, 114 F3, 116 F5, 121
         ' F10, 38 Up, 8 Backspace, 16 Shift, 40 Down, 13 Enter.
         Dim KeyCode As Short = e.KeyCode  ' returns the character code.

@@ -231,7 +231,7 @@ Partial Friend Class AccountEntryForm
 
     End Sub
 
-    Private Sub HandleKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub HandleKeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
 
         Dim KeyCode As Short = e.KeyCode
         ' The modifier bits sit in the high word of KeyData. For example, Shift (&H10000) gives 1,

@@ -275,7 +275,7 @@ Partial Friend Class InvoiceEntryForm
 
 #Region "Form"
 
-    Private Sub HandleFormClosing(ByVal sendr As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(ByVal sendr As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         ' Only closes started by the user run ValidateState; both branches do the same and leave
         ' _dataLoaded at 1.

@@ -235,7 +235,7 @@ Partial Friend Class InvoiceEntryForm
 	''' <summary>
 	''' Escape is handled before the busy check, so the form can still be closed while busy.
 	''' </summary>
-	Private Sub HandleKeyDown(ByVal a As Object, ByVal c As System.Windows.Forms.KeyEventArgs)
+	Private Sub HandleKeyDown(ByVal a As Object, ByVal c As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 		If c.KeyCode = Keys.None Then Exit Sub
 
 		If c.KeyCode = Keys.Escape Then

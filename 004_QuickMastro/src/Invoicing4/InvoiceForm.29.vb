@@ -11,7 +11,7 @@ Partial Friend Class InvoiceForm
     Private _isHighlightMode As Boolean
 
 
-    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
 
         ' Enter on an empty customer field fills in a placeholder and ends handling for that key

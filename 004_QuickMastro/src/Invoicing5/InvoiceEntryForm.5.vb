@@ -93,7 +93,7 @@ Partial Friend Class InvoiceEntryForm
         scrivi.Close()
     End Sub
 
-    Private Sub ConfirmClose(eventSender As System.Object, eventArgs As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub ConfirmClose(eventSender As System.Object, eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
 
@@ -268,7 +268,7 @@ Partial Friend Class InvoiceEntryForm
         eventArgs.Cancel = Cancel
     End Sub
 
-    Private Sub OnKeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnKeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
         ' Integer division by &H10000 moves the modifier bits of KeyData down into a small shift
         ' value.

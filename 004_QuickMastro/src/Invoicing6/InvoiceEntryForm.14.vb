@@ -11,7 +11,7 @@ Partial Friend Class InvoiceEntryForm
     ''' Runs the first-time layout only while _hasChanges is True, and clears it so later loads keep
     ''' the size and frame positions already set.
     ''' </summary>
-    Private Sub HandleFormLoad(sender As Object, e As System.EventArgs)
+    Private Sub HandleFormLoad(sender As Object, e As System.EventArgs) Handles MyBase.Load
 
         mskDataReg.SelectAll()
         mskDataReg.Focus()

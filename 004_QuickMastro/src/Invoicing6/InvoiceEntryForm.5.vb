@@ -190,7 +190,7 @@ Partial Friend Class InvoiceEntryForm
 
     End Sub
 
-    Private Sub ConfirmClose(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub ConfirmClose(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim Cancel As Boolean = e.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = e.CloseReason
 

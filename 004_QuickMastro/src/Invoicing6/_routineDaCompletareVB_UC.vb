@@ -9,7 +9,7 @@ Namespace Invoicing6
 Partial Friend Class InvoiceEntryForm
 	Inherits System.Windows.Forms.Form
 
-	Private Sub FormKeyDown(ByVal a As Object, ByVal c As KeyEventArgs)
+	Private Sub FormKeyDown(ByVal a As Object, ByVal c As KeyEventArgs) Handles MyBase.KeyDown
 
 		Dim lKeyAsc As Int16 = CInt(c.KeyCode)
 		' Modifier bits sit above &H10000, so Shift gives 1, Control 2 and Alt 4, added together.

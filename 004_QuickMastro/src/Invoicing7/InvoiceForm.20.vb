@@ -276,7 +276,7 @@ Partial Friend Class InvoiceForm
         End If
     End Sub
 
-    Private Sub HandleFormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub HandleFormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' Only a user-initiated close notifies listeners and marks the form busy. Other close
         ' reasons skip both.
         If e.CloseReason = CloseReason.UserClosing Then

@@ -5,7 +5,7 @@ Namespace Invoicing7
 Partial Friend Class InvoiceForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub HandleKeyDown(ByVal sender As Object, ByVal eventArgs As KeyEventArgs)
+    Private Sub HandleKeyDown(ByVal sender As Object, ByVal eventArgs As KeyEventArgs) Handles MyBase.KeyDown
         Dim KeyCode As Integer = eventArgs.KeyCode
 
         Dim ctl_name As String

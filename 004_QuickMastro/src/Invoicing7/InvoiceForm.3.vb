@@ -275,7 +275,7 @@ Friend Partial Class InvoiceForm
     End Sub
 
 
-    Private Sub CheckRowLimit(ByVal a As Object, ByVal c As System.EventArgs)
+    Private Sub CheckRowLimit(ByVal a As Object, ByVal c As System.EventArgs) Handles MyBase.Activated
         ' The limit applies only to this license type. Exceeding 5000 rows closes the form with
         ' code 27.
         If Activation.LicenseChecks.DocumentType = "StudioProfessionale" Then

@@ -9,7 +9,7 @@ Partial Friend Class InvoiceForm
     Inherits System.Windows.Forms.Form
 
     Private Sub HandleFormClosing(
-         ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+         ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         If e.CloseReason = CloseReason.UserClosing Then
             If SelectedRowIndex = -1 AndAlso Not IsCancelledExit Then

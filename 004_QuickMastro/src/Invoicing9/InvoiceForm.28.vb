@@ -218,7 +218,7 @@ Partial Friend Class InvoiceForm
     End Sub
 
 
-    Private Sub FormKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub FormKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
         ' Return on an empty customer field fills in a default and stops there, so no other key
         ' handling runs.

@@ -6,7 +6,7 @@ Namespace Jec1TH0MDkIwd4SPply
         Public WithEvents _opt_MASTROCLIENTE As System.Windows.Forms.RadioButton
         Public WithEvents cmdPDF As System.Windows.Forms.Button
 
-        Private Sub ResetFormDefaults(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Private Sub ResetFormDefaults(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
             _extraPriceList = ""
             ' Set while the defaults are applied and cleared once they are in place.

@@ -167,7 +167,7 @@ Partial Friend Class InvoiceEntryForm
 		End If
 	End Sub
 	
-	Private Sub Form_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+	Private Sub Form_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 		Dim KeyCode As Short = eventArgs.KeyCode
 		' Modifier flags sit above bit 16 of KeyData, so this gives 1 for Shift, 2 for Control and
 		' 4 for Alt, added together when combined.

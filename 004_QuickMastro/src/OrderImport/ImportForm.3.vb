@@ -256,7 +256,7 @@ errHand:
 
     End Sub
 
-    Private Sub LoadSettings(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LoadSettings(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim strDeskDefault As String
         Dim strDeskCodCostoArticoli As String
         Dim strAggProdotti As String

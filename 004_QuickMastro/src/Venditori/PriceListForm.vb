@@ -154,7 +154,7 @@ Partial Friend Class PriceListForm
 	'=====================================================
 	'KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD
 	'KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD
-	Private Sub OnFormKeyDown(ByVal a As System.Object, ByVal c As System.Windows.Forms.KeyEventArgs)
+	Private Sub OnFormKeyDown(ByVal a As System.Object, ByVal c As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 		Dim nKeyCode As Short = c.KeyCode
 		' Dividing by &H10000 moves the modifier bits down, giving Shift = 1, Control = 2 and Alt
 		' = 4.
@@ -207,7 +207,7 @@ Partial Friend Class PriceListForm
 	'=====================================================
 	'KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD
 	'KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD-KEYBOARD
-	Private Sub OnFormClosing(ByVal a As System.Object, ByVal c As System.Windows.Forms.FormClosingEventArgs)
+	Private Sub OnFormClosing(ByVal a As System.Object, ByVal c As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 		Dim CANCEL As Boolean = c.Cancel
 		Dim nUnloadMode As System.Windows.Forms.CloseReason = c.CloseReason
 

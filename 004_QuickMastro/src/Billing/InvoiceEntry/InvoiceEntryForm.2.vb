@@ -51,7 +51,7 @@ w_edit:
 
         End Sub
 
-        Private Sub HandleLoad(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Private Sub HandleLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
             LoadInvoiceData()
         End Sub
