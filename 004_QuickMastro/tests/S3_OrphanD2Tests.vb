@@ -1,0 +1,46 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Apollo.ApolloAPI
+Imports SessionState
+
+' Session 3, round 2: invoicing, e-mail and price-list handlers that nothing joined, now joined.
+<Collection("AppState")>
+Public Class S3_OrphanD2Tests
+    Implements IDisposable
+    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "s3od2_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+        Directory.CreateDirectory(_dir)
+        AppState.ClientCode = _dir : AppState.ClientRegion = "" : AppState.SpacerTwenty = "AZ1"
+        FileServices.FileSetup.rll_setfile()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        sx_CloseAll()
+        Try : Directory.Delete(_dir, True) : Catch : End Try
+    End Sub
+
+    ' E-mail window, opened as the home page's e-mail button opens it: the erase button drops the
+    ' chosen attachment only, and on closing the typed addresses are kept for the caller to read.
+    <Fact>
+    Public Sub EmailEraseDropsTheChosenAttachmentAndCloseKeepsTheAddresses()
+        Dim frm As EmailSender.EmailSenderForm = Nothing, left As String() = Nothing
+        CoreTests.RunEntry(Sub()
+                               frm = New EmailSender.EmailSenderForm
+                               If frm.InvioMultiNoAllegatoPredef() = False Then Exit Sub
+                               frm.ShowDialog()
+                           End Sub,
+            Function(f)
+                frm.listAttachments.Items.AddRange({"a.pdf", "b.pdf", "c.pdf"})
+                frm.listAttachments.SelectedIndex = 1
+                frm.cmdEraseAllegato.PerformClick()
+                left = frm.listAttachments.Items.Cast(Of String)().ToArray()
+                frm.textToEmail.Text = "rossi@example.it" : frm.txtCC.Text = "bianchi@example.it"
+                Return CoreTests.CloseForm(f)
+            End Function)
+        Assert.Equal({"a.pdf", "c.pdf"}, left)
+        Assert.Equal("rossi@example.it", frm.SavedRecipients)
+        Assert.Equal("bianchi@example.it", frm.SavedCcAddress)
+    End Sub
+End Class
