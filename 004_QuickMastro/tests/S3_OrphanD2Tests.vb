@@ -43,4 +43,23 @@ Public Class S3_OrphanD2Tests
         Assert.Equal("rossi@example.it", frm.SavedRecipients)
         Assert.Equal("bianchi@example.it", frm.SavedCcAddress)
     End Sub
+    ' Sales document entry (InvoiceEntry3), opened as the operations navigator opens it (New with the
+    ' type, DocumentType2): with the EU option on, a "13" type (set in the type label, then loaded)
+    ' shows the IOSS button in the extra button's place and hides split payment.
+    <Fact>
+    Public Sub SalesEntryShowsTheIossButtonForAnEuType()
+        Dim was = (AppState.IsLandscape, AppState.KeyInput, AppState.LastRunStamp)
+        AppState.IsLandscape = True : AppState.KeyInput = "15/03/2024" : AppState.LastRunStamp = "15/03/2024"
+        Try
+            Using f As New InvoiceEntry3.InvoiceEntryForm("13A")
+                f.DocumentType2 = "13A"
+                f.Show()
+                Assert.True(f.cmdIOSS.Visible)
+                Assert.False(f.cmdExtra.Visible)
+                Assert.False(f.chkSplitPayment.Visible)
+            End Using
+        Finally
+            AppState.IsLandscape = was.Item1 : AppState.KeyInput = was.Item2 : AppState.LastRunStamp = was.Item3
+        End Try
+    End Sub
 End Class
