@@ -52,10 +52,12 @@ Public Class S3_OrphanBTests
         Assert.Equal("Fattura 7", subject)
     End Sub
 
-    ' Price list search (no screen of the tree opens it; made as a form is): the custom-price box
-    ' shows only while the customer option is the chosen one, as entering the customer box makes it.
+    ' Price list search (no screen of the tree opens it; made as a form is, with the main menu its Load
+    ' sizes it by): the custom-price box shows only while the customer option is the chosen one, as
+    ' entering the customer box makes it.
     <Fact>
     Public Sub PriceListCustomPriceBoxFollowsTheCustomerOption()
+        AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Screen.PrimaryScreen}
         Using f As New Jec1TH0MDkIwd4SPply.PriceListForm
             f.Show()
             f.OptCliente_.Checked = True
