@@ -22,6 +22,7 @@ Partial Friend Class InvoiceEntryForm
     Private Sub OnFormResize(sender As Object, e As System.EventArgs) Handles MyBase.Resize
         UpdateStatusBar()
         If CanEdit Then
+            CanEdit = False
             Dim leftPanelWidth As Integer = AppState.MainMenuForm._TableLayoutPanel_BottoniSx.Width
             ' The form widens to the screen working area minus the left button panel, never past
             ' 1150 pixels. It is never made narrower here.
@@ -30,7 +31,6 @@ Partial Friend Class InvoiceEntryForm
                 If Me.Width > 1150 Then Me.Width = 1150
             End If
 
-            CanEdit = False
             ' Extra height is the space below FrameGC. Under 100 pixels nothing moves, and above
             ' 290 it is capped. Example: 200 gives share CInt(176 / 3) = 59, so FrameGC moves down
             ' 118 and grows 59, FrameFV moves down 59 and grows 59, and FrameFA grows 59.
