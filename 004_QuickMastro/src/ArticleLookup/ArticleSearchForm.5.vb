@@ -11,7 +11,7 @@ Partial Friend Class ArticleSearchForm
         End If
     End Sub
 
-    Private Sub OnGridKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles FlexConti.KeyDown
+    Private Sub OnGridKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim KeyCode As Short = CShort(e.KeyCode)
         ' Modifier bits shifted down: Shift (&H10000) gives 1, Ctrl 2, Alt 4; Ctrl+Shift gives 3.
         Dim Shift As Short = CShort(e.KeyData \ &H10000)
