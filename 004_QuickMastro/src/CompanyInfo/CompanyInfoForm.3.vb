@@ -67,7 +67,7 @@ Partial Friend Class CompanyInfoForm
 	Private Sub NoOpClick(ByVal sender As Object, ByVal e As EventArgs) Handles cmdPrint.Click
 	End Sub
 
-	Private Sub FormKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+	Private Sub FormKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
 		If e.KeyCode = Keys.Escape Then
 			Me.ExitCode = 27
 			Me.Close()

@@ -301,7 +301,7 @@ Partial Class ImportForm
         End If
         e.Cancel = Cancel
     End Sub
-    Private Sub OnGridKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub OnGridKeyDown(sender As Object, e As KeyEventArgs) Handles flexGriglia.KeyDown
         Dim KeyCode As Short = e.KeyCode
         Dim Shift As Short = e.KeyData \ &H10000
         Select Case KeyCode
@@ -311,7 +311,7 @@ Partial Class ImportForm
 
     End Sub
     '
-    Private Sub OnFormKeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub OnFormKeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
         Dim KeyAscii As Short = Asc(e.KeyChar)
         If KeyAscii = 27 Then
             SelectedDocumentKey = 0

@@ -407,7 +407,7 @@ Capito_1:
         Exit Sub
     End Sub
 
-    Private Sub FormKeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub FormKeyPress(sender As Object, e As KeyPressEventArgs) Handles MyBase.KeyPress
         Dim key As Short
         key = Asc(e.KeyChar)
         ' Escape closes the form. A key code of 0 is marked as handled so it goes no further.

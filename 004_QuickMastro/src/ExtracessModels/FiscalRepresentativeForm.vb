@@ -16,7 +16,7 @@ Friend Class FiscalRepresentativeForm
         Return retVal
     End Function
 
-    Private Sub txt_RappFisc_CodId_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_RappFisc_CodId_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txt_RappFisc_CodId.Validating
         ' Cancel is read and written back unchanged, so these handlers never stop focus from
         ' leaving the field.
         Dim Cancel As Boolean = eventArgs.Cancel
@@ -24,13 +24,13 @@ Friend Class FiscalRepresentativeForm
         eventArgs.Cancel = Cancel
     End Sub
 
-    Private Sub txt_RappFisc_CodPaese_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_RappFisc_CodPaese_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txt_RappFisc_CodPaese.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
         Me.txt_RappFisc_CodPaese.Text = ToUpperText(Me.txt_RappFisc_CodPaese.Text)
         eventArgs.Cancel = Cancel
     End Sub
 
-    Private Sub txt_RappFisc_Cognome_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_RappFisc_Cognome_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txt_RappFisc_Cognome.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
         Me.txt_RappFisc_Cognome.Text = ToUpperText(Me.txt_RappFisc_Cognome.Text)
         ' Because of Trim, a surname made only of spaces leaves the company name as it is.
@@ -40,7 +40,7 @@ Friend Class FiscalRepresentativeForm
         eventArgs.Cancel = Cancel
     End Sub
 
-    Private Sub txt_RappFisc_Denominaz_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_RappFisc_Denominaz_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txt_RappFisc_Denominaz.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
         Me.txt_RappFisc_Denominaz.Text = ToUpperText(Me.txt_RappFisc_Denominaz.Text)
         ' A company name rules out a personal name, so both first and last name are emptied.
@@ -51,7 +51,7 @@ Friend Class FiscalRepresentativeForm
         eventArgs.Cancel = Cancel
     End Sub
 
-    Private Sub txt_RappFisc_Nome_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_RappFisc_Nome_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txt_RappFisc_Nome.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
         Me.txt_RappFisc_Nome.Text = ToUpperText(Me.txt_RappFisc_Nome.Text)
         ' Same rule as the surname: any non-blank first name empties the company name.
@@ -61,25 +61,25 @@ Friend Class FiscalRepresentativeForm
         eventArgs.Cancel = Cancel
     End Sub
 
-    Private Sub txt_StabOrg_Comune_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_StabOrg_Comune_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txt_StabOrg_Comune.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
         Me.txt_StabOrg_Comune.Text = ToUpperText(Me.txt_StabOrg_Comune.Text)
         eventArgs.Cancel = Cancel
     End Sub
 
-    Private Sub txt_StabOrg_Indirizzo_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_StabOrg_Indirizzo_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txt_StabOrg_Indirizzo.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
         Me.txt_StabOrg_Indirizzo.Text = ToUpperText(Me.txt_StabOrg_Indirizzo.Text)
         eventArgs.Cancel = Cancel
     End Sub
 
-    Private Sub txt_StabOrg_Nazione_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_StabOrg_Nazione_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txt_StabOrg_Nazione.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
         Me.txt_StabOrg_Nazione.Text = ToUpperText(Me.txt_StabOrg_Nazione.Text)
         eventArgs.Cancel = Cancel
     End Sub
 
-    Private Sub txt_StabOrg_Prov_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_StabOrg_Prov_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txt_StabOrg_Prov.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
         Me.txt_StabOrg_Prov.Text = ToUpperText(Me.txt_StabOrg_Prov.Text)
         eventArgs.Cancel = Cancel

@@ -370,7 +370,7 @@ gest_Errori:
         End With
     End Sub
 
-    Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ResizeToMainScreen()
         InitializeLookups()
         mskData1.Text = AppState.CurrencyCode

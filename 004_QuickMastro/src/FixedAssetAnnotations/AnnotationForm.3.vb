@@ -303,7 +303,7 @@ Partial Friend Class AnnotationForm
 #Region "PressTaste"
 
 
-    Private Sub HandleKeyShortcuts(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleKeyShortcuts(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
         ' The modifier flags sit above bit 16 of KeyData, so this gives Shift=1, Ctrl=2 and Alt=4.
         ' For example, Ctrl+Shift gives 3.

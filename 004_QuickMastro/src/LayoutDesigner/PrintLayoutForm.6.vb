@@ -217,7 +217,7 @@ ERRORE:
     End Sub
 
 
-    Private Sub HandleKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub HandleKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         Dim accetta As Short
         accetta = Asc(e.KeyChar)
         ' Escape (code 27) closes the form.

@@ -254,7 +254,7 @@ Partial Friend Class DocumentTemplateForm
     ''' <summary>
     ''' Esc, code 27, closes the form; the key character is written back unchanged.
     ''' </summary>
-    Private Sub HandleKeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub HandleKeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
 
         'ASCII CONVERSION
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)

@@ -363,7 +363,7 @@ Partial Friend Class FlexGridForm
         End With
     End Sub
 
-    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
         Dim KeyCode As Short = e.KeyCode
         Dim Shift As Short = e.KeyData \ &H10000
@@ -385,7 +385,7 @@ Partial Friend Class FlexGridForm
         Dim rect As Rectangle = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
-    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' Starting from the incoming value keeps a cancel already set by another handler.
         Dim Cancel As Boolean = e.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = e.CloseReason

@@ -153,7 +153,7 @@ Partial Friend Class PaymentScheduleForm
 
     End Sub
 
-    Private Sub HandleFormKeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleFormKeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
         If e.KeyCode = Keys.F10 Then
 

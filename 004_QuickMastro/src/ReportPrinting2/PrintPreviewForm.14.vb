@@ -198,7 +198,7 @@ Partial Friend Class PrintPreviewForm
         Return template
     End Function
 
-    Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim offset As Integer
         ' This centres the picture horizontally. For example, a form 800 wide with a picture 600
         ' wide gives an offset of 100. Assigning to an Integer rounds the division.
@@ -210,7 +210,7 @@ Partial Friend Class PrintPreviewForm
         cmdPrint.Focus()
     End Sub
 
-    Private Sub OnFormClosing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub OnFormClosing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' The shown image is disposed and its reference cleared before the page images are freed,
         ' so the picture box is never left holding a disposed image.
         If PB_Stampa.Image Is Nothing = False Then

@@ -9,7 +9,7 @@ Partial Friend Class PrintPreviewForm
     Private Sub HandlePlaceholderEvent(sender As Object, e As EventArgs)
     End Sub
 
-    Private Sub HandleFormLoad(sender As Object, e As EventArgs)
+    Private Sub HandleFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Dim selectedPrinter As String
         Dim dpi As Integer

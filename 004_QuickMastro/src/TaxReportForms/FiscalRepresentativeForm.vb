@@ -38,7 +38,7 @@ Friend Class FiscalRepresentativeForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_RappFisc_CodId_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_RappFisc_CodId_Validating(sender As Object, e As CancelEventArgs) Handles txt_RappFisc_CodId.Validating
         Dim Cancel As Boolean = e.Cancel
         With txt_RappFisc_CodId
             .Text = AllCaps(.Text)
@@ -46,7 +46,7 @@ Friend Class FiscalRepresentativeForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_RappFisc_CodPaese_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_RappFisc_CodPaese_Validating(sender As Object, e As CancelEventArgs) Handles txt_RappFisc_CodPaese.Validating
         Dim Cancel As Boolean = e.Cancel
         With txt_RappFisc_CodPaese
             .Text = AllCaps(.Text)
@@ -54,7 +54,7 @@ Friend Class FiscalRepresentativeForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_RappFisc_Cognome_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_RappFisc_Cognome_Validating(sender As Object, e As CancelEventArgs) Handles txt_RappFisc_Cognome.Validating
         Dim Cancel As Boolean = e.Cancel
         With txt_RappFisc_Cognome
             .Text = AllCaps(.Text)
@@ -70,7 +70,7 @@ Friend Class FiscalRepresentativeForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_RappFisc_Denominaz_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_RappFisc_Denominaz_Validating(sender As Object, e As CancelEventArgs) Handles txt_RappFisc_Denominaz.Validating
         Dim Cancel As Boolean = e.Cancel
         With txt_RappFisc_Denominaz
             .Text = AllCaps(.Text)
@@ -87,7 +87,7 @@ Friend Class FiscalRepresentativeForm
 
     End Sub
 
-    Private Sub txt_RappFisc_Nome_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_RappFisc_Nome_Validating(sender As Object, e As CancelEventArgs) Handles txt_RappFisc_Nome.Validating
         Dim Cancel As Boolean = e.Cancel
         With txt_RappFisc_Nome
             .Text = AllCaps(.Text)
@@ -167,14 +167,14 @@ Friend Class FiscalRepresentativeForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_StabOrg_Comune_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_StabOrg_Comune_Validating(sender As Object, e As CancelEventArgs) Handles txt_StabOrg_Comune.Validating
         Dim Cancel As Boolean = e.Cancel
         With txt_StabOrg_Comune
             .Text = AllCaps(.Text)
         End With
         e.Cancel = Cancel
     End Sub
-    Private Sub txt_StabOrg_Indirizzo_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_StabOrg_Indirizzo_Validating(sender As Object, e As CancelEventArgs) Handles txt_StabOrg_Indirizzo.Validating
         Dim Cancel As Boolean = e.Cancel
         With txt_StabOrg_Indirizzo
             .Text = AllCaps(.Text)
@@ -182,7 +182,7 @@ Friend Class FiscalRepresentativeForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_StabOrg_Nazione_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_StabOrg_Nazione_Validating(sender As Object, e As CancelEventArgs) Handles txt_StabOrg_Nazione.Validating
         Dim Cancel As Boolean = e.Cancel
         With txt_StabOrg_Nazione
             .Text = AllCaps(.Text)
@@ -190,7 +190,7 @@ Friend Class FiscalRepresentativeForm
         e.Cancel = Cancel
     End Sub
 
-    Private Sub txt_StabOrg_Prov_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_StabOrg_Prov_Validating(sender As Object, e As CancelEventArgs) Handles txt_StabOrg_Prov.Validating
         Dim Cancel As Boolean = e.Cancel
         With txt_StabOrg_Prov
             .Text = AllCaps(.Text)

@@ -280,7 +280,7 @@ Partial Friend Class VatRegisterForm
 
 	End Sub
 
-	Private Sub HandleKeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+	Private Sub HandleKeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 		Dim KeyCode As Short = eventArgs.KeyCode
 		' The modifier keys sit in the bits above the low 16 of KeyData.
 		Dim Shift As Short = eventArgs.KeyData \ &H10000

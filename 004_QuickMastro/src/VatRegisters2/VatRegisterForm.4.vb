@@ -261,7 +261,7 @@ Partial Friend Class VatRegisterForm
 
     End Sub
 
-    Private Sub OnFormKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnFormKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
         Dim keyCode As Short = e.KeyCode
         Dim shiftState As Short = e.KeyData \ &H10000

@@ -7,7 +7,7 @@ Partial Friend Class WithholdingForm
 
     Public AppliedRate As Decimal
 
-    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
         Dim keyCode As Short : keyCode = e.KeyCode
         ' Modifier flags sit above the low 16 bits of KeyData, so dividing by &H10000 leaves Shift
         ' as 1, Control as 2 and Alt as 4. Ctrl+Shift gives 3.
@@ -171,7 +171,7 @@ Partial Friend Class WithholdingForm
         Frm = Nothing
     End Sub
 
-    Private Sub HandleKeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+    Private Sub HandleKeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles MyBase.KeyPress
         Dim keyAscii As Short : keyAscii = Asc(e.KeyChar)
         If keyAscii = 27 Then  'ESC
             If MsgBoxOverrides.MsgBox(StringTable.GetString2(722038), MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.Ok Then
