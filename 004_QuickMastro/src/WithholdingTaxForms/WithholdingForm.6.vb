@@ -48,7 +48,7 @@ Partial Friend Class WithholdingForm
 	''' On Windows shutdown no question is asked. On a Cancel close outside the 97196 mode,
 	''' answering No keeps the window open unless the payee is IRPEF-exempt.
 	''' </summary>
-	Private Sub HandleFormClosing(sender As Object, c As FormClosingEventArgs) Handles MyBase.FormClosing
+	Private Sub HandleFormClosing(sender As Object, c As FormClosingEventArgs)
 
 		If c.CloseReason = CloseReason.WindowsShutDown Then
 
