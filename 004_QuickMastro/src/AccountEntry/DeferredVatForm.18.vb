@@ -9,7 +9,7 @@ Partial Friend Class DeferredVatForm
 
     Public ValueFormatter As QuickMastro.DateFormatter
 
-   Public Sub HandleActivated(ByVal sender As Object, ByVal e As System.EventArgs)
+   Public Sub HandleActivated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
       ' IsLoaded works as a one-time flag: only the first activation after loading moves focus to
       ' the date and refreshes the hints.
       If IsLoaded Then
@@ -22,7 +22,7 @@ Partial Friend Class DeferredVatForm
         If HasAttachment Then OnOkClicked(Nothing, Nothing)
         If IsClosing Then cmdCancel.Focus()
     End Sub
-    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
       Call UpdateStatusBar()
     End Sub
    Private Sub UpdateStatusBar()

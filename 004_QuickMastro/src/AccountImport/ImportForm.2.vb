@@ -80,7 +80,7 @@ Partial Friend Class ImportForm
         ValidatePaths()
     End Sub
 
-    Private Sub OnFormKeyPress(sender As Object, c As KeyPressEventArgs)
+    Private Sub OnFormKeyPress(sender As Object, c As KeyPressEventArgs) Handles MyBase.KeyPress
         Dim Maiusc As Short = CShort(Asc(c.KeyChar))
         ' Keys.Escape equals the ASCII escape code 27, so the key character can be compared
         ' directly.
@@ -95,7 +95,7 @@ Partial Friend Class ImportForm
     End Sub
 
 
-    Private Sub OnFormLoad(sender As Object, e As EventArgs)
+    Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
 
 
         ' This must be set before either browse button is used, because both build their start

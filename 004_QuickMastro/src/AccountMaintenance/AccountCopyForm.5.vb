@@ -401,7 +401,7 @@ Partial Friend Class AccountCopyForm
 
     End Sub
 
-    Private Sub HandleGridKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub HandleGridKeyDown(sender As Object, e As KeyEventArgs) Handles flexConti.KeyDown
         Dim xtmpKey As Int16
         Dim xtmpState As Int16
         Dim glbStrivag As String
@@ -470,7 +470,7 @@ Partial Friend Class AccountCopyForm
         End If
     End Sub
 
-    Private Sub HandleFormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim Cancel As Boolean = e.Cancel
         Dim CloseReason As System.Windows.Forms.CloseReason = e.CloseReason
         If CloseReason = System.Windows.Forms.CloseReason.UserClosing Then

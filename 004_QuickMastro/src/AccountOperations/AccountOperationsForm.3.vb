@@ -15,7 +15,7 @@ Namespace AccountOperations
 Partial Friend Class AccountOperationsForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub HandleKeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub HandleKeyPress(sender As Object, e As KeyPressEventArgs) Handles MyBase.KeyPress
         Dim keyAscii As Short
         keyAscii = Asc(e.KeyChar)
         ' Only Esc (27) closes the form; every other key is written back unchanged below.

@@ -33,7 +33,7 @@ _StatusBar1_Panel2.Click, _StatusBar1_Panel5.Click, _StatusBar1_Panel6.Click
     Private Sub OnFilterKeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles GridLibGio.KeyPress
         If e.KeyChar = Chr(13) Then ProcessCurrentRowValue()
     End Sub
-    Private Sub OnActivatedRefresh(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnActivatedRefresh(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         Me.Refresh()
         ' Static, so it keeps its value between calls. It stops a nested activation from starting
         ' a second reload while one is running.
@@ -56,7 +56,7 @@ _StatusBar1_Panel2.Click, _StatusBar1_Panel5.Click, _StatusBar1_Panel6.Click
         LoadLedgerReport(Vero, VeroConto)
 
     End Sub
-    Private Sub OnFormKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnFormKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.F4 Then
             Me.Visible = False
             DocumentLauncher.DocumentDispatcher.ShowSelectedDocument()

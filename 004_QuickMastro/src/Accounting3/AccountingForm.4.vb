@@ -279,7 +279,7 @@ Partial Friend Class AccountingForm
         End If
     End Sub
 
-    Private Sub HandleFormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub HandleFormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         Dim Cancel As Boolean = e.Cancel
         Select Case e.CloseReason
             Case CloseReason.UserClosing

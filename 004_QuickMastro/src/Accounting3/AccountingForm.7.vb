@@ -13,7 +13,7 @@ Partial Class AccountingForm
 
 #Region "Funzioni"
 
-    Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         BatchRunner.ProcessFifthBatch("", True)
         sx_Go(1)
         Dim NomeFileCheckPaypal As String

@@ -3,7 +3,7 @@ Partial Friend Class AccountForm
     Inherits Form
 
 
-    Private Sub OnFlexKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub OnFlexKeyDown(sender As Object, e As KeyEventArgs) Handles FlexConti.KeyDown
         Dim v As Short = CShort(e.KeyCode)
         ' Modifier bits sit above the low 16 bits of KeyData, so this yields 1 for Shift, 2 for
         ' Ctrl and 4 for Alt; for example, Ctrl+F3 gives &H20072 \ 65536 = 2.

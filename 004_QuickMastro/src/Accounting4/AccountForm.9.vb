@@ -18,7 +18,7 @@ Partial Friend Class AccountForm
             Me.cmdCancel.Focus()
         End If
     End Sub
-    Private Sub OnFormKeyDown(ByVal eventSender As Object, ByVal eventArgs As KeyEventArgs)
+    Private Sub OnFormKeyDown(ByVal eventSender As Object, ByVal eventArgs As KeyEventArgs) Handles MyBase.KeyDown
         RefreshStatusBar()
     End Sub
     ''' <summary>

@@ -42,7 +42,7 @@ Partial Friend Class AccountingEntryForm
         End Try
     End Sub
 
-    Private Sub OnFormKeyDown(ByVal a As System.Object, ByVal c As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnFormKeyDown(ByVal a As System.Object, ByVal c As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
         If c.KeyCode = System.Windows.Forms.Keys.Escape Then
             If QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(60628), vbQuestion + vbYesNo, Resources2.StringTable.GetString2(324822)) = MsgBoxResult.Yes Then

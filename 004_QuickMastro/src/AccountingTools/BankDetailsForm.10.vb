@@ -9,7 +9,7 @@ Partial Friend Class BankDetailsForm
 	
 #End Region 
 
-	Private Sub ValidateDateField(sender As Object, e As System.ComponentModel.CancelEventArgs)
+	Private Sub ValidateDateField(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtDataBlockFV.Validating
 		' Cancel is passed back unchanged, so an invalid date does not hold focus. The field is
 		' cleared instead. Empty text is left as typed.
 		Dim Cancel As Boolean = e.Cancel

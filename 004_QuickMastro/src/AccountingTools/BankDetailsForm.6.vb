@@ -37,7 +37,7 @@ Partial Friend Class BankDetailsForm
 		End If
 	End Sub
 	'chiude form al tasto ESC
-    Private Sub HandleKeyPress(ByVal senderC As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub HandleKeyPress(ByVal senderC As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
 		Dim KeyAscii As Short = Asc(e.KeyChar)
 		If KeyAscii = 27 Then
 			Me.Close()

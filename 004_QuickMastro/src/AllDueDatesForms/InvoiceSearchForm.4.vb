@@ -41,7 +41,7 @@ Partial Friend Class InvoiceSearchForm
 
     End Sub
 
-    Private Sub HandleFormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         ' ExitCode is set only for a user close. Any other close reason leaves it unchanged.
         If e.CloseReason = CloseReason.UserClosing Then ' usercloseing

@@ -12,7 +12,7 @@ Partial Friend Class InvoiceSearchForm
         PrintGridReport(Nothing, Nothing)
     End Sub
 
-    Private Sub OnFormKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub OnFormKeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         Select Case e.KeyCode
             Case Keys.F2
                 ' This form stays hidden while the modal entry screen is open and is shown again

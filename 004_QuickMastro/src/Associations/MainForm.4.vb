@@ -7,7 +7,7 @@ Partial Friend Class MainForm
         FlexGrid.ShowCell(0, 0)
     End Sub
 
-    Private Sub OnGridKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub OnGridKeyDown(sender As Object, e As KeyEventArgs) Handles FlexGrid.KeyDown
         Dim KeyCode As Short = CShort(e.KeyCode)
         ' Dividing by &H10000 moves the modifier flags to the low bits: Shift gives 1, Ctrl 2, Alt
         ' 4, and Ctrl+Shift 3.

@@ -63,7 +63,7 @@ Partial Class MainForm
         End If
     End Sub
 
-    Private Sub OnFormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub OnFormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim reason As CloseReason = e.CloseReason
         Dim msg As String
         ' The prompt appears only when the user closes the form and _canNavigate is False. Other

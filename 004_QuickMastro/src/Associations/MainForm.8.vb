@@ -158,7 +158,7 @@ Partial Class MainForm
 
     End Sub
 
-    Private Sub OnTimerTick(a As Object, c As EventArgs)
+    Private Sub OnTimerTick(a As Object, c As EventArgs) Handles RefreshTimer.Tick
         RefreshTimer.Stop()
     End Sub
 

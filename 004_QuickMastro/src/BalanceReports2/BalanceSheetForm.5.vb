@@ -311,7 +311,7 @@ Partial Friend Class BalanceSheetForm
     End Sub
 
 
-    Private Sub HandleEscapeKey(ByVal sender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub HandleEscapeKey(ByVal sender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         ' Escape (27) closes the form. A key code of 0 is marked handled.
         If KeyAscii = 27 Then

@@ -122,7 +122,7 @@ Partial Friend Class BalanceSheetForm
 
     End Sub
 
-    Private Sub OnFormLoad(ByVal sender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub OnFormLoad(ByVal sender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
         _SSTab_Tab_SP.Parent = tabHelper
         _SSTab_TabPage1.Parent = tabHelper

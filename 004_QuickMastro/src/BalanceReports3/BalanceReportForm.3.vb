@@ -146,7 +146,7 @@ Partial Friend Class BalanceReportForm
 
     End Sub
 
-    Private Sub HandleKeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub HandleKeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         If e.KeyChar = ChrW(27) Then 'ESC
             ' ESC clears these public fields before closing, so they read as empty afterwards.
             Description = ""
@@ -161,7 +161,7 @@ Partial Friend Class BalanceReportForm
         End If
     End Sub
 
-    Private Sub HandleKeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleKeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim TipoDocum As String
         Dim TipoDocW As String
         Dim NumDoc As String

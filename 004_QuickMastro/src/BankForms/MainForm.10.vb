@@ -210,7 +210,7 @@ Partial Friend Class MainForm
 
         If txtDataF24.Text.Trim = "" Then txtDataF24.Text = SessionState.AppState.CurrentDateTimeText
     End Sub
-    Private Sub OnFormLoad2(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnFormLoad2(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 
         ' The position from session settings is applied only once IsReady is set; otherwise the
         ' form keeps its default placement.

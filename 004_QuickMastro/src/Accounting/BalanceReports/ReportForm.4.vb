@@ -11,7 +11,7 @@ Namespace Accounting.BalanceReports
     Partial Friend Class ReportForm
         Inherits System.Windows.Forms.Form
 
-        Private Sub FormKeyDown(sender As Object, e As KeyEventArgs)
+        Private Sub FormKeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
             Dim KC As Short, SF As Short
             KC = e.KeyCode
             ' The modifier flags sit in the high word of KeyData, so this gives 1 for Shift, 2 for
@@ -92,7 +92,7 @@ Namespace Accounting.BalanceReports
             End Select
         End Sub
 
-        Private Sub ConfirmClose(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+        Private Sub ConfirmClose(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
             Dim Cancel As Boolean = e.Cancel
             'UNLOAD FORM
             Select Case e.CloseReason

@@ -94,7 +94,7 @@ Partial Friend Class RevenueReportForm
             End With
         End If
     End Sub
-    Private Sub PopulateYearList(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PopulateYearList(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         SizeToMainScreen()
         Dim notePath As String
         Dim currentYear As Integer

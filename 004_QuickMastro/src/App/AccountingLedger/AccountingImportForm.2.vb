@@ -349,7 +349,7 @@ Exit_Function:
             Me.Close()
         End If
     End Sub
-    Private Sub HandleEscapeKey(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+    Private Sub HandleEscapeKey(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles MyBase.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         ' Escape closes the form. A key code of 0 is marked handled so the grid never receives it.
         If KeyAscii = System.Windows.Forms.Keys.Escape Then

@@ -4,7 +4,7 @@ Namespace App.PriceLists
 Partial Friend Class PriceListForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub OnFormLoad(sender As Object, e As System.EventArgs)
+    Private Sub OnFormLoad(sender As Object, e As System.EventArgs) Handles MyBase.Load
 
         LoadGroups()
         ' With no rows to show, the open tables are closed instead of positioning the grid.

@@ -11,7 +11,7 @@ Namespace App.Receipts
 Partial Friend Class ReportForm
     Inherits System.Windows.Forms.Form
 
-Private Sub OnFormLoad(sender As System.Object, e As System.EventArgs)
+Private Sub OnFormLoad(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
 
         FitToScreen()

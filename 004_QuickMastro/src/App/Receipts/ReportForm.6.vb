@@ -262,7 +262,7 @@ Partial Friend Class ReportForm
         End Select
     End Sub
 
-    Private Sub GridKeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub GridKeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles flexGriglia.KeyDown
         Dim KeyCode As Integer = eventArgs.KeyCode
         Dim Riga, PzColonna As Integer
         Dim Cancella As Boolean

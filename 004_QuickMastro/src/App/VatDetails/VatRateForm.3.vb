@@ -205,7 +205,7 @@ Partial Friend Class VatRateForm
 
     End Sub
 
-    Private Sub OnGridKeyDown(ByVal EventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnGridKeyDown(ByVal EventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles FlexConti.KeyDown
         Dim KC As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         Select Case KC
@@ -241,7 +241,7 @@ Partial Friend Class VatRateForm
 
     End Sub
 
-    Private Sub OnFormLoad(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub OnFormLoad(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
         ' The travel-agency regime can be set only in secure mode.
         If Not SessionState.AppState.IsSecureMode Then chkRegAgViaggio.Enabled = False

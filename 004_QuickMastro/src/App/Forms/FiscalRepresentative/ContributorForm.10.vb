@@ -142,7 +142,7 @@ Partial Friend Class ContributorForm
         End With
     End Sub
 
-    Private Sub LoadDefaults(sender As Object, e As EventArgs)
+    Private Sub LoadDefaults(sender As Object, e As EventArgs) Handles MyBase.Load
         mskData1.Text = SessionState.AppState.CurrencyCode
         mskData2.Text = SessionState.AppState.CurrencySymbol
 
