@@ -62,8 +62,8 @@ Partial Friend Class ContributorForm
         Dim lastDay, firstOfNextMonth As Date
         Dim formatter As New QuickMastro.DateFormatter
         If (cmbMese.Visible = True) Or forceUpdate Then
-            ' Val reads only the leading digits, so "4 - Aprile" gives 4.
-            monthNumber = CShort(Val(Mid(cmbMese.Text, 1, 2)))
+            ' The list holds the months in order, so index 3 (Aprile) gives 4.
+            monthNumber = CShort(cmbMese.SelectedIndex + 1)
             ' The year is taken from characters 7 to 10, which assumes the dd/MM/yyyy layout.
             mskData1.Text = "01/" & monthNumber.ToString("00") & "/" & Mid(SessionState.AppState.CurrentDateTimeText, 7, 4)
             ' December is handled on its own because month 13 does not exist.

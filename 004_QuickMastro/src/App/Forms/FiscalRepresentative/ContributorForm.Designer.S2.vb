@@ -181,6 +181,7 @@ Partial Friend Class ContributorForm
         StatusBar1.Items.AddRange({_StatusBar1_Panel1, _StatusBar1_Panel2, _StatusBar1_Panel3, _StatusBar1_Panel4, _StatusBar1_Panel5, _StatusBar1_Panel6, _StatusBar1_Panel7, _StatusBar1_Panel8, _StatusBar1_Panel9})
         Place(FrameRiepilogoRicerca, lblSelezionati, lblNonSelezionati, lblScartati)
         Place(FrameLoad, lblTesto, mskData1, lblTesto2, mskData2, cmbMese, cmdTrim1, cmdTrim2, cmdTrim3, cmdTrim4, cmdPrimoSem, cmdSecSemetre, OptionDTE, OptionDTR, CheckFAE, CheckFAI, CheckFARC, chkSelNote, chkFTOrdinarie, DteCheckBox, chkSoggResidentiIT, chkEmptyCodFiscale, chkPIVANoValid, NoTaxCodeWithVatCheckBox, chkProvErr, chkNoCAPErr, chkDatoAssente, cmdSelAll, cmdDeselAll, ImageButton)
+        cmbMese.Visible = False ' LoadDefaults shows it for monthly companies only
         Place(FrameBottoni, cmdElabora, cmdAnnullamento, btnStampa, ExportXlsButton, cmdAliqIVA, cmdFileEntratel, cmdAprePath, HelpButton, btnUscita)
         Place(FrameBarra, labeltop, ProgressBar, labelfondo)
         Place(FrameTabella1, FlexSource) : Place(_SSTab1_TabPage0, FrameTabella1)
