@@ -73,7 +73,7 @@ Public Class S3_OrphanA2Tests
     ' the book is shown.
     <Fact>
     Public Sub FixedAssetsBookWithoutAssetsLocksItsGridWhenShown()
-        AppState.CurrentDateTimeText = "31/12/2024"
+        AppState.CurrentDateTimeText = "31/12/2024" : AppState.UnitOfMeasure = "N"
         AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Screen.PrimaryScreen}
         Using page As New QuickMastro.frm_MenuIVA()
             page.Show()
