@@ -139,7 +139,7 @@ Partial Public Class frm_ETS_ComunicazErogazioni
 
 #Region "EVENTI DI FORM"
 
-    Private Sub OnCloseButtonClick(sender As Object, e As EventArgs)
+    Private Sub OnCloseButtonClick(sender As Object, e As EventArgs) Handles btnUscita.Click
         ' Hiding instead of closing keeps the form instance, and the grid contents, for the next
         ' time it is shown.
         Me.Visible = False
@@ -160,7 +160,7 @@ Partial Public Class frm_ETS_ComunicazErogazioni
     End Sub
 
 
-    Private Sub OnErogazioniCellEndEdit(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub OnErogazioniCellEndEdit(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles flexErogazioni.CellEndEdit
         Dim strVal As String
         Dim strRes As String
 

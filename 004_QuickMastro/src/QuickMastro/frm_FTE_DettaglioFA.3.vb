@@ -410,7 +410,7 @@ Partial Public Class frm_FTE_DettaglioFA
     ''' 10 and the button column are open. Any other column opens only while chkSbloccaCelle is
     ''' checked.
     ''' </summary>
-    Private Sub HandleContiCellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs)
+    Private Sub HandleContiCellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles DGW_CONTI.CellBeginEdit
         If e.ColumnIndex = 1 Or e.ColumnIndex = 2 Or e.ColumnIndex = 3 Then
             e.Cancel = True
         Else

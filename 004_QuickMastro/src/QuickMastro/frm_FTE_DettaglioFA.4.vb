@@ -138,7 +138,7 @@ Partial Public Class frm_FTE_DettaglioFA
 
 	End Sub
 
-	Private Sub HandleGridCellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+	Private Sub HandleGridCellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles DGW_CONTI.CellClick
 
 		Dim idxCol As Integer = e.ColumnIndex
 		Dim idxRow As Integer = e.RowIndex
@@ -379,7 +379,7 @@ Partial Public Class frm_FTE_DettaglioFA
 		If VerifyRoundingTotals() = True Then Me.Close()
 	End Sub
 
-	Private Sub HandleFormKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+	Private Sub HandleFormKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 		' Escape and F10 close the form without running the totals check.
 		If e.KeyCode = Keys.Escape Then Me.Close()
 		If e.KeyCode = Keys.F10 Then Me.Close()

@@ -7,7 +7,7 @@ Partial Public Class frm_FTE_DettaglioFV
     ''' Grid row iRow indexes DatiRiepilogo or DatiBeniServizi directly, so grid rows must stay in
     ''' the same order as the summary rows.
     ''' </summary>
-    Private Sub OnContiCellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub OnContiCellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGW_CONTI.CellClick
 
 
         Dim iCol As Integer
@@ -348,7 +348,7 @@ Partial Public Class frm_FTE_DettaglioFV
         Return (True)
     End Function
 
-    Private Sub OnFormKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnFormKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
         ' Escape and F10 skip ValidateTotals, but OnFormClosing still runs.
         If e.KeyCode = Keys.Escape Then Me.Close()
@@ -356,7 +356,7 @@ Partial Public Class frm_FTE_DettaglioFV
 
     End Sub
 
-    Private Sub OnFormClosing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub OnFormClosing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
 
         ' Closing is cancelled only by ConfirmRowCount; the customer update below runs only when
         ' closing goes ahead.

@@ -15,7 +15,7 @@ Partial Public Class frm_FTE_DettaglioFV
     ''' <summary>
     ''' Async Sub handler: nothing can await it, so its errors must be caught here.
     ''' </summary>
-    Private Async Sub OnShowXmlClicked(sender As Object, e As EventArgs)
+    Private Async Sub OnShowXmlClicked(sender As Object, e As EventArgs) Handles btnShowXML.Click
 
         Try
             Dim newForm = New frm_ShowXML()

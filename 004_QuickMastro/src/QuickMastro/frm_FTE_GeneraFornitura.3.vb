@@ -44,7 +44,7 @@ Partial Public Class frm_FTE_GeneraFornitura
         End With
     End Sub
 
-    Private Sub HandleGridCellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub HandleGridCellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgwLISTA.CellClick
 
         ' An "X" in column 17 stores "1" in FORZATURA and any other value stores an empty string,
         ' so clicking toggles against whatever the cell shows. The record is found by the code in

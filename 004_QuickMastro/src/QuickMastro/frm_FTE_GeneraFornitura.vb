@@ -33,7 +33,7 @@ Partial Public Class frm_FTE_GeneraFornitura
         End If
     End Sub
 
-    Private Sub ValidateCellEdit(sender As Object, e As DataGridViewCellCancelEventArgs)
+    Private Sub ValidateCellEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles dgwLISTA.CellBeginEdit
 
 
         ' Static, so it survives between calls. It is reset to False before every exit, or every

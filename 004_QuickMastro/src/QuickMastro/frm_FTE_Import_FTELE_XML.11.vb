@@ -22,7 +22,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
     End Sub
 
-    Private Sub OnGridCellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub OnGridCellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGWLista.CellClick
         ' Column 0 never opens a detail; for purchases SkipColumnIndex is ignored too.
         If e.ColumnIndex > 0 Then ' no disegno colonna
             If pubIsAcquisti Then

@@ -15,7 +15,7 @@ Namespace QuickMastro
 Partial Public Class frm_FTE_Import_FTELE_XML
     Inherits Form
 
-    Private Sub ValidateRegistrationDate(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub ValidateRegistrationDate(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtDataReg.Validating
         ' gestione txtDataReg
         Dim DataR As String = txtDataReg.Text.Trim
         ' Text that is not a date is replaced with KeyInput, which must follow the same layout.
@@ -280,7 +280,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         End If
     End Sub
 
-    Private Sub OnCloseClick(sender As Object, e As EventArgs)
+    Private Sub OnCloseClick(sender As Object, e As EventArgs) Handles cmdExit.Click
         Me.Close()
     End Sub
 

@@ -33,7 +33,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
     ''' <summary>
     ''' Only clicks in column 2 resolve the VAT cell.
     ''' </summary>
-    Private Sub OnGridCellClick2(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub OnGridCellClick2(sender As Object, e As DataGridViewCellEventArgs) Handles DGW_ABB_ALIQIVA.CellClick
 
         If e.ColumnIndex = 2 Then
             ResolveVatCell(e.RowIndex, e.ColumnIndex)
@@ -280,7 +280,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         If e.ColumnIndex <> 1 And e.ColumnIndex <> 3 And e.ColumnIndex <> 5 And e.ColumnIndex <> 7 Then e.Cancel = True
     End Sub
 
-    Private Sub PrintGrid(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PrintGrid(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdStampa.Click
         Dim fntInit As System.Drawing.Font = Me.DGWLista.RowHeadersDefaultCellStyle.Font
         Dim fntInitCelle As System.Drawing.Font = Me.DGWLista.DefaultCellStyle.Font
         ' VB array bounds are inclusive, so this holds RowCount + 1 entries. That covers every row
@@ -387,7 +387,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         Me.DGWLista.Visible = True
     End Sub
 
-    Private Sub ExportGrid(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExportGrid(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPDF.Click
         Dim xNomeFile As String = "__xxView_FTE_Down"
 
         If Me.pubIsAcquisti = True Then

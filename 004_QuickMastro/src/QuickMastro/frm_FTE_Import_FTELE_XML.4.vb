@@ -482,7 +482,7 @@ vediamo:
     ''' Does not stop anything by itself; it only sets pubIsStopTasks and hides the button so it
     ''' cannot be pressed twice.
     ''' </summary>
-    Private Sub OnCancelClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub OnCancelClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnCancel.Click
         pubIsStopTasks = True
         btnCancel.Visible = False
 

@@ -172,7 +172,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         End If
     End Sub
 
-    Private Sub HandleConfirmClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HandleConfirmClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnContabilizza.Click
 
         ' A previous validation failure blocks confirmation before any mode-specific check runs.
         If _validationFailed Then

@@ -10,7 +10,7 @@ Partial Public Class frm_FTE_ServiziTelematici
     Public WithEvents btnAggiorna As System.Windows.Forms.Button
 
 
-    Private Sub OnPrintClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnPrintClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStampa.Click
 
         ' The heading starts from the padded spacer with trailing blanks removed; further lines
         ' are appended below it.
@@ -107,7 +107,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 
     End Sub
 #Region "GRIGLIA COLORE RIGHE PER TARGET"
-    Private Sub OnGridPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub OnGridPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles dgwLISTA.Paint
         ' Rows are colored only once per raise of IsSending; it is cleared after the loop so later
         ' repaints skip the work.
         If IsSending = True Then
@@ -220,7 +220,7 @@ Partial Public Class frm_FTE_ServiziTelematici
         MsgBox("Remember to delete data in Db table Progetti_Seleziona", MsgBoxStyle.Information, "")
     End Sub
 
-    Private Sub OnRefreshClick(sender As Object, e As EventArgs)
+    Private Sub OnRefreshClick(sender As Object, e As EventArgs) Handles btnAggiorna.Click
         '
         If MsgBox("Siamo a fine/inizio esercizio ? hai applicato le routine per esitare le prestazioni 2022 ??" & vbNewLine & _
                   "Stai aggiornando l'anno " & (Val(AppState.ArchiveKey) + 1).ToString.Trim, MsgBoxStyle.Information + MsgBoxStyle.OkCancel, "") = vbCancel Then

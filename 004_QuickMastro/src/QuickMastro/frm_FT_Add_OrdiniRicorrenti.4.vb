@@ -232,7 +232,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
     End Sub
 
 
-    Private Sub txtCliente_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txtCliente_Validating(sender As Object, e As CancelEventArgs) Handles txtCliente.Validating
         If IsInitializing Then Exit Sub
         If Not Trim(txtCliente.Text) = "" Then
             Call LookupCustomer()

@@ -499,7 +499,7 @@ ProssimaSezione:
 
     End Sub
 
-    Private Sub OnKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.Escape Then
             ' Set before Close() so the flag is already True while the form is closing.
             _closeRequested = True
