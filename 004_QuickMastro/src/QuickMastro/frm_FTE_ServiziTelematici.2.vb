@@ -58,7 +58,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 			Me.Left = AppState.MainMenuForm.pubMainScreen.Bounds.Left + 5
 		End If
 	End Sub
-	Private Sub HandleFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
+	Private Sub HandleFormLoad(sender As Object, e As EventArgs)
 
 
 		AnnoFTE = "FTE_" & AppState.ArchiveKey
