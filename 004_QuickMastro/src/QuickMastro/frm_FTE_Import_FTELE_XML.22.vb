@@ -33,7 +33,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
     ''' <summary>
     ''' Only clicks in column 2 resolve the VAT cell.
     ''' </summary>
-    Private Sub OnGridCellClick2(sender As Object, e As DataGridViewCellEventArgs) Handles DGW_ABB_ALIQIVA.CellClick
+    Private Sub OnGridCellClick2(sender As Object, e As DataGridViewCellEventArgs)
 
         If e.ColumnIndex = 2 Then
             ResolveVatCell(e.RowIndex, e.ColumnIndex)

@@ -254,7 +254,7 @@ Partial Friend Class VatAdjustmentForm
         Ricalc()
     End Sub
 
-    Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
+    Private Sub cmdCancel_Click(sender As Object, e As EventArgs)
         Close()
 
     End Sub
