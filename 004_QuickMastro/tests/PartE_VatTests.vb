@@ -8,6 +8,12 @@ Imports SessionState
 
 ' Part E (VAT, tax and withholding): jobs of its folders that are in the build.
 Public Class PartE_VatTests
+    Implements IDisposable
+
+    ' The VAT-payments tests switch the VAT books' mode; later VAT-page tests expect the plain mode.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        AppState.UnitOfMeasure = "N"
+    End Sub
 
     ' The receipts import (frm_FTE_Import_FTELE_XML) loads each file through InvoiceLoader; a file
     ' that is not the expected document must fail whole rather than give a half-filled invoice.
