@@ -254,11 +254,11 @@ L0:
         EndStep()
     End Sub
 
-    Private Sub BeginStep()
+    Private Shared Sub BeginStep()
 
     End Sub
 
-    Private Sub EndStep()
+    Private Shared Sub EndStep()
 
     End Sub
 

@@ -268,6 +268,11 @@ RunInputWizard_Error:
 
     End Sub
     Private Sub RunPrintLoop(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnPartitario.Click
+        RunLedgerBook()
+    End Sub
+
+    ''' <summary>The ledger book print loop (also the VAT page's btnLibroMastro).</summary>
+    Friend Shared Sub RunLedgerBook()
         BeginStep()
 
         Dim D1 As String
@@ -365,7 +370,7 @@ Fine:
     End Sub
 
     Private Sub ExitApplication(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdIVAPeriodica.Click
-        RunInvoiceWorkflow()
+        RunInvoiceWorkflow(Me)
     End Sub
 End Class
 End Namespace

@@ -3,7 +3,8 @@ Namespace Accounting2
 Partial Friend Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub RunInvoiceWorkflow()
+    ''' <summary>The periodic VAT settlement over owner (also the VAT page's btnRescontoPeriodico).</summary>
+    Friend Shared Sub RunInvoiceWorkflow(owner As Form)
         BeginStep()
 
         Dim Tmp As Short
@@ -54,7 +55,7 @@ Partial Friend Class MainForm
                 lAnno = Val(CStr(fFatture.RegistryIndex))
 
                 fFatture.Close()
-                Me.Refresh()
+                owner.Refresh()
 
                 If Tmp <> 3 Then
 
@@ -200,6 +201,11 @@ Partial Friend Class MainForm
     End Sub
 
     Private Sub OnEditInvoiceLinesClick(sender As Object, e As EventArgs) Handles cmdLibroGiornale.Click
+        RunJournalBook(Me)
+    End Sub
+
+    ''' <summary>The journal book over owner (also the VAT page's btnLibroGiornale).</summary>
+    Friend Shared Sub RunJournalBook(owner As Form)
 
         ' This check runs before BeginStep, so a refusal leaves with no EndStep to balance.
         If Not ApolloChecks.ApolloValidator.ValidateItemCode(Resources2.StringTable.GetString2(1056248)) Then Exit Sub
@@ -219,9 +225,9 @@ Partial Friend Class MainForm
                 FrmRegContab5.chkProtIVA.Enabled = False
                 FrmRegContab5.chkProtIVA.Checked = False
             End If
-            FrmRegContab5.ShowDialog(Me)
+            FrmRegContab5.ShowDialog(owner)
             If FrmRegContab5.DialogResultCode = 3 Then Exit Do
-            Me.Refresh()
+            owner.Refresh()
             If FrmRegContab5.IsPrimaNotaMode = False Then
 
                 Dim FrmReg5Senza As New AccountOperations.AccountOperationsForm
@@ -246,7 +252,7 @@ Partial Friend Class MainForm
                     ' option.
                     If FrmRegContab5.IncludeNumOperazione Then .chkNumDoc.Checked = False Else .chkNumDoc.Checked = True
 
-                    .ShowDialog(Me)
+                    .ShowDialog(owner)
                 End With
 
             Else
@@ -267,7 +273,7 @@ Partial Friend Class MainForm
                 frmCausale5.ExtraOption = FrmRegContab5.IncludeProgressivi
                 frmCausale5.AllowEdit = FrmRegContab5.IncludeProtIva
 
-                frmCausale5.ShowDialog(Me)
+                frmCausale5.ShowDialog(owner)
             End If
         Loop
 

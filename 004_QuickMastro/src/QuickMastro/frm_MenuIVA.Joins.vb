@@ -38,177 +38,24 @@ Partial Public Class frm_MenuIVA
         Menu_Exit()
     End Sub
 
-    ''' <summary>Journal (old launcher's OnEditInvoiceLinesClick): the selection dialog, then the
-    ''' journal or the first-entry book, until the dialog exits with 3.</summary>
+    ''' <summary>Journal book, as the old launcher's cmdLibroGiornale.</summary>
     Private Sub OpenJournal(sender As Object, e As MouseEventArgs) Handles btnLibroGiornale.ClickButtonArea
-        If Not ApolloChecks.ApolloValidator.ValidateItemCode(Resources2.StringTable.GetString2(1056248)) Then Exit Sub
         Con_Menu()
-        Do
-            Dim sel As New T6Y7eoOoOPJm5adUgaJ.frmLibroGiornale
-            sel.StartDateText = SessionState.AppState.CurrencyCode
-            sel.EndDateText = SessionState.AppState.CurrencySymbol
-            If SessionState.AppState.UnitOfMeasure = Resources2.StringTable.GetString2(360) Then
-                sel.chkProtIVA.Enabled = False
-                sel.chkProtIVA.Checked = False
-            End If
-            sel.ShowDialog(Me)
-            If sel.DialogResultCode = 3 Then Exit Do
-            Me.Refresh()
-            If sel.IsPrimaNotaMode = False Then
-                Dim journal As New AccountOperations.AccountOperationsForm
-                With journal
-                    .OpenedFromDetail = sel.IncludeBrogliaccio
-                    .StartNumberText = sel.StartNumber
-                    ._filterTextFour = sel.EndNumber
-                    ._flagTen = sel.IncludeNumRiga
-                    ._flagSeven = sel.IncludeDeskAgg
-                    .ShowHeaders = sel.IncludePageNumber
-                    ._flagTwo = sel.IncludePrimaNota
-                    ._filterTextOne = sel.StartDateText
-                    ._endCode = sel.EndDateText
-                    .ColumnCount = sel.PageNumber
-                    ._flagEight = sel.IncludeAllegati
-                    ._flagFour = sel.IncludeNumOperazione
-                    ._flagOne = sel.IncludeTipoOperazione
-                    ._flagFive = sel.IncludeProgressivi
-                    ._flagSix = sel.IncludeProtIva
-                    .chkNumDoc.Checked = Not sel.IncludeNumOperazione
-                    .ShowDialog(Me)
-                End With
-            Else
-                If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(252476), False) = False Then Continue Do
-                Dim book As New JournalEntryForms.MainForm
-                book.ShowLastColumn = sel.IncludeNumRiga
-                book.PrintSummary = sel.IncludePageNumber
-                book.ApplyFilter = sel.IncludePrimaNota
-                book.FilterDate = sel.StartDateText
-                book.FilterCode = sel.EndDateText
-                book.FirstPageNumber = sel.PageNumber
-                book.ShowAmountColumn = sel.IncludeNumOperazione
-                book.ShowCodeColumn = sel.IncludeTipoOperazione
-                book.ExtraOption = sel.IncludeProgressivi
-                book.AllowEdit = sel.IncludeProtIva
-                book.ShowDialog(Me)
-            End If
-        Loop
+        Global.Accounting2.MainForm.RunJournalBook(Me)
         Menu_Exit()
     End Sub
 
-    ''' <summary>Ledger (old launcher's RunPrintLoop): the ledger print dialog keeps its choices
-    ''' from pass to pass; each pass prints or shows a new report until the dialog exits with 27.</summary>
+    ''' <summary>Ledger book, as the old launcher's btnPartitario.</summary>
     Private Sub OpenLedger(sender As Object, e As MouseEventArgs) Handles btnLibroMastro.ClickButtonArea
         Con_Menu()
-        Dim fromDate As String = SessionState.AppState.CurrencyCode
-        Dim toDate As String = SessionState.AppState.CurrencySymbol
-        Dim dList As New LedgerReports.Dialogs.LedgerPrintForm
-        Dim startIndex As Integer = 0
-        Dim endIndex As Integer = dList.comboMastroEnd.Items.Count - 1
-        Do
-            Dim report As New GridReports2.ReportForm
-            With dList
-                If SessionState.AppState.UnitOfMeasure = Resources2.StringTable.GetString2(360) Then
-                    .chkProtIVA.Enabled = False
-                    .chkProtIVA.Checked = False
-                End If
-                .comboMastroStart.SelectedIndex = startIndex
-                .comboMastroEnd.SelectedIndex = endIndex
-                .mskData1.Text = fromDate
-                ._startDateText = fromDate
-                .mskData2.Text = toDate
-                ._endDateText = toDate
-                .ShowDialog()
-                fromDate = ._startDateText
-                toDate = ._endDateText
-                startIndex = .comboMastroStart.SelectedIndex
-                endIndex = .comboMastroEnd.SelectedIndex
-            End With
-            If dList._exitCode = 27 Then Exit Do
-            With report
-                .HidePriceColumn = dList._progressiveFlag
-                .LandscapeMode = dList._progressiveFlag
-                .ShowTotals = dList._openingBalanceFlag
-                .ShowGridTitle = dList._counterpartFlag
-                .ShowLastColumn = dList._vatProtectedFlag
-                .SortOrder = dList._docType
-                .ShowHeader = dList._headerFlag
-                .ReportTitle = fromDate
-                .ReportSubtitle = toDate
-                .ShowPageNumbers = dList.chkSaldiZero.Checked
-                .FilterText = dList._startLedger
-                .GroupName = dList._endLedger
-                .Visible = False
-                .LoadReport(dList._alphabeticFlag)
-            End With
-            If dList._reportName = Resources2.StringTable.GetString2(279914) Then
-                report.STAMPA(dList._newPageFlag, dList._pageNumberEnabled, CStr(dList._pageNumber))
-            Else
-                report.ShowDialog()
-            End If
-        Loop
+        Global.Accounting2.MainForm.RunLedgerBook()
         Menu_Exit()
     End Sub
 
-    ''' <summary>Periodic VAT settlement (old launcher's RunInvoiceWorkflow): the period options,
-    ''' then the settlement for that period, until the options exit with 3 or the settlement with Esc.</summary>
+    ''' <summary>Periodic VAT settlement, as the old launcher's cmdIVAPeriodica.</summary>
     Private Sub OpenPeriodicSettlement(sender As Object, e As MouseEventArgs) Handles btnRescontoPeriodico.ClickButtonArea
         Con_Menu()
-        Dim switched As Boolean = False
-        Dim Tmp As Short
-        If SessionState.AppState.UnitOfMeasure = Resources2.StringTable.GetString2(360) Then
-            Dim dataFrom As String = "", dataTo As String = ""
-            If Not FileMigration.FileMigrator.PromptAndRunPeriod(dataFrom, dataTo, False) Then GoTo Done
-            switched = True
-            FileMigration.FileMigrator.SwitchDataSet(Resources2.StringTable.GetString2(106), dataFrom, dataTo)
-        End If
-        AmountTools.AppHelpers.ReviewRecordDifferences()
-        Do
-            Dim frmG As New AccountingUi.AccountingMainForm
-            Dim fFatture As New Invoicing.PrintOptions.PrintOptionsForm
-            fFatture.ShowDialog()
-            Tmp = fFatture.ExitCode
-            Dim sDtIniz As String = fFatture.PeriodFrom
-            Dim sDtFine As String = fFatture.PeriodTo
-            Dim isVisibleIVAExigibilita As Boolean = fFatture.SkipPrompt
-            Dim lAnno As Integer = Val(CStr(fFatture.RegistryIndex))
-            With frmG
-                .cmdGCIVA.Visible = True
-                .ProtocolNumber = sDtIniz
-                .DocumentDate = sDtFine
-                ._month = Val(fFatture.txtNumPag.Text)
-                ._year = lAnno
-                ._isQuarterly = fFatture.PrintPageNumber
-                ._vatNumber = fFatture.RegistryName
-                ._isPrinted = fFatture.IncludeVatDetail
-                ._isExported = fFatture.IncludeIntrastat
-                fFatture.Close()
-                Me.Refresh()
-                If Tmp <> 3 Then
-                    .FlexGrid.Visible = False
-                    .ResizeLayout()
-                    .FlexGrid.RowCount = 0
-                    .FlexGrid.Clear()
-                    ApolloGridReports.AllocationReport.WriteRow(.FlexGrid, Resources2.StringTable.GetString2(480), 0D, 0D, 0D, 0D, 0D, 0D, 0D, 0D, isVisibleIVAExigibilita, sDtIniz, sDtFine, lAnno)
-                    If SessionState.AppState.IsLandscape Or SessionState.AppState.ShowPageNumbers Or SessionState.AppState.ShowLogo Or SessionState.AppState.ShowDateStamp Then
-                        ApolloGridReports.AllocationReport.PopulateReportGrid(.FlexGrid, isVisibleIVAExigibilita, sDtIniz, sDtFine)
-                        ApolloGridReports.AllocationReport.FillReportGrid(.FlexGrid, isVisibleIVAExigibilita, sDtIniz, sDtFine)
-                    End If
-                    .FlexGrid.Visible = True
-                    If ._isPrinted Then
-                        .EnableTabOne()
-                        App.Grids.GridReferenceHelpers.BuildReportGrid(frmG, sDtIniz, sDtFine, lAnno)
-                    End If
-                    For i = .SSTab1.TabCount - 1 To 2 Step -1
-                        .SSTab1.TabPages.RemoveAt(i)
-                    Next
-                    .cmdCreditoIVA.Visible = (Val(Mid(sDtIniz, 4, 2)) = 1)
-                    .Text = Resources2.StringTable.GetString2(1125710)
-                    .ShowDialog()
-                    If .ExitCode = Keys.Escape Then Exit Do
-                End If
-            End With
-        Loop Until Tmp = 3
-Done:
-        If switched Then FileMigration.FileMigrator.SwitchDataSet(Resources2.StringTable.GetString2(100), "", "")
+        Global.Accounting2.MainForm.RunInvoiceWorkflow(Me)
         Menu_Exit()
     End Sub
 
