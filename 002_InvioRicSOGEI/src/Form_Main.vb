@@ -3,7 +3,7 @@ Imports System.IO
 Public Class Form_Main
     ''' <summary>
     ''' prvIsLoading stays True while Load runs, so the change handlers below skip the work set off
-    ''' when Load itself sets controls. Form_Main_Shown then replays the role handler by hand.
+    ''' when Load itself sets controls. Form_Main_Shown then replays the role and intermediary handlers by hand.
     ''' </summary>
     Dim prvIsLoading As Boolean = True
 
@@ -233,7 +233,7 @@ Public Class Form_Main
         For Each cmdLineArgVal In My.Application.CommandLineArgs
             ctr += 1
 
-            cmdLineArg = Replace(cmdLineArgVal, "####", " ")
+            cmdLineArg = cmdLineArgVal.Replace("####", " ")
 
             Select Case ctr
                 Case 1
@@ -460,7 +460,8 @@ Public Class Form_Main
 
     ''' <summary>
     ''' The role handlers were skipped during Load, so they are called here to enable or disable the
-    ''' region, ASL and SSA fields.
+    ''' region, ASL and SSA fields. So is the intermediary one when the command line ticked the box
+    ''' in the group the licence enabled, as a tick by hand does.
     ''' </summary>
     Private Sub Form_Main_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         'chiamiamo un paio di click per aggiornare lo stato del form
@@ -469,5 +470,6 @@ Public Class Form_Main
         Else
             RBFarmaciaStruttura_CheckedChanged(Nothing, Nothing)
         End If
+        If CBIntermediario.Checked And GBIntermediario.Enabled Then CBIntermediario_CheckedChanged(Nothing, Nothing)
     End Sub
 End Class
