@@ -140,7 +140,7 @@ Partial Class OperationEntryForm
                     sPrefisso = StringTable.GetString2(46)
                 End If
             End If
-            If Mid(sTipoConto, 1, 2) = "CLIENTE" Then
+            If Mid(sTipoConto, 1, 7) = "CLIENTE" Then
                 PartnerLabel.Text = "Cliente"
                 If Mid(sRagSoc, 1, 3) = "PF " Then
                     sPrefisso = StringTable.GetString2(46)
@@ -226,12 +226,13 @@ Partial Class OperationEntryForm
             sx_Replace(StringTable.GetString2(134866), 1024, ByteConverter.ToDefaultBytes(DataFattu))
             sx_Replace(StringTable.GetString2(134882), 1024, ByteConverter.ToDefaultBytes(DataUltMov))
             sx_Replace("RagSoc", 1024, ByteConverter.ToDefaultBytes(txtDescrizione.Text))
-            If Mid(sTipoConto, 1, 2) = "CLIENTE" Then
+            If Mid(sTipoConto, 1, 7) = "CLIENTE" Then
                 NumDoc = "VM"
             Else
                 NumDoc = "EM"
             End If
             sx_Replace("DatiAnagCli", 1024, ByteConverter.ToDefaultBytes(NumDoc))
+            sTestoApp = txtCodCliForni.Text
             sTestoApp1 = Mid(sTestoApp, 1, 7)
             TOper = Math.Round(Val(AmountFormatter.FormatAmountText(Vetrecno(1, 2))), 2)
             ' The amount is rounded to 2 decimals, trimmed and padded or cut to exactly 9
