@@ -67,6 +67,22 @@ Public Class Issue24_PostingTests
         Assert.Equal(80.0, Amount("4010001", "ImporDare") + Amount("4010001", "ImporAp"))
     End Sub
 
+    ' Manual e-invoice, as the launcher's btnXMLMANUALE prepares it (New, CreaFatturaManuale, ShowDialog):
+    ' the screen opens on the company's settings (fiscal regime, denomination) with the number open to input.
+    <Fact>
+    Public Sub ManualEInvoiceOpensOnTheCompanySettings()
+        Fill(AppState.ReportKeyColumn, "", "", "Settings.NodiDatiTrasmissione.Codice_RegimeFiscale", "RF01", G(79050), "ALFA SRL")
+        Dim frmXml As New QuickMastro.frm_FT_CREA_XML_15
+        frmXml.CreaFatturaManuale()
+        Dim shown As String = Nothing
+        CoreTests.RunEntry(Sub() frmXml.ShowDialog(),
+            Function(f)
+                shown = frmXml.cmb_DatiTrasm_RegimeFiscale.Text & "|" & frmXml.txt_CedPre_DenominazContrib.Text & "|" & frmXml.txt_DatiGen_NumDoc.Enabled
+                Return CoreTests.CloseForm(f)
+            End Function)
+        Assert.Equal("RF01|ALFA SRL|True", shown)
+    End Sub
+
     Private Shared Function Click(f As CashDeskEntry.OperationEntryForm) As Boolean
         f.cmdOK.PerformClick()
         Return True

@@ -36,6 +36,12 @@ Partial Public Class frm_FT_CREA_XML_15
             l.Item1.Items.Add("")
             l.Item1.Items.AddRange(l.Item2.Split(" "c))
         Next
+        ' Code tables the loaders read: withholding types (TipoRitenuta, split on "|"), payment reasons
+        ' (CausalePagamento, matched by prefix) and payment methods (ModalitaPagamento, on their first four
+        ' characters); entry 0 of the two arrays blank, as in the lists.
+        _textValue0 = "RT01|RT02|RT03|RT04|RT05|RT06"
+        _textArray3 = "|A|B|C|D|E|G|H|I|L|L1|M|M1|M2|N|O|O1|P|Q|R|S|T|U|V|V1|V2|W|X|Y|Z|ZO".Split("|"c)
+        _textArray1 = ("|" & String.Join("|", Enumerable.Range(1, 23).Select(Function(n) "MP" & n.ToString("00")))).Split("|"c)
         ssTabFatture.Dock = DockStyle.Fill
         Dim pages As TabPage() = {_ssTabFatture_TabPage0, tabINTESTAZIONE, tabDATI_GENERALI, tabDatiBeniServizi, _ssTabFatture_Pagamento, _ssTabFatture_DatiOrdContratti, _ssTabFatture_Trasporto}
         Dim flows As New Dictionary(Of TabPage, FlowLayoutPanel)
