@@ -114,7 +114,9 @@ Namespace SessionState
         Public MinimumValue, MMqo4libsoi, ModuloCorrente, MonthFormat, MsgRecConfirmDelete, MsgRecConfirmDeleteRows, MsgRecDelete, MsgRecDeleteRows As Object
         Public MsgRecInsert, MsgRecUpdate, msgResult, MsgRiordinaConfirm, nfi, NomeSfondoMaschere, NomeTabella_Causali, NomeTabella_CDC As Object
         Public NomeTabella_COMM, NomeTabella_Extra, NomeTabella_RIGHE, NomeTabella_TAB_LISTINI_COMM, NomeTabella_TESTATE, NomeTabella_TRIT, NotaRiga, Note As Object
-        Public nr_days_to_go, nr_type_ver, NumberFormat, ObsoletePrefix, OfficeName, OperationCode, OrderNote As Object
+        Public nr_days_to_go, nr_type_ver, ObsoletePrefix, OfficeName, OperationCode, OrderNote As Object
+        ''' <summary>Format the number fields and navigators pass to ToString (Nothing: the plain number).</summary>
+        Public NumberFormat As String
         ''' <summary>Format provider the navigators pass to ToString (Nothing: the current culture).</summary>
         Public NumberCulture As IFormatProvider
         Public PageCount, PanelLeft, Param10, Param11, Param4, Param5, Param6, Param7 As Object
