@@ -48,6 +48,29 @@ Partial Public Class frm__MainMenu
         f.ShowDialog(Me)
     End Sub
 
+    ''' <summary>Removes the year's opening registrations once confirmed (as the archive resets ask): those whose
+    ''' type is GetString2(282242), told apart as Maintenance's RunMaintenance tells the ones it removes (the type
+    ''' the multi-year ledger keeps only in its first year, LedgerBalanceForm); each through the registration
+    ''' form's own silent delete (SetModCancella with AutoPostAndClose, as DocumentDispatcher deletes one).</summary>
+    Private Sub UndoOpeningRegistrations(ByVal sender As Object, ByVal e As EventArgs) Handles AnnullareLeScrittureContabiliDiAperturaToolStripMenuItem.Click
+        If EsisteTaskAttivo() Then Exit Sub
+        If MsgBoxOverrides.MsgBox(AnnullareLeScrittureContabiliDiAperturaToolStripMenuItem.Text & " ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, Resources2.StringTable.GetString2(1720)) <> MsgBoxResult.Yes Then Exit Sub
+        Dim numbers As New List(Of String)
+        Data.BatchRunner.ProcessThirdBatch("", True)
+        Apollo.ApolloAPI.sx_GoTop()
+        Do While Apollo.ApolloAPI.sx_Eof() = 0
+            If Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(134900)) = Resources2.StringTable.GetString2(282242) Then numbers.Add(Global.Formatting.AmountFormatter.NormalizeTextSafe(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(134854))))
+            Apollo.ApolloAPI.sx_Skip(1)
+        Loop
+        Apollo.ApolloAPI.sx_CloseAll()
+        For Each number As String In numbers
+            Dim f As New AccountEntry.DeferredVatForm(Me)
+            f.DocumentSeries = number
+            f.IsSilentMode = True : f.AutoPostAndClose = True : f.CustomerCode = Resources2.StringTable.GetString2(97136)
+            f.SetModCancella()
+        Next
+    End Sub
+
     ''' <summary>Accruals and deferrals (ratei e risconti) of the year.</summary>
     Private Sub OpenAccruals(ByVal sender As Object, ByVal e As EventArgs) Handles TSMI_ElaborazRimozioneDelleScrittureAutomaticheDeiRATEI.Click, TSMI_ElaborazRimozioneDelleScrittureAutomaticheDeiRISCONTI.Click
         If EsisteTaskAttivo() Then Exit Sub
