@@ -457,7 +457,7 @@ Partial Friend Class MainForm
         End If
 
         If AppState.Arguments(1).StartsWith(GetString2(1123944)) Then
-            Call RunStartupChecks()
+            Call RunStartupChecks(Me)
             Call AppHelpers.ExitApplication(False, "")
         End If
 

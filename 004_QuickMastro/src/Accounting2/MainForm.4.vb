@@ -10,7 +10,8 @@ Namespace Accounting2
 Partial Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub RunStartupChecks()
+    ''' <summary>The change/delete of registrations over owner (also the searches page's btnModCanReg).</summary>
+    Friend Shared Sub RunStartupChecks(owner As Form)
         ' A failed check returns before BeginStep, so no EndStep is owed; every path after
         ' BeginStep reaches EndStep.
         If ApolloChecks.ApolloValidator.ValidateItemCode(Resources2.StringTable.GetString2(450780)) = False Then Exit Sub
@@ -27,7 +28,7 @@ Partial Class MainForm
                 Dim navigator As New NumOpForms.OperationNavigatorForm
                 navigator.RefreshOnShow = True
                 navigator.OperationMode = Resources2.StringTable.GetString2(493574)
-                navigator.ShowDialog(Me)
+                navigator.ShowDialog(owner)
                 If navigator.ExitCode = 27 Then
                     Exit Do
                 End If

@@ -365,7 +365,8 @@ L0:
 
     End Sub
 
-    Public Sub ShowLedgerSearch()
+    ''' <summary>The ledger search loop (also the searches page's cmdMastrini).</summary>
+    Public Shared Sub ShowLedgerSearch()
         ' This check runs before BeginStep, so exiting here needs no EndStep.
         If Not ApolloValidator.ValidateItemCode(StringTable.GetString2(509112)) Then Exit Sub
 
@@ -518,10 +519,15 @@ L0:
     End Sub
 
     Private Sub OnFteImportClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdImportFEXML.Click
+        RunFteImport(Me)
+    End Sub
+
+    ''' <summary>The e-invoice import over owner (also the suppliers page's cmdImportFEXML).</summary>
+    Friend Shared Sub RunFteImport(owner As Form)
         BeginStep()
 
         Dim FrmImport As New frm_FTE_Import_FTELE_XML
-        FrmImport.ShowDialog(Me)
+        FrmImport.ShowDialog(owner)
 
         EndStep()
     End Sub

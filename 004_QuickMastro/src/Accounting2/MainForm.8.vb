@@ -194,7 +194,7 @@ Partial Friend Class MainForm
     End Sub
 
     Private Sub OnModCanRegClick(sender As Object, e As EventArgs) Handles btnModCanReg.Click
-        RunStartupChecks()
+        RunStartupChecks(Me)
     End Sub
     Private Sub OnLogoutClick(sender As Object, e As EventArgs) Handles cmdInsRegistrazione.Click
         SessionState.AppState.MainMenuForm.OpenReportForm("")
@@ -318,6 +318,11 @@ Partial Friend Class MainForm
     End Sub
 
     Private Sub OnProtocolClick(sender As Object, e As EventArgs) Handles cmdScadClienti.Click
+        RunCustomerSchedule(Me)
+    End Sub
+
+    ''' <summary>The customers' due dates over owner (also the searches page's cmdScadClienti).</summary>
+    Friend Shared Sub RunCustomerSchedule(owner As Form)
         ' The licence is checked before BeginStep, so an unlicensed click exits with nothing to
         ' undo.
         If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(104054), False) = False Then Exit Sub
@@ -328,12 +333,17 @@ Partial Friend Class MainForm
         ' LoadPeriods depends on it, so it must be set first.
         frmScadC.OperationMode = Resources2.StringTable.GetString2(58)
         frmScadC.LoadPeriods()
-        frmScadC.ShowDialog(Me)
+        frmScadC.ShowDialog(owner)
 
         EndStep()
     End Sub
 
     Private Sub OnProtocolAltClick(sender As Object, e As EventArgs) Handles cmdScadeForni.Click
+        RunSupplierSchedule(Me)
+    End Sub
+
+    ''' <summary>The suppliers' due dates over owner (also the searches and suppliers pages' cmdScadeForni).</summary>
+    Friend Shared Sub RunSupplierSchedule(owner As Form)
         If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(104054), False) = False Then Exit Sub
 
         BeginStep()
@@ -341,7 +351,7 @@ Partial Friend Class MainForm
         Dim frmScadF As New Accounting3.AccountingForm
         frmScadF.OperationMode = Resources2.StringTable.GetString2(330)
         frmScadF.LoadPeriods()
-        frmScadF.ShowDialog(Me)
+        frmScadF.ShowDialog(owner)
 
         EndStep()
     End Sub
