@@ -54,13 +54,13 @@ Partial Friend Class BackupForm
         End Try
     End Sub
 
-    Private Async Sub AwaitSetupAsync(Sender As Object, Args As DoWorkEventArgs)
+    Private Async Sub AwaitSetupAsync(Sender As Object, Args As DoWorkEventArgs) Handles BgBackup.DoWork
         Await StartBackup()
     End Sub
 
 #Disable Warning BC42105 ' La funzione non restituisce un valore in tutti i percorsi del codice. È certo che l'espressione Async possa avere valore Nothing?
 #Disable Warning BC42106 ' La funzione è dichiarata 'Async', ma non contiene alcuna istruzione 'Await'. La funzione verrà eseguita in modo sincrono.
-    Private Async Sub ReportProgressAsync(Sender As Object, Args As DoWorkEventArgs)
+    Private Async Sub ReportProgressAsync(Sender As Object, Args As DoWorkEventArgs) Handles BgWorkerProgBar.DoWork
 #Enable Warning BC42106 ' La funzione è dichiarata 'Async', ma non contiene alcuna istruzione 'Await'. La funzione verrà eseguita in modo sincrono.
 #Enable Warning BC42105 ' La funzione non restituisce un valore in tutti i percorsi del codice. È certo che l'espressione Async possa avere valore Nothing?
         ' CancelAsync does not stop this loop, which polls once a second until IsCompleted is set.
@@ -76,7 +76,7 @@ Partial Friend Class BackupForm
 
 #Disable Warning BC42105 ' La funzione non restituisce un valore in tutti i percorsi del codice. È certo che l'espressione Async possa avere valore Nothing?
 #Disable Warning BC42106 ' La funzione è dichiarata 'Async', ma non contiene alcuna istruzione 'Await'. La funzione verrà eseguita in modo sincrono.
-    Private Async Sub OnBackupCompletedAsync(Sender As Object, Args As RunWorkerCompletedEventArgs)
+    Private Async Sub OnBackupCompletedAsync(Sender As Object, Args As RunWorkerCompletedEventArgs) Handles BgBackup.RunWorkerCompleted
 #Enable Warning BC42106 ' La funzione è dichiarata 'Async', ma non contiene alcuna istruzione 'Await'. La funzione verrà eseguita in modo sincrono.
 #Enable Warning BC42105 ' La funzione non restituisce un valore in tutti i percorsi del codice. È certo che l'espressione Async possa avere valore Nothing?
         FrameProgressBar.Visible = False
@@ -96,7 +96,7 @@ Partial Friend Class BackupForm
         End If
     End Sub
 
-    Private Async Sub OnProgressChangedAsync(Sender As Object, Args As ProgressChangedEventArgs)
+    Private Async Sub OnProgressChangedAsync(Sender As Object, Args As ProgressChangedEventArgs) Handles BgWorkerProgBar.ProgressChanged
         ' The percentage is ignored. Only the shared text fields are copied to the controls.
         lblProgressText.Text = _targetPath
         FrameProgressBar.Text = _statusText
