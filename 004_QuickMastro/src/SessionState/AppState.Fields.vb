@@ -86,7 +86,10 @@ Namespace SessionState
         Public BankPrefix, BGloBecS1DI, blnSmartClient, BranchCode, BranchName, Campo1, CHIAVE2RITORNATA, ClosingDateText As Object
         Public Codice1_2, Codice_Controllo_IVA, CodiceViaggi, CollectionStatus, ColumnHeader1, ColumnHeader2, ColumnHeader3, ColumnHeader4 As Object
         Public ColumnHeader5, ColumnHeader6, ColumnHeader7, ColumnHeader8, CompanyAddress1, CompanyFiscalCode, CompanyLevel, CompanyPhone As Object
-        Public ContractName, ContributionDescription3, ContributionDescription4, CopySemaphore, CostCenterName, CounterStart, cSTRuturaSelezionata As Object
+        Public ContractName, ContributionDescription3, ContributionDescription4, CostCenterName, CounterStart, cSTRuturaSelezionata As Object
+        ' Each copy of the restore (ArchiveExtractor GestisciCartella) holds a slot; one slot, as its
+        ' shared last-folder check needs.
+        Public CopySemaphore As New System.Threading.Semaphore(1, 1)
         Public CurrentFax, CurrentField3, CurrentFolder, CurrentPostalCode, CurrentPrice, CurrentServiceText, CurrentSize, CurrentSubService As Object
         Public CurrentTagCount, CurrentType, CurrentUserName, CustomerLedger3, CustomerLedger4, CustomerPrefix, DateFrom, DateTo As Object
         Public DefaultType, DeliveryNote, Descrizione_Classe, DESKGRID, DESKGRIDCONTO, DocComFiltrati, DocumentKind, DocumentMode As Object
