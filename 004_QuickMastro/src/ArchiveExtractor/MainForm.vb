@@ -114,14 +114,14 @@ Partial Friend Class MainForm
                         zip.Password = txtPassword.Text.Trim()
                     End If
                     For Each entry As ICSharpCode.SharpZipLib.Zip.ZipEntry In zip
-                        Dim filefullpath As String = entry.Name.Replace(rootexttract, "").ToUpper
+                        Dim filefullpath As String = entry.Name.Replace("/", "\").Replace(rootexttract, "").ToUpper
 
                         ' An entry marks the archive as a backup of this program only if "_P\"
                         ' appears after its first character. If no entry has the marker, normalzip
                         ' stays False and the file is rejected below.
                         Dim idx_p = filefullpath.IndexOf("_P\")
                         If idx_p > 0 Then
-                            filefullpath = filefullpath.Substring(0, idx_p + 4)
+                            filefullpath = filefullpath.Substring(0, idx_p + 3)
                             normalzip = True
                         End If
 
@@ -239,11 +239,13 @@ Partial Friend Class MainForm
     ''' in a single-year restore.
     ''' </summary>
     Private Function DeveEstrarre(entry As IO.Compression.ZipArchiveEntry, prefisso As String) As Boolean
-        If entry.Name.ToUpper().Contains("") Then
+        ' The first commit holds the two markers below as empty texts (lost), and Contains("") is
+        ' true for every name: an empty marker names no entry, so these two refuse none.
+        If "" <> "" AndAlso entry.Name.ToUpper().Contains("") Then
             Return False
         Else
             Dim indice As Integer = m_listaFile.FindIndex(Function(x) x.FullPath.ToUpper().Contains(entry.Name))
-            If entry.FullName.Contains("") Then
+            If "" <> "" AndAlso entry.FullName.Contains("") Then
                 Return False
             Else
                 If chkEscludeAllegati.Checked AndAlso entry.FullName.Contains("") Then
@@ -348,13 +350,13 @@ Partial Friend Class MainForm
                         Dim nomeAzienda As String = ""
 
                         If rootexttract = "" Then
-                            nomeAzienda = entry.Name.ToUpper
+                            nomeAzienda = entry.Name.Replace("/", "\").ToUpper
                         Else
-                            nomeAzienda = entry.Name.Replace(rootexttract, "").ToUpper
+                            nomeAzienda = entry.Name.Replace("/", "\").Replace(rootexttract, "").ToUpper
                         End If
                         Dim idx_p = nomeAzienda.IndexOf("_P\")
                         If idx_p > 0 Then
-                            nomeAzienda = nomeAzienda.Substring(0, idx_p + 4)
+                            nomeAzienda = nomeAzienda.Substring(0, idx_p + 3)
                         End If
 
                         If nomeAziendaZip = "" Then
