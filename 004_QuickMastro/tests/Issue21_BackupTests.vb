@@ -1,0 +1,82 @@
+Imports System.IO
+Imports Apollo.ApolloAPI
+Imports System.Windows.Forms
+
+' Issue 21: the main window's backup writes a company folder into an archive, and its restore
+' gives the tables of that archive back.
+<Collection("AppState")>
+Public Class Issue21_BackupTests
+    ' Main window (as RunStartup makes it), "Backup dei Dati": the single company chosen, start;
+    ' the company's tables are then deleted, and "Ripristino Backup" given that archive (picked
+    ' in its file dialog), restore, brings both tables back with their records. A screen still
+    ' open after a minute is closed (enabled first: Mono drops a close sent to a disabled form) and
+    ' fails the test: both screens close themselves when their workers are done.
+    <Fact>
+    Public Sub BackupOfACompanyIsRestoredIntoItsEmptiedFolder()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "h004bk" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Dim company As String = dir & "C/DATI/AZ1_P" & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(company)
+        Dim prefix = SessionState.AppState.PathSeparatorPrefix, region = SessionState.AppState.ClientRegion
+        SessionState.AppState.ClientCode = dir & "C" : SessionState.AppState.ClientRegion = "\DATI\" : SessionState.AppState.SpacerTwenty = "AZ1_P"
+        FileServices.FileSetup.rll_setfile()
+        SessionState.AppState.PathSeparatorPrefix = dir & "C\DATI\"
+        For Each table In {"ACCOUNTS", "MOVES"}
+            sx_Use(company & table & ".DBF", table)
+            For Each code In {"A1", "B2", "C3"}
+                sx_AppendBlank() : sx_Replace("CODE", 1024, table & code)
+            Next
+            sx_Commit()
+        Next
+        sx_CloseAll()
+        Dim menu As New QuickMastro.frm__MainMenu(), shownCompany As String = "", late As Boolean
+        Try
+            Using deadline As New Timer With {.Interval = 60000}
+                AddHandler deadline.Tick, Sub()
+                                              late = True
+                                              For Each f In Application.OpenForms.OfType(Of Form).Where(Function(x) x IsNot menu).ToList()
+                                                  f.Enabled = True : f.Close()
+                                              Next
+                                          End Sub
+                deadline.Start()
+                CoreTests.RunEntry(AddressOf menu.BackupToolStripMenuItem.PerformClick,
+                    Function(f) TypeOf f Is BackupTool.BackupForm AndAlso Click(DirectCast(f, BackupTool.BackupForm).cmdBckGlobale))
+                Dim archive = Directory.GetFiles(dir, "*AZ1_P").Single()
+                For Each file In Directory.GetFiles(company)
+                    IO.File.Delete(file)
+                Next
+                deadline.Stop() : deadline.Start()
+                CoreTests.RunEntry(AddressOf menu.RipristinoArchiviToolStripMenuItem.PerformClick,
+                    Function(f)
+                        Dim r = TryCast(f, ArchiveExtractor.MainForm)
+                        If r IsNot Nothing Then
+                            r.cmdSeleziona.PerformClick()
+                            shownCompany = r.cmbListaAziende.Text
+                            r.cmdRestore.PerformClick()
+                        ElseIf f.Text = "Open" Then
+                            f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = archive
+                            f.Controls.OfType(Of Button).First(Function(c) c.Text = "Open").PerformClick()
+                        End If
+                        Return True
+                    End Function)
+            End Using
+            Assert.False(late)
+            Assert.Equal("AZ1_P", shownCompany)
+            For Each table In {"ACCOUNTS", "MOVES"}
+                sx_Use(company & table & ".DBF", table)
+                Assert.Equal(3, sx_RecCount())
+                sx_Go(2)
+                Assert.Equal(table & "B2", sx_GetString("CODE").Trim)
+            Next
+        Finally
+            sx_CloseAll()
+            menu.Dispose()
+            SessionState.AppState.PathSeparatorPrefix = prefix : SessionState.AppState.ClientRegion = region
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    Private Shared Function Click(b As Button) As Boolean
+        b.PerformClick()
+        Return True
+    End Function
+End Class
