@@ -29,10 +29,10 @@ Partial Class TaxCalculatorForm
             ' Val reads only a leading number with a period as decimal separator and gives 0 for
             ' empty or non-numeric text, so a blank cell is stored as 0. Math.Round then keeps two
             ' decimals, with midpoints going to the even digit.
-            dblimpo = Math.Round(Val(AmountFormatter.imptoccia(flexVarIres.TextMatrix(i% - 1, 1))), 2)
+            dblimpo = Math.Round(Val(AmountFormatter.NormalizeDecimalText(flexVarIres.TextMatrix(i% - 1, 1))), 2)
             sx_PutDouble(StrField, dblimpo)
             StrField = "IMPORTOIRAP" & Trim(Str(i%))
-            dblimpo = Math.Round(Val(AmountFormatter.imptoccia(flexVarIRAP.TextMatrix(i% - 1, 1))), 2)
+            dblimpo = Math.Round(Val(AmountFormatter.NormalizeDecimalText(flexVarIRAP.TextMatrix(i% - 1, 1))), 2)
             sx_PutDouble(StrField, dblimpo)
         Next
         ' Fields 6 to 9 take the deduction grids. Row i% - 6 maps field 6 to row 0.
@@ -43,24 +43,24 @@ Partial Class TaxCalculatorForm
             sx_Replace(StrField, 1024, ByteConverter.ToDefaultBytes(flexDetraIRAP.TextMatrix(i% - 6, 0)))
             StrField = "IMPORTOIRE" & Trim(Str(i%))
             Dim dblimpo As Decimal
-            dblimpo = Math.Round(Val(AmountFormatter.imptoccia(flexDetraIRES.TextMatrix(i% - 6, 1))), 2)
+            dblimpo = Math.Round(Val(AmountFormatter.NormalizeDecimalText(flexDetraIRES.TextMatrix(i% - 6, 1))), 2)
             sx_PutDouble(StrField, dblimpo)
             StrField = "IMPORTOIRAP" & Trim(Str(i%))
-            dblimpo = Math.Round(Val(AmountFormatter.imptoccia(flexDetraIRAP.TextMatrix(i% - 6, 1))), 2)
+            dblimpo = Math.Round(Val(AmountFormatter.NormalizeDecimalText(flexDetraIRAP.TextMatrix(i% - 6, 1))), 2)
             sx_PutDouble(StrField, dblimpo)
         Next
         Dim DblImp As Decimal
-        DblImp = Math.Round(Val(AmountFormatter.imptoccia(txtAliqIRES.Text)), 2)
+        DblImp = Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtAliqIRES.Text)), 2)
         sx_PutDouble("ALIQUOTA_IRES", DblImp)
-        DblImp = Math.Round(Val(AmountFormatter.imptoccia(txtAliqIRAP.Text)), 2)
+        DblImp = Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtAliqIRAP.Text)), 2)
         sx_PutDouble("ALIQUOTA_IRAP", DblImp)
-        DblImp = Math.Round(Val(AmountFormatter.imptoccia(_txtAccIRES_0.Text)), 2)
+        DblImp = Math.Round(Val(AmountFormatter.NormalizeDecimalText(_txtAccIRES_0.Text)), 2)
         sx_PutDouble("ACCANTO_RES", DblImp)
-        DblImp = Math.Round(Val(AmountFormatter.imptoccia(_txtAccIRES_1.Text)), 2)
+        DblImp = Math.Round(Val(AmountFormatter.NormalizeDecimalText(_txtAccIRES_1.Text)), 2)
         sx_PutDouble("ACCANTO_RAP", DblImp)
-        DblImp = Math.Round(Val(AmountFormatter.imptoccia(txtAccIRAP.Text)), 2)
+        DblImp = Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtAccIRAP.Text)), 2)
         sx_PutDouble("ACCANTO_VOC", DblImp)
-        DblImp = Math.Round(Val(AmountFormatter.imptoccia(_txtAccIRAP_1.Text)), 2)
+        DblImp = Math.Round(Val(AmountFormatter.NormalizeDecimalText(_txtAccIRAP_1.Text)), 2)
         sx_PutDouble("ACCANTO_VOC2", DblImp)
         ' Record 2 is written only when this value is at least 10. Below that, the variation grids
         ' have only five rows.
@@ -79,10 +79,10 @@ Partial Class TaxCalculatorForm
                 sx_Replace(StrField, 1024, ByteConverter.ToDefaultBytes(flexVarIRAP.TextMatrix(i% + 4, 0)))
                 StrField = "IMPORTOIRE" & Trim(Str(i%))
                 Dim dblimpo As Decimal
-                dblimpo = Math.Round(Val(AmountFormatter.imptoccia(flexVarIres.TextMatrix(i% + 4, 1))), 2)
+                dblimpo = Math.Round(Val(AmountFormatter.NormalizeDecimalText(flexVarIres.TextMatrix(i% + 4, 1))), 2)
                 sx_PutDouble(StrField, dblimpo)
                 StrField = "IMPORTOIRAP" & Trim(Str(i%))
-                dblimpo = Math.Round(Val(AmountFormatter.imptoccia(flexVarIRAP.TextMatrix(i% + 4, 1))), 2)
+                dblimpo = Math.Round(Val(AmountFormatter.NormalizeDecimalText(flexVarIRAP.TextMatrix(i% + 4, 1))), 2)
                 sx_PutDouble(StrField, dblimpo)
             Next
             For i% = 6 To 9
@@ -92,10 +92,10 @@ Partial Class TaxCalculatorForm
                 sx_Replace(StrField, 1024, ByteConverter.ToDefaultBytes(flexDetraIRAP.TextMatrix(i% - 6, 0)))
                 StrField = "IMPORTOIRE" & Trim(Str(i%))
                 Dim dblimpo As Decimal
-                dblimpo = Math.Round(Val(AmountFormatter.imptoccia(flexDetraIRES.TextMatrix(i% - 6, 1))), 2)
+                dblimpo = Math.Round(Val(AmountFormatter.NormalizeDecimalText(flexDetraIRES.TextMatrix(i% - 6, 1))), 2)
                 sx_PutDouble(StrField, dblimpo)
                 StrField = "IMPORTOIRAP" & Trim(Str(i%))
-                dblimpo = Math.Round(Val(AmountFormatter.imptoccia(flexDetraIRAP.TextMatrix(i% - 6, 1))), 2)
+                dblimpo = Math.Round(Val(AmountFormatter.NormalizeDecimalText(flexDetraIRAP.TextMatrix(i% - 6, 1))), 2)
                 sx_PutDouble(StrField, dblimpo)
             Next
         End If
@@ -107,10 +107,10 @@ Partial Class TaxCalculatorForm
         For i% = 1 To 8
             StrField = "IMPORTOIRE" & Trim(Str(i%))
             Dim DblScagl As Decimal
-            DblScagl = Math.Round(Val(AmountFormatter.imptoccia(flexScaglioni.TextMatrix(i% - 1, 0))), 2)
+            DblScagl = Math.Round(Val(AmountFormatter.NormalizeDecimalText(flexScaglioni.TextMatrix(i% - 1, 0))), 2)
             sx_PutDouble(StrField, DblScagl)
             StrField = "IMPORTOIRAP" & Trim(Str(i%))
-            DblScagl = Math.Round(Val(AmountFormatter.imptoccia(flexScaglioni.TextMatrix(i% - 1, 1))), 2)
+            DblScagl = Math.Round(Val(AmountFormatter.NormalizeDecimalText(flexScaglioni.TextMatrix(i% - 1, 1))), 2)
             sx_PutDouble(StrField, DblScagl)
         Next
         sx_Close()

@@ -17,7 +17,7 @@ Partial Friend Class TaxCalculatorForm
     Private Sub ExportBalanceToFile(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdXLS.Click
         Dim MyRichTextBox As SaveFileDialog
         Dim mrc As String
-        If LicenseChecks.ExistPathMenuPrint(StringTable.GetString2(308450), False) = True Then
+        If LicenseChecks.IsFieldEditable(StringTable.GetString2(308450), False) = True Then
             MyRichTextBox = New SaveFileDialog
 
             ' The suffix takes characters 1-2, 4-5 and 7-10 of the date text, dropping the two
@@ -88,10 +88,10 @@ Partial Friend Class TaxCalculatorForm
                 frmDetCon.mskConto.Text = NumConto
                 frmDetCon.ShowDialog()
                 ' 27 means the search form was closed with Escape, so this form is not hidden.
-                If frmDetCon.pubKeyAscii = 27 Then Exit Sub
+                If frmDetCon.ExitKey = 27 Then Exit Sub
                 ' This form stays hidden while the ledger is shown and comes back afterwards.
                 Me.Visible = False
-                If class_Movimenti.pubIsData() = True Then class_Movimenti.ShowDialog()
+                If class_Movimenti.LoadLedger() = True Then class_Movimenti.ShowDialog()
                 AppState.pubEsc_Modificati = StringTable.GetString2(305036)
                 Me.Visible = True
             End If
@@ -143,7 +143,7 @@ Partial Friend Class TaxCalculatorForm
         If SSTab.SelectedIndex = 0 Then FlexApp.Clone(FlexBilancio)
         If SSTab.SelectedIndex = 1 Then FlexApp.Clone(FlexImposte)
         If SSTab.SelectedIndex = 2 Then
-            _printDialog.Document = GetPrintDoc()
+            _printDialog.Document = PrintDoc
             ' The texts are cached before the dialog and Print are called, so they are already set
             ' when the document prints.
             Me._cachedTextOne = Header
@@ -151,8 +151,8 @@ Partial Friend Class TaxCalculatorForm
             Me._cachedTextThree = ""
             If _printDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 ' Copies the chosen printer from the dialog to the document before printing.
-                GetPrintDoc().PrinterSettings = _printDialog.PrinterSettings
-                Call GetPrintDoc().Print()
+                PrintDoc.PrinterSettings = _printDialog.PrinterSettings
+                Call PrintDoc.Print()
             End If
         Else
             FlexApp.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
