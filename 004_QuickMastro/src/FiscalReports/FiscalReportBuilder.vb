@@ -154,11 +154,11 @@ Namespace FiscalReports
             lastAccountCode = StringTable.GetString2(1283156)
 
             BatchRunner.ProcessFirstBatch("", True)
-            sx_Select(BatchRunner.AccountPlanArea)
+            sx_Select(BatchRunner.LastIndexFirst)
             idx = 1
             accountIndex = 1
             Do
-                sx_Select(BatchRunner.AccountPlanArea)
+                sx_Select(BatchRunner.LastIndexFirst)
                 sx_Go(idx)
                 If sx_Eof() Then Exit Do
                 ' The code is padded so the Mid calls never fall short. Only plan rows that begin
@@ -180,7 +180,7 @@ Namespace FiscalReports
                 End If
                 idx = idx + 1
             Loop
-            sx_Select(BatchRunner.AccountPlanArea)
+            sx_Select(BatchRunner.LastIndexFirst)
             sx_Close()
             ' This is the number of marked plan rows. With zero rows, every account loop below is
             ' skipped.
@@ -192,7 +192,7 @@ Namespace FiscalReports
             ' A balance-sheet result of 3 aborts the build after closing every open area.
             If mode = StringTable.GetString2(1160272) Then
                 clientText = AppState.CurrentDateTimeText
-                faQqpRQUypRos7rvuFV.BalanceReports5.BuildBalanceSheet(balanceResult, clientText, StringTable.GetString2(480), False, False, True, False)
+                ProcessRunner.BalanceReports5.BuildBalanceSheet(balanceResult, clientText, StringTable.GetString2(480), False, False, True, False)
                 If balanceResult = 3 Then
                     sx_CloseAll()
                     BuildFiscalReport = -1
@@ -200,7 +200,7 @@ Namespace FiscalReports
                 End If
             Else
                 clientText = Space(10)
-                faQqpRQUypRos7rvuFV.BalanceReports5.BuildBalanceSheet(balanceResult, clientText, StringTable.GetString2(52), False, False, True, False)
+                ProcessRunner.BalanceReports5.BuildBalanceSheet(balanceResult, clientText, StringTable.GetString2(52), False, False, True, False)
                 If balanceResult = 3 Then
                     sx_CloseAll()
                     BuildFiscalReport = -1
@@ -269,7 +269,7 @@ Namespace FiscalReports
                 ' Early client notes without batch tracking resolve codes through the resolver.
                 ' Otherwise only the leading marker character is stripped.
                 If Val(AppState.ClientNote) < 16 And Not AppState.IsBatchTracked Then
-                    App.Reports.CodeResolver.ResolveTaxCodes(ledgerAccount, debitCode, creditCode, debitTaxCode, creditTaxCode)
+                    App.Reports.CodeResolver.ResolveCodePair(ledgerAccount, debitCode, creditCode, debitTaxCode, creditTaxCode)
                 Else
                     If Mid(debitTaxCode, 1, 1) = StringTable.GetString2(396) Then
                         debitTaxCode = Mid(debitTaxCode, 2, 8)

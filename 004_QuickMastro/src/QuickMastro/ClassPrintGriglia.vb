@@ -5,12 +5,12 @@ Namespace QuickMastro
 ''' <summary>
 ''' Prints a UC_DataGridView (QuickMastro.ClassPrintGriglia, missing from the first commit): the
 ''' visible columns at their widths scaled to the page, rows in order with page breaks, header
-''' texts at the top left/middle, footers at the bottom and the page number (from
+''' texts at the top left/middle/right, footers at the bottom and the page number (from
 ''' pubNumPageStartAt) at the bottom right. Print(True) previews, Print(False) prints; it returns
 ''' "" or the error message.
 ''' </summary>
 Partial Public Class ClassPrintGriglia
-    Public pubHeaderLeft As String = "", pubHeaderMiddle As String = ""
+    Public pubHeaderLeft As String = "", pubHeaderMiddle As String = "", pubHeaderRight As String = ""
     Public pubFooterLeft As String = "", pubFooterMiddle As String = "", pubFooterRight As String = ""
     Public pubNumPageStartAt As Integer = 1
     Public PrintDocument1 As New PrintDocument
@@ -53,6 +53,7 @@ Partial Public Class ClassPrintGriglia
         Dim total As Single = Math.Max(1, cols.Sum(Function(c) c.Width))
         g.DrawString(pubHeaderLeft, prvFont, Brushes.Black, m.Left, m.Top - 2 * lineH)
         g.DrawString(pubHeaderMiddle, prvFont, Brushes.Black, m.Left + m.Width / 2.0F - g.MeasureString(pubHeaderMiddle, prvFont).Width / 2, m.Top - 2 * lineH)
+        g.DrawString(pubHeaderRight, prvFont, Brushes.Black, m.Right - g.MeasureString(pubHeaderRight, prvFont).Width, m.Top - 2 * lineH)
         If pubShowNumPage_TopRight Then g.DrawString(CStr(prvPage), prvFont, Brushes.Black, m.Right - g.MeasureString(CStr(prvPage), prvFont).Width, m.Top - 2 * lineH)
         Dim y As Single = m.Top
         Dim x As Single = m.Left

@@ -316,7 +316,7 @@ Partial Class TaxReportForm
 		' The font thresholds below compare the width after this cap, so the larger fonts apply
 		' only between 1201 and 1600.
 		If Me.Width > 1600 Then Me.Width = 1600
-		Dim tastiFunzione As Rectangle = ControlTheming.AppUtilities.SetTastiFunzioneVisible(Me, 0, 0, True)
+		Dim tastiFunzione As Rectangle = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 
 		If Me.Width > 1200 Then
 			' Only the cell font changes here. Header fonts keep the sizes set in

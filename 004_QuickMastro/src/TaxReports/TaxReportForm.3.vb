@@ -78,23 +78,23 @@ Partial Class TaxReportForm
         For i = 1 To 5
             sx_Replace(GetString2(304814) & Trim(Str$(i)), 1024, ToDefaultBytes(flexVariazExtraIRES.get_TextMatrix(i - 1, 0)))
             ' Every amount is rounded to 2 decimals, matching the 2-decimal format used on load.
-            sx_PutDouble(GetString2(304836) & Trim(Str$(i)), Math.Round(Val(GetAImp(flexVariazExtraIRES.get_TextMatrix(i - 1, 1))), 2))
+            sx_PutDouble(GetString2(304836) & Trim(Str$(i)), Math.Round(Val(NormalizeDecimalText(flexVariazExtraIRES.get_TextMatrix(i - 1, 1))), 2))
             sx_Replace(GetString2(304858) & Trim(Str$(i)), 1024, ToDefaultBytes(flexVariazioniIRAP.get_TextMatrix(i - 1, 0)))
-            sx_PutDouble(GetString2(304878) & Trim(Str$(i)), Math.Round(Val(GetAImp(flexVariazioniIRAP.get_TextMatrix(i - 1, 1))), 2))
+            sx_PutDouble(GetString2(304878) & Trim(Str$(i)), Math.Round(Val(NormalizeDecimalText(flexVariazioniIRAP.get_TextMatrix(i - 1, 1))), 2))
         Next
 
         For i = 6 To 9
             sx_Replace(GetString2(304814) & Trim(Str$(i)), 1024, ToDefaultBytes(flexRettificheIRES.get_TextMatrix(i - 6, 0)))
-            sx_PutDouble(GetString2(304836) & Trim(Str$(i)), Math.Round(Val(GetAImp(flexRettificheIRES.get_TextMatrix(i - 6, 1))), 2))
+            sx_PutDouble(GetString2(304836) & Trim(Str$(i)), Math.Round(Val(NormalizeDecimalText(flexRettificheIRES.get_TextMatrix(i - 6, 1))), 2))
             sx_Replace(GetString2(304858) & Trim(Str$(i)), 1024, ToDefaultBytes(flexRettificheIRAP.get_TextMatrix(i - 6, 0)))
-            sx_PutDouble(GetString2(304878) & Trim(Str$(i)), CDec(Math.Round(Val(GetAImp(flexRettificheIRAP.get_TextMatrix(i - 6, 1))), 2)))
+            sx_PutDouble(GetString2(304878) & Trim(Str$(i)), CDec(Math.Round(Val(NormalizeDecimalText(flexRettificheIRAP.get_TextMatrix(i - 6, 1))), 2)))
         Next
-        sx_PutDouble(GetString2(304898), CDec(Math.Round(Val(GetAImp(txtAliqIRES.Text)), 2)))
-        sx_PutDouble(GetString2(304922), CDec(Math.Round(Val(GetAImp(txtAliqIRAP.Text)), 2)))
-        sx_PutDouble(GetString2(304944), CDec(Math.Round(Val(GetAImp(_txtAccIRES_0.Text)), 2)))
-        sx_PutDouble(GetString2(304968), CDec(Math.Round(Val(GetAImp(_txtAccIRES_1.Text)), 2)))
-        sx_PutDouble(GetString2(304992), CDec(Math.Round(Val(GetAImp(_txtAccIRAP_0.Text)), 2)))
-        sx_PutDouble(GetString2(305014), CDec(Math.Round(Val(GetAImp(_txtAccIRAP_1.Text)), 2)))
+        sx_PutDouble(GetString2(304898), CDec(Math.Round(Val(NormalizeDecimalText(txtAliqIRES.Text)), 2)))
+        sx_PutDouble(GetString2(304922), CDec(Math.Round(Val(NormalizeDecimalText(txtAliqIRAP.Text)), 2)))
+        sx_PutDouble(GetString2(304944), CDec(Math.Round(Val(NormalizeDecimalText(_txtAccIRES_0.Text)), 2)))
+        sx_PutDouble(GetString2(304968), CDec(Math.Round(Val(NormalizeDecimalText(_txtAccIRES_1.Text)), 2)))
+        sx_PutDouble(GetString2(304992), CDec(Math.Round(Val(NormalizeDecimalText(_txtAccIRAP_0.Text)), 2)))
+        sx_PutDouble(GetString2(305014), CDec(Math.Round(Val(NormalizeDecimalText(_txtAccIRAP_1.Text)), 2)))
 
         ' A missing record 2 is appended here, so after any save the next load finds it and fills
         ' rows 5-9.
@@ -107,9 +107,9 @@ Partial Class TaxReportForm
         sx_Go(2)
         For i = 1 To 5
             sx_Replace(GetString2(304814) & Trim(Str$(i)), 1024, ToDefaultBytes(flexVariazExtraIRES.get_TextMatrix(i + 4, 0)))
-            sx_PutDouble(GetString2(304836) & Trim(Str$(i)), Math.Round(Val(GetAImp(flexVariazExtraIRES.get_TextMatrix(i + 4, 1))), 2))
+            sx_PutDouble(GetString2(304836) & Trim(Str$(i)), Math.Round(Val(NormalizeDecimalText(flexVariazExtraIRES.get_TextMatrix(i + 4, 1))), 2))
             sx_Replace(GetString2(304858) & Trim(Str$(i)), 1024, ToDefaultBytes(flexVariazioniIRAP.get_TextMatrix(i + 4, 0)))
-            sx_PutDouble(GetString2(304878) & Trim(Str$(i)), Math.Round(Val(GetAImp(flexVariazioniIRAP.get_TextMatrix(i + 4, 1))), 2))
+            sx_PutDouble(GetString2(304878) & Trim(Str$(i)), Math.Round(Val(NormalizeDecimalText(flexVariazioniIRAP.get_TextMatrix(i + 4, 1))), 2))
         Next
 
         sx_Close()
@@ -150,7 +150,7 @@ Partial Class TaxReportForm
             ssc = Trim(Mid$(.get_TextMatrix(.Row, 4), 1, 7))
 
             If Len(ssc) = 7 And Val(ssc) > 0 Then
-                My.Forms.frmAskMastri.Close()
+                My.Forms.DocumentSearchForm.Close()
                 Dim dlg As New DocumentSearchForm
                 Dim f As New LedgerForm
                 dlg._resultRecord = f
@@ -158,12 +158,12 @@ Partial Class TaxReportForm
                 Call dlg.ShowDialog()
 
                 ' Key code 27 is Escape, so a cancelled search leaves this form open.
-                If dlg.LastKeyCode <> 27 Then
+                If dlg.ExitKey <> 27 Then
                     Visible = False
-                    If f.LoadAccount() = True Then
+                    If f.LoadLedger() = True Then
                         f.ShowDialog()
                     End If
-                    ' The command is set and this form closes even when LoadAccount fails.
+                    ' The command is set and this form closes even when LoadLedger fails.
                     AppState.PendingCommand = GetString2(305036)
                     Me.Close()
                 End If

@@ -30,7 +30,7 @@ Partial Friend Class TaxReportForm
         Dim strCodFisc, strPartIva, strIndirizzo As String
 
         ' Export and print are gated by different password keys.
-        If Activation.LicenseChecks.ControllaPassword(StringTable.GetString(305050), False) = False Then Exit Sub
+        If Activation.LicenseChecks.IsFieldEditable(StringTable.GetString(305050), False) = False Then Exit Sub
 
         Call RightAlignGridCells(1, 4)
 
@@ -131,7 +131,7 @@ Partial Friend Class TaxReportForm
         Dim strFooterRight As String
         Dim strIntestazione As String
 
-        If Activation.LicenseChecks.ControllaPassword(StringTable.GetString(294330), False) = False Then Exit Sub
+        If Activation.LicenseChecks.IsFieldEditable(StringTable.GetString(294330), False) = False Then Exit Sub
 
 
         '-----------------------------------------------------------------------------
@@ -203,13 +203,13 @@ Partial Friend Class TaxReportForm
         If SSTabCEE.SelectedIndex = 2 Then
             ' The header lines are kept in form fields so they remain available after this method
             ' returns.
-            _printDialog.Document = GetPrintDocument()
+            _printDialog.Document = PrintDoc
             _headerLine1 = Trim(strRag) & StringTable.GetString(305212) & strPars1 & StringTable.GetString(104250) & strPars2
             _headerLine2 = Trim(strIndir) & StringTable.GetString(480) & strCap1 & StringTable.GetString(59918) & strComune1 & StringTable.GetString(480) & strProv1
             _fileNameStem = strHeaderMiddle
             If _printDialog.ShowDialog() = DialogResult.OK Then
-                GetPrintDocument().PrinterSettings = _printDialog.PrinterSettings
-                GetPrintDocument().Print()
+                PrintDoc.PrinterSettings = _printDialog.PrinterSettings
+                PrintDoc.Print()
             End If
         End If
 
@@ -233,7 +233,7 @@ Partial Friend Class TaxReportForm
 
                 ' Val stops at the first character it cannot read as a number, so text that does
                 ' not start with a number becomes 0 and is written back as a zero amount.
-                Dim va As Decimal = Val(Formatting.AmountFormatter.sDdl(.TextMatrix(i, 1)))
+                Dim va As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(i, 1)))
                 ' Decimal Math.Round uses banker's rounding by default: 2.345 becomes 2.34, 2.355
                 ' becomes 2.36.
                 va = Math.Round(va, 2)
@@ -254,7 +254,7 @@ Partial Friend Class TaxReportForm
 
             For i = 0 To .RowCount - 1
 
-                Dim va As Decimal = Val(Formatting.AmountFormatter.sDdl(.TextMatrix(i, 1)))
+                Dim va As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(i, 1)))
                 va = Math.Round(va, 2)
                 .TextMatrix(i, 1) = Formatting.AmountFormatter.FormatDecimal(va, 2)
 
@@ -273,7 +273,7 @@ Partial Friend Class TaxReportForm
 
             For i = 0 To .RowCount - 1
 
-                Dim va As Decimal = Val(Formatting.AmountFormatter.sDdl(.TextMatrix(i, 1)))
+                Dim va As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(i, 1)))
                 va = Math.Round(va, 2)
                 .TextMatrix(i, 1) = Formatting.AmountFormatter.FormatDecimal(va, 2)
 
@@ -294,7 +294,7 @@ Partial Friend Class TaxReportForm
 
             For i = 0 To .RowCount - 1
 
-                Dim va As Decimal = Val(Formatting.AmountFormatter.sDdl(.TextMatrix(i, 1)))
+                Dim va As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(i, 1)))
                 va = Math.Round(va, 2)
 
                 .TextMatrix(i, 1) = Formatting.AmountFormatter.FormatDecimal(va, 2)
@@ -313,7 +313,7 @@ Partial Friend Class TaxReportForm
     Private Sub SaveIresRate(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAliqIRES.Validated
         ' Rounding happens on the Double from Val before CDec, so a value such as 2.675, held in
         ' binary as 2.67499…, becomes 2.67. Empty text stores 0.
-        Dim nAliq As Decimal = CDec(Math.Round(Val(Formatting.AmountFormatter.sDdl(txtAliqIRES.Text)), 2))
+        Dim nAliq As Decimal = CDec(Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqIRES.Text)), 2))
         Call Data.BatchRunner.UseFirstArea(StringTable.GetString(70))
         Call ApolloAPI.sx_PutDouble(StringTable.GetString(304898), CDbl(nAliq))
         Call ApolloAPI.sx_Close()
@@ -323,7 +323,7 @@ Partial Friend Class TaxReportForm
     ''' Same as the IRES rate, but writes to a different field.
     ''' </summary>
     Private Sub SaveIrapRate(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAliqIRAP.Validated
-        Dim nAliq As Decimal = CDec(Math.Round(Val(Formatting.AmountFormatter.sDdl(txtAliqIRAP.Text)), 2))
+        Dim nAliq As Decimal = CDec(Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtAliqIRAP.Text)), 2))
         Call Data.BatchRunner.UseFirstArea(StringTable.GetString(70))
         Call ApolloAPI.sx_PutDouble(StringTable.GetString(304922), CDbl(nAliq))
         Call ApolloAPI.sx_Close()

@@ -2,7 +2,7 @@ Namespace TaxReports
 Partial Friend Class TaxReportForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub ExportFiscalData(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPDF.Click
+    Private Sub ExportFiscalData(ByVal sender As Object, ByVal e As System.EventArgs) Handles PdfButton.Click
 
         If Activation.LicenseChecks.IsFieldEditable(Resources2.StringTable.GetString2(305050), False) Then
             RightAlignGridCells(1, 4)
