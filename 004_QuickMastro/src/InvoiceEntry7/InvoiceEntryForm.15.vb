@@ -123,7 +123,7 @@ Partial Friend Class InvoiceEntryForm
     End Sub
 
     'Gestione evento di ridimensionamento della form per resize anche caselle griglie.
-    Private Sub OnFormResize(sender As Object, e As EventArgs) Handles MyBase.Resize
+    Private Sub OnFormResize(sender As Object, e As EventArgs)
         Call UpdateStatusBar()
 
         ' The layout adjustment runs only while IsEditable is True and clears it at once, so later

@@ -56,6 +56,7 @@ Partial Friend Class InvoiceEntryForm
         _isLoading = True
         InitializeFlexGrids()
         AppUtilities.AutoForeColorControls(Me, Color.White, Nothing)
+        AddHandler Resize, AddressOf OnFormResize ' joined once made: the designer's ClientSize raises Resize
     End Sub
 
     ''' <summary>

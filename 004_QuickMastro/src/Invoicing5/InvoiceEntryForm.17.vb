@@ -19,7 +19,7 @@ Partial Friend Class InvoiceEntryForm
     ''' The layout runs only while CanEdit is set, and CanEdit is cleared below. Later resizes just
     ''' refresh the status bar and refocus the registration date.
     ''' </summary>
-    Private Sub OnFormResize(sender As Object, e As System.EventArgs) Handles MyBase.Resize
+    Private Sub OnFormResize(sender As Object, e As System.EventArgs)
         UpdateStatusBar()
         If CanEdit Then
             CanEdit = False

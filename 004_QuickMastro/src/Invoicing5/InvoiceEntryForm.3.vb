@@ -93,6 +93,7 @@ Partial Friend Class InvoiceEntryForm
             Apollo.ApolloAPI.sx_Close()
         End If
 
+        AddHandler Resize, AddressOf OnFormResize ' joined once made: the designer's ClientSize raises Resize
     End Sub
 
 #Region " FUNZIONI - FUNZIONI GESTIONE FLEX "
