@@ -45,9 +45,6 @@ Partial Module BatchRunner
     Public Function OpenProgressTable(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
         Return OpenNamedTable("OpenProgressTable", mode, askUser) > 0
     End Function
-    Public Function OpenRegistrations(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
-        Return OpenNamedTable("OpenRegistrations", mode, askUser) > 0
-    End Function
     Public Function OpenScheduleTable(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
         Return OpenNamedTable("OpenScheduleTable", mode, askUser) > 0
     End Function

@@ -4,7 +4,7 @@ Namespace SessionState
     Partial Module AppState
         Public ColumnUnits(500) As String
         Public DateList(500) As String
-        Public AccountCategory, AccountCode3, AccountCode4, AccountingDate, AccountKind, AccountPrefix1, AccountPrefix2, AccountPrefix3, CounterFormat As String
+        Public AccountCategory, AccountCode3, AccountCode4, AccountingDate, AccountKind, AccountPrefix1, AccountPrefix2, AccountPrefix3, BGloBecS1DI, CounterFormat, FormatUscitaValue, _FORMATDATAESTESA As String
         Public AccountPrefix4, AccountPrefix5, AccountPrefix6, AccountPrefix7, AccountPrefix8, AccountRegistryCode, AccountTypeFilter, ActiveCompanyFlag As String
         Public ActiveSection, AddressFilter, AGmoBTwhZVJ, AliasFilter, AmountFilter, AnalisiEsercizioStr, APPSTOCK, aqCoBCO51nI As String
         Public AqloBwd4WrS, ArchiveBaseName, ArchiveCode, ArchiveFolderName, ArchiveFolderText, ArchivePrefix, ArchiveTablePath, ArchiveYear As String
@@ -77,13 +77,13 @@ Namespace SessionState
         Public txtMastroReg4, Type_ContrNN, UnitCaption, uProMemo1, uProMemo2, uProMemo3, uProMemo4, uProMemo5 As String
         Public uProMemo6, uProMemo7, uProMemo8, vatcode1, VatNumberFilter, VatPeriodCode, VatPeriodicity, VatPeriodText As String
         Public VatRate, vstCodMaga, Where, Whr_Ana, Whr_RegEF, xVoceContoSpesaCodcIVA, YearText, YTCoBMIDsOQ As String
-        Public _FORMATDATAESTESA, AccountFilter1, AccountFilter2, AccountFilter3, AccountFilter4, AccountFilter5, AccountFilter6, AccountFilter7 As Object
+        Public AccountFilter1, AccountFilter2, AccountFilter3, AccountFilter4, AccountFilter5, AccountFilter6, AccountFilter7 As Object
         Public AccountFilter8, AccountMarker, AccountTypeFilter1, AccountTypeFilter2, AccountTypeFilter3, AccountTypeFilter4, AccountTypeFilter5, AccountTypeFilter6 As Object
         Public AccountTypeFilter7, AccountTypeFilter8, ActionMode, ActivePeriodEnd, AgentCode, AgentName, AgentPrefix, AllowedType1 As Object
         Public AllowedType2, AllowedType3, AllowedType4, AllowedType5, AllowedType6, AllowedType7, AllowedType8, AlternatePeriodText As Object
         Public AmbientColor, AmountFormat, ArchiveVersion, ASTERISCHI, AttachmentsPath, BackupFile, BalanceExportPath As Object
         Public ANNO_PassaggioContabilita As String = ""
-        Public BankPrefix, BGloBecS1DI, blnSmartClient, BranchCode, BranchName, Campo1, CHIAVE2RITORNATA, ClosingDateText As Object
+        Public BankPrefix, blnSmartClient, BranchCode, BranchName, Campo1, CHIAVE2RITORNATA, ClosingDateText As Object
         Public Codice1_2, Codice_Controllo_IVA, CodiceViaggi, CollectionStatus, ColumnHeader1, ColumnHeader2, ColumnHeader3, ColumnHeader4 As Object
         Public ColumnHeader5, ColumnHeader6, ColumnHeader7, ColumnHeader8, CompanyAddress1, CompanyFiscalCode, CompanyLevel, CompanyPhone As Object
         Public ContractName, ContributionDescription3, ContributionDescription4, CopySemaphore, CostCenterName, CounterStart, cSTRuturaSelezionata As Object
@@ -97,7 +97,7 @@ Namespace SessionState
         Public FilterMode4, FilterMode5, FilterMode6, FilterMode7, FilterMode8, FilterSql, FilterSql2, FilterSql3 As Object
         Public FilterSql4, FilterSql5, FilterSql6, FilterSql7, FilterType, FILTROCONTO, FiltroDescrizione, FiltroSQL_2 As Object
         Public FiltroSQL_3, FiltroSQL_4, FiltroSQL_5, FiltroSQL_6, FiltroSQL_7, FiltroSQL_8, FinconMode, FiscalYearStart As Object
-        Public fmtZeroDecimali, FontName, FooterText, ForceRecalc, FORM_ALL_ANAGRAFICHE, FormatUscitaValue, FORMFILTER, FORMFILTERCONTO As Object
+        Public fmtZeroDecimali, FontName, FooterText, ForceRecalc, FORM_ALL_ANAGRAFICHE, FORMFILTER, FORMFILTERCONTO As Object
         Public FormWidth, FrameWidth, FromMenuValue, gCollaborazione, GoodsRevenueGroup, GridFullWidth, GroupFilter3, GroupFilter4 As Object
         Public GroupFilter5, GroupFilter6, GroupFilterEnd, GroupFilterStart, gsOrigine, InputBoxLength, InputBoxTextAlert, InputBoxTextBuono As Object
         Public InputBoxTextCli, InputBoxTextFtCosto, InputBoxTextFtLotti, InputBoxTextFtPurchase, InputBoxTextFtSalePrice, InputBoxTextPrev, IntrastatStatus, InvoiceStatus As Object

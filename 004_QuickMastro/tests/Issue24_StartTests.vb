@@ -1,0 +1,67 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Apollo.ApolloAPI
+Imports SessionState
+
+' Issue 24: documents opened from a VAT register row, and the working-date dialog of the start.
+<Collection("AppState")>
+Public Class Issue24_StartTests
+    Implements IDisposable
+    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "h004i24" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+    Private Shared ReadOnly G As Func(Of Integer, String) = Function(n) Resources2.StringTable.GetString2(n)
+
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+        Directory.CreateDirectory(_dir & "AZ1")
+        AppState.ClientCode = _dir : AppState.ClientRegion = "" : AppState.SpacerTwenty = "AZ1"
+        FileServices.FileSetup.rll_setfile()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        sx_CloseAll()
+        Try : Directory.Delete(_dir, True) : Catch : End Try
+    End Sub
+
+    ' A register row's document (three movements, each in the movements table and in register 16)
+    ' opened in each entry form the way DocumentDispatcher.OpenDocumentLoop opens it (its type
+    ' comparisons cannot match under the placeholders): the form is made, loads the document and
+    ' is shown with the document number of the register.
+    <Fact>
+    Public Sub RegisterRowOpensItsDocumentInBothEntryForms()
+        Dim values() As String = {"101", "102", "103", G(59224)}
+        For Each table In {AppState.ReportQuantityColumn, AppState.ReportSequenceColumn}
+            sx_Use(table, "F", 0, 3)
+            For Each n In values.Take(3)
+                sx_AppendBlank()
+                sx_Replace("NUMOP", 1024, n)
+                sx_Replace(G(490636), 1024, CStr(16 - AppState.HeaderRowHeight))
+                sx_Replace(G(135022), 1024, "FT" & n)
+            Next
+            sx_Commit()
+            sx_IndexTag(0, G(30350), "NUMOP")
+            sx_IndexTag(0, G(30080), "NUMOP")
+            sx_CloseAll()
+        Next
+        AppState.MainMenuForm = New QuickMastro.frm__MainMenu() ' made as RunStartup makes it
+        AppState.MainMenuForm.pubMainScreen = Screen.PrimaryScreen
+        Dim shown As New Collections.Generic.List(Of String)
+        CoreTests.RunEntry(Sub()
+                               With New Invoicing5.InvoiceEntryForm(G(282228))
+                                   .CurrentNumber = "101" : .CurrentUser = G(282228) : .OperationMode = G(97196)
+                                   .SetModCancella(values) : .SoloVisualizza()
+                                   If Not .HasFailed Then .ShowDialog()
+                               End With
+                               With New InvoiceEntry7.InvoiceEntryForm(G(332434))
+                                   .CurrentNumber = "101" : .ContoText = G(332434) : .OperationMode = G(97196)
+                                   .SetModCancella(values) : .SoloVisualizza()
+                                   If Not .HasDeferredRates Then .ShowDialog()
+                               End With
+                           End Sub,
+                           Function(f)
+                               shown.Add(f.GetType().FullName & " " & CObj(f).mskNumFT.Text)
+                               f.Dispose() ' a close would run its field checks on the focused box
+                               Return True
+                           End Function)
+        Assert.Equal({"Invoicing5.InvoiceEntryForm FT101", "InvoiceEntry7.InvoiceEntryForm FT101"}, shown)
+    End Sub
+End Class
