@@ -64,4 +64,43 @@ Public Class Issue24_StartTests
                            End Function)
         Assert.Equal({"Invoicing5.InvoiceEntryForm FT101", "InvoiceEntry7.InvoiceEntryForm FT101"}, shown)
     End Sub
+
+    ' The main window made and shown as RunStartup shows it asks the working date in its Load, and
+    ' its Load goes on only once the date is answered. A taken date hides the dialog
+    ' (DateEntryForm_KeyPress); under the placeholders no date can be taken (the version year is
+    ' hidden text), so the test hides it as that Enter does: Mono then raises a user close, which
+    ' must not ask the exit question. (Load then stops on the hidden version year.)
+    <Fact>
+    Public Sub StartAsksTheWorkingDateAndGoesOnOnlyOnceItIsAnswered()
+        AppState.MainMenuForm = New QuickMastro.frm__MainMenu()
+        Dim menu As QuickMastro.frm__MainMenu = AppState.MainMenuForm
+        menu.pubStartSelAzienda = True
+        Dim steps As New Collections.Generic.List(Of String), ticks As Integer
+        Dim wentOn As Threading.ThreadExceptionEventHandler = Sub(o, e) steps.Add("went on")
+        AddHandler Application.ThreadException, wentOn
+        Using t As New Timer With {.Interval = 250}
+            AddHandler t.Tick, Sub()
+                                   ticks += 1
+                                   Dim d = Application.OpenForms.OfType(Of DateEntry.DateEntryForm).FirstOrDefault()
+                                   Dim question = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name.Contains("MessageBox") AndAlso f.Visible)
+                                   If question IsNot Nothing Then
+                                       If ticks <= 12 Then steps.Add("question") ' later: the main window's own closing notice
+                                       question.BeginInvoke(Sub() question.Controls.OfType(Of Button).OrderBy(Function(b) If(b.Text = "No", 0, 1)).First().PerformClick())
+                                   ElseIf ticks = 8 AndAlso d IsNot Nothing AndAlso d.Visible Then
+                                       steps.Add("shown")
+                                       d.BeginInvoke(Sub() d.Visible = False)
+                                   ElseIf ticks = 13 Then
+                                       menu.Dispose()
+                                   End If
+                               End Sub
+            t.Start()
+            Try
+                menu.ShowDialog()
+            Catch ex As ObjectDisposedException
+            Finally
+                RemoveHandler Application.ThreadException, wentOn
+            End Try
+        End Using
+        Assert.Equal({"shown", "went on"}, steps)
+    End Sub
 End Class

@@ -100,9 +100,9 @@ Friend Class DateEntryForm
 	Private Sub DateEntryForm_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 		Dim Cancel As Boolean = eventArgs.Cancel
 		Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-		' Only a close by the user asks for confirmation. Yes ends the process at once, and other
-		' close reasons pass through.
-		If UnloadMode = System.Windows.Forms.CloseReason.UserClosing Then
+		' Only a user close of the shown dialog asks for confirmation (Mono also raises one once an
+		' accepted date has hidden it). Yes ends the process at once; other closes pass through.
+		If UnloadMode = System.Windows.Forms.CloseReason.UserClosing AndAlso Visible Then
 			Dim iAnswer As MsgBoxResult = MsgBoxOverrides.MsgBox(LocalizedStrings.ResourceStrings.ExitPrompt, MsgBoxStyle.YesNo + MsgBoxStyle.Question)
 			If iAnswer = MsgBoxResult.No Then
 				Cancel = True
