@@ -81,7 +81,7 @@ Namespace SessionState
         Public AccountFilter8, AccountMarker, AccountTypeFilter1, AccountTypeFilter2, AccountTypeFilter3, AccountTypeFilter4, AccountTypeFilter5, AccountTypeFilter6 As Object
         Public AccountTypeFilter7, AccountTypeFilter8, ActionMode, ActivePeriodEnd, AgentCode, AgentName, AgentPrefix, AllowedType1 As Object
         Public AllowedType2, AllowedType3, AllowedType4, AllowedType5, AllowedType6, AllowedType7, AllowedType8, AlternatePeriodText As Object
-        Public AmbientColor, AmountFormat, ArchiveVersion, ASTERISCHI, AttachmentsPath, BackupFile, BalanceExportPath As Object
+        Public AmbientColor, AmountFormat, ArchiveVersion, AttachmentsPath, BackupFile, BalanceExportPath As Object
         Public ANNO_PassaggioContabilita As String = ""
         Public BankPrefix, blnSmartClient, BranchCode, BranchName, Campo1, CHIAVE2RITORNATA, ClosingDateText As Object
         Public Codice1_2, Codice_Controllo_IVA, CodiceViaggi, CollectionStatus, ColumnHeader1, ColumnHeader2, ColumnHeader3, ColumnHeader4 As Object
@@ -100,7 +100,7 @@ Namespace SessionState
         Public FilterMode4, FilterMode5, FilterMode6, FilterMode7, FilterMode8, FilterSql, FilterSql2, FilterSql3 As Object
         Public FilterSql4, FilterSql5, FilterSql6, FilterSql7, FilterType, FILTROCONTO, FiltroDescrizione, FiltroSQL_2 As Object
         Public FiltroSQL_3, FiltroSQL_4, FiltroSQL_5, FiltroSQL_6, FiltroSQL_7, FiltroSQL_8, FinconMode, FiscalYearStart As Object
-        Public fmtZeroDecimali, FontName, FooterText, ForceRecalc, FORM_ALL_ANAGRAFICHE, FORMFILTER, FORMFILTERCONTO As Object
+        Public FontName, FooterText, ForceRecalc, FORM_ALL_ANAGRAFICHE, FORMFILTER, FORMFILTERCONTO As Object
         Public FormWidth, FrameWidth, FromMenuValue, gCollaborazione, GoodsRevenueGroup, GridFullWidth, GroupFilter3, GroupFilter4 As Object
         Public GroupFilter5, GroupFilter6, GroupFilterEnd, GroupFilterStart, gsOrigine, InputBoxLength, InputBoxTextAlert, InputBoxTextBuono As Object
         Public InputBoxTextCli, InputBoxTextFtCosto, InputBoxTextFtLotti, InputBoxTextFtPurchase, InputBoxTextFtSalePrice, InputBoxTextPrev, IntrastatStatus, InvoiceStatus As Object
@@ -114,21 +114,25 @@ Namespace SessionState
         Public LookupPrefix4, LookupPrefix5, LookupPrefix6, LookupPrefix7, LookupPrefix8, LookupReferencePrefix, LookupSeries, LookupSortField As Object
         Public LookupTable, LookupTitle, LookupType, MastroParam2, MastroParam3, MastroParam4, MastroParam5, MastroParam6 As Object
         Public MastroParam7, MastroParam8, MaxAmount, MaxCompanyLevel, MenuBackColorCode, MinAmount, MinimumNumber, MinimumTotal As Object
-        Public MinimumValue, MMqo4libsoi, ModuloCorrente, MonthFormat, MsgRecConfirmDelete, MsgRecConfirmDeleteRows, MsgRecDelete, MsgRecDeleteRows As Object
-        Public MsgRecInsert, MsgRecUpdate, msgResult, MsgRiordinaConfirm, nfi, NomeSfondoMaschere, NomeTabella_Causali, NomeTabella_CDC As Object
+        Public MinimumValue, MMqo4libsoi, ModuloCorrente, MsgRecConfirmDelete, MsgRecConfirmDeleteRows, MsgRecDelete, MsgRecDeleteRows As Object
+        Public MsgRecInsert, MsgRecUpdate, msgResult, MsgRiordinaConfirm, NomeSfondoMaschere, NomeTabella_Causali, NomeTabella_CDC As Object
         Public NomeTabella_COMM, NomeTabella_Extra, NomeTabella_RIGHE, NomeTabella_TAB_LISTINI_COMM, NomeTabella_TESTATE, NomeTabella_TRIT, NotaRiga, Note As Object
         Public nr_days_to_go, nr_type_ver, ObsoletePrefix, OfficeName, OperationCode, OrderNote As Object
         ''' <summary>Format the number fields and navigators pass to ToString (Nothing: the plain number).</summary>
         Public NumberFormat As String
+        ''' <summary>Formats other numbers pass to ToString, set nowhere (Nothing: the plain number).</summary>
+        Public ASTERISCHI, fmtZeroDecimali, MonthFormat, ProgressFormat, ProtocolFormat, RecordCountFormat, usaFmtImp, VarFormatTotDoc As String
+        ''' <summary>Number format the progress dialog passes to ToString (Nothing: the current culture).</summary>
+        Public nfi As IFormatProvider
         ''' <summary>Format provider the navigators pass to ToString (Nothing: the current culture).</summary>
         Public NumberCulture As IFormatProvider
         Public PageCount, PanelLeft, Param10, Param11, Param4, Param5, Param6, Param7 As Object
         Public Param8, Param9, ParameterText40, ParentLeft, PATH_ALARM, PathCliente, PaymentStatus, PendingCommand As Object
         Public PendingInvoiceStatus, PeriodEndDate, PeriodEndText, Periodicita, Periodicity, PeriodMode, PeriodPageImagePath, PermitCode As Object
-        Public PictureId, PnLeft, PrimaryTablePath, ProgressFormat, ProspectPrefix, ProtocolFormat, psCAP, psCodFisc As Object
+        Public PictureId, PnLeft, PrimaryTablePath, ProspectPrefix, psCAP, psCodFisc As Object
         Public psEmail, psIndir, psngErrore, psPartIva, psProv, psRagSoc2, psTel, pubCategoriaAnagrafica As Object
         Public pubColor_1, pubColor_2, pubColor_3, pubColor_4, pubColor_5, pubColor_6, pubColor_7, pubColor_8 As Object
-        Public pubEsc_Modificati, pubMDIForeColor, PurchaseVatKey, QuaternaryTablePath, QuinaryTablePath, RangeFrom, RangeTo, RecordCountFormat As Object
+        Public pubEsc_Modificati, pubMDIForeColor, PurchaseVatKey, QuaternaryTablePath, QuinaryTablePath, RangeFrom, RangeTo As Object
         Public RecordKey, RecoveryCompanyCode, RepeatFlag, ReportExportPath, ReportOption, ReportTertiaryTable, ReportTitle, rimbor_ru_AziOrigine As Object
         Public RivalsaDescription1, ru_Clausola, ru_CodArr, ru_DaRig, ru_Riga, ru_Tipo, ru_Utente, rua_pegTipoDoc As Object
         Public SalesVatKey, SavedFormLeft, ScreenInfo, SearchColumn1, SearchColumn2, SearchColumn3, SearchColumn4, SearchColumn5 As Object
@@ -141,7 +145,7 @@ Namespace SessionState
         Public TipoEntitaClienti1, TipoEntitaClienti2, TipoEntitaClienti3, TipoEntitaClienti4, TipoEntitaClienti5, TipoEntitaClienti6, TipoEntitaClienti7, TipoEntitaConto As Object
         Public TipoMenuSelezionato, TitleNote, TodayText, TodayText2, TodayText3, TodayText4, TodayText5, TodayText6 As Object
         Public TransformLabel, TypeFilter1, TypeFilter2, TypeFilter3, TypeFilter4, TypeFilter5, TypeFilter6, TypeFilter7 As Object
-        Public TypeFilter8, usaFmtImp, UserLevel, VarFormatTotDoc, vcDEFAULT, vcEXTRA, vcEXTRA2, vcNascondi As Object
+        Public TypeFilter8, UserLevel, vcDEFAULT, vcEXTRA, vcEXTRA2, vcNascondi As Object
         Public vcOUT, Whr_From, Whr_ggBegin, Whr_ggEnd, Whr_ke, Whr_Parz, Whr_RegApp, Whr_To As Object
         Public WIN_TP_CERCO, WIN_TP_CERCO1, WIN_TP_CERCO2, WIN_TP_CERCO3, WIN_TP_CERCO4, WIN_TP_CERCO5, WIN_TP_PRIMAC, WIN_TP_SECONDC As Object
         Public WindowStyle, WorkDate, WorkFilePath, WorkingDate As Object
