@@ -44,14 +44,10 @@ Public Class Issue22_PagesTests
         Directory.Delete(dir, True)
     End Sub
 
-    Private Shared Sub Click(b As Control)
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {EventArgs.Empty})
-    End Sub
-
     ' Clicks the main window's button, then each button of the page it shows: per button the
     ' screens it opened (each closed) and the texts of the messages it showed.
     Private Function ClickEach(Of T As Form)(mainButton As Control, buttons As Func(Of T, Control())) As List(Of (Screens As List(Of String), Messages As List(Of String)))
-        Click(mainButton)
+        Issue5_MainMenuTests.Click(mainButton)
         Dim page As T = menu.MdiChildren.OfType(Of T).Single()
         Dim result As New List(Of (List(Of String), List(Of String)))
         For Each b In buttons(page)
@@ -64,7 +60,7 @@ Public Class Issue22_PagesTests
                                        Next
                                    End Sub
                 watch.Start()
-                result.Add((CoreTests.RunEntry(Sub() Click(b), AddressOf CoreTests.CloseForm), messages))
+                result.Add((CoreTests.RunEntry(Sub() Issue5_MainMenuTests.Click(b), AddressOf CoreTests.CloseForm), messages))
             End Using
         Next
         Return result

@@ -16,7 +16,7 @@ Public Class Issue5_MainMenuTests
         FileServices.FileSetup.rll_setfile()
     End Sub
 
-    Private Shared Sub Click(b As Control)
+    Friend Shared Sub Click(b As Control)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {EventArgs.Empty})
     End Sub
 
