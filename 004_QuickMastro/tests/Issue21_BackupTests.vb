@@ -53,8 +53,12 @@ Public Class Issue21_BackupTests
                             shownCompany = r.cmbListaAziende.Text
                             r.cmdRestore.PerformClick()
                         ElseIf f.Text = "Open" Then
-                            f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = archive
-                            f.Controls.OfType(Of Button).First(Function(c) c.Text = "Open").PerformClick()
+                            ' The archive's folder first, then its name: Mono's dialog takes no full path
+                            ' while it shows its Desktop (the folder it remembers from an earlier run).
+                            For Each typed In {Path.GetDirectoryName(archive), Path.GetFileName(archive)}
+                                f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = typed
+                                f.Controls.OfType(Of Button).First(Function(c) c.Text = "Open").PerformClick()
+                            Next
                         End If
                         Return True
                     End Function)
