@@ -121,4 +121,40 @@ Public Class Issue5_VatPageTests
             Assert.Empty(Run(page, b.Name, "", ""))
         Next
     End Sub
+
+    ' Issue 31, reverse charge, as the page opens it: two received invoices as the telematic services'
+    ' supply unpack writes them (frm_FTE_ServiziTelematici.3.vb), a search of March lists the March one
+    ' (and the count row), and the XML button opens the e-invoice screen on the invoice selected in column 0.
+    <Fact>
+    Public Sub ReverseChargeListsThePeriodsInvoiceAndOpensItsXml()
+        Dim S = Function(n As Integer) Resources2.StringTable.GetString2(n)
+        For Each r In {({"15/03/2024", "1", "IT01234567890_00001.xml"}), ({"20/05/2024", "2", "IT01234567890_00002.xml"})}
+            Data.BatchRunner.OpenAltFileWithRetry(S(70))
+            Apollo.ApolloAPI.sx_AppendBlank()
+            For Each v In {(949448, r(0)), (870062, r(1)), (949428, r(2)), (490636, "1"), (113424, "F1"), (949466, S(16796)), (949406, S(903598))}
+                Apollo.ApolloAPI.sx_Replace(S(v.Item1), 1024, v.Item2)
+            Next
+            Apollo.ApolloAPI.sx_Commit() : Apollo.ApolloAPI.sx_CloseAll()
+        Next
+        Dim rows As New List(Of String), xml As QuickMastro.frm_FT_CREA_XML_15 = Nothing
+        CoreTests.RunEntry(AddressOf page.btnInversioneContabile.PerformClick,
+            Function(f)
+                Dim rc = TryCast(f, QuickMastro.frm_FTE_InversioneContabile)
+                If rc Is Nothing Then xml = TryCast(f, QuickMastro.frm_FT_CREA_XML_15) : Return CoreTests.CloseForm(f)
+                Try
+                    rc.mskData1.Text = "01/03/2024" : rc.mskData2.Text = "31/03/2024"
+                    rc.cmdFiltro.PerformClick()
+                    For i = 0 To rc.dgvGriglia.RowCount - 1
+                        rows.Add(rc.dgvGriglia.TextMatrix(i, 1) & "|" & rc.dgvGriglia.TextMatrix(i, 2) & "|" & rc.dgvGriglia.TextMatrix(i, 19))
+                    Next
+                    GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(rc.dgvGriglia, {New DataGridViewCellEventArgs(0, 0)})
+                    rc.cmdXML.PerformClick()
+                Finally
+                    rc.Close()
+                End Try
+                Return True
+            End Function)
+        Assert.Equal({"|15/03/2024|IT01234567890_00001.xml", "1||"}, rows)
+        Assert.Equal(("1", "IT01234567890_00001.xml", True), (xml.PubNumFattura, xml.pubFileXML_Imported, xml.pubIsInversione))
+    End Sub
 End Class

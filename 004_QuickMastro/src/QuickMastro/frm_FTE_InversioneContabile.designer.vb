@@ -1,4 +1,5 @@
 Namespace QuickMastro
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frm_FTE_InversioneContabile
 	Inherits System.Windows.Forms.Form
 
