@@ -55,6 +55,42 @@ Public Class Issue5_MainMenuTests
         End Try
     End Sub
 
+    ' Ordini/Preventivi: the choice's first half opens the sales-document list on orders, the second on
+    ' quotes (the list's title once its period is given); closing the choice opens nothing.
+    <Fact>
+    Public Sub OrdersQuotesButtonOpensTheListInTheChosenMode()
+        SessionState.AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Screen.PrimaryScreen}
+        Dim menu As QuickMastro.frm__MainMenu = SessionState.AppState.MainMenuForm
+        Try
+            For Each c In {(1, GetString2(921210) & "1"), (2, GetString2(226886) & "1"), (27, Nothing)}
+                Dim title As String = Nothing
+                Dim seen = CoreTests.RunEntry(Sub() Click(menu.btnOrdiniPrev),
+                    Function(f)
+                        Dim q = TryCast(f, ChoiceDialog.ChoiceDialogForm), p = TryCast(f, QuickMastro.frm_AskDataPeriodo)
+                        If q IsNot Nothing Then
+                            If c.Item1 = 27 Then q.Close() Else If c.Item1 = 1 Then q.Button1.PerformClick() Else q.Button2.PerformClick()
+                        ElseIf p IsNot Nothing Then
+                            p.mskData.Text = "01/01/2025" : p.mskData2.Text = "31/12/2025" : p.AcceptButton.PerformClick()
+                        Else ' the list loads on activation (raised here: Xvfb has no window manager to activate it)
+                            Try
+                                GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {EventArgs.Empty})
+                                title = f.Text
+                            Finally
+                                f.Close()
+                            End Try
+                        End If
+                        Return True
+                    End Function)
+                Assert.Equal(c.Item2, title)
+                Assert.Equal(c.Item1 <> 27, seen.Contains("App.VatRegister.InvoiceExportForm"))
+            Next
+        Finally
+            menu.Dispose()
+            sx_CloseAll()
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
     ' Resetting the model company's archives (once confirmed) empties its name and counters and
     ' leaves the 13 blank monthly records of the VAT table; the settings are read again.
     <Fact>

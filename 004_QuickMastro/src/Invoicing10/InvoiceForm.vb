@@ -41,7 +41,7 @@ Partial Friend Class InvoiceForm
     Private TertiaryPrefix As String
     Private SecondaryPrefix As String
     Private QuaternaryPrefix As String
-    Private ReferenceIds() As String
+    Private ReferenceIds(300) As String
     Private _selectedRowIndex As Integer
     Private _documentNumber As String
     Private _customerRef As String

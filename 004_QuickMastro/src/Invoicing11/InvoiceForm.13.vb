@@ -12,7 +12,7 @@ Namespace Invoicing11
     Partial Friend Class InvoiceForm
         Inherits Form
 
-        Private Codicezzz As String(,)
+        Private Codicezzz(150, 10) As String
 
         Public Sub LoadDocumentRows(ByVal cliente As String, ByVal datada As String, ByVal dataa As String, ByRef vettoreDocu As Object, ByRef vettoreProtocollo As Object, ByVal SoloFatturabili As Boolean)
             'VettoreDocu viene caricato con i numeri dei documenti generati (per ristampare, saperne il numero va caricato poi nella lista seleziona-documento)

@@ -7,7 +7,7 @@ Namespace Invoicing4
 Partial Friend Class InvoiceForm
     Inherits System.Windows.Forms.Form
 
-    Dim _detailRows(,) As String
+    Dim _detailRows(1480, 3) As String
 
 
     ''' <summary>

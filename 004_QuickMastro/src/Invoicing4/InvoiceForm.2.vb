@@ -30,7 +30,6 @@ Partial Friend Class InvoiceForm
     Public HasWithholding As Boolean = False
     Public IsViewOnly As Boolean = False
     Public IsInsertMode As Boolean = False
-    Private _isFormInitialized As Boolean = False
     Public ClientName As String = ""
     Public IsAttachmentPending As Boolean = False
     Public IsPriceListEnabled As Boolean = False
@@ -102,8 +101,8 @@ Partial Friend Class InvoiceForm
         Me.Text = Resources2.StringTable.GetString2(87740) & ModeIndex.ToString()
         If IsViewOnly Then
         Else
-            ' The flag keeps the form from being initialized a second time.
-            If Not _isFormInitialized Then InitializeForm()
+            ' A document loaded by SetModCancella (delete mode) is not initialized again.
+            If Not IsDeleteMode Then InitializeForm()
             If _hasDecimalAmounts Then
                 Dim changeDialog As New CashChangeForm.CashChangeDialog()
                 With changeDialog

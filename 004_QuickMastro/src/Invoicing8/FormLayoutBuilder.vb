@@ -5,10 +5,10 @@ Namespace Invoicing8
 ''' <summary>
 ''' Builds the controls of a form whose designer layout (InitializeComponent) was lost: every
 ''' declared control field that is still Nothing is created (WithEvents ones through their property,
-''' so the Handles clauses are wired), status labels go into the status strip, tab pages into the
-''' tab control, and the other controls into the next container declared after them (the order the
-''' upgraded designers declare them in), laid out in rows. What is left goes on the form, which
-''' scrolls.
+''' so the Handles clauses are wired), status labels and tab pages into the next status strip and
+''' tab control declared after them, and the other controls into the next group box or panel
+''' declared after them (the order the upgraded designers declare them in), laid out in rows. The
+''' group boxes, panels and what is left go on the form (or the first tab page), which scrolls.
 ''' </summary>
 Friend Module FormLayoutBuilder
     Public Sub Build(form As Form)
@@ -19,9 +19,12 @@ Friend Module FormLayoutBuilder
             If t.IsAbstract OrElse GetType(Form).IsAssignableFrom(t) OrElse f.GetValue(form) IsNot Nothing Then Continue For
             If Not (GetType(Control).IsAssignableFrom(t) OrElse GetType(ToolStripItem).IsAssignableFrom(t) OrElse t Is GetType(ToolTip)) Then Continue For
             Dim item As Object = Activator.CreateInstance(t)
+            If TypeOf item Is DataGridView Then ' a row's width (the forms size columns from it: Width / 7 - 60) and a handle, so that
+                CType(item, Control).Width = 744 : CType(item, Control).CreateControl() ' rows added make a cell current (Mono does only once it exists)
+            End If
             Dim viaProperty As AccessedThroughPropertyAttribute = f.GetCustomAttribute(Of AccessedThroughPropertyAttribute)()
             If viaProperty IsNot Nothing Then
-                form.GetType().GetProperty(viaProperty.PropertyName, flags).SetValue(form, item)
+                form.GetType().GetProperty(viaProperty.PropertyName, flags Or BindingFlags.DeclaredOnly).SetValue(form, item)
             Else
                 f.SetValue(form, item)
             End If
@@ -30,32 +33,34 @@ Friend Module FormLayoutBuilder
         Next
         Dim strip As StatusStrip = made.OfType(Of StatusStrip)().FirstOrDefault()
         Dim tabs As TabControl = made.OfType(Of TabControl)().FirstOrDefault()
-        Dim pending As New List(Of Control)
+        Dim pending As New List(Of Control), top As New List(Of Control), items As New List(Of ToolStripItem), pages As New List(Of TabPage)
         For Each item As Object In made
             If TypeOf item Is ToolStripItem Then
-                If strip IsNot Nothing Then strip.Items.Add(CType(item, ToolStripItem))
+                items.Add(CType(item, ToolStripItem))
             ElseIf TypeOf item Is TabPage Then
-                If tabs IsNot Nothing Then tabs.TabPages.Add(CType(item, TabPage)) Else pending.Add(CType(item, Control))
-            ElseIf TypeOf item Is StatusStrip OrElse TypeOf item Is TabControl Then
-                ' the first of each is placed below; a second copy declared under another name stays off the form
+                If tabs IsNot Nothing Then pages.Add(CType(item, TabPage)) Else pending.Add(CType(item, Control))
+            ElseIf TypeOf item Is StatusStrip Then ' the first strip and tab control go on the form below; a copy declared under another name stays off it
+                CType(item, StatusStrip).Items.AddRange(items.ToArray()) : items.Clear()
+            ElseIf TypeOf item Is TabControl Then
+                CType(item, TabControl).TabPages.AddRange(pages.ToArray()) : pages.Clear()
+            ElseIf TypeOf item Is GroupBox OrElse TypeOf item Is Panel Then
+                Arrange(CType(item, Control), pending) : pending.Clear() : top.Add(CType(item, Control))
             ElseIf TypeOf item Is Control Then
-                Dim c As Control = CType(item, Control)
-                If (TypeOf c Is GroupBox OrElse TypeOf c Is Panel) AndAlso pending.Count > 0 Then
-                    Arrange(c, pending)
-                    pending.Clear()
-                End If
-                pending.Add(c)
+                pending.Add(CType(item, Control))
             End If
         Next
+        top.AddRange(pending)
+        If strip IsNot Nothing Then strip.Items.AddRange(items.ToArray())
+        If tabs IsNot Nothing Then tabs.TabPages.AddRange(pages.ToArray())
         form.SuspendLayout()
         form.AutoScroll = True
         If form.ClientSize.Width < 800 Then form.ClientSize = New Size(800, 600)
         If tabs IsNot Nothing Then
             tabs.Dock = DockStyle.Fill
-            If tabs.TabPages.Count > 0 Then Arrange(tabs.TabPages(0), pending) Else Arrange(form, pending)
+            If tabs.TabPages.Count > 0 Then Arrange(tabs.TabPages(0), top) Else Arrange(form, top)
             form.Controls.Add(tabs)
         Else
-            Arrange(form, pending)
+            Arrange(form, top)
         End If
         If strip IsNot Nothing Then form.Controls.Add(strip)
         form.ResumeLayout(False)

@@ -101,12 +101,31 @@ Partial Public Class frm__MainMenu
     ''' <summary>Sales documents, as the old launcher's btnRegVenditeFatturazione.</summary>
     Private Sub OpenSalesDocuments(ByVal sender As Object, ByVal e As MouseEventArgs) Handles btnDocVendita.ClickButtonArea
         If EsisteTaskAttivo() Then Exit Sub
+        OpenSalesDocumentList(Resources2.StringTable.GetString2(54278))
+    End Sub
+
+    ''' <summary>Sales orders or quotes: the button's two halves are offered as the launcher offers a choice
+    ''' (ChoiceDialogForm); the list opens in the mode chosen, and a close without a choice opens nothing.</summary>
+    Private Sub OpenOrdersOrQuotes(ByVal sender As Object, ByVal e As MouseEventArgs) Handles btnOrdiniPrev.ClickButtonArea
+        If EsisteTaskAttivo() Then Exit Sub
+        Dim halves() As String = btnOrdiniPrev.Text.Split(" "c)(0).Split("/"c)
+        Dim f As New ChoiceDialog.ChoiceDialogForm
+        f.ShowMessage(btnOrdiniPrev.Text, 500, 2, 140, 40, halves(0), halves(1))
+        f.ShowDialog()
+        Dim choice As Integer = f.Result
+        f.Close()
+        If choice = 1 Then OpenSalesDocumentList(Resources2.StringTable.GetString2(50548))
+        If choice = 2 Then OpenSalesDocumentList(Resources2.StringTable.GetString2(50566))
+    End Sub
+
+    ''' <summary>The sales-document list (App.VatRegister.InvoiceExportForm) in the given mode, made as the launcher makes it.</summary>
+    Private Sub OpenSalesDocumentList(mode As String)
         Dim f As New Global.App.VatRegister.InvoiceExportForm
         f._vatNumberFilter = SessionState.AppState.DisplayFooterText
         f.DateStamp = SessionState.AppState.PeriodEndText
-        f._exportFileName = Resources2.StringTable.GetString2(54278)
+        f._exportFileName = mode
         f.ActionMode2 = 1
-        f.SetReportMode(Resources2.StringTable.GetString2(54278))
+        f.SetReportMode(mode)
         f.ShowDialog(Me)
     End Sub
 

@@ -1,0 +1,77 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Apollo.ApolloAPI
+Imports SessionState
+
+' Issue 30: the document forms the sales-document list opens for a row (orders, quotes, invoices and the
+' 54286 register), made and opened the way the list makes them, over a company folder.
+<Collection("AppState")>
+Public Class Issue30_SalesDocumentsTests
+    Implements IDisposable
+    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i30_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+    Private Shared ReadOnly G As Func(Of Integer, String) = Function(n) Resources2.StringTable.GetString2(n)
+
+    ' The main window made as RunStartup makes it; the working date as the start's date dialog sets it; a
+    ' company year across two calendar years (in a one-year company the order and quote forms filter their
+    ' table by an expression made of hidden strings).
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+        Directory.CreateDirectory(_dir & "AZ1")
+        AppState.ClientCode = _dir : AppState.ClientRegion = "" : AppState.SpacerTwenty = "AZ1"
+        FileServices.FileSetup.rll_setfile()
+        AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Screen.PrimaryScreen}
+        AppState.ScreenInfo = AppState.MainMenuForm
+        AppState.CurrentDateTimeText = "20/03/2025" : AppState.AccountingDate = "20/03/2025" : AppState.LastRunStamp = "20/03/2025"
+        AppState.CurrencyCode = "01/07/2024" : AppState.CurrencySymbol = "30/06/2025" : AppState.ClientNote = "25"
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        AppState.MainMenuForm.Dispose()
+        sx_CloseAll()
+        Try : Directory.Delete(_dir, True) : Catch : End Try
+    End Sub
+
+    ' One document record, sought by its number (tag 30350 on field 29616, as the forms' tables are opened).
+    Private Shared Sub Fill(table As String, ParamArray rec() As String)
+        sx_Use(table, "F", 0, 3)
+        sx_AppendBlank()
+        For i = 0 To rec.Length - 1 Step 2
+            sx_Replace(rec(i), 1024, rec(i + 1))
+        Next
+        sx_IndexTag(0, G(30350), G(29616))
+        sx_Commit()
+        sx_CloseAll()
+    End Sub
+
+    ' Each form, opened on number 5 (8 for InvoiceEntry4) of register 1 through SetModCancella and then
+    ' shown, holds the document: customer, name, date and its line. The documents carry the field names
+    ' the forms' writers use (number formatted as they format it); InvoiceEntry4's loader reads names of its
+    ' own that no writer of the program writes, so its document carries those.
+    <Fact>
+    Public Sub EachDocumentFormOpensTheListedDocument()
+        Dim doc = Function(number As String) {G(29616), number, G(29648), "C001", G(29926), "ROSSI SRL", G(29676), "15/03/2025", G(29806) & 1.ToString(G(498)), "ART1         Articolo uno"}
+        Fill(AppState.ReportExtraColumnBE, doc(5.ToString(G(894))))
+        Fill(AppState.TertiaryScanSource, doc(5.ToString(G(894))))
+        Fill(AppState.ReportExtraColumnAD, doc(5.ToString(G(894))))
+        Fill(AppState.ReportExtraColumnAE, doc("5"))
+        Fill(AppState.ReportExtraColumnAE, G(29616), 8.ToString(G(894)), "CODICE_CONTO", 8.ToString(G(894)), "NOME_CONTO", "C001", "DESK_CONTO", "ROSSI SRL", "DATADOC", "15/03/2025", G(29806) & 1.ToString(G(498)), "ART1         Articolo uno")
+        Dim forms As New Collections.Generic.List(Of Func(Of Object)) From {
+            Function() New Invoicing11.InvoiceForm With {.DocumentType2 = "5", .ActionKind = 1},
+            Function() New Invoicing9.InvoiceForm With {.FormattedNumber = "5", .SearchMode = 1},
+            Function() New Invoicing4.InvoiceForm With {.InvoiceNumber = "5", .ModeIndex = 1},
+            Function() New Invoicing10.InvoiceForm With {.InvoiceNumber = "5", .ActionMode = 1},
+            Function() New InvoiceEntry4.InvoiceForm With {.InvoiceNumber = "8", .OperationMode = 1}}
+        For Each make In forms
+            Dim f As Object = Nothing, shown As String = Nothing
+            CoreTests.RunEntry(Sub()
+                                   f = make()
+                                   If f.SetModCancella() Then f.ShowDialog()
+                               End Sub,
+                               Function(w)
+                                   If w Is f Then shown = f.txtCliente.Text & "|" & f.mskDeskConto.Text & "|" & f.txtDataDoc.Text & "|" & f.flexFatture.TextMatrix(0, 1)
+                                   Return CoreTests.CloseForm(w)
+                               End Function)
+            Assert.Equal(f.GetType().FullName & ":C001|ROSSI SRL|15/03/2025|Articolo uno", f.GetType().FullName & ":" & shown)
+        Next
+    End Sub
+End Class
