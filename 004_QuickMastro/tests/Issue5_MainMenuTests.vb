@@ -26,6 +26,7 @@ Public Class Issue5_MainMenuTests
         SessionState.AppState.MainMenuForm = New QuickMastro.frm__MainMenu()
         Dim menu As QuickMastro.frm__MainMenu = SessionState.AppState.MainMenuForm
         menu.Location = New Drawing.Point(1, 1) ' the main window's Move records its screen
+        SessionState.AppState.PaddedSpacer = "ALFA SRL" : SessionState.AppState.KeyInput = "15/03/2024" ' company and working date, as the start reads them (the e-invoice services screen shows them)
         Try
             Dim entries As New Collections.Generic.List(Of (Action, String)) From {
                 (AddressOf menu.CreazioneAziendaToolStripMenuItem.PerformClick, "VatDeclarationForms.VatOptionsForm"),

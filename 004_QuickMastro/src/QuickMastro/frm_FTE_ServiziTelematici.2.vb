@@ -58,7 +58,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 			Me.Left = AppState.MainMenuForm.pubMainScreen.Bounds.Left + 5
 		End If
 	End Sub
-	Private Sub HandleFormLoad(sender As Object, e As EventArgs)
+	Private Sub HandleFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
 
 
 		AnnoFTE = "FTE_" & AppState.ArchiveKey
@@ -86,6 +86,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 
 		RewriteMatchedRecords()
 
+		AppState.BillToAddress = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AnnoFTE & Path.DirectorySeparatorChar
 		If Directory.Exists(clsGlobalProxy.pubDownloadPath) = False Then
 			Directory.CreateDirectory(clsGlobalProxy.pubDownloadPath)
 		End If
@@ -110,6 +111,8 @@ Partial Public Class frm_FTE_ServiziTelematici
 		' This puts Button2 first in the dialog's tab order.
 		MascheraDiLogin.Button2.TabIndex = 0
 		MascheraDiLogin.ShowDialog(Me)
+		' Mono enables the windows a dialog disabled only when it is closed, not when it hides itself.
+		Me.Enabled = True
 
 		' A Result other than 1, 2 or 27 leaves IsBusy as it was, which is False unless set
 		' before.
@@ -122,7 +125,8 @@ Partial Public Class frm_FTE_ServiziTelematici
 
 
 		If MascheraDiLogin.Result = 27 Then
-			Me.Close()
+			' Closed once Load has ended: a form closed inside its Load still opens under Mono.
+			Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
 		Else
 
 			Dim myd As Date

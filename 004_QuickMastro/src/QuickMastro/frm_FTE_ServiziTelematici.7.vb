@@ -388,7 +388,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 
     End Sub
 
-    Private Sub OnRefreshClick2(sender As Object, e As EventArgs)
+    Private Sub OnRefreshClick2(sender As Object, e As EventArgs) Handles cmdRicreaEsitiZIP.Click
 
         ImportSupplierFiles()
 

@@ -82,7 +82,7 @@ Partial Public Class frm__MainMenu
         End If
 
         pubActiveForm = New frm_MenuRicercheScade
-        ImpostaActiveForm(btnRegistrazioni.Text)
+        ImpostaActiveForm(btnRicercheMovScade.Text)
     End Sub
 
     Private Sub FocusSearchBox(ByVal sender As Object, ByVal e As System.EventArgs) Handles LabelTrovaFunzione.Click

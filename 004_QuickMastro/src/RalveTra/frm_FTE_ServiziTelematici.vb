@@ -191,11 +191,12 @@ Partial Public Class frm_FTE_ServiziTelematici
 
 	End Sub
 
-	Private Sub TreeViewForniture_NodeMouseClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs)
+	Private Sub TreeViewForniture_NodeMouseClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs) Handles TreeViewForniture.NodeMouseClick
 		SelezionaNodo(e.Node)
 	End Sub
 
 	Private Sub SelezionaNodo(ByVal nodo As TreeNode)
+		CaricaForniture(nodo)
 	End Sub
 
 	Private Sub TreeViewForniture_BeforeSelect(ByVal sender As Object, ByVal e As TreeViewCancelEventArgs)
