@@ -67,7 +67,7 @@ Public Class Issue32_TelematicTests
         Return String.Join(",", Enumerable.Range(0, s.dgwLISTA.RowCount).Select(Function(r) s.dgwLISTA.TextMatrix(r, 1)))
     End Function
 
-    ' Each access mode: two branches of twelve months, the working month of the mode's branch selected
+    ' Each access mode: the year's node, two branches of twelve months, the working month of the mode's branch selected
     ' with its two supplies listed; a click on April lists April's; the screen stays open and usable
     ' (enabled). The download folder is made.
     <Theory>
@@ -77,11 +77,11 @@ Public Class Issue32_TelematicTests
         Dim seen = Open(Sub(q) If button = 1 Then q.Button1.PerformClick() Else q.Button2.PerformClick(),
             Function(s)
                 Dim t = s.TreeViewForniture, month = t.SelectedNode
-                Dim shown = t.Nodes(0).Nodes.Count & "x" & t.Nodes(0).Nodes(1).Nodes.Count & " " & month.Parent.Text & "\" & month.Text & ": " & Supplies(s)
+                Dim shown = t.Nodes(0).Text & " " & t.Nodes(0).Nodes.Count & "x" & t.Nodes(0).Nodes(1).Nodes.Count & " " & month.Parent.Text & "\" & month.Text & ": " & Supplies(s)
                 GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, {New TreeNodeMouseClickEventArgs(month.NextNode, MouseButtons.Left, 1, 0, 0)})
                 Return shown & "; " & t.SelectedNode.Text & ": " & Supplies(s) & "; " & s.Enabled
             End Function)
-        Assert.Equal({"2x12 " & branch & "\marzo: F1,F2; aprile: F3; True", "left open", "closed"}, seen)
+        Assert.Equal({"24 2x12 " & branch & "\marzo: F1,F2; aprile: F3; True", "left open", "closed"}, seen)
         Assert.True(Directory.Exists(dir & "AZ1" & Path.DirectorySeparatorChar & "FTE_24"))
     End Sub
 

@@ -174,7 +174,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 
 
 				Dim intNumAnno As Integer
-				intNumAnno = CInt(Val("FTE_" & AppState.ArchiveKey) + I)
+				intNumAnno = CInt(Val(AppState.ArchiveKey) + I)
 				Dim StrA As String = intNumAnno.ToString("0")
 
 
