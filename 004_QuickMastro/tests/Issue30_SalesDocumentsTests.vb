@@ -73,5 +73,18 @@ Public Class Issue30_SalesDocumentsTests
                                End Function)
             Assert.Equal(f.GetType().FullName & ":C001|ROSSI SRL|15/03/2025|Articolo uno", f.GetType().FullName & ":" & shown)
         Next
+        ' Duplica (the list's way for orders, quotes and 54286) opens the first three on the same document
+        ' as a new copy: its customer and line, the number after the table's last (the number format is the
+        ' placeholder "#894", so number 5 is stored as "5894" and the next one is 5895 so formatted) and today.
+        Dim boxes = {"InvoiceNumberTextBox", "InvoiceNumberBox", "_txtNumFT"}
+        For i = 0 To 2
+            Dim f As Object = forms(i)(), box = boxes(i), shown As String = Nothing
+            CoreTests.RunEntry(Sub() If f.Duplica() Then f.ShowDialog(),
+                               Function(w)
+                                   If w Is f Then shown = f.txtCliente.Text & "|" & f.flexFatture.TextMatrix(0, 1) & "|" & CallByName(f, box, CallType.Get).Text & "|" & f.txtDataDoc.Text
+                                   Return CoreTests.CloseForm(w)
+                               End Function)
+            Assert.Equal(f.GetType().FullName & ":C001|Articolo uno|" & 5895.ToString(G(894)) & "|" & Now.ToString("dd/MM/yyyy"), f.GetType().FullName & ":" & shown)
+        Next
     End Sub
 End Class

@@ -70,7 +70,28 @@ Partial Friend Class InvoiceForm
     Private _originalCellText As String = ""
     Private _isDocumentLocked As Boolean = False
 
+    ' As Invoicing10's Duplica: SetModCancella loads the document, then buttons, number (last record's + 1)
+    ' and date switch to a new copy. The delete-mode flag stays set, so Load keeps the loaded copy.
     Public Function Duplica() As Boolean
+        SetModCancella()
+        cmdCancella.Visible = False
+        cmdInsFattura.Visible = True
+        StatusBar1.Items(7).Text = ""
+        Select Case ModeIndex
+            Case 1
+                Data.BatchRunner.ProcessQuinaryBatch3("", True)
+            Case 2
+                Data.BatchRunner.AcquireOrderLock("")
+            Case 3
+                Data.BatchRunner.ProcessQuaternaryBatch("", True)
+            Case 4
+                Data.BatchRunner.RunScanSequence("", True)
+        End Select
+        Apollo.ApolloAPI.sx_GoBottom()
+        _txtNumFT.Text = (Val(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(29616))) + 1).ToString(StringTable.GetString2(894))
+        Apollo.ApolloAPI.sx_Close()
+        txtDataDoc.Text = Now.Day.ToString(FORMATONR3) & "/" & Now.Month.ToString(FORMATONR3) & "/" & Now.Year.ToString(FORMATONR5)
+        Duplica = True
     End Function
 
     Public Sub New()

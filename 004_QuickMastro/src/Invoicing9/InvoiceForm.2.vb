@@ -112,8 +112,28 @@ Partial Friend Class InvoiceForm
 
 #Region "Init Form"
 
+    ' As Invoicing10's Duplica: SetModCancella loads the document, then buttons, number (last record's + 1)
+    ' and date switch to a new copy. The delete-mode flag stays set, so Load keeps the loaded copy.
     Public Function Duplica() As Boolean
-
+        SetModCancella()
+        cmdCancella.Visible = False
+        cmdInsFattura.Visible = True
+        StatusBar1.Items(7).Text = ""
+        Select Case SearchMode
+            Case 1
+                Data.BatchRunner.RunTertiaryScanWithRetry("", True)
+            Case 2
+                Data.BatchRunner.RunQuaternaryScanWithRetry("", True)
+            Case 3
+                Data.BatchRunner.RunQuinaryScanWithRetry("", True)
+            Case 4
+                Data.BatchRunner.RunSenaryScanWithRetry("", True)
+        End Select
+        Apollo.ApolloAPI.sx_GoBottom()
+        InvoiceNumberBox.Text = (Val(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(29616))) + 1).ToString(StringTable.GetString2(894))
+        Apollo.ApolloAPI.sx_Close()
+        txtDataDoc.Text = Now.Day.ToString(FORMATONR3) & "/" & Now.Month.ToString(FORMATONR3) & "/" & Now.Year.ToString(FORMATONR5)
+        Duplica = True
     End Function
 #End Region
 
