@@ -13,6 +13,39 @@ Public Class Issue21_BackupTests
     ' fails the test: both screens close themselves when their workers are done.
     <Fact>
     Public Sub BackupOfACompanyIsRestoredIntoItsEmptiedFolder()
+        BackupEmptyAndRestore({"ACCOUNTS", "MOVES"}, Function(r) r.cmdRestore,
+            Sub(company)
+                For Each table In {"ACCOUNTS", "MOVES"}
+                    sx_Use(company & table & ".DBF", table)
+                    Assert.Equal(3, sx_RecCount())
+                    sx_Go(2)
+                    Assert.Equal(table & "B2", sx_GetString("CODE").Trim)
+                Next
+            End Sub)
+    End Sub
+
+    ' The same with a table for each of two years (named from the year's last two digits, which the
+    ' year restore reads) and "Ripristino Anno" with last year picked: last year's table comes back,
+    ' this year's stays deleted.
+    <Fact>
+    Public Sub YearRestoreGivesBackOnlyThatYearsTables()
+        Dim lastYear = ((Now.Year - 1) Mod 100).ToString("00") & "MOVES", thisYear = (Now.Year Mod 100).ToString("00") & "MOVES"
+        BackupEmptyAndRestore({lastYear, thisYear},
+            Function(r)
+                r.cmbAnnoContabile.SelectedIndex = 1
+                Return r.btnRipristinoAnno
+            End Function,
+            Sub(company)
+                sx_Use(company & lastYear & ".DBF", "LAST")
+                Assert.Equal(3, sx_RecCount())
+                Assert.False(File.Exists(company & thisYear & ".DBF"))
+            End Sub)
+    End Sub
+
+    ' Company AZ1_P with the tables given (three records each) backed up, its tables deleted, the
+    ' archive picked in the restore's file dialog and restored with the button restore gives; then
+    ' check runs on the company folder.
+    Private Shared Sub BackupEmptyAndRestore(tables As String(), restore As Func(Of ArchiveExtractor.MainForm, Button), check As Action(Of String))
         Dim dir As String = Path.Combine(Path.GetTempPath(), "h004bk" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
         Dim company As String = dir & "C/DATI/AZ1_P" & Path.DirectorySeparatorChar
         Directory.CreateDirectory(company)
@@ -20,7 +53,7 @@ Public Class Issue21_BackupTests
         SessionState.AppState.ClientCode = dir & "C" : SessionState.AppState.ClientRegion = "\DATI\" : SessionState.AppState.SpacerTwenty = "AZ1_P"
         FileServices.FileSetup.rll_setfile()
         SessionState.AppState.PathSeparatorPrefix = dir & "C\DATI\"
-        For Each table In {"ACCOUNTS", "MOVES"}
+        For Each table In tables
             sx_Use(company & table & ".DBF", table)
             For Each code In {"A1", "B2", "C3"}
                 sx_AppendBlank() : sx_Replace("CODE", 1024, table & code)
@@ -51,7 +84,7 @@ Public Class Issue21_BackupTests
                         If r IsNot Nothing Then
                             r.cmdSeleziona.PerformClick()
                             shownCompany = r.cmbListaAziende.Text
-                            r.cmdRestore.PerformClick()
+                            restore(r).PerformClick()
                         ElseIf f.Text = "Open" Then
                             ' The archive's folder first, then its name: Mono's dialog takes no full path
                             ' while it shows its Desktop (the folder it remembers from an earlier run).
@@ -65,12 +98,7 @@ Public Class Issue21_BackupTests
             End Using
             Assert.False(late)
             Assert.Equal("AZ1_P", shownCompany)
-            For Each table In {"ACCOUNTS", "MOVES"}
-                sx_Use(company & table & ".DBF", table)
-                Assert.Equal(3, sx_RecCount())
-                sx_Go(2)
-                Assert.Equal(table & "B2", sx_GetString("CODE").Trim)
-            Next
+            check(company)
         Finally
             sx_CloseAll()
             menu.Dispose()

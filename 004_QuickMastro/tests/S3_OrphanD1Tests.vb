@@ -15,10 +15,11 @@ Public Class S3_OrphanD1Tests
     End Sub
 
     ' ETS donations statement (frm_ETS "Comunicazione erogazioni"): an amount typed in the donations
-    ' grid is stored rounded and a negative one as 0; Esci hides the screen.
+    ' grid is stored rounded and a negative one as 0; Esci hides the screen. Its two grids open with
+    ' their columns (3 and 4: their set-up runs on Load).
     <Fact>
     Public Sub EtsDonationsGridAmountsAndExit()
-        Dim amounts As New List(Of String), hidden As Boolean
+        Dim amounts As New List(Of String), hidden As Boolean, columns As Integer()
         Using menu As New QuickMastro.frm_ETS()
             menu.Show()
             Dim b = menu.Controls.OfType(Of Button)().First(Function(x) x.Text.StartsWith("Comunicazione erogazioni"))
@@ -27,7 +28,7 @@ Public Class S3_OrphanD1Tests
                     Dim c = TryCast(f, QuickMastro.frm_ETS_ComunicazErogazioni)
                     If c Is Nothing Then Return CoreTests.CloseForm(f)
                     With c.flexErogazioni
-                        .ColumnCount = 3 : .RowCount = 2
+                        columns = {.ColumnCount, c.flexRimborsi.ColumnCount} : .RowCount = 2
                         .TextMatrix(0, 2) = "12.345" : .TextMatrix(1, 2) = "-5"
                         For r = 0 To 1
                             GetType(DataGridView).GetMethod("OnCellEndEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c.flexErogazioni, {New DataGridViewCellEventArgs(2, r)})
@@ -41,6 +42,7 @@ Public Class S3_OrphanD1Tests
                     Return True
                 End Function)
         End Using
+        Assert.Equal({3, 4}, columns)
         Assert.Equal({" 12.35", "0"}, amounts)
         Assert.True(hidden)
     End Sub

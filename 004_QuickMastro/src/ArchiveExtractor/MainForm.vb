@@ -239,8 +239,8 @@ Partial Friend Class MainForm
     ''' in a single-year restore.
     ''' </summary>
     Private Function DeveEstrarre(entry As IO.Compression.ZipArchiveEntry, prefisso As String) As Boolean
-        ' The first commit holds the two markers below as empty texts (lost), and Contains("") is
-        ' true for every name: an empty marker names no entry, so these two refuse none.
+        ' The first commit holds this routine's markers as empty texts (lost), and Contains("") and
+        ' EndsWith("") are true for every name: an empty marker names no entry, so its tests refuse none.
         If "" <> "" AndAlso entry.Name.ToUpper().Contains("") Then
             Return False
         Else
@@ -248,57 +248,57 @@ Partial Friend Class MainForm
             If "" <> "" AndAlso entry.FullName.Contains("") Then
                 Return False
             Else
-                If chkEscludeAllegati.Checked AndAlso entry.FullName.Contains("") Then
+                If chkEscludeAllegati.Checked AndAlso "" <> "" AndAlso entry.FullName.Contains("") Then
                     Return False
                 Else
                     If prefisso <> "" Then
-                        Dim cartella As String = entry.FullName.Replace(entry.Name, "")
-                        If entry.FullName.Contains("") AndAlso (Not entry.Name.Contains(prefisso & "") Or Not entry.Name.StartsWith(prefisso & "")) Then
+                        Dim cartella As String = entry.FullName.Replace("/", "\").Replace(entry.Name, "")
+                        If "" <> "" AndAlso entry.FullName.Contains("") AndAlso (Not entry.Name.Contains(prefisso & "") Or Not entry.Name.StartsWith(prefisso & "")) Then
                             Return False
                         End If
-                        If cartella.ToUpper().EndsWith("") Or cartella.ToUpper().EndsWith("_P\") Then
+                        If ("" <> "" AndAlso cartella.ToUpper().EndsWith("")) Or cartella.ToUpper().EndsWith("_P\") Then
                             If Not entry.Name.Contains(prefisso & "") Then Return False
                         End If
-                        If cartella.ToUpper().EndsWith("") Or cartella.ToUpper().EndsWith("") Then
+                        If "" <> "" AndAlso (cartella.ToUpper().EndsWith("") Or cartella.ToUpper().EndsWith("")) Then
                             If Not entry.Name.StartsWith(prefisso) Then Return False
                         End If
-                        If cartella.ToUpper().EndsWith("") Or cartella.ToUpper().EndsWith("") Then
+                        If "" <> "" AndAlso (cartella.ToUpper().EndsWith("") Or cartella.ToUpper().EndsWith("")) Then
                             If Not entry.Name.Contains(prefisso & "") Then Return False
                         End If
-                        If cartella.ToUpper().EndsWith("") Or cartella.ToUpper().EndsWith("") Then
+                        If "" <> "" AndAlso (cartella.ToUpper().EndsWith("") Or cartella.ToUpper().EndsWith("")) Then
                             If Not entry.Name.StartsWith(prefisso & "") Then Return False
                         End If
-                        If cartella.ToUpper().EndsWith("") Or cartella.ToUpper().EndsWith("") Then
+                        If "" <> "" AndAlso (cartella.ToUpper().EndsWith("") Or cartella.ToUpper().EndsWith("")) Then
                             If Not entry.Name.Contains(prefisso & "") Then Return False
                         Else
-                            If cartella.ToUpper().Contains("") Then
+                            If "" <> "" AndAlso cartella.ToUpper().Contains("") Then
                                 If Not cartella.ToUpper().Contains("" & prefisso) Then Return False
                             End If
                         End If
-                        If cartella.ToUpper().EndsWith("") Or cartella.ToUpper().EndsWith("") Then
+                        If "" <> "" AndAlso (cartella.ToUpper().EndsWith("") Or cartella.ToUpper().EndsWith("")) Then
                             If Not entry.Name.Contains(prefisso & "") Then Return False
                         Else
-                            If cartella.ToUpper().Contains("") Then
+                            If "" <> "" AndAlso cartella.ToUpper().Contains("") Then
                                 If Not cartella.ToUpper().Contains("" & prefisso) Then Return False
                             End If
                         End If
-                        If cartella.ToUpper().EndsWith("") Or cartella.ToUpper().EndsWith("") Then
+                        If "" <> "" AndAlso (cartella.ToUpper().EndsWith("") Or cartella.ToUpper().EndsWith("")) Then
                             If Not entry.Name.Contains(prefisso & "") Then Return False
                         Else
-                            If cartella.ToUpper().Contains("") Then
+                            If "" <> "" AndAlso cartella.ToUpper().Contains("") Then
                                 If Not cartella.ToUpper().Contains("" & prefisso) Then Return False
                             End If
                         End If
                     End If
                     If chkEscludiCespiti.Checked Then
-                        If entry.FullName.Contains("") Or entry.FullName.Contains("") Then Return False
+                        If "" <> "" AndAlso (entry.FullName.Contains("") Or entry.FullName.Contains("")) Then Return False
                     End If
                     ' With a year prefix, the entries tested below are left out unless
                     ' chkForzaRipresaCT is checked. Without a prefix, they are left out only when
                     ' chkEscludereCT is checked.
                     If Not (chkForzaRipresaCT.Checked And prefisso <> "") Then
                         If chkEscludereCT.Checked Or prefisso <> "" Then
-                            If entry.FullName.Contains("") Or entry.FullName.Contains("") Then Return False
+                            If "" <> "" AndAlso (entry.FullName.Contains("") Or entry.FullName.Contains("")) Then Return False
                         End If
                     End If
                     ' An entry whose name is found in m_listaFile can still be dropped by
@@ -306,7 +306,7 @@ Partial Friend Class MainForm
                     ' there is always extracted.
                     If indice >= 0 Then
                         Dim cmd As Boolean = False
-                        If entry.Name.ToUpper().EndsWith("") Or entry.Name.ToUpper().EndsWith("") Or entry.Name.ToUpper().EndsWith("") Then
+                        If "" <> "" AndAlso (entry.Name.ToUpper().EndsWith("") Or entry.Name.ToUpper().EndsWith("") Or entry.Name.ToUpper().EndsWith("")) Then
                             cmd = True
                         End If
                         If chkEscludiXML.Checked AndAlso cmd Then
@@ -810,11 +810,11 @@ Partial Friend Class MainForm
                         zip.Password = txtPassword.Text.Trim()
                     End If
                     For Each entry As ICSharpCode.SharpZipLib.Zip.ZipEntry In zip
-                        Dim nomeAzienda As String = entry.Name.Replace(rootexttract, "").ToUpper
+                        Dim nomeAzienda As String = entry.Name.Replace("/", "\").Replace(rootexttract, "").ToUpper
 
                         Dim idx_p = nomeAzienda.IndexOf("_P\")
                         If idx_p > 0 Then
-                            nomeAzienda = nomeAzienda.Substring(0, idx_p + 4)
+                            nomeAzienda = nomeAzienda.Substring(0, idx_p + 3)
                         End If
 
                         If nomeAziendaDest = "" Then

@@ -14,7 +14,7 @@ Partial Public Class frm_ETS_ComunicazErogazioni
 #End Region
 
 #Region "PRIMITIVE DI FORM"
-    Private Sub InitializeGrids()
+    Private Sub InitializeGrids() Handles MyBase.Load
         With Me.flexErogazioni
             Dim fontSize As Integer = 9
             .SetGridStyle = 3
