@@ -156,7 +156,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         ' Column 0 is stored upper-cased and trimmed.
         If e.ColumnIndex = 0 Then
             Dim Value As String = gridIBAN.TextMatrix(rig, 0).ToUpper.Trim
-            gridIBAN.TextMatrix(rig, 0) = Value
+            If gridIBAN.TextMatrix(rig, 0) <> Value Then gridIBAN.TextMatrix(rig, 0) = Value
         End If
         If e.ColumnIndex = 1 Then
             Dim Value As String = gridIBAN.TextMatrix(rig, 1).ToUpper.Trim
@@ -175,7 +175,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         Dim rig As Integer = e.RowIndex
         If e.ColumnIndex = 0 Then
             Dim Value As String = gridCodiceValore.TextMatrix(rig, 0).ToUpper.Trim
-            gridCodiceValore.TextMatrix(rig, 0) = Value
+            If gridCodiceValore.TextMatrix(rig, 0) <> Value Then gridCodiceValore.TextMatrix(rig, 0) = Value
         End If
         If e.ColumnIndex = 1 Then
             Dim Value As String = gridCodiceValore.TextMatrix(rig, 1).ToUpper.Trim
@@ -215,7 +215,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         ' Results come back only through SessionState: the code goes to column c, the description
         ' to column c + 1.
         SessionState.AppState.CurrentDescription = SessionState.AppState.CurrentDescription.TrimEnd()
-        GRD.TextMatrix(R, c) = SessionState.AppState.CurrentCode
+        If GRD.TextMatrix(R, c) <> SessionState.AppState.CurrentCode Then GRD.TextMatrix(R, c) = SessionState.AppState.CurrentCode
         GRD.TextMatrix(R, c + 1) = SessionState.AppState.CurrentDescription
     End Sub
     Private Sub OnModPagCellChanged(sender As Object, e As DataGridViewCellEventArgs) Handles gridModPag.CellValueChanged
@@ -253,7 +253,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         End If
         dt.Close()
         SessionState.AppState.CurrentDescription = SessionState.AppState.CurrentDescription.TrimEnd()
-        GRD.TextMatrix(R, c) = SessionState.AppState.CurrentCode
+        If GRD.TextMatrix(R, c) <> SessionState.AppState.CurrentCode Then GRD.TextMatrix(R, c) = SessionState.AppState.CurrentCode
         GRD.TextMatrix(R, c + 1) = SessionState.AppState.CurrentDescription
     End Sub
     Private Sub OnAbbModIncCellChanged(sender As Object, e As DataGridViewCellEventArgs) Handles gridAbbModInc.CellValueChanged

@@ -13,7 +13,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         If e.ColumnIndex = 0 Then
             Dim sTmp As String = gridAliqCosti.TextMatrix(lRow, 0).ToUpper.Trim
             ' Upper-casing and trimming again gives the same text, so writing it back is stable.
-            gridAliqCosti.TextMatrix(lRow, 0) = sTmp
+            If gridAliqCosti.TextMatrix(lRow, 0) <> sTmp Then gridAliqCosti.TextMatrix(lRow, 0) = sTmp
         End If
 
         If lColumn = 1 Or lColumn = 3 Or lColumn = 5 Or lColumn = 7 Then
@@ -58,7 +58,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         SessionState.AppState.CurrentDescription = SessionState.AppState.CurrentDescription.TrimEnd
 
         ' The code cell gets the looked-up code, which can differ from the text that was typed.
-        GridX.TextMatrix(lRow, lColumn) = SessionState.AppState.CurrentCode
+        If GridX.TextMatrix(lRow, lColumn) <> SessionState.AppState.CurrentCode Then GridX.TextMatrix(lRow, lColumn) = SessionState.AppState.CurrentCode
         GridX.TextMatrix(lRow, lColumn + 1) = SessionState.AppState.CurrentDescription
     End Sub
 
@@ -77,7 +77,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
         If e.ColumnIndex = 0 Then
             Dim sTmp As String = gridAliqRicavi.TextMatrix(lRow, 0).ToUpper.Trim
-            gridAliqRicavi.TextMatrix(lRow, 0) = sTmp
+            If gridAliqRicavi.TextMatrix(lRow, 0) <> sTmp Then gridAliqRicavi.TextMatrix(lRow, 0) = sTmp
         End If
 
         If lColumn = 1 Or lColumn = 3 Or lColumn = 5 Or lColumn = 7 Then
@@ -118,7 +118,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
         SessionState.AppState.CurrentDescription = SessionState.AppState.CurrentDescription.TrimEnd
 
-        GridX.TextMatrix(lRow, lColumn) = SessionState.AppState.CurrentCode
+        If GridX.TextMatrix(lRow, lColumn) <> SessionState.AppState.CurrentCode Then GridX.TextMatrix(lRow, lColumn) = SessionState.AppState.CurrentCode
         GridX.TextMatrix(lRow, lColumn + 1) = SessionState.AppState.CurrentDescription
     End Sub
 
@@ -134,7 +134,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
         If e.ColumnIndex = 0 Then
             Dim sTmp As String = gridAliqRicaviCO.TextMatrix(lRow, 0).ToUpper.Trim
-            gridAliqRicaviCO.TextMatrix(lRow, 0) = sTmp
+            If gridAliqRicaviCO.TextMatrix(lRow, 0) <> sTmp Then gridAliqRicaviCO.TextMatrix(lRow, 0) = sTmp
         End If
 
         If lColumn = 1 Or lColumn = 3 Or lColumn = 5 Or lColumn = 7 Then
