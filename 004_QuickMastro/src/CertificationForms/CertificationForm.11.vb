@@ -145,63 +145,61 @@ Partial Class CertificationForm
                 If strTipologia_Modello = "-" Then OptTipologiaAnnulla.Checked = True
                 If strTipologia_Modello = "j" Then OptTipologiaSost.Checked = True
 
-                ' Each field is fetched by its numeric key, and the keys here rise in steps of 20.
-                ' A key that does not match the intended field fills the box with another field's
-                ' value.
-                txtCodFisc_DatLav.Text = ExtractRepeatedValues(line, 354312)
-                txtCognome_DatLav.Text = ExtractRepeatedValues(line, 354332)
-                txtNome_DatLav.Text = ExtractRepeatedValues(line, 354352)
-                txtComune_DatLav.Text = ExtractRepeatedValues(line, 354372)
-                txtProv_DatLav.Text = ExtractRepeatedValues(line, 354392)
-                txtCAP_DatLav.Text = ExtractRepeatedValues(line, 354412)
-                txtIndirizzo_DatLav.Text = ExtractRepeatedValues(line, 354432)
-                txtTelefono_DatLav.Text = ExtractRepeatedValues(line, 354452)
-                txtEmail_DatLav.Text = ExtractRepeatedValues(line, 354472)
-                txtCodAttiv_DatLav.Text = ExtractRepeatedValues(line, 354492)
-                txtCodSede_DatLav.Text = ExtractRepeatedValues(line, 354512)
+                ' Each field is fetched by the key the writer puts before it (CompileDeclarationRecord).
+                txtCodFisc_DatLav.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354312))
+                txtCognome_DatLav.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354332))
+                txtNome_DatLav.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354352))
+                txtComune_DatLav.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354372))
+                txtProv_DatLav.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354392))
+                txtCAP_DatLav.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354412))
+                txtIndirizzo_DatLav.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354432))
+                txtTelefono_DatLav.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354452))
+                txtEmail_DatLav.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354472))
+                txtCodAttiv_DatLav.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354492))
+                txtCodSede_DatLav.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354512))
 
-                txtCodFisc_Dipende.Text = ExtractRepeatedValues(line, 354552)
-                txtCognome_Dipende.Text = ExtractRepeatedValues(line, 354572)
-                txtNome_Dipende.Text = ExtractRepeatedValues(line, 354592)
+                txtCodFisc_Dipende.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354552))
+                txtCognome_Dipende.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354572))
+                txtNome_Dipende.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354592))
 
-                strSesso = ExtractRepeatedValues(line, 354612)
+                strSesso = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354612))
                 ' Any value other than "M", including a blank, selects female.
                 If strSesso = "M" Then OptionMaschio_Dipende.Checked = True Else OptionFemmina_Dipende.Checked = True
 
-                cTemp = ExtractRepeatedValues(line, 354632) 'DATANASCITA
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354632)) 'DATANASCITA
                 If cTemp <> "" Then txtNatoIl_Dipende.Text = Mid(cTemp, 1, 2) & "/" & Mid(cTemp, 3, 2) & "/" & Mid(cTemp, 5, 4) Else txtNatoIl_Dipende.Text = ""
 
-                txtComuneNasc_Dipende.Text = ExtractRepeatedValues(line, 354652)
-                txtProvNasc_Dipende.Text = ExtractRepeatedValues(line, 354672)
-                txtCatParticolari.Text = ExtractRepeatedValues(line, 354692)
-                txtEventiEcc.Text = ExtractRepeatedValues(line, 354712)
-                txtCasiEsclusione.Text = ExtractRepeatedValues(line, 354732)
-                txtStatoEstero.Text = ExtractRepeatedValues(line, 354752)
+                txtComuneNasc_Dipende.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354652))
+                txtProvNasc_Dipende.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354672))
+                txtCatParticolari.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354692))
+                txtEventiEcc.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354712))
+                txtCasiEsclusione.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354732))
+                txtStatoEstero.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354752))
 
-                txtComuneFiscalePre_Dipende.Text = ExtractRepeatedValues(line, 354772)
-                txtProvFiscPre_Dipende.Text = ExtractRepeatedValues(line, 354792)
-                txtCodComunePre_Dipende.Text = ExtractRepeatedValues(line, 354812)
-                txtFusioneComFiscalePre_Dipende.Text = ExtractRepeatedValues(line, 354832)
+                txtComuneFiscalePre_Dipende.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354772))
+                txtProvFiscPre_Dipende.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354792))
+                txtCodComunePre_Dipende.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354812))
+                txtFusioneComFiscalePre_Dipende.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354832))
 
-                txtComuneFiscalePost_Dipende.Text = ExtractRepeatedValues(line, 354852)
-                txtProvFiscPost_Dipende.Text = ExtractRepeatedValues(line, 354872)
-                txtCodComunePost_Dipende.Text = ExtractRepeatedValues(line, 354892)
-                txtFusioneComFiscalePost_Dipende.Text = ExtractRepeatedValues(line, 354832)
+                txtComuneFiscalePost_Dipende.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354852))
+                txtProvFiscPost_Dipende.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354872))
+                txtCodComunePost_Dipende.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354892))
+                txtFusioneComFiscalePost_Dipende.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354912))
 
-                txtCodFiscale_Rapp_ANA.Text = ExtractRepeatedValues(line, 354932)
-                txtCodIdentFiscEstero.Text = ExtractRepeatedValues(line, 354952)
-                txtLocalitaEstera.Text = ExtractRepeatedValues(line, 354972)
-                txtIndirizzoEstero.Text = ExtractRepeatedValues(line, 354992)
-                cTemp = Trim(ExtractRepeatedValues(line, 355012))                 'STATO ESTERO
+                txtCodFiscale_Rapp_ANA.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354932))
+                txtCodIdentFiscEstero.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354952))
+                txtLocalitaEstera.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(354972))
+                txtIndirizzoEstero.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355012))
+                cTemp = Trim(ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355032)))                 'NON RESIDENTE SCHUMACKER
                 ' "A" is stored as "01" and anything else as "09". Only this code goes into the
                 ' employee grid; it is the 22nd tab-separated value in riga.
                 If cTemp = "A" Then strStatoEstero = "01" Else strStatoEstero = "09"
-                txtCodStatoEstero.Text = ExtractRepeatedValues(line, 355032)
+                txtCodStatoEstero.Text = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355052))
 
-                cTemp = ExtractRepeatedValues(line, 355092)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355092))
                 If cTemp <> "" Then txtData_ANA.Text = Mid(cTemp, 1, 2) & "/" & Mid(cTemp, 3, 2) & "/" & Mid(cTemp, 5, 4) Else txtData_ANA.Text = ""
 
-                cTemp = ExtractRepeatedValues(line, 355112)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355112))
                 If cTemp = "A" Then
                     chkFirmaSostImposta.CheckState = 1
                 Else : chkFirmaSostImposta.CheckState = 0
@@ -239,51 +237,51 @@ Partial Class CertificationForm
                     Altri_Agg_COGNOME = txtCognome_Dipende.Text & " " & txtNome_Dipende.Text
                 End If
 
-                Altri_Agg_tipo_agg = ExtractRepeatedValues(line, 355132)
-                CODICE_FISCALE_ENTE = ExtractRepeatedValues(line, 355152)
-                COD_FIS_CHI_COM = ExtractRepeatedValues(line, 355172)
-                cTemp = ExtractRepeatedValues(line, 355192)
+                Altri_Agg_tipo_agg = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355132))
+                CODICE_FISCALE_ENTE = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355152))
+                COD_FIS_CHI_COM = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355172))
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355192))
                 ' Amounts pass through NormalizeDecimalText. Codes, dates such as DATA_INIZIO and
                 ' some detraction fields are kept exactly as read.
                 ID_SOST_TRIBUTI = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355212)                                           'RETR. IMP. ESTERA
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355212))                                           'RETR. IMP. ESTERA
                 Retr_imposta_estera = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                DATA_INIZIO = ExtractRepeatedValues(line, 355232)                                     'DATA DI INIZIO
-                cTemp = ExtractRepeatedValues(line, 355252)
+                DATA_INIZIO = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355232))                                     'DATA DI INIZIO
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355252))
                 Altri_Agg_Importo = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355272)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355272))
                 Trattenuta_iva = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355292)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355292))
                 Crediti_anteriore = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355312)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355312))
                 Imposta_sostitutiva = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355332)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355332))
                 Crediti_compensati = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355352)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355352))
                 Crediti_da_Versare = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355372)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355372))
                 Ecc_Versamento = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355392)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355392))
                 Altro_imp = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355412)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355412))
                 PRESTAZIONI_SERVIZI = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355432)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355432))
                 RITENUTA_AUTOTRASP = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355452)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355452))
                 CONTRIBUTO_PREV_COMPL = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355472)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355472))
                 Rischi_a_Terzi = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)   'RISCHIO A TERZI
-                cTemp = ExtractRepeatedValues(line, 355492)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355492))
                 Area_fabbr_auto = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355512)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355512))
                 Indennita_sostitutiva = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355532)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355532))
                 GRAD_PARTECIP = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)   'GRADO DI PARTECIPAZIONE
                 IMPOSTE_DEDOTTE = ""
                 ' This value is read only when the year box holds 2020 or later. An empty or
                 ' non-numeric year gives Val = 0, so the column stays blank.
                 If Val(txtAnnoCU.Text) >= 2020 Then
-                    cTemp = ExtractRepeatedValues(line, 355552)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355552))
                     IMPOSTE_DEDOTTE = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)  'IMPOSTE DEDOTTE
                 End If
 
@@ -296,25 +294,25 @@ Partial Class CertificationForm
                 Imposta_sospesa = ""
                 ID_SERVIZIO = ""
 
-                IMPONIBILE_DETRAZ_SOS = ExtractRepeatedValues(line, 355572)
-                IMPOSTA_DETRAZ_SOS = ExtractRepeatedValues(line, 355592)
-                imponibile_detraz_figli = ExtractRepeatedValues(line, 355612)
-                imposta_detraz_figli = ExtractRepeatedValues(line, 355632)
-                detraz_figli_p = ExtractRepeatedValues(line, 355652)
-                cTemp = ExtractRepeatedValues(line, 355672)
+                IMPONIBILE_DETRAZ_SOS = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355572))
+                IMPOSTA_DETRAZ_SOS = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355592))
+                imponibile_detraz_figli = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355612))
+                imposta_detraz_figli = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355632))
+                detraz_figli_p = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355652))
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355672))
                 DETRAZIONI_FISC = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355692)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355692))
                 detraz_lav_pensamb = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                detraz_coniuge = ExtractRepeatedValues(line, 355712)
-                cTemp = ExtractRepeatedValues(line, 355732)
+                detraz_coniuge = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355712))
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355732))
                 IMPOSTE_DET_R = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355752)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355752))
                 CREDITO_FIGLI = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355772)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355772))
                 ASSEGNO_NUCLEO_FAM = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355812)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355812))
                 ACC_CONT_PATRIM = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                cTemp = ExtractRepeatedValues(line, 355832)
+                cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355832))
                 CREDITO_IMPOSTE = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
 
                 ' The double tab leaves column 3 empty. A second double tab in the last part
@@ -337,62 +335,62 @@ Partial Class CertificationForm
                     ' Columns 52 to 62, 71 to 73, 101 to 108 and 131 to 138 are set by index.
                     ' Columns between these ranges, and 46 to 51, keep whatever AddItem left in
                     ' them.
-                    .TextMatrix(lngRigaAF, 52) = ExtractRepeatedValues(line, 355852)   'ID Previdenza Complementare
-                    cTemp = ExtractRepeatedValues(line, 355872)
+                    .TextMatrix(lngRigaAF, 52) = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355852))   'ID Previdenza Complementare
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355872))
                     .TextMatrix(lngRigaAF, 53) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 355892)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355892))
                     .TextMatrix(lngRigaAF, 54) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 355912)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355912))
                     .TextMatrix(lngRigaAF, 55) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 355932)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355932))
                     .TextMatrix(lngRigaAF, 56) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 355952)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355952))
                     .TextMatrix(lngRigaAF, 57) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 355972)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355972))
                     .TextMatrix(lngRigaAF, 58) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 355992)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(355992))
                     .TextMatrix(lngRigaAF, 59) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 356012)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356012))
                     .TextMatrix(lngRigaAF, 60) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 356032)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356032))
                     .TextMatrix(lngRigaAF, 61) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 356052)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356052))
                     .TextMatrix(lngRigaAF, 62) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
 
-                    .TextMatrix(lngRigaAF, 71) = ExtractRepeatedValues(line, 356072)   'Codice Applicazione
-                    .TextMatrix(lngRigaAF, 72) = ExtractRepeatedValues(line, 356092)
-                    .TextMatrix(lngRigaAF, 73) = ExtractRepeatedValues(line, 356112)
+                    .TextMatrix(lngRigaAF, 71) = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356072))   'Codice Applicazione
+                    .TextMatrix(lngRigaAF, 72) = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356092))
+                    .TextMatrix(lngRigaAF, 73) = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356112))
 
-                    .TextMatrix(lngRigaAF, 101) = ExtractRepeatedValues(line, 356132)
-                    cTemp = ExtractRepeatedValues(line, 356152)
+                    .TextMatrix(lngRigaAF, 101) = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356132))
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356152))
                     .TextMatrix(lngRigaAF, 102) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 356172)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356172))
                     .TextMatrix(lngRigaAF, 103) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 356192)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356192))
                     .TextMatrix(lngRigaAF, 104) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    .TextMatrix(lngRigaAF, 105) = ExtractRepeatedValues(line, 356212)
-                    cTemp = ExtractRepeatedValues(line, 356232)
+                    .TextMatrix(lngRigaAF, 105) = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356212))
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356232))
                     .TextMatrix(lngRigaAF, 106) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 356252)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356252))
                     .TextMatrix(lngRigaAF, 107) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 356272)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356272))
                     .TextMatrix(lngRigaAF, 108) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
 
-                    cTemp = ExtractRepeatedValues(line, 356292)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356292))
                     .TextMatrix(lngRigaAF, 131) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 356312)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356312))
                     .TextMatrix(lngRigaAF, 132) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 356332)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356332))
                     .TextMatrix(lngRigaAF, 133) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 356352)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356352))
                     .TextMatrix(lngRigaAF, 134) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 356372)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356372))
                     .TextMatrix(lngRigaAF, 135) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 356392)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356392))
                     .TextMatrix(lngRigaAF, 136) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 356412)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356412))
                     .TextMatrix(lngRigaAF, 137) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
-                    cTemp = ExtractRepeatedValues(line, 356432)
+                    cTemp = ExtractRepeatedValues(line, Resources2.StringTable.GetString2(356432))
                     .TextMatrix(lngRigaAF, 138) = Formatting.AmountFormatter.NormalizeDecimalText(cTemp)
 
                 End With

@@ -1,0 +1,28 @@
+Imports System.IO
+
+' Issue 33: the CU file the main window's CU job loads (CertificationForm.LoadCertificationFile, given
+' the file picked in CertificateExportForm) is read under the record types and field keys its writer
+' (CompileDeclarationRecord) writes. The form's own writer (cmdFileEntratel) stays behind the licence
+' check, and under the placeholders no record is taken: its type GetString2(64) is three characters,
+' the reader compares the first character of the line.
+<Collection("AppState")>
+Public Class Issue33_CuReaderTests
+    ' An employee record laid out as the writer lays it out: the form made as the main window makes it
+    ' is cleared of the employee typed before; its grids stay empty and locked.
+    <Fact>
+    Public Sub CuImportClearsTheEmployeeAndShowsTheFileReadOnly()
+        Dim G As Func(Of Integer, String) = Function(n) Resources2.StringTable.GetString2(n)
+        Dim file As String = Path.Combine(Path.GetTempPath(), "i33_" & Guid.NewGuid().ToString("N") & ".txt")
+        Dim rec As String = G(64) & "RSSMRA80A01H501U" & Space(60) & G(354572) & Left("ROSSI" & Space(16), 16) & G(354592) & Left("MARIO" & Space(16), 16)
+        IO.File.WriteAllText(file, Left(rec & Space(1897), 1897) & G(46) & G(13780))
+        Using f As New CertificationForms.CertificationForm With {.FlagOne = False, .LastSequence = "2024", .FilingType = ""}
+            f.txtCognome_Dipende.Text = "BIANCHI"
+            f.cmdElaborazSelettiva.Visible = False
+            f.LoadCertificationFile(file)
+            Assert.Equal("", f.txtCognome_Dipende.Text)
+            Assert.Equal(0, f.flexAnagrafica.RowCount)
+            Assert.False(f.flexAnagrafica.Enabled Or f.flexLavAutonomi.Enabled)
+        End Using
+        IO.File.Delete(file)
+    End Sub
+End Class
