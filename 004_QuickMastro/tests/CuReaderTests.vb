@@ -1,12 +1,12 @@
 Imports System.IO
 
-' Issue 33: the CU file the main window's CU job loads (CertificationForm.LoadCertificationFile, given
+' The CU file the main window's CU job loads (CertificationForm.LoadCertificationFile, given
 ' the file picked in CertificateExportForm) is read under the record types and field keys its writer
 ' (CompileDeclarationRecord) writes. The form's own writer (cmdFileEntratel) stays behind the licence
 ' check, and under the placeholders no record is taken: its type GetString2(64) is three characters,
 ' the reader compares the first character of the line.
 <Collection("AppState")>
-Public Class Issue33_CuReaderTests
+Public Class CuReaderTests
     ' An employee record laid out as the writer lays it out: the form made as the main window makes it
     ' is cleared of the employee typed before; its grids stay empty and locked.
     <Fact>
