@@ -57,8 +57,8 @@ Public Class Issue24Tests
         Fill(AppState.ReportQuantityColumn, G(30350), "CODE", "CODE", "G01", "DatiAnagCli", "CLIENTE", "RagSoc", "Rossi", "ClaBancheA", "1", "NumDoc", "41")
         Fill(AppState.ReportQuantityColumn, G(30350), "CODE", "CODE", "G02", "DatiAnagCli", G(59224), "RagSoc", "Bianchi", "ClaBancheA", "1", "NumDoc", "41")
         Fill(AppState.ReportKeyColumn, "", "", "RecnoCassa", "0")
-        Fill(_dir & "AZ1OpenSourceBatch.dbf", "", "", "TipOpe", "G01", "NumOp", "150", "DataOp", "1410001", "DataAcc", "1010001")
-        Fill(_dir & "AZ1OpenSourceBatch.dbf", "", "", "TipOpe", "G02", "NumOp", "80", "DataOp", "4010001", "DataAcc", "1010001")
+        Fill(AppState.ReportExtraColumnH, "", "", "TipOpe", "G01", "NumOp", "150", "DataOp", "1410001", "DataAcc", "1010001")
+        Fill(AppState.ReportExtraColumnH, "", "", "TipOpe", "G02", "NumOp", "80", "DataOp", "4010001", "DataAcc", "1010001")
         For row = 1 To 2
             Dim frmOp As New CashDeskEntry.OperationEntryForm
             frmOp._rowNumber = row
@@ -67,6 +67,8 @@ Public Class Issue24Tests
         Assert.Equal(150.0, Amount("1410001", "ImporDare"))
         Assert.Equal(150.0, Amount("1010001", "ImporAp"))
         Assert.Equal(80.0, Amount("4010001", "ImporDare") + Amount("4010001", "ImporAp"))
+        sx_Use(AppState.ReportExtraColumnH, "F", 0, 3) : sx_Go(2)
+        Assert.Equal("X", sx_GetString(G(327312)).Trim()) ' the movement marked processed
     End Sub
 
     ' Manual e-invoice, as the launcher's btnXMLMANUALE prepares it (New, CreaFatturaManuale, ShowDialog):

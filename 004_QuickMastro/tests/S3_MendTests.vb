@@ -76,7 +76,7 @@ Public Class S3_MendTests
     ' the next document number follows the table's last one.
     <Fact>
     Public Sub CashDeskPostingFindsTheOperationTypeAndProposesTheNextNumber()
-        Fill(_dir & "AZ1OpenSourceBatch.dbf", "TipOpe", "G01", "NumOp", "10", "Cli_For", "X")
+        Fill(AppState.ReportExtraColumnH, "TipOpe", "G01", "NumOp", "10", "Cli_For", "X")
         Fill(AppState.ReportQuantityColumn, "CODE", "G01", "RagSoc", "Rossi", "ClaBancheA", "1", "NumDoc", "41")
         sx_Use(AppState.ReportQuantityColumn, "F", 0, 3)
         sx_IndexTag(0, G(30350), "CODE")

@@ -13,8 +13,8 @@ Imports ControlTheming
 Namespace CashDeskEntry
 Partial Class OperationEntryForm
     ''' <summary>
-    ''' Record number of the movement in the source batch. It must be set before the form loads,
-    ''' because both Load and cmdOK_Click go to this row with CInt.
+    ''' Record number of the movement in the due-date table (RunQuaternaryOrderPass). It must be set
+    ''' before the form loads, because both Load and cmdOK_Click go to this row with CInt.
     ''' </summary>
     Public _rowNumber As Double
     ''' <summary>
@@ -94,7 +94,7 @@ Partial Class OperationEntryForm
         sAccPFApp = Space(25)
         sTipoContoApp = Space(25)
         Codcfo = Space(25)
-        If BatchRunner.OpenSourceBatch("", True) Then
+        If BatchRunner.RunQuaternaryOrderPass("", True) Then
             sx_Go(CInt(_rowNumber))
             Vetrecno(1, 1) = sx_GetString("LegNM") 'Numero Operazione
             NumOp = sx_GetString("NumOp").Trim()
@@ -325,7 +325,7 @@ Partial Class OperationEntryForm
         End If
         ' Marks the movement with "X" and stores the document number, so the row shows as
         ' processed. sx_Commit is called only for this area.
-        If BatchRunner.OpenSourceBatch(StringTable.GetString2(70), True) Then
+        If BatchRunner.RunQuaternaryOrderPass(StringTable.GetString2(70), True) Then
             sx_Go(CInt(_rowNumber))
             sx_Replace(StringTable.GetString2(327312), 1024, ByteConverter.ToDefaultBytes("X"))
             sx_Replace(StringTable.GetString2(135524), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatNumberText(sNumOp)))

@@ -26,9 +26,6 @@ Partial Module BatchRunner
         MainArea = OpenNamedTable("OpenMainArea", mode, askUser)
         Return MainArea > 0
     End Function
-    Public Function OpenSourceBatch(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
-        Return OpenNamedTable("OpenSourceBatch", mode, askUser) > 0
-    End Function
     Public Function OpenCurrentArchive(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
         Return OpenNamedTable("OpenCurrentArchive", mode, askUser) > 0
     End Function
