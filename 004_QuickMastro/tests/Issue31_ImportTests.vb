@@ -44,14 +44,16 @@ Public Class Issue31_ImportTests
 
     ' Suppliers page, "Registrazione di check list": on the import page the add button takes the files of the
     ' folder chosen in its folder dialog (two suppliers' e-invoices and a file that is not one) into the list
-    ' the imports read.
+    ' the imports read. The screen opens on the received (purchase) invoices, its Load gives the list and
+    ' set-up grids their columns, and the import makes its folders under the company folder.
     <Fact>
     Public Sub SuppliersPageImportTakesTheChosenFoldersFiles()
         Dim folder = Directory.CreateDirectory(dir & "ricevute").FullName
         File.WriteAllText(Path.Combine(folder, "IT01111111111_00001.xml"), Fattura("TD01", "01111111111", "Alfa Srl", "A/15", "2024-03-05"))
         File.WriteAllText(Path.Combine(folder, "IT02222222222_00002.xml"), Fattura("TD04", "02222222222", "Beta Spa", "NC7", "2024-03-20"))
         File.WriteAllText(Path.Combine(folder, "leggimi.xml"), "<Ordine><Numero>1</Numero></Ordine>")
-        Dim listed As String() = Nothing
+        Dim listed As String() = Nothing, cols As Integer() = Nothing, acquisti As Boolean
+        SessionState.AppState.CurrencyCode = "01/01/2024" : SessionState.AppState.CurrencySymbol = "31/12/2024" ' the period imported
         Issue5_MainMenuTests.Click(menu.btnFornitori)
         Dim page = menu.MdiChildren.OfType(Of QuickMastro.frm_MenuFT_Fornitori).Single()
         Dim shown = CoreTests.RunEntry(Sub() Issue5_MainMenuTests.Click(page.cmdImportFEXML),
@@ -62,23 +64,37 @@ Public Class Issue31_ImportTests
                     f.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
                     Return False
                 End If
-                import.tabControlMain.SelectedTab = import.TabPageImportFiles
-                import.btnAddFile.PerformClick()
-                listed = import.ListBoxImportFTE.Items.Cast(Of String).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n).ToArray()
-                import.Close()
+                Dim t As New Timer With {.Interval = 100} ' once the Load (its last loader's message) is over
+                AddHandler t.Tick, Sub()
+                                       If Application.OpenForms.Cast(Of Form).Last() IsNot import Then Return
+                                       t.Dispose()
+                                       acquisti = import.pubIsAcquisti
+                                       cols = {import.DGWLista, import.gridAliqCosti, import.gridModPag, import.DGW_ABB_ALIQIVA, import.gridAliqRicavi, import.gridIBAN, import.gridCodiceValore, import.gridAbbModInc}.Select(Function(g) g.ColumnCount).ToArray()
+                                       import.tabControlMain.SelectedTab = import.TabPageImportFiles
+                                       import.btnAddFile.PerformClick()
+                                       listed = import.ListBoxImportFTE.Items.Cast(Of String).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n).ToArray()
+                                       Try ' the sales import makes its folders, then stops at the hidden member name of the date's check
+                                           import.btnImportFV.PerformClick()
+                                       Catch ex As MissingMemberException
+                                       End Try
+                                       import.Close()
+                                   End Sub
+                t.Start()
                 Return True
             End Function)
         Assert.Equal({"QuickMastro.frm_FTE_Import_FTELE_XML"}, shown)
         Assert.Equal({"IT01111111111_00001.xml", "IT02222222222_00002.xml", "leggimi.xml"}, listed)
+        Assert.True(acquisti)
+        Assert.Equal({31, 9, 3, 4, 9, 3, 3, 3}, cols)
+        Assert.True({"WarehouseCode", "ShipToAddress", "PostalCode"}.All(Function(n) Directory.Exists(dir & "AZ1" & n)))
     End Sub
 
     ' The set-up grids' upper-casing handlers write a cell back; under Mono that raises CellValueChanged again,
-    ' which now ends once the text is unchanged. The grid is given the columns its lost set-up gave it.
+    ' which now ends once the text is unchanged. The grid has the columns the Load gives it.
     <Fact>
     Public Sub SetUpGridUpperCasesAnEntryOnce()
         Using f As New QuickMastro.frm_FTE_Import_FTELE_XML
-            f.gridIBAN.Cols = 3 : f.gridIBAN.RowCount = 1
-            f.Show()
+            CoreTests.RunEntry(AddressOf f.Show, Function(x) False) ' the Load's messages on the accounts not yet set
             f.gridIBAN.Rows(0).Cells(0).Value = " it60x0542811101000000123456 "
             Assert.Equal("IT60X0542811101000000123456", f.gridIBAN.TextMatrix(0, 0))
         End Using

@@ -522,11 +522,12 @@ L0:
         RunFteImport(Me)
     End Sub
 
-    ''' <summary>The e-invoice import over owner (also the suppliers page's cmdImportFEXML).</summary>
-    Friend Shared Sub RunFteImport(owner As Form)
+    ''' <summary>The e-invoice import over owner (also the suppliers page's cmdImportFEXML, which opens it on the received, purchase, invoices).</summary>
+    Friend Shared Sub RunFteImport(owner As Form, Optional acquisti As Boolean = False)
         BeginStep()
 
         Dim FrmImport As New frm_FTE_Import_FTELE_XML
+        FrmImport.pubIsAcquisti = acquisti
         FrmImport.ShowDialog(owner)
 
         EndStep()

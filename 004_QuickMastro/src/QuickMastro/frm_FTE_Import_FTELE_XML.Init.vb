@@ -8,6 +8,18 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         InitializeComponent()
     End Sub
 
+    ''' <summary>The lost Load in its plainest form: the import's folders under the company folder (each named
+    ''' after its field, as FileSetup names the tables), the grids' set-ups and the invoices' default accounts.</summary>
+    Private Sub OnLoad(sender As Object, e As EventArgs) Handles MyBase.Load
+        Dim folder As String = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & SessionState.AppState.SpacerTwenty
+        SessionState.AppState.WarehouseCode = folder & "WarehouseCode" & IO.Path.DirectorySeparatorChar
+        SessionState.AppState.ShipToAddress = folder & "ShipToAddress" & IO.Path.DirectorySeparatorChar
+        SessionState.AppState.PostalCode = folder & "PostalCode" & IO.Path.DirectorySeparatorChar
+        SessionState.AppState.CityName = folder & "CityName" & IO.Path.DirectorySeparatorChar
+        ConfigureImportGrid() : CreateGrigliaCOSTI() : ConfigureAbbAliquivaGrid()
+        LoadContiPredefinitiFA() : LoadContiPredefinitiFV()
+    End Sub
+
     Private Sub InitializeComponent()
         _components = New System.ComponentModel.Container()
         PageSetupDialog1 = New PageSetupDialog()

@@ -230,7 +230,7 @@ Partial Class frm_FTE_Import_FTELE_XML
     Private _ivaExclusionFilter As String
     Private _textThree As String
 
-    Public listaCodIVA As System.Collections.Generic.List(Of VatCodeEntry)
+    Public listaCodIVA As New System.Collections.Generic.List(Of VatCodeEntry)
 
     Private _flagOne As Boolean
     Private _textFour As String
@@ -239,7 +239,7 @@ Partial Class frm_FTE_Import_FTELE_XML
 
     Public pubRegStart As Integer
 
-    Private _ivaAccountMappings As System.Collections.Generic.List(Of strcCodIVACodCONTI)
+    Private _ivaAccountMappings As New System.Collections.Generic.List(Of strcCodIVACodCONTI)
 
     Private _textSix As String
     Private _textSeven As String

@@ -22,7 +22,7 @@ Namespace QuickMastro
         End Sub
 
         Private Sub OpenInvoiceImport(sender As Object, e As MouseEventArgs) Handles cmdImportFEXML.ClickButtonArea
-            Global.Accounting2.MainForm.RunFteImport(Me)
+            Global.Accounting2.MainForm.RunFteImport(Me, True)
         End Sub
     End Class
 End Namespace
