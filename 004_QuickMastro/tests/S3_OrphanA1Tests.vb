@@ -2,8 +2,8 @@ Imports System.Windows.Forms
 Imports UC_FLEXGRID
 
 ' Session 3, orphan handlers (list A1): the e-invoice import's set-up grids, joined to their grids'
-' events. The form is created as Accounting2.MainForm's import entry does (New); its lost layout
-' never creates the grids, so each test gives the form the grid its layout held.
+' events. The form is created as Accounting2.MainForm's import entry does (New) and shown; each test then
+' gives it a grid of its own.
 <Collection("AppState")>
 Public Class S3_OrphanA1Tests
 
@@ -18,10 +18,10 @@ Public Class S3_OrphanA1Tests
     Public Sub PaymentModeGridMarksAnEmptiedCode()
         Dim f As New QuickMastro.frm_FTE_Import_FTELE_XML
         Try
+            CoreTests.RunEntry(AddressOf f.Show, Function(x) False) ' its Load's messages on the accounts not yet set
             Dim g = Grid(f, 3, 2)
             g.TextMatrix(0, 1) = "4010" : g.TextMatrix(0, 2) = "Banca"
             f.gridModPag = g
-            f.Show()
             g.Rows(0).Cells(1).Value = "" ' as an edit that clears the cell commits it
             Assert.Equal("#", g.TextMatrix(0, 2))
         Finally
@@ -35,8 +35,8 @@ Public Class S3_OrphanA1Tests
     Public Sub CostGridOpensOnlyCodeColumnsForEditing()
         Dim f As New QuickMastro.frm_FTE_Import_FTELE_XML
         Try
+            CoreTests.RunEntry(AddressOf f.Show, Function(x) False)
             f.gridAliqCosti = Grid(f, 9, 1)
-            f.Show()
             f.gridAliqCosti.CurrentCell = f.gridAliqCosti.Rows(0).Cells(2)
             Assert.False(f.gridAliqCosti.BeginEdit(False))
             f.gridAliqCosti.CurrentCell = f.gridAliqCosti.Rows(0).Cells(3)
