@@ -60,10 +60,18 @@ Public Class Issue22_PagesTests
                                        Next
                                    End Sub
                 watch.Start()
-                result.Add((CoreTests.RunEntry(Sub() Issue5_MainMenuTests.Click(b), AddressOf CoreTests.CloseForm), messages))
+                result.Add((CoreTests.RunEntry(Sub() Issue5_MainMenuTests.Click(b), AddressOf CloseWhenLoaded), messages))
             End Using
         Next
         Return result
+    End Function
+
+    ' A screen is closed once its Load is over (no message of it left open).
+    Private Shared Function CloseWhenLoaded(f As Form) As Boolean
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub() If Application.OpenForms.Cast(Of Form).Last() Is f Then t.Dispose() : f.Close()
+        t.Start()
+        Return True
     End Function
 
     ' Searches page: the ledger search and the change/delete of registrations need licence days left
