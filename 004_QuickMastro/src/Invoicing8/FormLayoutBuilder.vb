@@ -66,6 +66,21 @@ Friend Module FormLayoutBuilder
         form.ResumeLayout(False)
     End Sub
 
+    ''' <summary>Creates each control a form declares WithEvents (through its property, so the Handles clauses are
+    ''' joined), named after it; the lost designers written for a screen then lay them out.</summary>
+    Friend Function MakeDeclaredControls(form As Form) As List(Of Control)
+        Dim made As New List(Of Control)
+        For Each f In form.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
+            Dim a = f.GetCustomAttribute(Of AccessedThroughPropertyAttribute)()
+            If a Is Nothing OrElse Not GetType(Control).IsAssignableFrom(f.FieldType) Then Continue For
+            Dim c = DirectCast(Activator.CreateInstance(f.FieldType), Control)
+            c.Name = a.PropertyName
+            form.GetType().GetProperty(a.PropertyName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(form, c)
+            made.Add(c)
+        Next
+        Return made
+    End Function
+
     ''' <summary>Places the controls in rows inside the container, which grows to hold them.</summary>
     Private Sub Arrange(container As Control, children As List(Of Control))
         Dim x As Integer = 8, y As Integer = 20, rowHeight As Integer = 0

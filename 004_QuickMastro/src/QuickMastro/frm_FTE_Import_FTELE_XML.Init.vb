@@ -23,15 +23,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
     Private Sub InitializeComponent()
         _components = New System.ComponentModel.Container()
         PageSetupDialog1 = New PageSetupDialog()
-        Dim made As New List(Of Control)
-        For Each f In GetType(frm_FTE_Import_FTELE_XML).GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-            Dim a = Reflection.CustomAttributeExtensions.GetCustomAttribute(Of Runtime.CompilerServices.AccessedThroughPropertyAttribute)(f)
-            If a Is Nothing OrElse Not GetType(Control).IsAssignableFrom(f.FieldType) Then Continue For
-            Dim c = DirectCast(Activator.CreateInstance(f.FieldType), Control)
-            c.Name = a.PropertyName
-            GetType(frm_FTE_Import_FTELE_XML).GetProperty(a.PropertyName, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).SetValue(Me, c)
-            made.Add(c)
-        Next
+        Dim made As List(Of Control) = Invoicing8.FormLayoutBuilder.MakeDeclaredControls(Me)
         tabControlMain.Dock = DockStyle.Fill
         Dim pages As TabPage() = {TabPage1, TabPageImportFiles, TabParamFA, TabParamFV, TabParam, TabParamCO}
         Dim flows As New Dictionary(Of TabPage, FlowLayoutPanel)

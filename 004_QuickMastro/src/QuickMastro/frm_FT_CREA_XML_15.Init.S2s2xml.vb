@@ -2,8 +2,6 @@
 ' the form declares (its WithEvents fields), puts the input controls on the tab page their names belong to,
 ' each after a label naming it, and joins the handlers whose Handles clauses were lost to their controls;
 ' the plain buttons (exit, attach/remove file, new/editable progressive, add rows) get their one-line jobs.
-Imports System.Reflection
-Imports System.Runtime.CompilerServices
 
 Namespace QuickMastro
 Partial Public Class frm_FT_CREA_XML_15
@@ -14,15 +12,7 @@ Partial Public Class frm_FT_CREA_XML_15
     Private Sub InitializeComponent()
         _components = New System.ComponentModel.Container()
         CommonDialogOpen = New OpenFileDialog()
-        Dim made As New List(Of Control)
-        For Each f In GetType(frm_FT_CREA_XML_15).GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
-            Dim a = f.GetCustomAttribute(Of AccessedThroughPropertyAttribute)()
-            If a Is Nothing OrElse Not GetType(Control).IsAssignableFrom(f.FieldType) Then Continue For
-            Dim c = DirectCast(Activator.CreateInstance(f.FieldType), Control)
-            c.Name = a.PropertyName
-            GetType(frm_FT_CREA_XML_15).GetProperty(a.PropertyName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(Me, c)
-            made.Add(c)
-        Next
+        Dim made As List(Of Control) = Invoicing8.FormLayoutBuilder.MakeDeclaredControls(Me)
         ' Column counts: one past the highest column the screen's code reads or writes in each grid.
         For Each g In New(UC_FLEXGRID.UC_DataGridView, Integer)() {(flexLinee, 23), (flexScadenze, 21), (flexIVA, 8), (flexDatiRitenute, 4),
                 (flexScontoMagg, 3), (flexDDT, 3), (flexOrdAcq, 7), (flexContratto, 7), (flexConvenzione, 7), (FlexRicezione, 7), (FlexCollegate, 7)}
