@@ -63,7 +63,9 @@ Public Class DataGridViewColumnDateSorter
 
                 End If
             Else
-                ' A value with no separator leaves the pair equal.
+                ' A blank cell counts as earlier than any filled one; another value with no
+                ' separator leaves the pair equal.
+                If (value1 = "") <> (value2 = "") Then Return If(isAscending = (value1 = ""), -1, 1)
                 Return 0
             End If
 
@@ -86,7 +88,7 @@ Public Class DataGridViewColumnDateSorter
 
                 End If
             Else
-                Return 0
+                Return If(value2 = "", If(isAscending, 1, -1), 0)
             End If
 
             Dim a2 As String() = {valueFormat}
@@ -99,10 +101,10 @@ Public Class DataGridViewColumnDateSorter
                 a2 = {"MM/dd/yyyy", "MM/dd/yy"}
             End If
             ' A date that does not parse leaves the pair equal.
-            If Date.TryParseExact(StringaDate1, a2, Nothing, DateTimeStyles.None, date1) = False Then
+            If Date.TryParseExact(StringaDate1, a2, CultureInfo.InvariantCulture, DateTimeStyles.None, date1) = False Then
                 Return 0
             End If
-            If Date.TryParseExact(StringaDate2, a2, Nothing, DateTimeStyles.None, date2) = False Then
+            If Date.TryParseExact(StringaDate2, a2, CultureInfo.InvariantCulture, DateTimeStyles.None, date2) = False Then
                 Return 0
             End If
 
