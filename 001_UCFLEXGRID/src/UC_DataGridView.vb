@@ -493,7 +493,7 @@ Partial Public Class UC_DataGridView
             For idx = FromCol To ToCol
                 Columns(idx).SortMode = DataGridViewColumnSortMode.Programmatic
                 Columns(idx).HeaderCell.SortGlyphDirection = SortOrder
-                Me.Sort(Columns(iCol), theSortOrder)
+                Me.Sort(Columns(idx), theSortOrder)
             Next
         Catch ex As Exception
             MsgBox("ERRORE Set_SortOrder " & vbCr & vbCr & ex.Message & vbCr & vbCr & "  COL: " & iCol.ToString)
@@ -586,7 +586,7 @@ Partial Public Class UC_DataGridView
 
                 Else
                     bAddRow = True
-                    iBeginCurrRow = CurrCount
+                    iBeginCurrRow = Me.RowCount
 
                     'accodamento creo righe temporanee
                     ErrSequnza = 10
@@ -925,7 +925,7 @@ Partial Public Class UC_DataGridView
     <System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)>
     Property TextValue() As String
         Get
-            If (Rows(currRow).Cells(currCol).Value <> Nothing) And bCheckRowCol(currRow, currCol) Then
+            If bCheckRowCol(currRow, currCol) AndAlso (Rows(currRow).Cells(currCol).Value <> Nothing) Then
                 Return Rows(currRow).Cells(currCol).Value.ToString
 
             End If
@@ -2236,8 +2236,8 @@ Partial Public Class UC_DataGridView
             If Me.RowCount > 0 Then
 
                 If iRow < 0 Then iRow = 0
-                'Start iRow -> loop fino PenultimaRiga Relativa(RowCount - 2)
-                For i As Integer = iRow To (RowCount - 2)
+                'Start iRow -> loop fino UltimaRiga Relativa(RowCount - 1)
+                For i As Integer = iRow To (RowCount - 1)
                     If i < UBound(prvRowBorder) Then
                         prvRowBorder(i) = prvRowBorder(i + 1)
                     End If
@@ -2594,9 +2594,9 @@ Partial Public Class UC_DataGridView
         If MyBase.Visible Then
             If e.Type = ScrollEventType.EndScroll Then
                 prvIsScrolling = False
-                ' Sets _StopPaint once a scroll ends, which turns off the custom painting in
-                ' CellPainting. The first event of the next scroll clears it again.
-                Me._StopPaint = True
+                ' Clears _StopPaint once a scroll ends, so the custom painting in
+                ' CellPainting runs again.
+                Me._StopPaint = False
                 Me.ResumeLayout()
                 Me.Invalidate()
 
@@ -2930,7 +2930,7 @@ Partial Public Class UC_DataGridView
                             ' Values are copied cell by cell onto the cloned row.
                             iRow.Cells(c).Value = .Rows(CInt(r)).Cells(c).Value
                             If .Rows(CInt(r)).Cells(c).Style IsNot Nothing Then
-                                Dim mystyle As DataGridViewCellStyle = .Rows(CInt(r)).Cells(c).Style
+                                Dim mystyle As DataGridViewCellStyle = .Rows(CInt(r)).Cells(c).Style.Clone()
                                 iRow.Cells(c).Style = mystyle
 
                             Else
@@ -3024,9 +3024,9 @@ Partial Public Class UC_DataGridView
                                 ' Numbers are padded on the left to 15 characters. For example,
                                 ' "42" becomes 13 spaces followed by "42", so shorter numbers sort
                                 ' before longer ones.
-                                TextCell2 = Val(Me.Rows(iRowIdx).Cells(iCol).Value.ToString).ToString.PadLeft(15) 'somma 15 del format x decimal
+                                TextCell2 = Val(TextCell).ToString.PadLeft(15) 'somma 15 del format x decimal
                             ElseIf (prvColType(iCol) Is GetType(Integer) Or prvColType(iCol) Is GetType(Long) Or prvColType(iCol) Is GetType(Short)) Then
-                                TextCell2 = CType(Val(Me.Rows(iRowIdx).Cells(iCol).Value.ToString), Long).ToString.PadLeft(15) 'somma 15 del format x decimal
+                                TextCell2 = CType(Val(TextCell), Long).ToString.PadLeft(15) 'somma 15 del format x decimal
                             End If
                         End If
                         ResultString = ResultString & TextCell2
@@ -3036,12 +3036,13 @@ Partial Public Class UC_DataGridView
 
                 Me.Rows(iRowIdx).Cells(c).Value = ResultString
             Next
-            ' Totals rows get a fixed key of Z letters, overwriting the keys built above, so an
-            ' ascending sort puts them after ordinary keys.
+            ' Totals rows get a fixed key, overwriting the keys built above: Z letters when
+            ' ascending and one space when descending (Mono sorts an empty key first either way),
+            ' so they sort after ordinary keys.
             If iNumRowsTotali > 0 Then
                 For idx As Integer = Me.Rows.Count - iNumRowsTotali To Me.Rows.Count - 1
 
-                    Me.Rows(idx).Cells(c).Value = "ZZZZZZZZZZZZ"
+                    Me.Rows(idx).Cells(c).Value = If(sortMode = System.ComponentModel.ListSortDirection.Ascending, "ZZZZZZZZZZZZ", " ")
                 Next
             End If
 
@@ -3473,7 +3474,7 @@ Partial Public Class UC_DataGridView
                             NextCurrentRow = Me.RowCount - 1
                         End If
                         Me.ClearSelection()
-                        Me.CurrentCell = Me.Rows(Row).Cells(cellCol)
+                        Me.CurrentCell = Me.Rows(cellrow).Cells(cellCol)
                         Rows(cellrow).Cells(cellCol).Selected = True
                         ' Targets are reset so the next Enter computes a fresh position.
                         Me._NextRow = -1
@@ -3493,8 +3494,8 @@ Partial Public Class UC_DataGridView
 
     Private Sub UC_DataGridView_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles MyBase.CellPainting
         ' _StopPaint skips every custom drawing step: merged spans, wide borders, and row and
-        ' column borders. The end of a scroll sets it, so after a scroll only the standard
-        ' painting runs until something clears it.
+        ' column borders. The end of a scroll clears it, so custom painting resumes after a
+        ' scroll.
         If Me._StopPaint Then Exit Sub
         If e.ColumnIndex < 0 Or e.RowIndex < 0 Or ColumnCount < 1 Or RowCount < 1 Then Exit Sub
 
@@ -3524,6 +3525,7 @@ Partial Public Class UC_DataGridView
                     Dim b As New SolidBrush(Rows(e.RowIndex).Cells(e.ColumnIndex).Style.BackColor)
 
                     e.Graphics.FillRectangle(b, e.CellBounds)
+                    b.Dispose()
 
                     ' Draw the border
 
@@ -3535,21 +3537,22 @@ Partial Public Class UC_DataGridView
 
                         ' Draw Left border
 
-                        e.Graphics.DrawLine(p, New Point(0, border), New Point(e.CellBounds.Right, border))
+                        e.Graphics.DrawLine(p, New Point(e.CellBounds.Left, e.CellBounds.Top + border), New Point(e.CellBounds.Right, e.CellBounds.Top + border))
 
-                        e.Graphics.DrawLine(p, New Point(border, 0), New Point(border, e.CellBounds.Bottom - border))
+                        e.Graphics.DrawLine(p, New Point(e.CellBounds.Left + border, e.CellBounds.Top), New Point(e.CellBounds.Left + border, e.CellBounds.Bottom - border))
 
 
                         ' Draw Right border
 
-                        e.Graphics.DrawLine(p, New Point(e.CellBounds.Right - border, 0), New Point(e.CellBounds.Right - border, e.CellBounds.Bottom))
+                        e.Graphics.DrawLine(p, New Point(e.CellBounds.Right - border, e.CellBounds.Top), New Point(e.CellBounds.Right - border, e.CellBounds.Bottom))
 
                         ' Draw Bottom border
 
-                        e.Graphics.DrawLine(p, New Point(0, e.CellBounds.Bottom - border), New Point(e.CellBounds.Right, e.CellBounds.Bottom - border))
+                        e.Graphics.DrawLine(p, New Point(e.CellBounds.Left, e.CellBounds.Bottom - border), New Point(e.CellBounds.Right, e.CellBounds.Bottom - border))
 
 
                     Next
+                    p.Dispose()
 
                 End If
 
@@ -3755,6 +3758,7 @@ Partial Public Class UC_DataGridView
                         Dim cellRect As Rectangle = Me.GetRowDisplayRectangle(e.RowIndex, False)
                         Dim p As New Pen(prvRowBorderColor, prvRowBorder(e.RowIndex))
                         e.Graphics.DrawLine(p, cellRect.Left, cellRect.Top, cellRect.Right, cellRect.Top)
+                        p.Dispose()
                     End If
                 End If
 
@@ -3766,6 +3770,7 @@ Partial Public Class UC_DataGridView
                         Dim cellRect As Rectangle = Me.GetColumnDisplayRectangle(e.ColumnIndex, False)
                         Dim p As New Pen(prvColBorderColor, prvColumnBorder(e.ColumnIndex))
                         e.Graphics.DrawLine(p, cellRect.Left, cellRect.Top, cellRect.Left, cellRect.Bottom)
+                        p.Dispose()
                     End If
                 End If
 
