@@ -79,7 +79,13 @@ Public Class Form_EsitoErrori
             myClient.Endpoint.EndpointBehaviors.Add(New BasicAuthenticationBehavior(pubLogin, pubPassword))
             myClient.ClientCredentials.UserName.UserName = pubLogin
             myClient.ClientCredentials.UserName.Password = pubPassword
-            outObj = myClient.EsitoInvii(rootObj)
+            Try
+                outObj = myClient.EsitoInvii(rootObj)
+                myClient.Close()
+            Catch
+                myClient.Abort()
+                Throw
+            End Try
             DGWResult.Rows.Clear()
 
             ' Val also gives 0 for an empty or non-numeric code, so those codes take the success
@@ -133,6 +139,7 @@ Public Class Form_EsitoErrori
                     .ColumnHeadersVisible = True
                     .Columns(0).HeaderCell.Value = "Codice"
                     .Columns(1).HeaderCell.Value = "Descrizione"
+                    BtnDettErrori.Visible = False
                     For Each FruitArea In outObj.esitiNegativi
                         Dim riga(0 To 1) As String
                         riga(0) = FruitArea.codice
@@ -227,7 +234,13 @@ Public Class Form_EsitoErrori
             myClient.ClientCredentials.UserName.Password = pubPassword
             'Basic Authentication
             myClient.Endpoint.EndpointBehaviors.Add(New BasicAuthenticationBehavior(pubLogin, pubPassword))
-            outObj = myClient.DettaglioErrori(rootObj)
+            Try
+                outObj = myClient.DettaglioErrori(rootObj)
+                myClient.Close()
+            Catch
+                myClient.Abort()
+                Throw
+            End Try
 
             If Val(outObj.esitoChiamata) = 0 Then
 
@@ -258,6 +271,11 @@ Public Class Form_EsitoErrori
                         If Not sDestEntry.StartsWith(sBaseDirZip, StringComparison.OrdinalIgnoreCase) Then
                             Continue For
                         End If
+                        If entry.Name = "" Then
+                            System.IO.Directory.CreateDirectory(sDestEntry)
+                            Continue For
+                        End If
+                        System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(sDestEntry))
                         ' Overwrite is on, so fetching the same detail again replaces the earlier
                         ' CSV.
                         System.IO.Compression.ZipFileExtensions.ExtractToFile(entry, sDestEntry, True)
@@ -317,6 +335,7 @@ Public Class Form_EsitoErrori
     Private Sub DGWResult_CellContentClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGWResult.CellContentClick
         ' In the outcome layout, column 0 is the receipt number. In the error layout it is the
         ' error code.
+        If e.RowIndex < 0 Then Exit Sub
         txtProtocolloSel.Text = DGWResult.Rows(e.RowIndex).Cells(0).Value
     End Sub
 
