@@ -134,7 +134,13 @@ Public Class Form_InvioSS
                 strPinCode = pubPincode
             End If
 
-            ricevutaInvio = secureService.inviaFileMtom(strFileName, strPinCode, Proprietario, codFisIntermediario, Nothing, Nothing, bytefile)
+            Try
+                ricevutaInvio = secureService.inviaFileMtom(strFileName, strPinCode, Proprietario, codFisIntermediario, Nothing, Nothing, bytefile)
+                secureService.Close()
+            Catch
+                secureService.Abort()
+                Throw
+            End Try
 
             ' Clearing the global callback stops later connections in the process from using this
             ' form's handler.
@@ -176,7 +182,7 @@ Public Class Form_InvioSS
             End If
 
             RTBResult.Clear()
-            RTBResult.AppendText("Invio eseguito --> " & DateTime.Now.ToString("dd/MM/yyyy HH: mm:ss") & vbNewLine)
+            RTBResult.AppendText("Invio eseguito --> " & DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss") & vbNewLine)
             RTBResult.AppendText("Codice Esito: " & ricevutaInvio.codiceEsito & vbNewLine)
             RTBResult.AppendText(ricevutaInvio.descrizioneEsito & vbNewLine)
             ' Val returns 0 for empty or non-numeric text, so such a code also takes this branch.
