@@ -15,6 +15,7 @@ Public Class Form_RicevutePDF
         Dim binding As New BasicHttpBinding()
         Dim inputVar As New WebServiceRicevutePDF.datiInput()
         Dim resultVar As New WebServiceRicevutePDF.datiOutput()
+        Dim client As WebServiceRicevutePDF.RicevutaPdf730Client = Nothing
 
         Try
             ' Streamed transfer with MTOM encoding lets the PDF come back as a binary attachment
@@ -30,7 +31,7 @@ Public Class Form_RicevutePDF
             ' callback is process-wide, so it is cleared again after the call.
             ServicePointManager.ServerCertificateValidationCallback = AddressOf CertificateHandlers
 
-            Dim client As New WebServiceRicevutePDF.RicevutaPdf730Client("RicevutaPdf730Port", pubWebServicePDFURL)
+            client = New WebServiceRicevutePDF.RicevutaPdf730Client("RicevutaPdf730Port", pubWebServicePDFURL)
             inputVar.pinCode = pubPinCodeCriptato
             inputVar.protocollo = pubProtocollo
             Dim strCodSedeIntermediario As String = Nothing
@@ -65,6 +66,19 @@ Public Class Form_RicevutePDF
 
             MsgBox(ex.Message)
 
+        Finally
+            ServicePointManager.ServerCertificateValidationCallback = Nothing
+            If client IsNot Nothing Then
+                If client.State = CommunicationState.Faulted Then
+                    client.Abort()
+                Else
+                    Try
+                        client.Close()
+                    Catch
+                        client.Abort()
+                    End Try
+                End If
+            End If
         End Try
     End Sub
 
@@ -94,7 +108,7 @@ Public Class Form_RicevutePDF
         ' With no protocol, the previous path is kept, initially C:\RICEVUTA.PDF.
         If txtProtocollo.Text = "" Then Exit Sub
 
-        pubProtocollo = txtProtocollo.Text
+        pubProtocollo = txtProtocollo.Text.Trim
 
         'Determina cartella di lavoro ed imposta nome ricevuta
         If pubURLAllegatoZIP.Trim <> "" Then
