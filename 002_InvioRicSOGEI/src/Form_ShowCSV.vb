@@ -12,8 +12,12 @@ Public Class Form_ShowCSV
 
     Private Sub Form_ShowCSV_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' Runs on every close, both from BtnExit and from the title bar. After this the file is
-        ' gone, so anything else using it must finish first.
-        FileSystem.Kill(pubNomeFileCSV)
+        ' gone unless another program still holds it open, so anything else using it must finish first.
+        Try
+            FileSystem.Kill(pubNomeFileCSV)
+        Catch ex As System.IO.IOException
+            ' The file is still in use elsewhere; the form closes anyway.
+        End Try
     End Sub
 
     Private Sub Form_ShowCSV_Load(sender As Object, e As EventArgs) Handles MyBase.Load
