@@ -16,8 +16,6 @@ Partial Module BalanceProcessor
         BatchRunner.RunTertiaryCapture(dbprinc, True)
         sx_GoTop()
         While Not sx_Eof()
-            sx_PutDouble(getNumOrdinatoClienti, 0)
-            sx_PutDouble(getScortaMinima, 0)
             sx_PutDouble(ordini_qtaissued, 0)
             sx_PutDouble(ordini_qtanonass, 0)
             sx_Commit()
