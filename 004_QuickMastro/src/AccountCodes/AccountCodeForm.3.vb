@@ -93,7 +93,7 @@ Partial Friend Class AccountCodeForm
 
         If Onora <> 3 Then
 
-            Data.BatchRunner.ProcessFifthBatch("NEWDOC", True)
+            If Data.BatchRunner.ProcessFifthBatch("NEWDOC", True) Then
             ' The replacements apply to record 1 of the NEWDOC table. sx_Close follows them
             ' directly.
             ApolloAPI.sx_Go(1)
@@ -104,6 +104,7 @@ Partial Friend Class AccountCodeForm
             ApolloAPI.sx_Replace("DESCRIZIONE2", 1024, ByteConverter.ToDefaultBytes(""))
             ApolloAPI.sx_Replace("DESCRIZIONE3", 1024, ByteConverter.ToDefaultBytes("-"))
             ApolloAPI.sx_Close()
+            End If
 
 
             AppState.DefaultDateText = "-"
