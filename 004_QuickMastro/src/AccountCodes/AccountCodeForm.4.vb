@@ -107,7 +107,7 @@ Partial Friend Class AccountCodeForm
                         If (Math.Round(Decimal.Subtract(nValue1, nValue2), AppState.PaymentTermsDays) <> 0) Or (Math.Round(Decimal.Subtract(nValue3, nValue4), AppState.PaymentTermsDays) <> 0) Then
 
                             v(row).Field1 = ValueZ1
-                            v(row).Field3 = ValueZ8
+                            v(row).Field3 = ValueZ3
                             v(row).Field4 = ValueZ4
 
 
@@ -126,6 +126,7 @@ Partial Friend Class AccountCodeForm
                             row += 1
 
                             If row > 1500 Then
+                                ApolloAPI.sx_Skip(1)
                                 Exit Do
                             End If
                         End If
@@ -226,7 +227,7 @@ Partial Friend Class AccountCodeForm
 
                         ApolloAPI.sx_Commit()
 
-                        prInt1 = prInt1 + 15
+                        prInt1 = prInt1 + 16
                         rec = rec + 1
 
                         If prInt1 > DimensioneVettore Then Exit Do
