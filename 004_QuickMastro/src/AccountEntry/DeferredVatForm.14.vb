@@ -256,7 +256,7 @@ Partial Friend Class DeferredVatForm
                                     endDate = AppState.CurrencySymbol
                                 End If
                                 If Not IsDate(endDate) Then endDate = AppState.CurrencySymbol
-                                .TextMatrix(fieldIndex - 1, 3) = mskDataReg.Text
+                                .TextMatrix(fieldIndex - 1, 3) = startDate
                                 .TextMatrix(fieldIndex - 1, 4) = endDate
                             Next
                         Else
