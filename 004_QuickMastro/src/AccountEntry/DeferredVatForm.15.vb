@@ -32,7 +32,7 @@ Partial Friend Class DeferredVatForm
                 ' Row colours and placeholders change only the copy, so the on-screen grid keeps
                 ' its look.
                 .CellBack(i, 0, i, .ColumCount - 1) = Color.White
-                righe = i
+                righe = i + 1
                 Dim ccc As String = .TextMatrix(i, 0).Trim
                 Dim dare, avere As String
                 ' Text equal to CULT is removed before Val reads the amount.
@@ -42,7 +42,7 @@ Partial Friend Class DeferredVatForm
                 ' always shows "-".
                 If Val(dare) = 0 And Val(avere) <> 0 Then .TextMatrix(i, 2) = "-"
                 If Val(avere) = 0 Then .TextMatrix(i, 3) = "-"
-                If ccc = "" Then Exit For
+                If ccc = "" Then righe = i : Exit For
             Next
             ' Cuts the copy to righe rows, which drops the first row with an empty account code
             ' and every row after it.
@@ -103,7 +103,7 @@ Partial Friend Class DeferredVatForm
         FileName.FileName = AppState.LocationName & "REG N. " & mskProgress.Text & "-" & Mid(AppState.CurrentDateTimeText, 1, 2) & Mid(AppState.CurrentDateTimeText, 4, 2) & Mid(AppState.CurrentDateTimeText, 7, 4)
         FileName.Filter = "Text files (*.csv)|*.csv|All files (*.*)|*.*"
         FileName.Title = "LabelCode Save"
-        On Error Resume Next
+        On Error GoTo ErroreEsportazione
         Dim res As DialogResult = FileName.ShowDialog
         If res = DialogResult.OK And FileName.FileName.Trim <> "" Then
             If ExcelExport.ExportGridToFile(FileName.FileName, flexappo, True, (annot), (descrizione4), (causale), (desc4), (codcli), (desc5), True, 0, (decrsf), True, -1, 0) = True Then
@@ -114,6 +114,10 @@ Partial Friend Class DeferredVatForm
 
         End If
         ' Puts FlexConti's row count back to its value on entry.
+        FlexConti.RowCount = maxrowtemp
+        Exit Sub
+ErroreEsportazione:
+        MsgBoxOverrides.MsgBox("ERRORE DURANTE L'ESPORTAZIONE: " & Err.Description, MsgBoxStyle.Critical, MsgTitle)
         FlexConti.RowCount = maxrowtemp
     End Sub
 
