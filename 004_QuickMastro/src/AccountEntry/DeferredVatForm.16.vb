@@ -218,8 +218,8 @@ Partial Friend Class DeferredVatForm
             Apollo.ApolloAPI.sx_CloseAll()
             Return False
         End If
-        ' When the totals differ, only F7 in the popup lets the save go on. Escape asks whether to
-        ' cancel. Answering No still returns False, because Escape is not F7.
+        ' When the totals differ, F7 or Escape in the popup lets the save go on. Escape asks whether to
+        ' cancel. Answering No continues the save.
         If Math.Round(DareTest, 2) <> Math.Round(AvereTest, 2) Then
             Dim varDat As Decimal = 0
             Dim wVar As String = ""
@@ -245,7 +245,7 @@ Partial Friend Class DeferredVatForm
                     Return False
                 End If
             End If
-            If Output <> Keys.F7 Then
+            If Output <> Keys.F7 And Output <> Keys.Escape Then
                 Return False
             End If
         End If
@@ -323,8 +323,9 @@ Partial Friend Class DeferredVatForm
                         TotBase = TotBase + wDareRiga
                     End If
                 End If
-                ' Rows with these two descriptions must all use the same account. The first
-                ' account seen becomes wContoRif, and any later differing account stops the save.
+                ' Once a row of the other description was seen, a row whose account differs from
+                ' the last one seen (wContoRif) stops the save, as SaveEntries checks it. Rows of
+                ' the same description may use different accounts.
                 If _rowDescriptions(W_Ind) = StringTable.GetString2(58) Then
                     If bTrovatoIva And wContoRif <> "" And wContoRif <> Trim(wContoRiga) Then
                         MsgBox(StringTable.GetString2(325114), MsgBoxStyle.Critical)
@@ -585,6 +586,7 @@ Partial Friend Class DeferredVatForm
                     Apollo.ApolloAPI.sx_CloseAll()
                     IsDeferred = False
                     SaveJournalEntries = False
+                    Exit Function
                 End If
             Else
                 ' Outside deferred mode, the next number is the last record's number incremented.
@@ -710,6 +712,9 @@ Partial Friend Class DeferredVatForm
             Next
             Apollo.ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
             Apollo.ApolloAPI.sx_Close()
+        Else
+            Apollo.ApolloAPI.sx_CloseAll()
+            Exit Function
         End If
         Apollo.ApolloAPI.sx_CloseAll()
         ' BUFINI_REG still holds the slots of the last group of ten written above.
@@ -823,7 +828,7 @@ Partial Friend Class DeferredVatForm
                         .ShowDialog()
                         .Close()
                     End With
-                    On Error Resume Next
+                    On Error GoTo 0
                 End If
                 If AppState.ProxyPort = 2 Then
                     Dim Lcl_Form1 As New InvoiceEntryForm
