@@ -180,7 +180,7 @@ Namespace AccountEntry
                 Dim popup As New MessagePopupForm
                 popup.lblTesto.Text = "- Attenzione l'operazione non è bilanciata (Dare -Avere) !." & vbCrLf & errorText & vbCrLf & "Confermare premere ""F7""."
                 popup.ShowDialog()
-                closeCode = My.Forms.MessagePopupForm.CloseCode
+                closeCode = popup.CloseCode
                 popup.Close()
                 If closeCode = Keys.Escape Then
                     If MsgBox("Confermare !." & vbCrLf & " Per continuare devi selezionare una delle opzioni disponibili.", vbYesNo, " * Uscita ?") = vbYes Then
@@ -348,10 +348,10 @@ Namespace AccountEntry
                         detail = .TextMatrix(row, 1)
                         cellText = .TextMatrix(row, 2)
                         amount = Val(AmountFormatter.NormalizeDecimalText(cellText))
-                        .TextMatrix(row, 0) = " dettaglio "
-                        .TextMatrix(row, 1) = " dettaglio "
-                        .TextMatrix(row, 2) = " dettaglio "
-                        .TextMatrix(row, 3) = " dettaglio "
+                        .TextMatrix(row, 0) = ""
+                        .TextMatrix(row, 1) = ""
+                        .TextMatrix(row, 2) = ""
+                        .TextMatrix(row, 3) = ""
                         If amount > 0 Then
                             Do
                                 amount = amount - AppState.Increment
@@ -382,10 +382,10 @@ Namespace AccountEntry
                         cellText = .TextMatrix(row, 3)
                         amount = Val(AmountFormatter.NormalizeDecimalText(cellText))
                         detail = .TextMatrix(row, 1)
-                        .TextMatrix(row, 0) = " dettaglio "
-                        .TextMatrix(row, 1) = " dettaglio "
-                        .TextMatrix(row, 2) = " dettaglio "
-                        .TextMatrix(row, 3) = " dettaglio "
+                        .TextMatrix(row, 0) = ""
+                        .TextMatrix(row, 1) = ""
+                        .TextMatrix(row, 2) = ""
+                        .TextMatrix(row, 3) = ""
                         If amount > 0 Then
                             Do
                                 amount = amount - AppState.Increment
@@ -614,6 +614,9 @@ Namespace AccountEntry
                     sx_Select(BatchRunner.LastIndexThird) : sx_Close()
 #End Region
 
+                Else
+                    sx_CloseAll()
+                    SaveEntries = False : Exit Function
                 End If
                 sx_CloseAll()
                 If chkRisconti.Checked = True Then
@@ -651,7 +654,7 @@ Namespace AccountEntry
                     Dim previousKind As String = ""
                     creditsTotal = 0
                     lastAccount = ""
-                    For index = 0 To 8
+                    For index = 0 To Math.Min(8, FlexConti.RowCount - 1)
                         Dim rowCode As String = FlexConti.TextMatrix(index, 0).Trim
                         If _rowDescriptions(index) = ", " Then
                             creditsFound = 1
@@ -668,7 +671,7 @@ Namespace AccountEntry
                             lastAccount = rowCode
                         End If
                         If _rowDescriptions(index) = ")" Then
-                            If previousKind = ")" And lastAccount <> "" And lastAccount <> rowCode Then
+                            If previousKind = "," And lastAccount <> "" And lastAccount <> rowCode Then
                                 MsgBox("Non è possibile inserire due conti uguali, verificare l'inserimento !", vbCritical, vbNullString)
                                 creditsFound = 0 : Exit For
                             End If
@@ -692,7 +695,7 @@ Namespace AccountEntry
                             Dim allocation As New FlexGridForm
                             allocation.DocumentType = AccountCodePrefix
                             allocation.DocumentCode = documentNumber
-                            If Trim(gridCause) = "18.0." & vbCrLf & "Causale · " Then allocation._decimalValue = causeAmount
+                            If Trim(gridCause) = Trim("18.0." & vbCrLf & "Causale · ") Then allocation._decimalValue = causeAmount
                             ' The allocation form opens only when LoadSettlement succeeds.
                             If allocation.LoadSettlement() = True Then allocation.ShowDialog()
                         Else
