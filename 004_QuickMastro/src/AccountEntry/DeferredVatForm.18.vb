@@ -53,6 +53,7 @@ Partial Friend Class DeferredVatForm
 
    Private Sub ValidateTotalIncome(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtTotIncPg.Validating
       Dim dim_val As Decimal
+      Dim refused As Boolean = False
       dim_val = Val(AmountFormatter.NormalizeDecimalText(txtTotIncPg.Text))
       ' An amount above the previous balance is refused. The box is reset to 0, but the previous
       ' balance is what is carried into RoundingAmount.
@@ -61,10 +62,11 @@ Partial Friend Class DeferredVatForm
          ValueFormatter.Format(PaidAmount, g_strnumberMask), MsgBoxStyle.Information, g_strersogn)
          txtTotIncPg.Text = "0"
          dim_val = PreviousBalance
+         refused = True
       End If
       RoundingAmount = dim_val
       Call RefreshTotals("")
-      If dim_val > PreviousBalance Then
+      If refused Then
          txtTotIncPg.Focus()
       Else
          mskDeskOp.Focus()
