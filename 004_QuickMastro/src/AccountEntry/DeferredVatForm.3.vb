@@ -50,7 +50,7 @@ Partial Friend Class DeferredVatForm
 		docType = UCase(AccountCodePrefix)
 		' Space padding keeps each Mid slice at full length for short codes. This method only ever
 		' shows cmdBancarie and never hides it, so it keeps whatever a previous call set.
-		If Mid(docType & Space(5 - 1), 1, 3) = "MM" Or Mid(docType & Space(5), 1, 5) = Resources2.StringTable.GetString2(282214) Then cmdBancarie.Visible = True
+		If Mid(docType & Space(5 - 1), 1, 2) = "MM" Or Mid(docType & Space(5), 1, 5) = Resources2.StringTable.GetString2(282214) Then cmdBancarie.Visible = True
 		chkCompensoTerzi.CheckState = System.Windows.Forms.CheckState.Unchecked
 		' Insert mode is the default; it switches to "E" below only for the types that load
 		' postings.
@@ -67,7 +67,7 @@ Partial Friend Class DeferredVatForm
 		If Not (SessionState.AppState.CacheMinutes = 4) Then chkSuReddito.Enabled = False
         ' These types show the deferred-VAT and invoice-list controls and hide the schedule
         ' checkbox.
-        If Mid(docType & Space(4), 1, 4) = "F+FT" Or Mid(docType & Space(5), 1, 5) = "F+FDT" Or Mid(docType & Space(4), 1, 3) = "MM" Or Mid(docType & Space(5), 1, 5) = Resources2.StringTable.GetString2(282214) Then 'OK, MODIFICATO IL 17/10/2023
+        If Mid(docType & Space(4), 1, 4) = "F+FT" Or Mid(docType & Space(5), 1, 5) = "F+FDT" Or Mid(docType & Space(4), 1, 2) = "MM" Or Mid(docType & Space(5), 1, 5) = Resources2.StringTable.GetString2(282214) Then 'OK, MODIFICATO IL 17/10/2023
             cmdIvaEsigDiff.Visible = True
             FrameHelp.Visible = True
             chkScadenzario.Visible = False
@@ -93,7 +93,7 @@ Partial Friend Class DeferredVatForm
         End If
         ' Types outside this list switch to edit mode and load their postings; the listed types
         ' only clear the grid.
-        If Mid(docType & Space(5), 1, 2) <> "BF" And docType <> "BOLLO" And docType <> "BOL" And Mid(docType & Space(5), 1, 3) <> "RBF" And Mid(docType & Space(5), 1, 3) <> "FAT" And Mid(docType & Space(5), 1, 3) <> "FTC" And Mid(docType & Space(5), 1, 4) <> "F+FT" And Mid(docType & Space(5), 1, 3) <> "MM" And Mid(docType & Space(5), 1, 5) <> "F+FDT" And Mid(docType & Space(5), 1, 5) <> Resources2.StringTable.GetString2(282214) Then
+        If Mid(docType & Space(5), 1, 2) <> "BF" And docType <> "BOLLO" And docType <> "BOL" And Mid(docType & Space(5), 1, 3) <> "RBF" And Mid(docType & Space(5), 1, 3) <> "FAT" And Mid(docType & Space(5), 1, 3) <> "FTC" And Mid(docType & Space(5), 1, 4) <> "F+FT" And Mid(docType & Space(5), 1, 2) <> "MM" And Mid(docType & Space(5), 1, 5) <> "F+FDT" And Mid(docType & Space(5), 1, 5) <> Resources2.StringTable.GetString2(282214) Then
             CurrentMode = "E"
             ' Columns 2 and 3 are reset to the default back colour first, so only the cells
             ' coloured below carry the panel colour.
