@@ -36,6 +36,7 @@ Partial Friend Class DeferredVatForm
             End If
         End If
         lgClien.Close()
+        lgClien.Dispose()
 
         ' Writes the lookup result into the row right away; the Escape check below may then blank
         ' it.
@@ -116,7 +117,7 @@ Partial Friend Class DeferredVatForm
         ' Cancelling the dialog leaves FileName empty.
         If file = "" Then Exit Sub
 
-        IsDirty = False
+        IsDirty = True
         CustomerAddress = file
         Me.cmdEraseAllegato.Visible = True
         Me.cmdShowAllegato.Visible = True
@@ -209,6 +210,7 @@ Partial Friend Class DeferredVatForm
             End If
 
         End If
+        datSea.Dispose()
     End Sub
 
 End Class
