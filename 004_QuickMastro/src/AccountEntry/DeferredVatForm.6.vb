@@ -68,7 +68,7 @@ Namespace AccountEntry
                 currencyOffset = Apollo.ApolloAPI.sx_GetInteger("imp_valuta")
                 currencyIndex = currencyOffset + AppState.HeaderRowHeight
                 ' recupero l'iva
-                vatFlag = Mid$(vatFlag, 1, 1)
+                vatFlag = Mid$(vatFlag, 1, 2)
                 ' recupero il n fattura e la data
                 fieldText = Apollo.ApolloAPI.sx_GetString("dati_documento")
                 ' dati_documento is fixed width: code in characters 1-7, amount in 8-16, currency
@@ -219,7 +219,7 @@ Namespace AccountEntry
                 netAmount = Math.Round(CDec(invoiceAmount - residual - percent), 2)
                 netAmount = Math.Round(CDec(netAmount - Importo_add), 2)
                 'ricalcolo l'importo se è stato fatto l'addebito
-                If Trim(vatFlag) = "N" Then
+                If Trim(vatFlag) = "N" And (importo_non_add <> 0 Or percent <> 0) Then
                     netAmount = Math.Round(CDec(importo_non_add + percent), 2)
                 End If
                 mskDeskOp.Text = operationText
@@ -348,10 +348,12 @@ Namespace AccountEntry
                     balanceForm.ApplyReadOnlyMode()
                     balanceForm.ShowDialog()
                 End If
+                optionsDialog.Dispose()
             End If
             ' Close runs on every path, including when the dialog was cancelled and the form was
             ' never shown.
             balanceForm.Close()
+            balanceForm.Dispose()
         End Sub
     End Class
 End Namespace
