@@ -256,6 +256,7 @@ Namespace AccountEntry
                             If iDiff < 0 Then
                                 .TextMatrix(j, 3) = AppState.CurrencyCode
                                 dataDoc = CDate(AppState.CurrencyCode)
+                                sRic = dataDoc.Day.ToString(StringTable.GetString2(498)) & StringTable.GetString2(666) & dataDoc.Month.ToString(StringTable.GetString2(498)) & StringTable.GetString2(666) & dataDoc.Year.ToString(StringTable.GetString2(486))
                             End If
                             Dim dDaRateizzare As Decimal = dImporto
                             Dim dRateo As Decimal = 0
