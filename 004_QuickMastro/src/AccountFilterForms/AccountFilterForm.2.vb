@@ -242,16 +242,16 @@ Namespace AccountFilterForms
                 End If
                 .Row = riga
                 Col = .Col
-                ' The column 0 text is read before loading, so the row can be found again after
+                ' The column 1 text is read before loading, so the row can be found again after
                 ' rows are inserted above it.
-                Key = .TextMatrix(riga, 0)
+                Key = .TextMatrix(riga, 1)
                 'pagedown "UP"
                 If verso = Resources2.StringTable.GetString2(47186) Then
                     If riga < 1 And _pendingValue = False Then
                         Rec = (-50)
                         LoadPage(Rec)
                         Dim I As Integer
-                        I = FlexConti.FindRow(Key, -1, 0, False, False)
+                        I = FlexConti.FindRow(Key, -1, 1, False, False)
                         If I < 0 Then I = 1
                         ' I - 1 is the row just above the previous first row, which is the last
                         ' record of the newly loaded block.
