@@ -412,10 +412,11 @@ Partial Friend Class AccountFilterForm
                         If ApolloAPI.sx_Eof <> 0 Then
 
                             ' elenco reaches the grid only after the loop, so RowCount here still
-                            ' reflects rows from before this pass. On an empty grid with a code
-                            ' set, CurrentCode is cleared and the scan restarts from the top;
-                            ' otherwise the end is recorded in AtEndReached.
-                            If FlexConti.RowCount - 1 = 0 And AppState.CurrentCode <> "" Then
+                            ' reflects rows from before this pass. On an empty grid with no rows
+                            ' collected in this pass and a code set, CurrentCode is cleared and
+                            ' the scan restarts from the top; otherwise the end is recorded in
+                            ' AtEndReached.
+                            If FlexConti.RowCount - 1 = 0 And elenco.Count = 0 And AppState.CurrentCode <> "" Then
                                 AppState.CurrentCode = ""
                                 ApolloAPI.sx_GoTop()
                             Else
