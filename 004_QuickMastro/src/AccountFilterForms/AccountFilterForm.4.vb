@@ -156,6 +156,7 @@ EsciFu:
                 TipoApertura = ""
                 Valutaconto = ""
                 TipoPart = ""
+                SottocntableOrigine = ""
                 If AppState.ShowAllAccounts _
                 Or AppState.ServicePrefix = Mid(ContoClientec, 1, Len(AppState.ServicePrefix)) _
                 Or AppState.ObsoletePrefix = Mid(ContoClientec, 1, Len(AppState.ObsoletePrefix)) _
@@ -235,7 +236,7 @@ EsciFu:
             .Visible = True
         End With
 
-        Dim iStart As Integer
+        Dim iStart As Integer = Len(AppState.CurrentCode)
 Repeat:
         idx = FlexConti.FindRow(Cerca, -1, 2, False, False)
         If idx > 0 Then
@@ -311,6 +312,7 @@ Fine:
             End If
         Else
         End If
+        DeskConto.Dispose()
 
     End Sub
 End Class
