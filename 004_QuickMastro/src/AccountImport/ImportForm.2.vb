@@ -61,8 +61,7 @@ Partial Friend Class ImportForm
         ' again on every click.
         Me.FileDialog.InitialDirectory = Me._basePath + Resources2.StringTable.GetString2(129598) + SessionState.AppState.ClientNote + Resources2.StringTable.GetString2(129612)
         Me.FileDialog.Filter = Resources2.StringTable.GetString2(45016)
-        Me.FileDialog.ShowDialog()
-        txtPercorsoConti.Text = Me.FileDialog.FileName
+        If Me.FileDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then txtPercorsoConti.Text = Me.FileDialog.FileName
 
 
         ' Verifico che il file ci sia
@@ -73,8 +72,7 @@ Partial Friend Class ImportForm
 
         Me.FileDialog.InitialDirectory = Me._basePath + Resources2.StringTable.GetString2(129624) + SessionState.AppState.ClientNote + Resources2.StringTable.GetString2(129612)
         Me.FileDialog.Filter = Resources2.StringTable.GetString2(45016)
-        Me.FileDialog.ShowDialog()
-        txtPercorsoFatture.Text = Me.FileDialog.FileName
+        If Me.FileDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then txtPercorsoFatture.Text = Me.FileDialog.FileName
         ' Verifico che il file ci sia
 
         ValidatePaths()
