@@ -82,7 +82,7 @@ Partial Class ImportForm
                 If wpercivecch > 100 Then wpercivecch = 100
                 If wpercivecch > iApperciv + 5 Then
                     labeltop.Text = "Verifica del file importato"
-                    labelfondo.Text = Str(Int(ProgressBar.Value / ProgressBar.Maximum * 100)) + "%"
+                    labelfondo.Text = Str(wpercivecch) + "%"
                     iApperciv = wpercivecch
                     Me.Refresh()
                 End If
@@ -264,7 +264,7 @@ Partial Class ImportForm
                                 End If
                             End If
                             If wsDenominazione <> wsNominativo Then
-                                wsNuovoSoggetto = False
+                                wsNuovoSoggetto = True
                                 Exit Do
                             End If
                             sx_Skip(1)
@@ -360,7 +360,7 @@ Partial Class ImportForm
                 sx_Replace("CodiceStato", 1024, ByteConverter.ToDefaultBytes(WsCodiceStatoEstero))
 
                 sx_PutDouble("NumPostazione", 0)
-                sx_Replace("CodiceFiscale", 1024, ByteConverter.ToDefaultBytes(""))
+                sx_Replace("CodiceFiscale", 1024, ByteConverter.ToDefaultBytes(wsCodiceNuovo))
                 sx_Commit()
             End If
             Dim wsCampo43 As String = ""
@@ -408,7 +408,7 @@ Partial Class ImportForm
                 Dim ffs1 As String = StringTable.GetString2(16802)
                 ' Cols here includes the column added for the code, so each bound is one higher
                 ' than the file's own column count.
-                If flexConti.Cols - 1 >= 42 Then
+                If flexConti.Cols - 1 >= 43 Then
                     ffs1 = Trim(flexConti.TextMatrix(i, 42))
                     ' Val of non-numeric text is 0, so text is kept. Only an empty cell or a
                     ' number above 8 becomes D.
@@ -417,8 +417,8 @@ Partial Class ImportForm
                 ' Columns 43 and 44, like the legal representative further down, replace the
                 ' stored value only when non-empty, so an existing record keeps its value when the
                 ' cell is blank.
-                If flexConti.Cols > 43 Then wsCampo43 = Trim(flexConti.TextMatrix(i, 43))
-                If flexConti.Cols > 44 Then wsIdFiscaleIva = Trim(flexConti.TextMatrix(i, 44))
+                If flexConti.Cols > 44 Then wsCampo43 = Trim(flexConti.TextMatrix(i, 43))
+                If flexConti.Cols > 45 Then wsIdFiscaleIva = Trim(flexConti.TextMatrix(i, 44))
                 Dim wsEsistente As Boolean = False
                 ApolloAPI.sx_Select(BatchRunner.PrimaryPosition)
                 sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
@@ -438,7 +438,7 @@ Partial Class ImportForm
                 sx_Replace("Provincia", 1024, ByteConverter.ToDefaultBytes(wsProvincia))
                 sx_Replace("Cap", 1024, ByteConverter.ToDefaultBytes(wsCap))
                 sx_Replace(StringTable.GetString2(94174), 1024, ByteConverter.ToDefaultBytes(ffs1))
-                sx_Replace("PartitaIva", 1024, ByteConverter.ToDefaultBytes(wsCodiceFiscale))
+                sx_Replace("CodiceFiscale", 1024, ByteConverter.ToDefaultBytes(wsCodiceFiscale))
                 sx_Replace("NCAB", 1024, ByteConverter.ToDefaultBytes(UCase(wsNcab)))
                 sx_Replace(StringTable.GetString2(31566), 1024, ByteConverter.ToDefaultBytes(wsRiferimento))
                 sx_Replace(StringTable.GetString2(31582), 1024, ByteConverter.ToDefaultBytes(UCase(wsCampo7)))
