@@ -498,6 +498,8 @@ Partial Class ImportForm
 
                 Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(134974), 0)
 
+                Apollo.ApolloAPI.sx_Commit()
+
                 Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexThird)
                 Apollo.ApolloAPI.sx_Close()
 
