@@ -121,7 +121,7 @@ Partial Friend Class ImportForm
                     Apollo.ApolloAPI.sx_Replace("pfattura", 1024, ByteConverter.ToDefaultBytes(invoiceDate))
                     Apollo.ApolloAPI.sx_Replace("rifaut", 1024, ByteConverter.ToDefaultBytes("A," & _currentCode))
                     Dim orderNumber As String
-                    orderNumber = _codePrefix & index.ToString("/")
+                    orderNumber = _codePrefix & "/" & index.ToString()
                     Apollo.ApolloAPI.sx_Replace("nordine", 1024, ByteConverter.ToDefaultBytes(orderNumber))
                     Apollo.ApolloAPI.sx_Replace("operatore", 1024, ByteConverter.ToDefaultBytes(SessionState.AppState.ClientNote))
                     Apollo.ApolloAPI.sx_Replace("cab", 1024, ByteConverter.ToDefaultBytes(Space(5)))
@@ -160,7 +160,7 @@ Partial Friend Class ImportForm
             currentCode = Apollo.ApolloAPI.sx_GetString("IDTATT")
             Dim accessValue As String
             accessValue = Apollo.ApolloAPI.sx_GetString("TYPSACC").Trim()
-            If currentCode = documentCode Then
+            If String.Equals(currentCode, documentCode, StringComparison.OrdinalIgnoreCase) Then
                 'trovato
                 notFound = False
                 Exit Do
