@@ -66,6 +66,7 @@ Partial Friend Class MainForm
                 .Title = Resources2.StringTable.GetString2(560834)
             End If
 
+            .FileName = ""
             .ShowDialog()
 
             ' The name is upper-cased here because the InStr tests below use CompareMethod.Binary,
@@ -114,7 +115,7 @@ Partial Friend Class MainForm
                 intSep = FlexConti.ClipSeparators
 
                 FlexConti.ClipSeparators = Trim(txtSeparatore.Text) & Resources2.StringTable.GetString2(2238)
-                CsvSupport.ExcelExport.ExportGridToFile(NameFile, FlexConti, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, 0, "", False, -1, 0)
+                FlexConti.LoadGrid(NameFile, Trim(txtSeparatore.Text))
                 FlexConti.ClipSeparators = intSep
             End If
 
@@ -253,6 +254,7 @@ CmdFileError:
                 Dim ConsoleDialog As New Invoicing2.AccountEntryForm
 
                 ConsoleDialog.ShowDialog()
+                ConsoleDialog.Dispose()
 
             Case System.Windows.Forms.Keys.Escape
                 ' Escape closes the form only after the user confirms with OK.
