@@ -147,11 +147,13 @@ Partial Friend Class MainForm
                 GetFieldComboBoxes()(3).SelectedIndex = Val(.TextMatrix(0, 3))
                 GetFieldComboBoxes()(4).SelectedIndex = Val(.TextMatrix(0, 4))
                 GetFieldComboBoxes()(5).SelectedIndex = Val(.TextMatrix(0, 5))
+                i = GetFieldComboBoxes()(5).SelectedIndex
                 If i >= 0 Then .TextMatrix(0, 5) = i
                 GetFieldComboBoxes()(6).SelectedIndex = Val(.TextMatrix(0, 6))
                 GetFieldComboBoxes()(7).SelectedIndex = Val(.TextMatrix(0, 7))
                 GetFieldComboBoxes()(8).SelectedIndex = Val(.TextMatrix(0, 8))
                 GetFieldComboBoxes()(9).SelectedIndex = Val(.TextMatrix(0, 9))
+                i = GetFieldComboBoxes()(9).SelectedIndex
                 If i >= 0 Then .TextMatrix(0, 9) = i
                 GetFieldComboBoxes()(10).SelectedIndex = Val(.TextMatrix(0, 10))
                 GetFieldComboBoxes()(11).SelectedIndex = Val(.TextMatrix(0, 11))
