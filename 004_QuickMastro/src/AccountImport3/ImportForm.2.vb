@@ -61,7 +61,7 @@ Partial Friend Class ImportForm
     Private Sub OnBrowseContiClick(sender As Object, e As EventArgs) Handles cmdPercorsoConti.Click
         Dim openFileDialog As New OpenFileDialog
 
-        openFileDialog.InitialDirectory = _accountsFolder & Resources2.StringTable.GetString2(129598) & SessionState.AppState.ClientNote & Resources2.StringTable.GetString2(268026)
+        openFileDialog.InitialDirectory = System.IO.Path.GetDirectoryName(_accountsFolder & Resources2.StringTable.GetString2(129598) & SessionState.AppState.ClientNote & Resources2.StringTable.GetString2(268026))
 
         openFileDialog.Filter = Resources2.StringTable.GetString2(556304)
         openFileDialog.Title = Resources2.StringTable.GetString2(556362)
@@ -77,7 +77,7 @@ Partial Friend Class ImportForm
     Private Sub OnBrowseMovimentiClick(sender As Object, e As EventArgs) Handles cmdPercorsoPrimaNota.Click
         Dim openFileDialog As New OpenFileDialog
 
-        openFileDialog.InitialDirectory = _accountsFolder & Resources2.StringTable.GetString2(556282) & SessionState.AppState.ClientNote & Resources2.StringTable.GetString2(268026)
+        openFileDialog.InitialDirectory = System.IO.Path.GetDirectoryName(_accountsFolder & Resources2.StringTable.GetString2(556282) & SessionState.AppState.ClientNote & Resources2.StringTable.GetString2(268026))
 
         openFileDialog.Filter = Resources2.StringTable.GetString2(556304)
         openFileDialog.Title = Resources2.StringTable.GetString2(556362)
