@@ -70,7 +70,7 @@ Namespace AccountImport3
                     End If
                 Loop
                 If .RowCount = 0 Then
-                    MsgBoxOverrides.MsgBox(StringTable.GetString2(129744) & txtPercorsoConti.Text & StringTable.GetString2(129766), MsgBoxStyle.Information, StringTable.GetString2(1720))
+                    MsgBoxOverrides.MsgBox(StringTable.GetString2(129744) & txtPercorsoMovimenti.Text & StringTable.GetString2(129766), MsgBoxStyle.Information, StringTable.GetString2(1720))
                     Exit Sub
                 End If
                 ' The split below reads columns 0 to 7 of every row.
@@ -120,7 +120,7 @@ Namespace AccountImport3
                         ' only if the other is exactly 10 characters long.
                         If Codc = "" And Len(Cod) = 10 Then Codc = Cod
                         If Cod = "" And Len(Codc) = 10 Then Cod = Codc
-                        If ImportoDA > 0 And Len(Codc) = 10 Then
+                        If ImportoDA > 0 Then
                             ' Each pass emits one row of exactly Increment and ends with one
                             ' remainder row. With Increment 1000, an amount of 2500 gives rows of
                             ' 1000, 1000 and 500, and 3000 gives 1000, 1000 and 1000, so the total
@@ -134,7 +134,7 @@ Namespace AccountImport3
                                 End If
                             Loop
                         Else
-                            ' Every case except a positive amount with a 10-character code lands
+                            ' Every case except a positive amount lands
                             ' here, and the chunks are written to column 5 as absolute values, so
                             ' the sign is carried by the column and not by the number.
                             ImportoDA = Math.Abs(ImportoDA)
@@ -414,7 +414,7 @@ Namespace AccountImport3
                                                 If Not DesA = "" And Not DiffAnno = "" Then
 
                                                     If Not Trim(DesA) = DiffAnno Then
-                                                        If MsgBoxOverrides.MsgBox(StringTable.GetString2(131238) & Bradip & StringTable.GetString2(480) & desTrovata & StringTable.GetString2(131368) & strdata & StringTable.GetString2(131388) & Space(7) & StringTable.GetString2(480) & DesC & StringTable.GetString2(131368) & Vediamo & StringTable.GetString2(131434), MsgBoxStyle.YesNo Or MsgBoxStyle.Information, StringTable.GetString2(1720)) = MsgBoxResult.No Then
+                                                        If MsgBoxOverrides.MsgBox(StringTable.GetString2(131238) & Bradip & StringTable.GetString2(480) & desTrovata & StringTable.GetString2(131368) & DesA & StringTable.GetString2(131388) & Space(7) & StringTable.GetString2(480) & DesC & StringTable.GetString2(131368) & DiffAnno & StringTable.GetString2(131434), MsgBoxStyle.YesNo Or MsgBoxStyle.Information, StringTable.GetString2(1720)) = MsgBoxResult.No Then
                                                             Apollo.ApolloAPI.sx_CloseAll()
                                                             Exit Sub
                                                         End If
@@ -434,7 +434,7 @@ Namespace AccountImport3
                                         End If
                                     End If
                                     If Not desTrovata = DesC Then
-                                        semaforo1 = False
+                                        semaforo1 = True
                                         Exit Do
                                     End If
                                     Apollo.ApolloAPI.sx_Skip(1)
@@ -512,6 +512,7 @@ Namespace AccountImport3
                             End If
 
                         End If
+                        strdata = Trim(.TextMatrix(i, 6))
                         Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                         ' Column 6 of this row now holds the resolved code, so any later read of
                         ' column 6 in the same row returns the code and not the value from the
@@ -555,7 +556,6 @@ Namespace AccountImport3
                         ' fields.
                         If CollegaRapidoConto = True And semaforo = True Then
                             DesA = UCase(Trim(.TextMatrix(i, 5)))
-                            strdata = Trim(.TextMatrix(i, 6))
                             numProt = Trim(.TextMatrix(i, 7))
                             Anno_documento = Trim(.TextMatrix(i, 8))
                             descrizione_documento = Trim(.TextMatrix(i, 9))
