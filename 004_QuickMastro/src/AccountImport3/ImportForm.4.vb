@@ -113,6 +113,7 @@ Partial Friend Class ImportForm
 
         ' The call is modal, so this handler does not return until the dialog is closed.
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
