@@ -143,7 +143,7 @@ Partial Friend Class ImportForm
                         If in_val < 0 Then
                             'avendo raggiunto una data con anno precedente a quello lavorativo di prima nota ESCO dal ciclo
                             iSaltati += 1
-                            icp = iup - 1
+                            icp = iup
                             Exit For
                         End If
                         If sCausale = "" Then sCausale = dx_codcau
@@ -174,13 +174,15 @@ Partial Friend Class ImportForm
                                         _currentDescription = UCase(Trim$(cNso))
                                     Else
                                         MsgBox("Problemi con il conto " & dx_codConto & "...", MsgBoxStyle.Exclamation, "Avviso")
+                                        Apollo.ApolloAPI.sx_CloseAll()
                                         Exit Sub
                                     End If
                                 Else
-                                    ' Both answers stop the import. Cancel also closes the Apollo
-                                    ' areas and the form. Groups exported earlier in this run are
+                                    ' Both answers stop the import and close the Apollo areas.
+                                    ' Cancel also closes the form. Groups exported earlier in this run are
                                     ' not undone here.
                                     If MsgBox("Problemi con il conto " & dx_codConto & "...", vbInformation + vbOKCancel, "Avviso") = vbOK Then
+                                        Apollo.ApolloAPI.sx_CloseAll()
                                         Exit Sub
                                     Else
                                         Apollo.ApolloAPI.sx_CloseAll() : Me.Close() : Exit Sub
@@ -231,10 +233,10 @@ EntroCau:
 
             If iSaltati > 0 Then
                 Dim m As String
-                If cRiuscite = 0 Then
-                    m = iSaltati.ToString & " movimenti importati con successo."
+                If cRiuscite <> 0 Then
+                    m = cRiuscite.ToString & " movimenti importati con successo."
                 Else
-                    m = "Attenzione, i primi " & iSaltati.ToString & " movimenti importati con successo."
+                    m = "Attenzione, i primi " & iSaltati.ToString & " movimenti non sono stati importati."
                 End If
                 MsgBox(m, MsgBoxStyle.Information, "Avviso")
             Else
