@@ -153,7 +153,7 @@ Partial Friend Class ImportForm
 						ContoBase = Mid(New String(RigaArr(Riga).Part1), 1, 7)
 						ImportoRiga = Mid(Trim(AmountFormatter.FormatCheckAmount(New String(RigaArr(Riga).Part2), 9)) & Space(9), 1, 9)
 						Contr = Mid(New String(RigaArr(Riga).Part6), 1, 1)
-						ContConfr = Mid(New String(RigaArr(Riga).Part7), 1, 14)
+						ContConfr = Mid(New String(RigaArr(Riga).Part7) & Space(14), 1, 14)
 						ContConfr1 = Mid(New String(RigaArr(Riga).Part5), 1, 1)
 						'=======================================
 						' Operazione n.
@@ -172,6 +172,7 @@ Partial Friend Class ImportForm
 					sx_PutDouble(StringTable.GetString2(134974), 0)
 					sx_Commit()
 					_existingCount = _existingCount + 1
+					Contatore = Contatore + 1
 					sx_Select(BatchRunner.LastIndexThird)
 					sx_Close()
 					' One archive entry is added per committed block, and only while IsReadOnly is
