@@ -58,7 +58,7 @@ Private Function LoadGrids() As Boolean
     Dim Cliente As String
     Dim i As Integer
     Dim AppCodiceArticolo As String
-    Dim Riga As Short
+    Dim Riga As Integer
     Dim ArrNodiPrimaNota() As Short
     Dim ArrCodiciArticolo() As String
     Dim TrovaArt As Boolean
@@ -163,7 +163,7 @@ Private Function LoadGrids() As Boolean
         Loop
     End With
 
-    ' Holds at most 300001 codes, one per matching code cell in the orders, so the same article
+    ' Starts with room for 300001 codes and grows when needed, one per matching code cell in the orders, so the same article
     ' may be stored more than once. It is only filled and read when chkSoloArtInOrdini is checked;
     ' otherwise every article row is kept.
     ReDim ArrCodiciArticolo(300000)
@@ -192,6 +192,12 @@ Private Function LoadGrids() As Boolean
                         Riga = flexArticoli.FindRow(AppCodiceArticolo, -1, 0, False, True)
 
                         If Riga >= 0 Then
+                            If RowProcessare > UBound(ArrCodiciArticolo) Then
+                                ReDim Preserve ArrCodiciArticolo(RowProcessare * 2)
+                                For k As Integer = RowProcessare To UBound(ArrCodiciArticolo)
+                                    ArrCodiciArticolo(k) = StringTable.GetString2(8578)
+                                Next
+                            End If
                             ArrCodiciArticolo(RowProcessare) = AppCodiceArticolo
                             RowProcessare = RowProcessare + 1
                         End If
@@ -218,7 +224,7 @@ Private Function LoadGrids() As Boolean
 
 
                         ' The sentinel marks the end of the filled part, so the search stops there
-                        ' instead of scanning all 300001 slots.
+                        ' instead of scanning every slot.
                         If ArrCodiciArticolo(i) = StringTable.GetString2(8578) Then Exit For
 
                         If ArrCodiciArticolo(i) = AppCodiceArticolo Then
@@ -248,8 +254,7 @@ Private Sub BrowseArticlesFile(ByVal sender As System.Object, ByVal e As System.
     FilePicker.Title = StringTable.GetString2(140488)
     FilePicker.InitialDirectory = _basePath & StringTable.GetString2(140586) + AppState.ClientNote & StringTable.GetString2(37214)
     FilePicker.Filter = StringTable.GetString2(140600)
-    FilePicker.ShowDialog()
-    txtPercorsoArticoli.Text = FilePicker.FileName
+    If FilePicker.ShowDialog() = System.Windows.Forms.DialogResult.OK Then txtPercorsoArticoli.Text = FilePicker.FileName
     ValidateFilePaths()
 End Sub
 
@@ -257,8 +262,7 @@ Private Sub BrowseAccountsFile(ByVal sender As System.Object, ByVal e As System.
     FilePicker.Title = StringTable.GetString2(140652)
     FilePicker.InitialDirectory = _basePath & StringTable.GetString2(129598) + AppState.ClientNote & StringTable.GetString2(37214)
     FilePicker.Filter = StringTable.GetString2(140600)
-    FilePicker.ShowDialog()
-    txtPercorsoConti.Text = FilePicker.FileName
+    If FilePicker.ShowDialog() = System.Windows.Forms.DialogResult.OK Then txtPercorsoConti.Text = FilePicker.FileName
     ValidateFilePaths()
 End Sub
 
@@ -266,8 +270,7 @@ Private Sub BrowseOrdersFile(ByVal sender As System.Object, ByVal e As System.Ev
     FilePicker.Title = StringTable.GetString2(140740)
     FilePicker.InitialDirectory = _basePath & StringTable.GetString2(88928) + AppState.ClientNote & StringTable.GetString2(37214)
     FilePicker.Filter = StringTable.GetString2(140600)
-    FilePicker.ShowDialog()
-    txtPercorsoOrdini.Text = FilePicker.FileName
+    If FilePicker.ShowDialog() = System.Windows.Forms.DialogResult.OK Then txtPercorsoOrdini.Text = FilePicker.FileName
     ValidateFilePaths()
 End Sub
 
@@ -333,8 +336,7 @@ End Function
 Private Sub BrowseJsonFile(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPercorsoJSON.Click
     FilePicker.Title = StringTable.GetString2(140868)
     FilePicker.Filter = StringTable.GetString2(140946)
-    FilePicker.ShowDialog()
-    txtPercorsoJSON.Text = FilePicker.FileName
+    If FilePicker.ShowDialog() = System.Windows.Forms.DialogResult.OK Then txtPercorsoJSON.Text = FilePicker.FileName
     ValidateFilePaths()
 End Sub
 
