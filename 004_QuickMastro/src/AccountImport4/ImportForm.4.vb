@@ -137,8 +137,8 @@ Namespace AccountImport4
                 nRighe = .RowCount - 1
                 kcols = .Cols - 1
                 ' The extra column added here receives each row's resolved account code at 488.
-                ' From here on .Cols counts this column too, including in the optional-column
-                ' checks at 567-574.
+                ' From here on .Cols counts this column too, so the optional-column checks at
+                ' 567-574 use kcols.
                 .Cols = .Cols + 1
 
                 BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
@@ -170,6 +170,7 @@ Namespace AccountImport4
                         If ncont > 100 Then ncont = 100
                         If ncont > PrecPercentuale + 5 Then
                             labeltop.Text = StringTable.GetString2(150972)
+                            ProgressBar.Value = ncont * ProgressBar.Maximum \ 100
                             labelfondo.Text = Str(Int(ProgressBar.Value / ProgressBar.Maximum * 100)) & StringTable.GetString2(118050)
                             PrecPercentuale = ncont
                             Me.Refresh()
@@ -292,7 +293,8 @@ Namespace AccountImport4
                         ' ledger or primary records only show a message, and the row is still
                         ' processed.
                         If kCodiceAnag <> "" Then
-                            kggconto = True
+                            If aaaggconto Then kggconto = True
+                            fNuovo = False
                             GTCf = kCodiceAnag
                             kMas1 = ""
                             kMas2 = ""
@@ -319,6 +321,7 @@ Namespace AccountImport4
                             End If
                         Else
                             fNuovo = False
+                            kCol6 = KCodIvApp
 
                             Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                             Apollo.ApolloAPI.sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
@@ -441,9 +444,9 @@ Namespace AccountImport4
                                     Dim kQuery As String = ""
                                     Dim kQCodIvApp As String = kCol6
                                     Dim kQCodiva As String = KCodiva
-                                    ' The key prefix here is always GetString2(16796), whichever
-                                    ' of the two codes the row has.
-                                    Dim kQTipo As String = StringTable.GetString2(16796)
+                                    ' The key prefix here follows the row's code, as for kTipoCF
+                                    ' above.
+                                    Dim kQTipo As String = If(kcontoe = StringTable.GetString2(58), StringTable.GetString2(16796), StringTable.GetString2(16802))
                                     Dim kQTrovato As String = ""
 
                                     If kQCodIvApp <> "" Or kQCodiva <> "" Then
@@ -660,16 +663,16 @@ Namespace AccountImport4
                             ' GetString2(360). For example, "9" is replaced, while "3" is kept.
                             ' "abc" is also kept, because Val gives 0.
                             kCol42 = StringTable.GetString2(16802)
-                            If .Cols - 1 >= 42 Then
+                            If kcols >= 42 Then
                                 kCol42 = Trim(.TextMatrix(i, 42))
                                 If kCol42 = "" Or Val(kCol42) > 8 Then kCol42 = StringTable.GetString2(360)
                             End If
 
-                            If .Cols > 43 Then WSerMastro = Trim(.TextMatrix(i, 43))
-                            If .Cols > 44 Then kSuffDenom = Trim(.TextMatrix(i, 44))
+                            If kcols >= 43 Then WSerMastro = Trim(.TextMatrix(i, 43))
+                            If kcols >= 44 Then kSuffDenom = Trim(.TextMatrix(i, 44))
                             ' Column 45 is read only while _isApplyingSettings is set. Otherwise
                             ' ksottocontoe stays empty and blanks field 151604 at 594.
-                            If .Cols > 45 And _isApplyingSettings Then ksottocontoe = Trim(.TextMatrix(i, 45))
+                            If kcols >= 45 And _isApplyingSettings Then ksottocontoe = Trim(.TextMatrix(i, 45))
 
                             ftrovato = False
                             Apollo.ApolloAPI.sx_Select(BatchRunner.PrimaryPosition)
