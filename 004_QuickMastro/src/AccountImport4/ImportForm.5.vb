@@ -405,6 +405,8 @@ Partial Friend Class ImportForm
 					
 					' Here the label is redrawn only after a jump of more than 5 points.
 					If progress2 > multiplo2 + 5 Then
+						ProgressBar.Maximum = 100
+						ProgressBar.Value = progress2
 						labeltop.Text = "Importazione Ordini da file Access in corso ..."
 						labelfondo.Text = Str(Int((ProgressBar.Value / ProgressBar.Maximum) * 100)) & "%"
 						multiplo2 = progress2
