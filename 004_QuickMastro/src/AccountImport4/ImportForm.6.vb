@@ -302,7 +302,7 @@ obbt32:
                 ' quantity total.
                 If Trim(_articleCodes(i)) <> Trim("30530") Then xImponibile += Math.Round(Val(_quantitySlots(i)), SessionState.AppState.ColumnWeights(_decimalPlacesIndex))
                 Dim yPerScontoCassa As Decimal
-                yPerScontoCassa = Val(_barcodeSlots(i) / 100)
+                yPerScontoCassa = Val(_barcodeSlots(i)) / 100
                 Dim xScont As Decimal
                 Dim xPrezzoCassa As Decimal
                 xPrezzoCassa = Val(_lineTotals(i))
@@ -327,7 +327,7 @@ obbt32:
                     xImponibile22 += CDec(xSconta)
                     xImpostaC += Val(_noteSlots(i))
                 Else
-                    xNotaC += CDec(xPrezzo)
+                    xNotaC += CDec(xSconta)
                 End If
                 xSconto += CDec(xScontoR)
             End If
