@@ -20,7 +20,7 @@ Partial Friend Class ImportForm
             itmY = sx_GetString(Resources2.StringTable.GetString2(135564))
             Dim ItmY1 As String = sx_GetString(Resources2.StringTable.GetString2(135572)).Trim
             ' Trovato becomes False when the code already exists, so True later means "add it".
-            If itmY = ContoImport Then
+            If itmY = UCase(ContoImport) Then
                 Trovato = False
                 Exit While
             End If
