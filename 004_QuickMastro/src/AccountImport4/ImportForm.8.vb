@@ -126,11 +126,9 @@ Partial Friend Class ImportForm
 
                 nPosizione = 3
 
-                ' This variable has no initializer, and VB locals keep their value between loop
-                ' iterations. If a later document lacks "anagrafiche", the previous document's
-                ' customer data is used. If the first document lacks it, the next lookup throws
-                ' and the import stops with stage 3.
-                Dim objAnagraficheCli_For As JObject
+                ' This variable starts as Nothing for every document. If a document lacks
+                ' "anagrafiche", the next lookup throws and the import stops with stage 3.
+                Dim objAnagraficheCli_For As JObject = Nothing
                 If ObjJTokenDocumento.SelectToken("anagrafiche") IsNot Nothing Then
                     objAnagraficheCli_For = ObjJTokenDocumento.SelectToken("anagrafiche")
                 End If
@@ -210,10 +208,9 @@ Partial Friend Class ImportForm
                     n0_Ccf = objAnagraficheCli_For.SelectToken("cod_pagamento").ToString.Trim
                 End If
 
-                ' Without an initializer this keeps the previous document's value when
-                ' "data_nascita" is missing, empty or unparsable. A parse error only shows a
-                ' message and the import goes on.
-                Dim dnasc1 As Date
+                ' This holds Date's default value when "data_nascita" is missing, empty or
+                ' unparsable. A parse error only shows a message and the import goes on.
+                Dim dnasc1 As Date = Nothing
                 If objAnagraficheCli_For.SelectToken("data_nascita") IsNot Nothing Then
                     If objAnagraficheCli_For.SelectToken("data_nascita").ToString.Trim <> "" Then
                         Try
@@ -532,9 +529,9 @@ Partial Friend Class ImportForm
                         Dim ArticleCode As String = objJTokenArticoli.SelectToken("codice").ToString.Trim
                         Dim n7_dpr As String = objJTokenArticoli.SelectToken("destinazione_prod").ToString.Trim
                         Dim n7_rri As String = objJTokenArticoli.SelectToken("riferimento_riga").ToString.Trim
-                        ' Quantity is converted to Integer, so a fractional quantity does not keep
-                        ' its fraction.
-                        Dim n7_qta As Integer = Convert.ToInt32(objJTokenArticoli.SelectToken("quantita"))
+                        ' Quantity is converted to Decimal, so a fractional quantity keeps its
+                        ' fraction.
+                        Dim n7_qta As Decimal = Convert.ToDecimal(objJTokenArticoli.SelectToken("quantita"))
                         Dim n7_prz As Decimal = Convert.ToDecimal(objJTokenArticoli.SelectToken("prezzo"))
                         Dim n7_des As String = objJTokenArticoli.SelectToken("des_articolo").ToString()
                         Dim n7_cdb As String = objJTokenArticoli.SelectToken("descr_aggiuntiva").ToString()
@@ -623,7 +620,7 @@ Partial Friend Class ImportForm
                         Dim rd1pxrdC_Red As String = objJToken05.SelectToken("codice").ToString.Trim
                         Dim rd1pxrd2_Rdp As String = objJToken05.SelectToken("destinazione_prod").ToString.Trim
                         Dim rd1pxrd2_Rri As String = objJToken05.SelectToken("riferimento_riga").ToString.Trim
-                        Dim rd1pxrd2_Qta As Integer = Convert.ToInt32(objJToken05.SelectToken("quantita"))
+                        Dim rd1pxrd2_Qta As Decimal = Convert.ToDecimal(objJToken05.SelectToken("quantita"))
                         Dim rd1pxrd2_Prz As Decimal = Convert.ToDecimal(objJToken05.SelectToken("prezzo"))
                         Dim rd1pxrd2_Des As String = objJToken05.SelectToken("des_articolo").ToString()
                         Dim rd1pxrd2_Cdb As String = objJToken05.SelectToken("descr_aggiuntiva").ToString()
@@ -679,7 +676,7 @@ Partial Friend Class ImportForm
                         ' (35-49), its description to 49+irgX (50-64) and "totimporto" to 64+irgX
                         ' (65-79). The pruning step after the loop reads only columns 5-19.
                         .TextMatrix(iLastRow, 4 + irgX) = rd1pxrdC_Red
-                        .TextMatrix(iLastRow, 19 + irgX) = rd1pxrd2_Qta
+                        .TextMatrix(iLastRow, 19 + irgX) = Str(rd1pxrd2_Qta).Trim
                         .TextMatrix(iLastRow, 34 + irgX) = rd1pxrd2_Ist
                         .TextMatrix(iLastRow, 49 + irgX) = rd1pxrd2_Des
                         .TextMatrix(iLastRow, 64 + irgX) = rd1pxrd2_Imp
@@ -807,10 +804,10 @@ Partial Friend Class ImportForm
             ' The caption shows the stage reached (0-8). For example, 0 means the file could not
             ' be read or parsed, and 1 means "documento" is missing or is not an array.
             MsgBox(ex.Message, vbExclamation, nPosizione.ToString)
+            Return False
         End Try
 
-        ' The result is True whether or not an exception was caught, so the message box is the
-        ' only sign of failure.
+        ' The result is False when an exception was caught, and True otherwise.
         Return True
 
     End Function
