@@ -248,6 +248,7 @@ Partial Friend Class ImportForm
                 If Apollo.ApolloAPI.sx_Seek(numbolla) <> 0 Then
                     QuickMastro.MsgBoxOverrides.MsgBox("Attenzione !" + vbCr + vbLf + "Numero documento già presente" + numbolla, MsgBoxStyle.Critical, "")
                     marcerr = CInt(StringTable.GetString2(61058))
+                    _lastOrderNumber = ""
                     Exit Sub
                 End If
 
