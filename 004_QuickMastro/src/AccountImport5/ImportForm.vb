@@ -71,18 +71,18 @@ Friend Class ImportForm
 
                         If .TextMatrix(x, 0) = "*" Then
                             clienteselezionato = Trim(.TextMatrix(x, 1))
-                            ' The Do While condition is tested on the current record before any
-                            ' seek. Every marked row with the same key runs this loop again.
-                            Do While ApolloAPI.sx_GetString("HOsoggetto").Trim = clienteselezionato
-                                vchiave = Trim(.TextMatrix(x, 1))
-                                If ApolloAPI.sx_Seek(vchiave) <> 0 Then
+                            ' The seek runs before the Do While condition is tested. Every marked
+                            ' row with the same key seeks again.
+                            vchiave = Trim(.TextMatrix(x, 1))
+                            If ApolloAPI.sx_Seek(vchiave) <> 0 Then
+                                Do While ApolloAPI.sx_GetString("HOsoggetto").Trim = clienteselezionato
                                     Call ApolloAPI.sx_Delete()
                                     Call ApolloAPI.sx_Commit()
-                                End If
 
-                                Call ApolloAPI.sx_Skip(1)
-                                If ApolloAPI.sx_Eof()  Then Exit Do
-                            Loop
+                                    Call ApolloAPI.sx_Skip(1)
+                                    If ApolloAPI.sx_Eof()  Then Exit Do
+                                Loop
+                            End If
                         End If
                     Next
 
@@ -131,9 +131,9 @@ Friend Class ImportForm
                                 ' the seek.
                                 If ApolloAPI.sx_GetString("HOsoggetto").Trim <> vchiave Then Exit Do
                                 If ApolloAPI.sx_GetString("HOnote").Trim = "" Then
-                                    ' cpreq comes from the last ImportaDati call. The filter and
-                                    ' new-entry paths pass an empty promo, so after either of them
-                                    ' this writes empty text.
+                                    ' cpreq comes from the last ImportaDati call. The new-entry
+                                    ' path passes an empty promo, so after it this writes empty
+                                    ' text.
                                     Call ApolloAPI.sx_Replace(StringTable.GetString2(93306), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(cpreq)))
                                     Call ApolloAPI.sx_Commit()
                                 End If
@@ -333,8 +333,8 @@ Friend Class ImportForm
                 If x_data <> clienteprec Then
 
                     Call ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
-                    ' If the seek fails, only the message is shown. cliente1 keeps the value from
-                    ' the previous client and still goes into the header row.
+                    ' If the seek fails, the message is shown and cliente1 is cleared before it
+                    ' goes into the header row.
                     If ApolloAPI.sx_Seek(Trim(data1)) <> 0 Then
                         cliente1 = ApolloAPI.sx_GetString("ANsigla").Trim
                         cliente2 = ApolloAPI.sx_GetString("ANcliente")
@@ -342,6 +342,7 @@ Friend Class ImportForm
                         recs = 0
                     Else
                         MsgBoxOverrides.MsgBox("Codice " & data1, MsgBoxStyle.Critical, StringTable.GetString2(1720))
+                        cliente1 = ""
                     End If
 
                     clienteprec = x_data
@@ -472,13 +473,14 @@ Friend Class ImportForm
         ' promemoria
         Dim f1 As New InvoiceEntryForm
         f1.ShowDialog()
+        f1.Dispose()
         ' Reload unfiltered after the new-entry dialog closes. This also empties cpreq.
         ImportaDati("", "")
 
     End Sub
 
     Private Sub cmdFiltro_Click(sender As Object, e As EventArgs) Handles cmdFiltro.Click
-        ImportaDati(mskConto.Text.Trim, "")
+        ImportaDati(mskConto.Text.Trim, cpreq)
     End Sub
 
     Private Sub mskConto_Validating(sender As Object, e As CancelEventArgs) Handles mskConto.Validating
@@ -504,6 +506,7 @@ Friend Class ImportForm
                 End If
             End If
             oCliente.Close()
+            oCliente.Dispose()
             ' The lookup reports back only through AppState, so both fields are read after it
             ' closes.
             mskConto.Text = AppState.CurrentCode
