@@ -125,7 +125,7 @@ Partial Class AccountListForm
         '
         Me.cmdSetCee.BackColor = System.Drawing.Color.White
         Me.cmdSetCee.Cursor = System.Windows.Forms.Cursors.Default
-        Me.cmdSetCee.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.cmdSetCee.DialogResult = System.Windows.Forms.DialogResult.None
         Me.cmdSetCee.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.cmdSetCee.ForeColor = System.Drawing.SystemColors.ControlText
         Me.cmdSetCee.Image = CType(resources.GetObject("cmdSetCee.Image"), System.Drawing.Image)
@@ -602,7 +602,7 @@ Partial Class AccountListForm
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.Silver
-        Me.CancelButton = Me.cmdSetCee
+        Me.CancelButton = Me.cmdCancel
         Me.ClientSize = New System.Drawing.Size(1004, 661)
         Me.Controls.Add(Me.FlexConti)
         Me.Controls.Add(Me.myProgressBar)
