@@ -544,6 +544,7 @@ Partial Friend Class AccountListForm
                 Call ApolloAPI.sx_Go(X1)
                 If ApolloAPI.sx_Eof() <> 0 Then Exit Do
 
+                If X1 >= Tab2.GetUpperBound(0) Then Call GrowTable(Tab2)
                 Tab2(X1, 1) = ApolloAPI.sx_GetString("79034")
                 Tab2(X1, 2) = ApolloAPI.sx_GetString("C1")
                 Tab2(X1, 3) = ApolloAPI.sx_GetString("C2")
@@ -759,6 +760,16 @@ Partial Friend Class AccountListForm
 
         Me.Refresh()
 
+    End Sub
+
+    Private Sub GrowTable(ByRef tab As String(,))
+        Dim bigger(tab.GetUpperBound(0) * 2, tab.GetUpperBound(1)) As String
+        For i As Integer = 0 To tab.GetUpperBound(0)
+            For j As Integer = 0 To tab.GetUpperBound(1)
+                bigger(i, j) = tab(i, j)
+            Next
+        Next
+        tab = bigger
     End Sub
 
     Private Sub FlexConti_CellMouseDoubleClick(eventSender As System.Object, eventArgs As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles FlexConti.CellMouseDoubleClick
