@@ -249,26 +249,26 @@ Partial Friend Class AccountLookupForm
 
 			' Only the first character is parsed, and only 1 or 2 counts. For example, "2..."
 			' gives 2, which is true. "0", "3" or a non-digit gives Val 0 or 3, which is false. An
-			' empty string makes Substring throw, which ends the method in the Catch.
-			If Val(AppState.TipoEntitaClienti1.Substring(0, 1)) > 0 And Val(AppState.TipoEntitaClienti1.Substring(0, 1)) < 3 Then
+			' empty string gives Val 0, which is false.
+			If Val(Microsoft.VisualBasic.Left(AppState.TipoEntitaClienti1, 1)) > 0 And Val(Microsoft.VisualBasic.Left(AppState.TipoEntitaClienti1, 1)) < 3 Then
 				isNessunasOLOClie = True
 			End If
-			If Val(AppState.TipoEntitaClienti2.Substring(0, 1)) > 0 And Val(AppState.TipoEntitaClienti2.Substring(0, 1)) < 3 Then
+			If Val(Microsoft.VisualBasic.Left(AppState.TipoEntitaClienti2, 1)) > 0 And Val(Microsoft.VisualBasic.Left(AppState.TipoEntitaClienti2, 1)) < 3 Then
 				isNessunasOLOClie = True
 			End If
-			If Val(AppState.TipoEntitaClienti3.Substring(0, 1)) > 0 And Val(AppState.TipoEntitaClienti3.Substring(0, 1)) < 3 Then
+			If Val(Microsoft.VisualBasic.Left(AppState.TipoEntitaClienti3, 1)) > 0 And Val(Microsoft.VisualBasic.Left(AppState.TipoEntitaClienti3, 1)) < 3 Then
 				isNessunasOLOClie = True
 			End If
-			If Val(AppState.TipoEntitaClienti4.Substring(0, 1)) > 0 And Val(AppState.TipoEntitaClienti4.Substring(0, 1)) < 3 Then
+			If Val(Microsoft.VisualBasic.Left(AppState.TipoEntitaClienti4, 1)) > 0 And Val(Microsoft.VisualBasic.Left(AppState.TipoEntitaClienti4, 1)) < 3 Then
 				isNessunasOLOClie = True
 			End If
-			If Val(AppState.TipoEntitaClienti5.Substring(0, 1)) > 0 And Val(AppState.TipoEntitaClienti5.Substring(0, 1)) < 3 Then
+			If Val(Microsoft.VisualBasic.Left(AppState.TipoEntitaClienti5, 1)) > 0 And Val(Microsoft.VisualBasic.Left(AppState.TipoEntitaClienti5, 1)) < 3 Then
 				isNessunasOLOClie = True
 			End If
-			If Val(AppState.TipoEntitaClienti6.Substring(0, 1)) > 0 And Val(AppState.TipoEntitaClienti6.Substring(0, 1)) < 3 Then
+			If Val(Microsoft.VisualBasic.Left(AppState.TipoEntitaClienti6, 1)) > 0 And Val(Microsoft.VisualBasic.Left(AppState.TipoEntitaClienti6, 1)) < 3 Then
 				isNessunasOLOClie = True
 			End If
-			If Val(AppState.TipoEntitaClienti7.Substring(0, 1)) > 0 And Val(AppState.TipoEntitaClienti7.Substring(0, 1)) < 3 Then
+			If Val(Microsoft.VisualBasic.Left(AppState.TipoEntitaClienti7, 1)) > 0 And Val(Microsoft.VisualBasic.Left(AppState.TipoEntitaClienti7, 1)) < 3 Then
 				isNessunasOLOClie = True
 			End If
 			' Unlike the client types, the whole string is parsed here. So "12" gives 12 and does
