@@ -181,6 +181,11 @@ Partial Friend Class AccountLookupForm
                         If (Mid$(ActionCode & Space(1), 1, 1) = Resources2.StringTable.GetString2(330) Or Mid$(ActionCode & Space(1), 1, 1) = Resources2.StringTable.GetString2(58)) And firstGroupLetter <> tipoRedazione And secondGroupLetter <> tipoRedazione Then
                         Else
                             cpCodafcom = ""
+                            frazione = ""
+                            localita = ""
+                            civico = ""
+                            datoAgg1 = ""
+                            noteConto = ""
                             ' Only these two types have a secondary record to look up by code.
                             If tipoRedazione = Resources2.StringTable.GetString2(58) Or tipoRedazione = Resources2.StringTable.GetString2(330) Then
                                 Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryPosition)
