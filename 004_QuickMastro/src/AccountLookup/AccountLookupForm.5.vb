@@ -548,9 +548,8 @@ Partial Friend Class AccountLookupForm
                 ' FilterByStatus, every other account is therefore excluded.
                 If Mid(Prefix, 1, 1) = Resources2.StringTable.GetString2(46092) Or Mid(Prefix, 1, 1) = Resources2.StringTable.GetString2(44972) Then tmpValLoader = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44948)).Trim Else tmpValLoader = ""
 
-                ' The test reads CurrentCode, not Prefix. After the first added row, CurrentCode
-                ' holds that row's code, so later rows are judged by it.
-                If Mid(SessionState.AppState.CurrentCode, 1, 1) <> Resources2.StringTable.GetString2(46092) Or tmpCodServizio = Resources2.StringTable.GetString2(1580) Then tmpCodServizio = ""
+                ' The test reads the row's own code in Prefix, so each row is judged by itself.
+                If Mid(Prefix, 1, 1) <> Resources2.StringTable.GetString2(46092) Or tmpCodServizio = Resources2.StringTable.GetString2(1580) Then tmpCodServizio = ""
 
                 If tb <> "" Then
                     ' CompareMethod.Text makes the description filter a case-insensitive substring
