@@ -11,6 +11,8 @@ Partial Friend Class AccountLookupForm
 	''' </summary>
 	Private Sub ClearSettings()
         AppState.ServerAddress = StringTable.GetString2(360)
+    AppState.CurrentField3 = ""
+    AppState.CurrentFlag = False
     AppState.CurrentCode = ""
     AppState.CurrentDescription = ""
     AppState.CurrentReference = ""
@@ -36,6 +38,8 @@ Partial Friend Class AccountLookupForm
 	''' </summary>
 	Private Sub CaptureRowAndHide()
         AppState.ServerAddress = StringTable.GetString2(360)
+    AppState.CurrentField3 = ""
+    AppState.CurrentFlag = False
     AppState.CurrentCode = ""
     AppState.CurrentDescription = ""
     AppState.CurrentReference = ""
@@ -59,7 +63,7 @@ Partial Friend Class AccountLookupForm
         Dim intRiga As Integer = .Row
         ' The grid's current row, when present and valid, takes precedence over Row.
         If Not .CurrentRow Is Nothing AndAlso .CurrentRow.Index >= 0 Then intRiga = .CurrentRow.Index
-        If .Row >= 0 Then
+        If intRiga >= 0 Then
           AppState.CurrentCode = .TextMatrix(intRiga, 0)
           AppState.CurrentDescription = .TextMatrix(intRiga, 1)
           AppState.CurrentLot = .TextMatrix(intRiga, 2)
@@ -82,8 +86,8 @@ Partial Friend Class AccountLookupForm
           AppState.CurrentNote = Trim(.TextMatrix(intRiga, 17))
           SelectedNote = AppState.CurrentNote
                 AppState.ServerAddress = Trim(.TextMatrix(intRiga, 20))
-                AppState.CurrentField21 = Trim(.TextMatrix(.Row, 21))
-                AppState.CurrentField22 = Trim(.TextMatrix(.Row, 22))
+                AppState.CurrentField21 = Trim(.TextMatrix(intRiga, 21))
+                AppState.CurrentField22 = Trim(.TextMatrix(intRiga, 22))
             End If
       End If
     End With
