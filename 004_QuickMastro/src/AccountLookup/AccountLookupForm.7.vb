@@ -107,6 +107,7 @@ Partial Friend Class AccountLookupForm
                         dfo = ""
                         Live = ""
                         scn = ""
+                        tm2 = ""
                         Dim Art As String = ""
                         Dim chkok As Boolean
                         chkok = True
@@ -219,6 +220,7 @@ Partial Friend Class AccountLookupForm
         Else
             flexConti.Set_SortOrder(False, 9, System.ComponentModel.ListSortDirection.Ascending)
         End If
+        keyLength = Len(SessionState.AppState.CurrentCode)
         Do While True
             foundRow = flexConti.FindRow(chiave, -1, 0, False, False)
 
