@@ -210,6 +210,7 @@ Partial Class AccountLookupForm
     ApolloAPI.sx_Close()
 
     Dim RIGA1 As Integer
+    I = Len(AppState.CurrentCode)
     Do
       RIGA1 = flexConti.FindRow(searchCode, -1, 1, False, False)
       If RIGA1 >= 0 Then
