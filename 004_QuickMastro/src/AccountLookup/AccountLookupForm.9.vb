@@ -136,7 +136,7 @@ Partial Friend Class AccountLookupForm
                     SortMode = 1
                     ' The code is kept only when the current row is past row 0; otherwise
                     ' AppState.CurrentCode keeps its earlier value.
-                    If CType(flexConti, DataGridView).CurrentRow.Index > 0 Then
+                    If CType(flexConti, DataGridView).CurrentRow IsNot Nothing AndAlso CType(flexConti, DataGridView).CurrentRow.Index > 0 Then
                         AppState.CurrentCode = .TextMatrix(CType(flexConti, DataGridView).CurrentRow.Index, 0)
                     End If
                     AppState.LastKeyCode = 0
@@ -156,7 +156,7 @@ Partial Friend Class AccountLookupForm
                 With flexConti
                     CType(flexConti, Control).Visible = False
                     SortMode = 2
-                    If CType(flexConti, DataGridView).CurrentRow.Index > 0 Then
+                    If CType(flexConti, DataGridView).CurrentRow IsNot Nothing AndAlso CType(flexConti, DataGridView).CurrentRow.Index > 0 Then
                         AppState.CurrentCode = .TextMatrix(CType(flexConti, DataGridView).CurrentRow.Index, 0)
                     End If
                     AppState.LastKeyCode = 0
@@ -358,6 +358,7 @@ Partial Friend Class AccountLookupForm
         AppState.CurrentCode = ""
         myForm = New AccountSelection.AccountExportImportForm
         myForm.ShowDialog()
+        myForm.Dispose()
 
     End Sub
     ''' <summary>
