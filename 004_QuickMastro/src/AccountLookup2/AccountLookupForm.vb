@@ -54,7 +54,7 @@ Partial Class AccountLookupForm
     ''' grid, so any unsaved edits in the grid are lost.
     ''' </summary>
     Private Sub Gestione()
-        BatchRunner.RunTertiaryCapture("Gestione", True)
+        If Not BatchRunner.RunTertiaryCapture("Gestione", True) Then Exit Sub
 
         ApolloAPI.sx_GoTop()
         Do While ApolloAPI.sx_Eof = 0
@@ -183,7 +183,7 @@ Partial Class AccountLookupForm
             .AlternatingRowsDefaultCellStyle.BackColor = Color.WhiteSmoke
             .ColumnHeadersDefaultCellStyle.Font = New Font("Arial", ngrey)
             .RowHeadersDefaultCellStyle.Font = New Font("Arial", ngrey)
-            .DefaultCellStyle.Font = New Font("Arial", ngrey + 1)
+            .DefaultCellStyle.Font = New Font("Arial", .DefaultCellStyle.Font.Size)
 
 
         End With
@@ -327,8 +327,17 @@ Partial Class AccountLookupForm
     End Sub
 
 
+    Private Function KeyToAscii(ByVal e As KeyEventArgs) As Integer
+        Select Case e.KeyCode
+            Case Keys.NumPad0 To Keys.NumPad9 : Return CInt(e.KeyCode) - CInt(Keys.NumPad0) + 48
+            Case Keys.OemPeriod, Keys.Decimal : Return 46
+            Case Keys.ShiftKey : Return 0
+            Case Else : Return e.KeyValue
+        End Select
+    End Function
+
     Private Sub AccountLookupForm_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
-        Dim KeyAscii As Integer = e.KeyValue
+        Dim KeyAscii As Integer = KeyToAscii(e)
         Select Case e.KeyCode
             Case Keys.F5 : Gestione() : KeyAscii = 0 : Exit Sub
             ' KeyAscii is cleared only when focus is in mskConto, because the whole line is one
