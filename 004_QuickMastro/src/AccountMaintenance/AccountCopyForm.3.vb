@@ -83,9 +83,9 @@ Partial Class AccountCopyForm
 
         k = 0
         i = 0
-        ' Runs sx_numero + 1 times, from 0 to sx_numero, unless the sub-account numbers run out
+        ' Runs sx_numero times, from 1 to sx_numero, unless the sub-account numbers run out
         ' first.
-        For ciclo = 0 To sx_numero
+        For ciclo = 1 To sx_numero
 
             If conti > 0 Or i <> k Then
                 ' Percent done, kept between 1 and 100. For example, 5 of 20 accounts gives Int(5
