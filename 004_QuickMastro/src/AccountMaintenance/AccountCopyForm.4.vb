@@ -55,10 +55,10 @@ Partial Class AccountCopyForm
             BatchRunner.RunAuxiliaryBatch("", True)
             myConti = 0
             For idx = .RowCount - 1 To 0 Step -1
-                myPercentuale = CInt(Math.Round(idx / .RowCount, 0))
+                myPercentuale = CInt(Math.Round(100 * idx / .RowCount, 0))
                 If oldperc <> myPercentuale Then
                     oldperc = myPercentuale
-                    i = 100 - 100 * myPercentuale
+                    i = 100 - myPercentuale
                     labelfondo.Text = Str(Math.Round(CDec(i), 0)) & GetString2(118050)
                     FrameStatusBar.Refresh()
                 End If
@@ -304,8 +304,8 @@ Partial Class AccountCopyForm
         myMastro = Mid(Trim(comboMastro.Text) & Space(15), 1, 15)
         BatchRunner.RunSecondaryIndexedBatch("", True)
         With flexConti
-            ' Starts at row 1, so row 0 is never marked.
-            idx = 1
+            ' Starts at row 0, the first data row.
+            idx = 0
             Do
                 .Row = idx
                 .Col = 1
