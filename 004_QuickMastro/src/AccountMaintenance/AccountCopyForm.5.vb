@@ -96,7 +96,7 @@ Partial Friend Class AccountCopyForm
 
         ' FindRow returns the row index. Any result not above 0, including no match, selects the
         ' first row.
-        foundRow = CStr(flexConti.FindRow(searchCode, -1, 0, False, False))
+        foundRow = CStr(flexConti.FindRow(searchCode, -1, 1, False, False))
 
         If CDbl(foundRow) > 0 Then
             flexConti.Row = CInt(foundRow)
@@ -229,7 +229,7 @@ Partial Friend Class AccountCopyForm
 
             Dim array As New List(Of String)()
 
-            Do While Not Apollo.ApolloAPI.sx_Eof()
+            Do Until Apollo.ApolloAPI.sx_Eof() <> 0
 
                 ' codIva is reset for each record before the fields are read.
                 codIva = Space(10)
@@ -351,7 +351,7 @@ Partial Friend Class AccountCopyForm
 
             Loop
         Else
-            If flexConti.RowCount > 0 AndAlso xWhere IsNot Nothing Then
+            If flexConti.RowCount > 0 Then
                 'Cerco conto successivo all'ultimo uno scalino alla volta sino a trovarne uno
                 With flexConti
 
@@ -363,7 +363,7 @@ Partial Friend Class AccountCopyForm
                 xWhere = AppState.CurrentCode
                 i = Len(AppState.CurrentCode)
                 Do
-                    vRowNow = flexConti.FindRow(xWhere, -1, 0, False, False)
+                    vRowNow = flexConti.FindRow(xWhere, -1, 1, False, False)
                     If vRowNow > 0 Then
                         AppState.CurrentCode = flexConti.TextMatrix(vRowNow, 1)
                         Exit Do
@@ -451,8 +451,7 @@ Partial Friend Class AccountCopyForm
         glbStrivag = Chr(xtmpKey)
 
 
-        If xtmpKey >= 65 And xtmpKey <= 90 Or
-           xtmpKey >= 97 And xtmpKey <= 122 Then
+        If xtmpKey >= 65 And xtmpKey <= 90 Then
             ' Chr gives a letter for these codes and Val of a letter is 0, so a letter search runs
             ' on column 1.
             If Val(glbStrivag) = 0 Then
