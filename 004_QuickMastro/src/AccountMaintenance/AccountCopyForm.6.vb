@@ -124,8 +124,9 @@ Partial Friend Class AccountCopyForm
                 If iProgrIni > 100 Then iProgrIni = 100
                 If iProgrIni > iPrevProgr + 2 Then
                     Me.ProgressBar.Maximum = 100
+                    Me.ProgressBar.Value = iProgrIni
                     Me.labeltop.Text = StringTable.GetString2(130072)
-                    Me.labelfondo.Text = ""
+                    Me.labelfondo.Text = Str(iProgrIni) & "% Eseguito"
                     Me.FrameStatusBar.Refresh()
                     Me.Refresh()
                     iPrevProgr = iProgrIni
@@ -310,6 +311,8 @@ Partial Friend Class AccountCopyForm
         sMastroCompleto = Mid(Me.txtMastroPulizia.Text, 1, 3).Trim
 
         If sMastroCompleto.Length <> 3 Then
+            Me.FrameStatusBar.Visible = False
+            Me.flexConti.Visible = True
             MsgBoxOverrides.MsgBox("Lunghezza codice prima nota inferiore a 3 digits :" + sMastroCompleto, vbExclamation, StringTable.GetString2(1720))
             Exit Sub
         End If
@@ -359,6 +362,7 @@ Partial Friend Class AccountCopyForm
                 ' back one record.
                 ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                 ApolloAPI.sx_Skip(-1)
+                If ApolloAPI.sx_Bof() <> 0 Then Exit Do
             Loop
         End If
         ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
@@ -373,6 +377,7 @@ Partial Friend Class AccountCopyForm
         ApolloAPI.sx_Close()
 
         Me.FrameStatusBar.Visible = False
+        Me.flexConti.Visible = True
         MsgBoxOverrides.MsgBox("Eliminate " & i_Delete.ToString & " Voci di Costo Obsolete", MsgBoxStyle.Information, StringTable.GetString2(1720))
 
     End Sub
