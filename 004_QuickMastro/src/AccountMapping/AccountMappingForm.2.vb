@@ -375,7 +375,7 @@ break1:
                     Me.txtCEE_DARE_ABB.Text = ""
                     Me.txtCEE_DARE_COD_ABB.Text = ""
                 End If
-                If sx_Seek(InsCodCEE_Avere) Then
+                If InsCodCEE_Avere.Trim <> "" AndAlso sx_Seek(InsCodCEE_Avere) Then
                     Dim x5 As String
                     Dim x6 As String
                     x5 = Trim(sx_GetString(StringTable.GetString2(256428)))
