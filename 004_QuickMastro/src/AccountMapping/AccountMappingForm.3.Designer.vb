@@ -147,7 +147,7 @@ Partial Class AccountMappingForm
         Me.GridConti.EnableHeadersVisualStyles = False
         Me.GridConti.ExtendLastCol = False
         Me.GridConti.FixedCols = 0
-        Me.GridConti.ForeColorFixed = System.Drawing.SystemColors.Control
+        Me.GridConti.ForeColorFixed = System.Drawing.SystemColors.ControlText
         Me.GridConti.GrigliaColor = System.Drawing.Color.WhiteSmoke
         Me.GridConti.IsNewTable = False
         Me.GridConti.IsOnHeaderClick_AvvisoRiordina = False
