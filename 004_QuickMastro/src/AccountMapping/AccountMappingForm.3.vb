@@ -36,8 +36,8 @@ Partial Friend Class AccountMappingForm
             sx_PutDouble(mcAliquota, Math.Round(Val(Formatting.AmountFormatter.NormalizeAmount(txtAliqAmm.Text))))
             sx_PutDouble(mcVatCont, Math.Round(Val(Formatting.AmountFormatter.NormalizeAmount(txtAliqInd.Text))))
             sx_Replace(mcCodFondo, FIELD_CONTI, ApolloFormatting.ByteConverter.ToDefaultBytes(txtCodFondo.Text))
-            sx_Close()
         End If
+        sx_Close()
 	End Sub
 	
 	'*-*************
@@ -258,7 +258,7 @@ Partial Friend Class AccountMappingForm
 		' The comparison ignores case, but the text itself is not uppercased here. Any other value
 		' is reported and replaced with "SC".
 		Select Case txtCategoria.Text.ToUpper()
-			Case "AC", "SC", "A/2", "XB", "XC", "C/1", "D"
+			Case "AC", "SC", "A/2", "XB", "XC", "C/1", "D", "F5", "FA"
 			Case Else 
                 QuickMastro.MsgBoxOverrides.MsgBox("Categoria Non Ammessa per il Dato Fiscale", MsgBoxStyle.Critical, "Quick Mastro")
                 txtCategoria.Text = "SC"
