@@ -107,7 +107,7 @@ Partial Friend Class AccountMappingForm
 		End With
 		' A new dialog instance is created on every click, so none of its fields carry over from a
 		' previous search.
-		frmAskCEE.Close()
+		frmAskCEE.Dispose()
 	End Sub
 	
 	
@@ -155,7 +155,7 @@ Partial Friend Class AccountMappingForm
 				End If
 			End If
 		End With
-		frmAskCEE.Close()
+		frmAskCEE.Dispose()
 	End Sub
 	
 	Private Sub OpenDareAbbDialog(sender As Object, e As EventArgs) Handles btnDare_CEE_ABB.Click
@@ -201,7 +201,7 @@ Partial Friend Class AccountMappingForm
 				End If
 			End If
 		End With
-		frmAskCEE.Close()
+		frmAskCEE.Dispose()
 	End Sub
 	
 	Private Sub OpenDareDialog(sender As Object, e As EventArgs) Handles btnDare_CEE_ORD.Click
@@ -247,7 +247,7 @@ Partial Friend Class AccountMappingForm
 				End If
 			End If
 		End With
-		frmAskCEE.Close()
+		frmAskCEE.Dispose()
 	End Sub
 	
 	Private Sub HandleCloseClick(sender As Object, e As EventArgs) Handles cmdCancel.Click
