@@ -165,9 +165,9 @@ Partial Friend Class AccountOperationsForm
                 Call AppHelpers.StyleGridCells(FlxCloned, FlxCloned.RowCount - 1, 2, FlxCloned.RowCount - 1, 5, Nothing, Nothing, DataGridViewContentAlignment.MiddleLeft)
             End If
             Dim ultimaRiga As Integer = FlxCloned.AddItem(StringTable.GetString2(594680), -1)
-            ' The alignment range counts back seven rows from the last footer row and covers
-            ' columns 0 to 3.
-            FlxCloned.CellAlign(ultimaRiga - 7, 0, ultimaRiga, 3) = DataGridViewContentAlignment.MiddleLeft
+            ' The alignment range counts back from the last footer row to the first footer row
+            ' and covers columns 0 to 3.
+            FlxCloned.CellAlign(ultimaRiga - If(nota <> "", 6, 5), 0, ultimaRiga, 3) = DataGridViewContentAlignment.MiddleLeft
         End If
         superripetizione += 1
 
