@@ -130,7 +130,9 @@ Partial Friend Class AccountOperationsForm
 
         If rep = Windows.Forms.DialogResult.OK And wb.FileName.Trim <> "" Then
 
-            If CsvSupport.ExcelExport.ExportGridToFile(wb.FileName, GridLibGio, True, sTesto, sCampoSup, sRet, sCampoInf, sRicevuta, scprc, True, ColumnCount - 1, sNomeFile, True, -1, 0) = True Then
+            Dim bEsportato As Boolean = False
+            bEsportato = CsvSupport.ExcelExport.ExportGridToFile(wb.FileName, GridLibGio, True, sTesto, sCampoSup, sRet, sCampoInf, sRicevuta, scprc, True, ColumnCount - 1, sNomeFile, True, -1, 0)
+            If bEsportato = True Then
                 ' DefaultButton2 makes No the default, so pressing Enter leaves the file closed.
                 If QuickMastro.MsgBoxOverrides.MsgBox("VUOI APRIRE IL FILE ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
                     AmountTools.AppHelpers.OpenFileExternally(wb.FileName, "")
