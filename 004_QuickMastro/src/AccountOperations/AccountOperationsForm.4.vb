@@ -529,7 +529,7 @@ Partial Friend Class AccountOperationsForm
 
         ' The totals row places its values by the number of "¤" separators, so this string must
         ' change with the column layout.
-        listaRef.Add("¤¤Totale  ¤¤¤¤¤¤¤¤¤" & Davern0 & "¤" & Aanew0 & "¤")
+        listaRef.Add("¤¤Totale  ¤¤¤¤¤¤¤¤" & Davern0 & "¤" & Aanew0 & "¤")
 
         Apollo.ApolloAPI.sx_CloseAll()
 
