@@ -18,6 +18,10 @@ Partial Friend Class AccountOperationsForm
 
     Private Sub ValidateDateFilter(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles mskDataFiltro.Validating
         Dim filterText As String = CType(mskDataFiltro, TextBox).Text
+        If Not IsDate(filterText) Then
+            e.Cancel = True
+            Exit Sub
+        End If
         ' Negative when the typed date is after _filterTextOne: typed day 10, allowed day 8 gives
         ' -2.
         Dim dayDiff As Long = DateDiff(DateInterval.Day, CDate(filterText), CDate(_filterTextOne))
