@@ -431,8 +431,8 @@ NOPRINT:
 
         With GridLibGio
             ' eliminare le date extra
-            If .RowCount - 1 > 1 Then
-                jx = 2
+            If .RowCount - 1 > 0 Then
+                jx = 0
                 Do Until .RowCount - 1 = jx
                     cval1 = .TextMatrix(jx, 0)
                     If IsDate(cval1) Then
