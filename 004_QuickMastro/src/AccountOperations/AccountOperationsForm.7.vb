@@ -88,8 +88,8 @@ _StatusBar1_Panel2.Click, _StatusBar1_Panel5.Click, _StatusBar1_Panel6.Click
                 ' Only a positive numeric value in column 4 opens a document. Anything else shows
                 ' a message.
                 If Val(rowValue) > 0 Then
-                    Dim firstRow As Short
-                    Dim currentRow As Short
+                    Dim firstRow As Integer
+                    Dim currentRow As Integer
                     ' Scroll position and row are saved because the grid is reloaded after the
                     ' document closes.
                     firstRow = GridLibGio.FirstDisplayedScrollingRowIndex
