@@ -523,7 +523,7 @@ Partial Class PrintLedgerForm
         Me.FlexRatei.EnableHeadersVisualStyles = False
         Me.FlexRatei.ExtendLastCol = False
         Me.FlexRatei.FixedCols = 0
-        Me.FlexRatei.ForeColorFixed = System.Drawing.SystemColors.Control
+        Me.FlexRatei.ForeColorFixed = System.Drawing.SystemColors.ControlText
         Me.FlexRatei.GrigliaColor = System.Drawing.Color.WhiteSmoke
         Me.FlexRatei.IsNewTable = False
         Me.FlexRatei.IsOnHeaderClick_AvvisoRiordina = False
