@@ -145,9 +145,8 @@ Friend Class PrintLedgerForm
         objDialog.FileName = AppState.DefaultFileName & "-EXPORTcontabile-" & Mid(AppState.CurrentDateTimeText, 1, 2) & Mid(AppState.CurrentDateTimeText, 4, 2) & Mid(AppState.CurrentDateTimeText, 7, 4)
         objDialog.Filter = "XML |*.xls"
         objDialog.Title = "Esporta XLS"
-        ' From here on, runtime errors are skipped silently, so a failed export or open shows no
-        ' message.
-        On Error Resume Next
+        ' From here on, runtime errors jump to ExportError, which shows the error message.
+        On Error GoTo ExportError
         Dim result As System.Windows.Forms.DialogResult = objDialog.ShowDialog()
         If result = Windows.Forms.DialogResult.OK And objDialog.FileName.Trim <> "" Then
             Dim myfileXls As String = objDialog.FileName
@@ -157,8 +156,13 @@ Friend Class PrintLedgerForm
                 If MsgBoxOverrides.MsgBox("Vuoi aprire il file ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "") = MsgBoxResult.Yes Then
                     Call AppHelpers.OpenFileExternally(objDialog.FileName, "")
                 End If
+            Else
+                MsgBoxOverrides.MsgBox("Esportazione non riuscita: " & myfileXls, MsgBoxStyle.Exclamation, "")
             End If
         End If
+        Exit Sub
+ExportError:
+        MsgBoxOverrides.MsgBox("Esportazione non riuscita: " & Err.Description, MsgBoxStyle.Exclamation, "")
     End Sub
 
     Private Sub OpenSelectedDocument()
@@ -166,7 +170,11 @@ Friend Class PrintLedgerForm
         Dim bene11 As String
         Dim myStatus As String
         With FlexRatei
-            ' Requires a current cell. With no rows, CurrentCell is Nothing.
+            ' Requires a current cell. With no rows, CurrentCell is Nothing and nothing is opened.
+            If .CurrentCell Is Nothing Then
+                MsgBoxOverrides.MsgBox("Non vi sono dati da visualizzare", MsgBoxStyle.Information, "")
+                Exit Sub
+            End If
             myRow = .CurrentCell.RowIndex
             bene11 = .TextMatrix(myRow, 3)
             myStatus = .TextMatrix(myRow, 12)
@@ -187,13 +195,13 @@ Friend Class PrintLedgerForm
         Select Case (KeyCode)
             Case Keys.F7
                 With FlexRatei
-                    ' Row must be greater than 1, so the first two rows never open or delete.
-                    If .Row > 1 Then
+                    ' Any data row, from index 0, can be opened or deleted.
+                    If .Row < .RowCount Then
                         bene11 = .TextMatrix(.Row, 3)
                         conto = .TextMatrix(.Row, 0)
-                        ' Opens only when characters 9-10 of column 0 equal AppState.ClientNote
+                        ' Opens only when the status in column 12 equals AppState.ClientNote
                         ' and column 3 is a nonzero number. The form closes after opening.
-                        If Mid(conto, 9, 2) = AppState.ClientNote And Val(bene11) <> 0 Then
+                        If .TextMatrix(.Row, 12) = AppState.ClientNote And Val(bene11) <> 0 Then
                             DocumentDispatcher.OpenFile(bene11, False, False)
                             Me.Close()
                         Else
@@ -206,7 +214,7 @@ Friend Class PrintLedgerForm
                 KeyCode = 0
             Case Keys.F9
                 With FlexRatei
-                    If .Row > 1 Then
+                    If .Row < .RowCount Then
                         bene11 = .TextMatrix(.Row, 3)
                         RowBack = .TextMatrix(.Row, 4)
                         Numero = .TextMatrix(.Row, 9)
