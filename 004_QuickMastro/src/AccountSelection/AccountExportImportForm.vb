@@ -146,7 +146,7 @@ Friend Class AccountExportImportForm
 
             Dim DescrImpo As String = ApolloAPI.sx_GetString("MASTRI->LE_DRF_MAS").Trim
             tipo = ApolloAPI.sx_GetString("MASTRI->LC_DRF_MAS")
-            If "CG" = Mid(d, 1, 1) Or "CP" = Mid(d, 1, 1) Then
+            If "CG" = Mid(d, 1, 2) Or "CP" = Mid(d, 1, 2) Then
                 If (tipo = "C" And OptionClienti.Checked) Or
                     (tipo = "F" And OptionFornitori.Checked) Then
                     comboMastro.Items.Add(d & Space(2) & (Mid(DescrImpo & Space(30), 1, 30)) & Space(2) & tipo)
@@ -298,7 +298,7 @@ Friend Class AccountExportImportForm
     End Sub
 
     Private Sub FlexConti_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles FlexConti.CellBeginEdit
-        If Me.CheckExport.Checked = False And e.ColumnIndex = 0 Then
+        If Me.CheckExport.Checked = True And e.ColumnIndex = 0 Then
         Else
             e.Cancel = True
         End If
@@ -410,7 +410,7 @@ Friend Class AccountExportImportForm
                 Dim cma As New QuickMastro.DateFormatter
                 If (vTipoConto = "C" And _partyType = "C") Or
                   (vTipoConto = "F" And _partyType = "F") Then
-                    If Mid(IDConto, 1, 1) = "CG" Or Mid(IDConto, 1, 1) = "CP" Then
+                    If Mid(IDConto, 1, 2) = "CG" Or Mid(IDConto, 1, 2) = "CP" Then
                         AssPdc = ""
                         Call ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                         Call ApolloAPI.sx_Seek(IDConto)
@@ -543,8 +543,8 @@ Friend Class AccountExportImportForm
                 vLF_DRF_MAS = ApolloAPI.sx_GetString("LF_DRF_MAS")
                 AssPdc = ApolloAPI.sx_GetString("RIF_PDC").Trim
                 vTipoConto = ApolloAPI.sx_GetString("LH_DRF_MAS").Trim
-                If (Mid(vCodice, 1, 1) = "CG" And _partyType = "C") Or
-                    (Mid(vCodice, 1, 1) = "CP" And _partyType = "F") Then
+                If (Mid(vCodice, 1, 2) = "CG" And _partyType = "C") Or
+                    (Mid(vCodice, 1, 2) = "CP" And _partyType = "F") Then
                     FlexRiga = Chr(9) & vCodice & Chr(9) & vDescrizione & Chr(9) & vLE_DRF_MAS & Chr(9) & vLC_DRF_MAS & Chr(9) &
                         eXtConto & Chr(9) & eXtMastro & Chr(9) & eXtSottoMastro & Chr(9) &
                         vLF_DRF_MAS & Chr(9) & vLD_DRF_MAS & Chr(9) & AssPdc & Chr(9) & vTipoConto
@@ -691,7 +691,7 @@ Friend Class AccountExportImportForm
                     vLD_DRF_MAS = ""
                     vLE_DRF_MAS = ""
                     vLF_DRF_MAS = ""
-                    If _partyType = "C" And Mid(vCodice, 1, 1) = "CG" Or _partyType = "F" And Mid(vCodice, 1, 1) = "CP" Then
+                    If _partyType = "C" And Mid(vCodice, 1, 2) = "CG" Or _partyType = "F" And Mid(vCodice, 1, 2) = "CP" Then
                         Call ApolloAPI.sx_Select(BatchRunner.SecondaryCursor6)
                         vLC_DRF_MAS = ApolloAPI.sx_GetString("LC_DRF_MAS")
                         vLD_DRF_MAS = ApolloAPI.sx_GetString("LD_DRF_MAS")
@@ -1178,7 +1178,7 @@ Friend Class AccountExportImportForm
                     .Visible = False
                     _ledgerOrder = 1
                     If .Row > 0 Then
-                        AppState.CurrentCode = (.get_TextMatrix(.Row, 0))
+                        AppState.CurrentCode = (.get_TextMatrix(.Row, 1))
                     End If
                     AppState.LastKeyCode = 0
                     AppState.CurrentDescription = "C"
@@ -1194,7 +1194,7 @@ Friend Class AccountExportImportForm
                     .Visible = False
                     _ledgerOrder = 2
                     If .Row > 0 Then
-                        AppState.CurrentCode = (.get_TextMatrix(.Row, 0))
+                        AppState.CurrentCode = (.get_TextMatrix(.Row, 1))
                     End If
                     AppState.LastKeyCode = 0
                     AppState.CurrentDescription = "C"
@@ -1371,11 +1371,13 @@ Friend Class AccountExportImportForm
             .Visible = True
         End With
 
+        t = AppState.CurrentCode
+        LenCerca = Len(t)
         Do
             cpos = FlexConti.FindRow(t, -1, 2, False, False)
             If cpos >= 0 Then
                 ' ricerca riuscita
-                AppState.CurrentCode = (FlexConti.get_TextMatrix(cpos, 0))
+                AppState.CurrentCode = (FlexConti.get_TextMatrix(cpos, 1))
                 AppState.CurrentLot = (FlexConti.get_TextMatrix(cpos, 3))
                 Exit Do
             End If
@@ -1389,7 +1391,7 @@ Friend Class AccountExportImportForm
 
         If cpos > 0 And Not Trovato Then
             With FlexConti
-                AppState.CurrentCode = (.get_TextMatrix(cpos, 0))
+                AppState.CurrentCode = (.get_TextMatrix(cpos, 1))
                 AppState.CurrentDescription = (.get_TextMatrix(cpos, 1))
                 AppState.CurrentLot = (.get_TextMatrix(cpos, 2))
                 AppState.CurrentReference = UCase(.get_TextMatrix(cpos, 4))
