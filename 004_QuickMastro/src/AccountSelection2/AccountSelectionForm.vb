@@ -663,7 +663,7 @@ Partial Friend Class AccountSelectionForm
                 Num_Rig = FlexConti.FindRow(codice, -1, 1, False, False)
                 If Num_Rig > 0 Then
                     FlexConti.Row = Num_Rig
-                    FlexConti.Col = 0
+                    FlexConti.Col = 1
                     SessionState.AppState.CurrentCode = FlexConti.Text
                     Exit Do
                 End If
@@ -767,8 +767,10 @@ Partial Friend Class AccountSelectionForm
                     .Col = 1
                     .RowSel = 0
                     .Row = 0
+                    .Sort_Manuale({1}, System.ComponentModel.ListSortDirection.Ascending, 0)
                     .Visible = True
                 End With
+                Exit Sub
                 'ORDINA PER DESCRIZIONE = 2
             Case 115
                 With FlexConti
@@ -776,16 +778,20 @@ Partial Friend Class AccountSelectionForm
                     .Col = 2
                     .RowSel = 0
                     .Row = 0
+                    .Sort_Manuale({2}, System.ComponentModel.ListSortDirection.Ascending, 0)
                     .Visible = True
                 End With
+                Exit Sub
             Case 116
                 With FlexConti
                     .ColSel = 9
                     .Col = 9
                     .RowSel = 0
                     .Row = 0
+                    .Sort_Manuale({9}, System.ComponentModel.ListSortDirection.Ascending, 0)
                     .Visible = True
                 End With
+                Exit Sub
                 'ORDINA PER PARTITA IVA = 4
             Case 117
                 With FlexConti
@@ -793,10 +799,12 @@ Partial Friend Class AccountSelectionForm
                     .Col = 4
                     .RowSel = 0
                     .Row = 0
+                    .Sort_Manuale({4}, System.ComponentModel.ListSortDirection.Ascending, 0)
                     .Visible = True
                 End With
-            ' F3, F7, F8 and F9 do nothing here but still reach the search below, as every code
-            ' from 97 to 122 does.
+                Exit Sub
+            ' F3, F7, F8 and F9 do nothing here but still reach the search below, as the other
+            ' codes from 97 to 122 do.
             Case 114
             Case 118
             Case 119
