@@ -288,6 +288,7 @@ Namespace Accounting.BalanceReports
             ' layout, with no totals row.
             If Not Data.BatchRunner.RunZoneSequence(Resources2.StringTable.GetString2(70), True) Then
                 Apollo.ApolloAPI.sx_CloseAll()
+                FlexConti.Visible = True
             Else
                 WkRecCnt = Apollo.ApolloAPI.sx_RecCount()
                 Apollo.ApolloAPI.sx_GoTop()
@@ -385,8 +386,7 @@ Namespace Accounting.BalanceReports
                             End If
 
                             If Not SwSalta Then
-                                ' When the key is not found, WkTotRighe stays at the zero it was
-                                ' reset to for this record.
+                                ' When the key is not found, the invoice is skipped.
                                 If Apollo.ApolloAPI.sx_Seek(WkKey) <> 0 Then
                                     WkDataDocOrig = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(134866))
                                     WkDataRegOrig = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(134882))
@@ -418,6 +418,12 @@ Namespace Accounting.BalanceReports
                                         WkImportoRiga = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(WkTesto)))
                                         If Mid(WkRiga, 1, 1) = Resources2.StringTable.GetString2(44972) Then WkTotRighe = WkTotRighe + WkImportoRiga
                                     Next
+                                Else
+                                    If Not (Val(WkDitta) = Val(SessionState.AppState.ClientNote)) Then
+                                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.AreaDitta)
+                                        Apollo.ApolloAPI.sx_Close()
+                                    End If
+                                    SwSalta = True
                                 End If
                             End If
 
@@ -628,7 +634,7 @@ Namespace Accounting.BalanceReports
                     TotIncassato.ToString("##,##0.00") & vbTab & TotIvaIncassata.ToString("##,##0.00") & vbTab & TotResiduo.ToString("##,##0.00") &
                     Resources2.StringTable.GetString2(519852) & TotRitenuta.ToString("##,##0.00") & vbTab & TotBollo.ToString("##,##0.00") & vbTab &
                     TotNetto.ToString("##,##0.00") & vbTab & vbTab & TotQuotaAcconto.ToString("##,##0.00") & vbTab & TotQuotaNetto.ToString("##,##0.00") & vbTab &
-                    WTotDIFF & vbTab & TotImpResiduo.ToString("##,##0.00"), -1)
+                    WTotDIFF & vbTab & TotImpResiduo.ToString("##,##0.00") & vbTab & TotQuotaResiduo.ToString("##,##0.00"), -1)
                 ' Same as for invoice rows: the detail-line totals go into columns 27 and 28 after
                 ' AddItem.
                 FlexConti.TextMatrix(wRigaTot, 27) = TotRighe.ToString("##,##0.00")
