@@ -157,6 +157,7 @@ Namespace Accounting.BalanceReports
                         End If
                     End If
                     .Close()
+                    .Dispose()
                 End With
 
 
@@ -291,7 +292,7 @@ Namespace Accounting.BalanceReports
 
                         ' Rows whose column 21 equals this marker are subtracted from the group
                         ' instead of added, and the group's column-24 total is shown as fixed text
-                        ' instead of a number. Column 10 is never subtracted for these rows.
+                        ' instead of a number. Column 10 is subtracted for these rows like the others.
                         If Trim(.TextMatrix(i, 21)) <> StringTable.GetString2(106) Then
 
                             ' Each cell string is converted to Decimal implicitly. An empty or
@@ -324,6 +325,7 @@ Namespace Accounting.BalanceReports
 
                             SumDare -= .TextMatrix(i, 8)
                             SumAvere -= .TextMatrix(i, 9)
+                            SumAvere_Scaduto -= .TextMatrix(i, 10)
                             SumAvere_NonScaduto -= .TextMatrix(i, 11)
                             SumAvere_30 -= .TextMatrix(i, 12)
                             SumAvere_60 -= .TextMatrix(i, 13)
