@@ -83,7 +83,7 @@ Partial Friend Class ReportForm
                     .ColHidden(7) = True : .ColHidden(18) = True : .ColHidden(19) = True : .ColHidden(22) = True : .ColHidden(25) = True
                 Else
                     .ColHidden(7) = False : .ColHidden(18) = False : .ColHidden(19) = False : .ColHidden(12) = False
-                    .ColHidden(16) = False : .ColHidden(17) = False : .ColHidden(21) = False : .ColHidden(22) = False : .ColHidden(25) = False
+                    .ColHidden(16) = False : .ColHidden(17) = False : .ColHidden(20) = False : .ColHidden(21) = False : .ColHidden(22) = False : .ColHidden(25) = False
                     .ColHidden(23) = False : .ColHidden(24) = False : .ColHidden(25) = False : .ColHidden(26) = False
 
                 End If
@@ -201,7 +201,7 @@ Partial Friend Class ReportForm
             salva.Title = "FAI TORNO"
 
 
-            On Error Resume Next
+            On Error GoTo ExportError
             Dim resuf As DialogResult = salva.ShowDialog()
             If resuf = DialogResult.OK And salva.FileName.Trim <> "" Then
                 ' This export always omits the detail columns and the header text, whatever the
@@ -213,6 +213,9 @@ Partial Friend Class ReportForm
                 End If
             End If
         End If
+        Exit Sub
+ExportError:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
     End Sub
 
 
