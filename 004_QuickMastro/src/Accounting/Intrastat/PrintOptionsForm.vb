@@ -18,6 +18,8 @@ Friend Class PrintOptionsForm
 
     Public UseParentStyle As Boolean = False
 
+    Private startPageInitialised As Boolean = False
+
     Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
         ' Both buttons go through the key handler, so a click and Esc or Enter behave the same.
         Form_KeyPress(Me, New System.Windows.Forms.KeyPressEventArgs(Chr(27)))
@@ -28,9 +30,12 @@ Friend Class PrintOptionsForm
     End Sub
 
     Private Sub Form_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
-        ' This runs on every activation, so a typed page number is reset to 1 whenever the user
-        ' comes back to the form.
-        txtNumPag.Text = "1"
+        ' This runs on every activation, so the page number is reset to 1 only the first time
+        ' the form is activated after being shown.
+        If Not startPageInitialised Then
+            txtNumPag.Text = "1"
+            startPageInitialised = True
+        End If
     End Sub
 
     ''' <summary>
@@ -76,11 +81,13 @@ Friend Class PrintOptionsForm
                 PrintCommissionVat = False
             End If
             ' Hiding rather than closing skips FormClosing, so ResultCode stays 13.
+            startPageInitialised = False
             Me.Visible = False
         End If
         If KeyAscii = 27 Then
             ResultCode = 3
             KeyAscii = 0
+            startPageInitialised = False
             Me.Visible = False
         End If
         eventArgs.KeyChar = Chr(KeyAscii)
@@ -110,6 +117,7 @@ Friend Class PrintOptionsForm
         If UnloadMode = System.Windows.Forms.CloseReason.UserClosing Then
             ResultCode = 3
         End If
+        startPageInitialised = False
         eventArgs.Cancel = Cancel
     End Sub
 
