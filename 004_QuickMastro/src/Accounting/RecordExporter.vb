@@ -22,7 +22,7 @@ Module RecordExporter
     Private Function GetNextFreeCode() As String
         Dim result As String = ""
         Dim trimmedCode As String = ""
-        ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
+        Dim previousArea As Short = ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
         ApolloAPI.sx_GoTop()
         If ApolloAPI.sx_Eof() <> 0 Then
@@ -33,13 +33,14 @@ Module RecordExporter
                 trimmedCode = AmountFormatter.NormalizeTextSafe(key)
                 result = AmountFormatter.IncrementWithLimits(trimmedCode)
                 ' Stops at the limit value so a full code range cannot loop forever.
-                If result = StringTable.GetString2(30804) Then Return StringTable.GetString2(30804)
+                If result = StringTable.GetString2(30804) Then Exit Do
                 key = AmountFormatter.FormatNumberText(result)
                 If ApolloAPI.sx_Seek(key) = 0 Then
                     Exit Do
                 End If
             Loop
         End If
+        If previousArea > 0 Then ApolloAPI.sx_Select(previousArea)
         Return result
     End Function
 
