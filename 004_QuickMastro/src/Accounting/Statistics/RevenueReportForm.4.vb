@@ -79,6 +79,7 @@ Inherits System.Windows.Forms.Form
 
         numr1 = 0
         numr2 = 0
+        righe = -1
 
         ' Example: ClientNote "24" gives 2024, so the loop covers 2020 to 2024, five years.
         ' ClientNote is saved in MeseS because the loop overwrites it.
@@ -311,13 +312,13 @@ Inherits System.Windows.Forms.Form
 
 
         'calcola il numero delle fatt.Vendita emesse e ricevute
-        flexData.Sort_Manuale({13}, ComponentModel.ListSortDirection.Ascending, 0)
+        flexData.Sort_Manuale({14}, ComponentModel.ListSortDirection.Ascending, 0)
         ' Eight characters long, so it never equals a seven-character prefix and the first row is
         ' always counted.
         Dim templbuff As String = "00000000"
         Dim righePrec As String
         ' A code is counted only when it differs from the previous row, so rows with the same code
-        ' must be adjacent. The sort on column 13 puts them together.
+        ' must be adjacent. The sort on column 14 puts them together.
         For ind As Integer = 0 To flexData.RowCount - 1
             righePrec = flexData.get_TextMatrix(ind, 0).Trim.Substring(0, 7)
             If righePrec <> templbuff Then
@@ -364,8 +365,15 @@ Inherits System.Windows.Forms.Form
 		
 err_Stampa: 
         QuickMastro.MsgBoxOverrides.MsgBox(Err.Description, MsgBoxStyle.Exclamation, "ATTENZIONE..!!")
-        ' After the message, execution continues with the statement following the one that failed.
-        Resume Next
+        ' After the message, the function stops and returns False. The year the loop switched
+        ' to is put back first, as at the end of a full run.
+        sx_CloseAll()
+        If MeseS IsNot Nothing AndAlso AppState.ClientNote <> MeseS Then
+            AppState.ClientNote = MeseS
+            AppState.ArchiveKey = AppState.ClientNote
+            FileSetup.rll_setfile()
+        End If
+        Exit Function
 		
 	End Function
 End Class
