@@ -477,7 +477,9 @@ Namespace Accounting.Statistics
                 .ChartAreas(0).AxisX.MajorGrid.Enabled = False
 
                 ' Series(0) is the oldest year that had data.
-                .Series(0).LabelBackColor = Drawing.Color.White
+                If .Series.Count > 0 Then
+                    .Series(0).LabelBackColor = Drawing.Color.White
+                End If
 
                 .ChartAreas(0).AxisX.TitleFont = New Drawing.Font("Arial Unicode MS", 8)
                 .ChartAreas(0).AxisY.TitleFont = New Drawing.Font("Arial Unicode MS", 8)
