@@ -24,10 +24,9 @@ Partial Friend Class RevenueReportForm
             result = 0
         Else
             savedNote = AppState.ClientNote
-            yearValue = Trim(cmdAnno.Text)
-            ' Takes the two-digit year, e.g. "2023" gives "23". This is the same form
-            ' PopulateYearList reads back through ClientNote.
-            AppState.ClientNote = Mid(CStr(yearValue), 3, 2)
+            ' The requested year comes in two-digit form, e.g. "23", as in the path above. This is
+            ' the same form PopulateYearList reads back through ClientNote.
+            AppState.ClientNote = Trim(CStr(yearValue))
             AppState.ArchiveKey = AppState.ClientNote
             ' Must run after ArchiveKey is set, so the files below open from the chosen year.
             FileSetup.rll_setfile()
@@ -70,10 +69,11 @@ Partial Friend Class RevenueReportForm
         ' the revenue chart.
         If fd.FileName.Trim() <> "" Then
             With msChartRicavi
-                Dim bm = New Bitmap(.Size.Width, .Size.Height)
+                Using bm = New Bitmap(.Size.Width, .Size.Height)
                 Dim rect = New Rectangle(0, 0, .Size.Width, .Size.Height)
                 .DrawToBitmap(bm, rect)
                 bm.Save(fd.FileName.Trim())
+                End Using
                 AppHelpers.OpenFileExternally(fd.FileName.Trim(), "")
             End With
         End If
@@ -86,10 +86,11 @@ Partial Friend Class RevenueReportForm
         fd.ShowDialog()
         If fd.FileName.Trim() <> "" Then
             With msChartVendite
-                Dim bm = New Bitmap(.Size.Width, .Size.Height)
+                Using bm = New Bitmap(.Size.Width, .Size.Height)
                 Dim rect = New Rectangle(0, 0, .Size.Width, .Size.Height)
                 .DrawToBitmap(bm, rect)
                 bm.Save(fd.FileName.Trim())
+                End Using
                 AppHelpers.OpenFileExternally(fd.FileName.Trim(), "")
             End With
         End If
