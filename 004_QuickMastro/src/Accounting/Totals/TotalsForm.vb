@@ -299,9 +299,8 @@ Friend Class TotalsForm
 
                     If Apollo.ApolloAPI.sx_Seek(xCodSac) <> 0 Then 'posiziona l'archivio sul codice
                         xCodSacDesc = Trim(.get_TextMatrix(x, 3))
-                        ' This tab writes the description into the ONERO field, while FlexStudi
-                        ' writes into DESTASA.
-                        Apollo.ApolloAPI.sx_Replace("ONERO", 1024S, ByteConverter.ToDefaultBytes(xCodSacDesc))
+                        ' This tab writes the description into DESTASA, like FlexStudi.
+                        Apollo.ApolloAPI.sx_Replace("DESTASA", 1024S, ByteConverter.ToDefaultBytes(xCodSacDesc))
                         Apollo.ApolloAPI.sx_Commit()
                     End If
 
@@ -438,10 +437,9 @@ Friend Class TotalsForm
                                                       Mid(AppState.CurrentDateTimeText, 7, 4)
             End With
 
-            ' From here to the end of the method any error is skipped. A failed dialog or export
-            ' leaves no message, and the file is offered for opening only when ExportGridToFile
-            ' returns True.
-            On Error Resume Next
+            ' From here to the end of the method any error shows a message, and the file is
+            ' offered for opening only when ExportGridToFile returns True.
+            On Error GoTo ExportError
             Dim xDialogRes As DialogResult = pDialogFileXLS.ShowDialog
 
             ' Cancelling the dialog or leaving the name blank exports nothing.
@@ -509,6 +507,9 @@ Friend Class TotalsForm
             End If
 
         End If
+        Exit Sub
+ExportError:
+        MsgBox("Errore durante l'esportazione: " & Err.Description, MsgBoxStyle.Critical, "Attenzione")
     End Sub
 
     ''' <summary>
