@@ -308,13 +308,17 @@ L0:
 
             Select Case Frm.ResultCode
                 Case 3
+                    conti.Dispose()
+                    Frm.Dispose()
                     Exit Do
                 Case Else
                     conti.LoadFromArchive()
                     conti.ShowDialog(Me)
             End Select
 
+            conti.Dispose()
             conti = Nothing
+            Frm.Dispose()
 
         Loop
 
