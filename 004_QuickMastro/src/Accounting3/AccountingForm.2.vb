@@ -67,7 +67,7 @@ Partial Friend Class AccountingForm
 
             Dim headerLeft As String
 
-            headerLeft = Trim(oNomeUtente) + " " + oTitolare.NomeCognomeFormale
+            headerLeft = Trim(oNomeUtente) + " " + CStr(oTitolare)
 
             Dim headerMiddle As String = ""
             Dim footerMiddle As String = ""
@@ -82,7 +82,7 @@ Partial Friend Class AccountingForm
             ' while printing and is shown again after Print.
             FlexConti.ColHidden(0) = True
 
-            footerMiddle = " Dal: " & ocap & " al " & oindirizzoLEG & "  "
+            footerMiddle = " Dal: " & oiniesercizio & " al " & oFinEsercizio & "  "
 
             newClass = New ClassPrintGriglia(FlexConti, OttimizzaPerPDF, Nothing, IntestazioneOgniPagina, "")
 
@@ -166,7 +166,7 @@ Partial Friend Class AccountingForm
 
         Me.Height = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Height - 60
         Me.Width = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Width
-        If Me.Width > 1600 Then Me.Width = 1700
+        If Me.Width > 1600 Then Me.Width = 1600
         Dim formRect As Rectangle = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         ' The grid fills the space from the bottom of frameTop to FrameBottom, leaving a 10-pixel
         ' gap.
