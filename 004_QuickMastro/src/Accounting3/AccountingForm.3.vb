@@ -465,6 +465,7 @@ Namespace Accounting3
                             Codice_Export = ""
                         Else
                             Descrizione_Conto = Space(25)
+                            Descrizione_Conto2 = ""
                             QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(686492) & Codice_Conto & StringTable.GetString2(686660) & Codice_Cliente &
                                                                StringTable.GetString2(686684) & Esercizio & StringTable.GetString2(686716) & Numero_Documento,
                                                                MsgBoxStyle.Critical, StringTable.GetString2(1720))
@@ -522,6 +523,7 @@ Namespace Accounting3
                     Aliquota = ""
                     Importo_Decodificato = ""
                     Codice_Riga = ""
+                    Data_Cliente = ""
                     If EsitoApertura = 0 Then
                         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
@@ -530,18 +532,22 @@ Namespace Accounting3
                         ' and takes its type and sign from the document type.
                         If ApolloAPI.sx_Seek(Codice_Cliente) = 0 Or Codice_Cliente = StringTable.GetString2(894) Then
                             Tipo_Cliente = StringTable.GetString2(45662)
+                            Indice_Cliente = 0
+                            Segno = ""
                             If Codice_Cliente <> StringTable.GetString2(894) Then
                                 Responso = QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(679678) & Formatting.AmountFormatter.NormalizeTextSafe(Codice_Cliente) &
                                                                               StringTable.GetString2(679742) & Mid(Data_Documento, 9, 2) &
                                                                               StringTable.GetString2(679776) & Codice_Conto & StringTable.GetString2(480) & Descrizione_Conto &
                                                                               StringTable.GetString2(679858) & Descrizione &
                                                                               StringTable.GetString2(679902) & Data_Documento & StringTable.GetString2(679940),
-                                                                              MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, StringTable.GetString2(1720))
+                                                                              MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, StringTable.GetString2(1720))
                                 If Responso = MsgBoxResult.Yes Then                        ' 23-01-2024
                                     Tipo_Cliente = StringTable.GetString2(59224)
+                                    Segno = StringTable.GetString2(46)
                                 End If                                                     ' 23-01-2024
                                 If Responso = MsgBoxResult.No Then                         ' 23-01-2024
                                     Tipo_Cliente = StringTable.GetString2(132828)
+                                    Segno = StringTable.GetString2(64)
                                 End If
                                 If Responso = MsgBoxResult.Cancel Then
                                     ApolloAPI.sx_CloseAll()
