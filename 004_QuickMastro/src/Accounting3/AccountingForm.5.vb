@@ -45,8 +45,8 @@ Partial Friend Class AccountingForm
         DefDir = vuota
         Dim testoPartitaIva As String = ""
         Dim testoCodice As String = ""
-        If provincia.Trim <> "" Then
-            testoPartitaIva = "P.IVA - " & provincia
+        If partitaIva.Trim <> "" Then
+            testoPartitaIva = "P.IVA - " & partitaIva
         End If
         If ragioneSociale.Trim <> "" Then
             testoCodice = "Cod. " & ragioneSociale
