@@ -362,11 +362,12 @@ Partial Friend Class AccountingForm
                             Select Case Val(FlexConti.TextMatrix(riga1, 0))
                                 Case -1
                                     ' When CacheMinutes is 4, only one row may be selected. On
-                                    ' reaching a second checked row, the totals counted so far are
-                                    ' shown, the clicked row is unchecked, and the current cell
-                                    ' moves off column 0.
+                                    ' reaching a second checked row, the totals of the row that
+                                    ' stays checked are shown, the clicked row is unchecked, and
+                                    ' the current cell moves off column 0.
                                     If AppState.CacheMinutes = 4 And nSele > 0 Then
                                         _isLoaded = True
+                                        If riga1 <> e.RowIndex Then TotSele = CDec(CDbl(.TextMatrix(riga1, 8)))
                                         lblTotaleSel.Text = VB6.Format(TotSele, StringTable.GetString2(60400))
                                         ' Str puts a leading space before a non-negative number,
                                         ' for example " 2". Val still reads it back correctly.
