@@ -121,9 +121,15 @@ Partial Class AccountingForm
         End If
         ' The file is put in the temp folder and named after the invoice, e.g. ...\tmp1a2b.tmp
         ' becomes ...\fatt_port_123.pdf.
-        Dim tempFileName As String = IO.Path.GetTempFileName.ToLower.Replace(".tmp", ".pdf")
+        Dim tempCreated As String = IO.Path.GetTempFileName
+        Try
+            IO.File.Delete(tempCreated)
+        Catch ex As Exception
+
+        End Try
+        Dim tempFileName As String = tempCreated.ToLower.Replace(".tmp", ".pdf")
         Dim tempNoExt As String = IO.Path.GetFileNameWithoutExtension(tempFileName)
-        tempFileName = tempFileName.Replace(tempNoExt & ".", "Fatt_Port_" & v_subject.Trim & ".")
+        tempFileName = tempFileName.Replace(tempNoExt & ".", "Fatt_Port_" & v_subject.Trim.Replace(Chr(34), "") & ".")
         ' No dialog opens unless the export really produced the file.
         ExportToFile(tempFileName)
         If IO.File.Exists(tempFileName) Then
@@ -187,8 +193,12 @@ Partial Class AccountingForm
                 sf.Text = "Invio nuova Fattura Elettronica"
                 sf.ShowDialog()
                 ' Exit code 27 returns at once, so the temporary PDF is not deleted.
-                If sf.ExitCode = 27 Then Exit Sub
+                If sf.ExitCode = 27 Then
+                    sf.Dispose()
+                    Exit Sub
+                End If
             End If
+            sf.Dispose()
             If IO.File.Exists(tempFileName) Then
                 Try
                     IO.File.Delete(tempFileName)
@@ -196,6 +206,7 @@ Partial Class AccountingForm
 
                 End Try
             End If
+        Else
             MsgBox("La fattura non esiste o e' in corso fatturazione", vbInformation, StringTable.GetString2(1720))
             Exit Sub
         End If
