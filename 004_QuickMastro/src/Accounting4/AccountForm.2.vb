@@ -117,7 +117,8 @@ Partial Class AccountForm
     End Sub
 
     Private Sub BrowseAttachment(ByVal sender As Object, ByVal e As EventArgs) Handles cmdAllegaIns.Click
-        ' The path is cleared first, so cancelling the dialog also drops any earlier attachment.
+        ' The path is cleared first, and the earlier attachment is put back if the dialog is cancelled.
+        Dim earlierPath As String = AttachmentPath
         AttachmentPath = ""
         Dim fileName As String
         With _openFileDialog
@@ -134,6 +135,8 @@ Partial Class AccountForm
             AttachmentPath = fileName
             cmdEraseAllegato.Visible = True
             cmdShowAllegato.Visible = True
+        Else
+            AttachmentPath = earlierPath
         End If
     End Sub
 
