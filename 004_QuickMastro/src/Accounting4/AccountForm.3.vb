@@ -68,6 +68,7 @@ Namespace Accounting4
             If selectedCount > 0 Then
                 lastIndex = selectedCount - 1
                 With FlexConti
+                    targetRow = .RowCount
                     For rowIndex = 0 To .RowCount - 1
                         ' New rows start at the first row whose code column is blank.
                         If Trim(.TextMatrix(rowIndex, 0)) = "" Then
@@ -76,6 +77,7 @@ Namespace Accounting4
                         End If
                     Next rowIndex
                     For itemIndex = 0 To lastIndex
+                        If targetRow + itemIndex + If(addCounterpart, 1, 0) > .RowCount - 1 Then .RowCount = .RowCount + 10
                         signCode = UCase(DateFormatter.Right(selectedRows(itemIndex, 2), 1))
                         .TextMatrix(targetRow + itemIndex, 0) = selectedRows(itemIndex, 0)
                         .TextMatrix(targetRow + itemIndex, 1) = selectedRows(itemIndex, 1)
@@ -173,6 +175,7 @@ Namespace Accounting4
                     ImportEntries(liTipo, liClifor, Frm)
                 End If
             End If
+            Frm.Dispose()
         End Sub
 
         Private Sub ImportAttachedFiles(ByVal nTipDoc As String, ByVal nDocNum As String, ByVal TheFrm As Billing2.VatRegisterForm)
@@ -225,8 +228,9 @@ Namespace Accounting4
             Dim Leggi As Boolean = False
             Dim OldDirLav As String = AppState.ClientNote
 
-            ' rowRefs is indexed by grid row and resized to (selected count + 10) * 2 + 1 entries.
-            ReDim rowRefs((TheFrm.SelectedRows.Count + 10) * 2)
+            ' rowRefs is indexed by grid row and resized to the current grid row count plus
+            ' (selected count + 10) * 2 + 1 entries.
+            ReDim rowRefs(FlexConti.RowCount + (TheFrm.SelectedRows.Count + 10) * 2)
             ' The parameters are overwritten here with each selected row's values.
             For Each comIte As ControlTheming.AppUtilities.RecordRow In TheFrm.SelectedRows
 
