@@ -39,8 +39,8 @@ Partial Friend Class AccountForm
 
         savedNote = AppState.ClientNote
 
-        ' The array is sized from the selection count and then indexed by grid row.
-        ReDim CkHeadDet((dialog.SelectedRows.Count + 10) * 2)
+        ' The array is sized from the grid row count and the selection count and then indexed by grid row.
+        ReDim CkHeadDet(FlexConti.RowCount + (dialog.SelectedRows.Count + 10) * 2)
 
         'prima prelevo da testa di prima nota i codconto e tipomov
         For Each row As AppUtilities.RecordRow In dialog.SelectedRows
@@ -319,6 +319,7 @@ Partial Friend Class AccountForm
                 one.ApplyReadOnlyMode()
                 one.ShowDialog()
             End If
+            two.Dispose()
 
         End If
         ' The report form is closed on every path, including when the dialog was cancelled.
