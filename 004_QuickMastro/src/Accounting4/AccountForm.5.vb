@@ -327,7 +327,7 @@ Partial Friend Class AccountForm
         Dim bDataOK As Boolean
         Dim dataValue As String
         Dim dataReg As String
-        Dim oFormTestoErr As New Dialogs.MessageDialog
+        Dim oFormTestoErr As Dialogs.MessageDialog
 
         If Me.Visible = True Then
 
@@ -344,9 +344,11 @@ Partial Friend Class AccountForm
             If bDataOK = True Then
                 ' An earlier year only warns and does not cancel.
                 If Val(Mid(dataValue, 7, 4)) < Val(Mid(SessionState.AppState.CurrentDateTimeText, 7, 4)) Then
+                    oFormTestoErr = New Dialogs.MessageDialog
                     With oFormTestoErr
                         .lblTesto.Text = "ANNO PRECEDENTE!"
                         .ShowDialog()
+                        .Dispose()
                     End With
                 End If
 
