@@ -270,8 +270,8 @@ Partial Friend Class AccountForm
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(190076)))
                 vKey = Formatting.AmountFormatter.FormatNumberText(CurrentNumber)
                 If Apollo.ApolloAPI.sx_Seek(vKey) Then
-                    ' Slots 1 to 100 are used, since k starts being stored at 1. A 101st matching
-                    ' record raises IndexOutOfRangeException.
+                    ' Slots from 1 upward are used, since k starts being stored at 1. The array
+                    ' grows when more than 100 matching records are found.
                     Dim arrrec(100) As Integer
                     Dim k As Integer = 0
                     ' Record numbers are gathered during the ordered scan, and the writes are done
@@ -281,6 +281,7 @@ Partial Friend Class AccountForm
                         ' The scan stops at the first record whose key differs, or at end of file.
                         If Trim(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(320506))) = vKey Then
                             k = k + 1
+                            If k > UBound(arrrec) Then ReDim Preserve arrrec(k * 2)
                             arrrec(k) = Apollo.ApolloAPI.sx_RecNo
                         Else
                             Exit Do
