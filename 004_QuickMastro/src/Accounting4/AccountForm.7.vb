@@ -206,8 +206,8 @@ Partial Friend Class AccountForm
         Dim importoString() As Decimal
         Dim vCampiString() As String
 
-        ' If the table does not open, no record is written, yet the balance update still runs and
-        ' the function returns 1.
+        ' If the table does not open, no record is written: the tables close and the function
+        ' returns 0.
         If BatchRunner.OpenTable(StringTable.GetString2(70), True) Then
 
             Call ApolloAPI.sx_GoBottom()
@@ -252,7 +252,7 @@ Partial Friend Class AccountForm
                 For xIDfld = 0 To .RowCount - 1 Step 10
                     For xDare = 1 To 10
                         iPos = xIDfld + xDare - 1
-                        If iPos <= .RowCount - 1 And Trim$(.TextMatrix(iPos, 0)) <> "" Then
+                        If iPos <= .RowCount - 1 AndAlso Trim$(.TextMatrix(iPos, 0)) <> "" Then
                             lFlat(xDare).Part1 = .TextMatrix(iPos, 0)
                             lFlat(xDare).Part5 = StringTable.GetString2(360)
                             lFlat(xDare).Part6 = StringTable.GetString2(64)
@@ -294,7 +294,7 @@ Partial Friend Class AccountForm
                         End If
                     Next xDare
 
-                    For xDare = 1 To UBound(vCodeIntCodeIntero) - 1
+                    For xDare = 1 To 10
                         vCodeIntCodeIntero(xDare) = lFlat(xDare).Part1
                         importoString(xDare) = CDec(Val(AmountFormatter.NormalizeDecimalText(lFlat(xDare).Part2)))
                     Next xDare
@@ -382,6 +382,9 @@ Partial Friend Class AccountForm
             Call ApolloAPI.sx_Close()
 
 
+        Else
+            Call ApolloAPI.sx_CloseAll()
+            Exit Function
         End If
         Call ApolloAPI.sx_CloseAll()
 
