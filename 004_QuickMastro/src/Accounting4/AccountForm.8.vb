@@ -271,7 +271,7 @@ Namespace Accounting4
                         End If
                     Next y
 
-                    For x = 1 To UBound(sNumConto4) - 1
+                    For x = 1 To UBound(sNumConto4)
                         sNumConto4(x) = a4(x).Part1
                         dImporto4(x) = Val(AmountFormatter.NormalizeDecimalText(a4(x).Part2))
                     Next x
