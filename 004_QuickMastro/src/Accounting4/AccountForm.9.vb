@@ -341,6 +341,9 @@ Partial Friend Class AccountForm
             End If
             sx_Skip(1)
         Loop
+        btnPrecNum.Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(60844)
+        If prec <> "" AndAlso Val(prec) >= 1 Then btnPrecNum.Text = prec
+        btnNextNum.Text = succ
         ' Both areas opened above are closed here, before the grid is styled.
         sx_Close()
         sx_Select(BatchRunner.TertiaryPosition)
