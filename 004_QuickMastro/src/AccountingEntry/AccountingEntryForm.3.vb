@@ -265,9 +265,10 @@ Partial Friend Class AccountingEntryForm
             LoadMaskEntries = True
             sx_CloseAll()
         Catch ex As Exception
-            ' After the message, the function returns the Boolean default, False, and sx_CloseAll
-            ' is not called on this path.
+            ' After the message, all areas are closed and the function returns the Boolean
+            ' default, False.
             MsgBox(ex.Message, MsgBoxStyle.Critical, StringTable.GetString2(1720))
+            sx_CloseAll()
         End Try
     End Function
 End Class
