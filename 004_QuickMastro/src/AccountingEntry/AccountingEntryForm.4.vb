@@ -35,6 +35,7 @@ Partial Friend Class AccountingEntryForm
             ' Checked last, so a rejected mask is reported before missing active codes.
             Case Trim(_txtCodAttivo_0.Text) = "" And Trim(_txtCodAttivo_1.Text) = "" And Trim(_txtCodAttivo_2.Text) = "" And Trim(_txtCodAttivo_3.Text) = "" And Trim(_txtCodAttivo_4.Text) = "" And Trim(_txtCodAttivo_5.Text) = "" And Trim(_txtCodAttivo_6.Text) = ""
                 QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(333110), vbInformation, Resources2.StringTable.GetString2(1720))
+                Exit Function
         End Select
         Return True
     End Function
