@@ -289,9 +289,9 @@ Partial Friend Class AccountingEntryForm
     End Sub
 
     Private Sub SelectCodeForActiveControl(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles _txtCodice_0.Validating, _txtCodice_1.Validating, _txtCodice_2.Validating, _txtCodice_3.Validating, _txtCodice_4.Validating, _txtCodice_5.Validating, _txtCodice_6.Validating, _txtCodice_7.Validating, _txtCodice_8.Validating
-        ' The row index is the last character of the active control's name, not of sender. The
+        ' The row index is the last character of the sender's name. The
         ' names must end in a single digit, and a non-digit gives row 0.
-        Dim Index As Integer = Val(Me.ActiveControl.Name.Substring(Me.ActiveControl.Name.Length - 1))
+        Dim Index As Integer = Val(CType(sender, Control).Name.Substring(CType(sender, Control).Name.Length - 1))
         ShowCodeSelector(Index)
     End Sub
 
@@ -306,7 +306,7 @@ Partial Friend Class AccountingEntryForm
 
     Private Sub FormatNumericOnValidating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles _txtCodAttivo_0.Validating, _txtCodAttivo_1.Validating, _txtCodAttivo_2.Validating, _txtCodAttivo_3.Validating, _txtCodAttivo_4.Validating, _txtCodAttivo_5.Validating, _txtCodAttivo_6.Validating
         Dim mo As Control
-        mo = ActiveControl
+        mo = CType(sender, Control)
         Dim t As String = mo.Text.ToUpper.Trim
         ' Example: "42" becomes "000042". Text with no leading number becomes "000000".
         mo.Text = Val(t).ToString("000000")
