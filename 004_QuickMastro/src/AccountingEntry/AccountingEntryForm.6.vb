@@ -49,6 +49,7 @@ Partial Friend Class AccountingEntryForm
                 Me.Close()
                 Exit Sub
             End If
+            Exit Sub
         End If
 
 
@@ -97,6 +98,7 @@ Partial Friend Class AccountingEntryForm
 
             Dim nFrm As New BalanceReportForm
             nFrm.ShowDialog()
+            nFrm.Dispose()
 
             Me.Visible = True
 
@@ -104,6 +106,7 @@ Partial Friend Class AccountingEntryForm
 
             Dim frmND As New AccountEntryForm
             frmND.ShowDialog()
+            frmND.Dispose()
 
         ElseIf (c.KeyCode = System.Windows.Forms.Keys.Escape) Then
             If (QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(60628), vbYesNo, Resources2.StringTable.GetString2(324822)) = MsgBoxResult.Yes) Then Me.Close()
