@@ -243,6 +243,7 @@ Partial Friend Class AssetCodesForm
             End If
         End If
         f.Close()
+        f.Dispose()
         If NumConto = 1 Or NumConto = 2 Then
             ' Fund accounts pass if their category is W, T, D or C. Codes starting with 999 or 998
             ' pass whatever their category is.
