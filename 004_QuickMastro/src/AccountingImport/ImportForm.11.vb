@@ -33,7 +33,7 @@ Partial Class ImportForm
                     mNum_Reg = .TextMatrix(rQ, 2)
                     mDescrizione = .TextMatrix(rQ, 3)
                     mImporto_Dare = Val(.TextMatrix(rQ, 4))
-                    mCodAg_Cr = Val(.TextMatrix(rQ, 6))
+                    mCodAg_Cr = .TextMatrix(rQ, 6)
                     mNum_Doc = .TextMatrix(rQ, 7)
 
                     .TextMatrix(rQ, 0) = Resources2.StringTable.GetString2(480) : .TextMatrix(rQ, 1) = Resources2.StringTable.GetString2(480)
@@ -132,7 +132,7 @@ Partial Class ImportForm
                     mNum_Reg = .TextMatrix(rQ, 2)
                     mDescrizione = .TextMatrix(rQ, 3)
                     mImporto_Dare = Val(.TextMatrix(rQ, 5))
-                    mCodAg_Cr = Val(.TextMatrix(rQ, 6))
+                    mCodAg_Cr = .TextMatrix(rQ, 6)
                     mNum_Doc = .TextMatrix(rQ, 7)
 
                     .TextMatrix(rQ, 0) = Resources2.StringTable.GetString2(480) : .TextMatrix(rQ, 1) = Resources2.StringTable.GetString2(480)
