@@ -839,7 +839,7 @@ Namespace AccountingImport
                 Next If1
 
                 ' All work areas are closed before the summary rows are added and the form is
-                ' closed.
+                ' shown.
                 ApolloAPI.sx_CloseAll()
 
             End With
@@ -849,7 +849,7 @@ Namespace AccountingImport
             FrmErrImport.AddGridRow(StringTable.GetString2(586482), "", False)
             FrmErrImport.AddGridRow(StringTable.GetString2(586522), "", False)
 
-            FrmErrImport.Close()
+            FrmErrImport.ShowDialog()
 
         End Function
 
