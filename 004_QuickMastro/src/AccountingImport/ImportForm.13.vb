@@ -36,7 +36,7 @@ Partial Class ImportForm
         Dim TotaleDare As Decimal, TotaleAvere As Decimal
         Dim report As HaDSgBCDc04P9bw3a8S.ContributorReports
 
-        idxAppoggio = 1
+        idxAppoggio = 0
         ' Columns are matched by their trimmed header text. If two columns carry the same header,
         ' the later one wins.
         For IndiceColum = 0 To flexSourceHeader.Cols - 1
@@ -83,8 +83,8 @@ Partial Class ImportForm
 
 ' Each pass splits at most one row and then restarts the scan, so a large amount is split again
 ' and again until no share exceeds RoundingStep. With a step of 1000, 2500.40 becomes 1500.40 and
-' 1000 on the first pass, then 500.40, 1000 and 1000. The scan begins at row 1, so row 0 is never
-' split.
+' 1000 on the first pass, then 500.40, 1000 and 1000. The scan begins at row 0, so every row can
+' be split.
 CONTROTROVATOIMPOSTE:
         totOFFBeneTrovato = False
         For row = idxAppoggio To FlexSource.RowCount - 1
@@ -287,11 +287,12 @@ CONTROTROVATOIMPOSTE:
         RowIndex = 0
         Do While RowIndex <= FlexSource.RowCount - 1
             If RowIndex > 1 Or PercentualePrecedente <> Percentuale Then
-                Percentuale = CInt(Int((RowIndex / RigheTotali + 1) * 100))
+                Percentuale = CInt(Int(RowIndex / (RigheTotali + 1) * 100))
                 If Percentuale = 0 Then Percentuale = 1
                 If Percentuale > 100 Then Percentuale = 100
                 If Percentuale <> PercentualePrecedente Then
-                    labeltop.Text = StringTable.GetString2(587264) & Str(Int(ProgressBar.Value / ProgressBar.Maximum * 100)) & StringTable.GetString2(118050)
+                    ProgressBar.Value = CInt(ProgressBar.Minimum + (ProgressBar.Maximum - ProgressBar.Minimum) * Percentuale / 100)
+                    labeltop.Text = StringTable.GetString2(587264) & Str(Percentuale) & StringTable.GetString2(118050)
                     ProgressBar.Refresh()
                     PercentualePrecedente = Percentuale
                 End If
