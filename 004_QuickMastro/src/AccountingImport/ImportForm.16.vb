@@ -250,6 +250,13 @@ Namespace AccountingImport
                             CodIva1 = UCase(Trim(.TextMatrix(p, .Cols - 1)))
                             If chkMultiLine.Checked = False Then CodIva1 = Trim(txtCodDefault.Text)
                         End If
+                        ' Rows 1 to 9 are the only VAT slots; a tenth row would overwrite the
+                        ' counterpart row 10, so the document stops the import as other errors do.
+                        If nRiga > 9 Then
+                            QuickMastro.MsgBoxOverrides.MsgBox("Il documento " & Description & " ha piu' di 9 righe IVA: importazione interrotta.", MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
+                            pos = -1
+                            Return pos
+                        End If
                         Rows(nRiga).Part5 = ScadPag2
                         Rows(nRiga).Part1 = CodIva1
                         Rows(nRiga).Part2 = Formatting.AmountFormatter.FormatDecimalPlaces(Val(Trim(.TextMatrix(p, _columnFlags(5)))), 2)
@@ -325,7 +332,7 @@ Namespace AccountingImport
                 ' This is an exact comparison with no rounding. OK goes on despite the mismatch,
                 ' and Cancel abandons the document.
                 If Totale2 + Totale3 <> importo Then
-                    If QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(588838) & Str(importo) & Resources2.StringTable.GetString2(588922) & Str(Totale2 + Totale3) & Resources2.StringTable.GetString2(589026) & RecordKey & Resources2.StringTable.GetString2(1866) & _operatorName & Resources2.StringTable.GetString2(45662) & _resultNote, MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
+                    If QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(588838) & Str(importo) & Resources2.StringTable.GetString2(588922) & Str(Totale2 + Totale3) & Resources2.StringTable.GetString2(589026) & RecordKey & Resources2.StringTable.GetString2(1866) & _operatorName & Resources2.StringTable.GetString2(45662) & _resultNote, MsgBoxStyle.OkCancel + MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                         pos = -1
                         Return pos
                     End If
@@ -353,7 +360,7 @@ Namespace AccountingImport
                 ' At least one of rows 1 to 9 needs a non-blank code, otherwise the user must
                 ' confirm. The seven spaces left by the reset count as blank.
                 If ccod = False Then
-                    If QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(589040) & Description & Resources2.StringTable.GetString2(589164) & RecordKey & Resources2.StringTable.GetString2(1866) & _operatorName & Resources2.StringTable.GetString2(45662) & _resultNote, MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
+                    If QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(589040) & Description & Resources2.StringTable.GetString2(589164) & RecordKey & Resources2.StringTable.GetString2(1866) & _operatorName & Resources2.StringTable.GetString2(45662) & _resultNote, MsgBoxStyle.OkCancel + MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                         pos = -1
                         Return pos
                     End If
