@@ -649,18 +649,19 @@ Namespace AccountingImport
 
                     End If
 
+                    ' dateFlag stays 0 unless column 19 is configured and a start date is present.
+                    If _columnFlags(19) > -1 And StartDate <> "" Then dateFlag = -1
+
+                    ' Date entries are saved when the date flag or any of the four amounts is set.
+                    ' They use the journal number formatted like the stored one.
+                    If dateFlag <> 0 Or FirstAmount <> 0 Or SecondAmount <> 0 Or ThirdAmount <> 0 Or FourthAmount <> 0 Then
+                        Dim ccoConto As String = AmountFormatter.FormatNumber(numRegReg)
+                        SaveDateEntries(Description, _reference, totDoc, ccoConto, dateFlag)
+                    End If
+
                 End If
 
                 cp = Nothing
-                ' dateFlag stays 0 unless column 19 is configured and a start date is present.
-                If _columnFlags(19) > -1 And StartDate <> "" Then dateFlag = -1
-
-                ' Date entries are saved when the date flag or any of the four amounts is set.
-                ' They use the journal number formatted like the stored one.
-                If dateFlag <> 0 Or FirstAmount <> 0 Or SecondAmount <> 0 Or ThirdAmount <> 0 Or FourthAmount <> 0 Then
-                    Dim ccoConto As String = AmountFormatter.FormatNumber(numRegReg)
-                    SaveDateEntries(Description, _reference, totDoc, ccoConto, dateFlag)
-                End If
 
                 numScad = 1
             End If
