@@ -280,7 +280,7 @@ Partial Friend Class ImportForm
         If Me.chkNoPrevious.Checked Then
             x = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Trim(SessionState.AppState.SpacerTwenty & Resources2.StringTable.GetString2(575686))
             If (System.IO.File.Exists(x)) Then
-                Call CsvSupport.ExcelExport.LoadFileIntoGrid(x, Me.flexTmp, False, ";"c)
+                Call CsvSupport.ExcelExport.LoadFileIntoGrid(x, Me.FlexInclusione, False, ";"c)
             End If
         End If
 
@@ -348,7 +348,7 @@ Partial Friend Class ImportForm
             Me.flexTmp.RowCount = 0
 
             If (System.IO.File.Exists(x)) Then
-                Call CsvSupport.ExcelExport.LoadFileIntoGrid(x, Me.FlexEsclusione, False, ";"c)
+                Call CsvSupport.ExcelExport.LoadFileIntoGrid(x, Me.flexTmp, False, ";"c)
                 For f = 0 To Me.flexTmp.Cols - 1
                     If Me.flexSourceHeader.Cols - 1 >= f Then Me.flexSourceHeader.TextMatrix(0, f) = Me.flexTmp.TextMatrix(0, f)
                 Next
