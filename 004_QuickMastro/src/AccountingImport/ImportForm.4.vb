@@ -15,8 +15,8 @@ Partial Friend Class ImportForm
         '
         On Error GoTo L0
 
-        ' r is a Short, which limits row indexes to 32767.
-        Dim r As Short, Cols As Integer, i As Integer, TestoColonna As String
+        ' r is an Integer, so row indexes are not limited to 16 bits.
+        Dim r As Integer, Cols As Integer, i As Integer, TestoColonna As String
         Dim TmpChars As String, CrDec As String, DataDaCercare As String, HeaderText As String
         Dim ValoreCampoCur As String, ValoreCampoDes As String, ValoreApp As String, CodiceIVADaFile As String, ImportoDaFile As String
         Dim LLcampo As Integer, DataMovimento As String, DataDocumento As String, modale As Integer
@@ -469,10 +469,10 @@ Partial Friend Class ImportForm
 
             'Elimino le righe senza vincoli
             With FlexSource
-                If .RowCount - 1 >= 1 Then
-                    ' Row 0 is never tested, so it always survives the filter. A row is kept when
+                If .RowCount > 0 Then
+                    ' Every data row is tested, row 0 included. A row is kept when
                     ' any column matches any stored include criterion for that column.
-                    For r = 1 To .RowCount - 1
+                    For r = 0 To .RowCount - 1
                         If r > .RowCount - 1 Then Exit For
                         ImportatoRiveduta = False
                         For Cols = 0 To .Cols - 1
@@ -521,10 +521,10 @@ Partial Friend Class ImportForm
         'Controllo gli esclusi
         If EsclusiRecensiti Then
             With FlexSource
-                If .RowCount - 1 >= 1 Then
-                    ' As with inclusion, row 0 is never tested. A row is removed when any column
+                If .RowCount > 0 Then
+                    ' As with inclusion, every data row is tested. A row is removed when any column
                     ' matches any stored exclude criterion.
-                    For r = 1 To .RowCount - 1
+                    For r = 0 To .RowCount - 1
                         If r > .RowCount - 1 Then Exit For                      'Se gli escludi hanno tolto delle righe
                         ImportatoRiveduta = False                               'Oltre l'ultima riga dico stop
                         For Cols = 0 To .Cols - 1
@@ -1119,11 +1119,11 @@ Partial Friend Class ImportForm
         flexCodIVA.RowHeadersWidth = 180
 
         FrameAbbinamento.Visible = True
-        ' This exit keeps normal flow out of the L0 handler. Reaching Resume Next without an
-        ' active error raises its own error.
+        ' This exit keeps normal flow out of the L0 handler.
         Exit Sub
 L0:
-        Resume Next
+        MsgBoxOverrides.MsgBox(Err.Description, vbCritical, GetString2(1720))
+        Exit Sub
 
     End Sub
 
