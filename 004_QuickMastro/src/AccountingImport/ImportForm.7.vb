@@ -388,7 +388,7 @@ ERRORE_DD:
         Else
             SSTab.Visible = True
             SSTab.TabPages(1).Enabled = False
-            SSTab.TabIndex = 0
+            SSTab.SelectedIndex = 0
             FrameImporta.Visible = False
 
             FrameHeader.Visible = False
