@@ -16,6 +16,8 @@ Partial Friend Class EntryImportForm
             ' Val gives 0 for empty or non-numeric text, so a numeric filter of 0 cannot be
             ' applied.
             If Iniziale = 0 Then Exit Sub
+        ElseIf txtEsclude1.Text.Trim = "" Then
+            Exit Sub
         End If
         Dim Prog As Integer = 0
         With FlexEC
@@ -237,12 +239,12 @@ gesErr:
                     ' An amount of 16 or more characters leaves strOut empty and the totals
                     ' unchanged, but the row is still added.
                     If strQuota.Trim.Length < 16 Then
-                        ' Debits are stored negative, so _debitTotal accumulates negatives. A 40
-                        ' debit adds -40.
+                        ' Debits are stored negative, while _debitTotal accumulates their positive
+                        ' amount. A 40 debit adds 40.
                         Dim dImport As Decimal = Val(strQuota) * -1
                         ' Str$ gives a leading space for non-negative values.
                         strOut = Str$(dImport)
-                        _debitTotal += dImport
+                        _debitTotal -= dImport
                     End If
                 Else
                     'Credito
