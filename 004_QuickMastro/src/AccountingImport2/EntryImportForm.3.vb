@@ -186,11 +186,11 @@ Partial Friend Class EntryImportForm
       End If
     Loop
     Exit Function
-' Resume Next continues with the statement after the one that failed. An error therefore shows a
-' message but does not stop the import.
+' An error shows a message and stops the import, which then returns False.
 chiudi:
     MsgBox(Err.Description, MsgBoxStyle.Critical, StringTable.GetString2(1720))
-    Resume Next
+    ImportRecords = False
+    Exit Function
   End Function
 
   Private Sub OnBrowseFileClick(ByVal sender As Object, ByVal e As EventArgs) Handles cmdPercorsoConti.Click
@@ -203,9 +203,10 @@ chiudi:
     apri.FilterIndex = 1
     apri.Multiselect = False
     apri.DereferenceLinks = True
-    ' A cancelled dialog leaves FileName empty, so the import button's state is not changed.
+    ' A cancelled dialog leaves FileName empty, so the import button is disabled.
     apri.ShowDialog(Me)
     txtPercorsoEC.Text = apri.FileName.Trim
+    cmdContabilizza.Enabled = False
     If Trim(txtPercorsoEC.Text) <> "" Then
       If System.IO.File.Exists(txtPercorsoEC.Text) Then
         cmdContabilizza.Enabled = True
@@ -263,6 +264,7 @@ chiudi:
       End If
     End If
     mode2.Close()
+    mode2.Dispose()
     ' Key code 27 is Escape. The account is cleared and its cell is marked with the error colour.
     If AppState.LastKeyCode = 27 Then
       FlexEC.TextMatrix(xrow, 12) = StringTable.GetString2(480)
