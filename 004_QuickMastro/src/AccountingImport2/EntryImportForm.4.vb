@@ -275,6 +275,7 @@ Partial Friend Class EntryImportForm
             End If
         End If
         frmEV.Close()
+        frmEV.Dispose()
         ' 27 is the Escape key code. Cancelling clears both the code and the description of the
         ' row.
         If SessionState.AppState.LastKeyCode = 27 Then
