@@ -129,9 +129,9 @@ Partial Friend Class EntryImportForm
         For i As Integer = 0 To FlexEC.RowCount - 1
             valoreControlloGriglia = FlexEC.TextMatrix(i, 1)
             valoreControlloGriglia1 = FlexEC.TextMatrix(i, 2)
-            If (IsDate(valoreControlloGriglia1) = False) Then MsgBoxOverrides.MsgBox(MSG_89 + valoreControlloGriglia1, MsgBoxStyle.Exclamation, MSG_TITLE) : Exit Sub
+            If (IsDate(valoreControlloGriglia1) = False) Then MsgBoxOverrides.MsgBox(MSG_89 + valoreControlloGriglia1, MsgBoxStyle.Exclamation, MSG_TITLE) : frm.Close() : Exit Sub
             If (Not String.IsNullOrEmpty(valoreControlloGriglia)) Then
-                If (IsDate(valoreControlloGriglia) = False) Then MsgBoxOverrides.MsgBox(MSG_90 + valoreControlloGriglia, MsgBoxStyle.Exclamation, MSG_TITLE) : Exit Sub
+                If (IsDate(valoreControlloGriglia) = False) Then MsgBoxOverrides.MsgBox(MSG_90 + valoreControlloGriglia, MsgBoxStyle.Exclamation, MSG_TITLE) : frm.Close() : Exit Sub
             End If
         Next
 
