@@ -98,9 +98,9 @@ Partial Friend Class EntryImportForm
         Me.Hide()
     End Sub
     ''' <summary>
-    ''' Loads the statement file into FlexEC and refreshes the totals. Returns False only when the
-    ''' file has fewer than 8 columns. Any runtime error is shown in a message box and execution
-    ''' resumes at the next statement.
+    ''' Loads the statement file into FlexEC and refreshes the totals. Returns False when the
+    ''' file has fewer than 8 columns. Any runtime error is shown in a message box and the
+    ''' function returns False.
     ''' </summary>
     Private Function LoadImportFile() As Boolean
 
@@ -203,7 +203,7 @@ Partial Friend Class EntryImportForm
 
 ErrHandler:
         RalveTra.MsgBoxOverrides.MsgBox(Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "ATTENZIONE")
-        Resume Next
+        Return False
     End Function
 
     Private Sub OnFileTypeChanged(sender As System.Object, e As System.EventArgs) Handles cmbTipoFile.SelectedIndexChanged
