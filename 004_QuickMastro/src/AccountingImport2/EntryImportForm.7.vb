@@ -167,10 +167,10 @@ Partial Friend Class EntryImportForm
                 .RowCount = 1
                 .Cols = 9
 
-                ' Unlike the fixed 01–16 list used when the file exists, this list depends on the
-                ' current column count. With 9 columns it gives ",,00,01,…,08".
+                ' Like the fixed list used when the file exists, this list gives ",,01,02,…,16",
+                ' matching the one-based column headers of the preview grid.
                 Dim ListColumnMatchingFromDB As String = ","
-                For i = 0 To .ColumCount - 1
+                For i = 1 To 16
                     ListColumnMatchingFromDB &= "," & i.ToString("00")
                 Next
                 Dim ii As Integer
@@ -324,8 +324,8 @@ Partial Friend Class EntryImportForm
 
             Dim myFiles() As String
 
-            ' Only files directly inside this folder are listed; subfolders are not searched.
-            myFiles=Directory.GetFiles(myDir_Dati, "*_Template.xlsx", SearchOption.TopDirectoryOnly)
+            ' Subfolders are searched too, so templates saved in the template subfolder are found.
+            myFiles=Directory.GetFiles(myDir_Dati, "*_Template.xlsx", SearchOption.AllDirectories)
 
             For Each sFile As String In myFiles
                 ' InStr is one-based and returns 0 when there is no match, so both positions must
@@ -336,7 +336,7 @@ Partial Friend Class EntryImportForm
                 If i1>0 And i2>0 Then
 
                     Dim myR1 as String = sFile.Substring(i1 + 6)
-                    Dim y As String = myR1.Substring(0,myR1.Length-4)
+                    Dim y As String = myR1.Substring(0,myR1.Length-"_Template.xlsx".Length)
                     With cmbTipoFile
                         .Items.Add("Template " & y)
                     End With
