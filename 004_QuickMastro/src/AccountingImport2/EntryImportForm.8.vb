@@ -68,7 +68,9 @@ Partial Class EntryImportForm
         Dim MyData As String
         Dim MyPercorso As String = txtPercorsoEC.Text
         Dim FlexFile As New UC_FLEXGRID.UC_DataGridView
-        CsvSupport.ExcelExport.LoadFileIntoGrid(MyPercorso, FlexFile, True, ";"c)
+        Dim FileCaricato As Boolean = False
+        FileCaricato = CsvSupport.ExcelExport.LoadFileIntoGrid(MyPercorso, FlexFile, True, ";"c)
+        If Not FileCaricato Then Return False
 
 
         ' Date, debit and credit columns are required; the others may be absent.
