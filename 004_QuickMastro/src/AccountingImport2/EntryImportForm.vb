@@ -454,9 +454,9 @@ Partial Class EntryImportForm
         Dim Str As String
         With flexCausali
             iCnt = .CurrentCell.RowIndex
-            ' Row 0 can never be deleted here. Selecting it shows the "nothing to delete" message
-            ' instead.
-            If iCnt > 0 Then
+            ' Any data row can be deleted here. A negative row index shows the "nothing to delete"
+            ' message instead.
+            If iCnt >= 0 Then
                 Str = .TextMatrix(iCnt, 0) & " - " & .TextMatrix(iCnt, 1)
                 If MsgBox("Confermi la cancellazione di : " & vbCrLf & Str, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "ATTENZIONE") = vbYes Then
                     .RemoveItem(iCnt)
