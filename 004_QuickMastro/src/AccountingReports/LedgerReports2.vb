@@ -95,6 +95,7 @@ Module LedgerReports2
         ' before any archive is opened.
         If DataInizio > DataFine Then
             MsgBoxOverrides.MsgBox(StringTable.GetString2(1225186), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
+            GenerateLedgerReport = 3
             Exit Function
         End If
 
@@ -349,6 +350,7 @@ Module LedgerReports2
                             DateChecks.IsDatePartsInRange(EsitoData, AnnoReg, MeseReg, GiornoReg, AnnoDa, MeseDa, GiornoDa, AnnoA, MeseA, GiornoA)
                             If EsitoData = 0 Then
                                 Valido = 0
+                                IndiceSlot = 11
                                 Exit Do
                             End If
                         End If
@@ -496,13 +498,15 @@ Module LedgerReports2
         GenerateLedgerReport = 0
         Exit Function
 
-' All areas are closed and the result is set to 3. Resume Next then continues at the statement
-' after the one that failed.
+' All areas are closed and the result is set to 3. The progress window is closed and the
+' original note put back, as the normal end does, before the function exits.
 ErrorHandler:
         sx_CloseAll()
         GenerateLedgerReport = 3
         MsgBoxOverrides.MsgBox(Err.Description & StringTable.GetString2(1866) & CStr(Err.Number), MsgBoxStyle.Critical, StringTable.GetString2(1720))
-        Resume Next
+        ' The progress window is made after the note is saved, so it shows that the note may have changed.
+        If Not frmProgress Is Nothing Then frmProgress.Close() : AppState.ClientNote = NotaOriginale : AppState.ArchiveKey = AppState.ClientNote : FileSetup.rll_setfile()
+        Exit Function
 
     End Function
 
