@@ -459,10 +459,10 @@ Partial Friend Class BankDetailsForm
 		SessionState.AppState.SpacerThirty = txtDenominazione.Text
 		SessionState.AppState.VatPeriodCode = sval4
 		Activation2.ActivationHelper.ComputeExpiryDates()
-		' Opening VAT credits table: both credit fields are first set on one record, then written
-		' on the record chosen by the VAT period.
+		' Opening VAT credits table: both credit fields are first zeroed, then written, on the
+		' record chosen by the VAT period.
 		Data.BatchRunner.ProcessFourthBatch(Resources2.StringTable.GetString2(70), True)
-		If sval212 = Resources2.StringTable.GetString2(16796) Then
+		If sval4 = Resources2.StringTable.GetString2(16796) Then
 			Apollo.ApolloAPI.sx_Go(1 + 0)
 		Else
 			Apollo.ApolloAPI.sx_Go(1 + 2)
@@ -514,6 +514,7 @@ Partial Friend Class BankDetailsForm
 				End With
 			End If
 			If ObjAziendaCoassuntori_Frm.FlexGrid.RowCount > 0 Then ObjAziendaCoassuntori_Frm.ShowDialog()
+			ObjAziendaCoassuntori_Frm.Dispose()
 			Visible = True
 		End If
 	End Sub
