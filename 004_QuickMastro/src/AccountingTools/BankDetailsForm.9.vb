@@ -254,6 +254,7 @@ Partial Friend Class BankDetailsForm
         End If
 
 
+        lookupForm.Dispose()
         Dim selectedCode As String
 
         selectedCode = AppState.CurrentCode
