@@ -34,6 +34,7 @@ Partial Class AccountingMainForm
         Dim sFile As String = AppState.PathSeparatorPrefix + AppState.DefaultPageLabel + StringTable.GetString2(389498)
         If Not IO.File.Exists(sFile) Then
             MsgBox(StringTable.GetString2(789936) + sFile, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, StringTable.GetString2(1720))
+            oBrw.Dispose()
             Exit Sub
         End If
         Call AppHelpers.LoadGrid(sFile, flexWork, StringTable.GetString2(789982))
@@ -43,6 +44,7 @@ Partial Class AccountingMainForm
         ' After the two inserted rows, at least 11 rows are needed (RowCount - 1 >= 10).
         If flexWork.RowCount - 1 < 10 Then
             MsgBox(StringTable.GetString2(790062), MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, StringTable.GetString2(1720))
+            oBrw.Dispose()
             Exit Sub
         End If
         Dim nCntCortesieItm As Integer = 0
@@ -71,6 +73,7 @@ Partial Class AccountingMainForm
             Call ModeRouter.ApplyMode(nChk, nExit, "")
             If nExit = 3 Then
                 sx_CloseAll()
+                oBrw.Dispose()
                 Exit Sub
             End If
             Call sx_Select(BatchRunner.Setting144)
@@ -100,16 +103,16 @@ Partial Class AccountingMainForm
                     ArrVet(nX) = ""
                 Next nX
                 Dim SUNMIS As String
-                Dim sNF As String
-                Dim sCoef As String
-                Dim sNameGr As String
-                Dim sSottoGr As String
-                Dim sKgKo As String
-                Dim sOrdina As String
-                Dim sOrdCod As String
-                Dim sCatSip As String
-                Dim sTip As String
-                Dim lSkip As Boolean
+                Dim sNF As String = ""
+                Dim sCoef As String = ""
+                Dim sNameGr As String = ""
+                Dim sSottoGr As String = ""
+                Dim sKgKo As String = ""
+                Dim sOrdina As String = ""
+                Dim sOrdCod As String = ""
+                Dim sCatSip As String = ""
+                Dim sTip As String = ""
+                Dim lSkip As Boolean = False
                 Call sx_Select(BatchRunner.LastIndexThird)
                 If sx_Seek(sIte) = 0 Then
                     MsgBox(StringTable.GetString2(790112) + AmountFormatter.NormalizeTextSafe(sIte), MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, StringTable.GetString2(1720))
@@ -128,6 +131,7 @@ Partial Class AccountingMainForm
                     If sx_Seek(sNF) = 0 Then
                         MsgBox(StringTable.GetString2(790202) + sNF + StringTable.GetString2(790302), MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, StringTable.GetString2(1720))
                         Call sx_CloseAll()
+                        oBrw.Dispose()
                         Exit Sub
                     End If
                     sSottoGr = Trim(sx_GetString(StringTable.GetString2(31548)))
@@ -390,6 +394,7 @@ Partial Class AccountingMainForm
             oBrw.ShowDialog(Me)
         End If
         oBrw.Close()
+        oBrw.Dispose()
     End Sub
     
 End Class
