@@ -282,8 +282,8 @@ Partial Friend Class AccountingMainForm
                 ' Both paths come from the same chosen name by replacing one piece of text. If
                 ' that text does not occur in the name, both paths equal the chosen name and the
                 ' sales export writes over the purchases file.
-                Dim pathCEE_ACQ As String = myXLS_fileName.Replace(StringTable.GetString2(17118), StringTable.GetString2(791092))
-                Dim pathCEE_VEN As String = myXLS_fileName.Replace(StringTable.GetString2(17118), StringTable.GetString2(791112))
+                Dim pathCEE_ACQ As String = Replace(myXLS_fileName, StringTable.GetString2(17118), StringTable.GetString2(791092), 1, -1, CompareMethod.Text)
+                Dim pathCEE_VEN As String = Replace(myXLS_fileName, StringTable.GetString2(17118), StringTable.GetString2(791112), 1, -1, CompareMethod.Text)
                 '*********EXPORT
                 If ExcelExport.ExportGridToFile(pathCEE_ACQ, Me.flexINTRA_ACQ, True, StringTable.GetString2(104150) & AppState.ImportPath, AppState.PaddedSpacer, Nothing, Nothing, Nothing, Nothing, False, 0, "", False, -1, 0) Then
                     ' Sales are exported only after purchases succeed, and the open prompt appears
