@@ -241,13 +241,13 @@ Partial Class AccountingMainForm
                 If bChkNPage Then
                     STAMPA(gridStampa, True, Resources2.StringTable.GetString2(16796))
                 Else
-                    PdfExport.PdfExporter.ExportGridToPdf(Me, gridStampa, pagina, True, 1, True, Color.WhiteSmoke, INTESTAZIONE, True, True)
+                    PdfExport.PdfExporter.ExportGridToPdf(Me, gridStampa, sAcq, True, 1, True, Color.WhiteSmoke, INTESTAZIONE, True, True)
                 End If
                 gridStampa = CloneGrid(flexINTRA_VEN, 2)
                 If bChkNPage Then
                     STAMPA(gridStampa, True, Resources2.StringTable.GetString2(16796))
                 Else
-                    PdfExport.PdfExporter.ExportGridToPdf(Me, gridStampa, pagina, True, 1, True, Color.WhiteSmoke, INTESTAZIONE, True, True)
+                    PdfExport.PdfExporter.ExportGridToPdf(Me, gridStampa, sVend, True, 1, True, Color.WhiteSmoke, INTESTAZIONE, True, True)
                 End If
                 QuickMastro.MsgBoxOverrides.MsgBox("Stampate due pagine ( INTRA_cq e INTRA_vend ) ", MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
 
