@@ -218,7 +218,6 @@ Partial Friend Class AccrualsForm
                         ' The area is packed only when IsValidated is set. Otherwise the deleted
                         ' record remains in the file.
                         If AppState.IsValidated Then sx_Pack()
-                        sx_Close()
                     End If
                     ' This close also runs when the seek finds no record, so the area is closed on
                     ' both paths.
