@@ -190,6 +190,7 @@ MsgError:
 
 	Private Sub SaveRecords()
 		FlexConti.Visible = False
+		Try
 		Global.Data.BatchRunner.ProcessTertiaryRecords("SQL_OLEDB", True)
 		sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30350)))
 		Dim RubrCnt As String
@@ -214,7 +215,7 @@ MsgError:
 		num_a_t = Me.FlexConti.RowCount
 		i = 0
 		last_t = 0
-		Do While True
+		Do While rg <= FlexConti.RowCount - 1
 			If num_a_zr > 1 Or last_t <> i Then
 				' i is the percentage of rows processed, kept between 1 and 100. For example, 5 of
 				' 200 rows gives 2. Labels refresh only when it changes.
@@ -223,6 +224,7 @@ MsgError:
 				If i > 100 Then i = 100
 				If i <> last_t Then
 					labeltop.Text = "Registrazione piano dei conti in corso attendere..."
+					ProgressBar.Value = CInt(Int(i * ProgressBar.Maximum / 100))
 					labelfondo.Text = Str(Int(ProgressBar.Value / ProgressBar.Maximum * 100)) & " %"
 					last_t = i
 					ProgressBar.Refresh()
@@ -290,6 +292,15 @@ MsgError:
 		FlexConti.Visible = True
 		Me.Refresh()
 		QuickMastro.MsgBoxOverrides.MsgBox("Caricamento del Piano dei Conti completato" + Chr(13) + Chr(10) + "Conti Integrati : " + CStr(Cancellati) + Resources2.StringTable.GetString2(939324), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
+		Catch ex As Exception
+			sx_CloseAll()
+			labeltop.Visible = False
+			labelfondo.Visible = False
+			ProgressBar.Visible = False
+			FlexConti.Visible = True
+			Me.Refresh()
+			QuickMastro.MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
+		End Try
 
 	End Sub
 
