@@ -179,7 +179,7 @@ Partial Friend Class AgentMatchingForm
         Dim i As Integer
 
         ' i chooses which table is opened and which cursor is selected again after the customer
-        ' lookup. The two Select Case blocks must stay in the same order.
+        ' lookup. The Select Case blocks must stay in the same order.
         For i = 1 To 4
 
             labelFondoVendite.Text = Str(Int((ProgressBarVendite.Value / ProgressBarVendite.Maximum) * 100)) & StringTable.GetString2(118050)
@@ -233,6 +233,13 @@ Partial Friend Class AgentMatchingForm
                                 ' Each stamped row is committed on its own.
                                 Call sx_Commit()
                             End If
+                        Else
+                            Select Case i
+                                Case 1 : Call sx_Select(BatchRunner.QuaternaryBatchIndex)
+                                Case 2 : Call sx_Select(BatchRunner.SecondaryCursor3)
+                                Case 3 : Call sx_Select(BatchRunner.Setting70)
+                                Case 4 : Call sx_Select(BatchRunner.QuinaryCursor)
+                            End Select
                         End If
                     End If
                 End If
@@ -332,7 +339,7 @@ Partial Friend Class AgentMatchingForm
                             ' The filter narrows the set, but only customers whose first 7
                             ' characters equal the code are blanked. The rest of the field is
                             ' kept.
-                            If NewAgente = Agente Then
+                            If Trim(NewAgente) = Agente Then
                                 Call sx_Replace(StringTable.GetString2(188290), 1024, ByteConverter.ToDefaultBytes(Dati))
                             End If
                             Call sx_Skip(1)
@@ -418,7 +425,7 @@ Partial Friend Class AgentMatchingForm
         ProgressBarReport.Visible = True
 
         labeltopReport.Text = StringTable.GetString2(130072)
-        ProgressBar.Value = 100
+        ProgressBarReport.Value = 100
         labelfondoReport.Text = Str(Int((ProgressBarReport.Value / ProgressBarReport.Maximum) * 100)) & StringTable.GetString2(118050)
         Me.Refresh()
 
