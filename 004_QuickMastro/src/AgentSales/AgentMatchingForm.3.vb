@@ -159,6 +159,7 @@ Partial Friend Class AgentMatchingForm
             .SelectMatchingMastro()
 
             .ShowDialog()
+            .Dispose()
         End With
 
         ' Reloads agents after the modal lookup closes.
