@@ -145,6 +145,7 @@ Namespace AgentSales
                     difapp = 1
                     saveCPag = ""
                     MJoinover = 0
+                    sAgente = ""
 
                     ' Consecutive records sharing the key read at 136 form one invoice. On a key
                     ' change the loop exits without skipping, so the outer loop starts the next
@@ -181,9 +182,9 @@ Namespace AgentSales
                             sitb = Trim(ApolloAPI.sx_GetString(StringTable.GetString2(94822)))
                             NumRata = CInt(Val(ApolloAPI.sx_GetString(StringTable.GetString2(29632))))
                             ' Agent, rate override and payment marker are read only from the
-                            ' installment-1 record. MJoinover and saveCPag are reset for each
-                            ' invoice at 140-141, but sAgente is not, so a group without
-                            ' installment 1 keeps the previous invoice's agent.
+                            ' installment-1 record. MJoinover, saveCPag and sAgente are reset for
+                            ' each invoice before its group is read, so a group without
+                            ' installment 1 has no agent.
                             If NumRata = 1 Then
                                 sAgente = ApolloAPI.sx_GetString(StringTable.GetString2(91320)).Trim()
                                 MJoinover = CDec(ApolloAPI.sx_GetDouble(StringTable.GetString2(189148)))
@@ -411,8 +412,8 @@ Namespace AgentSales
                                 If sletta <> sData_Gest Or CodPag <> sCodPagScad Then
                                     MsgBoxOverrides.MsgBox(StringTable.GetString2(189240) & Scad & StringTable.GetString2(480) & sDataRiga, MsgBoxStyle.OkOnly, "")
                                 Else
-                                    ProvPagato = CDec(Val(FlexVendite.TextMatrix(rw1, 13)))
-                                    ' Column 13 value 1000 plus due-entry VAT 220 gives base 1220.
+                                    ProvPagato = CDec(Val(FlexVendite.TextMatrix(rw1, 7)))
+                                    ' Column 7 value 1000 plus due-entry VAT 220 gives base 1220.
                                     ' At rate 5, provScad is 61.00.
                                     baseProv = ProvPagato + ivaScad
                                     sImpProv = .TextMatrix(rw1, 11)
