@@ -256,10 +256,10 @@ Errore:
             For i = 2 To 25 Step 2
                 ' Both columns of a pair get the same formatted heading and differ only by the
                 ' gCol1 or gCol2 suffix. Int(i / 2) gives the month number: i = 2 gives 1 and i =
-                ' 24 gives 12. The indexer after ToString() takes one character of that number's
-                ' text, at position gLbound.
-                .HeaderTextValue(i, UCase(Mya.Format(gNumerale & Int(i / 2).ToString()(CInt(gLbound)) & gSeparatore & AppState.ClientNote, gNumeroC)) & gCol1)
-                .HeaderTextValue(i + 1, UCase(Mya.Format(gNumerale & Int(i / 2).ToString()(CInt(gLbound)) & gSeparatore & AppState.ClientNote, gNumeroC)) & gCol2)
+                ' 24 gives 12. The Substring after ToString() takes that number's text from
+                ' position gLbound onward.
+                .HeaderTextValue(i, UCase(Mya.Format(gNumerale & Int(i / 2).ToString().Substring(CInt(gLbound)) & gSeparatore & AppState.ClientNote, gNumeroC)) & gCol1)
+                .HeaderTextValue(i + 1, UCase(Mya.Format(gNumerale & Int(i / 2).ToString().Substring(CInt(gLbound)) & gSeparatore & AppState.ClientNote, gNumeroC)) & gCol2)
                 .ColDataType(i) = GetType(Double)
                 .ColDataType(i + 1) = GetType(Double)
             Next
