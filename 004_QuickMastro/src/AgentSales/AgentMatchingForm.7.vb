@@ -245,8 +245,8 @@ Partial Friend Class AgentMatchingForm
 
                 For r = 1 To NumRecQuery
 
-                    RagSocFORC = sx_GetString("NumDes").Trim()
-                    NumDes = sx_GetString("RagSoc").Trim()
+                    RagSocFORC = sx_GetString("RagSoc").Trim()
+                    NumDes = sx_GetString("NumDes").Trim()
 
                     Colonna = vbTab &
                           Trim(toAppendIfUspa) & SEPARATORE_COLONNE &
@@ -353,7 +353,7 @@ NextReadQuery:
                 End If
 
                 ' With no match, the first data row is selected.
-                If Riga = 0 Then Riga = 1
+                If Riga <= 0 Then Riga = 1
 
                 FlexAgenti.Row = Riga
                 FlexAgenti.RowSel = Riga
