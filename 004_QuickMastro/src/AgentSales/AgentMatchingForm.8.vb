@@ -245,13 +245,12 @@ Partial Friend Class AgentMatchingForm
 #Region " FlexVendite "
 
     Private Sub SaveSaleRow(ByVal pctipo As String, ByVal prow As Short)
-        _isCalculating = True
-
         ' Val returns 0 for text it cannot read, so a blank cell stores an agent value of 0.
         Dim codagente As Decimal = Val(FlexVendite.TextMatrix(prow, 11))
         ' Column 15 chooses which batch runs before the seek. Values other than 1 to 4 run none,
         ' and a non-numeric cell fails this conversion.
         Dim FieldIdxValue As Short = FlexVendite.TextMatrix(prow, 15)
+        _isCalculating = True
         Dim Cliente As String = FlexVendite.TextMatrix(prow, 2)
         Dim Conto As String = FlexVendite.TextMatrix(prow, 9)
         Dim pc1 As String = Trim(FlexVendite.TextMatrix(prow, 16))
@@ -338,6 +337,7 @@ Partial Friend Class AgentMatchingForm
                         SaveSaleRow(Resources2.StringTable.GetString2(104686), CShort(e.RowIndex))
 
                     End If
+                    GF3.Dispose()
                 End If
 
             End If
