@@ -177,6 +177,8 @@ Partial Friend Class InvoiceSearchForm
                             Call sx_Commit()
                             Call sx_Close()
 
+                        Else
+                            Continue For
                         End If
 
                         ' Only instalments whose InsCliFor year (characters 7-10) is earlier than
@@ -253,7 +255,7 @@ Partial Friend Class InvoiceSearchForm
     Private Sub SizeToMainScreen()
         Me.Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 60
         Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width
-        If Me.Width > 1600 Then Me.Width = 1700
+        If Me.Width > 1700 Then Me.Width = 1700
         Dim objRectangle As Rectangle = AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
 
