@@ -35,7 +35,7 @@ Partial Friend Class InvoiceSearchForm
             .Focus()
 
 
-            If .RowCount >= 1 Then .Row = 0
+            If .RowCount >= 1 Then .Row = If(conta > 0, conta, 0)
 
         End With
 
@@ -120,6 +120,7 @@ Partial Friend Class InvoiceSearchForm
             End If
 
             lookupForm.Close()
+            lookupForm.Dispose()
 
             returnedDescription = SessionState.AppState.CurrentDescription
             returnedKey = SessionState.AppState.LastKeyCode
@@ -276,8 +277,8 @@ Partial Friend Class InvoiceSearchForm
                         ProgressBar.Refresh()
                     End If
 
-                    Dim descr$ = .TextMatrix(rowIndex, 0)
-                    Dim _conto$ = (.TextMatrix(rowIndex, 0) & Space(7)).Substring(0, 7)
+                    Dim descr$ = If(rowIndex <= lastRow, .TextMatrix(rowIndex, 0), "")
+                    Dim _conto$ = (descr & Space(7)).Substring(0, 7)
 
 
                     ' Rows whose account part is blank or contains spaces are skipped, and the
@@ -350,7 +351,7 @@ Partial Friend Class InvoiceSearchForm
                             _tot_dare = 0
                             _conto_memory_Descr = descr
 
-                            If rowIndex >= lastRow Then Exit While
+                            If rowIndex > lastRow Or _conto$.Trim.Length <> 7 Then Exit While
 
                         End If
 
