@@ -390,6 +390,7 @@ Partial Friend Class InvoiceSearchForm
                             ' even value. An amount of 2.5 becomes 2, and 3.5 becomes 4.
                             dsxcs.OpenPaymentRecord(CInt(importoApagareRiga_A(RowAperto)), IScodiceabbinato(RowAperto), PCA_Numero_A(RowAperto), numFatturaRiga, strdata, ModuloPag, importoRiga(RowAperto))
                             dsxcs.ShowDialog()
+                            dsxcs.Dispose()
 
                         Else
 
@@ -431,8 +432,10 @@ Partial Friend Class InvoiceSearchForm
                             dsxcs.HasAttachment = pDaFattura
 
                             dsxcs.ShowDialog()
+                            Dim automatico As Boolean = dsxcs.IsAutomatic
+                            dsxcs.Dispose()
 
-                            If dsxcs.IsAutomatic Then
+                            If automatico Then
 
                                 If MsgBoxOverrides.MsgBox("Preparazione Avvisi Terminata." & vbNewLine & vbNewLine & "Si desidera uscire ?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Attenzione...") = MsgBoxResult.Yes Then
                                     ' Leaving the loop skips the remaining marked rows. The grid
@@ -478,9 +481,9 @@ Partial Friend Class InvoiceSearchForm
                 Y = e.ColumnIndex
                 With FlexConti
                     .Visible = False
-                    ' A double-click on any header except the first always sorts by column 0 in
-                    ' ascending order. The clicked column is not used.
-                    .Sort(.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
+                    ' A double-click on any header except the first sorts by the clicked column in
+                    ' ascending order.
+                    .Sort(.Columns(Y), System.ComponentModel.ListSortDirection.Ascending)
                     .Visible = True
                 End With
             End If
