@@ -36,7 +36,7 @@ Module DistinctValueReports
 
                 intCount = 0
                 Do While sx_Eof() = 0
-                    xtmp = sx_GetString(StringTable.GetString2(61448))
+                    xtmp = Trim(sx_GetString(StringTable.GetString2(61448)))
                     ' The first record fills slot 0. After that, a new slot is used only when the
                     ' code differs from the one just before it, so each code is stored once only
                     ' if records with the same code come one after another in the order set above.
@@ -293,7 +293,10 @@ aro_vai:
 
         sx_GoTop()
 
-        BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True)
+        If Not BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True) Then
+            sx_CloseAll()
+            Exit Sub
+        End If
 
         sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))
 
@@ -357,7 +360,7 @@ aro_vai:
         If MsgBoxOverrides.MsgBox(StringTable.GetString2(1226116), MsgBoxStyle.YesNo, StringTable.GetString2(1720)) = MsgBoxResult.No Then FiltroW &= StringTable.GetString2(1226202)
         If MsgBoxOverrides.MsgBox(StringTable.GetString2(1226240), MsgBoxStyle.YesNo, StringTable.GetString2(1720)) = MsgBoxResult.No Then FiltroW &= StringTable.GetString2(1226328)
 
-        BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True)
+        If Not BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True) Then Return 0
 
         sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))
 
