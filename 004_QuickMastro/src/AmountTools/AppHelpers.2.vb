@@ -33,7 +33,7 @@ Partial Module AppHelpers
                 xMemo = AppState.ClientCode & AppState.ClientRegion & Trim(AppState.SpacerTwenty & StringTable.GetString2(1320360)) & StringTable.GetString2(37208) & xMemo
 
                 ' magari è solo una procedura di aggiornamento : cancello il plugin in oggetto
-                If Dir(xMemo, FileAttribute.Normal) <> "" Then
+                If Dir(xMemo, FileAttribute.Normal) <> "" AndAlso (Trim(importPath) = "" OrElse Dir(Trim(importPath), FileAttribute.Normal) <> "") Then
                     File.Delete(xMemo)
                 End If
             End If
@@ -51,7 +51,7 @@ Partial Module AppHelpers
         Impor = Trim(importPath)
         ' With a blank import path nothing is copied and the memo keeps its old value, but the
         ' function still commits and returns True.
-        If Impor <> "" Then
+        If Impor <> "" AndAlso Dir(Impor, FileAttribute.Normal) <> "" Then
             ' nome del file del plugin
             xNomeFile = Trim(pluginName) & StringTable.GetString2(1308) & IO.Path.GetFileName(importPath)
 
