@@ -179,11 +179,11 @@ Partial Module AppHelpers
 
             result = value
             position = InStr(pattern, Resources2.StringTable.GetString2(1256))
-            Mid(result, 1, 2) = Mid(result, position, 2)
+            Mid(result, 1, 2) = Mid(value, position, 2)
             position = InStr(pattern, Resources2.StringTable.GetString2(1186))
-            Mid(result, 4, 2) = Mid(result, position, 2)
+            Mid(result, 4, 2) = Mid(value, position, 2)
             position = InStr(pattern, Resources2.StringTable.GetString2(1174))
-            Mid(result, 7, 4) = Mid(result, position, 2)
+            Mid(result, 7, 4) = Mid(value, position, 4)
             Return result
         Catch ex As Exception
             MsgBox(ex.Message & Resources2.StringTable.GetString2(1321350) & value & Resources2.StringTable.GetString2(1321382) & pattern & Resources2.StringTable.GetString2(1321416) & result, MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(2244))
@@ -199,7 +199,8 @@ Partial Module AppHelpers
         separator = CultureInfo.CurrentCulture.DateTimeFormat.DateSeparator
         If pattern.Substring(0, 2) = Resources2.StringTable.GetString2(1256) And pattern.Substring(3, 2) = Resources2.StringTable.GetString2(1186) Then Return value
         If Trim(value) = "" Then Return value
-        dateText = Today.ToShortDateString
+        pattern = Replace(Replace(Replace(Replace(pattern, "DD", "D"), "D", "DD"), "MM", "M"), "M", "MM")
+        dateText = Today.ToString(Replace(Replace(pattern, "D", "d"), "Y", "y"))
         position = InStr(pattern, Resources2.StringTable.GetString2(1256))
         Mid(dateText, position, 2) = Mid(value, 1, 2)
         position = InStr(pattern, Resources2.StringTable.GetString2(1186))
@@ -210,7 +211,7 @@ Partial Module AppHelpers
     End Function
     <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)> Public Sub DownloadAndShowText()
 
-        Dim wc As New WebClient()
+        Using wc As New WebClient()
         wc.Headers.Add(Resources2.StringTable.GetString2(1321450), Resources2.StringTable.GetString2(1321474))
         Dim url As String = Resources2.StringTable.GetString2(1321616)
         Dim proxy = WebRequest.GetSystemWebProxy()
@@ -225,12 +226,17 @@ Partial Module AppHelpers
         End Try
 
         Dim sr As StreamReader = New StreamReader(stream)
-        Dim result As String = sr.ReadToEnd
-        stream.Flush()
-        stream.Close()
-        sr.Close()
+        Dim result As String = ""
+        Try
+            result = sr.ReadToEnd
+            stream.Flush()
+        Finally
+            stream.Close()
+            sr.Close()
+        End Try
         result = result.Replace(Resources2.StringTable.GetString2(1321692), "").Replace(Resources2.StringTable.GetString2(771682), "").ToString
         MessageBox.Show(result)
+        End Using
     End Sub
     <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)> Public Function EncryptText(text As String) As String
         Dim password As String
@@ -390,11 +396,15 @@ Partial Module AppHelpers
         sx_CloseAll()
         If hasDifferences Then
             report.FlexGrid.CurrentCell = report.FlexGrid.Item(0, report.FlexGrid.RowCount - 1)
-            report.ShowDialog()
-            If report._resultCode = 27 Then
-                ReviewRecordDifferences = False
-                Exit Function
-            End If
+            Try
+                report.ShowDialog()
+                If report._resultCode = 27 Then
+                    ReviewRecordDifferences = False
+                    Exit Function
+                End If
+            Finally
+                report.Dispose()
+            End Try
         End If
 
         ReviewRecordDifferences = True
