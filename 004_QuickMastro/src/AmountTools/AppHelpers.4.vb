@@ -106,7 +106,7 @@ chkErr:
             Dim fmt As New DateFormatter()
             _ResFmt_ = fmt.Format(Val(Num), Resources2.StringTable.GetString2(251952))
             _ResOut_ = Replace(_ResFmt_, Resources2.StringTable.GetString2(17202), Resources2.StringTable.GetString2(584))
-            FormatNumber = Formatting.AmountFormatter.NormalizeDecimalText(_ResOut_)
+            _ResOut_ = Formatting.AmountFormatter.NormalizeDecimalText(_ResOut_)
         Else
             _ResOut_ = ""
         End If
@@ -126,7 +126,7 @@ chkErr:
             Dim fmt As New DateFormatter()
             _ResFmt_ = fmt.Format(Val(Num), _Mask_)
             _ResOut_ = Replace(_ResFmt_, Resources2.StringTable.GetString2(17202), Resources2.StringTable.GetString2(584))
-            FormatFixedWidth = Formatting.AmountFormatter.NormalizeDecimalText(_ResOut_)
+            _ResOut_ = Formatting.AmountFormatter.NormalizeDecimalText(_ResOut_)
         Else
             _ResOut_ = ""
         End If
@@ -167,10 +167,12 @@ chkErr:
 
     Public Function SaveSimplifiedInvoice(ByRef Obj As clsFatturaXML_Semplificata_Write, ByVal PathFILE As String, ByVal PathFILEXSLT As String) As Boolean
         Dim Writer As TextWriter = Nothing
+        Dim Serialized As Boolean = False
         Try
             Writer = New StreamWriter(PathFILE, False)
             Dim x As Object = New XmlSerializer(Obj.GetType())
             x.Serialize(Writer, Obj)
+            Serialized = True
         Catch ex As Exception
             MsgBox(ex.Message, vbCritical, "Attenzione -FatturaElettronica")
         Finally
@@ -180,8 +182,8 @@ chkErr:
                 Writer.Flush()
                 Writer.Close()
             End If
-            ' This runs in Finally, so the reread and rewrite are attempted even after
-            ' serialization failed and its message was shown.
+            ' The reread and rewrite run only when serialization succeeded.
+            If Serialized Then
             Dim xmlDoc = System.Xml.Linq.XDocument.Parse(System.IO.File.ReadAllText(PathFILE))
 
             ' Removes every leaf element whose text is empty or whitespace, including leaves that
@@ -198,9 +200,9 @@ chkErr:
             ' When the header tag is missing (-1) or sits at index 0, the file keeps the text
             ' XDocument saved.
             If InizioFattura > 0 Then
-                ' Everything before the header, including the declaration and root start tag, is
+                ' Everything before the root start tag, including the declaration, is
                 ' dropped. A fresh utf-8 declaration goes in front.
-                ModFILEXML = "<?xml version=" & Chr(34) & "1.0" & Chr(34) & " encoding=" & Chr(34) & "utf-8" & Chr(34) & "?>" & vbCrLf & ModFILEXML.Substring(InizioFattura)
+                ModFILEXML = "<?xml version=" & Chr(34) & "1.0" & Chr(34) & " encoding=" & Chr(34) & "utf-8" & Chr(34) & "?>" & vbCrLf & ModFILEXML.Substring(ModFILEXML.LastIndexOf("<", InizioFattura - 1))
                 ' The PathFILEXSLT text is inserted verbatim as markup.
                 ModFILEXML = ModFILEXML.Replace("<FatturaElettronica>", PathFILEXSLT)
                 ' This is an exact text match, so a change in attribute order, quoting or spacing
@@ -212,6 +214,8 @@ chkErr:
             ' File.WriteAllText writes UTF-8 without a byte order mark, which agrees with the
             ' utf-8 declaration.
             System.IO.File.WriteAllText(PathFILE, ModFILEXML)
+            SaveSimplifiedInvoice = True
+            End If
         End Try
 
 
@@ -220,10 +224,12 @@ chkErr:
 
     Public Function SaveOrdinaryInvoice(ByRef Obj As clsFatturaXML_Ordinaria_Write, ByVal PathFILE As String, ByVal PathFILEXSLT As String) As Boolean
         Dim Writer As TextWriter = Nothing
+        Dim Serialized As Boolean = False
         Try
             Writer = New StreamWriter(PathFILE, False)
             Dim x As Object = New XmlSerializer(Obj.GetType())
             x.Serialize(Writer, Obj)
+            Serialized = True
         Catch ex As Exception
             MsgBox(ex.Message, vbCritical, "Attenzione -FatturaElettronica")
         Finally
@@ -231,8 +237,9 @@ chkErr:
                 Writer.Flush()
                 Writer.Close()
             End If
-            ' Same post-processing as SaveSimplifiedInvoice, run in Finally even after a failed
+            ' Same post-processing as SaveSimplifiedInvoice, run only after a successful
             ' serialization.
+            If Serialized Then
             Dim xmlDoc = System.Xml.Linq.XDocument.Parse(System.IO.File.ReadAllText(PathFILE))
 
             xmlDoc.Descendants().Where(
@@ -252,6 +259,8 @@ chkErr:
             End If
 
             System.IO.File.WriteAllText(PathFILE, ModFILEXML)
+            SaveOrdinaryInvoice = True
+            End If
         End Try
 
 
