@@ -153,7 +153,7 @@ Partial Module AppHelpers
             ApolloAPI.sx_Close()
             If d.Trim <> "" Then
                 Dim pt As String = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Trim(SessionState.AppState.SpacerTwenty & Resources2.StringTable.GetString2(37186) & SessionState.AppState.ClientNote) & Resources2.StringTable.GetString2(37208) & d
-                If pt.ToUpper.EndsWith(Resources2.StringTable.GetString2(98330)) Then
+                If pt.ToUpper.EndsWith(Resources2.StringTable.GetString2(98330)) AndAlso IO.File.Exists(pt) Then
                     Dim s As String = System.IO.File.ReadAllText(pt)
                     ' CompareMethod.Text makes the search ignore case.
                     If InStr(1, s, c, CompareMethod.Text) > 0 Then
