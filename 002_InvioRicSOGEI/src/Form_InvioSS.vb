@@ -198,6 +198,7 @@ Public Class Form_InvioSS
 
         Catch ex As System.Exception
             ' On any failure here, the result box keeps whatever text it held before.
+            ServicePointManager.ServerCertificateValidationCallback = Nothing
             MsgBox(ex.Message)
         End Try
     End Sub
