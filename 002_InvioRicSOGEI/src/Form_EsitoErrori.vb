@@ -72,8 +72,8 @@ Public Class Form_EsitoErrori
             End If
 
             ' ServicePointManager is process-wide, so this handler applies to every HTTPS
-            ' connection in the application until it is cleared below. An exception skips the
-            ' clearing.
+            ' connection in the application until it is cleared below, or in the Catch when the
+            ' call fails.
             ServicePointManager.ServerCertificateValidationCallback = AddressOf Me.CertificateHandlers
             'Basic Authentication
             myClient.Endpoint.EndpointBehaviors.Add(New BasicAuthenticationBehavior(pubLogin, pubPassword))
@@ -154,6 +154,7 @@ Public Class Form_EsitoErrori
             ServicePointManager.ServerCertificateValidationCallback = Nothing
 
         Catch ex As Exception
+            ServicePointManager.ServerCertificateValidationCallback = Nothing
             MsgBox(ex.Message)
         End Try
     End Sub
@@ -300,6 +301,7 @@ Public Class Form_EsitoErrori
             Exit Sub
 
         Catch ex As Exception
+            ServicePointManager.ServerCertificateValidationCallback = Nothing
             MsgBox(ex.Message)
         End Try
     End Sub
