@@ -39,6 +39,46 @@ Public Class GridTests
     End Sub
 
     <Fact>
+    Public Sub DateSorterPutsBlankCellsFirst()
+        Dim g = NewGrid(0, 1)
+        For Each s In {"15/03/2021", "", "01-02-2020", "31/12/2019", ""}
+            g.AddItem(s)
+        Next
+        g.Sort(New DataGridViewColumnDateSorter(0, True, "DD/MM/YYYY"))
+        Assert.Equal({"", "", "31/12/2019", "01-02-2020", "15/03/2021"}, Enumerable.Range(0, 5).Select(Function(i) g.TextMatrix(i, 0)))
+    End Sub
+
+    <Fact>
+    Public Sub AddItemsOnANewTableFillsTheNewRows()
+        Dim g = NewGrid(0, 2)
+        For Each s In {"a", "b", "c"}
+            g.AddItem(s)
+        Next
+        g.IsNewTable = True
+        Assert.Equal(2, g.AddItems(New List(Of String) From {"x" & vbTab & "1", "y" & vbTab & "2"}))
+        Assert.Equal({"x1", "y2"}, Enumerable.Range(0, g.RowCount).Select(Function(i) g.TextMatrix(i, 0) & g.TextMatrix(i, 1)))
+    End Sub
+
+    <Fact>
+    Public Sub ManualSortDescendingKeepsTotalsLastAndReadsEmptyNumbers()
+        Dim g = NewGrid(0, 1)
+        g.set_ColDataType(0, GetType(Decimal))
+        For Each s In {"2", "", "10", "12"}
+            g.AddItem(s)
+        Next
+        Dim closer As New Timer With {.Interval = 100}
+        AddHandler closer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If f.GetType().Name = "MessageBoxForm" Then f.DialogResult = DialogResult.OK
+                                    Next
+                                End Sub
+        closer.Start()
+        g.Sort_Manuale({0}, ComponentModel.ListSortDirection.Descending, 1)
+        closer.Dispose()
+        Assert.Equal({"10", "2", "", "12"}, Enumerable.Range(0, 4).Select(Function(i) g.TextMatrix(i, 0)))
+    End Sub
+
+    <Fact>
     Public Sub DecimalSorterReadsGroupedCommaDecimals()
         Dim g = NewGrid(0, 1)
         For Each s In {"1.234,5", "12,3", "abc", "-5", "200"}
