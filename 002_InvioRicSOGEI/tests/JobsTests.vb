@@ -159,6 +159,36 @@ Public Class JobsTests
     End Sub
 
     <Fact>
+    Sub FailedOutcomeAfterASuccessfulOneHidesTheDetailButton()
+        Dim detailShown = True
+        WhenShown(Forms.Form_EsitoErrori, Sub(f)
+                                              f.ButtonEsiti.PerformClick()
+                                              f.txtProtocollo.Text = "99999"
+                                              f.ButtonEsiti.PerformClick()
+                                              detailShown = f.BtnDettErrori.Visible
+                                          End Sub)
+        Send(MakeZip("A;1"), Function(f) f.BtnEsito)
+        Assert.False(detailShown)
+    End Sub
+
+    <Fact>
+    Sub ReceiptTakesTheTypedProtocolTrimmed()
+        Dim sent = "", pdf = "", result = ""
+        WhenShown(Forms.Form_RicevutePDF, Sub(f)
+                                              sent = pubProtocollo
+                                              f.txtProtocollo.Text = " " & sent & " "
+                                              GetType(Control).GetMethod("OnValidated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.txtProtocollo, {EventArgs.Empty})
+                                              pdf = f.txtURL_PDF.Text
+                                              f.btnRicevuta.PerformClick()
+                                              result = f.RTBResult.Text
+                                          End Sub)
+        Dim zip = MakeZip("A;1")
+        Send(zip, Function(f) f.btnRicevuta)
+        Assert.Equal(Path.GetDirectoryName(zip) & "\RIC_" & sent & ".PDF", pdf)
+        Assert.StartsWith("RICEVUTA SALVATA IN", result)
+    End Sub
+
+    <Fact>
     Sub ReceiptPdfIsSavedThenOverwriteIsAsked()
         Dim pdf = "", saved = ""
         WhenShown(Forms.Form_RicevutePDF, Sub(f)
