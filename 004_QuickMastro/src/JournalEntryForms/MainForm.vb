@@ -69,7 +69,7 @@ Friend Class MainForm
     Private Sub AdattaDimensioni()
         Me.Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 60
         Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width
-        If Me.Width > 1600 Then Me.Width = 1700
+        If Me.Width > 1600 Then Me.Width = 1600
         Dim rect As Rectangle
         rect = AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
