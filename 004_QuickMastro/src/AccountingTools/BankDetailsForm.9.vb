@@ -204,9 +204,9 @@ Partial Friend Class BankDetailsForm
 
         Me.Height = AppState.MainMenuForm.pubMainScreen.Bounds.Height - 60
         Me.Width = AppState.MainMenuForm.pubMainScreen.Bounds.Width
-        ' Widths above 1600 are set to 1700, so a 1920-wide screen gives 1700, and 1600 or less is
+        ' Widths above 1600 are capped at 1600, so a 1920-wide screen gives 1600, and 1600 or less is
         ' kept. Height is the main screen's minus 60, so 1080 gives 1020.
-        If Me.Width > 1600 Then Me.Width = 1700
+        If Me.Width > 1600 Then Me.Width = 1600
         Dim dimensionimaschermata As Rectangle
         dimensionimaschermata = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
     End Sub
