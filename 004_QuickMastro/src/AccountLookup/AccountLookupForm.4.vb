@@ -120,9 +120,9 @@ Partial Friend Class AccountLookupForm
                 Dim tipoPratica As String = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127574)).Trim
                 Dim noteCommessa As String = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127584)).Trim
                 Dim prezzoCommerciale As String = Trim$(Str(Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(132046))))
-                ' The price column is shown only when the session code's first character matches
+                ' The price column is shown only when the row's own code's first character matches
                 ' this value, and it is blanked when the price equals the other table value.
-                If Mid$(SessionState.AppState.CurrentCode, 1, 1) <> Resources2.StringTable.GetString2(46092) Or prezzoCommerciale = Resources2.StringTable.GetString2(1580) Then
+                If Mid$(Selidcodice, 1, 1) <> Resources2.StringTable.GetString2(46092) Or prezzoCommerciale = Resources2.StringTable.GetString2(1580) Then
                     prezzoCommerciale = ""
                 End If
 
