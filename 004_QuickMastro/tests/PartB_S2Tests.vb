@@ -82,6 +82,25 @@ Public Class PartB_S2Tests
         Assert.Equal({"|Totale  |"}, JournalBookRows())
     End Sub
 
+    ' Journal book: the totals row puts the Dare and Avere totals under the running Dare Val. and
+    ' Avere Val. columns (10, 11), where the last entry shows the same sums.
+    <Fact>
+    Public Sub JournalBookTotalsStandUnderTheirColumns()
+        Fill(AppState.ReportExtraColumnG, JournalEntry("4010001", "120.50", "15032024"))
+        Dim frm As New AccountOperations.AccountOperationsForm
+        frm._filterTextOne = AppState.CurrencyCode : frm._endCode = AppState.CurrencySymbol
+        Dim cells As New List(Of String)
+        CoreTests.RunEntry(Sub() frm.ShowDialog(),
+            Function(f)
+                frm.cmdFiltroData.PerformClick()
+                For Each r In {0, 1}
+                    cells.Add(frm.GridLibGio.TextMatrix(r, 10) & "|" & frm.GridLibGio.TextMatrix(r, 11))
+                Next
+                Return CoreTests.CloseForm(f)
+            End Function)
+        Assert.Equal(cells(0), cells(1))
+    End Sub
+
     ' Main menu, cash control: the account asked has no movements file for the year, so no ledger
     ' opens and the prompt comes back; Esc on it ends the entry.
     <Fact>

@@ -1,0 +1,73 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Apollo.ApolloAPI
+Imports SessionState
+
+' Issue 35 (lookup group): adding sub-accounts to a master and the account list's sort keys,
+' run through the program's own code.
+<Collection("AppState")>
+Public Class Issue35_LookupTests
+    Implements IDisposable
+    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i35l_" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+        Directory.CreateDirectory(_dir)
+        AppState.ReportTertiaryTable = Path.Combine(_dir, "tert.dbf")
+        AppState.ReportOutputText = Path.Combine(_dir, "sec.dbf")
+        AppState.ReportDestinationText = Path.Combine(_dir, "page.dbf")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        sx_CloseAll()
+        Try : Directory.Delete(_dir, True) : Catch : End Try
+    End Sub
+
+    ' Appends records (field, value pairs) to a table and gives it the tag the program's openers select.
+    Private Shared Sub Fill(table As String, keyField As String, ParamArray records()() As String)
+        sx_Use(table, "T", 0, 3)
+        For Each rec In records
+            sx_AppendBlank()
+            For i = 0 To rec.Length - 1 Step 2
+                sx_Replace(rec(i), 1024, rec(i + 1))
+            Next
+        Next
+        sx_Commit()
+        sx_IndexTag(0, "#30350", keyField)
+        sx_CloseAll()
+    End Sub
+
+    ' Account maintenance, "add accounts" (cmdAggiungeConti): two new sub-accounts asked for master
+    ' 401 give two new accounts in the chart, not three.
+    <Fact>
+    Public Sub AddingSubAccountsCreatesAsManyAsAsked()
+        Fill(AppState.ReportOutputText, "#79034", {"#79034", "401", "#79050", "X"})
+        Fill(AppState.ReportTertiaryTable, "#127532", {"#127532", "5010001", "#44606", "Cassa"})
+        Using f As New AccountMaintenance.AccountCopyForm()
+            CoreTests.RunEntry(Sub() f.ShowDialog(),
+                Function(x)
+                    f.TabControl1.SelectedTab = f.TabPagAggiunge
+                    f.txtMastroAdd.Text = "401"
+                    f.txtNumConti.Text = "2"
+                    f.cmdAggiungeConti.PerformClick()
+                    Return CoreTests.CloseForm(x)
+                End Function)
+        End Using
+        sx_Use(AppState.ReportTertiaryTable, "T", 0, 3)
+        Dim accounts As Integer = sx_RecCount()
+        sx_CloseAll()
+        Assert.Equal(3, accounts)
+    End Sub
+
+    ' Account lookup: F2 (sort by code) on a list with no current row reloads the list and shows it
+    ' again instead of failing with the grid hidden.
+    <Fact>
+    Public Sub AccountLookupSortKeyOnAnEmptyListShowsTheListAgain()
+        Fill(AppState.ReportTertiaryTable, "#127532", {"#127532", "4010001", "#44606", "Rossi Srl", "#127542", " "})
+        Using f As New AccountLookup.AccountLookupForm()
+            AppState.CurrentCode = ""
+            GetType(Form).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(Keys.F2)})
+            Assert.StartsWith("4010001", f.flexConti.TextMatrix(0, 0))
+        End Using
+    End Sub
+End Class
