@@ -51,9 +51,9 @@ Module GridImportHelper
 
         With uc
 
-            ' Row 0 is skipped. Only rows whose column 0 holds the mark (8578, as AccountCopyForm sets it) are processed, and
-            ' x counts them for the final message.
-            For i = 1 To .RowCount - 1
+            ' Rows start at 0, the first data row. Only rows whose column 0 holds the mark (8578, as AccountCopyForm sets it)
+            ' are processed, and x counts them for the final message.
+            For i = 0 To .RowCount - 1
 
                 If Trim(.get_TextMatrix(i, 0)) = StringTable.GetString2(8578) Then
 
