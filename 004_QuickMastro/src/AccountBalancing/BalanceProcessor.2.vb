@@ -13,13 +13,11 @@ Partial Module BalanceProcessor
     ''' all. Each changed warehouse record is committed straight after its update.
     ''' </summary>
     Public Sub PostTransactions(ByVal work_vgl As String)
-        ' All four totals are zeroed first, because the accumulation below adds to the stored
+        ' Both totals are zeroed first, because the accumulation below adds to the stored
         ' values.
         BatchRunner.RunTertiaryCapture(dbprinc, True)
         sx_GoTop()
         While Not sx_Eof()
-            sx_PutDouble(getNumOrdinatoClienti, 0)
-            sx_PutDouble(getScortaMinima, 0)
             sx_PutDouble(ordini_qtaissued, 0)
             sx_PutDouble(ordini_qtanonass, 0)
             sx_Commit()
