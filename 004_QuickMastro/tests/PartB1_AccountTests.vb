@@ -72,4 +72,17 @@ Public Class PartB1_AccountTests
         Assert.Equal(4.0, sx_GetDouble("ordini_qtanonass"))
         sx_CloseAll()
     End Sub
+
+    ' Rebalancing rebuilds only the issued and unassigned totals: a warehouse record's minimum
+    ' stock and client order count are kept as stored.
+    <Fact>
+    Public Sub StockRebalanceKeepsMinimumStockAndClientOrders()
+        Fill(AppState.ReportTertiaryTable, "#30350", "WCODE",
+             {"WCODE", "MAG0001", "getScortaMinima", "12", "getNumOrdinatoClienti", "3"})
+        Fill(AppState.ReportOutputText, "", "", {"magstock0", "MAG0001        8"})
+        AccountBalancing.BalanceProcessor.RebalanceAccounts()
+        sx_Use(AppState.ReportTertiaryTable, "W", 0, 3)
+        Assert.Equal({12.0, 3.0}, {sx_GetDouble("getScortaMinima"), sx_GetDouble("getNumOrdinatoClienti")})
+        sx_CloseAll()
+    End Sub
 End Class
