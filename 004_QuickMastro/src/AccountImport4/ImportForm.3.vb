@@ -252,7 +252,7 @@ End Function
 
 Private Sub BrowseArticlesFile(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPercorsoArticoli.Click
     FilePicker.Title = StringTable.GetString2(140488)
-    FilePicker.InitialDirectory = _basePath & StringTable.GetString2(140586) + AppState.ClientNote & StringTable.GetString2(37214)
+    FilePicker.InitialDirectory = System.IO.Path.GetDirectoryName(_basePath & StringTable.GetString2(140586) + AppState.ClientNote & StringTable.GetString2(37214))
     FilePicker.Filter = StringTable.GetString2(140600)
     If FilePicker.ShowDialog() = System.Windows.Forms.DialogResult.OK Then txtPercorsoArticoli.Text = FilePicker.FileName
     ValidateFilePaths()
@@ -260,7 +260,7 @@ End Sub
 
 Private Sub BrowseAccountsFile(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPercorsoConti.Click
     FilePicker.Title = StringTable.GetString2(140652)
-    FilePicker.InitialDirectory = _basePath & StringTable.GetString2(129598) + AppState.ClientNote & StringTable.GetString2(37214)
+    FilePicker.InitialDirectory = System.IO.Path.GetDirectoryName(_basePath & StringTable.GetString2(129598) + AppState.ClientNote & StringTable.GetString2(37214))
     FilePicker.Filter = StringTable.GetString2(140600)
     If FilePicker.ShowDialog() = System.Windows.Forms.DialogResult.OK Then txtPercorsoConti.Text = FilePicker.FileName
     ValidateFilePaths()
@@ -268,7 +268,7 @@ End Sub
 
 Private Sub BrowseOrdersFile(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPercorsoOrdini.Click
     FilePicker.Title = StringTable.GetString2(140740)
-    FilePicker.InitialDirectory = _basePath & StringTable.GetString2(88928) + AppState.ClientNote & StringTable.GetString2(37214)
+    FilePicker.InitialDirectory = System.IO.Path.GetDirectoryName(_basePath & StringTable.GetString2(88928) + AppState.ClientNote & StringTable.GetString2(37214))
     FilePicker.Filter = StringTable.GetString2(140600)
     If FilePicker.ShowDialog() = System.Windows.Forms.DialogResult.OK Then txtPercorsoOrdini.Text = FilePicker.FileName
     ValidateFilePaths()
