@@ -744,11 +744,17 @@ Partial Friend Class ImportForm
                             CodArticoloIstr = Trim(.TextMatrix(ir, ic))
                             If CodArticoloIstr <> "" Then
 
-                                Dim idxcliente As Short = flexArticoli.FindRow(CodArticoloIstr, -1, 0, False, True)
+                                Dim idxcliente As Integer = flexArticoli.FindRow(CodArticoloIstr, -1, 0, False, True)
 
                                 If Not idxcliente < 0 Then
 
                                     ' Only codes also present in the article grid are collected.
+                                    If intArtCnt > UBound(aArrayArticoliSel) Then
+                                        ReDim Preserve aArrayArticoliSel(intArtCnt * 2)
+                                        For k As Integer = intArtCnt To UBound(aArrayArticoliSel)
+                                            aArrayArticoliSel(k) = Chr(161)
+                                        Next
+                                    End If
                                     aArrayArticoliSel(intArtCnt) = CodArticoloIstr
 
                                     intArtCnt += 1
