@@ -105,7 +105,7 @@ Partial Friend Class AgentMatchingForm
         Me.ProgressBarReport.Visible = True
 
         Me.labeltopReport.Text = Resources2.StringTable.GetString2(130072)
-        Me.ProgressBar.Value = 100
+        Me.ProgressBarReport.Value = 100
 
         ' Percentage of the report bar. For example, a value of 50 with a maximum of 200 gives "
         ' 25", since Str puts a leading space before positive numbers.
