@@ -1,0 +1,90 @@
+Imports System.IO
+Imports System.Linq
+Imports System.Windows.Forms
+
+' Issue 35: the accounting imports (AccountingImport.ImportForm, AccountingImport2.EntryImportForm),
+' made as their callers make them, behind the licence check.
+<Collection("AppState")>
+Public Class Issue35_AccountingImportTests
+    Implements IDisposable
+
+    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i35" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+    Private ReadOnly menu As QuickMastro.frm__MainMenu, before As QuickMastro.frm__MainMenu = SessionState.AppState.MainMenuForm
+    Private ReadOnly saved = GetType(SessionState.AppState).GetFields().Where(Function(f) Not f.IsLiteral AndAlso Not f.IsInitOnly AndAlso (f.FieldType Is GetType(String) OrElse f.FieldType Is GetType(Decimal))).Select(Function(f) (f, f.GetValue(Nothing))).ToList()
+
+    ' A company folder and the main window made as RunStartup makes them.
+    Public Sub New()
+        Directory.CreateDirectory(dir & "AZ1")
+        SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
+        FileServices.FileSetup.rll_setfile()
+        menu = New QuickMastro.frm__MainMenu()
+        SessionState.AppState.MainMenuForm = menu
+        menu.pubMainScreen = Screen.FromPoint(Cursor.Position)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        menu.Dispose()
+        SessionState.AppState.MainMenuForm = before
+        For Each v In saved : v.Item1.SetValue(Nothing, v.Item2) : Next
+        Apollo.ApolloAPI.sx_CloseAll()
+        Directory.Delete(dir, True)
+    End Sub
+
+    ' The fields of a grid row as the program writes them with AddItem, which splits its text into
+    ' cells at the program's separator.
+    Private Shared Function Fields(g As UC_FLEXGRID.UC_DataGridView, r As Integer) As String()
+        Dim sep = Resources2.StringTable.GetString2(11550)
+        Return String.Join(sep, Enumerable.Range(0, g.Cols).Select(Function(c) g.TextMatrix(r, c))).Split({sep}, StringSplitOptions.None)
+    End Function
+
+    ' Journal import, large amounts: with a step of 100 a debit of 250 becomes lines of 100, 100 and
+    ' 50, each with the row's account code 00123 as written.
+    <Fact>
+    Public Sub SplitLinesKeepTheAccountCodeAsWritten()
+        SessionState.AppState.Increment = 100D
+        Using f As New AccountingImport.ImportForm()
+            f.FlexSource.Cols = 8
+            f.FlexSource.AddItem("", -1)
+            For Each c In {(0, "C1"), (1, "15/03/2024"), (2, "7"), (3, "Affitto"), (4, "250"), (6, "00123"), (7, "A/15")}
+                f.FlexSource.TextMatrix(0, c.Item1) = c.Item2
+            Next
+            f.SplitLargeRows()
+            Assert.Equal(4, f.FlexSource.RowCount)
+            Assert.Equal({"00123", "00123", "00123"}, {1, 2, 3}.Select(Function(r) Fields(f.FlexSource, r)(6)))
+        End Using
+    End Sub
+
+    ' Import screen, "apply filter" with the include criterion A in the first column: of the rows
+    ' B200 and A100 only A100 is kept.
+    <Fact>
+    Public Sub IncludeFilterDropsAFirstRowThatDoesNotMatch()
+        Using f As New AccountingImport.ImportForm()
+            f.optFA.Checked = False
+            f.FlexSource.Cols = 2
+            f.FlexSource.AddItem("B200", -1) : f.FlexSource.AddItem("A100", -1)
+            f.FlexInclusione.Cols = 2
+            f.FlexInclusione.AddItem("A", -1)
+            CoreTests.RunEntry(Sub() Issue5_MainMenuTests.Click(f.cmdApplicaFiltro), Function(x) False)
+            Assert.Equal({"A100"}, Enumerable.Range(0, f.FlexSource.RowCount).Select(Function(r) f.FlexSource.TextMatrix(r, 0)))
+        End Using
+    End Sub
+
+    ' Bank-statement import (made as the launcher makes it, its reasons file copied from the base
+    ' one, its messages answered), filter by text with the filter box empty: "apply" keeps every row.
+    <Fact>
+    Public Sub EmptyTextFilterRemovesNoRow()
+        File.WriteAllText(dir & Resources2.StringTable.GetString2(543548), "")
+        Dim f As AccountingImport2.EntryImportForm = Nothing
+        CoreTests.RunEntry(Sub() f = New AccountingImport2.EntryImportForm(), Function(x) False)
+        Using f
+            f.FlexEC.AddItem("", -1) : f.FlexEC.AddItem("", -1)
+            f.FlexEC.TextMatrix(0, 4) = "48" : f.FlexEC.TextMatrix(1, 4) = "BONIFICO"
+            f.cmbTipoFile.Items.Add(Resources2.StringTable.GetString2(1474) & " estratto")
+            f.cmbTipoFile.SelectedIndex = f.cmbTipoFile.Items.Count - 1
+            f.txtEsclude1.Text = ""
+            CoreTests.RunEntry(Sub() Issue5_MainMenuTests.Click(f.cmdApplica), Function(x) False)
+            Assert.Equal({"48", "BONIFICO"}, Enumerable.Range(0, f.FlexEC.RowCount).Select(Function(r) f.FlexEC.TextMatrix(r, 4)))
+        End Using
+    End Sub
+
+End Class
