@@ -218,7 +218,7 @@ Partial Class ImportForm
             x = Mid(New String(_records(10).Part1), 1, 7)
             c1Data1 = Mid(Trim(Formatting.AmountFormatter.FormatCheckAmount(New String(_records(10).Part2), 9)) + Space(9), 1, 9)
             APPOGGIO = Mid(New String(_records(10).Part6), 1, 1)
-            c1Data2 = Mid(New String(_records(10).Part7), 1, 14)
+            c1Data2 = Mid(New String(_records(10).Part7) + Space(14), 1, 14)
             CodDt = Resources2.StringTable.GetString2(360)
 
             Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(134958), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(x + c1Data1 + APPOGGIO + c1Data2 + CodDt))
@@ -389,7 +389,7 @@ Partial Class ImportForm
                 x = Mid(New String(_records(10).Part1), 1, 7)
                 c1Data1 = Mid(Trim(Formatting.AmountFormatter.FormatCheckAmount(New String(_records(10).Part2), 9)) + Space(9), 1, 9)
                 APPOGGIO = Mid(New String(_records(10).Part6), 1, 1)
-                c1Data2 = Mid(New String(_records(10).Part7), 1, 14)
+                c1Data2 = Mid(New String(_records(10).Part7) + Space(14), 1, 14)
                 CodDt = Resources2.StringTable.GetString2(360)
 
                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(134958), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(x + c1Data1 + APPOGGIO + c1Data2 + CodDt))
