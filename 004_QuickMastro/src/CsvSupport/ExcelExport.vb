@@ -69,7 +69,7 @@ Namespace CsvSupport
                 ' Find range according to data and specified start indexes.
                 Dim dtt As Object = ews.CreateDataTable(New CreateDataTableOptions With {.ColumnHeaders = bHeader, .StartRow = istartrow, .NumberOfColumns = imaxcols, .NumberOfRows = ews.Rows.Count - istartrow, .Resolution = ColumnTypeResolution.AutoPreferString})
 
-                ' Each sheet row becomes one string with its values joined by ';'.
+                ' Each sheet row becomes one string with its values joined by tabs, as AddItems splits them.
                 ' AutoPreferString makes every cell text, so ToString returns the text as read.
                 Dim lr As List(Of String) = New List(Of String)
                 Dim iln As Integer = 0
@@ -85,10 +85,10 @@ Namespace CsvSupport
                         If dr.ItemArray.Length > iln Then iln = dr.ItemArray.Length
 
                         For si = 0 To dr.ItemArray.Length - 1
-                            ' ';' is the join separator, so it is removed from each value first:
-                            ' "a;b" is stored as "ab".
-                            Dim sTi As String = dr(si).ToString.Replace(";", "")
-                            If si = 0 Then sT = sTi Else sT = sT & ";" & sTi
+                            ' A tab is the join separator, so it is removed from each value
+                            ' first: "a<tab>b" is stored as "ab".
+                            Dim sTi As String = dr(si).ToString.Replace(vbTab, "")
+                            If si = 0 Then sT = sTi Else sT = sT & vbTab & sTi
                         Next
                         lr.Add(sT)
 
