@@ -932,8 +932,8 @@ Namespace CsvSupport
                         Dim sT As String = ""
                         If dr.ItemArray.Length > iln Then iln = dr.ItemArray.Length
                         For si = 0 To dr.ItemArray.Length - 1
-                            Dim sTi As String = dr(si).ToString.Replace(";", "")
-                            If si = 0 Then sT = sTi Else sT = sT & ";" & sTi
+                            Dim sTi As String = dr(si).ToString.Replace(vbTab, "")
+                            If si = 0 Then sT = sTi Else sT = sT & vbTab & sTi
                         Next
                         lr.Add(sT)
                     Next
