@@ -2,7 +2,8 @@ Imports System.IO
 Imports System.Linq
 Imports System.Windows.Forms
 
-' Issue 35: the order import from a JSON file (AccountImport4.ImportForm, opened by Accounting2.MainForm).
+' Issue 35: the order import from a JSON file (AccountImport4.ImportForm, opened by Accounting2.MainForm)
+' and the accounts and movements import from CSV files (AccountImport3.ImportForm).
 <Collection("AppState")>
 Public Class Issue35_ImportsTests
     Implements IDisposable
@@ -10,7 +11,7 @@ Public Class Issue35_ImportsTests
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i35" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly menu As QuickMastro.frm__MainMenu, before As QuickMastro.frm__MainMenu = SessionState.AppState.MainMenuForm
     Private ReadOnly screenBefore = SessionState.AppState.ScreenInfo, culture = Threading.Thread.CurrentThread.CurrentCulture
-    Private ReadOnly saved = GetType(SessionState.AppState).GetFields().Where(Function(f) f.FieldType Is GetType(String) AndAlso Not f.IsLiteral AndAlso Not f.IsInitOnly).Select(Function(f) (f, f.GetValue(Nothing))).ToList()
+    Private ReadOnly saved = GetType(SessionState.AppState).GetFields().Where(Function(f) (f.FieldType Is GetType(String) OrElse f.FieldType Is GetType(Decimal)) AndAlso Not f.IsLiteral AndAlso Not f.IsInitOnly).Select(Function(f) (f, f.GetValue(Nothing))).ToList()
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
@@ -73,6 +74,22 @@ Public Class Issue35_ImportsTests
             Assert.Equal(1, form.flexOrdini.RowCount)
             Assert.Equal(1, form.flexConti.RowCount)
             Assert.Equal(47, form.flexConti.Cols)
+        End Using
+    End Sub
+
+    ' Accounts and movements import (increment 1,000,000, empty accounts file): an entry of two lines dated
+    ' 15/12/2023, before the year's start, is skipped and the import ends (it went back to the same line
+    ' for ever); the file's columns reach the screen's grid.
+    <Fact>
+    Public Sub MovementsBeforeTheYearAreSkippedAndTheImportEnds()
+        SessionState.AppState.Increment = 1000000D
+        File.WriteAllText(dir & "conti.csv", "")
+        File.WriteAllText(dir & "movimenti.csv", "C1;15/12/2023;15/12/2023;0100001;;100;" & vbCrLf & "C1;15/12/2023;15/12/2023;0200001;;;100" & vbCrLf)
+        Using form As New AccountImport3.ImportForm()
+            form.Show()
+            form.txtPercorsoConti.Text = dir & "conti.csv" : form.txtPercorsoMovimenti.Text = dir & "movimenti.csv"
+            S3_HangTests.RunGuarded(AddressOf form.cmdImport.PerformClick, AddressOf CoreTests.CloseForm)
+            Assert.Equal({"15/12/2023", "0200001", "100"}, {2, 3, 6}.Select(Function(c) form.flexTuttaLaPrimaNota.TextMatrix(1, c)))
         End Using
     End Sub
 End Class

@@ -29,7 +29,7 @@ Public Class S3_HangTests
 
     ' Runs a modal entry (answered by act, as CoreTests.RunEntry does); after 30 s the test's thread
     ' is stopped and the test fails with the stack it was stuck in.
-    Private Shared Function RunGuarded(entry As Action, act As Func(Of Form, Boolean)) As Collections.Generic.List(Of String)
+    Friend Shared Function RunGuarded(entry As Action, act As Func(Of Form, Boolean)) As Collections.Generic.List(Of String)
         Dim t = Threading.Thread.CurrentThread, done As New Threading.ManualResetEvent(False)
         Dim dog As New Threading.Thread(Sub() If Not done.WaitOne(30000) Then t.Abort())
         dog.Start()
