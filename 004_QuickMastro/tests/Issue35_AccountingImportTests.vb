@@ -87,4 +87,26 @@ Public Class Issue35_AccountingImportTests
         End Using
     End Sub
 
+    ' Bank-statement import of a CSV file (heading row, then a debit of 40 and a credit of 100): the
+    ' debits' total is 40 and the balance 60 (the debit was added as -40, giving -40 and 140); the
+    ' file's columns reach the screen's grid.
+    <Fact>
+    Public Sub CsvImportTotalsDebitsAsPositive()
+        File.WriteAllText(dir & Resources2.StringTable.GetString2(543548), "")
+        ' Year 2024; the journal (empty) and its copy named as AppState.InitializeSession names them.
+        SessionState.AppState.CurrencyCode = "01/01/2024" : SessionState.AppState.CurrencySymbol = "31/12/2024"
+        SessionState.AppState.ReportTargetText = Resources2.StringTable.GetString2(1288466) : SessionState.AppState.ButtonCalculateText = Resources2.StringTable.GetString2(1289406)
+        File.WriteAllText(dir & "AZ1" & SessionState.AppState.ReportTargetText & SessionState.AppState.ClientNote & Resources2.StringTable.GetString2(90252), "")
+        File.WriteAllText(dir & "ec.csv", "data;valuta;dare;avere;descrizione;cdc;nota" & vbCrLf & "05/03/2024;05/03/2024;40;;AFFITTO;;" & vbCrLf & "06/03/2024;06/03/2024;;100;BONIFICO;;" & vbCrLf)
+        Dim f As AccountingImport2.EntryImportForm = Nothing
+        CoreTests.RunEntry(Sub() f = New AccountingImport2.EntryImportForm(), Function(x) False)
+        Using f
+            f.txtPercorsoEC.Text = dir & "ec.csv" : f.txtCodBanca.Text = "0100001" : f.txtCodPortafoglio.Text = "0100002"
+            f.cmbTipoFile.SelectedIndex = 2
+            CoreTests.RunEntry(Sub() Issue5_MainMenuTests.Click(f.cmdImport), Function(x) False)
+            Assert.Equal({"AFFITTO", "BONIFICO"}, Enumerable.Range(0, f.FlexEC.RowCount).Select(Function(r) f.FlexEC.TextMatrix(r, 4)))
+            Assert.Equal({Formatting.AmountFormatter.FormatDecimal(40D, 2), Formatting.AmountFormatter.FormatDecimal(60D, 2)}, {f.lblTotaleDEBITO.Text, f.lblTOTALE.Text})
+        End Using
+    End Sub
+
 End Class
