@@ -554,7 +554,6 @@ Partial Public Class UC_DataGridView
         '
         Me.SuspendLayout()
         Dim ErrSequnza As Integer
-        Dim CurrCount As Integer = RowCount 'rowCount Come da griglia originale
         Dim iCurrRow As Integer = 0
         Dim iBeginCurrRow As Integer = 0
         Dim iCurrCol As Integer = 0

@@ -20,24 +20,11 @@ Public Class Issue35_AccountingTests
         Try : Directory.Delete(_dir, True) : Catch : End Try
     End Sub
 
-    ' Appends records (field, value pairs) to a table through the Apollo stand-in.
-    Private Shared Sub Fill(table As String, ParamArray records()() As String)
-        sx_Use(table, "T", 0, 3)
-        For Each rec In records
-            sx_AppendBlank()
-            For i = 0 To rec.Length - 1 Step 2
-                sx_Replace(rec(i), 1024, rec(i + 1))
-            Next
-        Next
-        sx_Commit()
-        sx_CloseAll()
-    End Sub
-
     ' Common registry import (account lookup's button opens the screen): ticking import lists
     ' the masters of the chosen kind (customers) whose code starts with CG or CP.
     <Fact>
     Public Sub RegistryImportListsTheCustomerMasters()
-        Fill(AppState.ReportOutputText,
+        PartB1_AccountTests.Fill(AppState.ReportOutputText, "", "",
              {"MASTRI->LD_DRF_MAS", "CG1", "MASTRI->LE_DRF_MAS", "CLIENTI ITALIA", "MASTRI->LC_DRF_MAS", "C"},
              {"MASTRI->LD_DRF_MAS", "CP2", "MASTRI->LE_DRF_MAS", "FORNITORI", "MASTRI->LC_DRF_MAS", "F"},
              {"MASTRI->LD_DRF_MAS", "401", "MASTRI->LE_DRF_MAS", "ALTRI", "MASTRI->LC_DRF_MAS", "C"})

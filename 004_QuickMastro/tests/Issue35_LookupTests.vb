@@ -23,26 +23,12 @@ Public Class Issue35_LookupTests
         Try : Directory.Delete(_dir, True) : Catch : End Try
     End Sub
 
-    ' Appends records (field, value pairs) to a table and gives it the tag the program's openers select.
-    Private Shared Sub Fill(table As String, keyField As String, ParamArray records()() As String)
-        sx_Use(table, "T", 0, 3)
-        For Each rec In records
-            sx_AppendBlank()
-            For i = 0 To rec.Length - 1 Step 2
-                sx_Replace(rec(i), 1024, rec(i + 1))
-            Next
-        Next
-        sx_Commit()
-        sx_IndexTag(0, "#30350", keyField)
-        sx_CloseAll()
-    End Sub
-
     ' Account maintenance, "add accounts" (cmdAggiungeConti): two new sub-accounts asked for master
     ' 401 give two new accounts in the chart, not three.
     <Fact>
     Public Sub AddingSubAccountsCreatesAsManyAsAsked()
-        Fill(AppState.ReportOutputText, "#79034", {"#79034", "401", "#79050", "X"})
-        Fill(AppState.ReportTertiaryTable, "#127532", {"#127532", "5010001", "#44606", "Cassa"})
+        PartB1_AccountTests.Fill(AppState.ReportOutputText, "#30350", "#79034", {"#79034", "401", "#79050", "X"})
+        PartB1_AccountTests.Fill(AppState.ReportTertiaryTable, "#30350", "#127532", {"#127532", "5010001", "#44606", "Cassa"})
         Using f As New AccountMaintenance.AccountCopyForm()
             CoreTests.RunEntry(Sub() f.ShowDialog(),
                 Function(x)
@@ -63,7 +49,7 @@ Public Class Issue35_LookupTests
     ' again instead of failing with the grid hidden.
     <Fact>
     Public Sub AccountLookupSortKeyOnAnEmptyListShowsTheListAgain()
-        Fill(AppState.ReportTertiaryTable, "#127532", {"#127532", "4010001", "#44606", "Rossi Srl", "#127542", " "})
+        PartB1_AccountTests.Fill(AppState.ReportTertiaryTable, "#30350", "#127532", {"#127532", "4010001", "#44606", "Rossi Srl", "#127542", " "})
         Using f As New AccountLookup.AccountLookupForm()
             AppState.CurrentCode = ""
             GetType(Form).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(Keys.F2)})

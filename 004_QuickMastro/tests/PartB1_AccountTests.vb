@@ -14,7 +14,7 @@ Public Class PartB1_AccountTests
     End Sub
 
     ' Appends records (field, value pairs) to a table and gives it the tag the program's openers select.
-    Private Sub Fill(table As String, tag As String, keyField As String, ParamArray records()() As String)
+    Friend Shared Sub Fill(table As String, tag As String, keyField As String, ParamArray records()() As String)
         sx_Use(table, "T", 0, 3)
         For Each rec In records
             sx_AppendBlank()

@@ -6,7 +6,6 @@ Namespace AccountBalancing
 ''' </summary>
 Partial Module BalanceProcessor
     Private Const dbprinc As String = "dbprinc", strBoxTitle As String = "strBoxTitle"
-    Private Const getNumOrdinatoClienti As String = "getNumOrdinatoClienti", getScortaMinima As String = "getScortaMinima"
     Private Const ordini_qtaissued As String = "ordini_qtaissued", ordini_qtanonass As String = "ordini_qtanonass"
     Private Const ordini_ultimonum As String = "ordini_ultimonum", ordini_desc As String = "ordini_desc", ordini_codvar As String = "ordini_codvar"
     Private Const ordini_articolo As String = "ordini_articolo", ordini_flgrif As String = "ordini_flgrif", articolo_codice As String = "articolo_codice"

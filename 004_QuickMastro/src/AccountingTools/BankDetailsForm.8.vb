@@ -9,7 +9,7 @@ Partial Friend Class BankDetailsForm
 		Dim codicerit As String
 		Dim stmp, sval2, sval3, sval4, sval23, sStmp, mPrip As String
 		Dim mPrip2 As Integer
-		Dim sval212, stmp2 As String
+		Dim stmp2 As String
 		' The item is padded with 10 spaces so Mid always returns four characters. An item with
 		' nothing after its first character, such as "1", yields four spaces, trims to "" and is
 		' rejected. An item must be selected.
