@@ -216,7 +216,7 @@ Partial Module AllocationReport
                         If array_Val_deprec_CONTI_dati(ripeto_operaz_infrann_serdep, 1) = 0 Then array_Val_deprec_CONTI_dati(ripeto_operaz_infrann_serdep, 1) = Valore
                         If array_Val_deprec_CONTI_dati(ripeto_operaz_infrann_serdep, 1) = Valore Then
                             array_Val_deprec_CONTI_dati(ripeto_operaz_infrann_serdep, 2) = array_Val_deprec_CONTI_dati(ripeto_operaz_infrann_serdep, 2) + Math.Round(Periods(ripeto_operaz_infrann_partikor, 1), 2)
-                            TOT_STORNO_PARTITA = TOT_STORNO_PARTITA + array_Val_deprec_CONTI_dati(ripeto_operaz_infrann_serdep, 2)
+                            TOT_STORNO_PARTITA = TOT_STORNO_PARTITA + Math.Round(Periods(ripeto_operaz_infrann_partikor, 1), 2)
                             Exit For
                         End If
                     Next
