@@ -220,6 +220,8 @@ Partial Module AllocationReport
             sumTot5 = prevTot5 + DTot5
             progTot2 = sumTot2
             progTot3 = sumTot3
+            storedAmount2 = sumTot4
+            storedAmount1 = sumTot5
             ' These are reset before the settlement computation. progTot2 and progTot3 are not
             ' reset, so they go in holding the combined totals.
             Protconto0 = 0
@@ -453,6 +455,7 @@ Partial Module AllocationReport
                 End If
                 ' sxIva sets the lower limit here. A balance whose size is below it gets the
                 ' threshold label instead.
+                sxIva = CDec(AppState.PageMarginInches)
                 If Math.Abs(DTot1) < sxIva Then Tipo = StringTable.GetString2(1209210) & sxIva.ToString(StringTable.GetString2(1490))
                 If Trim(movField2) <> "" Then
                     mDes_ext = StringTable.GetString2(727654)
