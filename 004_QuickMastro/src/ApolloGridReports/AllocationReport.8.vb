@@ -372,8 +372,8 @@ PassaAlProssimo:
             Dim inde As Integer = MasterCL.FindIndex(Function(riga) riga.Department = p.Department AndAlso riga.Account = p.Account)
             If inde >= 0 Then
                 If p.Period = Resources2.StringTable.GetString2(106) Then
-                    MasterCL(inde).Balance = MasterCL(inde).Debit + p.Debit
-                    MasterCL(inde).Adjustment = MasterCL(inde).Credit + p.Credit
+                    MasterCL(inde).Balance = MasterCL(inde).Balance + p.Debit
+                    MasterCL(inde).Adjustment = MasterCL(inde).Adjustment + p.Credit
                 Else
                     MasterCL(inde).Debit = MasterCL(inde).Debit + p.Debit
                     MasterCL(inde).Credit = MasterCL(inde).Credit + p.Credit
