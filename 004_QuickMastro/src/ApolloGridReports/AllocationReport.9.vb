@@ -611,9 +611,9 @@ Namespace ApolloGridReports
                     ' other period type goes into Debit and Credit.
                     If lVettDB(lsInd4).Period = "8" Then
 
-                        lVettDBSkip(lsInd2).Balance = lVettDBSkip(lsInd2).Debit + lVettDB(lsInd4).Debit
+                        lVettDBSkip(lsInd2).Balance += lVettDB(lsInd4).Debit
 
-                        lVettDBSkip(lsInd2).Adjustment = lVettDBSkip(lsInd2).Credit + lVettDB(lsInd4).Credit
+                        lVettDBSkip(lsInd2).Adjustment += lVettDB(lsInd4).Credit
 
                     Else
 
