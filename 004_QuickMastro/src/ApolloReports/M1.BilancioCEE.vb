@@ -389,6 +389,7 @@ Namespace ApolloReports
                         ' existing row gets this saldo added, so an account that feeds the same
                         ' item twice accumulates.
                         If m5 <> Space(Len(m5)) Or m6 <> Space(Len(m6)) Then
+                            If tontoddMM > tontoavereMM Then Eaa = m5 Else Eaa = m6
                             tontaavoled = 0
                             ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
 
@@ -543,6 +544,7 @@ Namespace ApolloReports
                         End If
 
                         If m5 <> Space(Len(m5)) Or m6 <> Space(Len(m6)) Then
+                            If tontoddMM > tontoavereMM Then Eaa = m5 Else Eaa = m6
                             ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
                             tontaavoled = 0
                             If ApolloAPI.sx_Seek(Trim(Eaa) & Trim(m)) <> 0 Then
@@ -1282,6 +1284,10 @@ Namespace ApolloReports
 ErrorHandler:
             If MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1064936) & Err.Description & Resources2.StringTable.GetString2(480) & Err.Number & Resources2.StringTable.GetString2(489566), MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
                 Resume
+            End If
+            ApolloAPI.sx_CloseAll()
+            If progress IsNot Nothing Then
+                progress.Close()
             End If
             GenerateReport = -1
         End Function
