@@ -244,6 +244,7 @@ Partial Friend Class AccountingImportForm
                             MsgBox(Resources2.StringTable.GetString2(552814), vbInformation + vbOKOnly, Resources2.StringTable.GetString2(1720))
                         Else
                             If GridExport2.GridExportUtilities.CreateExportFolder(Resources2.StringTable.GetString2(553798), mask, Mid(SessionState.AppState.CurrencyCode, 7, 4), Mid(SessionState.AppState.CurrencyCode, 7, 4)) = False Then
+                                MsgBox(Resources2.StringTable.GetString2(553824), vbInformation + vbOKOnly, Resources2.StringTable.GetString2(1720))
                             End If
                         End If
 
@@ -279,7 +280,7 @@ Partial Friend Class AccountingImportForm
         If IsDate(txtDataIni.Text) = False Or IsDate(txtDataEnd.Text) = False Then
             result = False
         End If
-        If txtDataIni.Text < SessionState.AppState.CurrencyCode Or txtDataEnd.Text < txtDataIni.Text Then
+        If result AndAlso (CDate(txtDataIni.Text) < CDate(SessionState.AppState.CurrencyCode) OrElse CDate(txtDataEnd.Text) < CDate(txtDataIni.Text)) Then
             result = False
         End If
         ' Exit Function here returns False because ValidateInput is only assigned at
