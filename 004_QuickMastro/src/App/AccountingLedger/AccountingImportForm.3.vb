@@ -103,6 +103,7 @@ Namespace App.AccountingLedger
                     End If
 
 
+                    If esito <> 0 Then
                     EsCpCod = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(79034))
                     c1 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(79042))
                     Descrizione = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(79050)).Trim
@@ -127,6 +128,7 @@ Namespace App.AccountingLedger
 
                     Apollo.ApolloAPI.sx_Go(2)
                     Apollo.ApolloAPI.sx_Close()
+                    End If
 
                     Dim percorsoaliq As String
                     ' This stays "0" when the rates file is absent, so the label at the end then
@@ -137,11 +139,12 @@ Namespace App.AccountingLedger
                         esito = Apollo.ApolloAPI.sx_Use(percorsoaliq, StringTable.GetString2(314580), 0, 3)
                         If esito = 0 Then
                             QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) & percorsoaliq, MsgBoxStyle.Information, StringTable.GetString2(1720))
-                        End If
+                        Else
                         ' The value comes from the last record of the rates file.
                         Apollo.ApolloAPI.sx_GoBottom()
                         aliq = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135010))
                         Apollo.ApolloAPI.sx_Close()
+                        End If
                     End If
 
                     If Dir(go) <> "" Then
