@@ -255,7 +255,7 @@ Partial Friend Class AccountingImportForm
                 End If
             End If
             If ValoreCalcolato = 1 Then
-                If Trim(ElencoNomiAz(ProssimaColonna)) <> Trim(txtAziendaDestina.Text) & "R1" Then
+                If Trim(ElencoNomiAz(ProssimaColonna)) <> Trim(txtAziendaDestina.Text) Then
                     AppoggioNomi(IndiceStr) = ElencoNomiAz(ProssimaColonna) & "." & Valore
                     IndiceStr = IndiceStr + 1
                 End If
