@@ -18,6 +18,7 @@ Partial Friend Class ContiReportForm
     Public FlagOne As Boolean
     Public FlagTwo As Boolean
     Public FlagFour As Boolean
+    Private gridClearedOnce As Boolean = False
 
     Public Sub New()
 
@@ -177,7 +178,10 @@ Partial Friend Class ContiReportForm
         rcDesktop = ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
 
         With FlexConti
-            .Clear()
+            If Not gridClearedOnce Then
+                .Clear()
+                gridClearedOnce = True
+            End If
             ' The grid takes the height left above the bottom frame and status bar, keeping a 10
             ' px gap.
             .Height = Me.Height - (FlexConti.Top + FrameBottom.Height + 10 + StatusBar1.Height)
