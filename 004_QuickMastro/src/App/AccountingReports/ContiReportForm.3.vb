@@ -421,23 +421,30 @@ Partial Friend Class ContiReportForm
                         Global.Data.BatchRunner.PositionArea = 0
                         mContinue = True
                     Else
-                        ' Opening is retried until sx_Use returns a nonzero area. After each
-                        ' failed attempt the message is shown and the open is tried again.
+                        ' Opening is tried once. If sx_Use returns zero the message is shown and
+                        ' the document goes on as one whose position file is missing.
                         Do While True
                             Global.Data.BatchRunner.PositionArea = ApolloAPI.sx_Use(mFileName, StringTable.GetString2(522870), 2, 3)
                             If Global.Data.BatchRunner.PositionArea <> 0 Then
                                 Exit Do
                             End If
                             QuickMastro.MsgBoxOverrides.MsgBox("Apertura file " & mFileName & StringTable.GetString2(519748) & NumRegProtoP, MsgBoxStyle.Information, "Info")
+                            mContinue = True
+                            Exit Do
                         Loop
-                        ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
-                        ApolloAPI.sx_Select(Global.Data.BatchRunner.PositionArea)
+                        If Not (mContinue) Then
+                            ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
+                            ApolloAPI.sx_Select(Global.Data.BatchRunner.PositionArea)
+                        End If
                     End If
                 Else
                     ApolloAPI.sx_Select(Global.Data.BatchRunner.LastIndexThird)
                 End If
 
                 TipoPagam = ""
+                xDataDoc = ""
+                xDataReg = ""
+                rRagSoc = ""
 
                 If Not (mContinue) Then
                     ' If the seek fails, TipoPagam stays "" and no payment-type filter below can
