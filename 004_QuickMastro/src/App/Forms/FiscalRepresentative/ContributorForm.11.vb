@@ -227,6 +227,7 @@ f_:
 
         _xmlDoc = New System.Xml.XmlDocument()
         m_Child = _xmlDoc.CreateXmlDeclaration(StringTable.GetString2(394132), StringTable.GetString2(394142), "")
+        _xmlDoc.AppendChild(m_Child)
 
         ' The stylesheet instruction is appended before the root element, so it precedes it in the
         ' saved file.
