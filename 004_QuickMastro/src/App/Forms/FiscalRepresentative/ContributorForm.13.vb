@@ -201,6 +201,8 @@ Partial Class ContributorForm
                 nspe = 0
                 npre = 0
                 nImporto = 0
+                valoreRiga = 0
+                valoreSpesa = 0
                 nCause1 = ""
 
                 xp = GetString2(135162) & Trim(Str(NT))
@@ -291,7 +293,7 @@ Partial Class ContributorForm
                     End If
 
                     If IsVenditaInsolutoRiba Then
-                        ospesaSoloNumerico = pianoDeiContiCondizioniVend(1)
+                        ospesaSoloNumerico = Convert.ToString(pianoDeiContiCondizioniVend(1))
                         If cdDARE_AVEREcB = GetString2(360) And ospesaSoloNumerico.StartsWith(GetString2(395562)) Then
                             ' The message shows only once while _errorRaised is set, and this
                             ' method never clears it.
