@@ -36,7 +36,7 @@ Partial Friend Class ContributorForm
         ' Chr maps codes above 127 through the current ANSI code page, so which characters match
         ' depends on the system locale.
         For d = 123 To 255
-            If Chr(d) <> "à" And Chr(d) <> "è" And Chr(d) <> "ù" And Chr(d) <> "ì" And Chr(d) <> "ò" And Chr(d) <> "À" And Chr(d) <> "È" And Chr(d) <> "Ù" And Chr(d) <> "Ì" Then b = Replace(b, Chr(d), "-")
+            If Chr(d) <> "à" And Chr(d) <> "è" And Chr(d) <> "ù" And Chr(d) <> "ì" And Chr(d) <> "ò" And Chr(d) <> "À" And Chr(d) <> "È" And Chr(d) <> "Ù" And Chr(d) <> "Ì" And Chr(d) <> "Ò" Then b = Replace(b, Chr(d), "-")
         Next d
 
         ' When c is 0 or less (default -1), the length is not limited. Otherwise the text is
@@ -164,7 +164,7 @@ L0:
         If Not XMLNodeP Is Nothing Then
             v_STR = XMLNodeP.InnerText
             txtCodCaricaSoggCom.Text = v_STR
-            If v_STR <> "" Then txtCodCaricaSoggCom.Text = v_COF
+            If v_STR <> "" Then txtCodCaricaSoggCom.Text = v_STR
         End If
 
         ' From here on, failing statements are skipped. A record without IdInps, C_Fiscale or
@@ -174,8 +174,8 @@ L0:
         v_CNT = False
         v_DEL = False
 
-        XMLNode = XMLDoc.SelectSingleNode("TelematicoModelloFirmato/Scheda")
-        XMLNodeP = XMLNode.SelectSingleNode("ScartoEsploso")
+        XMLNode = XMLDoc.SelectSingleNode("TelematicoModelloFirmato/ModelloFirmato")
+        XMLNodeP = XMLNode.SelectSingleNode("Scheda/ScartoEsploso")
 
         If Not XMLNodeP Is Nothing Then
             v_CNT = True
@@ -189,9 +189,9 @@ L0:
         End If
 
         lblTipoContenutoXML.Text = v_TXT
-        If v_CNT Then XMLNodes = XMLDoc.SelectNodes("TelematicoModelloFirmato/ModelloFirmato/Scheda/AnagraficheVarianti")
+        If v_CNT Then XMLNodes = XMLDoc.SelectNodes("TelematicoModelloFirmato/ModelloFirmato/Scheda/ScartoEsploso/AnagraficheScartate")
 
-        If v_DEL Then XMLNodes = XMLDoc.SelectNodes("TelematicoModelloFirmato/ModelloFirmato/Scheda/ScartoEsploso/AnagraficheScartate")
+        If v_DEL Then XMLNodes = XMLDoc.SelectNodes("TelematicoModelloFirmato/ModelloFirmato/Scheda/AnagraficheVarianti")
 
         'se non si è potuta determinare la posizione dei nodi XML
         If v_CNT = False And v_DEL = False Or XMLNodes Is Nothing Then
@@ -274,7 +274,7 @@ L0:
     ''' Unchecks "cancel whole file" as soon as one row carries the marker and checks it when none
     ''' does. An empty grid leaves it unchanged.
     ''' </summary>
-    Private Sub SyncCancelAllCheckbox(ByVal sender As Object, ByVal e As EventArgs) Handles flexANN.CausesValidationChanged
+    Private Sub SyncCancelAllCheckbox(ByVal sender As Object, ByVal e As EventArgs) Handles flexANN.CellValueChanged
         Dim v_RIG As Object
         Dim v_NUM As Short
 
