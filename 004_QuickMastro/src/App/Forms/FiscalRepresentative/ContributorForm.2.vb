@@ -4,8 +4,8 @@ Partial Friend Class ContributorForm
 
     Friend WithEvents _StatusBar1_Panel9 As System.Windows.Forms.ToolStripStatusLabel
     ''' <summary>
-    ''' Rows use indexes 1 to 1000 and index 0 stays unused. A 1001st entry with a reference throws
-    ''' IndexOutOfRangeException.
+    ''' Rows use indexes 1 to 1000 and index 0 stays unused. The array grows when more entries with a
+    ''' reference are loaded.
     ''' </summary>
     Private _dataRows(1000, 7) As String
     Private LookupTable(1000, 7) As String
@@ -115,6 +115,7 @@ Partial Friend Class ContributorForm
             recordNumber = Apollo.ApolloAPI.sx_RecNo()
             If Len(Trim(docRef)) > 0 Then
                 entryCount = entryCount + 1
+                If entryCount > _dataRows.GetUpperBound(0) Then GrowDataRows()
                 _dataRows(entryCount, 1) = UCase(Trim(docRef))
                 _dataRows(entryCount, 2) = UCase(refDate)
                 _dataRows(entryCount, 3) = UCase(field17)
@@ -142,6 +143,18 @@ Partial Friend Class ContributorForm
         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
         Apollo.ApolloAPI.sx_Close()
         If hasInvalidAddress = True Then QuickMastro.MsgBoxOverrides.MsgBox("Non tutti gli indirizzi sono validi." & vbCrLf & "Sono stati omessi!", MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
+    End Sub
+
+    Private Sub GrowDataRows()
+        Dim rowBound As Integer = _dataRows.GetUpperBound(0)
+        Dim colBound As Integer = _dataRows.GetUpperBound(1)
+        Dim grown(rowBound * 2, colBound) As String
+        For r As Integer = 0 To rowBound
+            For c As Integer = 0 To colBound
+                grown(r, c) = _dataRows(r, c)
+            Next
+        Next
+        _dataRows = grown
     End Sub
 
 End Class
