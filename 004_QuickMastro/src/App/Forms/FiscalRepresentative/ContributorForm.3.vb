@@ -67,8 +67,8 @@ Namespace App.Forms.FiscalRepresentative
             unselectedCount = 0
             selectedVariations = 0
             unselectedVariations = 0
-            ' Row 0 and column 0 stay unused because recordNo starts at 1. The records plus the
-            ' end marker row must fit in rows 1 to 250, so at most 249 records can be loaded.
+            ' Row 0 and column 0 stay unused because recordNo starts at 1. The rows grow with the
+            ' record count of the source area, so the records plus the end marker row always fit.
             Dim docTable(250, 15) As String
             ' Indexed like the docTable rows, so each code belongs to the record on the same row.
             Dim linkedCodes(250) As String
@@ -77,6 +77,12 @@ Namespace App.Forms.FiscalRepresentative
             BatchRunner.ProcessSecondBatch("", True)
 
             Apollo.ApolloAPI.sx_GoTop()
+            recordCount = Apollo.ApolloAPI.sx_RecCount()
+            If recordCount + 1 > 250 Then
+                ReDim docTable(recordCount + 1, 15)
+                ReDim linkedCodes(recordCount + 1)
+                ReDim secondaryCodes(recordCount + 1)
+            End If
             recordNo = 1
             Do While Not Apollo.ApolloAPI.sx_Eof()
                 ' Columns 1 to 10 of each row take fixed fields. Column 1 is the key the code
@@ -552,7 +558,7 @@ Namespace App.Forms.FiscalRepresentative
                                     End If
 
                                     If Mid(lineCodes(idx) + Space(1), 1, 1) = StringTable.GetString2(360) Then
-                                        taxAmountC = taxAmountC + signedAmountText
+                                        taxAmountC = taxAmountC + amountText
                                         handled = 1
                                     End If
                                     If Mid(lineCodes(idx) + Space(1), 1, 1) = StringTable.GetString2(330) Then handled = 1
@@ -1250,7 +1256,7 @@ Namespace App.Forms.FiscalRepresentative
                             Else
                                 companyName = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31548))
                                 vatNumber = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31592))
-                                taxCode = UCase(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31600)))
+                                taxCode = Trim(UCase(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31600))))
                                 entityKind = UCase(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(94174))).Trim
                                 residenceCountry = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31582)).Trim
                                 If residenceCountry = "" Then residenceCountry = StringTable.GetString2(8586)
@@ -1324,7 +1330,7 @@ Namespace App.Forms.FiscalRepresentative
                             exemptTotal = exemptAmount
                             periodLabel = StringTable.GetString2(265356) & Mid(AppState.DisplayFooterText, 7, 4)
                             blankField = Space(15)
-                            totalAmount = taxableAmount + otherAmount + taxAmountB + taxAmount
+                            totalAmount = taxableAmount + otherAmount + taxAmountB + taxAmountA
                             ' A total of zero or less discards an ordinary document. The next
                             ' override keeps a variation regardless, unless the residence box then
                             ' discards it.
