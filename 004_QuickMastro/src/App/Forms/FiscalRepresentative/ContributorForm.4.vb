@@ -9,7 +9,7 @@ Partial Friend Class ContributorForm
     Private Sub ExportActiveGridToFile()
         Dim SaveDlg As New SaveFileDialog
 
-        If SSTab1.TabIndex > 4 Then
+        If SSTab1.SelectedIndex > 5 Or (SSTab1.SelectedIndex = 5 And FlexGridRiepilogo.Visible = False) Then
             QuickMastro.MsgBoxOverrides.MsgBox(objStr(eFStrRespVar.No_Tabella), MsgBoxStyle.Information, ArrLoadStrings(eF.msgBoxTitoloInformazione))
 
             Exit Sub
@@ -67,7 +67,7 @@ Partial Friend Class ContributorForm
         Dim RagSoc As String
         Dim Loc As String
 
-        If SSTab1.TabIndex > 4 Then
+        If SSTab1.SelectedIndex > 5 Then
             QuickMastro.MsgBoxOverrides.MsgBox(objStr(eFStrRespVar.No_Tabella), MsgBoxStyle.Information, ArrLoadStrings(eF.msgBoxTitoloInformazione))
 
             Exit Sub
@@ -229,6 +229,7 @@ Partial Friend Class ContributorForm
         frm.SelectedCode = ""
         frm.PopulateForm()
         frm.ShowDialog()
+        frm.Dispose()
         ' ShowDialog blocks, so LoadEntries runs only after the rate form is closed.
         LoadEntries()
     End Sub
@@ -344,6 +345,7 @@ Partial Friend Class ContributorForm
         helpForm = New QuickMastro.frm_HELP
         helpForm.SetInfo("help_MantenimentoFattureFNOE")
         helpForm.ShowDialog()
+        helpForm.Dispose()
     End Sub
 End Class
 End Namespace
