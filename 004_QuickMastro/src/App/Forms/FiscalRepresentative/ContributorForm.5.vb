@@ -91,6 +91,10 @@ Inizio_Ciclo:
                     strTotDoc = Trim(.TextMatrix(i, 14))
                     strTipoDOC = Trim(.TextMatrix(i, 26))
 
+                    If Not (IsNumeric(strImponibile) AndAlso IsNumeric(strSconto1) AndAlso IsNumeric(strSconto2) AndAlso IsNumeric(strIVA) AndAlso IsNumeric(strTotale) AndAlso IsNumeric(strTotDoc)) Then
+                        Continue For
+                    End If
+
                     bTrovatoUNDoc = True
                     strCodPRCliFor = strCodCLiFor
                     strRinotificaPRCliFor = strRinotificaCliFor
@@ -98,8 +102,8 @@ Inizio_Ciclo:
                     strTipPRDOC = strTipoDOC
                     lRowMain = i
 
-                    ' CDbl throws on an empty or non-numeric cell. Earlier rows have already been
-                    ' transferred by then, so the move is left partly done.
+                    ' Rows with an empty or non-numeric amount cell are left in place above, so
+                    ' CDbl does not throw here.
                     dblImponibile = CDec(CDbl(strImponibile))
                     dblSconto1 = CDec(CDbl(strSconto1))
                     dblSconto2 = CDec(CDbl(strSconto2))
