@@ -319,9 +319,9 @@ Partial Friend Class ContributorForm
             .set_ColAlignment(15, DataGridViewContentAlignment.MiddleRight)
             .set_ColAlignment(16, DataGridViewContentAlignment.MiddleRight)
             .FixedRows = 1
-            ' In this grid, columns 0 and 11 are typed DateTime rather than Boolean.
-            .set_ColDataType(0, GetType(System.DateTime))
-            .set_ColDataType(11, GetType(System.DateTime))
+            ' In this grid, columns 0 and 11 are typed Boolean, as in the other grids.
+            .set_ColDataType(0, GetType(System.Boolean))
+            .set_ColDataType(11, GetType(System.Boolean))
             .set_ColHidden(1, True)
 
             .set_ColWidth(0, 40)
