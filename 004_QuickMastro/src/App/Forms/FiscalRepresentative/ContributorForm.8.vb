@@ -29,6 +29,7 @@ Partial Friend Class ContributorForm
         ' These fields are cleared first so that values from an earlier load do not survive when
         ' the branches below skip them.
         txtCodCaricaSoggCom.Text = ""
+        txtCodFiscaleSoggCom.Text = ""
         txtDenominazioneContrib.Text = ""
         txtNomeContrib.Text = ""
         txtCognomeContrib.Text = ""
