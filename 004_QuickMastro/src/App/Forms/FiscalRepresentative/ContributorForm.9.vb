@@ -188,6 +188,7 @@ Partial Class ContributorForm
         ClientiPX = 0
         BatchRunner.RunOrderedPageBatch("", True)
 
+        Try
         giaScritto = False
 
         If OptionDTE.Checked Then
@@ -213,6 +214,10 @@ Partial Class ContributorForm
                     ' Only rows whose column 0 equals the 8578 table value are checked. All other
                     ' rows are skipped entirely.
                     If SWDTESiDTR = StringTable.GetString2(8578) Then
+                        ' A match in column 1 of the review grid skips the lookup and the checks
+                        ' below, so a party code already named in a message is not reported again
+                        ' for later rows.
+                        iPos = FrmdiControllo1.FlexGrid.FindRow(CodFiscalCC, -1, 1, True, False)
                         ' A row without a country code is reported but still goes through the
                         ' checks below.
                         If codPaeseCC = "" Then
@@ -220,10 +225,6 @@ Partial Class ContributorForm
                             MessErrorNV = StringTable.GetString2(391410) & codClie & StringTable.GetString2(59918) & CodFiscalCC & StringTable.GetString2(59918) & Mid(xCodSottoConto & Space(30), 1, 30) & StringTable.GetString2(391432)
                             FrmdiControllo1.AddGridRow(MessErrorNV, "", False)
                         End If
-                        ' A match in column 1 of the review grid skips the lookup and the checks
-                        ' below, so a party code already named in a message is not reported again
-                        ' for later rows.
-                        iPos = FrmdiControllo1.FlexGrid.FindRow(CodFiscalCC, -1, 1, True, False)
                         If iPos < 0 Then
                             Mystring = ""
                             Esito_Controllo = ""
@@ -347,12 +348,12 @@ Partial Class ContributorForm
                     Dim CodFiscSenzaPaese = Trim(.TextMatrix(rigaFor, 27))
                     Dim SWDTESiDTR = Trim(.TextMatrix(rigaFor, 0))  ' tipo movimento 
                     If SWDTESiDTR = StringTable.GetString2(8578) Then
+                        iPos = FrmdiControllo1.FlexGrid.FindRow(CodFiscalCC, -1, 1, True, False)
                         If codPaeseCC = "" Then
                             ClientiPX = ClientiPX + 1
                             MessErrorNV = StringTable.GetString2(391410) & codClie & StringTable.GetString2(59918) & CodFiscalCC & StringTable.GetString2(59918) & Mid(xCodSottoConto & Space(30), 1, 30) & StringTable.GetString2(391432)
                             FrmdiControllo1.AddGridRow(MessErrorNV, "", False)
                         End If
-                        iPos = FrmdiControllo1.FlexGrid.FindRow(CodFiscalCC, -1, 1, True, False)
                         If iPos < 0 Then
                             Mystring = ""
                             Esito_Controllo = ""
@@ -454,14 +455,14 @@ Partial Class ContributorForm
                         ' fewer, such as "ABC", yields "" and is reported as missing.
                         Dim ImpostaRed = Trim(Mid(xCodFiscalePassive, 4, 10))
                         If xSWDTESiDTR = StringTable.GetString2(8578) Then
+                            ' The duplicate search and the archive lookup both use the column 4
+                            ' code here.
+                            iPos = FrmdiControllo1.FlexGrid.FindRow(codiceCC, -1, 1, True, False)
                             If ImpostaRed = "" Then
                                 ClientiPX = ClientiPX + 1
                                 MessErrorNV = StringTable.GetString2(391410) & codClie & StringTable.GetString2(59918) & codiceCC & StringTable.GetString2(59918) & Mid(xCodFiscalePassive & Space(30), 1, 30) & StringTable.GetString2(391432)
                                 FrmdiControllo1.AddGridRow(MessErrorNV, "", False)
                             End If
-                            ' The duplicate search and the archive lookup both use the column 4
-                            ' code here.
-                            iPos = FrmdiControllo1.FlexGrid.FindRow(codiceCC, -1, 1, True, False)
                             If iPos < 0 Then
                                 Mystring = ""
                                 Esito_Controllo = ""
@@ -549,12 +550,12 @@ Partial Class ContributorForm
                         Dim xRagSocCli = Trim(.TextMatrix(rigaFor, 22)) '   ragSoc/denom
                         Dim ImpostaRed = Trim(Mid(xCodFiscalePassive, 4, 10))
                         If xSWDTESiDTR = StringTable.GetString2(8578) Then
+                            iPos = FrmdiControllo1.FlexGrid.FindRow(codiceCC, -1, 1, True, False)
                             If ImpostaRed = "" Then
                                 ClientiPX = ClientiPX + 1
                                 MessErrorNV = StringTable.GetString2(391410) & codClie & StringTable.GetString2(59918) & codiceCC & StringTable.GetString2(59918) & Mid(xCodFiscalePassive & Space(30), 1, 30) & StringTable.GetString2(391432)
                                 FrmdiControllo1.AddGridRow(MessErrorNV, "", False)
                             End If
-                            iPos = FrmdiControllo1.FlexGrid.FindRow(codiceCC, -1, 1, True, False)
                             If iPos < 0 Then
                                 Mystring = ""
                                 Esito_Controllo = ""
@@ -624,7 +625,9 @@ Partial Class ContributorForm
         End If
         ' No Return occurs between the batch run and this call, so the archive is always closed
         ' once the party checks have started, even when neither option is checked.
+        Finally
         Apollo.ApolloAPI.sx_CloseAll()
+        End Try
 
         ' cmdCreaGruppoClienti is made visible only on this path, when there is at least one
         ' message.
@@ -634,6 +637,7 @@ Partial Class ContributorForm
         End If
         ' Close runs whether or not the dialog was shown.
         FrmdiControllo1.Close()
+        FrmdiControllo1.Dispose()
 
         Return MException
     End Function
