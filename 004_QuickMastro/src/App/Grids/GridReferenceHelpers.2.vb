@@ -491,6 +491,10 @@ Namespace App.Grids
                         For rateIndex = 1 To 9
                             rateNotes(rateIndex) = ApolloAPI.sx_GetString(StringTable.GetString2(134940) + Trim(Str(rateIndex)))
                         Next rateIndex
+                    Else
+                        For rateIndex = 1 To 9
+                            rateNotes(rateIndex) = Space(30)
+                        Next rateIndex
                     End If
 
                     ApolloAPI.sx_Select(BatchRunner.Setting144)
@@ -835,7 +839,7 @@ Namespace App.Grids
                                 Loop
                             End If
                         Next rateIdx
-                        If outputMode = StringTable.GetString2(670910) Or outputMode = StringTable.GetString2(1181418) Or outputMode = StringTable.GetString2(233792) And groupIndex <> 0 Then
+                        If (outputMode = StringTable.GetString2(670910) Or outputMode = StringTable.GetString2(1181418) Or outputMode = StringTable.GetString2(233792)) And groupIndex <> 0 Then
                             If reportType > 20 And reportType < 25 Then
                                 grid.AddItem(New String("-"c, 10) + StringTable.GetString2(519852) + New String("-"c, 10) + StringTable.GetString2(202536) + New String("-"c, 10) + StringTable.GetString2(519852) + New String("-"c, 10) + StringTable.GetString2(11550), -1)
                             Else
@@ -1066,8 +1070,8 @@ Namespace App.Grids
                         groupIndex = groupIndex + 1
                     Loop
 
-                    sectionAmountText = sectionAmount.ToString(StringTable.GetString2(1490))
-                    sectionForeignText = sectionForeign.ToString(StringTable.GetString2(1490))
+                    sectionAmountText = sectionAmount.ToString(StringTable.GetString2(1490), numberCulture)
+                    sectionForeignText = sectionForeign.ToString(StringTable.GetString2(1490), numberCulture)
 
                     ResetGridViewRef(grid)
                     grid.AddItem(StringTable.GetString2(1182862) + StringTable.GetString2(11550) + sectionAmountText + StringTable.GetString2(11550) + StringTable.GetString2(386766) + sectionForeignText + StringTable.GetString2(11550), -1)
