@@ -219,6 +219,7 @@ Partial Module GridReferenceHelpers
 
                 If gap = 3 Then
                     sx_CloseAll()
+                    fz.Close()
                     Exit Sub
                 End If
 
