@@ -63,7 +63,7 @@ Partial Module GridReferenceHelpers
             End Select
         End If
         ' Codes are stored from slot 1 upward with no gaps, and the code check further down stops
-        ' at the first blank slot. Slot 0 is never written, so the list holds at most 100 codes.
+        ' at the first blank slot. Slot 0 is never written; the list grows past 100 codes as needed.
         ReDim ListaCodIVA(100)
 
         Call Data.BatchRunner.ProcessSecondBatch("", True)
@@ -74,6 +74,7 @@ Partial Module GridReferenceHelpers
             ' The slot is pre-filled on every row, but ContListaIVA only advances when the row
             ' passes the test below. A rejected row's value is therefore overwritten by the next
             ' row.
+            If ContListaIVA > UBound(ListaCodIVA) Then ReDim Preserve ListaCodIVA(ContListaIVA)
             ListaCodIVA(ContListaIVA) = Resources2.StringTable.GetString2(480)
             Call sx_Select(Data.BatchRunner.LastIndexSecond)
             val1 = sx_GetString(Resources2.StringTable.GetString2(135564)).Trim
@@ -333,6 +334,7 @@ Partial Module GridReferenceHelpers
             Call ModeRouting.ModeRouter.ApplyMode(val132, ContFatt, "")
             If ContFatt = 3 Then
                 Call sx_CloseAll()
+                frmctlInc.Close()
                 Exit Sub
             End If
             Call sx_Select(Data.BatchRunner.Setting144)
