@@ -103,6 +103,7 @@ L0:
             End If
 
             If Trim(TimerMenu) <> "" Then
+                If ShowProgress = True Then frm.Close()
                 Exit Sub
             End If
 
