@@ -62,6 +62,7 @@ Friend Class NumberingForm
 
     Private Function DaisyChain() As Integer
         On Error GoTo errori
+        Dim bSwitched As Boolean = False
         ' The form is hidden during the work and shown again on success or in the error handler.
         Me.Hide()
         Dim I As Integer
@@ -116,6 +117,7 @@ Friend Class NumberingForm
         Dim bOldFileIni = AppState.CurrentFile
         ' ClientNote must be set before ArchiveKey, because ArchiveKey copies it. rll_setfile then
         ' uses both values.
+        bSwitched = True
         AppState.ClientNote = DDAppoggio
         AppState.ArchiveKey = AppState.ClientNote
         AppState.SpacerTwenty = Trim(SiglaAZD) & ""
@@ -124,7 +126,15 @@ Friend Class NumberingForm
         Call LicenseVerifier.RunProcess("", False, False, False)
         Call DatabaseMaintenance.RegenerateIndexedTables()
         System.Windows.Forms.Application.DoEvents()
-        If Not BatchRunner.RunUnorderedBatch("Reg", True) Then Return -1
+        If Not BatchRunner.RunUnorderedBatch("Reg", True) Then
+            sx_CloseAll()
+            AppState.SpacerTwenty = OldAppDir
+            AppState.ClientNote = bOldAppDir
+            AppState.ArchiveKey = AppState.ClientNote
+            AppState.CurrentFile = bOldFileIni
+            If Len(Trim(AppState.CurrentFile)) > 0 Then FileSetup.rll_setfile()
+            Return -1
+        End If
         sx_Go(2)
         Dim Descr As String
         Dim NNumero As String
@@ -216,6 +226,14 @@ Friend Class NumberingForm
         MsgBox("Set Bilanci anno dati " & txtAnno.Text & " aperto correttamente.", MsgBoxStyle.Information, "Attenzione")
         Exit Function
 errori:
+        sx_CloseAll()
+        If bSwitched Then
+            AppState.SpacerTwenty = OldAppDir
+            AppState.ClientNote = bOldAppDir
+            AppState.ArchiveKey = AppState.ClientNote
+            AppState.CurrentFile = bOldFileIni
+            If Len(Trim(AppState.CurrentFile)) > 0 Then FileSetup.rll_setfile()
+        End If
         Me.Show()
         MsgBox("Errore durante la inserimento dell'annualità : " & Err.Description, MsgBoxStyle.OkOnly, "Errore")
         DaisyChain = (-1)
