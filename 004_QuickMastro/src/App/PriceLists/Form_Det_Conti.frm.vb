@@ -171,6 +171,7 @@ Partial Friend Class PriceListForm
 				'INDICE DB
 				Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
 				Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(61350)))
+				filterText = Trim(txtFiltro.Text)
 				If Trim(filterText) <> "" Then
 					queryText = queryText & StringTable.GetString2(116656) & filterText & StringTable.GetString2(192288)
 				End If
