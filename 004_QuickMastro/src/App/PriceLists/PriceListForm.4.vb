@@ -99,7 +99,7 @@ Partial Friend Class PriceListForm
                         ' with a number. Val("12AB") is 12, so that value is skipped. A hit here
                         ' overrides any prefix match.
                         If Val(RigaDesc) = 0 And Trim$(RigaDesc) <> "" Then
-                            If FlexConti.Row > 0 Then
+                            If FlexConti.Row >= 0 Then
                                 BatchRunner.ProcessSecondBatch("", True)
                                 Sx_SetOrder(Sx_TagArea(StringTable.GetString2(30080)))
                                 If Sx_Seek(Trim$(RigaDesc)) <> 0 Then FoundCode = Sx_GetString(StringTable.GetString2(135572)).Trim
