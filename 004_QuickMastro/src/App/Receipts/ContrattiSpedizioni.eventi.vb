@@ -78,9 +78,9 @@ Private Sub OnCloseClick(sender As System.Object, e As System.EventArgs) Handles
 
 End Sub
 Private Sub OnExportClick(sender As System.Object, e As System.EventArgs) Handles cmdXLS.Click
-        ' With this in effect, a failure in the dialog, the export or the file open shows no
-        ' message, and execution carries on with the next statement.
-        On Error Resume Next
+        ' With this in effect, a failure in the dialog, the export or the file open shows a
+        ' message, and the rest of the export is skipped.
+        On Error GoTo ErrExport
 
 
         Dim vDlg As New SaveFileDialog
@@ -98,6 +98,10 @@ Private Sub OnExportClick(sender As System.Object, e As System.EventArgs) Handle
                 End If
             End If
         End If
+        Exit Sub
+
+ErrExport:
+        MsgBoxOverrides.MsgBox(Err.Description, MsgBoxStyle.Critical, "QuickMastro")
 
     End Sub
 Private Sub OnLoadDataClick(sender As System.Object, e As System.EventArgs) Handles cmdPrint.Click
