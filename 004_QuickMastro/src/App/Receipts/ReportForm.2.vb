@@ -38,9 +38,9 @@ Partial Friend Class ReportForm
             frmSelezioneCBI.ShowDialog()
         End If
 
-        ' Closed whether or not the dialog was shown, so the form created above is always
+        ' Disposed whether or not the dialog was shown, so the form created above is always
         ' released.
-        frmSelezioneCBI.Close()
+        frmSelezioneCBI.Dispose()
 
     End Sub
 #End Region
@@ -71,7 +71,7 @@ Partial Friend Class ReportForm
         txtABIBanca.Text = FrmListaCCBE._abiCode
         txtCABBanca.Text = FrmListaCCBE._cabCode
         lblNomeBanca.Text = FrmListaCCBE._selectedCode
-        FrmListaCCBE.Close()
+        FrmListaCCBE.Dispose()
     End Sub
 #End Region
 
