@@ -117,6 +117,7 @@ Partial Friend Class ReportForm
 
                 _pag.Add(_Pic)
 
+                If gPDF IsNot Nothing Then gPDF.Dispose()
                 gPDF = Graphics.FromImage(_pag(indicePag))
                 gPDF.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
                 gPDF.TextRenderingHint = Drawing.Text.TextRenderingHint.ClearTypeGridFit
@@ -179,8 +180,9 @@ Partial Friend Class ReportForm
                 ' prints, with empty customer data.
                 If Not ApolloAPI.sx_Seek(IDCliente) Then
 
-                    If StringTable.GetString2(127722) <> Trim(CodiceTitolare) Then MsgBox(StringTable.GetString2(207642) & CodiceCoTitolare & CodiceTitolare, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
+                    If StringTable.GetString2(127722) <> Trim(IDCliente) Then MsgBox(StringTable.GetString2(207642) & IDCliente, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
 
+                    mvrDenom = ""
                     mvrRSoc = ""
                     mvrCitySoc = ""
                     mvrAddSoc2 = ""
@@ -223,10 +225,10 @@ Partial Friend Class ReportForm
                 ' lookup entirely.
                 Dim _idAzione As String = Spese & CauPagam
 
-                Dim xCodCausa As String
-                Dim xTipoCausa As String
-                Dim xCausaleRiba As String
-                Dim xCausaleRibaDesc As String
+                Dim xCodCausa As String = ""
+                Dim xTipoCausa As String = ""
+                Dim xCausaleRiba As String = ""
+                Dim xCausaleRibaDesc As String = ""
 
                 If Trim(_idAzione) <> "" Then
                     Call ApolloAPI.sx_Select(BatchRunner.Setting142)
@@ -272,7 +274,7 @@ Partial Friend Class ReportForm
                         If _showWarnings Then
                             _showWarnings = False
                             MsgBox(
-                            StringTable.GetString2(207966) & Spese & StringTable.GetString2(207916) & CauPagam & StringTable.GetString2(209072), MsgBoxStyle.Information, StringTable.GetString2(1720))
+                            StringTable.GetString2(207966) & BancaAzi & StringTable.GetString2(207916) & ABI & StringTable.GetString2(209072), MsgBoxStyle.Information, StringTable.GetString2(1720))
                         End If
 
                     End If
@@ -413,6 +415,7 @@ Partial Friend Class ReportForm
 
             _pag.Add(_Pic)
 
+            If gPDF IsNot Nothing Then gPDF.Dispose()
             gPDF = Graphics.FromImage(_pag(indicePag))
             gPDF.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
             gPDF.TextRenderingHint = Drawing.Text.TextRenderingHint.ClearTypeGridFit
@@ -461,6 +464,11 @@ Partial Friend Class ReportForm
         ' Runs after the modal dialog returns, or right after the message when nothing was
         ' printed.
         _pdf.Close()
+        _pdf.Dispose()
+        If gPDF IsNot Nothing Then gPDF.Dispose()
+        For Each _bmp As Bitmap In _pag
+            _bmp.Dispose()
+        Next
 
     End Sub
 
