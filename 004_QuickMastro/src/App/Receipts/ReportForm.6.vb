@@ -94,6 +94,7 @@ Partial Friend Class ReportForm
         '------------------------------------------------------
         ApolloAPI.sx_Go(1)
         VersDalleOre = ApolloAPI.sx_GetString("DACASS").Trim
+        Dim VersDalleOreImpostato As String = VersDalleOre
         VersAlleOre = ApolloAPI.sx_GetString("ACASS").Trim
         VersDalleOreCAS = ApolloAPI.sx_GetString("DACAS").Trim
         VersAlleOreCAS = ApolloAPI.sx_GetString("ACAS").Trim
@@ -123,9 +124,9 @@ Partial Friend Class ReportForm
         Dim CodiceCCasse, TariffaCliente, NumeroDDT, DataDDT As String
         Dim CCasseClienteProg, TariffaCCassa, NumeroDDTCCassa, DataDDTSel, NumeroDDTSel As String
         Do
-            ' Only these values are cleared for each row. CodiceCCasse, TariffaCliente, NumeroDDT
-            ' and DataDDT keep the previous row's values when their seek finds nothing.
+            ' These values are cleared for each row, and VersDalleOre goes back to the settings value.
             CCasseClienteProg = "" : TariffaCCassa = "" : NumeroDDTCCassa = "" : DataDDTSel = "" : NumeroDDTSel = ""
+            CodiceCCasse = "" : TariffaCliente = "" : NumeroDDT = "" : DataDDT = "" : VersDalleOre = VersDalleOreImpostato
             PZNumFatMCAS = flexGriglia.TextMatrix(RigaMovimento, 7)
             PZDataFatMCAS = flexGriglia.TextMatrix(RigaMovimento, 8)
             DescrizioneCampiProvenienzaVers = flexGriglia.TextMatrix(RigaMovimento, 9)
@@ -159,9 +160,8 @@ Partial Friend Class ReportForm
                     ProvinciaRubricaC = ""
                     PhoneanRubricaC = ""
                 Else
-                    ' This overwrites the value read from the settings record. It then carries
-                    ' into later rows whose customer seek misses, and into the message shown by
-                    ' the program lookup.
+                    ' This overwrites the value read from the settings record for this row only,
+                    ' including the message shown by the program lookup.
                     VersDalleOre = Trim(ApolloAPI.sx_GetString(StringTable.GetString2(31548)))
                     CodiceRubricaC = Trim(ApolloAPI.sx_GetString(StringTable.GetString2(31592)))
                     DeskCodiceRubricaC = Trim(ApolloAPI.sx_GetString(StringTable.GetString2(31608)))
@@ -319,6 +319,7 @@ Partial Friend Class ReportForm
                     Call LoadReport()
                 End If
             Catch ex As Exception
+                MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
             End Try
         End If
     End Sub
