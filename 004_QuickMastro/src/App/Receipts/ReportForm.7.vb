@@ -152,7 +152,7 @@ Partial Friend Class ReportForm
         Call Apollo.ApolloAPI.sx_Select(BatchRunner.QuinaryCursor2)
         Dim Query, Query4, Play, Personalizzata, QueryTesta, Query_AUS_Pag_C_F As String
 
-        Query4 = "*  from Giornal  where   Da_Fatt_a_Firma in ('C') and Firma_Dig_Codice = " & CurrentIndex.ToString("") & "' and    "
+        Query4 = "*  from Giornal  where   Da_Fatt_a_Firma in ('C') and Firma_Dig_Codice = '" & CurrentIndex.ToString("") & "' and    "
 
         Play = ""
         Personalizzata = ""
@@ -172,16 +172,17 @@ Partial Friend Class ReportForm
         Dim Importo1, Importo2 As Decimal
 
         ' Val returns 0 for empty or non-numeric text.
-        Importo1 = Val(txtImporto1.Text)
-        Importo2 = Val(txtImporto2.Text)
+        Importo1 = Val(AmountFormatter.NormalizeDecimalText(txtImporto1.Text))
+        Importo2 = Val(AmountFormatter.NormalizeDecimalText(txtImporto2.Text))
         ' The amount filter is applied only when at least one bound is non-zero.
         If Importo1 <> 0 Or Importo2 <> 0 Then
             ' Str always writes a period as decimal separator and adds a leading space for the
             ' sign, so 12.5 becomes " 12.5" whatever the regional settings.
-            QueryTesta = "Importo_Totale >= " & Str(Importo1) & " and  Importo_Totale <= " & Str(Importo2)
+            QueryTesta = "Importo_Totale >= " & Str(Importo1) & If(Importo2 <> 0, " and  Importo_Totale <= " & Str(Importo2), "")
         End If
 
         Query = Query4 & Play & Personalizzata & QueryTesta
+        If QueryTesta = "" Then Query = Mid(RTrim(Query), 1, Len(RTrim(Query)) - 3)
 
         Dim Record_Giornal As Integer
         Dim x As Integer
@@ -231,10 +232,13 @@ Partial Friend Class ReportForm
 
                 If Selezionato = 1 Then
 
-                    ' Cleared so a failed seek does not carry over the previous record's agent and
-                    ' team.
+                    ' Cleared so a failed seek does not carry over the previous record's agent,
+                    ' team, tax code and address.
                     Codice_Squadra = ""
                     Codice_Agente = ""
+                    CF_Forn = ""
+                    Indirizzo_Forn = ""
+                    Descrizione_Indirizzo_Forn = ""
 
                     Call Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                     ' When the account is missing, a message is shown for that record, but the row
@@ -310,7 +314,7 @@ Partial Friend Class ReportForm
                 For Contatore_Fila = 0 To .RowCount - 1
                     ' Val reads only a period as decimal separator, so the formatted cell text is
                     ' normalized first.
-                    TotaleImmessoFlex += Val(AmountFormatter.NormalizeDecimalText((.TextMatrix(Contatore_Fila, 6))))
+                    TotaleImmessoFlex += Val(AmountFormatter.NormalizeDecimalText((.TextMatrix(Contatore_Fila, 5))))
                 Next
 
                 ' Counted before the totals row is added, so that row is not included in the
