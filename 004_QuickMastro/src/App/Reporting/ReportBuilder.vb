@@ -145,6 +145,7 @@ Namespace App.Reporting
                             If progressPercent > 100 Then progressPercent = 100
                             If lastPercent <> progressPercent Then
                                 With ceilingForm
+                                    .ProgressBar.Value = CInt(progressPercent * .ProgressBar.Maximum / 100)
                                     .labeltop.Text = StringTable.GetString2(1263592) & Mid(periodLabel & Space(7), 4, 7)
                                     .labelfondo.Text = Str(Int(.ProgressBar.Value / .ProgressBar.Maximum * 100)) & StringTable.GetString2(118050)
                                     lastPercent = progressPercent
@@ -678,7 +679,7 @@ Namespace App.Reporting
                             yearSuffix = Val(Mid(rowYear, 3, 2)).ToString(StringTable.GetString2(498))
                             filePath = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.FormNoteText & yearSuffix & StringTable.GetString2(90252)
                             ' A missing or unopenable file ends the run. Months already committed
-                            ' stay written, and the progress display is left visible.
+                            ' stay written.
                             If Not File.Exists(filePath) Then
                                 QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(1058644) & yearSuffix & StringTable.GetString2(1264066), MsgBoxStyle.Information, StringTable.GetString2(1720))
                                 Apollo.ApolloAPI.sx_CloseAll()
@@ -724,7 +725,8 @@ Namespace App.Reporting
                 Loop
             End With
 
-            ' The tab view is restored only here; the jumps to uscita skip this step.
+uscita:
+            ' The tab view is restored here, also after the jumps to uscita.
             If showProgress Then
                 With ceilingForm
                     .labeltop.Visible = False
@@ -733,7 +735,6 @@ Namespace App.Reporting
                     .SSTabPlafond.Visible = True
                 End With
             End If
-uscita:
             Return result
         End Function
 
@@ -1319,8 +1320,8 @@ uscita:
                 Do While rowIndex < .RowCount - 1
                     monthText = .TextMatrix(rowIndex, 13)
                     rowYear = .TextMatrix(rowIndex, 0)
-                    rowType = Trim(.TextMatrix(rowIndex, 2))
-                    ' Only rows whose column 2 equals the row marker, in the caller's current year
+                    rowType = Trim(.TextMatrix(rowIndex, 14))
+                    ' Only rows whose column 14 equals the row marker, in the caller's current year
                     ' with month 1 to 12, from the limit month on, are written back.
                     If Val(monthText) > 0 And Val(monthText) < 13 And Val(rowYear) = currentYear And rowType = StringTable.GetString2(110704) Then
                         includeRow = True
