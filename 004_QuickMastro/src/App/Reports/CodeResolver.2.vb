@@ -1068,6 +1068,7 @@ Namespace App.Reports
             Do
                 code = ""
                 extraText = ""
+                If balanceIndex > balanceCount Then Exit Do
                 groupChar = Mid(balanceRows(balanceIndex, 1), 1, 1)
                 sectionChar = groupChar
                 If balanceIndex <= balanceCount Then
@@ -1099,7 +1100,7 @@ Namespace App.Reports
                 i = i + 1
                 ' Summary rows, those with a non-blank level, get the highlight back colour unless
                 ' their print flag is GetString2(112).
-                If Trim(balanceRows(balanceIndex, 5)) <> "" Then
+                If Trim(balanceRows(balanceIndex, 5)) <> "" And Mid(code, 1, 1) <> StringTable.GetString2(366) Then
                     grid.CellForeColor = highlightForeColor
                     If Trim(balanceRows(balanceIndex, 7)) <> StringTable.GetString2(112) Then
                         grid.CellBack(lastRow, 0, lastRow, grid.ColumnCount - 1) = highlightBackColor
@@ -1134,6 +1135,7 @@ Namespace App.Reports
                 Do
                     code = ""
                     extraText = ""
+                    If balanceIndex > balanceCount Then Exit Do
                     groupChar = Mid(balanceRows(balanceIndex, 1), 1, 1)
                     sectionChar = groupChar
                     If balanceIndex <= balanceCount Then
@@ -1275,6 +1277,7 @@ Namespace App.Reports
                 messagesForm.AddGridRow(StringTable.GetString2(566496), "", False)
                 messagesForm.AddGridRow("", "", False)
                 messagesForm.ShowDialog()
+                messagesForm.Dispose()
             End If
             ' This line is not reached when BuildBalanceSheet returns 3, nor when the error prompt
             ' is answered No.
@@ -1287,6 +1290,8 @@ ErrorHandler:
             If QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(1064936) & Err.Description & StringTable.GetString2(480) & Err.Number & StringTable.GetString2(489566), MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
                 Resume
             End If
+            ApolloAPI.sx_CloseAll()
+            If progress IsNot Nothing AndAlso Not progress.IsDisposed Then progress.Close()
             BuildReport = StringTable.GetString2(8578)
         End Function
 
