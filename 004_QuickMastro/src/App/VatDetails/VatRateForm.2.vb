@@ -87,9 +87,9 @@ Partial Friend Class VatRateForm
             Dim bKEY_Record_Count As Long = ApolloAPI.sx_RecCount()
             ApolloAPI.sx_Close()
 
-            ' The per-code usage scan runs only when the invoice file holds more than one record.
-            ' With zero or one record the code is not checked for use.
-            If (bKEY_Record_Count > 1) Then
+            ' The per-code usage scan runs only when the invoice file holds at least one record.
+            ' With zero records the code is not checked for use.
+            If (bKEY_Record_Count > 0) Then
 
                 Dim nElemento As Long = CountMatchingRecords(bKEY_CodIVA_FORZATO)
 
