@@ -219,6 +219,7 @@ Partial Class VatRateForm
         ' the rewritten records, and it can set needsCleanup again.
         If needsCleanup Then
             CleanRecordText()
+            If Not recordTextCleanupOpened Then Exit Sub
             MsgBox(StringTable.GetString2(1114428), MsgBoxStyle.Information, StringTable.GetString2(1720))
             LoadGridRows()
         End If
@@ -226,10 +227,13 @@ Partial Class VatRateForm
     End Sub
 
 
+    Private recordTextCleanupOpened As Boolean
+
     Private Sub CleanRecordText()
 
         ' A different batch argument from the one used by the load opens the records for writing.
-        If Not Data.BatchRunner.ProcessSecondBatch(StringTable.GetString2(70), True) Then Exit Sub
+        recordTextCleanupOpened = Data.BatchRunner.ProcessSecondBatch(StringTable.GetString2(70), True)
+        If Not recordTextCleanupOpened Then Exit Sub
 
         Dim contractCode As String = Space(3)
 
