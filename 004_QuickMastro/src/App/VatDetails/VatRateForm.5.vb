@@ -215,6 +215,7 @@ Partial Friend Class VatRateForm
         frmHelp.Hide()
         frmHelp.SetInfo("Tabella aliquote IVA")
         frmHelp.ShowDialog(Me)
+        frmHelp.Dispose()
     End Sub
 
 #End Region
