@@ -278,6 +278,7 @@ Partial Friend Class VatRateForm
         ' This scans nine files, numbered 16 to 24, one after another. Each file is closed after
         ' its records are read.
         For RO = 16 To 24
+            N = 1
             'LEGGE LA RIGA SUL DATABASE
             ModeRouting.ModeRouter.ApplyMode(RO, Rex, "")
             ' On a database error the function leaves before it is assigned a value, so it returns
