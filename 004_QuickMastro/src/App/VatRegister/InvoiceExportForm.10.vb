@@ -19,6 +19,9 @@ Partial Friend Class InvoiceExportForm
 
         ' Every action works on the row of the current cell, not on the row under the mouse, so a
         ' grid with no current cell cannot run any command.
+        If CType(Me.gridRegIVA, DataGridView).CurrentCell Is Nothing Then
+            Return
+        End If
         Dim myRow As Integer = CType(Me.gridRegIVA, DataGridView).CurrentCell.RowIndex
 
         Dim myCmd As String = e.ClickedItem.Text.Trim.ToUpper
@@ -165,9 +168,9 @@ Partial Friend Class InvoiceExportForm
                             End If
                         End If
                         ' Counts flagged rows whose invoice number in column 4 equals the row
-                        ' above. Rows 0 to 2 are never compared, so rows 3 and 4 sharing a number
-                        ' give myNumRigaStart = 1.
-                        If myxx > 2 Then
+                        ' above. Row 0 has no row above, so rows 1 and 2 sharing a number give
+                        ' myNumRigaStart = 1.
+                        If myxx > 0 Then
                             Dim myOldNumFatt As String = Trim(Me.gridRegIVA.TextMatrix(myxx - 1, 4))
                             Dim myNuNumFatt As String = Trim(Me.gridRegIVA.TextMatrix(myxx, 4))
                             If myOldNumFatt = myNuNumFatt Then
@@ -358,6 +361,9 @@ Partial Friend Class InvoiceExportForm
                 If myGG < 0 And (myAnno > 2015 Or (myAnno = 2015 And myMese > 1)) Then
                     If MsgBox(StringTable.GetString2(937948), MsgBoxStyle.YesNo, StringTable.GetString2(1720)) = vbYes Then
                         myGG = 1
+                    Else
+                        Me.Visible = True
+                        Return
                     End If
 
                 End If
@@ -371,7 +377,7 @@ Partial Friend Class InvoiceExportForm
                 '-------------------------------------------------------------
                 'La fattura è di tipo Semplificata???
                 '-------------------------------------------------------------
-                If Me.gridRegIVA.TextMatrix(LastNumDoc, 35) = StringTable.GetString2(106) Then
+                If Me.gridRegIVA.TextMatrix(LastNumDoc, 35).Trim = StringTable.GetString2(106) Then
                     myFattura15.pubIsSemplificata = True
                 End If
 
