@@ -167,6 +167,7 @@ Partial Friend Class InvoiceExportForm
                     mFrmView.SetNameColumnWidth(1000)
 
                     mFrmView.ShowDialog()
+                    mFrmView.Dispose()
 
                     ' The register is reloaded after the results dialog closes, so the grid shows
                     ' the state left by the run.
