@@ -173,11 +173,13 @@ Partial Friend Class InvoiceExportForm
                             ' A failed send is not counted, so the total shown later covers only
                             ' the documents that went out. The remaining rows are skipped.
                             wRowCount = wRowCount - 1
+                            wFrm_Parametri.Close()
                             Exit For
                         End If
                     Else
                         If wFrm_Parametri.SendDocument(False, wSendPar1, wCampoImpiego, wMailRit, wMailCced, wSendPar5, wSendPar6, wSendPar7, wSendPar8) = False Then
                             wRowCount = wRowCount - 1
+                            wFrm_Parametri.Close()
                             Exit For
                         End If
                     End If
