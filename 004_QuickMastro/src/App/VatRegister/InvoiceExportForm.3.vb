@@ -542,9 +542,7 @@ Namespace App.VatRegister
 
             With flexTmp
                 ' An empty grid still gets one placeholder row before printing.
-                If .RowCount > 0 Then
-                    .Sort(.Columns(1), System.ComponentModel.ListSortDirection.Ascending)
-                Else
+                If .RowCount = 0 Then
                     .AddItem(GetString2(480), -1)
                 End If
             End With
