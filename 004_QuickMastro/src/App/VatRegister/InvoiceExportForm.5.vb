@@ -57,7 +57,7 @@ Namespace App.VatRegister
 
             chkSoloPagati.Visible = False
             chkNonPagati.Visible = False
-            If ActionMode = StringTable.GetString2(54286) Then
+            If tipo = StringTable.GetString2(54286) Then
                 chkSoloPagati.Visible = True
                 chkNonPagati.Visible = True
             End If
@@ -67,7 +67,7 @@ Namespace App.VatRegister
             If Trim(txtImportoMin.Text) <> "" Then ImportoMinReg = CDec(Val(txtImportoMin.Text))
             If Trim(txtImportoMax.Text) <> "" Then ImportoMaxReg = CDec(Val(txtImportoMax.Text))
 
-            If ActionMode <> StringTable.GetString2(54278) Then
+            If tipo <> StringTable.GetString2(54278) Then
                 cmdXML.Visible = False
                 cmdFileCONAD.Visible = False
             Else
@@ -83,7 +83,7 @@ Namespace App.VatRegister
             Dim ShowRitMode As Boolean = False
             If chkShowRitenute.Checked Then ShowRitMode = True
 
-            ' The visibility checks above read ActionMode before it is replaced here. The column
+            ' The visibility checks above read tipo directly. The column
             ' hiding and the payment-status reads in the scan use the new value.
             ActionMode = tipo
 
@@ -1172,6 +1172,7 @@ Namespace App.VatRegister
                                                 testoCol11 = ""
                                                 testoCol12 = ""
                                                 testoCol13 = ""
+                                                totaleQtaTesto = ""
                                             End If
                                             ' With the outcome filter ticked, only the three
                                             ' listed outcomes are kept, and details with an empty
@@ -1323,6 +1324,8 @@ Namespace App.VatRegister
                 For colonna = 3 To 8
                     _amountBuffer(colonna) = 0
                 Next
+                _amountBuffer(12) = 0
+                _amountBuffer(13) = 0
                 totaleNetto = 0
                 For indice = 0 To .RowCount - 1
                     For colonna = 5 To 8
@@ -1343,9 +1346,9 @@ Namespace App.VatRegister
                             End If
                         Next
                     End If
-                    ' Only rows with text in the last column feed totaleNetto. That column is the
-                    ' one appended last in the grid setup.
-                    If Trim(.TextMatrix(indice, .ColumnCount - 1)) <> "" Then
+                    ' Only rows with text in the quantity-total column feed totaleNetto. Further
+                    ' rows of the same document leave that column blank.
+                    If Trim(.TextMatrix(indice, If(HideDetailColumns, 12, 17))) <> "" Then
                         If HideDetailColumns Then
                             ' The net total is the quantity-total column: 12 in the compact
                             ' layout, 17 in the wide one. When _isSorted is off, that column
