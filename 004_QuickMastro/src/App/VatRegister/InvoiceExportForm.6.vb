@@ -164,7 +164,7 @@ MyExit1:
         Dim dataVerifica As String = mskData2.Text.Trim()
         If Not IsDate(dataVerifica) Then
             MsgBox("Data non riconosciuta " & dataVerifica, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, Activation.LicenseChecks.AppName)
-            mskData2.Text = AppState.CurrencyCode
+            mskData2.Text = AppState.CurrencySymbol
             Exit Sub
         End If
         GoTo MyExit1
@@ -188,13 +188,13 @@ MyExit1:
 
     Private Sub SaveRowToDatabase(ByVal rowIndex As Integer)
         If ActionMode = "PROSPETF" Then
-            Dim giautoinvio As String = Val(gridRegIVA.TextMatrix(rowIndex, ValueColumnIndex))
+            Dim giautoinvio As String = If(Trim(gridRegIVA.TextMatrix(rowIndex, ValueColumnIndex)) = "X", -1, Val(gridRegIVA.TextMatrix(rowIndex, ValueColumnIndex)))
             Dim NumFattura As String = Trim(gridRegIVA.TextMatrix(rowIndex, 4))
             Dim sigla As String = Trim(gridRegIVA.TextMatrix(rowIndex, 1))
             Dim fiscb As String = Trim(gridRegIVA.TextMatrix(rowIndex, 2))
             Dim valore As String = "0"
-            ' A cell value of -1 stores "1" in PRINVMAK. Any other value, including text that Val
-            ' reads as 0, stores "0".
+            ' A cell value of "X" or -1 stores "1" in PRINVMAK. Any other value, including text that
+            ' Val reads as 0, stores "0".
             If giautoinvio = -1 Then valore = "1"
             ' ActionMode2 picks the routine that opens PROSPECL. Values other than 1 to 4 open
             ' nothing before the seek.
@@ -211,7 +211,7 @@ MyExit1:
             Dim rs1 As String = ""
             If sx_Seek(NumFattura) Then
                 Dim rscod As String = Trim(sx_GetString("PRCAGEN"))
-                Dim rssig As String = sx_GetString("PRSIGLA")
+                Dim rssig As String = Trim(sx_GetString("PRSIGLA"))
                 Dim rsc As String = Trim(sx_GetString("PRCONTO"))
                 ' Writes only when both the sigla (column 1) and the account (column 2) match the
                 ' record found by invoice number, so a same-numbered record under another sigla is
