@@ -17,7 +17,7 @@ Partial Friend Class InvoiceExportForm
 
         Dim CommDlg As New System.Windows.Forms.SaveFileDialog()
         With CommDlg
-            .DefaultExt = "*.csv"
+            .DefaultExt = "csv"
             .Filter = "File Elenco Fatture Emesse (*.csv)|*.csv"
         End With
         ' Export works only from the first tab; other tabs return before the dialog opens.
