@@ -182,6 +182,7 @@ Partial Friend Class InvoiceExportForm
                 ' The copy overwrites an existing target. It runs only when the dialog returns OK
                 ' and the chosen name is not blank.
                 If myDialog.ShowDialog = Windows.Forms.DialogResult.OK And myDialog.FileName.Trim <> "" Then System.IO.File.Copy(curPathFile, myDialog.FileName, True)
+                If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
             End If
         End If
 
@@ -434,6 +435,7 @@ cnt1:
                 newNotaCredito.ShowDialog()
                 LoadRegistroIva(ActionMode)
             End If
+            newNotaCredito.Dispose()
             Me.Visible = True
         End If
 
