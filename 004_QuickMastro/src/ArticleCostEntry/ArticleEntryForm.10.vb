@@ -50,11 +50,11 @@ Partial Friend Class ArticleEntryForm
                     End If
                     priceList.SingleRowOnly = False
                     priceList.UpdateGroupFilter()
+                    priceList.ResultCode = 0
                     If priceList.Description2 = Resources2.StringTable.GetString2(30560) Then
                         priceList.AccountCode = typedCode
                         priceList.ShowDialog()
                     End If
-                    priceList.ResultCode = 0
                     p = Trim(priceList.AccountCode)
                     Dim resultDescription As String = Trim(priceList.Description2)
                     o = priceList.ResultCode
@@ -67,6 +67,7 @@ Partial Friend Class ArticleEntryForm
                             FlexInsDesk.TextMatrix(c.RowIndex, 1) = resultDescription
                             FlexInsDesk.TextMatrix(c.RowIndex, 2) = Resources2.StringTable.GetString2(26564)
                     End Select
+                    priceList.Dispose()
                     priceList = Nothing
                     CellEditInProgress = False
                 ElseIf c.ColumnIndex = 1 Then
@@ -165,9 +166,9 @@ Partial Friend Class ArticleEntryForm
                 ' After the previous page loads, the article that was current is searched in
                 ' column 0 so the cursor stays on it; if it is missing, row 0 is used.
                 foundRow = FlexConti.FindRow(currentCode, -1, 0, False, False)
-                If foundRow < 0 Then foundRow = 1
-                FlexConti.Row = foundRow - 1
-                FlexConti.TopRow = foundRow - 1
+                If foundRow < 0 Then foundRow = 0
+                FlexConti.Row = foundRow
+                FlexConti.TopRow = foundRow
                 FlexConti.Rows(foundRow).Selected = True
                 FlexConti.Focus()
             End If
@@ -204,7 +205,7 @@ Partial Friend Class ArticleEntryForm
     Private Sub OnCodeTypeChanged(a As Object, c As System.EventArgs) Handles chkRicercaInEan.CheckedChanged
         ' The old code is cleared so the refilled grid is not positioned on a code from the other
         ' search mode.
-        If chkCodEAN.Checked Then SearchMode = 2 Else SearchMode = 1
+        If chkRicercaInEan.Checked Then SearchMode = 2 Else SearchMode = 1
         SelectedCode = ""
         PopulateProductGrid()
     End Sub
@@ -239,6 +240,7 @@ Partial Friend Class ArticleEntryForm
                 c.Handled = True
                 Dim accountForm As New AccountEntryForm
                 accountForm.ShowDialog()
+                accountForm.Dispose()
                 Exit Sub
             Case Keys.F5
                 If chkDistintaBase.Checked And _
@@ -271,6 +273,10 @@ Partial Friend Class ArticleEntryForm
         Else
             If Val(e) = 0 Then d = FlexConti.FindRow(e, -1, 1, False, False) _
                Else d = FlexConti.FindRow(e, -1, 16, False, False)
+        End If
+        If d >= 0 Then
+            FlexConti.CurrentCell = FlexConti(0, d)
+            FlexConti.Row = d
         End If
     End Sub
     ''' <summary>
