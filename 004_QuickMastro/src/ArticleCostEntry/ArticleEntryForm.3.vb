@@ -228,6 +228,8 @@ Partial Friend Class ArticleEntryForm
                     ' SelectedCode is cleared before every grid reload, as in the other handlers.
                     SelectedCode = ""
                     PopulateProductGrid()
+                Else
+                    _isBusy = False
                 End If
             End If
         End If
@@ -331,7 +333,7 @@ Partial Friend Class ArticleEntryForm
     Private Sub CancelEdit(sender As Object, e As EventArgs) Handles cmdSave.Click
         ' Moving focus first lets the edited control's Leave and Validating events run before the
         ' save.
-        cmdAdd.Focus()
+        cmdSave.Focus()
         ' When TrySaveArticle returns False the screen stays in edit mode with all buttons still
         ' disabled.
         If (TrySaveArticle()) Then
