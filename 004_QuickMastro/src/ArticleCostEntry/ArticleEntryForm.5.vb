@@ -234,6 +234,7 @@ SCRIVI_TESTATA_DOCUMENTO:
             OK_APRI = fGrid.SelectedDescription
             txtaliquota.Text = Lcod3
             fGrid.Close()
+            fGrid.Dispose()
         End If
         ' The incoming Cancel value is restored, so this handler itself never blocks focus from
         ' leaving.
@@ -268,7 +269,7 @@ SCRIVI_TESTATA_DOCUMENTO:
         For n = 0 To 31
             pos = InStr(1, CodArticolo, Chr(n))
             If pos > 0 Then
-                Mid$(CodArticolo, pos, 1) = "*"
+                CodArticolo = Replace(CodArticolo, Chr(n), "*")
                 LX = True
             End If
         Next
