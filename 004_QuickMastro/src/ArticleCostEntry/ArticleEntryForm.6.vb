@@ -33,6 +33,7 @@ Partial Friend Class ArticleEntryForm
 				End If
 			End If
 			.Close()
+			.Dispose()
 			' The chosen code comes back through AppState, not from the form.
 			ControlloX = SessionState.AppState.CurrentCode
 			' A code whose first character is not one of the listed prefixes is rejected, and both
@@ -96,6 +97,7 @@ Partial Friend Class ArticleEntryForm
 				End If
 			End If
 			.Close()
+			.Dispose()
 			ControlloX = SessionState.AppState.CurrentCode
 			If Mid(ControlloX, 1, 1) <> Resources2.StringTable.GetString2(16796) And Mid(ControlloX, 1, 1) <> Resources2.StringTable.GetString2(46092) And Mid(ControlloX, 1, 1) <> Resources2.StringTable.GetString2(46104) And Mid(ControlloX, 1, 1) <> Resources2.StringTable.GetString2(46098) Then
 				QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(46110), MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
