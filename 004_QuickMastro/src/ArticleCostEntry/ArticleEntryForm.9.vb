@@ -143,7 +143,11 @@ Partial Friend Class ArticleEntryForm
             End If
             '
             If chkRicercaInEan.Checked = True Then
-                xFiltroSql = xFiltroSql & StringTable.GetString2(46438) & xCondEan
+                If xFiltroSql <> "" Then
+                    xFiltroSql = xFiltroSql & StringTable.GetString2(46438) & xCondEan
+                Else
+                    xFiltroSql = xCondEan
+                End If
             End If
             '
             Call sx.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
@@ -225,7 +229,7 @@ Partial Friend Class ArticleEntryForm
                 ' Prefix of SelectedCode nPolyVenProm characters long: "AB12" tries "AB12", "AB1",
                 ' "AB", "A". Reaching 0 sends the scan back to the top.
                 xSiglaCliFor = Mid(SelectedCode + Space(15), 1, nPolyVenProm)
-                If sx.sx_Seek(xSiglaCliFor) And pllcIdentificativo <> StringTable.GetString2(16796) Then
+                If sx.sx_Seek(xSiglaCliFor) <> 0 And pllcIdentificativo = StringTable.GetString2(16796) Then
                     Exit Do
                 End If
                 nPolyVenProm = nPolyVenProm - 1
