@@ -308,7 +308,7 @@ Partial Friend Class ArticleSearchForm
                 Dim Listino3 As Double = sx_GetDouble(GetString2(43686))
                 Dim Sconto4 As Double = sx_GetDouble(GetString2(43764))
 
-                R8 = sx_GetString(GetString2(31190))
+                R8 = sx_GetString(GetString2(31190)).Trim
 
                 Dim List0_1 As Double = sx_GetDouble(GetString2(46510))
                 Dim List0_2 As Double = sx_GetDouble(GetString2(46528))
