@@ -215,6 +215,7 @@ Partial Friend Class ArticleSearchForm
         FlexConti.Row = e.RowIndex
         FlexConti.Col = e.ColumnIndex
 
+        If MultiSelect = True Then Exit Sub
         Call ApplySelection()
 
     End Sub
@@ -235,7 +236,7 @@ Partial Friend Class ArticleSearchForm
 
         If FlexConti.Visible = True And _isNavigating = False Then
 
-            If Riga > 2 Then
+            If Riga > 0 Then
 
                 CodArtStart = FlexConti.TextMatrix(Riga, 0)
 
@@ -383,9 +384,14 @@ Partial Friend Class ArticleSearchForm
                             Call sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
                         End If
 
-                        ' This always reads column 8, whatever the grid mode. The value is padded
-                        ' to 13 characters as in the single-row key.
-                        NumOfferta = Mid(.TextMatrix(rs_Appoggio, 8) & Space(13), 1, 13)
+                        ' This reads column 10 in grid mode 2 and column 9 otherwise, as the
+                        ' single-row path does. The value is padded to 13 characters as in the
+                        ' single-row key.
+                        If _gridMode = 2 Then
+                            NumOfferta = Mid(.TextMatrix(rs_Appoggio, 10) & Space(13), 1, 13)
+                        Else
+                            NumOfferta = Mid(.TextMatrix(rs_Appoggio, 9) & Space(13), 1, 13)
+                        End If
                         AppState.ColumnHeaders(NumRecord) = NumOfferta
 
 
