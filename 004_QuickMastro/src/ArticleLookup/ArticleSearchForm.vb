@@ -61,16 +61,16 @@ Partial Friend Class ArticleSearchForm
         If FlexConti.CurrentCell Is Nothing Then _isNavigating = False : Exit Sub
         FlexConti.Row = lrow
         Dim col As Integer = FlexConti.CurrentCell.ColumnIndex
-        ' Keep the column 0 key of the current row so the same row can be found again after
+        ' Keep the column 1 key of the current row so the same row can be found again after
         ' earlier rows are loaded above it.
-        xFind = FlexConti.TextMatrix(lrow, 0)
+        xFind = FlexConti.TextMatrix(lrow, 1)
         If diz = Resources2.StringTable.GetString2(47186) Then
             If lrow < 1 And Not _isLoading Then
                 ' A negative value loads the previous block. A positive value appends the next
                 ' one.
                 xSegno = -50
                 Call FillGridRows(xSegno)
-                xRiga = FlexConti.FindRow(xFind, -1, 0, False, False)
+                xRiga = FlexConti.FindRow(xFind, -1, 1, False, False)
                 ' If the saved key is not found after loading, fall back to row 1.
                 If xRiga < 0 Then xRiga = 1
                 ' Put the cursor one row above the old first row. If that row is now at index 50,
