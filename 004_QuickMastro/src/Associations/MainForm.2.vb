@@ -93,6 +93,7 @@ Partial Class MainForm
         Dim v11_ As New CompaniesSummaryForms.ReportForm
         v11_.CollectCellTexts(FlexGrid)
         v11_.ShowDialog()
+        v11_.Dispose()
     End Sub
 
     Private Sub RunDataUpdate(ByVal cmdRipristino_Click As System.Object, ByVal e As System.EventArgs) Handles cmdRipristino.Click
