@@ -525,7 +525,7 @@ Partial Friend Class MainForm
             Do
                 s = InputBox(a1, GetString2(460942), , , )
                 If Trim(s) = inox Then Exit Do
-                If UCase(Trim(s)) = (GetString2(696042)) Then Call AmountTools.AppHelpers.ExitApplication(False, GetString2(552534))
+                If UCase(Trim(s)) = (GetString2(696042)) Then Call AmountTools.AppHelpers.ExitApplication(False, GetString2(552534)) : End
                 a1 = GetString2(696054)
             Loop
         End If
