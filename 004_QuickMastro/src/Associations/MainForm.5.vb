@@ -103,7 +103,7 @@ ModoTerzaLiv:
             Do While Direc <> ""
                 Direc = Direc.Trim
                 If Direc <> "." And Direc <> ".." Then
-                    Dim Att As Integer
+                    Dim Att As Integer = 0
                     ' Only entries that contain a Datigen.cf2 directory pass. Period file names
                     ' are built from that folder, PathSeparator, the month and ".cf2".
                     Att = GetAttr(SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Direc & "\Datigen.cf2")
@@ -380,20 +380,24 @@ ModoTerzaLiv:
             _hostWindow.ProgressBar.Style = ProgressBarStyle.Marquee
             _hostWindow.Show()
             _hostWindow.Refresh()
+            Dim RigheNonOrdinate() As String = CType(RigheElencoMesi.Clone(), String())
+            Dim ElencoMesi3NonOrdinato() As String = CType(ElencoMesi3.Clone(), String())
             Reports.Export.ExportTasks.QuickSortRows(RigheElencoMesi, 0, l)
             For Indice = 1 To l
                 RigheElencoMesi(Indice) = Trim(RigheElencoMesi(Indice))
                 mese = QuickMastro.DateFormatter.Right(RigheElencoMesi(Indice), 2)
                 ElencoMesi(Indice, 0) = RigheElencoMesi(Indice)
-                ElencoMesi(Indice, 2) = ElencoMesi3(Indice)
+                ElencoMesi(Indice, 2) = ElencoMesi3NonOrdinato(Array.IndexOf(RigheNonOrdinate, RigheElencoMesi(Indice)))
                 posca = Len(RigheElencoMesi(Indice))
                 NomeAzi = Mid(RigheElencoMesi(Indice), 1, posca - 3)
                 PercorsoFile = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & NomeAzi & "\Datigen.cf2" & SessionState.AppState.ReportBodyText & mese & ".cf2"
-                ' If the file cannot be opened, CapToponimo and TestoToponimo keep the previous
-                ' company's values, which are empty for the first company.
+                ' If the file cannot be opened, CapToponimo and TestoToponimo are emptied, as
+                ' they are for the first company.
                 CheckAzi = Data.BatchRunner.TryOpenUniqueFile(PercorsoFile, "", Resources2.StringTable.GetString2(396))
                 If CheckAzi = 0 Then
                     QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(265868) & PercorsoFile, MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
+                    CapToponimo = ""
+                    TestoToponimo = ""
                 Else
                     Apollo.ApolloAPI.sx_Go(1)
                     CapToponimo = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(265202))
@@ -447,7 +451,7 @@ ModoTerzaLiv:
                                 ' rest to 11 characters. For example, "ABCDEFGH" gives "ABCD" plus
                                 ' seven spaces, followed by the column-1 initial, string 480 and
                                 ' the month.
-                                posca = Len(varea2) - 4
+                                posca = Math.Max(Len(varea2) - 4, 0)
                                 With FlexGrid
                                     .TextMatrix(Indice, f) = UCase(Mid(varea2, 1, posca) & Space(11 - posca)) _
                                         & Mid(ElencoMesi(Conta, 1), 1, 1) & Resources2.StringTable.GetString2(480) & MeseCella
