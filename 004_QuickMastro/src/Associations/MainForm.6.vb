@@ -103,12 +103,12 @@ Partial Class MainForm
         ' short panel text. For example, "l5" becomes "L5 ".
         Comando = UCase(Mid(objStatusPanel.Text.Trim() + Space(3), 1, 3))
         If Comando = "INF" Then
-            MsgBoxObj.CreateTextFile("..\DataBase\Log\errore_24W.txt")
+            MsgBoxObj.CreateTextFile("..\DataBase\Log\errore_24W.txt").Close()
         End If
         ' The two digits after "L" must be a positive number. "L5 " gives Val("5 ") = 5 and writes
         ' errore_24W_TVL5.txt, while "L00" or "LOG" write nothing.
         If Mid(Comando, 1, 1) = "L" And Val(Mid(Comando, 2, 2)) > 0 Then
-            MsgBoxObj.CreateTextFile("..\DataBase\Log\errore_24W_TV" + Trim(Comando) + ".txt")
+            MsgBoxObj.CreateTextFile("..\DataBase\Log\errore_24W_TV" + Trim(Comando) + ".txt").Close()
         End If
 
     End Sub
