@@ -82,11 +82,15 @@ Partial Friend Class MainForm
 
         If File.Exists(Anno) Then
             NONINUSO = Apollo.ApolloAPI.sx_Use(Anno, StringTable.GetString2(426702), 0, 3)
-            ' sx_Use returning 0 counts as failure. Only a message is shown, and the reads below
-            ' run anyway.
+            ' sx_Use returning 0 counts as failure. A message is shown and the summary is cleared.
             If NONINUSO = Nothing Then
                 MsgBox("Non posso Aprire " & Anno, MsgBoxStyle.Exclamation, "Quickmastro")
             End If
+        End If
+
+        If NONINUSO = Nothing Then
+            ClearSummary()
+            Exit Sub
         End If
 
         codice = (Apollo.ApolloAPI.sx_GetString("Cliente"))
@@ -196,13 +200,14 @@ Partial Friend Class MainForm
             NONINUSO = Apollo.ApolloAPI.sx_Use(Arch, StringTable.GetString2(314580), 0, 3)
             If NONINUSO = Nothing Then
                 MsgBox("Non posso Aprire " & Arch, MsgBoxStyle.OkOnly, "")
+            Else
+
+                ' The value comes from the last record of the file.
+                Call Apollo.ApolloAPI.sx_GoBottom()
+
+                FatturaVendita = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135010))
+                Call Apollo.ApolloAPI.Sx_CLose()
             End If
-
-            ' The value comes from the last record of the file.
-            Call Apollo.ApolloAPI.sx_GoBottom()
-
-            FatturaVendita = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135010))
-            Call Apollo.ApolloAPI.Sx_CLose()
 
         End If
 
@@ -354,13 +359,14 @@ Partial Friend Class MainForm
             NONINUSO = Apollo.ApolloAPI.sx_Use(Arch1, StringTable.GetString2(699142), 0, 3)
             If NONINUSO = Nothing Then
                 MsgBox("Non posso Aprire " & Arch1, MsgBoxStyle.OkOnly, "")
+            Else
+
+                Call Apollo.ApolloAPI.sx_GoBottom()
+
+                NumRecord = Apollo.ApolloAPI.sx_RecCount.ToString(AppState.RecordCountFormat)
+
+                Call Apollo.ApolloAPI.Sx_CLose()
             End If
-
-            Call Apollo.ApolloAPI.sx_GoBottom()
-
-            NumRecord = Apollo.ApolloAPI.sx_RecCount.ToString(AppState.RecordCountFormat)
-
-            Call Apollo.ApolloAPI.Sx_CLose()
 
         End If
 
@@ -377,13 +383,14 @@ Partial Friend Class MainForm
             NONINUSO = Apollo.ApolloAPI.sx_Use(ArchIVA1, StringTable.GetString2(699152), 0, 3)
             If NONINUSO = Nothing Then
                 MsgBox("Non posso Aprire " & ArchIVA1, MsgBoxStyle.OkOnly, "")
+            Else
+
+                Call Apollo.ApolloAPI.sx_GoBottom()
+
+                NumRecord = Apollo.ApolloAPI.sx_RecCount.ToString(AppState.RecordCountFormat)
+
+                Call Apollo.ApolloAPI.Sx_CLose()
             End If
-
-            Call Apollo.ApolloAPI.sx_GoBottom()
-
-            NumRecord = Apollo.ApolloAPI.sx_RecCount.ToString(AppState.RecordCountFormat)
-
-            Call Apollo.ApolloAPI.Sx_CLose()
 
         End If
 
