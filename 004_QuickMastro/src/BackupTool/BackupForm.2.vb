@@ -234,7 +234,7 @@ ERR_FRM:
         On Error Resume Next
 
         FolderDialog.Description = "Selezionare il path del backup..."
-        FolderDialog.RootFolder = CInt(txtPathBackup.Text)
+        FolderDialog.SelectedPath = txtPathBackup.Text
         FolderDialog.ShowDialog(Me)
 
         Dim n As String = FolderDialog.SelectedPath.Trim
@@ -274,7 +274,7 @@ ERR_FRM:
         On Error Resume Next
 
         FolderDialog.Description = "Selezionare il path del backup..."
-        FolderDialog.RootFolder = CInt(txtPathBackup2.Text)
+        FolderDialog.SelectedPath = txtPathBackup2.Text
         FolderDialog.ShowDialog(Me)
 
         Dim n As String = FolderDialog.SelectedPath.Trim
