@@ -49,6 +49,7 @@ Partial Friend Class BackupForm
             ' different extension, for the working archive.
             Dim TempFilePath As String = Path.GetTempFileName()
             Dim TempZipPath As String = Path.ChangeExtension(TempFilePath, StringTable.GetString2(1355280))
+            File.Delete(TempFilePath)
             Dim FinalArchivePath As String = ArchivePath.Replace(StringTable.GetString2(567072), _selectedFolder & StringTable.GetString2(567072))
             Dim ProcessedCount As Integer = 0
 
@@ -88,6 +89,7 @@ Partial Friend Class BackupForm
                     Catch OpenError As Exception
                         Dim OpenErrorMessage As String = OpenError.Message
                         ArchiveExists = False
+                        ProcessedCount = _pendingJobs.Count
                     End Try
                 Else
                     ProcessedCount = _pendingJobs.Count
@@ -135,6 +137,7 @@ Partial Friend Class BackupForm
                                     End If
 
                                     MsgBox(ReadError.Message & vbCrLf & "ZIP: " & ArchivePath, MsgBoxStyle.Critical, "BKP File: " & CurrentEntryName)
+                                    Exit While
                                 End Try
                             End While
                             ZipReader.Close()
@@ -198,7 +201,7 @@ Partial Friend Class BackupForm
                     ' When every pending file needs writing, the copied archive is dropped.
                     ' ArchiveExists becomes False, so the creation block below rebuilds the
                     ' archive from scratch.
-                    If ProcessedCount = _pendingJobs.Count Then
+                    If ProcessedCount = _pendingJobs.Count AndAlso ProcessedCount > 0 Then
                         System.IO.File.Delete(TempZipPath)
                         ArchiveExists = False
                     End If
@@ -338,6 +341,9 @@ Partial Friend Class BackupForm
                             ZipWriter.Close()
                         End Using
                     Catch WriteError As Exception
+                        If File.Exists(TempZipPath) = True Then
+                            File.Delete(TempZipPath)
+                        End If
                         MsgBox(WriteError.Message, MsgBoxStyle.Critical, "CREAZIONE ZIP")
                     End Try
                     EndTime = Now
@@ -345,7 +351,7 @@ Partial Friend Class BackupForm
 
                 ' File.Move throws if the destination exists, so the old final archive is removed
                 ' first.
-                If File.Exists(FinalArchivePath) Then
+                If File.Exists(FinalArchivePath) AndAlso File.Exists(TempZipPath) Then
                     File.Delete(FinalArchivePath)
                     Await BatchRunner.DelayAsync(50)
                 End If
