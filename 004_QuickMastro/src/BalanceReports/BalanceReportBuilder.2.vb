@@ -253,7 +253,7 @@ Partial Module BalanceReportBuilder
 			End If
 		Next
 		' Closes the last right-side group, using the same overwrite-or-append rule as above.
-		If currRow > gridAnalitica.RowCount - 2 Then
+		If currRow > gridAnalitica.RowCount - 1 Then
 			currRow = gridAnalitica.AddItem(
 				Resources2.StringTable.GetString2(1161324) & sldContoSingolo.ToString(Resources2.StringTable.GetString2(1490)), -1
 			)
@@ -285,7 +285,7 @@ Partial Module BalanceReportBuilder
 		End If
 		currRow = gridAnalitica.AddItem(Resources2.StringTable.GetString2(1161404) & sldConto.ToString(Resources2.StringTable.GetString2(1490)) & Resources2.StringTable.GetString2(538254) & sldSottoConto.ToString(Resources2.StringTable.GetString2(1490)), -1)
 		currRow = gridAnalitica.AddItem(
-			totDiffLeftTTL & Resources2.StringTable.GetString2(11550) & totDiffRight & Resources2.StringTable.GetString2(11550) & totDiffRightTTL & Resources2.StringTable.GetString2(11550) & totDiffLeft, -1)
+			totDiffLeftTTL & Resources2.StringTable.GetString2(11550) & totDiffLeft & Resources2.StringTable.GetString2(11550) & totDiffRightTTL & Resources2.StringTable.GetString2(11550) & totDiffRight, -1)
 	End Sub
 
 End Module
