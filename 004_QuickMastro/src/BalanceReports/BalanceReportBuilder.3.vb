@@ -43,14 +43,18 @@ Partial Module BalanceReportBuilder
         If cnt <> -1 Then
             ValidateRecords()
             '
-            tmpDadds = Path.GetTempFileName()
-            tmpDadds = Path.ChangeExtension(tmpDadds, StringTable.GetString2(268026))
-            ExcelExport.ExportGridToFile(tmpDadds, a._FlexBilancio_2, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, 0, "", False, -1, 0)
-            ExcelExport.LoadFileIntoGrid(tmpDadds, a._FlexBilancio_0, True, ";"c)
-            ExcelExport.LoadFileIntoGrid(tmpDadds, a._FlexBilancio_1, True, ";"c)
-            ExcelExport.LoadFileIntoGrid(tmpDadds, a._FlexBilancio_3, True, ";"c)
-            a.ApplyGridLayout()
-            File.Delete(tmpDadds)
+            Dim tmpBase As String = Path.GetTempFileName()
+            tmpDadds = Path.ChangeExtension(tmpBase, StringTable.GetString2(268026))
+            Try
+                ExcelExport.ExportGridToFile(tmpDadds, a._FlexBilancio_2, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, 0, "", False, -1, 0)
+                ExcelExport.LoadFileIntoGrid(tmpDadds, a._FlexBilancio_0, True, ";"c)
+                ExcelExport.LoadFileIntoGrid(tmpDadds, a._FlexBilancio_1, True, ";"c)
+                ExcelExport.LoadFileIntoGrid(tmpDadds, a._FlexBilancio_3, True, ";"c)
+                a.ApplyGridLayout()
+            Finally
+                File.Delete(tmpDadds)
+                File.Delete(tmpBase)
+            End Try
             '
             If tmpDadev <> StringTable.GetString2(106) Then
                 '
@@ -139,8 +143,8 @@ Partial Module BalanceReportBuilder
                     For k = 0 To .RowCount - 1
                         ' The first label row followed by the expected pair of headings sets the
                         ' start one row above it. With no match, Dev_riga_iniziale keeps its
-                        ' earlier value, and a value of -1 makes the removal loop below do
-                        ' nothing.
+                        ' earlier value. A value of -1 empties grid 3 below, as RowCount = 0 does in
+                        ' the other branch, since RemoveItem ignores -1.
                         If (Mid(.TextMatrix(k, 0) & Space(15), 1, 15) = StringTable.GetString2(741216) Or _
                             Mid(.TextMatrix(k, 0) & Space(15), 1, 14) = StringTable.GetString2(741250)) _
                             Then
@@ -410,7 +414,7 @@ Partial Module BalanceReportBuilder
                         tmpCampoStringaS(pos_inizio).Rate = rec.Quantity
                     Else
                         For nLen As Integer = 7 To 1 Step -1
-                            Dim pos_alla_ricerca As Integer = tmpCampoStringaS.FindIndex(Function(t As EntryRecord) t.Key = rec.Key.Substring(0, Val(nLen.ToString)))
+                            Dim pos_alla_ricerca As Integer = tmpCampoStringaS.FindIndex(Function(t As EntryRecord) t.Key.StartsWith(rec.Key.Substring(0, Val(nLen.ToString))))
                             If pos_alla_ricerca >= 0 Then
                                 rec.Rate = rec.Quantity
                                 rec.Quantity = 0
@@ -433,7 +437,7 @@ Partial Module BalanceReportBuilder
                         tmpCampoStringaE(pos_inizio).Rate = rec.Quantity
                     Else
                         For nLen As Integer = 7 To 1 Step -1
-                            Dim pos_alla_ricerca As Integer = tmpCampoStringaE.FindIndex(Function(t As EntryRecord) t.Key = rec.Key.Substring(0, Val(nLen.ToString)))
+                            Dim pos_alla_ricerca As Integer = tmpCampoStringaE.FindIndex(Function(t As EntryRecord) t.Key.StartsWith(rec.Key.Substring(0, Val(nLen.ToString))))
                             If pos_alla_ricerca >= 0 Then
                                 rec.Rate = rec.Quantity
                                 rec.Quantity = 0
@@ -695,9 +699,9 @@ Partial Module BalanceReportBuilder
                             Dim recVal As EntryRecord = New EntryRecord
                             recVal.Key = StringTable.GetString2(1161540)
                             recVal.Description = StringTable.GetString2(110704)
-                            recVal.Quantity = ImportoS
+                            recVal.Quantity = ImportoE
 
-                            recVal.Rate = ImportoApp
+                            recVal.Rate = ImportoAppE
                             'riga di chiusura
                             If row_ss_ch < 0 Then
                                 tmpCampoStringaE.Insert(CInt(row), recVal)
@@ -711,11 +715,11 @@ Partial Module BalanceReportBuilder
                             End If
                         End If
                         ChiusuraE = True
-                        ImportoS = saldoE
-                        ImportoApp = saldoApE
+                        ImportoE = saldoE
+                        ImportoAppE = saldoApE
                     Else
-                        ImportoS = ImportoS + saldoE
-                        ImportoApp = ImportoApp + saldoApE
+                        ImportoE = ImportoE + saldoE
+                        ImportoAppE = ImportoAppE + saldoApE
                         tot_passivoDevPnew = tot_passivoDevPnew + saldoE
                         tot_passivoDevAnew = CDec(tot_passivoDevAnew + saldoApE)
                     End If
@@ -788,6 +792,9 @@ Partial Module BalanceReportBuilder
                             tot_costiDevPnew = tot_costiDevPnew + saldoSc
                             tot_costiDevAnew = tot_costiDevAnew + saldoApSc
                         End If
+                    Else
+                        contoS = Space(7)
+                        texts0s0Descr = ""
                     End If
                     '
                     If row < tmpCampoStringaE.Count Then
@@ -806,6 +813,9 @@ Partial Module BalanceReportBuilder
                             tot_ricaviDevPnew = tot_ricaviDevPnew + saldoEc
                             tot_ricaviDevAnew = tot_ricaviDevAnew + saldoApEc
                         End If
+                    Else
+                        contoE = Space(7)
+                        texte0eDescr = ""
                     End If
                     'stampa dare e avere
                     Dim sstons As String = saldoSc.ToString(StringTable.GetString2(1490))
@@ -998,7 +1008,7 @@ Partial Module BalanceReportBuilder
 
                 Dim listDev As List(Of String) = New List(Of String)
 
-                For i222 As Integer = 0 To listDevS.Count - 1
+                For i222 As Integer = 0 To Math.Max(listDevS.Count, listDevE.Count) - 1
 
                     Dim str111 As String = stringa_test3
                     Dim str222 As String = stringa_test4
