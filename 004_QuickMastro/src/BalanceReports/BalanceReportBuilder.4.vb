@@ -365,6 +365,7 @@ Partial Module BalanceReportBuilder
                             ' Amount8 is overwritten, not added to, so when several grid rows
                             ' resolve to the same account only the last one counts.
                             PdcLocal(tCicCee1).Amount8 = tDB
+                            PdcLocal(tCicCee1).Amount9 = tCr
                         Else
                             ' An account that is missing from the chart shows an error, and that
                             ' grid row adds nothing; the rest of the grid is still processed.
