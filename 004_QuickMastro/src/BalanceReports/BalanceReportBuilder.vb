@@ -737,7 +737,8 @@ L0:
             If QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(1064936) + Err.Description + StringTable.GetString2(480) + CStr(Err.Number) + StringTable.GetString2(489566), MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
                 Resume
             End If
-            progres.Close()
+            sx_CloseAll()
+            If progres IsNot Nothing Then progres.Close()
             result = -1
             Return BuildBalanceReport
         End Function
