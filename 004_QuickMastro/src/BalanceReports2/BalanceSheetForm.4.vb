@@ -78,6 +78,7 @@ Partial Friend Class BalanceSheetForm
             ImpostaMargini.ProgressBar.Value = 1
             ' Str puts a leading space before a positive number, e.g. " 2% Completato".
             ImpostaMargini.labelfondo.Text = Str((Int((ImpostaMargini.ProgressBar.Value / ImpostaMargini.ProgressBar.Maximum) * 100))) + "% Completato"
+            Try
             ImpostaMargini.Show()
             ImpostaMargini.Refresh()
             Dim ARRIVO As List(Of String) = New List(Of String)
@@ -85,6 +86,7 @@ Partial Friend Class BalanceSheetForm
 
             Global.Data.BatchRunner.RunTertiaryCapture("", True)
             Global.Data.BatchRunner.RunSecondaryCapture("", True)
+            Try
 
             With _FlexBilancio_1
                 ARRIVO.Clear()
@@ -182,12 +184,14 @@ Partial Friend Class BalanceSheetForm
                     If i > .RowCount - 1 Then Exit Do
                 Loop
             End With
+            Finally
             ' sx_Close acts on the selected work area, so each area is selected right before it is
-            ' closed. Both are closed only after every row is loaded.
+            ' closed. Both are closed after the rows are loaded, or when loading stops early.
             ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
             ApolloAPI.sx_Close()
             ApolloAPI.sx_Select(Global.Data.BatchRunner.LastIndexThird)
             ApolloAPI.sx_Close()
+            End Try
 
             Dim sfondo_nero As Color = Color.FromArgb(19, 51, 55)
             Dim sfondo_grigio As Color = Color.FromArgb(225, 225, 225)
@@ -218,7 +222,7 @@ Partial Friend Class BalanceSheetForm
                         ' Copies the first four tab-separated fields, one for each grid column on
                         ' this side.
                         For i = 0 To 3
-                            RIGA_RIT_DX = RIGA_RIT_DX & valori(i) & vbTab
+                            RIGA_RIT_DX = RIGA_RIT_DX & If(i < valori.Length, valori(i), "") & vbTab
                         Next
 
                     End If
@@ -231,7 +235,7 @@ Partial Friend Class BalanceSheetForm
                         valori = ARRIVO1(count_RIT).Split(vbTab)
                         RIGA_RIT_SX = ""
                         For i = 0 To 3
-                            RIGA_RIT_SX = RIGA_RIT_SX & valori(i) & vbTab
+                            RIGA_RIT_SX = RIGA_RIT_SX & If(i < valori.Length, valori(i), "") & vbTab
                         Next
 
                     End If
@@ -240,7 +244,7 @@ Partial Friend Class BalanceSheetForm
                     .AddItem(RIGA_RIT_DX & RIGA_RIT_SX)
 
                     Dim col_dx_conto As String = _FlexBilancio_4.get_TextMatrix(_FlexBilancio_4.RowCount - 1, 2).Trim
-                    Dim col_dx_desc_input As String = _FlexBilancio_4.get_TextMatrix(_FlexBilancio_4.RowCount - 1, 6).Trim
+                    Dim col_dx_desc_input As String = _FlexBilancio_4.get_TextMatrix(_FlexBilancio_4.RowCount - 1, 4).Trim
 
 
                     If col_dx_conto.StartsWith("Adatt") And col_dx_desc_input.StartsWith("Col-D") Then
@@ -355,7 +359,10 @@ Partial Friend Class BalanceSheetForm
 
 
             End With
+            Finally
             ImpostaMargini.Close()
+            SSTab.Visible = True
+            End Try
 
         End If
         ' Runs whether or not the grid was built, so the tab never stays hidden.
