@@ -101,8 +101,8 @@ StampaNextTable:
                     EconomicGrid = flexBilancio
                     For EconomicRow = 0 To EconomicGrid.RowCount - 1 Step 1
 
-                        If Mid(EconomicGrid.TextMatrix(EconomicRow, 0) + Space(15), 1, 15) = "uscite" Or
-                           Mid(EconomicGrid.TextMatrix(EconomicRow, 0) + Space(15), 1, 14) = "entrate" Then
+                        If Mid(EconomicGrid.TextMatrix(EconomicRow, 0) + Space(15), 1, 6) = "uscite" Or
+                           Mid(EconomicGrid.TextMatrix(EconomicRow, 0) + Space(15), 1, 7) = "entrate" Then
                             If Trim(EconomicGrid.TextMatrix(EconomicRow + 1, 0)) = "TOTALE" And
                                Trim(EconomicGrid.TextMatrix(EconomicRow + 1, 2)) = "ipotetico" Then
                                 HighlightRow = EconomicRow
@@ -248,7 +248,11 @@ StampaNextTable:
 
                 End If
 
+                PrintFont.Dispose()
+
             End With
+
+            Grid.Dispose()
 
             ' The loop stops once the index passes LastReportIndex. Every tab except the default
             ' one sets that to 1, so they print a single pass.
