@@ -181,10 +181,10 @@ Partial Friend Class BalanceReportForm
             Catch ex As Exception
 
             End Try
-            ' ValidateRow reads the current cell itself. rownumber only decides whether to try and
+            ' ValidateRow is given rownumber. rownumber also decides whether to try and
             ' whether to show the no-row message.
             If rownumber >= 0 Then
-                ValidateRow()
+                ValidateRow(rownumber)
                 Dim Cliente As String = Trim(txtCliente.Text)
                 LoadRegister(Cliente, chkMostraSoloSaldate.Checked, chkFTSaldate.Checked, "", True)
             Else
