@@ -740,10 +740,10 @@ Namespace BalanceReports3
                                         AppHelpers.ExitApplication(False, "")
                                     End If
                                 Loop
+                                FileAperto = FileDettaglio
                             End If
                         End If
 
-                        FileAperto = FileDettaglio
                     Else
                         ' Returning to a record of the current client closes the other company's
                         ' file and reopens the default detail table in the same slot.
@@ -811,6 +811,7 @@ Namespace BalanceReports3
 
                         ' For "A4" documents, the displayed totals are negated and the sign cell
                         ' changes, after the residual has been computed with the original signs.
+                        Dim TotIncassatoOrig As Decimal = TotIncassato
                         If Mid(DescCliFor, 1, 2) = "A4" Then
                             TLinTot = StringTable.GetString2(684) + TLinTot
                             TLin = StringTable.GetString2(684) + TLin
@@ -830,8 +831,8 @@ Namespace BalanceReports3
                                 ' header amount of 1000 and nothing paid gives a ratio of 0.5, so
                                 ' a tax of 100 becomes 50. The guard skips the division when that
                                 ' outstanding part is zero.
-                                If NonImpon <> 0 And Math.Abs(NonImpon - TotIncassato) <> 0 Then
-                                    appoAB = Math.Abs(TotDocumento) / Math.Abs(NonImpon - TotIncassato)
+                                If NonImpon <> 0 And Math.Abs(NonImpon - TotIncassatoOrig) <> 0 Then
+                                    appoAB = Math.Abs(TotDocumento) / Math.Abs(NonImpon - TotIncassatoOrig)
 
                                     ImpostaVett(Righe) = ImpostaVett(Righe) * appoAB
                                     impostaTOTAL = impostaTOTAL * appoAB
@@ -1078,7 +1079,7 @@ Namespace BalanceReports3
                             ' A run is consecutive rows with the same area, code, fiscal id, rate
                             ' and register. Rows after the first in a run are marked by clearing
                             ' columns 3 and 4. The first row of the run, at index num, is
-                            ' rewritten in place with its own value, reformatted.
+                            ' rewritten in place with the summed values of the run, reformatted.
                             If appoAliq2 = Trim(.TextMatrix(Righe, 5)) And
                                comfatt = Trim(.TextMatrix(Righe, 3)) And
                                datafattura = Trim(.TextMatrix(Righe, 4)) And
@@ -1089,13 +1090,13 @@ Namespace BalanceReports3
                                 impostaRigo = Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                                 temp = .TextMatrix(num, 11)
                                 impostaTotale = Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
-                                .TextMatrix(num, 11) = cvx1.Format(impostaTotale, StringTable.GetString2(60400))
+                                .TextMatrix(num, 11) = cvx1.Format(impostaTotale + impostaRigo, StringTable.GetString2(60400))
 
                                 temp = .TextMatrix(Righe, 18)
                                 impostaRigo = Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
                                 temp = .TextMatrix(num, 18)
                                 impostaTotale = Math.Round(Formatting.AmountFormatter.ParseAmount(temp), 2)
-                                .TextMatrix(num, 18) = cvx1.Format(impostaTotale, StringTable.GetString2(60400))
+                                .TextMatrix(num, 18) = cvx1.Format(impostaTotale + impostaRigo, StringTable.GetString2(60400))
 
                                 .TextMatrix(Righe, 3) = ""
                                 .TextMatrix(Righe, 4) = ""
