@@ -237,6 +237,7 @@ Partial Friend Class BalanceReportForm
         ' The result is whatever CurrentCode holds after the lookup, even if no dialog was shown.
         txtCliente.Text = SessionState.AppState.CurrentCode
         frmCerca.Close()
+        frmCerca.Dispose()
     End Sub
 
     Private Sub OnStatusLabelClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _StatusBar1_Panel1.Click, _StatusBar1_Panel2.Click, _StatusBar1_Panel3.Click, _StatusBar1_Panel4.Click, _StatusBar1_Panel5.Click, _StatusBar1_Panel6.Click, _StatusBar1_Panel7.Click, _StatusBar1_Panel8.Click, _StatusBar1_Panel9.Click, _StatusBar1_Panel10.Click
