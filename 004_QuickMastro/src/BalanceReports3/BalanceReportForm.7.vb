@@ -10,9 +10,9 @@ Partial Friend Class BalanceReportForm
 
     Private Sub ExportToFile(sender As Object, e As EventArgs) Handles XlsButton.Click
 
-        ' Any error below is ignored and execution resumes at the next statement, so a failed
-        ' dialog or export shows no message.
-        On Error Resume Next
+        ' Any error below jumps to ErrHandler, so a failed
+        ' dialog or export shows its message.
+        On Error GoTo ErrHandler
 
         Dim dlg As New SaveFileDialog()
         dlg.Filter = "File Excel|*.xls"
@@ -57,6 +57,9 @@ Partial Friend Class BalanceReportForm
             End If
         End If
 
+        Exit Sub
+ErrHandler:
+        MsgBoxOverrides.MsgBox(Err.Description, MsgBoxStyle.Exclamation, "")
     End Sub
 
     Private Sub OnGridCellClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridRegIVA.CellContentClick
