@@ -583,9 +583,9 @@ Friend Class BalanceReportForm
             .FileName = AppState.DefaultFileName & "-TAX2-CP" & Mid(AppState.CurrentDateTimeText, 1, 2) & Mid(AppState.CurrentDateTimeText, 4, 2) & Mid(AppState.CurrentDateTimeText, 7, 4)
             .Filter = "Excel Files (*.xlsx)|*.xlsx"
 
-            ' From here on a runtime error moves to the next statement, so a failing dialog or
-            ' export raises no message.
-            On Error Resume Next
+            ' From here on a runtime error jumps to the end of the method, where its message is
+            ' shown.
+            On Error GoTo err_xls
 
 
             Dim dr As DialogResult = dlg.ShowDialog
@@ -604,6 +604,9 @@ Friend Class BalanceReportForm
         End With
 
 
+        Exit Sub
+err_xls:
+        MsgBoxOverrides.MsgBox(Err.Description, MsgBoxStyle.Critical, "Attenzione")
     End Sub
 
     ''' <summary>
