@@ -123,8 +123,8 @@ Friend Class BankLookupForm
         txtProvBanca.Text = ""
         txtCAPBanca.Text = ""
         rowIndex = FlexConti.Row
-        ' Rows below index 1 count as no selection here.
-        If rowIndex >= 1 Then
+        ' Rows below index 0, or an empty grid, count as no selection here.
+        If rowIndex >= 0 And rowIndex < FlexConti.RowCount Then
             ' Kept so SaveBank can remove this record even if its ABI or CAB is changed in the
             ' form.
             editingKey = FlexConti.TextMatrix(rowIndex, 0)
@@ -152,7 +152,7 @@ Friend Class BankLookupForm
         Dim deleteKey As String
         Dim rowIndex As Integer
         rowIndex = FlexConti.Row
-        If rowIndex >= 1 Then
+        If rowIndex >= 0 And rowIndex < FlexConti.RowCount Then
             If MsgBoxOverrides.MsgBox(StringTable.GetString2(193934) & FlexConti.TextMatrix(rowIndex, 1), vbQuestion + vbYesNo + vbDefaultButton2, StringTable.GetString2(1720)) = vbYes Then
                 deleteKey = FlexConti.TextMatrix(rowIndex, 0)
                 Data.BatchRunner.ProcessTertiaryRecords(StringTable.GetString2(70), True)
@@ -613,7 +613,7 @@ Friend Class BankLookupForm
                     ' At the end of the table the scan can start again from the top with SearchKey
                     ' cleared. Otherwise the bottom is marked as reached, so downward paging does
                     ' not read again.
-                    If (FlexConti.RowCount - 1 = 0 And SearchKey <> "") Then
+                    If (rows.Count = 0 And SearchKey <> "") Then
                         SearchKey = ""
                         sx_GoTop()
                     Else
@@ -651,7 +651,7 @@ Friend Class BankLookupForm
                 FlexConti.CurrentCell = FlexConti.Item(0, foundRow)
             End If
             If FlexConti.Row > 1 Then
-                FlexConti.CurrentCell = FlexConti.Item(0, FlexConti.CurrentCell.RowIndex - 1)
+                FlexConti.TopRow = FlexConti.CurrentCell.RowIndex - 1
             Else
                 FlexConti.TopRow = FlexConti.CurrentCell.RowIndex
             End If
@@ -665,7 +665,7 @@ Friend Class BankLookupForm
     Private Sub SelectCurrentRow()
         ' Hides the form and hands the current row back through SearchKey, SelectedCode, AbiValue
         ' and CabValue. They are cleared first, so the caller gets empty values when no row at
-        ' index 1 or above is current.
+        ' index 0 or above is current.
         Me.Visible = False
         SearchKey = ""
         SelectedCode = ""
@@ -673,7 +673,7 @@ Friend Class BankLookupForm
         CabValue = ""
         Try
             With FlexConti
-                If .CurrentCell.RowIndex > 0 Then
+                If .CurrentCell.RowIndex >= 0 Then
                     SearchKey = .TextMatrix(.CurrentCell.RowIndex, 0)
                     SelectedCode = .TextMatrix(.CurrentCell.RowIndex, 1)
                     AbiValue = .TextMatrix(.CurrentCell.RowIndex, 2)
@@ -755,7 +755,7 @@ Friend Class BankLookupForm
                 searchChar = Chr(KeyCode)
                 ' A letter key jumps to the row FlexConti.FindRow finds for that character in
                 ' column 1, the bank name.
-                If (KeyCode >= 65 And KeyCode <= 90) Or (KeyCode >= 97 And KeyCode <= 122) Then
+                If (KeyCode >= 65 And KeyCode <= 90) Then
                     If Val(searchChar) = 0 Then
                         found = FlexConti.FindRow(searchChar, -1, 1, False, False)
                     Else
@@ -822,7 +822,10 @@ Friend Class BankLookupForm
             ' The flag is set first so that paint events raised by the load below cannot enter
             ' this method again.
             isRefreshing = True
-            If FlexConti.CurrentCell Is Nothing Then Exit Sub
+            If FlexConti.CurrentCell Is Nothing Then
+                isRefreshing = False
+                Exit Sub
+            End If
             FlexConti.Row = rowIndex
 
             colSel = FlexConti.Col
@@ -830,7 +833,7 @@ Friend Class BankLookupForm
             rowKey = FlexConti.TextMatrix(rowIndex, 0)
             If Direction = StringTable.GetString2(47186) Then
                 'VERSO L'ALTO
-                If rowIndex < 0 And Not reachedTop Then
+                If rowIndex <= 0 And Not reachedTop Then
                     loadStep = -50
                     LoadMoreRows(loadStep)
 
