@@ -84,7 +84,7 @@ Partial Friend Class BankLookupForm
         y.HeaderTextValue(1, "Ragione Sociale")
         y.HeaderTextValue(2, "BAABI")
         y.HeaderTextValue(3, "BACAB")
-        y.HeaderTextValue(4, "CAP")
+        y.HeaderTextValue(4, "BAPROV")
         y.HeaderTextValue(5, "BAINDI")
         y.HeaderTextValue(6, "BACAP")
 
@@ -606,6 +606,8 @@ Partial Friend Class BankLookupForm
         'Utilizzata per non far lampeggiare il quadrante
         'durante aggiornamento automatico
         _isFilling = True
+        _reachedBof = False
+        _reachedEof = False
 
         Me.FlexConti.RowCount = 0
 
@@ -860,12 +862,13 @@ Partial Friend Class BankLookupForm
 
             Try
 
-                Dim n As Integer = Me.FlexConti.CurrentCell.RowIndex
-                SelectRow(n)
+                If Me.FlexConti.CurrentCell IsNot Nothing Then
+                    Dim n As Integer = Me.FlexConti.CurrentCell.RowIndex
+                    SelectRow(n)
+                End If
 
             Catch ex As Exception
-                ' If the current row cannot be read, for example with no current cell, the close
-                ' is cancelled.
+                ' If the current row cannot be read, the close is cancelled.
                 eventArgs.Cancel = True
                 Exit Sub
             End Try
@@ -893,6 +896,7 @@ Partial Friend Class BankLookupForm
 
             If Me.FlexConti.CurrentCell Is Nothing Then
                 'uscita forzata senza selezione
+                _isFilling = False
                 Exit Sub
             End If
 
@@ -973,6 +977,9 @@ Partial Friend Class BankLookupForm
 
     Private Sub FlexConti_CellDoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.DataGridViewCellEventArgs) Handles FlexConti.CellDoubleClick
         'Chiusura della form con selezione della riga
+        If eventArgs.RowIndex < 0 Then
+            Exit Sub
+        End If
         SelectRow(eventArgs.RowIndex)
     End Sub
 
@@ -1030,6 +1037,8 @@ Partial Friend Class BankLookupForm
 
                         'chiave di ricerca in testo fisso
                         _searchKey = .TextMatrix(riga, 0)
+                        _abiCode = .TextMatrix(riga, 2)
+                        _cabCode = .TextMatrix(riga, 3)
 
                         _lastKeyCode = 0
                         _selectedCode = TAGTABELLA 'azzera chiave memorizzata
@@ -1074,10 +1083,10 @@ Partial Friend Class BankLookupForm
 
                     varTag = Chr(eventArgs.KeyCode)
                     'Lavora solo sugli alfanumerici
-                    If eventArgs.KeyCode >= 65 And eventArgs.KeyCode <= 90 Or eventArgs.KeyCode >= 97 And eventArgs.KeyCode <= 122 Then
-                        ' A letter gives Val 0, so letters search the name in column 1; only a
-                        ' numeric character would search the key column.
-                        If Val(varTag) = 0 Then
+                    If eventArgs.KeyCode >= 65 And eventArgs.KeyCode <= 90 Or eventArgs.KeyCode >= 48 And eventArgs.KeyCode <= 57 Then
+                        ' A letter is not numeric, so letters search the name in column 1; only a
+                        ' numeric character searches the key column.
+                        If Not IsNumeric(varTag) Then
                             'caso testuale
                             riga = Me.FlexConti.FindRow(varTag, -1, 1, False, False)
                         Else
