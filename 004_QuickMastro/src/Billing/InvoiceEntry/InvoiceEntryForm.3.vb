@@ -315,7 +315,7 @@ Partial Friend Class InvoiceEntryForm
             End If
         End With
         With flexFatture
-            If (c.KeyChar = ChrW(13)) Or (c.KeyChar = ChrW(40)) Then
+            If (c.KeyChar = ChrW(13)) Then
                 ' Enter moves right, or wraps to column 0 of the next row. From the last cell it
                 ' jumps to the top-left and skips FilterNumericKey.
                 If .Col = .Cols - 1 Then
