@@ -172,8 +172,7 @@ Namespace Billing.InvoiceEntry
                 Netto = UCase(Trim(flexFatture.TextMatrix(eventArgs.RowIndex, eventArgs.ColumnIndex)))
                 If Val(Netto) > 400 Then
                     flexFatture.TextMatrix(eventArgs.RowIndex, eventArgs.ColumnIndex) = ""
-                End If
-                If Val(Mid(Netto & Space(1), 1, 1)) = 0 Or Val(Netto) = 0 Then
+                ElseIf Val(Mid(Netto & Space(1), 1, 1)) = 0 Or Val(Netto) = 0 Then
                     If Mid(Netto & Space(1), 1, 1) = Resources2.StringTable.GetString2(106) Then
                         Dim pI As VatRates.VatRateForm = New VatRates.VatRateForm()
                         With pI
