@@ -63,11 +63,11 @@ Partial Friend Class InvoiceEntryForm
                 fABFWind.FoundCode = ""
                 fABFWind.EnableMultiFrame()
                 fABFWind.UpdateGroupFilter()
-                ' The dialog opens only while Description2 still holds the value set above. It
-                ' gets the untrimmed, unpadded code that was typed.
+                ' The dialog opens only while Description2 still holds the value set above. Unless
+                ' c is True, it gets the untrimmed, unpadded code that was typed.
                 If fABFWind.Description2 = StringTable.GetString2(30560) Then
 
-                    fABFWind.AccountCode = b
+                    If c = False Then fABFWind.AccountCode = b
                     fABFWind.ShowDialog()
                 End If
             End With
@@ -87,6 +87,7 @@ Partial Friend Class InvoiceEntryForm
                 prvExit = fABFWind.DisplayOrder
             End If
             fABFWind.Close()
+            fABFWind.Dispose()
             ' This path puts back column 0 and imports nothing. The guard flag must be cleared
             ' before returning, or every later call would exit at once.
             If r = 27 Then
@@ -190,8 +191,8 @@ Partial Friend Class InvoiceEntryForm
                         .TextMatrix(uab, 1) = MacroArea
                         .TextMatrix(uab, 8) = Dettaglio
                         ApolloAPI.sx_Skip(1)
-                        If ApolloAPI.sx_Eof() <> 0 Then Exit Do
                         uab = uab + 1
+                        If ApolloAPI.sx_Eof() <> 0 Then Exit Do
                     Loop
                     ' CDbl throws if this entry is not numeric.
                     If CDbl(AppState.RecentFiles(CurrentIndex)) = 4 Or CDbl(AppState.RecentFiles(CurrentIndex)) = 0 Then
