@@ -179,7 +179,7 @@ Partial Friend Class InvoiceEntryForm
                     ' The unit dialog appears only when the unit code reads as zero or
                     ' non-numeric.
                     If Val(unmiOrd) = 0 Then
-                        codUm = flexFatture.TextMatrix(row, 6)
+                        codUm = unmiOrd
                         codUm = Replace(codUm, Resources2.StringTable.GetString2(1308), Resources2.StringTable.GetString2(480), 1)
                         Dim frmIva As New VatRateForm
                         With frmIva
@@ -188,9 +188,11 @@ Partial Friend Class InvoiceEntryForm
                             Call .PopulateForm()
                             .IsClosing = False
                             If .SelectedDescription = Resources2.StringTable.GetString2(30560) Then
+                                .ShowDialog()
                             End If
                             unmiOrd = .SelectedCode
                             descCodUm = .SelectedDescription
+                            .Dispose()
                         End With
                         flexFatture.TextMatrix(row, 6) = unmiOrd
                         flexFatture.TextMatrix(row, 7) = descCodUm
