@@ -39,6 +39,7 @@ Partial Friend Class InvoiceEntryForm
     Private Sub OpenInfoDialog(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddArticolo.Click
         Dim f As New ArticleCostEntry.ArticleEntryForm
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
 
@@ -126,6 +127,7 @@ Partial Friend Class InvoiceEntryForm
                     Next i
                 End With
                 frmSelez.Close()
+                frmSelez.Dispose()
                 If numCli > 0 Then
                     If QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(108474), MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, StringTable.GetString2(53912)) = MsgBoxResult.Ok Then
                         r = 0
@@ -139,6 +141,7 @@ Partial Friend Class InvoiceEntryForm
                 End If
             Else
                 frmSelez.Close()
+                frmSelez.Dispose()
             End If
         End If
 
@@ -216,6 +219,7 @@ Partial Friend Class InvoiceEntryForm
                             flexFatture.TextMatrix(riga, col) = codIva
                             .TextMatrix(riga, col + 1) = descrIva
                             clx.Close()
+                            clx.Dispose()
                         End If
                         If col = 4 Or col = 5 Then
                             valore = AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(riga, col))
