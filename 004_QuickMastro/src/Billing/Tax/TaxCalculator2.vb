@@ -199,6 +199,8 @@ Module TaxCalculator2
         If Not File.Exists(cf) Then ' apro file databases del programma
             ALFIVAPlaf = 0
             ALFNETot = 0
+            Apollo.ApolloAPI.sx_Select(BatchRunner.LastIndexFourth)
+            Apollo.ApolloAPI.sx_Close()
             Return
         End If
         BatchRunner.FourthCursor = BatchRunner.UseFileWithRetry(cf, "")
