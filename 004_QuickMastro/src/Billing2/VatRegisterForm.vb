@@ -595,9 +595,9 @@ Friend Class VatRegisterForm
                                 End If
                                 LineTrbl = StringTable.GetString2(48970) & wDataFat & StringTable.GetString2(11550) & wDataReg & StringTable.GetString2(11550) & WdataCorr & StringTable.GetString2(11550) & CodIva & StringTable.GetString2(11550) & PrevCustName.TrimEnd() & StringTable.GetString2(11550) & NumDoc & StringTable.GetString2(11550) & PrevImp & StringTable.GetString2(11550) & wiva & StringTable.GetString2(11550) & SessionState.AppState.ClientNote & StringTable.GetString2(11550) & Codop & StringTable.GetString2(11550) & KeyDesc & StringTable.GetString2(11550) & CodFlf
                                 lst.Add(LineTrbl)
-                                ' idxRiga is the position within this year's list, which is
-                                ' created fresh for each year.
-                                idxRiga = lst.Count - 1
+                                ' idxRiga is the grid row this entry will take once this year's
+                                ' list is appended after the rows of earlier years.
+                                idxRiga = gridRegIVA.RowCount + lst.Count - 1
                                 If PrevclfoCODE <> SessionState.AppState.ClientNote Then
                                     righe.Add(idxRiga)
                                 End If
@@ -736,6 +736,7 @@ ErrHand:
         End If
         txtCliente.Text = SessionState.AppState.CurrentCode
         intF.Close()
+        intF.Dispose()
         '
     End Sub
 
