@@ -130,8 +130,8 @@ Partial Class ReportFilterForm
         ' buttons. Payments and the export always get False.
         If Me.chkIncludeCO.Checked = True And (a = Resources2.StringTable.GetString2(342) Or a = Resources2.StringTable.GetString2(291232)) Then IncludeCo = True
 
-        ' Val returns a Double that is narrowed to Short. A five-digit entry above 32767 throws
-        ' OverflowException here.
+        ' Val returns a Double that is narrowed to Short. Validation resets entries outside the
+        ' Short range to the default.
         ProgressiveNumber = Val(Me.txtNumProgr.Text)
         ' The form is hidden rather than closed, so the public fields stay readable on this
         ' instance. ExitCode 13 marks a requested run and 3 a cancel.
@@ -199,7 +199,7 @@ Partial Class ReportFilterForm
         ' kept as typed, and negatives are kept too.
         Dim strNum As String = Val(Me.txtNumProgr.Text.Trim).ToString
 
-        If Val(strNum) = 0 Then
+        If Val(strNum) = 0 Or Val(strNum) > Short.MaxValue Or Val(strNum) < Short.MinValue Then
             Me.txtNumProgr.Text = Resources2.StringTable.GetString2(16796)
         End If
     End Sub
