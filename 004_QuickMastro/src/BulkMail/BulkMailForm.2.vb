@@ -72,6 +72,7 @@ Partial Friend Class BulkMailForm
             lookupForm.ShowDialog(Me)
         End If
         lookupForm.Close()
+        lookupForm.Dispose()
         textToEmail.Text = AppState.CurrentLocation
         PhoneNumber = AppState.CurrentCode
         ' The WhatsApp button shows only when the trimmed code is exactly seven characters.
@@ -278,6 +279,7 @@ Riesegui:
 		Dim Shift As Short = eventArgs.KeyData \ &H10000
         Dim aEMail As String
 		If KeyCode = 27 Then
+            eventArgs.SuppressKeyPress = True
             If QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(772368), MsgBoxStyle.Question + MsgBoxStyle.YesNo,
                       StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
 
@@ -303,6 +305,7 @@ Riesegui:
             End If
             textToEmail.Text = AppState.CurrentLocation
             lookupForm.Close()
+            lookupForm.Dispose()
 
         End If
 
@@ -310,12 +313,11 @@ Riesegui:
 	
 	Private Sub OnKeyPress(ByVal sender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
 		Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-		' Unlike in KeyDown, EscapeKeyChar is set before asking, so it stays 27 even when the user
-		' answers No.
+		' As in KeyDown, EscapeKeyChar is set only when the user answers Yes.
 		If KeyAscii = 27 Then
-			EscapeKeyChar = 27
             If QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(772368), MsgBoxStyle.Question + MsgBoxStyle.YesNo,
                       StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
+                EscapeKeyChar = 27
                 Apollo.ApolloAPI.sx_CloseAll()
                 Me.Close()
             End If
