@@ -347,7 +347,7 @@ L0:
                     searchFrom = tagStart + valueLength
                 Else
                     ' Unknown tags are left in the text, and the search resumes past them.
-                    searchFrom = tagStart + tagEnd    ' next step
+                    searchFrom = tagEnd + 3    ' next step
                 End If
 
             Loop
