@@ -62,7 +62,7 @@ Partial Friend Class BulkMailForm
                     EEE = Apollo.ApolloAPI.sx_GetString("[TEMAIL.TEMAIL3]").Trim()
                     If (IsValidEmailAddress(EEE) = True) Then
                         'ottengo Email
-                        If (XXX > 0) Then
+                        If (bccList <> "") Then
                             bccList = bccList & ";" + EEE
                         Else
                             bccList = bccList + EEE
@@ -201,11 +201,20 @@ L0:
                             Exit For
                         End If
 
-                        ' Only the first From address and the first To address are carried into
-                        ' the copy.
+                        ' Only the first From address is carried into the copy, together with
+                        ' every To, Cc and Bcc address.
                         Dim emailMsg As New GemBox.Email.MailMessage(
                             New GemBox.Email.MailAddress(email.From.Item(0).Address, email.From.Item(0).DisplayName),
                             New GemBox.Email.MailAddress(email.[To].Item(0).Address, email.[To].Item(0).DisplayName))
+                        For toIndex As Integer = 1 To email.[To].Count - 1
+                            emailMsg.[To].Add(email.[To].Item(toIndex))
+                        Next
+                        For Each ccAddress In email.Cc
+                            emailMsg.Cc.Add(ccAddress)
+                        Next
+                        For Each bccAddress In email.Bcc
+                            emailMsg.Bcc.Add(bccAddress)
+                        Next
 
                         If chkRicevuta.Checked = True Then
                             ' The read-receipt request goes to the first From address.
