@@ -35,7 +35,7 @@ Friend Class CashChangeDialog
 
         ' With ChannelIndex outside 1 to 4 the old value stays 1, and no shared setting is
         ' updated.
-        Dim ValOld As Int32 = 1
+        Dim ValOld As Double = 1
 
         Select Case ChannelIndex
 
@@ -63,8 +63,8 @@ Friend Class CashChangeDialog
 
             Apollo.ApolloAPI.sx_Close()
 
-            ' Val returns a Double, so storing it in Int32 rounds it. Values beyond Int32 range
-            ' throw.
+            ' Val returns a Double, which is kept unrounded so the shared setting matches the
+            ' value sent above.
             ValOld = Val(Me.txtChange_Val.Text)
 
             Select Case ChannelIndex
