@@ -386,7 +386,6 @@ Namespace CashReports
                                 includeRecord = 0
                             End If
                         Else
-                            includeRecord = 1
                             If itipopren > 16 And itipopren < 21 Then
                                 If Mid(operationCode, 1, 4) = StringTable.GetString2(279902) Or Mid(operationCode, 1, 5) = StringTable.GetString2(282200) Then
                                     includeRecord = 0
@@ -767,7 +766,7 @@ Namespace CashReports
                         ' slot, scanning slots 1 to 78 only. Slots 79 and 80 are never filled.
                         ' Once 78 distinct codes are stored, a record with a new code is not added
                         ' to any category or group total.
-                        Do While catIndex < 79
+                        Do While catIndex < 79 And Trim(categoryCode) <> ""
                             If categoryCodes(catIndex) = categoryCode Then
                                 categoryValues(catIndex) = categoryValues(catIndex) + recordValue
                                 If Val(secondValueText) <> 0 Then categorySeconds(catIndex) = categorySeconds(catIndex) + Val(secondValueText)
