@@ -565,13 +565,13 @@ Friend Class CeilingForm
                 Call MsgBoxOverrides.MsgBox("Il file dei saldi non è stato trovato, IMPOSSIBILE IMPOSTARE IL PLAFOND ", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "QuickMastro")
                 Exit Sub
             End If
-            ' Row 0 is only checked as a date here. The loop starts at row 1, so row 0 is never
-            ' written and never counted in a running total.
+            ' Row 0 is first checked as a date here. The loop starts at row 0, so row 0 is
+            ' written and counted in running totals like any other row.
             cmese = Trim(.TextMatrix(0, 0))
             If Not IsDate(cmese) Then
                 Call MsgBoxOverrides.MsgBox("Data non corretta: <" & cmese, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "QuickMastro")
             Else
-                k = 1
+                k = 0
                 Do While k <= .RowCount - 1
                     mesepres = Trim(.TextMatrix(k, 0))
                     anno = Mid(mesepres, 7, 4)
@@ -600,10 +600,10 @@ Friend Class CeilingForm
                             Tot_Fatturato_prec = 0
                             ' The running total sums column 1 of up to twelve rows directly above
                             ' row k, which are the twelve previous months because the grid lists
-                            ' the months in order. The k - j > 0 test stops at row 1. For example,
-                            ' k = 14 sums rows 2 to 13, while k = 3 sums only rows 2 and 1.
+                            ' the months in order. The k - j >= 0 test stops at row 0. For example,
+                            ' k = 14 sums rows 2 to 13, while k = 3 sums only rows 2, 1 and 0.
                             For j = 1 To 12
-                                If k - j > 0 Then
+                                If k - j >= 0 Then
                                     Dim valoreMese As String = .TextMatrix(k - j, 1)
                                     appoggioTot = CDec(Val(AmountFormatter.NormalizeDecimalText(valoreMese)))
                                     Tot_Fatturato_prec = Tot_Fatturato_prec + appoggioTot
