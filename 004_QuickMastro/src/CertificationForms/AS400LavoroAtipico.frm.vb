@@ -367,6 +367,7 @@ Partial Class CertificationForm
         End If
 
         If Not bOkKey Then
+            sCognome_Dipende = Trim(txtCognome_Dipende.Text)
             sx_SetOrder(sx_TagArea(StringTable.GetString2(92264)))
             bOkKey = sx_Seek(StringTable.GetString2(16802) + Mid(sCognome_Dipende + Space(45), 1, 45)) <> 0
         End If
