@@ -107,7 +107,7 @@ Partial Friend Class CertificationForm
                 ' For year 2023 this gives 2021, so commitment dates before 1 January 2021 are
                 ' rejected.
                 DataStart = Val(Indice) - 2
-                If CDate(txtDataImpegno.Text) < CDate(My.Resources.Language.First_of_January & DataStart) Then
+                If IsDate(My.Resources.Language.First_of_January & DataStart) AndAlso CDate(txtDataImpegno.Text) < CDate(My.Resources.Language.First_of_January & DataStart) Then
                     MsgBox(My.Resources.Language.Data_fuori_range_ammeso & Indice & "", MsgBoxStyle.Information, StringTable.GetString2(1720))
                     txtDataImpegno.Text = ""
                 End If
