@@ -866,6 +866,7 @@ Partial Friend Class CertificationForm
 
                             .DrawPageTextSmall(blu7, True, 20, 11, rwBlu7, clBlu7)
                             .DrawPageTextSmall(blu8, True, 20, 11, rwBlu8, clBlu8)
+                            .DrawPageTextSmall(blu9, True, 20, 11, rwBlu9, clBlu9)
 
                             .DrawPageTextSmall(blu10, True, 20, 11, rwBlu10, clBlu10)
                             .DrawPageTextSmall(blu11, True, 20, 11, rwBlu11, clBlu11)
