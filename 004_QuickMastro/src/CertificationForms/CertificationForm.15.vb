@@ -913,6 +913,7 @@ Partial Friend Class CertificationForm
                             .DrawPageTextSmall(q19, , , , xFirmIntermed20, yFirmIntermed20)
                             .DrawPageTextSmall(q20, , , , xFirmIntermed21, yFirmIntermed21)
                             .DrawPageTextSmall(q21, , , , xFirmIntermed22, yFirmIntermed22)
+                            .DrawPageTextSmall(q22, , , , xFirmIntermed23, yFirmIntermed23)
                             
                             .DrawPageTextSmall(q23, , , , xFirmIntermed24, yFirmIntermed24)
                             .DrawPageTextSmall(q24, , , , xFirmIntermed25, yFirmIntermed25)
