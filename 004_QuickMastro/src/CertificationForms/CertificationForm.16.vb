@@ -817,6 +817,7 @@ Namespace CertificationForms
                                 .DrawPageTextSmall(x25, True, 20, 11, t_x25, l_x25)
                                 .DrawPageTextSmall(k1, True, 20, 11, t_k1, l_k1)
                                 .DrawPageTextSmall(k2, True, 20, 11, t_k2, l_k2)
+                                .DrawPageTextSmall(k3, True, 20, 11, t_k3, l_k3)
                                 .DrawPageTextSmall(dp8, True, 20, 11, t_dp8, l_dp8)
                                 .DrawPageTextSmall(dp9, True, 20, 11, t_dp9, l_dp9)
 
