@@ -83,13 +83,14 @@ Partial Friend Class CertificationForm
 
         Dim gr As ClassPrintGriglia
 nextP:
-        ' With "PT01" at row 10, RowCount becomes 9 so rows 0–8 are printed, and r = 10 is kept
+        ' With "PT01" at row 10, RowCount becomes 10 so rows 0–9 are printed, and r = 10 is kept
         ' for the removal below.
+        r = FlexTmp.RowCount - 1
         For c = 0 To FlexTmp.RowCount - 1
 
             If Trim(FlexTmp.TextMatrix(c, 0)) = (Trim("PT01")) Then
                 r = c
-                FlexTmp.RowCount = c - 1
+                FlexTmp.RowCount = c
                 Exit For
             End If
         Next
