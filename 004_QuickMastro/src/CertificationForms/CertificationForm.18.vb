@@ -868,6 +868,7 @@ Partial Friend Class CertificationForm
             progress.labeltop.Text = "Stampa di  "
             progress.labelfondo.Text = ""
             progress.Show()
+            Try
             ' This counts flexAnagrafica rows since the last file split, not pages.
             Dim rowsOnPage As Integer = 0
             ' Each row of flexAnagrafica is one worker, with the worker code in column 0.
@@ -1020,12 +1021,12 @@ Partial Friend Class CertificationForm
                     Else
                         'sesso
                         If OptionMaschio_Dipende.Checked Then
-                            sessoDipende = Chr(12) & Chr(330)
+                            sessoDipende = Chr(16) & Chr(12)
                         Else
-                            sessoDipende = Chr(12) & Chr(12)
+                            sessoDipende = Chr(16) & Chr(244)
                         End If
                         'data di nascita
-                        dataNascitaDipende = Mid(txtNatoIl_Dipende.Text, 1, 2) + Chr(12) & Chr(356) + Mid(txtNatoIl_Dipende.Text, 4, 2) + Chr(16) & Chr(12) + Mid(txtNatoIl_Dipende.Text, 7, 4)
+                        dataNascitaDipende = Mid(txtNatoIl_Dipende.Text, 1, 2) + Chr(16) & Chr(12) + Mid(txtNatoIl_Dipende.Text, 4, 2) + Chr(16) & Chr(12) + Mid(txtNatoIl_Dipende.Text, 7, 4)
                         'comune di nascita e provincia di nascita
                         comuneNascDipende = txtComuneNasc_Dipende.Text
                         provNascDipende = txtProvNasc_Dipende.Text
@@ -1049,7 +1050,7 @@ Partial Friend Class CertificationForm
                     indirizzoEstero = txtIndirizzoEstero.Text
                     codStatoEstero = txtCodStatoEstero.Text
                     'data
-                    dataAna = Mid(txtData_ANA.Text, 1, 2) + Chr(12) & Chr(356) + Mid(txtData_ANA.Text, 4, 2) + Chr(16) & Chr(12) + Mid(txtData_ANA.Text, 7, 4)
+                    dataAna = Mid(txtData_ANA.Text, 1, 2) + Chr(16) & Chr(12) + Mid(txtData_ANA.Text, 4, 2) + Chr(16) & Chr(12) + Mid(txtData_ANA.Text, 7, 4)
                     ' The agent's signature mark and both signature lines are filled only when
                     ' chkFirmaSostImposta is checked. Otherwise they are cleared for every worker.
                     If chkFirmaSostImposta.Checked Then
@@ -1313,7 +1314,9 @@ Partial Friend Class CertificationForm
             Next
             ' The dialog closes after every worker has been processed. Pages gathered since the
             ' last split are not saved here.
-            progress.Close()
+            Finally
+                progress.Close()
+            End Try
         End With
         ' This is still True here unless the cover page failed above.
         Return result
