@@ -221,7 +221,7 @@ Partial Friend Class CertificationForm
 
         End If
 
-        My.Forms.WorkerSelectionForm.Close()
+        frmSelez.Dispose()
         ' A cancelled dialog or a selection with no marked rows leaves the list empty, so nothing
         ' is processed.
         If lista <> "" Then GestioneLavorazioni(lista)
@@ -335,6 +335,7 @@ Partial Friend Class CertificationForm
         Dim frmBrowser As New QuickMastro.frm_ShowWebBrowser
         frmBrowser.SetURL(strSearch)
         frmBrowser.ShowDialog()
+        frmBrowser.Dispose()
 
     End Sub
 
