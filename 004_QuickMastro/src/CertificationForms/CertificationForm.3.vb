@@ -28,6 +28,11 @@ Partial Friend Class CertificationForm
         Me.txtIndirizzoEstero.Text = ""
         Me.txtCodStatoEstero.Text = ""
         Me.txtCodFiscale_Rapp_ANA.Text = ""
+        Me.txtFusioneComFiscalePre_Dipende.Text = ""
+        Me.txtFusioneComFiscalePost_Dipende.Text = ""
+        Me.chkNonResidShumacker.Checked = False
+        Me.chkFrontaliere.Checked = False
+        Me.chkLuogoAttinenza.Checked = False
 
     End Sub
 
