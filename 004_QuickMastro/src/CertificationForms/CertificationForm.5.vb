@@ -57,7 +57,7 @@ Partial Friend Class CertificationForm
 
         txtDenominazioneSostituto.Text = RagSociale
         txtCognome_DatLav.Text = RagSociale
-        txtCodFiscaleSosti.Text = UCase(Apollo.ApolloAPI.sx_GetString(59))
+        txtCodFiscaleSosti.Text = UCase(Apollo.ApolloAPI.sx_GetString(59).Trim)
         Me.txtCodFiscRichiede_CT.Text = txtCodFiscaleSosti.Text
         txtCodFisc_DatLav.Text = txtCodFiscaleSosti.Text
 
@@ -289,6 +289,8 @@ Partial Friend Class CertificationForm
         Dim Elaborato As Boolean = True
         If Val(txtAnnoCU.Text) < 2021 Then
             MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(352404) & txtAnnoCU.Text & Resources2.StringTable.GetString2(352424), vbInformation, Resources2.StringTable.GetString2(1720))
+            MDb_DATI210.Close()
+            Exit Sub
         Else
             Select Case Val(txtAnnoCU.Text)
                 ' Only the 2023 and 2024 writers return a result that can stop the export. The
@@ -309,6 +311,7 @@ Partial Friend Class CertificationForm
         End If
 
         If Not Elaborato Then
+            MDb_DATI210.Close()
             Exit Sub
         End If
 
