@@ -29,7 +29,9 @@ Partial Class CertificationForm
             ' see the same text.
             Call UppercaseAllFields()
 
+            On Error GoTo GestErr
             If ValidateInput() = False Then Exit Sub
+            On Error GoTo 0
 
 
             ' The grid is emptied down to one column. Each grid row then holds one whole record as
@@ -62,8 +64,8 @@ Partial Class CertificationForm
 
             CodFiscaleSoggContribGrid = Trim(UCase(Me.txtCodFisc_DatLav.Text))
 
-            ' Only the code from here down is covered by this handler. Errors raised during
-            ' validation or record building are not caught by it.
+            ' The code from here down and validation are covered by this handler. Errors raised
+            ' during record building are not caught by it.
             On Error GoTo GestErr
 
             Dim SaveFileDialog2 As New SaveFileDialog()
