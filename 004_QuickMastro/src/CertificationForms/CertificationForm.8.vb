@@ -28,6 +28,7 @@ Partial Friend Class CertificationForm
             Else
                 QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(354148) & valore & StringTable.GetString2(354212), MsgBoxStyle.Critical, StringTable.GetString2(2244))
                 _taxCodeText = Space(1900)
+                Exit Sub
             End If
         End With
         ' _rowCount is the progressive number written into this record's header, so it must be
