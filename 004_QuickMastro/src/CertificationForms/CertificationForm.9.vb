@@ -299,9 +299,9 @@ Namespace CertificationForms
 						End If
 					End If
 
-					' Val reads only a leading number. These text fields are therefore written
-					' only when they start with a non-zero number, and text that starts with
-					' letters reads as 0 and is left out.
+					' Val reads only a leading number. These text fields, apart from the two
+					' upper-cased codes, are therefore written only when they start with a
+					' non-zero number, and text that starts with letters reads as 0 and is left out.
 					ImportoDDD = importo19
 					If ImportoDDD <> "" And Val(ImportoDDD) <> 0 Then
 						Lavxyz = Lavxyz & Resources2.StringTable.GetString2(355572)
@@ -315,7 +315,7 @@ Namespace CertificationForms
 					End If
 
 					ImportoDDD = importo21
-					If ImportoDDD <> "" And Val(ImportoDDD) <> 0 Then
+					If ImportoDDD <> "" Then
 						Lavxyz = Lavxyz & Resources2.StringTable.GetString2(355612)
 						Lavxyz = Lavxyz & Mid(ImportoDDD & Space(16), 1, 16)
 					End If
@@ -327,7 +327,7 @@ Namespace CertificationForms
 					End If
 
 					ImportoDDD = importo23
-					If ImportoDDD <> "" And Val(ImportoDDD) <> 0 Then
+					If ImportoDDD <> "" Then
 						Lavxyz = Lavxyz & Resources2.StringTable.GetString2(355652)
 						Lavxyz = Lavxyz & Mid(ImportoDDD & Space(16), 1, 16)
 					End If
