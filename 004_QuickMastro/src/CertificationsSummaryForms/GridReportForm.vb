@@ -107,11 +107,10 @@ Friend Class GridReportForm
         ' The form is sized to the screen before filling, so the grid is already at its final size
         ' when rows are added.
         ResizeToScreen()
+        If _reportYear = "" Then _reportYear = Mid(CurrentDateTimeText, 7, 4)
         FillGrid(progress)
         progress.Close()
         progress = Nothing
-
-        If _reportYear = "" Then _reportYear = Mid(CurrentDateTimeText, 7, 4)
     End Sub
 
     Private Sub FillGrid(ByRef progress As ProgressForm)
@@ -222,8 +221,8 @@ Friend Class GridReportForm
         End With
 
         ' The first index is the column, 1 to 7, and column 0 is never used. The second is the
-        ' detail row, 0 to 1000. Rows are filled from 1, so an agent can have at most 1000
-        ' matching records before the index runs out of range.
+        ' detail row, starting at 0 to 1000. Rows are filled from 1, and the second bound grows
+        ' when an agent has more matching records.
         ReDim Matrix(7, 1000)
 
         With FGCertiAnnuali
@@ -370,6 +369,7 @@ Friend Class GridReportForm
                                 MsgBoxOverrides.MsgBox("Modifica in corso Impossibile il Conteggio Provvigioni" & Str(progressivo) & " non trovata",
                                        MsgBoxStyle.Critical, "QuickMastro")
                                 sx_CloseAll()
+                                .Visible = True
                                 Exit Sub
                             End If
 
@@ -403,6 +403,7 @@ Friend Class GridReportForm
                             End If
 
                             If matched = 1 Then
+                                If nRighe > UBound(Matrix, 2) Then ReDim Preserve Matrix(7, UBound(Matrix, 2) * 2)
                                 impProvv = hImpProvv
                                 imponibile = hImponibile
                                 ' Val gives Double, so these Object values add as Double before
