@@ -62,7 +62,7 @@ Partial Friend Class ChartOfAccountsForm
 		
 		If KeyCode = 38 Or KeyCode = 8 Or KeyCode = 16 Then
 			If Me.ActiveControl.TabIndex <= 0 Then
-				Me.ActiveControl.TabIndex = 8
+				If KeyCode = 38 Then Me.SelectNextControl(Me.ActiveControl, False, True, True, True)
 				KeyCode = 0
 			End If
 		Else
@@ -135,6 +135,7 @@ Partial Friend Class ChartOfAccountsForm
 		Dim x_riclassi As UC_FLEXGRID.UC_DataGridView = workRiclassi
 		' A -1 here closes every Apollo area and the form, skipping all later steps.
 		If ReportGrid2.ReportGridBuilder.ConfigureReportGrid(x_grid, x_indici, x_riclassi) = -1 Then
+			AppState.CurrentDateTimeText = x_databack
 			Call ApolloAPI.sx_CloseAll()
 			Close()
 			Exit Sub
@@ -224,6 +225,7 @@ Partial Friend Class ChartOfAccountsForm
 				If AppState.CurrentDescription = StringTable.GetString2(30560) Then .ShowDialog(Me)
 			End If
 			.Close()
+			.Dispose()
 		End With
 		
         ' If nothing updates AppState, the code comes back with the replacement above applied and
