@@ -27,8 +27,12 @@ Partial Friend Class ChartOfAccountsForm
     Private Sub OnConfirmClicked(ByVal p1 As System.Object, ByVal p2 As System.EventArgs) Handles cmdOK.Click
         Dim xx As String, xy As String
         Dim xd As Date
-        ' CType throws on text that is not a valid date, so an unparsable entry never reaches the
-        ' range check.
+        ' Text that is not a valid date is rejected with a warning before the CType conversion
+        ' and the range check.
+        If Not IsDate(txtDataReg.Text) Then
+            MsgBoxOverrides.MsgBox(StringTable.GetString2(374238), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
+            Exit Sub
+        End If
         xd = CType(txtDataReg.Text, Date)
         If xd < CType(AppState.CurrencyCode, Date) Or xd > CType(AppState.CurrencySymbol, Date) Then
             MsgBoxOverrides.MsgBox(StringTable.GetString2(374238), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
