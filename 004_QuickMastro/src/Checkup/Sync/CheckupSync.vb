@@ -85,6 +85,7 @@ Namespace Checkup.Sync
                     ModeRouting.ModeRouter.ApplyMode(cal2, modo, "")
                     If modo = 3 Then
                         Apollo.ApolloAPI.sx_CloseAll()
+                        frmStampeMastriCliente.Close()
                         Return 0
                     End If
                     Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting144)
@@ -185,6 +186,7 @@ Namespace Checkup.Sync
                             ' committed stay in the summary table.
                             If Not Apollo.ApolloAPI.sx_Seek(clicodice) Then
                                 Apollo.ApolloAPI.sx_CloseAll()
+                                frmStampeMastriCliente.Close()
                                 QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1178462) & clicodice & Resources2.StringTable.GetString2(1178582), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(53912))
                                 Return -1
                             End If
@@ -271,6 +273,7 @@ Namespace Checkup.Sync
                                         ' value as a finished run.
                                         If QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(386254) & XVal(r) & Resources2.StringTable.GetString2(386988) & clicodice, MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                                             Apollo.ApolloAPI.sx_CloseAll()
+                                            frmStampeMastriCliente.Close()
                                             Return 0
                                         End If
                                     End If
@@ -312,6 +315,7 @@ Namespace Checkup.Sync
                                             My.Forms.frmCheckup.FlexGrid.AddItem(Resources2.StringTable.GetString2(386254) & XVal(r) & Resources2.StringTable.GetString2(386988) & clicodice, -1)
                                             If QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(386254) & XVal(r) & Resources2.StringTable.GetString2(386988) & clicodice, MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                                                 Apollo.ApolloAPI.sx_CloseAll()
+                                                frmStampeMastriCliente.Close()
                                                 Return 0
                                             End If
                                         End If
@@ -331,13 +335,14 @@ Namespace Checkup.Sync
                             If Not Apollo.ApolloAPI.sx_Seek(scod_cadenzato & nanno) Then
                                 If cal2 > 16 Then
                                     Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
-                                    If Apollo.ApolloAPI.sx_Seek(scod_cadenzato) <> 0 Then
-                                        ' Here it is a hit in SecondaryArea that brings up the
+                                    If Apollo.ApolloAPI.sx_Seek(scod_cadenzato) = 0 Then
+                                        ' Here it is a miss in SecondaryArea that brings up the
                                         ' prompt. OK takes the name and coordinate from
                                         ' TertiaryPosition with blank fiscal fields, and Cancel
                                         ' ends the run with -1.
                                         If QuickMastro.MsgBoxOverrides.MsgBox((Resources2.StringTable.GetString2(1178656) & scod_cadenzato & Resources2.StringTable.GetString2(1178820)) + msg_coda, MsgBoxStyle.OkCancel, "") = MsgBoxResult.Cancel Then
                                             Apollo.ApolloAPI.sx_CloseAll()
+                                            frmStampeMastriCliente.Close()
                                             Return -1
                                         End If
                                         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
@@ -350,7 +355,7 @@ Namespace Checkup.Sync
                                         fendi_roma = Space(11)
                                         fendi_iva = Space(16)
                                     Else
-                                        ' Without a hit, the name and both fiscal fields come from
+                                        ' With a hit, the name and both fiscal fields come from
                                         ' SecondaryArea's current record, and the coordinate comes
                                         ' from TertiaryPosition.
                                         fendi_ragsoc = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31548))
@@ -370,6 +375,7 @@ Namespace Checkup.Sync
                                     Else
                                         QuickMastro.MsgBoxOverrides.MsgBox((Resources2.StringTable.GetString2(1178656) & scod_cadenzato & Resources2.StringTable.GetString2(1178820)) + msg_coda, MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
                                         Apollo.ApolloAPI.sx_CloseAll()
+                                        frmStampeMastriCliente.Close()
                                         Return -1
                                     End If
                                 End If
@@ -538,6 +544,7 @@ Namespace Checkup.Sync
                     ModeRouting.ModeRouter.ApplyMode(cal2, modo, "")
                     If modo = 3 Then
                         Apollo.ApolloAPI.sx_CloseAll()
+                        frmStampeMastriCliente.Close()
                         Return 0
                     End If
                     Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting144)
@@ -597,7 +604,7 @@ Namespace Checkup.Sync
                             End If
                             ' The sign depends only on the record's type character, so all nine
                             ' lines of a record share it. A match gives -1.
-                            If increm >= 21 Or increm = 16 Then
+                            If cal2 >= 21 Or cal2 = 16 Then
                                 If ctipo_det = Resources2.StringTable.GetString2(46) Then ben_tot = -1 Else ben_tot = 1
                             Else
                                 If ctipo_det = Resources2.StringTable.GetString2(64) Then ben_tot = -1 Else ben_tot = 1
@@ -633,6 +640,7 @@ Namespace Checkup.Sync
                                     ' this routine, so the message ends right after the code.
                                     If QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(386254) & XVal(r) & Resources2.StringTable.GetString2(386988) & clicodice, MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                                         Apollo.ApolloAPI.sx_CloseAll()
+                                        frmStampeMastriCliente.Close()
                                         Return 0
                                     End If
                                 End If
@@ -652,6 +660,7 @@ Namespace Checkup.Sync
                                 If Apollo.ApolloAPI.sx_Seek(scod_cadenzato) = 0 Then
                                     If QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1178656) & scod_cadenzato & Resources2.StringTable.GetString2(1178820) & clicodice, MsgBoxStyle.OkCancel, "") = MsgBoxResult.Cancel Then
                                         Apollo.ApolloAPI.sx_CloseAll()
+                                        frmStampeMastriCliente.Close()
                                         Return -1
                                     End If
                                     Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
@@ -673,6 +682,7 @@ Namespace Checkup.Sync
                                 Else
                                     QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1178656) & scod_cadenzato & Resources2.StringTable.GetString2(1178820) & clicodice, MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
                                     Apollo.ApolloAPI.sx_CloseAll()
+                                    frmStampeMastriCliente.Close()
                                     Return -1
                                 End If
                             End If
@@ -853,6 +863,7 @@ Namespace Checkup.Sync
                     If Not System.IO.File.Exists(percorso_file) Then
                         QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1180210) & percorso_file & Resources2.StringTable.GetString2(1180260) & anno_succ & Resources2.StringTable.GetString2(1180304) & anno_succ & Resources2.StringTable.GetString2(1180342), MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
                         Apollo.ApolloAPI.sx_CloseAll()
+                        frmStampeMastriCliente.Close()
                         ImportDataset = 0
                         Exit Function
                     End If
@@ -950,6 +961,7 @@ Namespace Checkup.Sync
                                 Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexThird)
                                 If Not Apollo.ApolloAPI.sx_Seek(clicodice) Then
                                     Apollo.ApolloAPI.sx_CloseAll()
+                                    frmStampeMastriCliente.Close()
                                     ' The grid row is added after CloseAll, because the grid is a
                                     ' form control and does not read the areas.
                                     My.Forms.frmCheckup.FlexGrid.AddItem(Resources2.StringTable.GetString2(1178462) & clicodice & Resources2.StringTable.GetString2(1178582), -1)
@@ -1006,6 +1018,7 @@ Namespace Checkup.Sync
                                         If iq = 0 Then
                                             If QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(386254) & XVal(r) & Resources2.StringTable.GetString2(386988) & clicodice, MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                                                 Apollo.ApolloAPI.sx_CloseAll()
+                                                frmStampeMastriCliente.Close()
                                                 ImportDataset = 0
                                                 Exit Function
                                             End If
@@ -1042,6 +1055,7 @@ Namespace Checkup.Sync
                                                 My.Forms.frmCheckup.FlexGrid.AddItem(Resources2.StringTable.GetString2(386254) & XVal(r) & Resources2.StringTable.GetString2(386988) & clicodice, -1)
                                                 If QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(386254) & XVal(r) & Resources2.StringTable.GetString2(386988) & clicodice, MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                                                     Apollo.ApolloAPI.sx_CloseAll()
+                                                    frmStampeMastriCliente.Close()
                                                     ImportDataset = 0
                                                     Exit Function
                                                 End If
@@ -1051,11 +1065,10 @@ Namespace Checkup.Sync
                                 End If
                             Next r
                         End If
-                        ' Unlike the line test at 789, only the first two codes are accepted here.
-                        ' A record whose customer has the third code gets its lines classified but
-                        ' adds nothing to the summary. Records outside the date range reach this
+                        ' This repeats the line test at 789, so a record is written here exactly
+                        ' when its lines were counted. Records outside the date range reach this
                         ' point with cq False from 739, which keeps them out as well.
-                        If (ndata_liq = Resources2.StringTable.GetString2(360) Or ndata_liq = Resources2.StringTable.GetString2(480)) And cq Then
+                        If (ndata_liq = Resources2.StringTable.GetString2(360) Or ndata_liq = Resources2.StringTable.GetString2(480) Or ndata_liq = Resources2.StringTable.GetString2(100) And bVal) And cq Then
                             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
                             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(46454)))
                             If Not Apollo.ApolloAPI.sx_Seek(scod_cadenzato & nanno) Then
@@ -1067,6 +1080,7 @@ Namespace Checkup.Sync
                                     If Apollo.ApolloAPI.sx_Seek(scod_cadenzato) = 0 Then
                                         If QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1178656) & scod_cadenzato & Resources2.StringTable.GetString2(1178820) & msg_coda, MsgBoxStyle.OkCancel, "") = MsgBoxResult.Cancel Then
                                             Apollo.ApolloAPI.sx_CloseAll()
+                                            frmStampeMastriCliente.Close()
                                             ImportDataset = -1
                                             Exit Function
                                         End If
@@ -1094,6 +1108,7 @@ Namespace Checkup.Sync
                                     Else
                                         QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1178656) & scod_cadenzato & Resources2.StringTable.GetString2(1178820) & msg_coda, MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
                                         Apollo.ApolloAPI.sx_CloseAll()
+                                        frmStampeMastriCliente.Close()
                                         ImportDataset = -1
                                         Exit Function
                                     End If
