@@ -55,10 +55,10 @@ Friend Class ChoiceDialogForm
         Dim PosX As Integer
         Dim Testo As String
 
-        ' Button widths are assigned above, before this line reads Button1.Width. NrPulsanti must
-        ' not be zero, or CInt throws. Example: 600 wide, 3 buttons of 97, gap 15: (615 - 336) / 3
-        ' = 93.
-        PosX = CInt((LarghezzaFrm + DistanzaClick - ((Button1.Width + DistanzaClick) * NrPulsanti)) / NrPulsanti)
+        ' Button widths are assigned above, before this line reads Button1.Width. The row of
+        ' buttons with a caption is centred in the client area.
+        Dim Visibili As Integer = {tButton1, tButton2, tButton3, tButton4, tButton5}.Count(Function(t) Trim(t) <> "")
+        PosX = CInt((Me.ClientSize.Width + DistanzaClick - ((Button1.Width + DistanzaClick) * Visibili)) / 2)
         Count = 0
         ' A blank or whitespace caption hides the button. Later visible buttons close up the gap,
         ' but each still reports its own fixed number.
@@ -149,8 +149,8 @@ Friend Class ChoiceDialogForm
     End Sub
     Private Sub ChoiceDialogForm_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
         If Not Owner Is Nothing Then
-            ' Uses only the owner's height, not its position, so this is a screen coordinate.
-            Me.Top = CInt((Owner.Height - Me.Height) / 3)
+            ' Placed relative to the owner's top, kept inside the owner's screen working area.
+            Me.Top = Math.Max(Screen.FromControl(Owner).WorkingArea.Top, Owner.Top + CInt((Owner.Height - Me.Height) / 3))
         End If
         If ThemeEnabled Then
             ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.ThemeMode, SessionState.AppState.ItemCount, False)
