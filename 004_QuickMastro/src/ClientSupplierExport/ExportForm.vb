@@ -26,6 +26,7 @@ Partial Friend Class ExportForm
     Public OutputPath As String
     '-----------------------------------------------------------
     Dim VerificaPiva As Boolean
+    Dim ChiusuraDaCodice As Boolean
     '--------------------------------------------------------------------------------------
     'Indica se il programma è stato lanciato direttamente (default) oppure per passo da 
     'ElencoOperazioniANonCorrispettivi
@@ -100,6 +101,7 @@ Partial Friend Class ExportForm
 
         Call BuildReportGrid(ExitCode)
 
+        ChiusuraDaCodice = True
         Close()
 
     End Sub
@@ -161,10 +163,14 @@ Partial Friend Class ExportForm
 
                 LaunchExport()
 
-                ' DefaultButton2 makes No the default, so Enter does not open the file.
-                Dim risq As MsgBoxResult = MsgBox("Esportazione elenco completata con successo." & vbNewLine & "Visualizzare file?", vbYesNo + MsgBoxStyle.DefaultButton2 + vbQuestion, "Messaggio")
-                If risq = MsgBoxResult.Yes Then
-                    AppHelpers.OpenFileExternally(OutputPath, "")
+                If Err.Number = 0 And ExitCode = 0 Then
+                    ' DefaultButton2 makes No the default, so Enter does not open the file.
+                    Dim risq As MsgBoxResult = MsgBox("Esportazione elenco completata con successo." & vbNewLine & "Visualizzare file?", vbYesNo + MsgBoxStyle.DefaultButton2 + vbQuestion, "Messaggio")
+                    If risq = MsgBoxResult.Yes Then
+                        AppHelpers.OpenFileExternally(OutputPath, "")
+                    End If
+                ElseIf Err.Number <> 0 Then
+                    MsgBox(Err.Description, MsgBoxStyle.Critical, "Messaggio")
                 End If
 
             End If
@@ -222,7 +228,9 @@ Partial Friend Class ExportForm
         Select Case UnloadMode
             ' Only closes started by the user set 27; other reasons leave ExitCode as it was.
             Case CloseReason.UserClosing
-                ExitCode = 27
+                If Not ChiusuraDaCodice Then
+                    ExitCode = 27
+                End If
         End Select
 
         e.Cancel = Cancel
@@ -416,7 +424,7 @@ Partial Friend Class ExportForm
             Dim Titolo As String
             Dim Intestazione As String
             Titolo = "CLIENTE "
-            If FornitoreCliente <> "C" Then
+            If Not chkClienti.Checked Then
                 Titolo = "FORNITORE"
             End If
             Intestazione = "Anagrafica " & Titolo & " - errori rilevati"
@@ -513,6 +521,7 @@ Partial Friend Class ExportForm
                         CodiceRif = ""
                         Note = ""
                         Nome = ""
+                        Email = ""
                     Else
                         PartitaIva = Trim(Apollo.ApolloAPI.sx_GetString("baa10innje")).Trim
                         Cognome = Trim(Apollo.ApolloAPI.sx_GetString("baa6nome").Trim)
@@ -708,9 +717,11 @@ Partial Friend Class ExportForm
         frmP.Close()
 
 
-        ' GetTempFileName creates a unique .tmp file; changing the extension gives a separate .xls
-        ' path, which the export then creates.
-        Filetmp = IO.Path.GetTempFileName.Replace(".tmp", ".xls")
+        ' GetTempFileName creates a unique .tmp file, which is removed; changing the extension
+        ' gives a separate .xls path, which the export then creates.
+        Dim FiletmpBase As String = IO.Path.GetTempFileName
+        IO.File.Delete(FiletmpBase)
+        Filetmp = FiletmpBase.Replace(".tmp", ".xls")
 
         ExcelExport.ExportGridToFile(Filetmp, GrigliaReport, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, 0, "", False, -1, 0)
 
@@ -1118,9 +1129,9 @@ Partial Friend Class ExportForm
                                 TitoloGruppo = "FORNITORI"
                             End If
                             Intestazione = "ELENCO " & TitoloGruppo & ":"
-                            Intestazione = Intestazione + vbTab + "Chiave" + vbTab + "Codice" + vbTab + "Tipo soggetto" + vbTab + "Partita IVA" + vbTab + "Codice fiscale" + vbTab + "Cognome" + vbTab + "Nome" + vbTab + "bapec" + vbTab + "bafax" + vbTab + "Indirizzo"
-                            Intestazione = Intestazione + vbTab + "CAP" + vbTab + "Localita" + vbTab + "fordestwebF" + vbTab + "forcap" + vbTab + "formail"
-                            Intestazione = Intestazione + vbTab + "Nazione" + vbTab + "Telefono" + vbTab + "Cellulare" + vbTab + "Cod. destinatario" + vbTab + "IBAN" + vbTab + "PEC" + vbTab + "Fax" + vbTab + "Note" + vbTab + "Email"
+                            Intestazione = Intestazione + vbTab + "Chiave" + vbTab + "Codice" + vbTab + "Tipo soggetto" + vbTab + "Partita IVA" + vbTab + "Codice fiscale" + vbTab + "Cognome" + vbTab + "Nome" + vbTab + "Indirizzo"
+                            Intestazione = Intestazione + vbTab + "CAP" + vbTab + "Localita" + vbTab + "Nazione" + vbTab + "Telefono" + vbTab + "Cellulare" + vbTab + "Cod. destinatario"
+                            Intestazione = Intestazione + vbTab + "IBAN" + vbTab + "PEC" + vbTab + "Fax" + vbTab + "Note" + vbTab + "forcodinter" + vbTab + "fordiinter" + vbTab + "fordestwebF" + vbTab + "forcap" + vbTab + "Email"
                             Intestazione = Intestazione + vbTab + "Indirizzi"
                             RigheFatt.Add(Intestazione)
                             RigheFatt.Add("----------")
@@ -1199,6 +1210,7 @@ Partial Friend Class ExportForm
         Exit Sub
 
 ERRORNONPREVISTOesplosione1:
+        Esito = 1
         MsgBox(Err.Description, MsgBoxStyle.Critical, "Messaggio")
 
         ' After the message, execution continues with the statement after the failing one, so the
