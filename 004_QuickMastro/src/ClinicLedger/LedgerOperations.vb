@@ -915,7 +915,7 @@ Namespace ClinicLedger
                                     If AppState.IsInventoryTracked And Apollo.ApolloAPI.sx_FieldCount() >= 34 Then
                                         Apollo.ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
                                         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(318414)))
-                                        If Apollo.ApolloAPI.sx_Seek(patientCode) = 0 And doctorShare <> 0 Then
+                                        If Apollo.ApolloAPI.sx_Seek(patientCode) = 0 Then
                                             '# Messaggio di Warning: da verificare anagrafica prestazioni e assenza medici
                                             My.Forms.frmCheckup.FlexGrid.AddItem(StringTable.GetString2(1280300) & patientName & StringTable.GetString2(657526) & doctorId & StringTable.GetString2(1280322), -1)
                                         End If
@@ -2269,7 +2269,7 @@ Namespace ClinicLedger
                             ' Rows outside 2 to 5 keep their 490670 field as it was.
                             If statusCode >= 2 And statusCode <= 5 Then
                                 totalAmount = 0
-                                For lineIndex = 0 To 8
+                                For lineIndex = 1 To 9
                                     Apollo.ApolloAPI.sx_Select(CShort(workArea))
                                     fieldName = StringTable.GetString2(134930) & Trim(Str(lineIndex))
                                     lineText = Apollo.ApolloAPI.sx_GetString(fieldName)
