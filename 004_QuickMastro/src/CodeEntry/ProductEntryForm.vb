@@ -55,6 +55,7 @@ Friend Class ProductEntryForm
         ' message is shown.
         If Data.BatchRunner.RunSecondaryBatch2("", True) Then
             sx_SetOrder(sx_TagArea("FAffe01"))
+            Try
             For i = 1 To mNumColli
                 ' A code already in the index stops the batch. Units committed on earlier passes
                 ' stay stored, which is why the closing message asks the user to check what was
@@ -90,14 +91,14 @@ Friend Class ProductEntryForm
                     Dim mm As Match = reg.Match(mMatricolaMag)
                     If mm.Success Then
                         Dim strNumberMatch As String
-                        strNumberMatch = mm.Value
+                        strNumberMatch = mm.Groups(1).Value
                         Dim A As Long = Long.Parse(strNumberMatch)
                         Do
                             A = A + 1
                             ' The loop keeps advancing the number until sx_Seek finds no record
                             ' with the new code, so the next unit never reuses a code that is
                             ' already stored.
-                            mMatricolaMag = reg.Replace(mMatricolaMag, A.ToString("####"), 1)
+                            mMatricolaMag = mMatricolaMag.Substring(0, mm.Groups(1).Index) & A.ToString(New String("0"c, strNumberMatch.Length))
 
                             If sx_Seek(mMatricolaMag) = 0 Then
                                 Exit Do
@@ -110,7 +111,9 @@ Friend Class ProductEntryForm
                     End If
                 End If
             Next i
+            Finally
             sx_Close()
+            End Try
             ' After the batch, the box shows the next code the loop reached, so a following batch
             ' continues from there.
             txtCodMatricola.Text = mMatricolaMag
@@ -157,7 +160,7 @@ Friend Class ProductEntryForm
         If pCodArt <> "" Then
             Data.BatchRunner.RunSecondaryBatch2("", True)
             sx_SetOrder(sx_TagArea("FAff01"))
-            sx_SetFilter("CODART ='" & pCodArt & "'")
+            sx_SetFilter("CODART =" & FilterLiteral(pCodArt))
             sx_GoBottom()
             ' The newest code is taken from the last record that matches the article filter.
             If sx_Eof() = 0 Then
@@ -171,11 +174,22 @@ Friend Class ProductEntryForm
             End If
 
             If Trim(pCodArt) = Trim(mCodArt) Then
-                ' Val reads only the leading digits, and Str puts a space in front of non-negative
-                ' numbers. For example, "00123" becomes " 124".
-                GetNextRegistrationCode = Str(Val(mNumero) + 1)
+                ' The trailing digits are incremented keeping the prefix and the width, so "00123"
+                ' becomes "00124". Without trailing digits, Val and Str give a number with a leading space.
+                Dim mDigits As Match = Regex.Match(mNumero, "[0-9]+$")
+                If mDigits.Success Then
+                    GetNextRegistrationCode = mNumero.Substring(0, mDigits.Index) & (Long.Parse(mDigits.Value) + 1).ToString(New String("0"c, mDigits.Length))
+                Else
+                    GetNextRegistrationCode = Str(Val(mNumero) + 1)
+                End If
             End If
         End If
+    End Function
+
+    Private Function FilterLiteral(pValue As String) As String
+        If Not pValue.Contains("'") Then Return "'" & pValue & "'"
+        If Not pValue.Contains("""") Then Return """" & pValue & """"
+        Return "[" & pValue & "]"
     End Function
 
     Private Sub SelectArticle()
@@ -256,6 +270,9 @@ Friend Class ProductEntryForm
 	
 	
 	Private Sub Form_Shown(sender As System.Object, e As System.EventArgs) Handles MyBase.Shown
+        txtCodArticolo.Text = _initialCode
+        txtCodMatricola.Text = GetNextRegistrationCode(_initialCode)
+        txtUM.Text = _initialUnit
         txtCodArticolo.Focus()
 	End Sub
 	
