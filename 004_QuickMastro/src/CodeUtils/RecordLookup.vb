@@ -72,7 +72,7 @@ Module RecordLookup
                 Else
                     ' On this path mcodice keeps its incoming value and mragsoc stays empty.
                     MsgBoxOverrides.MsgBox("Attenzione Mastro " & Mid(mmastro, 1, 3) & " inesistente", MsgBoxStyle.Exclamation, "Errore")
-                    sx_Select(BatchRunner.SecondaryPosition) : sx_Close()
+                    If qOpen = True Then sx_Select(BatchRunner.SecondaryPosition) : sx_Close()
                     sx_Select(BatchRunner.TertiaryPosition)
                     Exit Sub
                 End If
@@ -379,9 +379,6 @@ Module RecordLookup
                 mtipodescrizione = sx_GetString(PIACONTIPODESCRIZIONE)
                 mcausalecontrpart = sx_GetString(PIACONCAUSALECONTR)
                 mserialefiscale = sx_GetString(StringTable.GetString2(127584))
-                ' Read from the account record while the tertiary area is selected, before the
-                ' group lookup.
-                mnumeroconto = sx_GetDouble(MASNUMMAX)
 
                 sx_Select(BatchRunner.SecondaryPosition)
                 sx_Seek(Mid(mmastro, 1, 3))
@@ -392,6 +389,8 @@ Module RecordLookup
                     Exit Sub
                 Else
                     mnumconto = sx_GetString(MASNUM).Trim
+                    ' Read from the group record while the secondary area is selected.
+                    mnumeroconto = sx_GetDouble(MASNUMMAX)
                 End If
 
                 sx_Select(BatchRunner.TertiaryPosition)
@@ -497,8 +496,9 @@ Module RecordLookup
 
 
                 If (arstr.Length = 4 Or arstr.Length = 5) And rRecCount = 1 Then
-                    ' Five slots, of which only the first four are filled here.
+                    ' Five slots; the fifth is filled only when the memo has five parts.
                     ReDim aParam(4)
+                    If arstr.Length = 5 Then aParam(4) = arstr(4).Trim
                     aParam(0) = arstr(0).Trim
                     aParam(1) = arstr(1).Trim
                     aParam(2) = arstr(2).Trim
