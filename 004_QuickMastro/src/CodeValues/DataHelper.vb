@@ -44,8 +44,10 @@ Module DataHelper
             Dim risposta As String
             Try
                 proces = Process.Start(startInfo)
-                risposta = proces.StandardOutput.ReadToEnd()
-                proces.WaitForExit()
+                Using proces
+                    risposta = proces.StandardOutput.ReadToEnd()
+                    proces.WaitForExit()
+                End Using
 
                 ant = Today.ToString(Resources2.StringTable.GetString2(98066))
                 SessionState.AppState.IsReady = True
