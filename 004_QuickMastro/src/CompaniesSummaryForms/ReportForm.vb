@@ -231,6 +231,7 @@ Partial Friend Class ReportForm
 		'____________________________________________________________
 		For Each Value In pvtWork_List
 
+            Cont = Cont + 1
             CSTDET = CInt(Int(Cont / NtProg * 20))
             ' The step is kept at 1 or more.
             If CSTDET < 1 Then CSTDET = 1
@@ -380,6 +381,7 @@ Partial Friend Class ReportForm
                         xDescrGruppo = StringTable.GetString2(674362) & AppState.ClientNote
                     End If
                     If codiceGruppo <> codiceGruppoPrec And codiceGruppoPrec <> "" Then xTipoRiga = StringTable.GetString2(674384)
+                    codiceGruppoPrec = codiceGruppo
                     .AddItem(CStr(xTipoRiga + StringTable.GetString2(11550) + xCodCapitolo + StringTable.GetString2(11550) + xDescrGruppo + StringTable.GetString2(11550) + _
                         sImpDic + StringTable.GetString2(11550) + sPrevDic + StringTable.GetString2(11550) + sImpDic88 + StringTable.GetString2(11550) + ""), -1)
                 End With
