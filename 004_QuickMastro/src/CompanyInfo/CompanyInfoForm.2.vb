@@ -116,6 +116,10 @@ Namespace CompanyInfo
 
             ''PERSONE IMPIEGATE GRUPPO IMPIEGATI
             Apollo.ApolloAPI.sx_Go(3)
+            If Apollo.ApolloAPI.sx_Eof() <> 0 Then
+                Apollo.ApolloAPI.sx_AppendBlank()
+                Apollo.ApolloAPI.sx_Go(3)
+            End If
             ' Row 3 holds employees and workers, the other-services fee and the txtCompensoSindaci
             ' value.
             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415368), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Mid(xImpiegati, 1, 10) & Mid(xOperai, 1, 10)))
@@ -124,12 +128,20 @@ Namespace CompanyInfo
 
             ''ALTRI DIPENDENTI 
             Apollo.ApolloAPI.sx_Go(4)
+            If Apollo.ApolloAPI.sx_Eof() <> 0 Then
+                Apollo.ApolloAPI.sx_AppendBlank()
+                Apollo.ApolloAPI.sx_Go(4)
+            End If
             ' Row 4 holds the other-staff count on its own and the consultancy fee.
             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415368), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Mid(xAltriDip, 1, 10)))
             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415350), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(xServConsul))
 
             ''ALTRI SERVIZI DIVERSI DALLA REVISIONE
             Apollo.ApolloAPI.sx_Go(5)
+            If Apollo.ApolloAPI.sx_Eof() <> 0 Then
+                Apollo.ApolloAPI.sx_AppendBlank()
+                Apollo.ApolloAPI.sx_Go(5)
+            End If
             ' Row 5 holds only the non-audit services fee.
             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(415350), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(xAltriServDiv))
 
