@@ -180,6 +180,11 @@ Namespace ControlTheming
                         grid.AddItem(StringTable.GetString2(1326000) & recordKey & StringTable.GetString2(1326074) & dateToFormatted & StringTable.GetString2(538430) & description & StringTable.GetString2(1326120) & mainCode & StringTable.GetString2(1326150) & Str(mainAmount) & StringTable.GetString2(1326172), -1)
                         MsgBoxOverrides.MsgBox(StringTable.GetString2(1279852) & recordKey & StringTable.GetString2(1279948), MsgBoxStyle.Critical, "")
                         errorFlag = StringTable.GetString2(106)
+                        archiveType = ""
+                        archiveIndex = tableNumber - AppState.HeaderRowHeight
+                        archiveDateFrom = dateFrom
+                        archiveDateTo = dateTo
+                        archiveDateToFormatted = dateToFormatted
                     Else
                         archiveType = ApolloAPI.sx_GetString(StringTable.GetString2(134900))
                         archiveTotal = ApolloAPI.sx_GetString(StringTable.GetString2(134958))
@@ -219,7 +224,7 @@ Namespace ControlTheming
                                 ' lock field is blank. Otherwise it is only listed.
                                 If Trim(archiveType) <> StringTable.GetString2(132856) And Trim(lockText) = "" Then errorFlag = StringTable.GetString2(106)
                             Else
-                                grid.AddItem(StringTable.GetString2(1326430) & dateToFormatted & StringTable.GetString2(1326490) & archiveDateToFormatted & StringTable.GetString2(1326570) & monthValue & StringTable.GetString2(1326596) & recordKey, -1)
+                                grid.AddItem(StringTable.GetString2(1326430) & dateToFormatted & StringTable.GetString2(1326490) & archiveDateToFormatted & StringTable.GetString2(1326570) & sourceMonth & StringTable.GetString2(1326596) & recordKey, -1)
                             End If
                         End If
                     End If
@@ -272,6 +277,7 @@ Namespace ControlTheming
                             lastCode = AmountFormatter.IncrementWithLimits(lastCode)
                             If lastCode = StringTable.GetString2(30804) Then
                                 ApolloAPI.sx_CloseAll()
+                                progress.Close()
                                 Return result
                             End If
                             ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
@@ -289,6 +295,7 @@ Namespace ControlTheming
                                 ' remaining tables and both cleanup passes.
                                 If MsgBoxOverrides.MsgBox(StringTable.GetString2(1327032) & AmountFormatter.NormalizeTextSafe(recordKey) & StringTable.GetString2(489566) & documentNumber, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.No Then
                                     ApolloAPI.sx_CloseAll()
+                                    progress.Close()
                                     Return result
                                 End If
                             End If
