@@ -266,6 +266,7 @@ Partial Friend Class ImportForm
             elencoParziali.ShowDialog()
 
             If elencoParziali.ExitCode = 27 Then
+                elencoParziali.Dispose()
                 Me.Hide() : Exit Sub
             Else
                 ' False converts to 0, so any value other than 27 marks a completed partial
@@ -275,6 +276,7 @@ Partial Friend Class ImportForm
                 SelectedSeries = elencoParziali.SourceTag
                 ' *** 999167
                 LoadedRowCount = elencoParziali.CopyRowsOut(LoadedCodes, LoadedAmounts, LoadedQuantities)
+                elencoParziali.Dispose()
                 Me.Hide()
             End If
 
