@@ -1,0 +1,52 @@
+' Issue 37 (group D): the VAT register's send tick and the article save, run through the program's own code.
+<Collection("AppState")>
+Public Class Issue37_DTests
+
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+    End Sub
+
+    ' A new company folder whose tables the program's table names point at.
+    Private Shared Function NewCompany() As String
+        Apollo.ApolloAPI.sx_CloseAll()
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "h004t37" & Guid.NewGuid().ToString("N")) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(dir)
+        SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
+        FileServices.FileSetup.rll_setfile()
+        Return dir
+    End Function
+
+    ' In the invoice-statement register (PROSPETF) a click that ticks the send column (".", then "X")
+    ' stores "1" in the invoice's PRINVMAK, whose sigla field is padded as the table keeps it.
+    <Fact>
+    Public Sub RegisterSendTickIsStored()
+        Dim dir = NewCompany()
+        Apollo.ApolloAPI.sx_Use(SessionState.AppState.ReportExtraColumnAD, "T37", 0, 3)
+        Apollo.ApolloAPI.sx_AppendBlank()
+        Apollo.ApolloAPI.sx_Replace("NUM", 1024, "00012")
+        Apollo.ApolloAPI.sx_Replace("PRSIGLA", 1024, "AB   ")
+        Apollo.ApolloAPI.sx_Replace("PRCONTO", 1024, "1000001")
+        Apollo.ApolloAPI.sx_Replace("PRINVMAK", 1024, "0")
+        Apollo.ApolloAPI.sx_IndexTag(0, Resources2.StringTable.GetString2(30350), "NUM")
+        Apollo.ApolloAPI.sx_Commit() : Apollo.ApolloAPI.sx_Close()
+        Dim t = GetType(App.VatRegister.InvoiceExportForm), flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Try
+            Using f As New App.VatRegister.InvoiceExportForm
+                t.GetField("ActionMode", flags).SetValue(f, "PROSPETF")
+                t.GetField("ValueColumnIndex", flags).SetValue(f, CShort(5))
+                With f.gridRegIVA
+                    .RowCount = 0 : .ColumnCount = 6
+                    .AddItem("", -1) : .AddItem("", -1)
+                    .TextMatrix(0, 1) = "AB" : .TextMatrix(0, 2) = "1000001" : .TextMatrix(0, 4) = "00012" : .TextMatrix(0, 5) = "."
+                End With
+                t.GetMethod("GridCellClick", flags).Invoke(f, {f.gridRegIVA, New Windows.Forms.DataGridViewCellEventArgs(5, 0)})
+                Assert.Equal("X", f.gridRegIVA.TextMatrix(0, 5))
+            End Using
+            Apollo.ApolloAPI.sx_Use(SessionState.AppState.ReportExtraColumnAD, "T37", 0, 3)
+            Assert.Equal("1", Apollo.ApolloAPI.sx_GetString("PRINVMAK"))
+        Finally
+            Apollo.ApolloAPI.sx_CloseAll()
+            IO.Directory.Delete(dir, True)
+        End Try
+    End Sub
+End Class
