@@ -238,7 +238,7 @@ Partial Friend Class ArticleSearchForm
 
             If Riga > 0 Then
 
-                CodArtStart = FlexConti.TextMatrix(Riga, 0)
+                CodArtStart = FlexConti.TextMatrix(Riga, 1)
 
 
                 ' This flag blocks re-entry, because FillGridRows and the Row and TopRow changes
@@ -257,7 +257,7 @@ Partial Friend Class ArticleSearchForm
                     If _gridMode = 2 Then
                         Newfind = FlexConti.FindRow(CodArtStart, 0, 9, False, False)
                     Else
-                        Newfind = FlexConti.FindRow(CodArtStart, 0, 0, False, False)
+                        Newfind = FlexConti.FindRow(CodArtStart, 0, 1, False, False)
                     End If
 
                     If Newfind > 1 Then FlexConti.Row = Newfind
