@@ -464,6 +464,8 @@ Friend Class BankLookupForm
         ' grid changes below cannot start scroll loads. It must be False again on every way out,
         ' or paging stops.
         isRefreshing = True
+        reachedTop = False
+        reachedBottom = False
         'PER PRIMA COSA RIMUOVO TUTTO DALLA GRIGLIA
         FlexConti.RowCount = 0
         SelectedCode = StringTable.GetString2(30560)
