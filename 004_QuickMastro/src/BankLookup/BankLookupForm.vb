@@ -111,7 +111,7 @@ Partial Friend Class BankLookupForm
 
     ''' <summary>
     ''' Loads the current row's record into the entry panel and keeps its key in _editKey, which
-    ''' makes SaveBank replace that record. Rows below 1 are refused. If the key is not found, the
+    ''' makes SaveBank replace that record. Rows below 0 are refused. If the key is not found, the
     ''' panel opens empty but _editKey stays set.
     ''' </summary>
     Private Sub EditSelectedBank()
@@ -124,7 +124,7 @@ Partial Friend Class BankLookupForm
         Me.txtCAPBanca.Text = ""
 
         Dim H As Integer = Me.FlexConti.CurrentCell.RowIndex
-        If H >= 1 Then
+        If H >= 0 Then
             'lettura informazioni
             _editKey = Me.FlexConti.TextMatrix(H, 0) 'Tag
 
@@ -156,7 +156,7 @@ Partial Friend Class BankLookupForm
         Dim varAppo As String
 
         H = Me.FlexConti.Row
-        If H >= 1 Then
+        If H >= 0 Then
             If MsgBoxOverrides.MsgBox("Attenzione Sei sicuro di voler eliminare la Causale " & Me.FlexConti.TextMatrix(H, 1), MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, MasterNew.Messaggio) = MsgBoxResult.Yes Then
 
                 varAppo = Me.FlexConti.TextMatrix(H, 0)
