@@ -40,4 +40,26 @@ Public Class Issue37_BTests
         Assert.Equal({"1001", "VRDLGI75B02F205X"}, {f.flexANN.TextMatrix(1, 2), f.flexANN.TextMatrix(2, 3)})
         f.Dispose()
     End Sub
+
+    ' LoadEntries (form start): a source table of 1001 entries with a reference loads them all.
+    <Fact>
+    Public Sub MoreThanAThousandEntriesLoad()
+        Apollo.ApolloAPI.sx_CloseAll()
+        SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
+        FileServices.FileSetup.rll_setfile()
+        Apollo.ApolloAPI.sx_Use(SessionState.AppState.ReportDateColumn, "T37", 0, 3)
+        For i = 1 To 1001
+            Apollo.ApolloAPI.sx_AppendBlank()
+            Apollo.ApolloAPI.sx_Replace("DPRIF", 1024, CStr(i))
+        Next
+        Apollo.ApolloAPI.sx_Commit() : Apollo.ApolloAPI.sx_Close()
+        Dim f As New App.Forms.FiscalRepresentative.ContributorForm
+        Try
+            GetType(App.Forms.FiscalRepresentative.ContributorForm).GetMethod("LoadEntries", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+            Assert.Equal(1001, GetType(App.Forms.FiscalRepresentative.ContributorForm).GetField("_dataRowCount", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+        Finally
+            f.Dispose()
+            Apollo.ApolloAPI.sx_CloseAll()
+        End Try
+    End Sub
 End Class
