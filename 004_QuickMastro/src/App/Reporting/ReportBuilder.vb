@@ -850,6 +850,7 @@ uscita:
                             If progressPercent > 100 Then progressPercent = 100
                             If lastPercent <> progressPercent Then
                                 With ceilingForm
+                                    .ProgressBar.Value = CInt(progressPercent * .ProgressBar.Maximum / 100)
                                     .labeltop.Text = StringTable.GetString2(1263592) & Mid(periodLabel & Space(7), 4, 7)
                                     .labelfondo.Text = Str(Int(.ProgressBar.Value / .ProgressBar.Maximum * 100)) & StringTable.GetString2(118050)
                                     lastPercent = progressPercent
@@ -1375,7 +1376,8 @@ uscita:
                 Loop
             End With
 
-            ' The tab view is restored only here; the jumps to uscita skip this step.
+uscita:
+            ' The tab view is restored here, also after the jumps to uscita.
             If showProgress Then
                 With ceilingForm
                     .labeltop.Visible = False
@@ -1384,7 +1386,6 @@ uscita:
                     .SSTabPlafond.Visible = True
                 End With
             End If
-uscita:
             Return result
         End Function
     End Module
