@@ -115,6 +115,7 @@ Namespace App.Receipts
                             page0.SetResolution(risoluzione, risoluzione)
 
                             img.Add(page0)
+                            If graph IsNot Nothing Then graph.Dispose()
                             graph = Graphics.FromImage(img(riga))
                             graph.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.HighQuality
                             graph.TextRenderingHint = System.Drawing.Text.TextRenderingHint.ClearTypeGridFit
@@ -161,7 +162,8 @@ Namespace App.Receipts
 
                             ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                             If Not ApolloAPI.sx_Seek(codCli) Then
-                                If Resources2.StringTable.GetString2(127722) <> Trim(msgCodice) Then QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(207642) & msgDescrizione & msgCodice, MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
+                                If Resources2.StringTable.GetString2(127722) <> Trim(codCli) Then QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(207642) & codCli, MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
+                                cliRagSoc = ""
                                 cliCampo1 = ""
                                 cliCampo2 = ""
                                 cliCampo3 = ""
@@ -324,6 +326,7 @@ Namespace App.Receipts
                         page1.SetResolution(risoluzione, risoluzione)
                         img.Add(page1)
                         ' Disegna su nuova pagina
+                        If graph IsNot Nothing Then graph.Dispose()
                         graph = Graphics.FromImage(img(riga))
                         graph.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.HighQuality
                         graph.TextRenderingHint = System.Drawing.Text.TextRenderingHint.ClearTypeGridFit
@@ -374,6 +377,11 @@ Namespace App.Receipts
                 ' ShowDialog returns only after the preview is dismissed, so the form is closed
                 ' here in both branches.
                 anteprima.Close()
+                anteprima.Dispose()
+                If graph IsNot Nothing Then graph.Dispose()
+                For Each page As Bitmap In img
+                    page.Dispose()
+                Next
             End If
         End Sub
 
