@@ -1,0 +1,52 @@
+Imports System.IO
+Imports Apollo.ApolloAPI
+Imports Resources2.StringTable
+Imports SessionState
+
+' Issue 37 (group C): the VAT code table's use check, run through the program's own code.
+<Collection("AppState")>
+Public Class Issue37_CTests
+
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+    End Sub
+
+    ' Deleting a VAT code (VatRateForm cmdDelete) first counts its uses in the nine movement files
+    ' (CountMatchingRecords): a use in the first record of the second file counts, whatever the
+    ' first file holds.
+    <Fact>
+    Public Sub VatCodeUseIsCountedInTheFirstRecordOfEveryFile()
+        Dim d As String = Path.Combine(Path.GetTempPath(), "i37c" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(d)
+        Dim saved = {AppState.CurrencyCode, AppState.CurrencySymbol, AppState.ReportNotesText, AppState.ReportSequenceColumn, AppState.ReportIdColumn, AppState.ReportNoteColumn,
+                     AppState.ReportTypeColumn, AppState.ReportCategoryColumn, AppState.ReportBranchColumn, AppState.ReportSectionColumn, AppState.ReportRegionColumn, AppState.ReportOwnerColumn}
+        AppState.CurrencyCode = "01/01/2024" : AppState.CurrencySymbol = "31/12/2024" : AppState.ReportNotesText = Path.Combine(d, "NT")
+        AppState.ReportSequenceColumn = Path.Combine(d, "F16") : AppState.ReportIdColumn = Path.Combine(d, "F17")
+        AppState.ReportNoteColumn = Path.Combine(d, "F18") : AppState.ReportTypeColumn = Path.Combine(d, "F19")
+        AppState.ReportCategoryColumn = Path.Combine(d, "F20") : AppState.ReportBranchColumn = Path.Combine(d, "F21")
+        AppState.ReportSectionColumn = Path.Combine(d, "F22") : AppState.ReportRegionColumn = Path.Combine(d, "F23")
+        AppState.ReportOwnerColumn = Path.Combine(d, "F24")
+        For n = 16 To 24
+            sx_Use(Path.Combine(d, "F" & n), "", 2, 3)
+            If n <= 17 Then
+                sx_AppendBlank()
+                sx_Replace(GetString2(134882), 1024, "15032024")
+                sx_Replace(GetString2(135162) & "1", 1024, If(n = 16, "10", "22"))
+                sx_Commit()
+            End If
+            sx_Close()
+        Next
+        Try
+            Using f As New App.VatDetails.VatRateForm()
+                Dim count = GetType(App.VatDetails.VatRateForm).GetMethod("CountMatchingRecords", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {"22"})
+                Assert.Equal(1L, count)
+            End Using
+        Finally
+            sx_CloseAll()
+            AppState.CurrencyCode = saved(0) : AppState.CurrencySymbol = saved(1) : AppState.ReportNotesText = saved(2) : AppState.ReportSequenceColumn = saved(3)
+            AppState.ReportIdColumn = saved(4) : AppState.ReportNoteColumn = saved(5) : AppState.ReportTypeColumn = saved(6) : AppState.ReportCategoryColumn = saved(7)
+            AppState.ReportBranchColumn = saved(8) : AppState.ReportSectionColumn = saved(9) : AppState.ReportRegionColumn = saved(10) : AppState.ReportOwnerColumn = saved(11)
+            Directory.Delete(d, True)
+        End Try
+    End Sub
+End Class
