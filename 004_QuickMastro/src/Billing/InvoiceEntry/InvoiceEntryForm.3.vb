@@ -12,7 +12,7 @@ Namespace Billing.InvoiceEntry
 Partial Friend Class InvoiceEntryForm
     Inherits Form
 
-    Private InvoiceLines() As RecordExporter.StringLayoutTwo
+    Private InvoiceLines(999) As RecordExporter.StringLayoutTwo
 
     Private Sub SaveInvoices(ByRef a As Integer)
         Dim z As Integer = 0
