@@ -1628,7 +1628,8 @@ Partial Public Class UC_DataGridView
         Dim curColumn As DataGridViewColumn = Columns(iCol)
         ' Auto-size is turned off first, so the width set here is not recomputed.
         curColumn.AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-        curColumn.Width = iSize
+        If iSize < curColumn.MinimumWidth Then curColumn.MinimumWidth = Math.Max(iSize, 2)
+        curColumn.Width = Math.Max(iSize, curColumn.MinimumWidth)
     End Sub
     ''' <summary>
     ''' Moves CurrentCell only. The Row and Col cursor stay as they were; OldRow and OldCol take
