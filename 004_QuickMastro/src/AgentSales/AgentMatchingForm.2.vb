@@ -214,32 +214,27 @@ Partial Friend Class AgentMatchingForm
                     ' again.
                     If Mid(NoteRiga, 1, 13) <> StringTable.GetString2(97962) Or Tipo = StringTable.GetString2(188614) Then
                         Call sx_Select(BatchRunner.ThirdCursor2)
+                        ' A customer that is not found leaves the document untouched.
+                        Indirizzo = ""
                         If sx_Seek(Chiave) Then
                             ' Only the 7-character agent code is copied into the document. A
                             ' customer with a blank code leaves the document untouched.
                             Indirizzo = Mid(sx_GetString(StringTable.GetString2(188290)), 1, 7)
-                            Select Case i
-                                ' Seeking the customer moved the cursor to DBaziende, so the
-                                ' document table for this pass is selected again before the
-                                ' Replace, or the stamp would be written to the customer record.
-                                Case 1 : Call sx_Select(BatchRunner.QuaternaryBatchIndex)
-                                Case 2 : Call sx_Select(BatchRunner.SecondaryCursor3)
-                                Case 3 : Call sx_Select(BatchRunner.Setting70)
-                                Case 4 : Call sx_Select(BatchRunner.QuinaryCursor)
-                            End Select
-                            If Trim(Indirizzo) <> "" Then
-                                Dati = StringTable.GetString2(88116) & Indirizzo
-                                Call sx_Replace(StringTable.GetString2(91320), 1024, ByteConverter.ToDefaultBytes(Dati))
-                                ' Each stamped row is committed on its own.
-                                Call sx_Commit()
-                            End If
-                        Else
-                            Select Case i
-                                Case 1 : Call sx_Select(BatchRunner.QuaternaryBatchIndex)
-                                Case 2 : Call sx_Select(BatchRunner.SecondaryCursor3)
-                                Case 3 : Call sx_Select(BatchRunner.Setting70)
-                                Case 4 : Call sx_Select(BatchRunner.QuinaryCursor)
-                            End Select
+                        End If
+                        Select Case i
+                            ' Seeking the customer moved the cursor to DBaziende, so the
+                            ' document table for this pass is selected again before the
+                            ' Replace and the skip, or they would act on the customer table.
+                            Case 1 : Call sx_Select(BatchRunner.QuaternaryBatchIndex)
+                            Case 2 : Call sx_Select(BatchRunner.SecondaryCursor3)
+                            Case 3 : Call sx_Select(BatchRunner.Setting70)
+                            Case 4 : Call sx_Select(BatchRunner.QuinaryCursor)
+                        End Select
+                        If Trim(Indirizzo) <> "" Then
+                            Dati = StringTable.GetString2(88116) & Indirizzo
+                            Call sx_Replace(StringTable.GetString2(91320), 1024, ByteConverter.ToDefaultBytes(Dati))
+                            ' Each stamped row is committed on its own.
+                            Call sx_Commit()
                         End If
                     End If
                 End If
