@@ -14,9 +14,9 @@ Namespace ConversionImport
 Partial Friend Class ImportForm
 Inherits System.Windows.Forms.Form
   Public Sub LoadCustomerGrid(ByVal customerCode As String)
-    Dim blankColumn As String
     Dim zeroAmount As Decimal
-    ' Any runtime error jumps to err1, which reports the message and closes all open areas.
+    ' Any runtime error jumps to err1, which reports the message, closes all open areas and puts
+    ' the saved year back.
     On Error GoTo err1
     If OperationType = StringTable.GetString2(55262) Then
       chkConvertite.Visible = False
@@ -85,7 +85,7 @@ Inherits System.Windows.Forms.Form
     Dim altYearSuffix As String
     Dim previousExists As Boolean
     Dim baseYear As String
-    Dim savedYear As String
+    Dim savedYear As String = AppState.ClientNote
     Dim yearCount As Integer
     Dim labelCliente As String
     Dim decodedField8 As String
@@ -403,6 +403,10 @@ Inherits System.Windows.Forms.Form
         ' No area for this operation and year: report it and stop the whole load.
         If areaHandle = -1 Then
           MsgBoxOverrides.MsgBox(StringTable.GetString2(201484) & OperationType & StringTable.GetString2(201530) & AppState.ClientNote & StringTable.GetString2(201548), MsgBoxStyle.Critical, StringTable.GetString2(2244))
+          ApolloAPI.sx_CloseAll()
+          AppState.ClientNote = savedYear
+          AppState.ArchiveKey = AppState.ClientNote
+          FileSetup.rll_setfile()
           Exit Sub
         End If
         ApolloAPI.sx_Select(areaHandle)
@@ -443,6 +447,9 @@ Inherits System.Windows.Forms.Form
           If flexGriglia.RowCount < 1 Then
             flexGriglia.Visible = False
             MsgBoxOverrides.MsgBox(StringTable.GetString2(201772), MsgBoxStyle.Information, StringTable.GetString2(1720))
+            AppState.ClientNote = savedYear
+            AppState.ArchiveKey = AppState.ClientNote
+            FileSetup.rll_setfile()
             Exit Sub
           End If
         Else
@@ -536,7 +543,7 @@ Inherits System.Windows.Forms.Form
 
             ' An empty customer code loads every account. Otherwise the account code must match
             ' exactly after trimming.
-            If inRange = 1 And (Trim(customerCode) = "" Or Trim(customerCode) = accountCode) Then
+            If inRange = 1 And (Trim(customerCode) = "" Or Trim(customerCode) = Trim(accountCode)) Then
               currentCode = recordCode
               lastDate = recordDate
               anyFound = True
@@ -640,7 +647,7 @@ Inherits System.Windows.Forms.Form
                          & StringTable.GetString2(11550) & documentNumber & StringTable.GetString2(11550) & recordCode _
                          & StringTable.GetString2(11550) & quantitaText & StringTable.GetString2(11550) & importoTotaleText _
                          & StringTable.GetString2(11550) & importoNettoText & StringTable.GetString2(11550) & importo3Text _
-                         & StringTable.GetString2(11550) & blankColumn & StringTable.GetString2(11550) & zeroText _
+                         & StringTable.GetString2(11550) & AmountFormatter.FormatDecimal(importo2 * multiplier, 2) & StringTable.GetString2(11550) & zeroText _
                          & StringTable.GetString2(11550) & importo1Text & StringTable.GetString2(11550) & prezzoText _
                          & StringTable.GetString2(11550) & importo4Text & StringTable.GetString2(11550) & AppState.ClientNote _
                          & StringTable.GetString2(11550) & StringTable.GetString2(11550) & recordType _
@@ -710,7 +717,7 @@ Inherits System.Windows.Forms.Form
     Dim convertedFlag As String
     ' With chkConvertite ticked, rows carrying any marker other than 94 are removed. The index is
     ' not advanced after a removal because the next row moves into the same position.
-    If chkConvertite.Checked Then
+    If chkConvertite.Checked And flexGriglia.RowCount > 0 Then
       rowIndex = 0
       Do
         With flexGriglia
@@ -776,6 +783,9 @@ err1:
     ' The grid stays hidden after an error.
     MsgBoxOverrides.MsgBox(Err.Description, MsgBoxStyle.Information, StringTable.GetString2(1720))
     ApolloAPI.sx_CloseAll()
+    AppState.ClientNote = savedYear
+    AppState.ArchiveKey = AppState.ClientNote
+    FileSetup.rll_setfile()
   End Sub
 
 End Class
