@@ -243,7 +243,7 @@ Friend Class CostAccountForm
                     ' compares equal to the stored key read the same way below. For example, "A12"
                     ' becomes "A12" followed by 10 spaces.
                     rowKey = Mid(Trim(FlexConti.TextMatrix(rowIndex, 1)) & Space(13), 1, 13)
-                    If rowKey <> "" Then
+                    If Trim(rowKey) <> "" And Val(FlexConti.TextMatrix(rowIndex, 0)) = -1 Then
                         If Apollo.ApolloAPI.sx_Seek(rowKey) Then
                             ' This counts grid rows whose key was found, not records changed. One
                             ' grid row can update several records.
