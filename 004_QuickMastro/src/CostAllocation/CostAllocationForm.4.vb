@@ -67,7 +67,7 @@ Partial Friend Class CostAllocationForm
                 ' Every cost item counts toward nVociCosto. nCostiRighe sizes the rows of the cost
                 ' matching grid, and nCostiColonne sizes its extra columns.
                 nVociCosto = nVociCosto + 1 'Conto Voci di Costo
-                If riclassifica <> CostGroupCode Then
+                If riclassifica.Trim <> CostGroupCode Then
                     nCostiRighe = nCostiRighe + 1
                 Else
                     nCostiColonne = nCostiColonne + 1
