@@ -63,9 +63,9 @@ Partial Friend Class CostAllocationForm
                 .TextMatrix(riga, FixedColumnCount - 1) = tQta
                 Dim tQtaOriginale As Double = Val(.TextMatrix(riga, FixedColumnCount - 2))
                 If Not tipoValutazione.Contains("h") Then
-                    ' This is an exact Double comparison, so the sum must match the original
-                    ' quantity exactly.
-                    If tQtaOriginale <> totaleMinuti Then
+                    ' The sum and the original quantity are compared at 3 decimals, the same
+                    ' precision used for each entry.
+                    If Math.Round(tQtaOriginale, 3) <> Math.Round(totaleMinuti, 3) Then
                         .CellBack(riga, FixedColumnCount - 1, riga, FixedColumnCount - 1) = Color.DarkRed
                         .CellFore(riga, FixedColumnCount - 1, riga, FixedColumnCount - 1) = Color.White
                     Else
