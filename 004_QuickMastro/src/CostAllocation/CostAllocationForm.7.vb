@@ -85,7 +85,7 @@ Namespace CostAllocation
                         contaConti = contaConti + 1
                         For vCtrl = FixedColumnCount + 1 To .ColumnCount - 1
                             vCentroRiga = New ColumnCodeSearch(vCentroRiga)
-                            vCentroRiga._filterValue5 = .Columns.Item(vCtrl).HeaderText.Substring(0, 3)
+                            vCentroRiga._filterValue5 = (.Columns.Item(vCtrl).HeaderText & Space(5)).Substring(0, 3)
 
                             If Val(vCentroRiga._filterValue5) > 99 Then
 
@@ -174,10 +174,12 @@ Namespace CostAllocation
                             vRicavoTmp._filterValue7 = CostEntries(init).AppCodice 'Associo il centro di costo alla griglia ripensamento
                             If Val(vRicavoTmp._filterValue7) > 99 Then
                                 Dim init2 = CostEntries.FindIndex(New Predicate(Of AccountRow2)(AddressOf vRicavoTmp.MatchesValue7))
-                                TotaleCosti += CostEntries(init2).Amount
-                                ' The amount of the paired entry is copied onto the matched entry,
-                                ' so later passes over CostEntries see the paired amount.
-                                CostEntries(init).Amount = CostEntries(init2).Amount
+                                If init2 >= 0 Then
+                                    TotaleCosti += CostEntries(init2).Amount
+                                    ' The amount of the paired entry is copied onto the matched entry,
+                                    ' so later passes over CostEntries see the paired amount.
+                                    CostEntries(init).Amount = CostEntries(init2).Amount
+                                End If
                             End If
                         End If
                     End If
@@ -204,7 +206,7 @@ Namespace CostAllocation
                         contaRicavi = contaRicavi + 1
                         For vCtrl = FixedColumnCount + 1 To .ColumnCount - 1
                             vGruppoRiga = New RevenueColumnLookup(vGruppoRiga)
-                            vGruppoRiga._filterValue8 = .Columns.Item(vCtrl).HeaderText.Substring(0, 3)
+                            vGruppoRiga._filterValue8 = (.Columns.Item(vCtrl).HeaderText & Space(5)).Substring(0, 3)
 
 
                             If Val(vGruppoRiga._filterValue8) > 99 Then
@@ -350,8 +352,8 @@ Namespace CostAllocation
                                     ' "1@" is the default that the calculation buttons put in
                                     ' unmatched cells, so such cells count as empty and are
                                     ' neither saved nor counted against DetailCount.
-                                    ABBINAMENTO = ABBINAMENTO.Replace("1@", "")
-                                    ABBINAMENTO = ABBINAMENTO.Replace("1&", "")
+                                    If ABBINAMENTO = "1@" Then ABBINAMENTO = ""
+                                    If ABBINAMENTO = "1&" Then ABBINAMENTO = ""
                                     If ABBINAMENTO <> "" Then
                                         itaRid += 1
                                         ' When a centre has more than DetailCount filled cells,
