@@ -113,7 +113,7 @@ Partial Friend Class CostAllocationForm
                 If Not sEuro.Contains("%") Then
                     ' An amount row turns red whenever its sum differs from the expected total in
                     ' column FixedColumnCount - 2.
-                    If dblTotRicAnni <> dblTotPerc Then
+                    If Math.Round(dblTotRicAnni, 2) <> Math.Round(dblTotPerc, 2) Then
                         .CellBack(rw, FixedColumnCount - 1, rw, FixedColumnCount - 1) = Color.DarkRed
                         .CellFore(rw, FixedColumnCount - 1, rw, FixedColumnCount - 1) = Color.White
                     Else
@@ -230,7 +230,7 @@ Partial Friend Class CostAllocationForm
                         ' This is a percentage of the cost columns' total with 3 decimals, e.g.
                         ' Amount 250 out of 1000 gives 25.000. Entries outside these classes keep
                         ' whatever Share they already had.
-                        .Share = Math.Round(.Amount / dblTot * 100, 3)
+                        .Share = If(dblTot <> 0, Math.Round(.Amount / dblTot * 100, 3), 0)
                     End If
                 End With
             Next
@@ -351,7 +351,9 @@ Partial Friend Class CostAllocationForm
                         End If
                     End If
                 End With
+                gr.Dispose()
             End If
+            saveFile.Dispose()
         End If
     End Sub
 
