@@ -157,7 +157,9 @@ ndm1:
                 printer.TitleFont = New Font(Resources2.StringTable.GetString2(26250), 8)
                 printer.FooterFont = New Font(Resources2.StringTable.GetString2(26250), 8, FontStyle.Regular)
                 ' Paper kind 9 is A4. The widths below are scaled to this page.
-                printer.PrintSettings.DefaultPageSettings.PaperSize.RawKind = 9
+                For Each ps As System.Drawing.Printing.PaperSize In printer.PageSettings.PrinterSettings.PaperSizes
+                    If ps.RawKind = 9 Then printer.PageSettings.PaperSize = ps
+                Next
                 printer.PageSettings.Margins.Left = 5
                 printer.PageSettings.Margins.Right = 5
                 printer.PageSettings.Margins.Top = 5
