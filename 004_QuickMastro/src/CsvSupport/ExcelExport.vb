@@ -183,9 +183,9 @@ Namespace CsvSupport
             ef = ExcelFile.Load(sFile)
 
             Dim TotalPages As Integer = 0
-            ' Slot 0 keeps the start page. Slots 1 to 50 take one page count per visible,
-            ' non-empty sheet, so at most 50 such sheets fit.
-            Dim iPages(50) As Integer
+            ' Slot 0 keeps the start page. The following slots take one page count per visible,
+            ' non-empty sheet, with one slot for every sheet of the file.
+            Dim iPages(ef.Worksheets.Count) As Integer
             iPages(0) = iStartPage 'Saltati
             Dim ipagesrif As Integer = 1
             Dim ipgnumstart As Integer = iStartPage ' pagina di start
@@ -242,7 +242,7 @@ Namespace CsvSupport
                     ' Bordini table
                     If bGridlines Then
                         ' Thin light-grey (240,240,240) borders inside and around the used area.
-                        Dim oRange As Object = ws.Cells.GetSubrangeAbsolute(0, 0, iMaxRow, iLastColumn)
+                        Dim oRange As Object = ws.Cells.GetSubrangeAbsolute(0, 0, iMaxRow - 1, Math.Max(iLastColumn - 1, 0))
                         oRange.Style.Borders.SetBorders(MultipleBorders.Outside Or
                                       MultipleBorders.Inside, Color.FromArgb(240, 240, 240), LineStyle.Thin)
                     End If
@@ -337,6 +337,7 @@ Namespace CsvSupport
             ExportGridToFile(sTemp, grid, bLandscape, sHeadLeft, sHeadCenter, sHeadRight, sFootLeft, sFootCenter, sFootRight, bNumeric)
 
             ef = ExcelFile.Load(sTemp)
+            File.Delete(sTemp)
 
             For Each ws As ExcelWorksheet In ef.Worksheets
                 Dim oPO As ExcelPrintOptions = ws.PrintOptions
@@ -384,9 +385,9 @@ Namespace CsvSupport
 
                 Dim iMaxRow As Integer = ws.Rows.Count
                 Dim iLastColumn As Integer = ws.CalculateMaxUsedColumns() 'Fondamentale, talvolta non lo tiene in considerazione in caso di trasferte etc.
-                ' The range covers rows 0 to Rows.Count and columns 0 to the used column count, as
-                ' absolute indices.
-                Dim MyBo As Object = ws.Cells.GetSubrangeAbsolute(0, 0, iMaxRow, iLastColumn)
+                ' The range covers the used rows and the used columns, as absolute inclusive
+                ' indices.
+                Dim MyBo As Object = ws.Cells.GetSubrangeAbsolute(0, 0, Math.Max(iMaxRow - 1, 0), Math.Max(iLastColumn - 1, 0))
 
                 MyBo.Style.Borders.SetBorders(MultipleBorders.Outside Or MultipleBorders.Inside, MyHl, LineStyle.Thin)
 
@@ -449,7 +450,7 @@ Namespace CsvSupport
         ''' <summary>
         ''' Builds a new workbook with one A4 sheet per non-null picture, named Sheet1, Sheet2 and
         ''' so on by pictures actually added. It is saved as PDF whatever the extension of sPath.
-        ''' Returns True even when the save fails; the error only appears in a message box.
+        ''' Returns False after a message box when the save fails.
         ''' </summary>
         Private Function SavePicturesToPdf(ByVal sPath As String, ByRef pictures() As PictureBox, Optional ByVal bLandscape As Boolean = False, Optional ByVal sHeadLeft As String = Nothing, Optional ByVal sHeadCenter As String = Nothing, Optional ByVal sHeadRight As String = Nothing, Optional ByVal sFootLeft As String = Nothing, Optional ByVal sFootCenter As String = Nothing, Optional ByVal sFootRight As String = Nothing, Optional ByVal margins As System.Windows.Thickness = Nothing, Optional ByVal bFitHeight As Boolean = False, Optional ByVal lstTesti As List(Of QuickMastro.classTestoPDF) = Nothing) As Boolean
             SpreadsheetInfo.SetLicense(LicenseKey)
@@ -551,6 +552,7 @@ Namespace CsvSupport
 
                     End If
                     IO.File.Delete(sXXX)
+                    IO.File.Delete(sXXX.Remove(sXXX.Length - 4))
                 End If
 
             Next
@@ -562,6 +564,7 @@ Namespace CsvSupport
                 ef2.Save(sPath, pdfSaveOptions1)
             Catch ex As Exception
                 QuickMastro.MsgBoxOverrides.MsgBox(ex.Message, vbExclamation, "File mancante")
+                Return False
             End Try
 
             Return True
