@@ -38,7 +38,7 @@ Partial Module BatchRunner
             If ShowError Then
               ' Choosing Retry leaves this block and the loop tries the lock again. Only Cancel
               ' closes every open area and exits the application.
-              If MsgBox(StringTable.GetString2(1264684) & AppState.ReportExtraColumnBJ, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
+              If MsgBox(StringTable.GetString2(1264684) & AppState.ReportExtraColumnBJ, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                 sx_CloseAll()
                 AppHelpers.ExitApplication(False, "")
               End If
@@ -57,7 +57,7 @@ Partial Module BatchRunner
             AppHelpers.WriteLog(StringTable.GetString2(1264684) & AppState.ReportExtraColumnBJ & StringTable.GetString2(1264562) & _maxFailures.ToString & Environment.NewLine, True, "")
             Retry = 0
             If ShowError Then
-              If MsgBox(StringTable.GetString2(1264684) & AppState.ReportExtraColumnBJ, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
+              If MsgBox(StringTable.GetString2(1264684) & AppState.ReportExtraColumnBJ, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                 sx_CloseAll()
                 AppHelpers.ExitApplication(False, "")
               End If
@@ -105,7 +105,7 @@ Partial Module BatchRunner
             AppHelpers.WriteLog(StringTable.GetString2(1264684) & AppState.SecondaryScanSource & StringTable.GetString2(1264562) & _maxFailures.ToString & Environment.NewLine, True, "")
             Retry = 0
             If ShowError Then
-              If MsgBox(StringTable.GetString2(1264684) & AppState.SecondaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
+              If MsgBox(StringTable.GetString2(1264684) & AppState.SecondaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                 sx_CloseAll()
                 AppHelpers.ExitApplication(False, "")
               End If
@@ -121,7 +121,7 @@ Partial Module BatchRunner
             AppHelpers.WriteLog(StringTable.GetString2(1264684) & AppState.SecondaryScanSource & StringTable.GetString2(1264562) & _maxFailures.ToString & Environment.NewLine, True, "")
             Retry = 0
             If ShowError Then
-              If MsgBox(StringTable.GetString2(1264684) & AppState.SecondaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
+              If MsgBox(StringTable.GetString2(1264684) & AppState.SecondaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                 sx_CloseAll()
                 AppHelpers.ExitApplication(False, "")
               End If
@@ -147,8 +147,8 @@ Partial Module BatchRunner
   End Function
 
   ''' <summary>
-  ''' Same retry and prompt flow as the first two routines, with two differences. No log line is
-  ''' written before the prompt, and the Catch neither closes the area nor returns False.
+  ''' Same retry and prompt flow as the first two routines, with one difference. No log line is
+  ''' written before the prompt.
   ''' </summary>
   Public Function RunTertiaryScanWithRetry(Optional ByVal GetFrom As String = "", Optional ByVal ShowError As Boolean = True) As Boolean
     ' ****************************************************************************************************
@@ -163,8 +163,9 @@ Partial Module BatchRunner
         Do While TryLockFileForAppend(AppState.TertiaryScanSource, Setting112, StringTable.GetString2(1265464), "", 0)
           Retry += 1
           If Retry > _maxFailures Then
+            Retry = 0
             If ShowError Then
-              If MsgBox(StringTable.GetString2(1264684) & AppState.TertiaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
+              If MsgBox(StringTable.GetString2(1264684) & AppState.TertiaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                 sx_CloseAll()
                 AppHelpers.ExitApplication(False, "")
               End If
@@ -177,8 +178,9 @@ Partial Module BatchRunner
         Do While TryLockFileForRead(AppState.TertiaryScanSource, Setting112, StringTable.GetString2(1265464), "", 0)
           Retry += 1
           If Retry > _maxFailures Then
+            Retry = 0
             If ShowError Then
-              If MsgBox(StringTable.GetString2(1264684) & AppState.TertiaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
+              If MsgBox(StringTable.GetString2(1264684) & AppState.TertiaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                 sx_CloseAll()
                 AppHelpers.ExitApplication(False, "")
               End If
@@ -192,6 +194,11 @@ Partial Module BatchRunner
       sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
 
     Catch ex As Exception
+      If Setting112 > 0 Then
+        sx_Close()
+        Setting112 = 0
+      End If
+      Return False
     End Try
 
     Return True
@@ -199,7 +206,7 @@ Partial Module BatchRunner
   End Function
 
   ''' <summary>
-  ''' Same flow and the same differences as RunTertiaryScanWithRetry, using
+  ''' Same flow and the same difference as RunTertiaryScanWithRetry, using
   ''' AppState.QuaternaryScanSource and FourthPassCursor.
   ''' </summary>
   Public Function RunQuaternaryScanWithRetry(Optional ByVal GetFrom As String = "", Optional ByVal ShowError As Boolean = True) As Boolean
@@ -215,8 +222,9 @@ Partial Module BatchRunner
         Do While TryLockFileForAppend(AppState.QuaternaryScanSource, FourthPassCursor, StringTable.GetString2(1265476), "", 0)
           Retry += 1
           If Retry > _maxFailures Then
+            Retry = 0
             If ShowError Then
-              If MsgBox(StringTable.GetString2(1264684) & AppState.QuaternaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
+              If MsgBox(StringTable.GetString2(1264684) & AppState.QuaternaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                 sx_CloseAll()
                 AppHelpers.ExitApplication(False, "")
               End If
@@ -229,8 +237,9 @@ Partial Module BatchRunner
         Do While TryLockFileForRead(AppState.QuaternaryScanSource, FourthPassCursor, StringTable.GetString2(1265476), "", 0)
           Retry += 1
           If Retry > _maxFailures Then
+            Retry = 0
             If ShowError Then
-              If MsgBox(StringTable.GetString2(1264684) & AppState.QuaternaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
+              If MsgBox(StringTable.GetString2(1264684) & AppState.QuaternaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                 sx_CloseAll()
                 AppHelpers.ExitApplication(False, "")
               End If
@@ -244,6 +253,11 @@ Partial Module BatchRunner
       sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
 
     Catch ex As Exception
+      If FourthPassCursor > 0 Then
+        sx_Close()
+        FourthPassCursor = 0
+      End If
+      Return False
     End Try
 
     Return True
@@ -266,8 +280,9 @@ Partial Module BatchRunner
         Do While TryLockFileForAppend(AppState.QuinaryScanSource, FifthPassCursor, StringTable.GetString2(1265488), "", 0)
           Retry += 1
           If Retry > _maxFailures Then
+            Retry = 0
             If ShowError Then
-              If MsgBox(StringTable.GetString2(1264684) & AppState.QuinaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
+              If MsgBox(StringTable.GetString2(1264684) & AppState.QuinaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                 sx_CloseAll()
                 AppHelpers.ExitApplication(False, "")
               End If
@@ -280,8 +295,9 @@ Partial Module BatchRunner
         Do While TryLockFileForRead(AppState.QuinaryScanSource, FifthPassCursor, StringTable.GetString2(1265488), "", 0)
           Retry += 1
           If Retry > _maxFailures Then
+            Retry = 0
             If ShowError Then
-              If MsgBox(StringTable.GetString2(1264684) & AppState.QuinaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
+              If MsgBox(StringTable.GetString2(1264684) & AppState.QuinaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                 sx_CloseAll()
                 AppHelpers.ExitApplication(False, "")
               End If
@@ -295,6 +311,11 @@ Partial Module BatchRunner
       sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
 
     Catch ex As Exception
+      If FifthPassCursor > 0 Then
+        sx_Close()
+        FifthPassCursor = 0
+      End If
+      Return False
     End Try
 
     Return True
@@ -317,8 +338,9 @@ Partial Module BatchRunner
         Do While TryLockFileForAppend(AppState.SenaryScanSource, Setting110, StringTable.GetString2(1265500), "", 0)
           Retry += 1
           If Retry > _maxFailures Then
+            Retry = 0
             If ShowError Then
-              If MsgBox(StringTable.GetString2(1264684) & AppState.SenaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
+              If MsgBox(StringTable.GetString2(1264684) & AppState.SenaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                 sx_CloseAll()
                 AppHelpers.ExitApplication(False, "")
               End If
@@ -331,8 +353,9 @@ Partial Module BatchRunner
         Do While TryLockFileForRead(AppState.SenaryScanSource, Setting110, StringTable.GetString2(1265500), "", 0)
           Retry += 1
           If Retry > _maxFailures Then
+            Retry = 0
             If ShowError Then
-              If MsgBox(StringTable.GetString2(1264684) & AppState.SenaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
+              If MsgBox(StringTable.GetString2(1264684) & AppState.SenaryScanSource, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                 sx_CloseAll()
                 AppHelpers.ExitApplication(False, "")
               End If
@@ -346,6 +369,11 @@ Partial Module BatchRunner
       sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
 
     Catch ex As Exception
+      If Setting110 > 0 Then
+        sx_Close()
+        Setting110 = 0
+      End If
+      Return False
     End Try
 
     Return True
