@@ -11,8 +11,8 @@ Partial Module BatchRunner
 
     ''' <summary>
     ''' Takes the receipts lock file either for append (mode "ULock") or for read, keeping its state
-    ''' in BlockCursorOne. Returns False only when showPrompt is False and the retry count passes
-    ''' _maxFailures. Every other path returns True.
+    ''' in BlockCursorOne. Returns False when showPrompt is False and the retry count passes
+    ''' _maxFailures, or when an exception is raised. Every other path returns True.
     ''' </summary>
     Public Function RunPrimaryBatch2(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
         Try
@@ -68,7 +68,7 @@ Partial Module BatchRunner
 
 
         Catch ex As Exception
-
+            Return False
         End Try
         Return True
     End Function
@@ -116,7 +116,7 @@ Partial Module BatchRunner
 
 
         Catch ex As Exception
-
+            Return False
         End Try
         Return True
     End Function
@@ -164,7 +164,7 @@ Partial Module BatchRunner
 
 
         Catch ex As Exception
-
+            Return False
         End Try
         Return True
     End Function
@@ -212,7 +212,7 @@ Partial Module BatchRunner
 
 
         Catch ex As Exception
-
+            Return False
         End Try
         Return True
     End Function
@@ -261,7 +261,7 @@ Partial Module BatchRunner
 
 
         Catch ex As Exception
-
+            Return False
         End Try
         Return True
     End Function
@@ -308,7 +308,7 @@ Partial Module BatchRunner
 
 
         Catch ex As Exception
-
+            Return False
         End Try
         Return True
     End Function
@@ -359,7 +359,7 @@ Partial Module BatchRunner
 
 
         Catch ex As Exception
-
+            Return False
         End Try
         Return True
     End Function
