@@ -25,9 +25,11 @@ Partial Module BatchRunner
                 ' reach sx_SetOrder.
                 While TryLockFileForAppend(SessionState.AppState.ReportDestinationText, ThirdCursor2, Resources2.StringTable.GetString2(1264742), "", 0)
                     attempts += 1
-                    ' attempts is never reset in this method. Once past the limit, every further
-                    ' failure prompts again, and nothing is logged.
+                    ' attempts is reset once past the limit, so each retry round logs an entry
+                    ' and prompts again only after another _maxFailures + 1 attempts.
                     If attempts > _maxFailures Then
+                        AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) & SessionState.AppState.ReportDestinationText & Resources2.StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
+                        attempts = 0
                         If askUser Then
                             ' Only Cancel ends the application. Any other answer goes back to
                             ' retrying the lock.
@@ -45,6 +47,8 @@ Partial Module BatchRunner
                 While TryLockFileForRead(SessionState.AppState.ReportDestinationText, ThirdCursor2, Resources2.StringTable.GetString2(1264742), "", 0)
                     attempts += 1
                     If attempts > _maxFailures Then
+                        AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) & SessionState.AppState.ReportDestinationText & Resources2.StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
+                        attempts = 0
                         If askUser Then
                             If MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1264684) & SessionState.AppState.ReportDestinationText, MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.OkCancel, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                                 sx_CloseAll()
