@@ -275,7 +275,7 @@ Partial Module BatchRunner
 
   ''' <summary>
   ''' result is 0 when both files exist and the first is opened. It is 3 when a file is missing and
-  ''' the user answers OK, and 99 when the user cancels.
+  ''' the user answers OK, and 99 when the user cancels or the first file cannot be opened.
   ''' </summary>
   Public Sub ResolveSourceFile(ByRef result As Integer, Optional ByVal yearText As String = "")
     result = 0
@@ -312,8 +312,12 @@ Partial Module BatchRunner
       Return
     End If
 
-    ' PreviousYearArea is not checked for 0 before the order is set.
+    ' A zero PreviousYearArea means the open failed, so the order is not set.
     PreviousYearArea = Apollo.ApolloAPI.sx_Use(p2file, StringTable.GetString2(522870), 0, 3)
+    If PreviousYearArea = 0 Then
+      result = 99
+      Exit Sub
+    End If
 
     Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
