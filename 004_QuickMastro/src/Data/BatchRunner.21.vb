@@ -81,7 +81,7 @@ Partial Module BatchRunner
             ' answer but Cancel tries again with the same name and mode.
             If LastUseResult <> 0 Then Exit Do
 
-            If QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) & NomeINDFile, vbQuestion + vbCritical + vbYesNo + vbRetryCancel, StringTable.GetString2(1720)) = vbCancel Then
+            If QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) & NomeINDFile, vbQuestion + vbCritical + vbRetryCancel, StringTable.GetString2(1720)) = vbCancel Then
                 Call Apollo.ApolloAPI.sx_CloseAll()
                 Call AppHelpers.ExitApplication(False, "")
             End If
