@@ -204,12 +204,12 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Thread.Sleep blocks the calling thread, and the task is already complete when it returns. A
+    ''' Task.Delay returns control to the caller while waiting, and the task completes afterwards. A
     ''' negative ms other than -1 throws, and the general handler shows that message.
     ''' </summary>
     Public Async Function DelayAsync(ByVal ms As Integer) As Task
         Try
-            Thread.Sleep(ms)
+            Await Task.Delay(ms)
         Catch ex As TaskCanceledException
             QuickMastro.MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.OkOnly, "")
         Catch ex As Exception
