@@ -84,7 +84,7 @@ Partial Module BatchRunner
     ''' <summary>
     ''' Same steps as RunPrimaryOrderPass for the movement header, with two differences. There is no
     ''' log entry and the count is never reset, so once past the limit every further failure prompts
-    ''' again. Any exception is caught and the function still returns True.
+    ''' again. On any exception the table is closed if it was opened and the function returns False.
     ''' </summary>
     Public Function RunSecondaryOrderPass(Optional a As String = "", Optional c As Boolean = True) As Boolean
         Try
@@ -124,6 +124,11 @@ Partial Module BatchRunner
 
             sx_SetOrder(sx_TagArea("R"))
         Catch ex As Exception
+            If SecondaryPageCursor > 0 Then
+                sx_Close()
+                SecondaryPageCursor = 0
+            End If
+            Return False
         End Try
         Return True
     End Function
