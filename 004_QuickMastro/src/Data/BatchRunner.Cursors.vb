@@ -9,7 +9,7 @@ Partial Module BatchRunner
     ''' <summary>
     ''' Opens the table named by ReportExtraColumnAO under alias APP_TP. When a is "TP" it uses the
     ''' append lock, otherwise the read lock. When c is False, hitting the limit returns False
-    ''' instead of asking the user; every other path returns True.
+    ''' instead of asking the user; an exception also returns False; every other path returns True.
     ''' </summary>
     Public Function ProcessPrimaryBatch4(Optional a As String = "", Optional c As Boolean = True) As Boolean
         Try
@@ -57,7 +57,7 @@ Partial Module BatchRunner
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("EE_TP"))
 
         Catch ex As Exception
-
+            Return False
         End Try
 
         Return True
@@ -106,7 +106,7 @@ Partial Module BatchRunner
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("EE_TP"))
 
         Catch ex As Exception
-
+            Return False
         End Try
 
         Return True
@@ -196,7 +196,7 @@ Partial Module BatchRunner
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("EE_TP"))
 
         Catch ex As Exception
-
+            Return False
         End Try
 
         Return True
@@ -205,7 +205,7 @@ Partial Module BatchRunner
 
     ''' <summary>
     ''' Same pattern, for ReportExtraColumnAP under alias QUE_TP. It differs in two ways: it logs
-    ''' each time the limit is reached, and it returns False on an exception.
+    ''' each time the limit is reached, and it closes the opened table on an exception.
     ''' </summary>
     Public Function ProcessQuaternaryBatch(Optional a As String = "", Optional c As Boolean = True) As Boolean
         Try
@@ -309,7 +309,7 @@ Partial Module BatchRunner
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("EE_TP"))
 
         Catch ex As Exception
-
+            Return False
         End Try
 
         Return True
