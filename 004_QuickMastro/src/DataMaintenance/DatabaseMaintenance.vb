@@ -211,7 +211,10 @@ Module DatabaseMaintenance
 
 Prob:
         MsgBox(Err.Description & vbTab & Err.Number, MsgBoxStyle.Exclamation, "Errore di SISTEMA")
-        Resume Next
+        sx_CloseAll()
+        If Form IsNot Nothing Then Form.Close()
+        RunPeriodEnd = False
+        Exit Function
 
 
     End Function
