@@ -59,6 +59,11 @@ Module TransferModule
             Exit Function
         End If
         ctrComet = BatchRunner.TryOpenUniqueFile(DScli, "", StringTable.GetString2(396))
+        If ctrComet = 0 Then
+            MsgBox(StringTable.GetString2(265868) & DScli, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
+            ApolloAPI.sx_CloseAll()
+            Exit Function
+        End If
         num = 1
         ' Records are visited by record number from 1 until going past the last one sets Eof, so
         ' the index order plays no part in this loop.
@@ -789,7 +794,10 @@ Module TransferModule
         If Len(annomese) = 1 Then annomese = StringTable.GetString2(1580) & annomese
 
         lDScor = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.ReportTargetText & annomese & StringTable.GetString2(90252)
-        If Dir(lDScor, vbArchive) = "" Then GoTo fine
+        If Dir(lDScor, vbArchive) = "" Then
+            myprogax.Close()
+            GoTo fine
+        End If
         lDSstud = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.ButtonCalculateText & AppState.ClientNote & StringTable.GetString2(90252)
         Riga.FileTransfer.FileTransferModule.CopyRecordFile(lDScor, lDSstud)
 
@@ -817,12 +825,14 @@ Module TransferModule
         lDSstud = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.WebsiteUrl & annomese & StringTable.GetString2(90252)
 
         If Dir(lDSstud, vbArchive) = "" Then
+            myprogax.Close()
             ApolloAPI.sx_CloseAll()
             MsgBox(StringTable.GetString2(265176) & Trim(lDSstud) & StringTable.GetString2(153056), MsgBoxStyle.Critical, StringTable.GetString2(1720))
             Exit Function
         End If
         ctrComet = BatchRunner.TryOpenUniqueFile(lDSstud, "", StringTable.GetString2(396))
         If ctrComet = 0 Then
+            myprogax.Close()
             MsgBox(StringTable.GetString2(265868) & lDSstud, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
             ApolloAPI.sx_CloseAll()
             Exit Function
