@@ -31,11 +31,6 @@ Namespace DatabaseMaintenance2
 
             Call sx_CloseAll()
 
-            Call Data.BatchRunner.RunQuinaryOrderPass(StringTable.GetString2(70), True)
-            ' This runs before the source files are checked, so an early exit below leaves the
-            ' work table empty.
-            Call sx_Zap()
-
             NastroM = AppState.ClientCode & AppState.ClientRegion & Ty & AppState.ReportNotesText & tipo & StringTable.GetString2(90252)
 
             NastroD = AppState.ClientCode & AppState.ClientRegion & Ty & AppState.ReportNotesText & tipo & StringTable.GetString2(177568)
@@ -51,6 +46,11 @@ Namespace DatabaseMaintenance2
                 Exit Sub
 
             End If
+
+            Call Data.BatchRunner.RunQuinaryOrderPass(StringTable.GetString2(70), True)
+            ' This runs after the source files are checked, so an early exit above leaves the
+            ' work table as it was.
+            Call sx_Zap()
 
             ' The loop repeats until the open returns a nonzero handle. Each failure shows a
             ' critical message and retries; a successful open is the only way out.
