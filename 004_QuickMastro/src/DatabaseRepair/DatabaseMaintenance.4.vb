@@ -47,7 +47,10 @@ Partial Module DatabaseMaintenance
         Dim bok_tab_utemailAdd As Boolean = False
         Dim bok_lotti_prod As Boolean = False
 
-        DatabaseVersion = ""
+        Data.BatchRunner.RunUnorderedBatch("", True)
+        Apollo.ApolloAPI.sx_Go(4)
+        DatabaseVersion = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(695052))
+        Apollo.ApolloAPI.sx_Close()
 
         _currentStep = 1
         If Val(DatabaseVersion) < 12.8 Then
@@ -86,7 +89,7 @@ Partial Module DatabaseMaintenance
         If Trim(Activation.LicenseChecks.AppName) <> Trim(DatabaseVersion) Then
 
             _currentStep = 2
-            Dim bok_azi_legacy As Boolean = MigrateLegacyRecords()
+            bok_azi_perfin = MigrateLegacyRecords()
             _currentStep = 3
             bok_fat_perfin = RepairPaymentTable()
 
