@@ -37,6 +37,8 @@ Partial Module DatabaseMaintenance
                     If tmp_ApoStr002 <> "" AndAlso Not tmp_ApoStr002.StartsWith(StringTable.GetString2(1172326)) Then aggiorna = True
                     If tmp_ApoStr003 <> "" AndAlso Not tmp_ApoStr003.StartsWith(StringTable.GetString2(1172326)) Then aggiorna = True
                     If tmp_StrTbK1 <> "" AndAlso Not tmp_StrTbK1.StartsWith(StringTable.GetString2(1172326)) Then aggiorna = True
+                    If tmp_StrTbK2 <> "" AndAlso Not tmp_StrTbK2.StartsWith(StringTable.GetString2(1172326)) Then aggiorna = True
+                    If tmp_StrTbK3 <> "" AndAlso Not tmp_StrTbK3.StartsWith(StringTable.GetString2(1172326)) Then aggiorna = True
                     If tmp_StrTbK4 <> "" AndAlso Not tmp_StrTbK4.StartsWith(StringTable.GetString2(1172326)) Then aggiorna = True
                     If tmp_StrTbK5 <> "" AndAlso Not tmp_StrTbK5.StartsWith(StringTable.GetString2(1172326)) Then aggiorna = True
                     If tmp_StrTbK6 <> "" AndAlso Not tmp_StrTbK6.StartsWith(StringTable.GetString2(1172326)) Then aggiorna = True
@@ -286,6 +288,8 @@ Partial Module DatabaseMaintenance
             End If
 
 
+        Else
+            Apollo.ApolloAPI.sx_Close()
         End If
         Return ritorno
     End Function
@@ -374,6 +378,8 @@ Partial Module DatabaseMaintenance
                 ' The temp file is deleted only after its contents have been copied over the live
                 ' table.
                 If System.IO.File.Exists(cFilOriDBF) Then Kill(cFilOriDBF)
+            Else
+                Apollo.ApolloAPI.sx_Close()
             End If
 
         End If
