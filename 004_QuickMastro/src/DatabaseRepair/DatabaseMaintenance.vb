@@ -97,7 +97,7 @@ Partial Module DatabaseMaintenance
 
                 End Select
 
-                Dim sourceFilePathNC As String = AppState.PathSeparatorPrefix & AppState.ButtonIgnoreText & ""
+                Dim sourceFilePathNC As String = AppState.PathSeparatorPrefix & n & ""
                 ' GetTempFileName creates an empty file on disk; the template copy is written to
                 ' that path.
                 Dim filedestinationPathC As String = Path.GetTempFileName().Replace("", "")
