@@ -164,10 +164,11 @@ Module SetupInstaller
             If Not CanAccessDirectory(AppState.ClientCode) Then
                 QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(1261160) & UCase(AppState.ClientCode) & StringTable.GetString2(1261062), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                 AppState.ClientCode = StringTable.GetString2(58)
+                lBase = StringTable.GetString2(58) & AppState.ProductCode
             End If
 
             For Each RiDriv As System.IO.DriveInfo In System.IO.DriveInfo.GetDrives
-                If AppState.ClientCode = RiDriv.Name Then
+                If String.Equals(AppState.ClientCode, RiDriv.Name.Substring(0, 1), StringComparison.OrdinalIgnoreCase) Then
                     If RiDriv.DriveType = System.IO.DriveType.Unknown Then
                         QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(1261282) & AppState.ClientCode & StringTable.GetString2(1261322), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                         AppState.ClientCode = StringTable.GetString2(58)
