@@ -107,7 +107,16 @@ Module DatabaseMigration
                     gg2 = AppState.ClientCode & AppState.ClientRegion & AppState.MenuFileText & StringTable.GetString2(90252)
                 End If
 
-                BatchRunner.Setting103 = BatchRunner.TryOpenUniqueFile(gg2, "", StringTable.GetString2(396))
+                Do
+                    BatchRunner.Setting103 = BatchRunner.TryOpenUniqueFile(gg2, "", StringTable.GetString2(396))
+                    If BatchRunner.Setting103 <> 0 Then Exit Do
+
+                    'Stampa messaggio bloccante
+                    If MsgBox(StringTable.GetString2(265868) & gg2, MsgBoxStyle.OkCancel Or MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, StringTable.GetString2(314510)) = vbCancel Then
+                        sx_CloseAll()
+                        AppHelpers.ExitApplication(False, "")
+                    End If
+                Loop
 
                 sx_Go(1)
                 sx_Select(BatchRunner.SecondaryPosition)
@@ -278,6 +287,7 @@ Module DatabaseMigration
                 ' contypates counts record numbers from 1, and the walk ends once sx_Go moves past
                 ' the last one.
                 Dim contypates As Integer = 1
+                sx_Go(contypates)
                 Do
                     sx_Select(BatchRunner.TertiaryPosition)
                     If sx_Eof() Then Exit Do
@@ -888,6 +898,9 @@ Module DatabaseMigration
             '********************************************************************************
             sx_Select(BatchRunner.Setting104)
             ntotum = sx_RecCount()
+            conta = 0
+            xctotal = 0
+            perc = 0
             sx_GoTop()
             Do
                 contarec = contarec + 1
