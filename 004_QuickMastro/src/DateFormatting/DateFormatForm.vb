@@ -86,7 +86,7 @@ Class DateFormatForm
         Dim a As Integer
         Dim RG As Integer
         RG = 0
-        If chkEscludiHeader.Checked = 1 Then RG = 1
+        If chkEscludiHeader.Checked Then RG = 1
         Dim S1 As String
         Dim SX As String
         Dim FG1 As Short
@@ -270,11 +270,11 @@ errHandler:
         Dim L3 As Integer
         Dim RG As Integer
         RG = 0
-        If chkEscludiHeader.Checked = 1 Then RG = 1
+        If chkEscludiHeader.Checked Then RG = 1
         FlexConti.Visible = False
         flexGrigliaDati.RowCount = 0
         flexGrigliaDati.Clear()
-        flexGrigliaDati.Cols = 16
+        flexGrigliaDati.Cols = 17
         Dim TT As String
         Dim TTT As String
         Dim sStr As String
