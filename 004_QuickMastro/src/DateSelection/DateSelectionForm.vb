@@ -12,6 +12,7 @@ Friend Class DateSelectionForm
     Public RegistrationDate As String
     Public OptionValue As Int32
     Public IsConfirmed As Boolean
+    Private restoreClosing As Boolean
 
     Private Sub cmdExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExit.Click
         ReturnCode = 3
@@ -72,6 +73,7 @@ Friend Class DateSelectionForm
 
         End If
 
+        restoreClosing = True
         Me.Close()
 
     End Sub
@@ -107,7 +109,7 @@ Friend Class DateSelectionForm
     Private Sub DateSelectionForm_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-        If UnloadMode = System.Windows.Forms.CloseReason.UserClosing Then
+        If UnloadMode = System.Windows.Forms.CloseReason.UserClosing AndAlso Not restoreClosing Then
             ReturnCode = 3
         End If
         eventArgs.Cancel = Cancel
