@@ -70,6 +70,7 @@ Partial Friend Class DateSelectionForm
             QuickMastro.MsgBoxOverrides.MsgBox("Sono state annullate le registrazioni Automatiche delle scritture di storno saldo contabile. Registrazioni annullate: " & strRet & ".", MsgBoxStyle.Information, "Informazione")
         End If
         Me.Close()
+        ResultCode = 13
     End Sub
 
     Private Sub DateSelectionForm_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
