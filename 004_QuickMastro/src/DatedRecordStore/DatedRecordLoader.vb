@@ -94,9 +94,12 @@ Module DatedRecordLoader
                     ult = New DateTime(Val(Mid(Fin, 5, 4)), Val(Mid(Fin, 3, 2)), Val(Mid(Fin, 1, 2)))
                 Catch ex As Exception
                     ' An unparsable Fin is replaced by Ini, and the caller sees the change too.
-                    ' This second parse is outside the Try.
+                    ' This second parse has its own Try, and ult stays at 1 January 1900 if it fails.
                     Fin = Ini
-                    ult = New DateTime(Val(Mid(Fin, 5, 4)), Val(Mid(Fin, 3, 2)), Val(Mid(Fin, 1, 2)))
+                    Try
+                        ult = New DateTime(Val(Mid(Fin, 5, 4)), Val(Mid(Fin, 3, 2)), Val(Mid(Fin, 1, 2)))
+                    Catch ex2 As Exception
+                    End Try
                 End Try
             End If
         End If
