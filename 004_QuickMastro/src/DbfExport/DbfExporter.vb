@@ -283,6 +283,7 @@ Namespace DbfExport
                             w_ParentKey = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(134854))
                             w_NextParent = AmountFormatter.IncrementWithLimits(AmountFormatter.NormalizeTextSafe(w_ParentKey))
                             If w_NextParent = StringTable.GetString2(30804) Then
+                                w_info.Close()
                                 CreateSummaryDocument = -1
                                 Apollo.ApolloAPI.sx_CloseAll()
                                 Exit Function
@@ -376,6 +377,7 @@ Namespace DbfExport
                         w_ParentKey = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(134854))
                         w_NextParent = AmountFormatter.IncrementWithLimits(AmountFormatter.NormalizeTextSafe(w_ParentKey))
                         If w_NextParent = StringTable.GetString2(30804) Then
+                            w_info.Close()
                             CreateSummaryDocument = -1
                             Apollo.ApolloAPI.sx_CloseAll()
                             Exit Function
@@ -538,7 +540,7 @@ Namespace DbfExport
             Apollo.ApolloAPI.sx_GoTop()
             Do While Not Apollo.ApolloAPI.sx_Eof()
                 Apollo.ApolloAPI.sx_Select(BatchRunner.Setting139)
-                w_app = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(134900))
+                w_app = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(134900)).Trim
                 If w_app = StringTable.GetString2(515286) Then
                     Exit Do
                 End If
