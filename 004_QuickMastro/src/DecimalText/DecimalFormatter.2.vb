@@ -18,7 +18,7 @@ Partial Module DecimalFormatter
         InPos = InStr(1, s, GetString2(678))
         If virgolaPos > 0 Then
             Mid(s, virgolaPos, 1) = GetString2(684)
-            Mid(s, InPos, 1) = GetString2(480)
+            If InPos > 0 Then Mid(s, InPos, 1) = GetString2(480)
         End If
 
         ' Trimming drops the padding left by the fixed-width field.
