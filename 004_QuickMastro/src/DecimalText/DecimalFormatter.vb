@@ -53,7 +53,7 @@ Partial Module DecimalFormatter
         ii = InStr(1, AZCAPI, Resources2.StringTable.GetString2(678), CompareMethod.Binary)
         If t > 0 Then
             Mid(AZCAPI, t, 1) = Resources2.StringTable.GetString2(684)
-            Mid(AZCAPI, ii, 1) = Resources2.StringTable.GetString2(480)
+            If ii > 0 Then Mid(AZCAPI, ii, 1) = Resources2.StringTable.GetString2(480)
         End If
         i = AmountFormatter.RemoveDecimalSeparator(AZCAPI)
 
