@@ -78,7 +78,7 @@ Friend Class InvoiceImportForm
     ''' both ImportData and the select-all box can mark them. With zero selected, a message is shown
     ''' and the dialog stays open. A count equal to RowCount - 1 is refused the same way. Otherwise
     ''' the invoice is rewritten with TargetName as the label of the selected lines, and the dialog
-    ''' closes with ExitCode 0 whatever SaveSelectedRows returns.
+    ''' closes, with ExitCode 0 only when SaveSelectedRows returns True.
     ''' </summary>
     Private Sub cmdImporta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdImporta.Click
         Dim TmpRowG As Integer
@@ -99,8 +99,7 @@ Friend Class InvoiceImportForm
             If InvoiceSel = (flexFatture.RowCount - 1) Then
                 RalveTra.MsgBoxOverrides.MsgBox("Non puoi importare tutte le fatture del Cliente", MsgBoxStyle.Critical, StringTable.GetString2(1720))
             Else
-                SaveSelectedRows(TargetName)
-                ExitCode = 0
+                If SaveSelectedRows(TargetName) Then ExitCode = 0
                 Me.Close()
             End If
         End If
@@ -271,8 +270,8 @@ Friend Class InvoiceImportForm
 
                 If Modo = StringTable.GetString2(54286) Then
                     RecordGo = ImportKind
-                    ' This read comes before any sx_Go, so it takes the record that is current
-                    ' right after the open, not record ImportKind.
+                    ' The tag is read from record ImportKind.
+                    Apollo.ApolloAPI.sx_Go(RecordGo)
                     DescrizioneTag = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(77052)).Trim()
                     RecordGo = ImportKind + 4
                     Apollo.ApolloAPI.sx_Go(RecordGo)
@@ -569,7 +568,7 @@ Friend Class InvoiceImportForm
                                     .TextMatrix(RigaGriglia, 3) = GrigliaC_Righe(IndiceRiga).Field6
                                     .TextMatrix(RigaGriglia, 4) = Trim(GrigliaC_Righe(IndiceRiga).Field8)
 
-                                    If Val(CStr(GrigliaC_Valore(IndiceRiga))) <> 0 Then
+                                    If GrigliaC_Valore(IndiceRiga) <> 0 Then
                                         .TextMatrix(RigaGriglia, 11) = Formatting.AmountFormatter.FormatDecimal(GrigliaC_Valore(IndiceRiga), 2)
                                     Else
                                         .TextMatrix(RigaGriglia, 11) = ""
@@ -997,14 +996,14 @@ Exit_ImportData:
                 DatabaseAccess.LedgerDatabase.TransferRecord(StringTable.GetString2(61422))
                 Dim TipoCorrente As String
 
-                ' Every consecutive record sharing the key and type of the first match is deleted,
+                ' Every consecutive record sharing the key of the first match is deleted,
                 ' so the stored invoice is replaced as a whole by the blocks appended below rather
-                ' than merged with them. The loop stops at the first different key or type, or at
+                ' than merged with them. The loop stops at the first different key, or at
                 ' end of file.
                 Do While Apollo.ApolloAPI.sx_Eof() = 0
                     ChiaveCorrente = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(29616))
                     TipoCorrente = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(29676))
-                    If TipoCorrente <> TipoPrimo Or ChiavePrima <> ChiaveCorrente Then
+                    If ChiavePrima <> ChiaveCorrente Then
                         Exit Do
                     End If
                     Apollo.ApolloAPI.sx_Delete()
