@@ -314,6 +314,9 @@ Dim StrDoc As String = Trim(Descr) & GetString2(480)
 ' Labels are not case-sensitive in VB, so this jumps back to Again. The loop repeats only while
 ' each closed form leaves a non-empty ExportPath. That value becomes the next code to look up, so
 ' the user can step from one document to the next.
+If StrDoc <> GetString2(684) Then
+    Exit Sub
+End If
 Goto again
 
 End Sub
@@ -324,7 +327,7 @@ End Sub
 Public Function OpenFile(ByVal StrCmd As String,
                         Optional ByVal Segnala As Boolean = False,
                         Optional BloccaTxt As Boolean = False) As Integer
-    OpenFileWithOptions(StrCmd, Segnala, BloccaTxt, False)
+    Return OpenFileWithOptions(StrCmd, Segnala, BloccaTxt, False)
 End Function
 ''' <summary>
 ''' Returns -1 when validation fails, when the stored value equals GetString2(106), or when the code
