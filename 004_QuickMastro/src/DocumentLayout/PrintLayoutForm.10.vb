@@ -75,8 +75,13 @@ Partial Friend Class PrintLayoutForm
 
             With flexLayout
                 RecIntest = sx_GetString(StringTable.GetString2(173900)).Trim
-                ' This field must hold integer text; CInt throws on anything else.
-                NumIntest = CInt(sx_GetString(StringTable.GetString2(172992)).Trim)
+                ' This field must hold integer text; records where CInt fails on it are skipped.
+                Try
+                    NumIntest = CInt(sx_GetString(StringTable.GetString2(172992)).Trim)
+                Catch ex As Exception
+                    Intest = Intest + 1
+                    Continue Do
+                End Try
 
 
                 If RecIntest = Intest1 Then
