@@ -75,6 +75,7 @@ Namespace DocumentLayout
 				End If
 			End If
 
+			Try
 			If l_modify = False Then
 				sRec = 1
 				' Grid row 0 is never written; matching starts at row 1.
@@ -133,10 +134,9 @@ Namespace DocumentLayout
 
 									Sx_Replace(Resources2.StringTable.GetString2(173110), 1024, ToDefaultBytes(desc_c))
 									Sx_Replace(Resources2.StringTable.GetString2(173050), 1024, ToDefaultBytes(.get_TextMatrix((j), 7))) 'RL
-									' This assignment converts column 7 to an integer, so a
-									' non-numeric value throws here. The error is reported by the
-									' caller's handler.
-									rlValue = .get_TextMatrix((j), 7)
+									' Column 7 is parsed as an integer; an empty or non-numeric
+									' value gives 0.
+									Integer.TryParse(.get_TextMatrix((j), 7), rlValue)
 									' Columns 8 and 10 are two-state flags: one exact value stores
 									' the first code, anything else stores the other.
 									If .get_TextMatrix((j), 8) = Resources2.StringTable.GetString2(8578) Then
@@ -157,6 +157,9 @@ Namespace DocumentLayout
 
 									j += 1
 									If j > .RowCount - 1 Then Exit Do
+									' The next row may have a lower category, so the walk starts
+									' again from record 1.
+									sRec = 0
 								End If
 							End If
 						End With
@@ -167,7 +170,9 @@ Namespace DocumentLayout
 				Loop
 			End If
 
-			Sx_Close()
+			Finally
+				Sx_Close()
+			End Try
 			RunProcess(ButtonDetailsText, False, False, False)
 		End Sub
 
