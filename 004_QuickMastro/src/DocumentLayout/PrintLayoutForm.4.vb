@@ -20,8 +20,8 @@ Partial Friend Class PrintLayoutForm
 		Dim b As Short = BaseIndex - 1
 		Dim myFilePath As String
 
-		' Any error resumes at the next statement, so a failed delete still shows the completion
-		' message and restores the grid.
+		' Any error shows the error description and number instead of the completion message,
+		' and restores the grid.
 		On Error GoTo Errorhandler
 
 		' The grid stays hidden while the prompt is open, and every exit path makes it visible
@@ -53,7 +53,8 @@ Partial Friend Class PrintLayoutForm
 		Exit Sub
 
 Errorhandler:
-		Resume Next
+		MsgBox(StringTable.GetString2(175618) & Err.Description & StringTable.GetString2(480) & Err.Number, MsgBoxStyle.OkOnly, StringTable.GetString2(2244))
+		flexLayout.Visible = True
 	End Sub
 
 	Private Sub LoadHeaderFields(ByVal a As System.Object, ByVal c As System.EventArgs) Handles cmdDatiAzd.Click
@@ -355,6 +356,7 @@ Errorhandler:
 Errorhandler:
 		Dim myError As String = StringTable.GetString2(175618) & Err.Description & StringTable.GetString2(480) & Err.Number
 		MsgBox(myError, MsgBoxStyle.OkOnly, StringTable.GetString2(2244))
+		flexLayout.Visible = True
 
 	End Sub
 
