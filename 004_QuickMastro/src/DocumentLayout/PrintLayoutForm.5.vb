@@ -78,6 +78,7 @@ Partial Friend Class PrintLayoutForm
         myParent._isDraft = True
         myParent.ShowDialog()
         myParent.Close()
+        myParent.Dispose()
         myParent = Nothing
 
     End Sub
