@@ -70,8 +70,8 @@ Partial Friend Class PrintLayoutForm
             .Title = "Selezionare il logo"
         End With
         Dim resmenu As DialogResult
-        ' From here on any failure, such as a failed copy or delete, is skipped and the grid is
-        ' still shown again below.
+        ' From here on any failure, such as a failed delete, is skipped (a failed copy is shown
+        ' in a message) and the grid is still shown again below.
         On Error Resume Next
         resmenu = ofdLogo.ShowDialog
         If resmenu = Windows.Forms.DialogResult.OK And ofdLogo.FileName.Trim() <> "" Then
@@ -94,7 +94,9 @@ Partial Friend Class PrintLayoutForm
             ' other file overwrites the stored one.
             If UCase$(XPICTprzDa) <> UCase$(sCDBBase) And XPICTprzDa <> "" Then
                 'Copio il logo nella cartella
+                Err.Clear()
                 File.Copy(XPICTprzDa, sCDBBase, True)
+                If Err.Number <> 0 Then MsgBoxOverrides.MsgBox("Errore dalla G.U.I.: " & Err.Description & " " & Err.Number)
             Else
                 'carico il default = rimuove
                 'Immagine dalla directory (da estendere ai video)
@@ -361,7 +363,7 @@ Capito_1:
         ofdXLS_FT.FileName = "FatturaUnked.xls"
         ofdXLS_FT.Filter = "Xls (*.xlsx)|*.xlsx"
         ofdXLS_FT.Title = "Selezionare un file usato come modello"
-        ' From here on errors are skipped, so a failed copy leaves no message.
+        ' From here on errors are skipped, except that a failed copy is shown in a message.
         On Error Resume Next
         resmenu = ofdXLS_FT.ShowDialog
         If resmenu = Windows.Forms.DialogResult.OK And ofdXLS_FT.FileName.Trim() <> "" Then
@@ -387,7 +389,12 @@ Capito_1:
                 ' or deleted.
                 If UCase$(XPICTprzDa) <> UCase$(sCDBBase) And XPICTprzDa <> "" Then
                     'Copio il modello nella cartella
+                    Err.Clear()
                     File.Copy(XPICTprzDa, sCDBBase, True)
+                    If Err.Number <> 0 Then
+                        MsgBoxOverrides.MsgBox("Errore dalla G.U.I.: " & Err.Description & " " & Err.Number)
+                        Exit Sub
+                    End If
                     cmdXLS_FT.BackColor = Color.White
                     Dim fileXLSorigine As String
                     ' The path is switched back to .XLSX, for example FATT.XLS to FATT.XLSX, and
