@@ -20,14 +20,16 @@ Partial Friend Class PrintLayoutForm
     Private Sub LoadLayoutSettings(ByRef layoutSlot As Short)
 
         Data.BatchRunner.RunTertiaryScan2("", True)
+        Dim outputMode As Object
+        Try
         ' The slot counts from zero and the record from one, so slot 0 reads record 1. The same
         ' offset indexes RecentFiles.
         Apollo.ApolloAPI.sx_Go(layoutSlot + 1)
         SessionState.AppState.RecentFiles(layoutSlot + 1) = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(60746))
         ' Going from the stored double to Short rounds to the nearest even number, so 2.5 gives 2.
         LayoutIndex = SessionState.AppState.RecentFiles(layoutSlot + 1)
-        ' Values outside 0 to 20 fall back to the first layout before the combo box index is set.
-        If LayoutIndex < 0 Or LayoutIndex > 20 Then
+        ' Values outside the combo box entries fall back to the first layout before the combo box index is set.
+        If LayoutIndex < 0 Or LayoutIndex >= cmbLayout.Items.Count Then
             LayoutIndex = 0
         End If
         cmbLayout.SelectedIndex = LayoutIndex
@@ -112,10 +114,11 @@ Partial Friend Class PrintLayoutForm
         If Trim(txtBottom1.Text) = "" Then txtBottom1.Text = Trim(txtBottom1.Text)
         If Trim(txtBottom2.Text) = "" Then txtBottom2.Text = Trim(txtBottom2.Text)
         If Trim(txtBottom3.Text) = "" Then txtBottom3.Text = Trim(txtBottom3.Text)
-        Dim outputMode As Object
         outputMode = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(77786)).Trim
         ' Every field read has to come before this close, including the output mode tested below.
-        Apollo.ApolloAPI.sx_Close()
+        Finally
+            Apollo.ApolloAPI.sx_Close()
+        End Try
         ' Empty clears the check. Val returns 0 for text that does not start with a number, so
         ' such text counts as below 5 and sets the check. A value of 5 or more leaves the check
         ' box as it was.
