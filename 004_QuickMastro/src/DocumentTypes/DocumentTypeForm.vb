@@ -101,7 +101,7 @@ Partial Friend Class DocumentTypeForm
 
         If AppState.ShowDateStamp Then
             Select Case COD_TIPO_DOC_COMMERCIALE
-                Case "AP   ", "BTF  ", "BCA19", "PER  ", "C18 91"
+                Case "AP   ", "BTF  ", "BCA19", "PER  ", "C18 9"
                     RalveTra.MsgBoxOverrides.MsgBox("Il documento " & COD_TIPO_DOC_COMMERCIALE & " non è gestito" & vbCrLf & "in questa combo.", MsgBoxStyle.Information, cCAPTION)
                     Exit Sub
             End Select
