@@ -95,14 +95,9 @@ err_handler:
 
         Dim KeyAscii As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
-        Dim tmp As Object
         If Shift = 2 And KeyAscii = System.Windows.Forms.Keys.Tab Then
-            Dim ITAB As Short = tmp.ActiveControl.TabIndex
-            If ITAB = tmp.Controls.Count Then
-                tmp.ActiveControl = tmp.Controls(1)
-            Else
-                tmp.ActiveControl = tmp.Controls(ITAB + 1)
-            End If
+            ' Ctrl+Tab moves to the next control in tab order, wrapping after the last.
+            Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
         End If
     End Sub
     Private Sub cmdImpostaPath_Load(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Load
@@ -199,7 +194,7 @@ lbl_Errore:
             Dim Bte As String = AppState.ClientCode
 
             AppState.ClientCode = UCase(Mid(Me.txtDiscoDiLavoro.Text, 1, 1))
-            If IO.Directory.Exists(AppState.ClientCode & "\DATI\") = False Then
+            If IO.Directory.Exists(AppState.ClientCode & ":\DATI\") = False Then
                 MsgBox("Disco " & AppState.ClientCode & CStr(" non valido."), MsgBoxStyle.Information, "Cambia Path")
                 AppState.ClientCode = Bte
                 Exit Sub
@@ -214,9 +209,9 @@ lbl_Errore:
                 Apollo.ApolloAPI.sx_Go(1)
                 PathFile = Apollo.ApolloAPI.sx_GetString("disco").TrimEnd
                 Disco1 = CShort(Len(PathFile) - 1)
-                ' The Mid statement overwrites the first character in place, e.g. "C:\MASTRO"
+                ' The first character is replaced, e.g. "C:\MASTRO"
                 ' becomes "D:\MASTRO".
-                Mid(PathFile, 1, 1) = AppState.ClientCode
+                PathFile = AppState.ClientCode & Mid(PathFile, 2)
 
                 Apollo.ApolloAPI.sx_Go(2)
                 If Apollo.ApolloAPI.sx_Eof() Then Apollo.ApolloAPI.sx_AppendBlank()
@@ -228,10 +223,12 @@ lbl_Errore:
                 If pathnet = CStr("S") Then
                     AppState.ClientRegion = "\DATI\"
                     AppState.PathSeparatorPrefix = CStr(AppState.ClientCode & AppState.ClientRegion)
+                Else
+                    AppState.PathSeparatorPrefix = PathFile
                 End If
                 Apollo.ApolloAPI.sx_Go(1)
-                ' PathSeparatorPrefix is recomputed above only when the flag is "S"; otherwise its
-                ' current value is written back to record 1.
+                ' PathSeparatorPrefix is recomputed above from the flag and the new disk, and
+                ' written to record 1.
                 Apollo.ApolloAPI.sx_Replace("disco", 1024, ByteConverter.ToDefaultBytes(AppState.PathSeparatorPrefix))
 
                 Apollo.ApolloAPI.sx_Close()
