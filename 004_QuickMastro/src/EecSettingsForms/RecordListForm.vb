@@ -72,7 +72,7 @@ Friend Class RecordListForm
             Data.BatchRunner.RunOrderedSetBatch("", True)
             Apollo.ApolloAPI.sx_IndexClose()
             Apollo.ApolloAPI.sx_Go(1)
-            Do
+            Do Until Apollo.ApolloAPI.sx_Eof
                 'COLONNE
                 'campi da caricare in colonna
                 col0 = Apollo.ApolloAPI.sx_GetString("ScaleScaleZ")
@@ -93,7 +93,7 @@ Friend Class RecordListForm
                     .CellBack(.RowCount - 1, 0, .RowCount - 1, .Cols - 1) = System.Drawing.Color.WhiteSmoke
                 End If
                 ' Skip comes before the Eof test so the last record is added before the loop ends.
-                ' The body always runs once before any Eof check.
+                ' The Eof check at the top of the loop skips the body when the table is empty.
                 Apollo.ApolloAPI.sx_Skip(1)
                 If Apollo.ApolloAPI.sx_Eof Then
                     Exit Do
@@ -108,7 +108,7 @@ Friend Class RecordListForm
             Data.BatchRunner.ProcessFirstBatch("", True)
             Apollo.ApolloAPI.sx_IndexClose()
             Apollo.ApolloAPI.sx_Go(1)
-            Do
+            Do Until Apollo.ApolloAPI.sx_Eof
                 'COLONNE
                 'campi da caricare in colonna
                 col0 = Apollo.ApolloAPI.sx_GetString("ScaleScaleZ")
