@@ -70,7 +70,7 @@ Partial Friend Class DigitalReceiptForm
 			End If
 
 			Dim Tot = Val(Me.txtTotale.Text.Replace(Resources2.StringTable.GetString2(584), "").Replace(Resources2.StringTable.GetString2(17202), Resources2.StringTable.GetString2(584)))
-			Dim totMax = Val(Me.txtImportoMax.Text.Replace(Resources2.StringTable.GetString2(17202), ""))
+			Dim totMax = Val(Me.txtImportoMax.Text.Replace(Resources2.StringTable.GetString2(584), "").Replace(Resources2.StringTable.GetString2(17202), Resources2.StringTable.GetString2(584)))
 			' Val yields 0 for an empty maximum, so any positive total is then rejected. With a
 			' maximum of 100 and a total of 120.50, it is rejected.
 			If totMax < Tot Then
