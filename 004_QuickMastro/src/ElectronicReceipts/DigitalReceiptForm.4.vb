@@ -53,7 +53,7 @@ Partial Friend Class DigitalReceiptForm
     Private Function IsValidEmail(ByVal eml As String) As Boolean
         ' Dots in the local part cannot lead, trail or repeat, and the domain needs at least one
         ' dot.
-        Dim x As New Regex("^[A-Z0-9_'%=+!`#~$*?^{}&|-]+([\.][A-Z0-9_'%=+!`#~$*?^{}&|-]+)*@[A-Z0-9-]+(\.[A-Z0-9-]+)+$")
+        Dim x As New Regex("^[A-Z0-9_'%=+!`#~$*?^{}&|-]+([\.][A-Z0-9_'%=+!`#~$*?^{}&|-]+)*@[A-Z0-9-]+(\.[A-Z0-9-]+)+$", RegexOptions.IgnoreCase)
         IsValidEmail = x.IsMatch(eml)
     End Function
 
