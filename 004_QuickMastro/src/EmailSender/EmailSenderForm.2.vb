@@ -65,7 +65,7 @@ Partial Friend Class EmailSenderForm
         ' empty, after the path has been written to Preview.html.
         If textBody.Text.Trim = "" And textSubject.Text.Trim = "" Then
             sPathHtml = "File_Html\Lettera\LF_" & companyCode & Resources2.StringTable.GetString2(770776)
-            sPathHtml.Replace(Chr(13), "_")
+            sPathHtml = sPathHtml.Replace(Chr(13), "_")
             sPathHtml = sPathHtml.Replace(Chr(10), "_")
             File.WriteAllText(SessionState.AppState.PathSeparatorPrefix & Trim(SessionState.AppState.CurrentFolder) & "\File_Html\Lettera\Preview.html", sPathHtml)
 
@@ -103,7 +103,7 @@ Partial Friend Class EmailSenderForm
 
 
         'PREPARAIL TESTO HTML
-        x = "<html><Body>" & textBody.Text & "</body></html>"
+        x = "<html><Body>" & System.Net.WebUtility.HtmlEncode(textBody.Text) & "</body></html>"
         ' Replace the full NewLine first so a CR+LF pair becomes one <br>; the next two passes
         ' then turn any lone LF or CR into its own <br>.
         x = x.Replace(System.Environment.NewLine, "<br>")
@@ -128,7 +128,7 @@ Partial Friend Class EmailSenderForm
         AttachmentDialog.Filter = "PDF Documents (*.pdf)|*.pdf|All Files(*.*)|*.*"
         AttachmentDialog.FilterIndex = 1
 
-        AttachmentDialog.ShowDialog(Me)
+        If AttachmentDialog.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
 
         If AttachmentDialog.FileName <> "" Then
 
@@ -166,6 +166,7 @@ L0:
         End If
 
         f.Close()
+        f.Dispose()
 
         textToEmail.Text = SessionState.AppState.CurrentLocation
         CurrentCode = SessionState.AppState.CurrentCode
