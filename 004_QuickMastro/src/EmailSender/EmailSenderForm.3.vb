@@ -327,6 +327,7 @@ Partial Friend Class EmailSenderForm
 			LabelDestinatario.Text = StringTable.GetString2(765554)
 		End If
 		f1.Close()
+		f1.Dispose()
 
 	End Sub
 
