@@ -43,6 +43,7 @@ Namespace EmailSender
                 ' the dialog was shown.
                 textToEmail.Text = AppState.CurrentLocation
                 FrmEmailRubrica.Close()
+                FrmEmailRubrica.Dispose()
             End If
         End Sub
 
