@@ -52,6 +52,7 @@ Partial Friend Class EmailSenderForm
         phone = ""
         Line5 = ""
         ShippingCountry = ""
+        ComposedAddress = ""
         Dim x As String = ""
 
         If Data.BatchRunner.SyncThirdStream("", True) Then
@@ -103,7 +104,7 @@ Partial Friend Class EmailSenderForm
                     ' it is.
                     Dim p2 As Integer = InStr(p1, body, ">!", vbTextCompare)
                     If p2 > 0 Then
-                        Dim Item As String = Mid(body, p1, p2 + 3 - p1)
+                        Dim Item As String = Mid(body, p1, p2 + 2 - p1)
 
                         Dim Sost As String
 
@@ -150,7 +151,7 @@ Partial Friend Class EmailSenderForm
                                 Sost = vbCrLf
                                 L2 = 1
                             End If
-                            Dim im0 As Integer = p2 + 3
+                            Dim im0 As Integer = p2 + 2
                             Dim Risultato As String = Mid(body, 1, p1 - 1) & Sost & Mid(body, im0, L - im0 + 1)
                             body = Risultato
 
