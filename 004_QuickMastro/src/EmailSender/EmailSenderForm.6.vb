@@ -43,6 +43,8 @@ Partial Friend Class EmailSenderForm
             Else
                 ' A failed seek blanks these fields, so values from a previous customer are not
                 ' used.
+                ComposedAddress = ""
+                Category = ""
                 AccountName = ""
                 AccountCode = ""
                 AccountNote = ""
@@ -99,7 +101,7 @@ Partial Friend Class EmailSenderForm
                     Case Else
                         ' An unknown token stays in the text. The search moves past ptr1 so the
                         ' same token is not matched again.
-                        iniPtr = ptr1 + ptr2
+                        iniPtr = ptr1 + 1
                         Continue Do
                 End Select
                 Dim vLen As Integer
