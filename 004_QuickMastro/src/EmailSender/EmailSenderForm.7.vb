@@ -25,8 +25,9 @@ Partial Friend Class EmailSenderForm
 
 
     Private Sub OnManageEmailsClick(sender As Object, e As EventArgs) Handles btnGestioneModelli.Click
-        Dim frmGestModEmails As New QuickMastro.frm_GestioneModEmails()
-        frmGestModEmails.ShowDialog()
+        Using frmGestModEmails As New QuickMastro.frm_GestioneModEmails()
+            frmGestModEmails.ShowDialog()
+        End Using
         ' After the template dialog closes, the selection is reset so a template has to be picked
         ' again.
         RB_ModNonSel.Checked = True
@@ -120,8 +121,10 @@ Partial Friend Class EmailSenderForm
                     ' The failure is counted and logged, and the loop goes on to the next message.
                     Me.lblInviiFalliti.Text = (Val(Me.lblInviiFalliti.Text) + 1).ToString
                     Dim SenderAddress As String = ""
-                    If CurrentMessage.Sender IsNot Nothing AndAlso CurrentMessage.Sender.Address IsNot Nothing Then SenderAddress = CurrentMessage.Sender.Address
-                    Me.LogEmailSend(CurrentMessage.Id, SenderAddress, CurrentMessage.To(0).DisplayName, ErrorText, CurrentMessage.Subject, True)
+                    If CurrentMessage.From.Count > 0 Then SenderAddress = CurrentMessage.From(0).DisplayName
+                    Dim RecipientAddress As String = ""
+                    If CurrentMessage.To.Count > 0 Then RecipientAddress = CurrentMessage.To(0).Address
+                    Me.LogEmailSend(CurrentMessage.Id, SenderAddress, RecipientAddress, ErrorText, CurrentMessage.Subject, True)
                 End Try
             Next
         Catch OuterException As Exception
