@@ -110,6 +110,7 @@ Partial Friend Class GridPrintForm
         With Me.FlexPrint
             clcFlexPrint.Print(True)
             .FixedRows = 0
+            .Visible = True
         End With
 
     End Sub
