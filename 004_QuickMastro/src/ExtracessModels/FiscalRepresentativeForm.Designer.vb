@@ -321,7 +321,7 @@ Partial Class FiscalRepresentativeForm
         Me.Label16.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.Label16.Size = New System.Drawing.Size(241, 14)
         Me.Label16.TabIndex = 22
-        Me.Label16.Text = "Nome"
+        Me.Label16.Text = "Cognome"
         '
         'Label17
         '
@@ -332,7 +332,7 @@ Partial Class FiscalRepresentativeForm
         Me.Label17.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.Label17.Size = New System.Drawing.Size(137, 14)
         Me.Label17.TabIndex = 21
-        Me.Label17.Text = "Cognome"
+        Me.Label17.Text = "Nome"
         '
         'Label18
         '
