@@ -41,7 +41,7 @@ Module FileMigrator
             Do While FilNam2 <> ""
                 If FilNam2 <> "." And FilNam2 <> ".." Then
                     FilNam2 = Trim$(FilNam2)
-                    NomeFle = SessionState.AppState.ClientCode & Mid(SessionState.AppState.ClientRegion, 1, Len(SessionState.AppState.ClientRegion)) & SessionState.AppState.SpacerTwenty & FilNam2
+                    NomeFle = SessionState.AppState.ClientCode & Mid(SessionState.AppState.ClientRegion, 1, Len(SessionState.AppState.ClientRegion)) & SessionState.AppState.SpacerTwenty & "DATABASE" & Mid(yearCode, 3, 2) & "\" & FilNam2
                     NewIn1 = Len(FilNam2)
                     fa = InStr(1, FilNam2, "_", CompareMethod.Text)
                     If fa > 0 Then
@@ -50,7 +50,7 @@ Module FileMigrator
                         ' 8, so it becomes "CONTI" & "0001" & "_X.DTA" = "CONTI0001_X.DTA". An
                         ' underscore in the first two characters makes the length negative, which
                         ' raises an error and jumps to L0.
-                        NomeFle1 = SessionState.AppState.ClientCode & Mid(SessionState.AppState.ClientRegion, 1, Len(SessionState.AppState.ClientRegion)) & SessionState.AppState.SpacerTwenty & "DATABASE" & Mid(FilNam2, 1, fa - 3) & newYear & Mid(FilNam2, fa, NewIn1)
+                        NomeFle1 = SessionState.AppState.ClientCode & Mid(SessionState.AppState.ClientRegion, 1, Len(SessionState.AppState.ClientRegion)) & SessionState.AppState.SpacerTwenty & "DATABASE" & newYear & "\" & Mid(FilNam2, 1, fa - 3) & newYear & Mid(FilNam2, fa, NewIn1)
                         ' Existing files in the target are overwritten.
                         System.IO.File.Copy(NomeFle, NomeFle1, True)
                     End If
@@ -63,11 +63,11 @@ Module FileMigrator
             Do While FilNam2 <> ""
                 If FilNam2 <> "." And FilNam2 <> ".." Then
                     FilNam2 = Trim$(FilNam2)
-                    NomeFle = SessionState.AppState.ClientCode & Mid(SessionState.AppState.ClientRegion, 1, Len(SessionState.AppState.ClientRegion)) & SessionState.AppState.SpacerTwenty & "ARCHIVI_DITTA\" & FilNam2
+                    NomeFle = SessionState.AppState.ClientCode & Mid(SessionState.AppState.ClientRegion, 1, Len(SessionState.AppState.ClientRegion)) & SessionState.AppState.SpacerTwenty & "ARCHIVI_DITTA\" & Mid(yearCode, 3, 2) & "\" & FilNam2
                     NewIn1 = Len(FilNam2)
                     fa = InStr(1, FilNam2, "_", CompareMethod.Text)
                     If fa > 0 Then
-                        NomeFle1 = SessionState.AppState.ClientCode & Mid(SessionState.AppState.ClientRegion, 1, Len(SessionState.AppState.ClientRegion)) & SessionState.AppState.SpacerTwenty & "ARCHIVI_DITTA\" & Mid(FilNam2, 1, fa - 3) & newYear & Mid(FilNam2, fa, NewIn1)
+                        NomeFle1 = SessionState.AppState.ClientCode & Mid(SessionState.AppState.ClientRegion, 1, Len(SessionState.AppState.ClientRegion)) & SessionState.AppState.SpacerTwenty & "ARCHIVI_DITTA\" & newYear & "\" & Mid(FilNam2, 1, fa - 3) & newYear & Mid(FilNam2, fa, NewIn1)
                         System.IO.File.Copy(NomeFle, NomeFle1, True)
                     End If
                 End If
@@ -156,6 +156,10 @@ L0:
             End If
 
             ch = ApolloAPI.sx_Use(FilDB2, "tb3", 2, 3)
+            If ch = 0 Then
+                MsgBoxOverrides.MsgBox("ERRORE apertura file: " + FilDB2, MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
+                Return False
+            End If
             ' The target table is emptied before appending, so running the import again does not
             ' duplicate records.
             Call ApolloAPI.sx_Zap()
@@ -206,6 +210,7 @@ L0:
             d1 = .FromPeriod
             d2 = .ToPeriod
         End With
+        fsa.Dispose()
         My.Forms.PeriodDialog = Nothing
 
         ' Any nonzero ResultCode ends the run and returns False.
