@@ -269,6 +269,7 @@ Partial Friend Module FilterPredicates
                                             oRecx.Label = sCont & nameFilter.TargetName
                                             oRecx.Note = sTit
                                             oRecx.UnitPrice = Math.Round(nImpo, 2)
+                                            oRecx.RowIndex = aColSaldi.Count
                                             aColSaldi.Add(oRecx)
                                         End If
                                     End If
@@ -291,11 +292,12 @@ Partial Friend Module FilterPredicates
 
                                     For Each Call1 As Record In aDtl2
                                         If sCont = Call1.Code And sCont <> "" And Call1.Reference.Trim = "" Then
-                                            ' Unlike the aDtl1 search there is no Exit For here,
-                                            ' so every aDtl2 row with this code and a blank
+                                            ' As in the aDtl1 search, Exit For means only the
+                                            ' first aDtl2 row with this code and a blank
                                             ' Reference receives the amount.
                                             aDtl2(Call1.RowIndex).UnitPrice = aDtl2(Call1.RowIndex).UnitPrice + Math.Round(nImpo, 2)
                                             bOpFerr = True
+                                            Exit For
                                         End If
                                     Next
 
@@ -312,6 +314,7 @@ Partial Friend Module FilterPredicates
                                             oRecx.Label = sCont & nameFilter.TargetName
                                             oRecx.Note = sTit
                                             oRecx.UnitPrice = Math.Round(nImpo, 2)
+                                            oRecx.RowIndex = aColSaldi1.Count
                                             aColSaldi1.Add(oRecx)
                                         End If
 
@@ -444,6 +447,7 @@ Partial Friend Module FilterPredicates
                                         oRecx.Label = sCont & nameFilter.TargetName
                                         oRecx.Note = sTit
                                         oRecx.Quantity = Math.Round(nImpo, 2)
+                                        oRecx.RowIndex = aColSaldi.Count
                                         aColSaldi.Add(oRecx)
                                     End If
                                 End If
@@ -483,6 +487,7 @@ Partial Friend Module FilterPredicates
                                         oRecx.Label = sCont & nameFilter.TargetName
                                         oRecx.Note = sTit
                                         oRecx.Quantity = Math.Round(nImpo, 2)
+                                        oRecx.RowIndex = aColSaldi1.Count
                                         aColSaldi1.Add(oRecx)
                                     End If
 
