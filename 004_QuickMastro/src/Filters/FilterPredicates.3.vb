@@ -55,7 +55,7 @@ Partial Module FilterPredicates
         Dim backColors(4) As Color
         For col As Integer = 0 To 4
 
-          styles(col) = ui.Rows(r).Cells(colOffset + col).Style
+          styles(col) = ui.Rows(r).Cells(colOffset + col).Style.Clone()
           backColors(col) = ui.Rows(r).Cells(colOffset + col).Style.BackColor
           Dim cellText As String = ui.TextMatrix(r, colOffset + col)
           ' Empty cells are written as _num, so moved and vacated cells both hold _num instead of
@@ -69,7 +69,7 @@ Partial Module FilterPredicates
         ' The source row turns white only after its colours were saved, and those colours are then
         ' put on the target row.
         ui.CellBack(r, colOffset, r, colOffset + 4) = Color.White
-        ui.CellFont(r, colOffset, r - 1, colOffset + 4, fontSize) = FontStyle.Regular
+        ui.CellFont(r, colOffset, r, colOffset + 4, fontSize) = FontStyle.Regular
 
         For col As Integer = 0 To 4
           ui.Rows(r - rowShift).Cells(colOffset + col).Style = styles(col)
@@ -175,7 +175,7 @@ Partial Module FilterPredicates
         Dim backColors(4) As Color
         For col As Integer = 0 To 4
 
-          styles(col) = ui.Rows(r).Cells(colOffset + col).Style
+          styles(col) = ui.Rows(r).Cells(colOffset + col).Style.Clone()
           backColors(col) = ui.Rows(r).Cells(colOffset + col).Style.BackColor
           Dim cellText As String = ui.TextMatrix(r, colOffset + col)
           If cellText = "" Then cellText = _num
@@ -185,7 +185,7 @@ Partial Module FilterPredicates
         Next
 
         ui.CellBack(r, colOffset, r, colOffset + 4) = Color.White
-        ui.CellFont(r, colOffset, r - 1, colOffset + 4, fontSize) = FontStyle.Regular
+        ui.CellFont(r, colOffset, r, colOffset + 4, fontSize) = FontStyle.Regular
 
         For col As Integer = 0 To 4
           ui.Rows(r - rowShift).Cells(colOffset + col).Style = styles(col)
@@ -207,7 +207,7 @@ Partial Module FilterPredicates
           Dim backColors(4) As Color
           For col As Integer = 0 To 4
 
-            styles(col) = ui.Rows(r).Cells(otherColOffset + col).Style
+            styles(col) = ui.Rows(r).Cells(otherColOffset + col).Style.Clone()
             backColors(col) = ui.Rows(r).Cells(otherColOffset + col).Style.BackColor
             Dim cellText As String = ui.TextMatrix(r, otherColOffset + col)
             If cellText = "" Then cellText = _num
@@ -218,7 +218,7 @@ Partial Module FilterPredicates
           Next
 
           ui.CellBack(r, otherColOffset, r, otherColOffset + 4) = Color.White
-          ui.CellFont(r, otherColOffset, r - 1, otherColOffset + 4, fontSize) = FontStyle.Regular
+          ui.CellFont(r, otherColOffset, r, otherColOffset + 4, fontSize) = FontStyle.Regular
 
           For col As Integer = 0 To 4
             ui.Rows(r - deleteiniextrarows).Cells(otherColOffset + col).Style = styles(col)
