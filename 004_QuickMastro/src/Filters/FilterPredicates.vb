@@ -659,6 +659,7 @@ Namespace Filters
                 ' This prefix fills two rows on the left and advances both cursors by two, keeping
                 ' the sides level.
                 If xEle.Code.StartsWith(Resources2.StringTable.GetString2(1156366)) Then
+                    If ccRgC1 + 1 > dgv.RowCount - 1 Then dgv.AddItem(Resources2.StringTable.GetString2(480), -1)
                     dgv.TextMatrix(ccRgC1, 0) = xEle.Code : dgv.TextMatrix(ccRgC1, 1) = Resources2.StringTable.GetString2(1156386) : dgv.TextMatrix(ccRgC1, 2) = xEle.Note
                     dgv.TextMatrix(ccRgC1 + 1, 0) = xEle.Code : dgv.TextMatrix(ccRgC1 + 1, 1) = Resources2.StringTable.GetString2(1156386) : dgv.TextMatrix(ccRgC1 + 1, 2) = xEle.Note
                     ccRgC2 = ccRgC2 + 2 : ccRgC1 = ccRgC1 + 2
