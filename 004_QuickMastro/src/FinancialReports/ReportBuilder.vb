@@ -291,6 +291,7 @@ Module ReportBuilder
 
         On Error GoTo err_
         headerColor = Color.FromArgb(10, 55, 105)
+        negativeColor = Color.Maroon
         GenerateReport = 0
 
         For i = 1 To 550
@@ -412,12 +413,13 @@ Module ReportBuilder
             p2 = CStr(9)
         End If
 
-        ' Column 1 is always marked available. Columns this run does not visit keep the
-        ' yearAvailable value from the previous call, which is False on the first call.
+        ' Column 1 is always marked available. Columns 2 to 6 start unavailable on every call
+        ' and are set again only for the years this run visits.
         yearAvailable(1) = True
 
         For i = 2 To 6
             yearNote(i) = StringTable.GetString2(63552)
+            yearAvailable(i) = False
         Next
 
         If CDbl(p2) >= 9 Then
