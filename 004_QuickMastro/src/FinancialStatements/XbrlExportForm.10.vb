@@ -84,7 +84,7 @@ Partial Friend Class XbrlExportForm
             roWx = newFpo.Tag
             ' Only rows whose Tag carries an "IdConto" key are compared against accountId.
             If roWx.hasKey("IdConto") Then
-                If roWx.Item = accountId Then
+                If roWx.Item("IdConto") = accountId Then
                     grid.Rows.Remove(roWx)
                 End If
             End If
