@@ -35,9 +35,8 @@ Partial Friend Class XbrlExportForm
             .FileName = AppState.DefaultFileName & StringTable.GetString2(737976) & Mid(AppState.CurrentDateTimeText, 1, 2) & Mid(AppState.CurrentDateTimeText, 4, 2) & Mid(AppState.CurrentDateTimeText, 7, 4)
 
 
-            ' From here on any runtime error moves on to the next statement instead of being
-            ' raised, so a failing step shows no error.
-            On Error Resume Next
+            ' From here on any runtime error is caught and shown to the user in a message.
+            Try
             Dim ris As DialogResult = .ShowDialog
 
             If ris = Windows.Forms.DialogResult.OK And .FileName.Trim <> "" Then
@@ -90,6 +89,9 @@ Partial Friend Class XbrlExportForm
                 End Select
 
             End If
+            Catch ex As Exception
+                MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
+            End Try
         End With
     End Sub
 
