@@ -48,13 +48,13 @@ Partial Friend Class XbrlExportForm
                         Vba = InStr(1, New_Description, StringTable.GetString2(678))
                         If (Vbb > 0) Then
                             Mid$(New_Description, Vbb, 1) = StringTable.GetString2(684)
-                            Mid$(New_Description, Vba, 1) = StringTable.GetString2(480)
+                            If (Vba > 0) Then Mid$(New_Description, Vba, 1) = StringTable.GetString2(480)
                         End If
                         Vbb = InStr(1, Old_Description, StringTable.GetString2(672))
                         Vba = InStr(1, Old_Description, StringTable.GetString2(678))
                         If (Vbb > 0) Then
                             Mid$(Old_Description, Vbb, 1) = StringTable.GetString2(684)
-                            Mid$(Old_Description, Vba, 1) = StringTable.GetString2(480)
+                            If (Vba > 0) Then Mid$(Old_Description, Vba, 1) = StringTable.GetString2(480)
                         End If
                         ' The current part gets the first description and the successor part gets
                         ' the second. Both writes use the same sheet and arguments, so they differ
@@ -93,13 +93,13 @@ Partial Friend Class XbrlExportForm
                         Vba = InStr(1, New_Description, StringTable.GetString2(678))
                         If (Vbb > 0) Then
                             Mid$(New_Description, Vbb, 1) = StringTable.GetString2(684)
-                            Mid$(New_Description, Vba, 1) = StringTable.GetString2(480)
+                            If (Vba > 0) Then Mid$(New_Description, Vba, 1) = StringTable.GetString2(480)
                         End If
                         Vbb = InStr(1, Old_Description, StringTable.GetString2(672))
                         Vba = InStr(1, Old_Description, StringTable.GetString2(678))
                         If (Vbb > 0) Then
                             Mid$(Old_Description, Vbb, 1) = StringTable.GetString2(684)
-                            Mid$(Old_Description, Vba, 1) = StringTable.GetString2(480)
+                            If (Vba > 0) Then Mid$(Old_Description, Vba, 1) = StringTable.GetString2(480)
                         End If
                         WriteCellValue(sheet, New_Description, codePart, StringTable.GetString2(360), False, -1, "")
                         WriteCellValue(sheet, Old_Description, NewPart, StringTable.GetString2(360), False, -1, "")
@@ -138,13 +138,13 @@ Partial Friend Class XbrlExportForm
                         Vba = InStr(1, New_Description, StringTable.GetString2(678))
                         If (Vbb > 0) Then
                             Mid$(New_Description, Vbb, 1) = StringTable.GetString2(684)
-                            Mid$(New_Description, Vba, 1) = StringTable.GetString2(480)
+                            If (Vba > 0) Then Mid$(New_Description, Vba, 1) = StringTable.GetString2(480)
                         End If
                         Vbb = InStr(1, Old_Description, StringTable.GetString2(672))
                         Vba = InStr(1, Old_Description, StringTable.GetString2(678))
                         If (Vbb > 0) Then
                             Mid$(Old_Description, Vbb, 1) = StringTable.GetString2(684)
-                            Mid$(Old_Description, Vba, 1) = StringTable.GetString2(480)
+                            If (Vba > 0) Then Mid$(Old_Description, Vba, 1) = StringTable.GetString2(480)
                         End If
                         WriteCellValue(sheet, New_Description, codePart, StringTable.GetString2(360), False, -1, "")
                         WriteCellValue(sheet, Old_Description, NewPart, StringTable.GetString2(360), False, -1, "")
@@ -180,13 +180,13 @@ Partial Friend Class XbrlExportForm
                         Vba = InStr(1, New_Description, StringTable.GetString2(678))
                         If (Vbb > 0) Then
                             Mid$(New_Description, Vbb, 1) = StringTable.GetString2(684)
-                            Mid$(New_Description, Vba, 1) = StringTable.GetString2(480)
+                            If (Vba > 0) Then Mid$(New_Description, Vba, 1) = StringTable.GetString2(480)
                         End If
                         Vbb = InStr(1, Old_Description, StringTable.GetString2(672))
                         Vba = InStr(1, Old_Description, StringTable.GetString2(678))
                         If (Vbb > 0) Then
                             Mid$(Old_Description, Vbb, 1) = StringTable.GetString2(684)
-                            Mid$(Old_Description, Vba, 1) = StringTable.GetString2(480)
+                            If (Vba > 0) Then Mid$(Old_Description, Vba, 1) = StringTable.GetString2(480)
                         End If
                         WriteCellValue(sheet, New_Description, codePart, StringTable.GetString2(360), False, -1, "")
                         WriteCellValue(sheet, Old_Description, NewPart, StringTable.GetString2(360), False, -1, "")
@@ -222,13 +222,13 @@ Partial Friend Class XbrlExportForm
                         Vba = InStr(1, New_Description, StringTable.GetString2(678))
                         If (Vbb > 0) Then
                             Mid$(New_Description, Vbb, 1) = StringTable.GetString2(684)
-                            Mid$(New_Description, Vba, 1) = StringTable.GetString2(480)
+                            If (Vba > 0) Then Mid$(New_Description, Vba, 1) = StringTable.GetString2(480)
                         End If
                         Vbb = InStr(1, Old_Description, StringTable.GetString2(672))
                         Vba = InStr(1, Old_Description, StringTable.GetString2(678))
                         If (Vbb > 0) Then
                             Mid$(Old_Description, Vbb, 1) = StringTable.GetString2(684)
-                            Mid$(Old_Description, Vba, 1) = StringTable.GetString2(480)
+                            If (Vba > 0) Then Mid$(Old_Description, Vba, 1) = StringTable.GetString2(480)
                         End If
                         WriteCellValue(sheet, New_Description, codePart, StringTable.GetString2(360), False, -1, "")
                         WriteCellValue(sheet, Old_Description, NewPart, StringTable.GetString2(360), False, -1, "")
