@@ -50,13 +50,13 @@ Partial Friend Class XbrlExportForm
                         ' assignment keeps the string length.
                         If firstPos > 0 Then
                             Mid(firstText, firstPos, 1) = StringTable.GetString2(684)
-                            Mid(firstText, secondPos, 1) = StringTable.GetString2(480)
+                            If secondPos > 0 Then Mid(firstText, secondPos, 1) = StringTable.GetString2(480)
                         End If
                         firstPos = InStr(1, secondText, StringTable.GetString2(672), CompareMethod.Binary)
                         secondPos = InStr(1, secondText, StringTable.GetString2(678), CompareMethod.Binary)
                         If firstPos > 0 Then
                             Mid(secondText, firstPos, 1) = StringTable.GetString2(684)
-                            Mid(secondText, secondPos, 1) = StringTable.GetString2(480)
+                            If secondPos > 0 Then Mid(secondText, secondPos, 1) = StringTable.GetString2(480)
                         End If
                         WriteCellValue(sheet, firstText, yearText, StringTable.GetString2(360), False, -1, "")
                         WriteCellValue(sheet, secondText, shiftedYear, StringTable.GetString2(360), False, -1, "")
@@ -92,13 +92,13 @@ Partial Friend Class XbrlExportForm
                         secondPos = InStr(1, firstText, StringTable.GetString2(678), CompareMethod.Binary)
                         If firstPos > 0 Then
                             Mid(firstText, firstPos, 1) = StringTable.GetString2(684)
-                            Mid(firstText, secondPos, 1) = StringTable.GetString2(480)
+                            If secondPos > 0 Then Mid(firstText, secondPos, 1) = StringTable.GetString2(480)
                         End If
                         firstPos = InStr(1, secondText, StringTable.GetString2(672), CompareMethod.Binary)
                         secondPos = InStr(1, secondText, StringTable.GetString2(678), CompareMethod.Binary)
                         If firstPos > 0 Then
                             Mid(secondText, firstPos, 1) = StringTable.GetString2(684)
-                            Mid(secondText, secondPos, 1) = StringTable.GetString2(480)
+                            If secondPos > 0 Then Mid(secondText, secondPos, 1) = StringTable.GetString2(480)
                         End If
                         WriteCellValue(sheet, firstText, yearText, StringTable.GetString2(360), False, -1, "")
                         WriteCellValue(sheet, secondText, shiftedYear, StringTable.GetString2(360), False, -1, "")
