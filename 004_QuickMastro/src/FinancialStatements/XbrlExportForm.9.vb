@@ -110,10 +110,10 @@ Partial Friend Class XbrlExportForm
                             If IsDate(ValoreString) Then
 
                                 Dim Appoggio As DateTime
-                                ' The date is rebuilt from fixed character positions: day from
-                                ' 0-1, month from 3-4 and year from 6-9. The text must use that
-                                ' layout even when IsDate accepts other layouts.
-                                Appoggio = New DateTime(ValoreString.Substring(6, 4), ValoreString.Substring(3, 2), ValoreString.Substring(0, 2))
+                                ' The date is read as day, month and year, with one or two
+                                ' digits for day and month. Other layouts that IsDate accepts
+                                ' are converted with the current culture.
+                                If Not DateTime.TryParseExact(ValoreString.Trim(), New String() {"d/M/yyyy", "d-M-yyyy", "d.M.yyyy"}, System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, Appoggio) Then Appoggio = CDate(ValoreString)
                                 _activeSheet.Value = Appoggio
                             End If
 
