@@ -85,9 +85,13 @@ Partial Class ExportForm
 
         If Me.txtCodFiscProp.Text = "" Then
             MsgBox(StringTable.GetString2(244908), MsgBoxStyle.Critical, StringTable.GetString2(1720))
+            ValidateInputs = False
+            GoTo esci
         End If
         If Trim(txtPIVAProp.Text) = "" Or Len(Trim(txtPIVAProp.Text)) < 11 Then
             MsgBox(StringTable.GetString2(244988), MsgBoxStyle.Critical, StringTable.GetString2(1720))
+            ValidateInputs = False
+            GoTo esci
         End If
 
         ' Padding to at least 14 characters means Mid always gets three characters to read. The
@@ -281,11 +285,13 @@ esci:
             Call myDocLoadInitialize()
 
             Dim sDirectory_Store As String
+            Dim bSaved As Boolean = False
             ' The parent folder of the chosen file is passed along as the storage folder, so the
             ' user can save outside the proposed year folder.
             sDirectory_Store = Directory.GetParent(sDirectorySelected).FullName
 
-            If SaveXmlDocumentAs(sDirectorySelected, sDirectory_Store) Then
+            bSaved = SaveXmlDocumentAs(sDirectorySelected, sDirectory_Store)
+            If bSaved Then
                 MsgBox(StringTable.GetString2(246584) & _currentPath, MsgBoxStyle.Information, StringTable.GetString2(1720))
                 ' On success, submission starts at once by calling the send handler directly, as
                 ' if its button had been clicked.
