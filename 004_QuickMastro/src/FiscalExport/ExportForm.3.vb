@@ -225,8 +225,8 @@ gestErr:
 
         ' CAB holds spaces, so it must stay one quoted argument. That is why PulisciArgomento
         ' removes double quotes from its parts.
-        cShellP_D = cShellP_D & "CONNASLASL.bat" & " " & CARTPROV & " " & PROR & " " & Trim(CodFarmacia) & """ """ & CodiceProprietario & """ """ & CodIntermediario & """ """ & CAB & """"
-        ChDir(rec_ditte.pathDitta & "CONNASL")
+        cShellP_D = cShellP_D & "CONNASLASL.bat" & " """ & CARTPROV & """ """ & PROR & """ """ & Trim(CodFarmacia) & """ """ & CodiceProprietario & """ """ & CodIntermediario & """ """ & CAB & """"
+        ChDir(IIf(Strings.Right(rec_ditte.pathDitta, 1) = "\", rec_ditte.pathDitta, rec_ditte.pathDitta & "\") & "CONNASL")
         ' Shell returns right away and does not wait for the batch to finish.
         Shell(cShellP_D, AppWinStyle.NormalFocus)
         Exit Sub
@@ -293,7 +293,7 @@ gest_Errori:
         Dim i As Integer
         Dim nNumRif As Object
         Dim nInizio As Object = Val(txtSelStart.Text)
-        Dim nFine As Short = Val(txtSelEnd.Text)
+        Dim nFine As Double = Val(txtSelEnd.Text)
 
         ' The range is inclusive and must start at 1 or above.
         If nInizio > nFine Or nInizio < 1 Then
@@ -389,7 +389,7 @@ gest_Errori:
         ' This is reset after loading, so RunExternalImport sends the placeholder intermediary
         ' until the value is set again.
         _currentPath = ""
-        ssTab.TabIndex = 1
+        ssTab.SelectedIndex = 1
     End Sub
 
 
