@@ -318,8 +318,14 @@ Partial Friend Class ExportForm
 
         sTempFile = System.IO.Path.GetTempFileName()
 
-        _exportXml.Save(sTempFile)
-        If ReplaceFileHeader(sTempFile, quale) = True Then
+        Dim bHeaderOk As Boolean
+        Try
+            _exportXml.Save(sTempFile)
+            bHeaderOk = ReplaceFileHeader(sTempFile, quale)
+        Finally
+            System.IO.File.Delete(sTempFile)
+        End Try
+        If bHeaderOk = True Then
             ' The document is released once the header is rewritten, even if archiving fails
             ' later. Any retry has to rebuild _exportXml.
             _exportXml = Nothing
