@@ -147,6 +147,7 @@ Partial Friend Class ExportForm
         If nTask = 3 Then
             sx_CloseAll()
             Me.Close()
+            Exit Sub
         End If
 
         ' This is the driving work area. The loop reads other areas and returns here at 401 before
@@ -200,6 +201,7 @@ Partial Friend Class ExportForm
                 m_fw.lblTesto.Text = Resources2.StringTable.GetString2(251568) & Formatting.AmountFormatter.NormalizeTextSafe(sPagament)
                 m_fw.ShowDialog()
                 Me.Close()
+                Exit Sub
             End If
 
             sWa_r = sx_GetString(Resources2.StringTable.GetString2(135010))
@@ -292,11 +294,11 @@ Partial Friend Class ExportForm
                     sSegno_mov = Mid(sCodice_anag, 30, 1)
 
                     If sSegno_mov = Resources2.StringTable.GetString2(64) Then
-                        ' CDbl throws on text that is not numeric, while Val at 270 returns 0 for
+                        ' Val returns 0 for text that is not numeric, as Val at 270 does for
                         ' the same text.
-                        nAgg_piu = nAgg_piu + CDbl(cDay_mov)
+                        nAgg_piu = nAgg_piu + Val(cDay_mov)
                     Else
-                        nAgg_meno = nAgg_meno + CDbl(cDay_mov)
+                        nAgg_meno = nAgg_meno + Val(cDay_mov)
                     End If
                     nTask = 0
                     tb = sMov_pre
