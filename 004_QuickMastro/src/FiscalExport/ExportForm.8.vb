@@ -21,7 +21,7 @@ Partial Friend Class ExportForm
             appo1 = GDOBJ.Format(Val(a), "#,###,###,##0.00")
             ' Every dot in the formatted text becomes a comma.
             appo2 = Replace(appo1, ".", ",")
-            appo3 = Global.Formatting.AmountFormatter.NormalizeDecimalText(appo2)
+            appo2 = Global.Formatting.AmountFormatter.NormalizeDecimalText(appo2)
         Else
             appo2 = ""
         End If
@@ -137,6 +137,7 @@ Partial Friend Class ExportForm
                 F_Clienti.ShowDialog()
             End If
             F_Clienti.Close()
+            F_Clienti.Dispose()
             RitornoFunzione = SessionState.AppState.LastKeyCode
             ' Escape from the lookup clears both the code and its description.
             If RitornoFunzione <> Keys.Escape Then
