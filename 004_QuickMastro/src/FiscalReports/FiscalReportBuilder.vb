@@ -288,6 +288,7 @@ Namespace FiscalReports
                 amount = Math.Abs(debit - credit)
                 taxSign = StringTable.GetString2(360)
                 residualAmount = 0
+                importCode = ""
 
                 ' Only the first seven characters are compared, and the unsigned amount of every
                 ' ledger row is added, even zero rows.
@@ -1003,7 +1004,7 @@ Namespace FiscalReports
                 costTax = 0
             End If
             costBalance = costTax - costAmountA6 - costAmountA7 - costAmountA8 - costAmountA9
-            costBalance = costBalance - costAmountB6 - costAmountB7 - costAmountB8
+            costBalance = costBalance - costAmountB6 - costAmountB7 - costAmountB8 - costAmountB9
             ' The balance before credits is kept for its own line before the credits are
             ' subtracted.
             costBalanceBeforeCredits = costBalance
@@ -1075,7 +1076,7 @@ Namespace FiscalReports
                 .AddItem(lineText, -1)
                 .CellFont(.RowCount - 1, 0, .RowCount - 1, .Cols - 1, .DefaultCellStyle.Font.Size) = FontStyle.Bold
 
-                .CellBack(headerRow, 0, headerRow, .Cols - 1) = Color.FromArgb(240, 240, 240)
+                .CellBack(.RowCount - 1, 0, .RowCount - 1, .Cols - 1) = Color.FromArgb(240, 240, 240)
                 debitText = Space(16)
                 rightText = Space(16)
                 DoubleFieldFormatter.FormatFixedDouble(costAmountA1, debitText, 16, decimalsMode)
@@ -1176,7 +1177,7 @@ Namespace FiscalReports
                 .AddItem(lineText, -1)
                 .CellFont(.RowCount - 1, 0, .RowCount - 1, .Cols - 1, .DefaultCellStyle.Font.Size) = FontStyle.Bold
 
-                .CellBack(headerRow, 0, headerRow, .Cols - 1) = Color.FromArgb(240, 240, 240)
+                .CellBack(.RowCount - 1, 0, .RowCount - 1, .Cols - 1) = Color.FromArgb(240, 240, 240)
                 debitText = Space(16)
                 DoubleFieldFormatter.FormatFixedDouble(costAmountA6, debitText, 16, decimalsMode)
                 DoubleFieldFormatter.FormatFixedDouble(revenueAmountA6, rightText, 16, decimalsMode)
@@ -1284,6 +1285,8 @@ L2:
                                                   MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
                 Resume
             End If
+            sx_CloseAll()
+            If progressForm IsNot Nothing Then progressForm.Close()
             BuildFiscalReport = -1
             Exit Function
         End Function
