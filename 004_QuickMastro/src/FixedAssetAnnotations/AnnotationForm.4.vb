@@ -203,7 +203,7 @@ Partial Class AnnotationForm
                     FlexListAnnote.AddItem(riga, -1)
                 End If
                 If tipo = 1 And tpreg = "VE" Then
-                    riga = stato & StringTable.GetString2(11550) & nReg & StringTable.GetString2(11550) & documento & StringTable.GetString2(11550) & internadestinazione & StringTable.GetString2(11550) & iva & StringTable.GetString2(11550) & avere.ToString(StringTable.GetString2(1490)) & StringTable.GetString2(11550) & dare.ToString(StringTable.GetString2(1490))
+                    riga = stato & StringTable.GetString2(11550) & nReg & StringTable.GetString2(11550) & documento & StringTable.GetString2(11550) & internadestinazione & StringTable.GetString2(11550) & iva & StringTable.GetString2(11550) & dare.ToString(StringTable.GetString2(1490)) & StringTable.GetString2(11550) & avere.ToString(StringTable.GetString2(1490))
                     FlexListAnnote.AddItem(riga, -1)
 
                 End If
@@ -238,6 +238,7 @@ Partial Class AnnotationForm
         Dim numRiga, numreg As Integer
         Dim chiave As String
         Dim nDocu As String
+        Dim ultimo As Integer
 
         ' An invalid date returns False before any file is opened, so nothing is changed.
         If IsDate(txtDataReg.Text) = False Then
@@ -274,13 +275,21 @@ Partial Class AnnotationForm
             End If
         Else
             ' Editing replaces the entry rather than updating it in place: the old record is
-            ' deleted and packed, and its document number is reused for the rows written below. If
-            ' the key is not found, numbering restarts at 1.
+            ' deleted and packed, and its document number is reused for the first row written
+            ' below; further rows continue after the last record. If the key is not found,
+            ' numbering continues after the last record.
             If sx_Seek(sKey) Then
                 sx_Delete()
                 sx_Pack()
                 numRiga = Val(sKey)
+            Else
+                numRiga = 0
             End If
+            sx_GoBottom()
+            If sx_Eof() = 0 Then
+                ultimo = Val(sx_GetString(StringTable.GetString2(258990)))
+            End If
+            If numRiga = 0 Then numRiga = ultimo + 1
         End If
 
         For i = 0 To FlexAnnote.RowCount - 1
@@ -339,6 +348,7 @@ Partial Class AnnotationForm
                 ' The number advances only for rows that were written, so skipped blank rows leave
                 ' no gaps.
                 numRiga += 1
+                If numRiga <= ultimo Then numRiga = ultimo + 1
 
             End If
 
