@@ -312,6 +312,7 @@ Partial Class AnnotationForm
                 Msg = ExcelExport.ReadWorksheetIntoGrid(AppState.DefaultFile, CodArt, FlexCespiti)
                 If Msg <> "" Then
                     MsgBoxOverrides.MsgBox(Msg, vbExclamation, StringTable.GetString2(1720))
+                    Continue For
                 End If
                 'caricamento dati cespiti ini
                 FileIni = AppState.ClientCode & AppState.ClientRegion & Trim(AppState.SpacerTwenty) & "\"
