@@ -41,8 +41,8 @@ Partial Friend Class AnnotationForm
         With FlexIniCespiti
 
             ' Rows 0-3 are header rows and assets start at row 4. This only runs when the grid has
-            ' more than five rows.
-            If .RowCount - 1 > 4 Then
+            ' at least five rows.
+            If .RowCount - 1 >= 4 Then
 
                 wIBeni = 0
                 ' The scan stops at the first row whose first column is blank, so rows after a gap
@@ -92,11 +92,10 @@ Partial Friend Class AnnotationForm
 
         With FlexCespiti
 
-            ' wIBeni still holds the first grid's count, so FlexCespiti is written only if its row
-            ' wIBeni+3 is filled. That is the row where the first grid's last asset sat.
-            If .RowCount - 1 > wIBeni + 3 Then
+            ' FlexCespiti is written whenever its first asset row, row 4, is filled.
+            If .RowCount - 1 >= 4 Then
 
-                If .RowCount - 1 > 4 And Trim(.TextMatrix(wIBeni + 3, 0)) <> "" Then
+                If Trim(.TextMatrix(4, 0)) <> "" Then
 
                     wIBeni = 0
                     For IndiceCes = 4 To .RowCount - 1
@@ -160,7 +159,7 @@ Partial Friend Class AnnotationForm
         Dim arStampaDich As String()
 
         ReDim arStampaDich(60000)
-        For Indice1 = 1 To UBound(_importedLines)
+        For Indice1 = 0 To UBound(_importedLines)
             _importedLines(Indice1) = ""
         Next
 
@@ -238,7 +237,10 @@ Partial Friend Class AnnotationForm
             FlexCespiti.TextMatrix(0, 0) = Resources2.StringTable.GetString2(369804)
             FlexCespiti.TextMatrix(0, 1) = Resources2.StringTable.GetString2(362392)
             FlexCespiti.TextMatrix(0, 2) = Resources2.StringTable.GetString2(362392)
-            CsvSupport.ExcelExport.SaveGridToWorksheet(SessionState.AppState.DefaultFile, Resources2.StringTable.GetString2(362392), FlexCespiti, True, 0, True, False)
+            pippo = CsvSupport.ExcelExport.SaveGridToWorksheet(SessionState.AppState.DefaultFile, Resources2.StringTable.GetString2(362392), FlexCespiti, True, 0, True, False)
+            If pippo <> "" Then
+                QuickMastro.MsgBoxOverrides.MsgBox(pippo, MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
+            End If
         End If
         ' Only arStampaDich is sorted, and _importedLines keeps the year order.
         Reports.Export.ExportTasks.QuickSortRows(arStampaDich, 0, IndiceDoc - 1)
