@@ -62,7 +62,7 @@ Friend Class ProductLookupForm
             .AllowUserToOrderColumns = False
             .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
             .AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.None
-            .ReadOnly = False
+            .ReadOnly = True
             .MultiSelect = False
             .EditMode = DataGridViewEditMode.EditOnKeystroke
             .SelectionMode = DataGridViewSelectionMode.CellSelect
@@ -106,7 +106,6 @@ Friend Class ProductLookupForm
             vWrkpIV = Apollo.ApolloAPI.sx_GetString("IVAAZI").Trim
             vWrkAcc = Apollo.ApolloAPI.sx_GetString("CCODCON")
             vWrkRecNo = Apollo.ApolloAPI.sx_RecNo()
-            vWrkpIV = ""
             vWrkAcc = ""
             Call Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
             Call Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("CULCNT"))
@@ -117,9 +116,9 @@ Friend Class ProductLookupForm
             Else
                 Call MsgBoxOverrides.MsgBox("Cli/For non trovato, " & ("codice " + XRc + vbCrLf + vbCrLf + "Sarà riportata solo la ragione sociale dell'azienda " + vWrkKey), MsgBoxStyle.Information, "Attenzione")
             End If
-            ' The row text is the key, the account and the linked customer code joined by single
-            ' spaces. When the seek fails, the account is blank and two spaces follow the key.
-            vWrkDes = vWrkKey + " " + vWrkAcc + " " + XRc
+            ' The row text is the key, the company name and the VAT number joined by tabs, one
+            ' value per column.
+            vWrkDes = vWrkKey + vbTab + vWrkDes + vbTab + vWrkpIV
             FlexConti.AddItem(vWrkDes, -1)
             ' Passa al Master successivo
             Call Apollo.ApolloAPI.sx_Select(BatchRunner.FirstPassCursor)
