@@ -196,7 +196,7 @@ Friend Partial Class GridLookupForm
 			Case System.Windows.Forms.Keys.F3
 		End Select
 		C_LETTERA = Chr(KeyCode)
-		If (KeyCode >= 65 And KeyCode <= 90) Or (KeyCode >= 97 And KeyCode <= 122) Then
+		If KeyCode >= 65 And KeyCode <= 90 Then
 			If Val(C_LETTERA) = 0 Then
 				XR = FlexConti.FindRow(C_LETTERA, -1, 1, False, False)
 			Else
@@ -223,17 +223,17 @@ Friend Partial Class GridLookupForm
 
 	Private Sub CloseForm()
 		With Me.FlexConti
-			' When Row is 1 or less, nothing is copied and the form stays open.
-			If .Row > 1 Then
-				.Col = 0 : SelectedCode = .Text
-				.Col = 1 : SelectedDescription = .Text
-				.Col = 2 : SelectedCategory = .Text
-				.Col = 3 : SelectedLocation = .Text
+			' When Row is not a data row (an empty list), nothing is copied and the form stays open.
+			If .Row >= 0 And .Row < .RowCount Then
+				.Col = 0 : SelectedCode = .TextValue
+				.Col = 1 : SelectedDescription = .TextValue
+				.Col = 2 : SelectedCategory = .TextValue
+				.Col = 3 : SelectedLocation = .TextValue
 				' CDbl throws if the FT, stock or committed cell holds text that is not numeric.
-				.Col = 4 : SelectedFt = CDbl(.Text)
-				.Col = 5 : SelectedBalance = CDbl(.Text)
-				.Col = 6 : SelectedRate = CDbl(.Text)
-				.Col = 7 : SelectedHiddenId = .Text
+				.Col = 4 : SelectedFt = CDbl(.TextValue)
+				.Col = 5 : SelectedBalance = CDbl(.TextValue)
+				.Col = 6 : SelectedRate = CDbl(.TextValue)
+				.Col = 7 : SelectedHiddenId = .TextValue
 				Me.Visible = False
 				Me.Close()
 			End If
