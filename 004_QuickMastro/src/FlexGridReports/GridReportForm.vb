@@ -234,14 +234,14 @@ Friend Class GridReportForm
         ' Assigning the string to a Date converts it under the current culture. If StartDateText
         ' is not a valid date, for example an empty mask "  /  /    ", this line throws.
         DataDaConvertire = Data1
-        ' The date is rebuilt as zero-padded day/month/year text. A 5th of March gives "05/03/"
-        ' followed by the four-digit year.
-        DataConvertita = DataDaConvertire.Day.ToString("00") & "/" & DataDaConvertire.Month.ToString("00") & "/" & DataDaConvertire.Year.ToString("0000")
+        ' The date is rebuilt as zero-padded year, month and day text, as dtos returns it. A 5th of
+        ' March gives the four-digit year followed by "0305".
+        DataConvertita = DataDaConvertire.Year.ToString("0000") & DataDaConvertire.Month.ToString("00") & DataDaConvertire.Day.ToString("00")
 
         Dim DataDaConvertire2 As Date : Dim DataConvertita2 As String = ""
 
         DataDaConvertire2 = Data2
-        DataConvertita2 = DataDaConvertire2.Day.ToString("00") & "/" & DataDaConvertire2.Month.ToString("00") & "/" & DataDaConvertire2.Year.ToString("0000")
+        DataConvertita2 = DataDaConvertire2.Year.ToString("0000") & DataDaConvertire2.Month.ToString("00") & DataDaConvertire2.Day.ToString("00")
 
         BatchRunner.ProcessSecondaryBatch2("", True)
 
@@ -392,7 +392,8 @@ Friend Class GridReportForm
                 End With
 
                 If MsgBoxOverrides.MsgBox("Confermi l'annullamento della riga del " & Progressivo & " num. " & CamParam1 & " per " & CamParam3 & " - " & CamParam2, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, "QuickMastro") = MsgBoxResult.Ok Then
-                    If BatchRunner.ProcessSecondaryBatch2("S", True) Then
+                    Dim SecondarioAperto As Boolean = BatchRunner.ProcessSecondaryBatch2("S", True)
+                    If SecondarioAperto Then
                         ApolloAPI.sx_CloseIndexes()
                         ' sx_Go moves by record number. The number comes from column 10, which was
                         ' filled from sx_RecNo when the grid was loaded.
@@ -431,9 +432,9 @@ Friend Class GridReportForm
                         ApolloAPI.sx_Close()
                         MaintenanceTasks.RunMaintenance(False, Bootstrapper.ThirdFolderName)
                     End If
-                    ' This block runs even when the secondary open above returned False. In that
-                    ' case IdCollegato is still 0 and the seek looks for "0".
-                    If BatchRunner.ProcessTertiaryBatch4("S", True) Then
+                    ' This block runs only when the secondary open above succeeded, so IdCollegato
+                    ' has been read from the cancelled line.
+                    If SecondarioAperto AndAlso BatchRunner.ProcessTertiaryBatch4("S", True) Then
                         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("ID"))
                         ' Str puts a leading space before a non-negative number, so Trim is needed
                         ' to match the ID key. For example, Str(42) is " 42" and the seek uses
@@ -550,6 +551,10 @@ Friend Class GridReportForm
     End Sub
     Private Sub cmdFiltro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFiltro.Click
         ' RefreshGrid converts these mask texts to Date, so an incomplete date makes it throw.
+        If Not IsDate(mskData1.Text) OrElse Not IsDate(mskData2.Text) Then
+            MsgBoxOverrides.MsgBox("Data non valida", MsgBoxStyle.Information, "QuickMastro")
+            Exit Sub
+        End If
         StartDateText = mskData1.Text
         EndDateText = mskData2.Text
         RefreshGrid()
