@@ -146,6 +146,7 @@ Partial Class ReportForm
             copies = ExcelExport.PrintExcelFile(tempFile, copies, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, False, False, showHeader, "")
             System.IO.File.Delete(tempFile)
         End If
+        FlexReport.Visible = True
     End Sub
 
     Private Sub ExportXlsButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExportXlsButton.Click
@@ -160,9 +161,9 @@ Partial Class ReportForm
         saveDialog.FileName = AppState.DefaultFileName & StringTable.GetString2(115986) & Mid(AppState.CurrentDateTimeText, 1, 2) & Mid(AppState.CurrentDateTimeText, 4, 2) & Mid(AppState.CurrentDateTimeText, 7, 4)
         saveDialog.Filter = StringTable.GetString2(45016)
         saveDialog.Title = StringTable.GetString2(16970)
-        ' From here a runtime error moves on to the next statement instead of reaching the caller,
-        ' so a failing export ends without an error dialog.
-        On Error Resume Next
+        ' From here a runtime error jumps to ExportFailed instead of reaching the caller, where
+        ' its message is shown.
+        On Error GoTo ExportFailed
         Dim answer As DialogResult = saveDialog.ShowDialog()
         If answer = DialogResult.OK And saveDialog.FileName.Trim() <> "" Then
             If ExcelExport.ExportGridToFile(saveDialog.FileName, FlexReport, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, 0, "", False, -1, 0) Then
@@ -172,6 +173,9 @@ Partial Class ReportForm
                 End If
             End If
         End If
+        Exit Sub
+ExportFailed:
+        QuickMastro.MsgBoxOverrides.MsgBox(Err.Description, MsgBoxStyle.Critical, Me.Text)
     End Sub
 
     ''' <summary>
@@ -639,6 +643,7 @@ Partial Class ReportForm
                 End If
                 ' The description field depends on the mode: entry 79042 for three-character
                 ' accounts, entry 44606 for sub-accounts.
+                description = ""
                 If Apollo.ApolloAPI.sx_Seek(groupCodes(groupIndex)) <> 0 Then
                     If ReportType = StringTable.GetString2(88) Then
                         description = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(79042))
@@ -693,7 +698,7 @@ Partial Class ReportForm
                         amount = CDec(totals(groupIndex, monthNumber, yearOffset))
                         yearTotal = CDec(totals(groupIndex, 0, yearOffset))
                         column = 2 + yearOffset * 3
-                        If amount <> 0 Then
+                        If amount <> 0 AndAlso yearTotal <> 0 Then
                             ' This is the month's share of the group's year total; 250 of 1000
                             ' shows as 25 after the * 100 below.
                             ratio = amount / yearTotal
@@ -790,7 +795,7 @@ Partial Class ReportForm
                         ' rounding of each month.
                         cumulativePercent = Math.Round(cellPercent + previousPercent, 3)
                         .TextMatrix(rowIndex, column + 1) = (cumulativePercent * 100).ToString(StringTable.GetString2(1490)) & StringTable.GetString2(1458)
-                        If Val(percentText) < 0 And monthNumber = 12 Then
+                        If cumulativePercent < 0 And monthNumber = 12 Then
                             .CellFore(rowIndex, column + 1, rowIndex, column + 1) = System.Drawing.Color.Red
                         End If
                         ' For the last year only, the quarter sums and the year sum go into the
@@ -913,8 +918,9 @@ Partial Class ReportForm
         saveDialog.FileName = AppState.LocationName & StringTable.GetString2(115986) & Mid(AppState.CurrentDateTimeText, 1, 2) & Mid(AppState.CurrentDateTimeText, 4, 2) & Mid(AppState.CurrentDateTimeText, 7, 4)
         saveDialog.Filter = StringTable.GetString2(103976)
         saveDialog.Title = StringTable.GetString2(16970)
-        ' As in the other export, errors past this point do not reach the caller.
-        On Error Resume Next
+        ' As in the other export, errors past this point are shown here instead of reaching the
+        ' caller.
+        On Error GoTo ExportFailed
         Dim answer As DialogResult = saveDialog.ShowDialog()
         If answer = DialogResult.OK And saveDialog.FileName.Trim() <> "" Then
             If ExcelExport.ExportGridToFile(saveDialog.FileName, FlexReport, True, headerText, titleText, notesText, subtitleText, extraText1, extraText2, True, 0, sheetName, True, -1, 0) Then
@@ -923,6 +929,9 @@ Partial Class ReportForm
                 End If
             End If
         End If
+        Exit Sub
+ExportFailed:
+        QuickMastro.MsgBoxOverrides.MsgBox(Err.Description, MsgBoxStyle.Critical, Me.Text)
     End Sub
 
     Private Sub Form_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
