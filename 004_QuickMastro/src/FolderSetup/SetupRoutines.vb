@@ -248,7 +248,7 @@ ErrorCopy:
             Dim madre As String
             Dim f As String
             Dim FileDest As String
-            ' The result is set to True here and never changed, so callers always get True.
+            ' The result is set to True here and becomes False when a copy fails.
             CopyMatchingFiles = True
             ' SourcePath is a Dir pattern. This keeps the folder part, up to and including the
             ' last separator, to rebuild each full source path.
@@ -280,6 +280,7 @@ Errore:
                     End
                 Else
                     MsgBox(Err.Description & Resources2.StringTable.GetString2(1294932) & f & Resources2.StringTable.GetString2(1295002) & SourcePath & Resources2.StringTable.GetString2(1295020) & DestinationPath, MsgBoxStyle.Exclamation, Str(Err.Number))
+                    CopyMatchingFiles = False
                 End If
             Else
                 Exit Function
