@@ -194,7 +194,7 @@ Partial Module AmountFormatter
 
             ' Without colons the reference must be 7 characters, with a leading 3-character number
             ' above 0. The last 4 characters must not pass IsFormattedCode.
-            If Val(PartiNumero.Substring(0, 3)) > 0 And PartiNumero.Length = 7 And Not AmountTools.AppHelpers.IsFormattedCode(PartiNumero.Substring(3)) Then
+            If PartiNumero.Length = 7 AndAlso Val(PartiNumero.Substring(0, 3)) > 0 AndAlso Not AmountTools.AppHelpers.IsFormattedCode(PartiNumero.Substring(3)) Then
                 IsValidReference = True
                 Exit Function
             End If
