@@ -291,6 +291,8 @@ Namespace Formatting
                     ' written.
                     sx_Go(5)
                     sx_Replace(StringTable.GetString2(425266), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(425304)))
+                    sx_Commit()
+                    sx_Close()
                 End If
 
                 ' The progress window is closed before the completion message, so the message box
@@ -325,10 +327,10 @@ Namespace Formatting
             Dim words = s.Split(" ")
 
             For Each parola As String In words
-                ' Flushes the current line when the next word plus one character would pass l. A
+                ' Flushes the current, non-empty line when adding the next word would pass l. A
                 ' word longer than l is never split here and ends up on a line of its own, longer
                 ' than l.
-                If rigaCorr.Length + parola.Length + 1 > l Then
+                If rigaCorr.Length > 0 AndAlso rigaCorr.Length + parola.Length > l Then
                     ris.Add(rigaCorr.Trim)
                     rigaCorr = ""
                 End If
