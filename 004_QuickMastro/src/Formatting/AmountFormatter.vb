@@ -295,9 +295,15 @@ Partial Module AmountFormatter
             End If
             FormatDecimalPlaces = Trim(t1)
         Else
-            ' When there is no separator, b = 3, 4 and 5 each get their own suffix. Any other b,
-            ' including 0, gets the entry 1480 suffix.
+            ' When there is no separator, b = 0 gets no suffix, and b = 1, 3, 4 and 5 each get
+            ' their own suffix. Any other b gets the entry 1480 suffix.
             FormatDecimalPlaces = t & Resources2.StringTable.GetString2(1480)
+            If b = 0 Then
+                FormatDecimalPlaces = t
+            End If
+            If b = 1 Then
+                FormatDecimalPlaces = t & Resources2.StringTable.GetString2(584) & Resources2.StringTable.GetString2(1580)
+            End If
             If b = 3 Then
                 FormatDecimalPlaces = t & Resources2.StringTable.GetString2(1498)
             End If
