@@ -215,7 +215,7 @@ Friend Class PrintExportForm
             Sd.Title = "Crea File"
 
             ' From here to the end of the Sub every error is skipped and the next statement runs.
-            ' If the dialog or the export throws, ok stays False and no prompt appears.
+            ' If the dialog or the export throws, ok stays False and the error is shown at the end.
             On Error Resume Next
             Dim result As DialogResult = Sd.ShowDialog()
             If result = DialogResult.OK And Sd.FileName.Trim() <> "" Then
@@ -240,6 +240,9 @@ Friend Class PrintExportForm
                     End If
                 End If
 
+            End If
+            If Err.Number <> 0 Then
+                MsgBoxOverrides.MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Errore")
             End If
         End If
 
@@ -301,9 +304,8 @@ Friend Class PrintExportForm
             quint_2 = "ALBO PROFESSIONALE :" & QA_
         End If
 
-        ' The two parts are joined with no separator. Albo "A" and sede "B" give "ALBO
-        ' PROFESSIONALE :ASede :B - " followed by QC_ and codf.
-        Dim query As String = DitttaIntestazione & Environment.NewLine & quint_2 & quint_1 & " - " & Trim(QC_) & " - " & codf
+        ' When both parts are present they are joined with " - ", followed by QC_ and codf.
+        Dim query As String = DitttaIntestazione & Environment.NewLine & quint_2 & If(quint_2 <> "" And quint_1 <> "", " - ", "") & quint_1 & " - " & Trim(QC_) & " - " & codf
 
         Dim SottotitoloSopra As String = ""
 
@@ -314,7 +316,7 @@ Friend Class PrintExportForm
         Sd.Filter = "PDF FILES |*.Pdf"
         Sd.Title = "Crea File"
         ' As in the Excel handler, errors from here on are skipped; a throwing export leaves ok
-        ' False and shows no prompt.
+        ' False and the error is shown at the end.
         On Error Resume Next
         Dim result As DialogResult = Sd.ShowDialog()
 
@@ -330,6 +332,9 @@ Friend Class PrintExportForm
                 End If
             End If
 
+        End If
+        If Err.Number <> 0 Then
+            MsgBoxOverrides.MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Errore")
         End If
 
     End Sub
