@@ -42,7 +42,7 @@ Partial Module DecimalTextHelpers
         firstPos = InStr(1, text, Resources2.StringTable.GetString2(672))
         secondPos = InStr(1, text, Resources2.StringTable.GetString2(678))
         If firstPos > 0 Then Mid$(text, firstPos, 1) = Resources2.StringTable.GetString2(684)
-        If firstPos > 0 Then Mid$(text, secondPos, 1) = Resources2.StringTable.GetString2(480)
+        If firstPos > 0 And secondPos > 0 Then Mid$(text, secondPos, 1) = Resources2.StringTable.GetString2(480)
         cleaned = Formatting.AmountFormatter.RemoveDecimalSeparator(text)
         ' Blank text after cleaning yields 0.
         If Trim(cleaned) <> "" Then ParseAmount = CDec(CDbl(cleaned))
