@@ -351,8 +351,8 @@ Namespace GridReports
 
             End With
 
-            ' Each list has usable slots 1 to 30. A 31st matching record in the capture below
-            ' raises an out-of-range exception.
+            ' Each list starts with usable slots 1 to 30 and is enlarged below when the capture
+            ' holds more records than that.
             Dim sCausale(30, 2) As String
             Dim sMastri(30, 2) As String
 
@@ -369,6 +369,10 @@ Namespace GridReports
             ' GetString2(58) into sMastri and GetString2(330) into sCausale.
             Data.BatchRunner.RunSecondaryCapture("", True)
             ApolloAPI.sx_GoTop()
+            If ApolloAPI.sx_RecCount() > 30 Then
+                ReDim sCausale(ApolloAPI.sx_RecCount(), 2)
+                ReDim sMastri(ApolloAPI.sx_RecCount(), 2)
+            End If
             Do Until ApolloAPI.sx_Eof() <> 0
 
                 sNumeroRegistrazioneCorrente = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(256366)).Trim()
@@ -762,7 +766,7 @@ Namespace GridReports
                             If (Mid(sSottocontoFase, 1, 4) = Resources2.StringTable.GetString2(279902)) Or (Mid(sSottocontoFase, 1, 3) = Resources2.StringTable.GetString2(317530)) Or (Mid(sSottocontoFase, 1, 5) = Resources2.StringTable.GetString2(282214)) Or (Mid(sSottocontoFase, 1, 5) = Resources2.StringTable.GetString2(282200)) Then
                                 nFase = 0
                             End If
-                        Else
+                        ElseIf (nFase = 1) Then
                             nFase = 1
                             If (QualeMastro > 16) And (QualeMastro < 21) Then
                                 If (Mid(sSottocontoFase, 1, 4) = Resources2.StringTable.GetString2(279902)) Or (Mid(sSottocontoFase, 1, 5) = Resources2.StringTable.GetString2(282200)) Then
