@@ -492,6 +492,9 @@ Partial Module GridRowBuilder
                 lTipo = ApolloAPI.sx_GetString(StringTable.GetString2(135128)).Trim()
                 lTipo2 = ApolloAPI.sx_GetString(StringTable.GetString2(490652)).Trim()
                 lDataDocAlt = ""
+                For j = 1 To 9
+                    noteRiga(j) = Space(30)
+                Next j
                 ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
                 If ApolloAPI.sx_Seek(lChiaveDoc) <> 0 Then
                     lDataDocAlt = ApolloAPI.sx_GetString(StringTable.GetString2(134882))
