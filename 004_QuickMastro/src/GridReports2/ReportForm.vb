@@ -323,6 +323,7 @@ Partial Friend Class ReportForm
             Print.pubHeaderMiddle = titoloSTAMPA
             Print.pubFooterLeft = sAnno_Causa
             Print.Print(True)
+            FlexGridStampaGiacenzePV.Dispose()
         Else
             With FlexGridMastri.DefaultCellStyle
                 .BackColor = Color.White
