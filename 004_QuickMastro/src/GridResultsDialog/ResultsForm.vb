@@ -38,8 +38,8 @@ Friend Class ResultsForm
             .set_ColHidden(0, True)
             .ColWidth(0) = a
             .ColWidth(1) = c
-            .ColWidth(2) = d
-            .ColWidth(3) = 100
+            .ColWidth(2) = 100
+            .ColWidth(3) = d
             .set_ColAlignment(0, DataGridViewContentAlignment.MiddleCenter)
             .set_ColAlignment(1, DataGridViewContentAlignment.MiddleLeft)
             .set_ColAlignment(2, DataGridViewContentAlignment.MiddleLeft)

@@ -12,7 +12,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
     Private Function ValidateImportRows() As Boolean
         Dim DB1 As UC_DataGridView = Me.DGWLista
         Dim myDlgMesg As New GridResultsDialog.ResultsForm
-        myDlgMesg.ConfigureGrid(0, 1500, 0)
+        myDlgMesg.ConfigureGrid(0, 0, 1500)
         myDlgMesg.Text = "Errori trovati nell'anagrafica Cliente: modificare i relativi dati in Quickmastro"
         Dim N_Err As Integer = 0
         Dim I_Row As Integer
