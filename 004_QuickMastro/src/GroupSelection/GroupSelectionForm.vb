@@ -81,7 +81,7 @@ Namespace GroupSelection
 
             SearchStr = Chr(e.KeyCode)
 
-            If (e.KeyCode >= 65 And e.KeyCode <= 90) Or (e.KeyCode >= 97 And e.KeyCode <= 122) Then
+            If (e.KeyCode >= 65 And e.KeyCode <= 90) Then
                 ' Chr of a letter key code is a letter, so Val returns 0 and column 1 is searched.
                 If Val(SearchStr) = 0 Then
                     FoundedRow = FlexConti.FindRow(SearchStr, -1, 1, False, False)
