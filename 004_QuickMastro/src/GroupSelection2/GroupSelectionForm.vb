@@ -487,7 +487,7 @@ Partial Friend Class GroupSelectionForm
         KeyAscii = Chr(e.KeyCode)
 
         ' A letter key jumps to the first row found for that letter.
-        If (e.KeyCode >= 65 And e.KeyCode <= 90) Or (e.KeyCode >= 97 And e.KeyCode <= 122) Then
+        If (e.KeyCode >= 65 And e.KeyCode <= 90) Then
             If Val(KeyAscii) = 0 Then
                 i = FlexConti.FindRow(KeyAscii, -1, 1, False, False)
             Else
@@ -680,7 +680,7 @@ Partial Friend Class GroupSelectionForm
                         Codice = Apollo.ApolloAPI.sx_GetString(MECCANOGRAMMA_19_FOR)
                         s9 = Apollo.ApolloAPI.sx_GetString(MECCANOGRAMMA_19_COD_CONTO).Trim
                     End If
-                    Dim totB As Decimal = Val(s3) + Val(s4) - (Val(s5) + Val(s6))
+                    Dim totB As Decimal = Val(s3) + Val(s4) - (Val(s5) + Val(s7))
                     ' The row is a pipe-separated string whose field order must follow the column
                     ' template. The leading empty field is column 0, the tick mark.
                     s9 = "| " & Chiave & " | " & codConto & " | " & fl.Format(totB, "###,###,###,###,###,###,##0.00") & " | " & Codice & " | " & s8 & " | " & s4 & " | " & s6 & " | " & s7 & " | " & s9
