@@ -61,9 +61,9 @@ Module IndexQueries
                 While (1 = 1)
                     Ap.sx_Select(BatchRunner.LastIndexThird)
                     loopCount = loopCount + 1
-                    processed = processed + 1
+                    If slotIndex = 0 Or slotIndex > 10 Then processed = processed + 1
                     If showProgress = True Then
-                        ' And binds tighter than Or, so after the first pass any later pass
+                        ' And binds tighter than Or, so after the first record any later pass
                         ' recomputes the percentage.
                         If processed > 1 Or lastPercent <> percent And recordCount <> 0 Then
                             percent = CInt(Int(processed / recordCount * 100))
