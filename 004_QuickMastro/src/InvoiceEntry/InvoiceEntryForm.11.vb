@@ -281,7 +281,7 @@ Partial Friend Class InvoiceEntryForm
             Dim dDareGc As Decimal = Val(AmountFormatter.DecodeAmountText(FlexGC.TextMatrix(iCurRow, 2)))
             Dim dAvereGc As Decimal = Val(AmountFormatter.DecodeAmountText(FlexGC.TextMatrix(iCurRow, 3)))
             dTotDareGc = Math.Round(dTotDareGc + dDareGc, 2)
-            dTotAvereGc = Math.Round(dTotAvereGc + dAvereGc, 3)
+            dTotAvereGc = Math.Round(dTotAvereGc + dAvereGc, 2)
         Next
 
         ' The general-entry grid must balance. The message shows Dare minus Avere.
