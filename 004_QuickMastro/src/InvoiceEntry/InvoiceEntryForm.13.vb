@@ -164,6 +164,8 @@ Namespace InvoiceEntry
                     Call Apollo.ApolloAPI.sx_CloseAll()
                     MsgBox(GetString2(319980) & Formatting.AmountFormatter.NormalizeTextSafe(sCodice_SC) & GetString2(320054),
                            MsgBoxStyle.Critical, GetString2(1720))
+                    HasErrors = True
+                    Exit Function
                 End If
 
                 iLastRigBlockDoc = Apollo.ApolloAPI.sx_GetInteger(GetString2(490636))
@@ -199,6 +201,8 @@ Namespace InvoiceEntry
                     Call Apollo.ApolloAPI.sx_CloseAll()
                     MsgBox(GetString2(319980) & Formatting.AmountFormatter.NormalizeTextSafe(sCodice_SS) & GetString2(320054),
                            MsgBoxStyle.Critical, GetString2(1720))
+                    HasErrors = True
+                    Exit Function
                 End If
 
                 ' The SS record contributes only its ten numbered rows. Unlike MA and SC, its main
