@@ -108,9 +108,8 @@ Partial Class InvoiceEntryForm
                 _decimalSeparator = Mid(wCodCliFor, 17, 1)
                 dTotImporto = CDec(Val(AmountFormatter.DecodeAmountText(Mid(wCodCliFor, 8, 9))))
 
-                ' Field 0 is read but never written. Field n goes to FlexFA row n−1 here, while
-                ' the sale loop below writes field n to FlexFV row n, so the two grids are offset
-                ' differently.
+                ' Field 0 is read but never written. Field n goes to FlexFA row n−1 here, and
+                ' the sale loop below writes field n to FlexFV row n−1 in the same way.
                 For nY1 = 0 To 9
                     wpart = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(134940) & Trim(Str(nY1)))
                     wCodCliFor = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(113250) & nY1.ToString.Trim)
@@ -155,7 +154,7 @@ Partial Class InvoiceEntryForm
                     wpart2 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(134940) & Trim(Str(nY1)))
                     wCodCliFor = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(113250) & nY1.ToString.Trim)
 
-                    If nY1 > 0 Then FlexFV.TextMatrix(nY1, 5) = wpart2
+                    If nY1 > 0 Then FlexFV.TextMatrix(nY1 - 1, 5) = wpart2
 
                 Next
                 '
