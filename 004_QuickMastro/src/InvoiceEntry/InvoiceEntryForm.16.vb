@@ -545,6 +545,7 @@ Partial Friend Class InvoiceEntryForm
         End If
 
         f.Close()
+        f.Dispose()
 
         ' Both fields always take whatever AppState holds after the lookup, whether or not the
         ' dialog was shown.
