@@ -92,6 +92,7 @@ Partial Friend Class InvoiceEntryForm
         v1 = vv
         v2 = ""
         RecordLookup.FindRecord(vv, v1, v2, True)
+        Dim rowDesc As String = v2
         txtCodIVAACQ.Text = _fiscalCode
         RecordLookup.FindRecord(_fiscalCode, v1, v2, True)
         txtDeskIVAACQ.Text = v2
@@ -110,8 +111,8 @@ Partial Friend Class InvoiceEntryForm
             Apollo.ApolloAPI.sx_CloseAll()
             Exit Sub
         End If
-        FlexFV.TextMatrix(0, 1) = v2
-        FlexGC.TextMatrix(1, 1) = v2
+        FlexFV.TextMatrix(0, 1) = rowDesc
+        FlexGC.TextMatrix(1, 1) = rowDesc
 
         DateText = AppState.LastRunStamp
         DocumentDate = AppState.LastRunStamp
