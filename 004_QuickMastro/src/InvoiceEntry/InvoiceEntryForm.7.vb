@@ -84,6 +84,7 @@ Partial Friend Class InvoiceEntryForm
             ' The country code is read before Close.
             k = AppState.CurrentCountryCode
             .Close()
+            .Dispose()
         End With
         mskConto.Text = AppState.CurrentCode
         w = Mid(AppState.CurrentDescription, 1, 30)
@@ -154,6 +155,7 @@ Partial Friend Class InvoiceEntryForm
                 End If
             End If
             .Close()
+            .Dispose()
         End With
 
         Dim testo As String = ""
@@ -165,7 +167,7 @@ Partial Friend Class InvoiceEntryForm
         txtDeskFV.Text = Mid(CodiceCliente, 1, 13) & x
         txtDeskCliente.Text = x
 
-        If Trim(FlexFA.TextMatrix(0, 0)) = "" Then
+        If Trim(FlexFV.TextMatrix(0, 0)) = "" Then
             Dim grupp As String = ""
             If BatchRunner.RunTertiaryCapture("", True) Then
                 If testo <> "" Then
