@@ -108,6 +108,7 @@ Partial Friend Class InvoiceEntryForm
                                     ' was not found. The table is closed, the cell is cleared and
                                     ' nothing else is recalculated.
                                     If Frmsc.SelectedDescription = StringTable.GetString2(30560) Then
+                                        Frmsc.Dispose()
                                         Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                                         Apollo.ApolloAPI.sx_Close()
                                         QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(487762) & CmDX & StringTable.GetString2(487788), MsgBoxStyle.Information, StringTable.GetString2(1720)) : FlexFA.TextMatrix(i, 3) = StringTable.GetString2(480)
@@ -116,6 +117,7 @@ Partial Friend Class InvoiceEntryForm
                                         IsLoading = False
                                         Exit Function
                                     End If
+                                    Frmsc.Dispose()
 
                                     ' Only rows 0 to 7 may carry a discount code, because rows
                                     ' from 8 down to 5 receive the generated discount rows.
@@ -125,7 +127,7 @@ Partial Friend Class InvoiceEntryForm
                                         Dim FrmMIMB As New MessageDialog
                                         FrmMIMB.lblTesto.Text = StringTable.GetString2(487866)
                                         FrmMIMB.ShowDialog()
-                                        FlexFA.TextMatrix(i - 1, 3) = StringTable.GetString2(480)
+                                        FlexFA.TextMatrix(i, 3) = StringTable.GetString2(480)
 
                                         FlexFA.NextCurrentCol = 3 : IsProgressPending = False
                                         IsLoading = False
@@ -248,7 +250,7 @@ Partial Friend Class InvoiceEntryForm
                                     End If
                                     FrmAcc.Close()
 
-                                    If Not BatchRunner.RunTertiaryCapture("", True) Then Exit Function
+                                    If Not BatchRunner.RunTertiaryCapture("", True) Then IsProgressPending = False : Exit Function
 
                                     cmUnMis = AppState.CurrentCode
                                     .TextMatrix(CmRowUnD, 0) = AppState.CurrentCode
