@@ -24,7 +24,7 @@ Namespace InvoiceEntry
                 ' in the box.
                 txtDataIVA.Text = SessionState.AppState.CurrentDateTimeText
 
-                x = True
+                Cancel = True
 
                 txtDataIVA.Focus()
 
@@ -39,7 +39,7 @@ ErrGestion:
 
             QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(28576), MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
 
-            x = True
+            Cancel = True
 
             txtDataIVA.Focus()
 
