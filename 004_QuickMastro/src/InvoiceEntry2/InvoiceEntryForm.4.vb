@@ -100,6 +100,7 @@ Partial Friend Class InvoiceEntryForm
                             ' The chosen description goes into the column right after the code.
                             g.TextMatrix(m_Row, m_Col + 1) = vD
                             F.Close()
+                            F.Dispose()
                         End If
                         If m_Col = 4 Then
                             sTmp = AmountFormatter.RoundToDecimals(flexFatture.TextMatrix(m_Row, m_Col), AppState.PaymentTermsDays)
@@ -268,6 +269,7 @@ Partial Friend Class InvoiceEntryForm
             Dim F6 As AccountEntryForm
             F6 = New AccountEntryForm
             F6.ShowDialog()
+            F6.Dispose()
         ElseIf nKey = System.Windows.Forms.Keys.F2 Then
             flexFatture.Focus()
             nKey = 0
