@@ -90,9 +90,9 @@ Partial Friend Class InvoiceEntryForm
 					_invoiceLines(lineCount).Field9 = .TextMatrix(rowIndex, 8)
 				End If
 				rowIndex = rowIndex + 1
-				' Collection starts at row 0 and stops before the last grid row. Row 0 is read
-				' even in a one-row grid.
-				If rowIndex >= .RowCount - 1 Then Exit Do
+				' Collection reads rows 0 to the last grid row, the same rows the stock update
+				' reads.
+				If rowIndex >= .RowCount Then Exit Do
 			Loop
 		End With
 
@@ -112,6 +112,10 @@ Partial Friend Class InvoiceEntryForm
 				End If
 			Else
 				documentNumber = NextDocumentNumber()
+				If documentNumber Is Nothing Then
+					result = 99
+					Exit Sub
+				End If
 			End If
 			' This reads the current record of the open table. After NextDocumentNumber, that is
 			' wherever the scan stopped.
@@ -210,7 +214,7 @@ Partial Friend Class InvoiceEntryForm
 
 			With Me.flexFatture
 				Call Data.BatchRunner.RunPrimaryScan(Resources2.StringTable.GetString(70), True)
-				For gridRow = 1 To .RowCount - 1
+				For gridRow = 0 To .RowCount - 1
 					' The code is padded to 13 characters, the same width as Field1, to form the
 					' seek key.
 					itemCode = Mid(Trim(.TextMatrix(gridRow, 0)) & Space(13), 1, 13)
