@@ -232,6 +232,7 @@ Partial Friend Class InvoiceEntryForm
 		Supplier_cod = SessionState.AppState.CurrentReference
 		
 		client2Find.Close()
+		client2Find.Dispose()
 		
 		txtDeskFornitore.Text = ClientDesk
 		
