@@ -84,6 +84,7 @@ Partial Friend Class InvoiceEntryForm
             End If
         End With
         frmCerca.Close()
+        frmCerca.Dispose()
 
         ' A result of 27 clears the typed code and leaves before any table is opened. _isBusy is
         ' reset here because this exit skips the end of the method.
@@ -193,11 +194,11 @@ Partial Friend Class InvoiceEntryForm
 
                             flexFatture.TextMatrix(ReHM, 8) = CBarra
 
-                            ' The skip happens before the row advance. At end of file ReHM stays
-                            ' on the last written row. On a key change it is one past that row.
+                            ' The row advances before the skip, so ReHM is one past the last
+                            ' written row both at end of file and on a key change.
+                            ReHM = ReHM + 1
                             Call sx_Skip(1)
                             If sx_Eof() Then Exit Do
-                            ReHM = ReHM + 1
                         Else
                             Exit Do
                         End If
@@ -212,8 +213,8 @@ Partial Friend Class InvoiceEntryForm
                 End If
             End If
         Next Ind
-        ' The row before ReHM is selected. How close that is to the last filled row depends on
-        ' which exit the loop took.
+        ' The row before ReHM is selected. That is the last filled row when any rows were
+        ' written.
         flexFatture.Row = ReHM - 1
         sx_Select(BatchRunner.ScanOffsetPrimary)
         Call sx_Close()
@@ -223,9 +224,9 @@ Partial Friend Class InvoiceEntryForm
     End Sub
 
     ''' <summary>
-    ''' ReHM is passed ByVal, so rows added here do not move the caller's row counter.
+    ''' ReHM is passed ByRef, so rows added here move the caller's row counter.
     ''' </summary>
-    Private Sub AppendSupplierRows(ByVal LilForn As String, ByVal ReHM As Integer, ByVal Rg As Integer)
+    Private Sub AppendSupplierRows(ByVal LilForn As String, ByRef ReHM As Integer, ByVal Rg As Integer)
         Dim _alias As String, NoteCmpRiga As String, Note1 As String
         Dim NoteUnite As String
         Dim CBarra As String, LilDesc As String
