@@ -268,13 +268,14 @@ Partial Class InvoiceEntryForm
         CurrentCellText = Trim(flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex))
 
         targetCol = e.ColumnIndex
+        targetRow = e.RowIndex
         enteredRow = e.RowIndex
         With flexFatture
             ' Row 0 is left alone.
             If e.RowIndex > 0 Then
                 If .ColHidden(e.ColumnIndex) Then 'se la colonna è nascosta va alla prossima
                     If targetCol < .Cols - 1 Then
-                        targetCol = e.RowIndex + 1
+                        targetCol = e.ColumnIndex + 1
                     Else
                         'avanza a capo
                         If e.RowIndex < .RowCount - 1 Then
