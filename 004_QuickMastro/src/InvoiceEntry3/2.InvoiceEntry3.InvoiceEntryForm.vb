@@ -183,6 +183,7 @@ Partial Friend Class InvoiceEntryForm
             End If
 
             Me.FlexConti.set_TextMatrix(riga, 4, parte1B)
+            lookupForm.Dispose()
 
         End If
         Return retval
@@ -489,6 +490,11 @@ Partial Friend Class InvoiceEntryForm
             chkSplitPayment.Checked = False
             chkIVADifferita.Visible = False
             chkSplitPayment.Visible = False
+        Else
+            cmdIOSS.Visible = False
+            cmdExtra.Visible = True
+            chkIVADifferita.Visible = True
+            chkSplitPayment.Visible = True
         End If
 
         IsAttachmentChanged = False
