@@ -119,6 +119,7 @@ Partial Class InvoiceEntryForm
                                             ' next edit recalculates. Totals are not refreshed on
                                             ' these paths.
                                             If Wenat.SelectedDescription = StringTable.GetString2(30560) Then
+                                                Wenat.Dispose()
                                                 Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                                                 Apollo.ApolloAPI.sx_Close()
                                                 QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(487762) & Rigapra & StringTable.GetString2(487788), MsgBoxStyle.Information, StringTable.GetString2(1720))
@@ -128,6 +129,8 @@ Partial Class InvoiceEntryForm
                                                 Exit Sub
                                             End If
 
+                                            Wenat.Dispose()
+
                                             ' A source row past index 7 leaves no room for the
                                             ' split row, which goes in rows 5 to 8.
                                             If iRow > 7 Then
@@ -136,7 +139,7 @@ Partial Class InvoiceEntryForm
                                                 dlgRows = New MessageDialog
                                                 dlgRows.lblTesto.Text = StringTable.GetString2(487866)
                                                 dlgRows.ShowDialog()
-                                                .TextMatrix(iRow - 1, 3) = StringTable.GetString2(480)
+                                                .TextMatrix(iRow, 3) = StringTable.GetString2(480)
                                                 IsAttachmentChanged = False
                                                 IsLoading = False
                                                 Exit Sub
@@ -264,7 +267,10 @@ Partial Class InvoiceEntryForm
                                             ' Reopens the work area after the dialog. If that
                                             ' fails, the routine stops with the target row
                                             ' unfilled.
-                                            If Not BatchRunner.RunTertiaryCapture("", True) Then Exit Sub
+                                            If Not BatchRunner.RunTertiaryCapture("", True) Then
+                                                IsAttachmentChanged = False
+                                                Exit Sub
+                                            End If
 
                                             Wrkx = AppState.CurrentCode
                                             .TextMatrix(targetRow, 0) = AppState.CurrentCode
