@@ -272,8 +272,8 @@ Partial Friend Class InvoiceEntryForm
                 SysCodFisc = ""
                 If Data.BatchRunner.RunOrderedPageBatch("", True) Then
                     If Apollo.ApolloAPI.sx_Seek(SysConto) <> 0 Then
-                        SysCodFisc = Apollo.ApolloAPI.sx_GetString("CONTI.PARTITAIVA_CONTO")
-                        SysPartIva1 = Apollo.ApolloAPI.sx_GetString("CONTI.COD_FISCALE")
+                        SysCodFisc = Apollo.ApolloAPI.sx_GetString("CONTI.COD_FISCALE")
+                        SysPartIva1 = Apollo.ApolloAPI.sx_GetString("CONTI.PARTITAIVA_CONTO")
                         SysPartIva = Apollo.ApolloAPI.sx_GetString("CONTI.CODFISCALE_CONTO")
                     End If
                     Apollo.ApolloAPI.sx_Close()
