@@ -279,12 +279,12 @@ Partial Friend Class InvoiceEntryForm
     End Sub
 
     ''' <summary>
-    ''' Any trimmed value outside the four accepted ones is replaced by the default value.
+    ''' Any trimmed value outside the five accepted ones is replaced by the default value.
     ''' </summary>
     Private Sub ValidateCeeInput(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles CeeMask.Validating
         Dim value As String = CeeMask.Text.Trim
 
-        If value <> StringTable.GetString2(360) AndAlso value <> StringTable.GetString2(396) AndAlso value <> StringTable.GetString2(100) AndAlso value <> StringTable.GetString2(58) Then
+        If value <> StringTable.GetString2(360) AndAlso value <> StringTable.GetString2(396) AndAlso value <> StringTable.GetString2(100) AndAlso value <> StringTable.GetString2(58) AndAlso value <> StringTable.GetString2(342) Then
             value = StringTable.GetString2(360)
         End If
         CeeMask.Text = value
