@@ -225,6 +225,11 @@ Partial Friend Class InvoiceEntryForm
         ' The register year comes from the IVA date unless the reference-year frame is visible and
         ' a reference year is filled in.
         If Not frameElenchi.Visible Or Trim(txtAnnoFatRif.Text) = "" Then
+            If Not IsDate(txtDataIVA.Text) Then
+                MsgBoxOverrides.MsgBox(StringTable.GetString2(486756), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
+                txtDataIVA.Focus()
+                Return False
+            End If
             cMyAnno = CDate(txtDataIVA.Text).Year.ToString(StringTable.GetString2(486))
         Else
             cMyAnno = txtAnnoFatRif.Text
@@ -421,6 +426,7 @@ Partial Friend Class InvoiceEntryForm
                 OperationNumber = sNumOp
             End If
             sFirstOp = sNumOp
+            OperationNumber = sNumOp
             Apollo.ApolloAPI.sx_AppendBlank()
             ' Dates are stored as 8 characters, day then month then year, with the separators
             ' dropped.
@@ -849,6 +855,7 @@ Partial Friend Class InvoiceEntryForm
                     .RefreshDueDates(OperationNumber)
                     .ShowDialog(Me)
                 End With
+                frmScad.Dispose()
                 Me.Visible = True
             End If
             If AppState.ProxyPort = 2 Then
@@ -888,6 +895,7 @@ Partial Friend Class InvoiceEntryForm
                     Next
                     .ShowDialog()
                 End With
+                frmScad2.Dispose()
                 Me.Visible = True
             End If
         End If
