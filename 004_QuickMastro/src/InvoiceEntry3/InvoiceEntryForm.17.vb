@@ -363,6 +363,7 @@ Namespace InvoiceEntry3
                     AttachmentName = ""
 
                     If Not ImportEntries(False, False, True) Then
+                        AttachmentName = Wrk_Conto_Prec
                         ApolloAPI.sx_CloseAll()
                         Exit Sub
                     End If
@@ -481,6 +482,9 @@ Namespace InvoiceEntry3
                         ' the VAT record below.
                         ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
                         ApolloAPI.sx_Close()
+                    Else
+                        ApolloAPI.sx_CloseAll()
+                        Exit Sub
                     End If
 
                     ' Month of the VAT date, plus 12 when the VAT date's year is later than the
