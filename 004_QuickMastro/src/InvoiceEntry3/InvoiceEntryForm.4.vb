@@ -16,8 +16,7 @@ Partial Friend Class InvoiceEntryForm
         Dim triparz As String
         triparz = UCase(Mid(Trim(FlexConti.TextMatrix(riga, 3) & Space(1)), 1, 1))
         ExitKeyCode = 0
-        Dim frmSetPercentuali As TaxRateDialog
-        frmSetPercentuali = New TaxRateDialog
+        Using frmSetPercentuali As New TaxRateDialog
         With frmSetPercentuali
             .StartPosition = FormStartPosition.Manual
             If Not Parent Is Nothing Then
@@ -45,6 +44,7 @@ Partial Friend Class InvoiceEntryForm
             percentriportata = Val(AmountFormatter.NormalizeDecimalText(.ResultText))
             newIVA = 100 - percentriportata
         End With
+        End Using
         FlexConti.TextMatrix(riga, 3) = FlexConti.TextMatrix(riga, 3).ToUpper()
 
         Dim prevImporto As Decimal
@@ -256,7 +256,7 @@ Partial Friend Class InvoiceEntryForm
             If DocumentType = Resources2.StringTable.GetString2(135300) Then
                 ExitKeyCode = 13
                 ResetForm()
-                IsLoading = False
+                IsLoading = True
                 LoadLastDocument()
                 RefreshInvoiceData()
                 IsLoading = False
