@@ -97,12 +97,13 @@ Namespace InvoiceEntry3
                 ImmediateVatDate = ApolloAPI.sx_GetString(StringTable.GetString2(320724))
                 ApolloAPI.sx_Close()
             End If
-            ' The result is ignored here, so sx_Go and the flag read run whether or not the table
-            ' opened.
-            BatchRunner.RunUnorderedBatch("", True)
-            ApolloAPI.sx_Go(1)
-            Dim deferredFlag As String = ApolloAPI.sx_GetString(StringTable.GetString2(425684)).Trim
-            ApolloAPI.sx_Close()
+            ' sx_Go and the flag read run only when the table opened.
+            Dim deferredFlag As String = ""
+            If BatchRunner.RunUnorderedBatch("", True) Then
+                ApolloAPI.sx_Go(1)
+                deferredFlag = ApolloAPI.sx_GetString(StringTable.GetString2(425684)).Trim
+                ApolloAPI.sx_Close()
+            End If
 
             If deferredFlag = StringTable.GetString2(106) Or AppState.ReportOwnerText = StringTable.GetString2(106) Then
                 IsDeferredVat = True
