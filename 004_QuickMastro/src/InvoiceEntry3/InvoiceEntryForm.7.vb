@@ -132,7 +132,7 @@ Namespace InvoiceEntry3
                     Codici = Replace(Codici, StringTable.GetString2(76), StringTable.GetString2(480), 1, -1)
                     Codici = Replace(Codici, StringTable.GetString2(1906), StringTable.GetString2(480), 1, -1)
 
-                    PreviousAccount = Mid$(Mess, 1, 7)
+                    PreviousAccount = Mid$(Codici, 1, 7)
 
                     ApolloAPI.sx_Select(BatchRunner.Setting144)
                     ApolloAPI.sx_Close()
