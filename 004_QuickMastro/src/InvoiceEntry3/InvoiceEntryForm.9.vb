@@ -227,6 +227,7 @@ ErrExit:
 
                         frmMessaggio.lblTesto.Text = StringTable.GetString2(62644)
                         frmMessaggio.ShowDialog()
+                        frmMessaggio.Dispose()
                     End If
 
                     lngTrovato = 0
