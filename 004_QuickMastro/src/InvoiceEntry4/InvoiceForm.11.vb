@@ -17,6 +17,7 @@ Partial Class InvoiceForm
 
         SkipDateValidation = True
 
+        Try
         Dim nom1 As String
 
         nom1 = txtCliente.Text
@@ -60,7 +61,7 @@ Partial Class InvoiceForm
             SessionState.AppState.IsFiltered = False
             ' Only the first three characters become the prefix. For example, a code "ABC123"
             ' gives the prefix "ABC".
-            SessionState.AppState.FilterPrefix = Str1.Substring(0, 3)
+            SessionState.AppState.FilterPrefix = Mid(Str1, 1, 3)
             SessionState.AppState.FilterMask1 = Resources2.StringTable.GetString2(408)
             SessionState.AppState.FilterMask2 = Resources2.StringTable.GetString2(408)
             SessionState.AppState.FilterMask3 = Resources2.StringTable.GetString2(408)
@@ -95,7 +96,9 @@ Partial Class InvoiceForm
 
         Call LoadCustomer()
 
-        SkipDateValidation = False
+        Finally
+            SkipDateValidation = False
+        End Try
 
     End Sub
 
