@@ -53,6 +53,7 @@ Namespace InvoiceEntry4
                         .ShowDialog()
                         lyMoltip = .Quantity
                         .Close()
+                        .Dispose()
                     End With
 
                     If lyMoltip <= 0 Then
@@ -344,6 +345,7 @@ Namespace InvoiceEntry4
             richiesta.txtSeriale.Text = lsTemp
             richiesta.ShowDialog()
             Dim stringa As String = richiesta.pubSeriale
+            richiesta.Dispose()
 
             ' Nothing is written when the user keeps the proposed value or types the company code.
             ' Otherwise the value is stored trimmed and upper-cased.
