@@ -249,7 +249,7 @@ Partial Class InvoiceForm
     ''' </summary>
     Private Sub SelectPaymentByName()
         Dim paymentIndex As Object
-        For paymentIndex = 0 To _paymentCount
+        For paymentIndex = 0 To _paymentCount - 1
             If _paymentDescriptions(paymentIndex) = _documentStatus Then
                 txtCodPagamento.Text = _paymentCodes(paymentIndex)
                 cmbPagamento.Text = _documentStatus
