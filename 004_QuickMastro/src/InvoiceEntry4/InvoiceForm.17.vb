@@ -116,6 +116,7 @@ Partial Friend Class InvoiceForm
         End If
 
         oWaway.Close()
+        oWaway.Dispose()
 
         betweenStr = AppState.CurrentCode
         ' The text boxes take AppState whether or not the dialog was shown.
