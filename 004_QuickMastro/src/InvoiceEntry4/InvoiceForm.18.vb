@@ -260,7 +260,7 @@ lpNext:
                 ' only when nothing was collected.
                 If (sx_Eof() And AppState.ClientNote = savedNote) Or OperationMode = 0 Then
                     Call sx_CloseAll()
-                    If count = 0 Then Exit Sub
+                    If count = 0 And AppState.ClientNote = savedNote Then Exit Sub
                 Else
                     lastConsignee = ""
                     ConsigneeName = sx_GetString(StringTable.GetString2(29616))
