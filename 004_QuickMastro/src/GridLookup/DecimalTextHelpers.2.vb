@@ -15,7 +15,7 @@ Partial Module DecimalTextHelpers
         j = InStr(1, strOUT, Resources2.StringTable.GetString2(678), CompareMethod.Binary)
         If i > 0 Then
             Mid(strOUT, i, 1) = Resources2.StringTable.GetString2(684)
-            Mid(strOUT, j, 1) = Resources2.StringTable.GetString2(480)
+            If j > 0 Then Mid(strOUT, j, 1) = Resources2.StringTable.GetString2(480)
         End If
         FormatDecimal = Trim(strOUT)
     End Function
