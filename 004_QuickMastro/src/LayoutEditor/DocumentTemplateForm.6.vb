@@ -299,10 +299,10 @@ Partial Friend Class DocumentTemplateForm
         '
         'controllo impostazioni 
         '
-        If SelectedLayoutIndex < 0 Or SelectedLayoutIndex > 20 Then SelectedLayoutIndex = 0
+        If SelectedLayoutIndex < 0 Or SelectedLayoutIndex >= cmbLayout.Items.Count Then SelectedLayoutIndex = 0
 
-        ' Indexes outside 0 to 20 were reset to 0 just above, so an out-of-range record falls back
-        ' to the first layout.
+        ' Indexes outside the combo box entries were reset to 0 just above, so an out-of-range
+        ' record falls back to the first layout.
         cmbLayout.SelectedIndex = SelectedLayoutIndex
         '
         txtTipoDocumento.Text = (sx_GetString(GetString2(90972))).Trim
