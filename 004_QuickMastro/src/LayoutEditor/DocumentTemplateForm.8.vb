@@ -66,9 +66,15 @@ Partial Friend Class DocumentTemplateForm
             With flexLayout
 
                 Dim di2 As String = sx_GetString(Resources2.StringTable.GetString2(173900)).Trim()
-                ' The field is converted to Integer on assignment, so a non-numeric value raises a
-                ' conversion error.
-                Dim kid As Integer = sx_GetString(Resources2.StringTable.GetString2(172992)).Trim()
+                ' The field is converted to Integer on assignment; records where that fails on it
+                ' are skipped.
+                Dim kid As Integer
+                Try
+                    kid = sx_GetString(Resources2.StringTable.GetString2(172992)).Trim()
+                Catch ex As Exception
+                    actr += 1
+                    Continue While
+                End Try
 
                 If di2 = SharedKey Then
 
