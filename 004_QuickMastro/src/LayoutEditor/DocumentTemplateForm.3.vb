@@ -67,14 +67,15 @@ Namespace LayoutEditor
 			End If
 
 			'
+			Try
 			If riga_trovata = False Then
 				'Salvataggio Coordinate
 				confronto = 1
 				' Grid row 0 is skipped. Writing starts at row 1.
 				i = 1
 				' This walks at most 200 records, starting at the first record of W_RIF. Grid row
-				' i moves on only when its column 0 equals the record's sequence number, so each
-				' grid row can match only records after the previous match.
+				' i moves on only when its column 0 equals the record's sequence number, and the
+				' walk then starts again from the first record for the next row.
 				Do While True
 					sx_Go(riga_da + confronto)
 					If sx_Eof() Or (confronto > 200) Then Exit Do
@@ -117,9 +118,9 @@ Namespace LayoutEditor
 									sx_Replace("CODCOL", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(codice_colonna))
 
 									sx_Replace("COLFORM", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(i, 7)))
-									' Column 7 is converted implicitly, so non-numeric text throws
-									' here.
-									colonna = .TextMatrix(i, 7)
+									' Column 7 is parsed as an integer; an empty or non-numeric
+									' value gives 0.
+									Integer.TryParse(.TextMatrix(i, 7), colonna)
 									' Only an exact "*" selects the first value. Any other text,
 									' including empty, selects the default.
 									If .TextMatrix(i, 8) = "*" Then
@@ -141,6 +142,7 @@ Namespace LayoutEditor
 									If i > .RowCount - 1 Then
 										Exit Do
 									End If
+									confronto = 0
 								End If
 							End If
 
@@ -153,8 +155,9 @@ Namespace LayoutEditor
 				Loop
 			End If
 
-
-			sx_Close()
+			Finally
+				sx_Close()
+			End Try
 			Call LicenseVerifier.RunProcess(AppState.ButtonZoomText, False, False, False)
 
 		End Sub
