@@ -46,7 +46,8 @@ Partial Class DocumentTemplateForm
 
         Exit Sub
 Err_cmd:
-        Resume Next
+        MsgBox(PathNotFound & Err.Description & vbCr & Err.Number, MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, resxDataBase.StrErrorProgramName)
+        flexLayout.Visible = True
     End Sub
 
     Private Sub LoadHeaderFields(sender As System.Object,
@@ -290,7 +291,7 @@ Err_cmd:
             Exit Sub
         End If
         ' The handler is armed only after the prompt. Errors from the Select and the Kill go to
-        ' the message at Err_cmd, and the grid is not made visible again there.
+        ' the message at Err_cmd, and the grid is made visible again there.
         On Error GoTo Err_cmd
 
         ' Backgrounds use the Kind/View/Filter/Export labels, while logos use the
@@ -317,6 +318,7 @@ Err_cmd:
 
         ' The message shows the error description, followed by the error number on a new line.
         MsgBox(PathNotFound & Err.Description & vbCr & Err.Number, MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, resxDataBase.StrErrorProgramName)
+        flexLayout.Visible = True
 
     End Sub
 
