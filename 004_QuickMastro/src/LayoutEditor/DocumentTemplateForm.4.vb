@@ -437,6 +437,7 @@ Err_cmd:
             ' run only afterwards.
             .ShowDialog()
             .Close()
+            .Dispose()
 
         End With
 
