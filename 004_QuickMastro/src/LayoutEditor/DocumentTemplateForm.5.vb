@@ -277,7 +277,7 @@ ERRORE:
            .Title = LNG_STRING_MSG_BOX_DATA_LOGO_SELECT_IMAGE
         }
         ' This overrides the GoTo above, so any error from here on, including an unmatched slot,
-        ' is skipped silently.
+        ' is skipped silently, except that a failed copy is shown in a message.
         On Error Resume Next
         iResult = dlg.ShowDialog()
 
@@ -298,7 +298,9 @@ ERRORE:
             ' Copying a file onto itself is avoided. Choosing the current image again
             ' (case-insensitive path match) removes it.
             If UCase(zSource) <> UCase(zDestination) And zSource <> "" Then
+                Err.Clear()
                 System.IO.File.Copy(zSource, zDestination, True)
+                If Err.Number <> 0 Then MsgBoxOverrides.MsgBox(Err.Description, MsgBoxStyle.Critical, LNG_APPLICATION_TITLE)
             Else
                 If Dir(zDestination) <> "" Then
                     Kill(zDestination)
