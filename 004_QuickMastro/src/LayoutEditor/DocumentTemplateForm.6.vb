@@ -209,7 +209,7 @@ Partial Friend Class DocumentTemplateForm
         End With
 
         ' From here on any runtime error is skipped and execution continues with the next
-        ' statement.
+        ' statement, except that a failed copy is shown in a message.
         On Error Resume Next
 
         If openFD.ShowDialog() = Windows.Forms.DialogResult.OK And openFD.FileName.Trim <> "" Then
@@ -231,7 +231,12 @@ Partial Friend Class DocumentTemplateForm
                 '-------------------------------------------
                 If UCase(loadlayoutxls) <> UCase(savelayout) And loadlayoutxls <> "" Then
                     ' True overwrites an existing target file.
+                    Err.Clear()
                     IO.File.Copy(loadlayoutxls, savelayout, True)
+                    If Err.Number <> 0 Then
+                        QuickMastro.MsgBoxOverrides.MsgBox(Err.Description, MsgBoxStyle.Critical, GetString2(1720))
+                        Exit Sub
+                    End If
                     cmdXLS_FT.BackColor = Color.White
                     Dim NewLayout As String
                     ' Reversing the swap gives back the picked path, in upper case, which is
