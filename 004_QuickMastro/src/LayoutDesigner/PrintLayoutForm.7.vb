@@ -19,8 +19,8 @@ Partial Friend Class PrintLayoutForm
         '-------------------------------------------------------------------------------------------
         AppState.RecentFiles(a + 1) = CStr(ApolloAPI.sx_GetDouble("Layout"))
         LayoutIndex = CShort(AppState.RecentFiles(a + 1))
-        ' Stored values outside 0 to 20 fall back to the first layout.
-        If LayoutIndex < 0 Or LayoutIndex > 20 Then LayoutIndex = 0
+        ' Stored values outside the combo box entries fall back to the first layout.
+        If LayoutIndex < 0 Or LayoutIndex >= cmbLayout.Items.Count Then LayoutIndex = 0
         cmbLayout.SelectedIndex = LayoutIndex
 
         txtTipoDocumento.Text = ApolloAPI.sx_GetString("TipoDocumento").Trim
