@@ -77,7 +77,13 @@ Partial Friend Class PrintLayoutForm
 
             With flexLayout
                 TMPstr = sx_GetString("SerieFT").Trim
-                y0 = CInt(sx_GetString("SottoRigoFT").Trim)
+                ' Records where CInt fails on this field are skipped.
+                Try
+                    y0 = CInt(sx_GetString("SottoRigoFT").Trim)
+                Catch ex As Exception
+                    K = K + 1
+                    Continue Do
+                End Try
 
 
                 ' Records of another series are skipped, but they still count toward the
