@@ -70,6 +70,7 @@ Namespace LayoutDesigner
 
             ' NoAppend is set when records with this tag already existed, so grid values are
             ' written only right after the 200 blank records were created.
+            Try
             If Not NoAppend Then
                 OrigCtrl = 1
                 k = 1
@@ -83,9 +84,9 @@ Namespace LayoutDesigner
                             sCod = sx_GetString("ID").Trim()
                             If sTmp = x_layout Then
                                 ' A grid row advances only when a record with this tag has an ID
-                                ' equal to the row's column 0 code, so grid rows must follow the
-                                ' records' ID order. A row whose code is never met leaves that row
-                                ' and every later row unwritten.
+                                ' equal to the row's column 0 code; the walk then starts again
+                                ' from the first record. A row whose code is never met leaves that
+                                ' row and every later row unwritten.
                                 nCod = Val(.TextMatrix(OrigCtrl, 0))
 
                                 If nCod = Val(sCod) Then
@@ -126,10 +127,9 @@ Namespace LayoutDesigner
 
                                     sx_Replace("TIPO_OBJ", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(sTmp))
                                     sx_Replace("TRIBUTO", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(OrigCtrl, 7))) 'nCol
-                                    ' CInt throws when column 7 is not a number. That happens
-                                    ' before sx_Commit, and the exception reaches the handler in
-                                    ' LoadLayoutFile.
-                                    cCtrl = CInt(.TextMatrix(OrigCtrl, 7))
+                                    ' Column 7 is parsed as an integer; an empty or non-numeric
+                                    ' value gives 0.
+                                    Integer.TryParse(.TextMatrix(OrigCtrl, 7), cCtrl)
                                     ' Only the exact text NO stores N. Any other value, lowercase
                                     ' "no" included, stores S.
                                     If .TextMatrix(OrigCtrl, 8) = "NO" Then
@@ -150,6 +150,7 @@ Namespace LayoutDesigner
                                         'usciamo
                                         Exit Do
                                     End If
+                                    k = 0
                                 End If
                             End If
                             k = k + 1
@@ -160,7 +161,9 @@ Namespace LayoutDesigner
                 Loop
             End If
 
-            sx_Close()
+            Finally
+                sx_Close()
+            End Try
 
             LicenseVerifier.RunProcess(AppState.ButtonPreviousText, False, False, False)
 
