@@ -8,8 +8,8 @@ Partial Class PrintLayoutForm
     Inherits System.Windows.Forms.Form
 
 	Private Sub OnClearSlotClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdNoLogo.Click
-        ' Resume Next makes any error, including a failed Kill, continue at the next statement, so
-        ' the completion message still appears and the grid is made visible again.
+        ' Any error, including a failed Kill, shows the error description and number instead of
+        ' the completion message, and the grid is made visible again.
         On Error GoTo NoLogo
 		Dim vlcPathLogo As String
 
@@ -65,7 +65,8 @@ Partial Class PrintLayoutForm
 
 		Exit Sub
 NoLogo:
-		Resume Next
+		flexLayout.Visible = True
+		MsgBox(Resources2.StringTable.GetString2(175618) & Err.Description & Resources2.StringTable.GetString2(480) & Err.Number, vbOKOnly, Resources2.StringTable.GetString2(2244))
 	End Sub
 
 	Private Sub OnCompanyDataClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDatiAzd.Click
