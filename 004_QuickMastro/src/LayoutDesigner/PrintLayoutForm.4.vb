@@ -475,6 +475,7 @@ NoSfondo:
 			._isDraft = True
 			.ShowDialog()
 			.Close()
+			.Dispose()
 		End With
 
 		vlfPreview = Nothing
