@@ -243,8 +243,8 @@ ErrHandler:
             .Filter = Resources2.StringTable.GetString2(177734)
             .Title = Resources2.StringTable.GetString2(177774)
         End With
-        ' From here on every error is skipped silently, including a failed copy. The Errore
-        ' handler covers only the dialog setup above.
+        ' From here on every error is skipped silently, except that a failed copy is shown in a
+        ' message. The Errore handler covers only the dialog setup above.
         On Error Resume Next
         WzHrzwa67G = WsKri1Xlq.ShowDialog()
         If WzHrzwa67G = DialogResult.OK And WsKri1Xlq.FileName.Trim <> "" Then
@@ -262,7 +262,9 @@ ErrHandler:
             ' Choosing the file that is already the logo (compared case-insensitively) deletes it
             ' instead of copying it onto itself.
             If UCase(FileNameTemp) <> UCase(StringTemp) And FileNameTemp <> "" Then
+                Err.Clear()
                 System.IO.File.Copy(FileNameTemp, StringTemp, True)
+                If Err.Number <> 0 Then MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(175618) & Err.Description & Resources2.StringTable.GetString2(480) & Err.Number, MsgBoxStyle.OkOnly, Resources2.StringTable.GetString2(2244))
             Else
                 If Dir(StringTemp) <> "" Then Kill(StringTemp)
             End If
