@@ -163,7 +163,8 @@ Progr_avanti:
             ' files are to be displayed.
             .Filter = StringTable.GetString2(178862)
             .Title = StringTable.GetString2(178904)
-' From here on, a failing statement is skipped and the next one runs.
+' From here on, a failing statement is skipped and the next one runs, except that a failed
+' copy is shown in a message.
 On Error Resume Next
         End With
 
@@ -191,7 +192,12 @@ On Error Resume Next
                 ' the check box.
                 If UCase(nFilename) <> UCase(nDestinazione) And nFilename <> "" Then
                     ' Any existing file at the destination is overwritten.
+                    Err.Clear()
                     System.IO.File.Copy(nFilename, nDestinazione, True)
+                    If Err.Number <> 0 Then
+                        QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(175618) + Err().Description, MsgBoxStyle.OkOnly, StringTable.GetString2(2244))
+                        Exit Sub
+                    End If
                     cmdXLS_FT.BackColor = Color.White
                     ' This reverses the swap made after the dialog, so the import reads the picked
                     ' file's name, not the destination.
