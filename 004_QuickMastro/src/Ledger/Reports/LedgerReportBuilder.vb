@@ -336,6 +336,7 @@ Namespace Ledger.Reports
                 ' chosen.
                 importoDiff = Math.Abs(progDare - progAvere)
                 saltaVoce = False
+                contoDest = ""
 
                 ' Accounts with no debit and no credit progressives are skipped entirely and never
                 ' reported as unmatched.
