@@ -239,8 +239,8 @@ Namespace CashReports
             End With
 
             fontSize = CInt(dy_prn.DefaultCellStyle.Font.Size)
-            ' Index 0 is unused. Column 1 holds the code name and column 2 its type. At most 30
-            ' codes of each type fit, so the source must not hold more than 30 of either.
+            ' Index 0 is unused. Column 1 holds the code name and column 2 its type. 30 codes of
+            ' each type fit, and both lists are enlarged below when the source holds more records.
             Dim codesA(30, 2) As String
             Dim codesC(30, 2) As String
             codesACount = 0
@@ -255,6 +255,10 @@ Namespace CashReports
 
             BatchRunner.RunSecondaryCapture("", True)
             Apollo.ApolloAPI.sx_GoTop()
+            If Apollo.ApolloAPI.sx_RecCount() > 30 Then
+                ReDim codesA(Apollo.ApolloAPI.sx_RecCount(), 2)
+                ReDim codesC(Apollo.ApolloAPI.sx_RecCount(), 2)
+            End If
 
             ' Only types C and A are kept. The type is upper-cased and trimmed first so that "c "
             ' and "C" match alike.
