@@ -1209,7 +1209,7 @@ Friend Class AccountExportImportForm
                 Dim t As String
                 Dim cpos As Object
                 t = Chr(KeyCode)
-                If (KeyCode >= 65 And KeyCode <= 90 Or KeyCode >= 97 And KeyCode <= 122) Then
+                If (KeyCode >= 65 And KeyCode <= 90) Then
                     If Val(t) = 0 Then
                         cpos = FlexConti.FindRow(t, -1, 3, False, False)
                     Else
