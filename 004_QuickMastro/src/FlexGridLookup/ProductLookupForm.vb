@@ -200,9 +200,9 @@ Friend Class ProductLookupForm
                 End With
             Case Else
                 xWrkChar = Chr(xKeyCode)
-                ' Only key codes 65 to 90 and 97 to 122 trigger the jump search. A failed search
+                ' Only key codes 65 to 90, the letters, trigger the jump search. A failed search
                 ' leaves the row where it is.
-                If (xKeyCode >= 65 And xKeyCode <= 90) Or (xKeyCode >= 97 And xKeyCode <= 122) Then
+                If (xKeyCode >= 65 And xKeyCode <= 90) Then
                     If Val(xWrkChar) = 0 Then
                         xWrkFlex = FlexConti.FindRow(xWrkChar, -1, 1, False, False)
                     Else
