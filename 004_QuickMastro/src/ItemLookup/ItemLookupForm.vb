@@ -890,7 +890,7 @@ Friend Class ItemLookupForm
 
                 ' Only letter keys jump. A negative FindRow result leaves the selection where it
                 ' was.
-                If (ks >= 65 And ks <= 90) Or (ks >= 97 And ks <= 122) Then
+                If (ks >= 65 And ks <= 90) Then
 
                     If Val(Carattere) = 0 Then
                         riga = FlexConti.FindRow(Carattere, -1, 1, False, False)
