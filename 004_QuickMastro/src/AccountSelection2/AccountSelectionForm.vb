@@ -803,17 +803,15 @@ Partial Friend Class AccountSelectionForm
                     .Visible = True
                 End With
                 Exit Sub
-            ' F3, F7, F8 and F9 do nothing here but still reach the search below, as the other
-            ' codes from 97 to 122 do.
+            ' F3, F7, F8 and F9 do nothing here.
             Case 114
             Case 118
             Case 119
             Case 120
         End Select
         KeyAscii = Chr(KeyCode)
-        ' And binds tighter than Or, so this accepts 65–90 and 97–122. In Keys the second range
-        ' covers the numeric keypad and F1–F11 as well as letters.
-        If KeyCode >= 65 And KeyCode <= 90 Or KeyCode >= 97 And KeyCode <= 122 Then
+        ' Only the letter key codes 65–90 search; 97–122 are the numeric keypad and F1–F11.
+        If KeyCode >= 65 And KeyCode <= 90 Then
             ' Chr of any accepted code is a letter, so Val gives 0 and the search always runs on
             ' column 1.
             If Val(KeyAscii) = 0 Then
