@@ -165,6 +165,11 @@ Namespace InvoiceEntry3
             ' Fine controllo
             ''''''''''''''''''''''''''''''''''''
 
+            If Not IsDate(txtDataIVA.Text) Then
+                MsgBox(StringTable.GetString2(486756), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
+                txtDataIVA.Focus()
+                Exit Sub
+            End If
             If Not frameElenchi.Visible Then
                 Wrk_AnnoFatRif = CDate(txtDataIVA.Text).Year.ToString(StringTable.GetString2(486))
             Else
