@@ -22,9 +22,8 @@ Partial Class InvoiceForm
     Private Sub ValidatePaymentSelection(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmbPagamento.Validating
         ' Ricerca cod.pagamento corrispondente alla descrizionie selezionata dalla combo
         Me.txtCodPagamento.Text = _paymentCode
-        ' Inclusive upper bound, so both arrays must hold at least _paymentCount + 1 entries. The
-        ' first matching description wins.
-        For ii As Integer = 0 To _paymentCount
+        ' Only the _paymentCount loaded entries are searched. The first matching description wins.
+        For ii As Integer = 0 To _paymentCount - 1
             If Trim(cmbPagamento.Text) = Trim(_paymentDescriptions(ii)) Then
                 Me.txtCodPagamento.Text = Trim(_paymentCodes(ii))
                 Exit For
