@@ -96,10 +96,10 @@ Partial Friend Class InvoiceForm
                 sx_GoTop()
                 ' And binds tighter than Or, so this branch runs when the current archive's query
                 ' is empty or whenever OperationMode is 0; with nothing collected yet it returns
-                ' at once.
+                ' at once on the current archive.
                 If sx_Eof() And AppState.ClientNote = ProgressivoSalvato Or OperationMode = 0 Then
                     sx_CloseAll()
-                    If n = 0 Then Exit Sub
+                    If n = 0 And AppState.ClientNote = ProgressivoSalvato Then Exit Sub
 
 
                 Else
