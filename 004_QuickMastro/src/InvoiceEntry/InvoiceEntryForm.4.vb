@@ -123,6 +123,7 @@ Partial Friend Class InvoiceEntryForm
 		End If
 		wForm.ShowDialog()
 		wIVA = Val(AmountFormatter.DecodeAmountText(wForm.ResultText))
+		wForm.Dispose()
 		FlexFA.set_TextMatrix(row, 3, FlexFA.get_TextMatrix(row, 3).ToUpper)
 		
 		Imp = Val(AmountFormatter.DecodeAmountText(FlexFA.get_TextMatrix(row, 2)))
