@@ -923,6 +923,7 @@ Partial Friend Class InvoiceEntryForm
                     .RefreshDueDates(purchaseMovement)
                     .ShowDialog()
                 End With
+                purchaseEntry.Dispose()
             End If
 
             If AppState.ProxyPort = 2 Then
@@ -947,6 +948,7 @@ Partial Friend Class InvoiceEntryForm
                     .RefreshDueDates(purchaseMovement)
                     .ShowDialog()
                 End With
+                salesEntry.Dispose()
             End If
         End If
 
