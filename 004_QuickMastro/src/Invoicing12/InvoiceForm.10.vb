@@ -65,7 +65,7 @@ Partial Friend Class InvoiceForm
                                             MsgBox1.lblTesto.Text = StringTable.GetString2(487866)
                                             MsgBox1.ShowDialog()
 
-                                            FlexFA2.TextMatrix(contaRigo - 1, 3) = StringTable.GetString2(480)
+                                            FlexFA2.TextMatrix(contaRigo, 3) = StringTable.GetString2(480)
                                             FlexFA2.NextCurrentCol = 3
                                             Exit Function
 
