@@ -127,7 +127,7 @@ Partial Class InvoiceEntryForm
                                                 Dim frmMsg As MessageDialog = New MessageDialog()
                                                 frmMsg.lblTesto.Text = StringTable.GetString2(487866)
                                                 frmMsg.ShowDialog()
-                                                FlexFA.TextMatrix(k - 1, 3) = StringTable.GetString2(480)
+                                                FlexFA.TextMatrix(k, 3) = StringTable.GetString2(480)
                                                 FlexFA.NextCurrentCol = 3
                                                 IsDirty = False
                                                 _isLoading = False
