@@ -132,7 +132,7 @@ Namespace Invoicing6
                                             FrmX.lblTesto.Text = StringTable.GetString2(487866)
                                             FrmX.ShowDialog()
 
-                                            FlexFA.TextMatrix(r - 1, 3) = StringTable.GetString2(480)
+                                            FlexFA.TextMatrix(r, 3) = StringTable.GetString2(480)
                                             FlexFA.NextCurrentCol = 3
 
                                             IsLoading = False
@@ -480,7 +480,7 @@ Namespace Invoicing6
                                             FrmX.ShowDialog()
 
 
-                                            FlexFA_DOGANA.TextMatrix(r - 1, 3) = StringTable.GetString2(480)
+                                            FlexFA_DOGANA.TextMatrix(r, 3) = StringTable.GetString2(480)
                                             FlexFA_DOGANA.NextCurrentCol = 3
 
                                             IsLoading = False
@@ -748,7 +748,7 @@ Namespace Invoicing6
                                             FrmX.lblTesto.Text = StringTable.GetString2(487866)
                                             FrmX.ShowDialog()
 
-                                            DESCRITTUR.TextMatrix(r - 1, 3) = StringTable.GetString2(480)
+                                            DESCRITTUR.TextMatrix(r, 3) = StringTable.GetString2(480)
                                             DESCRITTUR.NextCurrentCol = 3
 
                                             IsLoading = False
