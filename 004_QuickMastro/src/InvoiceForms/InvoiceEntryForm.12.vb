@@ -166,6 +166,11 @@ Partial Friend Class InvoiceEntryForm
         ' The invoice year comes from the VAT date unless the reference-year frame is shown, in
         ' which case the typed year is used.
         If Not frameElenchi.Visible Then
+            If Not IsDate(txtDataIVA.Text) Then
+                MsgBoxOverrides.MsgBox("ATTENZIONE: Data Errata.", vbExclamation, StringTable.GetString2(1720))
+                txtDataIVA.Focus()
+                Exit Sub
+            End If
             sAnnoFat = CDate(txtDataIVA.Text).Year.ToString(StringTable.GetString2(486))
         Else
             sAnnoFat = txtAnnoFatRif.Text
