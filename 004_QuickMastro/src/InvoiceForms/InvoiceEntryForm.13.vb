@@ -104,9 +104,14 @@ Namespace InvoiceForms
                     End If
                 Next i
 
-                ' With frameElenchi hidden, txtDataIVA must already hold a date that CDate can
-                ' parse, because this runs before the date checks below.
+                ' With frameElenchi hidden, a txtDataIVA that is not a date stops the save here,
+                ' before the date checks below.
                 If frameElenchi.Visible = False Then
+                    If Not IsDate(txtDataIVA.Text) Then
+                        MsgBoxOverrides.MsgBox("ATTENZIONE: Data Errata.", MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
+                        txtDataIVA.Focus()
+                        Exit Sub
+                    End If
                     nMeseIVA = CDate(txtDataIVA.Text).Year.ToString(StringTable.GetString2(486))
                 Else
                     nMeseIVA = txtAnnoFatRif.Text
