@@ -278,11 +278,11 @@ Namespace InvoiceForms
                                         _previousDocumentNumber = sProgress
                                         ProgressText = sProgress
                                         ' AttachmentName is blank while RunImport runs and is
-                                        ' restored afterwards. When the import fails, Exit Sub
-                                        ' comes before the restore, so the name stays blank.
+                                        ' restored afterwards, also when the import fails.
                                         sCassa_te = AttachmentName
                                         AttachmentName = ""
                                         If RunImport(False, True) = False Then
+                                            AttachmentName = sCassa_te
                                             Apollo.ApolloAPI.sx_CloseAll()
                                             Exit Sub
                                         End If
