@@ -319,7 +319,7 @@ Namespace Invoicing5
                     'qua salva documento e vediamo se è andato tutto bene
                     If Not ImportEntries(False) Then
                         'se non ha salvato qualcosa è andato storto
-                        ApolloAPI.sx_CloseAll() : Exit Sub
+                        PreviousAttachmentPath = FattureRitoruneNome : ApolloAPI.sx_CloseAll() : Exit Sub
                     Else
                         '
                         PreviousAttachmentPath = FattureRitoruneNome
