@@ -470,6 +470,7 @@ Namespace Invoicing6
                     savedAttachment = AttachmentName
                     AttachmentName = ""
                     If Not PostEntries(False) Then
+                        AttachmentName = savedAttachment
                         Apollo.ApolloAPI.sx_CloseAll()                      'chiude tutti i file della procedura
                         Exit Sub
                     Else
