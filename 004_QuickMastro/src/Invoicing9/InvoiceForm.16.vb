@@ -350,7 +350,7 @@ Partial Class InvoiceForm
         ' Ricerca Codice Pagamento
         Dim i As Integer
 
-        For i = 0 To _paymentCount
+        For i = 0 To _paymentCount - 1
             ' The first matching description wins; with no match nothing on the form changes.
             If (ReferenceCodes(i) = ExtraCode) Then
                 txtCodPagamento.Text = _paymentCodes(i)
