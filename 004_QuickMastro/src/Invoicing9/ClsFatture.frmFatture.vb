@@ -201,9 +201,8 @@ Partial Class InvoiceForm
         ' The default is set first so it stays in place when no entry matches.
         txtCodPagamento.Text = _defaultPaymentCode
 
-        ' The loop bound is inclusive, so both ReferenceCodes and _paymentCodes need at least
-        ' _paymentCount + 1 entries.
-        For i = 0 To _paymentCount
+        ' Only the _paymentCount loaded entries are searched.
+        For i = 0 To _paymentCount - 1
             If Trim(cmbPagamento.Text) = Trim(ReferenceCodes(i)) Then
                 txtCodPagamento.Text = Trim(_paymentCodes(i))
                 Exit For
