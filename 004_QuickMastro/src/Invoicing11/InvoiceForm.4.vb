@@ -169,9 +169,8 @@ Partial Class InvoiceForm
         Dim c As Integer
         ' The default is set first so an unmatched name leaves the default code in place.
         txtCodPagamento.Text = _defaultPaymentCode
-        ' The bound is inclusive, so _paymentNames and _paymentCodes need at least _paymentCount +
-        ' 1 entries.
-        For c = 0 To _paymentCount
+        ' Only the _paymentCount loaded entries are searched.
+        For c = 0 To _paymentCount - 1
             If Trim(cmbPagamento.Text) = Trim(_paymentNames(c)) Then
                 txtCodPagamento.Text = Trim(_paymentCodes(c))
                 Exit For
