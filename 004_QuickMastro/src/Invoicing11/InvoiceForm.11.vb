@@ -337,7 +337,7 @@ Partial Friend Class InvoiceForm
     End Sub
     Private Sub SelectPaymentMethod()
         ' The match is by description, not by code, and the first matching entry wins.
-        For ii As Object = 0 To Me._paymentCount
+        For ii As Object = 0 To Me._paymentCount - 1
 
             If _paymentNames(ii) = Me._referenceCode Then
                 txtCodPagamento.Text = _paymentCodes(ii)
