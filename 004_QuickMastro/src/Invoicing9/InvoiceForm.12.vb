@@ -94,7 +94,7 @@ Partial Friend Class InvoiceForm
             If Trim(St) <> "" Then
                 SessionState.AppState.FilterActive = False
                 ' The prefilter uses the first three characters of the key.
-                SessionState.AppState.FilterPrefix = St.Substring(0, 3)
+                SessionState.AppState.FilterPrefix = Mid(St, 1, 3)
                 SessionState.AppState.FilterValue1 = Resources2.StringTable.GetString2(408)
                 SessionState.AppState.FilterValue2 = Resources2.StringTable.GetString2(408)
                 SessionState.AppState.FilterValue3 = Resources2.StringTable.GetString2(408)
