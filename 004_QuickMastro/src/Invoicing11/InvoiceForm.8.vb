@@ -216,11 +216,10 @@ Partial Friend Class InvoiceForm
                 Case 4
                     tipcli = SessionState.AppState.ClientType4
             End Select
-            ' ActionKind values other than 1 to 4 leave tipcli empty and no filter is applied. A
-            ' non-blank type needs at least three characters for Substring.
+            ' ActionKind values other than 1 to 4 leave tipcli empty and no filter is applied.
             If Trim(tipcli) <> "" Then
                 SessionState.AppState.FilterEnabled = False
-                SessionState.AppState.FilterPrefix = tipcli.Substring(0, 3)
+                SessionState.AppState.FilterPrefix = Mid(tipcli, 1, 3)
                 SessionState.AppState.FilterArea1 = "Clienti"
                 SessionState.AppState.FilterArea2 = "Clienti"
                 SessionState.AppState.FilterArea3 = "Clienti"
