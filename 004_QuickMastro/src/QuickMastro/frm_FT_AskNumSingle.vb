@@ -339,9 +339,7 @@ Public Class frm_FT_AskNumSingle
 
         If Trim(sPrefisso) <> "" Then
             SessionState.AppState.FilterActive = False
-            ' A non-blank prefix must have at least 3 characters, or Substring throws
-            ' ArgumentOutOfRangeException.
-            SessionState.AppState.FilterPrefix = sPrefisso.Substring(0, 3)
+            SessionState.AppState.FilterPrefix = Mid(sPrefisso, 1, 3)
             SessionState.AppState.FilterField1 = Resources2.StringTable.GetString2(408)
             SessionState.AppState.FilterField2 = Resources2.StringTable.GetString2(408)
             SessionState.AppState.FilterField3 = Resources2.StringTable.GetString2(408)
