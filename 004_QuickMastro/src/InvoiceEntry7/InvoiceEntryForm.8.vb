@@ -261,7 +261,7 @@ Partial Class InvoiceEntryForm
                                                     End If
                                                 End If
                                                 frRicVarianti.Close()
-                                                If Not BatchRunner.RunTertiaryCapture("", True) Then Exit Function
+                                                If Not BatchRunner.RunTertiaryCapture("", True) Then IsDirty = False : Exit Function
                                                 'Ritorno variante
                                                 RecApolloCmbKey = AppState.CurrentCode
                                                 .TextMatrix(righePiene, 0) = AppState.CurrentCode
