@@ -299,7 +299,7 @@ Namespace Invoicing6
                                         ' If the work area cannot be reopened, the function
                                         ' returns False before the chosen account is written to
                                         ' the generated row.
-                                        If Not BatchRunner.RunTertiaryCapture("", True) Then Exit Function
+                                        If Not BatchRunner.RunTertiaryCapture("", True) Then IsLoading = False : Exit Function
 
                                         TestoRif = AppState.CurrentCode
                                         ' The account chosen in the lookup, or the sentinel if
@@ -598,7 +598,7 @@ Namespace Invoicing6
                                         End If
                                         FInputBox.Close()
 
-                                        If Not BatchRunner.RunTertiaryCapture("", True) Then Exit Function
+                                        If Not BatchRunner.RunTertiaryCapture("", True) Then IsLoading = False : Exit Function
 
                                         TestoRif = AppState.CurrentCode
                                         FlexFA_DOGANA.TextMatrix(c, 0) = AppState.CurrentCode
@@ -866,7 +866,7 @@ Namespace Invoicing6
                                         End If
                                         FInputBox.Close()
 
-                                        If Not BatchRunner.RunTertiaryCapture("", True) Then Exit Function
+                                        If Not BatchRunner.RunTertiaryCapture("", True) Then IsLoading = False : Exit Function
 
                                         TestoRif = AppState.CurrentCode
                                         DESCRITTUR.TextMatrix(c, 0) = AppState.CurrentCode
