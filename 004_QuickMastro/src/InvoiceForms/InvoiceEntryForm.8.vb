@@ -215,6 +215,7 @@ Partial Friend Class InvoiceEntryForm
                                         Maschera1.Close()
 
                                         If Not BatchRunner.RunTertiaryCapture("", True) Then
+                                            IsAttachmentChanged = False
                                             Exit Sub
                                         End If
                                         CodiceRiferimento = AppState.CurrentCode
