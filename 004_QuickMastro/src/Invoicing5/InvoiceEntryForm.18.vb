@@ -225,6 +225,7 @@ Namespace Invoicing5
                                             lookupForm.Close()
 
                                             If Not Data.BatchRunner.RunTertiaryCapture("", True) Then
+                                                isRecalculating = False
                                                 Exit Function
                                             End If
                                             lookupCode = AppState.CurrentCode
