@@ -409,6 +409,9 @@ Namespace InvoiceForms
 
                                             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexThird)
                                             Apollo.ApolloAPI.sx_Close()
+                                        Else
+                                            Apollo.ApolloAPI.sx_CloseAll()
+                                            Exit Sub
                                         End If
 
                                         ' The stored month is the month of txtDataIVA, raised by
