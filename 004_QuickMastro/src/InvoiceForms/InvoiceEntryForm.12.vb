@@ -338,8 +338,7 @@ Partial Friend Class InvoiceEntryForm
                 sAllegato = AppHelpers.NextProgressiveNumber()
             End If
 
-            ' This is still empty at this point. It is set again only when a new number is
-            ' allocated below.
+            ' This is still empty at this point. It is set again below to the number used.
             _previousDocumentNumber = sNumOp
             AppState.LastRunStamp = mskDataReg.Text
 
@@ -374,6 +373,7 @@ Partial Friend Class InvoiceEntryForm
                     _previousDocumentNumber = sNumOp
                 End If
                 sNumOpOrig = sNumOp
+                _previousDocumentNumber = sNumOp
                 ' A blank record is appended first. Each sx_Replace then fills a field of that
                 ' current record.
                 ApolloAPI.sx_AppendBlank()
