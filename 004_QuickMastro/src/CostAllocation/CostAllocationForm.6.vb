@@ -62,7 +62,7 @@ Partial Class CostAllocationForm
                             ' first whose header starts with the centre code wins, and iBil stays
                             ' -1 when none matches.
                             For x = FixedColumnCount + 1 To flexAbbinamentiCosti.ColumnCount - 1
-                                Dim strBil As String = flexAbbinamentiCosti.Columns(x).HeaderText.Substring(0, 3)
+                                Dim strBil As String = (flexAbbinamentiCosti.Columns(x).HeaderText & Space(5)).Substring(0, 3)
                                 If codeC = strBil Then
                                     iBil = x
                                     Exit For
@@ -263,7 +263,7 @@ Partial Class CostAllocationForm
                     If onlyBalances = False Then
                         Dim iRic As Integer = -1
                         For riric As Integer = FixedColumnCount + 1 To flexAbbinamentiRicavi.ColumnCount - 1
-                            Dim strRic As String = flexAbbinamentiRicavi.Columns(riric).HeaderText.Substring(0, 3)
+                            Dim strRic As String = (flexAbbinamentiRicavi.Columns(riric).HeaderText & Space(5)).Substring(0, 3)
                             If lsCod = strRic Then
                                 iRic = riric
                                 Exit For
