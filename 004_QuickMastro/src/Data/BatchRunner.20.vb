@@ -150,7 +150,7 @@ Partial Module BatchRunner
       ' A zero status is treated as a failed open. Any answer but Cancel goes round the loop
       ' again.
       If FirstUseStatus = 0 Then
-        If MsgBox(StringTable.GetString2(265868) & Bootstrapper.FourthFolderPath, vbExclamation + vbRetryCancel + vbYesNo, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
+        If MsgBox(StringTable.GetString2(265868) & Bootstrapper.FourthFolderPath, vbExclamation + vbRetryCancel, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
           Apollo.ApolloAPI.sx_CloseAll()
           AppHelpers.ExitApplication(False, "")
         End If
@@ -232,7 +232,7 @@ Partial Module BatchRunner
       End If
 
       If SecondUseStatus = 0 Then
-        If MsgBox(StringTable.GetString2(265868) & Bootstrapper.SixthFolderPath, vbExclamation + vbRetryCancel + vbYesNo, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
+        If MsgBox(StringTable.GetString2(265868) & Bootstrapper.SixthFolderPath, vbExclamation + vbRetryCancel, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
           Apollo.ApolloAPI.sx_CloseAll()
           AppHelpers.ExitApplication(False, "")
         End If
@@ -262,7 +262,7 @@ Partial Module BatchRunner
         Setting97 = Apollo.ApolloAPI.sx_Use(Bootstrapper.SeventhFolderPath, StringTable.GetString2(1266310), 1, 3)
       End If
       If Setting97 = 0 Then
-        If MsgBox(StringTable.GetString2(265868) & Bootstrapper.SeventhFolderPath, vbExclamation + vbRetryCancel + vbYesNo, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
+        If MsgBox(StringTable.GetString2(265868) & Bootstrapper.SeventhFolderPath, vbExclamation + vbRetryCancel, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
           Apollo.ApolloAPI.sx_CloseAll()
           AppHelpers.ExitApplication(False, "")
         End If
