@@ -366,8 +366,7 @@ Namespace Data
 
                 If vBallBuster Then
 
-                    ' DelayAsync is not awaited here.
-                    DelayAsync(50)
+                    Threading.Thread.Sleep(50)
 
                     fail += 1
 
@@ -484,7 +483,7 @@ Namespace Data
 
                 If vBallBuster Then
 
-                    DelayAsync(50)
+                    Threading.Thread.Sleep(50)
 
                     fail += 1
 
@@ -542,7 +541,7 @@ Namespace Data
                     testError = 200
 
                 End Try
-                DelayAsync(50)
+                Threading.Thread.Sleep(50)
 
                 tryFail += 1
 
@@ -711,7 +710,7 @@ Namespace Data
 
                 If LastUseResult2 <> 0 Then Exit Do
 
-                If MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) & Bootstrapper.FirstFolderFile, vbRetryCancel + vbYesNo + vbExclamation, StringTable.GetString2(1720)) = vbCancel Then
+                If MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) & Bootstrapper.FirstFolderFile, vbRetryCancel + vbExclamation, StringTable.GetString2(1720)) = vbCancel Then
 
                     Apollo.ApolloAPI.sx_CloseAll()
                     AppHelpers.ExitApplication(False, "")
