@@ -278,7 +278,7 @@ Partial Friend Class InvoiceEntryForm
             Dim DarePartita As Decimal = Val(AmountFormatter.DecodeAmountText(FlexGC.TextMatrix(gridRow, 2)))
             Dim AverePartita As Decimal = Val(AmountFormatter.DecodeAmountText(FlexGC.TextMatrix(gridRow, 3)))
             totDareGC = Math.Round(totDareGC + DarePartita, 2)
-            totAvereGC = Math.Round(totAvereGC + AverePartita, 3)
+            totAvereGC = Math.Round(totAvereGC + AverePartita, 2)
         Next gridRow
 
         ' The settlement grid's debit and credit totals must match exactly before anything is
