@@ -321,7 +321,7 @@ Namespace Invoicing12
                 Dim ImpDare As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(i, 2)))
                 Dim ImpAvere As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(i, 3)))
                 TotDareGC = Math.Round(TotDareGC + ImpDare, 2)
-                TotAvereGC = Math.Round(TotAvereGC + ImpAvere, 3)
+                TotAvereGC = Math.Round(TotAvereGC + ImpAvere, 2)
             Next
             If TotDareGC <> TotAvereGC Then
                 MsgBoxOverrides.MsgBox(StringTable.GetString2(501082) & Str(TotDareGC - TotAvereGC) & StringTable.GetString2(501164), MsgBoxStyle.Information, StringTable.GetString2(1720))
