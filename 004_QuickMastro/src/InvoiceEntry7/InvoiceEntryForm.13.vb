@@ -172,6 +172,8 @@ Partial Friend Class InvoiceEntryForm
                 '***Errore record non trovato
                 Apollo.ApolloAPI.sx_CloseAll() '***FT64539
                 MsgBoxOverrides.MsgBox(StringTable.GetString2(319980) + AmountFormatter.NormalizeTextSafe(chiScad) + StringTable.GetString2(320054), vbCritical, StringTable.GetString2(1720))
+                Me.HasDeferredRates = True
+                Exit Function
             End If
             'setto scadenze
             Dim efa_idxchg1 As Integer = Apollo.ApolloAPI.sx_GetInteger(StringTable.GetString2(490636))
@@ -207,6 +209,8 @@ Partial Friend Class InvoiceEntryForm
                 '***Errore record non trovato
                 Apollo.ApolloAPI.sx_CloseAll() '***FT64539
                 MsgBoxOverrides.MsgBox(StringTable.GetString2(319980) + AmountFormatter.NormalizeTextSafe(chiDett) + StringTable.GetString2(320054), vbCritical, StringTable.GetString2(1720))
+                Me.HasDeferredRates = True
+                Exit Function
             End If
             For i As Integer = 0 To 9
                 cRec = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(113250) + Trim(Str(i)))
