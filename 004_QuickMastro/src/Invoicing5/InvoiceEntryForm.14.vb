@@ -192,6 +192,8 @@ Partial Class InvoiceEntryForm
                 If sx_Seek(secondKey) = 0 Then
                     sx_CloseAll()
                     MsgBox(StringTable.GetString2(319980) & AmountFormatter.NormalizeTextSafe(secondKey) & StringTable.GetString2(320054), MsgBoxStyle.Critical, StringTable.GetString2(1720))
+                    HasFailed = True
+                    Exit Function
                 End If
                 pos2 = sx_GetInteger(StringTable.GetString2(490636))
                 ' This is derived the same way as FirstSequence, from the second record's
@@ -223,6 +225,8 @@ Partial Class InvoiceEntryForm
                 If sx_Seek(thirdKey) = 0 Then
                     sx_CloseAll()
                     MsgBox(StringTable.GetString2(319980) & AmountFormatter.NormalizeTextSafe(thirdKey) & StringTable.GetString2(320054), MsgBoxStyle.Critical, StringTable.GetString2(1720))
+                    HasFailed = True
+                    Exit Function
                 End If
                 ' For this record only numbered fields 0 to 9 are read, so it adds up to 10
                 ' accounts.
