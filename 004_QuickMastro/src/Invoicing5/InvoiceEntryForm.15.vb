@@ -163,7 +163,7 @@ Partial Friend Class InvoiceEntryForm
                     AppoSt2 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(134940) & Trim(Str$(ctr)))
                     AppoRatei = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(113250) & ctr.ToString.Trim)
                     If ctr > 0 Then
-                        FlexFV.TextMatrix(ctr, 5) = AppoSt2
+                        FlexFV.TextMatrix(ctr - 1, 5) = AppoSt2
                     End If
                 Next ctr
 
