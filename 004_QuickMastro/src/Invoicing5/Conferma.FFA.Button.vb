@@ -102,15 +102,15 @@ Namespace Invoicing5
                                                 Exit Function
                                             End If
                                             ' Rows 8 and beyond are taken by generated percentage
-                                            ' rows, so a percentage code there is refused. Column
-                                            ' 3 is cleared on the row above, not on this row.
+                                            ' rows, so a percentage code there is refused and its
+                                            ' column 3 is cleared.
                                             If (row > 7) Then
                                                 Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                                                 Apollo.ApolloAPI.sx_Close()
                                                 Dim MessageForm As New MessageDialog
                                                 MessageForm.lblTesto.Text = "Prima di Conferma : righe non più permesse"
                                                 MessageForm.ShowDialog()
-                                                FlexFA.TextMatrix(row - 1, 3) = StringTable.GetString2(480)
+                                                FlexFA.TextMatrix(row, 3) = StringTable.GetString2(480)
                                                 FlexFA.NextCurrentCol = 3
                                                 IsBusy = False
                                                 IsLocked = False
@@ -242,6 +242,7 @@ Namespace Invoicing5
                                             End If
                                             NewForm.Close()
                                             If BatchRunner.RunTertiaryCapture("", True) = False Then
+                                                IsBusy = False
                                                 Exit Function
                                             End If
                                             strDescTmp = AppState.CurrentCode
