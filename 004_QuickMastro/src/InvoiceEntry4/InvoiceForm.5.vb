@@ -383,9 +383,8 @@ Namespace InvoiceEntry4
 
                     j = j + 1
 
-                    ' Row 0 is always read, even on a one-row grid. Otherwise the loop stops
-                    ' before the last row (index RowCount - 1), which is never copied.
-                    If j >= .RowCount - 1 Then Exit Do
+                    ' Rows 0 to the last row (index RowCount - 1) are read.
+                    If j >= .RowCount Then Exit Do
 
                 Loop
 
