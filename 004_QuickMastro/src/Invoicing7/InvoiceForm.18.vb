@@ -123,7 +123,7 @@ Partial Friend Class InvoiceForm
                     End If
                 End If
                 gridRow = gridRow + 1
-                If gridRow >= .RowCount - 1 Then Exit Do
+                If gridRow >= .RowCount Then Exit Do
             Loop
         End With
         ' A grid with no coded rows is rejected before anything is deleted or written.
