@@ -142,9 +142,8 @@ Partial Friend Class InvoiceForm
                 End If
 
                 col = col + 1
-                ' The loop stops once col reaches RowCount - 1, so the last grid row is never
-                ' copied. Row 0 is always read at least once.
-                If col >= .RowCount - 1 Then Exit Do
+                ' The loop stops once col reaches RowCount, so every grid row is read.
+                If col >= .RowCount Then Exit Do
 
             Loop
 
