@@ -140,9 +140,8 @@ Partial Friend Class InvoiceForm
                 End If
                 row = row + 1
 
-                ' The last grid row is never read. The test is at the bottom, so row 0 is always
-                ' read.
-                If row >= .RowCount - 1 Then Exit Do
+                ' Every grid row is read, the last one included.
+                If row >= .RowCount Then Exit Do
             Loop
         End With
 
@@ -276,7 +275,7 @@ Partial Friend Class InvoiceForm
 
         exportResult = 0
         lastRow = flexFatture.RowCount - 1
-        ' Unlike the row collection, this scan includes the last grid row. The row reported in the
+        ' Like the row collection, this scan includes the last grid row. The row reported in the
         ' message is the zero-based grid index.
         For row = 0 To lastRow
             amount = RoundToDecimals(flexFatture.TextMatrix(row, 5), 2)
