@@ -68,9 +68,10 @@ Public Class Issue39_GTests
             sx_CloseAll()
             AppState.ClientCode = dir : AppState.ClientRegion = "" : AppState.SpacerTwenty = ""
             AppState.ReportTertiaryTable = dir & "tert.dbf" : AppState.ReportQuantityColumn = dir & "prot.dbf"
-            AppState.ReportSequenceColumn = dir & "reg.dbf"
-            PartB1_AccountTests.Fill(AppState.ReportTertiaryTable, "", "")
-            PartB1_AccountTests.Fill(AppState.ReportSequenceColumn, "", "")
+            AppState.ReportSequenceColumn = dir & "reg.dbf" : AppState.ReportAmountColumn = dir & "cfg.dbf"
+            For Each t In {AppState.ReportTertiaryTable, AppState.ReportSequenceColumn, AppState.ReportAmountColumn}
+                PartB1_AccountTests.Fill(t, "", "")
+            Next
             ' The three protocol records (purchase, sale, giro); the purchase register is 16.
             PartB1_AccountTests.Fill(AppState.ReportQuantityColumn, G(30350), "KEY", {"KEY", "P1", G(490636), "1"}, {"KEY", "P2", G(134940) & "1", "Vendita uno", G(134940) & "2", "Vendita due"}, {"KEY", "P3"})
             Using f As New InvoiceEntry.InvoiceEntryForm("FT")
