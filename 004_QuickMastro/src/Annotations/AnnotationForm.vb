@@ -614,6 +614,7 @@ Friend Class AnnotationForm
         Dim sDataReg As String
         Dim nRow As Integer
         Dim nCount As Integer
+        Dim nLast As Integer
         Dim gwherestring As String
 
         ' The result stays False on every early exit. The date must be valid and its characters 7
@@ -665,7 +666,8 @@ Friend Class AnnotationForm
 
         Else
             ' Editing replaces rather than updates. The record with the selected key is deleted,
-            ' then every non-empty grid row is appended again, numbered upward from that key.
+            ' then every non-empty grid row is appended again: the first keeps that key and the
+            ' others continue after the last record's HKey.
             If sx_Seek(myHKey) Then
                 'occorre eseguire anche un'altra tecnica di modifica,
                 'che cancella il record e poi
@@ -678,10 +680,15 @@ Friend Class AnnotationForm
                 End If
 
                 ' Reusing the deleted record's key keeps the edited block at its old number. Any
-                ' further rows continue from that key upward.
+                ' further rows continue after the last record, so no key is used twice.
                 nCount = Val(myHKey)
 
+            Else
+                nCount = 0
             End If
+            sx_GoBottom()
+            If Not sx_Eof() Then nLast = Val(sx_GetString("HKey"))
+            If nCount = 0 Then nCount = nLast + 1
 
         End If
 
@@ -753,6 +760,7 @@ Friend Class AnnotationForm
                 sx_PutDouble("QtaDett2", nPrz_2)
 
                 nCount = nCount + 1
+                If nCount <= nLast Then nCount = nLast + 1
             End If
 
         Next
