@@ -639,9 +639,9 @@ Inherits System.Windows.Forms.Form
               End If
 
               If _columnCount = 0 Or _columnCount = 4 Then
-                ' Full layout gives 18 fields: check, date, account, number, code, five amounts, a
-                ' blank, importo1, price, importo4, year (14), marker (15, empty), type (16,
-                ' hidden) and note (17).
+                ' Full layout gives 18 fields: check, date, account, number, code, five amounts (the
+                ' fifth importo2), a zero, importo1, price, importo4, year (14), marker (15, empty),
+                ' type (16, hidden) and note (17).
                 flexGriglia.AddItem(StringTable.GetString2(1580) _
                          & StringTable.GetString2(11550) & documentDate & StringTable.GetString2(11550) & accountCode _
                          & StringTable.GetString2(11550) & documentNumber & StringTable.GetString2(11550) & recordCode _
@@ -717,7 +717,7 @@ Inherits System.Windows.Forms.Form
     Dim convertedFlag As String
     ' With chkConvertite ticked, rows carrying any marker other than 94 are removed. The index is
     ' not advanced after a removal because the next row moves into the same position.
-    If chkConvertite.Checked And flexGriglia.RowCount > 0 Then
+    If chkConvertite.Checked Then
       rowIndex = 0
       Do
         With flexGriglia
