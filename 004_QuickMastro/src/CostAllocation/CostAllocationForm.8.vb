@@ -111,8 +111,8 @@ Partial Friend Class CostAllocationForm
 
 
                 If Not sEuro.Contains("%") Then
-                    ' An amount row turns red whenever its sum differs from the expected total in
-                    ' column FixedColumnCount - 2.
+                    ' An amount row turns red whenever its sum, at 2 decimals, differs from the
+                    ' expected total in column FixedColumnCount - 2.
                     If Math.Round(dblTotRicAnni, 2) <> Math.Round(dblTotPerc, 2) Then
                         .CellBack(rw, FixedColumnCount - 1, rw, FixedColumnCount - 1) = Color.DarkRed
                         .CellFore(rw, FixedColumnCount - 1, rw, FixedColumnCount - 1) = Color.White

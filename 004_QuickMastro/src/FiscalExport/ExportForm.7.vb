@@ -294,8 +294,7 @@ Partial Friend Class ExportForm
                     sSegno_mov = Mid(sCodice_anag, 30, 1)
 
                     If sSegno_mov = Resources2.StringTable.GetString2(64) Then
-                        ' Val returns 0 for text that is not numeric, as Val at 270 does for
-                        ' the same text.
+                        ' Val returns 0 for text that is not numeric, as it does below.
                         nAgg_piu = nAgg_piu + Val(cDay_mov)
                     Else
                         nAgg_meno = nAgg_meno + Val(cDay_mov)

@@ -256,8 +256,8 @@ lpNext:
                 queryHandle = sx_Query(query)
                 recordCount = sx_QueryRecCount()
                 sx_GoTop()
-                ' Mode 0 opens no batch, so it ends here. An empty current archive ends the sub
-                ' only when nothing was collected.
+                ' Mode 0 opens no batch, so it ends here on the current archive. An empty current
+                ' archive ends the sub only when nothing was collected.
                 If (sx_Eof() And AppState.ClientNote = savedNote) Or OperationMode = 0 Then
                     Call sx_CloseAll()
                     If count = 0 And AppState.ClientNote = savedNote Then Exit Sub

@@ -237,8 +237,7 @@ Namespace LayoutEditor
 						' Chr(59) is the semicolon separator of the coordinates file.
 						Call ExcelExport.LoadFileIntoGrid(coordinatesFile, flexLayout, True, Chr(59))
 						flexLayout.Visible = True
-						' The grid is sorted by output column before the records are written, so
-						' grid order decides which record each row is matched against.
+						' The grid is sorted by output column before the records are written.
 						Call SortGridByCode()
 
 						_activeLayoutIndex = wintipo
