@@ -1152,7 +1152,7 @@ Namespace FiscalReports
                 .AddItem(lineText, -1)
                 .CellFont(.RowCount - 1, 0, .RowCount - 1, .Cols - 1, .DefaultCellStyle.Font.Size) = FontStyle.Bold
 
-                .CellBack(headerRow, 0, headerRow, .Cols - 1) = Color.FromArgb(240, 240, 240)
+                .CellBack(.RowCount - 1, 0, .RowCount - 1, .Cols - 1) = Color.FromArgb(240, 240, 240)
                 debitText = Space(16)
                 rightText = Space(16)
                 DoubleFieldFormatter.FormatFixedDouble(totalCosts, debitText, 16, decimalsMode)
@@ -1217,7 +1217,7 @@ Namespace FiscalReports
                 DoubleFieldFormatter.FormatFixedDouble(revenueBalanceBeforeCredits, hybridRightText, 16, decimalsMode)
                 .CellFont(.RowCount - 1, 0, .RowCount - 1, .Cols - 1, .DefaultCellStyle.Font.Size) = FontStyle.Bold
 
-                .CellBack(headerRow, 0, headerRow, .Cols - 1) = Color.FromArgb(240, 240, 240)
+                .CellBack(.RowCount - 1, 0, .RowCount - 1, .Cols - 1) = Color.FromArgb(240, 240, 240)
                 lineText = StringTable.GetString2(1339362) & hybridLeftText & StringTable.GetString2(1339412) & Trim(hybridRightText)
                 .AddItem(lineText, -1)
                 debitText = Space(16)
