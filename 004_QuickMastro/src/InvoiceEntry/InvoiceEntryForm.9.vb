@@ -249,6 +249,7 @@ Partial Friend Class InvoiceEntryForm
                                         End If
                                     End If
                                     FrmAcc.Close()
+                                    FrmAcc.Dispose()
 
                                     If Not BatchRunner.RunTertiaryCapture("", True) Then IsProgressPending = False : Exit Function
 
@@ -276,6 +277,7 @@ Partial Friend Class InvoiceEntryForm
                                         Dim CmCod As String = Frmsc.SelectedCode
                                         Dim CmDes As String = Frmsc.SelectedDescription
                                         Frmsc.Close()
+                                        Frmsc.Dispose()
 
                                         If UCase(Mid(.TextMatrix(i, 3), 1, 1)) = StringTable.GetString2(46) Then
                                             QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(488464), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
