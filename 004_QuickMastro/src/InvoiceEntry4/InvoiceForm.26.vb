@@ -93,7 +93,7 @@ Partial Friend Class InvoiceForm
 
         ' Copies non-blank grid rows into _invoiceRows from index 1 with no gaps, and _rowIndex
         ' ends as their count. Row 0 is read before any bound test. The loop exits once RowIndex
-        ' reaches RowCount - 1, so the grid's last row is never copied.
+        ' reaches RowCount, so the grid's last row is copied too.
         While True
 
             ccn = Trim(flexFatture.TextMatrix(RowIndex, 0))
@@ -168,7 +168,7 @@ Partial Friend Class InvoiceForm
             End If
 
             RowIndex += 1
-            If RowIndex < flexFatture.RowCount - 1 = False Then Exit While
+            If RowIndex < flexFatture.RowCount = False Then Exit While
 
         End While
 
