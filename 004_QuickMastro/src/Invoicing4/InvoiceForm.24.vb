@@ -89,8 +89,8 @@ Namespace Invoicing4
 
             With flexFatture
 
-                ' The body runs once before the test. Because the test is rowPos < RowCount - 1,
-                ' the last grid row is never copied. Rows with a blank code are skipped and not
+                ' The body runs once before the test. Because the test is rowPos < RowCount,
+                ' the last grid row is copied too. Rows with a blank code are skipped and not
                 ' counted, so the arrays stay packed from index 1.
                 Do
                     rowCode = Trim(.TextMatrix(rowPos, 0))
@@ -138,7 +138,7 @@ Namespace Invoicing4
                         End If
                     End If
                     rowPos = rowPos + 1
-                Loop While rowPos < .RowCount - 1
+                Loop While rowPos < .RowCount
             End With
             If lineCount = 0 Then
                 QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(59302), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
