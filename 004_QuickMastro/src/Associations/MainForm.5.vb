@@ -391,13 +391,11 @@ ModoTerzaLiv:
                 posca = Len(RigheElencoMesi(Indice))
                 NomeAzi = Mid(RigheElencoMesi(Indice), 1, posca - 3)
                 PercorsoFile = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & NomeAzi & "\Datigen.cf2" & SessionState.AppState.ReportBodyText & mese & ".cf2"
-                ' If the file cannot be opened, CapToponimo and TestoToponimo are emptied, as
-                ' they are for the first company.
+                ' If the file cannot be opened, CapToponimo and TestoToponimo keep the previous
+                ' company's values, which are empty for the first company.
                 CheckAzi = Data.BatchRunner.TryOpenUniqueFile(PercorsoFile, "", Resources2.StringTable.GetString2(396))
                 If CheckAzi = 0 Then
                     QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(265868) & PercorsoFile, MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
-                    CapToponimo = ""
-                    TestoToponimo = ""
                 Else
                     Apollo.ApolloAPI.sx_Go(1)
                     CapToponimo = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(265202))

@@ -149,7 +149,6 @@ Namespace DataFileTools
                     File.AppendAllText(a, Content)
                 Catch ex As Exception
                     Console.WriteLine(String.Format(StringTable.GetString2(1224680), ex.Message))
-                    Return ex.Message
                 End Try
             End SyncLock
         End Function
@@ -167,7 +166,6 @@ Namespace DataFileTools
                     QuickMastro.MsgBoxOverrides.MsgBox(ex.Message, vbCritical, StringTable.GetString2(1224766))
                 End Try
             End If
-            Return Task.CompletedTask
         End Function
 
         ''' <summary>

@@ -213,7 +213,6 @@ Prob:
         MsgBox(Err.Description & vbTab & Err.Number, MsgBoxStyle.Exclamation, "Errore di SISTEMA")
         sx_CloseAll()
         If Form IsNot Nothing Then Form.Close()
-        RunPeriodEnd = False
         Exit Function
 
 

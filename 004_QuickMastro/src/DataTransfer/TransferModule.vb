@@ -59,11 +59,6 @@ Module TransferModule
             Exit Function
         End If
         ctrComet = BatchRunner.TryOpenUniqueFile(DScli, "", StringTable.GetString2(396))
-        If ctrComet = 0 Then
-            MsgBox(StringTable.GetString2(265868) & DScli, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
-            ApolloAPI.sx_CloseAll()
-            Exit Function
-        End If
         num = 1
         ' Records are visited by record number from 1 until going past the last one sets Eof, so
         ' the index order plays no part in this loop.
@@ -832,7 +827,6 @@ Module TransferModule
         End If
         ctrComet = BatchRunner.TryOpenUniqueFile(lDSstud, "", StringTable.GetString2(396))
         If ctrComet = 0 Then
-            myprogax.Close()
             MsgBox(StringTable.GetString2(265868) & lDSstud, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
             ApolloAPI.sx_CloseAll()
             Exit Function

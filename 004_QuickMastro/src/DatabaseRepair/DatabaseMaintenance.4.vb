@@ -47,7 +47,11 @@ Partial Module DatabaseMaintenance
         Dim bok_tab_utemailAdd As Boolean = False
         Dim bok_lotti_prod As Boolean = False
 
+        ' Record 1 supplies CacheMinutes and record 4 the stored version. Both are read before any
+        ' step because the steps branch on them.
         Data.BatchRunner.RunUnorderedBatch("", True)
+        Apollo.ApolloAPI.sx_Go(1)
+        SessionState.AppState.CacheMinutes = CInt(Val(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(251364))))
         Apollo.ApolloAPI.sx_Go(4)
         DatabaseVersion = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(695052))
         Apollo.ApolloAPI.sx_Close()
@@ -75,14 +79,6 @@ Partial Module DatabaseMaintenance
             FileUtilities.FileReplacer.ReplaceFile(li_path_ini_bak, percorso_config_bak, Resources2.StringTable.GetString2(70))
         End If
 
-        ' Record 1 supplies CacheMinutes and record 4 the stored version. Both are read before any
-        ' step because the steps branch on them.
-        Data.BatchRunner.RunUnorderedBatch("", True)
-        Apollo.ApolloAPI.sx_Go(1)
-        SessionState.AppState.CacheMinutes = CInt(Val(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(251364))))
-        Apollo.ApolloAPI.sx_Go(4)
-        DatabaseVersion = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(695052))
-        Apollo.ApolloAPI.sx_Close()
         Dim li_year_agg As Integer = 2000 + Val(SessionState.AppState.ArchiveKey)
         ' Everything below runs only when the trimmed stored version differs from the trimmed
         ' program name. Padding in the stored field therefore does not force a rerun.

@@ -107,16 +107,7 @@ Module DatabaseMigration
                     gg2 = AppState.ClientCode & AppState.ClientRegion & AppState.MenuFileText & StringTable.GetString2(90252)
                 End If
 
-                Do
-                    BatchRunner.Setting103 = BatchRunner.TryOpenUniqueFile(gg2, "", StringTable.GetString2(396))
-                    If BatchRunner.Setting103 <> 0 Then Exit Do
-
-                    'Stampa messaggio bloccante
-                    If MsgBox(StringTable.GetString2(265868) & gg2, MsgBoxStyle.OkCancel Or MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, StringTable.GetString2(314510)) = vbCancel Then
-                        sx_CloseAll()
-                        AppHelpers.ExitApplication(False, "")
-                    End If
-                Loop
+                BatchRunner.Setting103 = BatchRunner.TryOpenUniqueFile(gg2, "", StringTable.GetString2(396))
 
                 sx_Go(1)
                 sx_Select(BatchRunner.SecondaryPosition)

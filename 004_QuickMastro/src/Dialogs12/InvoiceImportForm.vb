@@ -992,9 +992,7 @@ Exit_ImportData:
             Else
                 Dim ChiavePrima As String = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(29616))
                 Dim ChiaveCorrente As String
-                Dim TipoPrimo As String = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(29676))
                 DatabaseAccess.LedgerDatabase.TransferRecord(StringTable.GetString2(61422))
-                Dim TipoCorrente As String
 
                 ' Every consecutive record sharing the key of the first match is deleted,
                 ' so the stored invoice is replaced as a whole by the blocks appended below rather
@@ -1002,7 +1000,6 @@ Exit_ImportData:
                 ' end of file.
                 Do While Apollo.ApolloAPI.sx_Eof() = 0
                     ChiaveCorrente = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(29616))
-                    TipoCorrente = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(29676))
                     If ChiavePrima <> ChiaveCorrente Then
                         Exit Do
                     End If

@@ -25,7 +25,6 @@ Namespace DocumentLayout
 			'Search for last key
 			'Seek the last record from Key
 			' Variables locales.
-			Dim rlValue As Integer
 			Dim desc_c As String
 			Dim grp As Integer
 			Dim mykey As String
@@ -134,9 +133,6 @@ Namespace DocumentLayout
 
 									Sx_Replace(Resources2.StringTable.GetString2(173110), 1024, ToDefaultBytes(desc_c))
 									Sx_Replace(Resources2.StringTable.GetString2(173050), 1024, ToDefaultBytes(.get_TextMatrix((j), 7))) 'RL
-									' Column 7 is parsed as an integer; an empty or non-numeric
-									' value gives 0.
-									Integer.TryParse(.get_TextMatrix((j), 7), rlValue)
 									' Columns 8 and 10 are two-state flags: one exact value stores
 									' the first code, anything else stores the other.
 									If .get_TextMatrix((j), 8) = Resources2.StringTable.GetString2(8578) Then

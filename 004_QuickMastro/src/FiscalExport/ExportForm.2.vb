@@ -285,13 +285,11 @@ esci:
             Call myDocLoadInitialize()
 
             Dim sDirectory_Store As String
-            Dim bSaved As Boolean = False
             ' The parent folder of the chosen file is passed along as the storage folder, so the
             ' user can save outside the proposed year folder.
             sDirectory_Store = Directory.GetParent(sDirectorySelected).FullName
 
-            bSaved = SaveXmlDocumentAs(sDirectorySelected, sDirectory_Store)
-            If bSaved Then
+            If SaveXmlDocumentAs(sDirectorySelected, sDirectory_Store) Then
                 MsgBox(StringTable.GetString2(246584) & _currentPath, MsgBoxStyle.Information, StringTable.GetString2(1720))
                 ' On success, submission starts at once by calling the send handler directly, as
                 ' if its button had been clicked.

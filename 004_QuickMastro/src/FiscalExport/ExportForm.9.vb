@@ -88,9 +88,7 @@ Partial Friend Class ExportForm
             flexRegistro.ColHidden(0) = True
             flexRegistro.ColHidden(22) = True
             flexRegistro.ColHidden(9) = True
-            Dim Esportato As Boolean = False
-            Esportato = ExcelExport.ExportGridToFile(dlgSave.FileName, flexRegistro, True, TestataLeft, Title, FileName, HeaderLeft123, FooterMiddle, FooterLeft, True, 0, AnnoStampa, True, -1, 0)
-            If Esportato = True Then
+            If ExcelExport.ExportGridToFile(dlgSave.FileName, flexRegistro, True, TestataLeft, Title, FileName, HeaderLeft123, FooterMiddle, FooterLeft, True, 0, AnnoStampa, True, -1, 0) = True Then
                 Dim DialogResponse2 As MsgBoxResult = MsgBox("Stampa effettuata, visualizza la stampa ?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, "Attenzione")
                 If DialogResponse2 = MsgBoxResult.Yes Then
                     AppHelpers.OpenFileExternally(dlgSave.FileName, "")

@@ -83,7 +83,6 @@ Friend Class ProductLookupForm
         FlexConti.TabIndex = 0
     End Sub
     Public Sub LoadItems(Optional xFilter As String = "0")
-        Dim vWrkAcc As Object
         Dim vWrkKey As Object
         Dim vWrkDes As Object
         Dim vWrkpIV As Object
@@ -104,16 +103,12 @@ Friend Class ProductLookupForm
             XRc = Apollo.ApolloAPI.sx_GetString("CODXRC").Trim  'Cliente legato all'azienda per gestione multititolare
             vWrkDes = Apollo.ApolloAPI.sx_GetString("DESAZI")
             vWrkpIV = Apollo.ApolloAPI.sx_GetString("IVAAZI").Trim
-            vWrkAcc = Apollo.ApolloAPI.sx_GetString("CCODCON")
             vWrkRecNo = Apollo.ApolloAPI.sx_RecNo()
-            vWrkAcc = ""
             Call Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
             Call Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("CULCNT"))
             ' The linked customer code is looked up under the CULCNT order of the accounts cursor.
             ' A miss shows a message but still adds the row.
-            If Apollo.ApolloAPI.sx_Seek(XRc) <> 0 Then
-                vWrkAcc = Apollo.ApolloAPI.sx_GetString("CCODCON").Trim
-            Else
+            If Apollo.ApolloAPI.sx_Seek(XRc) = 0 Then
                 Call MsgBoxOverrides.MsgBox("Cli/For non trovato, " & ("codice " + XRc + vbCrLf + vbCrLf + "Sarà riportata solo la ragione sociale dell'azienda " + vWrkKey), MsgBoxStyle.Information, "Attenzione")
             End If
             ' The row text is the key, the company name and the VAT number joined by tabs, one

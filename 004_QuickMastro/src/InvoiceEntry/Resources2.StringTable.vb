@@ -8,7 +8,6 @@ Namespace InvoiceEntry
 
             On Error GoTo ErrGestion
 
-            Dim x As Object
 
             Dim myc As New QuickMastro.DateFormatter
 

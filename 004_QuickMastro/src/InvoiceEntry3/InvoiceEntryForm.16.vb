@@ -423,7 +423,6 @@ Partial Friend Class InvoiceEntryForm
                     Me.Close()
                     Return False
                 End If
-                OperationNumber = sNumOp
             End If
             sFirstOp = sNumOp
             OperationNumber = sNumOp

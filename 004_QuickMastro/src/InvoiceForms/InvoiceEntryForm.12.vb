@@ -370,7 +370,6 @@ Partial Friend Class InvoiceEntryForm
                         Close()
                         Exit Sub
                     End If
-                    _previousDocumentNumber = sNumOp
                 End If
                 sNumOpOrig = sNumOp
                 _previousDocumentNumber = sNumOp

@@ -18,7 +18,6 @@ Namespace LayoutDesigner
 
             Dim i, k, OrigCtrl, nCod As Integer
             Dim kCtrl As Integer
-            Dim cCtrl As Integer
             Dim sCod As String
             Dim NoAppend As Boolean
             Dim sTmp As String
@@ -127,9 +126,6 @@ Namespace LayoutDesigner
 
                                     sx_Replace("TIPO_OBJ", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(sTmp))
                                     sx_Replace("TRIBUTO", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(OrigCtrl, 7))) 'nCol
-                                    ' Column 7 is parsed as an integer; an empty or non-numeric
-                                    ' value gives 0.
-                                    Integer.TryParse(.TextMatrix(OrigCtrl, 7), cCtrl)
                                     ' Only the exact text NO stores N. Any other value, lowercase
                                     ' "no" included, stores S.
                                     If .TextMatrix(OrigCtrl, 8) = "NO" Then

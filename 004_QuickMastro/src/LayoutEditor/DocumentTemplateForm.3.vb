@@ -23,7 +23,6 @@ Namespace LayoutEditor
 			Dim i As Integer
 			Dim confronto As Integer
 			Dim ordine As Integer
-			Dim colonna As Integer
 
 			Dim riga_trovata As Boolean
 			Dim riga_da As Integer
@@ -118,9 +117,6 @@ Namespace LayoutEditor
 									sx_Replace("CODCOL", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(codice_colonna))
 
 									sx_Replace("COLFORM", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(i, 7)))
-									' Column 7 is parsed as an integer; an empty or non-numeric
-									' value gives 0.
-									Integer.TryParse(.TextMatrix(i, 7), colonna)
 									' Only an exact "*" selects the first value. Any other text,
 									' including empty, selects the default.
 									If .TextMatrix(i, 8) = "*" Then

@@ -423,16 +423,11 @@ Partial Friend Class ContiReportForm
                     Else
                         ' Opening is tried once. If sx_Use returns zero the message is shown and
                         ' the document goes on as one whose position file is missing.
-                        Do While True
-                            Global.Data.BatchRunner.PositionArea = ApolloAPI.sx_Use(mFileName, StringTable.GetString2(522870), 2, 3)
-                            If Global.Data.BatchRunner.PositionArea <> 0 Then
-                                Exit Do
-                            End If
+                        Global.Data.BatchRunner.PositionArea = ApolloAPI.sx_Use(mFileName, StringTable.GetString2(522870), 2, 3)
+                        If Global.Data.BatchRunner.PositionArea = 0 Then
                             QuickMastro.MsgBoxOverrides.MsgBox("Apertura file " & mFileName & StringTable.GetString2(519748) & NumRegProtoP, MsgBoxStyle.Information, "Info")
                             mContinue = True
-                            Exit Do
-                        Loop
-                        If Not (mContinue) Then
+                        Else
                             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
                             ApolloAPI.sx_Select(Global.Data.BatchRunner.PositionArea)
                         End If

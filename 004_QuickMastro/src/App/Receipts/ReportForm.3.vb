@@ -23,7 +23,6 @@ Namespace App.Receipts
             Dim cliCampo1 As String, cliCampo2 As String, cliCampo3 As String, cliCampo4 As String, cliCampo5 As String
             Dim cliCampo6 As String, cliCampo7 As String, cliCampo8 As String, cliCampo9 As String, cliCampo10 As String
             Dim cliCampo11 As String, cliCampo12 As String, cliCampo13 As String
-            Dim msgCodice As String, msgDescrizione As String
             Dim segno As String
             Dim chiaveParte2 As String, chiaveParte1 As String
             Dim scadenza As String, numDoc As String, codCli As String, dataDoc As String

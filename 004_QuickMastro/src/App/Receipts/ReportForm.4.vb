@@ -46,8 +46,6 @@ Partial Friend Class ReportForm
         ' This is reset on every run, so each run can show one lookup warning.
         _showWarnings = True
 
-        Dim CodiceTitolare As String
-        Dim CodiceCoTitolare As String
         Dim RSpagat As String, Codice1 As String, Str_Ind As String, Str_Citta As String, Str_Tel As String
         Dim Stringa As String
         Dim posizioneXpunto As Integer

@@ -218,8 +218,7 @@ Partial Class VatRateForm
         ' The grid is sorted before the cleanup. The reload then runs the whole load again against
         ' the rewritten records, and it can set needsCleanup again.
         If needsCleanup Then
-            CleanRecordText()
-            If Not recordTextCleanupOpened Then Exit Sub
+            If Not CleanRecordText() Then Exit Sub
             MsgBox(StringTable.GetString2(1114428), MsgBoxStyle.Information, StringTable.GetString2(1720))
             LoadGridRows()
         End If
@@ -227,13 +226,10 @@ Partial Class VatRateForm
     End Sub
 
 
-    Private recordTextCleanupOpened As Boolean
-
-    Private Sub CleanRecordText()
+    Private Function CleanRecordText() As Boolean
 
         ' A different batch argument from the one used by the load opens the records for writing.
-        recordTextCleanupOpened = Data.BatchRunner.ProcessSecondBatch(StringTable.GetString2(70), True)
-        If Not recordTextCleanupOpened Then Exit Sub
+        If Not Data.BatchRunner.ProcessSecondBatch(StringTable.GetString2(70), True) Then Return False
 
         Dim contractCode As String = Space(3)
 
@@ -269,7 +265,8 @@ Partial Class VatRateForm
 
         sx_Close()
 
-    End Sub
+        Return True
+    End Function
 
 End Class
 End Namespace

@@ -19,7 +19,7 @@ Namespace App.Forms.FiscalRepresentative
         ''' a normal finish, leaves the default 0.
         ''' </summary>
         Public Function RunExport() As Integer
-            Dim amountText As String, signedAmountText As String
+            Dim amountText As String
             Dim initialAmount As Decimal
             Dim documentType As String
             Dim lastPercent As Integer, percent As Integer
@@ -501,7 +501,6 @@ Namespace App.Forms.FiscalRepresentative
                                     ' sign 1, a header of 1220 and a line of 220 leave 1000.
                                     If isTaxable Then
                                         taxableAmount = taxableAmount + CDbl(lineAmounts(idx)) * sign
-                                        signedAmountText = CDbl(lineAmounts(idx)) * sign
                                     Else
                                         If Mid(lineCodes(idx) + Space(3), 1, 3) <> StringTable.GetString2(386244) Then
                                             amountText = CDbl(lineAmounts(idx)) * sign
@@ -1158,7 +1157,6 @@ Namespace App.Forms.FiscalRepresentative
 
                                     If isTaxable Then
                                         taxableAmount = taxableAmount + CDbl(lineAmounts(idx)) * sign
-                                        signedAmountText = CDbl(lineAmounts(idx)) * sign
                                     Else
                                         If Mid(lineCodes(idx) + Space(3), 1, 3) <> StringTable.GetString2(386244) Then
                                             amountText = CDbl(lineAmounts(idx)) * sign
