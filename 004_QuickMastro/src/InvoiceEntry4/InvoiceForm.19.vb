@@ -49,11 +49,10 @@ Partial Friend Class InvoiceForm
 				If (itemCode <> "") And (_codeMarkers(itemIndex) = SessionState.AppState.ClientNote) Then
 					Call ApolloAPI.sx_Select(tableHandle)
 					If ApolloAPI.sx_Seek(itemCode) = 0 Then
-						Call ApolloAPI.sx_CloseAll()
 						If SkipDateValidation = False Then MsgBoxOverrides.MsgBox(StringTable.GetString2(95302) + itemCode + StringTable.GetString2(45662), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
-						' A missing item stops the whole run, so the items after it are not
+						' A missing item is skipped, and the items after it are still
 						' deducted.
-						Exit Sub
+						GoTo SKIP_LOTTO
 					End If
 					firstKey = ApolloAPI.sx_GetString(StringTable.GetString2(29616))
 					blockStart = 1
@@ -221,7 +220,7 @@ fine:
 			roundedNet = System.Math.Round(netAmount, 0)
 			roundingDiff = System.Math.Round(roundedNet - netAmount, 2)
 			
-			freeRow = 0
+			freeRow = -1
 			rowValue = 0
 			' Starting at -1 lets a row with value 0 still supply the source when column 9 is
 			' zero.
@@ -242,6 +241,7 @@ fine:
 				End If
 			Next
 			If Trim(lastSource) = "" Then lastSource = _defaultSource
+			If freeRow = -1 Then Exit Sub
 			
 			.TextMatrix(freeRow, 0) = StringTable.GetString2(31160)
 			.TextMatrix(freeRow, 1) = StringTable.GetString2(96780)
