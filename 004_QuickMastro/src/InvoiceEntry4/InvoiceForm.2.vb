@@ -316,6 +316,7 @@ Partial Class InvoiceForm
             sCodice = frmCercaIva.SelectedDescription
             txtCodIVAPredf.Text = sAliquota
             frmCercaIva.Close()
+            frmCercaIva.Dispose()
         End If
         ' Cancel is never changed, so this validation never keeps focus in the field.
         e.Cancel = Cancel
