@@ -110,6 +110,7 @@ Partial Friend Class InvoiceForm
 
         End With
         Prenota.Close()
+        Prenota.Dispose()
 
         ' On result 27 the code cell is reset and the starting row returned with no lookup.
         If ix = 27 Then
@@ -272,17 +273,17 @@ Partial Friend Class InvoiceForm
                             'DIAMO AVANTI DI UNO
                             sx_Skip(1)
 
-                            If sx_Eof() Then Exit While
-
                             lRowRifPren += 1
+
+                            If sx_Eof() Then Exit While
 
                         Else
                             Exit While
                         End If
                     End While
 
-                    ' In modes 4 and 0 the cursor goes to the last row written; otherwise back to
-                    ' the starting row.
+                    ' In modes 4 and 0 the cursor goes to the row after the last one written;
+                    ' otherwise back to the starting row.
                     If AppState.RecentFiles(OperationMode) = 4 Or AppState.RecentFiles(OperationMode) = 0 Then
                         flexFatture.NextCurrentRow = lRowRifPren
                         flexFatture.NextCurrentCol = 0
