@@ -32,14 +32,20 @@ Partial Friend Class InvoiceForm
         Dim Corrente As Short
 
         With flexFatture
-            ' When every row has a code, Corrente keeps its default of 0, so writing starts at row
-            ' 0.
+            ' When every row has a code, no row is free, so the import stops as it does at the row
+            ' cap.
+            Corrente = -1S
             For Indice = 0 To .RowCount - 1
                 If Trim(.TextMatrix(Indice, 0)) = "" Then
                     Corrente = CShort(Indice)
                     Exit For
                 End If
             Next Indice
+            If Corrente < 0 Then
+                QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(62208) & 1480.ToString & StringTable.GetString2(62292), MsgBoxStyle.Information, StringTable.GetString2(1720))
+                Call Apollo.ApolloAPI.sx_CloseAll()
+                Exit Sub
+            End If
 
             ' The heading row goes in when riemp_sottoc matches this value or
             ' AppState.ConfirmOnExit is set. It takes one grid row before the imported lines.
@@ -194,7 +200,7 @@ Partial Friend Class InvoiceForm
                     .TextMatrix(Corrente, 1) = Des
                     .TextMatrix(Corrente, 5) = sTot
                     .TextMatrix(Corrente, 6) = sconto
-                    ' A non-blank default VAT code in the text box overrides the discount written
+                    ' A non-blank default VAT code in the text box overrides the VAT code written
                     ' to column 6.
                     If Trim(txtCodIVAPredf.Text) <> "" Then
                         .TextMatrix(Corrente, 6) = txtCodIVAPredf.Text
@@ -266,7 +272,7 @@ Partial Friend Class InvoiceForm
                 ' read from each record.
                 chiave = Mid(Trim(.TextMatrix(i, 0)) & Space(13), 1, 13)
                 Saldoimpo = StringTable.GetString2(16796)
-                If chiave <> "" Then
+                If Trim(chiave) <> "" Then
                     If Apollo.ApolloAPI.sx_Seek(chiave) Then
                         Saldoimpo = Str(Int(Val(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(29026)))))
                         If Trim(Saldoimpo) = "" Then Saldoimpo = StringTable.GetString2(16796)
@@ -299,6 +305,7 @@ Partial Friend Class InvoiceForm
                         If Apollo.ApolloAPI.sx_Seek(wcod) = 0 Then
                             QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(30088) & Str(StScArt), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                             impo = StringTable.GetString2(30292)
+                            appo = ""
                         Else
                             appo = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(30308)).Trim
                             impo = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(30328)).Trim
