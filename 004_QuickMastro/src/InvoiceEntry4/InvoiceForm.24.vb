@@ -82,7 +82,12 @@ Partial Friend Class InvoiceForm
 		
 		' Loads the source invoice first. The settings below then replace its edit-mode title and
 		' buttons.
-		SetModCancella()
+		If Not SetModCancella() Then
+			Me._exitCode = Keys.Escape
+			Me.Aborted = True
+			Me.Close()
+			Exit Function
+		End If
 		
 		Me.Text = Resources2.StringTable.GetString2(112050) & Me.OperationMode.ToString
 		
@@ -208,12 +213,14 @@ Partial Friend Class InvoiceForm
 			frm.ShowDialog()
 			' A result of 2 is handled like Escape and closes the window.
 			If frm.pubResult = 2 Then
+				frm.Dispose()
 				Me._exitCode = Keys.Escape
 				Me.Aborted = True
                 Me.Close()
 			Else
 				' SetModCancella reads InvoiceNumber, so it must be set before the call.
 				Me.InvoiceNumber = frm.txtNumOp.Text
+				frm.Dispose()
 				
 				If Not SetModCancella() Then
 					Me._exitCode = Keys.Escape
