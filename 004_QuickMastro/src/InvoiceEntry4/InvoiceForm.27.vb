@@ -16,8 +16,9 @@ Namespace InvoiceEntry4
             Dim ScadenzaDichiarazione As String = txtScadenzaDichiarazione.Text.Trim
             Dim DtaDich As Date
             Dim DtaScad As Date
-            ' Both date fields must hold valid dates. The implicit String-to-Date conversion
-            ' throws here, before the guard below is checked.
+            ' Both date fields must hold valid dates. Otherwise the method returns False
+            ' here, before the guard below is checked.
+            If Not IsDate(dataDichiarazione) OrElse Not IsDate(ScadenzaDichiarazione) Then Return False
             DtaDich = dataDichiarazione
             DtaScad = ScadenzaDichiarazione
             Dim ImportoMaxDouble As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtDichiaraImportoMax.Text))
@@ -70,7 +71,7 @@ Namespace InvoiceEntry4
         End Function
 
         Private Sub UpdateInvoiceBalances(RagSociale As String, Documento As String, NDocumento As String)
-            Dim DOCTXT As String
+            Dim DOCTXT As String = If(optFattura.Checked, RagionerialeSql.DbasTxtNames.TXT_LAV, RagionerialeSql.DbasTxtNames.TXT_IMP)
             Dim ArticoliAssociatiAlDocumento(10000) As String
             ArticoliAssociatiAlDocumento(0) = ""
             Data.BatchRunner.RunSecondaryBatch2("TipoArt", True)
