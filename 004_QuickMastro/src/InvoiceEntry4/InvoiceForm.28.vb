@@ -174,10 +174,10 @@ Partial Friend Class InvoiceForm
             FileServices.FileSetup.rll_setfile()
             If System.IO.File.Exists(SessionState.AppState.ReportDestinationText) Then
                 areaIndex = Lookup.ScheduleHelper.ResolveActionCode(Localization.StringTable.GetString(50548), OperationMode, Localization.StringTable.GetString(390))
-                ' -1 means no area could be resolved, and the rest of the deletion is abandoned.
+                ' -1 means no area could be resolved, and the remaining years of this loop are skipped.
                 If areaIndex = -1 Then
                     QuickMastro.MsgBoxOverrides.MsgBox(Localization.StringTable.GetString(96376), MsgBoxStyle.Critical, Localization.StringTable.GetString(2244))
-                    Exit Sub
+                    Exit For
                 End If
                 sx_Select(areaIndex)
                 sx_SetOrder(sx_TagArea(Localization.StringTable.GetString(61350)))
@@ -190,7 +190,7 @@ Partial Friend Class InvoiceForm
                         If yearIndex < Val(yearText) Or Len(refPrefix) > 5 Then
                             found = False
                             expectedRef = seekKey & Localization.StringTable.GetString(684) & yearText
-                            If refPrefix = expectedRef Then found = True
+                            If reference = expectedRef Then found = True
                         End If
                     End If
                     If found Then
