@@ -35,7 +35,7 @@ Partial Friend Class InvoiceForm
         ' before leaving, so the form keeps its previous contents.
         If sx_Seek(InvoiceNumberTextBox.Text) = 0 Then
             sx_Close()
-            If SkipDateValidation = False Then
+            If mSaveSkipDateValidation = False Then
                 MsgBox("Documento nr." & InvoiceNumberTextBox.Text, MsgBoxStyle.Exclamation, "Errore")
                 InvoiceNumberTextBox.Focus()
             End If
@@ -488,6 +488,7 @@ Partial Friend Class InvoiceForm
                         If sx_Seek(mNumero_Partita_MX) = 0 Then
                             MsgBox("Partita rapporto nr." & Str(NUM_PARTITA), MsgBoxStyle.Critical, "Errore")
                             mmmm = ""
+                            mPrezzo_Finale = ""
                         Else
                             mPrezzo_Finale = sx_GetString(Resources2.StringTable.GetString2(30308)).Trim
                             mmmm = sx_GetString(Resources2.StringTable.GetString2(30328)).Trim
@@ -508,7 +509,7 @@ Partial Friend Class InvoiceForm
         txtNOTE3.CtlEnabled = True
         ' Padding with spaces keeps Mid$ from returning short text when the note is shorter than
         ' the slice.
-        If Mid$(mNOTE3 & Space$(40), 1, 13) = "DESTINAZ.MERCE" Then
+        If Mid$(mNOTE3 & Space$(40), 1, 14) = "DESTINAZ.MERCE" Then
             txtNOTE3.CtlEnabled = False
             ' _formatMask takes characters 13-19 of the note and keys the destination lookup
             ' below.
@@ -554,10 +555,10 @@ Partial Friend Class InvoiceForm
 
         ' Each instalment is shown as a percentage of the net total. For example, 250 of 1000
         ' gives 25.00. Zero instalments leave their percentage box untouched.
-        If T0 <> 0 Then txtAliqRata0.Text = Formatting.AmountFormatter.FormatDecimal(T0 / mGet_VPESCONTO * 100, 2)
-        If T1 <> 0 Then txtAliqRata1.Text = Formatting.AmountFormatter.FormatDecimal(T1 / mGet_VPESCONTO * 100, 2)
-        If t2 <> 0 Then txtAliqRata2.Text = Formatting.AmountFormatter.FormatDecimal(t2 / mGet_VPESCONTO * 100, 2)
-        If t3 <> 0 Then txtAliqRata3.Text = Formatting.AmountFormatter.FormatDecimal(t3 / mGet_VPESCONTO * 100, 2)
+        If T0 <> 0 AndAlso mGet_VPESCONTO <> 0 Then txtAliqRata0.Text = Formatting.AmountFormatter.FormatDecimal(T0 / mGet_VPESCONTO * 100, 2)
+        If T1 <> 0 AndAlso mGet_VPESCONTO <> 0 Then txtAliqRata1.Text = Formatting.AmountFormatter.FormatDecimal(T1 / mGet_VPESCONTO * 100, 2)
+        If t2 <> 0 AndAlso mGet_VPESCONTO <> 0 Then txtAliqRata2.Text = Formatting.AmountFormatter.FormatDecimal(t2 / mGet_VPESCONTO * 100, 2)
+        If t3 <> 0 AndAlso mGet_VPESCONTO <> 0 Then txtAliqRata3.Text = Formatting.AmountFormatter.FormatDecimal(t3 / mGet_VPESCONTO * 100, 2)
         LoadRecipients()
         Dim mTabellaOrdine As String = InvoiceNumber & "ArchivioOrdini"
         ' Parentheses around the grid pass it ByVal even if the parameter is ByRef, so the callee
