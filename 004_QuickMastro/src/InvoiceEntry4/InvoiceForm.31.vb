@@ -124,8 +124,9 @@ Partial Friend Class InvoiceForm
         If eventArgs.ColumnIndex = 11 And Not SkipDateValidation Then
 
             ProgeMagg = UCase(Trim(flexFatture.TextMatrix(eventArgs.RowIndex, eventArgs.ColumnIndex)))
-            If Val(ProgeMagg) > 400 Then flexFatture.TextMatrix(eventArgs.RowIndex, eventArgs.ColumnIndex) = ""
-            If Val(Mid(ProgeMagg & Space(1), 1, 1)) = 0 Or Val(ProgeMagg) = 0 Then
+            If Val(ProgeMagg) > 400 Then
+                flexFatture.TextMatrix(eventArgs.RowIndex, eventArgs.ColumnIndex) = ""
+            ElseIf Val(Mid(ProgeMagg & Space(1), 1, 1)) = 0 Or Val(ProgeMagg) = 0 Then
                 If Mid(ProgeMagg & Space(1), 1, 1) = s_680 Then
                     Dim f As New VatRates.VatRateForm
                     With f
@@ -143,6 +144,7 @@ Partial Friend Class InvoiceForm
                             codiceventure = ._selectedRate
                         End If
                         .Close()
+                        .Dispose()
                     End With
                     With flexFatture
                         .TextMatrix(eventArgs.RowIndex, 11) = xxx
@@ -216,6 +218,7 @@ Partial Friend Class InvoiceForm
                 _Text_2 = form.SelectedDescription
 
                 form.Close()
+                form.Dispose()
             End If
 
             flexFatture.TextMatrix(eventArgs.RowIndex, eventArgs.ColumnIndex) = _Text_1
