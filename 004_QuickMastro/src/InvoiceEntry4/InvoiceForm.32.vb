@@ -11,7 +11,7 @@ Partial Friend Class InvoiceForm
 
     ''' <summary>
     ''' Keys for the header (Esc, F10, F2, F9, F4) work from any control. Row-editing keys work only
-    ''' while the active control's name is FLEXARTICOLI or blank. Each handled key exits, so a press
+    ''' while the active control's name is flexFatture or blank. Each handled key exits, so a press
     ''' triggers at most one action.
     ''' </summary>
     Private Sub HandleKeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
@@ -118,7 +118,7 @@ Partial Friend Class InvoiceForm
 
 
         nomeControlloAttivo = UCase$(Trim$(ActiveControl.Name))
-        If nomeControlloAttivo = "FLEXARTICOLI" Or nomeControlloAttivo = "" Then
+        If nomeControlloAttivo = "FLEXFATTURE" Or nomeControlloAttivo = "" Then
 
             Try
                 ' F7 is tested before CurrentCell is read. With no current cell, the reads below
@@ -389,7 +389,7 @@ Partial Friend Class InvoiceForm
             Dim fscIva As String = k.txtCodIVA.Text.TrimEnd
             ' The amount is negated so the row subtracts from the total, e.g. 25 typed gives -25
             ' before formatting. It is written to both column 4 and column 5.
-            Dim imp As String = AmountFormatter.FormatDecimal(CDec(Val(k.txtImporto.Text.TrimEnd) * -1), AppState.PaymentTermsDays)
+            Dim imp As String = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.NormalizeDecimalText(k.txtImporto.Text.TrimEnd)) * -1), AppState.PaymentTermsDays)
             Me.flexFatture.TextMatrix(idx, 1) = descr
             Me.flexFatture.TextMatrix(idx, 2) = "1"
             Me.flexFatture.TextMatrix(idx, 4) = imp
