@@ -445,6 +445,7 @@ Partial Class InvoiceForm
             frmDicInt.lblDeskContoFiltro.Text = mskDeskConto.Text.TrimEnd
         Else
             MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(114068), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
+            frmDicInt.Dispose()
             Exit Sub
         End If
 
@@ -482,6 +483,7 @@ Partial Class InvoiceForm
             CustomerCode2 = ""
             chkDichiarazioneIntento.Checked = False
         End If
+        frmDicInt.Dispose()
 
     End Sub
 
