@@ -164,6 +164,7 @@ Partial Class InvoiceForm
         Dim frmCliente As New AccountEntryForm
         frmCliente.LoadAccount(txtCliente.Text)
         frmCliente.ShowDialog()
+        frmCliente.Dispose()
     End Sub
 
     Private Sub OnRecalcInstallmentsClick(sender As Object, e As EventArgs)
@@ -254,11 +255,11 @@ Partial Class InvoiceForm
         lstScadenze = ScheduleHelper.ParseScheduleDates(strDataFT, cmbPagamento.Text)
 
         If (lstScadenze.Count) > 0 Then
-            ' Each share is 100 divided by the date count, rounded to two places, and the first
+            ' Each share is 100 divided by the date count (at most four), rounded to two places, and the first
             ' installment takes the rounding remainder so the four boxes add up to 100. With 3
             ' dates: 33.33 each, remainder 0.01, so the boxes read 34 → 33.34, 33.33, 33.33.
-            decAliqCalc = Math.Round(100 / lstScadenze.Count, 2)
-            decAliqCalcRest = 100 - (decAliqCalc * lstScadenze.Count)
+            decAliqCalc = Math.Round(100 / Math.Min(lstScadenze.Count, 4), 2)
+            decAliqCalcRest = 100 - (decAliqCalc * Math.Min(lstScadenze.Count, 4))
 
             strAliqCalc = AmountFormatter.FormatDecimal(decAliqCalc + decAliqCalcRest, 2)
             strAliqCalcRest = AmountFormatter.FormatDecimal(decAliqCalc, 2)
