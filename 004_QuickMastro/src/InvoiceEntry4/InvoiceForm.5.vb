@@ -50,6 +50,7 @@ Namespace InvoiceEntry4
                     LoadInvoiceRows(objTipoAzioneVenditaUI, intRecCausFT, StringTable.GetString2(54286), StringTable.GetString2(106), strSerie)
 
                     objTipoAzioneVenditaUI.Close()
+                    objTipoAzioneVenditaUI.Dispose()
                     flexFatture.Focus()
                     Return
 
@@ -86,6 +87,7 @@ Namespace InvoiceEntry4
                     Next intCont
 
                     objTipoAzioneVenditaUI.Close()
+                    objTipoAzioneVenditaUI.Dispose()
                     objTipoAzioneVenditaUI = Nothing
 
                     flexFatture.Focus()
@@ -244,14 +246,11 @@ Namespace InvoiceEntry4
 
                             ' Rows whose first column equals this marker are not counted.
                             If strConto <> StringTable.GetString2(1580) Then
-                                _contiNames(intNumConti) = .TextMatrix(i, 1)
-                                intNumConti = intNumConti + 1
-
-                                ' The check fires when the count reaches UBound, so at most UBound
-                                ' accounts are kept and the last slot stays empty. With UBound 10,
-                                ' the tenth account stops the loop. The accounts already read are
-                                ' still offered for saving below, but the function then returns
-                                ' False.
+                                ' The check fires when another account arrives after UBound
+                                ' accounts are kept, so at most UBound accounts are kept and the
+                                ' last slot stays empty. With UBound 10, an eleventh account stops
+                                ' the loop. The accounts already read are still offered for saving
+                                ' below, but the function then returns False.
                                 If Not (intNumConti < intMaxConti) Then
                                     MsgBoxOverrides.MsgBox(StringTable.GetString2(108398) & UBound(_contiNames).ToString() & StringTable.GetString2(108466),
                                                            MsgBoxStyle.Information,
@@ -259,11 +258,15 @@ Namespace InvoiceEntry4
                                     boolEXIT = False
                                     Exit For
                                 End If
+
+                                _contiNames(intNumConti) = .TextMatrix(i, 1)
+                                intNumConti = intNumConti + 1
                             End If
                         Next
                     End With
 
                     dlgSetMore9.Close()
+                    dlgSetMore9.Dispose()
 
                     If intNumConti > 0 Then
 
@@ -294,6 +297,7 @@ Namespace InvoiceEntry4
 
                 Else
                     dlgSetMore9.Close()
+                    dlgSetMore9.Dispose()
                 End If
 
             Else
