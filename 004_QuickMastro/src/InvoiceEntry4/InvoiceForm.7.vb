@@ -32,6 +32,7 @@ Partial Friend Class InvoiceForm
         X.FrameImport.Visible = True
         X.ShowDialog()
         X.Close()
+        X.Dispose()
 
         ' These are read after the dialog closes, so the seek uses whatever the text boxes hold at
         ' that point.
@@ -216,6 +217,7 @@ Partial Friend Class InvoiceForm
         ' Uppercase and trim first, so the stored value, the comparison and the added item all use
         ' the same text.
         cmbVettore.Text = UCase(Trim(cmbVettore.Text))
+        If cmbVettore.Text = "" Then Exit Sub
 
         Dim Str01 As String
         Dim Esiste As Boolean = False
