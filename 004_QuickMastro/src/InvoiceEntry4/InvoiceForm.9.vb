@@ -78,7 +78,7 @@ ExitRoutine:
         Dim row As Integer = flexFatture.CurrentCell.RowIndex
         Dim previousCol As Short = flexFatture.Col
 
-        flexFatture.Col += 1
+        If flexFatture.Col < flexFatture.ColumnCount - 1 Then flexFatture.Col += 1
         Dim s As String = flexFatture.TextMatrix(row, 6) ' iva
         ' Val reads the leading number and returns 0 for text it cannot parse, so an empty or
         ' non-numeric VAT leaves the price unchanged.
@@ -114,6 +114,8 @@ ExitRoutine:
 
             flexFatture.TextMatrix(row, 4) = ns
         End If
+
+        flexFatture.Col = previousCol
 
         ' Totals are recalculated even when VAT is zero and the price was not touched.
         RecalculateInvoiceTotals(False)
