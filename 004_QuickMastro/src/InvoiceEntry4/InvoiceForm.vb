@@ -65,6 +65,7 @@ Partial Friend Class InvoiceForm
 
             FormCreaFT.cmdCreaXML_MANUALE.Visible = False
             FormCreaFT.ShowDialog()
+            FormCreaFT.Dispose()
 
             Enabled = True
         End If
@@ -236,15 +237,15 @@ VAI:
 
         ' Empty parts are skipped, so with no address only the starting text is opened.
         If indiDE <> "" Then
-            Gst = Gst & indiDE & StringTable.GetString2(88796)
+            Gst = Gst & System.Uri.EscapeDataString(indiDE) & StringTable.GetString2(88796)
         End If
 
         If CapDest <> "" Then
-            Gst = Gst & CapDest & StringTable.GetString2(88796)
+            Gst = Gst & System.Uri.EscapeDataString(CapDest) & StringTable.GetString2(88796)
         End If
 
         If LocDest <> "" Then
-            Gst = Gst & LocDest & StringTable.GetString2(88796)
+            Gst = Gst & System.Uri.EscapeDataString(LocDest) & StringTable.GetString2(88796)
         End If
 
         Dim Furl As String = Gst
@@ -253,6 +254,7 @@ VAI:
 
         WC.SetURL(Furl)
         WC.ShowDialog()
+        WC.Dispose()
 
     End Sub
 
