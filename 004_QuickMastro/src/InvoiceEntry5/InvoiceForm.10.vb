@@ -96,6 +96,7 @@ Partial Friend Class InvoiceForm
         End With
         ' All dialog values are copied above, before the form is closed.
         frmRef.Close()
+        frmRef.Dispose()
 
         '***Esce senza selezionare bolla
         If keySelect = 27 Then
@@ -135,6 +136,7 @@ Partial Friend Class InvoiceForm
                             ' Stops filling once more than 1000 rows have been written.
                             If MyRowDoc > 1000 Then
                                 QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(31210), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
+                                ix = numDocSel
                                 Exit Do
                             End If
 
@@ -216,9 +218,10 @@ Partial Friend Class InvoiceForm
                             flexFatture.set_TextMatrix(MyRowDoc, 8, myCostoNetto)
 
                             ' EOF is checked before the row is advanced, so MyRowDoc ends on the
-                            ' last row written.
+                            ' last row written, unless another selected document follows.
                             Apollo.ApolloAPI.sx_Skip(1)
                             If Apollo.ApolloAPI.sx_Eof() <> 0 Then
+                                If ix < numDocSel Then MyRowDoc = MyRowDoc + 1
                                 Exit Do
                             End If
                             MyRowDoc = MyRowDoc + 1
@@ -367,6 +370,7 @@ Partial Friend Class InvoiceForm
 
             Dim RefModal As New Invoicing2.AccountEntryForm()
             RefModal.ShowDialog()
+            RefModal.Dispose()
 
         End If
     End Sub
