@@ -28,10 +28,8 @@ Partial Friend Class InvoiceForm
 
                     flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex) = ""
 
-                End If
-
-                If Val(Mid(vimporto & Space(1), 1, 1)) = 0 Or Val(vimporto) = 0 Then
-                    If (Mid(vimporto & Space(1), 1, 1) = "j") Then
+                ElseIf Val(Mid(vimporto & Space(1), 1, 1)) = 0 Or Val(vimporto) = 0 Then
+                    If (Mid(vimporto & Space(1), 1, 1) = "J") Then
 
                         Dim vCodice As String
                         Dim vDesiderato As String
@@ -54,6 +52,7 @@ Partial Friend Class InvoiceForm
                                 testobarcode = ._selectedRate
                             End If
                             .Close()
+                            .Dispose()
                         End With
                         With flexFatture
                             .TextMatrix(e.RowIndex, 11) = vCodice
@@ -156,6 +155,7 @@ Partial Friend Class InvoiceForm
                         vdefault = .SelectedDescription
 
                         .Close()
+                        .Dispose()
                     End With
                 End If
 
@@ -322,7 +322,7 @@ Partial Friend Class InvoiceForm
             flexFatture.Update()
             flexFatture.Refresh()
         Else
-            If e.ColumnIndex = 1 And ttComm = "" Then
+            If e.ColumnIndex = 1 And ttComm <> "" Then
                 Dim vVerific As String = Trim(flexFatture.TextMatrix(e.RowIndex, 0))
                 If vVerific.StartsWith("30".Trim()) = False AndAlso vVerific.StartsWith("23".Trim()) = False Then
                     If _askForNumber = False Then
@@ -431,6 +431,7 @@ Partial Friend Class InvoiceForm
                 End If
 
                 mThread.Close()
+                mThread.Dispose()
 
             End If
 
@@ -447,6 +448,7 @@ Partial Friend Class InvoiceForm
                             Dim vComp As String = ._selectedDescription
                             Dim vBarcode As String = ._selectedRate
                             .Close()
+                            .Dispose()
 
                             With flexFatture
                                 .TextMatrix(currow, 11) = vimporto
