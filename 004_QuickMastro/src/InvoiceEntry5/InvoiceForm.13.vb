@@ -174,8 +174,9 @@ Partial Friend Class InvoiceForm
 
 
                 ' Line slots restart at 1 in each record (xRiga = NumeroRiga - i + 1). The loop
-                ' ends early once the last filled line is written.
-                For NumeroRiga = i To i + 15
+                ' ends early once the last filled line is written. Fifteen lines go in each record,
+                ' as the next record starts fifteen lines on, so slot 16 stays blank.
+                For NumeroRiga = i To i + 14
                     If NumeroRiga > pagina Then Exit For
 
                     Dim xRiga As Integer
