@@ -8,7 +8,7 @@ Namespace InvoiceEntry5
         ''' Saves the on-screen document and sets pnSTA to 1 on success or 99 when a check fails or
         ''' the document record is not found. It first copies the non-blank grid rows into
         ''' _invoiceRows, _amounts and _lineStatuses starting at index 1. It then writes one record
-        ''' per page of up to sixteen lines, adds each line's quantity to its article counter, and
+        ''' per page of up to fifteen lines, adds each line's quantity to its article counter, and
         ''' offers a print preview.
         ''' </summary>
         Private Sub SaveInvoice(ByRef pnSTA As Integer)
@@ -152,9 +152,10 @@ Namespace InvoiceEntry5
                             sx_Replace(Resources2.StringTable.GetString2(100064), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtConsegnaRichiesta.Text))
                             sx_Replace(Resources2.StringTable.GetString2(100086), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtConsegnaPrevista.Text))
                             sx_Replace(Resources2.StringTable.GetString2(100106), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtRiferimento.Text))
-                            ' Each record holds sixteen line slots. Slots past rowCount are
+                            ' Each record holds sixteen line slots, of which a page fills fifteen,
+                            ' as the next page starts fifteen lines on. Slots past rowCount are
                             ' skipped and keep whatever the record already held.
-                            For k = firstRow To firstRow + 15
+                            For k = firstRow To firstRow + 14
                                 If Not (k > rowCount) Then
                                     ' lineNo restarts at 1 in every record, so the line field
                                     ' names repeat from page to page.
