@@ -147,7 +147,7 @@ Partial Friend Class InvoiceForm
 
         ' Records with a blank company name are skipped and take no row, so the kept rows stay
         ' contiguous from row 1.
-        Do While sx_Eof() = 0
+        Do While sx_Eof() = 0 AndAlso XX1 <= 100
             tx = sx_GetString(mbr_ClifoDestina.RagSociale).Trim()
             If tx <> "" Then
                 tx0 = sx_GetString(mbr_ClifoDestina.Indirizzo).Trim()
@@ -227,8 +227,6 @@ Partial Friend Class InvoiceForm
         CType(_txtIndirizzoDesti_0, TextBox).Text = via1
         CType(_txtIndirizzoDesti_1, TextBox).Text = Loc0 & " " & Loc1 & " " & NumCiv1
         CType(_txtIndirizzoDesti_2, TextBox).Text = ""
-        CType(_txtIndirizzoDesti_1, TextBox).Text = ""
-        CType(_txtIndirizzoDesti_2, TextBox).Text = ""
         Dim vResult1 As String = sx_GetString(mbr_Aziende.Telefono).Trim
         If vResult1 <> "" Then
             ' The label is added only when a number exists, so a missing phone leaves the box
@@ -239,9 +237,8 @@ Partial Friend Class InvoiceForm
         If vResult2 <> "" Then
             vResult2 = "Fax. " & vResult2
         End If
-        ' These two assignments set the final text of the second and third address boxes.
-        CType(_txtIndirizzoDesti_1, TextBox).Text = vResult1
-        CType(_txtIndirizzoDesti_2, TextBox).Text = vResult2
+        ' The phone and fax set the final text of the third address box.
+        CType(_txtIndirizzoDesti_2, TextBox).Text = Trim(vResult1 & " " & vResult2)
 
         sx_Close()
     End Sub
@@ -359,18 +356,19 @@ Partial Friend Class InvoiceForm
         Dim n_civico As Object = Trim(CType(_txtIndirizzoDesti_1, TextBox).Text)
         Dim loc As String = Trim(CType(_txtIndirizzoDesti_2, TextBox).Text)
         If VIia <> "" Then
-            Url = Url & VIia & "%2C+"
+            Url = Url & Uri.EscapeDataString(CStr(VIia)) & "%2C+"
         End If
         If n_civico <> "" Then
-            Url = Url & n_civico & "%2C+"
+            Url = Url & Uri.EscapeDataString(CStr(n_civico)) & "%2C+"
         End If
         If loc <> "" Then
-            Url = Url + loc + "%2C+"
+            Url = Url + Uri.EscapeDataString(loc) + "%2C+"
         End If
         vUrl = Url
         Dim x_frs As New QuickMastro.frm_ShowWebBrowser
         x_frs.SetURL(vUrl)
         x_frs.ShowDialog()
+        x_frs.Dispose()
     End Sub
 End Class
 End Namespace
