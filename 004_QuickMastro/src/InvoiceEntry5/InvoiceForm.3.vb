@@ -43,6 +43,7 @@ Partial Friend Class InvoiceForm
             Me.txtChange_Val.Text = .txtChange_Val.Text
             Me.txtChange_ISO.Text = .txtChange_ISO.Text
             .Close()
+            .Dispose()
         End With
 
     End Sub
@@ -57,6 +58,7 @@ Partial Friend Class InvoiceForm
             .mskMastro.Text = StringTable.GetString2(118928)
             .SelectMatchingMastro()
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub
@@ -210,6 +212,7 @@ Partial Friend Class InvoiceForm
         If _askForNumber = True Then
 
             Val_err = CShort(GetNumberSelection())
+            If Val_err = 99 Then Exit Sub
 
             Dim FrmFtAskIDSingle As New frm_FT_AskNumSingle
             FrmFtAskIDSingle.pubNUMREGISTRO = RegistrationNumber
