@@ -92,6 +92,7 @@ Partial Class InvoiceForm
                             flexFatture.TextMatrix(r, C) = sTxt
                             .TextMatrix(r, C + 1) = sProvv
                             clsdec.Close()
+                            clsdec.Dispose()
                             LoadAddressTable()
 
                         End If
@@ -194,7 +195,7 @@ Partial Class InvoiceForm
                                 sCatScIva = ApolloAPI.sx_GetString(StringTable.GetString2(30608)).Trim()
                                 sCheckSM = ApolloAPI.sx_GetString(StringTable.GetString2(30632)).Trim
                             Else
-                                MsgBoxOverrides.MsgBox(StringTable.GetString2(30654) + sAr + StringTable.GetString2(30744),
+                                MsgBoxOverrides.MsgBox(StringTable.GetString2(30654) + sCatIVA + StringTable.GetString2(30744),
                                          vbExclamation, StringTable.GetString2(1720))
                                 sCatSC = StringTable.GetString2(30804)
                             End If
