@@ -53,7 +53,7 @@ Partial Friend Class InvoiceForm
         If ApolloAPI.sx_Seek(strKey) = 0 Then
 
             ApolloAPI.sx_Close()
-            If Not _isLoading Then
+            If Not isLoadingSave Then
                 MsgBox(StringTable.GetString2(29882) & InvoiceNumberBox.Text, vbExclamation + vbOKOnly, StringTable.GetString2(1720))
                 InvoiceNumberBox.Focus()
             End If
@@ -73,8 +73,6 @@ Partial Friend Class InvoiceForm
                 strOperazione = Mid(ApolloAPI.sx_GetString(StringTable.GetString2(29616)), 1, 5)
 
                 Dim rD As String = ApolloAPI.sx_GetString(StringTable.GetString2(29676))
-
-                cod_pag = ""
 
                 ' Reading stops at the first record whose year, operation number or registration
                 ' number differs, or once the row offset reaches 985. Every matching record
@@ -302,6 +300,7 @@ Partial Friend Class InvoiceForm
                             If ApolloAPI.sx_Seek(strDesk) = 0 Then
                                 MsgBox(StringTable.GetString2(30088) & Str(Newcodice_), vbOKOnly + vbCritical, StringTable.GetString2(1720))
                                 Codice = StringTable.GetString2(30292)
+                                Descrizione = ""
                             Else
                                 Descrizione = ApolloAPI.sx_GetString(StringTable.GetString2(30308)).Trim
                                 Codice = ApolloAPI.sx_GetString(StringTable.GetString2(30328)).Trim
