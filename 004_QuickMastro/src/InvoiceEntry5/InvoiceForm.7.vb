@@ -230,7 +230,7 @@ Partial Friend Class InvoiceForm
           flexFatture.TextMatrix(target, 0) = StringTable.GetString2(30530)
           flexFatture.TextMatrix(target, 2) = ""
           flexFatture.TextMatrix(target, 3) = ""
-          flexFatture.TextMatrix(target, 6) = ""
+          flexFatture.TextMatrix(target, 6) = aliquotaIva
           flexFatture.TextMatrix(target, 13) = ""
           ' Only the first row of a sub-key group gets the code, quantity, formatted field and
           ' reference. For example, a quantity of 3 with a multiplier of 2 writes 6. Later rows in
@@ -239,7 +239,7 @@ Partial Friend Class InvoiceForm
             flexFatture.TextMatrix(target, 0) = sqlQuant
             flexFatture.TextMatrix(target, 2) = quantitaRiga * ImponGiorno2
             flexFatture.TextMatrix(target, 3) = campoFormattato
-            flexFatture.TextMatrix(target, 6) = ""
+            flexFatture.TextMatrix(target, 6) = aliquotaIva
             flexFatture.TextMatrix(target, 13) = riferimento
 
           End If
@@ -312,6 +312,7 @@ Partial Friend Class InvoiceForm
           Dim frmSceltac As New Dialogs.MessageDialog
           frmSceltac.lblTesto.Text = StringTable.GetString2(62644)
           frmSceltac.ShowDialog()
+          frmSceltac.Dispose()
         End If
       End If
     End If
