@@ -264,6 +264,7 @@ Partial Friend Class InvoiceEntryForm
                     QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(60176), MsgBoxStyle.Information, StringTable.GetString2(1720))
                 End If
 			Catch ex As Exception
+				QuickMastro.MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Critical, StringTable.GetString2(1720))
 			End Try
 		End With
 	End Sub
@@ -294,6 +295,7 @@ Partial Friend Class InvoiceEntryForm
 			End If
 
 		Catch ex As Exception
+			QuickMastro.MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Critical, StringTable.GetString2(1720))
 		End Try
 	End Sub
 
