@@ -30,7 +30,7 @@ Partial Friend Class InvoiceEntryForm
             KeyCode = 0
             If ActiveControl.Name = flexFatture.Name Then
                 With flexFatture
-                    Dim w As Integer = .CurrentCell.RowIndex
+                    Dim w As Integer
                     If Not .CurrentCell Is Nothing Then
                         With .CurrentCell
                             w = .RowIndex
