@@ -124,9 +124,9 @@ Partial Friend Class InvoiceEntryForm
 
                     sx_Replace(StringTable.GetString2(29676), 1024, ByteConverter.ToDefaultBytes(txtDataDoc.Text))
 
-                    ' A page record has up to 16 line slots. The loop leaves early on the last
-                    ' page.
-                    For lineIndex = startRow To startRow + 15
+                    ' A page record has 16 line slots, of which a page fills up to fifteen, as the
+                    ' next page starts fifteen lines on. The loop leaves early on the last page.
+                    For lineIndex = startRow To startRow + 14
 
                         If lineIndex > rowCount Then Exit For
 
