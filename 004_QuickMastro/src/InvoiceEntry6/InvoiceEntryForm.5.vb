@@ -169,7 +169,10 @@ Namespace InvoiceEntry6
         Private Function ConfirmAndSave() As Boolean
             _isBusy = True
             ConfirmAndSave = False
-            If MsgBoxOverrides.MsgBox(StringTable.GetString(63172), MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question + MsgBoxStyle.OkCancel, "") = MsgBoxResult.Cancel Then Exit Function
+            If MsgBoxOverrides.MsgBox(StringTable.GetString(63172), MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question + MsgBoxStyle.OkCancel, "") = MsgBoxResult.Cancel Then
+                _isBusy = False
+                Exit Function
+            End If
             ' Balances are reversed before any row is deleted, because AdjustBalances reads the
             ' quantities from the stored rows.
             AdjustBalances()
