@@ -98,6 +98,7 @@ Partial Friend Class InvoiceEntryForm
         End With
 
         frmListino.Close()
+        frmListino.Dispose()
 
         ' ResultCode 27 clears the typed code and leaves the grid and tables untouched.
         If xRet = 27 Then
@@ -270,14 +271,14 @@ NextCampione:
 
                     Call sx_Skip(1)
 
-                    If sx_Eof() Then GoTo FineCampione
                     nRett = nRett + 1
+                    If sx_Eof() Then GoTo FineCampione
                     GoTo NextCampione
 
 FineCampione:
 
-                    ' RecentFiles values 4 and 0 record the last written row with state 0; any
-                    ' other value sets state 2 and leaves _lastRow unchanged.
+                    ' RecentFiles values 4 and 0 record the row after the last written one with state 0;
+                    ' any other value sets state 2 and leaves _lastRow unchanged.
                     If SessionState.AppState.RecentFiles(CurrentIndex) = 4 Or SessionState.AppState.RecentFiles(CurrentIndex) = 0 Then
                         _lastRow = nRett
                         _resultState = 0
@@ -304,7 +305,7 @@ FineCampione:
 
     End Sub
 
-    Private Sub FillGridItems(codice As String, rigaCorrente As Integer, rigaIniziale As Integer)
+    Private Sub FillGridItems(codice As String, ByRef rigaCorrente As Integer, rigaIniziale As Integer)
 
         ' Save the kit record's position before seeking the linked code. Restoring it afterwards
         ' lets the outer scan go on with the kit's next record instead of resuming inside the
