@@ -115,6 +115,7 @@ Partial Friend Class InvoiceEntryForm
                 End Try
                 ' The dialog is closed even when inserting rows fails.
                 fRic.Close()
+                fRic.Dispose()
                 Exit Sub
             End If
         End If
@@ -187,7 +188,7 @@ Partial Friend Class InvoiceEntryForm
                     End If
 
                     ' Enter moves right only while the next column is visible and before the last
-                    ' two columns; otherwise it goes to column 0 of the next row.
+                    ' two columns; otherwise it goes to column 0 of the next row, if there is one.
                     If Me.flexFatture.CurrentCell.ColumnIndex < .ColumCount - 2 Then
                         Dim ColX3 As Integer
                         ColX3 = Me.flexFatture.CurrentCell.ColumnIndex + 1
@@ -198,7 +199,9 @@ Partial Friend Class InvoiceEntryForm
                         End If
 
                     Else
-                        Me.flexFatture.CurrentCell = Me.flexFatture(0, Me.flexFatture.CurrentCell.RowIndex + 1)
+                        If Me.flexFatture.CurrentCell.RowIndex < .RowCount - 1 Then
+                            Me.flexFatture.CurrentCell = Me.flexFatture(0, Me.flexFatture.CurrentCell.RowIndex + 1)
+                        End If
                     End If
                     e.Handled = True
                     If .ColHidden(Me.flexFatture.CurrentCell.ColumnIndex) Then SendKeys.Send(Resources2.StringTable.GetString2(62736))
@@ -283,15 +286,16 @@ Partial Friend Class InvoiceEntryForm
                 flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex) = CodIva
                 .TextMatrix(e.RowIndex, e.ColumnIndex + 1) = DescrIva
                 fIva.Close()
+                fIva.Dispose()
             End If
 
             Dim Importo As Decimal
             Dim Valore As Double
             If e.ColumnIndex = 4 Or e.ColumnIndex = 5 Then
                 TxtCella = flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex)
-                ' Val reads only a dot as decimal separator and stops at the first other
-                ' character, so "12,50" becomes 12.
-                Importo = CDec(Val(TxtCella))
+                ' The rightmost comma or dot is read as the decimal separator, so "12,50" becomes
+                ' 12.5.
+                Importo = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(TxtCella)))
                 Valore = CDbl(Importo)
                 ' Decimal places for columns 4 and 5 come from
                 ' SessionState.AppState.PaymentTermsDays.
