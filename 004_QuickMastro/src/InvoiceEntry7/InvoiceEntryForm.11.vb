@@ -254,7 +254,7 @@ Partial Friend Class InvoiceEntryForm
             Dim itemDarg As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(IFA, 2)))
             Dim itemAvrg As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(IFA, 3)))
             sommaDARG = Math.Round(sommaDARG + itemDarg, 2)
-            sommaAVRG = Math.Round(sommaAVRG + itemAvrg, 3)
+            sommaAVRG = Math.Round(sommaAVRG + itemAvrg, 2)
         Next
         ' The transfer grid must balance exactly. The message shows debit minus credit.
         If sommaDARG <> sommaAVRG Then
@@ -296,6 +296,7 @@ Partial Friend Class InvoiceEntryForm
         AttachmentPath = ""
 
         If RunImport(False) = False Then
+            AttachmentPath = TmpNomeFileCausalcontable
             ApolloAPI.sx_CloseAll()
             Exit Sub
         End If
@@ -540,8 +541,8 @@ Partial Friend Class InvoiceEntryForm
         ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
 
         ' The Mid statement overwrites at most the first 3 characters and never changes the length
-        ' of tmpDes. An empty tmpDes stays empty.
-        Mid(tmpDes, 1, 3) = Mid(mskDeskOp.Text, 1, 3)
+        ' of tmpDes; an empty tmpDes is left as it is.
+        If tmpDes <> "" Then Mid(tmpDes, 1, 3) = Mid(mskDeskOp.Text, 1, 3)
 
         ApolloAPI.sx_AppendBlank()
         rFat = Mid(DataDocumento, 1, 2) & Mid(DataDocumento, 4, 2) & Mid(DataDocumento, 7, 4)
