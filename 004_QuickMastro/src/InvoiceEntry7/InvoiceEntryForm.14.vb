@@ -89,6 +89,7 @@ Partial Friend Class InvoiceEntryForm
                         If l_mesi < 0 Then
                             .TextMatrix(i, 3) = AppState.CurrencyCode
                             l_dataInizio = AppState.CurrencyCode
+                            l_dataInizioText = l_dataInizio.Day.ToString(StringTable.GetString2(498)) & "\" & l_dataInizio.Month.ToString(StringTable.GetString2(498)) & "\" & l_dataInizio.Year.ToString(StringTable.GetString2(486))
                         End If
 
                         ' ----- calcola i costi
