@@ -46,6 +46,7 @@ Partial Class InvoiceEntryForm
             End If
 
             .Close()
+            .Dispose()
 
             ' The result is read from shared session state, not from the closed form. A Tipo
             ' matching neither key updates no text box.
