@@ -56,6 +56,7 @@ Partial Friend Class InvoiceEntryForm
             End If
         End If
         f1.Close()
+        f1.Dispose()
 
         ' The result comes back through AppState, not through the form. If the dialog is closed
         ' without a choice, the values set above are what gets read.
