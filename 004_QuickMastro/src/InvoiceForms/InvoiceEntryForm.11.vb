@@ -114,7 +114,7 @@ Partial Friend Class InvoiceEntryForm
         cmdEraseAllegato.Visible = False
         IsReadOnly = True
         FrameProtIVA.Enabled = False
-        FlexConti.ReadOnly = False
+        FlexConti.ReadOnly = True
         Call AppHelpers.SetControlsEnabled(frameTotFattura, False)
     End Sub
     Private Sub OnPrevNumberClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrecNum.Click
