@@ -253,6 +253,7 @@ Namespace InvoiceForms
                                             ff.ShowDialog()
                                             iRes = ff.CloseCode
                                             ff.Close()
+                                            ff.Dispose()
                                             ' Escape followed by Yes closes every area and the
                                             ' form. Escape followed by No falls through to the F7
                                             ' test below and also ends the save.
@@ -685,7 +686,7 @@ Namespace InvoiceForms
                                                 End With
                                                 'Fourth row
                                                 If AltreRit > 0 Then
-                                                    vCodConto = SessionState.AppState.SignatureText
+                                                    vCodConto = Mid(SessionState.AppState.SignatureText & Space(7), 1, 7)
                                                     Importo = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(AltreRit, 9)) & Space(9), 1, 9)
                                                     Dare = StringTable.GetString2(46)
                                                 Else
