@@ -318,7 +318,6 @@ Partial Friend Class InvoiceEntryForm
     Private Sub OnFormClosingConfirm(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim sngCancel As CloseReason = e.CloseReason
         ClosingKeyCode = 27
-        IsReadOnly = True
         If IsReadOnly = False And sngCancel = CloseReason.UserClosing And ClosedWithEscape = False Then
 
 
@@ -327,6 +326,9 @@ Partial Friend Class InvoiceEntryForm
                 e.Cancel = True
             Else
             End If
+        End If
+        If Not e.Cancel Then
+            IsReadOnly = True
         End If
     End Sub
 
