@@ -58,6 +58,7 @@ Partial Friend Class InvoiceEntryForm
             If lGioni < 0 Then
               .TextMatrix(iRiga, 3) = AppState.CurrencyCode
               dData = AppState.CurrencyCode
+              StrD = dData.Day.ToString(StringTable.GetString2(&H1F2)) & StringTable.GetString2(&H29A) & dData.Month.ToString(StringTable.GetString2(&H1F2)) & StringTable.GetString2(&H29A) & dData.Year.ToString(StringTable.GetString2(&H1E6))
             End If
 
             Dim dImp As Decimal = nImp
