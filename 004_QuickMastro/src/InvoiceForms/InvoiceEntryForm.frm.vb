@@ -182,6 +182,7 @@ Partial Friend Class InvoiceEntryForm
 	
 		DateCode = ""
 		Call ReadProgressCode()
+		If ProgressText = StringTable.GetString2(30804) Then Exit Sub
 		Call LoadRegisterData()
 		
 		mskProgress.Text = ProgressText
@@ -286,6 +287,7 @@ Partial Friend Class InvoiceEntryForm
 			End If
 			pnc = Trim(AppState.CurrentType)
 			.Close()
+			.Dispose()
 		End With
 		
 		' Results are read from AppState whether or not the dialog was shown.
