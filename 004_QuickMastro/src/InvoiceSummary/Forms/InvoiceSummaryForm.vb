@@ -124,9 +124,9 @@ Friend Class InvoiceSummaryForm
         dlgSalva.FileName = AppState.DefaultFileName & "\" & "RV" & Mid(AppState.CurrentDateTimeText, 1, 2) & Mid(AppState.CurrentDateTimeText, 4, 2) & Mid(AppState.CurrentDateTimeText, 7, 4)
         dlgSalva.Filter = "Testo (*.txt) | *.txt"
         dlgSalva.Title = "Selezionare il nome del file da salvare "
-        ' From here on any error is passed over. A failed dialog or export ends without a message
-        ' and without the prompt to open the file.
-        On Error Resume Next
+        ' From here on any error ends the export with a message and without the prompt to open
+        ' the file.
+        On Error GoTo ErroreEsportazione
         Dim ris As DialogResult = dlgSalva.ShowDialog
 
         If ris = Windows.Forms.DialogResult.OK And dlgSalva.FileName.Trim <> "" Then
@@ -139,6 +139,9 @@ Friend Class InvoiceSummaryForm
             End If
         End If
 
+        Exit Sub
+ErroreEsportazione:
+        MsgBox("Il File non è stato creato: " & Err.Description, MsgBoxStyle.Exclamation, "QuickMastro")
     End Sub
 #End Region
 
@@ -504,6 +507,7 @@ Fuori:
                 frmPagamento.RecipientName = Percipiente
                 frmPagamento.ShowDialog()
                 frmPagamento.Close()
+                frmPagamento.Dispose()
                 Me.Refresh()
                 ' Reloads the list, which clears all ticks and selection totals.
                 SomTOT()
