@@ -50,6 +50,7 @@ Partial Friend Class InvoiceEntryForm
 
                     If ColSelected2 = 1 Then
                         RifDate = .TextMatrix(RowSelected2, 0)
+                        If IsDate(RifDate) Then RifDate = myobj.Format(CDate(RifDate), "dd/MM/yyyy")
                     Else
                         RifDate = AppState.CurrentDateTimeText
                     End If
@@ -62,18 +63,16 @@ Partial Friend Class InvoiceEntryForm
                         MyDataString = Mid(MyDataString, 1, 2) & "/" & Mid(RifDate, 4, 2) & "/" & Mid(RifDate, 7, 4)     'Misura minore delle 2 cifre solo giorno
                     End If
 
-                    ' The length checks are not exclusive. Each one sees the text rebuilt by the
-                    ' one before, so their order matters. Typed "0703" with the year 2024 in
-                    ' RifDate becomes "7/3/2024".
+                    ' The length checks, except the 6- and 8-character pair, are not exclusive. Each
+                    ' one sees the text rebuilt by the one before, so their order matters. Typed
+                    ' "0703" with the year 2024 in RifDate becomes "7/3/2024".
                     If Len(MyDataString) <= 4 Then
                         MyDataString = Val(Mid(MyDataString & Space(4), 1, 2)).ToString("#0") & "/" & Val(Mid(MyDataString & Space(4), 3, 2)).ToString("#0") & "/" & Mid(RifDate, 7, 4)
                     End If
 
                     If Len(MyDataString) <= 6 Then
                         MyDataString = Val(Mid(MyDataString & Space(10), 1, 2)).ToString("#0") & "/" & Val(Mid(MyDataString & Space(10), 3, 2)).ToString("#0") & "/" & Val(Mid(MyDataString & Space(10), 5, 2)).ToString("#0")
-                    End If
-
-                    If Len(MyDataString) <= 8 Then
+                    ElseIf Len(MyDataString) <= 8 Then
                         MyDataString = Val(Mid(MyDataString & Space(10), 1, 2)).ToString("#0") & "/" & Val(Mid(MyDataString & Space(10), 3, 2)).ToString("#0") & "/" & Val(Mid(MyDataString & Space(10), 5, 4)).ToString("0000")
                     End If
 
@@ -95,7 +94,7 @@ Partial Friend Class InvoiceEntryForm
                         FirstColumnValue = .TextMatrix(RowSelected2, 0)
 
                         ' An earlier year in column 1 only warns and does not stop the edit.
-                        If Val(Mid(MyDataString, 7, 4)) < Val(Mid(RifDate, 7, 4)) Then
+                        If Year(CDate(MyDataString)) < Val(Mid(RifDate, 7, 4)) Then
                             Dim objErr As New MessageDialog
 
                             objErr.lblTesto.Text = "La fattura riguarda un'esercizio diverso dall'ultima inserita quindi dovrai inserire, dall'inizio, un nuovo numero di registrazione"
@@ -386,6 +385,7 @@ Partial Friend Class InvoiceEntryForm
 
 
                         frmAppoggio3.Close()
+                        frmAppoggio3.Dispose()
 
                         If chkScorporo.Checked Then
                             If ColAttivaAppoggio = 4 Then
