@@ -100,7 +100,7 @@ Partial Friend Class InvoiceEntryForm
             sDataDoc = Mid(InvoiceDate, 1, 2) & Mid(InvoiceDate, 4, 2) & Mid(InvoiceDate, 7, 4)
             sDataReg = Mid(txtDatReg.Text, 1, 2) & Mid(txtDatReg.Text, 4, 2) & Mid(txtDatReg.Text, 7, 4)
             ApolloAPI.sx_Replace(StringTable.GetString2(134854), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatNumberText(sNumReg)))
-            ApolloAPI.sx_Replace(StringTable.GetString2(134866), 1024, ByteConverter.ToDefaultBytes(sDataReg))
+            ApolloAPI.sx_Replace(StringTable.GetString2(134866), 1024, ByteConverter.ToDefaultBytes(sDataDoc))
             ApolloAPI.sx_Replace(StringTable.GetString2(134882), 1024, ByteConverter.ToDefaultBytes(sDataReg))
             sPrefisso = ""
             ' La registrazione è coerente. Fare la sua operazione
@@ -132,6 +132,8 @@ Partial Friend Class InvoiceEntryForm
             ' discount line is placed on the side opposite CashCode.
             If CreditNote And Trim(ClientCode) = Trim(StrCodCliente) Then
                 nImporto += DefaultAmount
+            End If
+            If CreditNote Then
                 sSegnoAbbuono = StringTable.GetString2(64)
                 If CashCode = StringTable.GetString2(64) Then sSegnoAbbuono = StringTable.GetString2(46)
             End If
@@ -221,7 +223,7 @@ Partial Friend Class InvoiceEntryForm
                 If Trim(FlexScadenze.TextMatrix(0, 4)) = "" Then FlexScadenze.TextMatrix(0, 4) = CompanyCode
                 For iSpon = 0 To FlexScadenze.RowCount - 1
                     sConto = FlexScadenze.TextMatrix(iSpon, 4)
-                    sImporto = FlexScadenze.TextMatrix(iSpon, 1)
+                    sImporto = AmountFormatter.NormalizeDecimalText(FlexScadenze.TextMatrix(iSpon, 1))
                     If Trim(sConto) <> "" And Val(sImporto) <> 0 Then
                         ' Each counterpart account is updated on the side opposite its own column
                         ' 6 value.
