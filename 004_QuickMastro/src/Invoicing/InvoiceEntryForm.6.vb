@@ -51,6 +51,7 @@ Partial Friend Class InvoiceEntryForm
                     txtNumOp.Text = ofrmCO.SelectedDocumentNumber
                     txtNumOp.Focus()
                 End If
+                ofrmCO.Dispose()
 
                 KeyCode = 0
                 Exit Sub
@@ -207,7 +208,7 @@ Partial Friend Class InvoiceEntryForm
                 For c = 0 To FlexScadenze.RowCount - 1
                     Dim tmp As String = CType(FlexScadenze.TextMatrix(c, 1), String)
                     ' Rows whose amount reads as zero write no journal row.
-                    If Val(tmp) = 0 Then GoTo SkipRow
+                    If Val(AmountFormatter.NormalizeDecimalText(tmp)) = 0 Then GoTo SkipRow
 
                     Apollo.ApolloAPI.sx_Select(BatchRunner.QuaternaryPageCursor)
                     sx_AppendBlank()
@@ -266,6 +267,7 @@ SkipRow:
                     New OperationEntryForm
                 frmOp._rowNumber = sRecNo
                 frmOp.ShowDialog()
+                frmOp.Dispose()
             End If
 
             ' Set before Close so the closing handler does not ask for confirmation.
@@ -319,6 +321,7 @@ SkipRow:
             Dim frmAlert As MessageDialog = New MessageDialog
             frmAlert.lblTesto.Text = StringTable.GetString2(590772)
             frmAlert.ShowDialog()
+            frmAlert.Dispose()
             Cancel = True
         End If
 
