@@ -39,7 +39,7 @@ Partial Friend Class InvoiceEntryForm
             Do Until sx_Eof()
                 miNumero = sx_GetString("NUMERO").Trim()
                 riga = UCase(sx_GetString("DESCRIZIONE").Trim())
-                If riga = "Character(30);Descrizione" Then
+                If riga = UCase("Character(30);Descrizione") Then
                     ' Only the first eight matching records fill a column. Later matches still
                     ' increase n but hit no case.
                     Select Case n
@@ -193,7 +193,7 @@ Partial Friend Class InvoiceEntryForm
                     End If
                     If Len(ssData) <= 6 Then
                         ssData = Val(ssData).ToString(New String("0", 6))
-                        ssData = Mid(ssData, 1, 2) & "/" & Mid(ssData, 3, 2) & "/200" & Mid(ssData, 5, 2)
+                        ssData = Mid(ssData, 1, 2) & "/" & Mid(ssData, 3, 2) & "/20" & Mid(ssData, 5, 2)
                     End If
                     ' A 7- or 8-digit entry is padded to 8 digits: "5122024" becomes "05/12/2024".
                     If Len(ssData) <= 8 Then
@@ -218,6 +218,7 @@ Partial Friend Class InvoiceEntryForm
                     For kk = 0 To 8
                         Numeric = FlexScadenze.TextMatrix(kk, 1)
                         If Val(Numeric) > AppState.Increment Then
+                            Numeric = AppState.Increment
                             FlexScadenze.TextMatrix(kk, 1) = AmountFormatter.FormatDecimal(AppState.Increment, 2)
                         End If
                         If Val(Numeric) < AppState.MinimumAmount Then
@@ -233,9 +234,9 @@ Partial Friend Class InvoiceEntryForm
                 End If
                 If e.ColumnIndex = 2 Then
                     nConto = .TextMatrix(e.RowIndex, e.ColumnIndex)
-                    ' Str puts a leading space before a positive number, so "7" is stored as " 7 "
-                    ' in a fixed 3-character field.
-                    .TextMatrix(e.RowIndex, e.ColumnIndex) = (Mid(Str(Val(nConto)) & Space(3), 1, 3))
+                    ' The leading space that Str puts before a positive number is trimmed, so "7"
+                    ' is stored as "7  " in a fixed 3-character field.
+                    .TextMatrix(e.RowIndex, e.ColumnIndex) = (Mid(Trim(Str(Val(nConto))) & Space(3), 1, 3))
                 End If
                 If e.ColumnIndex = 3 Then
                     nConto = .TextMatrix(e.RowIndex, e.ColumnIndex)
