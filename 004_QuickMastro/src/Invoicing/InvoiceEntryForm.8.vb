@@ -10,7 +10,7 @@ Namespace Invoicing
 
         ''' <summary>
         ''' Every Exit Function path returns False, and so does a zero contract number, with no
-        ''' message. A caught exception still reaches Return True.
+        ''' message. A caught exception also returns False.
         ''' </summary>
         Private Function PopulateInvoice() As Boolean
             Dim irif1, irif2, irif3, irif4 As Integer
@@ -318,6 +318,7 @@ Namespace Invoicing
                 FlexScadenze.TextMatrix(3, 0) = quartaScad
             Catch ex As Exception
                 QuickMastro.MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Critical, StringTable.GetString2(1720))
+                Return False
             End Try
             Return True
         End Function
