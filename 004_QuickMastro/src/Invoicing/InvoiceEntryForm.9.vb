@@ -94,10 +94,10 @@ Namespace Invoicing
                     CashCode = "."
                 End If
 
-                ' Any code starting with C, including CF and CM, also enters this block, so its
-                ' labels and CashCode override the two blocks above. It clears StatusMessage, so
+                ' Any other code starting with C, apart from CF and CM, enters this block and gets
+                ' supplier labels and CashCode. It clears StatusMessage, so
                 ' the "contabilizza" checks below then take their Else branches.
-                If Mid(CompanyTypeCode, 1, 1) = "C" Then
+                If Mid(CompanyTypeCode, 1, 1) = "C" And Mid(CompanyTypeCode, 1, 2) <> "CF" And Mid(CompanyTypeCode, 1, 2) <> "CM" Then
                     lblForCli.Text = "Fornit."
                     lblPagInc.Text = "Pag/Inc+"
                     txtDescrizione.Text = OperationDescription
@@ -338,9 +338,9 @@ Namespace Invoicing
 
                     ' Column 6 holds the opposite of CashCode, so "." here means CashCode was "_".
                     If FlexScadenze.TextMatrix(0, 6) = "." Then
-                        FlexScadenze.HeaderTextValue(0, "importo C")  'contabilizza
+                        FlexScadenze.HeaderTextValue(1, "importo C")  'contabilizza
                     Else
-                        FlexScadenze.HeaderTextValue(0, "importo V") 'normale
+                        FlexScadenze.HeaderTextValue(1, "importo V") 'normale
                     End If
 
                 End If
