@@ -48,6 +48,7 @@ Namespace MoxEClitGfq2SDslGdr
                     sRigaAppoggio1 = "1-"
                     sRigaAppoggio1 = Replace$(sRigaAppoggio1, ",", ".")
 
+                    frmAliquota.Close()
                     frmAliquota = New App.VatDetails.VatRateForm()
                     frmAliquota.Visible = False
                     frmAliquota.IsClosing = False
@@ -156,6 +157,7 @@ Namespace MoxEClitGfq2SDslGdr
                     Else
                         sSconto = Trim(frmAliquota.SelectedDescription)
                     End If
+                    frmAliquota.Close()
                     .TextMatrix(riga, 6) = sSconto
                 End If
             End With
