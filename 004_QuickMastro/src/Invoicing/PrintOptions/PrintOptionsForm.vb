@@ -40,6 +40,7 @@ Friend Class PrintOptionsForm
 
         Dim i As Integer
         ' Load clears both lists before Activated fills them.
+        If Me.cmbRegistro.Items.Count > 0 Then Exit Sub
         With Me.cmbRegistro
             .Items.Add("TUTTI")
             .Items.Add("CONFERMATI")
@@ -94,10 +95,10 @@ Friend Class PrintOptionsForm
             Me._periods(12, 1) = "DICEMBRE " & Mid(AppState.CurrentDateTimeText, 7, 4)
             Me._periods(13, 1) = "DICEMBRE " & Mid(AppState.CurrentDateTimeText, 7, 4)
             Me._periods(1, 2) = "01/01/" & Mid(AppState.CurrentDateTimeText, 7, 4)
-			If IsDate("28/02/" & Mid(AppState.CurrentDateTimeText, 7, 4)) Then
-				Me._periods(2, 2) = "28/02/" & Mid(AppState.CurrentDateTimeText, 7, 4)
-			Else
+			If IsDate("29/02/" & Mid(AppState.CurrentDateTimeText, 7, 4)) Then
 				Me._periods(2, 2) = "29/02/" & Mid(AppState.CurrentDateTimeText, 7, 4)
+			Else
+				Me._periods(2, 2) = "28/02/" & Mid(AppState.CurrentDateTimeText, 7, 4)
 			End If 
 			Me._periods(3, 2) = "31/03/" & Mid(AppState.CurrentDateTimeText, 7, 4)
             Me._periods(4, 2) = "30/04/" & Mid(AppState.CurrentDateTimeText, 7, 4)
@@ -179,9 +180,8 @@ Friend Class PrintOptionsForm
             Me.RegistryName = NOME_REG_TMP
             If Me.chkNumPage.CheckState = System.Windows.Forms.CheckState.Checked Then
                 Me.PrintPageNumber = 1
-                ' Under Option Strict Off the text is converted implicitly, so it must hold a
-                ' whole number that fits a Short.
-                Me.PageNumber = Me.txtNumPag.Text
+                ' Text that is not a whole number fitting a Short gives page number 0.
+                If Not Short.TryParse(Me.txtNumPag.Text, Me.PageNumber) Then Me.PageNumber = 0
             Else
                 Me.PrintPageNumber = 0
                 Me.PageNumber = 0
