@@ -159,7 +159,7 @@ Partial Class VatRegisterForm
             dlg.Filter = "Foglio excel(*.xlsx)|*.xlsx"
             dlg.Title = "Esporta in Excel"
             'APRE FINESTRA E SALVA NOME FILE
-            On Error Resume Next
+            On Error GoTo ExportFailed
             result = dlg.ShowDialog()
             If result = Windows.Forms.DialogResult.OK And dlg.FileName.Trim <> "" Then
                 Select Case Me.ssTabRegIVA.SelectedIndex
@@ -182,6 +182,9 @@ Partial Class VatRegisterForm
             End If
 
         End If
+        Exit Sub
+ExportFailed:
+        MsgBoxOverrides.MsgBox("Esportazione non riuscita: " & Err.Description, MsgBoxStyle.Exclamation, "")
     End Sub
 
     Private Sub cmdPrint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdPrint.Click
@@ -348,7 +351,7 @@ Partial Class VatRegisterForm
             registerRowStart(s) = 0
             summaryRowStart(s) = 0
         Next s
-        firstPeriod = 0
+        firstPeriod = periodCount
         For s = 0 To periodCount - 1
             inRange = 0
             ' Only characters 1-6 and 9-10 of each bound are compared, so "ab/cd/efgh" becomes
@@ -480,8 +483,8 @@ Partial Class VatRegisterForm
                     Else
                         .RowHidden(rowIdx) = True
                     End If
-                ElseIf docText.Trim = "" AndAlso filterCode.Trim <> "" Then
-                    .RowHidden(rowIdx) = True
+                ElseIf docText.Trim = "" Then
+                    .RowHidden(rowIdx) = (filterCode.Trim <> "")
                 End If
             Next
         End With
@@ -556,9 +559,9 @@ Partial Class VatRegisterForm
         dlg.FileName = AppState.LocationName & nomeFile & Mid(AppState.CurrentDateTimeText, 1, 2) & Mid(AppState.CurrentDateTimeText, 4, 2) & Mid(AppState.CurrentDateTimeText, 7, 4)
         dlg.Filter = ""
         dlg.Title = "Esporta in Excel"
-        ' As in the spreadsheet export, errors from here on are passed over, so a failed export
-        ' shows no prompt.
-        On Error Resume Next
+        ' As in the spreadsheet export, an error from here on ends the export with a message, so a
+        ' failed export shows no success prompt.
+        On Error GoTo ExportFailed
         Dim result As DialogResult = dlg.ShowDialog()
         If result = Windows.Forms.DialogResult.OK And dlg.FileName.Trim <> "" Then
             With Me.gridRegIVA
@@ -569,6 +572,9 @@ Partial Class VatRegisterForm
                 End If
             End If
         End If
+        Exit Sub
+ExportFailed:
+        MsgBoxOverrides.MsgBox("Esportazione non riuscita: " & Err.Description, MsgBoxStyle.Exclamation, "")
     End Sub
 
     Private Sub gridRegIVA_CellContentClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles gridRegIVA.CellContentClick
