@@ -40,6 +40,7 @@ Partial Class InvoiceForm
                 .ShowDialog()
                 qta = .Quantity
                 .Close()
+                .Dispose()
             End With
             ' A zero or negative entry falls back to 1.
             If Not (qta > 0) Then qta = 1
@@ -136,7 +137,7 @@ Partial Class InvoiceForm
                     flexFatture.TextMatrix(riga, 0) = StringTable.GetString2(30530)
                     flexFatture.TextMatrix(riga, 2) = ""
                     flexFatture.TextMatrix(riga, 3) = ""
-                    flexFatture.TextMatrix(riga, 6) = ""
+                    flexFatture.TextMatrix(riga, 6) = codIva
                     flexFatture.TextMatrix(riga, 13) = ""
                     If startRow = riga Then
                         flexFatture.TextMatrix(riga, 0) = codChiave
@@ -145,7 +146,7 @@ Partial Class InvoiceForm
                         ' carries code, quantity, unit and flag.
                         flexFatture.TextMatrix(riga, 2) = CStr(qtaComp * qta)
                         flexFatture.TextMatrix(riga, 3) = unitaMisura
-                        flexFatture.TextMatrix(riga, 6) = ""
+                        flexFatture.TextMatrix(riga, 6) = codIva
                         flexFatture.TextMatrix(riga, 13) = flagComp
                     End If
                     flexFatture.TextMatrix(riga, 4) = StringTable.GetString2(1580)
@@ -218,6 +219,7 @@ Partial Class InvoiceForm
         frmSeriale.txtSeriale.Text = codice
         frmSeriale.ShowDialog()
         Dim rifStr As String = frmSeriale.pubSeriale
+        frmSeriale.Dispose()
         ' Writes only when the entry differs from both the stored serial and the proposal.
         ' codSeriale must not be Nothing here, because Trim is called on it.
         If rifStr.Trim() <> codSeriale.Trim() And rifStr <> codice Then
