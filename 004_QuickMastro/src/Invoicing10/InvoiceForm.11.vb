@@ -345,7 +345,7 @@ Namespace Invoicing10
 
                             sx_Replace("DATFAT", 1024, ByteConverter.ToDefaultBytes(txtDataDoc.Text))
 
-                            For row = pageFirstRow To (pageFirstRow + 15)
+                            For row = pageFirstRow To (pageFirstRow + 14)
 
                                 If row <= rowIndex Then
 
@@ -517,7 +517,7 @@ Namespace Invoicing10
                         If Trim(_customerFax) <> "" Then faxSuffix = vbCrLf & vbCrLf & " [FAX]"
 
                         Dim question As String = "Vuoi stampare l'Invoice principle" & vbCrLf &
-                                      "invoice num. " & " " & faxSuffix
+                                      "invoice num. " & " " & invoiceNumber & faxSuffix
 
                         If MsgBox(question, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "ATTENZIONE") = MsgBoxResult.Yes Then
 
