@@ -311,7 +311,7 @@ Partial Class InvoiceForm
                 ' And binds tighter than Or, so ActionMode = 0 takes this branch for every year.
                 If sx_Eof() And AppState.ClientNote = savedYear Or ActionMode = 0 Then
                     Call sx_CloseAll()
-                    If slotCount = 0 Then Exit Sub
+                    If slotCount = 0 And AppState.ClientNote = savedYear Then Exit Sub
                 Else
                     lastNumber = ""
 
