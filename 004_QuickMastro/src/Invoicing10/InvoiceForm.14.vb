@@ -166,7 +166,7 @@ Partial Friend Class InvoiceForm
             sla = System.Math.Round(totNetto, 0)
             Arrot = System.Math.Round(sla - totNetto, 2)
 
-            i_row = 0
+            i_row = -1
 
             num_art_max_ins = 0
             ' Starting at -1 lets a first line with amount 0 still set the account.
@@ -195,6 +195,9 @@ Partial Friend Class InvoiceForm
 
             ' With no usable row or an empty value, the bank account is used.
             If Trim(data_ins) = "" Then data_ins = _bankAccount
+
+            ' Without an empty row the rounding line is not written.
+            If i_row < 0 Then Exit Sub
 
             .TextMatrix(i_row, 0) = Resources2.StringTable.GetString2(31160)
             .TextMatrix(i_row, 1) = Resources2.StringTable.GetString2(96780)
