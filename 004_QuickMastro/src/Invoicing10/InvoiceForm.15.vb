@@ -118,6 +118,7 @@ Private Function LoadInvoiceRows(_iRiga As Short, _bl_FromButton As Boolean) As 
     End With
 
     ElencoF.Close()
+    ElencoF.Dispose()
 
     ' Escape writes string 480 into column 0 and returns the starting row, without touching any
     ' table.
@@ -313,12 +314,13 @@ Private Function LoadInvoiceRows(_iRiga As Short, _bl_FromButton As Boolean) As 
 
             If ApolloAPI.sx_Eof() <> 0 Then
 
+                wRiga += 1
                 Exit Do
 
             End If
 
-            ' The row only moves on after a successful skip, so wRiga ends on the last row
-            ' written.
+            ' The row moves on after every record written, so wRiga ends on the row after the
+            ' last row written.
             wRiga += 1
 
         Loop
