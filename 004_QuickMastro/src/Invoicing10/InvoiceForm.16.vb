@@ -59,6 +59,7 @@ Partial Friend Class InvoiceForm
         ' ret11 is the count of loaded records, read from index 1 up to ret11 in the loop below;
         ' index 0 is never read.
         ret11 = myXml.CopyLoadedData(CodKRif, CodKOrd, CodKBol, rkArtCli, rkCodIvaCli, rkQtaUMCli)
+        R = CodKRif
         conv = numRow.ToString("0")
         punto = conv
         With flexFatture
@@ -335,6 +336,7 @@ Partial Friend Class InvoiceForm
                         Else
                             MsgBoxOverrides.MsgBox("IMPOSSIBILE TROVARE IL CODICE NUMERO SUCCESSIVO PER QTA IVA NsOrd = " & Str(numSucc), vbCritical, mUtent)
                             sottoCod = "000"
+                            prgSucc = ""
                         End If
                         ' Column 11 takes the subclass in place of the code, and column 12 the
                         ' next number.
