@@ -112,12 +112,12 @@ Partial Friend Class InvoiceForm
                 Dim numRec As Integer
                 numRec = sx_QueryRecCount()
                 sx_GoTop()
-                ' An empty current year, or ActionMode 0, ends the scan. It leaves the whole sub
-                ' only when nothing has been collected yet.
+                ' An empty current year, or ActionMode 0, ends the scan. It leaves the year loop,
+                ' which then restores the saved year, only when nothing has been collected yet.
                 If (sx_Eof() And SessionState.AppState.ClientNote = aa) Or ActionMode = 0 Then
                     sx_CloseAll()
                     If z1 = 0 Then
-                        Exit Sub
+                        Exit For
                     End If
                 Else
 
@@ -238,6 +238,11 @@ Partial Friend Class InvoiceForm
 ER0:
         QuickMastro.MsgBoxOverrides.MsgBox(Err.Description, 0 + 16, "")
         sx_CloseAll()
+        If aa IsNot Nothing Then
+            SessionState.AppState.ClientNote = aa
+            SessionState.AppState.ArchiveKey = SessionState.AppState.ClientNote
+            FileServices.FileSetup.rll_setfile()
+        End If
     End Sub
     Private Sub OnClientNameValidated(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtCliente.Validating
 
@@ -331,7 +336,7 @@ ER0:
 
         _isCompanyActive = True
 
-        SetModCancella()
+        If Not SetModCancella() Then Exit Function
         Me.Text = " - Inserisci nuovo cliente e base n."
         Me.Text = Me.Text + ActionMode.ToString()
 
