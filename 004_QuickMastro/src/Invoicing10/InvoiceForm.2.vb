@@ -185,6 +185,7 @@ Partial Friend Class InvoiceForm
                     lookupForm = New ProductLookup.ProductLookupForm
                     lookupForm.LoadServiceRows(code, description, col2, col3, serials)
                     lookupForm.ShowDialog()
+                    lookupForm.Dispose()
                     ' Since entries have no gaps, the first empty code ends the list and the
                     ' unused rows up to 1000 are skipped.
                     For k = 0 To UBound(serials, 1)
