@@ -67,7 +67,7 @@ Namespace Invoicing10
             cmq = 0
             Dim Stato As String
             With flexFatture
-                Do
+                Do While cmq < .RowCount
                     Stato = Trim(.TextMatrix(cmq, 0))
                     If Trim(Stato) <> "" Then
                         OkMot = OkMot + 1
@@ -126,7 +126,7 @@ Namespace Invoicing10
                         End If
                     End If
                     cmq = cmq + 1
-                Loop While cmq < .RowCount - 1
+                Loop
             End With
 
             ' With no usable rows, the save stops before any archive is opened or any balance is
@@ -264,7 +264,7 @@ Namespace Invoicing10
                     ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(56436), 1)
                     Dim ww0 As Integer
 
-                    For ww0 = Riga To Riga + 15
+                    For ww0 = Riga To Riga + 14
                         If ww0 <= OkMot Then
                             RowDest = ww0 - Riga + 1
                             ' Fixed-width row layout with widths 13, 70, 16, 10, 5, 5, 1, 16, 16,
@@ -406,7 +406,7 @@ Namespace Invoicing10
             OldF = ""
             PrefDoc = ""
             For ContaRig = 0 To flexOrdini.RowCount - 1
-                CodArt = CInt(Trim(flexOrdini.TextMatrix(ContaRig, 0)))
+                CodArt = CInt(Val(Trim(flexOrdini.TextMatrix(ContaRig, 0))))
                 Art1 = Trim(flexOrdini.TextMatrix(ContaRig, 1))
                 Cod1 = flexOrdini.TextMatrix(ContaRig, 2)
 
