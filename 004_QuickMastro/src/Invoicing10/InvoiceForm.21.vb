@@ -124,9 +124,9 @@ Partial Friend Class InvoiceForm
                             ' Keep this order: Fdoc_A is transferred while the Fdoc_ACCOPPA row is
                             ' current, and Fdoc_B once the target row is current.
                             Call DatabaseAccess.LedgerDatabase.TransferRecord(Fdoc_A)
-                            ' An existing row for this VAT code and kind is reused, so running
-                            ' again overwrites rather than duplicates.
-                            If ApolloAPI.sx_Seek(COD_IVA & tipodoc) = 0 Then ApolloAPI.sx_AppendBlank()
+                            ' The first row for this VAT code and kind is reused only when it belongs to
+                            ' this document; otherwise a new row is appended.
+                            If ApolloAPI.sx_Seek(COD_IVA & tipodoc) = 0 OrElse ApolloAPI.sx_GetString("ST_COD").Trim <> Trim(codcl) OrElse ApolloAPI.sx_GetString("ST_RTIPODOC").Trim <> Trim(tipo) OrElse ApolloAPI.sx_GetString("ST_RNUMDOC").Trim <> Trim(numdoc) Then ApolloAPI.sx_AppendBlank()
                             Call DatabaseAccess.LedgerDatabase.TransferRecord(Fdoc_B)
                             ApolloAPI.sx_Replace("ST_RSIGLA", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(COD_IVA))
                             ApolloAPI.sx_Replace("ST_RDENOM", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(tipodoc))
