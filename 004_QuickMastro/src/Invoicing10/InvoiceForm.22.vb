@@ -107,7 +107,7 @@ Partial Friend Class InvoiceForm
                 '***************************************************
                 Dim numDoc As String
                 numDoc = InvoiceNumberBox.Text
-                CollectDistinctEntries(numDoc, SessionState.AppState.ClientNote, ActionMode.ToString("0"))
+                CollectDistinctEntries(ActionMode.ToString("0"), numDoc, SessionState.AppState.ClientNote)
                 Dv = SessionState.AppState.ClientNote
                 Doc = Trim(InvoiceNumberBox.Text)
                 '******************************************************************************************************************
@@ -175,10 +175,14 @@ Partial Friend Class InvoiceForm
                     FileServices.FileSetup.rll_setfile()
                     If System.IO.File.Exists(SessionState.AppState.ReportDestinationText) Then
                         kuri = Lookup.ScheduleHelper.ResolveActionCode("prodotto", ActionMode, "")
-                        ' Returning here leaves _suppressWarnings set, with the header, the rows
-                        ' and the first loop's changes already written.
+                        ' Returning here restores ClientNote, ArchiveKey and _suppressWarnings, with the
+                        ' header, the rows and the first loop's changes already written.
                         If kuri = -1 Then
                             MsgBoxOverrides.MsgBox("articolo annullato, contattare l'assistenza per una verifica approfondita del database", MsgBoxStyle.Critical, "ERRORE !!!")
+                            SessionState.AppState.ClientNote = Dv
+                            SessionState.AppState.ArchiveKey = SessionState.AppState.ClientNote
+                            FileServices.FileSetup.rll_setfile()
+                            _suppressWarnings = False
                             Exit Sub
                         End If
                         sx_Select(kuri)
@@ -190,6 +194,7 @@ Partial Friend Class InvoiceForm
                             Articolo1 = Mid(codiceLetto, 1, 5)
                             If cntlr = "-" Or cntlr = Chr(138) Then
                                 If il < Val(Dv) Or Len(Articolo1) > 5 Then
+                                    Articolo1 = sx_GetString("Codice").Trim
                                     da_modif = False
                                     codiceartmod = Doc & "/" & Dv
                                     If Articolo1 = codiceartmod Then
@@ -290,7 +295,7 @@ Partial Friend Class InvoiceForm
     End Sub
 
     Private Sub RemoveReceiptRecord(a As String)
-        ' On any error the message is shown and Resume Next continues, so sx_Close is still
+        ' On any error the message is shown and execution resumes at chiudi, so sx_Close is still
         ' reached.
         On Error GoTo errore
         Dim fiscf As String
@@ -313,11 +318,13 @@ Partial Friend Class InvoiceForm
                 Kill(fiscf)
             End If
         End If
+chiudi:
+        On Error Resume Next
         sx_Close()
         Exit Sub
 errore:
         MsgBoxOverrides.MsgBox(Err.Description, MsgBoxStyle.OkOnly, "")
-        Resume Next
+        Resume chiudi
     End Sub
 End Class
 End Namespace
