@@ -54,7 +54,7 @@ Namespace Invoicing10
             ' message.
             If ApolloAPI.sx_Seek(InvoiceNumberBox.Text) = 0 Then
                 ApolloAPI.sx_Close()
-                If _suppressWarnings = False Then
+                If bTmp = False Then
                     QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(113798) & InvoiceNumberBox.Text, MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
                     InvoiceNumberBox.Focus()
                 End If
@@ -288,7 +288,7 @@ Namespace Invoicing10
                                 nCost = Val(strImportoDescr) - 500
                                 strImportoDescr = Formatting.AmountFormatter.FormatDecimal(nCost)
 
-                                Dim strGetCapitoloFromNewMastro As String
+                                Dim strGetCapitoloFromNewMastro As String = ""
 
                                 ' The seek runs in QuaternaryCursor's area, selected again for
                                 ' each row that needs a lookup.
