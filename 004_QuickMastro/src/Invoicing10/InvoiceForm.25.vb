@@ -20,9 +20,8 @@ Partial Friend Class InvoiceForm
             Dim valE As String = UCase(Trim(flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex)))
             If Val(valE) > 400 Then
                 flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex) = ""
-            End If
             'ragionamento sul primo carattere
-            If Val(Mid(valE & Space(1), 1, 1)) = 0 Or Val(valE) = 0 Then
+            ElseIf Val(Mid(valE & Space(1), 1, 1)) = 0 Or Val(valE) = 0 Then
                 If Mid(valE & Space(1), 1, 1) = L13 Then
                     Dim key As New VatRates.VatRateForm()
                     key._selectedCode = valE
@@ -112,6 +111,7 @@ Partial Friend Class InvoiceForm
                 Oms = key.SelectedCode
                 xm10 = key.SelectedDescription
                 key.Close()
+                key.Dispose()
             End If
 
             flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex) = Oms
@@ -401,6 +401,7 @@ Partial Friend Class InvoiceForm
             key = New Invoicing2.AccountEntryForm
 
             key.ShowDialog()
+            key.Dispose()
             Exit Sub
         End If
 
