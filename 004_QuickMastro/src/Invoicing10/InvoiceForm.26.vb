@@ -68,7 +68,7 @@ Partial Class InvoiceForm
             wIvaCod = newFrm.txtCodIVA.Text.TrimEnd
             ' The entered amount is negated so the line subtracts: an entry of 10 becomes -10
             ' before formatting.
-            wStrPrice = Formatting.AmountFormatter.FormatDecimal(CDec(Val(newFrm.txtImporto.Text.TrimEnd) * -1), SessionState.AppState.PaymentTermsDays)
+            wStrPrice = Formatting.AmountFormatter.FormatDecimal(CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(newFrm.txtImporto.Text.TrimEnd)) * -1), SessionState.AppState.PaymentTermsDays)
             flexFatture.TextMatrix(nRow, 1) = wDescriz
             flexFatture.TextMatrix(nRow, 2) = "1,00"
             flexFatture.TextMatrix(nRow, 4) = wStrPrice
