@@ -421,8 +421,8 @@ CONTINUA_INSERISCI_NUOVA_FATTURA:
 					Data.BatchRunner.ProcessQuinaryBatch2("", True)
 			End Select
 
-			sx_GoTop()
 			sx_SetOrder(sx_TagArea(GetString2(30350)))
+			sx_GoTop()
 
 			sPrevNum = GetString2(90112)
 
