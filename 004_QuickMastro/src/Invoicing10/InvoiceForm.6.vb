@@ -122,11 +122,11 @@ Namespace Invoicing10
 
             'Metto in ordine e tolgo Doppioni
             For i = 1 To UBound(SelectedIds)
-                ' Duplicates are cleared by id alone, ignoring the suffix, and the first
-                ' occurrence is kept: {_, "5", "7", "5"} becomes {_, "5", "7", ""}. No sorting is
+                ' Duplicates are cleared when both id and suffix match, and the first
+                ' occurrence is kept: with equal suffixes {_, "5", "7", "5"} becomes {_, "5", "7", ""}. No sorting is
                 ' done, and blanked entries are skipped later.
                 For J = 1 To UBound(SelectedIds)
-                    If SelectedIds(i) = SelectedIds(J) And Not (i = J) Then
+                    If SelectedIds(i) = SelectedIds(J) And SelectedSuffixes(i) = SelectedSuffixes(J) And Not (i = J) Then
                         SelectedIds(J) = ""
                     End If
                 Next
@@ -230,10 +230,10 @@ Namespace Invoicing10
 
             'Metto in ordine e tolgo Doppioni
             For i = 1 To UBound(ReferenceIds)
-                ' Same rule as for SelectedIds: a repeated id is blanked after its first
-                ' occurrence, whatever its suffix.
+                ' Same rule as for SelectedIds: a repeated id with the same suffix is blanked
+                ' after its first occurrence.
                 For J = 1 To UBound(ReferenceIds)
-                    If ReferenceIds(i) = ReferenceIds(J) And Not (i = J) Then
+                    If ReferenceIds(i) = ReferenceIds(J) And ReferenceSuffixes(i) = ReferenceSuffixes(J) And Not (i = J) Then
                         ReferenceIds(J) = ""
                     End If
                 Next
