@@ -19,6 +19,7 @@ Partial Class InvoiceForm
         importDialog.FrameImport.Visible = True
         importDialog.ShowDialog()
         importDialog.Close()
+        importDialog.Dispose()
 
         d = txtCliente.Text
 
