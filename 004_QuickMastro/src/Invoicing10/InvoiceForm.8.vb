@@ -153,7 +153,7 @@ Namespace Invoicing10
                             Moltiplicatore = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(NumRiga, 13)))
                             ' This text forces a multiplier of 1 and keeps the row out of
                             ' TotQuantita.
-                            If .TextMatrix(NumRiga, 13) = StringTable.GetString2(30566) Then
+                            If Trim(.TextMatrix(NumRiga, 13)) = StringTable.GetString2(30566) Then
                                 Moltiplicatore = 1
                             End If
                             If Trim(.TextMatrix(NumRiga, 13)) <> StringTable.GetString2(30566) Then
@@ -182,7 +182,7 @@ Namespace Invoicing10
                                     StrTempFatt = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(30608)).Trim
                                     StrTempImp = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(30632)).Trim
                                 Else
-                                    QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(30654) & CodIvaFatt & StringTable.GetString2(30744), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
+                                    QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(30654) & CodIvaRiga & StringTable.GetString2(30744), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                                     StrTempListino = StringTable.GetString2(30804)
                                 End If
 
