@@ -345,6 +345,7 @@ Partial Friend Class InvoiceForm
 			OUTDB = .SelectedDescription
 			Me.ActiveControl.Text = CType(DB2, String)
 			Call .Close()
+			Call .Dispose()
 		End With
 		_suppressWarnings = False
 		Call LoadVatRecords()
