@@ -132,6 +132,7 @@ Partial Friend Class InvoiceForm
         End If
 
         frmLookup.Close()
+        frmLookup.Dispose()
 
         txtCliente.Text = Global.SessionState.AppState.CurrentCode.Trim
         ' Only the first 30 characters of the description are kept.
@@ -171,6 +172,11 @@ Partial Friend Class InvoiceForm
             Dim szCodCig As String
             Dim szCodCup As String
             Dim szDestinazione As String
+
+            _attachmentText = ""
+            _clientCodePrefix = ""
+            CustomerAttachmentName = ""
+            btnAllegatoAnagrafica.Visible = False
 
             If sx_Seek(txtCliente.Text) Then
 
