@@ -10,7 +10,12 @@ Partial Class InvoiceForm
         Dim recTot As Integer, MinusRec, PlusRec, strGoToRec As String
 
         'di seguito creo il nuovo numero, ricavato dalla visualizzazione nella maschera
-        Dim NumDaCreare As Integer = CInt(Val(InputBox("Inserisci il numero che desideri", "Creazione fattura", InvoiceNumberTextBox.Text)))
+        Dim NumDaCreareVal As Double = Val(InputBox("Inserisci il numero che desideri", "Creazione fattura", InvoiceNumberTextBox.Text))
+        If NumDaCreareVal > Integer.MaxValue - 1 Then
+            MsgBox("Il numero desiderato è troppo grande", vbCritical, "Creazione fattura")
+            Exit Sub
+        End If
+        Dim NumDaCreare As Integer = CInt(Math.Max(NumDaCreareVal, 0))
         ' Val returns 0 for empty or non-numeric text, so a cancelled InputBox also stops here.
         If NumDaCreare < 1 Then
             MsgBox("Non puoi forzare un numero inferiore a 1", vbCritical, "Creazione fattura")
