@@ -273,7 +273,7 @@ Partial Friend Class InvoiceForm
                 ' Column 1 takes over the space of the hidden columns, so the visible grid keeps
                 ' its span.
                 .ColWidth(1) = CShort(.get_ColWidth(1) + .get_ColWidth(2) + .get_ColWidth(3) _
-                                          + CShort(.ColHidden(4)) + .get_ColWidth(7) + .get_ColWidth(11))
+                                          + .get_ColWidth(4) + .get_ColWidth(7) + .get_ColWidth(11))
 
 
             End If
