@@ -177,11 +177,13 @@ Partial Friend Class InvoiceForm
                                 Dim ubicazione As String = frmAliquota._selectedDescription
                                 Dim rateazione As String = frmAliquota._selectedRate
                                 frmAliquota.Close()
-                                With Me.flexFatture
-                                    .TextMatrix(riga, 11) = lotto
-                                    .TextMatrix(riga, 12) = rateazione
-                                End With
-                                RecalculateTotals(False)
+                                If lotto <> "" Then
+                                    With Me.flexFatture
+                                        .TextMatrix(riga, 11) = lotto
+                                        .TextMatrix(riga, 12) = rateazione
+                                    End With
+                                    RecalculateTotals(False)
+                                End If
                             End If
                         Else
                             ' The value 114 is Keys.F3. It fills the row with fixed values and the
@@ -346,13 +348,13 @@ Partial Friend Class InvoiceForm
             ' fields are reset to 0.00.
             If tot_perc > 100 Then
                 QuickMastro.MsgBoxOverrides.MsgBox(My.Resources.Resource.UI_MSG_ERRORE_SEN_DISP, MsgBoxStyle.Information, My.Resources.Resource.UI_PROMPT_IMMISSIONE_ERRATA)
-                If a = 0 Then Me.txtAliqRata0.Text = Formatting.AmountFormatter.FormatDecimal(0, 2)
+                If a = 0 Then Me.txtAliqRata0.Text = Formatting.AmountFormatter.FormatDecimal(0, 2) : rata0 = 0
                 If a = 0 Then Me.txtRataScad0.Text = Formatting.AmountFormatter.FormatDecimal(0, 2)
-                If a = 1 Then Me.txtAliqRata1.Text = Formatting.AmountFormatter.FormatDecimal(0, 2)
+                If a = 1 Then Me.txtAliqRata1.Text = Formatting.AmountFormatter.FormatDecimal(0, 2) : rata1 = 0
                 If a = 1 Then Me.txtRataScad1.Text = Formatting.AmountFormatter.FormatDecimal(0, 2)
-                If a = 2 Then Me.txtAliqRata2.Text = Formatting.AmountFormatter.FormatDecimal(0, 2)
+                If a = 2 Then Me.txtAliqRata2.Text = Formatting.AmountFormatter.FormatDecimal(0, 2) : rata2 = 0
                 If a = 2 Then Me.txtRataScad2.Text = Formatting.AmountFormatter.FormatDecimal(0, 2)
-                If a = 3 Then Me.txtAliqRata3.Text = Formatting.AmountFormatter.FormatDecimal(0, 2)
+                If a = 3 Then Me.txtAliqRata3.Text = Formatting.AmountFormatter.FormatDecimal(0, 2) : rata3 = 0
                 If a = 3 Then Me.txtRataScad3.Text = Formatting.AmountFormatter.FormatDecimal(0, 2)
             End If
             Dim objetoSimulado As Decimal
