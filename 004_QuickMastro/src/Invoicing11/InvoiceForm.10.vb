@@ -211,7 +211,7 @@ Partial Friend Class InvoiceForm
                     ' When the VAT code has no numeric value, the VAT form supplies the code and
                     ' description for columns 6 and 7.
                     If Val(CodIva) = 0 Then
-                        wk = flexFatture.TextMatrix(riga, 6)
+                        wk = CodIva
                         wk = Replace(wk, Resources2.StringTable.GetString2(1308), Resources2.StringTable.GetString2(480))
 
                         Dim des_IVA As New App.VatDetails.VatRateForm
@@ -273,7 +273,7 @@ Partial Friend Class InvoiceForm
         s = Trim(InputBox(Resources2.StringTable.GetString2(216306), Resources2.StringTable.GetString2(56162), OldDataDoc))
         ' The record is written only when the input differs both from the stored value and from
         ' the shown default.
-        If s.Trim() <> SearchResult.Trim() And s <> OldDataDoc Then
+        If s <> "" And s.Trim() <> SearchResult.Trim() And s <> OldDataDoc Then
             Call Data.BatchRunner.RunTertiaryScan2(Resources2.StringTable.GetString2(70), True)
             ' The target record is 8 plus ActionKind, e.g. ActionKind 2 writes record 10.
             Apollo.ApolloAPI.sx_Go(8 + Val(ActionKind))
