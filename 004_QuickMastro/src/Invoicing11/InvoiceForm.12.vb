@@ -131,6 +131,7 @@ Partial Friend Class InvoiceForm
             End If
         End If
         Desk.Close()
+        Desk.Dispose()
 
         ' The code and description are read back from AppState whether or not the dialog was
         ' shown.
