@@ -102,7 +102,12 @@ Namespace Invoicing11
                     If (sx_Eof() And (AppState.ClientNote = laa)) Or (ActionKind = 0) Then
 
                         Call sx_CloseAll()
-                        If aaa = 0 Then Exit Sub
+                        If aaa = 0 Then
+                            AppState.ClientNote = laa
+                            AppState.ArchiveKey = AppState.ClientNote
+                            FileSetup.rll_setfile()
+                            Exit Sub
+                        End If
 
                     Else
 
@@ -237,6 +242,11 @@ gesterr:
             ' On error all work areas are closed.
             QuickMastro.MsgBoxOverrides.MsgBox(Err.Description, CType(CDbl(StringTable.GetString2(1720)), MsgBoxStyle), "")
             sx_CloseAll()
+            If laa IsNot Nothing Then
+                AppState.ClientNote = laa
+                AppState.ArchiveKey = AppState.ClientNote
+                FileSetup.rll_setfile()
+            End If
         End Sub
 
         Private Sub AdjustBalances()
