@@ -242,14 +242,14 @@ Partial Friend Class InvoiceForm
                     End If
                     flexFatture.TextMatrix(iRowSupp, 1) = cStockArticolo
                     flexFatture.TextMatrix(iRowSupp, 8) = cCodListino
-                    ' EOF is tested before the increment, so iRowSupp stays on the last written
+                    ' EOF is tested after the increment, so iRowSupp moves past the last written
                     ' row.
                     sx_Skip(1)
-                    If sx_Eof() Then Exit Do
                     iRowSupp = iRowSupp + 1
+                    If sx_Eof() Then Exit Do
                 Loop
-                ' With setting 0 or 4 the cursor goes to the last written row. Any other value
-                ' returns it to the starting row.
+                ' With setting 0 or 4 the cursor goes to the row after the last written row. Any
+                ' other value returns it to the starting row.
                 If CDbl(AppState.RecentFiles(ActionKind)) = 4 Or CDbl(AppState.RecentFiles(ActionKind)) = 0 Then
                     flexFatture.NextCurrentRow() = iRowSupp
                     flexFatture.NextCurrentCol() = 0
@@ -418,10 +418,12 @@ Partial Friend Class InvoiceForm
                 End If
                 cesSelecRow_ = cesSelecRow_ + 1
                 ' After the 1480th written row, all tables are closed and the method returns.
-                ' ApplyInvoiceAdjustments and RecalculateTotals are not run on this path.
+                ' ApplyInvoiceAdjustments and RecalculateTotals are run before returning.
                 If cesSelecRow_ >= 1480 Then
                     QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(62208) & CStr(1480) & StringTable.GetString2(91358), MsgBoxStyle.Information, StringTable.GetString2(1720))
                     sx_CloseAll()
+                    ApplyInvoiceAdjustments()
+                    RecalculateTotals(False)
                     Return
                 End If
             End If
