@@ -66,6 +66,7 @@ Partial Friend Class InvoiceForm
 						If sx_Seek(vSigla) = 0 Then
 							MsgBoxOverrides.MsgBox(StringTable.GetString2(30088) & Str(d), MsgBoxStyle.Critical, StringTable.GetString2(1720))
 							c = StringTable.GetString2(30292)
+							arrVal = ""
 						Else
 							arrVal = sx_GetString(StringTable.GetString2(30308)).Trim()
 							c = sx_GetString(StringTable.GetString2(30328)).Trim()
