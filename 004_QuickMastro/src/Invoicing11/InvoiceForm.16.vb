@@ -230,10 +230,15 @@ FtClosed:
             FileServices.FileSetup.rll_setfile()
 
             Exit Sub
-' Shows the error and closes the open cursors; the sub ends here.
+' Shows the error, closes the open cursors and puts back the starting year; the sub ends here.
 L1:
             MsgBox(Err.Description, CType(Resources2.StringTable.GetString2(1720), MsgBoxStyle), "")
             sx_CloseAll()
+            If savedNote IsNot Nothing Then
+                SessionState.AppState.ClientNote = savedNote
+                SessionState.AppState.BookListToUse = SessionState.AppState.ClientNote
+                FileServices.FileSetup.rll_setfile()
+            End If
         End Sub
 
         Private Sub CheckClientBeforeClose(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txtCliente.Validating
@@ -380,6 +385,7 @@ L1:
             oForm.pubTipoDOC = Resources2.StringTable.GetString2(50548)
             oForm.ShowDialog()
             If oForm.pubResult = 2 Then
+                oForm.Dispose()
                 ' quit
                 DialogResultCode = 27
                 _exitRequested = True
@@ -389,6 +395,7 @@ L1:
             ' The entered number is kept in DocumentType2, which SetModCancella copies into
             ' InvoiceNumberTextBox before loading.
             DocumentType2 = oForm.txtNumOp.Text
+            oForm.Dispose()
             If Not SetModCancella() Then
                 DialogResultCode = 27
                 _exitRequested = True
