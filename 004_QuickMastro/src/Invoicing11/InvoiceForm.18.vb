@@ -130,7 +130,7 @@ Partial Friend Class InvoiceForm
                 End If
             End If
             rowIndex = rowIndex + 1
-        Loop While rowIndex < flexFatture.RowCount - 1
+        Loop While rowIndex < flexFatture.RowCount
         ' If no grid row has a code, nothing is written.
         If itemCount = 0 Then
             MsgBox(StringTable.GetString2(59302), vbCritical + vbOKOnly, StringTable.GetString2(1720))
@@ -334,7 +334,7 @@ Partial Friend Class InvoiceForm
             Dim lineIndex As Integer
             Dim lineNumber As Integer
             Dim lineText As String
-            For lineIndex = firstRow To firstRow + 15 'FINO AL 15 RIGO
+            For lineIndex = firstRow To firstRow + 14 'FINO AL 15 RIGO
                 If lineIndex <= itemCount Then
                     ' Line numbers restart at 1 in every header record. Slots past itemCount are
                     ' not written.
@@ -517,7 +517,7 @@ Partial Friend Class InvoiceForm
         ordersCount = 0
         lastOrderNumber = ""
         For row = 0 To flexOrdini.RowCount - 1
-            orderType = CInt(Trim(flexOrdini.TextMatrix(row, 0)))
+            orderType = CInt(Val(Trim(flexOrdini.TextMatrix(row, 0))))
             orderNumber = Trim(flexOrdini.TextMatrix(row, 1))
             orderDate = flexOrdini.TextMatrix(row, 2)
             If orderType = StringTable.GetString2(8578) And orderNumber <> "" Then
