@@ -59,9 +59,13 @@ Partial Friend Class InvoiceForm
 					addStart = addEnd + 1
 					
 					contatore = 0
-					' Stops at the next row with a non-blank first column; contatore becomes the
-					' row just above it, the last row of the current group.
+					' Stops at the next row with a non-blank first column, at an empty row or past the
+					' last row; contatore becomes the row just above it, the last row of the current group.
 					Do  'Search down for text != ""
+						If addStart > .RowCount - 1 OrElse .TextMatrix(addStart, 1) = "" Then
+							contatore = addStart - 1
+							Exit Do
+						End If
 						temp_Renamed = .TextMatrix(addStart, 0)
 						If temp_Renamed <> vbNullString And temp_Renamed <> vbNullString Then
 							contatore = addStart - 1
@@ -148,7 +152,7 @@ Partial Friend Class InvoiceForm
 							' New rows go directly under the product row in cache order, at
 							' offsets 1, 2, 3 and so on. The "[" before the code is the marker the
 							' collection step searches for.
-							.AddItem("Righe codici [" & codice & vbTab & LottoSelezionato & vbTab & ScadenzaLottoSelezionta, addEnd + i)
+							.AddItem(vbTab & "Righe codici [" & codice & vbTab & LottoSelezionato & vbTab & ScadenzaLottoSelezionta, addEnd + i)
 							i = i + 1
 						Else
 							Exit For
