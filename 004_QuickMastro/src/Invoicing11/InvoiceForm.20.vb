@@ -164,7 +164,7 @@ Partial Friend Class InvoiceForm
                 areaHandle = Lookup.ScheduleHelper.ResolveActionCode(Resources2.StringTable.GetString2(50548), ActionKind, Resources2.StringTable.GetString2(390))
                 If areaHandle = -1 Then
                     MsgBox(Resources2.StringTable.GetString2(96376), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(2244))
-                    Exit Sub
+                    Exit For
                 End If
                 sx_Select(areaHandle)
                 sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(61350)))
@@ -178,6 +178,7 @@ Partial Friend Class InvoiceForm
                     ' so any matching reference in this area is cleared.
                     If (flagChar = Resources2.StringTable.GetString2(330)) Or (flagChar = Resources2.StringTable.GetString2(480)) Then
                         If yearIndex < Val(savedYear) Or Len(keyPrefix) > 5 Then
+                            keyPrefix = sx_GetString(Resources2.StringTable.GetString2(29592)).Trim
                             canReset = False
                             expectedKey = invoiceNumber & Resources2.StringTable.GetString2(684) & savedYear
                             If keyPrefix = expectedKey Then canReset = True
