@@ -348,6 +348,7 @@ Partial Friend Class InvoiceForm
                             If ApolloAPI.sx_Seek(articleKey) = 0 Then
                                 QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(30088) & Str(articleNumber), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                                 groupCode = StringTable.GetString2(30292)
+                                codeType = ""
                             Else
                                 codeType = ApolloAPI.sx_GetString(StringTable.GetString2(30308)).Trim
                                 groupCode = ApolloAPI.sx_GetString(StringTable.GetString2(30328)).Trim
