@@ -127,9 +127,8 @@ Partial Friend Class InvoiceForm
             '--controllo che il valore sia numerico
             If Val(loc_riferimentoalias) > 400 Then
                 flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex) = ""
-            End If
             ' Reached when the first character is not a digit or the whole value reads as zero.
-            If Val(Mid(loc_riferimentoalias & Space(1), 1, 1)) = 0 Or Val(loc_riferimentoalias) = 0 Then
+            ElseIf Val(Mid(loc_riferimentoalias & Space(1), 1, 1)) = 0 Or Val(loc_riferimentoalias) = 0 Then
                 If Mid(loc_riferimentoalias & Space(1), 1, 1) = Resources2.StringTable.GetString2(106) Then
                     '--apro la lista degli Alias 
                     Dim loc_frm As New VatRates.VatRateForm
@@ -147,6 +146,7 @@ Partial Friend Class InvoiceForm
                             loc_mydestdesc = ._selectedRate
                         End If
                         .Close()
+                        .Dispose()
                     End With
                     With flexFatture
                         .TextMatrix(e.RowIndex, 11) = loc_codice
@@ -158,8 +158,8 @@ Partial Friend Class InvoiceForm
                     flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex) = Str(Val(loc_riferimentoalias))
                 End If
             Else
-                ' The replacement is case-insensitive, and the result is stored without a range
-                ' check.
+                ' The replacement is case-insensitive, and values above 400 never reach this
+                ' branch.
                 loc_num1 = Replace(loc_riferimentoalias, Resources2.StringTable.GetString2(17202), Resources2.StringTable.GetString2(584),,, CompareMethod.Text)
                 loc_flex.TextMatrix(e.RowIndex, e.ColumnIndex) = loc_num1
             End If
@@ -199,6 +199,7 @@ Partial Friend Class InvoiceForm
                         flexFatture.TextMatrix(RiffRiga, 1) = s
                     Else
                         loc_rigawrap += 1
+                        If loc_rigawrap > loc_flex.RowCount - 1 Then Exit For
                         ' A continuation line goes only into a row whose code is empty, and that
                         ' row is marked with the wrap marker. The first row that already has a
                         ' code stops the wrap, and the remaining lines are dropped.
@@ -265,6 +266,7 @@ Partial Friend Class InvoiceForm
                     symbCur = .SelectedCode
                     loc_ricerca_descconto = .SelectedDescription
                     .Close()
+                    .Dispose()
                 End With
             End If
 
