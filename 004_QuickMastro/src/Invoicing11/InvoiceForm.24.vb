@@ -200,7 +200,7 @@ Partial Friend Class InvoiceForm
                                 Items(f).Field12 = Formatting.AmountFormatter.NormalizeDecimalText(Val(Mid$(sRecord, 161, 7)))
                                 Items(f).Field6 = Trim(Mid$(sRecord, 115, 5))
 
-                                If Mid$(sRecord, 120, 1) = "00" Then
+                                If Mid$(sRecord, 120, 1) = "0" Then
                                     Items(f).Field7 = "00"
                                 Else
                                     Items(f).Field7 = "1"
@@ -209,7 +209,7 @@ Partial Friend Class InvoiceForm
                                 Items(f).Field8 = Formatting.AmountFormatter.FormatDecimal(Val(Mid$(sRecord, 121, 16)), SessionState.AppState.PaymentTermsDays)
                                 Items(f).Field9 = Trim(Mid$(sRecord, 153, 7))
 
-                                If Mid$(sRecord, 160, 1) = "00" Then
+                                If Mid$(sRecord, 160, 1) = "0" Then
                                     Items(f).Field11 = "00"
                                 Else
                                     Items(f).Field11 = "1"
@@ -308,6 +308,7 @@ Partial Friend Class InvoiceForm
                         If Apollo.ApolloAPI.sx_Seek(sMastri) = 0 Then
                             QuickMastro.MsgBoxOverrides.MsgBox("Conto corrispondente al controllo non trovato: " & Str(dbl), MsgBoxStyle.Critical, "Attenzione")
                             asErrTextCC = "ND"
+                            sTipoDoc = ""
                         Else
                             sTipoDoc = Apollo.ApolloAPI.sx_GetString("GT").Trim
                             asErrTextCC = Apollo.ApolloAPI.sx_GetString("GF").Trim
@@ -394,6 +395,7 @@ Partial Friend Class InvoiceForm
         frmMod.LoadAccount(txtCliente.Text)
         ' The dialog is modal, and txtCliente is not reloaded after it closes.
         frmMod.ShowDialog()
+        frmMod.Dispose()
     End Sub
 
     Private Sub CustomerTextChanged(sender As Object, e As EventArgs) Handles txtCliente.Validated
