@@ -110,8 +110,8 @@ OK_QUI:
             Case 4 : BatchRunner.ProcessTertiaryArea("", True)
         End Select
 
-        sx_GoTop()
         sx_SetOrder(sx_TagArea("CODICE"))
+        sx_GoTop()
 
         Dim Codice As String
         Dim CodicePrecedente As String
