@@ -158,9 +158,9 @@ Partial Class InvoiceForm
 
     Private Sub FilterPaymentKeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cmbPagamento.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-        ' Keys are swallowed once the trimmed text reaches 43 characters, the width reserved for
-        ' the name before the appended code.
-        If Len(Trim(Me.cmbPagamento.Text)) >= 43 Then KeyAscii = 0
+        ' Keys other than Backspace are swallowed once the trimmed text reaches 43 characters, the
+        ' width reserved for the name before the appended code.
+        If Len(Trim(Me.cmbPagamento.Text)) >= 43 AndAlso KeyAscii <> 8 Then KeyAscii = 0
         eventArgs.KeyChar = Chr(KeyAscii)
         If KeyAscii = 0 Then eventArgs.Handled = True
     End Sub
