@@ -133,6 +133,7 @@ Partial Friend Class InvoiceForm
 		xUscita.FrameImport.Visible = True
 		xUscita.ShowDialog()
 		xUscita.Close()
+		xUscita.Dispose()
 		
 		ncodcli = txtCliente.Text
 		NumeroFatture = InvoiceNumberTextBox.Text
