@@ -101,6 +101,7 @@ Partial Friend Class InvoiceForm
                             flexFatture.TextMatrix(varNRigaCorrente, varNColonnaCorrente) = varCodArt
                             .TextMatrix(varNRigaCorrente, varNColonnaCorrente + 1) = varGenereMerce
                             FrmArt.Close()
+                            FrmArt.Dispose()
                             LoadRowsFromApollo()
                         End If
 
