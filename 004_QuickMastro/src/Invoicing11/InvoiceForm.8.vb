@@ -30,6 +30,7 @@ Partial Friend Class InvoiceForm
             xDesc = fCerca.SelectedDescription
             ActiveControl.Text = xString
             fCerca.Close()
+            fCerca.Dispose()
             _suppressWarnings = False
             LoadRowsFromApollo()
         End If
@@ -235,6 +236,7 @@ Partial Friend Class InvoiceForm
                 End If
             End If
             fCerca.Close()
+            fCerca.Dispose()
             ' The result is read from session state, not from the dialog, and the description is
             ' limited to 30 characters.
             txtCliente.Text = SessionState.AppState.CurrentCode.Trim
