@@ -272,7 +272,7 @@ Partial Friend Class InvoiceForm
                             ' second one, so Enter cancels.
                             Dim dayDifference As Long = DateDiff(DateInterval.Day, documentDate, lastDate)
                             If dayDifference > 0 Then
-                                Dim answer As Integer = MsgBoxOverrides.MsgBox(StringTable.GetString2(60858), vbOKCancel + vbCritical + vbQuestion + vbDefaultButton2, StringTable.GetString2(1720))
+                                Dim answer As Integer = MsgBoxOverrides.MsgBox(StringTable.GetString2(60858), vbOKCancel + vbCritical + vbDefaultButton2, StringTable.GetString2(1720))
                                 If answer = vbCancel Then
                                     result = 99
                                     Query.sx_Close()
@@ -424,7 +424,7 @@ Partial Friend Class InvoiceForm
                         Query.sx_Replace(StringTable.GetString2(100106), 1024, ByteConverter.ToDefaultBytes(txtRiferimento.Text))
 
 
-                        For itemIndex = startIndex To startIndex + 15
+                        For itemIndex = startIndex To startIndex + 14
 
                             If itemIndex <= itemCount Then
                                 lineIndex = 1 + (itemIndex - startIndex)
@@ -575,7 +575,7 @@ Partial Friend Class InvoiceForm
                         ' This is the saved number, since both branches above leave it on the
                         ' form.
                         previewForm.BaseAddress = Val(InvoiceNumberTextBox.Text).ToString(StringTable.GetString2(894))    ' numero documento
-                        previewForm.DocumentType = StringTable.GetString2(50548)
+                        previewForm.DocumentType = If(optFattura.Checked = True, StringTable.GetString2(50548), StringTable.GetString2(94856))
                         previewForm.ShowDialog()
                     End If
                 End If
