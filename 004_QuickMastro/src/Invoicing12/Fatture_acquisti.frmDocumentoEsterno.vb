@@ -68,6 +68,7 @@ Partial Friend Class InvoiceForm
                         If Dv < 0 Then
                             .set_TextMatrix(i, 3, AppState.CurrencyCode)
                             DataInizio = CDate(AppState.CurrencyCode)
+                            stDataInizio = DataInizio.Day.ToString(StringTable.GetString2(498)) & StringTable.GetString2(666) & DataInizio.Month.ToString(StringTable.GetString2(498)) & StringTable.GetString2(666) & DataInizio.Year.ToString(StringTable.GetString2(486))
                         End If
 
                         ' These variables are declared outside the loop, so they are reset for
