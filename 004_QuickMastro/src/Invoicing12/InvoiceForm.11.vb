@@ -27,6 +27,7 @@ Partial Class InvoiceForm
 Errore:
         MsgBoxOverrides.MsgBox(LINGUA_messaggio_errore_data2, MsgBoxStyle.Exclamation, LINGUA_attenzione)
         keepFocus = True
+        cancel = True
         txtDataIVA.Focus()
 Fine:
         e.Cancel = cancel
