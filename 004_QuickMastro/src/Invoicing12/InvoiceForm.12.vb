@@ -742,7 +742,7 @@ Namespace Invoicing12
             Dim protFV As String = ""
             ' The Mid statement overwrites the first three characters of the description in place.
             ' Its length does not change.
-            Mid(DeskFatt3V, 1, 3) = Mid(mskDeskOp.Text, 1, 3)
+            If DeskFatt3V <> "" Then Mid(DeskFatt3V, 1, 3) = Mid(mskDeskOp.Text, 1, 3)
             Apollo.ApolloAPI.sx_AppendBlank()
             dataDoc = Mid(DocumentDate, 1, 2) & Mid(DocumentDate, 4, 2) & Mid(DocumentDate, 7, 4)
             dataReg = Mid(RegistrationDate, 1, 2) & Mid(RegistrationDate, 4, 2) & Mid(RegistrationDate, 7, 4)
