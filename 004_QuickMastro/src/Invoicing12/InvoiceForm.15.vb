@@ -240,6 +240,7 @@ Namespace Invoicing12
                     dlg = New MessageDialog()
                     dlg.lblTesto.Text = StringTable.GetString2(498508) & AmountFormatter.NormalizeTextSafe(Parco)
                     dlg.ShowDialog()
+                    dlg.Dispose()
                     Exit Sub
                 End If
                 txtAnnoFatRif.Text = ApolloAPI.sx_GetString(StringTable.GetString2(135108))
@@ -373,6 +374,7 @@ Namespace Invoicing12
                     dlg2 = New MessageDialog()
                     dlg2.lblTesto.Text = StringTable.GetString2(498508) & AmountFormatter.NormalizeTextSafe(ParAddebito)
                     dlg2.ShowDialog()
+                    dlg2.Dispose()
                     Exit Sub
                 End If
                 ProtRaw2 = ApolloAPI.sx_GetString(StringTable.GetString2(135010))
@@ -451,6 +453,7 @@ Namespace Invoicing12
                     dlg3 = New MessageDialog()
                     dlg3.lblTesto.Text = StringTable.GetString2(498508) & AmountFormatter.NormalizeTextSafe(ParAccredito)
                     dlg3.ShowDialog()
+                    dlg3.Dispose()
                     Exit Sub
                 End If
                 ProtRaw3 = ApolloAPI.sx_GetString(StringTable.GetString2(135010))
