@@ -138,8 +138,12 @@ Fc:
                             frmCerca.ShowDialog()
                         End If
                     Else
+                        frmConto.Dispose()
+                        frmCerca.Dispose()
                         Exit Do
                     End If
+                    frmConto.Dispose()
+                    frmCerca.Dispose()
                     conto = ""
                 Loop
                 Me.Visible = True
