@@ -51,6 +51,7 @@ Namespace Invoicing12
             End If
 
             BrwClienti.Close()
+            BrwClienti.Dispose()
 
             ' Read the results only after Close, because AppState holds whatever the lookup last
             ' wrote. If the dialog is cancelled, the values set above may come back unchanged.
@@ -65,9 +66,9 @@ Namespace Invoicing12
 
             txtDeskFV.Text = Mid(vCodCli, 1, 13) & vCF
             txtDeskCliente.Text = vCF
-            ' The grid defaults are filled only when the first cell of FlexFA is empty, so
+            ' The grid defaults are filled only when the first cell of FlexFV is empty, so
             ' existing rows are kept.
-            If Trim(FlexFA.TextMatrix(0, 0)) = "" Then
+            If Trim(FlexFV.TextMatrix(0, 0)) = "" Then
                 If BatchRunner.RunTertiaryCapture("", True) Then
                     If vFG2 <> "" Then
                         If sx_Seek(vFG2) Then
@@ -130,6 +131,7 @@ Namespace Invoicing12
             End If
 
             BrwAnaArt.Close()
+            BrwAnaArt.Dispose()
 
             RifCodArticolo = AppState.CurrentCode
 
