@@ -23,6 +23,7 @@ Partial Class InvoiceForm
     Dim typeCell As String
     Dim selectedCode As String
     Dim selectedDescription As String
+    Dim enteredDuringLookup As Boolean = Me._isAnnualRef
 
     If Not (Me._isLoading Or Me._isAnnualRef) Then
       If d < 0 Then d = FlexFA.CurrentCell.RowIndex
@@ -96,6 +97,7 @@ Partial Class InvoiceForm
                     selectedDescription = rateForm.SelectedDescription
 
                     rateForm.Close()
+                    rateForm.Dispose()
 
                     If UCase(Mid(.TextMatrix(row, 3), 1, 1)) = "F" Then
                       MsgBox("Attenzione, il codice articolo inserito non può iniziare con 'F.'", MsgBoxStyle.Exclamation, "Stabilimento Prezzi")
@@ -172,7 +174,7 @@ Partial Class InvoiceForm
     FillRateGrid()
     btnTotaleDinamico.Text = "TOTALE DINAMICO" & vbCrLf & Formatting.AmountFormatter.FormatDecimal(total, 2) & " EURO"
 
-    Me._isAnnualRef = False
+    If Not enteredDuringLookup Then Me._isAnnualRef = False
     result = True
     Return result
   End Function
