@@ -86,8 +86,8 @@ Namespace Invoicing2
                     Return False
                 End If
 
-                ' The country must be exactly two characters after trimming.
-                If Not Len(Trim(txtSTATO.Text)) = 2 Then
+                ' A country that is not blank must be exactly two characters after trimming.
+                If Trim(txtSTATO.Text) <> "" And Not Len(Trim(txtSTATO.Text)) = 2 Then
                     QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(650546), MsgBoxStyle.Information, StringTable.GetString2(1720))
                     Return False
                 End If
@@ -233,6 +233,9 @@ Namespace Invoicing2
                         If Apollo.ApolloAPI.sx_Seek(xgru + xcodfiscale) <> 0 Then
                             checkOK = True
                             TheNote = "CodFisc"
+                        ElseIf TheNote = "PartitaIva" Then
+                            Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(151274)))
+                            Apollo.ApolloAPI.sx_Seek(xgru + xpreiva)
                         End If
                     End If
                     xpreiva = ""
@@ -250,7 +253,7 @@ Namespace Invoicing2
                     Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                     Apollo.ApolloAPI.sx_Close()
 
-                    If checkOK Then
+                    If checkOK And str <> sux_punti Then
                         ' A seek hit is only reported when the stored value really equals the
                         ' trimmed entry. Only Ignore lets the save go on.
                         If (Trim(txtPIVA.Text) <> "" And Trim(txtPIVA.Text) = xpreiva) Or (Trim(txtCodFiscale.Text) <> "" And Trim(txtCodFiscale.Text) = appo) Then
