@@ -48,7 +48,7 @@ e.Cancel = cancel
 End Sub
 Private Sub ParseForeignIban(ByVal sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtIBANForni.Validating
 Dim cancel As Boolean = e.Cancel
-Dim ibanCode As Object = Trim(txtIBANForni.Text)
+Dim ibanCode As Object = UCase(Trim(txtIBANForni.Text))
 If Mid(ibanCode, 1, 2) = StringTable.GetString2(8586) And Len(ibanCode) = 27 Then
 If Trim(txtForniCIN.Text) = "" Then txtForniCIN.Text = Mid(ibanCode, 5, 1)
 If Trim(txtForniABI.Text) = "" Then txtForniABI.Text = Mid(ibanCode, 6, 5)
