@@ -50,6 +50,7 @@ Partial Class AccountEntryForm
             End If
         End If
         frmPick.Close()
+        frmPick.Dispose()
 
         strTrovatoConto = AppState.CurrentCode
         If AppState.CurrentCode <> "" Then
