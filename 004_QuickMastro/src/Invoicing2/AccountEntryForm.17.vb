@@ -144,6 +144,7 @@ Partial Friend Class AccountEntryForm
             MyForm.IsRefreshing = True
 
             MyForm.ShowDialog()
+            MyForm.Dispose()
 
             e.Handled = True
 
@@ -298,6 +299,7 @@ Partial Friend Class AccountEntryForm
         End If
         newdichiarazione.LoadData(newdichiarazione.flexDicIntento)
         newdichiarazione.ShowDialog()
+        newdichiarazione.Dispose()
     End Sub
 
     Private Sub OnCapValidating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtCap.Validating
