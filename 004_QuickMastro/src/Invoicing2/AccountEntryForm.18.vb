@@ -345,15 +345,23 @@ Partial Class AccountEntryForm
             barcodeImage = New Bitmap(openFileDialog1.FileName)
             Dim barcodeReader As New ZXing.BarcodeReader
             result = barcodeReader.Decode(barcodeImage)
+            barcodeImage.Dispose()
             If result IsNot Nothing Then
                 ' The QR payload must be JSON in the ExportEnvelope shape.
-                _selectedReference = JsonConvert.DeserializeObject(Of DataHelper.ExportEnvelope)(result.ToString.Trim)
+                Try
+                    _selectedReference = JsonConvert.DeserializeObject(Of DataHelper.ExportEnvelope)(result.ToString.Trim)
+                Catch ex As JsonException
+                    labelVIES.Visible = False
+                    cmdCompilaVIES.Visible = False
+                    MsgBox("Impossibile caricare la richiesta, il contenuto del QRCODE non è valido.", vbCritical, TSO)
+                    Exit Sub
+                End Try
 
                 'CONTROLLO SE IL NUMERO VIES ESISTE O MENO E LO RIPORTO IN UNA LABEL
                 Try
 
                     ' Needs at least 11 characters after trimming. Any exception inside this Try
-                    ' is ignored, and the label and button keep their earlier state.
+                    ' hides the label and button and shows a message.
                     If _selectedReference.SubjectInfo.PIVA.Trim() <> "" AndAlso _selectedReference.SubjectInfo.PIVA.Trim.Length >= 11 Then
 
                         labelVIES.Text = _selectedReference.SubjectInfo.CompanyName.Trim.ToUpper & ", " & _selectedReference.SubjectInfo.RegisteredAddress.StreetAddress.Trim & " " & _selectedReference.SubjectInfo.RegisteredAddress.Cap
@@ -377,6 +385,14 @@ Partial Class AccountEntryForm
                     End If
 
                 Catch ex As Exception
+
+                    _isNonResident = False
+
+                    labelVIES.Visible = False
+
+                    cmdCompilaVIES.Visible = False
+
+                    MsgBox("Impossibile caricare la richiesta, i dati del QRCODE sono incompleti.", vbCritical, TSO)
 
                 End Try
 
@@ -432,11 +448,10 @@ Partial Class AccountEntryForm
         End If
 
         ' An 11-character number starting with digits gets "IT" in front. For example,
-        ' "01234567890" becomes "IT01234567890". Val("00") is 0, so a number starting with "00"
-        ' gets no prefix.
+        ' "01234567890" becomes "IT01234567890". A number starting with "00" gets the prefix too.
         If PIVADestinatario.Length = 11 Then
 
-            If Val(PIVADestinatario.Substring(0, 2)) > 0 Or PIVADestinatario.Substring(0, 2) = "IT" Then
+            If Char.IsDigit(PIVADestinatario(0)) AndAlso Char.IsDigit(PIVADestinatario(1)) Then
 
                 PIVADestinatario = "IT" & PIVADestinatario
 
