@@ -287,7 +287,9 @@ Partial Friend Class AccountEntryForm
         Apollo.ApolloAPI.sx_Close()
 
 
-        cmbBlackList.SelectedIndex = _blackListIndex
+        If cmbBlackList.Items.Count > 0 Then
+            cmbBlackList.SelectedIndex = _blackListIndex
+        End If
 
         cmbPagamento.Items.Clear()
         Data.BatchRunner.RunTertiaryBatch("", True)
@@ -323,12 +325,12 @@ Partial Friend Class AccountEntryForm
         txtAliqRata3.Text = "0"
         txtAliqRata4.Text = "0"
 
-        ' The outer loop runs the whole inner fill four times, so each due-date combo holds the
-        ' same 24-entry sequence four times over (96 items). One pass for the customer combos is
+        ' The outer loop runs the inner fill once, so each due-date combo holds the
+        ' 24-entry sequence a single time. One pass for the customer combos is
         ' "0", "0gg. ff.", "A data doc.", "A Fine mese", "30", "30gg. ff.", "A 30 gg data
         ' fattura", "A 30 gg ff.", "60", and so on up to "270". The supplier combos follow the
         ' same order but use the "gg. data fattura" suffix instead of "gg. ff.".
-        For CntGriglia = 0 To 3
+        For CntGriglia = 0 To 0
             For CntLettura = 0 To 9
                 If CntLettura = 1 Then
 
