@@ -60,6 +60,7 @@ Partial Friend Class AccountEntryForm
             ris = ObjTmp.SelectedDescription
             txtCodIVAPredf.Text = Var2
             ObjTmp.Close()
+            ObjTmp.Dispose()
         Else
             txtCodIVAPredf.Text = ""
         End If
@@ -91,6 +92,7 @@ Partial Friend Class AccountEntryForm
             If AppState.CurrentDescription = StringTable.GetString2(30560) Then ObjTmp.ShowDialog(Me)
         End If
         ObjTmp.Close()
+        ObjTmp.Dispose()
         ' The field takes AppState.CurrentCode whether or not the dialog was shown or a choice was
         ' made.
         txtCodRicopiare.Text = AppState.CurrentCode
