@@ -106,7 +106,7 @@ Partial Friend Class AccountEntryForm
 		End If
 		' Val turns an empty key into 0, so a year whose file is missing or has no match never
 		' wins.
-		If Val(ULTIMA_ELAB) > Val(PRIMA_ELAB) Then O_data = ULTIMA_ELAB Else O_data = PRIMA_ELAB
+		If Val(Mid(ULTIMA_ELAB, 4, 4)) > Val(Mid(PRIMA_ELAB, 4, 4)) Then O_data = ULTIMA_ELAB Else O_data = PRIMA_ELAB
 		sx_Select(Data.BatchRunner.TertiaryPosition)
 		sx_SetOrder(sx_TagArea("SALDI_CLI"))
 		num_ser = sx_Query(STRINGA)
@@ -121,7 +121,7 @@ Partial Friend Class AccountEntryForm
 		' Only when the current table lags behind another year's file are the counter rows between
 		' its last number and that file's last number created. Numbers that already exist are
 		' skipped by the seek.
-		If Val(MIO_TOT) >= Val(O_data) Then
+		If Val(Mid(MIO_TOT, 4, 4)) >= Val(Mid(O_data, 4, 4)) Then
 			O_data = MIO_TOT
 		Else
 			Primo = CInt(Val(Mid(MIO_TOT, 4, 4)))
