@@ -99,7 +99,7 @@ startdup:
 
             appris = sx_GetString("x").Trim
 
-            If appris = "<VUOTO> " Then
+            If appris = "<VUOTO>" Then
                 Exit Do
             End If
 
@@ -165,7 +165,7 @@ startdup:
         If SessionState.AppState.CacheMinutes = 4 Or SessionState.AppState.IsVisibleTotals And Mid(cSeqSotto, 1, 1) = "2" Then
             If Mid(cSeqSotto, 1, 1) = "4" Or Mid(cSeqSotto, 1, 1) = "2" Then
                 If chkSoggARitenuta.CheckState = CheckState.Checked Then
-                    Call sx_Replace("e", 1024, ToDefaultBytes("N"))
+                    Call sx_Replace("e", 1024, ToDefaultBytes("S"))
                 Else
                     Call sx_Replace("e", 1024, ToDefaultBytes("N"))
                 End If
@@ -372,7 +372,7 @@ startdup:
 
                     cSottoConto = cMasCo
 
-                    If cSerPC = "<VUOTO> " Then
+                    If cSerPC = "<VUOTO>" Then
                         lgProSeek = True
                         Exit While
                     End If
@@ -404,7 +404,7 @@ startdup:
                 Call sx_AppendBlank()
             Else
                 appris = sx_GetString("x").Trim
-                If appris <> "<VUOTO> " Then
+                If appris <> "<VUOTO>" Then
                     Call sx_CloseAll()
                     Call QuickMastro.MsgBoxOverrides.MsgBox("Inserimento anagrafica: problema con il codice", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "QuickMastro")
                     Exit Sub
