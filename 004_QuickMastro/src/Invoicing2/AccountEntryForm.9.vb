@@ -139,6 +139,7 @@ Partial Friend Class AccountEntryForm
 
         Dim OpenG As New AccountLookupForm()
         AppState.CurrentCode = nTmp
+        AppState.CurrentDescription = "ANULLA"
         AppState.MultiSelezione = True
         OpenG.ActionCode = ""
         If OpenG.LookupItemCode(StringTable.GetString2(1580)) = "" Then
