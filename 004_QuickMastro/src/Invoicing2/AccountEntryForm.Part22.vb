@@ -87,6 +87,7 @@ Partial Friend Class AccountEntryForm
             End If
 
         End With
+        FORM_Ricerca_cod.Dispose()
     End Sub
     Private Sub SelectAvere(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAvere_CEE_ORD.Click
         Dim description As String
@@ -104,6 +105,7 @@ Partial Friend Class AccountEntryForm
             End If
 
         End With
+        FORM_Ricerca_cod.Dispose()
     End Sub
 
     Private Sub OnFormPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles FrameAnagrafica.Paint
@@ -127,6 +129,7 @@ Partial Friend Class AccountEntryForm
                 txtCEE_DARE_ABB.Text = ._selectedName.TrimEnd
             End If
         End With
+        FORM_Ricerca_cod.Dispose()
     End Sub
     Private Sub OnFormActivated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCodFondo.TextChanged
 
@@ -148,6 +151,7 @@ Partial Friend Class AccountEntryForm
                 Me.txtCEE_DARE.Text = ._selectedName.TrimEnd
             End If
         End With
+        FORM_Ricerca_cod.Dispose()
     End Sub
     Private Sub FormatRecipientCell(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles flexDestinatari.CellEndEdit
         ' Every edited cell is uppercased. Column 1 is also padded or cut to exactly 15
