@@ -255,6 +255,7 @@ Partial Friend Class InvoiceEntryForm
                         If sx_Seek(lookupKey) = 0 Then
                             MsgBoxOverrides.MsgBox(StringTable.GetString2(30088) & Str(amount), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                             lookupValue = StringTable.GetString2(30292)
+                            lookupDescription = ""
                         Else
                             lookupDescription = sx_GetString(StringTable.GetString2(30308)).Trim
                             lookupValue = sx_GetString(StringTable.GetString2(30328)).Trim
