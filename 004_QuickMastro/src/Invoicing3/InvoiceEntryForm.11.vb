@@ -36,10 +36,9 @@ Partial Friend Class InvoiceEntryForm
 			myCampo = UCase(Trim(flexFatture.TextMatrix(c.RowIndex, c.ColumnIndex)))
 			If Val(myCampo) > 400 Then
 				flexFatture.TextMatrix(c.RowIndex, c.ColumnIndex) = ""
-			End If
 			' The Space(1) padding makes an empty cell test as " ", so Val gives 0 and this branch
 			' is taken.
-			If Val(Mid(myCampo & Space(1), 1, 1)) = 0 Or Val(myCampo) = 0 Then
+			ElseIf Val(Mid(myCampo & Space(1), 1, 1)) = 0 Or Val(myCampo) = 0 Then
 				If Mid(myCampo & Space(1), 1, 1) = Resources2.StringTable.GetString2(106) Then
 					Dim frm As New VatRates.VatRateForm
 					With frm
@@ -58,6 +57,7 @@ Partial Friend Class InvoiceEntryForm
 						End If
 
 						.Close()
+						.Dispose()
 					End With
 
 					With flexFatture
@@ -132,6 +132,7 @@ Partial Friend Class InvoiceEntryForm
 					xvalore = .SelectedCode
 					MyCausInt = .SelectedDescription
 					.Close()
+					.Dispose()
 				End With
 			End If
 			flexFatture.TextMatrix(c.RowIndex, c.ColumnIndex) = xvalore
@@ -357,6 +358,7 @@ Partial Friend Class InvoiceEntryForm
 								Next
 							End If
 							.Close()
+							.Dispose()
 						End With
 					End If
 					If c.KeyValue = 112 Then ''Eventuale IVA x categorie e tasto F1
@@ -372,6 +374,7 @@ Partial Friend Class InvoiceEntryForm
 								SottoctrimKey = CICont._selectedDescription
 								CtrimDescr = CICont._selectedRate
 								CICont.Close()
+								CICont.Dispose()
 								With flexFatture
 									.TextMatrix(RowFattura, 11) = CodICa
 									.TextMatrix(RowFattura, 12) = CtrimDescr
