@@ -135,8 +135,8 @@ Namespace Invoicing3
                     Dim mPrezzo As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(iLoop, 4).TrimEnd()))
                     Dim mTot As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(iLoop, 5).TrimEnd()))
                     Dim mImporto As Decimal = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(iLoop, 7).TrimEnd()))
-                    ' A zero rate in column 2 makes this division throw.
-                    Dim UnitPrice As Decimal = System.Decimal.Round(mImporto / mQta, 8)
+                    ' A zero rate in column 2 gives a zero value here.
+                    Dim UnitPrice As Decimal = If(mQta <> 0, System.Decimal.Round(mImporto / mQta, 8), 0D)
                     ' Column 4 plus column 7 divided by the rate, e.g. 10 + 2.2 / 22 = 10.10.
                     Dim LineAmount As Decimal = System.Decimal.Round(mPrezzo + UnitPrice, 2)
 
@@ -253,6 +253,7 @@ Namespace Invoicing3
             End If
 
 
+            f.Dispose()
             f = Nothing
 
         End Sub
