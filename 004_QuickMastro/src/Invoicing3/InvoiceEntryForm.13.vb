@@ -301,6 +301,7 @@ Partial Friend Class InvoiceEntryForm
 
                 Catch ex As Exception
                     QuickMastro.MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
+                    Return False
                 End Try
 
                 ' An archive entry is queued only in the read-only state. It is exported after the
@@ -315,7 +316,7 @@ Partial Friend Class InvoiceEntryForm
 
                 BatchRunner.RunUnorderedBatch(StringTable.GetString2(70), True)
                 sx_Go(1)
-                ' The counter is raised only after the posting attempt, so the next call gets the
+                ' The counter is raised only after a successful posting, so the next call gets the
                 ' next number.
                 Dim progNext As Integer = sx_GetInteger(StringTable.GetString2(134990))
 
@@ -329,6 +330,8 @@ Partial Friend Class InvoiceEntryForm
                     Dim objArticoli As String = FileHelper.BuildStampedName(AppState.ArchiveKey)
                     FileHelper.ExportRecords(objArticoli, Contabilizzazioni)
                 End If
+
+                Return True
 
             End If
 
