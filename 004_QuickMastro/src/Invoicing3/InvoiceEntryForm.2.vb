@@ -88,7 +88,7 @@ Partial Friend Class InvoiceEntryForm
         Dim a As Integer
         ''''''LETTURA DOCUMENTI PER LOOKUP'''''
 
-        For a = 1 To 100
+        For a = 1 To UBound(Me._lookupTable, 2)
             Me._lookupTable(1, a) = ""
             Me._lookupTable(2, a) = ""
             Me._lookupTable(3, a) = ""
@@ -96,7 +96,7 @@ Partial Friend Class InvoiceEntryForm
             Me._lookupTable(5, a) = ""
             Me._lookupTable(6, a) = ""
         Next a
-        ' The lookup table is 1-based and holds at most 100 entries. Index 0 is never used.
+        ' The lookup table is 1-based and grows past 100 entries when needed. Index 0 is never used.
         Dim i As Integer = 1
 
         Call Data.BatchRunner.ProcessSecondBatch("", True)
@@ -111,6 +111,7 @@ Partial Friend Class InvoiceEntryForm
                 Dim Data As String = Trim(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(30402)))
                 Dim Serie As String = Trim(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(30422)))
                 Dim RifContratto As String = Trim(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(88096)))
+                If i > UBound(_lookupTable, 2) Then ReDim Preserve _lookupTable(6, i)
                 _lookupTable(1, i) = Tipo
                 _lookupTable(2, i) = Data
                 _lookupTable(3, i) = Serie
@@ -140,6 +141,7 @@ Partial Friend Class InvoiceEntryForm
             .ShowDialog()
             Me.flexFatture.Focus()
             .Close()
+            .Dispose()
         End With
     End Sub
 
