@@ -141,7 +141,7 @@ Partial Friend Class InvoiceEntryForm
 				.set_ColHidden(13, True)
 				
 				'''Colonna descrizione articolo leggermente aumentata
-				.set_ColWidth(1, .get_get_ColWidth(1) + .get_get_ColWidth(2) + .get_get_ColWidth(3) + .get_ColHidden(4) + .get_get_ColWidth(7) + .get_get_ColWidth(11))
+				.set_ColWidth(1, .get_get_ColWidth(1) + .get_get_ColWidth(2) + .get_get_ColWidth(3) + .get_get_ColWidth(4) + .get_get_ColWidth(7) + .get_get_ColWidth(11))
 			End If
 			
 			' The two Boolean columns are always hidden, whatever the setting above.
@@ -295,6 +295,7 @@ Partial Friend Class InvoiceEntryForm
 			Me.ActiveControl.Text = MiaAppo
 			
 			Form.Close()
+			Form.Dispose()
 			
 			' The flag is reset before the rows are reloaded, so the next lookup can open.
 			_dataLoaded = False
