@@ -49,6 +49,7 @@ Partial Friend Class InvoiceEntryForm
             fp.ShowDialog()
             PercTasse = fp.Quantity
             fp.Close()
+            fp.Dispose()
             fp = Nothing
             ' A zero or negative entry falls back to 1, so the multiplier never zeroes or negates
             ' prices.
@@ -182,7 +183,7 @@ Partial Friend Class InvoiceEntryForm
 
                         ' Se la quantità è 0 passo alla conversione unita base
                         If (Val(campo_6)) = 0 Then
-                            QtaStampata = flexFatture.TextMatrix(riga, 6)
+                            QtaStampata = campo_6
                             QtaStampata = Replace(QtaStampata, Resources2.StringTable.GetString2(1308), Resources2.StringTable.GetString2(480))
                             Dim CFGes As New App.VatDetails.VatRateForm()
                             CFGes.SelectedCode = Trim(QtaStampata)
