@@ -176,10 +176,10 @@ Partial Friend Class InvoiceEntryForm
                     ApolloAPI.sx_Replace("con", 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(94856)))
                     ApolloAPI.sx_Replace("data_doc", 1024, ByteConverter.ToDefaultBytes(txtDataDoc.Text))
 
-                    ' Each appended record holds the header values plus the lines from j to j + 15
-                    ' that exist. Sotto numbers them from 1 within the record and gives the field
-                    ' suffix.
-                    For K = j To j + 15
+                    ' Each appended record holds the header values plus the lines from j to j + 14
+                    ' that exist, as the start moves by 15; slot 16 stays blank. Sotto numbers them
+                    ' from 1 within the record and gives the field suffix.
+                    For K = j To j + 14
                         If K <= iItem Then
                             Sotto = 1 + (K - j)
                             ' Fixed-width line of 167 characters, each field padded then cut to
@@ -188,8 +188,8 @@ Partial Friend Class InvoiceEntryForm
                             ' lines are read back.
                             cRigaBL = Mid(_invoiceRows(K).Field1 & Space(13), 1, 13) & Mid(_invoiceRows(K).Field2 & Space(70), 1, 70) & Mid(_invoiceRows(K).Field3 & Space(16), 1, 16) & Mid(_invoiceRows(K).Field4 & Space(10), 1, 10) & Mid(_invoiceRows(K).Field5 & Space(5), 1, 5) & Mid(_invoiceRows(K).Field6 & Space(5), 1, 5) & Mid(_invoiceRows(K).Field7 & Space(1), 1, 1) & Mid(_invoiceRows(K).Field8 & Space(16), 1, 16) & Mid(_invoiceRows(K).Field10 & Space(16), 1, 16) & Mid(_invoiceRows(K).Field9 & Space(7), 1, 7) & Mid(_invoiceRows(K).Field11 & Space(1), 1, 1) & Mid(_invoiceRows(K).Field12 & Space(7), 1, 7)
                             ApolloAPI.sx_Replace("da_pr_a_pr" & Sotto.ToString("00"), 1024, ByteConverter.ToDefaultBytes(cRigaBL & Space(164)))
-                            ' This suffix is not zero-padded ("1".."16"), unlike da_pr_a_pr and
-                            ' aliquota, which use "01".."16".
+                            ' This suffix is not zero-padded ("1".."15"), unlike da_pr_a_pr and
+                            ' aliquota, which use "01".."15".
                             ApolloAPI.sx_PutDouble("imp_pr_serv" & Sotto.ToString(), _rowAmounts(K))
                             ApolloAPI.sx_Replace("aliquota" & Sotto.ToString("00"), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.IntToText(LineVatCodes(K))))
                         End If
