@@ -293,10 +293,10 @@ Partial Class InvoiceEntryForm
 
                                 Apollo.ApolloAPI.sx_Skip(1)
 
-                                ' Leaving at end of file happens before the increment, so sngDoc
-                                ' stays on the last row written. Leaving on a code mismatch
-                                ' happens after the increment, so sngDoc points one row further.
+                                ' Leaving at end of file and leaving on a code mismatch both
+                                ' happen after the increment, so sngDoc points one row further.
                                 If Apollo.ApolloAPI.sx_Eof() Then
+                                    sngDoc = sngDoc + 1
                                     Exit Do
 
                                 End If
@@ -399,6 +399,7 @@ Partial Class InvoiceEntryForm
                             ' and a fixed description is used in its place.
                             QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(30088) & Str(dblDeltaPr), vbCritical, Resources2.StringTable.GetString2(1720))
                             strOpScartoDes = Resources2.StringTable.GetString2(30292)
+                            strCodScarto = ""
                         End If
 
                         ' Column 11 is replaced by the description. Unless that text starts with
