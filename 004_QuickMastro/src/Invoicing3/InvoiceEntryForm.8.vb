@@ -99,7 +99,6 @@ Partial Friend Class InvoiceEntryForm
 		SessionState.AppState.DocumentStatus = 2
 
 		Me.InvoiceNumberBox.Text = Me.InvoiceNumber
-		Me.txtDataDoc.Text = SessionState.AppState.LastRunStamp
 		optFattura.Checked = True
 
 	End Sub
