@@ -64,6 +64,7 @@ Partial Friend Class InvoiceEntryForm
         If invoiceTotal <> cashAmount + electronicAmount Then
             MsgBoxOverrides.MsgBox(GetString2(233076), vbCritical, GetString2(1720))
             result = 99
+            _dataLoaded = False
             Exit Sub
         End If
 
@@ -117,7 +118,7 @@ Partial Friend Class InvoiceEntryForm
                 End If
             End If
             gridRow += 1
-        Loop Until gridRow >= flexFatture.RowCount - 1
+        Loop Until gridRow >= flexFatture.RowCount
 
         If lineCount = 0 Then
             MsgBoxOverrides.MsgBox(GetString2(59302), vbCritical, GetString2(1720))
@@ -168,7 +169,7 @@ Partial Friend Class InvoiceEntryForm
                 Dim quantityText As String = Val(AmountFormatter.NormalizeDecimalText(TotalQuantityBox.Text)).ToString
                 sx_Replace(GetString2(94822), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(quantityText))
                 Dim slot As Integer
-                For lineIndex As Integer = firstLine To firstLine + 15
+                For lineIndex As Integer = firstLine To firstLine + 14
                     If lineIndex <= lineCount Then
                         slot = 1 + (lineIndex - firstLine)
                         ' Each line is packed into one fixed-width text of 167 characters: every
@@ -248,7 +249,7 @@ Partial Friend Class InvoiceEntryForm
             Dim lastOrder As String = ""
             Dim orderMonth As String = ""
             For rowIndex = 0 To flexOrdini.RowCount - 1
-                Dim selected As Integer = Trim(.TextMatrix(rowIndex, 0))
+                Dim selected As Integer = Val(Trim(.TextMatrix(rowIndex, 0)))
                 Dim orderCode As String = Trim(.TextMatrix(rowIndex, 1))
                 Dim orderText As String = .TextMatrix(rowIndex, 2)
                 If selected = GetString2(8578) And orderCode <> "" Then
