@@ -293,6 +293,7 @@ Partial Friend Class InvoiceForm
         Me.ActiveControl.Text = v1
 
         vatForm.Close()
+        vatForm.Dispose()
         _suppressValidation = False
 
         ' The grid reloads after the guard is released, so its events are processed again.
@@ -318,7 +319,7 @@ Partial Friend Class InvoiceForm
             Dim XRow, Posizione As Integer
             Dim TrovatoUguale As Boolean
 
-            Posizione = 0 : TrovatoUguale = False
+            Posizione = -1 : TrovatoUguale = False
             For XRow = 0 To (flexFatture.RowCount - 1)
                 ' Both sides are compared as exactly 13 characters, with the cell padded or cut to
                 ' fit. _clientTaxCode matches only if it has that same length.
@@ -333,7 +334,7 @@ Partial Friend Class InvoiceForm
                 End If
             Next
             ' A row that already holds the code is not reloaded.
-            If TrovatoUguale = False Then
+            If TrovatoUguale = False And Posizione >= 0 Then
                 LoadInvoiceLines(CShort(Posizione), False)
             End If
             ' Clearing the code makes a repeated call do nothing until a new code is set.
