@@ -97,8 +97,8 @@ Partial Friend Class InvoiceForm
 
             If Trim(SconDefault) <> "" Then
                 SessionState.AppState.SelectionDone = False
-                ' The default code must be at least three characters long.
-                SessionState.AppState.CodePrefix = SconDefault.Substring(0, 3)
+                ' The prefix is at most the first three characters of the default code.
+                SessionState.AppState.CodePrefix = Mid(SconDefault, 1, 3)
                 SessionState.AppState.ExtraFilter1 = Resources2.StringTable.GetString2(408)
                 SessionState.AppState.ExtraFilter2 = Resources2.StringTable.GetString2(408)
                 SessionState.AppState.ExtraFilter3 = Resources2.StringTable.GetString2(408)
