@@ -24,6 +24,7 @@ Namespace Invoicing4
             Dim lngRecNo As Integer
             Dim astr_CodArtTrOr As String
             Dim b As Decimal
+            Dim lbln_Limite As Boolean = False
 
             ' In modes 4 and 0 the multiplier is 1 with no prompt; other modes ask for a quantity.
             If (SessionState.AppState.RecentFiles(ModeIndex) = 4 Or SessionState.AppState.RecentFiles(ModeIndex) = 0) Then
@@ -36,6 +37,7 @@ Namespace Invoicing4
                     .ShowDialog()
                     b = .Quantity
                     .Close()
+                    .Dispose()
                 End With
                 ' A zero or negative entry falls back to 1, so quantities are never zeroed or
                 ' sign-flipped.
@@ -154,6 +156,7 @@ Namespace Invoicing4
                     While (True)
                         If alng_Riga > 1000 Then
                             QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(31210), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
+                            lbln_Limite = True
                             Exit While
                         End If
                         sx_Select(Data.BatchRunner.ScanOffsetPrimary)
@@ -183,16 +186,16 @@ Namespace Invoicing4
                         flexFatture.TextMatrix(alng_Riga, 0) = Resources2.StringTable.GetString2(30530)
                         flexFatture.TextMatrix(alng_Riga, 2) = ""
                         flexFatture.TextMatrix(alng_Riga, 3) = ""
-                        flexFatture.TextMatrix(alng_Riga, 6) = ""
+                        flexFatture.TextMatrix(alng_Riga, 6) = astr_CodIvaTrOr
                         flexFatture.TextMatrix(alng_Riga, 13) = ""
                         ' Only the first row of the nested run carries the code, quantity,
-                        ' discount and description; later rows are text-only continuations. For
+                        ' discount and description; later rows carry text and the VAT code. For
                         ' example, component quantity 2.5 with multiplier 3 gives 7.5.
                         If lngPrec = alng_Riga Then
                             flexFatture.TextMatrix(alng_Riga, 0) = atxtCodArt
                             flexFatture.TextMatrix(alng_Riga, 2) = (adbl_QtaTrOr * b)
                             flexFatture.TextMatrix(alng_Riga, 3) = astr_Sconto
-                            flexFatture.TextMatrix(alng_Riga, 6) = ""
+                            flexFatture.TextMatrix(alng_Riga, 6) = astr_CodIvaTrOr
                             flexFatture.TextMatrix(alng_Riga, 13) = astr_Descrive
                         End If
                         flexFatture.TextMatrix(alng_Riga, 4) = Resources2.StringTable.GetString2(1580)
@@ -229,6 +232,7 @@ Namespace Invoicing4
                 End If
                 sx_Select(Data.BatchRunner.ScanOffsetPrimary)
                 sx_Go(lngRecNo)
+                If lbln_Limite Then Exit While
                 ' Moving one past the restored header record continues the kit scan where it left
                 ' off.
                 sx_Skip(1)
@@ -265,6 +269,7 @@ Namespace Invoicing4
             clsSeriale.txtSeriale.Text = lstr_SerialeDefault
             clsSeriale.ShowDialog()
             Dim lstr_Seriale As String = clsSeriale.pubSeriale
+            clsSeriale.Dispose()
 
             ' The serial is stored only when it differs from the default both trimmed and as
             ' padded text.
