@@ -432,7 +432,7 @@ Namespace Invoicing4
                         ' Each record holds the lines from lRiga onward and lRiga then moves on by
                         ' 15, so the number of records is XX1 / 15 rounded up. With 40 lines,
                         ' lRiga takes 1, 16 and 31, giving three records with ROWFT 01, 02 and 03.
-                        For icx As Integer = lRiga To lRiga + 15
+                        For icx As Integer = lRiga To lRiga + 14
                             If icx <= XX1 Then
                                 Dim n1 As Integer = 1 + (icx - lRiga)
                                 ' Each line is packed as fixed-width text:
@@ -622,8 +622,9 @@ Namespace Invoicing4
                         Dim oPrinttxt As New PrintPreviewForm
                         oPrinttxt.Category = ModeIndex
                         oPrinttxt.BaseAddress = Val(_txtNumFT.Text).ToString(StringTable.GetString2(894))
-                        oPrinttxt.DocumentType = "FATT.ACCOMPAGNATORIA"
+                        oPrinttxt.DocumentType = If(optFattura.Checked, "FATT.ACCOMPAGNATORIA", "NOT.ACCOMPAGNATORIA")
                         oPrinttxt.ShowDialog()
+                        oPrinttxt.Dispose()
                     End If
                 End If
 
