@@ -255,7 +255,7 @@ Partial Friend Class InvoiceForm
     Private Sub FindPaymentCode()
         ' The first payment name equal to ContributionNote wins. The validating handler then runs
         ' as if the user had left the combo.
-        For ix = 0 To PaymentCount
+        For ix = 0 To PaymentCount - 1
             If PaymentNames(ix) = ContributionNote Then
                 txtCodPagamento.Text = PaymentCodes(ix)
                 cmbPagamento.Text = ContributionNote
