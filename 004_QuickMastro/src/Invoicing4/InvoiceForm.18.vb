@@ -158,6 +158,7 @@ Partial Friend Class InvoiceForm
     End If
 
     fg.Close()
+    fg.Dispose()
 
     r = SessionState.AppState.CurrentCode
 
