@@ -176,6 +176,11 @@ CondEof:
 ErrorHandler:
         MsgBox(Err.Description, CType(CDbl(StringTable.GetString2(1720)), MsgBoxStyle), "")
         sx_CloseAll()
+        If clx IsNot Nothing Then
+            AppState.CheckDigits = clx
+            AppState.ArchiveKey = AppState.CheckDigits
+            FileSetup.rll_setfile()
+        End If
     End Sub
 
     Private Sub ApplyBalanceUpdates()
