@@ -42,14 +42,20 @@ Partial Friend Class InvoiceForm
         sNumero = docNumber.ToString(StringTable.GetString2(894))
         sNumeroDoc = sNumero
 
-        ' ARIGA becomes the first row whose column 0 is blank. If no row is blank it stays 0.
+        ' ARIGA becomes the first row whose column 0 is blank. If no row is blank the import stops.
         With flexFatture
+            ARIGA = .RowCount
             For dIndice = 0 To .RowCount - 1
                 If Trim(.TextMatrix(dIndice, 0)) = "" Then
                     ARIGA = dIndice
                     Exit For
                 End If
             Next
+            If ARIGA >= .RowCount Then
+                MsgBoxOverrides.MsgBox("Non ? possibile avere piu' di: " & nCampiMaxVenDaLst.ToString & " righe di documento", MsgBoxStyle.Information, "ATTENZIONE")
+                sx_CloseAll()
+                Exit Sub
+            End If
 
             iMultiCambio = 1
             ' Index 0 of the loaded arrays is never read; records run from 1 to nLenIvaMerce. A
@@ -211,6 +217,7 @@ Partial Friend Class InvoiceForm
                         If sx_Seek(sScontoPadre) = 0 Then
                             MsgBoxOverrides.MsgBox("$ERRORE: sconto: " & Str(nCodice), MsgBoxStyle.Critical, "ATTENZIONE")
                             sCodiceStr = StringTable.GetString2(30292)
+                            sCodiceSenzaesima = ""
                         Else
                             sCodiceSenzaesima = sx_GetString(StringTable.GetString2(30308)).Trim
                             sCodiceStr = sx_GetString(StringTable.GetString2(30328)).Trim
