@@ -226,7 +226,7 @@ Partial Friend Class InvoiceEntryForm
                                     Else
                                         ' Rows already coded "D  " are left as they are. Any other
                                         ' code is resolved through the VAT rate form.
-                                        If Mid(Codice_ & Space(1), 1, 3) <> "D  " Then
+                                        If Mid(Codice_ & Space(3), 1, 3) <> "D  " Then
                                             Dim CodTrasp As String = griglia.TextMatrix(ctr, 5)
                                             ' A transport code starting with "NOTA" is dropped
                                             ' once the row gets a new VAT code.
@@ -289,10 +289,10 @@ Partial Friend Class InvoiceEntryForm
                                 End If
                             End If
                         Next
-                        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
-                        ApolloAPI.sx_Close()
                     End If
                 End If
+                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Close()
             End If
             ' The totals always cover rows 0 to 8, including the balancing row. Each cell is
             ' rounded to 2 decimals before it is added, so the totals match the displayed amounts.
