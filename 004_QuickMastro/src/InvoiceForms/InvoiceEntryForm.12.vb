@@ -763,7 +763,7 @@ Partial Friend Class InvoiceEntryForm
                     End With
 
                     If liAltreRitenute > 0 Then
-                        sCampoConto = AppState.SignatureText
+                        sCampoConto = Mid(AppState.SignatureText & Space(7), 1, 7)
                         sCampoImporto = Mid(Trim(AmountFormatter.FormatCheckAmountDecimal(liAltreRitenute, 9)) & Space(9), 1, 9)
                         sCampoCodice = StringTable.GetString2(46)
                     Else
