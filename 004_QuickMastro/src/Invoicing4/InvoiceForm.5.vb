@@ -185,8 +185,7 @@ Partial Friend Class InvoiceForm
 
         ' Starts from the default so an unmatched name still leaves a code.
         txtCodPagamento.Text = DefaultPaymentCode
-        ' The bound is inclusive, so both arrays need PaymentCount + 1 entries.
-        For pp = 0 To PaymentCount
+        For pp = 0 To PaymentCount - 1
             If Trim(cmbPagamento.Text) = Trim(PaymentNames(pp)) Then
                 txtCodPagamento.Text = Trim(PaymentCodes(pp))
                 Exit For
