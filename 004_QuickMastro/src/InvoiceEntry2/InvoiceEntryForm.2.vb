@@ -82,6 +82,7 @@ Partial Friend Class InvoiceEntryForm
         searchResult = vatForm.SelectedDescription
         Me.ActiveControl.Text = chosenCode
         vatForm.Close()
+        vatForm.Dispose()
         _isBusy = False
     End Sub
 
