@@ -236,6 +236,7 @@ Partial Friend Class InvoiceEntryForm
         Dim LilCod As String, LilListino As Decimal
         Dim CampiValSep As String, MultiploTratt As Decimal
         Dim R1 As String, RigaDett As String, CodArt As String
+        Dim Limite As Boolean = False
 
         If AppState.RecentFiles(DocumentKind) = 4 Or AppState.RecentFiles(DocumentKind) = 0 Then
             MultiploTratt = 1
@@ -304,6 +305,7 @@ Partial Friend Class InvoiceEntryForm
                     Do While True
                         If ReHM > 999 Then
                             QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(31210), vbCritical, StringTable.GetString2(1720))
+                            Limite = True
                             Exit Do
                         End If
 
@@ -363,6 +365,7 @@ Partial Friend Class InvoiceEntryForm
                 ' This goes back to the box line saved before the contents seek, so that the skip
                 ' moves on to the next box line and not past the contents.
                 Call sx_Go(RecTrovato1)
+                If Limite Then Exit Do
                 Call sx_Skip(1)
                 If sx_Eof() Then Exit Do
             Else
