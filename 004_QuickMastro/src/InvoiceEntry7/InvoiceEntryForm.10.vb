@@ -581,6 +581,14 @@ Partial Friend Class InvoiceEntryForm
         sx_Replace(StringTable.GetString2(134958), 1024, ByteConverter.ToDefaultBytes(CodConto & ImportoText & CodAD & DescAvere & TipoAvere))
         sx_PutDouble(StringTable.GetString2(490636), RateSetBase)
 
+        tmpConto = New classConti
+        With tmpConto
+            .sCodice = CodConto
+            .sDareAvere = CodAD
+            .dImporto = totAvereFV
+            If .sCodice.Trim() <> "" Then tColl.Add(tmpConto)
+        End With
+
         modeResult = 0
         ' The sales register counters come from RowIndex 21..24 and follow the same seed-minus-one
         ' rule as the purchase register.
@@ -830,6 +838,7 @@ Partial Friend Class InvoiceEntryForm
             If ModeFlag = StringTable.GetString2(64) Then importoScadenza = Math.Round(Val(AmountFormatter.DecodeAmountText(FlexGC.TextMatrix(1, 3))), 2)
             Dim confermaDialog As New PostingConfirmDialog()
             confermaDialog.ShowDialog()
+            confermaDialog.Dispose()
             ' ProxyPort 1 opens the editor with accounting disabled. ProxyPort 2 opens it with
             ' accounting enabled and the company code set.
             If AppState.ProxyPort = 1 Then
@@ -852,6 +861,7 @@ Partial Friend Class InvoiceEntryForm
                     End If
                     .RefreshDueDates(numeroOpFA)
                     .ShowDialog()
+                    .Dispose()
                 End With
             End If
 
@@ -876,6 +886,7 @@ Partial Friend Class InvoiceEntryForm
                     End If
                     .RefreshDueDates(numeroOpFA)
                     .ShowDialog()
+                    .Dispose()
                 End With
             End If
         End If
