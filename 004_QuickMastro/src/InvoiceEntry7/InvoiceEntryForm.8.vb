@@ -102,11 +102,13 @@ Partial Class InvoiceEntryForm
                                         frmVat.SelectedDescription = StringTable.GetString2(30560)
                                         frmVat.CurrentFilter = Trim(ContoText)
                                         frmVat.PopulateForm()
+                                        Dim vatNotFound As Boolean = (frmVat.SelectedDescription = StringTable.GetString2(30560))
+                                        frmVat.Dispose()
                                         ' If PopulateForm leaves SelectedDescription at the value
                                         ' set just above, the code is treated as not found. The
                                         ' user is told, the cell is cleared and the function
                                         ' returns False.
-                                        If frmVat.SelectedDescription = StringTable.GetString2(30560) Then
+                                        If vatNotFound Then
                                             Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                                             Call ApolloAPI.sx_Close()
                                             MsgBoxOverrides.MsgBox(StringTable.GetString2(487762) & strCodeArt & StringTable.GetString2(487788), MsgBoxStyle.Information, StringTable.GetString2(1720))
@@ -297,6 +299,7 @@ Partial Class InvoiceEntryForm
                                             RecApolloIdArt = frmVat.SelectedCode
                                             RecApolloDescrArt = frmVat.SelectedDescription
                                             frmVat.Close()
+                                            frmVat.Dispose()
 
                                             If UCase(Mid(.TextMatrix(k, 3), 1, 1)) = StringTable.GetString2(46) Then
                                                 MsgBoxOverrides.MsgBox(StringTable.GetString2(488464), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
