@@ -55,6 +55,7 @@ Partial Friend Class InvoiceForm
                                             FEsel1.ShowDialog()
 
                                         End If
+                                        FEsel1.Dispose()
 
                                         ' Rows from index 8 on are refused here, because row 8 is
                                         ' where the last linked row is placed.
@@ -102,7 +103,7 @@ Partial Friend Class InvoiceForm
 
                                         ' Row 8 being filled means linked rows already exist. The
                                         ' count includes the edited row itself, since the loop
-                                        ' starts at contaRigo.
+                                        ' covers rows 0 to 7, where linked rates are allowed.
                                         Dim riga_nuova As Integer = 0
 
 
@@ -110,7 +111,7 @@ Partial Friend Class InvoiceForm
                                         If Len(Trim(FlexFA2.TextMatrix(8, 0))) > 0 Then
                                             'piene
                                             Dim contaRighePiene As Integer = 0
-                                            For contaRighePerContarLePiene As Integer = contaRigo To 0 Step -1
+                                            For contaRighePerContarLePiene As Integer = 7 To 0 Step -1
                                                 Dim comm As String = Trim(UCase(FlexFA2.TextMatrix(contaRighePerContarLePiene, 3)))
                                                 If Mid(comm & Space(1), 1, 1) = StringTable.GetString2(342) And Val(Mid(comm & Space(2), 2, 2)) > 0 Then
                                                     contaRighePiene += 1
@@ -356,6 +357,15 @@ Partial Friend Class InvoiceForm
                 FlexFV.TextMatrix(Crg, 6) = FlexFA.TextMatrix(Crg, 6)
             End If
 
+        Next
+
+        For Crg As Integer = s To FlexFA.RowCount - 1
+            FlexFV.TextMatrix(Crg, 1) = StringTable.GetString2(480)
+            FlexFV.TextMatrix(Crg, 2) = StringTable.GetString2(31134)
+            FlexFV.TextMatrix(Crg, 3) = StringTable.GetString2(480)
+            FlexFV.TextMatrix(Crg, 4) = StringTable.GetString2(31134)
+            FlexFV.TextMatrix(Crg, 5) = StringTable.GetString2(480)
+            FlexFV.TextMatrix(Crg, 6) = FlexFA.TextMatrix(Crg, 6)
         Next
 
         ' The summary total is taxable amount plus tax over the included rows only.
