@@ -726,7 +726,7 @@ Namespace Invoicing12
             ApolloAPI.sx_Select(Data.BatchRunner.LastIndexThird)
             ' The Mid statement overwrites at most three characters in place and never lengthens
             ' DeskVettori. If DeskVettori is shorter, only its own length is replaced.
-            Mid(DeskVettori, 1, 3) = Mid(mskDeskOp.Text, 1, 3)
+            If DeskVettori <> "" Then Mid(DeskVettori, 1, 3) = Mid(mskDeskOp.Text, 1, 3)
             ApolloAPI.sx_AppendBlank()
             sDataDoc = Mid(DocumentDate, 1, 2) & Mid(DocumentDate, 4, 2) & Mid(DocumentDate, 7, 4)
             sDataReg = Mid(RegistrationDate, 1, 2) & Mid(RegistrationDate, 4, 2) & Mid(RegistrationDate, 7, 4)
