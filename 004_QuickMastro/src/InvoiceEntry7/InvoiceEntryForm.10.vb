@@ -525,7 +525,7 @@ Partial Friend Class InvoiceEntryForm
         Dim numeroOpFV As String = numOp
         ' The Mid statement overwrites at most the first 3 characters of descVendita and never
         ' lengthens it.
-        Mid(descVendita, 1, 3) = Mid(mskDeskOp.Text, 1, 3)
+        If descVendita <> "" Then Mid(descVendita, 1, 3) = Mid(mskDeskOp.Text, 1, 3)
         sx_AppendBlank()
         dataDocCompatta = Mid(DataDocumento, 1, 2) & Mid(DataDocumento, 4, 2) & Mid(DataDocumento, 7, 4)
         dataRegCompatta = Mid(DataRegistrazione, 1, 2) & Mid(DataRegistrazione, 4, 2) & Mid(DataRegistrazione, 7, 4)
