@@ -147,12 +147,16 @@ Namespace InvoiceEntry7
 						ricerca.mskConto.Text = tbF
 						ricerca.ShowDialog(Me)
 						If ricerca.ExitKey = 27 Then
+							ricerca.Dispose()
+							ricercaConto.Dispose()
 							Exit Do
 						Else
 							If ricercaConto.LoadLedger() Then
 								ricercaConto.ShowDialog()
 							End If
 						End If
+						ricerca.Dispose()
+						ricercaConto.Dispose()
 						tbF = ""
 					Loop
 					Me.Visible = True
