@@ -70,9 +70,9 @@ Partial Friend Class InvoiceEntryForm
         txtDeskFV.Text = Mid(s, 1, 13) & vCodCli
         txtDeskCliente.Text = vCodCli
 
-        ' Default payment terms are filled only while the first cell of FlexFA is blank, so an
-        ' invoice that already has rows keeps its current terms.
-        If Trim(FlexFA.TextMatrix(0, 0)) = "" Then
+        ' Default payment terms are filled only while the first cell of FlexFV is blank, so an
+        ' invoice that already has terms keeps them.
+        If Trim(FlexFV.TextMatrix(0, 0)) = "" Then
             'MODIF 10-04-2006 POSSIBILITà DI INSERIMENTO BANCA DI DEFAULT
             If BatchRunner.RunTertiaryCapture("", True) Then
                 If p <> "" Then
