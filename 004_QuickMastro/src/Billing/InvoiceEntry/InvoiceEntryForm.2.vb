@@ -262,6 +262,7 @@ w_edit:
                 End If
             End If
             Schema_select.Close()
+            Schema_select.Dispose()
             ' The code and description are read back from the shared state whether or not a client
             ' was chosen in the dialog.
             txtCliente.Text = SessionState.AppState.CurrentCode
