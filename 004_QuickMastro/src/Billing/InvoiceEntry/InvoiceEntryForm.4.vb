@@ -266,6 +266,7 @@ Namespace Billing.InvoiceEntry
                     sCodice = fCodice.SelectedCode
                     sDescrizione = fCodice.SelectedDescription
                     fCodice.Close()
+                    fCodice.Dispose()
                 End If
                 flexFatture.TextMatrix(eventArgs.RowIndex, eventArgs.ColumnIndex) = sCodice
                 fl2.TextMatrix(eventArgs.RowIndex, eventArgs.ColumnIndex + 1) = sDescrizione
