@@ -50,6 +50,7 @@ Partial Friend Class InvoiceEntryForm
             End If
         End If
         lookupForm.Close()
+        lookupForm.Dispose()
 
         accountCode = AppState.CurrentCode
 
