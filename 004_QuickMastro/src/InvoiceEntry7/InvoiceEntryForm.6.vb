@@ -282,6 +282,7 @@ Partial Friend Class InvoiceEntryForm
         ' closed.
         taxId = AppState.CurrentTaxId
         edit.Close()
+        edit.Dispose()
 
         mskConto.Text = AppState.CurrentCode
         Dim conto As String = Mid(AppState.CurrentDescription, 1, 30)
