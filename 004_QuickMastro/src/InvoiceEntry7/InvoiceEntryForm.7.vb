@@ -132,6 +132,7 @@ Partial Friend Class InvoiceEntryForm
             End If
         End If
         f1.Close()
+        f1.Dispose()
 
         vCod = AppState.CurrentCode
 
