@@ -263,6 +263,7 @@ Partial Class InvoiceEntryForm
                                                     End If
                                                 End If
                                                 frRicVarianti.Close()
+                                                frRicVarianti.Dispose()
                                                 If Not BatchRunner.RunTertiaryCapture("", True) Then IsDirty = False : Exit Function
                                                 'Ritorno variante
                                                 RecApolloCmbKey = AppState.CurrentCode
