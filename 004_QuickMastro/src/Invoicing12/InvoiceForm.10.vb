@@ -190,6 +190,7 @@ Partial Friend Class InvoiceForm
                                         End If
 
                                         FA.Close()
+                                        FA.Dispose()
                                         If Not Data.BatchRunner.RunTertiaryCapture("", True) Then
                                             Exit Function
                                         End If
@@ -227,6 +228,7 @@ Partial Friend Class InvoiceForm
                                         Dim aliquota As String = fep1.SelectedCode
                                         Dim prezzo As String = fep1.SelectedDescription
                                         fep1.Close()
+                                        fep1.Dispose()
                                         If UCase(Mid(.TextMatrix(contaRigo, 3), 1, 1)) = StringTable.GetString2(46) Then
                                             QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(488464), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                                             FlexFA2.TextMatrix(contaRigo, 3) = StringTable.GetString2(480)
