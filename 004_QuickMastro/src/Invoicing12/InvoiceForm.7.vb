@@ -304,6 +304,7 @@ Partial Friend Class InvoiceForm
         End If
         MatchCode = CurrentAccount
         obj.Close()
+        obj.Dispose()
         mskConto.Text = CurrentCode
         ' Descriptions are cut to 30 characters. mskDeskOp keeps its first 14 characters and puts
         ' the description after them.
