@@ -76,6 +76,7 @@ Partial Friend Class InvoiceForm
                             flexFatture.TextMatrix(lRow, lCol) = codAliq
                             .TextMatrix(lRow, lCol + 1) = descAliq
                             frmAliquota.Close()
+                            frmAliquota.Dispose()
                             LoadRows()
                         End If
                         If lCol = 4 Then
