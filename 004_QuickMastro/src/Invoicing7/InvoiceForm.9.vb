@@ -45,6 +45,7 @@ Partial Friend Class InvoiceForm
                 End If
             End If
             NcodAge.Close()
+            NcodAge.Dispose()
             ' Whatever code the lookup leaves in AppState is written back, trimmed, even if no
             ' customer was picked.
             txtCliente.Text = AppState.CurrentCode.Trim
