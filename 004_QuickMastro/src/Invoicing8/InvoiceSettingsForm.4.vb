@@ -216,6 +216,7 @@ Partial Friend Class InvoiceSettingsForm
 
         ' The dialog is closed only after its code and description have been read.
         o_VatRateForm.Close()
+        o_VatRateForm.Dispose()
 
     End Sub
 #End Region
@@ -340,6 +341,7 @@ esci:
             If AppState.CurrentDescription = StringTable.GetString2(30560) Then FindForm.ShowDialog(Me)
         End If
         FindForm.Close()
+        FindForm.Dispose()
         ' The code and description are read from AppState only after the form has been closed.
         AppState.CurrentDescription = Trim(AppState.CurrentDescription)
         Me.txtCodCostoArticoli.Text = AppState.CurrentCode
@@ -440,6 +442,7 @@ esci:
             If AppState.CurrentDescription = StringTable.GetString2(30560) Then FindForm.ShowDialog(Me)
         End If
         FindForm.Close()
+        FindForm.Dispose()
 
         tmpcodiCo = AppState.CurrentCode
         AppState.CurrentDescription = Trim(AppState.CurrentDescription)
