@@ -171,15 +171,15 @@ Partial Class InvoiceEntryForm
                                                 Dim totRow As Integer
 
                                                 ' When row 8 is occupied, the target row is 9 minus
-                                                ' the number of percentage-coded rows from k back to
-                                                ' row 0. For example, two such rows give row 7. If
+                                                ' the number of percentage-coded rows 0 to 7, where
+                                                ' they are allowed. For example, two such rows give row 7. If
                                                 ' more than four are found, the user is warned and
                                                 ' row 8 is used, and RecApolloCmbKey stays empty so
                                                 ' the key falls back further down.
                                                 If Len(Trim(FlexFA.TextMatrix(8, 0))) > 0 Then
                                                     totRow = 0
-                                                    'Fino riga k possibile
-                                                    For findRow = k To 0 Step -1
+                                                    'Fino riga 7 possibile
+                                                    For findRow = 7 To 0 Step -1
                                                         Dim desc2 As String = Trim(UCase(FlexFA.TextMatrix(findRow, 3)))
                                                         If (Mid(desc2 & Space(1), 1, 1) = StringTable.GetString2(342)) And Val(Mid(desc2 & Space(2), 2, 2)) > 0 Then
                                                             totRow += 1
