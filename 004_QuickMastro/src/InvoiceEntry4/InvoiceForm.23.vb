@@ -347,7 +347,7 @@ errHandler:
             RecalculateInvoiceTotals(False)
         End If
     End Sub
-    Private Sub ValidateDocumentDate(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtAliqRitAcc.Validating
+    Private Sub ValidateDocumentDate(sender As Object, e As System.ComponentModel.CancelEventArgs)
         If SkipDateValidation = True Then Exit Sub
         Dim DFatt As String
         Dim RIgaD As Integer
