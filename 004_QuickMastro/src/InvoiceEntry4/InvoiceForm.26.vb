@@ -218,7 +218,7 @@ Partial Friend Class InvoiceForm
         ' net 1000 with 40 withheld gives a base of 960. Installments of 960 pass, 1000 passes by
         ' matching net, and 990 is rejected with a gap of 30.
         If Totale_Scadenza <> 0 And Math.Round(Totale_Scadenza, 2) <> Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) Then
-            If Math.Abs(Val(ImponibilePag)) > 0.05 Then
+            If Math.Abs(Math.Round(Totale_Scadenza - ImponibilePagInizio, 2)) > 0.05D Then
                 MsgBoxOverrides.MsgBox(GetString2(91918) & ImponibilePag & GetString2(92044), vbCritical, GetString2(1720))
                 result = 99
                 SkipDateValidation = False
