@@ -329,7 +329,7 @@ Namespace InvoiceEntry4
                 ' difference from the net total exceeds 0.05. For example, instalments 100.00 +
                 ' 50.00 against a net of 150.04 give -0.04 and pass. Against 150.10 they give 0.10
                 ' and abort.
-                If nImp <> 0 And Math.Round(nImp, 2) <> Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Val(Diffc0)) > 0.05 Then
+                If nImp <> 0 And Math.Round(nImp, 2) <> Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Math.Round(nImp - nNetto, 2)) > 0.05D Then
 
                     MsgBoxOverrides.MsgBox("Attenzione...scadenze diverse dal totale fattura imp.diff." & Diffc0 & "..." & vbCrLf & "Impossibile proseguire nell'elaborazione", MsgBoxStyle.Critical, My.Application.Info.Title)
                     a = 99
