@@ -48,8 +48,8 @@ Public Class Issue41_CTests
         End Using
     End Sub
 
-    ' Duplicating (the list's way for the 54286 register) a number with no stored invoice: the copy is
-    ' refused (False), so the list shows no new invoice numbered after the table's last.
+    ' Duplicating a number with no stored invoice: the copy is refused (False), so the caller shows no
+    ' new invoice numbered after the table's last.
     <Fact>
     Public Sub DuplicatingANumberWithNoInvoiceOpensNoCopy()
         Using f As New InvoiceEntry4.InvoiceForm With {.InvoiceNumber = "8", .OperationMode = 1}
@@ -57,5 +57,48 @@ Public Class Issue41_CTests
             CoreTests.RunEntry(Sub() copied = f.Duplica(), AddressOf CoreTests.CloseForm)
             Assert.False(copied)
         End Using
+    End Sub
+
+    ' Saving (OK) the stored invoice 8 (net 100.00) with its one instalment typed by hand (percentages
+    ' off) as 99.50: under a decimal-comma culture the gap of 0.50 is refused like any gap over 0.05,
+    ' and the stored document stays as it was.
+    <Fact>
+    Public Sub InstalmentHalfAUnitOffTheNetIsRefused()
+        Dim G As Func(Of Integer, String) = Function(n) Resources2.StringTable.GetString2(n)
+        Dim row = "ART1".PadRight(13) & "Articolo uno".PadRight(70) & "100.00".PadRight(16) & Space(20) & "N" & "100.00".PadRight(16) & Space(23) & "N" & "1".PadRight(7)
+        sx_Use(AppState.ReportExtraColumnAE, "F", 0, 3)
+        sx_AppendBlank()
+        For Each v In {(G(29616), 8.ToString(G(894))), ("CODICE_CONTO", 8.ToString(G(894))), ("NOME_CONTO", "C001"), ("DESK_CONTO", "ROSSI SRL"), ("DATADOC", "15/03/2025"), (G(29806) & 1.ToString(G(498)), row)}
+            sx_Replace(v.Item1, 1024, v.Item2)
+        Next
+        sx_IndexTag(0, G(30350), G(29616))
+        sx_Commit()
+        sx_CloseAll()
+        Dim f As New InvoiceEntry4.InvoiceForm With {.InvoiceNumber = "8", .OperationMode = 1}
+        Dim net As String = Nothing
+        CoreTests.RunEntry(Sub() If f.SetModCancella() Then f.ShowDialog(),
+                           Function(w)
+                               If w Is f Then
+                                   net = f.txtNetto.Text
+                                   f.chkNoScadAliq.Checked = True
+                                   For Each box In {f.txtScade0, f.txtScade1, f.txtScade2, f.txtScade3}
+                                       box.Text = "15/03/2025"
+                                   Next
+                                   f.chkScade0.Checked = True : f.chkScade1.Checked = False : f.chkScade2.Checked = False : f.chkScade3.Checked = False
+                                   f.txtRataScad0.Text = "99.50"
+                                   f.cmdOK.PerformClick()
+                               End If
+                               Return CoreTests.CloseForm(w)
+                           End Function)
+        f.Dispose()
+        sx_Use(AppState.ReportExtraColumnAE, "F", 0, 3)
+        Dim kept As Boolean = False
+        sx_GoTop()
+        While sx_Eof() = 0
+            If sx_GetString("CODICE_CONTO").Trim = 8.ToString(G(894)) Then kept = True
+            sx_Skip(1)
+        End While
+        sx_CloseAll()
+        Assert.Equal("100.00|True", net & "|" & kept)
     End Sub
 End Class
