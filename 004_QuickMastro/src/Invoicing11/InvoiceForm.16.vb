@@ -118,7 +118,12 @@ Namespace Invoicing11
                     ' sub only while nothing has been collected yet.
                     If sx_Eof() And (SessionState.AppState.ClientNote = savedNote) Or (ActionKind = 0) Then
                         sx_CloseAll()
-                        If nFound = 0 Then Exit Sub
+                        If nFound = 0 Then
+                            SessionState.AppState.ClientNote = savedNote
+                            SessionState.AppState.BookListToUse = SessionState.AppState.ClientNote
+                            FileServices.FileSetup.rll_setfile()
+                            Exit Sub
+                        End If
                     Else
                         lastOp = ""
                         CurrentClientCode = sx_GetString(Resources2.StringTable.GetString2(29616))
