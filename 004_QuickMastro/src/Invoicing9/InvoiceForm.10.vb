@@ -213,7 +213,7 @@ Partial Friend Class InvoiceForm
                 .ColHidden(7) = True
                 .ColHidden(11) = True
                 .ColHidden(13) = True
-                .ColWidth(1) = .ColWidth(1) + .ColWidth(2) + .ColWidth(3) + .ColHidden(4) + .ColWidth(7) + .ColWidth(11)
+                .ColWidth(1) = .ColWidth(1) + .ColWidth(2) + .ColWidth(3) + .ColWidth(4) + .ColWidth(7) + .ColWidth(11)
             End If
         End With
         FlexTemp.RowCount = 0
