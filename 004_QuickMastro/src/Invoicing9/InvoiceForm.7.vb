@@ -181,6 +181,7 @@ Partial Friend Class InvoiceForm
         ' The dialog is modal, so reading starts only after the import dialog is closed.
         frmf.ShowDialog()
         frmf.Close()
+        frmf.Dispose()
 
         txCliente = txtCliente.Text
         txNumFT = InvoiceNumberBox.Text
