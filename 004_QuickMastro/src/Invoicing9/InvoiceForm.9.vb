@@ -160,6 +160,7 @@ Namespace Invoicing9
                                 ' switches at 334 and 348.
                                 .TextMatrix(Riga, Colonne + 1) = NomeConto
                                 myobj.Close()
+                                myobj.Dispose()
 
                                 LoadRowsFromFile()
                             End If
