@@ -336,6 +336,7 @@ Partial Friend Class InvoiceForm
         ActiveControl.Text = Valore
 
         ssGetColumnValue.Close()
+        ssGetColumnValue.Dispose()
         _isBusy = False
 
         LoadRowsFromFile()
