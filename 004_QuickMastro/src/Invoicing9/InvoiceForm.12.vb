@@ -111,6 +111,7 @@ Partial Friend Class InvoiceForm
                 End If
             End If
             FT.Close()
+            FT.Dispose()
             ' Read from the shared state whether or not the dialog was shown, so an unchanged
             ' lookup puts the code set above back into the box.
             txtCliente.Text = SessionState.AppState.CurrentCode.Trim
