@@ -150,6 +150,7 @@ Partial Friend Class InvoiceForm
         End If
 
         frmSearch.Close()
+        frmSearch.Dispose()
 
 
         '--------------------
