@@ -120,6 +120,7 @@ Partial Friend Class InvoiceForm
                     rate = frm._selectedRate
 
                     frm.Close()
+                    If code = "" Then Exit Sub
 
                     With flexFatture
 
@@ -509,18 +510,22 @@ Partial Friend Class InvoiceForm
 
                 If index = 0 Then
                     Me.txtAliqRata0.Text = AmountFormatter.FormatDecimal(0, 2)
+                    perc0 = 0
                     Me.txtRataScad0.Text = AmountFormatter.FormatDecimal(0, 2)
                 End If
                 If index = 1 Then
                     Me.txtAliqRata1.Text = AmountFormatter.FormatDecimal(0, 2)
+                    perc1 = 0
                     Me.txtRataScad1.Text = AmountFormatter.FormatDecimal(0, 2)
                 End If
                 If index = 2 Then
                     Me.txtAliqRata2.Text = AmountFormatter.FormatDecimal(0, 2)
+                    perc2 = 0
                     Me.txtRataScad2.Text = AmountFormatter.FormatDecimal(0, 2)
                 End If
                 If index = 3 Then
                     Me.txtAliqRata3.Text = AmountFormatter.FormatDecimal(0, 2)
+                    perc3 = 0
                     Me.txtRataScad3.Text = AmountFormatter.FormatDecimal(0, 2)
                 End If
             End If
