@@ -208,8 +208,7 @@ Partial Friend Class InvoiceForm
                     ' selection form.
                     If Val(ivaPred) = 0 Then
 
-                        ' Column 6 was blanked above, so the form starts with no code selected.
-                        codiva = flexFatture.TextMatrix(riga, 6)
+                        codiva = ivaPred
                         codiva = Replace(codiva, GetString2(1308), GetString2(480))
                         Dim zift As New VatRateForm
                         With zift
@@ -267,7 +266,7 @@ Partial Friend Class InvoiceForm
 
         DatX = Trim(InputBox(GetString2(216306), GetString2(56162), DataIniz))
         ' Writes only when the entry differs from both the current key and the offered default.
-        If DatX.Trim <> CurrentRowKey.Trim And DatX <> DataIniz Then
+        If DatX <> "" And DatX.Trim <> CurrentRowKey.Trim And DatX <> DataIniz Then
             BatchRunner.RunTertiaryScan2(GetString2(70), True)
             ' The target record is 8 plus SearchMode.
             sx_Go(8 + Val(SearchMode))
