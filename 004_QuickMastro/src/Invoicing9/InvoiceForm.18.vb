@@ -75,7 +75,12 @@ Partial Friend Class InvoiceForm
                 ' returns only if nothing has been collected yet.
                 If (Apollo.ApolloAPI.sx_Eof() And AppState.ClientNote = RicercaNrDoc) Or Me.SearchMode = 0 Then
                     Apollo.ApolloAPI.sx_CloseAll()
-                    If contarighe = 0 Then Exit Sub
+                    If contarighe = 0 Then
+                        AppState.ClientNote = RicercaNrDoc
+                        AppState.ArchiveKey = AppState.ClientNote
+                        FileSetup.rll_setfile()
+                        Exit Sub
+                    End If
                 Else
                     '
                     NrDocPrecedente = ""
@@ -157,6 +162,11 @@ Partial Friend Class InvoiceForm
 wrapErr:
         MsgBox(Err.Description, MsgBoxStyle.Critical, ksMsgTitle)
         Apollo.ApolloAPI.sx_CloseAll()
+        If RicercaNrDoc IsNot Nothing Then
+            AppState.ClientNote = RicercaNrDoc
+            AppState.ArchiveKey = AppState.ClientNote
+            FileSetup.rll_setfile()
+        End If
     End Sub
     Private Sub ApplyPaymentsToBalances()
         Dim campoAnc, campoEli, ss2, big1 As String
