@@ -223,7 +223,12 @@ L0:
 				' here, and the Sub returns early only when nothing has been found yet.
 				If (sx_Eof() And SessionState.AppState.ClientNote = savedNote) Or SearchMode = 0 Then
 					sx_CloseAll()
-					If foundCount = 0 Then Exit Sub
+					If foundCount = 0 Then
+						SessionState.AppState.ClientNote = savedNote
+						SessionState.AppState.ArchiveKey = SessionState.AppState.ClientNote
+						FileServices.FileSetup.rll_setfile()
+						Exit Sub
+					End If
 				Else
 
 					prevNumber = ""
@@ -339,6 +344,11 @@ L1:
 		' After an error the arrays keep whatever was filled before it.
 		QuickMastro.MsgBoxOverrides.MsgBox(Err.Description, Resources2.StringTable.GetString2(1720), Resources2.StringTable.GetString2(0))
 		sx_CloseAll()
+		If savedNote IsNot Nothing Then
+			SessionState.AppState.ClientNote = savedNote
+			SessionState.AppState.ArchiveKey = SessionState.AppState.ClientNote
+			FileServices.FileSetup.rll_setfile()
+		End If
     End Sub
 
 
