@@ -236,14 +236,14 @@ Partial Friend Class InvoiceForm
                             flexFatture.TextMatrix(rowup, 8) = uMis
 
                             sx_Skip(1)
+                            rowup += 1
                             If sx_Eof() <> 0 Then
                                 Exit Do
                             End If
-                            rowup += 1
                         Loop
 
-                        ' Decides where the cursor goes next: to the code column of the last
-                        ' filled row, or to column 2 of the starting row.
+                        ' Decides where the cursor goes next: to the code column of the row after
+                        ' the last filled row, or to column 2 of the starting row.
                         If AppState.RecentFiles(SearchMode) = 4 Or AppState.RecentFiles(SearchMode) = 0 Then
                             flexFatture.NextCurrentRow = rowup
                             flexFatture.NextCurrentCol = 0
