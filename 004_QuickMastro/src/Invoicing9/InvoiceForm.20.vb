@@ -158,11 +158,13 @@ Partial Friend Class InvoiceForm
                 End If
 
                 a = a + 1
-                ' The grid takes at most 1480 rows. Hitting the limit closes all areas and returns
-                ' before the codes are refreshed and the totals recalculated.
+                ' The grid takes at most 1480 rows. Hitting the limit closes all areas, refreshes the
+                ' codes, recalculates the totals and returns.
                 If a >= 1480 Then
                     MsgBoxOverrides.MsgBox(StringTable.GetString2(62208) & (1480).ToString & StringTable.GetString2(91358), vbInformation, StringTable.GetString2(1720))
                     sx_CloseAll()
+                    Call RefreshRowCodes()
+                    Call RecalculateTotals(False)
                     Exit Sub
                 End If
             End If
@@ -259,6 +261,7 @@ Partial Friend Class InvoiceForm
                         If sx_Seek(snumfat) = 0 Then
                             MsgBoxOverrides.MsgBox(StringTable.GetString2(30088) & Str(dnsconto), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                             DescxFatt = StringTable.GetString2(30292)
+                            descON1 = ""
                         Else
 
                             descON1 = sx_GetString(StringTable.GetString2(30308)).Trim
