@@ -174,6 +174,7 @@ Partial Class InvoiceForm
 
         ' A result of 2 closes the form as cancelled; any other result takes the typed number.
         If fTemp.pubResult = 2 Then
+            fTemp.Dispose()
             ExitKeyCode = 27
             IsCancelledExit = True
 
@@ -183,6 +184,7 @@ Partial Class InvoiceForm
 
         Else
             FormattedNumber = fTemp.txtNumOp.Text
+            fTemp.Dispose()
         End If
 
         If SetModCancella() = False Then
