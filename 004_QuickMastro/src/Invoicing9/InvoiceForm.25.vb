@@ -144,10 +144,10 @@ Partial Friend Class InvoiceForm
 			If File.Exists(SessionState.AppState.ReportDestinationText) Then
 				Dim qCadRef_Renamed As Short
 				qCadRef_Renamed = Lookup.ScheduleHelper.ResolveActionCode(Resources2.StringTable.GetString2(50566), SearchMode, Resources2.StringTable.GetString2(390))
-				' -1 means no work area was resolved. The user is told and the renumbering stops.
+				' -1 means no work area was resolved. The user is told and the loop stops.
 				If qCadRef_Renamed = -1 Then
 					MsgBox(Resources2.StringTable.GetString2(96376), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(2244))
-					Exit Sub
+					Exit For
 				End If
 				Apollo.ApolloAPI.sx_Select(qCadRef_Renamed)
 
@@ -163,6 +163,7 @@ Partial Friend Class InvoiceForm
 					numerordcm = Mid(xrigdcm, 1, 5)
 					If tiporigdcm = Resources2.StringTable.GetString2(330) Or tiporigdcm = Resources2.StringTable.GetString2(480) Then
 						If docIndex < Val(nDocOriginal) Or Len(numerordcm) > 5 Then
+							numerordcm = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(29592)).Trim
 							xtruovato = False
 							Dim xcerca1 As String
 							xcerca1 = trimmedNumber & Resources2.StringTable.GetString2(684) & nDocOriginal
