@@ -470,6 +470,7 @@ Partial Friend Class InvoiceForm
 
 						'conto sconosciuti
 						cValuta = GetString2(30292)
+						cCliente = ""
 					Else
 						cCliente = sx_GetString(GetString2(30308)).Trim()
 						cValuta = sx_GetString(GetString2(30328)).Trim()
