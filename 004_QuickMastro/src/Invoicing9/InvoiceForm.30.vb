@@ -287,6 +287,7 @@ A100:
                         If ApolloAPI.sx_Seek(vcode) = 0 Then
                             RalveTra.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(30088) & Str(fix501), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                             wsc25 = Resources2.StringTable.GetString2(30292)
+                            wsc24 = ""
                         Else
                             wsc24 = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(30308)).Trim
                             wsc25 = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(30328)).Trim
@@ -308,6 +309,7 @@ A100:
         Dim customerForm As New Invoicing2.AccountEntryForm()
         customerForm.LoadAccount(txtCliente.Text)
         customerForm.ShowDialog()
+        customerForm.Dispose()
     End Sub
 
     Private Sub UpdateCustomerButtonVisibility(sender As Object, e As EventArgs) Handles txtCliente.Validated
