@@ -186,8 +186,9 @@ Partial Class InvoiceForm
         Dim keyascii As Short = Asc(e.KeyChar)
 
         ' The payment description uses the first 43 characters and the code is appended from
-        ' position 44. Once the trimmed text reaches 43 characters, every key press is discarded.
-        If Len(Trim(cmbPagamento.Text)) >= 43 Then keyascii = 0
+        ' position 44. Once the trimmed text reaches 43 characters, every key press but Backspace is
+        ' discarded.
+        If Len(Trim(cmbPagamento.Text)) >= 43 AndAlso keyascii <> 8 Then keyascii = 0
         e.KeyChar = Chr(keyascii)
 
         If keyascii = 0 Then e.Handled = True
