@@ -104,10 +104,9 @@ Partial Friend Class InvoiceForm
             enteredValue = UCase(Trim(flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex)))
             If Val(enteredValue) > 400 Then
                 flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex) = ""
-            End If
             ' Padding with a space makes an empty entry read as a non-numeric first character (Val
             ' of a space is 0).
-            If Val(Mid(enteredValue & Space(1), 1, 1)) = 0 Or Val(enteredValue) = 0 Then
+            ElseIf Val(Mid(enteredValue & Space(1), 1, 1)) = 0 Or Val(enteredValue) = 0 Then
                 If Mid(enteredValue & Space(1), 1, 1) = StringTable.GetString2(106) Then
                     Dim oAdd As New VatRates.VatRateForm
                     With oAdd
@@ -125,6 +124,7 @@ Partial Friend Class InvoiceForm
                             selectedRate = ._selectedRate
                         End If
                         .Close()
+                        .Dispose()
                     End With
 
                     With flexFatture
@@ -174,6 +174,7 @@ Partial Friend Class InvoiceForm
                         flexFatture.TextMatrix(xRow, 1) = textLine
                     Else
                         ygr += 1
+                        If ygr > myflex.RowCount - 1 Then Exit For
                         Dim kgr As String = myflex.TextMatrix(ygr, 0)
                         kgr = kgr.Trim
                         If kgr = "" Then
@@ -233,6 +234,7 @@ Partial Friend Class InvoiceForm
                 vatCode = oCer.SelectedCode
                 vatDescription = oCer.SelectedDescription
                 oCer.Close()
+                oCer.Dispose()
             End If
 
             flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex) = vatCode
