@@ -305,7 +305,7 @@ Partial Friend Class InvoiceForm
                             ' than the new one. The user must then confirm. The default button is
                             ' Cancel, and Cancel aborts with 99 before anything is appended.
                             If DateDiff(DateInterval.Day, nextDate, previousDate) > 0 Then
-                                If MsgBox(StringTable.GetString2(60858), MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
+                                If MsgBox(StringTable.GetString2(60858), MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then
                                     IError = 99
                                     ApolloAPI.sx_Close()
                                     Exit Sub
@@ -454,11 +454,10 @@ Partial Friend Class InvoiceForm
 
                         'CREA I RECORD DI CORPO
                         Dim I1 As Integer
-                        ' One header record holds the lines from slot Inizio up to 15 slots
-                        ' further on, and only slots up to j are written. CountLine1 restarts at 1
-                        ' in every record, so the line field names are numbered per record, not
-                        ' per document.
-                        For I1 = Inizio To Inizio + 15
+                        ' One header record holds the 15 lines from slot Inizio on, and only slots
+                        ' up to j are written. CountLine1 restarts at 1 in every record, so the line
+                        ' field names are numbered per record, not per document.
+                        For I1 = Inizio To Inizio + 14
                             If I1 <= j Then
 
                                 Dim CountLine1 As Integer
@@ -610,7 +609,7 @@ Partial Friend Class InvoiceForm
                         Dim frisobc As New PrintPreviewForm
                         frisobc.Category = SearchMode
                         frisobc.BaseAddress = Val(InvoiceNumberBox.Text).ToString(StringTable.GetString2(894))
-                        frisobc.DocumentType = StringTable.GetString2(50566)
+                        frisobc.DocumentType = If(optFattura.Checked, StringTable.GetString2(50566), StringTable.GetString2(94856))
                         frisobc.ShowDialog()
                     End If
                 End If
