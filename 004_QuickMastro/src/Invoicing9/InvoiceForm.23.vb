@@ -352,7 +352,7 @@ Partial Friend Class InvoiceForm
                 accTQ = Val(Formatting.AmountFormatter.NormalizeDecimalText(Me.TotalQuantityBox2.Text)).ToString
                 sx_Replace(Resources2.StringTable.GetString2(94822), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(accTQ))
                 sx_PutDouble(Resources2.StringTable.GetString2(56436), Val(Me.txtChange_Val.Text))
-                For i = lData To lData + 15
+                For i = lData To lData + 14
                     If i > nN Then Exit For
                     ' r is the slot number inside the current page record and starts at 1 on every
                     ' page, while i indexes the whole document.
@@ -597,9 +597,7 @@ Partial Friend Class InvoiceForm
         appDesc = ""
 
         For i = 0 To flexOrdini.RowCount - 1
-            ' CInt raises an error on a blank or non-numeric first column, which stops the method
-            ' before the confirmation.
-            rv = CInt(Trim(flexOrdini.TextMatrix(i, 0)))
+            rv = CInt(Val(Trim(flexOrdini.TextMatrix(i, 0))))
             cam = Trim(flexOrdini.TextMatrix(i, 1))
             quantita = flexOrdini.TextMatrix(i, 2)
             ' Only rows whose first column equals the number in string 8578 and that have a
