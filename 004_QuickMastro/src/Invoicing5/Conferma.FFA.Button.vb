@@ -241,6 +241,7 @@ Namespace Invoicing5
                                                 End If
                                             End If
                                             NewForm.Close()
+                                            NewForm.Dispose()
                                             If BatchRunner.RunTertiaryCapture("", True) = False Then
                                                 IsBusy = False
                                                 Exit Function
@@ -277,6 +278,7 @@ Namespace Invoicing5
                                                 totrovato = FormTrovaCodice.SelectedDescription
 
                                                 FormTrovaCodice.Close()
+                                                FormTrovaCodice.Dispose()
                                                 If UCase(Mid(oggcampo.TextMatrix(row, 3), 1, 1)) = StringTable.GetString2(46) Then
                                                     MsgBox("Numero Fisso non ammesso su riga E." & vbCr & "Ammessa sola NN o %", MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                                                     FlexFA.TextMatrix(row, 3) = StringTable.GetString2(480)
