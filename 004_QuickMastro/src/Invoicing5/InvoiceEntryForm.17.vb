@@ -555,6 +555,7 @@ ShowParentNote:
         ' Results are read from AppState after the form is closed and go into the field pair
         ' chosen by fieldName. Any other fieldName leaves both pairs unchanged.
         lookupForm.Close()
+        lookupForm.Dispose()
 
         If fieldName = StringTable.GetString2(16796) Then   'tab 2 in acquisti
             txtCodIVAACQ.Text = AppState.CurrentCode
