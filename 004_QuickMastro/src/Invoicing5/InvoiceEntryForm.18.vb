@@ -223,6 +223,7 @@ Namespace Invoicing5
                                             End If
                                             '
                                             lookupForm.Close()
+                                            lookupForm.Dispose()
 
                                             If Not Data.BatchRunner.RunTertiaryCapture("", True) Then
                                                 isRecalculating = False
@@ -259,6 +260,7 @@ Namespace Invoicing5
                                                 selectedCode = codeForm.SelectedCode
                                                 selectedDescription = codeForm.SelectedDescription
                                                 codeForm.Close()
+                                                codeForm.Dispose()
                                                 '
                                                 If UCase(Mid(grid.TextMatrix(row, 3), 1, 1)) = "A" Then
                                                     Call MsgBoxOverrides.MsgBox("Articoli a Scorporo o Aggiunta non possono essere modificati", MsgBoxStyle.Exclamation, "Nota Bene")
