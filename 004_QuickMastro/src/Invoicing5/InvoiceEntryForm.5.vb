@@ -49,6 +49,7 @@ Partial Friend Class InvoiceEntryForm
             End If
         End If
         VScroll.Close()
+        VScroll.Dispose()
 
 
         Dim FirstLetter As String
