@@ -78,6 +78,7 @@ Partial Class InvoiceEntryForm
         zzzContoDare = AppState.CurrentFiscalCode
 
         lookupForm.Close()
+        lookupForm.Dispose()
         ' If nothing changed AppState, the field gets back the trimmed code from above.
         mskConto.Text = AppState.CurrentCode
 
@@ -151,6 +152,7 @@ Partial Class InvoiceEntryForm
             End If
         End If
         lookupForm.Close()
+        lookupForm.Dispose()
         txtCodCliente.Text = AppState.CurrentCode
         zzzRagSoc = Mid(AppState.CurrentDescription, 1, 30)
         zzzFileOrigine = AppState.CurrentReference
@@ -222,6 +224,7 @@ Partial Class InvoiceEntryForm
             End If
         End If
         lookupForm.Close()
+        lookupForm.Dispose()
         zzzConto = AppState.CurrentCode
         ' The code is written to the grid even after this notice.
         If Mid(zzzConto, 1, 1) <> StringTable.GetString2(16796) And Mid(zzzConto, 1, 1) <> StringTable.GetString2(46092) Then
