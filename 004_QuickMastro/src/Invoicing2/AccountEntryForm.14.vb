@@ -331,7 +331,7 @@ Namespace Invoicing2
                 ' here also skips the focus, agent and matching-frame settings further down.
                 If Not sx_Found() Then
                     Call sx_Close()
-                    cmbBlackList.SelectedIndex = _blackListIndex
+                    If cmbBlackList.Items.Count > 0 Then cmbBlackList.SelectedIndex = _blackListIndex
                     If Trim(txtDescriConto.Text) <> Trim("*** NUOVO SOTTOCONTO NON ANCORA DEFINITO ***") Then MsgBox("ATTENZIONE IL CONTO " & CoConto & txtDescriConto.Text, MsgBoxStyle.Exclamation, "ATTENZIONE")
                     Exit Sub
                 End If
