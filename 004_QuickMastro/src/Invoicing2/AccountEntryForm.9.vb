@@ -117,6 +117,7 @@ Partial Friend Class AccountEntryForm
             If AppState.CurrentDescription = "ANULLA" Then OpenG.ShowDialog(Me)
         End If
         OpenG.Close()
+        OpenG.Dispose()
         VarApp = AppState.CurrentCode
 
         If SubjectType = "CLIE" Then
@@ -153,6 +154,7 @@ Partial Friend Class AccountEntryForm
 
         End If
         OpenG.Close()
+        OpenG.Dispose()
         ' Any result other than "OK" clears both fund fields and keeps nothing.
         If AppState.SelectionResult <> "OK" Then
             MsgBox("Attenzione!! Scelta Non Consentita in anagrafica", vbInformation + vbOKOnly, "QuickMastro")
