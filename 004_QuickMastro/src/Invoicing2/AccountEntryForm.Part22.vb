@@ -63,6 +63,7 @@ Partial Friend Class AccountEntryForm
 
             End With
             FORM_Cerca_codice_articolo.Close()
+            FORM_Cerca_codice_articolo.Dispose()
             Me.IsLookupRunning = False
         End If
     End Sub
