@@ -237,7 +237,7 @@ Partial Friend Class InvoiceForm
                         End If
                     End If
                     K = K + 1
-                Loop While K < .RowCount - 1
+                Loop While K < .RowCount
             End With
 
             ' An invoice with no rows is rejected unless the attachment is PDF-locked or info
