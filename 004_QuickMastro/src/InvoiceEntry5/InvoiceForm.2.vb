@@ -252,18 +252,19 @@ Partial Friend Class InvoiceForm
         Dim n_civico As String = Trim(CType(_txtIndirizzo_1, TextBox).Text)
         Dim loc As String = Trim(CType(_txtIndirizzo_2, TextBox).Text)
         If VIia <> "" Then
-            Url = Url + VIia + "%2C+"
+            Url = Url + Uri.EscapeDataString(VIia) + "%2C+"
         End If
         If n_civico <> "" Then
-            Url = Url + n_civico + "%2C+"
+            Url = Url + Uri.EscapeDataString(n_civico) + "%2C+"
         End If
         If loc <> "" Then
-            Url = Url + loc + "%2C+"
+            Url = Url + Uri.EscapeDataString(loc) + "%2C+"
         End If
         vUrl = Url
         Dim x_frs As New QuickMastro.frm_ShowWebBrowser
         x_frs.SetURL(vUrl)
         x_frs.ShowDialog()
+        x_frs.Dispose()
     End Sub
 
     Private Sub OnImportOrdersClick(sender As Object, e As EventArgs) Handles cmdImportOrdini.Click
