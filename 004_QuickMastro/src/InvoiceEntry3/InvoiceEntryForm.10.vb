@@ -305,6 +305,7 @@ Partial Class InvoiceEntryForm
                                                 selDescr = vatForm.SelectedDescription
                                                 selAgri = vatForm.SelectedOrdinaryAgriRate
                                                 vatForm.Close()
+                                                vatForm.Dispose()
 
                                                 If AppState.IsSecureMode And Mid(DocumentType2 & Space(3), 1, 3) <> StringTable.GetString2(332362) Then
                                                     If Mid(selCode, 1, 3) = StringTable.GetString2(488800) Then QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(488810) & selCode & StringTable.GetString2(488892), MsgBoxStyle.Information, StringTable.GetString2(1720))
