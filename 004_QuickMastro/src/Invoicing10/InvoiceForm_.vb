@@ -114,8 +114,8 @@ Partial Friend Class InvoiceForm
 
         If Trim(szShared) <> "" Then
                 Global.SessionState.AppState.ExactMatch = False
-                ' szShared must hold at least three characters, or Substring throws.
-                Global.SessionState.AppState.FilterCode = szShared.Substring(0, 3)
+                ' The filter is at most the first three characters of szShared.
+                Global.SessionState.AppState.FilterCode = Mid(szShared, 1, 3)
                 Global.SessionState.AppState.FilterBarcode = StringTable.GetString2(408)
                 Global.SessionState.AppState.FilterShippingCode = StringTable.GetString2(408)
                 Global.SessionState.AppState.FilterCompanyName = StringTable.GetString2(408)
