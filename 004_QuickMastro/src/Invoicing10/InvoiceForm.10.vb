@@ -29,6 +29,7 @@ Partial Class InvoiceForm
         Dim rifRecNo As Integer
         Dim cod_art As String
         Dim qta As Decimal
+        Dim limite As Boolean = False
 
         ' Modes 0 and 4 use quantity 1 without asking.
         If CDbl(SessionState.AppState.RecentFiles(ActionMode)) = 4 Or CDbl(SessionState.AppState.RecentFiles(ActionMode)) = 0 Then
@@ -48,7 +49,7 @@ Partial Class InvoiceForm
 
         Do
             ' Rows above 1000 are never written. The inner loop checks the same limit, and once it
-            ' exits, this check also ends the outer scan.
+            ' exits there, the outer scan ends too, without a second message.
             If riga > 1000 Then
                 QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(31210), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                 Exit Do
@@ -115,6 +116,7 @@ Partial Class InvoiceForm
                 Do
                     If riga > 1000 Then
                         QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(31210), MsgBoxStyle.Critical, StringTable.GetString2(1720))
+                        limite = True
                         Exit Do
                     End If
                     Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
@@ -184,6 +186,7 @@ Partial Class InvoiceForm
             ' Return to the article record saved before the component seek, because skipping from
             ' where the component scan stopped would lose the outer position.
             Apollo.ApolloAPI.sx_Go(rifRecNo)
+            If limite Then Exit Do
             Apollo.ApolloAPI.sx_Skip(1)
             If Apollo.ApolloAPI.sx_Eof() <> 0 Then
                 Exit Do
