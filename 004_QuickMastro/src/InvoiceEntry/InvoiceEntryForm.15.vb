@@ -83,9 +83,7 @@ Partial Friend Class InvoiceEntryForm
                         If IsDate(testoData) Then
                             fine = CDate(testoData)
                         End If
-                        ' These strings are built before the check below, so the start passed to
-                        ' ComputeInstallmentShares is the one read from the cell, even when the check
-                        ' resets the cell.
+                        ' The start string is rebuilt below when the check resets the cell.
                         dataInizio = inizio.Day.ToString(FORMATOGIORNO) & SEPARATOREDATA & inizio.Month.ToString(FORMATOGIORNO) & SEPARATOREDATA & inizio.Year.ToString(FORMATOANNO)
                         dataFine = fine.Day.ToString(FORMATOGIORNO) & SEPARATOREDATA & fine.Month.ToString(FORMATOGIORNO) & SEPARATOREDATA & fine.Year.ToString(FORMATOANNO)
                         dataDoc = mskDataDoc.Text
@@ -97,6 +95,7 @@ Partial Friend Class InvoiceEntryForm
                         If giorni < 0 Then
                             .TextMatrix(riga, 3) = AppState.CurrencyCode
                             inizio = CDate(AppState.CurrencyCode)
+                            dataInizio = inizio.Day.ToString(FORMATOGIORNO) & SEPARATOREDATA & inizio.Month.ToString(FORMATOGIORNO) & SEPARATOREDATA & inizio.Year.ToString(FORMATOANNO)
                         End If
                         ' Cleared for every row, so each accrual row starts from zero.
                         progressivo = 0
