@@ -329,7 +329,7 @@ Partial Friend Class InvoiceEntryForm
             Dim debitAmount As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(row, 2)))
             Dim creditAmount As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(row, 3)))
             giroDebit = Math.Round(giroDebit + debitAmount, 2)
-            giroCredit = Math.Round(giroCredit + creditAmount, 3)
+            giroCredit = Math.Round(giroCredit + creditAmount, 2)
         Next row
 
         ' The transfer must balance before anything is written. The difference is shown as debit
@@ -593,7 +593,7 @@ Partial Friend Class InvoiceEntryForm
         ' The Mid statement overwrites only the first three characters in place and never
         ' lengthens the text. A payment description shorter than three characters takes fewer
         ' characters.
-        Mid(paymentDescription, 1, 3) = Mid(mskDeskOp.Text, 1, 3)
+        If paymentDescription <> "" Then Mid(paymentDescription, 1, 3) = Mid(mskDeskOp.Text, 1, 3)
 
         sx_AppendBlank()
 
