@@ -552,7 +552,7 @@ Partial Friend Class InvoiceEntryForm
         ApolloAPI.sx_Select(Data.BatchRunner.LastIndexThird)
         ' Mid as a statement overwrites the first three characters of sDeskFv in place without
         ' changing its length.
-        Mid(sDeskFv, 1, 3) = Mid(mskDeskOp.Text, 1, 3)
+        If sDeskFv <> "" Then Mid(sDeskFv, 1, 3) = Mid(mskDeskOp.Text, 1, 3)
         ApolloAPI.sx_AppendBlank()
 
         sDataReg = Mid(DocumentDate, 1, 2) & Mid(DocumentDate, 4, 2) & Mid(DocumentDate, 7, 4)
