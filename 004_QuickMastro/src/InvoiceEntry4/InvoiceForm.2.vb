@@ -360,8 +360,8 @@ Partial Class InvoiceForm
     Private Sub OnPaymentKeyPress(pSender As Object, e As KeyPressEventArgs) Handles cmbPagamento.KeyPress
         Dim xKey As Short = Asc(e.KeyChar)
         ' The trimmed length is counted, so spaces at either end don't count. Once it reaches 43,
-        ' every key, control characters included, becomes Chr(0) and is marked handled.
-        If Len(Trim(cmbPagamento.Text)) >= 43 Then xKey = 0
+        ' every key but Backspace becomes Chr(0) and is marked handled.
+        If Len(Trim(cmbPagamento.Text)) >= 43 AndAlso xKey <> 8 Then xKey = 0
         e.KeyChar = Chr(xKey)
         If xKey = 0 Then e.Handled = True
     End Sub
