@@ -185,8 +185,8 @@ VAI:
                 Call BatchRunner.ProcessQuinaryBatch2("", True)
         End Select
 
-        Apollo.ApolloAPI.sx_GoTop()
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
+        Apollo.ApolloAPI.sx_GoTop()
 
         OldArc = StringTable.GetString2(90112)
 
