@@ -82,6 +82,7 @@ Partial Class InvoiceForm
             End If
         End If
         lookupForm.Close()
+        lookupForm.Dispose()
         txtCliente.Text = SessionState.AppState.CurrentCode.Trim
         ' Mid is 1-based, so this keeps characters 1 to 30. Shorter descriptions pass through
         ' unchanged.
