@@ -281,7 +281,7 @@ Namespace Invoicing5
                 ' All rows of the transfer grid are summed: column 2 is debit, column 3 is credit.
                 For iCont = 0 To FlexGC.RowCount - 1
                     Dim ImpToDare As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(iCont, 2))) : Dim ImpToAvere As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.TextMatrix(iCont, 3)))
-                    ImpSommaV = Math.Round(ImpSommaV + ImpToDare, 2) : ImpSommaC = Math.Round(ImpSommaC + ImpToAvere, 3)
+                    ImpSommaV = Math.Round(ImpSommaV + ImpToDare, 2) : ImpSommaC = Math.Round(ImpSommaC + ImpToAvere, 2)
                 Next
                 '
                 If ImpSommaV <> ImpSommaC Then
@@ -534,7 +534,7 @@ Namespace Invoicing5
                     ' The Mid statement overwrites the first three characters of DeskFV and never
                     ' changes its length. A shorter DeskFV takes only as many characters as it
                     ' has.
-                    Mid(DeskFV, 1, 3) = Mid(mskDeskOp.Text, 1, 3)
+                    If DeskFV <> "" Then Mid(DeskFV, 1, 3) = Mid(mskDeskOp.Text, 1, 3)
                     ' Sales entry under key 2, built the same way as the purchase entry but from
                     ' the sales grid and the client account.
                     ApolloAPI.sx_AppendBlank()
