@@ -244,6 +244,7 @@ Partial Friend Class AccountEntryForm
 			browser.SetURL(url)
 			browser.pubIsVerificaCF = taxCode
 			browser.ShowDialog()
+			browser.Dispose()
 		End If
 	End Sub
 
@@ -266,6 +267,7 @@ Partial Friend Class AccountEntryForm
 			browser.SetURL(url)
 			browser.pubIsVerificaPIVA = vatNumber
 			browser.ShowDialog()
+			browser.Dispose()
 		End If
 	End Sub
 
@@ -300,6 +302,7 @@ Partial Friend Class AccountEntryForm
 		browser = New QuickMastro.frm_ShowWebBrowser()
 		browser.SetURL(url)
 		browser.ShowDialog()
+		browser.Dispose()
 	End Sub
 
 	Private Sub OnPrintClick2(sender As Object, e As EventArgs) Handles cmdPrint.Click
