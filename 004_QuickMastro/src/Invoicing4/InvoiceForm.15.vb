@@ -226,7 +226,7 @@ Namespace Invoicing4
                 ' The check runs only when at least one checked instalment has an amount. It
                 ' rejects a mismatch with the net total larger than 0.05. With a net of 100.00,
                 ' instalments of 50 + 50.04 pass and 50 + 50.10 are rejected.
-                If lCapital <> 0 And Convert.ToDouble(Math.Round(lCapital, 2)) <> Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Val(llX)) > 0.05 Then
+                If lCapital <> 0 And Convert.ToDouble(Math.Round(lCapital, 2)) <> Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Math.Round(lCapital - lcTotNP, 2)) > 0.05D Then
                     MsgBoxOverrides.MsgBox(StringTable.GetString2(91918) + llX + StringTable.GetString2(92044), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                     a = 99
                     Exit Sub
