@@ -404,7 +404,7 @@ Berr:  'ROUTINE LOCALE di errore...
         RecalculateTotals(False)
     End Sub
 
-    Private Sub ValidateDocumentDate(eventSender As System.Object, eventArgs As System.ComponentModel.CancelEventArgs) Handles txtAliqRitAcc.Validating
+    Private Sub ValidateDocumentDate(eventSender As System.Object, eventArgs As System.ComponentModel.CancelEventArgs)
         If _suppressValidation Then Exit Sub
         Dim ux As Integer
         Dim cd As String = CType(txtDataDoc, TextBox).Text
