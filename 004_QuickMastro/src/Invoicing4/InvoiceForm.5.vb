@@ -171,9 +171,9 @@ Partial Friend Class InvoiceForm
 
     Private Sub OnPaymentKeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles cmbPagamento.KeyPress
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
-        ' Input stops at 43 characters because the payment code is appended after position 43 (see
-        ' the invalid-code branch below).
-        If Len(Trim(cmbPagamento.Text)) >= 43 Then KeyAscii = 0
+        ' Input other than Backspace stops at 43 characters because the payment code is appended
+        ' after position 43 (see the invalid-code branch below).
+        If Len(Trim(cmbPagamento.Text)) >= 43 AndAlso KeyAscii <> 8 Then KeyAscii = 0
         e.KeyChar = Chr(KeyAscii)
         If KeyAscii = 0 Then e.Handled = True
     End Sub
