@@ -89,8 +89,8 @@ Partial Class InvoiceForm
             Case 3 : Data.BatchRunner.ProcessQuaternaryBatch("", True)
             Case 4 : Data.BatchRunner.RunScanSequence("", True)
         End Select
-        sx_GoTop()
         sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30350)))
+        sx_GoTop()
         Dim ftCorrente As String = ""
         Dim newft As String, id As String = Resources2.StringTable.GetString2(90112)
         Do While sx_Eof() = False
