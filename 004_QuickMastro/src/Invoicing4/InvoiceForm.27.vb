@@ -525,6 +525,7 @@ Partial Friend Class InvoiceForm
                         If Sx_Seek(SottoCodice) = 0 Then
                             QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(30088) & Str(lp_importo_def), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                             lp_descr = Resources2.StringTable.GetString2(30292)
+                            lk_desc = ""
                         Else
                             lk_desc = Sx_GetString(Resources2.StringTable.GetString2(30308)).Trim                 'TXCliRic
                             lp_descr = Sx_GetString(Resources2.StringTable.GetString2(30328)).Trim               'Descriz
