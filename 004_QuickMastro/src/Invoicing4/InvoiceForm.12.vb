@@ -116,6 +116,7 @@ Partial Friend Class InvoiceForm
             End If
 
             xDeskConto.Close()
+            xDeskConto.Dispose()
 
             txtCliente.Text = SessionState.AppState.CurrentCode.Trim
             DeskContoDesc = Mid(SessionState.AppState.CurrentDescription, 1, 30)
