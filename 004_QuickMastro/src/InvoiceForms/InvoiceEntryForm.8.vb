@@ -213,6 +213,7 @@ Partial Friend Class InvoiceEntryForm
                                             End If
                                         End If
                                         Maschera1.Close()
+                                        Maschera1.Dispose()
 
                                         If Not BatchRunner.RunTertiaryCapture("", True) Then
                                             IsAttachmentChanged = False
