@@ -53,6 +53,7 @@ Partial Friend Class InvoiceEntryForm
                     If DateDiff(DateInterval.Day, CDate(AppState.CurrencyCode), datascad) < 0 Then
                         FlexRatei.TextMatrix(riga, 3) = AppState.CurrencyCode
                         datascad = CDate(AppState.CurrencyCode)
+                        s1 = datascad.Day.ToString & "/" & datascad.Month.ToString & "/" & datascad.Year.ToString
                     End If
                     Dim Imponibile As Decimal = IVA
                     Dim scadenza As Decimal = 0
