@@ -46,9 +46,9 @@ Partial Friend Class InvoiceForm
         pagina = 0
         _numeroRighe = 0
         With flexFatture
-            ' Do...Loop While runs at least once, so row 0 is read even in an empty grid. It stops
-            ' before the last grid row (RowCount - 1). Rows with a blank column 0 are skipped, so
-            ' pagina counts only filled lines and is their 1-based index.
+            ' Do...Loop While runs at least once, so row 0 is read even in an empty grid. It reads
+            ' up to the last grid row. Rows with a blank column 0 are skipped, so pagina counts
+            ' only filled lines and is their 1-based index.
             Do
                 Dim _xLetta As String = Trim(.TextMatrix(_numeroRighe, 0))
                 If Trim(_xLetta) <> "" Then
@@ -94,7 +94,7 @@ Partial Friend Class InvoiceForm
                     End If
                 End If
                 _numeroRighe += 1
-            Loop While _numeroRighe < .RowCount - 1
+            Loop While _numeroRighe < .RowCount
 
         End With
 
