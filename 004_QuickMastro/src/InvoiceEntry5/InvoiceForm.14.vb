@@ -49,7 +49,7 @@ Namespace InvoiceEntry5
                 row = 0
                 With flexFatture
                     ' This is a post-test loop, so row 0 is read even when the grid has one row or
-                    ' none. It stops at RowCount - 2, so the grid's last row is never copied.
+                    ' none. It stops at the grid's last row, RowCount - 1.
                     Do
                         code = Trim(.TextMatrix(row, 0))
                         If Trim(code) <> "" Then
@@ -94,7 +94,7 @@ Namespace InvoiceEntry5
                             End If
                         End If
                         row = row + 1
-                    Loop While row < .RowCount - 1
+                    Loop While row < .RowCount
                 End With
                 ' If no row has a code, the user is warned and no table is touched.
                 If rowCount = 0 Then
