@@ -120,7 +120,7 @@ Partial Friend Class InvoiceEntryForm
 						_invoiceRows(validRowCount).Field9 = .TextMatrix(rowIndex, 8)
 					End If
 					rowIndex = rowIndex + 1
-				Loop While rowIndex < .RowCount - 1
+				Loop While rowIndex < .RowCount
 			End With
 
 			If validRowCount = 0 Then
