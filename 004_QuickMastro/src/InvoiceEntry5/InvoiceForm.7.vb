@@ -43,6 +43,7 @@ Partial Friend Class InvoiceForm
       contoTemp = Mid(SessionState.AppState.CurrentDescription, 1, 30)
       conto2Temp = SessionState.AppState.CurrentReference
       frmSearch.Close()
+      frmSearch.Dispose()
 
       driftStr = Space(100)
       conto3Temp = Mid(driftStr, 1, 13) & contoTemp
