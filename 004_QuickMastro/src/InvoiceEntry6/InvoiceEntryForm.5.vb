@@ -425,6 +425,7 @@ SkipLookup:
             description = Mid(AppState.CurrentDescription, 1, 50)
             reference = AppState.CurrentReference
             lookupForm.Close()
+            lookupForm.Dispose()
             txtDeskFornitore.Text = description
             _isBusy = False
         End Sub
