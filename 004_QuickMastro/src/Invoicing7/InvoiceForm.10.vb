@@ -186,7 +186,7 @@ Namespace Invoicing7
                     TotFatturaImmaginario = CDec(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text)))
 
                     Differenza = Math.Round(ControlloImp - TotFatturaImmaginario, 2).ToString(Resources2.StringTable.GetString2(1490))
-                    If ControlloImp <> 0 And Math.Round(ControlloImp, 2) <> Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Val(Differenza)) > 0.05 Then
+                    If ControlloImp <> 0 And Math.Round(ControlloImp, 2) <> Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Math.Round(ControlloImp - TotFatturaImmaginario, 2)) > 0.05 Then
                         Call MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(91918) & Differenza & Resources2.StringTable.GetString2(92044), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                         Esito = 99
                         Return
