@@ -138,7 +138,7 @@ Partial Friend Class InvoiceForm
         differenceText = Math.Round(expectedTotal - netAmount, 2).ToString
         ' The check only applies when an expected total is set. Differences up to 0.05 are
         ' tolerated, so small rounding remainders still pass.
-        If expectedTotal <> 0 And Not Math.Round(expectedTotal, 2) = Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Val(differenceText)) > 0.05 Then 'per gestire eventuali resti
+        If expectedTotal <> 0 And Not Math.Round(expectedTotal, 2) = Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Math.Round(expectedTotal - netAmount, 2)) > 0.05 Then 'per gestire eventuali resti
             RalveTra.MsgBoxOverrides.MsgBox(StringTable.GetString2(91918) & differenceText & StringTable.GetString2(92044), vbCritical, StringTable.GetString2(1720))
             result = 99
             _isBusy = False
@@ -207,9 +207,9 @@ Partial Friend Class InvoiceForm
                 sx_Replace(StringTable.GetString2(94822), 1024, ByteConverter.ToDefaultBytes(quantityValue))
                 sx_PutDouble(StringTable.GetString2(56436), Val(txtChange_Val.Text))
 
-                ' A record holds at most sixteen rows. The loop stops early once the last
+                ' A record holds at most fifteen rows. The loop stops early once the last
                 ' collected row is written.
-                For lineIndex = blockStart To blockStart + 15
+                For lineIndex = blockStart To blockStart + 14
                     If lineIndex > rowCount Then Exit For
 
                     ' Row slots are numbered from 1 within each record. For example, the first row
