@@ -261,10 +261,10 @@ Namespace Invoicing7
                             Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(100086), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtConsegnaPrevista.Text))
                             Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(100106), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtRiferimento.Text))
 
-                            ' The window starts at PrimaRiga and covers 16 slots. NumRiga numbers
+                            ' The window starts at PrimaRiga and covers 15 slots. NumRiga numbers
                             ' the slots from 1 inside each page record, so the per-line field
                             ' names repeat on every page.
-                            For K = PrimaRiga To PrimaRiga + 15
+                            For K = PrimaRiga To PrimaRiga + 14
                                 If Not K > nRowsNEW Then
                                     NumRiga = 1 + (K - PrimaRiga)
                                     ' The widths and order here set the stored row layout:
