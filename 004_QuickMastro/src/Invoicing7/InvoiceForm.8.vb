@@ -238,7 +238,7 @@ Partial Class InvoiceForm
 				.ColHidden(7) = True
 				.ColHidden(11) = True
 				.ColHidden(13) = True 'iva
-				.ColWidth(1) = .get_ColWidth(1) + .get_ColWidth(2) + .get_ColWidth(3) + CShort(.ColHidden(4)) + .get_ColWidth(7) + .get_ColWidth(11)
+				.ColWidth(1) = .get_ColWidth(1) + .get_ColWidth(2) + .get_ColWidth(3) + .get_ColWidth(4) + .get_ColWidth(7) + .get_ColWidth(11)
 			End If
 			
 		End With
