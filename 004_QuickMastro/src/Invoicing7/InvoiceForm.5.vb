@@ -272,6 +272,7 @@ Partial Friend Class InvoiceForm
         FRP.FrameImport.Visible = True
         FRP.ShowDialog()
         FRP.Close()
+        FRP.Dispose()
         strFornitore = txtCliente.Text
         strFattura = InvoiceNumberTextBox.Text
         Data.BatchRunner.OpenTable(Resources2.StringTable.GetString2(70), True)
