@@ -122,7 +122,7 @@ Partial Friend Class InvoiceForm
 							Area = ScheduleHelper.ResolveActionCode(StringTable.GetString2(50548), BranchId, StringTable.GetString2(390))
 							If Area = -1 Then
 								QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(96376), MsgBoxStyle.Critical, StringTable.GetString2(2244))
-								Exit Sub
+								Exit For
 							End If
 							Apollo.ApolloAPI.sx_Select(Area)
 							Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(61350)))
