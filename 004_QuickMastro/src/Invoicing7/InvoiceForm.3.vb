@@ -98,8 +98,8 @@ Friend Partial Class InvoiceForm
     Private Function FindNextFreeNumber() As String
         FindNextFreeNumber = ""
         Data.BatchRunner.RunTertiaryBatch2("", True)
-        Apollo.ApolloAPI.sx_GoTop()
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
+        Apollo.ApolloAPI.sx_GoTop()
         Dim Attuale As String
         Dim Precedente As String
         Dim Libero As String = ""
