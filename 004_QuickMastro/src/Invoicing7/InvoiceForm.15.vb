@@ -336,6 +336,7 @@ Namespace Invoicing7
                                 ' A missing article leaves "NonEsistente" in column 11, after a
                                 ' message showing the number without the 500 offset.
                                 costo_old = "NonEsistente"
+                                ric_art_cod_art = ""
                             Else
                                 ' On a hit, column 11 is replaced by the article code and column
                                 ' 12 by the cmx field, so column 11 no longer holds a price for
