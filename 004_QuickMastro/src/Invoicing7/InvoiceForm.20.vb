@@ -249,6 +249,7 @@ Partial Friend Class InvoiceForm
                             If Apollo.ApolloAPI.sx_Seek(vSearchKey) = 0 Then
                                 MsgBoxOverrides.MsgBox(StringTable.GetString2(30088) & Str$(Impo), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                                 vWorkFat = StringTable.GetString2(30292)
+                                vDataReg = ""
                             Else
                                 vDataReg = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(30308)).Trim() 'data registrazione
                                 vWorkFat = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(30328)).Trim()
