@@ -369,7 +369,7 @@ Namespace Invoicing5
                     Dim debitAmount As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.get_TextMatrix(gridRow, 2)))
                     Dim creditAmount As Decimal = Val(AmountFormatter.NormalizeDecimalText(FlexGC.get_TextMatrix(gridRow, 3)))
                     debitTotal = Round(debitTotal + debitAmount, 2)
-                    creditTotal = Round(creditTotal + creditAmount, 3)
+                    creditTotal = Round(creditTotal + creditAmount, 2)
                 Next
 
                 If debitTotal <> creditTotal Then
@@ -628,8 +628,8 @@ Namespace Invoicing5
                 End If
                 salesNumber = sequenceText
                 ' The Mid statement overwrites at most the first three characters of
-                ' salesDescription and never changes its length. An empty description stays empty.
-                Mid(salesDescription, 1, 3) = Mid(Me.mskDeskOp.Text, 1, 3)
+                ' salesDescription and never changes its length; an empty description is left as it is.
+                If salesDescription <> "" Then Mid(salesDescription, 1, 3) = Mid(Me.mskDeskOp.Text, 1, 3)
                 sx_AppendBlank()
                 docDateText = Mid(DocumentDate, 1, 2) & Mid(DocumentDate, 4, 2) & Mid(DocumentDate, 7, 4)
                 regDateText = Mid(RegistrationDate, 1, 2) & Mid(RegistrationDate, 4, 2) & Mid(RegistrationDate, 7, 4)
