@@ -160,7 +160,7 @@ Partial Friend Class InvoiceForm
         ' totals differ, and the gap exceeds 0.05. For example, instalments of 100.03 against a
         ' net of 100.00 pass, while 100.06 is rejected with "0.06" in the message. If no
         ' instalment is ticked, the check is skipped.
-        If installmentsTotal <> 0 And Math.Round(installmentsTotal, 2) <> Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Val(differenceText)) > 0.05 Then
+        If installmentsTotal <> 0 And Math.Round(installmentsTotal, 2) <> Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Math.Round(installmentsTotal - netAmount, 2)) > 0.05D Then
             MsgBox(StringTable.GetString2(91918) & differenceText & StringTable.GetString2(92044), vbCritical + vbOKOnly, StringTable.GetString2(1720))
             a = 99
             _suppressWarnings = False
