@@ -214,7 +214,7 @@ Partial Friend Class InvoiceForm
                 ' two decimals is still accepted up to 0.05: with a net of 100.00, instalments
                 ' totalling 99.97 pass and 99.90 do not.
                 If installmentsTotal <> 0 And Math.Round(installmentsTotal, 2) <> Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) Then
-                    If Math.Abs(Val(differenceText)) > 0.05 Then
+                    If Math.Abs(Math.Round(installmentsTotal - netAmount, 2)) > 0.05D Then
                         MsgBoxOverrides.MsgBox(StringTable.GetString2(91918) & differenceText & StringTable.GetString2(92044), vbCritical, StringTable.GetString2(1720))
                         result = 99
                         Exit Sub
