@@ -177,7 +177,7 @@ Partial Friend Class InvoiceForm
         ' checked instalments the sum is 0 and the check is skipped.
         If (vSomma <> 0) _
            And (Not (Math.Round(vSomma, 2) = Math.Round(Val(Formatting.AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2))) _
-           And (Math.Abs(Val(xDifferenza)) > 0.05) Then
+           And (Math.Abs(Math.Round(vSomma - VLDocPrimaRata, 2)) > 0.05D) Then
             Dim msg As String = Resources2.StringTable.GetString2(91918) & xDifferenza _
                 & Resources2.StringTable.GetString2(92044)
             MsgBoxOverrides.MsgBox(msg, MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
