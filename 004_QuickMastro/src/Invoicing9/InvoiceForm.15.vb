@@ -243,7 +243,7 @@ Partial Friend Class InvoiceForm
                 ' must exceed 0.05. For example, instalments of 100.03 against a net of 100.00 are
                 ' accepted, but 100.10 is rejected. With no instalment checked the sum is 0, and
                 ' the check is skipped.
-                If SommaScadenze <> 0 And Math.Round(SommaScadenze, 2) <> Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Val(linProScaRou)) > 0.05 Then
+                If SommaScadenze <> 0 And Math.Round(SommaScadenze, 2) <> Math.Round(Val(AmountFormatter.NormalizeDecimalText(txtNetto.Text)), 2) And Math.Abs(Math.Round(linConSca, 2)) > 0.05D Then
                     MsgBox(StringTable.GetString2(91918) & linProScaRou & StringTable.GetString2(92044), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                     IError = 99
                     Exit Sub
