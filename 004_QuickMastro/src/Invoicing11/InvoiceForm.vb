@@ -81,7 +81,7 @@ Partial Friend Class InvoiceForm
     ' As Invoicing10's Duplica: SetModCancella loads the document, then buttons, number (last record's + 1)
     ' and date switch to a new copy. The delete-mode flag stays set, so Load keeps the loaded copy.
     Public Function Duplica() As Boolean
-        SetModCancella()
+        If Not SetModCancella() Then Exit Function
         cmdCancella.Visible = False
         cmdInsFattura.Visible = True
         StatusBar1.Items(7).Text = ""
