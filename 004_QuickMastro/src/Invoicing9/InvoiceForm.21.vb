@@ -377,7 +377,7 @@ L1:
     Private Sub UpdateContributionLabel(sender As Object, e As EventArgs) Handles txtAliqContrib.TextChanged
         If Me.Visible Then lblContributi.Text = Resources2.StringTable.GetString2(672) & txtAliqContrib.Text & Resources2.StringTable.GetString2(93468) : RecalculateTotals(False)
     End Sub
-    Private Sub ValidateDocumentDate(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtAliqRitAcc.Validating
+    Private Sub ValidateDocumentDate(sender As Object, e As System.ComponentModel.CancelEventArgs)
         If _isBusy Then Exit Sub
         Dim i As Integer
         Dim docDateText As String
