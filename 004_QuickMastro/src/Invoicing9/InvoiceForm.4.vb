@@ -488,8 +488,8 @@ Partial Friend Class InvoiceForm
                 BatchRunner.RunSenaryScanWithRetry("", True)
         End Select
 
-        Call sx_GoTop()
         Call sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
+        Call sx_GoTop()
 
         strTemp = ""
 
