@@ -88,4 +88,47 @@ Public Class Issue41_ATests
         ' Only the one lot row (row 1) may go; the dialog gave no lots back.
         Assert.Equal("ART1|1", shown)
     End Sub
+
+    ' Saving (OK) the stored invoice 5 (net 100.00, opened through SetModCancella) with its one
+    ' instalment typed by hand (percentages off) as 99.50: under a decimal-comma culture the gap of
+    ' 0.50 is refused like any gap over 0.05, and no instalment of 99.50 is stored.
+    <Fact>
+    Public Sub InstalmentHalfAUnitOffTheNetIsRefused()
+        Dim G As Func(Of Integer, String) = Function(n) Resources2.StringTable.GetString2(n)
+        Dim row = "ART1".PadRight(13) & "Articolo uno".PadRight(70) & "100.00".PadRight(16) & Space(20) & "N" & "100.00".PadRight(16) & Space(23) & "N" & "1".PadRight(7)
+        Apollo.ApolloAPI.sx_Use(SessionState.AppState.ReportExtraColumnBE, "F", 0, 3)
+        Apollo.ApolloAPI.sx_AppendBlank()
+        For Each v In {(G(29616), 5.ToString(G(894))), (G(29648), "C001"), (G(29926), "ROSSI SRL"), (G(29676), "15/03/2025"), (G(29806) & 1.ToString(G(498)), row)}
+            Apollo.ApolloAPI.sx_Replace(v.Item1, 1024, v.Item2)
+        Next
+        Apollo.ApolloAPI.sx_IndexTag(0, G(30350), G(29616))
+        Apollo.ApolloAPI.sx_Commit()
+        Apollo.ApolloAPI.sx_CloseAll()
+        Dim f As New Invoicing11.InvoiceForm With {.DocumentType2 = "5", .ActionKind = 1}
+        Dim net As String = Nothing
+        CoreTests.RunEntry(Sub() If f.SetModCancella() Then f.ShowDialog(),
+                           Function(w)
+                               If w Is f Then
+                                   net = f.txtNetto.Text
+                                   f.chkNoScadAliq.Checked = True
+                                   For Each box In {f.txtScade0, f.txtScade1, f.txtScade2, f.txtScade3}
+                                       box.Text = "15/03/2025"
+                                   Next
+                                   f.chkScade0.Checked = True : f.chkScade1.Checked = False : f.chkScade2.Checked = False : f.chkScade3.Checked = False
+                                   f.txtRataScad0.Text = "99.50"
+                                   f.cmdOK.PerformClick()
+                               End If
+                               Return CoreTests.CloseForm(w)
+                           End Function)
+        f.Dispose()
+        Apollo.ApolloAPI.sx_Use(SessionState.AppState.ReportExtraColumnBE, "F", 0, 3)
+        Dim stored As String = ""
+        Apollo.ApolloAPI.sx_GoTop()
+        While Apollo.ApolloAPI.sx_Eof() = 0
+            stored &= Apollo.ApolloAPI.sx_GetString(G(91760) & "1") & ";"
+            Apollo.ApolloAPI.sx_Skip(1)
+        End While
+        Apollo.ApolloAPI.sx_CloseAll()
+        Assert.Equal(Formatting.AmountFormatter.FormatDecimal(100, 2) & "|;", net & "|" & stored)
+    End Sub
 End Class
