@@ -100,7 +100,7 @@ Partial Friend Class InvoiceForm
                 ' 0. sx_Eof is always called because And and Or do not short-circuit.
                 If sx_Eof() And AppState.ClientNote = panoramicoOriginale Or BranchId = 0 Then
                     sx_CloseAll()
-                    If contatore = 0 Then Exit Sub
+                    If contatore = 0 And AppState.ClientNote = panoramicoOriginale Then Exit Sub
                 Else
 
                     ultimoCliente = ""
