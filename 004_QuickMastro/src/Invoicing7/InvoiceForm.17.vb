@@ -116,10 +116,10 @@ Namespace Invoicing7
                     Apollo.ApolloAPI.sx_GoTop()
                     ' VB evaluates And before Or, so this holds when BranchId is 0, or when the
                     ' archive of the current year (COM_REP = 0) returns no rows. The sub exits
-                    ' here only if nothing was stored from earlier years.
+                    ' here only in the current year's archive, and only if nothing was stored.
                     If Apollo.ApolloAPI.sx_Eof() And SessionState.AppState.ClientNote = filename Or BranchId = 0 Then
                         Apollo.ApolloAPI.sx_CloseAll()
-                        If iComSave = 0 Then
+                        If iComSave = 0 And SessionState.AppState.ClientNote = filename Then
                             Exit Sub
                         End If
                     Else
