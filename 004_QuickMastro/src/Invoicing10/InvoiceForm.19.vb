@@ -152,7 +152,6 @@ Partial Friend Class InvoiceForm
         SessionState.AppState.DocumentMode = CStr(2)
 
         InvoiceNumberBox.Text = InvoiceNumber
-        txtDataDoc.Text = SessionState.AppState.LastRunStamp
         optFattura.Checked = True
         optNota.Checked = False
         btnModCliente.Visible = True
