@@ -170,7 +170,7 @@ Partial Friend Class InvoiceEntryForm
 					End If
 					Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString(29676), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtDataDoc.Text))
 
-					For lineNumber = firstLine To firstLine + 15
+					For lineNumber = firstLine To firstLine + 14
 						If lineNumber <= lineCount Then
 							lineIndex = 1 + (lineNumber - firstLine)
 							' Each line is packed into 167 fixed columns: every field is padded
