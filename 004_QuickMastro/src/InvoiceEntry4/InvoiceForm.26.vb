@@ -325,7 +325,7 @@ Partial Friend Class InvoiceForm
 
 
             ' Each pass appends one record holding the full header plus rows RigaPrezzo to
-            ' RigaPrezzo+15 in slots 1 to 16. RigaPrezzo then advances by 15, and RigaArticolo
+            ' RigaPrezzo+14 in slots 1 to 15. RigaPrezzo then advances by 15, and RigaArticolo
             ' numbers the records 01, 02 and so on. The loop ends once RigaPrezzo passes
             ' _rowIndex.
             While True
@@ -477,7 +477,7 @@ Partial Friend Class InvoiceForm
 
                 ir = RigaPrezzo
 
-                For jr = ir To ir + 15
+                For jr = ir To ir + 14
                     If jr <= _rowIndex Then
 
 
