@@ -552,7 +552,7 @@ Namespace InvoiceEntry4
                         sx_Replace("UDFData", 1024, ByteConverter.ToDefaultBytes(txtFirmaDestinatario.Text))
                         sx_Replace("UDFCAP", 1024, ByteConverter.ToDefaultBytes(txtOraSpediz.Text))
 
-                        For mIw = FatImm To FatImm + 15
+                        For mIw = FatImm To FatImm + 14
                             If mIw <= rowFilter._rowIndex Then
                                 nPos = 1 + (mIw - FatImm)
                                 ' Fixed-width line layout of 167 characters: code 13, description
