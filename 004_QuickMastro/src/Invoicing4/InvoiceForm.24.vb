@@ -345,8 +345,8 @@ Namespace Invoicing4
                     Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(94822), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(totalQtyText))
                     Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(56436), Val(txtChange_Val.Text))
                     ' Each page holds line slots 1 to 16 and covers lines pageStart to pageStart +
-                    ' 15. Slots past lineCount are not written on the last page.
-                    For lineIndex = pageStart To pageStart + 15
+                    ' 14, as the start moves by 15; slot 16 and slots past lineCount are not written.
+                    For lineIndex = pageStart To pageStart + 14
                         If lineIndex <= lineCount Then
                             slotNumber = 1 + (lineIndex - pageStart)
                             ' Each line is packed into one fixed-width text of 167 characters:
