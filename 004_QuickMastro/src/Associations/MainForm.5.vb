@@ -381,13 +381,12 @@ ModoTerzaLiv:
             _hostWindow.Show()
             _hostWindow.Refresh()
             Dim RigheNonOrdinate() As String = CType(RigheElencoMesi.Clone(), String())
-            Dim ElencoMesi3NonOrdinato() As String = CType(ElencoMesi3.Clone(), String())
             Reports.Export.ExportTasks.QuickSortRows(RigheElencoMesi, 0, l)
             For Indice = 1 To l
                 RigheElencoMesi(Indice) = Trim(RigheElencoMesi(Indice))
                 mese = QuickMastro.DateFormatter.Right(RigheElencoMesi(Indice), 2)
                 ElencoMesi(Indice, 0) = RigheElencoMesi(Indice)
-                ElencoMesi(Indice, 2) = ElencoMesi3NonOrdinato(Array.IndexOf(RigheNonOrdinate, RigheElencoMesi(Indice)))
+                ElencoMesi(Indice, 2) = ElencoMesi3(Array.IndexOf(RigheNonOrdinate, RigheElencoMesi(Indice)))
                 posca = Len(RigheElencoMesi(Indice))
                 NomeAzi = Mid(RigheElencoMesi(Indice), 1, posca - 3)
                 PercorsoFile = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & NomeAzi & "\Datigen.cf2" & SessionState.AppState.ReportBodyText & mese & ".cf2"

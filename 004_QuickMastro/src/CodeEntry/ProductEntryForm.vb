@@ -297,12 +297,9 @@ Friend Class ProductEntryForm
         'This call is required by the Windows Form Designer.
         InitializeComponent()
 
-        txtCodArticolo.Text = _initialCode
-        txtCodMatricola.Text = GetNextRegistrationCode(_initialCode)
         txtDataCreazione.Text = SessionState.AppState.CurrentDateTimeText
         txtQta.Text = "1"
         txtNumColli.Text = "1"
-        txtUM.Text = _initialUnit
         txtScadenza.Text = SessionState.AppState.CurrencySymbol
     End Sub
 End Class

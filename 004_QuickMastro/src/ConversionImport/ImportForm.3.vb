@@ -300,7 +300,6 @@ Inherits System.Windows.Forms.Form
     multiplier = 1
 
     'annate precedenti
-    savedYear = AppState.ClientNote
     baseYear = AppState.ClientNote
     previousExists = False
 

@@ -12,7 +12,6 @@ Friend Class DateSelectionForm
     Public RegistrationDate As String
     Public OptionValue As Int32
     Public IsConfirmed As Boolean
-    Private restoreClosing As Boolean
 
     Private Sub cmdExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExit.Click
         ReturnCode = 3
@@ -73,8 +72,9 @@ Friend Class DateSelectionForm
 
         End If
 
-        restoreClosing = True
         Me.Close()
+        ' Close runs FormClosing, which sets 3; the restore keeps 13.
+        ReturnCode = 13
 
     End Sub
     Private Sub DateSelectionForm_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
@@ -109,7 +109,7 @@ Friend Class DateSelectionForm
     Private Sub DateSelectionForm_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-        If UnloadMode = System.Windows.Forms.CloseReason.UserClosing AndAlso Not restoreClosing Then
+        If UnloadMode = System.Windows.Forms.CloseReason.UserClosing Then
             ReturnCode = 3
         End If
         eventArgs.Cancel = Cancel

@@ -92,12 +92,7 @@ Friend Class RecordListForm
                     ' edited.
                     .CellBack(.RowCount - 1, 0, .RowCount - 1, .Cols - 1) = System.Drawing.Color.WhiteSmoke
                 End If
-                ' Skip comes before the Eof test so the last record is added before the loop ends.
-                ' The Eof check at the top of the loop skips the body when the table is empty.
                 Apollo.ApolloAPI.sx_Skip(1)
-                If Apollo.ApolloAPI.sx_Eof Then
-                    Exit Do
-                End If
             Loop
         End With
         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor2)
@@ -125,9 +120,6 @@ Friend Class RecordListForm
                     .CellBack(.RowCount - 1, 0, .RowCount - 1, .Cols - 1) = System.Drawing.Color.WhiteSmoke
                 End If
                 Apollo.ApolloAPI.sx_Skip(1)
-                If Apollo.ApolloAPI.sx_Eof Then
-                    Exit Do
-                End If
             Loop
         End With
         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)

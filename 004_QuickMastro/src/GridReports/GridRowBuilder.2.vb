@@ -767,7 +767,6 @@ Namespace GridReports
                                 nFase = 0
                             End If
                         ElseIf (nFase = 1) Then
-                            nFase = 1
                             If (QualeMastro > 16) And (QualeMastro < 21) Then
                                 If (Mid(sSottocontoFase, 1, 4) = Resources2.StringTable.GetString2(279902)) Or (Mid(sSottocontoFase, 1, 5) = Resources2.StringTable.GetString2(282200)) Then
                                     nFase = 0

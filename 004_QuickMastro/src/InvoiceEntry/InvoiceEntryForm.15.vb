@@ -83,8 +83,6 @@ Partial Friend Class InvoiceEntryForm
                         If IsDate(testoData) Then
                             fine = CDate(testoData)
                         End If
-                        ' The start string is rebuilt below when the check resets the cell.
-                        dataInizio = inizio.Day.ToString(FORMATOGIORNO) & SEPARATOREDATA & inizio.Month.ToString(FORMATOGIORNO) & SEPARATOREDATA & inizio.Year.ToString(FORMATOANNO)
                         dataFine = fine.Day.ToString(FORMATOGIORNO) & SEPARATOREDATA & fine.Month.ToString(FORMATOGIORNO) & SEPARATOREDATA & fine.Year.ToString(FORMATOANNO)
                         dataDoc = mskDataDoc.Text
                         dataCorrente = AppState.CurrencySymbol
@@ -95,8 +93,8 @@ Partial Friend Class InvoiceEntryForm
                         If giorni < 0 Then
                             .TextMatrix(riga, 3) = AppState.CurrencyCode
                             inizio = CDate(AppState.CurrencyCode)
-                            dataInizio = inizio.Day.ToString(FORMATOGIORNO) & SEPARATOREDATA & inizio.Month.ToString(FORMATOGIORNO) & SEPARATOREDATA & inizio.Year.ToString(FORMATOANNO)
                         End If
+                        dataInizio = inizio.Day.ToString(FORMATOGIORNO) & SEPARATOREDATA & inizio.Month.ToString(FORMATOGIORNO) & SEPARATOREDATA & inizio.Year.ToString(FORMATOANNO)
                         ' Cleared for every row, so each accrual row starts from zero.
                         progressivo = 0
                         sommaRatei = 0

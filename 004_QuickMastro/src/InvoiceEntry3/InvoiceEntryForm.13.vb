@@ -45,7 +45,6 @@ Partial Friend Class InvoiceEntryForm
                     scad = FlexRatei.TextMatrix(riga, 4).Trim
                     If IsDate(scad) Then dataDoc = CDate(scad)
                     ' Day/month/year with no zero padding, e.g. 5 March 2024 gives "5/3/2024".
-                    Dim s1 As String = datascad.Day.ToString & "/" & datascad.Month.ToString & "/" & datascad.Year.ToString
                     Dim s As String = dataDoc.Day.ToString & "/" & dataDoc.Month.ToString & "/" & dataDoc.Year.ToString
                     Dim docDateText As String = mskDataDoc.Text
                     Dim paymentText As String = AppState.CurrencySymbol
@@ -53,8 +52,8 @@ Partial Friend Class InvoiceEntryForm
                     If DateDiff(DateInterval.Day, CDate(AppState.CurrencyCode), datascad) < 0 Then
                         FlexRatei.TextMatrix(riga, 3) = AppState.CurrencyCode
                         datascad = CDate(AppState.CurrencyCode)
-                        s1 = datascad.Day.ToString & "/" & datascad.Month.ToString & "/" & datascad.Year.ToString
                     End If
+                    Dim s1 As String = datascad.Day.ToString & "/" & datascad.Month.ToString & "/" & datascad.Year.ToString
                     Dim Imponibile As Decimal = IVA
                     Dim scadenza As Decimal = 0
                     Dim ivaTot As Decimal = 0

@@ -347,38 +347,6 @@ errHandler:
             RecalculateInvoiceTotals(False)
         End If
     End Sub
-    Private Sub ValidateDocumentDate(sender As Object, e As System.ComponentModel.CancelEventArgs)
-        If SkipDateValidation = True Then Exit Sub
-        Dim DFatt As String
-        Dim RIgaD As Integer
-        DFatt = txtDataDoc.Text
-        ' The year is taken from characters 7 to 10, so dd/mm/yyyy text is assumed. A later year
-        ' than the current one, or text that is not a date, is replaced with the current date.
-        If Val(Mid(DFatt, 7, 4)) > Val(Mid(AppState.CurrentDateTimeText, 7, 4)) Or Not IsDate(txtDataDoc.Text) Then
-            MsgBox(StringTable.GetString2(62608), MsgBoxStyle.Information, StringTable.GetString2(53912))
-            txtDataDoc.Text = AppState.CurrentDateTimeText
-            DFatt = txtDataDoc.Text
-        Else
-            ' An earlier year only raises a notice; the date is kept.
-            If Val(Mid(DFatt, 7, 4)) < Val(Mid(AppState.CurrentDateTimeText, 7, 4)) Then
-                MsgBox(StringTable.GetString2(62644), MsgBoxStyle.Information, StringTable.GetString2(1720))
-            End If
-        End If
-        Dim data_fattura_emessa As Date
-        ' The conversion relies on the replacement above for text that was not a date.
-        data_fattura_emessa = DFatt
-        ' A date later than today only warns and is kept.
-        If DateDiff(DateInterval.Day, Now, data_fattura_emessa) > 0 Then
-            MsgBox(StringTable.GetString2(111874) & Now.ToString(StringTable.GetString2(1114)), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
-        End If
-        LoadInstallments()
-        ' The due rows 0 to 3 depend on the document date, so they are recomputed after the
-        ' installments reload.
-        For RIgaD = 0 To 3
-            UpdateDueDays(CShort(RIgaD))
-        Next
-        txtDataDoc.Focus()
-    End Sub
     Private Sub ValidateCustomer(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtCliente.Validating
         If CancelOnEscape = True Then Exit Sub
         If SkipDateValidation = True Then Exit Sub

@@ -168,13 +168,6 @@ Namespace InvoiceEntry4
                                 riga += 1
                             End If
                         Next
-                        ' This choice also decides which of the two quantity fields is written
-                        ' below.
-                        If optFattura.Checked Then
-                            DOCTXT = RagionerialeSql.DbasTxtNames.TXT_LAV
-                        Else
-                            DOCTXT = RagionerialeSql.DbasTxtNames.TXT_IMP
-                        End If
 
                         Data.BatchRunner.RunSecondaryBatch2("TipoArt", True)
                         sx_SetOrder(sx_TagArea(2))

@@ -73,7 +73,6 @@ Partial Friend Class InvoiceEntryForm
                         l_dataText = .TextMatrix(i, 4).Trim
                         If IsDate(l_dataText) Then l_dataFine = l_dataText
 
-                        Dim l_dataInizioText As String = l_dataInizio.Day.ToString(StringTable.GetString2(498)) & "\" & l_dataInizio.Month.ToString(StringTable.GetString2(498)) & "\" & l_dataInizio.Year.ToString(StringTable.GetString2(486))
                         Dim l_dataFineText As String = l_dataFine.Day.ToString(StringTable.GetString2(498)) & "\" & l_dataFine.Month.ToString(StringTable.GetString2(498)) & "\" & l_dataFine.Year.ToString(StringTable.GetString2(486))
 
                         Dim l_dataDoc As String = mskDataDoc.Text
@@ -89,8 +88,8 @@ Partial Friend Class InvoiceEntryForm
                         If l_mesi < 0 Then
                             .TextMatrix(i, 3) = AppState.CurrencyCode
                             l_dataInizio = AppState.CurrencyCode
-                            l_dataInizioText = l_dataInizio.Day.ToString(StringTable.GetString2(498)) & "\" & l_dataInizio.Month.ToString(StringTable.GetString2(498)) & "\" & l_dataInizio.Year.ToString(StringTable.GetString2(486))
                         End If
+                        Dim l_dataInizioText As String = l_dataInizio.Day.ToString(StringTable.GetString2(498)) & "\" & l_dataInizio.Month.ToString(StringTable.GetString2(498)) & "\" & l_dataInizio.Year.ToString(StringTable.GetString2(486))
 
                         ' ----- calcola i costi
 

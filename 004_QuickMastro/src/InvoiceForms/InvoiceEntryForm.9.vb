@@ -47,7 +47,6 @@ Partial Friend Class InvoiceEntryForm
             If IsDate(strData) Then
               dDataS = CType(strData, Date)
             End If
-            Dim StrD As String = dData.Day.ToString(StringTable.GetString2(&H1F2)) & StringTable.GetString2(&H29A) & dData.Month.ToString(StringTable.GetString2(&H1F2)) & StringTable.GetString2(&H29A) & dData.Year.ToString(StringTable.GetString2(&H1E6))
             Dim StrDS As String = dDataS.Day.ToString(StringTable.GetString2(&H1F2)) & StringTable.GetString2(&H29A) & dDataS.Month.ToString(StringTable.GetString2(&H1F2)) & StringTable.GetString2(&H29A) & dDataS.Year.ToString(StringTable.GetString2(&H1E6))
 
             Dim strDatadoc As String = mskDataDoc.Text
@@ -58,8 +57,8 @@ Partial Friend Class InvoiceEntryForm
             If lGioni < 0 Then
               .TextMatrix(iRiga, 3) = AppState.CurrencyCode
               dData = AppState.CurrencyCode
-              StrD = dData.Day.ToString(StringTable.GetString2(&H1F2)) & StringTable.GetString2(&H29A) & dData.Month.ToString(StringTable.GetString2(&H1F2)) & StringTable.GetString2(&H29A) & dData.Year.ToString(StringTable.GetString2(&H1E6))
             End If
+            Dim StrD As String = dData.Day.ToString(StringTable.GetString2(&H1F2)) & StringTable.GetString2(&H29A) & dData.Month.ToString(StringTable.GetString2(&H1F2)) & StringTable.GetString2(&H29A) & dData.Year.ToString(StringTable.GetString2(&H1E6))
 
             Dim dImp As Decimal = nImp
             Dim TotI As Decimal = 0

@@ -85,19 +85,15 @@ Namespace Invoicing
                     lblPagInc.Text = "Pag/Inc+"
                     txtDescrizione.Text = OperationDescription
                     CashCode = "_"
-                End If
-
-                If Mid(CompanyTypeCode, 1, 2) = "CM" Then
+                ElseIf Mid(CompanyTypeCode, 1, 2) = "CM" Then
                     lblForCli.Text = "Cliente"
                     lblPagInc.Text = "Pag/Inc-"
                     txtDescrizione.Text = OperationDescription
                     CashCode = "."
-                End If
-
-                ' Any other code starting with C, apart from CF and CM, enters this block and gets
+                ' Any other code starting with C, apart from CF and CM, takes this branch and gets
                 ' supplier labels and CashCode. It clears StatusMessage, so
                 ' the "contabilizza" checks below then take their Else branches.
-                If Mid(CompanyTypeCode, 1, 1) = "C" And Mid(CompanyTypeCode, 1, 2) <> "CF" And Mid(CompanyTypeCode, 1, 2) <> "CM" Then
+                ElseIf Mid(CompanyTypeCode, 1, 1) = "C" Then
                     lblForCli.Text = "Fornit."
                     lblPagInc.Text = "Pag/Inc+"
                     txtDescrizione.Text = OperationDescription

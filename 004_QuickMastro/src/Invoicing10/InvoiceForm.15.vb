@@ -312,16 +312,15 @@ Private Function LoadInvoiceRows(_iRiga As Short, _bl_FromButton As Boolean) As 
 
             ApolloAPI.sx_Skip(1)
 
-            If ApolloAPI.sx_Eof() <> 0 Then
-
-                wRiga += 1
-                Exit Do
-
-            End If
-
             ' The row moves on after every record written, so wRiga ends on the row after the
             ' last row written.
             wRiga += 1
+
+            If ApolloAPI.sx_Eof() <> 0 Then
+
+                Exit Do
+
+            End If
 
         Loop
 

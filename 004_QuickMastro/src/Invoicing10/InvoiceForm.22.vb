@@ -194,7 +194,7 @@ Partial Friend Class InvoiceForm
                             Articolo1 = Mid(codiceLetto, 1, 5)
                             If cntlr = "-" Or cntlr = Chr(138) Then
                                 If il < Val(Dv) Or Len(Articolo1) > 5 Then
-                                    Articolo1 = sx_GetString("Codice").Trim
+                                    Articolo1 = codiceLetto
                                     da_modif = False
                                     codiceartmod = Doc & "/" & Dv
                                     If Articolo1 = codiceartmod Then

@@ -214,8 +214,6 @@ Partial Friend Class InvoiceForm
 
                 If CustomerAttachmentName <> "" Then
                     btnAllegatoAnagrafica.Visible = True
-                Else
-                    btnAllegatoAnagrafica.Visible = False
                 End If
 
                 szCodIso = UCase(sx_GetString(StringTable.GetString2(94108)).Trim)

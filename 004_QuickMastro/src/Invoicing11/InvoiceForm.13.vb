@@ -102,12 +102,7 @@ Namespace Invoicing11
                     If (sx_Eof() And (AppState.ClientNote = laa)) Or (ActionKind = 0) Then
 
                         Call sx_CloseAll()
-                        If aaa = 0 Then
-                            AppState.ClientNote = laa
-                            AppState.ArchiveKey = AppState.ClientNote
-                            FileSetup.rll_setfile()
-                            Exit Sub
-                        End If
+                        If aaa = 0 Then Exit For
 
                     Else
 

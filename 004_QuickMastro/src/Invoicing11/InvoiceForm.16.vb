@@ -115,15 +115,10 @@ Namespace Invoicing11
                     sx_GoTop()
                     ' And binds tighter than Or, so this branch runs when the query of the current
                     ' year's archive is empty, or for any year when ActionKind is 0. It leaves the
-                    ' sub only while nothing has been collected yet.
+                    ' loop only while nothing has been collected yet.
                     If sx_Eof() And (SessionState.AppState.ClientNote = savedNote) Or (ActionKind = 0) Then
                         sx_CloseAll()
-                        If nFound = 0 Then
-                            SessionState.AppState.ClientNote = savedNote
-                            SessionState.AppState.BookListToUse = SessionState.AppState.ClientNote
-                            FileServices.FileSetup.rll_setfile()
-                            Exit Sub
-                        End If
+                        If nFound = 0 Then Exit For
                     Else
                         lastOp = ""
                         CurrentClientCode = sx_GetString(Resources2.StringTable.GetString2(29616))

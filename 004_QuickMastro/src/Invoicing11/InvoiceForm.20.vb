@@ -178,7 +178,7 @@ Partial Friend Class InvoiceForm
                     ' so any matching reference in this area is cleared.
                     If (flagChar = Resources2.StringTable.GetString2(330)) Or (flagChar = Resources2.StringTable.GetString2(480)) Then
                         If yearIndex < Val(savedYear) Or Len(keyPrefix) > 5 Then
-                            keyPrefix = sx_GetString(Resources2.StringTable.GetString2(29592)).Trim
+                            keyPrefix = referenceText
                             canReset = False
                             expectedKey = invoiceNumber & Resources2.StringTable.GetString2(684) & savedYear
                             If keyPrefix = expectedKey Then canReset = True

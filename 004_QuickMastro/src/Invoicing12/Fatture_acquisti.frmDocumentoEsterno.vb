@@ -56,7 +56,6 @@ Partial Friend Class InvoiceForm
 
                         ' The text is rebuilt from the date parts instead of the cell, so the
                         ' calculation gets a fixed layout whatever the cell held.
-                        stDataInizio = DataInizio.Day.ToString(StringTable.GetString2(498)) & StringTable.GetString2(666) & DataInizio.Month.ToString(StringTable.GetString2(498)) & StringTable.GetString2(666) & DataInizio.Year.ToString(StringTable.GetString2(486))
                         stDataFine = DataFine.Day.ToString(StringTable.GetString2(498)) & StringTable.GetString2(666) & DataFine.Month.ToString(StringTable.GetString2(498)) & StringTable.GetString2(666) & DataFine.Year.ToString(StringTable.GetString2(486))
                         stDataDoc = mskDataDoc.Text
                         stDataReg = AppState.CurrencySymbol
@@ -68,8 +67,8 @@ Partial Friend Class InvoiceForm
                         If Dv < 0 Then
                             .set_TextMatrix(i, 3, AppState.CurrencyCode)
                             DataInizio = CDate(AppState.CurrencyCode)
-                            stDataInizio = DataInizio.Day.ToString(StringTable.GetString2(498)) & StringTable.GetString2(666) & DataInizio.Month.ToString(StringTable.GetString2(498)) & StringTable.GetString2(666) & DataInizio.Year.ToString(StringTable.GetString2(486))
                         End If
+                        stDataInizio = DataInizio.Day.ToString(StringTable.GetString2(498)) & StringTable.GetString2(666) & DataInizio.Month.ToString(StringTable.GetString2(498)) & StringTable.GetString2(666) & DataInizio.Year.ToString(StringTable.GetString2(486))
 
                         ' These variables are declared outside the loop, so they are reset for
                         ' each row to stop one row's result leaking into the next.

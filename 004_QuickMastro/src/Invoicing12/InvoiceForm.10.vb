@@ -351,23 +351,13 @@ Partial Friend Class InvoiceForm
 
 
             Else
-                FlexFV.TextMatrix(Crg, 1) = StringTable.GetString2(480)
-                FlexFV.TextMatrix(Crg, 2) = StringTable.GetString2(31134)
-                FlexFV.TextMatrix(Crg, 3) = StringTable.GetString2(480)
-                FlexFV.TextMatrix(Crg, 4) = StringTable.GetString2(31134)
-                FlexFV.TextMatrix(Crg, 5) = StringTable.GetString2(480)
-                FlexFV.TextMatrix(Crg, 6) = FlexFA.TextMatrix(Crg, 6)
+                BlankSummaryRow(Crg)
             End If
 
         Next
 
         For Crg As Integer = s To FlexFA.RowCount - 1
-            FlexFV.TextMatrix(Crg, 1) = StringTable.GetString2(480)
-            FlexFV.TextMatrix(Crg, 2) = StringTable.GetString2(31134)
-            FlexFV.TextMatrix(Crg, 3) = StringTable.GetString2(480)
-            FlexFV.TextMatrix(Crg, 4) = StringTable.GetString2(31134)
-            FlexFV.TextMatrix(Crg, 5) = StringTable.GetString2(480)
-            FlexFV.TextMatrix(Crg, 6) = FlexFA.TextMatrix(Crg, 6)
+            BlankSummaryRow(Crg)
         Next
 
         ' The summary total is taxable amount plus tax over the included rows only.
@@ -397,6 +387,15 @@ Partial Friend Class InvoiceForm
 
         RefreshAssetTotals = True
     End Function
+
+    Private Sub BlankSummaryRow(ByVal row As Integer)
+        FlexFV.TextMatrix(row, 1) = StringTable.GetString2(480)
+        FlexFV.TextMatrix(row, 2) = StringTable.GetString2(31134)
+        FlexFV.TextMatrix(row, 3) = StringTable.GetString2(480)
+        FlexFV.TextMatrix(row, 4) = StringTable.GetString2(31134)
+        FlexFV.TextMatrix(row, 5) = StringTable.GetString2(480)
+        FlexFV.TextMatrix(row, 6) = FlexFA.TextMatrix(row, 6)
+    End Sub
 
 
 End Class

@@ -325,12 +325,11 @@ Partial Friend Class AccountEntryForm
         txtAliqRata3.Text = "0"
         txtAliqRata4.Text = "0"
 
-        ' The outer loop runs the inner fill once, so each due-date combo holds the
-        ' 24-entry sequence a single time. One pass for the customer combos is
+        ' The loop fills each due-date combo with the 24-entry sequence once. For the
+        ' customer combos the sequence is
         ' "0", "0gg. ff.", "A data doc.", "A Fine mese", "30", "30gg. ff.", "A 30 gg data
         ' fattura", "A 30 gg ff.", "60", and so on up to "270". The supplier combos follow the
         ' same order but use the "gg. data fattura" suffix instead of "gg. ff.".
-        For CntGriglia = 0 To 0
             For CntLettura = 0 To 9
                 If CntLettura = 1 Then
 
@@ -396,7 +395,6 @@ Partial Friend Class AccountEntryForm
                 cmbScadForni3.Items.Add(CStr(CntLettura * 30) & "gg. data fattura")
                 cmbScadForni4.Items.Add(CStr(CntLettura * 30) & "gg. data fattura")
             Next
-        Next
         ' The first installment gets 100 and the other three keep 0, so the four values sum to
         ' 100.
         txtAliqRata1.Text = "100"

@@ -404,35 +404,6 @@ Berr:  'ROUTINE LOCALE di errore...
         RecalculateTotals(False)
     End Sub
 
-    Private Sub ValidateDocumentDate(eventSender As System.Object, eventArgs As System.ComponentModel.CancelEventArgs)
-        If _suppressValidation Then Exit Sub
-        Dim ux As Integer
-        Dim cd As String = CType(txtDataDoc, TextBox).Text
-        ' A later year or an unparsable date is replaced with the current date, so the CDate below
-        ' gets the replacement text.
-        If Val(Mid(cd, 7, 4)) > Val(Mid(AppState.CurrentDateTimeText, 7, 4)) Or Not IsDate(CType(txtDataDoc, TextBox).Text) Then 'Le fatture vanno al minimo e al MASSIMO nell'anno della DITTA
-            MsgBoxOverrides.MsgBox(StringTable.GetString2(62608), vbInformation, StringTable.GetString2(53912))
-            CType(txtDataDoc, TextBox).Text = AppState.CurrentDateTimeText
-            cd = CType(txtDataDoc, TextBox).Text
-        Else
-            ' An earlier year is accepted, with a notice only.
-            If Val(Mid(cd, 7, 4)) < Val(Mid(AppState.CurrentDateTimeText, 7, 4)) Then MsgBoxOverrides.MsgBox(StringTable.GetString2(62644), vbInformation, StringTable.GetString2(1720))
-        End If
-        Dim da As DateTime
-        Dim ob As New DateFormatter
-        da = CDate(cd)
-        ' A date after today only raises a warning and is kept.
-        If DateDiff(DateInterval.Day, Now, da) > 0 Then
-            MsgBoxOverrides.MsgBox(StringTable.GetString2(96832) & ob.Format(Now, StringTable.GetString2(1090)), vbExclamation, StringTable.GetString2(1720))
-        End If
-        ' Installments and the due days of entries 0 to 3 are rebuilt from the accepted date.
-        FillInstallments()
-        For ux = 0 To 3
-            UpdateDueDays(CShort(ux))
-        Next
-        CType(txtDataDoc, Control).Focus()
-    End Sub
-
     Private Sub ValidateCustomer(eventSender As System.Object, eventArgs As System.ComponentModel.CancelEventArgs) Handles txtCliente.Validating
 
         If IsViewOnly Then Exit Sub

@@ -71,16 +71,11 @@ Partial Friend Class InvoiceForm
                 DataDocInizio = (daData) : DataDocFine = (aData) : sQuery = "IDPDXCCDATA"
                 r = Apollo.ApolloAPI.sx_Query(sQuery) : RecCount = Apollo.ApolloAPI.sx_QueryRecCount()
                 Apollo.ApolloAPI.sx_GoTop()        ' Posiziona il puntatore del file alla prima registrazione.
-                ' An empty result in the current archive, or SearchMode 0, ends the pass; the sub
-                ' returns only if nothing has been collected yet.
+                ' An empty result in the current archive, or SearchMode 0, ends the pass; the search
+                ' stops only if nothing has been collected yet.
                 If (Apollo.ApolloAPI.sx_Eof() And AppState.ClientNote = RicercaNrDoc) Or Me.SearchMode = 0 Then
                     Apollo.ApolloAPI.sx_CloseAll()
-                    If contarighe = 0 Then
-                        AppState.ClientNote = RicercaNrDoc
-                        AppState.ArchiveKey = AppState.ClientNote
-                        FileSetup.rll_setfile()
-                        Exit Sub
-                    End If
+                    If contarighe = 0 Then Exit For
                 Else
                     '
                     NrDocPrecedente = ""

@@ -220,15 +220,10 @@ L0:
 				recCount = sx_QueryRecCount()
 				sx_GoTop()
 				' Only an empty result in the current archive, or SearchMode 0, ends the scan
-				' here, and the Sub returns early only when nothing has been found yet.
+				' here, and the scan is left early only when nothing has been found yet.
 				If (sx_Eof() And SessionState.AppState.ClientNote = savedNote) Or SearchMode = 0 Then
 					sx_CloseAll()
-					If foundCount = 0 Then
-						SessionState.AppState.ClientNote = savedNote
-						SessionState.AppState.ArchiveKey = SessionState.AppState.ClientNote
-						FileServices.FileSetup.rll_setfile()
-						Exit Sub
-					End If
+					If foundCount = 0 Then Exit For
 				Else
 
 					prevNumber = ""
@@ -376,41 +371,6 @@ L1:
     End Sub
     Private Sub UpdateContributionLabel(sender As Object, e As EventArgs) Handles txtAliqContrib.TextChanged
         If Me.Visible Then lblContributi.Text = Resources2.StringTable.GetString2(672) & txtAliqContrib.Text & Resources2.StringTable.GetString2(93468) : RecalculateTotals(False)
-    End Sub
-    Private Sub ValidateDocumentDate(sender As Object, e As System.ComponentModel.CancelEventArgs)
-        If _isBusy Then Exit Sub
-        Dim i As Integer
-        Dim docDateText As String
-        docDateText = txtDataDoc.Text
-        ' Years are compared by the characters at positions 7 to 10, assuming dd/mm/yyyy. A later
-        ' year or unparsable text resets the field to today, while an earlier year only warns.
-        If Val(Mid(docDateText, 7, 4)) > Val(Mid(SessionState.AppState.CurrentDateTimeText, 7, 4)) Or Not IsDate(txtDataDoc.Text) Then
-            QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(62608), MsgBoxStyle.Information, Resources2.StringTable.GetString2(53912))
-            txtDataDoc.Text = SessionState.AppState.CurrentDateTimeText
-        Else
-            If Val(Mid(docDateText, 7, 4)) < Val(Mid(SessionState.AppState.CurrentDateTimeText, 7, 4)) Then
-                QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(62644), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
-            End If
-        End If
-
-        Dim formatter As New QuickMastro.DateFormatter()
-        Dim docDate As Date
-        ' docDateText still holds the entered text, so this check tests it even after a reset
-        ' above. DateDiff by day is positive only for a later calendar day, so a later hour today
-        ' does not warn.
-        If IsDate(docDateText) Then
-            docDate = docDateText
-            If DateDiff(DateInterval.Day, Now, docDate, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) > 0 Then
-                QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(96832) & formatter.Format(Now, Resources2.StringTable.GetString2(1090)), MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
-            End If
-        End If
-
-        LoadDueDates()
-        ' Refreshes due-date rows 0 to 3 against the new date.
-        For i = 0 To 3
-            UpdateDueDate(CShort(i))
-        Next
-        txtDataDoc.Focus()
     End Sub
     Private Sub ValidateCustomer(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtCliente.Validating
         If IsLoading Then Exit Sub

@@ -163,7 +163,7 @@ Partial Friend Class InvoiceForm
 					numerordcm = Mid(xrigdcm, 1, 5)
 					If tiporigdcm = Resources2.StringTable.GetString2(330) Or tiporigdcm = Resources2.StringTable.GetString2(480) Then
 						If docIndex < Val(nDocOriginal) Or Len(numerordcm) > 5 Then
-							numerordcm = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(29592)).Trim
+							numerordcm = xrigdcm
 							xtruovato = False
 							Dim xcerca1 As String
 							xcerca1 = trimmedNumber & Resources2.StringTable.GetString2(684) & nDocOriginal

@@ -128,11 +128,7 @@ Friend Class NumberingForm
         System.Windows.Forms.Application.DoEvents()
         If Not BatchRunner.RunUnorderedBatch("Reg", True) Then
             sx_CloseAll()
-            AppState.SpacerTwenty = OldAppDir
-            AppState.ClientNote = bOldAppDir
-            AppState.ArchiveKey = AppState.ClientNote
-            AppState.CurrentFile = bOldFileIni
-            If Len(Trim(AppState.CurrentFile)) > 0 Then FileSetup.rll_setfile()
+            RestoreSession(OldAppDir, bOldAppDir, bOldFileIni)
             Return -1
         End If
         sx_Go(2)
@@ -213,6 +209,22 @@ Friend Class NumberingForm
         AddPeriodRecord()
         Stato = 0
         Bootstrapper.InitializePaths()
+        RestoreSession(OldAppDir, bOldAppDir, bOldFileIni)
+        DaisyChain = 0
+        Me.Show()
+        MsgBox("Set Bilanci anno dati " & txtAnno.Text & " aperto correttamente.", MsgBoxStyle.Information, "Attenzione")
+        Exit Function
+errori:
+        sx_CloseAll()
+        If bSwitched Then RestoreSession(OldAppDir, bOldAppDir, bOldFileIni)
+        Me.Show()
+        MsgBox("Errore durante la inserimento dell'annualità : " & Err.Description, MsgBoxStyle.OkOnly, "Errore")
+        DaisyChain = (-1)
+
+    End Function
+
+    ' Puts back the session values saved by DaisyChain before it switched to the new year.
+    Private Sub RestoreSession(OldAppDir As String, bOldAppDir As String, bOldFileIni As String)
         AppState.SpacerTwenty = OldAppDir
         AppState.ClientNote = bOldAppDir
         AppState.ArchiveKey = AppState.ClientNote
@@ -221,24 +233,7 @@ Friend Class NumberingForm
         If Len(Trim(AppState.CurrentFile)) > 0 Then
             FileSetup.rll_setfile()
         End If
-        DaisyChain = 0
-        Me.Show()
-        MsgBox("Set Bilanci anno dati " & txtAnno.Text & " aperto correttamente.", MsgBoxStyle.Information, "Attenzione")
-        Exit Function
-errori:
-        sx_CloseAll()
-        If bSwitched Then
-            AppState.SpacerTwenty = OldAppDir
-            AppState.ClientNote = bOldAppDir
-            AppState.ArchiveKey = AppState.ClientNote
-            AppState.CurrentFile = bOldFileIni
-            If Len(Trim(AppState.CurrentFile)) > 0 Then FileSetup.rll_setfile()
-        End If
-        Me.Show()
-        MsgBox("Errore durante la inserimento dell'annualità : " & Err.Description, MsgBoxStyle.OkOnly, "Errore")
-        DaisyChain = (-1)
-
-    End Function
+    End Sub
 
     Private Sub AddPeriodRecord()
         BatchRunner.WaitForTertiaryUse("m2m")

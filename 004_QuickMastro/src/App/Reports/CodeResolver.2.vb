@@ -15,7 +15,7 @@ Namespace App.Reports
         Public Function BuildReport(ByRef grid As UC_FLEXGRID.UC_DataGridView, reportDate As String, Optional centeredLayout As Boolean = False) As String
             Dim i As Integer
             Dim errorCount As Integer
-            Dim currentYear, creditText, debitText, sectionChar, groupChar, rowText As String
+            Dim currentYear, creditText, debitText, groupChar, rowText As String
             Dim incomeIndex, balanceIndex, stopFlag As Integer
             Dim nestedLevel As Double
             Dim printFlag, levelText As String
@@ -1068,9 +1068,6 @@ Namespace App.Reports
             Do
                 code = ""
                 extraText = ""
-                If balanceIndex > balanceCount Then Exit Do
-                groupChar = Mid(balanceRows(balanceIndex, 1), 1, 1)
-                sectionChar = groupChar
                 If balanceIndex <= balanceCount Then
                     debitText = Space(15)
                     creditText = Space(15)
@@ -1135,9 +1132,6 @@ Namespace App.Reports
                 Do
                     code = ""
                     extraText = ""
-                    If balanceIndex > balanceCount Then Exit Do
-                    groupChar = Mid(balanceRows(balanceIndex, 1), 1, 1)
-                    sectionChar = groupChar
                     If balanceIndex <= balanceCount Then
                         debitText = Space(15)
                         creditText = Space(15)

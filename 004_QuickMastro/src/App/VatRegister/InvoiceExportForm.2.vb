@@ -168,23 +168,20 @@ Partial Friend Class InvoiceExportForm
 
                     ' Only the first document is sent with True as the first argument. Every later
                     ' one gets False.
+                    Dim wSent As Boolean
                     If wRowCount = 1 Then
-                        If wFrm_Parametri.SendDocument(True, wSendPar1, wCampoImpiego, wMailRit, wMailCced, wSendPar5, wSendPar6, wSendPar7, wSendPar8) = False Then
-                            ' A failed send is not counted, so the total shown later covers only
-                            ' the documents that went out. The remaining rows are skipped.
-                            wRowCount = wRowCount - 1
-                            wFrm_Parametri.Close()
-                            Exit For
-                        End If
+                        wSent = wFrm_Parametri.SendDocument(True, wSendPar1, wCampoImpiego, wMailRit, wMailCced, wSendPar5, wSendPar6, wSendPar7, wSendPar8)
                     Else
-                        If wFrm_Parametri.SendDocument(False, wSendPar1, wCampoImpiego, wMailRit, wMailCced, wSendPar5, wSendPar6, wSendPar7, wSendPar8) = False Then
-                            wRowCount = wRowCount - 1
-                            wFrm_Parametri.Close()
-                            Exit For
-                        End If
+                        wSent = wFrm_Parametri.SendDocument(False, wSendPar1, wCampoImpiego, wMailRit, wMailCced, wSendPar5, wSendPar6, wSendPar7, wSendPar8)
                     End If
 
                     wFrm_Parametri.Close()
+                    If Not wSent Then
+                        ' A failed send is not counted, so the total shown later covers only
+                        ' the documents that went out. The remaining rows are skipped.
+                        wRowCount = wRowCount - 1
+                        Exit For
+                    End If
                 Else
 
                     ' In preview mode, one modal preview opens for each row, one after another.

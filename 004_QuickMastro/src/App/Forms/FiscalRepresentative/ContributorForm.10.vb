@@ -26,7 +26,7 @@ Partial Friend Class ContributorForm
         Else
             ' The first-digit check runs after this one, so its message replaces this one when
             ' both apply.
-            If pIdentificativoFiscale.StartsWith("0099") Or Len(pIdentificativoFiscale) < 11 Or Len(bStr) > 11 Then
+            If pIdentificativoFiscale.StartsWith("0099") Or Len(pIdentificativoFiscale) < 11 Or intLenStr > 11 Then
                 CheckCodeFormat = "Il Codice Fiscale deve essere composto da 11 cifre"
             End If
             If (Mid(pCodiceFiscale, 1, 1) <> "2") Then
