@@ -58,7 +58,7 @@ Public Class Issue35_ToolsTests
     End Sub
 
     ' A new company folder whose tables the program's table names point at.
-    Private Shared Function NewCompany() As String
+    Friend Shared Function NewCompany() As String
         Apollo.ApolloAPI.sx_CloseAll()
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "h004t35" & Guid.NewGuid().ToString("N")) & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(dir)

@@ -47,12 +47,7 @@ Public Class Issue37_BTests
         Apollo.ApolloAPI.sx_CloseAll()
         SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
         FileServices.FileSetup.rll_setfile()
-        Apollo.ApolloAPI.sx_Use(SessionState.AppState.ReportDateColumn, "T37", 0, 3)
-        For i = 1 To 1001
-            Apollo.ApolloAPI.sx_AppendBlank()
-            Apollo.ApolloAPI.sx_Replace("DPRIF", 1024, CStr(i))
-        Next
-        Apollo.ApolloAPI.sx_Commit() : Apollo.ApolloAPI.sx_Close()
+        PartB1_AccountTests.Fill(SessionState.AppState.ReportDateColumn, "", "", Enumerable.Range(1, 1001).Select(Function(i) {"DPRIF", CStr(i)}).ToArray())
         Dim f As New App.Forms.FiscalRepresentative.ContributorForm
         Try
             GetType(App.Forms.FiscalRepresentative.ContributorForm).GetMethod("LoadEntries", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)

@@ -12,13 +12,8 @@ Public Class Issue37_BalanceSheetTests
     ' right side in columns 4-5, each text row after a blank one.
     <Fact>
     Public Sub StatisticaBuildsTheComparativeGrid()
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "h004b37" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
-        Directory.CreateDirectory(dir)
-        SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
-        SessionState.AppState.CurrencyCode = "01/01/2024" : SessionState.AppState.CurrencySymbol = "31/12/2024"
-        FileServices.FileSetup.rll_setfile()
         Dim menu = SessionState.AppState.MainMenuForm
-        SessionState.AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Windows.Forms.Screen.PrimaryScreen}
+        Dim dir = PartF_S2Tests.NewData()
         Dim f As New BalanceReports2.BalanceSheetForm
         Try
             f._FlexBilancio_1.Cols = 4

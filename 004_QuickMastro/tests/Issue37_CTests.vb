@@ -18,8 +18,7 @@ Public Class Issue37_CTests
     Public Sub VatCodeUseIsCountedInTheFirstRecordOfEveryFile()
         Dim d As String = Path.Combine(Path.GetTempPath(), "i37c" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(d)
-        Dim saved = {AppState.CurrencyCode, AppState.CurrencySymbol, AppState.ReportNotesText, AppState.ReportSequenceColumn, AppState.ReportIdColumn, AppState.ReportNoteColumn,
-                     AppState.ReportTypeColumn, AppState.ReportCategoryColumn, AppState.ReportBranchColumn, AppState.ReportSectionColumn, AppState.ReportRegionColumn, AppState.ReportOwnerColumn}
+        Dim saved = GetType(AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso p.FieldType Is GetType(String)).Select(Function(p) (p, p.GetValue(Nothing))).ToList()
         AppState.CurrencyCode = "01/01/2024" : AppState.CurrencySymbol = "31/12/2024" : AppState.ReportNotesText = Path.Combine(d, "NT")
         AppState.ReportSequenceColumn = Path.Combine(d, "F16") : AppState.ReportIdColumn = Path.Combine(d, "F17")
         AppState.ReportNoteColumn = Path.Combine(d, "F18") : AppState.ReportTypeColumn = Path.Combine(d, "F19")
@@ -27,14 +26,11 @@ Public Class Issue37_CTests
         AppState.ReportSectionColumn = Path.Combine(d, "F22") : AppState.ReportRegionColumn = Path.Combine(d, "F23")
         AppState.ReportOwnerColumn = Path.Combine(d, "F24")
         For n = 16 To 24
-            sx_Use(Path.Combine(d, "F" & n), "", 2, 3)
             If n <= 17 Then
-                sx_AppendBlank()
-                sx_Replace(GetString2(134882), 1024, "15032024")
-                sx_Replace(GetString2(135162) & "1", 1024, If(n = 16, "10", "22"))
-                sx_Commit()
+                PartB1_AccountTests.Fill(Path.Combine(d, "F" & n), "", "", {GetString2(134882), "15032024", GetString2(135162) & "1", If(n = 16, "10", "22")})
+            Else
+                PartB1_AccountTests.Fill(Path.Combine(d, "F" & n), "", "")
             End If
-            sx_Close()
         Next
         Try
             Using f As New App.VatDetails.VatRateForm()
@@ -43,9 +39,7 @@ Public Class Issue37_CTests
             End Using
         Finally
             sx_CloseAll()
-            AppState.CurrencyCode = saved(0) : AppState.CurrencySymbol = saved(1) : AppState.ReportNotesText = saved(2) : AppState.ReportSequenceColumn = saved(3)
-            AppState.ReportIdColumn = saved(4) : AppState.ReportNoteColumn = saved(5) : AppState.ReportTypeColumn = saved(6) : AppState.ReportCategoryColumn = saved(7)
-            AppState.ReportBranchColumn = saved(8) : AppState.ReportSectionColumn = saved(9) : AppState.ReportRegionColumn = saved(10) : AppState.ReportOwnerColumn = saved(11)
+            For Each v In saved : v.Item1.SetValue(Nothing, v.Item2) : Next
             Directory.Delete(d, True)
         End Try
     End Sub

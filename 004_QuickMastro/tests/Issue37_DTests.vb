@@ -6,29 +6,13 @@ Public Class Issue37_DTests
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
     End Sub
 
-    ' A new company folder whose tables the program's table names point at.
-    Private Shared Function NewCompany() As String
-        Apollo.ApolloAPI.sx_CloseAll()
-        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "h004t37" & Guid.NewGuid().ToString("N")) & IO.Path.DirectorySeparatorChar
-        IO.Directory.CreateDirectory(dir)
-        SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
-        FileServices.FileSetup.rll_setfile()
-        Return dir
-    End Function
-
     ' In the invoice-statement register (PROSPETF) a click that ticks the send column (".", then "X")
     ' stores "1" in the invoice's PRINVMAK, whose sigla field is padded as the table keeps it.
     <Fact>
     Public Sub RegisterSendTickIsStored()
-        Dim dir = NewCompany()
-        Apollo.ApolloAPI.sx_Use(SessionState.AppState.ReportExtraColumnAD, "T37", 0, 3)
-        Apollo.ApolloAPI.sx_AppendBlank()
-        Apollo.ApolloAPI.sx_Replace("NUM", 1024, "00012")
-        Apollo.ApolloAPI.sx_Replace("PRSIGLA", 1024, "AB   ")
-        Apollo.ApolloAPI.sx_Replace("PRCONTO", 1024, "1000001")
-        Apollo.ApolloAPI.sx_Replace("PRINVMAK", 1024, "0")
-        Apollo.ApolloAPI.sx_IndexTag(0, Resources2.StringTable.GetString2(30350), "NUM")
-        Apollo.ApolloAPI.sx_Commit() : Apollo.ApolloAPI.sx_Close()
+        Dim dir = Issue35_ToolsTests.NewCompany()
+        PartB1_AccountTests.Fill(SessionState.AppState.ReportExtraColumnAD, Resources2.StringTable.GetString2(30350), "NUM",
+                                 {"NUM", "00012", "PRSIGLA", "AB   ", "PRCONTO", "1000001", "PRINVMAK", "0"})
         Dim t = GetType(App.VatRegister.InvoiceExportForm), flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Try
             Using f As New App.VatRegister.InvoiceExportForm

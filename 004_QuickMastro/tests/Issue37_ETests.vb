@@ -21,9 +21,7 @@ Public Class Issue37_ETests
         SessionState.AppState.ClientCode = dir & "C" : SessionState.AppState.ClientRegion = "\DATI\" : SessionState.AppState.SpacerTwenty = "AZ1_P"
         FileServices.FileSetup.rll_setfile()
         SessionState.AppState.PathSeparatorPrefix = dir & "C\DATI\"
-        sx_Use(company & "MOVES.DBF", "MOVES")
-        sx_AppendBlank() : sx_Replace("CODE", 1024, "A1") : sx_Commit()
-        sx_CloseAll()
+        PartB1_AccountTests.Fill(company & "MOVES.DBF", "", "", {"CODE", "A1"})
         Dim menu As New QuickMastro.frm__MainMenu()
         Try
             For pass = 1 To 3

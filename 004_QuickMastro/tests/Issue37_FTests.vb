@@ -11,16 +11,6 @@ Public Class Issue37_FTests
         Return Resources2.StringTable.GetString2(n)
     End Function
 
-    ' A new company folder whose tables the program's table names point at.
-    Private Shared Function NewCompany() As String
-        Apollo.ApolloAPI.sx_CloseAll()
-        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "h004t37f" & Guid.NewGuid().ToString("N")) & IO.Path.DirectorySeparatorChar
-        IO.Directory.CreateDirectory(dir)
-        SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
-        FileServices.FileSetup.rll_setfile()
-        Return dir
-    End Function
-
     ' The billing reports' filter: a starting progressive number above 32767, left by the field,
     ' no longer makes the run fail.
     <Fact>
@@ -51,7 +41,7 @@ Public Class Issue37_FTests
     ' the oldest year, grid row 0, to its month record.
     <Fact>
     Public Sub CeilingSaveWritesTheFirstRow()
-        Dim dir = NewCompany()
+        Dim dir = Issue35_ToolsTests.NewCompany()
         SessionState.AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Windows.Forms.Screen.PrimaryScreen}
         SessionState.AppState.ReportFormatText = ""
         Dim file = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & SessionState.AppState.SpacerTwenty & SessionState.AppState.FormNoteText & "23"

@@ -39,13 +39,24 @@ Public Class Issue37_HTests
     End Sub
 
     ' Chart of accounts, confirm (cmdOK): a registration date that is not a date is turned away
-    ' with the warning instead of failing.
+    ' with the warning instead of failing. RunEntry answers message boxes itself, so a watch
+    ' collects their texts.
     <Fact>
     Public Sub ConfirmWithATextThatIsNoDateWarns()
         Using f As New ChartOfAccountsForms.ChartOfAccountsForm()
             f.txtDataReg.Text = "31/02/2024"
-            Dim seen = CoreTests.RunEntry(Sub() GetType(ChartOfAccountsForms.ChartOfAccountsForm).GetMethod("OnConfirmClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.cmdOK, EventArgs.Empty}), AddressOf CoreTests.CloseForm)
+            Dim seen As List(Of String), messages As New List(Of String), boxes As New HashSet(Of Windows.Forms.Form)
+            Using watch As New Windows.Forms.Timer With {.Interval = 50}
+                AddHandler watch.Tick, Sub()
+                                           For Each m In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+                                               If m.GetType().Name = "MessageBoxForm" AndAlso boxes.Add(m) Then messages.Add(CStr(m.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(m)))
+                                           Next
+                                       End Sub
+                watch.Start()
+                seen = CoreTests.RunEntry(Sub() GetType(ChartOfAccountsForms.ChartOfAccountsForm).GetMethod("OnConfirmClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.cmdOK, EventArgs.Empty}), AddressOf CoreTests.CloseForm)
+            End Using
             Assert.Empty(seen)
+            Assert.Equal({Resources2.StringTable.GetString2(374238)}, messages)
         End Using
     End Sub
 

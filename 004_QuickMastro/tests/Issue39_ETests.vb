@@ -22,9 +22,7 @@ Public Class Issue39_ETests
         Dim saved = GetType(SessionState.AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso p.FieldType Is GetType(String)).Select(Function(p) (p, p.GetValue(Nothing))).ToList()
         Directory.CreateDirectory(dir)
         SessionState.AppState.ClientCode = dir : SessionState.AppState.UnitOfMeasure = "COOPERATIVE" : SessionState.AppState.CurrencyCode = "01/01/2024"
-        sx_Use(dir & SessionState.AppState.ClientRegion & SessionState.AppState.SpacerTwenty & SessionState.AppState.ButtonCreateText & "24", "T")
-        sx_IndexTag(0, "TAG_NAME", "HKey")
-        sx_CloseAll()
+        PartB1_AccountTests.Fill(dir & SessionState.AppState.ClientRegion & SessionState.AppState.SpacerTwenty & SessionState.AppState.ButtonCreateText & "24", "TAG_NAME", "HKey")
         Try
             Using f As New Annotations.AnnotationForm()
                 f.FiscalYear = "2024"

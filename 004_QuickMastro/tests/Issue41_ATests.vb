@@ -96,14 +96,8 @@ Public Class Issue41_ATests
     Public Sub InstalmentHalfAUnitOffTheNetIsRefused()
         Dim G As Func(Of Integer, String) = Function(n) Resources2.StringTable.GetString2(n)
         Dim row = "ART1".PadRight(13) & "Articolo uno".PadRight(70) & "100.00".PadRight(16) & Space(20) & "N" & "100.00".PadRight(16) & Space(23) & "N" & "1".PadRight(7)
-        Apollo.ApolloAPI.sx_Use(SessionState.AppState.ReportExtraColumnBE, "F", 0, 3)
-        Apollo.ApolloAPI.sx_AppendBlank()
-        For Each v In {(G(29616), 5.ToString(G(894))), (G(29648), "C001"), (G(29926), "ROSSI SRL"), (G(29676), "15/03/2025"), (G(29806) & 1.ToString(G(498)), row)}
-            Apollo.ApolloAPI.sx_Replace(v.Item1, 1024, v.Item2)
-        Next
-        Apollo.ApolloAPI.sx_IndexTag(0, G(30350), G(29616))
-        Apollo.ApolloAPI.sx_Commit()
-        Apollo.ApolloAPI.sx_CloseAll()
+        PartB1_AccountTests.Fill(SessionState.AppState.ReportExtraColumnBE, G(30350), G(29616),
+                                 {G(29616), 5.ToString(G(894)), G(29648), "C001", G(29926), "ROSSI SRL", G(29676), "15/03/2025", G(29806) & 1.ToString(G(498)), row})
         Dim f As New Invoicing11.InvoiceForm With {.DocumentType2 = "5", .ActionKind = 1}
         Dim net As String = Nothing
         CoreTests.RunEntry(Sub() If f.SetModCancella() Then f.ShowDialog(),

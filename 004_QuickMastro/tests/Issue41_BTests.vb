@@ -57,14 +57,8 @@ Public Class Issue41_BTests
     ' Invoice 5 of register 1 (the register-1 table of the form, as the list's documents carry it),
     ' with one line, sought by its number.
     Private Shared Sub StoreInvoice5()
-        sx_Use(AppState.ReportExtraColumnAE, "F", 0, 3)
-        sx_AppendBlank()
-        For Each p In {({G(29616), "5"}), ({G(29648), "C001"}), ({G(29926), "ROSSI SRL"}), ({G(29676), "15/03/2025"}), ({G(29806) & 1.ToString(G(498)), "ART1         Articolo uno"})}
-            sx_Replace(p(0), 1024, p(1))
-        Next
-        sx_IndexTag(0, G(30350), G(29616))
-        sx_Commit()
-        sx_CloseAll()
+        PartB1_AccountTests.Fill(AppState.ReportExtraColumnAE, G(30350), G(29616),
+                                 {G(29616), "5", G(29648), "C001", G(29926), "ROSSI SRL", G(29676), "15/03/2025", G(29806) & 1.ToString(G(498)), "ART1         Articolo uno"})
     End Sub
 
     ' Invoice 5 opened through SetModCancella and shown; every grid row then holds a line (text lines,

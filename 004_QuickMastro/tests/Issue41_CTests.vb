@@ -66,14 +66,8 @@ Public Class Issue41_CTests
     Public Sub InstalmentHalfAUnitOffTheNetIsRefused()
         Dim G As Func(Of Integer, String) = Function(n) Resources2.StringTable.GetString2(n)
         Dim row = "ART1".PadRight(13) & "Articolo uno".PadRight(70) & "100.00".PadRight(16) & Space(20) & "N" & "100.00".PadRight(16) & Space(23) & "N" & "1".PadRight(7)
-        sx_Use(AppState.ReportExtraColumnAE, "F", 0, 3)
-        sx_AppendBlank()
-        For Each v In {(G(29616), 8.ToString(G(894))), ("CODICE_CONTO", 8.ToString(G(894))), ("NOME_CONTO", "C001"), ("DESK_CONTO", "ROSSI SRL"), ("DATADOC", "15/03/2025"), (G(29806) & 1.ToString(G(498)), row)}
-            sx_Replace(v.Item1, 1024, v.Item2)
-        Next
-        sx_IndexTag(0, G(30350), G(29616))
-        sx_Commit()
-        sx_CloseAll()
+        PartB1_AccountTests.Fill(AppState.ReportExtraColumnAE, G(30350), G(29616),
+                                 {G(29616), 8.ToString(G(894)), "CODICE_CONTO", 8.ToString(G(894)), "NOME_CONTO", "C001", "DESK_CONTO", "ROSSI SRL", "DATADOC", "15/03/2025", G(29806) & 1.ToString(G(498)), row})
         Dim f As New InvoiceEntry4.InvoiceForm With {.InvoiceNumber = "8", .OperationMode = 1}
         Dim net As String = Nothing
         CoreTests.RunEntry(Sub() If f.SetModCancella() Then f.ShowDialog(),

@@ -17,8 +17,7 @@ Public Class Issue41_DTests
         FileServices.FileSetup.rll_setfile()
         ' The company's bank table (rll_setfile leaves its path unset) exists but holds no records.
         SessionState.AppState.ReportSubtotalText = dir & "BANCHE.dbf"
-        sx_Use(SessionState.AppState.ReportSubtotalText, "BK", 0, 3)
-        sx_Commit() : sx_Close()
+        PartB1_AccountTests.Fill(SessionState.AppState.ReportSubtotalText, "", "")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -6,9 +6,21 @@ Imports System.Windows.Forms
 ' through the program's own code.
 <Collection("AppState")>
 Public Class Issue41_ETests
+    Implements IDisposable
+    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i41e" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+    Private ReadOnly saved As List(Of (Reflection.FieldInfo, Object)) = GetType(SessionState.AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso p.FieldType Is GetType(String)).Select(Function(p) (p, p.GetValue(Nothing))).ToList()
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+        Directory.CreateDirectory(dir)
+        SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
+        FileServices.FileSetup.rll_setfile()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each v In saved : v.Item1.SetValue(Nothing, v.Item2) : Next
+        Apollo.ApolloAPI.sx_CloseAll()
+        Directory.Delete(dir, True)
     End Sub
 
     ' Print options (Invoicing.PrintOptions.PrintOptionsForm, shown modally as the main window's
@@ -44,12 +56,7 @@ Public Class Issue41_ETests
     ' for that type, so every instalment row's m/z column holds the opposite side "_".
     <Fact>
     Public Sub DueDatesOfACustomerDocumentKeepTheCustomerSide()
-        Dim dir = Path.Combine(Path.GetTempPath(), "h004i41e" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
-        Dim saved = GetType(SessionState.AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso p.FieldType Is GetType(String)).Select(Function(p) (p, p.GetValue(Nothing))).ToList()
-        Directory.CreateDirectory(dir)
-        SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
         SessionState.AppState.CurrentDateTimeText = "15/03/2024"
-        FileServices.FileSetup.rll_setfile()
         Dim f As Invoicing.InvoiceEntryForm = Nothing
         Try
             ' The lookups of the empty company tables answer with a message, which RunEntry takes.
@@ -70,9 +77,6 @@ Public Class Issue41_ETests
             Assert.Equal("_", f.FlexScadenze.TextMatrix(0, 6))
         Finally
             If f IsNot Nothing Then f.Dispose()
-            For Each v In saved : v.Item1.SetValue(Nothing, v.Item2) : Next
-            Apollo.ApolloAPI.sx_CloseAll()
-            Directory.Delete(dir, True)
         End Try
     End Sub
 
@@ -81,12 +85,7 @@ Public Class Issue41_ETests
     ' record's document date and keeps 15/03/2024 as its registration date.
     <Fact>
     Public Sub PostingStoresTheInvoiceDateAsTheDocumentDate()
-        Dim dir = Path.Combine(Path.GetTempPath(), "h004i41e" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
-        Dim saved = GetType(SessionState.AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso p.FieldType Is GetType(String)).Select(Function(p) (p, p.GetValue(Nothing))).ToList()
-        Directory.CreateDirectory(dir)
-        SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
         SessionState.AppState.CurrencyCode = "01/01/2024" : SessionState.AppState.CurrentDateTimeText = "15/03/2024"
-        FileServices.FileSetup.rll_setfile()
         Dim f As New Invoicing.InvoiceEntryForm()
         Try
             With f
@@ -124,9 +123,6 @@ Public Class Issue41_ETests
             Assert.Equal("15032024", Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(134882)).Trim)
         Finally
             f.Dispose()
-            For Each v In saved : v.Item1.SetValue(Nothing, v.Item2) : Next
-            Apollo.ApolloAPI.sx_CloseAll()
-            Directory.Delete(dir, True)
         End Try
     End Sub
 End Class

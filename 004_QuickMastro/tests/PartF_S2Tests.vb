@@ -9,7 +9,7 @@ Public Class PartF_S2Tests
     End Sub
 
     ' A temp company folder, and the main window the report screens size themselves to.
-    Private Shared Function NewData() As String
+    Friend Shared Function NewData() As String
         Dim dir As String = Path.Combine(Path.GetTempPath(), "h004f2" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
         Directory.CreateDirectory(dir)
         SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
