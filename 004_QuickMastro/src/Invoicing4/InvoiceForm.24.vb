@@ -543,8 +543,8 @@ Namespace Invoicing4
             lastOrderPeriod = ""
 
             For rowIndex = 0 To flexOrdini.RowCount - 1
-                ' orderType is an Integer, so column 0 must hold numeric text for this assignment.
-                orderType = Trim(flexOrdini.TextMatrix(rowIndex, 0))
+                ' orderType is an Integer, so column 0 is read as a number; blank or non-numeric text gives 0.
+                orderType = Val(Trim(flexOrdini.TextMatrix(rowIndex, 0)))
                 orderRef = Trim(flexOrdini.TextMatrix(rowIndex, 1))
                 orderDate = flexOrdini.TextMatrix(rowIndex, 2)
                 If orderType = Resources2.StringTable.GetString2(8578) And orderRef <> "" Then
