@@ -46,6 +46,7 @@ Partial Friend Class InvoiceForm
                 Else
                     If docTypes(typeIndex) <> docType Then
                         typeIndex = typeIndex + 1
+                        docTypes(typeIndex) = docType
                     End If
                 End If
 
