@@ -143,7 +143,7 @@ Partial Friend Class InvoiceForm
 							If FT = RifPag Then ISostituire = True
 						End If
 						If ISostituire Then
-							Apollo.ApolloAPI.sx_Replace("CF", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes("&NC"))
+							Apollo.ApolloAPI.sx_Replace("CF", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(NC))
 							Apollo.ApolloAPI.sx_Commit()
 						End If
 						
@@ -165,7 +165,14 @@ Partial Friend Class InvoiceForm
 			
 			If System.IO.File.Exists(SessionState.AppState.ReportDestinationText) Then
 				N = Lookup.ScheduleHelper.ResolveActionCode("NumFT", ModeIndex, Resources2.StringTable.GetString2(390))
-				If N = -1 Then QuickMastro.MsgBoxOverrides.MsgBox("..numero fattura..", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Errore generazione numero fattura"): Exit Sub
+				If N = -1 Then
+					QuickMastro.MsgBoxOverrides.MsgBox("..numero fattura..", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Errore generazione numero fattura")
+					SessionState.AppState.ClientNote = IDOC
+					SessionState.AppState.ArchiveKey = SessionState.AppState.ClientNote
+					FileServices.FileSetup.rll_setfile()
+					_suppressValidation = False
+					Exit Sub
+				End If
 				Apollo.ApolloAPI.sx_Select(N)
 				Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("TAG_CF_ARCHIVIO"))
 				If Apollo.ApolloAPI.sx_Seek(NC) Then
@@ -176,6 +183,7 @@ Partial Friend Class InvoiceForm
 					FT = Mid(FT, 1, 5)
 					If CF = "-" Or CF = "/" Then
 						If IND < Val(IDOC) Or Len(FT) > 5 Then
+							FT = Apollo.ApolloAPI.sx_GetString("CF").Trim
 							'- Controllo rimasto a false non sostituisco
 							ISostituire = False
 							RifPag = NC & "/" & IDOC
@@ -183,7 +191,7 @@ Partial Friend Class InvoiceForm
 						End If
 					End If
 					If ISostituire Then
-						Apollo.ApolloAPI.sx_Replace("CF", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes("&NC"))
+						Apollo.ApolloAPI.sx_Replace("CF", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(NC))
 						Apollo.ApolloAPI.sx_Commit()
 					End If
 				End If
