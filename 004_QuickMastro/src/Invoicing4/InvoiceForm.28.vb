@@ -95,8 +95,7 @@ Partial Friend Class InvoiceForm
             c = UCase(Trim(flexFatture.TextMatrix(eventArgs.RowIndex, eventArgs.ColumnIndex)))
             If Val(c) > 400 Then
                 flexFatture.TextMatrix(eventArgs.RowIndex, eventArgs.ColumnIndex) = ""
-            End If
-            If Val(Mid(c & Space(1), 1, 1)) = 0 Or Val(c) = 0 Then
+            ElseIf Val(Mid(c & Space(1), 1, 1)) = 0 Or Val(c) = 0 Then
                 If Mid(c & Space(1), 1, 1) = "." Then
                     Dim frmaliq1 As New VatRates.VatRateForm
                     With frmaliq1
@@ -105,7 +104,7 @@ Partial Friend Class InvoiceForm
                         MiaCh = Trim(._selectedCode)
                         MarcaArt = ._selectedDescription
                         aliqSel = ._selectedRate
-                        If Trim(MiaCh) <> c Or Len(MiaCh) = Len(c) Then
+                        If Trim(MiaCh) <> c Or Len(MiaCh) <> Len(c) Then
                             .ShowDialog()
                             MiaCh = Trim(._selectedCode)
                             MarcaArt = ._selectedDescription
@@ -196,13 +195,13 @@ Partial Friend Class InvoiceForm
             Dim flagLibero As Boolean
             flagLibero = False
             If AppState.IsReportLocked Then
-                If Mid(tmpstr, 1, 2) = "BTWH" And Val(Mid(tmpstr, 3, 2)) > 0 Then
+                If Mid(tmpstr, 1, 4) = "BTWH" And Val(Mid(tmpstr, 5, 2)) > 0 Then
                     flagLibero = True
                     aliqSel = "BTWH"
                 End If
             End If
             If AppState.IsConnected Then
-                If Mid(tmpstr, 1, 2) = "BTWE" And Val(Mid(tmpstr, 3, 2)) > 0 Then
+                If Mid(tmpstr, 1, 4) = "BTWE" And Val(Mid(tmpstr, 5, 2)) > 0 Then
                     flagLibero = True
                     aliqSel = "BTWE"
                 End If
