@@ -308,7 +308,7 @@ Partial Friend Class InvoiceForm
                             End If
 
                         Catch ex As Exception
-
+                            MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.OkOnly, "")
                         End Try
 
                     End With
@@ -355,7 +355,7 @@ Partial Friend Class InvoiceForm
             docDateText = Me.txtDataDoc.Text
             Dim docDate As Date = CDate(docDateText)
             If DateDiff("d", Now, docDate) > 0 Then
-                MsgBoxOverrides.MsgBox("Attenzione: la data del documento è posteriore a quella attuale di sistema " + Format(Now, "dd/mm/yyyy"), MsgBoxStyle.Exclamation, "QuickMastro")
+                MsgBoxOverrides.MsgBox("Attenzione: la data del documento è posteriore a quella attuale di sistema " + Format(Now, "dd/MM/yyyy"), MsgBoxStyle.Exclamation, "QuickMastro")
             End If
 
             ' A new document date changes the instalments and all four due-day counts.
@@ -448,21 +448,25 @@ Partial Friend Class InvoiceForm
 
             If index = 0 Then
                 Me.txtAliqRata0.Text = Formatting.AmountFormatter.FormatDecimal(0, 2)
+                rate0 = 0
                 Me.txtRataScad0.Text = Formatting.AmountFormatter.FormatDecimal(0, 2)
             End If
 
             If index = 1 Then
                 Me.txtAliqRata1.Text = Formatting.AmountFormatter.FormatDecimal(0, 2)
+                rate1 = 0
                 Me.txtRataScad1.Text = Formatting.AmountFormatter.FormatDecimal(0, 2)
             End If
 
             If index = 2 Then
                 Me.txtAliqRata2.Text = Formatting.AmountFormatter.FormatDecimal(0, 2)
+                rate2 = 0
                 Me.txtRataScad2.Text = Formatting.AmountFormatter.FormatDecimal(0, 2)
             End If
 
             If index = 3 Then
                 Me.txtAliqRata3.Text = Formatting.AmountFormatter.FormatDecimal(0, 2)
+                rate3 = 0
                 Me.txtRataScad3.Text = Formatting.AmountFormatter.FormatDecimal(0, 2)
             End If
 
