@@ -300,22 +300,22 @@ Partial Friend Class InvoiceForm
 
 
         ' Answering No keeps the current attachment and exits. Answering Yes deletes the file from
-        ' disk before a new one is chosen.
+        ' disk once a new one is chosen.
+        Dim PercorsoPrecedente As String = _attachmentPath
         If _attachmentPath <> "" Then
             If System.IO.File.Exists(_attachmentPath) Then
 
                 If QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(88144), MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720)) = MsgBoxResult.No Then
                     Exit Sub
                 End If
-                System.IO.File.Delete(_attachmentPath)
                 _attachmentPath = ""
             End If
         End If
 
         Dim MiaViaFile As String
 
-        ' In these modes the old path is cleared before the dialog opens. Cancelling therefore
-        ' leaves no attachment, and no size check is made.
+        ' In these modes the old path is cleared before the dialog opens. Cancelling restores
+        ' the previous path, and no size check is made.
         If _isModifyMode Or IsViewOnly Or IsInsertMode Then
 
             _attachmentPath = ""
@@ -328,16 +328,19 @@ Partial Friend Class InvoiceForm
                 MiaViaFile = Trim(.FileName)
             End With
             If MiaViaFile <> "" Then
+                If PercorsoPrecedente <> "" AndAlso PercorsoPrecedente <> MiaViaFile AndAlso System.IO.File.Exists(PercorsoPrecedente) Then System.IO.File.Delete(PercorsoPrecedente)
                 _attachmentRemoved = False
                 _attachmentPath = MiaViaFile
                 cmdEraseAllegato.Visible = True
                 cmdShowAllegato.Visible = True
+            Else
+                _attachmentPath = PercorsoPrecedente
             End If
 
 
         Else
 
-            _attachmentPath = ""
+            _attachmentPath = PercorsoPrecedente
 
             Dim dlgApri As New OpenFileDialog
             With dlgApri
@@ -356,6 +359,7 @@ Partial Friend Class InvoiceForm
                     QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(88330) & [myClass].Format(3700, StringTable.GetString2(88506)) & StringTable.GetString2(88528), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                     Exit Sub
                 End If
+                If PercorsoPrecedente <> "" AndAlso PercorsoPrecedente <> MiaViaFile AndAlso System.IO.File.Exists(PercorsoPrecedente) Then System.IO.File.Delete(PercorsoPrecedente)
                 _attachmentPath = MiaViaFile
                 cmdEraseAllegato.Visible = True
                 cmdShowAllegato.Visible = True
@@ -366,7 +370,7 @@ Partial Friend Class InvoiceForm
 
     Private Sub OnRemoveAttachmentClick(sender As Object, e As EventArgs) Handles cmdEraseAllegato.Click
         ' In these modes the file stays on disk. It is only flagged as removed and the path is
-        ' cleared. Otherwise the file is deleted at once, without asking.
+        ' cleared. Otherwise the path is cleared at once, without asking, and the file also stays on disk.
         If _isModifyMode Or IsViewOnly Or IsInsertMode Then
             If QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(88588), MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
                 _attachmentRemoved = True
@@ -375,9 +379,6 @@ Partial Friend Class InvoiceForm
                 cmdShowAllegato.Visible = False
             End If
         Else
-            If System.IO.File.Exists(_attachmentPath) Then
-                System.IO.File.Delete(_attachmentPath)
-            End If
             _attachmentPath = ""
             cmdEraseAllegato.Visible = False
             cmdShowAllegato.Visible = False
