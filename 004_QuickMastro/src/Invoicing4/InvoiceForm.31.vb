@@ -63,10 +63,11 @@ Partial Friend Class InvoiceForm
             Dim lvDate = Lookup.ScheduleHelper.ParseScheduleDates(CDate(sDate), cmbPagamento.Text)
             Dim k As Integer = 0
             If lvDate.Count > 0 Then
-                Dim aliqStandard As Decimal = Math.Round(100 / lvDate.Count, 2)
+                Dim nRate As Integer = Math.Min(lvDate.Count, 4)
+                Dim aliqStandard As Decimal = Math.Round(100 / nRate, 2)
                 ' Example: 3 dates give 33.33 each, remainder 0.01, so the first gets 33.34. With
-                ' 6 dates the remainder is -0.02.
-                Dim sottraiDalPrimo = 100 - (aliqStandard * lvDate.Count)
+                ' more than four dates the shares are split over the four shown installments.
+                Dim sottraiDalPrimo = 100 - (aliqStandard * nRate)
                 Dim sAliq0 = Formatting.AmountFormatter.FormatDecimal(aliqStandard + sottraiDalPrimo, 2)
                 Dim sAliq1 = Formatting.AmountFormatter.FormatDecimal(aliqStandard, 2)
 
