@@ -18,12 +18,12 @@ Partial Class InvoiceForm
         Dim lastNum As Integer = 0
         Dim firstProm As Short = 0
 
-        ' Index 0 is never read. Any later entry with the same number is blanked, even if its
-        ' series in ColumnKeys differs, so each number is updated once.
+        ' Index 0 is never read. Any later entry with the same number and the same series in
+        ' ColumnKeys is blanked, so each invoice is updated once.
         For idx = 1 To UBound(ColumnValues)
             currentValue = ColumnValues(idx)
             For j = 1 To UBound(ColumnValues)
-                If currentValue = ColumnValues(j) And idx <> j Then
+                If currentValue = ColumnValues(j) And ColumnKeys(idx) = ColumnKeys(j) And idx <> j Then
                     ColumnValues(j) = ""
                 End If
             Next
@@ -66,14 +66,19 @@ Partial Class InvoiceForm
                         If firstProm = 0 Then firstProm = idx
                         ' Tag 1 keeps records with the same NUMFT next to each other. Every
                         ' consecutive record still holding the old number is rewritten, and the
-                        ' loop stops at the first different value or at end of file.
+                        ' loop stops at the first different value or at end of file. A rewritten
+                        ' record moves in tag 1, so the old number is sought again.
                         Do
                             currentNumber = sx_GetString("NUMFT").Trim
                             If currentNumber = Val(ColumnValues(idx)).ToString("000000") Then
                                 Call sx_Replace("NUMFT", 1024,
                                 ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(_txtNumFT.Text) & " "))
                                 sx_Commit()
-                                sx_Skip(1)
+                                If Trim(_txtNumFT.Text) = currentNumber Then
+                                    sx_Skip(1)
+                                ElseIf Not sx_Seek(currentNumber) Then
+                                    Exit Do
+                                End If
                             Else
                                 Exit Do
                             End If
@@ -143,7 +148,11 @@ Partial Class InvoiceForm
                                 Call sx_Replace("NUMFT", 1024,
                                 ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(_txtNumFT.Text) & " "))
                                 sx_Commit()
-                                sx_Skip(1)
+                                If Trim(_txtNumFT.Text) = currentNumber Then
+                                    sx_Skip(1)
+                                ElseIf Not sx_Seek(currentNumber) Then
+                                    Exit Do
+                                End If
                             Else
                                 Exit Do
                             End If
