@@ -41,6 +41,7 @@ Partial Friend Class InvoiceForm
 
         frmProrata.ShowDialog()
         frmProrata.Close()
+        frmProrata.Dispose()
 
 
         cliente = txtCliente.Text
@@ -54,8 +55,8 @@ Partial Friend Class InvoiceForm
             vet = 0
 
             With flexFatture
-                ' If no row has a blank first cell, vet stays 0 and the import overwrites from the
-                ' top row.
+                ' If no row has a blank first cell, vet stays 0; filled rows are skipped, so the
+                ' import writes from the last row.
                 For riga = 0 To .RowCount - 1
                     If Trim(.TextMatrix(riga, 0)) = "" Then
                         vet = riga
@@ -132,6 +133,9 @@ Partial Friend Class InvoiceForm
                                     _invoiceRows(s).Field11 = StringTable.GetString2(16796)
                                 End If
 
+                                Do While vet < .RowCount - 1 AndAlso Trim(.TextMatrix(vet, 0)) <> ""
+                                    vet += 1
+                                Loop
                                 .TextMatrix(vet, 0) = _invoiceRows(s).Field1
                                 .TextMatrix(vet, 1) = _invoiceRows(s).Field2
                                 .TextMatrix(vet, 5) = _invoiceRows(s).Field3
@@ -182,7 +186,7 @@ Partial Friend Class InvoiceForm
 
         Call BatchRunner.RunTertiaryBatch(StringTable.GetString2(70), True)
 
-        ' When the table holds no record of this type, nothing is saved.
+        ' When the table holds no record of this type, the entry is appended as the first one.
         If sx_Seek(StringTable.GetString2(79058)) <> 0 Then
 
             ' An exact key match is updated in place. The combo is reloaded, and the typed text is
@@ -219,7 +223,14 @@ Partial Friend Class InvoiceForm
 
         Else
 
+            Call sx_AppendBlank()
+            sx_Replace(StringTable.GetString2(31266), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(79058)))
+            sx_Replace(StringTable.GetString2(79066), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
+            sx_Replace(StringTable.GetString2(93328), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
             Call sx_Close()
+
+            desc = UCase(cmbPagamento.Text)
+            cmbPagamento.Items.Add(desc)
 
         End If
     End Sub
@@ -232,7 +243,7 @@ Partial Friend Class InvoiceForm
 
         pre = False
         Call BatchRunner.RunTertiaryBatch(StringTable.GetString2(70), True)
-        ' Unlike payment terms, a carrier is still appended when no record of this type exists,
+        ' As with payment terms, a carrier is still appended when no record of this type exists,
         ' because pre then skips the search loop.
         If sx_Seek(StringTable.GetString2(93348)) <> 0 Then pre = True
 
@@ -350,8 +361,9 @@ Partial Friend Class InvoiceForm
     Private Sub ValidateVatRate(a As Object, c As CancelEventArgs) Handles txtAliqRivalsa.Validating
         Dim cancel As Boolean = c.Cancel
         ' Val reads up to the first character it cannot parse and always uses a period for
-        ' decimals. "4,5" becomes " 4", and text that is not a number becomes " 0".
-        txtAliqRivalsa.Text = Str(Val(txtAliqRivalsa.Text))
+        ' decimals, so a comma is turned into a period first. "4,5" becomes " 4.5", and text that
+        ' is not a number becomes " 0".
+        txtAliqRivalsa.Text = Str(Val(Replace(txtAliqRivalsa.Text, ",", ".")))
         ' A nonzero rate clears the other rate, so only one of the two stays filled.
         If Val(txtAliqRivalsa.Text) <> 0 Then txtAliqContrib.Text = ""
         ' The original Cancel value is put back, so this handler never blocks leaving the field.
