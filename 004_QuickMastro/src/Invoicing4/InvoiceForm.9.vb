@@ -123,6 +123,7 @@ Namespace Invoicing4
                                 flexFatture.TextMatrix(riga, colonna) = codice_str
                                 .TextMatrix(riga, colonna + 1) = descrizione_str
                                 x.Close()
+                                x.Dispose()
                                 LoadGridRows()
                             End If
 
@@ -290,7 +291,7 @@ Namespace Invoicing4
                                     descriziobe = ApolloAPI.sx_GetString(StringTable.GetString2(30608)).Trim
                                     aliqTabella = ApolloAPI.sx_GetString(StringTable.GetString2(30632)).Trim
                                 Else
-                                    QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(30654) & ite & StringTable.GetString2(30744), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
+                                    QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(30654) & CodiceIva & StringTable.GetString2(30744), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                                     codiceinTB = StringTable.GetString2(30804)
                                 End If
                                 ApolloAPI.sx_Close()
@@ -601,7 +602,7 @@ Namespace Invoicing4
                 txtTotSconto.Text = AmountFormatter.FormatDecimal(Math.Round(TotSconto, 2), 2)
                 _weightFactor = TotLordo
 
-                If AppState.RecentFiles(ModeIndex) <> 0 Or AppState.RecentFiles(ModeIndex) <> 3 Or AppState.RecentFiles(ModeIndex) <> 4 Then
+                If AppState.RecentFiles(ModeIndex) <> 0 And AppState.RecentFiles(ModeIndex) <> 3 And AppState.RecentFiles(ModeIndex) <> 4 Then
                     TotalQuantityBox.Visible = True
                     QuantityLabel.Visible = True
                     ' While chkColli is checked, the user's own entry in the quantity box is kept.
