@@ -44,6 +44,7 @@ Partial Friend Class InvoiceForm
                 flexFatture.Focus()
             Else
 
+                Dim slotsReset As Boolean = False
                 For i As Integer = 0 To ._selectedDocuments.Count - 1
                     Dim nDoc As Integer
                     Dim archiveCode As String
@@ -56,8 +57,11 @@ Partial Friend Class InvoiceForm
                     excludedDocument = ._excludedDocuments.Item(i)
 
                     If nDoc > 0 Then
-                        ReDim ColumnNames(._selectedDocuments.Count)
-                        ReDim _installmentDates(._selectedDocuments.Count)
+                        If Not slotsReset Then
+                            ReDim ColumnNames(._selectedDocuments.Count)
+                            ReDim _installmentDates(._selectedDocuments.Count)
+                            slotsReset = True
+                        End If
 
                         ' Slot 0 stays unused, because SaveInstallments reads from index 1.
                         For slot As Integer = 1 To ._selectedDocuments.Count
