@@ -7,7 +7,6 @@ Partial Friend Class InvoiceEntryForm
 	Private Sub ValidateInvoiceDate(eventSender As Object, eventArgs As System.ComponentModel.CancelEventArgs) Handles txtDataIVA.Validating
 		Dim Cancel As Boolean = eventArgs.Cancel
 		On Error GoTo ErrorHandler
-		Dim cancelRequested As Object
 		
 		Dim formatter As New QuickMastro.DateFormatter
 		' The text is normalised before the IsDate check, so the check sees the formatted value.
@@ -18,7 +17,7 @@ Partial Friend Class InvoiceEntryForm
 			' Invalid input is replaced with the current date text rather than left for
 			' correction.
 			txtDataIVA.Text = SessionState.AppState.CurrentDateTimeText
-			cancelRequested = True
+			Cancel = True
 			txtDataIVA.Focus()
 			GoTo EventExitSub
 		End If
@@ -27,7 +26,7 @@ Partial Friend Class InvoiceEntryForm
 		
 ErrorHandler: 
 		QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(28576), MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
-		cancelRequested = True
+		Cancel = True
 		txtDataIVA.Focus()
 		
 EventExitSub: 
