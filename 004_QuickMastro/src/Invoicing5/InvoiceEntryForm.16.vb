@@ -52,6 +52,7 @@ Partial Friend Class InvoiceEntryForm
                     If nDays < 0 Then
                         FlexRatei.TextMatrix(xyz, 3) = SessionState.AppState.CurrencyCode
                         xData1 = CType(SessionState.AppState.CurrencyCode, Date)
+                        xData = xData1.Day.ToString("00") & "/" & xData1.Month.ToString("00") & "/" & xData1.Year.ToString("0000")
                     End If
                     ' Cleared before every call so that a row never keeps the previous row's
                     ' results.
