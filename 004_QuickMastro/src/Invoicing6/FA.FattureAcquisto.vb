@@ -51,6 +51,7 @@ Partial Friend Class InvoiceEntryForm
         scelta = SessionState.AppState.CurrentCode
         If Mid(scelta, 1, 1) <> Resources2.StringTable.GetString2(16802) And Mid(scelta, 1, 1) <> Resources2.StringTable.GetString2(16796) And Mid(scelta, 1, 1) <> Resources2.StringTable.GetString2(46092) Then
             MsgBox(MSG_INVALID_INSERT, vbInformation, NomeProgramma)
+            Exit Sub
         End If
 
         ' The key picks which grid receives the chosen code and description. Any other key leaves
