@@ -8,8 +8,9 @@ Namespace Invoicing6
         ''' <summary>
         ''' Loads the three linked records named by Key into the form: Key(0) is the invoice, Key(1)
         ''' customs and Key(2) shipping. Key needs at least three elements, or reading Key(2) throws
-        ''' IndexOutOfRangeException. A key missing in the first pass closes the form with HasFailed
-        ''' set. Every early Exit Sub also skips ToggleDeskFields at the end.
+        ''' IndexOutOfRangeException. A key missing in the first pass, or the customs or shipping key
+        ''' missing in the second, closes the form with HasFailed set. Every early Exit Sub also skips
+        ''' ToggleDeskFields at the end.
         ''' </summary>
         Private Sub LoadInvoice(ByVal Key() As String)
             Dim partitaIva As String = ""
@@ -331,6 +332,10 @@ Namespace Invoicing6
                     messaggio = New Dialogs.MessageDialog()
                     messaggio.lblTesto.Text = StringTable.GetString2(498508) & Formatting.AmountFormatter.NormalizeTextSafe(chiave1)
                     messaggio.ShowDialog()
+                    HasFailed = True
+                    IsClosing = True
+                    _isClosing = True
+                    Me.Close()
                     Exit Sub
                 End If
                 CounterPlusTwo = Formatting.AmountFormatter.NormalizeText(sx_GetString(StringTable.GetString2(135010)))
@@ -398,6 +403,10 @@ Namespace Invoicing6
                     messaggio = New Dialogs.MessageDialog()
                     messaggio.lblTesto.Text = StringTable.GetString2(498508) & Formatting.AmountFormatter.NormalizeTextSafe(chiave2)
                     messaggio.ShowDialog()
+                    HasFailed = True
+                    IsClosing = True
+                    _isClosing = True
+                    Me.Close()
                     Exit Sub
                 End If
                 CounterPlusThree = Formatting.AmountFormatter.NormalizeText(sx_GetString(StringTable.GetString2(135010)))
