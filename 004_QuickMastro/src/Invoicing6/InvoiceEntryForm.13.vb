@@ -67,6 +67,7 @@ Partial Friend Class InvoiceEntryForm
                         If lDiff < 0 Then
                             .set_TextMatrix(lNow, 3, AppState.CurrencyCode)
                             datDataReg = CDate(AppState.CurrencyCode)
+                            strStDataReg = datDataReg.Day.ToString & "/" & datDataReg.Month.ToString & "/" & datDataReg.Year.ToString
                         End If
 
                         'DETRAZIONI:
