@@ -266,6 +266,7 @@ Partial Friend Class InvoiceEntryForm
 
         ' A fresh instance is used for the second code, so nothing from the first lookup carries
         ' over.
+        nnx.Dispose()
         nnx = New App.VatDetails.VatRateForm
 
         nnx.Visible = False
@@ -280,6 +281,8 @@ Partial Friend Class InvoiceEntryForm
             Me.FlexFA_SPEDIZ.TextMatrix(1, 4) = nnx.SelectedDescription
 
         End If
+
+        nnx.Dispose()
 
         ' This document type never allows deferred VAT. For every other type, the box is
         ' pre-checked only when the session owner text matches.
