@@ -587,7 +587,7 @@ Partial Friend Class InvoiceEntryForm
         ApolloAPI.sx_Select(Data.BatchRunner.LastIndexThird)
         ' The Mid statement overwrites at most the first three characters and never changes the
         ' string's length.
-        Mid(sDescrizioneDogana, 1, 3) = Mid(mskDeskOp.Text, 1, 3)
+        If Len(sDescrizioneDogana) > 0 Then Mid(sDescrizioneDogana, 1, 3) = Mid(mskDeskOp.Text, 1, 3)
         ApolloAPI.sx_AppendBlank()
         sDataDocFmt = Mid(_documentDate, 1, 2) & Mid(_documentDate, 4, 2) & Mid(_documentDate, 7, 4)
         sDataRegFmt = Mid(_registrationDate, 1, 2) & Mid(_registrationDate, 4, 2) & Mid(_registrationDate, 7, 4)
