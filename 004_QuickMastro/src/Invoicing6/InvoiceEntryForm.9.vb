@@ -761,6 +761,14 @@ Namespace Invoicing6
                                 Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(490636), _currentRowIndex)
                                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(135248), 1024, ByteConverter.ToDefaultBytes(catMovement))             'movimentazione cat
 
+                                movimento = New classConti
+                                With movimento
+                                    .sCodice = accountCode
+                                    .sDareAvere = flagText
+                                    .dImporto = customsVat
+                                    If .sCodice.Trim <> "" Then Movimenti.Add(movimento)
+                                End With
+
                                 Apollo.ApolloAPI.sx_Select(BatchRunner.Setting144)
                                 Apollo.ApolloAPI.sx_AppendBlank()
 
@@ -863,6 +871,14 @@ Namespace Invoicing6
                                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(489920), 1024, ByteConverter.ToDefaultBytes(accountCode & amountText & flagText & detailText & costCenter))     'inserisce il costo nel conto dal quale esce
                                 Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(490636), _currentRowIndex)
                                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(135248), 1024, ByteConverter.ToDefaultBytes(catMovement))             'movimentazione cat
+
+                                movimento = New classConti
+                                With movimento
+                                    .sCodice = accountCode
+                                    .sDareAvere = flagText
+                                    .dImporto = shippingVat
+                                    If .sCodice.Trim <> "" Then Movimenti.Add(movimento)
+                                End With
 
                                 'inserimento riga fornitore spedizione
                                 Apollo.ApolloAPI.sx_Select(BatchRunner.Setting144)       'seleziona il file pn
