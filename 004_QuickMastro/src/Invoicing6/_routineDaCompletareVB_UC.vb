@@ -41,6 +41,7 @@ Partial Friend Class InvoiceEntryForm
 						Dim isOk As Integer = 0
 						Dim dlgData As DateEntry.DateEntryForm = New DateEntry.DateEntryForm
 						dlgData.ShowDialog()
+						dlgData.Dispose()
 						' Dates are read as dd/MM/yyyy by position, so "05/03/2024" gives year
 						' 2024, month 3, day 5. Shorter strings make Substring throw.
 						Dim nGiorni As Decimal = DateDiff(DateInterval.Day, New DateTime(CInt(AppState.CurrencyCode.Substring(6, 4)), CInt(AppState.CurrencyCode.Substring(3, 2)), CInt(AppState.CurrencyCode.Substring(0, 2))), New DateTime(CInt(AppState.CurrentDateTimeText.Substring(6, 4)), CInt(AppState.CurrentDateTimeText.Substring(3, 2)), CInt(AppState.CurrentDateTimeText.Substring(0, 2))))
@@ -128,8 +129,10 @@ Partial Friend Class InvoiceEntryForm
 							Call objContoCorr.ShowDialog()
 						End If
 					Else
+						objContoCorr.Dispose() : objConto.Dispose()
 						Exit Do
 					End If
+					objContoCorr.Dispose() : objConto.Dispose()
 					strHelp = ""
 				Loop
 				Me.Visible = True
