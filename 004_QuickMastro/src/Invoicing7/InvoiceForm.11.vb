@@ -325,7 +325,7 @@ Partial Class InvoiceForm
 
     ''' <summary>
     ''' Returns 0 for a blank customer, -99 if the user declines a confirmation, and otherwise the
-    ''' first order number truncated to Short. lastValue gets the thirtieth order number, and
+    ''' first order number limited to the Short range. lastValue gets the thirtieth order number, and
     ''' processedCount the number of documents committed.
     ''' </summary>
     Public Function ProcessDocument(ByVal processAll As Boolean, ByVal askConfirmation As Boolean, ByVal withDetails As Boolean, ByVal customerName As String, ByVal periodFrom As String, ByVal periodTo As String, ByVal docDate As String, ByRef lastValue As Object, ByRef processedCount As Short, ByVal onlyPending As Boolean) As Short
@@ -408,7 +408,7 @@ Partial Class InvoiceForm
                 Loop While lastIndex < 30
             End If
             lastValue = Val(orderNumbers(30))
-            result = CShort(Val(orderNumbers(1)))
+            result = CShort(Math.Max(Math.Min(Val(orderNumbers(1)), Short.MaxValue), Short.MinValue))
         End If
         Return result
     End Function
