@@ -216,6 +216,12 @@ GestioneErrore:
         QuickMastro.MsgBoxOverrides.MsgBox(Err.Description, vbCritical, "")
         Call sx_CloseAll()
 
+        If panoramicoOriginale IsNot Nothing Then
+            AppState.ClientNote = panoramicoOriginale
+            AppState.ArchiveKey = AppState.ClientNote
+            Call FileSetup.rll_setfile()
+        End If
+
     End Sub
     Private Sub LoadDestinations()
 
