@@ -87,6 +87,7 @@ Partial Friend Class InvoiceForm
 
             ' Every value needed from the picker is copied above, before the form is closed.
             frmListino.Close()
+            frmListino.Dispose()
 
 
             ' The busy flag must be cleared on this early return, or every later call would be
@@ -220,11 +221,11 @@ Partial Friend Class InvoiceForm
                             flexFatture.TextMatrix(riga, 1) = DescArtF1
                             flexFatture.TextMatrix(riga, 8) = CodIvaF1
 
-                            ' riga advances only when another record follows, so it ends on the
-                            ' last row actually written.
+                            ' riga advances after every written record, so it ends on the row
+                            ' after the last one written.
                             sx_Skip(1)
-                            If sx_Eof() <> 0 Then Exit Do
                             riga += 1
+                            If sx_Eof() <> 0 Then Exit Do
                         Loop
 
                         ' The cursor goes to column 0 after the last filled row, or back to column
