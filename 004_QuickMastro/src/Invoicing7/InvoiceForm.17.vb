@@ -56,10 +56,12 @@ Namespace Invoicing7
             Dim secondDate As Short = Val(Mid(dataA, 7, 4))
 
             Dim XX As Object = 0
+            Dim lastYear As Object = Val(SessionState.AppState.ArchiveKey)
             ' When the end year is before the start year, XX stays 0 and only the current archive
             ' is searched.
             If secondDate >= firstDate Then
                 XX = secondDate - firstDate
+                lastYear = Val(Mid(dataA, 9, 2))
             End If
 
             filename = SessionState.AppState.ArchiveKey
@@ -67,14 +69,13 @@ Namespace Invoicing7
             Dim swNOTFIND As Boolean = False
             Dim sSql As String
 
-            ' Archives are visited oldest first, counting back from the current archive key rather
-            ' than from the end date. With key "2024" and dates 01/01/2022 to 31/12/2023, XX = 1,
-            ' so "2023" and then "2024" are searched.
+            ' Archives are visited oldest first, counting back from the end year in the archive
+            ' key's two-digit form. With dates 01/01/2022 to 31/12/2023, XX = 1, so 22 and then 23.
             For COM_REP = XX To 0 Step -1
 
                 ' ArchiveKey changes on every pass and is set back to filename after the loop.
-                ' ToString("0000") keeps four digits, e.g. 2024 - 2 gives "2022".
-                SessionState.AppState.ClientNote = (Val(filename) - COM_REP).ToString("0000")
+                ' The key is formatted as the sibling loops format it (InvoiceForm.12.vb).
+                SessionState.AppState.ClientNote = (lastYear - COM_REP).ToString(Resources2.StringTable.GetString2(498))
                 SessionState.AppState.ArchiveKey = SessionState.AppState.ClientNote
 
                 FileServices.FileSetup.rll_setfile()
@@ -238,6 +239,11 @@ Namespace Invoicing7
 ErrorHandler:
             QuickMastro.MsgBoxOverrides.MsgBox(Err.Description, Resources2.StringTable.GetString2(1720), "")
             Apollo.ApolloAPI.sx_CloseAll()
+            If filename IsNot Nothing Then
+                SessionState.AppState.ClientNote = filename
+                SessionState.AppState.ArchiveKey = SessionState.AppState.ClientNote
+                FileServices.FileSetup.rll_setfile()
+            End If
         End Sub
 
         Private Sub txtCliente_Change(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txtCliente.Validating
@@ -383,6 +389,7 @@ ErrorHandler:
                         InvoiceNumberTextBox.Focus()
                     End If
                 End If
+                FormNumdoc.Dispose()
             End If
         End Sub
 
