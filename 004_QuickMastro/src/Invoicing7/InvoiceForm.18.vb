@@ -271,7 +271,7 @@ Partial Friend Class InvoiceForm
         lastOrderNumber = ""
         yearSuffix = ""
         For rowIndex = 0 To flexOrdini.RowCount - 1
-            orderFlag = Trim(flexOrdini.TextMatrix(rowIndex, 0))
+            orderFlag = Val(Trim(flexOrdini.TextMatrix(rowIndex, 0)))
             orderNumber = Trim(flexOrdini.TextMatrix(rowIndex, 1))
             orderDate = flexOrdini.TextMatrix(rowIndex, 2)
             If orderFlag = StringTable.GetString2(8578) And orderNumber <> "" Then
