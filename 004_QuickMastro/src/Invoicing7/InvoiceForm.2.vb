@@ -129,6 +129,7 @@ Partial Class InvoiceForm
                 Me.txtChange_Val.Text = Valuta.txtChange_Val.Text
                 Me.txtChange_ISO.Text = Valuta.txtChange_ISO.Text
                 Valuta.Close()
+                Valuta.Dispose()
                 Valuta = Nothing
             End If
             Me.optFattura.Text = Resources2.StringTable.GetString2(86362)
@@ -194,6 +195,7 @@ Partial Class InvoiceForm
         Data.BatchRunner.ProcessSecondBatch("", True)
         sx_GoTop()
         Do While sx_Eof() = 0
+            If i > 100 Then Exit Do
 
             sxCode6 = sx_GetString(Resources2.StringTable.GetString2(30350)).Trim
             If sxCode6 <> "" Then
@@ -246,6 +248,7 @@ Partial Class InvoiceForm
         ' Focus goes back to the invoice grid before the entry form is closed.
         Me.flexFatture.Focus()
         entryForm.Close()
+        entryForm.Dispose()
 
 
     End Sub
