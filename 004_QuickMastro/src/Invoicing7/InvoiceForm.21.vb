@@ -72,10 +72,9 @@ Partial Friend Class InvoiceForm
                 x = UCase(Trim$(flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex)))
                 If Val(x) > 400 Then
                     flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex) = ""
-                End If
                 ' Padding with a space makes an empty entry test as " ", so Val gives 0 and this
                 ' branch runs instead of failing on an empty Mid$.
-                If Val(Mid$(x + Space(1), 1, 1)) = 0 Or Val(x) = 0 Then
+                ElseIf Val(Mid$(x + Space(1), 1, 1)) = 0 Or Val(x) = 0 Then
                     If Mid$(x + Space(1), 1, 1) = StringTable.GetString2(106) Then
                         Dim envl As New VatRates.VatRateForm
                         With envl
@@ -184,6 +183,7 @@ Partial Friend Class InvoiceForm
                         tmpIva = .SelectedCode
                         sCnt = .SelectedDescription
                         .Close()
+                        .Dispose()
                     End With
                 End If
                 flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex) = tmpIva
