@@ -66,7 +66,7 @@ Friend Partial Class InvoiceForm
 
             ' A number is accepted only when its predecessor is found and the number itself is not
             ' found. Every other outcome either exits on Cancel or jumps back to the prompt.
-            If Apollo.ApolloAPI.sx_Seek(BranchId.ToString("0000") & Ag & Prec) <> 0 Then
+            If Val(Ax) = 1 OrElse Apollo.ApolloAPI.sx_Seek(BranchId.ToString("0000") & Ag & Prec) <> 0 Then
                 If Apollo.ApolloAPI.sx_Seek(BranchId.ToString("0000") & Ag & Ax) <> 0 Then
                     If QuickMastro.MsgBoxOverrides.MsgBox("Attenzione: questo numero è già stato emesso!" & vbCrLf & vbCrLf & "Vuoi cambiarlo e inserirlo manualmente?", MsgBoxStyle.YesNo + MsgBoxStyle.OkCancel + MsgBoxStyle.Information, "Avviso") = MsgBoxResult.Cancel Then
                         Exit Sub
@@ -253,6 +253,7 @@ Friend Partial Class InvoiceForm
         Dim XS1 As New QuickMastro.frm_ShowWebBrowser
         XS1.SetURL(bis)
         XS1.ShowDialog()
+        XS1.Dispose()
     End Sub
 
     Private Sub OpenDestinationAddressInBrowser(ByVal a As Object, ByVal c As System.EventArgs) Handles cmdMappaSpedizione.Click
@@ -272,6 +273,7 @@ Friend Partial Class InvoiceForm
         Dim XS1 As New QuickMastro.frm_ShowWebBrowser
         XS1.SetURL(bis)
         XS1.ShowDialog()
+        XS1.Dispose()
     End Sub
 
 
