@@ -398,7 +398,7 @@ Partial Friend Class InvoiceSettingsForm
                 Exit For
             End If
 
-            Dim NumSeg As Integer = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(56436))
+            Dim NumSeg As Double = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(56436))
             Dim ISO As String = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(77854)).Trim
             ' Despite its name, Desk holds the activation flag written from chkAttivaValuta, not
             ' the description.
