@@ -272,7 +272,7 @@ esci:
         ' Normalised the same way as the contribution rate.
         Me.txtAliqRivalsa.Text = Str(Val(Me.txtAliqRivalsa.Text))
 
-        If Val(Me.txtAliqRifRivalsa.Text) = 0 Then GoTo esci
+        If Val(Me.txtAliqRivalsa.Text) = 0 Then GoTo esci
         Me.txtAliqContrib.Text = ""
 
 
