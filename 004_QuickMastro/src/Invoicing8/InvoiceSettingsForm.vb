@@ -60,6 +60,7 @@ Partial Class InvoiceSettingsForm
     Private Sub ShowAboutDialog(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdGestionePagamenti.Click
         Dim collectionCodeDialog As New CollectionCodes.CollectionCodeForm()
         collectionCodeDialog.ShowDialog()
+        collectionCodeDialog.Dispose()
     End Sub
 
     Private Sub ShowNotice(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdRegistraFisco.Click
@@ -141,8 +142,9 @@ Partial Class InvoiceSettingsForm
         FrameParametriFiscali.Text = Resources2.StringTable.GetString2(76856) & CStr(_printerIndex + 1)
 
         ' _exportText starts as Nothing, and + on Object operands concatenates the strings.
-        ' Nothing here clears it, so every LoadPrinters call appends the same eleven
-        ' separator/label pairs again.
+        ' It is cleared first, so every LoadPrinters call builds the eleven
+        ' separator/label pairs only once.
+        _exportText = Nothing
         _exportText = _exportText + Resources2.StringTable.GetString2(31402) + Resources2.StringTable.GetString2(26250)
         _exportText = _exportText + Resources2.StringTable.GetString2(31402) + Resources2.StringTable.GetString2(26478)
         _exportText = _exportText + Resources2.StringTable.GetString2(31402) + Resources2.StringTable.GetString2(63874)
