@@ -370,7 +370,7 @@ Partial Friend Class InvoiceForm
         Dim nrr As Integer
 
 
-        nrr = 0
+        nrr = -1
         OK = False
         For Row = 0 To flexFatture.RowCount - 1
             ' Keys are compared as 13 characters. "AB12" becomes "AB12" plus nine spaces and
@@ -386,8 +386,8 @@ Partial Friend Class InvoiceForm
                 Exit For
             End If
         Next
-        ' With no match and no blank row, nrr is still 0 and row 0 is edited.
-        If Not OK Then
+        ' With no match and no blank row, nrr is still -1 and no row is edited.
+        If Not OK And nrr >= 0 Then
             EditInvoiceRow(nrr, False)
         End If
 
