@@ -72,6 +72,12 @@ Partial Friend Class InvoiceForm
         End If
         sx_Close()
 
+        If optFattura.Checked = True Then
+            str_cart = StringTable.GetString2(54286)
+        Else
+            str_cart = StringTable.GetString2(94856)
+        End If
+
         Call AmountReconciliation.DistinctValueReports.LoadDistinctValues(str_cart, numero, tipo, codice, matX)
 
 
@@ -124,12 +130,6 @@ Partial Friend Class InvoiceForm
                             y += 1
                         End If
                     Next
-
-                    If optFattura.Checked = True Then
-                        str_cart = StringTable.GetString2(54286)
-                    Else
-                        str_cart = StringTable.GetString2(94856)
-                    End If
 
                     Call Data.BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True)
                     sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))
