@@ -62,7 +62,7 @@ Partial Friend Class InvoiceForm
             ' is inserted at the current row, in the order returned.
             If (e.KeyValue = Keys.F12) Then
 
-                Dim selectForm As New GridForms.GridSelectionForm
+                Using selectForm As New GridForms.GridSelectionForm
                 selectForm.ShowDialog()
                 If selectForm.Accepted = True Then
                     Dim items As List(Of String) = selectForm.GetNonBlankItems()
@@ -85,11 +85,11 @@ Partial Friend Class InvoiceForm
                                 rowIdx = CShort(rowIdx + 1)
                             End With
 
-                            ' The cap is checked after every insert. Rows beyond 1479 are cut, and
+                            ' The cap is checked after every insert. Rows beyond 1480 are cut, and
                             ' a failure to resize is shown rather than thrown.
                             If flexFatture.RowCount > 1480 Then
                                 Try
-                                    flexFatture.RowCount = 1479
+                                    flexFatture.RowCount = 1480
                                 Catch ex As Exception
                                     MsgBox(ex.Message)
                                 End Try
@@ -100,6 +100,7 @@ Partial Friend Class InvoiceForm
 
                 End If
                 selectForm.Close()
+                End Using
             End If
 
 
@@ -186,7 +187,7 @@ Partial Friend Class InvoiceForm
                     flexFatture.CurrentCell = flexFatture(1, row)
                     If flexFatture.RowCount > 1480 Then
                         Try
-                            flexFatture.RowCount = 1479
+                            flexFatture.RowCount = 1480
                         Catch ex As Exception
                             MsgBox(ex.Message)
                         End Try
@@ -214,7 +215,7 @@ Partial Friend Class InvoiceForm
 
             Exit Sub
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -335,8 +336,9 @@ Partial Friend Class InvoiceForm
         If e.KeyCode = Keys.F4 Then
             e.Handled = True
 
-            Dim accountForm As New Invoicing2.AccountEntryForm
-            accountForm.ShowDialog()
+            Using accountForm As New Invoicing2.AccountEntryForm
+                accountForm.ShowDialog()
+            End Using
             Exit Sub
         End If
 
