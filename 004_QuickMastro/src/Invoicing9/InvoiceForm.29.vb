@@ -263,7 +263,7 @@ Partial Friend Class InvoiceForm
             Dim m2 As Object = 1
 
 
-            Select Case Mid(numrate, 1, 1)
+            Select Case Mid(tipofrequenza, 1, 1)
                 Case "A"
                     m1 = 1
                     m2 = 12
