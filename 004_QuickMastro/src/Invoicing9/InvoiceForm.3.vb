@@ -304,11 +304,12 @@ Partial Friend Class InvoiceForm
     End Sub
 
     Private Sub OnAttachFileClicked(ByVal a As Object, ByVal c As EventArgs) Handles cmdAllegaIns.Click
+        ' Cleared before the dialog opens; a cancelled dialog restores the previous path.
+        Dim previousFilter As String = ArticleFilter
         ' While the form is in cancel, loading or dirty state, no size check is made and
         ' IsAddingRow is cleared.
         If IsCancelMode Or IsLoading Or IsDirty Then
 
-            ' Cleared before the dialog opens, so a cancelled dialog leaves no attachment path.
             ArticleFilter = ""
             Dim titolo_finestra As String
             With New OpenFileDialog
@@ -322,6 +323,8 @@ Partial Friend Class InvoiceForm
                 ArticleFilter = titolo_finestra
                 cmdEraseAllegato.Visible = True
                 cmdShowAllegato.Visible = True
+            Else
+                ArticleFilter = previousFilter
             End If
         Else
             ArticleFilter = ""
@@ -343,6 +346,8 @@ Partial Friend Class InvoiceForm
                 ArticleFilter = titolo_finestra
                 cmdEraseAllegato.Visible = True
                 cmdShowAllegato.Visible = True
+            Else
+                ArticleFilter = previousFilter
             End If
         End If
     End Sub
