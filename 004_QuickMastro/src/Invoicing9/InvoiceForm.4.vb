@@ -163,6 +163,7 @@ Partial Friend Class InvoiceForm
                         strID = Trim(sx_GetString(StringTable.GetString2(29616)))
 
                         iLastID = Val(strID)
+                        strIDContoFatture = sx_GetString(StringTable.GetString2(77356))
                         ' strCodice2 is read while ClientNote still holds the lowered value, so it
                         ' names the archive the document came from.
                         strCodice2 = AppState.ClientNote
@@ -199,6 +200,7 @@ Partial Friend Class InvoiceForm
                                     strID = Trim(sx_GetString(StringTable.GetString2(29616)))
                                     iLastID = Val(strID)
                                     strCodice2 = AppState.ClientNote
+                                    strIDContoFatture = sx_GetString(StringTable.GetString2(77356))
 
                                 End If
 
