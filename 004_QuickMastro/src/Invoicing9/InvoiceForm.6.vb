@@ -299,18 +299,18 @@ Partial Friend Class InvoiceForm
 
         SaveInvoice(intRet1)
 
-        ' Any result other than 1 leaves the function here and returns 0.
+        ' Any result other than 1, 2 or 99 leaves the function here and returns 0.
         If intRet1 = 1 Then
 
             SaveTaxSettings()
             LoadInvoiceData2()
 
-        Else
+        ElseIf intRet1 <> 2 And intRet1 <> 99 Then
             Exit Function
         End If
 
         ' This customer note closes the form with ResultCode 13 right after the save.
-        If Trim(CustomerNote) = StringTable.GetString2(28486) Then
+        If intRet1 = 1 AndAlso Trim(CustomerNote) = StringTable.GetString2(28486) Then
             ResultCode = 13
             IsCancelledExit = True
             Me.Close()
