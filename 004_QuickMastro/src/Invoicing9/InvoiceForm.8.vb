@@ -84,8 +84,18 @@ Partial Friend Class InvoiceForm
 
 		End If
 
-		' Reached only when no record of this type exists, so nothing is appended then.
+		' Reached only when no record of this type exists, so the first one is appended then.
+		ApolloAPI.sx_AppendBlank()
+
+		ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(31266), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(79058)))
+
+		ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(79066), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
+
+		ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(93328), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
+
 		ApolloAPI.sx_Close()
+
+		cmbPagamento.Items.Add(UCase(cmbPagamento.Text))
 
 	End Sub
 
@@ -99,6 +109,8 @@ Partial Friend Class InvoiceForm
 
 		' Stored, compared and listed in the same uppercased, trimmed form.
 		cmbVettore.Text = UCase(Trim(cmbVettore.Text))
+
+		If cmbVettore.Text = "" Then Exit Sub
 
 		BatchRunner.RunTertiaryBatch(Resources2.StringTable.GetString2(70), True)
 
@@ -275,9 +287,9 @@ Partial Friend Class InvoiceForm
 
 		KCancel = e.Cancel
 
-		' Val stops at the first non-numeric character and Str adds a leading space, e.g. "4,5"
-		' becomes " 4".
-		txtAliqRivalsa.Text = Str(Val(txtAliqRivalsa.Text))
+		' A decimal comma is read as a point and Str adds a leading space, e.g. "4,5"
+		' becomes " 4.5".
+		txtAliqRivalsa.Text = Str(Val(Replace(txtAliqRivalsa.Text, ",", ".")))
 
 		' A non-zero surcharge rate clears the contribution rate.
 		If Val(txtAliqRivalsa.Text) <> 0 Then txtAliqContrib.Text = ""
