@@ -312,7 +312,7 @@ Namespace Invoicing9
                                     AliqConto = ApolloAPI.sx_GetString(StringTable.GetString2(30608)).Trim()
                                     NaturaConto = ApolloAPI.sx_GetString(StringTable.GetString2(30632)).Trim()
                                 Else
-                                    QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(30654) & ContoNome & StringTable.GetString2(30744), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
+                                    QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(30654) & CodIvaRiga & StringTable.GetString2(30744), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                                     TipoConto = StringTable.GetString2(30804)
                                 End If
                                 ApolloAPI.sx_Close()
@@ -445,7 +445,7 @@ Namespace Invoicing9
                                 ' the end of the list. The loops at 395 and 474 rely on this.
                                 ' Codes are compared as text. A row whose code finds neither a
                                 ' match nor a free slot among the 100 adds nothing.
-                                If CodIva = CodiciIva(idx) Or CodiciIva(idx) = "" Then
+                                If CodIva <> "" And (CodIva = CodiciIva(idx) Or CodiciIva(idx) = "") Then
                                     CodiciIva(idx) = CodIva
                                     If Mid(CodIva, 1, 1) = StringTable.GetString2(46) Then
                                         ' Only prefixed codes carry a looked-up rate. For plain
@@ -618,7 +618,7 @@ Namespace Invoicing9
 
                 RoundingFactor = TotLordo
 
-                If Not AppState.RecentFiles(SearchMode) = 0 Or Not AppState.RecentFiles(SearchMode) = 3 Or Not AppState.RecentFiles(SearchMode) = 4 Then
+                If Not AppState.RecentFiles(SearchMode) = 0 And Not AppState.RecentFiles(SearchMode) = 3 And Not AppState.RecentFiles(SearchMode) = 4 Then
                     TotalQuantityBox2.Visible = True
                     QuantityLabel2.Visible = True
                     If Not chkColli.Checked Then
