@@ -240,9 +240,9 @@ Namespace Jec1TH0MDkIwd4SPply
                     Dim Codice As String = Apollo.ApolloAPI.sx_GetString("CODICE")
 
                     Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
-                    ' A column is added only when the CODICE read from the customer area is blank.
+                    ' A column is added only when the CODICE read from the customer area is not blank.
                     ' Otherwise the message is shown and loading goes on with no customer column.
-                    If Trim(Codice) = "" Then
+                    If Trim(Codice) <> "" Then
                         Dim l As Integer = FlexConti_.Cols
                         FlexConti_.Cols = FlexConti_.Cols + 1
                         FlexConti_.ColWidth(FlexConti_.Cols - 1) = 120
@@ -331,6 +331,8 @@ Namespace Jec1TH0MDkIwd4SPply
 
                                 If nPrgBarOld <> nPrgBar Then
 
+                                    Me.ProgressBar.Maximum = 100
+                                    Me.ProgressBar.Value = nPrgBar
                                     Me.labeltop.Text = "Caricamento  ..."
                                     Me.labelfondo.Text = Str(Int(Me.ProgressBar.Value / Me.ProgressBar.Maximum * 100)) & "%"
                                     nPrgBarOld = nPrgBar
