@@ -294,6 +294,7 @@ Partial Friend Class PriceListForm
             End If
         End If
         mySrc.Close()
+        mySrc.Dispose()
 
 
         Dim GruppoSel$ = AppState.TAGSel
