@@ -428,11 +428,11 @@ Partial Module GridReportHelpers
         Loop
         'e ora eseguo il discorso di sopra per l ultima riga di un documento
 
-        seconda_stampa = 1
+        seconda_stampa = UBound(docRows, 2)
 
         ' seconda_stampa becomes the number of filled rows. With no matching line it is 0:
         ' docRows(19, 0) is blank, nothing is folded and the grid loop adds no row. If all 100
-        ' rows are used, it stays 1.
+        ' rows are used, it stays 100.
         For k = 1 To UBound(docRows, 2)
             If Trim(docRows(1, k)) = "" Then
                 seconda_stampa = k - 1
