@@ -409,10 +409,10 @@ Namespace LanUpcHhil4s3K5DlPU
                                         myrowCompReplacement(3, positionComponents) = Str(Val(myrowCompReplacement(3, positionComponents)) + Val(Qt1))
                                     Else
                                         If Trim(UD24) <> "" Then
-                                            ' Free-slot searches run from 1 to UBound of the first
-                                            ' dimension, which is 43, so at most 43 slots are
+                                            ' Free-slot searches run from 1 to UBound of the second
+                                            ' dimension, which is 200, so at most 200 slots are
                                             ' looked at.
-                                            For j = 1 To UBound(myrowCompReplacement, 1)
+                                            For j = 1 To UBound(myrowCompReplacement, 2)
                                                 If Trim(myrowCompReplacement(1, j)) = "" Then
                                                     emptyRow = j
                                                     Exit For
@@ -437,7 +437,7 @@ Namespace LanUpcHhil4s3K5DlPU
                                 myrowOrg = positionComponents
                                 ' A new group starts its position count again at 1.
                                 CurrentRowPos = 1
-                                For j = 1 To UBound(myrowCompReplacement, 1)
+                                For j = 1 To UBound(myrowCompReplacement, 2)
                                     If Trim(myrowCompReplacement(1, j)) = "" Then
                                         positionComponents = j
                                         Exit For
@@ -474,7 +474,7 @@ Namespace LanUpcHhil4s3K5DlPU
                             ' is opened if no such slot came earlier.
                             If Trim(UCDS) <> "" Then
                                 foundRow = -1
-                                For j = 1 To UBound(myrowCompReplacement, 1)
+                                For j = 1 To UBound(myrowCompReplacement, 2)
                                     AlternativeTemp = Trim(myrowCompReplacement(1, j))
                                     lineNo = CInt(Val(myrowCompReplacement(19, j)))
                                     altCode = myrowCompReplacement(18, j)
@@ -506,7 +506,7 @@ Namespace LanUpcHhil4s3K5DlPU
                             ' The same rule as for UCDS, applied to sub-code UA3D and Qt3.
                             If Trim(UA3D) <> "" Then
                                 foundRow = -1
-                                For j = 1 To UBound(myrowCompReplacement, 1)
+                                For j = 1 To UBound(myrowCompReplacement, 2)
                                     AlternativeTemp = Trim(myrowCompReplacement(1, j))
                                     lineNo = CInt(Val(myrowCompReplacement(19, j)))
                                     altCode = myrowCompReplacement(18, j)
@@ -542,8 +542,8 @@ Namespace LanUpcHhil4s3K5DlPU
 
             ' lastComponent becomes the number of slots before the first free one. When slot 1 is
             ' free it is 0, no row is added and the result is -1.
-            lastComponent = 1
-            For j = 1 To UBound(myrowCompReplacement, 1)
+            lastComponent = UBound(myrowCompReplacement, 2)
+            For j = 1 To UBound(myrowCompReplacement, 2)
                 If Trim(myrowCompReplacement(1, j)) = "" Then
                     lastComponent = j - 1
                     Exit For
