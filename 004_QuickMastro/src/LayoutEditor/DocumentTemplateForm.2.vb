@@ -63,6 +63,7 @@ Partial Friend Class DocumentTemplateForm
         Dim Forn6 As String
 
         Dim riga As Int32
+        Dim buf(200, 10) As String
 
         ' Only pages 0 to 3 set a key here.
         Select Case pagina
@@ -83,9 +84,11 @@ Partial Friend Class DocumentTemplateForm
         sx_SetOrder(sx_TagArea("CONTENUTIPREV"))
         If sx_Seek(TipoDocLeg & StringTable.GetString2(67118)) Then
             ' The target block starts at the found record. With riga one less, riga + posizCorrr
-            ' (posizCorrr from 1) lands on it first. If the seek fails, riga stays 0 and records 1
-            ' to 200 are overwritten.
+            ' (posizCorrr from 1) lands on it first. If the seek fails, nothing is copied.
             riga = sx_RecNo() - 1
+        Else
+            sx_CloseAll()
+            Exit Sub
         End If
         ' Indexes are closed once the start record is found; the copy below moves by record
         ' number.
@@ -97,28 +100,43 @@ Partial Friend Class DocumentTemplateForm
 
             sx_Go(posizCorrr + posiz)
 
-            ' Running out of source records closes every area and stops, but the records already
-            ' copied stay committed.
+            ' Running out of source records closes every area and stops before any record is
+            ' written.
             If sx_Eof() Then
                 sx_CloseAll()
                 QuickMastro.MsgBoxOverrides.MsgBox("Non previsto. Errore FINE FILE", MsgBoxStyle.Critical, StringTable.GetString2(1720))
                 Exit Sub
             End If
 
-            ' Reusing TipoDocLeg is harmless because the seek has already been done.
-            TipoDocLeg = sx_GetString("TIPODOCLEG").Trim
-            Descriz = sx_GetString("DESCRIZ").Trim
-            Clifo = sx_GetString("CLIFO").Trim
-            OggettoPreventivo = sx_GetString("AYT_OGGETTI").Trim
-            Forn1 = sx_GetString("FORNITORE1").Trim
-            Forn2 = sx_GetString("FORNITORE2").Trim
-            Forn3 = sx_GetString("FORNITORE3").Trim
-            Forn4 = sx_GetString("FORNITORE4").Trim
-            Forn5 = sx_GetString("FORNITORE5").Trim
-            Forn6 = sx_GetString("FORNITORE6").Trim
+            buf(posizCorrr, 0) = sx_GetString("TIPODOCLEG").Trim
+            buf(posizCorrr, 1) = sx_GetString("DESCRIZ").Trim
+            buf(posizCorrr, 2) = sx_GetString("CLIFO").Trim
+            buf(posizCorrr, 3) = sx_GetString("AYT_OGGETTI").Trim
+            buf(posizCorrr, 4) = sx_GetString("FORNITORE1").Trim
+            buf(posizCorrr, 5) = sx_GetString("FORNITORE2").Trim
+            buf(posizCorrr, 6) = sx_GetString("FORNITORE3").Trim
+            buf(posizCorrr, 7) = sx_GetString("FORNITORE4").Trim
+            buf(posizCorrr, 8) = sx_GetString("FORNITORE5").Trim
+            buf(posizCorrr, 9) = sx_GetString("FORNITORE6").Trim
+            buf(posizCorrr, 10) = sx_GetString("FIDO").Trim
+        Next
 
-            Dim eur As Object = sx_GetString("FIDO").Trim
-            ' All fields are read before moving, since sx_GetString reads the current record.
+        ' All source records are read before any is written, since sx_GetString reads the
+        ' current record and the target block may overlap the source block.
+        For posizCorrr = 1 To 200
+            ' Reusing TipoDocLeg is harmless because the seek has already been done.
+            TipoDocLeg = buf(posizCorrr, 0)
+            Descriz = buf(posizCorrr, 1)
+            Clifo = buf(posizCorrr, 2)
+            OggettoPreventivo = buf(posizCorrr, 3)
+            Forn1 = buf(posizCorrr, 4)
+            Forn2 = buf(posizCorrr, 5)
+            Forn3 = buf(posizCorrr, 6)
+            Forn4 = buf(posizCorrr, 7)
+            Forn5 = buf(posizCorrr, 8)
+            Forn6 = buf(posizCorrr, 9)
+
+            Dim eur As Object = buf(posizCorrr, 10)
             sx_Go(riga + posizCorrr)
 
             ' A target past the end gets a blank record appended, so the table grows to hold the
@@ -134,10 +152,10 @@ Partial Friend Class DocumentTemplateForm
 
             sx_Replace("FORNITORE1", 1024, ToDefaultBytes(Forn1))
             sx_Replace("FORNITORE2", 1024, ToDefaultBytes(Forn2))
-            sx_Replace("FORN3", 1024, ToDefaultBytes(Forn3))
+            sx_Replace("FORNITORE3", 1024, ToDefaultBytes(Forn3))
             sx_Replace("FORNITORE4", 1024, ToDefaultBytes(Forn4))
             sx_Replace("FORNITORE5", 1024, ToDefaultBytes(Forn5))
-            sx_Replace("FORN6", 1024, ToDefaultBytes(Forn6))
+            sx_Replace("FORNITORE6", 1024, ToDefaultBytes(Forn6))
             sx_Replace("FIDO", 1024, ToDefaultBytes(eur))
             sx_Commit()
 
