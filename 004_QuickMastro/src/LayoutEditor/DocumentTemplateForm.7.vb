@@ -72,8 +72,8 @@ Partial Friend Class DocumentTemplateForm
 		
 		Call FillLayoutCombo(Pi)
 		Call LoadLayout(Pi)
-		' A negative index, or one of 20 or more, falls back to the first entry.
-		If SelectedLayoutIndex < 20 And SelectedLayoutIndex >= 0 Then
+		' A negative index, or one past the last combo entry, falls back to the first entry.
+		If SelectedLayoutIndex < cmbLayout.Items.Count And SelectedLayoutIndex >= 0 Then
 			cmbLayout.SelectedIndex = SelectedLayoutIndex
 		Else
 			cmbLayout.SelectedIndex = 0
@@ -99,7 +99,7 @@ Partial Friend Class DocumentTemplateForm
 			.Items.Add(StringTable.GetString2(179622))
 		End With
 		
-		cmbLayout.SelectedIndex = (SelectedLayoutIndex)
+		If SelectedLayoutIndex < cmbLayout.Items.Count And SelectedLayoutIndex >= 0 Then cmbLayout.SelectedIndex = (SelectedLayoutIndex)
 	End Sub
 	
 	Private Sub LoadLayoutGrid(ByRef layoutIndex As Short)
@@ -371,7 +371,7 @@ Partial Friend Class DocumentTemplateForm
 			Call sx_Close()
 		End With
 		
-		cmbLayout.SelectedIndex = (SelectedLayoutIndex)
+		If SelectedLayoutIndex < cmbLayout.Items.Count And SelectedLayoutIndex >= 0 Then cmbLayout.SelectedIndex = (SelectedLayoutIndex)
 		' Sorting waits until every row is in, because the loop relies on the newest row being
 		' last.
 		Call SortGridByCode()
