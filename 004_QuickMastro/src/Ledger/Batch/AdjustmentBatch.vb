@@ -182,6 +182,9 @@ Module AdjustmentBatch
             ApolloAPI.sx_CommitLevel(1)
             ApolloAPI.sx_Commit()
             ApolloAPI.sx_CloseAll()
+        Else
+            ApolloAPI.sx_CommitLevel(1)
+            If mostraAvanzamento Then avanzamento.Close()
         End If
     End Sub
 
@@ -567,6 +570,7 @@ Module AdjustmentBatch
                 End If
                 ' Same precedence as in AccumulateStock: a filter is built when both dates are
                 ' given, or when an agent is given.
+                filtro = ""
                 If codiceDa <> "" And codiceA <> "" Or agente <> "" Then
                     filtroData = ""
                     filtroAgente = ""
@@ -685,6 +689,7 @@ Module AdjustmentBatch
                     Exit Do
                 End If
                 ' Same precedence as above: both dates, or an agent.
+                filtro = ""
                 If codiceDa <> "" And codiceA <> "" Or agente <> "" Then
                     filtroData = ""
                     filtroAgente = ""
@@ -932,6 +937,7 @@ Module AdjustmentBatch
             area = ScheduleHelper.ResolveActionCode(StringTable.GetString2(55262), CShort(settore), "")
             If area = -1 Then
                 MsgBoxOverrides.MsgBox(StringTable.GetString2(96376), MsgBoxStyle.Critical, StringTable.GetString2(2244))
+                ApolloAPI.sx_CloseAll()
                 Exit Sub
             End If
         End If
@@ -1051,7 +1057,7 @@ Module AdjustmentBatch
                                 If po(k, 4) = "" Then
                                     If Val(po(k, 2)) <> 0 Or po(k, 2) = "" Then
                                         If percentuale > 500 Then
-                                            eccedenza = sconto - 500
+                                            eccedenza = percentuale - 500
                                             percentuale = eccedenza
                                         End If
                                         If percentuale <> 0 Then
