@@ -63,6 +63,7 @@ Partial Friend Class RegistrationForm
 				End If
 			End If
 			.Close()
+			.Dispose()
 		End With
 		' Whatever AppState holds after the lookup is written back into columns 0 and 1.
 		FlexConti.TextMatrix(row, 0) = AppState.CurrentCode
@@ -149,6 +150,7 @@ Partial Friend Class RegistrationForm
 			' its size.
 			FlexConti.RemoveItem(wrow)
 			FlexConti.AddItem("", -1)
+			UpdateTotals()
 			' Zeroing the local code only stops the later checks in this handler from matching.
 			' The key event itself is unchanged.
 			KeyCode = 0
@@ -349,14 +351,14 @@ Partial Friend Class RegistrationForm
 
                             ' Splits the amount into pieces of Increment plus a remainder. For
                             ' example, with Increment 1000, a debit of 2500 becomes 1000, 1000 and
-                            ' 500, which still sum to 2500. The "/" text fills the columns in
-                            ' order, so the amount lands in Dare.
+                            ' 500, which still sum to 2500. The grid splits the text on tabs and
+                            ' fills the columns in order, so the amount lands in Dare.
                             If Importo > 0 Then
                                 Do
                                     Importo = Importo - AppState.Increment
-                                    .AddItem(CodicePdC & "/" & CausaleC & "/" & AppState.Increment & "/", -1)
+                                    .AddItem(CodicePdC & vbTab & CausaleC & vbTab & AppState.Increment & vbTab, -1)
                                     If Importo <= AppState.Increment Then
-                                        .AddItem(CodicePdC & "/" & CausaleC & "/" & Importo & "/", -1)
+                                        .AddItem(CodicePdC & vbTab & CausaleC & vbTab & Importo & vbTab, -1)
                                         Exit Do
                                     End If
                                 Loop
@@ -364,9 +366,9 @@ Partial Friend Class RegistrationForm
                                 Importo = Math.Abs(Importo)
                                 Do
                                     Importo = Importo - AppState.Increment
-                                    .AddItem(CodicePdC & "/" & CausaleC & "/" & "/" & AppState.Increment, -1)
+                                    .AddItem(CodicePdC & vbTab & CausaleC & vbTab & vbTab & AppState.Increment, -1)
                                     If Importo <= AppState.Increment Then
-                                        .AddItem(CodicePdC & "/" & CausaleC & "/" & "/" & Importo, -1)
+                                        .AddItem(CodicePdC & vbTab & CausaleC & vbTab & vbTab & Importo, -1)
                                         Exit Do
                                     End If
                                 Loop
@@ -387,9 +389,9 @@ Partial Friend Class RegistrationForm
                             If Importo > 0 Then
                                 Do
                                     Importo = Importo - AppState.Increment
-                                    .AddItem(CodicePdC & "/" & CausaleC & "/" & "/" & AppState.Increment, -1)
+                                    .AddItem(CodicePdC & vbTab & CausaleC & vbTab & vbTab & AppState.Increment, -1)
                                     If Importo <= AppState.Increment Then
-                                        .AddItem(CodicePdC & "/" & CausaleC & "/" & "/" & Importo, -1)
+                                        .AddItem(CodicePdC & vbTab & CausaleC & vbTab & vbTab & Importo, -1)
                                         Exit Do
                                     End If
                                 Loop
@@ -397,9 +399,9 @@ Partial Friend Class RegistrationForm
                                 Importo = Math.Abs(Importo)
                                 Do
                                     Importo = Importo - AppState.Increment
-                                    .AddItem(CodicePdC & "/" & CausaleC & "/" & AppState.Increment & "/", -1)
+                                    .AddItem(CodicePdC & vbTab & CausaleC & vbTab & AppState.Increment & vbTab, -1)
                                     If Importo <= AppState.Increment Then
-                                        .AddItem(CodicePdC & "/" & CausaleC & "/" & Importo & "/", -1)
+                                        .AddItem(CodicePdC & vbTab & CausaleC & vbTab & Importo & vbTab, -1)
                                         Exit Do
                                     End If
                                 Loop
@@ -584,7 +586,7 @@ Partial Friend Class RegistrationForm
 				' registration read the same text.
 				appa = AmountFormatter.FormatDecimal(CDec(Val(AmountFormatter.NormalizeDecimalText(cellText))), 2)
 				.TextMatrix(eventArgs.RowIndex, eventArgs.ColumnIndex) = appa
-				If Val(.TextMatrix(eventArgs.RowIndex, eventArgs.ColumnIndex)) <> 0 Then
+				If Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(eventArgs.RowIndex, eventArgs.ColumnIndex))) <> 0 Then
 					' Only one side of a row is kept filled. Registration takes Dare when it is
 					' nonzero and Avere otherwise.
 					If eventArgs.ColumnIndex = 2 Then
