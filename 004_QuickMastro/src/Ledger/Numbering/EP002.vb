@@ -48,7 +48,7 @@ Public Function GetNextDocumentNumber(ByVal key As NumberingKey, ByRef found As 
         Apollo.ApolloAPI.sx_Close()
     End If
     Dim lastNumber As String
-    If Val(nextNumber) > Val(previousNumber) Then
+    If Val(Mid(nextNumber, 4, 4)) > Val(Mid(previousNumber, 4, 4)) Then
         lastNumber = nextNumber
     Else
         lastNumber = previousNumber
@@ -70,7 +70,7 @@ Public Function GetNextDocumentNumber(ByVal key As NumberingKey, ByRef found As 
     Apollo.ApolloAPI.sx_Query(filter)
     Dim result As String
     ' A current table at or ahead of the other years needs no filling in.
-    If Val(currentNumber) >= Val(lastNumber) Then
+    If Val(Mid(currentNumber, 4, 4)) >= Val(Mid(lastNumber, 4, 4)) Then
         lastNumber = currentNumber
     Else
         ' Counters are characters 4 to 7. The loop is inclusive at both ends: current ABC0005 and
