@@ -1162,6 +1162,7 @@ Namespace Ledger.Reports
                     .AddGridRow(StringTable.GetString2(566496), "", False)
                     .ShowDialog()
                 End With
+                frmErrori.Dispose()
             End If
             NettoBilancio = 0
             Exit Function
@@ -1170,6 +1171,10 @@ L0:
             ' button.
             If QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(1064936) & Err.Description & StringTable.GetString2(480) & CStr(Err.Number) & StringTable.GetString2(489566), MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
                 Resume
+            End If
+            Apollo.ApolloAPI.sx_CloseAll()
+            If frmABBB IsNot Nothing AndAlso Not frmABBB.IsDisposed Then
+                frmABBB.Close()
             End If
             NettoBilancio = -1
         End Function
