@@ -99,6 +99,22 @@ Namespace LedgerBalances
                     ' The form caption becomes the print title and the subtitle built above goes
                     ' under it.
                     ExcelExport.PrintGridToPrinter(FlexGridMastri, True, SubTit, sAppo, Nothing, Nothing, Nothing, Nothing, 0, "", False, False)
+
+                    .ColWidth(0) = l13
+                    .ColWidth(1) = l10
+                    .ColWidth(2) = l9
+                    .ColWidth(3) = l8
+                    .ColWidth(4) = l7
+                    .ColWidth(5) = l6
+                    .ColWidth(6) = l5
+                    .ColWidth(7) = l4
+                    .ColWidth(8) = l1
+                    .ColWidth(9) = l2
+                    .ColWidth(10) = l3
+                    .BackColorFixed = barBackFix
+                    .BackgroundColor = barColorBack
+                    .ColHidden(13) = False
+                    .Visible = True
                 End With
             End If
         End Sub
