@@ -237,7 +237,7 @@ Namespace LedgerBalances
             ' Sorting by code keeps every index entry for one account contiguous. The walk below
             ' finds the first entry with FindIndex and stops at the first different code, so
             ' without this sort later entries for the same account would be missed.
-            indexList.Sort(Function(leftItem, rightItem) leftItem.sCodice.CompareTo(rightItem.sCodice))
+            indexList = indexList.OrderBy(Function(item) item.sCodice).ToList()
 
             For year = CInt(Val(fromYear)) To CInt(Val(toYear))
 ' Any answer other than Abort retries the same file, so this repeats until the open succeeds or
@@ -253,7 +253,7 @@ RetryOpen:
                     Dim aliasRandom As New Random
                     areas(areaIndex) = BatchRunner.TryOpenUniqueFile(fileName, "", StringTable.GetString2(515188) & year.ToString(StringTable.GetString2(498)) & aliasRandom.Next(50).ToString)
                     If areas(areaIndex) = 0 Then
-                        If MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) & fileName, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.YesNo + MsgBoxStyle.Information, StringTable.GetString2(1720)) = vbAbort Then
+                        If MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) & fileName, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Information, StringTable.GetString2(1720)) = vbAbort Then
                             Apollo.ApolloAPI.sx_CloseAll()
                             AppHelpers.ExitApplication(False, "")
                         End If
@@ -506,9 +506,10 @@ RetryOpen:
                                             ' Looks for the first grid row, from row 1 onward and
                                             ' across all accounts listed so far, whose reference
                                             ' in column 5 equals this record's document reference;
-                                            ' blank references never match. Columns 13 and 14 are
-                                            ' overwritten, not added to: a document of 1000.00 and
-                                            ' a payment of 400.00 give 600.00 and 400.00.
+                                            ' blank references never match. Column 14 adds up the
+                                            ' payments and column 13 is the amount less them: a
+                                            ' document of 1000.00 and a payment of 400.00 give
+                                            ' 600.00 and 400.00.
                                             For searchRow = 1 To FlexGridMastri.RowCount - 1
                                                 refText = Trim(FlexGridMastri.TextMatrix(searchRow, 5))
                                                 If refText = docReference And refText <> "" Then
@@ -523,6 +524,10 @@ RetryOpen:
                                                     End If
 
                                                     documentAmount = CDec(System.Math.Round(Val(normalizedText), 2))
+                                                    cellText = FlexGridMastri.TextMatrix(searchRow, 14)
+                                                    strippedText = AmountFormatter.RemoveDecimalSeparator(cellText)
+                                                    normalizedText = AmountFormatter.NormalizeDecimalText(strippedText)
+                                                    paymentAmount = CDec(System.Math.Round(Val(normalizedText), 2)) + paymentAmount
                                                     remainingText = formatter.Format(documentAmount - paymentAmount, StringTable.GetString2(60400))
                                                     paidAmountText = formatter.Format(paymentAmount, StringTable.GetString2(60400))
                                                     FlexGridMastri.TextMatrix(searchRow, 13) = remainingText
