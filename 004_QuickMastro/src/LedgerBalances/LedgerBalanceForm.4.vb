@@ -80,6 +80,7 @@ Partial Friend Class LedgerBalanceForm
                 If AppState.CurrentDescription = GetString2(30560) Then lookupForm.ShowDialog(Me)
             End If
             lookupForm.Close()
+            lookupForm.Dispose()
             ' Any category other than these two clears both the code and the name, so a code from
             ' the wrong category never stays in the field.
             If AppState.pubCategoriaAnagrafica <> GetString2(58) And AppState.pubCategoriaAnagrafica <> GetString2(330) Then
