@@ -153,7 +153,7 @@ ripeti:
                     ' to 49.
                     db(counter) = BatchRunner.TryOpenUniqueFile(strDataReg, "", "decprimanota" & iAnno.ToString("00") & rint.Next(50).ToString)
                     If db(counter) = 0 Then
-                        If MsgBoxOverrides.MsgBox("Errore apertura file " & strDataReg, MsgBoxStyle.RetryCancel + MsgBoxStyle.Information + MsgBoxStyle.OkCancel, "ATTENZIONE") = MsgBoxResult.Abort Then
+                        If MsgBoxOverrides.MsgBox("Errore apertura file " & strDataReg, MsgBoxStyle.RetryCancel + MsgBoxStyle.Information, "ATTENZIONE") = MsgBoxResult.Cancel Then
                             ApolloAPI.sx_CloseAll()
                             AppHelpers.ExitApplication(False, "")
                         End If
@@ -412,7 +412,7 @@ ripeti:
                                 ApolloAPI.sx_Select(db(counter))
                                 sNumProg = ApolloAPI.sx_GetString("causaliva")
 
-                                For iCau = 0 To 10
+                                For iCau = 1 To 10
                                     codCau1 = "causaliva" & Trim(Str(iCau))
                                     sCausale = ApolloAPI.sx_GetString(codCau1)
                                     If iCau < 10 Then
