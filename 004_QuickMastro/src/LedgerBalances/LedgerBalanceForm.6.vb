@@ -134,6 +134,7 @@ Partial Friend Class LedgerBalanceForm
         End With
 
         sCodiceIntestazione = ""
+        Dim sTipoRichiesto As String = sTipoStampa
         ' "P", "*P" and "S*P" all pick the "P" pass and are rewritten to "P". A code that matches
         ' neither block, like the default "C", leaves the grid set up but with no rows.
         If sTipoStampa = "P" Or sTipoStampa = "*P" Or sTipoStampa = "S*P" Then
@@ -152,7 +153,7 @@ Partial Friend Class LedgerBalanceForm
 
         End If
 
-        If sTipoStampa = ":" Or sTipoStampa = "*P" Or sTipoStampa = "S*P" Then
+        If sTipoRichiesto = ":" Or sTipoRichiesto = "*P" Or sTipoRichiesto = "S*P" Then
             sTipoStampa = ":"
             sCodiceIntestazione = "PPppppPPFGFG879241                 "
 
