@@ -339,6 +339,7 @@ Namespace LedgerImport
                             causale = sx_GetString("K$1_5_0")
                             tipodoc = sx_GetString("K$1_3_0")
                             ' Only the sign "S" is kept, in either case.
+                            segno = UCase(segno)
                             If UCase(segno) <> "S" Then
                                 valido = 0
                             End If
@@ -366,7 +367,7 @@ Namespace LedgerImport
                                 esitodata = CShort(appoggio)
                                 If esitodata = 0 Then
                                     valido = 0
-                                    Exit Do
+                                    If indicecampo = 11 Then Exit Do
                                 End If
                             End If
                             ' A negative amount on the "S" side is turned to its absolute value
@@ -597,15 +598,11 @@ Namespace LedgerImport
                     myinfo.Arguments = AppState.ClientCode + AppState.ClientRegion + AppState.SpacerTwenty.Trim() + ";" + versione
                     myinfo.UseShellExecute = True
                     myinfo.WindowStyle = ProcessWindowStyle.Normal
-                    Dim readprogram As Process = Process.Start(myinfo)
-                    Dim attesa As Integer = 0
-                    ' Waits at most six one-second waits and then goes on without stopping the
-                    ' process. If the process has already exited, each wait returns at once.
-                    Do
-                        readprogram.WaitForExit(1000)
-                        attesa = attesa + 1
-                        If attesa > 5 Then Exit Do
-                    Loop
+                    ' Waits until the library has exited, so its log is complete. The shell may
+                    ' hand the file to a running instance and return no process.
+                    Using readprogram As Process = Process.Start(myinfo)
+                        If readprogram IsNot Nothing Then readprogram.WaitForExit()
+                    End Using
 
                     If IO.File.Exists(lograg) Then
                         Dim logtext As String = IO.File.ReadAllText(lograg).Trim
@@ -697,6 +694,7 @@ Namespace LedgerImport
                                 ' ";" is the file separator, so it is replaced with "," inside
                                 ' values.
                                 Dim elemento As String = griglia.TextMatrix(piul, piuc).Trim().Replace(";", ",")
+                                If griglia.TextMatrix(piul, piuc).Contains(";") Then griglia.TextMatrix(piul, piuc) = elemento
 
                                 ' Six date characters, a space and a midnight time make 19
                                 ' characters. Only the part before the space is kept.
