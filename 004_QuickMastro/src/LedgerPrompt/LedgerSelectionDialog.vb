@@ -8,6 +8,7 @@ Friend Class LedgerSelectionDialog
 
     Public ExitCode As Short
     Public UseAlternateTheme As Boolean = False
+    Private reportPrinted As Boolean = False
 
     Private Sub cmdExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExit.Click
         ' Escape is key code 27, the same value the Esc key stores in the KeyPress handler, so
@@ -67,8 +68,10 @@ Friend Class LedgerSelectionDialog
             ' Blocks until the report window is closed; this dialog closes only afterwards.
             report.ShowDialog()
             report.Close()
+            report.Dispose()
 
         End If
+        reportPrinted = True
         Me.Close()
 
     End Sub
@@ -95,7 +98,7 @@ Friend Class LedgerSelectionDialog
         Dim Cancel As Boolean = e.Cancel
         Select Case e.CloseReason
             Case CloseReason.UserClosing
-                ExitCode = System.Windows.Forms.Keys.Escape
+                If Not reportPrinted Then ExitCode = System.Windows.Forms.Keys.Escape
         End Select
         e.Cancel = Cancel
     End Sub
