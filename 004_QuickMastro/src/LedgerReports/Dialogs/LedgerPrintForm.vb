@@ -47,7 +47,7 @@ Partial Friend Class LedgerPrintForm
         _docType = Trim(Mid(cTipoDoc.Text & Space(5), 1, 5))
         ' "Tutti" is the all-movements entry. It becomes an empty type, so no document type is
         ' selected.
-        If _docType = "Tutti" Then _docType = ""
+        If UCase(_docType) = "TUTTI" Then _docType = ""
         If chkNewPage.Checked Then
             _newPageFlag = "T"
         Else
@@ -61,7 +61,10 @@ Partial Friend Class LedgerPrintForm
         If chkNumPage.CheckState = CheckState.Checked Then
             _pageNumberEnabled = True
             'PAGINA DI INIZIO
-            _pageNumber = CShort(txtNumPag.Text)
+            If Not Short.TryParse(txtNumPag.Text, _pageNumber) Then
+                MsgBox("Numero pagina non valido!", MsgBoxStyle.Exclamation, CAPTION)
+                Exit Sub
+            End If
         Else
             _pageNumberEnabled = False
             _pageNumber = 0
@@ -98,7 +101,7 @@ Partial Friend Class LedgerPrintForm
         ' _reportName tells the caller which output was chosen: "0" for print, "1" for video.
         _reportName = "1"
         _docType = Trim(Mid(cTipoDoc.Text & Space(5), 1, 5))
-        If _docType = "Tutti" Then _docType = ""
+        If UCase(_docType) = "TUTTI" Then _docType = ""
         If chkAlfabetico.Checked Then
             _alphabeticFlag = "T"
         Else
@@ -300,8 +303,10 @@ Partial Friend Class LedgerPrintForm
             Apollo.ApolloAPI.sx_Skip(1)
         Loop
         Apollo.ApolloAPI.sx_Close()
-        comboMastroStart.SelectedIndex = MastroDefault
-        comboMastroEnd.SelectedIndex = MastroDefault
+        If comboMastroStart.Items.Count > 0 Then
+            comboMastroStart.SelectedIndex = MastroDefault
+            comboMastroEnd.SelectedIndex = comboMastroEnd.Items.IndexOf(comboMastroStart.SelectedItem)
+        End If
     End Sub
 
     Private Sub ComboTipoDoc() 'INIZIALIZZA COMBO TIPI-DOCUMENTO
