@@ -22,6 +22,7 @@ Namespace LedgerReports
         ''' </summary>
         Sub PopulateLedgerGrid(ByRef Esito As Integer, Optional DataPrimo As String = "", Optional ByRef frm As LedgerForm = Nothing)
             Dim RigheGriglia As New List(Of String)
+            Dim RigheEvidenziate As New List(Of Integer)
             Dim RigaTesto As String = ""
             Dim nextYear As Integer
             Dim I As Integer
@@ -554,6 +555,7 @@ Namespace LedgerReports
                                     If EsitoMode = 3 Then
                                         MsgBoxOverrides.MsgBox(StringTable.GetString(595616), MsgBoxStyle.Exclamation, "")
                                         Call sx_CloseAll()
+                                        RestoreArchiveYear(drif7, frmP)
                                         Exit Sub
                                     End If
                                     Call sx_Select(BatchRunner.Setting144)
@@ -567,6 +569,7 @@ Namespace LedgerReports
                                         Dim frmMsg As New MessageDialog
                                         frmMsg.lblTesto.Text = StringTable.GetString(251568) & CausCar
                                         frmMsg.ShowDialog()
+                                        RestoreArchiveYear(drif7, frmP)
                                         Exit Sub
                                     End If
                                     RifDocumento = sx_GetString(StringTable.GetString(135036))
@@ -648,13 +651,7 @@ Namespace LedgerReports
                                     RigheGriglia.Add(RigaTesto)
                                     RigheAggiunte = RigheAggiunte + 1
                                     If drif7 <> Mid(NrPart2, 5, 2) Then
-                                        With frm.FlexGridMastri
-                                            For I = 0 To .Cols - 1
-                                                .Row = NumTrovate + 1
-                                                .Col = I
-                                                .CellForeColor = ColorTranslator.FromOle(RGB(160, 18, 18))
-                                            Next
-                                        End With
+                                        RigheEvidenziate.Add(RigheAggiunte - 1)
                                     End If
                                 End If
                                 Call sx_Select(BatchRunner.LastIndexThird)
@@ -714,6 +711,15 @@ Namespace LedgerReports
                 ' All rows are added in one call after every year has been read, with auto-sizing
                 ' switched off first.
                 frm.FlexGridMastri.AddItems(RigheGriglia, -1)
+                For Each rigaEvid As Integer In RigheEvidenziate
+                    With frm.FlexGridMastri
+                        For I = 0 To .Cols - 1
+                            .Row = rigaEvid
+                            .Col = I
+                            .CellForeColor = ColorTranslator.FromOle(RGB(160, 18, 18))
+                        Next
+                    End With
+                Next
                 frm.FlexGridMastri.AutoResizeRows()
                 frm.FlexGridMastri.Visible = True
                 frm.Refresh()
@@ -731,7 +737,16 @@ Namespace LedgerReports
                 ' Any exception during the scan is shown here, and Esito keeps its value from
                 ' before.
                 MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Critical, StringTable.GetString(1720))
+                Call sx_CloseAll()
+                RestoreArchiveYear(drif7, frmP)
             End Try
+        End Sub
+
+        Private Sub RestoreArchiveYear(ByVal annoArchivio As String, ByVal frmP As ProgressForm)
+            AppState.ClientNote = annoArchivio
+            AppState.ArchiveYear = AppState.ClientNote
+            Call FileSetup.rll_setfile()
+            frmP.Close()
         End Sub
 
         ''' <summary>
