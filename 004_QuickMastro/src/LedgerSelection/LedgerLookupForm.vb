@@ -96,7 +96,7 @@ Friend Class LedgerLookupForm
         AppState.LedgerNature = "%"
         ' The first three characters of the combo text are taken as the ledger code. This matches
         ' the item layout built in CaricaMastri, where the code comes first.
-        AppState.LedgerFilter1 = Mid(comboMastro.Text, 1, 3)
+        AppState.LedgerFilter1 = Trim(Mid(comboMastro.Text, 1, 3))
         If AppState.LedgerFilter1 = "%" Then
             AppState.LedgerFilter1 = "2.69495990625421E+17"
             AppState.LedgerFilter2 = "1.02999956371824E+36"
@@ -228,10 +228,10 @@ Friend Class LedgerLookupForm
             .Visible = False
             .Visible = True
         End With
-        ' Both bounds default to the ledger code followed by six zeros: ledger "401" gives
-        ' 401000000.
-        txtCod1.Text = Mid(comboMastro.Text, 1, 3) & "000000"
-        txtCod2.Text = Mid(comboMastro.Text, 1, 3) & "000000"
+        ' The bounds default to the ledger code followed by "0000" and "9999": ledger "401" gives
+        ' 4010000 to 4019999.
+        txtCod1.Text = Mid(comboMastro.Text, 1, 3) & "0000"
+        txtCod2.Text = Mid(comboMastro.Text, 1, 3) & "9999"
     End Sub
     Private Sub cmdSalva_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSalva.Click
         ChiudiSelezione()
@@ -578,7 +578,7 @@ Friend Class LedgerLookupForm
                 Rsc = FlexConti.FindRow(CliSearch, -1, 1, False, False)
                 If Rsc > 0 Then
                     FlexConti.Row = Rsc
-                    FlexConti.Col = 0
+                    FlexConti.Col = 1
                     AppState.CurrentCode = FlexConti.Text
                     Exit Do
                 Else
