@@ -318,7 +318,7 @@ Friend Class LedgerForm
         dlgFile.FileName = SessionState.AppState.DefaultFileName & "_" & Trim(AccountCode) & "_" & estensione & Mid(SessionState.AppState.CurrentDateTimeText, 1, 2) & Mid(SessionState.AppState.CurrentDateTimeText, 4, 2) & Mid(SessionState.AppState.CurrentDateTimeText, 7, 4)
         dlgFile.Filter = petfiltro
         ' From here on any runtime error is skipped and execution goes on with the next statement,
-        ' so a failed export gives no message.
+        ' so the file is offered for opening only when the export reports success.
         On Error Resume Next
         Dim resetDlg As DialogResult = dlgFile.ShowDialog()
         If resetDlg = Windows.Forms.DialogResult.OK And dlgFile.FileName.Trim() <> "" Then
@@ -340,9 +340,11 @@ Friend Class LedgerForm
                     SaveExcel = "Mastrino " & AccountCode & " - " & AccountName.TrimEnd()
                     savepos = "Conto: " & SubtitleFrom & " " & SubtitleTo
 
-                    CsvSupport.ExcelExport.ExportGridToFile(dlgFile.FileName, datatmp, False, SaveExcel, SessionState.AppState.PaddedSpacer, savepos, "Data: " & SessionState.AppState.ImportPath, Nothing, Nothing, True, 0, "", False, -1, 0)
-                    If MsgBox("Aprire il file?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "QuickMastro") = MsgBoxResult.Yes Then
-                        AmountTools.AppHelpers.OpenFileExternally(dlgFile.FileName, "") 'apre il file
+                    Dim esportato As Boolean = CsvSupport.ExcelExport.ExportGridToFile(dlgFile.FileName, datatmp, False, SaveExcel, SessionState.AppState.PaddedSpacer, savepos, "Data: " & SessionState.AppState.ImportPath, Nothing, Nothing, True, 0, "", False, -1, 0)
+                    If esportato Then
+                        If MsgBox("Aprire il file?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "QuickMastro") = MsgBoxResult.Yes Then
+                            AmountTools.AppHelpers.OpenFileExternally(dlgFile.FileName, "") 'apre il file
+                        End If
                     End If
                 End If
                 .BackColor = ColorTranslator.FromOle(rccode)
@@ -357,11 +359,12 @@ Friend Class LedgerForm
 
     ''' <summary>
     ''' Columns 9 and 10 hold the running totals of the current row and are hidden in the
-    ''' constructor. CDbl raises an error on empty or non-numeric text. The difference is formatted
+    ''' constructor. A row without numbers there, like the totals row, leaves the labels as they
+    ''' are, since CDbl raises an error on empty or non-numeric text. The difference is formatted
     ''' with the current culture, e.g. 1234567.5 becomes 1,234,567.50 with a point as decimal sign.
     ''' </summary>
-    Private Sub FlexGridMastri_CursorChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles FlexGridMastri.CursorChanged
-        If FlexGridMastri.Visible = True Then
+    Private Sub FlexGridMastri_CursorChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles FlexGridMastri.SelectionChanged
+        If FlexGridMastri.Visible = True AndAlso FlexGridMastri.CurrentRow IsNot Nothing Then
             Dim irowselected As Integer
             Dim dare, avere As String
             With FlexGridMastri
@@ -369,6 +372,7 @@ Friend Class LedgerForm
                 dare = .TextMatrix(irowselected, 9)
                 avere = .TextMatrix(irowselected, 10)
             End With
+            If Not IsNumeric(dare) Or Not IsNumeric(avere) Then Exit Sub
             lblProgDare.Text = dare
             lblProgAvere.Text = avere
             lblProgDiff.Text = (CDbl(dare) - CDbl(avere)).ToString("#,###,###,###,##0.00")
@@ -530,6 +534,7 @@ Friend Class LedgerForm
                 Else
                     If KeyCode = System.Windows.Forms.Keys.F10 And keysLocked = False Then
                         eventArgs.Handled = True
+                        If FlexGridMastri.CurrentCell Is Nothing Then Exit Sub
                         DaveAna = FlexGridMastri.TextMatrix(FlexGridMastri.CurrentCell.RowIndex, 4)
                         dataprimanota = FlexGridMastri.TextMatrix(FlexGridMastri.CurrentCell.RowIndex, 0)
                         ' CDate raises an error if column 0 or either session value is not a date
@@ -597,7 +602,7 @@ Friend Class LedgerForm
                         .TextMatrix(i, 1) = GdocApo
                     Else
                         .TextMatrix(i, 0) = " "
-                        .TextMatrix(i, 0) = " "
+                        .TextMatrix(i, 1) = " "
                     End If
                 End If
             Next
@@ -639,7 +644,7 @@ Friend Class LedgerForm
             CommandButtonHelper.mClick("F1")
         End If
         If Mid(tastofunzione, 1, 1) = "F" And Val(Mid(tastofunzione, 2, 2)) > 0 Then
-            CommandButtonHelper.mClick("F" & Trim(tastofunzione))
+            CommandButtonHelper.mClick("F" & CStr(Val(Mid(tastofunzione, 2, 2))))
         End If
 	End Sub
 End Class
