@@ -130,7 +130,7 @@ Module LegacyRecordModule
         '-----------------------------------------
         Apollo.ApolloAPI.sx_Go(106)
         '
-        maskKey = Trim(Apollo.ApolloAPI.sx_GetString("COD_MSKEY"))
+        maskKey = Trim(Apollo.ApolloAPI.sx_GetString("DES_MSKEY"))
         Apollo.ApolloAPI.sx_Close()
         ' A table with more than 2000 records is skipped entirely and its template is left as it
         ' was. done turns True if at least one of the three rebuilds runs, so False means all
@@ -237,7 +237,7 @@ Module LegacyRecordModule
         '
         '----------------------------
         Dim imp As Short() = New Short(20) {}
-        ' maskKey still holds COD_MSKEY of record 106 as it was read before the first rebuild.
+        ' maskKey still holds DES_MSKEY of record 106 as it was read before the first rebuild.
         ' Nothing above refreshes it, so this patch runs only when that row held the placeholder
         ' at that earlier point.
         If maskKey = "DIVENTA UN MENU" Then
@@ -265,8 +265,8 @@ Module LegacyRecordModule
 
             For slot = 1 To 18
                 Apollo.ApolloAPI.sx_Go(imp(slot))
-                maskKey = Trim(Apollo.ApolloAPI.sx_GetString("COD_MSKEY"))
-                ' maskKey is reused for each slot here. Only rows whose own COD_MSKEY is still the
+                maskKey = Trim(Apollo.ApolloAPI.sx_GetString("DES_MSKEY"))
+                ' maskKey is reused for each slot here. Only rows whose own DES_MSKEY is still the
                 ' placeholder are overwritten; every other row keeps its values.
                 If maskKey = "DIVENTA UN MENU" Then
                     Apollo.ApolloAPI.sx_Replace("DES_MSKEY", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(930890)))
