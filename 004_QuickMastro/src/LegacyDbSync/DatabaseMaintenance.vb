@@ -29,6 +29,7 @@ Module DatabaseMaintenance
 
         sx_Reindex()
         sx_Close()
+        ReindexDatabase = True
     End Function
 
     ''' <summary>
@@ -75,7 +76,7 @@ Module DatabaseMaintenance
 
             ' If the walk reaches Eof without stopping, the number after the last one in the
             ' series is used.
-            If VN_ = True And h_ = StringTable.GetString2(127722) Then
+            If VN_ = True And h_ = StringTable.GetString2(127722) And Mid(ProNumero_, 1, 3) = Mid(UltResSe, 1, 3) Then
                 Nuovo_ = Mid(ProNumero_, 4, 4)
             Else
                 Nuovo_ = AmountFormatter.IncrementNumber(Mid(UltResSe, 4, 4), False)
