@@ -143,6 +143,7 @@ Partial Friend Class LoginForm
         Dim s As String
         Dim indirizzo As Integer
         Dim indice As Integer = 0
+        Dim bVuoto As Boolean
 
         Try
 
@@ -170,6 +171,7 @@ Partial Friend Class LoginForm
             indice = 2
 
             ApolloAPI.sx_GoTop()
+            bVuoto = ApolloAPI.sx_Eof()
 
             indirizzo = 1
             While True
@@ -200,7 +202,7 @@ Partial Friend Class LoginForm
 
             indice = 7
 
-            If indirizzo = 1 Then AmountTools.AppHelpers.ShutdownApplication()
+            If bVuoto Then AmountTools.AppHelpers.ShutdownApplication()
 
             If Activation.LicenseChecks.CustomerName = Activation.LicenseChecks.ActivationUrl Then
                 PB_TRIAL.Visible = True
