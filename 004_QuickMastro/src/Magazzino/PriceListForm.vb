@@ -362,7 +362,7 @@ ImportazionePrezzi_Errore:
                     Apollo.ApolloAPI.sx_Select(CShort(Data.BatchRunner.Counter64))
                     ' Each column index is appended to a fixed prefix to form the list key. For
                     ' example, column 2 gives the prefix followed by "2".
-                    For ncol = 0 To .Cols - 1
+                    For ncol = 2 To .Cols - 1
                         myStr = .TextMatrix(nFlexRow, ncol)
                         ' Blank or non-numeric cells become 0. Unlike the percentage change, zero
                         ' values are saved here.
