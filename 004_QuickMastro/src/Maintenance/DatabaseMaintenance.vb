@@ -119,6 +119,7 @@ Module DatabaseMaintenance
         If ApolloAPI.sx_Seek(ProgrCliente) = 0 Then
             MsgBox(GetString2(326502) + ProgrCliente, vbExclamation + vbOKOnly, GetString2(1720))
             ApolloAPI.sx_CloseAll()
+            Fm_XSP164_Progr_Stato.Close()
             Exit Function
         End If
         'primo o secondo conto
@@ -267,7 +268,7 @@ Module DatabaseMaintenance
                 LedgerOperations.RemoveDuplicateEntries()
                 LedgerOperations.RecalculateBalances()
                 Dim FlexGrid As UC_FLEXGRID.UC_DataGridView
-                With New HaDSgBCDc04P9bw3a8S.frmCheckup
+                With My.Forms.frmCheckup
                     FlexGrid = .FlexGrid
                     LedgerOperations.LoadCheckupGrid(FlexGrid)
                     .FlexGrid = FlexGrid
@@ -282,6 +283,8 @@ Module DatabaseMaintenance
             Dim O As String = GetString2(265372)
 
             App.Maintenance.MaintenanceTasks.DeleteRecord(A, O)
+        Else
+            Fm_XSP164_Progr_Stato.Close()
         End If
 
         ' This is reached only when no earlier step exited.
