@@ -1095,6 +1095,7 @@ GestioneErrore:
 
         BatchRunner.AcquirePrimaryHandle(StringTable.GetString2(70))
         sx_Zap()
+        sx_Close()
 
         BatchRunner.AcquireSecondaryHandle(StringTable.GetString2(70))
         sx_Zap()
