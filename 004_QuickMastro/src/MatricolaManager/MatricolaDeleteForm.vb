@@ -112,10 +112,10 @@ Friend Class MatricolaDeleteForm
 		i3 = sx_QueryRecCount()
 		Call sx_Close()
 
-		' True needs matches in both queries; records that exist but fail the extra @066 condition
-		' block deletion.
+		' True needs every match of the first query to match the second too; records that exist but
+		' fail the extra @066 condition block deletion.
 		If i2 > 0 Then
-			If i3 > 0 Then
+			If i3 = i2 Then
 				CercoRecCoincide = True
 			Else
 				MsgBox("Prodotto colegato a documenti. Eliminazione non consentita", MsgBoxStyle.Critical)
