@@ -189,6 +189,8 @@ Partial Friend Class ModelRegistrationForm
             NOMEFILE_TRANS = ApolloAPI.sx_GetString("NOME2").Trim()
             xCODICE_MOD = ApolloAPI.sx_GetString("CODICE").Trim()
             FORMATO = ApolloAPI.sx_GetString("ORIENT").Trim()
+            If ApolloAPI.sx_Seek(xITIPO_DOC & "00000001") <> 0 Then FORMATO = ApolloAPI.sx_GetString("ORIENT").Trim()
+            Call ApolloAPI.sx_Seek(xITIPO_DOC & CodiceIniziale)
 
             CntRec = 0
 
@@ -201,8 +203,8 @@ Partial Friend Class ModelRegistrationForm
                     ' A code that jumps past the running count is rewritten to the count, and the
                     ' scan restarts at code 00000000. This compacts the sequence. For example,
                     ' with codes 0, 1, 5, the row with code 5 is reached when CntRec is 2; since 5
-                    ' > 3, it becomes 00000002.
-                    If Val(CODICE_RIGA) > CntRec + 1 Then
+                    ' > 2, it becomes 00000002.
+                    If Val(CODICE_RIGA) > CntRec Then
 
                         CODICE_RIGA = CntRec.ToString("00000000")
                         Call ApolloAPI.sx_Replace("CODICE", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(CODICE_RIGA))
@@ -231,7 +233,7 @@ Partial Friend Class ModelRegistrationForm
         Else
 
 
-            ' A new name gets a record with code 00000000 and ORIENT "L", but FORMATO keeps its
+            ' A new name gets a record with code 00000000 and ORIENT from FORMATO, which keeps its
             ' default "P", so the checkbox below starts unchecked.
             nMultipli = 1
             Call ApolloAPI.sx_AppendBlank()
@@ -240,7 +242,7 @@ Partial Friend Class ModelRegistrationForm
             Call ApolloAPI.sx_Replace("CODICE", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(CodiceIniziale))
             Call ApolloAPI.sx_Replace("NOME2", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(""))
             Call ApolloAPI.sx_Replace("TESTO", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(""))
-            Call ApolloAPI.sx_Replace("ORIENT", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes("L"))
+            Call ApolloAPI.sx_Replace("ORIENT", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(FORMATO))
         End If
 
         Call ApolloAPI.sx_Close()
@@ -274,9 +276,8 @@ Partial Friend Class ModelRegistrationForm
 
     Private Sub cmdModelli_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdModelli.Click
 
-        ' This opens \modelli at the root of the current drive, not the per-client folder that
-        ' Registra writes to.
-        Shell("explorer \modelli", AppWinStyle.NormalFocus)
+        ' This opens the per-client folder that Registra writes to.
+        Shell("explorer """ & SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & SessionState.AppState.SpacerTwenty & "\modelli" & SessionState.AppState.ClientNote & """", AppWinStyle.NormalFocus)
 
     End Sub
 
@@ -317,9 +318,13 @@ Partial Friend Class ModelRegistrationForm
         Dim Orizzontale As Boolean = False
         If Me.chkFormatoPagina.Checked Then FormatoPagina = "L" Else FormatoPagina = "P"
         If FormatoPagina = "L" Then Orizzontale = True
-        ' The conversion runs before the archive is touched. Its returned message is not checked,
-        ' so the record below is written whatever the outcome.
-        Call ExportSpreadsheet(NomeFile_Registro, PathFileOrigine, Orizzontale)
+        ' The conversion runs before the archive is touched. Its returned message is checked,
+        ' and the record below is written only when the conversion succeeded.
+        Dim EsitoExport As String = ExportSpreadsheet(NomeFile_Registro, PathFileOrigine, Orizzontale)
+        If EsitoExport <> CStr(True) Then
+            QuickMastro.MsgBoxOverrides.MsgBox(EsitoExport, MsgBoxStyle.Critical, "Dati Ditta")
+            Exit Sub
+        End If
 
 
         Call Global.Data.BatchRunner.RunOrderThree("SMODELLI", True)
@@ -338,7 +343,7 @@ Partial Friend Class ModelRegistrationForm
                         SOVRASCRIVI = True
                         Exit Do
                     Else
-                        xNumeroStringa = CInt(xPresidioRiga)
+                        xNumeroStringa = CInt(Val(xPresidioRiga))
                     End If
                 Else
                     Exit Do
