@@ -127,13 +127,8 @@ Friend Class MonthSelectionForm
             sx_Skip(1)
         Loop
         sx_Select(BatchRunner.Setting91)
-        ' Pack is needed to drop the records marked above; Zap instead drops every record in the
-        ' table.
-        If AnnoDaEliminare = StringTable.GetString2(45662) Then
-            sx_Zap()
-        Else
-            sx_Pack()
-        End If
+        ' Pack drops only the records marked above, so other years' records stay.
+        sx_Pack()
         BatchRunner.WaitForSecondaryUse("csd")
         sx_GoTop()
 
@@ -175,11 +170,7 @@ Friend Class MonthSelectionForm
             sx_Skip(1)
         Loop
         sx_Select(BatchRunner.SecondUseStatus)
-        If AnnoDaEliminare = StringTable.GetString2(45662) Then
-            sx_Zap()
-        Else
-            sx_Pack()
-        End If
+        sx_Pack()
 
         sx_Select(BatchRunner.SecondaryCursor)
         sx_GoTop()
