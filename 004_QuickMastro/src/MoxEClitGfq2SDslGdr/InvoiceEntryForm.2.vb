@@ -304,13 +304,14 @@ Partial Friend Class InvoiceEntryForm
         Dim fromPeriod As String
         Dim toPeriod As String
         If AppState.UnitOfMeasure = "Bilancino" Then
-            Dim p As New PeriodDialog
+            Using p As New PeriodDialog
             With p
                 .ShowDialog()
                 rr = .ResultCode
                 fromPeriod = .FromPeriod
                 toPeriod = .ToPeriod
             End With
+            End Using
             ' Only ResultCode 0 continues, and the year then comes from characters 7 to 10 of
             ' FromPeriod. Any other result leaves without opening annotations.
             If rr = 0 Then
@@ -321,7 +322,7 @@ Partial Friend Class InvoiceEntryForm
 
         End If
 
-        Dim r As New AnnotationForm
+        Using r As New AnnotationForm
         With r
             .FiscalYear = appo
             .PopulateAndShow()
@@ -330,6 +331,7 @@ Partial Friend Class InvoiceEntryForm
             .cmbRegistro.SelectedIndex = 0
             .ShowDialog()
         End With
+        End Using
     End Sub
 
     Private Sub HandleFormKeyUp(ByVal eventSender As Object, ByVal eventArgs As KeyEventArgs) Handles MyBase.KeyUp
