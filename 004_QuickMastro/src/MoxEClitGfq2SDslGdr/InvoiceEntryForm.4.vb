@@ -242,8 +242,8 @@ Partial Friend Class InvoiceEntryForm
             ' The proposed protocol is the last one plus 1, e.g. "41" gives 42, shown in
             ' ProtocolFormat.
             lblProtIVA.Text = (Val(protocolText) + 1).ToString(AppState.ProtocolFormat)
-            lblProt.Visible = True
-            lblProtIVA.Visible = True
+            lblProt.Visible = (AppState.UnitOfMeasure <> StringTable.GetString2(360))
+            lblProtIVA.Visible = (AppState.UnitOfMeasure <> StringTable.GetString2(360))
 
         Else
             QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(485528), MsgBoxStyle.Information, StringTable.GetString2(1720))
@@ -263,6 +263,7 @@ Partial Friend Class InvoiceEntryForm
     Public Sub Start()
         LastDate = ""
         FindLastProtocol()
+        If ProgressText = StringTable.GetString2(30804) Then Exit Sub
         RegisterVat()
     End Sub
 #End Region
@@ -355,6 +356,7 @@ Partial Friend Class InvoiceEntryForm
             selectedNote = Trim(.SelectedNote)
             .Close()
         End With
+        lookupForm.Dispose()
 
         ' Results are read from AppState, so if the dialog is closed without a choice, the typed
         ' code is kept.
