@@ -155,10 +155,10 @@ Namespace MoxEClitGfq2SDslGdr
             With FlexConti
 
                 For i = 0 To .RowCount - 1
-                    sData = DateTime.Parse(.TextMatrix(i, 1)).ToString(StringTable.GetString2(505710))
-                    .TextMatrix(i, 2) = UCase(sData)
-
                     If Trim(.TextMatrix(i, 1)) <> StringTable.GetString2(153250) Then
+                        sData = DateTime.Parse(.TextMatrix(i, 1)).ToString(StringTable.GetString2(505710))
+                        .TextMatrix(i, 2) = UCase(sData)
+
                         sTmp = .TextMatrix(i, 5)
                         dPrezzo = Val(AmountFormatter.NormalizeDecimalText(sTmp))
 
