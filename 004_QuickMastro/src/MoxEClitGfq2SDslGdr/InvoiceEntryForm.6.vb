@@ -78,6 +78,7 @@ Partial Friend Class InvoiceEntryForm
 				AttachmentName = Apollo.ApolloAPI.sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(97532)).Trim
 				' CShort overflows if the register number plus the header height exceeds 32767.
 				CurrentRow = CShort(RegisterNumber + AppState.HeaderRowHeight)
+				NProt = CurrentRow
 				Dim str_1_conto As String
 				str_1_conto = Apollo.ApolloAPI.sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(489920))
 				' The field has a fixed layout: 1-7 is the code, 8-16 is an encoded amount, and 17
@@ -231,7 +232,7 @@ Partial Friend Class InvoiceEntryForm
 						Me.FlexConti.TextMatrix(LocInd, 7) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(1580)
 					End If
 
-					Me.FlexConti.TextMatrix(LocInd, 8) = MyMatArray(nIndex).TrimEnd
+					Me.FlexConti.TextMatrix(LocInd, 8) = If(MyMatArray(nIndex), "").TrimEnd
 
 
 					Dim DocAnnul As String = Mid(pr_movic_IVA, 30, 1)
