@@ -175,6 +175,7 @@ Namespace MoxEClitGfq2SDslGdr
                             ' written, and result remains 0.
                             If dTotale > AppState.Increment Then
                                 MsgBoxOverrides.MsgBox(StringTable.GetString2(505930) & AppState.Increment & StringTable.GetString2(506098), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
+                                ApolloAPI.sx_CloseAll()
                                 Exit Sub
                             End If
 
@@ -412,7 +413,7 @@ Namespace MoxEClitGfq2SDslGdr
                 ' batches.
                 ApolloAPI.sx_Commit()
 
-                If nRigaIniziale >= FlexConti.RowCount - 1 Then
+                If nRigaIniziale >= FlexConti.RowCount Then
                     Exit Do
                 End If
 
