@@ -397,6 +397,7 @@ Friend Class OperationNavigatorForm
 							End With
 							Exit Do
 						End If
+						Exit Do
 				End Select 
 			Loop 
 		End If 
@@ -487,9 +488,9 @@ Friend Class OperationNavigatorForm
 	End Sub
 	Private Sub UpdateNavigation()
 		TotalOpsLabel.Text = CType(totalOpsText, String)
-		Dim current As Short
-		' Values above 32767 raise an overflow in CShort.
-		current = CShort(Val(txtNumOp.Text))
+		Dim current As Integer
+		' Values above 2147483647 raise an overflow in CInt.
+		current = CInt(Val(txtNumOp.Text))
 		If current > 1 Then
 			cmdPrevReg.Visible = True
 			cmdPrevReg.Text = (current - 1).ToString(SessionState.AppState.NumberCulture)
