@@ -83,6 +83,7 @@ Friend Class OperationSelectionForm
 		Dim FormMance As New ModelRegistration.ModelRegistrationForm
 		
 		FormMance.ShowDialog()
+		FormMance.Dispose()
 		
 		' The handler is rerun to reload the model list after the registration dialog. The list
 		' reloads only when the attachment box is checked.
@@ -160,9 +161,9 @@ Friend Class OperationSelectionForm
 				MsgBox("Errore nell'inserimento dei dati." & Chr(13) & "Controllare i valori del contratto da stampare." & Chr(13) & "Il numero iniziale non può essere maggiore del numero finale!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "ATTENZIONE")
 				Exit Sub
 			End If
-			' Here the count is the end minus the start, so 5 to 40 gives 35. The prompt appears
-			' from a difference of 31 upward.
-			figurine = Val(txtNumMulti2.Text) - Val(txtNumMulti1.Text)
+			' The count includes both ends, so 5 to 40 gives 36. The prompt appears
+			' from 31 records upward.
+			figurine = Val(txtNumMulti2.Text) - Val(txtNumMulti1.Text) + 1
 			
 			Dim ClasseStr As New DateFormatter
 			
@@ -295,6 +296,7 @@ Friend Class OperationSelectionForm
 					.ActionCode = cTipo
 					.OutputPrefix = cPath
 					.ShowDialog()
+					.Dispose()
 				End With
 				Visible = True
 				Me.Refresh()
@@ -473,7 +475,7 @@ ErrSub:
 		Dim DxCar As String = "  " + SessionState.AppState.ClientNote
 		' The date is cut from fixed positions of DxCar, so ClientNote must keep the same layout
 		' and length for the filter to match any record.
-		Dim DataString As String = "#" + Mid(DxCar, 1, 2) + "/" + Mid(DxCar, 4, 2) + "/" + Mid(DxCar, 7, 4) + "#"
+		Dim DataString As String = Mid(DxCar, 3, 2) + "/" + Mid(DxCar, 6, 2) + "/" + Mid(DxCar, 9, 4)
 
 		Dim Stringa As String
 		Dim UltimoNumero As String
