@@ -264,7 +264,7 @@ Partial Friend Class ImportForm
                         rifa = flexTmp.FindRow(CodArt, -1, 0, False, False)
                         If (rifa >= 0) Then
                             Rx = flexProdotti.FindRow(CodArt, -1, 0, False, False)
-                            If (Rx > 0) Then
+                            If (Rx >= 0) Then
                                 X1 = Trim(flexTmp.TextMatrix(rifa, 2))
                                 Y1 = Trim(flexTmp.TextMatrix(rifa, 3))
                                 XR = Regex.Replace(X1, StringTable.GetString2(568884), "")
