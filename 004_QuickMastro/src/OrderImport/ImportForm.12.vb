@@ -280,6 +280,7 @@ Partial Friend Class ImportForm
 					xDescrizione = UCase(Trim(flexTmp.TextMatrix(i, 2)))
 					xIndirizzo = UCase(Trim(flexTmp.TextMatrix(i, 3)))
 					xLocalita = UCase(Trim(flexTmp.TextMatrix(i, 4)))
+					wCitta = xLocalita
 					xProvincia = UCase(Trim(flexTmp.TextMatrix(i, 5)))
 					xCAP = Trim(flexTmp.TextMatrix(i, 6))
 					xCodFisc = Trim(flexTmp.TextMatrix(i, 7))
@@ -365,7 +366,7 @@ Partial Friend Class ImportForm
 							X = 0
 							Do While True
 								xRow = k + X
-								xCodice2 = Trim(flexTmp.TextMatrix(xRow, 0))
+								xCodice2 = UCase(Trim(flexTmp.TextMatrix(xRow, 0)))
 								If xCodice2 = xCodice Then
 									xCodiceProd = Trim(flexTmp.TextMatrix(xRow, 3))
 									xNumNote = Trim(flexTmp.TextMatrix(xRow, 4))
@@ -599,6 +600,7 @@ Partial Friend Class ImportForm
 									flexClienti.TextMatrix(XPosizione, 4) = wSMS
 									flexClienti.TextMatrix(XPosizione, 5) = wData
 									wCoCF = Trim(.TextMatrix(i, 3))
+									wProvincia = Trim(.TextMatrix(i, 9))
 									xAliasIVA = ""
 									flexClienti.TextMatrix(XPosizione, 6) = wCittaDiversa & GetString2(480) & wPagato
 									flexClienti.TextMatrix(XPosizione, 7) = wCodicePag
