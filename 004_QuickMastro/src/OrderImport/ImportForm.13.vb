@@ -56,7 +56,7 @@ Namespace OrderImport
                 End If
                 ARY(POS) = SDIV
                 I = I + K1
-                If I >= Len(Stmp) Then
+                If I > Len(Stmp) Then
                     Exit Do
                 End If
             Loop
@@ -85,6 +85,9 @@ Namespace OrderImport
             End If
             If flexTmp.RowCount < 1 Then
                 ss4 = ss4 & vbCrLf & "Nessun record rilevato per     " & EndpointTable(4, 1)
+            End If
+            If ss4 <> "" Then
+                MsgBox(ss4, MsgBoxStyle.Information, "Importazione")
             End If
             labeltop.Text = "Importazione file n°1 - " & Str(Int((ProgressBar.Value / ProgressBar.Maximum) * 100)) & "%"
             Text = "Lettura anagrafice clienti (CSV)"
@@ -314,6 +317,9 @@ Namespace OrderImport
                 ' Row 0 is dropped before copying, and only when rows exist.
                 flexTmp.RemoveItem(0)
             End If
+            If ss <> "" Then
+                MsgBox(ss, MsgBoxStyle.Information, "Importazione")
+            End If
 
             For SX = 0 To flexTmp.RowCount - 1
 
@@ -412,6 +418,7 @@ Namespace OrderImport
                          End Try
                      End Sub)
                 End Using
+                Return True
             Else
                 MsgBox("Archivio ZIP non trovato", MsgBoxStyle.Information, "Importazione")
                 Return False
