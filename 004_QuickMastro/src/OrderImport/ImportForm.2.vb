@@ -72,6 +72,8 @@ Partial Friend Class ImportForm
             _webBrowserForm.Controls.Add(closeButton)
 
             _webBrowserForm.ShowDialog()
+            _webBrowserForm.Controls.Remove(closeButton)
+            _webBrowserForm.Dispose()
 
         Else
             MsgBox("indirizzo URL inesistente : " + vHttp, MsgBoxStyle.Exclamation, "ATTENZIONE !!!")
@@ -151,8 +153,8 @@ Partial Friend Class ImportForm
         LeftArt = ""
         Global.Data.BatchRunner.ProcessSecondBatch("", True)
 
-        ' Row 0 is skipped, so the first grid row is never checked.
-        For i = 1 To flexProdotti.RowCount - 1
+        ' Fixed header rows are skipped; every data row is checked.
+        For i = flexProdotti.FixedRows To flexProdotti.RowCount - 1
             vCodCliente = flexProdotti.TextMatrix(i, BaseOffset)
             LeftArt = UCase(Trim(flexProdotti.TextMatrix(i, 16)))
 
@@ -293,8 +295,8 @@ Partial Friend Class ImportForm
     End Sub
     ''' <summary>
     ''' success starts False and is set only inside the option branches. With neither option
-    ''' checked, the failure message is shown. In the Magento branch, leaving customer import
-    ''' unchecked keeps it False, so products are skipped.
+    ''' checked, the failure message is shown. In the Magento branch, it starts True and a failed
+    ''' customer import sets it False, so products are skipped.
     ''' </summary>
     Private Function RunImport() As Boolean
 
@@ -314,6 +316,7 @@ Partial Friend Class ImportForm
 
         If OptMAGENTO.Checked Then
             ConfigureGrids()
+            success = True
             If chkImportaClienti.CheckState = CheckState.Checked Then
                 success = SyncFlexGrids(My.Resources.MIGRAZIONE_MAGENTO_CLIENTI_WSDL)
                 ImportClients()
