@@ -39,6 +39,7 @@ Partial Friend Class ImportForm
             End If
         End If
         frmASM.Close()
+        frmASM.Dispose()
         ' Whatever AppState holds after the lookup replaces the typed text, even when no dialog
         ' was shown.
         myDesk = AppState.CurrentCode
@@ -87,6 +88,7 @@ Partial Friend Class ImportForm
             End If
         End If
         frmASM.Close()
+        frmASM.Dispose()
         myDesk = AppState.CurrentCode
 
         txtCodRicavoDefault.Text = AppState.CurrentCode
@@ -275,13 +277,13 @@ Partial Friend Class ImportForm
         End If
 
         ' The number of products written, 0 when the scan could not be opened. Errors are shown
-        ' and execution resumes at the next statement, so this line is still reached.
+        ' and the function returns -1 without reaching this line.
         ExportProductRows = mCountAddRecord
 
         Exit Function
 errExit:
         QuickMastro.MsgBoxOverrides.MsgBox(Err.Description, vbCritical, StringTable.GetString2(2244))
-        Resume Next
+        Exit Function
 
     End Function
 
