@@ -176,7 +176,7 @@ Namespace OrderImport
 						'------------------------------------------------------
 						'TROVATO esiste, non devo fare altro
 						'------------------------------------------------------
-						pNewClienteFornitoreDB = True
+						pNewClienteFornitoreDB = False
 						nSottoConto = CSETT
 						pNazionePiva = ""
 						pCodUfficio = ""
@@ -196,7 +196,7 @@ Namespace OrderImport
 						NExTrovato = ApolloAPI.sx_Query(FilNam)
 						t1 = ApolloAPI.sx_QueryRecCount()
 						' The missing master record is only reported here; the write step below
-						' appends it.
+						' appends it when NTrovatoAnag is True.
 						If t1 <= 0 Then
 							My.Forms.frmCheckup.AddGridRow(Resources2.StringTable.GetString2(131008) & nSottoConto & Resources2.StringTable.GetString2(131160), "", False)
 						End If
@@ -329,8 +329,8 @@ Namespace OrderImport
 					.TextMatrix(xR, .Cols - 1) = nSottoConto
 					ClientCodeColumn = .Cols - 1
 					Call ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
-					' This writes to the current ledger record. That is the appended blank, the
-					' reused marker record, or the record found by code.
+					' This writes to the current ledger record. That is the appended blank or the
+					' reused marker record.
 					If pNewClienteFornitoreDB = True Then
 						Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(44606), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(cN)))
 						Call ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(127554), 0)
@@ -377,7 +377,9 @@ Namespace OrderImport
 						If Len(FldNazione2) = 16 Then f1 = Resources2.StringTable.GetString2(16796)
 						Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(94174), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(f1))
 						Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(31600), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(FldNazione2))
-						Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(94182), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(FldCodAgente)))
+						If FldCodAgente <> "" Then
+							Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(94182), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(FldCodAgente)))
+						End If
 						Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(31566), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(FldCodRicavoDef))
 						Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(31582), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(FldComune2)))
 						Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(132088), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(FldDEsAs3)))
@@ -387,7 +389,9 @@ Namespace OrderImport
 						If FldDEsAs1.Trim <> "" Then
 							Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(132118), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(FldDEsAs1))
 						End If
-						Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(132132), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(FldiBAN))
+						If FldiBAN <> "" Then
+							Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(132132), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(FldiBAN))
+						End If
 						Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(132142), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(FldInd2_3))
 						Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(132162), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(FldInd2_4))
 						Call ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(132184), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(stmp))
