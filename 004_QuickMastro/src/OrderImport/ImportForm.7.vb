@@ -325,7 +325,7 @@ errCalc:
 
                 Do While Gi2 <= .RowCount - 1
 
-                    If Not Trim(.TextMatrix(Gi2, 1)) = "" Then
+                    If Gi2 > i OrElse Not Trim(.TextMatrix(Gi2, 1)) = "" Then
 
                         ' Numbering resumes after the lines already stored for this order, so a
                         ' later pass appends instead of overwriting.
@@ -457,7 +457,7 @@ errCalc:
 
                     ' Skipped when no lines were collected or BaseAmount is zero. The zero check
                     ' also keeps the division below from failing.
-                    If GiRiga > 0 And Not (BaseAmount = 0) Then
+                    If GiRiga > 0 And Not (BaseAmount = 0) AndAlso (Gi2 > .RowCount - 1 OrElse Trim(.TextMatrix(Gi2, 0)) = StringTable.GetString2(313896)) Then
                         DeficitOrd_cod = Val(CodIva)
                         Somma_Old_Sconto_tot = Math.Round(BaseAmount + ExtraAmount, 2)
 
@@ -507,13 +507,13 @@ errCalc:
             ImportOrderLine = True
             ' Hands back the row where scanning stopped, which is the next header row or one past
             ' the last row. The caller resumes there without its own increment.
-            i = Gi2
+            i = Math.Max(Gi2, i + 1)
             Exit Function
-' Resume Next skips the failing statement and carries on, so the function can still return True
-' after an error.
+' Any error ends the function with a False result.
 errCalc:
             MsgBox(Err.Description, MsgBoxStyle.Critical, StringTable.GetString2(1720))
-            Resume Next
+            ImportOrderLine = False
+            Exit Function
 
         End Function
 
