@@ -174,6 +174,7 @@ Partial Friend Class OrderMatchingForm
         FlexConti.Visible = False
         RestoreMatches()
         InitGrid()
+        LoadAccounts()
         FlexConti.Visible = True
     End Sub
 
@@ -298,15 +299,18 @@ Partial Friend Class OrderMatchingForm
             ' two-digit fields split by one character. For example, "12-34-5678" gives "12345678".
             SaveFileDialog.FileName = AppState.DefaultFileName + "CPD" + Mid(AppState.CurrentDateTimeText, 1, 2) + Mid(AppState.CurrentDateTimeText, 4, 2) + Mid(AppState.CurrentDateTimeText, 7, 4)
 
-            ' Resume Next stays in effect for the rest of the method, so errors from SaveGrid are
-            ' also ignored.
+            ' Resume Next stays in effect for the rest of the method. SaveGrid catches its own
+            ' errors and returns their text, which is shown.
             On Error Resume Next
             If SaveFileDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
             If Err.Number = 2 Then
                 Exit Sub
             End If
 
-            FlexConti.SaveGrid((SaveFileDialog.FileName), "excel", True)
+            Dim saveError As String = FlexConti.SaveGrid((SaveFileDialog.FileName), "excel", True)
+            If saveError <> "" Then
+                QuickMastro.MsgBoxOverrides.MsgBox(saveError, MsgBoxStyle.Critical, "Informazione")
+            End If
         End If
     End Sub
     Private Sub cmdOrdConto_Click()
