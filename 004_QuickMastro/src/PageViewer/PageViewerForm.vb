@@ -94,6 +94,9 @@ Friend Class PageViewerForm
 		Graphic = Graphics.FromImage(Immagini(_pageCount).Image)
 		Graphic.TextRenderingHint = TextRenderingHint.AntiAlias
 		Graphic.DrawString(sTesto, adoFont, solidBrush, isPosX, isPosY)
+		If Not Graphic Is Nothing Then Graphic.Dispose()
+		If Not adoFont Is Nothing Then adoFont.Dispose()
+		If Not solidBrush Is Nothing Then solidBrush.Dispose()
 
 		Exit Sub
 
@@ -151,6 +154,9 @@ ErrorHandler:
         Graphic = Graphics.FromImage(Immagini(_pageCount).Image)
         Graphic.TextRenderingHint = TextRenderingHint.AntiAlias
         Graphic.DrawString(sTesto, adoFont, solidBrush, isPosX, isPosY)
+        If Not Graphic Is Nothing Then Graphic.Dispose()
+        If Not adoFont Is Nothing Then adoFont.Dispose()
+        If Not solidBrush Is Nothing Then solidBrush.Dispose()
 
         Exit Sub
 
@@ -214,13 +220,15 @@ ErrorHandler:
 
 			' Create a transparent bitmap.
 			Dim bm As New Bitmap(image_bmp.Width, image_bmp.Height, Imaging.PixelFormat.Format32bppArgb)
-			' Make the transparent color transparent.
-			bm.MakeTransparent(System.Drawing.Color.White)
 
 			' Draw the result onto the bitmap.
 			Dim gr As Graphics = Graphics.FromImage(bm)
 			gr.DrawImage(image_bmp, 0, 0)
 			gr.Dispose()
+			image_bmp.Dispose()
+			' Make the transparent color transparent.
+			bm.MakeTransparent(System.Drawing.Color.White)
+			oBmp.Dispose()
 
 			Immagini(xpag).BackColor = System.Drawing.Color.White
 
@@ -354,6 +362,7 @@ ErrorHandler:
         oBmp = Nothing
         If CodeValues.DataHelper.FileExists(PathSfondo) Then
             oBmp = Image.FromFile(PathSfondo)
+            oBmp.Dispose()
             TrovaPath = True
         End If
 
@@ -381,11 +390,11 @@ ErrorHandler:
         ResizeImages()
 
         If CsvSupport.ExcelExport.ExportPicturesToPdf(sImage, Immagini, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, Margins) Then
-
+            SavePages = True
         End If
 
-        ' True is returned whenever no error is raised; the export's own result is not checked.
-        Return True
+        ' True is returned only when the export reports success.
+        Return SavePages
 ErrorHandler:
         MsgBoxOverrides.MsgBox(Err.Description & sImage, MsgBoxStyle.Critical, "")
 
@@ -417,7 +426,9 @@ ErrorHandler:
                             g.DrawImage(Immagini(i).Image, 0, 0, ResizedImageWidth, ResizedImageHigh)
                         End Using
                         ' Copied because smallerBitmap is disposed when its Using block ends.
+                        Dim oldImage As Image = Immagini(i).Image
                         Immagini(i).Image = New Bitmap(smallerBitmap)
+                        oldImage.Dispose()
                     End Using
                 End If
             Catch ex As OutOfMemoryException
@@ -454,6 +465,7 @@ ErrorHandler:
         oBmp = Nothing
         If CodeValues.DataHelper.FileExists(PathSfondo) Then
             oBmp = Image.FromFile(PathSfondo)
+            oBmp.Dispose()
             portraitImage = True
         End If
 
@@ -542,12 +554,12 @@ ErrorHandler:
 
             Dim original As Image = Image.FromFile(PathSfondo)
             Using bm As New Bitmap(original.Width, original.Height, Imaging.PixelFormat.Format32bppArgb)
-                bm.MakeTransparent(System.Drawing.Color.White)
                 Using gr As Graphics = Graphics.FromImage(bm)
                     ' Passing the target size draws pixel for pixel; the x, y overload would scale
                     ' by the source file's dpi.
                     gr.DrawImage(original, 0, 0, bm.Width, bm.Height)
                 End Using
+                bm.MakeTransparent(System.Drawing.Color.White)
 
                 Immagini(_pageCount).BackColor = Color.White
                 'Stampa immagine trasparente 
@@ -572,6 +584,7 @@ ErrorHandler:
 
 ErrorHandler:
         MsgBoxOverrides.MsgBox("Errore DX:" & CStr(Err.Number) & " / " & Err.Description, MsgBoxStyle.Exclamation, "")
+        AddPageImage = False
         Resume Next
     End Function
 
@@ -581,6 +594,8 @@ ErrorHandler:
 
         For Each ctlItem As Control In mainPanel.Controls
             mainPanel.Controls.Remove(ctlItem)
+            ctlItem.Controls.Clear()
+            ctlItem.Dispose()
         Next
 
         ' AutoSize gives the box the image's pixel size, so the inner AutoScroll panel scrolls
@@ -668,8 +683,8 @@ ErrorHandler:
         saveDlg.Filter = ""
         saveDlg.Title = "PDF"
 
-        ' From here on any failure, including in the export, is skipped silently.
-        On Error Resume Next
+        ' From here on any failure, including in the export, is reported in a message.
+        On Error GoTo ErrorHandler
 
         Dim risultato As DialogResult = saveDlg.ShowDialog()
 
@@ -681,6 +696,9 @@ ErrorHandler:
                 End If
             End If
         End If
+        Exit Sub
+ErrorHandler:
+        MsgBoxOverrides.MsgBox(Err.Description, MsgBoxStyle.Critical, "")
     End Sub
 
     Private Sub NUP_ValueChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles NUP_Pagina.ValueChanged
