@@ -32,7 +32,7 @@ Partial Friend Class FlexGridForm
                 Rif = Trim(.TextMatrix(2, 2))
                 For i = 0 To .RowCount - 1
                     TipConto = Trim(.TextMatrix(i, 2))
-                    Tipo = .TextMatrix(RifRiga, 0).Trim
+                    Tipo = .TextMatrix(i, 0).Trim
                     If TipConto <> Rif And Tipo = StringTable.GetString2(8578) Then
                         Rif = TipConto
 
