@@ -159,7 +159,7 @@ Partial Friend Class FlexGridForm
             If RowKinds(R) = StringTable.GetString2(58) Then
                 ' A second customer row with a different code is rejected, and the loop stops
                 ' there.
-                If codimoIMD = StringTable.GetString2(58) And sCliFor <> "" And CustomerCode <> RowCodes(R) Then
+                If codimoIMD = StringTable.GetString2(58) And CustomerCode <> "" And CustomerCode <> RowCodes(R) Then
                     MsgBoxOverrides.MsgBox(StringTable.GetString2(325114), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                     Exit Do
                 End If
@@ -168,7 +168,7 @@ Partial Friend Class FlexGridForm
                 CustomerName = RowDescriptions(R)
             End If
             If RowKinds(R) = StringTable.GetString2(330) Then
-                If codimoIMD = StringTable.GetString2(330) And sCliFor <> "" And CustomerCode <> RowCodes(R) Then
+                If codimoIMD = StringTable.GetString2(330) And SupplierCode <> "" And SupplierCode <> RowCodes(R) Then
                     MsgBoxOverrides.MsgBox(StringTable.GetString2(325114), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                     Exit Do
                 End If
@@ -247,7 +247,7 @@ Partial Friend Class FlexGridForm
         End With
 
         ' If there is at least one row, the cursor is placed on row 0, column 11.
-        If FlexConti.Row - 1 >= 0 Then
+        If FlexConti.RowCount - 1 >= 0 Then
             FlexConti.Row = 0
             FlexConti.Col = 11
         End If
