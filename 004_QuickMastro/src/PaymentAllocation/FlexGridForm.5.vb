@@ -169,7 +169,7 @@ Namespace PaymentAllocation
                                 headerValue = Val(AmountFormatter.DecodeAmountText(Mid(fieldText, 8, 9)))
                                 includeHeader = True
                                 If Mid(typeCode & Space(1), 1, 1) = StringTable.GetString2(396) Or Mid(typeCode & Space(1), 1, 1) = StringTable.GetString2(100) Or Mid(typeCode & Space(1), 1, 1) = StringTable.GetString2(58) Then
-                                    If Mid(documentKind & Space(4), 1, 4) <> StringTable.GetString2(332446) Or Mid(documentKind & Space(5), 1, 5) <> StringTable.GetString2(277586) Or Mid(documentKind & Space(5), 1, 5) <> StringTable.GetString2(277680) Or Mid(documentKind & Space(5), 1, 5) <> StringTable.GetString2(277774) Then
+                                    If Mid(documentKind & Space(4), 1, 4) <> StringTable.GetString2(332446) And Mid(documentKind & Space(5), 1, 5) <> StringTable.GetString2(277586) And Mid(documentKind & Space(5), 1, 5) <> StringTable.GetString2(277680) And Mid(documentKind & Space(5), 1, 5) <> StringTable.GetString2(277774) Then
                                         includeHeader = False
                                     End If
                                 End If
@@ -483,6 +483,7 @@ Namespace PaymentAllocation
                             ' What a row still owes is its amount minus the credit already used on
                             ' it.
                             installmentAmount = rowAmount - paidAmount
+                            allocated = 0
                             rowFlag = StringTable.GetString2(360)
                             If Mid(Trim(documentKind), 1, 2) = StringTable.GetString2(59224) And rowSide = StringTable.GetString2(46) Then rowFlag = StringTable.GetString2(106)
                             If Mid(Trim(documentKind), 1, 2) = StringTable.GetString2(132828) And rowSide = StringTable.GetString2(64) Then rowFlag = StringTable.GetString2(106)
