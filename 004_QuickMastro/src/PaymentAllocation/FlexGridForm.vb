@@ -132,7 +132,7 @@ Partial Friend Class FlexGridForm
                     TotalePagamenti = Round(TotalePagamenti, 2)
                     ssTot = Replace(lblTotDaPagInc.Text, StringTable.GetString2(584), "")
                     ssTotNC = Replace(lblTotNoteDiCredito.Text, StringTable.GetString2(584), "")
-                    TotaleFattura = Round(CDbl(ssTot) + CDbl(ssTotNC), 2)
+                    TotaleFattura = Round(CDbl(ssTot), 2)
                 End If
             End If
         End If
