@@ -160,6 +160,7 @@ Partial Class PaymentScheduleForm
                     sx_CloseAll()
                     result = False
                     Me.Close()
+                    Return result
                 End If
 
             Else
@@ -181,6 +182,7 @@ Partial Class PaymentScheduleForm
                 QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(681824) & chiaveReg, MsgBoxStyle.Information, StringTable.GetString2(1720))
                 result = False
                 Me.Close()
+                Return result
             End If
 
             sx_Close()
@@ -193,6 +195,7 @@ Partial Class PaymentScheduleForm
             result = False
             '
             Me.Close()
+            Return result
         End If
 
         ' The sign is kept in AmountSign and the amount is stored as positive: -150 becomes 150.
