@@ -249,10 +249,18 @@ Partial Friend Class PaymentScheduleForm
 
                     Call sx_Select(BatchRunner.QuaternaryPageCursor)
 
+                    ic = i + ix
+
+                    ' The loop ends at the first index above 60.
+                    If ic > 60 Then
+                        ic = 60
+                        Exit For
+                    End If
+
                     sx_AppendBlank()
 
                     'se esiste nota di credito o il segno - inverti i segni
-                    If Mid(Afser, 2, 2) = "A021" Then
+                    If Mid(Afser, 2, 4) = "A021" Then
                         m_Importo = Math.Round(m_Importo * (-1), 2)
                         scad = AmountFormatter.FormatDecimalPlaces(m_Importo, 2)
                     Else
@@ -279,13 +287,6 @@ Partial Friend Class PaymentScheduleForm
                     ' The suffix is the row index plus the existing-record count, e.g. ix = 2 and
                     ' row 0 give "02", so RegPreIp is "10802". Zero-amount rows are skipped but
                     ' still use up an index.
-                    ic = i + ix
-
-                    ' The loop ends at the first index above 60.
-                    If ic > 60 Then
-                        ic = 60
-                        Exit For
-                    End If
 
                     ReSet = ic.ToString("00")
                     RegPreIp = _codePrefix + ReSet
@@ -318,10 +319,23 @@ Partial Friend Class PaymentScheduleForm
 
 
                         Call sx_Select(BatchRunner.LastUseResult)
+
+                        ' Numbering continues from ix, the count taken in the main table, so both
+                        ' archives get the same suffixes.
+                        ic = i + ix
+
+
+                        ' The limit in this archive is 99, the largest value the "00" format keeps
+                        ' to two digits.
+                        If ic > 99 Then
+                            ic = 99
+                            Exit For
+                        End If
+
                         sx_AppendBlank()
 
                         'se esiste nota di credito o il segno - inverti i segni
-                        If Mid(Afser, 2, 2) = "A021" Then
+                        If Mid(Afser, 2, 4) = "A021" Then
                             m_Importo = Math.Round(m_Importo * (-1), 2)
                             scad = AmountFormatter.FormatDecimalPlaces(m_Importo, 2)
                         Else
@@ -348,18 +362,6 @@ Partial Friend Class PaymentScheduleForm
                         sx_Replace("gr", 1024, ByteConverter.ToDefaultBytes(txtCodCassa.Text))
                         sx_Replace("dr", 1024, ByteConverter.ToDefaultBytes(BaseDate))
                         sx_Replace("ef", 1024, ByteConverter.ToDefaultBytes(Afser))
-
-                        ' Numbering continues from ix, the count taken in the main table, so both
-                        ' archives get the same suffixes.
-                        ic = i + ix
-
-
-                        ' The limit in this archive is 99, the largest value the "00" format keeps
-                        ' to two digits.
-                        If ic > 99 Then
-                            ic = 99
-                            Exit For
-                        End If
 
 
                         ReSet = ic.ToString("00")
