@@ -110,6 +110,7 @@ Partial Friend Class PaymentScheduleForm
         If fPersona.LookupItemCode(Resources2.StringTable.GetString2(1580)) = "" Then
             If SessionState.AppState.CurrentDescription = Resources2.StringTable.GetString2(30560) Then fPersona.ShowDialog(Me)
         End If
+        fPersona.Dispose()
 
         Dim varCodCliFor As String
 
