@@ -321,14 +321,14 @@ Friend Class ItemLookupForm
 
                 While True
 
-                    ' Outside "9", this stops at the longest prefix of CurrentCode that seeks. For
+                    ' This stops at the longest prefix of CurrentCode that seeks. For
                     ' example "ROSSX" tries ROSSX, then ROSS, and stops there if ROSS matches. If
                     ' no prefix matches, LenXCerca reaches 0 and the read starts from the top.
                     If LenXCerca < 1 Then Exit While
 
                     AppState.CurrentCode = Mid(AppState.CurrentCode, 1, LenXCerca)
 
-                    If sx_Seek(AppState.CurrentCode) And FreccePADC_PAGI <> "9" Then
+                    If sx_Seek(AppState.CurrentCode) Then
                         Exit While
                     End If
 
@@ -661,6 +661,7 @@ Friend Class ItemLookupForm
             ' controllo movimento su riga confermata
 
             If .CurrentCell Is Nothing Then
+                IsLoading = False
                 Exit Sub
             End If
 
