@@ -124,8 +124,6 @@ Friend Class MainForm
             FooterLeft = Trim(FromDatEse) & " - " & FromDatNeg & " - dal " & FromDatNeg_MMYYYY & " al " & Trim(ToDatNeg) & " " & ToDatNeg_MMYYYY
             HeaderMiddle = "EXTRASTAMPE AZIENDALI"
 
-            FooterLeft = whereEsercizioBen
-
             Dim objPrint As QuickMastro.ClassPrintGriglia = New QuickMastro.ClassPrintGriglia(GridLibGio, LavoratoPerGestTit, Nothing, IndexGridTitolare, "")
 
             objPrint.pubHeaderLeft = HeaderLeft
@@ -152,7 +150,7 @@ Friend Class MainForm
         tpPercorso.Filter = "File Excel (*.XLS)|*.XLS"
         tpPercorso.Title = "Salvataggio prima nota"
         ' From here a runtime error moves on to the next statement. A failed export leaves Ok
-        ' False, and no prompt appears.
+        ' False, and a message tells so.
         On Error Resume Next
         Dim Result As DialogResult = tpPercorso.ShowDialog()
         If Result = Windows.Forms.DialogResult.OK And tpPercorso.FileName.Trim <> "" Then
@@ -167,6 +165,8 @@ Friend Class MainForm
                 If QuickMastro.MsgBoxOverrides.MsgBox("Desideri aprire il file excel ora?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Richiesta") = MsgBoxResult.Yes Then
                     AppHelpers.OpenFileExternally(tpPercorso.FileName, "")
                 End If
+            Else
+                QuickMastro.MsgBoxOverrides.MsgBox("Esportazione non riuscita: " & tpPercorso.FileName, MsgBoxStyle.Exclamation, "")
             End If
         End If
 
@@ -205,6 +205,8 @@ Friend Class MainForm
                 If QuickMastro.MsgBoxOverrides.MsgBox("Desideri aprire il file pdf ora?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Richiesta") = MsgBoxResult.Yes Then
                     AppHelpers.OpenFileExternally(tpPercorso.FileName, "")
                 End If
+            Else
+                QuickMastro.MsgBoxOverrides.MsgBox("Esportazione non riuscita: " & tpPercorso.FileName, MsgBoxStyle.Exclamation, "")
             End If
         End If
 
@@ -556,7 +558,7 @@ Friend Class MainForm
     End Sub
 
     Private Sub GridLibGio_CellMouseDoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles GridLibGio.CellMouseDoubleClick
-        If eventArgs.RowIndex > 1 Then ApriDocumento()
+        If eventArgs.RowIndex >= 0 Then ApriDocumento()
     End Sub
 
     Private Sub frmExtraStampa_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
