@@ -293,8 +293,8 @@ Errore:
             .Filter = Resources2.StringTable.GetString2(177734)
             .Title = Resources2.StringTable.GetString2(178476)
         End With
-        ' This replaces ErrHandler, so errors from the dialog onward are ignored. Only errors
-        ' raised before this point reach the message below.
+        ' This replaces ErrHandler, so errors from the dialog onward are ignored, except a failed
+        ' copy, which is reported. Only errors raised before this point reach the message below.
         On Error Resume Next
         WzHrzwa67G = WsKri1Xlq.ShowDialog()
         If WzHrzwa67G = DialogResult.OK And WsKri1Xlq.FileName.Trim <> "" Then
@@ -312,7 +312,9 @@ Errore:
             ' Choosing the current background file itself deletes it instead of copying it onto
             ' itself.
             If UCase(FileNameTemp) <> UCase(StringTemp) And FileNameTemp <> "" Then
+                Err.Clear()
                 System.IO.File.Copy(FileNameTemp, StringTemp, True)
+                If Err.Number <> 0 Then MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(175618) & Err.Description & Resources2.StringTable.GetString2(480) & Err.Number, MsgBoxStyle.OkOnly, Resources2.StringTable.GetString2(2244))
             Else
                 If Dir(StringTemp) <> "" Then Kill(StringTemp)
             End If
