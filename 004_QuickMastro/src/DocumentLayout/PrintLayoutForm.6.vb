@@ -166,7 +166,9 @@ Capito_1:
 
             If UCase$(XPICTprzDa) <> UCase$(sCDBBase) And XPICTprzDa <> "" Then
                 'Copio lo sfondo nella cartella
+                Err.Clear()
                 File.Copy(XPICTprzDa, sCDBBase, True)
+                If Err.Number <> 0 Then MsgBoxOverrides.MsgBox("Errore dalla G.U.I.: " & Err.Description & " " & Err.Number)
             Else
                 'carico il default = rimuove
                 'Immagine dalla directory (da estendere ai video)
