@@ -362,7 +362,9 @@ End Sub
                     zDestination = AppState.ExportLabel
             End Select
             If UCase(zSource) <> UCase(zDestination) And zSource <> "" Then
+                Err.Clear()
                 System.IO.File.Copy(zSource, zDestination, True)
+                If Err.Number <> 0 Then MsgBoxOverrides.MsgBox(Err.Description, MsgBoxStyle.Critical, LNG_APPLICATION_TITLE)
             Else
                 If Dir(zDestination) <> "" Then
                     Kill(zDestination)
@@ -374,8 +376,8 @@ End Sub
         flexLayout.Visible = True
 
         Exit Sub
-' Only errors raised before the Resume Next above reach this point. The sub then ends with the
-' grid still hidden.
+' Only errors raised before the Resume Next above reach this point (a failed copy is shown where
+' it happens). The sub then ends with the grid still hidden.
 ERRORE:
         If Err.Number <> 32755 Then
             MsgBoxOverrides.MsgBox(CStr(316) & Err.Description & ". (" & Err.Number, MsgBoxStyle.OkOnly, Resources2.StringTable.GetString2(2244))
