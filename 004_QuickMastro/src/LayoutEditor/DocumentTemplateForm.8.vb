@@ -150,7 +150,7 @@ Partial Friend Class DocumentTemplateForm
 
                             End If
 
-                            sx_Replace(Resources2.StringTable.GetString2(173154), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(ccc5, 12)))
+                            sx_Replace(Resources2.StringTable.GetString2(173154), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(ccc5, 12).Trim))
 
                             ' Each matching record is committed on its own, not as one batch.
                             sx_Commit()
