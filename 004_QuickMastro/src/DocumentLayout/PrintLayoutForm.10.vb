@@ -103,8 +103,6 @@ Partial Friend Class PrintLayoutForm
                             sx_Replace(StringTable.GetString2(173024), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(r, 4)))
                             sx_Replace(StringTable.GetString2(173034), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(r, 5)))
 
-                            ' The same field is written again below without Trim, and that later
-                            ' value is the one committed.
                             sx_Replace(StringTable.GetString2(173154), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(r, 12).Trim))
                             SqlS = Trim(.TextMatrix(r, 6))
                             ' Column 6 text is mapped to a stored code. Any text not listed stores
@@ -152,7 +150,7 @@ Partial Friend Class PrintLayoutForm
                                 Case Else
                                     sx_Replace(StringTable.GetString2(173174), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(1580)))
                             End Select
-                            sx_Replace(StringTable.GetString2(173154), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(r, 12)))
+                            sx_Replace(StringTable.GetString2(173154), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(.TextMatrix(r, 12).Trim))
 
                             sx_Commit()
                             Exit For
