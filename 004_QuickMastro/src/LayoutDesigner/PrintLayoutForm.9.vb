@@ -172,7 +172,7 @@ Partial Friend Class PrintLayoutForm
                             End If
 
 
-                            Call sx_Replace("Campi_QTA", 1024, ByteConverter.ToDefaultBytes(.TextMatrix(rr2, 12)))
+                            Call sx_Replace("Campi_QTA", 1024, ByteConverter.ToDefaultBytes(.TextMatrix(rr2, 12).Trim))
                             ' Only the first matching grid row is written per record.
                             Call sx_Commit()
                             Exit For
