@@ -182,7 +182,7 @@ Partial Friend Class PrintLayoutForm
         LoadSettings(i)
         '-----------------------------------------------------------------------------------
 
-        If LayoutIndex < 20 And LayoutIndex >= 0 Then
+        If LayoutIndex < cmbLayout.Items.Count And LayoutIndex >= 0 Then
             cmbLayout.SelectedIndex = LayoutIndex
         Else
             cmbLayout.SelectedIndex = 0
@@ -208,7 +208,7 @@ Partial Friend Class PrintLayoutForm
             .Items.Add(Resources2.StringTable.GetString2(179622))
         End With
 
-        cmbLayout.SelectedIndex = LayoutIndex
+        If LayoutIndex < cmbLayout.Items.Count And LayoutIndex >= 0 Then cmbLayout.SelectedIndex = LayoutIndex
 
     End Sub
 
