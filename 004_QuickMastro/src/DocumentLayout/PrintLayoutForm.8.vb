@@ -144,8 +144,8 @@ Partial Class PrintLayoutForm
         Call LoadLayoutList(LayoutRow)
         Call LoadLayoutSettings(LayoutRow)
 
-        ' A LayoutIndex outside 0 to 19 falls back to the second entry.
-        If LayoutIndex < 20 And LayoutIndex >= 0 Then
+        ' A LayoutIndex outside the combo entries falls back to the second entry.
+        If LayoutIndex < cmbLayout.Items.Count And LayoutIndex >= 0 Then
             cmbLayout.SelectedIndex = LayoutIndex
         Else : cmbLayout.SelectedIndex = 1
         End If
@@ -168,9 +168,8 @@ Partial Class PrintLayoutForm
             .Items.Add(StringTable.GetString2(179532))
             .Items.Add(StringTable.GetString2(179622))
         End With
-        ' Nine entries are added, so LayoutIndex must be between -1 and 8 here or setting
-        ' SelectedIndex throws.
-        cmbLayout.SelectedIndex = LayoutIndex
+        ' Nine entries are added; a LayoutIndex outside them leaves the selection to the caller.
+        If LayoutIndex < cmbLayout.Items.Count And LayoutIndex >= 0 Then cmbLayout.SelectedIndex = LayoutIndex
     End Sub
 
 End Class
