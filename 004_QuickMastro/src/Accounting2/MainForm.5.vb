@@ -265,9 +265,7 @@ Partial Class MainForm
             End If
 
             Dim c1 As String = ApolloAPI.sx_GetString(StringTable.GetString2(78322)).Trim()
-            ' Assigning the Double to an Integer rounds it half to even: 2.5 gives 2, and 0.4
-            ' gives 0, which the check below turns into 1.
-            Dim n1 As Integer = ApolloAPI.sx_GetDouble(StringTable.GetString2(56436))
+            Dim n1 As Double = ApolloAPI.sx_GetDouble(StringTable.GetString2(56436))
             Dim cK As String = ApolloAPI.sx_GetString(StringTable.GetString2(77854)).Trim()
 
             Dim LK As Boolean = False
@@ -276,8 +274,7 @@ Partial Class MainForm
                 LK = True
             End If
 
-            ' A zero or missing factor becomes 1, so every slot ends up with a factor of at least
-            ' 1.
+            ' A zero or missing factor becomes 1.
             If n1 = 0 Then
                 n1 = 1
             End If
