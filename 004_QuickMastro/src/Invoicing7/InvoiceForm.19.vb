@@ -136,6 +136,7 @@ Partial Friend Class InvoiceForm
 								' since Trovato stays True.
 								If NumFT_Rif = "R" Or NumFT_Rif = "S" Then
 									If i < Val(AREE) Or Len(DataAl) > 5 Then
+										DataAl = AREC
 										Trovato = False
 										NumRif = NumDoc & "/" & AREE
 										If DataAl = NumRif Then Trovato = True
