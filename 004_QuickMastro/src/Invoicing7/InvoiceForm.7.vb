@@ -217,7 +217,7 @@ Partial Friend Class InvoiceForm
                                 sta_aliq = sx_GetString(StringTable.GetString2(30608)).Trim
                                 cod_inter = sx_GetString(StringTable.GetString2(30632)).Trim
                             Else
-                                MsgBox(StringTable.GetString2(30654) & codCercato & StringTable.GetString2(30744), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
+                                MsgBox(StringTable.GetString2(30654) & AliqueV & StringTable.GetString2(30744), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                                 des_aliq = StringTable.GetString2(30804)
                             End If
 
@@ -396,7 +396,7 @@ Partial Friend Class InvoiceForm
             txtTotSconto.Text = AmountFormatter.FormatDecimal(Math.Round(totSconto, 2), 2)
             ' Stores the gross pre-discount total, built only from rows that carry a discount.
             _exchangeRate = totLordo
-            If AppState.RecentFiles(BranchId) <> 0 Or AppState.RecentFiles(BranchId) <> 3 Or AppState.RecentFiles(BranchId) <> 4 Then
+            If AppState.RecentFiles(BranchId) <> 0 And AppState.RecentFiles(BranchId) <> 3 And AppState.RecentFiles(BranchId) <> 4 Then
                 TotalQuantityBox.Visible = True
                 QuantityLabel.Visible = True
                 ' When chkColli is checked, the quantity box keeps its current text.
