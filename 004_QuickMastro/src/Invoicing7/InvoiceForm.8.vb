@@ -89,9 +89,9 @@ Partial Class InvoiceForm
 			If xMarg > 0 Then
 				
 				xSconto = Trim(flexFatture.TextMatrix(.Row, 4))
-				' Dots are stripped because Val reads a dot as the decimal point, so "1.234" would
-				' otherwise become 1.234 rather than 1234.
-				xSconto = Replace(xSconto, ".", "")
+				' The rightmost dot or comma is kept as the decimal point and any other is dropped,
+				' so "1.234,56" and "1234.56" both give 1234.56.
+				xSconto = Formatting.AmountFormatter.NormalizeDecimalText(xSconto)
 				
 				xPrezzo = Val(xSconto)
 				' The price is divided back out of the markup: a price of 122 with 22% gives 122 /
@@ -371,6 +371,7 @@ Partial Class InvoiceForm
 		RettStringa = F2SOC.SelectedDescription
 		Me.ActiveControl.Text = xRSMask
 		F2SOC.Close()
+		F2SOC.Dispose()
 		_isBusy = False
 		Call LoadRows()
 	End Sub
