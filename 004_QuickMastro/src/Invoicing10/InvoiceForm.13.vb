@@ -413,6 +413,11 @@ Partial Class InvoiceForm
         Exit Sub
 L1:     MsgBox(Err.Description, vbInformation + vbOKOnly, GetString2(1720))
         Call sx_CloseAll()
+        If savedYear IsNot Nothing Then
+            AppState.ClientNote = savedYear
+            AppState.ArchiveKey = AppState.ClientNote
+            FileSetup.rll_setfile()
+        End If
 
     End Sub
 
