@@ -222,6 +222,11 @@ Partial Friend Class InvoiceForm
 errHandler:
         MsgBox(Err.Description, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
         sx_CloseAll()
+        If ProgressivoSalvato IsNot Nothing Then
+            AppState.ClientNote = ProgressivoSalvato
+            AppState.ArchiveKey = AppState.ClientNote
+            FileSetup.rll_setfile()
+        End If
     End Sub
 
 #Region "Funzioni Locali"
