@@ -359,6 +359,11 @@ errhandler:
             ' The error text is shown and all tables are closed.
             QuickMastro.MsgBoxOverrides.MsgBox(Err.Description, CType(CInt(CDbl(StringTable.GetString2(1720))), MsgBoxStyle), "")
             sx_CloseAll()
+            If savedNote IsNot Nothing Then
+                AppState.ClientNote = savedNote
+                AppState.ArchiveKey = AppState.ClientNote
+                FileSetup.rll_setfile()
+            End If
         End Sub
     End Class
 End Namespace
