@@ -278,7 +278,7 @@ Partial Friend Class InvoiceForm
         End If
         ' The value at index 30 is returned through aPercData.
         aPercData = Val(aDoc(30))
-        SaveInvoices = Val(aDoc(1))
+        SaveInvoices = CShort(Math.Max(Math.Min(Val(aDoc(1)), Short.MaxValue), Short.MinValue))
     End Function
 End Class
 End Namespace
