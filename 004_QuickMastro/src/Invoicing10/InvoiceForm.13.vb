@@ -95,7 +95,7 @@ Partial Class InvoiceForm
         End If
         ' lastValue is nonzero only when all 30 slots were filled.
         lastValue = Val(docNumbers(30))
-        ImportInvoice = CShort(Val(docNumbers(1)))
+        ImportInvoice = CShort(Math.Max(Math.Min(Val(docNumbers(1)), Short.MaxValue), Short.MinValue))
     End Function
 
     Function CollectDeliveredCustomers(ByVal fromDate As String, ByVal toDate As String, ByRef customers As Object) As Short
