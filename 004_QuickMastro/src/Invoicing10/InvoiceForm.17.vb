@@ -350,7 +350,7 @@ Namespace Invoicing10
             End If
 
             total = Val(counts(30))
-            ImportDocument = Val(counts(1))
+            ImportDocument = CShort(Math.Max(Math.Min(Val(counts(1)), Short.MaxValue), Short.MinValue))
 
         End Function
 
