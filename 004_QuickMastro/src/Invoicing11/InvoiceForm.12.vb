@@ -264,8 +264,8 @@ Partial Friend Class InvoiceForm
 
         fatture_estratte = Val(bufferinclude(30))
 
-        ' Returns slot 1's number; CShort throws if it does not fit in a Short.
-        Return CShort(Val(bufferinclude(1)))
+        ' Returns slot 1's number, limited to the Short range.
+        Return CShort(Math.Max(Math.Min(Val(bufferinclude(1)), Short.MaxValue), Short.MinValue))
     End Function
 
     Function ScanPeriodRecords(ByVal da As String, ByVal a As String, ByRef larr As Object) As Short
