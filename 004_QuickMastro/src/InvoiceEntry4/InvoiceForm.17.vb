@@ -307,8 +307,8 @@ Avanti:
         End If
         nDest = Val(cClientiromx(30))
 
-        ' CShort raises an overflow if slot 1 holds a value outside the Short range.
-        Return CShort(Val(cClientiromx(1)))
+        ' Slot 1's value is limited to the Short range.
+        Return CShort(Math.Max(Math.Min(Val(cClientiromx(1)), Short.MaxValue), Short.MinValue))
 
     End Function
 End Class
