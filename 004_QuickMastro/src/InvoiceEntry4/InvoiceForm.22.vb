@@ -267,7 +267,7 @@ Namespace InvoiceEntry4
                 Loop Until ConteggioMax >= 30
             End If
             DaVerificare = Val(ArrDocVerif(30))
-            ApplyInvoiceRows = Val(ArrDocVerif(1))
+            ApplyInvoiceRows = CShort(Math.Max(Math.Min(Val(ArrDocVerif(1)), Short.MaxValue), Short.MinValue))
 
         End Function
     End Class
