@@ -37,6 +37,7 @@ Namespace Invoicing10
 
 			sx_GoTop()
 			Do While sx_Eof() = 0
+				If I > 100 Then Exit Do
 
 				sCodIVA = sx_GetString(GetString2(30350)).Trim
 
