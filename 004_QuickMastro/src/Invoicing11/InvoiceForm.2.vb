@@ -196,6 +196,7 @@ Partial Friend Class InvoiceForm
         Data.BatchRunner.ProcessSecondBatch("", True)
         ApolloAPI.sx_GoTop()
         Do Until ApolloAPI.sx_Eof() <> 0
+            If i > 100 Then Exit Do
             codCli = ApolloAPI.sx_GetString("ANCODICE").Trim
             ' Records with a blank code are skipped and take no column, so filled columns stay
             ' contiguous from 1.
