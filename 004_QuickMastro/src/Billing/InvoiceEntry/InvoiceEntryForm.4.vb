@@ -412,6 +412,7 @@ Namespace Billing.InvoiceEntry
             Global.Data.BatchRunner.ProcessSecondBatch("", True)
             Apollo.ApolloAPI.sx_GoTop()
             Do While Apollo.ApolloAPI.sx_Eof() = 0
+                If maxLen > 100 Then Exit Do
                 s = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(30350)).Trim
 
                 If s <> "" Then
