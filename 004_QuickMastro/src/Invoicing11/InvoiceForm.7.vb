@@ -258,7 +258,7 @@ Partial Friend Class InvoiceForm
                                 varModPagRata = sx_GetString(StringTable.GetString2(30608)).Trim
                                 varNomeCodPAgs = sx_GetString(StringTable.GetString2(30632)).Trim
                             Else
-                                MsgBox(StringTable.GetString2(30654) & varParolaRiga & StringTable.GetString2(30744), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
+                                MsgBox(StringTable.GetString2(30654) & varNOMEConto & StringTable.GetString2(30744), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                                 varGiorniScad = StringTable.GetString2(30804)
                             End If
 
@@ -428,7 +428,7 @@ Partial Friend Class InvoiceForm
             ' This holds the gross amount of the rows that carry a surcharge.
             ExchangeRate = varTotNonImponibile
 
-            If AppState.RecentFiles(ActionKind) <> 0 Or AppState.RecentFiles(ActionKind) <> 3 Or AppState.RecentFiles(ActionKind) <> 4 Then
+            If AppState.RecentFiles(ActionKind) <> 0 And AppState.RecentFiles(ActionKind) <> 3 And AppState.RecentFiles(ActionKind) <> 4 Then
                 TotalQuantityTextBox.Visible = True
                 QuantityLabel2.Visible = True
                 ' A checked chkColli keeps the quantity the user typed.
