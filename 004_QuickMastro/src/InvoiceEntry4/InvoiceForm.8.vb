@@ -658,7 +658,7 @@ Namespace InvoiceEntry4
                 Me.txtTotSconto.Text = AmountFormatter.FormatDecimal(Math.Round(ImpSconto, 2), 2)
 
                 Euro95 = TotOrdineValoreLordo
-                If CDbl(AppState.RecentFiles(OperationMode)) <> 0 Or CDbl(AppState.RecentFiles(OperationMode)) <> 3 Or CDbl(AppState.RecentFiles(OperationMode)) <> 4 Then
+                If CDbl(AppState.RecentFiles(OperationMode)) <> 0 And CDbl(AppState.RecentFiles(OperationMode)) <> 3 And CDbl(AppState.RecentFiles(OperationMode)) <> 4 Then
 
                     txtTotQta.Visible = True
                     QuantityLabel.Visible = True
