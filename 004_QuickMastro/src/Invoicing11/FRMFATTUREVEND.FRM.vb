@@ -111,8 +111,8 @@ Partial Friend Class InvoiceForm
             ' A zero or non-numeric rate leaves the price untouched.
             If PercIva > 0 Then
                 Prezzo = Trim(flexFatture.TextMatrix(.Row, 4))
-                ' Dots are stripped so that Val reads "1.234" as 1234 rather than 1.234.
-                Prezzo = Replace(Prezzo, ".", "")
+                ' The rightmost dot or comma is kept as the decimal point and any other is dropped.
+                Prezzo = Formatting.AmountFormatter.NormalizeDecimalText(Prezzo)
                 PrezzoListino = Val(Prezzo)
 
                 ' For example, 122 with a 22% rate gives 122 / 1.22 = 100.00.
