@@ -28,15 +28,12 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
             If (e.ColumnIndex = 11) And IsInitializing = False Then
                 V_STR = UCase(Trim(flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex)))
 
-                ' Only the cell is cleared; V_STR keeps the typed text, and the branches below
-                ' still write from it.
                 If Val(V_STR) > 400 Then
                     flexFatture.TextMatrix(e.RowIndex, e.ColumnIndex) = ""
-                End If
 
                 ' Padding with a space keeps Mid from returning an empty string; empty input also
                 ' lands here because Val gives 0.
-                If Val(Mid(V_STR & Space(1), 1, 1)) = 0 Or Val(V_STR) = 0 Then
+                ElseIf Val(Mid(V_STR & Space(1), 1, 1)) = 0 Or Val(V_STR) = 0 Then
                     If Mid(V_STR & Space(1), 1, 1) = Resources2.StringTable.GetString2(106) Then
                         Dim Frm As New VatRates.VatRateForm
                         Frm._selectedCode = V_STR
