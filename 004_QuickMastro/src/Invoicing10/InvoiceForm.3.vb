@@ -372,7 +372,7 @@ NUMERO_FATTURA_DA_ASSEGNARE:
 					' For example, an input of 12 checks that 11 exists, so a new number does not
 					' leave a hole behind it.
 					NUMEROPrec = (Val(NUMEROInput) - 1).ToString(GetString2(894))
-					If sx_Seek(NUMEROPrec) Then
+					If Val(NUMEROInput) = 1 OrElse sx_Seek(NUMEROPrec) Then
 						If sx_Seek(NUMEROInput) Then
 							If MsgBoxOverrides.MsgBox(GetString2(107800), MsgBoxStyle.OkCancel Or MsgBoxStyle.YesNo Or MsgBoxStyle.Information, GetString2(1720)) = MsgBoxResult.Cancel Then Exit Sub
 							sx_Close()
