@@ -355,6 +355,7 @@ Partial Friend Class InvoiceForm
             txtChange_Val.Text = .txtChange_Val.Text
             txtChange_ISO.Text = .txtChange_ISO.Text
             .Close()
+            .Dispose()
         End With
     End Sub
 
