@@ -96,9 +96,9 @@ Partial Friend Class InvoiceForm
             sconto = Val(S) / 100
             If sconto > 0 Then
                 S = Trim(flexFatture.TextMatrix(.Row, 4))
-                ' Dots are stripped as thousands separators before Val reads the number.
-                S = Replace(S, ".", "")
-                Quantita = Val(S)
+                ' The rightmost dot or comma is read as the decimal separator, so "122.00" and
+                ' "122,00" both give 122.
+                Quantita = Val(Formatting.AmountFormatter.NormalizeDecimalText(S))
                 ' Divides the price by one plus the fraction instead of subtracting a percentage.
                 ' For example, 122.00 with a discount of 22 gives 0.22, then 122 / 1.22 = 100.00.
                 Dim vTmp As Decimal = (Quantita / (1 + sconto))
