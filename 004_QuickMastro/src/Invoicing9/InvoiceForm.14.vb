@@ -41,6 +41,7 @@ Partial Friend Class InvoiceForm
         Dim dataDoc As String
         Dim qtaX As Decimal
         Dim x As Integer
+        Dim capShown As Boolean
         ' In modes 4 and 0 no quantity is asked and the multiplier stays 1.
         If RecentFiles(SearchMode) = 4 Or RecentFiles(SearchMode) = 0 Then
             moltip = 1
@@ -53,6 +54,7 @@ Partial Friend Class InvoiceForm
                 moltip = .Quantity
                 .Close()
             End With
+            fm.Dispose()
             ' A zero or negative multiplier from the dialog falls back to 1.
             If moltip <= 0 Then
                 moltip = 1
@@ -61,7 +63,7 @@ Partial Friend Class InvoiceForm
         While True
             ' Row cap: once riga passes 1000 a message is shown and the import stops.
             If riga > 1000 Then
-                MsgBox(GetString2(31210), MsgBoxStyle.Critical, GetString2(1720))
+                If Not capShown Then MsgBox(GetString2(31210), MsgBoxStyle.Critical, GetString2(1720))
                 Exit While
             End If
             ' Reselects the primary table, because the price lookup below switches to Counter64.
@@ -156,6 +158,7 @@ Partial Friend Class InvoiceForm
                 While True
                     If riga > 1000 Then
                         MsgBox(GetString2(31210), MsgBoxStyle.Critical, GetString2(1720))
+                        capShown = True
                         Exit While
                     End If
                     sx_Select(BatchRunner.ScanOffsetPrimary)
@@ -216,12 +219,13 @@ Partial Friend Class InvoiceForm
                             .SelectedDescription = GetString2(30560)
                             .PopulateForm()
                             .IsClosing = False
+                            If .SelectedDescription = GetString2(30560) Then .ShowDialog()
                             ivaPred = .SelectedCode
                             codiva = .SelectedDescription
                             flexFatture.TextMatrix(riga, 6) = ivaPred
                             flexFatture.TextMatrix(riga, 7) = codiva
                         End With
-
+                        zift.Dispose()
 
                     End If
 
