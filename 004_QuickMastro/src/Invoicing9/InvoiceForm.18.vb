@@ -179,7 +179,7 @@ wrapErr:
         xNumPagina = ScheduleHelper.ResolveActionCode("IDPDVE", Me.SearchMode, gsBOTH) : If xNumPagina = -1 Then MsgBox("errore in ricerca pagina", MsgBoxStyle.Critical, ksErrorTitle) : Exit Sub
         '
         For cc = 1 To 300
-            idpf = Val(QuantityList(cc)).ToString("0")
+            If Trim(QuantityList(cc)) <> "" Then idpf = Val(QuantityList(cc)).ToString("0") Else idpf = ""
             ' Rows from other archives are never converted; the warning appears at most once
             ' because eraBase stays set.
             If idpf <> "" And DiscountList(cc) <> AppState.ClientNote And Not eraBase Then
@@ -308,7 +308,7 @@ wrapErr:
             txtIndirizzoDesti2.Text = ""
         End If
         '
-        If sel <> " >> Stesso Cliente ESCLUSO" And sel <> "" Then
+        If sel <> Trim(" >> Stesso Cliente ESCLUSO") And sel <> "" Then
             '
             ind = cmbSelDestinatario.SelectedIndex
             txtDestina0.Text = ArticleRows(ind, 2)
