@@ -90,6 +90,7 @@ Partial Friend Class InvoiceForm
                 End If
             End With
             frmListino.Close()
+            frmListino.Dispose()
             ' Result code 27 clears the code cell and leaves the cursor on the original row,
             ' without touching the archive.
             If cupCancel = 27 Then
