@@ -67,12 +67,19 @@ Partial Friend Class InvoiceForm
 
         ' Imported lines are appended from the first row whose code column is blank, so lines
         ' already in the grid are kept.
+        a = flexFatture.RowCount
         For y = 0 To flexFatture.RowCount - 1
             If Trim(flexFatture.TextMatrix(y, 0)) = "" Then
                 a = y
                 Exit For
             End If
         Next
+
+        If a >= flexFatture.RowCount Then
+            MsgBoxOverrides.MsgBox(StringTable.GetString2(62208) & (1480).ToString & StringTable.GetString2(91358), vbInformation, StringTable.GetString2(1720))
+            sx_CloseAll()
+            Exit Sub
+        End If
 
         seq = 1
 
