@@ -246,6 +246,7 @@ Partial Friend Class InvoiceForm
 				Else
 					If docList(id) <> xNumFT Then
 						id = id + 1
+						docList(id) = xNumFT
 					End If
 				End If
 				Apollo.ApolloAPI.sx_Delete()
