@@ -81,7 +81,7 @@ Partial Friend Class InvoiceForm
 			sx_Close()
 
 			FormattedNumber = ""
-			If (Not (_isBusy)) Then
+			If (Not (SmarrXseek)) Then
 				QuickMastro.MsgBoxOverrides.MsgBox(GetString2(97816) & InvoiceNumberBox.Text & GetString2(97910) & SearchMode.ToString, MsgBoxStyle.Critical, GetString2(1720))
 				Call InvoiceNumberBox.Focus()
 			End If
