@@ -152,6 +152,7 @@ Partial Friend Class InvoiceForm
                     txtChange_Val.Text = .txtChange_Val.Text
                     txtChange_ISO.Text = .txtChange_ISO.Text
                     .Close()
+                    .Dispose()
                 End With
             End If
             optFattura.Text = StringTable.GetString2(216068)
