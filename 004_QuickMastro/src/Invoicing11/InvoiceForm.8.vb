@@ -51,7 +51,7 @@ Partial Friend Class InvoiceForm
             End If
             LoadRecipients()
             If DocumentNumber <> "" Then
-                primoLibero = 0
+                primoLibero = -1
                 trovato = False
                 For i = 0 To flexFatture.RowCount - 1
                     ' Grid codes are padded or cut to 13 characters before comparing, so "FT12"
@@ -63,7 +63,7 @@ Partial Friend Class InvoiceForm
                         Exit For
                     Else
                         ' The first blank row takes the pending number. If no row matches and none
-                        ' is blank, primoLibero stays 0.
+                        ' is blank, primoLibero stays -1 and no row is edited.
                         If Trim(xCodOk) = "" Then
                             'rigo libero
                             flexFatture.TextMatrix(i, 0) = DocumentNumber
@@ -72,7 +72,7 @@ Partial Friend Class InvoiceForm
                         End If
                     End If
                 Next i
-                If Not trovato Then
+                If Not trovato And primoLibero >= 0 Then
                     SelectInvoiceRow(primoLibero, False)
                 End If
                 ' Cleared so the pending number is placed only once.
