@@ -311,7 +311,8 @@ Partial Friend Class InvoiceEntryForm
 
     Private Sub ChooseAttachment(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAllegaIns.Click
 
-        ' Cleared before the dialog opens, so cancelling it also drops any file picked earlier.
+        ' Cleared before the dialog opens; a cancelled dialog restores the file picked earlier.
+        Dim previousName As String = AttachmentName2
         AttachmentName2 = ""
 
         Dim Files As New OpenFileDialog
@@ -337,6 +338,8 @@ Partial Friend Class InvoiceEntryForm
             cmdEraseAllegato.Visible = True
             cmdShowAllegato.Visible = True
 
+        Else
+            AttachmentName2 = previousName
         End If
 
     End Sub
