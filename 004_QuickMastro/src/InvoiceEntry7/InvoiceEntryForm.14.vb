@@ -373,8 +373,9 @@ Partial Friend Class InvoiceEntryForm
     End Sub
     Private Sub BrowseAttachment(sender As Object, e As EventArgs) Handles cmdAllegaIns.Click
         Dim fileName As String
-        ' This is cleared before the dialog opens, so cancelling the dialog also discards a file
-        ' picked earlier.
+        ' This is cleared before the dialog opens; a cancelled dialog restores the file picked
+        ' earlier.
+        Dim previousPath As String = AttachmentPath2
         AttachmentPath2 = ""
 
         Dim dialog As New OpenFileDialog
@@ -393,6 +394,8 @@ Partial Friend Class InvoiceEntryForm
 
             cmdEraseAllegato.Visible = True
             cmdShowAllegato.Visible = True
+        Else
+            AttachmentPath2 = previousPath
         End If
     End Sub
     ''' <summary>
