@@ -275,7 +275,8 @@ Partial Friend Class InvoiceEntryForm
         _selectedTabIndex = SSTabExtra.SelectedIndex
     End Sub
     Private Sub ChooseAttachment(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAllegaIns.Click
-        ' Clearing the path first means a cancelled dialog leaves no pending attachment.
+        ' The path is cleared first; a cancelled dialog restores the pending attachment.
+        Dim previousPath As String = AllegatoPath
         AllegatoPath = ""
         Dim OFile As OpenFileDialog = New OpenFileDialog
         Dim file As String
@@ -290,6 +291,8 @@ Partial Friend Class InvoiceEntryForm
             AllegatoPath = file
             cmdEraseAllegato.Visible = True
             cmdShowAllegato.Visible = True
+        Else
+            AllegatoPath = previousPath
         End If
 
     End Sub
