@@ -365,7 +365,8 @@ Partial Friend Class InvoiceForm
     Private Sub BrowseAttachment(sender As Object, e As EventArgs) Handles cmdAllegaIns.Click
 
 
-        ' Cleared before the dialog opens, so cancelling also drops any file chosen earlier.
+        ' Cleared before the dialog opens; a cancelled dialog restores the file chosen earlier.
+        Dim previousFile As String = TargetFile
         TargetFile = ""
         Dim OpenFileDialog1 As New OpenFileDialog
         Dim sFile As String
@@ -383,6 +384,8 @@ Partial Friend Class InvoiceForm
             TargetFile = sFile
             cmdEraseAllegato.Visible = True
             cmdShowAllegato.Visible = True
+        Else
+            TargetFile = previousFile
         End If
 
     End Sub
