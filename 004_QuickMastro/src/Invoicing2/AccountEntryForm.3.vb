@@ -179,7 +179,8 @@ Partial Friend Class AccountEntryForm
 	End Sub
 
 	Private Sub OnAttachFileClick(sender As Object, e As EventArgs) Handles cmdAllegaIns.Click
-		' The path is cleared first, so cancelling the dialog also drops an earlier pick.
+		' The path is cleared first; a cancelled dialog restores an earlier pick.
+		Dim previousPath As String = AttachmentPath2
 		AttachmentPath2 = ""
 		Dim fileName As String
 		Dim dlg As New OpenFileDialog()
@@ -194,6 +195,8 @@ Partial Friend Class AccountEntryForm
 				AttachmentPath2 = fileName
 				cmdEraseAllegato.Visible = True
 				cmdShowAllegato.Visible = True
+			Else
+				AttachmentPath2 = previousPath
 			End If
 		End With
 	End Sub
