@@ -104,8 +104,8 @@ Partial Friend Class DeferredVatForm
 
     Private Sub BrowseAttachment(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdAllegaIns.Click
         Dim file As String
-        ' The attachment is cleared before the dialog opens, so cancelling the dialog leaves no
-        ' attachment.
+        ' The attachment is cleared before the dialog opens; cancelling the dialog restores it.
+        Dim previousAddress As String = CustomerAddress
         CustomerAddress = ""
         Dim FileOperationDialog As New OpenFileDialog
         With FileOperationDialog
@@ -115,7 +115,7 @@ Partial Friend Class DeferredVatForm
             file = Trim(.FileName)
         End With
         ' Cancelling the dialog leaves FileName empty.
-        If file = "" Then Exit Sub
+        If file = "" Then CustomerAddress = previousAddress : Exit Sub
 
         IsDirty = True
         CustomerAddress = file
