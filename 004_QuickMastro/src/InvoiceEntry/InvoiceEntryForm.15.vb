@@ -422,6 +422,7 @@ Partial Friend Class InvoiceEntryForm
         '   ****************************************************************
         '   * INSERIMENTO NOME FILE
         '   ****************************************************************
+        Dim previousName As String = AttachmentName
         AttachmentName = ""
         dialogo = New System.Windows.Forms.OpenFileDialog
         With dialogo
@@ -438,6 +439,8 @@ Partial Friend Class InvoiceEntryForm
             cmdEraseAllegato.Visible = True
             cmdShowAllegato.Visible = True
 
+        Else
+            AttachmentName = previousName
         End If
 
     End Sub
