@@ -230,18 +230,18 @@ Partial Friend Class InvoiceForm
 
         SaveInvoiceDocument(lst)
 
-        ' Any result other than 1 leaves here with the return value 0.
+        ' Any result other than 1, 2 or 99 leaves here with the return value 0.
         If lst = 1 Then
 
             OnFormLoad()
 
             Call InitializeInvoice()
 
-        Else
+        ElseIf lst <> 2 And lst <> 99 Then
             Exit Function
         End If
 
-        If Trim(CustomerAddress) = GetString2(28486) Then
+        If lst = 1 AndAlso Trim(CustomerAddress) = GetString2(28486) Then
             DialogResultCode = 13
             _exitRequested = True
             Me.Close()
