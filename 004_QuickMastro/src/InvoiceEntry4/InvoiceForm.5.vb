@@ -456,7 +456,7 @@ Namespace InvoiceEntry4
 
             If intResult = 1 Then
                 SaveInvoiceDocuments()
-            Else
+            ElseIf intResult <> 2 Then
                 Exit Function
             End If
 
