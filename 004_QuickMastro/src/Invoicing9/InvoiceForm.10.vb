@@ -232,7 +232,7 @@ Partial Friend Class InvoiceForm
                 BatchRunner.RunSenaryScanWithRetry("", True)
         End Select
         Dim strsql As String
-        Dim dbtmp As String = "year" & SessionState.AppState.ClientNote
+        Dim dbtmp As String = Resources2.StringTable.GetString2(54502) & SessionState.AppState.ClientNote
         Dim Y As String = "#" & Mid(dbtmp, 1, 2) & "." & Mid(dbtmp, 4, 2) & "." & Mid(dbtmp, 7, 4) & "#"
         ' Sorting by number puts the highest number on the last record, which GoBottom then reads.
         strsql = "Select numerodoc from year WHERE datainserimentodoc  >= " & Y & " ORDER BY numerodoc"
