@@ -282,7 +282,7 @@ Partial Friend Class InvoiceForm
 		
 		Call BatchRunner.RunTertiaryBatch(StringTable.GetString2(70), True)
 		
-		' If the category has no records yet, nothing is saved.
+		' If the category has no records yet, the first one is appended in the Else below.
 		If sx_Seek(StringTable.GetString2(79058)) Then
 			
 			Dim nuovaPag As String
@@ -325,7 +325,12 @@ Partial Friend Class InvoiceForm
 			Loop
 			
 		Else
+			sx_AppendBlank()
+			sx_Replace(StringTable.GetString2(31266), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(79058)))
+			sx_Replace(StringTable.GetString2(79066), 1024, ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
+			sx_Replace(StringTable.GetString2(93328), 1024, ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
 			sx_Close()
+			cmbPagamento.Items.Add(UCase(cmbPagamento.Text))
 		End If
 		
 	End Sub
@@ -340,6 +345,7 @@ Partial Friend Class InvoiceForm
 		' The name is normalised first so that the comparison and the stored value use the same
 		' form.
 		cmbVettore.Text = UCase(Trim(cmbVettore.Text))
+		If cmbVettore.Text = "" Then Exit Sub
 		
 		flag = False
 		
