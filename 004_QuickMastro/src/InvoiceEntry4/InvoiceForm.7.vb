@@ -163,8 +163,7 @@ Partial Friend Class InvoiceForm
         If Trim(Mid(cmbPagamento.Text & Space(50), 1, 50)) = "" Then Exit Sub
 
         Call BatchRunner.RunTertiaryBatch(StringTable.GetString2(70), True)
-        ' If the payment group has no record at all, nothing is written and the table is only
-        ' closed.
+        ' If the payment group has no record at all, the first one is appended after this block.
         If sx_Seek(StringTable.GetString2(79058)) <> 0 Then
             Dim Str01 As String
 
@@ -207,7 +206,12 @@ Partial Friend Class InvoiceForm
             Loop
         End If
 
+        sx_AppendBlank()
+        sx_Replace(StringTable.GetString2(31266), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(79058)))
+        sx_Replace(StringTable.GetString2(79066), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(Trim(cmbPagamento.Text))))
+        sx_Replace(StringTable.GetString2(93328), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(txtCodPagamento.Text)))
         sx_Close()
+        cmbPagamento.Items.Add(UCase(cmbPagamento.Text))
 
     End Sub
 #End Region
@@ -345,7 +349,7 @@ Partial Friend Class InvoiceForm
     Private Sub SurchargeRateValidating(sender As Object, e As CancelEventArgs) Handles txtAliqRivalsa.Validating
 
         Dim Cancel As Boolean = e.Cancel
-        txtAliqRivalsa.Text = Str(Val(txtAliqRivalsa.Text))
+        txtAliqRivalsa.Text = Str(Val(Replace(txtAliqRivalsa.Text, ",", ".")))
         ' A nonzero rate clears the contribution rate. A zero rate leaves it alone.
         If Val(txtAliqRivalsa.Text) <> 0 Then
             txtAliqContrib.Text = ""
