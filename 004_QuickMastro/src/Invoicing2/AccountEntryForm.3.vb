@@ -318,7 +318,7 @@ Partial Friend Class AccountEntryForm
 
 	Private Sub OnPaymentDropDown(sender As Object, e As EventArgs) Handles cmdRegModPag.Click
 		Data.BatchRunner.RunTertiaryBatch(GetString2(70), True)
-		' When the seek finds no record of this type, nothing is added.
+		' When the seek finds no record of this type, the first one is appended after this block.
 		If sx_Seek(GetString2(79058)) <> 0 Then
 			Do
 				' Reaching the end or a record of another type means the text is not stored yet.
@@ -342,7 +342,12 @@ Partial Friend Class AccountEntryForm
 				sx_Skip(1)
 			Loop
 		End If
+		sx_AppendBlank()
+		sx_Replace(GetString2(31266), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(GetString2(79058)))
+		sx_Replace(GetString2(79066), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(cmbPagamento.Text)))
+		sx_Replace(GetString2(93328), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(GetString2(557228))))
 		sx_Close()
+		cmbPagamento.Items.Add(cmbPagamento.Text)
 	End Sub
 
 	Private Sub OnPaymentKeyPress(sender As Object, e As KeyPressEventArgs) Handles cmbPagamento.KeyPress
