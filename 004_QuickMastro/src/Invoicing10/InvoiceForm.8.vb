@@ -322,7 +322,7 @@ Namespace Invoicing10
                                 ' Each row goes into the first slot that holds the same code text
                                 ' or is still empty, so slots fill from 1 without gaps. Codes
                                 ' beyond 100 distinct ones are not totalled.
-                                If StrAliquota = CodiciAliq(K) Or CodiciAliq(K) = "" Then
+                                If StrAliquota <> "" And (StrAliquota = CodiciAliq(K) Or CodiciAliq(K) = "") Then
                                     CodiciAliq(K) = StrAliquota
                                     ' Every row with the same stamp-type code overwrites this, so
                                     ' the last such row's percentage applies to the whole group.
