@@ -362,7 +362,7 @@ Partial Friend Class InvoiceForm
                         varCodIva = .TextMatrix(varI, 6)
                         varValoreIVA = Val(AmountFormatter.RoundToDecimals(.TextMatrix(varI, 5), 2))
                         For varI2 = 1 To 100
-                            If varCodIva = varCodiceIVA(varI2) Or varCodiceIVA(varI2) = "" Then
+                            If varCodIva <> "" And (varCodIva = varCodiceIVA(varI2) Or varCodiceIVA(varI2) = "") Then
                                 varCodiceIVA(varI2) = varCodIva
                                 If Mid(varCodIva, 1, 1) = StringTable.GetString2(46) Then varImpRowCol(varI2) = varArrayRiga(varI)
                                 varTotaleIVA(varI2) = varTotaleIVA(varI2) + varValoreIVA
