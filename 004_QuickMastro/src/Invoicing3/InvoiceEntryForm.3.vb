@@ -201,7 +201,7 @@ Partial Friend Class InvoiceEntryForm
                         For k = 1 To 100
                             ' First fit: slots fill in order, so the first empty slot means the
                             ' code has not been seen yet. At most 100 distinct codes get a slot.
-                            If vatText = vatCodes(k) Or vatCodes(k) = "" Then
+                            If vatText <> "" And (vatText = vatCodes(k) Or vatCodes(k) = "") Then
                                 vatCodes(k) = vatText
                                 If Mid(vatText, 1, 1) = StringTable.GetString2(46) Then vatRates(k) = rowVatRates(row)
                                 vatBases(k) = vatBases(k) + rowAmount
