@@ -453,7 +453,7 @@ Namespace InvoiceEntry4
                             ' Rows are grouped by the exact text in column 6. A row takes the
                             ' first slot already holding its code, or the first empty slot. Slots
                             ' therefore fill in order from 1, and slot 0 is never used.
-                            If _Tag = IVA2P(k) Or IVA2P(k) = "" Then
+                            If _Tag <> "" And (_Tag = IVA2P(k) Or IVA2P(k) = "") Then
                                 IVA2P(k) = _Tag
                                 If Mid(_Tag, 1, 1) = StringTable.GetString2(46) Then
                                     ' IVA2V takes the Plist rate of the last row grouped under
