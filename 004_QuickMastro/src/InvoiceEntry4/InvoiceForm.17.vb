@@ -188,10 +188,10 @@ Partial Friend Class InvoiceForm
 
             End With
         End If
-        ' Grids longer than 1480 rows are cut to 1479. A failure is only shown in a message box.
+        ' Grids longer than 1480 rows are cut to 1480. A failure is only shown in a message box.
         If flexFatture.RowCount > 1480 Then
             Try
-                flexFatture.RowCount = 1479
+                flexFatture.RowCount = 1480
             Catch ex As Exception
                 MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.OkOnly, "")
             End Try
