@@ -210,7 +210,7 @@ Partial Friend Class InvoiceForm
                                 '21/03/2025
                                 If Me.flexFatture.RowCount > 1480 Then
                                     Try
-                                        Me.flexFatture.RowCount = 1479
+                                        Me.flexFatture.RowCount = 1480
                                     Catch ex As Exception
                                         MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.OkOnly, "")
                                     End Try
@@ -286,7 +286,7 @@ Partial Friend Class InvoiceForm
                         Me.flexFatture.CurrentCell = Me.flexFatture(1, row)
                         If Me.flexFatture.RowCount > 1480 Then
                             Try
-                                Me.flexFatture.RowCount = 1479
+                                Me.flexFatture.RowCount = 1480
                             Catch ex As Exception
                                 MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.OkOnly, "")
                             End Try
