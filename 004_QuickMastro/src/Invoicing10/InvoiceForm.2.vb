@@ -233,10 +233,10 @@ Partial Friend Class InvoiceForm
                         End If
                     Next
                     ' Keeps the grid within the 1480-row limit used by the per-row arrays above;
-                    ' any rows past 1479 are dropped.
+                    ' any rows past 1480 are dropped.
                     If flexFatture.RowCount > 1480 Then
                         Try
-                            flexFatture.RowCount = 1479
+                            flexFatture.RowCount = 1480
                         Catch ex As Exception
                             QuickMastro.MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.OkOnly, "")
                         End Try
