@@ -487,11 +487,11 @@ Partial Friend Class InvoiceForm
                                     .TextMatrix(CRow, 4) = L01
                                     CRow += 1
 
-                                    ' Above 1480 rows, the grid is cut to 1479, which drops rows
+                                    ' Above 1480 rows, the grid is cut to 1480, which drops rows
                                     ' from the end.
                                     If flexFatture.RowCount > 1480 Then
                                         Try
-                                            flexFatture.RowCount = 1479
+                                            flexFatture.RowCount = 1480
                                         Catch ex As Exception
                                             RalveTra.MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.OkOnly, "")
                                         End Try
@@ -559,7 +559,7 @@ Partial Friend Class InvoiceForm
                         CType(flexFatture, DataGridView).CurrentCell = CType(flexFatture, DataGridView)(1, currentRow)
                         If flexFatture.RowCount > 1480 Then
                             Try
-                                flexFatture.RowCount = 1479
+                                flexFatture.RowCount = 1480
                             Catch ex As Exception
                                 RalveTra.MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.OkOnly, "")
                             End Try
