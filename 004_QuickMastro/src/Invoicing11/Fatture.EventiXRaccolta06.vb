@@ -154,11 +154,11 @@ Partial Friend Class InvoiceForm
                                             .TextMatrix(idx, 4) = ""
                                         End With
                                         idx = idx + 1
-                                        ' More than 1480 rows are cut back to 1479. If resizing
+                                        ' More than 1480 rows are cut back to 1480. If resizing
                                         ' fails, the error is shown and the rows stay.
                                         If (Me.flexFatture.RowCount > 1480) Then
                                             Try
-                                                Me.flexFatture.RowCount = 1479
+                                                Me.flexFatture.RowCount = 1480
                                             Catch ex As Exception
                                                 QuickMastro.MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.OkOnly, "")
                                             End Try
@@ -219,7 +219,7 @@ Partial Friend Class InvoiceForm
 
                                 If (Me.flexFatture.RowCount > 1480) Then
                                     Try
-                                        Me.flexFatture.RowCount = 1479
+                                        Me.flexFatture.RowCount = 1480
                                     Catch ex As Exception
                                         QuickMastro.MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.OkOnly, "")
                                     End Try
