@@ -55,7 +55,7 @@ Partial Friend Class InvoiceForm
 
         ' The row arrays below are declared with an upper bound of 1480, so the grid is trimmed
         ' before any row index is used with them.
-        If flexFatture.RowCount > 1480 Then flexFatture.RowCount = 1479
+        If flexFatture.RowCount > 1480 Then flexFatture.RowCount = 1480
 
         ' Columns 9 and 10 stay hidden but are still read as numeric flags for the
         ' collection-charge and discount totals.
