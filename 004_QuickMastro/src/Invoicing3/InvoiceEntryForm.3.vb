@@ -27,7 +27,7 @@ Partial Friend Class InvoiceEntryForm
         Dim note As String = ""
         ' The row arrays have upper bound 1480, so the grid is trimmed to keep every row index
         ' inside them.
-        If flexFatture.RowCount > 1480 Then flexFatture.RowCount = 1479
+        If flexFatture.RowCount > 1480 Then flexFatture.RowCount = 1480
         flexFatture.ColHidden(9) = True
         flexFatture.ColHidden(10) = True
         Dim rowVatRates(1480) As Decimal
