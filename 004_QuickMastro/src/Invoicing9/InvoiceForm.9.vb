@@ -87,9 +87,9 @@ Namespace Invoicing9
                 LabelAlertIvaDiffSplit.Visible = False
             End If
 
-            ' The row count is capped so every row index fits the arrays sized at 103 and 106.
+            ' The row count is capped so every row index fits the arrays sized 1480.
             If flexFatture.RowCount > 1480 Then
-                flexFatture.RowCount = 1479
+                flexFatture.RowCount = 1480
             End If
 
             If Val(txtAliqRitAcc.Text) = 0 Then
