@@ -505,6 +505,7 @@ Partial Friend Class InvoiceForm
                     End If
 
                     f42.Close()
+                    f42.Dispose()
                 End If
 
                 If e.KeyValue = 112 Then ' f1
