@@ -82,10 +82,11 @@ Partial Friend Class InvoiceForm
                 c.Handled = True
                 Dim accountForm As New Invoicing2.AccountEntryForm()
                 accountForm.ShowDialog()
+                accountForm.Dispose()
             Else
                 dd = UCase(Trim$(.ActiveControl.Name))
                 ' Grid keys are processed when the grid has focus or the active control has no
-                ' name. Any exception in this block is discarded.
+                ' name. Any exception in this block is shown in a message.
                 If (dd = "FLEXFATTURE") Or (dd = "") Then
                     Try
                         If c.KeyCode = Keys.F7 Then
@@ -167,6 +168,7 @@ Partial Friend Class InvoiceForm
                                 Next
                             End If
                             frmSelezione.Close()
+                            frmSelezione.Dispose()
                         ElseIf c.KeyValue = 112 Then
                             If (Not Me.flexFatture.ColHidden(11)) And riga >= 0 And ColonnaAttuale = 11 Then
                                 Dim frmAliquota As New VatRates.VatRateForm()
@@ -235,6 +237,7 @@ Partial Friend Class InvoiceForm
                             End If
                         End If
                     Catch ex As Exception
+                        MsgBox(ex.Message)
                     End Try
                 End If 'If Me.ActiveControl.Name = "flexFatture" Then
 
