@@ -113,6 +113,7 @@ Partial Friend Class InvoiceForm
             '22/09/2009
             Dim k As New AccountEntryForm()
             Call k.ShowDialog()
+            k.Dispose()
             Exit Sub
         End If
 
@@ -221,6 +222,7 @@ Partial Friend Class InvoiceForm
 
                     End If
                     k.Close()
+                    k.Dispose()
 
                 End If
 
