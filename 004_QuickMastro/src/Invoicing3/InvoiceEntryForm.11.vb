@@ -425,6 +425,7 @@ Partial Friend Class InvoiceEntryForm
 					End If
 
 				Catch exxc As Exception
+					MsgBox(exxc.Message)
 				End Try
 			End If
 		End If
