@@ -71,6 +71,7 @@ Namespace Billing.InvoiceEntry
                     End If
                     ' Close runs whether or not the picker was accepted.
                     OOo0.Close()
+                    OOo0.Dispose()
                 End If
                 If e.KeyValue = Windows.Forms.Keys.F1 And nome = Resources2.StringTable.GetString2(26644) Then
                     ' F1 acts only in visible column 11 and fills columns 11 and 12 from the
@@ -138,6 +139,7 @@ Namespace Billing.InvoiceEntry
                     Exit Sub
                 End If
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
         End Sub
 
