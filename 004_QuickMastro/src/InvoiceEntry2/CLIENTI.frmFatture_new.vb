@@ -289,9 +289,11 @@ Partial Friend Class InvoiceEntryForm
                             End If
                         Next
                     Catch ex As Exception
+                        MsgBox(ex.Message)
                     End Try
                 End If
                 frmSel.Close()
+                frmSel.Dispose()
             End If
         End If
 
