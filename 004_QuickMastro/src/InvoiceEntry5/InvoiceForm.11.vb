@@ -496,6 +496,7 @@ Partial Friend Class InvoiceForm
                 Exit Sub
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
