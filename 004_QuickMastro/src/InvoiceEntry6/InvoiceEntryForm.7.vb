@@ -112,6 +112,7 @@ Partial Friend Class InvoiceEntryForm
                         Next
                     End If
                 Catch EX As Exception
+                    MsgBox(EX.Message)
                 End Try
                 ' The dialog is closed even when inserting rows fails.
                 fRic.Close()
@@ -131,6 +132,7 @@ Partial Friend Class InvoiceEntryForm
                     LoadRowItems(CodArt, True)
                     RecalculateTotals()
                 Catch EX As Exception
+                    MsgBox(EX.Message)
                 End Try
                 Exit Sub
             End If
