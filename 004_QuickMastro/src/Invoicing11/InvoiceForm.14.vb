@@ -111,6 +111,7 @@ Partial Friend Class InvoiceForm
             End With
             ' All dialog values are read into locals before the form is closed.
             cFrmList.Close()
+            cFrmList.Dispose()
             ' On Escape the starting cell is reset, the guard is cleared and the same row is
             ' returned.
             If nImportoIva = Keys.Escape Then
