@@ -160,6 +160,7 @@ Partial Class InvoiceEntryForm
             End If
 
             FrmRicGen.Close()
+            FrmRicGen.Dispose()
             '---------------------------------------------------------------------
 
             If intTemp = 27 Then
