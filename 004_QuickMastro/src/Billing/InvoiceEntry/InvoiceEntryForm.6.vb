@@ -40,6 +40,7 @@ Partial Friend Class InvoiceEntryForm
         Dim nRiga As Decimal
         Dim incrementoInterno As Decimal
         Dim moltFormato As Decimal
+        Dim capShown As Boolean
 
         ' In modes 4 and 0 the multiplier is fixed at 1 and no dialog is shown.
         If CDbl(AppState.RecentFiles(CurrentIndex)) = 4 Or CDbl(AppState.RecentFiles(CurrentIndex)) = 0 Then
@@ -54,6 +55,7 @@ Partial Friend Class InvoiceEntryForm
                 incrementoInterno = .Quantity
                 .Close()
             End With
+            f.Dispose()
             ' A zero or negative answer falls back to 1, so the quantities are never zeroed or
             ' negated.
             If Not incrementoInterno > 0 Then incrementoInterno = 1
@@ -63,7 +65,7 @@ Partial Friend Class InvoiceEntryForm
         Do
             ' The limit is checked before writing, so row 1000 itself can still be filled.
             If row > 1000 Then
-                QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(31210), vbCritical, Resources2.StringTable.GetString2(1720))
+                If Not capShown Then QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(31210), vbCritical, Resources2.StringTable.GetString2(1720))
                 Exit Do
             End If
             sx_Select(BatchRunner.ScanOffsetPrimary)
@@ -128,6 +130,7 @@ Partial Friend Class InvoiceEntryForm
                 Do
                     If row > 1000 Then
                         QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(31210), vbCritical, Resources2.StringTable.GetString2(1720))
+                        capShown = True
                         Exit Do
                     End If
                     sx_Select(BatchRunner.ScanOffsetPrimary)
