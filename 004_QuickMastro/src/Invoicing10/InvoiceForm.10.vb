@@ -170,8 +170,10 @@ Partial Class InvoiceForm
                         frmIva.SelectedDescription = StringTable.GetString2(30560)
                         frmIva.PopulateForm()
                         frmIva.IsClosing = False
+                        If frmIva.SelectedDescription = StringTable.GetString2(30560) Then frmIva.ShowDialog()
                         codIva = frmIva.SelectedCode
                         descrIva = frmIva.SelectedDescription
+                        frmIva.Dispose()
                         flexFatture.TextMatrix(riga, 6) = codIva
                         flexFatture.TextMatrix(riga, 7) = descrIva
                     End If
