@@ -344,8 +344,9 @@ Partial Friend Class InvoiceEntryForm
                                 mg1.SelectedDescription = StringTable.GetString2(30560)
                                 Call mg1.PopulateForm()
                                 mg1.IsClosing = False
-
+                                If mg1.SelectedDescription = StringTable.GetString2(30560) Then mg1.ShowDialog()
                                 Note1 = mg1.SelectedCode : LilDesc = mg1.SelectedDescription
+                                mg1.Dispose()
                                 flexFatture.TextMatrix(ReHM, 6) = Note1
                                 flexFatture.TextMatrix(ReHM, 7) = LilDesc
                             End If
