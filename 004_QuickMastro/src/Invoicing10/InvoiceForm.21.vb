@@ -55,6 +55,11 @@ Partial Friend Class InvoiceForm
         End If
 
         ApolloAPI.sx_Close()
+        If optFattura.Checked = True Then
+            tipodoc = Fdoc_D
+        Else
+            tipodoc = Fdoc_M
+        End If
         Call AmountReconciliation.DistinctValueReports.LoadDistinctValues(tipodoc, tipo, numdoc, codcl, V)
         ' Distinct values are saved only when at least one code was collected.
         If Trim(V(0)) <> "" Then Call AmountReconciliation.DistinctValueReports.Mondo_ImportaSaldo_sub(V)
@@ -103,11 +108,6 @@ Partial Friend Class InvoiceForm
                         End If
                     Next
 
-                    If optFattura.Checked = True Then
-                        tipodoc = Fdoc_D
-                    Else
-                        tipodoc = Fdoc_M
-                    End If
                     Dim importo As Decimal
                     Dim COD_IVA As String
                     Call Data.BatchRunner.RunSecondaryBatch2(NOME_ARCHIVIO, True)
