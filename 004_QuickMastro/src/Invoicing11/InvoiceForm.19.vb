@@ -44,7 +44,7 @@ Partial Friend Class InvoiceForm
 
         sx_Close()
 
-        ' docType is still Nothing here; it is only set from the option buttons further down.
+        If optFattura.Checked Then docType = StringTable.GetString2(54286) Else docType = StringTable.GetString2(94856)
         AmountReconciliation.DistinctValueReports.LoadDistinctValues(docType, rangeEnd, periodCode, rangeStart, keys)
         ' Nothing is stored when no record matched, since keys(0) keeps its initial empty value.
         If Trim(keys(0)) <> "" Then AmountReconciliation.DistinctValueReports.Mondo_ImportaSaldo_sub(keys)
@@ -83,8 +83,6 @@ Partial Friend Class InvoiceForm
                         ' become the key, and column 2 becomes the amount.
                         cellText = .TextMatrix(row, 1) : position = InStr(1, cellText, StringTable.GetString2(59996)) : If position > 0 Then items(count, 0) = Mid$(cellText, position + Len(StringTable.GetString2(59996)), 15) : items(count, 1) = .TextMatrix(row, 2) : count += 1
                     Next
-
-                    If optFattura.Checked Then docType = StringTable.GetString2(54286) Else docType = StringTable.GetString2(94856)
 
                     Data.BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True) : sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))
 
