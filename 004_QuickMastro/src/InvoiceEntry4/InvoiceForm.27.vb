@@ -98,6 +98,7 @@ Namespace InvoiceEntry4
                     Else
                         If ArticoliAssociatiAlDocumento(NumeriDistintiIndex) <> qta Then
                             NumeriDistintiIndex += 1
+                            ArticoliAssociatiAlDocumento(NumeriDistintiIndex) = qta
                         End If
                     End If
                     sx_Delete()
