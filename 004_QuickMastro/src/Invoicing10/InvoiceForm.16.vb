@@ -64,13 +64,19 @@ Partial Friend Class InvoiceForm
         punto = conv
         With flexFatture
             ' New lines go in from the first row whose code column is blank, so lines already in
-            ' the grid are kept.
+            ' the grid are kept. With no blank row the import stops as it does at the row cap.
+            Riga = -1S
             For rigaGrid = 0 To .RowCount - 1
                 If Trim(.TextMatrix(rigaGrid, 0)) = "" Then
                     Riga = rigaGrid
                     Exit For
                 End If
             Next
+            If Riga < 0 Then
+                MsgBoxOverrides.MsgBox("ATTENZIONE" & vbCr & "Numero massimo di righe pari a: " & dimRK.ToString & vbCr & "VERRANNO CONSIDERATE SOLO LE PRIME ", vbInformation, mUtent)
+                sx_CloseAll()
+                Exit Sub
+            End If
             ' The reference line is written only for tipoF "N" or when ConfirmOnExit is set. Its
             ' code of fifteen zeros keeps the row from counting as empty in the blank-code scans.
             If tipoF = "N" Or SessionState.AppState.ConfirmOnExit = True Then
