@@ -339,15 +339,20 @@ Partial Friend Class InvoiceForm
         Result = Ctrl.CopyLoadedData(VsDettaglioLotti, cCodArti, cDesArti, Lotti_costo, Lotti_qta, Lotti_giac)
         cRowInCollection = cQuantita_.ToString(StringTable.GetString2(894))
         cValore = cRowInCollection
-        cesSelecRow_ = 0
-        ' Writing starts at the first row with an empty code. If there is none, it starts at row
-        ' 0.
+        cesSelecRow_ = CShort(flexFatture.RowCount())
+        ' Writing starts at the first row with an empty code. If there is none, the import stops
+        ' as it does at the row cap.
         For oContaLista = 0 To flexFatture.RowCount() - 1
             If Trim(flexFatture.TextMatrix(oContaLista, 0)) = "" Then
                 cesSelecRow_ = oContaLista
                 Exit For
             End If
         Next
+        If cesSelecRow_ >= flexFatture.RowCount() Then
+            QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(62208) & CStr(1480) & StringTable.GetString2(91358), MsgBoxStyle.Information, StringTable.GetString2(1720))
+            sx_CloseAll()
+            Return
+        End If
         PercSconto = 1
         For i = 1 To Result
             ChiaveList = Lotti_costo(i)
