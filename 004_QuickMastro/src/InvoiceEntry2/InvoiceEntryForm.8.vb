@@ -48,16 +48,21 @@ Partial Class InvoiceEntryForm
         activityText = codeText
 
         With flexFatture
-            rowIndex = 0
+            rowIndex = -1S
 
-            ' The first row with an empty column 0 gets the new lines. If there is none, rowIndex
-            ' stays 0.
+            ' The first row with an empty column 0 gets the new lines. If there is none, the import
+            ' stops as it does at the row cap.
             For tt = 0 To .RowCount - 1
                 If Trim(.TextMatrix(tt, 0)) = "" Then
                     rowIndex = tt : Exit For
                 End If
             Next
         End With
+        If rowIndex < 0 Then
+            QuickMastro.MsgBoxOverrides.MsgBox("Superato Limite delle Righe IMPOSTATO A : " & CStr(999) & " Avvisare Marco Verdi.", vbInformation, "QuickMastro")
+            Apollo.ApolloAPI.sx_CloseAll()
+            Exit Sub
+        End If
 
         'verifico se deve copiare i dati tutto nella riga fattura
         If copyMode = "N" Or SessionState.AppState.ConfirmOnExit = True Then
