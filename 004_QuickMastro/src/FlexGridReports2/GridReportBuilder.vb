@@ -195,7 +195,7 @@ Namespace FlexGridReports2
             ' sit next to each other. Pass 2 finds the first one with FindIndex and walks forward
             ' until the code no longer matches exactly.
             Global.IndexLookup.IndexQueries.LoadIndexRecords(sDataInizio, sDataFine, aFaIndici, True)
-            aFaIndici.Sort(Function(x, y) x.sCodice.CompareTo(y.sCodice))
+            aFaIndici = aFaIndici.OrderBy(Function(x) x.sCodice).ToList()
             caput4 = 0
             caput2 = 0
             ' FilterText must hold an integer, or CInt throws.
