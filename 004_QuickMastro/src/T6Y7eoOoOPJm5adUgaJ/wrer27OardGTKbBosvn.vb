@@ -114,9 +114,10 @@ Friend Class frmLibroGiornale
 
 		If chkNumPage.CheckState = System.Windows.Forms.CheckState.Checked Then
 			IncludePageNumber = True
-			' CShort throws for empty or non-numeric text and for values outside -32768..32767;
-			' "40000", for example, overflows.
-			PageNumber = CShort(txtNumPag.Text)
+			If Not Short.TryParse(txtNumPag.Text, PageNumber) Then
+				QuickMastro.MsgBoxOverrides.MsgBox("Numero pagina non valido!", MsgBoxStyle.Exclamation, "Errore")
+				Exit Sub
+			End If
 		Else
 			IncludePageNumber = False
 			PageNumber = 0
@@ -193,7 +194,10 @@ Friend Class frmLibroGiornale
 
         If chkNumPage.CheckState = System.Windows.Forms.CheckState.Checked Then
             IncludePageNumber = True
-            PageNumber = CShort(txtNumPag.Text)
+            If Not Short.TryParse(txtNumPag.Text, PageNumber) Then
+                QuickMastro.MsgBoxOverrides.MsgBox("Numero pagina non valido!", MsgBoxStyle.Exclamation, "Errore")
+                Exit Sub
+            End If
         Else
             IncludePageNumber = False
             PageNumber = 0
