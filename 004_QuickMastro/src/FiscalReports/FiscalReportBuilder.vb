@@ -1272,6 +1272,7 @@ Namespace FiscalReports
                 checkupForm.AddGridRow(StringTable.GetString2(1158210), "", False)
                 checkupForm.AddGridRow(StringTable.GetString2(566496), "", False)
                 checkupForm.ShowDialog()
+                checkupForm.Dispose()
             End If
             ' Reaching this point means the build finished normally.
             BuildFiscalReport = 0
