@@ -388,7 +388,7 @@ Partial Class InvoiceForm
 			Dim rowKey As String
 			Dim rowIndex As Integer
 			Dim found As Boolean
-			Dim emptyRow As Integer = 0
+			Dim emptyRow As Integer = -1
 			found = False
 			For rowIndex = 0 To flexFatture.RowCount - 1
 				' Cell codes are padded or cut to 13 characters to compare with the key: "AB12"
@@ -405,7 +405,7 @@ Partial Class InvoiceForm
 					Exit For
 				End If
 			Next
-			If Not found Then FillInvoiceRows(emptyRow, False)
+			If Not found And emptyRow >= 0 Then FillInvoiceRows(emptyRow, False)
 			' The key is cleared so it is handled once.
 			_pendingRowKey = ""
 		End If
