@@ -37,9 +37,9 @@ Partial Friend Class InvoiceForm
         Dim descAliq As String, codAliq As String, codIvaCella As String
         Dim lRow As Integer, lCol As Integer
         Stringa1 = ""
-        ' Capping the row count at 1479 keeps every row index inside NettoCol and mPosIvati, whose
+        ' Capping the row count at 1480 keeps every row index inside NettoCol and mPosIvati, whose
         ' upper bound is 1480.
-        If flexFatture.RowCount > 1480 Then flexFatture.RowCount = 1479
+        If flexFatture.RowCount > 1480 Then flexFatture.RowCount = 1480
         Dim NettoCol() As Decimal = New Decimal(1480) {}
         Dim ivaTxt As String
         Dim Irag_aliq As Decimal
