@@ -330,7 +330,7 @@ Partial Friend Class InvoiceForm
                             ' on the exact column 6 text, so texts that differ only in spacing
                             ' become separate groups. When all 100 slots are taken by other rates,
                             ' the row is not grouped.
-                            If aliqTxt = mPosBis(xRow) Or mPosBis(xRow) = "" Then
+                            If aliqTxt <> "" And (aliqTxt = mPosBis(xRow) Or mPosBis(xRow) = "") Then
                                 mPosBis(xRow) = aliqTxt
                                 If Mid(aliqTxt, 1, 1) = StringTable.GetString2(46) Then
                                     ' For prefixed groups the rate kept is the rate of the last
