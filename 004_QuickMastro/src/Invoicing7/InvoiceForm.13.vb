@@ -227,10 +227,13 @@ BtnBt5511:
 
                     .IsClosing = False
 
+                    If .SelectedDescription = StringTable.GetString2(30560) Then .ShowDialog()
+
                     s14 = .SelectedCode
                     ScrDsc = .SelectedDescription
 
                 End With
+                IvaForm.Dispose()
 
                 flexFatture.TextMatrix(c, 6) = s14
                 flexFatture.TextMatrix(c, 7) = ScrDsc
