@@ -230,9 +230,9 @@ Partial Friend Class InvoiceSettingsForm
     Private Sub ValidateContribRate(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txtAliqContrib.Validating
         Dim Cancel As Boolean = e.Cancel
 
-        ' Val stops at the first non-numeric character and Str puts a space before non-negative
-        ' numbers. For example, "4,5" becomes " 4" and "abc" becomes " 0".
-        Me.txtAliqContrib.Text = Str(Val(Me.txtAliqContrib.Text))
+        ' Val stops at the first non-numeric character, so a decimal comma is read as a point first;
+        ' Str puts a space before non-negative numbers. For example, "4,5" becomes " 4.5" and "abc" " 0".
+        Me.txtAliqContrib.Text = Str(Val(Replace(Me.txtAliqContrib.Text, ",", ".")))
 
         ' A non-zero contribution rate clears the rivalsa rate. Zero leaves it untouched.
         If Val(Me.txtAliqContrib.Text) = 0 Then GoTo esci
@@ -260,7 +260,7 @@ esci:
     Private Sub FormatRitAccRate(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txtAliqRitAcc.Validating
         Dim Cancel As Boolean = e.Cancel
 
-        Me.txtAliqRitAcc.Text = Str(Val(Me.txtAliqRitAcc.Text))
+        Me.txtAliqRitAcc.Text = Str(Val(Replace(Me.txtAliqRitAcc.Text, ",", ".")))
 
         e.Cancel = Cancel
 
@@ -269,8 +269,8 @@ esci:
     Private Sub ValidateRivalsaRate(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txtAliqRivalsa.Validating
         Dim Cancel As Boolean = e.Cancel
 
-        ' Normalised the same way as the contribution rate.
-        Me.txtAliqRivalsa.Text = Str(Val(Me.txtAliqRivalsa.Text))
+        ' Normalised like the contribution rate.
+        Me.txtAliqRivalsa.Text = Str(Val(Replace(Me.txtAliqRivalsa.Text, ",", ".")))
 
         If Val(Me.txtAliqRivalsa.Text) = 0 Then GoTo esci
         Me.txtAliqContrib.Text = ""
