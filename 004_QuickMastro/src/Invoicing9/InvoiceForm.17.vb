@@ -307,9 +307,9 @@ Partial Friend Class InvoiceForm
         ' nProx is taken from slot 30 on every path except the -99 return, which leaves it 0.
         nProx = Val(NumScadenze(30))
 
-        ' CShort raises OverflowException when the first slot's value is above 32767. The result
+        ' The first slot's value is limited to the Short range so CShort cannot overflow. The result
         ' is that number, not the count of invoices made; the count goes out through nCont.
-        CalcMovimentiMastro = CShort(Val(NumScadenze(1)))
+        CalcMovimentiMastro = CShort(Math.Max(Math.Min(Val(NumScadenze(1)), Short.MaxValue), Short.MinValue))
 
 
     End Function
