@@ -386,6 +386,7 @@ Partial Friend Class InvoiceForm
         Dim frmObj As New frm_ShowWebBrowser
         frmObj.SetURL(y)
         frmObj.ShowDialog()
+        frmObj.Dispose()
     End Sub
 
     Private Sub OnSelectProductsClicked(ByVal a As Object, ByVal c As EventArgs) Handles cmdImportOrdini.Click
