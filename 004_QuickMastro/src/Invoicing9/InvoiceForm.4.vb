@@ -35,6 +35,7 @@ Partial Friend Class InvoiceForm
         browserForm = New QuickMastro.frm_ShowWebBrowser()
         browserForm.SetURL(strPar1)
         browserForm.ShowDialog()
+        browserForm.Dispose()
 
 
     End Sub
