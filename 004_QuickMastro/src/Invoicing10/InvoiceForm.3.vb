@@ -185,6 +185,7 @@ Namespace Invoicing10
 			Dim FrmWebBrowser As New frm_ShowWebBrowser
 			FrmWebBrowser.SetURL(sUrlGoogleMap_APERTURA_PA)
 			FrmWebBrowser.ShowDialog()
+			FrmWebBrowser.Dispose()
 		End Sub
 
 #End Region
