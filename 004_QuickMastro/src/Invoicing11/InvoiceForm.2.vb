@@ -389,6 +389,7 @@ Partial Friend Class InvoiceForm
         Dim fShowBrowser As New QuickMastro.frm_ShowWebBrowser
         fShowBrowser.SetURL(percorso)
         fShowBrowser.ShowDialog()
+        fShowBrowser.Dispose()
 
     End Sub
 
