@@ -171,6 +171,7 @@ OK_QUI:
         Dim objIntexNet As New frm_ShowWebBrowser
         objIntexNet.SetURL(PercorsoGoogle)
         objIntexNet.ShowDialog()
+        objIntexNet.Dispose()
 
     End Sub
 
