@@ -322,6 +322,7 @@ Err_ELIMINA:
             Dim XBRL_Controllo As New frm_ShowWebBrowser
             XBRL_Controllo.SetURL(Location)
             XBRL_Controllo.ShowDialog()
+            XBRL_Controllo.Dispose()
 
         End If
 
