@@ -373,6 +373,7 @@ ErrHandler:
 
         ' The browser form is modal, so this form waits until it is closed.
         a.ShowDialog()
+        a.Dispose()
 
     End Sub
 
