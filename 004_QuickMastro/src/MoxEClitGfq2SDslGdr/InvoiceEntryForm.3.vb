@@ -148,6 +148,7 @@ Partial Friend Class InvoiceEntryForm
 				IsLoading = True
 				LoadFormData()
 				FindLastProtocol()
+				If CloseRequested Then Exit Sub
 				RegisterVat(False)
 				IsLoading = False
 				mskProgress.Text = ProgressText
