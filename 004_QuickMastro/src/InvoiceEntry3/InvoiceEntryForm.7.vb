@@ -155,8 +155,8 @@ Namespace InvoiceEntry3
                 ' Next protocol is the last one plus one. Val gives 0 for non-numeric text, so the
                 ' label shows 1.
                 lblProtIVA.Text = (Val(UltProgProtIVA) + 1).ToString(AppState.NumberFormat)
-                lblProt.Visible = True
-                lblProtIVA.Visible = True
+                lblProt.Visible = (AppState.UnitOfMeasure <> StringTable.GetString2(360))
+                lblProtIVA.Visible = (AppState.UnitOfMeasure <> StringTable.GetString2(360))
 
             Else
 
