@@ -166,8 +166,8 @@ Partial Friend Class InvoiceEntryForm
 			End If
 			
 			lblProtIVA.Text = (Val(direSerSF) + 1).ToString(AppState.NumberFormat)
-			lblProt.Visible = True
-			lblProtIVA.Visible = True
+			lblProt.Visible = (AppState.UnitOfMeasure <> StringTable.GetString2(360))
+			lblProtIVA.Visible = (AppState.UnitOfMeasure <> StringTable.GetString2(360))
 		Else
 			MsgBoxOverrides.MsgBox(StringTable.GetString2(485528), MsgBoxStyle.Information, StringTable.GetString2(1720))
 		End If
