@@ -43,6 +43,7 @@ Namespace Invoicing5
             Dim codeForm As VatRateForm
             Dim selectedCode, selectedDescription As String
             Dim rowQuantity, roundedValue As Decimal
+            Dim wasRecalculating As Boolean = Me.isRecalculating
             '
             If Not Me.IsLocked And Not Me.isRecalculating Then
                 '
@@ -96,8 +97,10 @@ Namespace Invoicing5
                                             rateForm.SelectedDescription = "Codice"
                                             rateForm.CurrentFilter = Trim(CurrentUser)
                                             rateForm.PopulateForm()
+                                            Dim rateNotFound As Boolean = (rateForm.SelectedDescription = "Codice")
+                                            rateForm.Dispose()
                                             '
-                                            If rateForm.SelectedDescription = "Codice" Then
+                                            If rateNotFound Then
                                                 Call ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
                                                 Call ApolloAPI.sx_Close()
                                                 MsgBoxOverrides.MsgBox("Codice pers. (" & rateText & ") non trovato", MsgBoxStyle.Information, "Nota Bene")
@@ -114,7 +117,7 @@ Namespace Invoicing5
                                                 orderDialog = New MessageDialog
                                                 orderDialog.lblTesto.Text = "L'Articolo va inserito PRIMA degli Importi"
                                                 orderDialog.ShowDialog()
-                                                FlexFV.TextMatrix(row - 1, 3) = ""
+                                                FlexFV.TextMatrix(row, 3) = ""
                                                 FlexFV.NextCurrentCol = 3
                                                 isRecalculating = False
                                                 Me.IsLocked = False
@@ -237,7 +240,7 @@ Namespace Invoicing5
                                             Call ApplyAliquotaToRow(row, targetRow)
                                         Else
                                             '
-                                            If Mid(code & Space(1), 1, 3) <> "[" & "Agg." & "]" Then
+                                            If Mid(code & Space(6), 1, 6) <> UCase("[" & "Agg." & "]") Then
                                                 markerText = grid.TextMatrix(row, 5)
                                                 ' A marker in column 5 starting "X012" is cleared
                                                 ' before the code is looked up again.
@@ -354,7 +357,7 @@ Namespace Invoicing5
             Next
             txtTotMaskFV.Text = "Netto+IVA=" & AmountFormatter.FormatDecimal(runningTotal, 2) & ""
 
-            isRecalculating = False
+            If Not wasRecalculating Then isRecalculating = False
             result = True
             Return result
 
