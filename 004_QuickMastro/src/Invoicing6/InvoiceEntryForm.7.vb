@@ -112,6 +112,7 @@ Namespace Invoicing6
                                             Apollo.ApolloAPI.sx_Close()
 
                                             MsgBox(StringTable.GetString2(487762) & Codice & StringTable.GetString2(487788), MsgBoxStyle.Information, StringTable.GetString2(1720))
+                                            FrmIva.Dispose()
                                             FlexFA.TextMatrix(r, 3) = StringTable.GetString2(480)
                                             FlexFA.NextCurrentCol = 3
 
@@ -120,6 +121,7 @@ Namespace Invoicing6
 
                                             Exit Function
                                         End If
+                                        FrmIva.Dispose()
 
                                         ' Generated lines occupy rows 5 to 8, so a percentage code
                                         ' entered on a row beyond 7 is rejected before any cell is
@@ -460,6 +462,7 @@ Namespace Invoicing6
                                             Apollo.ApolloAPI.sx_Close()
 
                                             MsgBox(StringTable.GetString2(487762) & Codice & StringTable.GetString2(487788), MsgBoxStyle.Information, StringTable.GetString2(1720))
+                                            FrmIva.Dispose()
                                             FlexFA_DOGANA.TextMatrix(r, 3) = StringTable.GetString2(480)
                                             FlexFA_DOGANA.NextCurrentCol = 3
 
@@ -468,6 +471,7 @@ Namespace Invoicing6
 
                                             Exit Function
                                         End If
+                                        FrmIva.Dispose()
 
 
                                         If r > 7 Then
@@ -729,6 +733,7 @@ Namespace Invoicing6
                                             Apollo.ApolloAPI.sx_Close()
 
                                             MsgBox(StringTable.GetString2(487762) & Codice & StringTable.GetString2(487788), MsgBoxStyle.Information, StringTable.GetString2(1720))
+                                            FrmIva.Dispose()
                                             DESCRITTUR.TextMatrix(r, 3) = StringTable.GetString2(480)
                                             DESCRITTUR.NextCurrentCol = 3
 
@@ -737,6 +742,7 @@ Namespace Invoicing6
 
                                             Exit Function
                                         End If
+                                        FrmIva.Dispose()
 
 
                                         If r > 7 Then
