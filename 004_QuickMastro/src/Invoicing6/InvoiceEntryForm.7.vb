@@ -1023,6 +1023,7 @@ Namespace Invoicing6
 
                 If FxCodPag01.SelectedDescription <> StringTable.GetString2(30560) Then FlexFA_SPEDIZ.TextMatrix(0, 4) = FxCodPag01.SelectedDescription
 
+                FxCodPag01.Dispose()
                 FxCodPag01 = New VatRateForm
                 FxCodPag01.Visible = False
                 FxCodPag01.IsClosing = False
@@ -1032,6 +1033,7 @@ Namespace Invoicing6
                 FxCodPag01.PopulateForm()
 
                 If FxCodPag01.SelectedDescription <> StringTable.GetString2(30560) Then FlexFA_SPEDIZ.TextMatrix(1, 4) = FxCodPag01.SelectedDescription
+                FxCodPag01.Dispose()
 
             End If
 
