@@ -36,6 +36,7 @@ Namespace Invoicing6
             Dim TestoRif As String
             Dim CodiceIva As String
             Dim Risposta As String
+            Dim wasLoading As Boolean = IsLoading
 
 
             ValidateEntries = False
@@ -955,8 +956,8 @@ Namespace Invoicing6
 
 
             ' These totals run on every call, even when the guard above was false. In that case
-            ' nothing is validated, but the totals are still refreshed, IsLoading is cleared at
-            ' the end, and the function returns True.
+            ' nothing is validated, but the totals are still refreshed, and the function returns
+            ' True.
             TotAddebiti = CDec(0)
             ' Goods total: columns 2 and 4 of every row, each rounded to 2 places, with the
             ' running sum rounded after each row. Non-numeric cells count as 0. Rows (100.00,
@@ -1054,9 +1055,8 @@ Namespace Invoicing6
             TotaleSpedizione = Math.Round(TotIVASpedizione + TotImponibileSped, 2)
             txtTotaleSpedizione.Text = AmountFormatter.FormatDecimal(TotaleSpedizione, 2)
 
-            ' IsLoading is cleared here even when it was already True on entry. A call made while
-            ' another routine holds the flag therefore releases it.
-            IsLoading = False
+            ' A nested call leaves IsLoading to the call that set it.
+            If Not wasLoading Then IsLoading = False
             ValidateEntries = True
 
         End Function
