@@ -701,7 +701,7 @@ Namespace Invoicing6
                                 ' never changes the length. A customs description shorter than 3
                                 ' characters takes only as many characters as it has, and an empty
                                 ' one stays empty.
-                                Mid(customsDescription, 1, 3) = Mid(Me.mskDeskOp.Text, 1, 3)
+                                If Len(customsDescription) > 0 Then Mid(customsDescription, 1, 3) = Mid(Me.mskDeskOp.Text, 1, 3)
                                 Apollo.ApolloAPI.sx_AppendBlank()          'aggiunge il record
                                 docDateText = Mid(_documentDate, 1, 2) & Mid(_documentDate, 4, 2) & Mid(_documentDate, 7, 4)
                                 regDateText = Mid(_registrationDate, 1, 2) & Mid(_registrationDate, 4, 2) & Mid(_registrationDate, 7, 4)
