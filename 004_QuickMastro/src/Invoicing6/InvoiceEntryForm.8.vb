@@ -635,6 +635,13 @@ Partial Friend Class InvoiceEntryForm
         ApolloAPI.sx_Replace(StringTable.GetString2(489920), 1024, ByteConverter.ToDefaultBytes(sConto & sImporto & sDareAvere & sDescrizione & sFlag))
         ApolloAPI.sx_PutDouble(StringTable.GetString2(490636), _currentRowIndex)
         ApolloAPI.sx_Replace(StringTable.GetString2(135248), 1024, ByteConverter.ToDefaultBytes(sRiferimento))
+        vConto = New classConti
+        With vConto
+            .sCodice = sConto
+            .sDareAvere = sDareAvere
+            .dImporto = dim_importoS_BENI
+            If .sCodice.Trim <> "" Then arConti.Add(vConto)
+        End With
         ApolloAPI.sx_Select(Data.BatchRunner.Setting144)
         ApolloAPI.sx_AppendBlank()
         sDataDocFmt = Mid(_documentDate, 1, 2) & Mid(_documentDate, 4, 2) & Mid(_documentDate, 7, 4)
@@ -722,6 +729,13 @@ Partial Friend Class InvoiceEntryForm
         ApolloAPI.sx_Replace(StringTable.GetString2(489920), 1024, ByteConverter.ToDefaultBytes(sConto & sImporto & sDareAvere & sDescrizione & sFlag))
         ApolloAPI.sx_PutDouble(StringTable.GetString2(490636), _currentRowIndex)
         ApolloAPI.sx_Replace(StringTable.GetString2(135248), 1024, ByteConverter.ToDefaultBytes(sRiferimento))
+        vConto = New classConti
+        With vConto
+            .sCodice = sConto
+            .sDareAvere = sDareAvere
+            .dImporto = dim_importoS_SPESE
+            If .sCodice.Trim <> "" Then arConti.Add(vConto)
+        End With
         ApolloAPI.sx_Select(Data.BatchRunner.Setting144)
         ApolloAPI.sx_AppendBlank()
         sDataDocFmt = Mid(_website, 1, 2) & Mid(_website, 4, 2) & Mid(_website, 7, 4)
