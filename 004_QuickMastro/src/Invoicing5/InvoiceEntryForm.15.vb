@@ -228,15 +228,16 @@ Partial Friend Class InvoiceEntryForm
             ' had.
             Call Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
 
-            ' Unlike the checks above, this exit shows a dialog and leaves the form open with no
-            ' flags set.
             If Apollo.ApolloAPI.sx_Seek(codice_x) = 0 Then
                 Apollo.ApolloAPI.sx_CloseAll()
 
                 Dim fchsmsg As New MessageDialog()
                 fchsmsg.lblTesto.Text = StringTable.GetString2(498508) & AmountFormatter.NormalizeTextSafe(codice_x)
                 fchsmsg.ShowDialog()
-
+                HasFailed = True
+                IsClosing = True
+                IsCustomerLocked = True
+                Me.Close()
                 Exit Sub
             End If
 
@@ -401,7 +402,10 @@ Partial Friend Class InvoiceEntryForm
                 Dim fchsmsg As New MessageDialog()
                 fchsmsg.lblTesto.Text = StringTable.GetString2(498508) & AmountFormatter.NormalizeTextSafe(codice_f)
                 fchsmsg.ShowDialog()
-
+                HasFailed = True
+                IsClosing = True
+                IsCustomerLocked = True
+                Me.Close()
                 Exit Sub
             End If
 
