@@ -233,14 +233,15 @@ Namespace Invoicing12
                 ApolloAPI.sx_Select(BatchRunner.Setting144)
                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
                 Dim dlg As MessageDialog
-                ' From here on a missing record shows a dialog and returns. The form stays open
-                ' and Aborted is not set.
                 If ApolloAPI.sx_Seek(Parco) = 0 Then
                     ApolloAPI.sx_CloseAll()
                     dlg = New MessageDialog()
                     dlg.lblTesto.Text = StringTable.GetString2(498508) & AmountFormatter.NormalizeTextSafe(Parco)
                     dlg.ShowDialog()
                     dlg.Dispose()
+                    Aborted = True
+                    _isConfirmed = True
+                    Me.Close()
                     Exit Sub
                 End If
                 txtAnnoFatRif.Text = ApolloAPI.sx_GetString(StringTable.GetString2(135108))
@@ -375,6 +376,9 @@ Namespace Invoicing12
                     dlg2.lblTesto.Text = StringTable.GetString2(498508) & AmountFormatter.NormalizeTextSafe(ParAddebito)
                     dlg2.ShowDialog()
                     dlg2.Dispose()
+                    Aborted = True
+                    _isConfirmed = True
+                    Me.Close()
                     Exit Sub
                 End If
                 ProtRaw2 = ApolloAPI.sx_GetString(StringTable.GetString2(135010))
@@ -454,6 +458,9 @@ Namespace Invoicing12
                     dlg3.lblTesto.Text = StringTable.GetString2(498508) & AmountFormatter.NormalizeTextSafe(ParAccredito)
                     dlg3.ShowDialog()
                     dlg3.Dispose()
+                    Aborted = True
+                    _isConfirmed = True
+                    Me.Close()
                     Exit Sub
                 End If
                 ProtRaw3 = ApolloAPI.sx_GetString(StringTable.GetString2(135010))
