@@ -208,13 +208,15 @@ Partial Class InvoiceEntryForm
 
             sx_Select(BatchRunner.Setting144)
             sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
-            ' Unlike the seek failures above, this one only shows a dialog and leaves. The form
-            ' stays open, IsConfirmed is not set and SwitchOperationMode is skipped.
             If sx_Seek(cDitta) = 0 Then
                 sx_CloseAll()
                 Dim frmMsg As New MessageDialog
                 frmMsg.lblTesto.Text = StringTable.GetString2(508790) & AmountFormatter.NormalizeTextSafe(cDitta)
                 frmMsg.ShowDialog()
+                HasDeferredRates = True
+                HasAttachment = True
+                IsConfirmed = True
+                Me.Close()
                 Exit Sub
             End If
             txtAnnoFatRif.Text = sx_GetString(StringTable.GetString2(135108))
@@ -340,6 +342,10 @@ Partial Class InvoiceEntryForm
                 Dim frmMsg2 As New MessageDialog
                 frmMsg2.lblTesto.Text = StringTable.GetString2(498508) & AmountFormatter.NormalizeTextSafe(ccRicerca)
                 frmMsg2.ShowDialog()
+                HasDeferredRates = True
+                HasAttachment = True
+                IsConfirmed = True
+                Me.Close()
                 Exit Sub
             End If
             ClientAddress = AmountFormatter.NormalizeText(sx_GetString(StringTable.GetString2(135010)))
