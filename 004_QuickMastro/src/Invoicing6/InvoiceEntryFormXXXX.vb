@@ -7,9 +7,8 @@ Partial Class InvoiceEntryForm
 #Region "Controllo DATA"
 
     Private Sub ValidateIvaDate(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txtDataIVA.Validating
-        Dim originalCancel As Boolean = e.Cancel
+        Dim cancel As Boolean = e.Cancel
         On Error GoTo ErrorHandler
-        Dim invalidFlag As Object
         'Check the value of DateTextBox (between validating)
         Dim O_Data As New RalveTra.DateFormatter
         ' The text is normalised first so IsDate checks the formatted value.
@@ -18,19 +17,17 @@ Partial Class InvoiceEntryForm
         If Not IsDate(Me.txtDataIVA.Text) Then
             RalveTra.MsgBoxOverrides.MsgBox(".localadv.", vbExclamation, ".lo.error.")
             Me.txtDataIVA.Text = SessionState.AppState.CurrentDateTimeText
-            invalidFlag = True
+            cancel = True
             Me.txtDataIVA.Focus()
         End If
         GoTo ExitHandler
 ' A failure in formatting or checking shows the same message as an invalid date.
 ErrorHandler:
         RalveTra.MsgBoxOverrides.MsgBox(".localadv.", vbExclamation, ".lo.error.")
-        invalidFlag = True
+        cancel = True
         Me.txtDataIVA.Focus()
 ExitHandler:
-        ' Restores the Cancel value the handler received, so a bad date is replaced rather than
-        ' keeping the user in the field.
-        e.Cancel = originalCancel
+        e.Cancel = cancel
     End Sub
 
 #End Region
