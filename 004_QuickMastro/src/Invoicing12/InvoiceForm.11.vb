@@ -9,7 +9,6 @@ Partial Class InvoiceForm
         ' Any runtime error jumps to Errore, which shows a different message and refocuses the
         ' field without resetting the text.
         On Error GoTo Errore
-        Dim keepFocus As Object
         Dim cls1 As New DateFormatter
         ' Reformatting runs before IsDate, so the check sees the formatted text, not what was
         ' typed.
@@ -19,14 +18,13 @@ Partial Class InvoiceForm
             ' Invalid input is replaced with the current date text, so the field never keeps an
             ' unparseable value.
             txtDataIVA.Text = SessionState.AppState.CurrentDateTimeText
-            keepFocus = True
+            cancel = True
             txtDataIVA.Focus()
             GoTo Fine
         End If
         GoTo Fine
 Errore:
         MsgBoxOverrides.MsgBox(LINGUA_messaggio_errore_data2, MsgBoxStyle.Exclamation, LINGUA_attenzione)
-        keepFocus = True
         cancel = True
         txtDataIVA.Focus()
 Fine:
