@@ -42,6 +42,7 @@ DaiIvaRichiestaPeriodo:
 					dateErrors = 0
 					dateForm = New DateEntry.DateEntryForm
 					dateForm.ShowDialog()
+					dateForm.Dispose()
 					' The date texts are read as dd/mm/yyyy by position; a text shorter than 10
 					' characters makes Substring throw. The date in CurrencyCode must not fall
 					' after CurrentDateTimeText; equal dates pass with a difference of 0.
@@ -138,8 +139,10 @@ DO_CHIAMA_ANACONTI:
 						LSchedaConto.ShowDialog()
 					End If
 				Else
+					LSchedaConto.Dispose() : LChiamaAnacontifrm.Dispose()
 					GoTo esco_anaconti
 				End If
+				LSchedaConto.Dispose() : LChiamaAnacontifrm.Dispose()
 				
 				CodContoPartenza = ""
 				GoTo DO_CHIAMA_ANACONTI
