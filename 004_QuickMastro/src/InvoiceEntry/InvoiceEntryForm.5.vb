@@ -43,6 +43,7 @@ LabelPeriodoIVA:
                     iNumErr% = 0
                     Dim frmPeriodoIVA As New DateEntry.DateEntryForm
                     frmPeriodoIVA.ShowDialog()
+                    frmPeriodoIVA.Dispose()
 
                     ' verifica congruenza della date input
                     Dim wDiffDate As Decimal
@@ -138,8 +139,10 @@ ricerca_anagrafica:
                 If frmRicerca.ExitKey <> 27 Then
                     If frmScheda.LoadLedger() Then frmScheda.ShowDialog()
                     cClientePassatoX = ""
+                    frmScheda.Dispose() : frmRicerca.Dispose()
                     GoTo ricerca_anagrafica
                 End If
+                frmScheda.Dispose() : frmRicerca.Dispose()
 
                 Visible = True
                 KeyCode = 0
