@@ -52,6 +52,7 @@ Partial Friend Class InvoiceEntryForm
                         hasError = 0
                         Dim dateForm As New DateEntry.DateEntryForm
                         dateForm.ShowDialog()
+                        dateForm.Dispose()
 
 
                         ' DateDiff is negative when the second date is earlier than the first, so
@@ -118,8 +119,10 @@ RIMANDO:
                             ledgerForm.ShowDialog()
                         End If
                         accountCode = ""
+                        ledgerForm.Dispose() : searchForm.Dispose()
                         GoTo RIMANDO
                     End If
+                    ledgerForm.Dispose() : searchForm.Dispose()
 
                     Me.Visible = True
                     pressedKey = 0
