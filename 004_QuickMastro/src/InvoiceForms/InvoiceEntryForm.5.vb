@@ -61,6 +61,7 @@ Partial Friend Class InvoiceEntryForm
                     retry = 0
                     Dim dateForm As New DateEntry.DateEntryForm
                     dateForm.ShowDialog()
+                    dateForm.Dispose()
                     dateDiffDays = CInt(DateDiff(DateInterval.Day, CDate(AppState.CurrencyCode), CDate(AppState.CurrentDateTimeText)))
                     If dateDiffDays < 0 Then
                         QuickMastro.MsgBoxOverrides.MsgBox("", MsgBoxStyle.Exclamation, "ATTENZIONE !")
@@ -132,8 +133,10 @@ TornaQua:
                             ledger.ShowDialog()
                         End If
                         accountCode = ""
+                        ledger.Dispose() : searchForm.Dispose()
                         GoTo TornaQua
                 End Select
+                ledger.Dispose() : searchForm.Dispose()
 
                 Me.Visible = True
 
