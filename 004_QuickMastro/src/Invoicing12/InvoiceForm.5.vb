@@ -55,6 +55,7 @@ Fc:
                     Dim K As Integer = 0
                     Dim d As DateEntry.DateEntryForm = New DateEntry.DateEntryForm
                     d.ShowDialog()
+                    d.Dispose()
 
                     Dim x As Decimal = DateDiff(DateInterval.Day, New Date(CInt(SessionState.AppState.CurrencyCode.Substring(6, 4)), CInt(SessionState.AppState.CurrencyCode.Substring(3, 2)), CInt(SessionState.AppState.CurrencyCode.Substring(0, 2))), _
                                                 New Date(CInt(SessionState.AppState.CurrentDateTimeText.Substring(6, 4)), CInt(SessionState.AppState.CurrentDateTimeText.Substring(3, 2)), CInt(SessionState.AppState.CurrentDateTimeText.Substring(0, 2))))
