@@ -53,6 +53,7 @@ Namespace InvoiceEntry7
 							dioBubu = 0
 							Dim calendario As New DateEntryForm
 							calendario.ShowDialog()
+							calendario.Dispose()
 							giro = DateDiff(DateInterval.Day, New Date(
 												 CInt(AppState.CurrencyCode.Substring(6, 4)), CInt(AppState.CurrencyCode.Substring(3, 2)), CInt(AppState.CurrencyCode.Substring(0, 2))),
 												 New Date(
