@@ -278,8 +278,10 @@ Partial Friend Class AccountingForm
                     If SearchFrm.ExitKey <> 27 Then
                         If LedgerFrm.LoadLedger() Then LedgerFrm.ShowDialog(Me)
                     Else
+                        LedgerFrm.Dispose() : SearchFrm.Dispose()
                         Exit Do
                     End If
+                    LedgerFrm.Dispose() : SearchFrm.Dispose()
                 Loop
                 MyBase.Show()
                 FlexConti.Focus()
