@@ -8,9 +8,8 @@ Namespace Invoicing6
         ''' <summary>
         ''' Loads the three linked records named by Key into the form: Key(0) is the invoice, Key(1)
         ''' customs and Key(2) shipping. Key needs at least three elements, or reading Key(2) throws
-        ''' IndexOutOfRangeException. A key missing in the first pass, or the customs or shipping key
-        ''' missing in the second, closes the form with HasFailed set. Every early Exit Sub also skips
-        ''' ToggleDeskFields at the end.
+        ''' IndexOutOfRangeException. A key missing in either pass closes the form with HasFailed set.
+        ''' Every early Exit Sub also skips ToggleDeskFields at the end.
         ''' </summary>
         Private Sub LoadInvoice(ByVal Key() As String)
             Dim partitaIva As String = ""
@@ -215,7 +214,9 @@ Namespace Invoicing6
                     messaggio = New Dialogs.MessageDialog()
                     messaggio.lblTesto.Text = StringTable.GetString2(498508) & Formatting.AmountFormatter.NormalizeTextSafe(chiave0)
                     messaggio.ShowDialog()
+                    HasFailed = True
                     IsClosing = True
+                    _isClosing = True
                     Me.Close()
                     Exit Sub
                 End If
