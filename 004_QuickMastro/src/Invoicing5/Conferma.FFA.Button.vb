@@ -32,6 +32,7 @@ Namespace Invoicing5
             Dim lineTaxable As Decimal
             Dim lineVat As Decimal
             Dim documentTotal As Decimal
+            Dim wasBusy As Boolean = IsBusy
             If Not IsLocked And Not IsBusy Then
                 taxableTotal = 0
                 vatTotal = 0
@@ -88,10 +89,12 @@ Namespace Invoicing5
                                             FormTrovaCodice.SelectedDescription = ""
                                             FormTrovaCodice.CurrentFilter = Trim(CurrentUser)
                                             FormTrovaCodice.PopulateForm()
+                                            Dim codeNotFound As Boolean = (FormTrovaCodice.SelectedDescription = "")
+                                            FormTrovaCodice.Dispose()
                                             ' An empty description after PopulateForm means the
                                             ' code is not in the table. Column 3 is cleared and
                                             ' focus is sent back to it.
-                                            If FormTrovaCodice.SelectedDescription = "" Then
+                                            If codeNotFound Then
                                                 Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                                                 Apollo.ApolloAPI.sx_Close()
                                                 MsgBox("Codice " & strCodiceAiuto & " non presente in tabella !", MsgBoxStyle.Information, StringTable.GetString2(1720))
@@ -253,7 +256,7 @@ Namespace Invoicing5
                                             ApplyAliquotaToRow(CShort(row), CShort(ordinamento))
                                         Else
                                             'Apre e controlla il codice conto immesso
-                                            If Mid(strCodice & Space(1), 1, 3) <> "++" Then
+                                            If Mid(strCodice & Space(2), 1, 2) <> "++" Then
                                                 Dim STCX1 As String
                                                 STCX1 = oggcampo.TextMatrix(row, 5)
                                                 If Mid(STCX1, 1, 4) = StringTable.GetString2(480) Then
@@ -414,7 +417,7 @@ Namespace Invoicing5
             Next
             UpdateRateiGrid()
             Me.btnTotaleDinamico.Text = "Sto.Fatt." & AmountFormatter.FormatDecimal(grandTotal, 2) & " € "
-            IsBusy = False
+            If Not wasBusy Then IsBusy = False
             ' True is returned whenever execution gets here, even when nothing was processed.
             ' Every early exit above returns False.
             result = True
