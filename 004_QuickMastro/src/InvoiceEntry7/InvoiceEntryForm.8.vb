@@ -43,6 +43,7 @@ Partial Class InvoiceEntryForm
         ' IsDirty is set to True once the grid work starts and cleared again at the end. A call
         ' made while that work is running therefore skips the grid work but still runs the
         ' running-total block after it.
+        Dim wasDirty As Boolean = IsDirty
         If _isLoading = False And IsDirty = False Then
             Subtotale = 0
             SubtotaleTA = 0
@@ -457,8 +458,9 @@ Partial Class InvoiceEntryForm
         RecalculateRates()
         '
         btnTotaleDinamico.Text = "Dinamico = " & AmountFormatter.FormatDecimal(dif, 2) & StringTable.GetString2(678)
-        ' IsDirty is cleared here so the next call can run the grid work again.
-        IsDirty = False
+        ' IsDirty is cleared here so the next call can run the grid work again; a nested call
+        ' leaves it to the call that set it.
+        If Not wasDirty Then IsDirty = False
 
         'Normale sul resto
         Return True
