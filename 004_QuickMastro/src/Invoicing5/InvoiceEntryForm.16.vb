@@ -295,9 +295,7 @@ Partial Friend Class InvoiceEntryForm
     End Sub
 
     Private Sub BrowseAttachment(sender As Object, e As EventArgs) Handles cmdAllegaIns.Click
-        ' Cleared before the dialog opens, so cancelling it leaves no new file, and viewing falls
-        ' back to PreviousAttachmentPath.
-        AttachmentPath = ""
+        ' A cancelled dialog keeps the path chosen earlier.
         Dim acc As String
         Dim msgg As OpenFileDialog = New OpenFileDialog
         Dim xFd As OpenFileDialog = msgg
