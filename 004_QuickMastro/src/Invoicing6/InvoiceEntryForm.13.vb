@@ -355,8 +355,7 @@ Partial Friend Class InvoiceEntryForm
     End Sub
 
     Private Sub ChooseAttachment(sender As Object, e As EventArgs) Handles cmdAllegaIns.Click
-        ' Cleared before the dialog opens, so cancelling also drops a path chosen earlier.
-        _attachmentPath = ""
+        ' A cancelled dialog keeps the path chosen earlier.
         Dim strNomeFile As String
         Dim ofW As OpenFileDialog = New OpenFileDialog()
         With ofW
