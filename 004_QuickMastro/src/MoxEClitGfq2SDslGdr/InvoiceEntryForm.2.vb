@@ -356,8 +356,7 @@ Partial Friend Class InvoiceEntryForm
     End Sub
 
     Private Sub SelectAttachmentFile(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdAllegaIns.Click
-        ' The earlier selection is dropped first, so cancelling the dialog leaves no new path.
-        ArchivePath = ""
+        ' A cancelled dialog keeps the path chosen earlier.
 
         Dim myNewPath As String
         Dim MyOpenFileDialog As OpenFileDialog
