@@ -213,6 +213,7 @@ Partial Friend Class InvoiceEntryForm
 						retry = 0
                         Dim dateForm As New DateEntryForm
 						dateForm.ShowDialog()
+						dateForm.Dispose()
 						
 						dayDiff = DateDiff(DateInterval.Day, CDate(AppState.CurrencyCode), CDate(AppState.CurrentDateTimeText))
 						If dayDiff < 0 Then
@@ -284,6 +285,7 @@ Partial Friend Class InvoiceEntryForm
 					searchForm.ShowDialog(Me)
 					Select Case searchForm.ExitKey
 						Case System.Windows.Forms.Keys.Escape
+							searchForm.Dispose() : ledger.Dispose()
 							Exit Do
 						Case Else
 							If ledger.LoadLedger() Then
@@ -291,6 +293,7 @@ Partial Friend Class InvoiceEntryForm
 							End If
 							oStartDoc = ""
 					End Select
+					searchForm.Dispose() : ledger.Dispose()
 				Loop
 				
 				Visible = True
