@@ -39,6 +39,7 @@ Partial Friend Class EntryImportForm
                 End If
             End If
             .Close()
+            .Dispose()
         End With
         If TipoConto = "CODICECONTO" Then
             txtCodBanca.Text = SessionState.AppState.CurrentCode
