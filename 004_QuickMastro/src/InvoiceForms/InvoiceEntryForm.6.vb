@@ -54,6 +54,7 @@ Partial Friend Class InvoiceEntryForm
                 End If
             End If
             .Close()
+            .Dispose()
         End With
         selezione = AppState.CurrentCode
         ' Codes starting with 8 or 5 are accepted silently, and "C" is too when the operation is
@@ -102,6 +103,7 @@ Partial Friend Class InvoiceEntryForm
                 End If
             End If
             .Close()
+            .Dispose()
         End With
         txtCodiceIVA.Text = AppState.CurrentCode
         txtDescrizioneIVA.Text = AppState.CurrentDescription
