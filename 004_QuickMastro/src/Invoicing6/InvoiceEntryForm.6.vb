@@ -203,6 +203,7 @@ Partial Friend Class InvoiceEntryForm
             ' This is read before Close, while the lookup form is still open.
             conto30 = CurrentFiscalCode
             Call .Close()
+            Call .Dispose()
 
         End With
         txtCodConto.Text = CurrentCode
@@ -283,6 +284,7 @@ Partial Friend Class InvoiceEntryForm
                 End If
             End If
             Call .Close()
+            Call .Dispose()
         End With
         txtCodSpedizioniere.Text = CurrentCode
         sDeskMerce = Mid(CurrentDescription, 1, 30)
