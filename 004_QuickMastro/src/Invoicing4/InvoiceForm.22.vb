@@ -233,7 +233,7 @@ Partial Friend Class InvoiceForm
                 ' where the Eof check in the inner loop ends the scan at once.
                 If sx_Eof() And AppState.ClientNote = comtxt2 Or ModeIndex = 0 Then
                     sx_CloseAll()
-                    If nx = 0 Then Exit Sub
+                    If nx = 0 Then Exit For
                 Else
                     nr = ""
 
@@ -361,6 +361,11 @@ Berr:  'ROUTINE LOCALE di errore...
         errMsg = Err.Description
         MsgBoxOverrides.MsgBox(errMsg, vbExclamation, StringTable.GetString2(1720))
         sx_CloseAll()
+        If comtxt2 IsNot Nothing Then
+            AppState.ClientNote = comtxt2
+            AppState.ArchiveKey = AppState.ClientNote
+            FileSetup.rll_setfile()
+        End If
     End Sub
 
     Private Sub OnLeaveRecalcFirst(eventSender As System.Object, eventArgs As System.EventArgs) Handles txtAliqIVA.TextChanged
