@@ -89,6 +89,7 @@ Partial Friend Class InvoiceForm
             .SelectMatchingMastro()
 
             .ShowDialog()
+            .Dispose()
 
 
         End With
@@ -153,6 +154,7 @@ Partial Friend Class InvoiceForm
             mystring = CIVA.SelectedDescription
             txtCodIVAPredf.Text = codeIVA
             CIVA.Close()
+            CIVA.Dispose()
         End If
         e.Cancel = Cancel
     End Sub
@@ -277,6 +279,7 @@ Partial Friend Class InvoiceForm
                 If numFT > 0 Then Call LoadInvoice2(numFT, StringTable.GetString2(54286), StringTable.GetString2(360), numfat)
             Next
             .Close()
+            .Dispose()
         End With
         flexFatture.Focus()
     End Sub
