@@ -282,12 +282,12 @@ Partial Class InvoiceForm
                 Dim percent1 As Decimal
                 Dim importo1 As String
 
-                ' Each installment gets 100 / count rounded to two decimals, and the first one
+                ' Each installment gets 100 / count (at most four) rounded to two decimals, and the first one
                 ' absorbs the rounding leftover so the rates add up to 100. With 3 dates that is
                 ' 33.33 each and 0.01 left, so the first rate is 33.34.
-                ImportoRateUguali = Math.Round(100 / RateCalculated.Count, 2)
+                ImportoRateUguali = Math.Round(100 / Math.Min(RateCalculated.Count, 4), 2)
 
-                percent1 = Decimal.Subtract(100, ImportoRateUguali * RateCalculated.Count)
+                percent1 = Decimal.Subtract(100, ImportoRateUguali * Math.Min(RateCalculated.Count, 4))
                 importo1 = AmountFormatter.FormatDecimal((ImportoRateUguali + percent1), 2)
                 Dim ImportoRata As String = AmountFormatter.FormatDecimal(ImportoRateUguali, 2)
 
