@@ -103,12 +103,11 @@ Partial Friend Class InvoiceForm
         'elimina i doppioni dal vettore
         '--------------------------------------------------------------------------------
         For vvPosio = 1 To UBound(_codeValues)
-            ' Duplicates are blanked in place, keeping the first occurrence. Markers are not
-            ' compared, so a later row with the same code but another marker is dropped, while the
-            ' arrays keep their positions.
+            ' Duplicates are blanked in place, keeping the first occurrence. A later row with the
+            ' same code and the same marker is dropped, while the arrays keep their positions.
             vvLetto = _codeValues(vvPosio)
             For vvAppoi = 1 To UBound(_codeValues)
-                If vvLetto = _codeValues(vvAppoi) And vvPosio <> vvAppoi Then
+                If vvLetto = _codeValues(vvAppoi) And _codeMarkers(vvPosio) = _codeMarkers(vvAppoi) And vvPosio <> vvAppoi Then
                     _codeValues(vvAppoi) = ""
                 End If
             Next
@@ -161,7 +160,12 @@ Partial Friend Class InvoiceForm
                             Else
                                 sx_Replace(WTX, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(InvoiceNumberTextBox.Text) + vbTab))
                                 sx_Commit()
-                                sx_Skip(1)
+                                ' A rewritten record moves in the tag, so the old number is sought again.
+                                If Trim(InvoiceNumberTextBox.Text) = vvLetto Then
+                                    sx_Skip(1)
+                                ElseIf sx_Seek(vvLetto) = 0 Then
+                                    Exit Do
+                                End If
                                 If sx_Eof <> 0 Then
                                     Exit Do
                                 End If
@@ -227,7 +231,12 @@ Partial Friend Class InvoiceForm
                             Else
                                 sx_Replace(WTX, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Trim(InvoiceNumberTextBox.Text) + vbTab))
                                 sx_Commit()
-                                sx_Skip(1)
+                                ' A rewritten record moves in the tag, so the old number is sought again.
+                                If Trim(InvoiceNumberTextBox.Text) = vvLetto Then
+                                    sx_Skip(1)
+                                ElseIf sx_Seek(vvLetto) = 0 Then
+                                    Exit Do
+                                End If
                                 If sx_Eof <> 0 Then
                                     Exit Do
                                 End If
