@@ -101,11 +101,11 @@ Namespace Invoicing10
 
 		Private Sub AttachFile(sender As Object, e As EventArgs) Handles cmdAllegaIns.Click
 
+			Dim previousPath As String = _attachmentPath
 			If _attachmentPath <> "" AndAlso System.IO.File.Exists(_attachmentPath) Then
 				' Answering No keeps the current attachment file and stops here. Any other answer
-				' deletes it from disk before a new one is picked.
+				' deletes it from disk once a new one is picked.
 				If MsgBoxOverrides.MsgBox(GetString2(88144), MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, GetString2(1720)) = MsgBoxResult.No Then Exit Sub
-				System.IO.File.Delete(_attachmentPath)
 				_attachmentPath = ""
 			End If
 
@@ -120,13 +120,16 @@ Namespace Invoicing10
 					sFile = Trim(.FileName)
 				End With
 				If sFile <> "" Then
+					If previousPath <> "" AndAlso previousPath <> sFile AndAlso System.IO.File.Exists(previousPath) Then System.IO.File.Delete(previousPath)
 					_attachmentDeleted = False
 					_attachmentPath = sFile
 					cmdEraseAllegato.Visible = True
 					cmdShowAllegato.Visible = True
+				Else
+					_attachmentPath = previousPath
 				End If
 			Else
-				_attachmentPath = ""
+				_attachmentPath = previousPath
 				Dim sFile As String
 				Dim DlgApri As New OpenFileDialog
 				With DlgApri
@@ -143,6 +146,7 @@ Namespace Invoicing10
 						MsgBoxOverrides.MsgBox(GetString2(88330) & CDbl(3700).ToString(GetString2(1586)) & GetString2(88528), MsgBoxStyle.Critical, GetString2(1720))
 						Exit Sub
 					End If
+					If previousPath <> "" AndAlso previousPath <> sFile AndAlso System.IO.File.Exists(previousPath) Then System.IO.File.Delete(previousPath)
 					_attachmentPath = sFile
 					cmdEraseAllegato.Visible = True
 					cmdShowAllegato.Visible = True
@@ -153,7 +157,7 @@ Namespace Invoicing10
 
 		Private Sub RemoveAttachment(sender As Object, e As EventArgs) Handles cmdEraseAllegato.Click
 			' With a lock flag set, the file stays on disk and is only marked as deleted.
-			' Otherwise it is deleted at once.
+			' Otherwise the path is cleared at once, and the file also stays on disk.
 			If _attachmentLockedByPdf Or SuppressInfoMessage Or _attachmentLockedByRegistry Then
 				If MsgBoxOverrides.MsgBox(GetString2(88588), MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, GetString2(1720)) = MsgBoxResult.Yes Then
 					_attachmentDeleted = True
@@ -162,7 +166,6 @@ Namespace Invoicing10
 					cmdShowAllegato.Visible = False
 				End If
 			Else
-				If System.IO.File.Exists(_attachmentPath) Then System.IO.File.Delete(_attachmentPath)
 				_attachmentPath = "" 'tolgo il nome del file dell'allegato nel caso cambi FT
 				cmdEraseAllegato.Visible = False
 				cmdShowAllegato.Visible = False
