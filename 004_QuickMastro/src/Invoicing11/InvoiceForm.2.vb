@@ -287,6 +287,7 @@ Partial Friend Class InvoiceForm
 		Dim OpFD As System.Windows.Forms.OpenFileDialog
 		Dim newFile As String
 		Dim infoFile As FileInfo
+		Dim previousPath As String = _attachmentPath
 		
 		If _attachmentPath <> "" Then
 			
@@ -294,7 +295,6 @@ Partial Friend Class InvoiceForm
 				
 				' Answering No keeps the previous file and abandons the whole new selection.
 				If QuickMastro.MsgBoxOverrides.MsgBox("Vuoi eliminare il file scelto precedentemente?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.ApplicationModal, Application.ProductName) = MsgBoxResult.No Then Exit Sub
-				IO.File.Delete(_attachmentPath)
 				_attachmentPath = ""
 				
 			End If
@@ -319,15 +319,18 @@ Partial Friend Class InvoiceForm
 				newFile = Trim(.FileName)
 			End With
 			If newFile <> "" Then
+				If previousPath <> "" AndAlso previousPath <> newFile AndAlso IO.File.Exists(previousPath) Then IO.File.Delete(previousPath)
 				IsSplitVat = False
 				_attachmentPath = newFile
 				cmdEraseAllegato.Visible = True
 				cmdShowAllegato.Visible = True
+			Else
+				_attachmentPath = previousPath
 			End If
 		Else
 			Dim uti As New QuickMastro.DateFormatter
-			' The path is cleared before the dialog opens, so cancelling leaves no attachment.
-			_attachmentPath = ""
+			' Cancelling, or a file over the limit, keeps the previous path.
+			_attachmentPath = previousPath
 			OpFD = New System.Windows.Forms.OpenFileDialog
 			With OpFD
 				.FileName = ""
@@ -343,6 +346,7 @@ Partial Friend Class InvoiceForm
 							"Riduci la dimensione del file o selezionane un' altro", MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, System.Windows.Forms.Application.ProductName)
 					Exit Sub
 				End If
+				If previousPath <> "" AndAlso previousPath <> newFile AndAlso IO.File.Exists(previousPath) Then IO.File.Delete(previousPath)
 				_attachmentPath = newFile
 				cmdEraseAllegato.Visible = True
 				cmdShowAllegato.Visible = True
@@ -361,10 +365,7 @@ Partial Friend Class InvoiceForm
 				cmdShowAllegato.Visible = False
 			End If
 		Else
-			' In this branch the file is deleted from disk at once.
-			If IO.File.Exists(_attachmentPath) Then
-				IO.File.Delete(_attachmentPath)
-			End If
+			' In this branch the path is cleared at once; the file stays on disk.
 			_attachmentPath = ""
 			cmdEraseAllegato.Visible = False
 			cmdShowAllegato.Visible = False
