@@ -266,7 +266,7 @@ Partial Friend Class InvoiceForm
 				If AZT(IND) = "" Then
 					AZT(IND) = C
 				Else
-					If AZT(IND) <> C Then IND += 1
+					If AZT(IND) <> C Then IND += 1 : AZT(IND) = C
 				End If
 				Apollo.ApolloAPI.sx_Delete()
 				Apollo.ApolloAPI.sx_Skip(1)
