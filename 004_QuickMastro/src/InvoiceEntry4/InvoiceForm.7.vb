@@ -333,9 +333,10 @@ Partial Friend Class InvoiceForm
     Private Sub ContribRateValidating(sender As Object, e As CancelEventArgs) Handles txtAliqContrib.Validating
 
         Dim Cancel As Boolean = e.Cancel
-        ' Val reads only a leading number with a period as the decimal separator, so "5,5" becomes
-        ' 5. Str adds a leading space for non-negative values, so the box shows " 5".
-        txtAliqContrib.Text = Str(Val(txtAliqContrib.Text))
+        ' Val reads only a leading number with a period as the decimal separator, so a comma is
+        ' turned into a period first: "5,5" gives 5.5. Str adds a leading space for non-negative
+        ' values, so the box shows " 5.5".
+        txtAliqContrib.Text = Str(Val(Replace(txtAliqContrib.Text, ",", ".")))
         ' A nonzero rate clears the surcharge rate, keeping the two exclusive. A zero rate leaves
         ' it alone.
         If Val(txtAliqContrib.Text) <> 0 Then
