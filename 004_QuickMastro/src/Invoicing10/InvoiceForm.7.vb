@@ -35,8 +35,8 @@ Partial Class InvoiceForm
             r = 1
             z = 0
 
-            ' Imported lines go from the first row with a blank column 0; if no row is blank, z
-            ' stays 0 and writing starts at the top row.
+            ' Imported lines go to the rows with a blank column 0 from the first one on; filled rows
+            ' are skipped, so if no row is blank, writing goes to the last row.
             With flexFatture
                 For i = 0 To .RowCount - 1
                     If Trim(.TextMatrix(i, 0)) = "" Then
@@ -106,6 +106,9 @@ Partial Class InvoiceForm
                                 Else
                                     _invoiceRows(x).Field11 = "S"
                                 End If
+                                Do While z < .RowCount - 1 AndAlso Trim(.TextMatrix(z, 0)) <> ""
+                                    z += 1
+                                Loop
                                 .TextMatrix(z, 0) = _invoiceRows(x).Field1
                                 .TextMatrix(z, 1) = _invoiceRows(x).Field2
                                 .TextMatrix(z, 5) = _invoiceRows(x).Field3
