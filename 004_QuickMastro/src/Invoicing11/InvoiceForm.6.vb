@@ -149,7 +149,8 @@ Partial Friend Class InvoiceForm
 			row = 0
 			
 			With flexFatture
-				' If no empty row is found, row stays 0 and loading starts at the top of the grid.
+				' Filled rows are skipped while loading, so if no empty row is found, loading goes to
+				' the last row of the grid.
 				For i = 0 To .RowCount - 1
 					If Trim(.get_TextMatrix(i, 0)) = "" Then
 						row = i ' otteniamo riga vuota da cui iniziare
@@ -227,6 +228,9 @@ Partial Friend Class InvoiceForm
 								End If
 								
 								' carica valori di Items in flexfatture
+								Do While row < .RowCount - 1 AndAlso Trim(.get_TextMatrix(row, 0)) <> ""
+									row += 1
+								Loop
 								.set_TextMatrix(row, 0, Items(lu).Field1)
 								.set_TextMatrix(row, 1, Items(lu).Field2)
 								.set_TextMatrix(row, 5, Items(lu).Field3)
