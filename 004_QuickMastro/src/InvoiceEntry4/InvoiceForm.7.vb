@@ -47,8 +47,8 @@ Partial Friend Class InvoiceForm
             ColorLine = 1
             IDriga = 0
 
-            ' Imported lines go from the first row with a blank code onward. If no row is blank,
-            ' IDriga stays 0 and writing starts at the top row.
+            ' Imported lines go to the rows with a blank code from the first one on; filled rows
+            ' are skipped, so if no row is blank, writing goes to the last row.
             For Riga = 0 To flexFatture.RowCount - 1
                 If Trim(flexFatture.TextMatrix(Riga, 0)) = "" Then
                     IDriga = Riga
@@ -116,6 +116,9 @@ Partial Friend Class InvoiceForm
                                     _invoiceRows(RowAttuale).Field11 = StringTable.GetString2(16796)
                                 End If
 
+                                Do While IDriga < .RowCount - 1 AndAlso Trim(.TextMatrix(IDriga, 0)) <> ""
+                                    IDriga += 1
+                                Loop
                                 .TextMatrix(IDriga, 0) = _invoiceRows(RowAttuale).Field1
                                 .TextMatrix(IDriga, 1) = _invoiceRows(RowAttuale).Field2
                                 .TextMatrix(IDriga, 5) = _invoiceRows(RowAttuale).Field3
