@@ -210,6 +210,7 @@ Partial Friend Class InvoiceForm
             .mskMastro.Text = Global.Resources2.StringTable.GetString2(28506)
             Call .SelectMatchingMastro()
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
     Private Sub OnPrintClick(sender As System.Object, e As System.EventArgs) Handles cmdShowAllegatoCliente.Click
@@ -270,6 +271,7 @@ Partial Friend Class InvoiceForm
             Next
             ' _selectedDocuments is read before Close, after ShowDialog has returned.
             .Close()
+            .Dispose()
         End With
         flexFatture.Focus()
     End Sub
