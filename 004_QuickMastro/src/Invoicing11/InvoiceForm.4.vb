@@ -91,6 +91,7 @@ Partial Class InvoiceForm
             .mskMastro.Text = StringTable.GetString2(28506)
             Call .SelectMatchingMastro()
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -150,6 +151,7 @@ Partial Class InvoiceForm
             ' closed without a choice.
             Me.txtCodIVAPredf.Text = strCodiceIva_Post
             detti.Close()
+            detti.Dispose()
         End If
         ' Cancel is written back unchanged, so this validation never keeps focus in the box.
         eventArgs.Cancel = cancel
@@ -370,6 +372,7 @@ Partial Class InvoiceForm
         End With
 
         lista.Close()
+        lista.Dispose()
         lista = Nothing
 
         flexFatture.Focus()
