@@ -262,6 +262,7 @@ Partial Class InvoiceForm
             .mskMastro.Text = Resources2.StringTable.GetString2(28506)
             .SelectMatchingMastro()
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
