@@ -269,6 +269,7 @@ Partial Friend Class InvoiceEntryForm
             .mskMastro.Text = Resources2.StringTable.GetString2(28506)
             .SelectMatchingMastro()
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
