@@ -244,6 +244,7 @@ Partial Friend Class InvoiceEntryForm
             .mskMastro.Text = StringTable.GetString2(118928)
             .SelectMatchingMastro()
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
     Private Sub RefreshOnActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSaveBollaCarico.Click
