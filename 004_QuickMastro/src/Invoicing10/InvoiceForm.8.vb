@@ -80,6 +80,7 @@ Namespace Invoicing10
                                 flexFatture.TextMatrix(Riga, Colonna) = CodAliquota
                                 .TextMatrix(Riga, Colonna + 1) = DescrAliquota
                                 frmAliquote.Close()
+                                frmAliquote.Dispose()
                                 LoadVatRecords()
                             End If
                             If Colonna = 4 Then
