@@ -69,6 +69,7 @@ Partial Friend Class InvoiceEntryForm
                             flexFatture.TextMatrix(curRow, curCol) = selCode
                             .TextMatrix(curRow, curCol + 1) = selDescription
                             vatForm.Close()
+                            vatForm.Dispose()
                             LoadInvoiceRows()
                         End If
                         If curCol = 4 Then
