@@ -136,6 +136,7 @@ Partial Friend Class InvoiceForm
                     txtChange_Val.Text = .txtChange_Val.Text
                     txtChange_ISO.Text = .txtChange_ISO.Text
                     .Close()
+                    .Dispose()
                 End With
             End If
             ' Values 0, 3, 4 and 7 share one set of captions; every other RecordLimit value gets
