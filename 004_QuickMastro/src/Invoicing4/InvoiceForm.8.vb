@@ -240,6 +240,7 @@ Partial Friend Class InvoiceForm
         Dim desc As String, pre As Boolean
         ' The text is upper-cased before the search so the comparison and the stored value agree.
         cmbVettore.Text = UCase(Trim(cmbVettore.Text))
+        If cmbVettore.Text = "" Then Exit Sub
 
         pre = False
         Call BatchRunner.RunTertiaryBatch(StringTable.GetString2(70), True)
