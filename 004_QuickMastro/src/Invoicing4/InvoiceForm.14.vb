@@ -218,10 +218,12 @@ Namespace Invoicing4
                             frmIva.SelectedDescription = Resources2.StringTable.GetString2(30560)
                             frmIva.PopulateForm()
                             frmIva.IsClosing = False
+                            If frmIva.SelectedDescription = Resources2.StringTable.GetString2(30560) Then frmIva.ShowDialog()
                             astr_CodIvaTrOr = frmIva.SelectedCode
                             astr_DesIva = frmIva.SelectedDescription
                             flexFatture.TextMatrix(alng_Riga, 6) = astr_CodIvaTrOr
                             flexFatture.TextMatrix(alng_Riga, 7) = astr_DesIva
+                            frmIva.Dispose()
                         End If
                         '-----------------------------------------
                         alng_Riga = alng_Riga + 1
