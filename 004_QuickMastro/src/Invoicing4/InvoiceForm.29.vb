@@ -193,11 +193,11 @@ Partial Friend Class InvoiceForm
                                                 Row += 1
                                             End With
 
-                                            ' The grid is held to at most 1479 rows. It is trimmed
+                                            ' The grid is held to at most 1480 rows. It is trimmed
                                             ' after every insert that pushes it past 1480.
                                             If flexFatture.RowCount > 1480 Then
                                                 Try
-                                                    flexFatture.RowCount = 1479
+                                                    flexFatture.RowCount = 1480
                                                 Catch ex As Exception
                                                     MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.OkOnly, "")
                                                 End Try
@@ -286,7 +286,7 @@ Partial Friend Class InvoiceForm
                                     flexFatture.CurrentCell = flexFatture(1, currentRow)
                                     If flexFatture.RowCount > 1480 Then
                                         Try
-                                            flexFatture.RowCount = 1479
+                                            flexFatture.RowCount = 1480
                                         Catch ex As Exception
                                             MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.OkOnly, "")
                                         End Try
