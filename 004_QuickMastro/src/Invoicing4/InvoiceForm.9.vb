@@ -429,7 +429,7 @@ Namespace Invoicing4
                             Dato = .TextMatrix(NumRig, 6)
                             Imp = Val(AmountFormatter.RoundToDecimals(.TextMatrix(NumRig, 5), 2))
                             For NumIva = 1 To 100
-                                If Dato = V(NumIva) Or V(NumIva) = "" Then
+                                If Dato <> "" And (Dato = V(NumIva) Or V(NumIva) = "") Then
                                     V(NumIva) = Dato
                                     If Mid(Dato, 1, 1) = StringTable.GetString2(46) Then
                                         ' For table codes, the slot keeps the rate of the last row
