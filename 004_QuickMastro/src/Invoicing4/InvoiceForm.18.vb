@@ -304,7 +304,7 @@ Partial Friend Class InvoiceForm
     ' Element 30 goes back in pFootOrder and element 1 is the result, so a blank customer returns
     ' 0.
     pFootOrder = Val(lVetColli(30))
-    PostInvoiceRows = Val(lVetColli(1))
+    PostInvoiceRows = CShort(Math.Max(Math.Min(Val(lVetColli(1)), Short.MaxValue), Short.MinValue))
 
 
   End Function
