@@ -193,8 +193,8 @@ Partial Friend Class InvoiceForm
             rC = 1
             rws = 0
             For n = 0 To flexFatture.RowCount - 1
-                ' If no row is blank, rws stays 0 and the import writes over the grid from the
-                ' first row.
+                ' If no row is blank, rws stays 0; filled rows are skipped, so the import writes
+                ' from the last row.
                 If Trim(flexFatture.TextMatrix(n, 0)) = "" Then
                     rws = n
                     Exit For
@@ -264,6 +264,9 @@ Partial Friend Class InvoiceForm
                             ' Grid columns are 0 code, 1 description, 2 quantity, 3 discount, 4
                             ' VAT to the cent, 5 taxable, 6 VAT and 7 net. Columns 9 and 10 hold
                             ' the two flags, and column 8 is not written.
+                            Do While rws < flexFatture.RowCount - 1 AndAlso Trim(flexFatture.TextMatrix(rws, 0)) <> ""
+                                rws += 1
+                            Loop
                             flexFatture.TextMatrix(rws, 0) = _invoiceRows(i).Field1              'codice articolo
                             flexFatture.TextMatrix(rws, 1) = _invoiceRows(i).Field2                                                                          ' articolo
                             flexFatture.TextMatrix(rws, 5) = _invoiceRows(i).Field3                             'imponibile
