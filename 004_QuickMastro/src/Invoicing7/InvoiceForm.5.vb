@@ -351,6 +351,9 @@ Partial Friend Class InvoiceForm
                                 Else
                                     Rows(intcnt).Field11 = Resources2.StringTable.GetString2(16796)
                                 End If
+                                Do While intRow < .RowCount - 1 AndAlso Trim(.TextMatrix(intRow, 0)) <> ""
+                                    intRow += 1
+                                Loop
                                 .TextMatrix(intRow, 0) = Rows(intcnt).Field1
                                 .TextMatrix(intRow, 1) = Rows(intcnt).Field2
                                 .TextMatrix(intRow, 5) = Rows(intcnt).Field3
