@@ -100,7 +100,7 @@ Partial Friend Class InvoiceForm
         End If
 
         ' Grid shortcuts apply only when the grid has focus or the active control has no name. Any
-        ' exception below ends the key handling without a message.
+        ' exception below ends the key handling with a message.
         ctl_name = UCase(Trim(Me.ActiveControl.Name))
         If ctl_name = "FLEXFATTURE" Or ctl_name = "" Then
             Try
@@ -248,6 +248,7 @@ Partial Friend Class InvoiceForm
                 End If
 
             Catch x As Exception
+                MsgBoxOverrides.MsgBox(x.Message, MsgBoxStyle.OkOnly, "")
             End Try
         End If
     End Sub
