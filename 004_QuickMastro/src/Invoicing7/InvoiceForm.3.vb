@@ -300,6 +300,7 @@ Friend Partial Class InvoiceForm
             .mskMastro.Text = "028"
             .SelectMatchingMastro()
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
