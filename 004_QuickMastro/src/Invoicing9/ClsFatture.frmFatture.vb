@@ -74,6 +74,7 @@ Partial Class InvoiceForm
             ' The group and mastro must be set before SelectMatchingMastro runs.
             .SelectMatchingMastro()
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -312,12 +313,13 @@ Partial Class InvoiceForm
 
                 Dim rata As String
 
-                ' Each instalment gets 100 divided by the number of dates, rounded to two
+                ' Each instalment gets 100 divided by the dates shown (at most 4), rounded to two
                 ' decimals. The rounding remainder goes to the first instalment so the shares add
                 ' to 100. With three dates: 33.33 each, remainder 100 - 99.99 = 0.01, so the first
                 ' is 33.34.
-                impoperc = Math.Round(100 / arrlDate.Count, 2)
-                resto = 100 - Decimal.Multiply(impoperc, arrlDate.Count)
+                Dim nRate As Integer = Math.Min(arrlDate.Count, 4)
+                impoperc = Math.Round(100 / nRate, 2)
+                resto = 100 - Decimal.Multiply(impoperc, nRate)
                 rata1 = Formatting.AmountFormatter.FormatDecimal(Decimal.Add(impoperc, resto), 2)
                 rata = Formatting.AmountFormatter.FormatDecimal(impoperc, 2)
 
@@ -405,6 +407,7 @@ Partial Class InvoiceForm
                 End If
             Next yCount
             .Close()
+            .Dispose()
         End With
 
         flexFatture.Focus()
