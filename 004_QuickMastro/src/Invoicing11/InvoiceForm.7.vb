@@ -31,7 +31,7 @@ Partial Friend Class InvoiceForm
         Dim varIVAFATTURA As Decimal, varPerIva As Decimal, varImportoRiga As Decimal
         Dim varImportoRigaIva As Decimal, varPrezzoNetto As Decimal
         Dim varProvvRiga1 As Decimal, varProvvRiga As Decimal, varPerRivalsa As Decimal
-        Dim varCodLib As String, varNOMEConto As String, varParolaRiga As String
+        Dim varCodLib As String, varNOMEConto As String
         Dim varQuantita As Decimal, varPrezzo As Decimal
         Dim varCaseXML As String
         Dim varArticolo As String
@@ -189,7 +189,6 @@ Partial Friend Class InvoiceForm
                         varAppoggio = .TextMatrix(varI, 2)
                         varQuantita = Val(AmountFormatter.NormalizeDecimalText(varAppoggio))
 
-                        varParolaRiga = .TextMatrix(varI, 3)
                         varAliquotaIVA = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(varI, 6)))
                         varNOMEConto = Trim(.TextMatrix(varI, 6))
 

@@ -59,7 +59,7 @@ Namespace Invoicing4
             Dim Bando1 As Boolean
             Dim un As Integer
             Dim IvaOrig, AppoPrezzo1 As Decimal
-            Dim ite, aliqTabella, descriziobe, codiceinTB As String
+            Dim aliqTabella, descriziobe, codiceinTB As String
             Dim appoPesoLordo, appoPesoNetto, uIva As Decimal
             Dim AppoScalaIva, CodiceIva, descrRiga As String
             Dim QtaImp, Prezzo As Decimal

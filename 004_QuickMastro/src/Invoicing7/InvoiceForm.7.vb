@@ -23,7 +23,6 @@ Partial Friend Class InvoiceForm
         Dim trovato As Boolean
         Dim k As Integer
         Dim importo As Decimal, Inetto As Decimal
-        Dim codCercato As String
         Dim addS As Decimal, addK As Decimal, Esen As Decimal
         Dim ImportoImponibilePerCalcoloIVA As String, AliqueV As String, testoCol3 As String
         Dim qta As Decimal, prezzo As Decimal

@@ -37,7 +37,6 @@ Namespace Invoicing9
             Dim k As Integer
             Dim ImportoRiga As Decimal
             Dim PrezzoScontato As Decimal
-            Dim ContoNome As String
             Dim NaturaConto As String
             Dim AliqConto As String
             Dim TipoConto As String
