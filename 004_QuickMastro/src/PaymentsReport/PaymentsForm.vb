@@ -102,8 +102,10 @@ Friend Class PaymentsForm
         If esito = System.Windows.Forms.DialogResult.OK And CommonDialog1Save.FileName.Trim <> "" Then
             pathout = CommonDialog1Save.FileName
 
+            Dim exported As Boolean = False
+            exported = CsvSupport.ExcelExport.ExportGridToFile(pathout, FlexVersamenti, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, 0, "", False, -1, 0)
             ' The open prompt appears only when the export reports success.
-            If CsvSupport.ExcelExport.ExportGridToFile(pathout, FlexVersamenti, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, 0, "", False, -1, 0) Then
+            If exported Then
 
                 ' No is the default button, so Enter does not open Excel.
                 If MsgBox("Aprire il foglio di lavoro salvato in EXCEL? ", vbQuestion + vbYesNo + vbDefaultButton2, "Domanda") = vbYes Then
@@ -316,9 +318,9 @@ Friend Class PaymentsForm
         Dim PrecIdModell As String
         Dim totUt As Decimal
         Dim lRow As Integer
-        ' Subtotals are kept per numeric IDMODELLO, index 0 to 12, and are never reset during a
-        ' load. Each "Totale conto" row therefore shows the running sum for that IDMODELLO so far,
-        ' including earlier groups with another IdRegGiur. Element 0 relies on its default zero.
+        ' Subtotals are kept per numeric IDMODELLO, index 0 to 12, and are reset after each
+        ' "Totale conto" row is written, so each row shows only its own group. Element 0 relies on
+        ' its default zero.
         Dim vImportoContr(12) As Decimal
         Dim vImporto(12) As Decimal
         Dim vImportoCog(12) As Decimal
@@ -419,12 +421,11 @@ Friend Class PaymentsForm
                 If Val(pIdRegGiur) > 0 Then
                     If Not Val(pIdRegGiur) = Val(IdRegGiur) Then
                         Riga = "END"
-                    Else
-                        ' This is a string comparison, so an IDMODELLO of "3" does not match a
-                        ' filter of "03" even though Val treats both as 3.
-                        If IdModello <> _monthFilter And Val(_monthFilter) > 0 Then Riga = "END"
                     End If
                 End If
+                ' This is a string comparison, so an IDMODELLO of "3" does not match a
+                ' filter of "03" even though Val treats both as 3.
+                If IdModello <> _monthFilter And Val(_monthFilter) > 0 Then Riga = "END"
 
                 ' The code filter is compared with the trimmed PIVA. An empty filter lets every
                 ' code through.
@@ -442,6 +443,7 @@ Friend Class PaymentsForm
 
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor)
             SottoContoDesc = "Non trovato"
+            codice = ""
             ImportoUt1234 = 0
             ImportoCog1234 = 0
             ' Str puts a leading space before NumReg, hence the Trim. When nothing is found,
@@ -469,6 +471,10 @@ Friend Class PaymentsForm
                                vbTab & vbTab & vbTab & vbTab & vbTab & oMyClass.Format(vImportoCog(L), "#,##0.00") & vbTab & oMyClass.Format(vImportoUt(L), "#,##0.00"), -1)
                     .CellBack(idx, 0, idx, .ColumnCount - 1) = Color.FromArgb(242, 242, 242)
                 End With
+                vImportoContr(L) = 0
+                vImporto(L) = 0
+                vImportoCog(L) = 0
+                vImportoUt(L) = 0
             End If
 
             ' Column layout: 0 IdModello, 1 IdRegGiur, 2 DtMovim, 3 PIVA, 4 DESCRIZ, 5 Importo, 6
@@ -697,7 +703,7 @@ ForceExit:
                 Else
                     Exit Do
                 End If
-                Apollo.ApolloAPI.sx_Skip(1)
+                If Apollo.ApolloAPI.sx_Seek(Str(NumReg).Trim) = 0 Then Exit Do
                 If Apollo.ApolloAPI.sx_Eof() <> 0 Then Exit Do
             Loop
         Else
