@@ -64,6 +64,7 @@ Module PdfExporter
         If System.IO.File.Exists(tempImagePath) = True Then System.IO.File.Delete(tempImagePath)
 
         bitmap.Save(tempImagePath, System.Drawing.Imaging.ImageFormat.Png)
+        bitmap.Dispose()
 
         Dim pdf As New QuickMastro.clsPDF
 
