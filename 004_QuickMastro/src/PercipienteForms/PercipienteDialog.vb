@@ -7,8 +7,8 @@ Imports SessionState
 Namespace PercipienteForms
 Friend Class PercipienteDialog
     ''' <summary>
-    ''' 0 means confirmed and 3 means cancelled. Load sets 0, so closing the window any other way
-    ''' also returns 0.
+    ''' 0 means confirmed and 3 means cancelled. Load sets 3, so closing the window any other way
+    ''' also returns 3.
     ''' </summary>
     Public ResultCode As Short
     Public YearText             As Object
@@ -110,7 +110,7 @@ Friend Class PercipienteDialog
 
     Private Sub msgChoice_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
-        ResultCode = 0
+        ResultCode = 3
         ' This takes characters 7 to 10 of the current date text as the year.
         txtAnno.Text = Mid(AppState.CurrentDateTimeText, 7, 4)
 
