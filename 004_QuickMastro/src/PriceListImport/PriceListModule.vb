@@ -168,10 +168,9 @@ Namespace PriceListImport
                 ' The key is entry 16802 followed by the code padded or cut to 45 chars.
                 fCodPag = sx_Seek(StringTable.GetString2(16802) & Mid(cCodConto & Space(45), 1, 45)) <> 0
 
-                ' A non-empty cTmp forces the second lookup even after a hit by code, and its
-                ' result replaces the first, so such an account is reported unless cTmp itself is
-                ' found.
-                If Not fCodPag Or (cTmp <> "") Then
+                ' When the code is not found, a second lookup by cTmp decides whether the account
+                ' is reported.
+                If Not fCodPag Then
                     sx_Select(BatchRunner.ThirdCursor2)
                     sx_SetOrder(sx_TagArea(StringTable.GetString2(46454)))
                     fCodPag = sx_Seek(StringTable.GetString2(16802) & Mid(cTmp & Space(21), 1, 21)) <> 0
@@ -565,6 +564,7 @@ ErrorHandler:
                 Return 3
             Else
                 nRisultato = 0
+                vInizio = nDa
                 dTot_avere = 0
                 dTot_dare = 0
                 cCodPad = Mid(cCodVuoto & Space(7), 1, 7)
@@ -816,6 +816,7 @@ ErrorHandler:
                                     DateChecks.IsDatePartsInRange(nInRange, nAaMov, nMmMov, nGgMov, nAaIni, nMmIni, nGgIni, nAaFin, nMmFin, nGgFin)
                                     If nInRange = 0 Then
                                         nValido = 0
+                                        nCol = 11
                                         Exit Do
                                     End If
                                 End If
