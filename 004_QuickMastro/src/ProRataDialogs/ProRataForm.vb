@@ -104,7 +104,7 @@ Friend Class ProRataForm
         Dim saProrata As Decimal
         saProrata = 0
         AppTotRecReg = 0
-        appDataAp = "01" & Mid(AppState.CurrencyCode, 7, 4)
+        appDataAp = "01/01/" & Mid(AppState.CurrencyCode, 7, 4)
         AppDataCP = "31/12/" & Mid(AppState.CurrencyCode, 7, 4)
         AppTotProgDare = 0
         AppTotProgAvere = 0
@@ -250,7 +250,7 @@ Friend Class ProRataForm
                             SpVal = Val(AmountFormatter.DecodeAmountText(Mid(appCntr, 8, 9)))
                             SpeseIv = Val(AmountFormatter.DecodeAmountText(Mid(appCntr, 20, 9)))
                             '---------------------
-                            If appAliqIvCo = "IdiVAorata" Then bViolaProrata = True
+                            If Trim(_vatCodeId) <> "" And appAliqIvCo = Trim(_vatCodeId) Then bViolaProrata = True
                             '--------------------------------------------------------
                             If SpeseIv <> 0 And Val(appAliqIvCo) <> 0 Then
                                 '------------------------------------------------------------------------------
