@@ -816,6 +816,7 @@ Namespace ProcessRunner
                             If Not bTrovatoGruppo And bConti34 Then
                                 For contp2 = 1 To nRighe
                                     Dim sCodiceConto As String = Mid(FUNC(contp2), 1, 7)
+                                    If sCodiceConto.Trim = "" Then Continue For
                                     wGruppoConto = Mid(sCodiceConto, 1, 3)
                                     nIndice = lstContiNoIncPG.FindIndex(Function(cc) cc.sCodice = sCodiceConto)
                                     If nIndice >= 0 Then
@@ -1007,11 +1008,11 @@ Namespace ProcessRunner
                                                     End If
                                                 Else
                                                     If dImpDare > dImpAvere Then
-                                                        objSaldo.Amount9 = dImpDare - dImpAvere
-                                                        objSaldo.Amount8 = 0
-                                                    Else
-                                                        objSaldo.Amount8 = dImpAvere - dImpDare
+                                                        objSaldo.Amount8 = dImpDare - dImpAvere
                                                         objSaldo.Amount9 = 0
+                                                    Else
+                                                        objSaldo.Amount8 = 0
+                                                        objSaldo.Amount9 = dImpAvere - dImpDare
                                                     End If
                                                 End If
                                                 dictSaldi.Add(wContoMov, objSaldo)
