@@ -48,9 +48,9 @@ Partial Friend Class ProductLookupForm
             .ColAlignment(1) = DataGridViewContentAlignment.MiddleLeft
             .ColDataType(0) = GetType(Boolean)
             .HeaderTextValue(0, "Sel")
-            .HeaderTextValue(1, "Articolo")
-            .HeaderTextValue(2, "Desk")
-            .HeaderTextValue(3, "Qta")
+            .HeaderTextValue(1, "Matricola")
+            .HeaderTextValue(2, "Qta")
+            .HeaderTextValue(3, "UM")
             .HeaderTextValue(4, "Esaurimento")
             .HeaderTextValue(5, "Qta Residua")
             .ColDataType(4) = GetType(DateTime)
@@ -92,12 +92,11 @@ Partial Friend Class ProductLookupForm
             bsel = True
         End If
         With FlexConti
-            For nCont = 1 To .RowCount - 1
+            For nCont = 0 To .RowCount - 1
                 nQtaeval = Val(.TextMatrix(nCont, 2))
                 nQta = Val(.TextMatrix(nCont, 5))
-                ' Unlike the load, this ignores the X mark, so unchecking also hides marked rows
-                ' that meet the condition.
-                If nQtaeval <= nQta Then
+                ' As in the load, marked rows are never hidden.
+                If nQtaeval <= nQta AndAlso (Not bsel OrElse .TextMatrix(nCont, 0) <> "X") Then
                     .RowHidden(nCont) = bsel
 
                 End If
