@@ -236,6 +236,8 @@ Partial Friend Class VatRegisterForm
 				' A fresh grid each pass keeps the previous section's rows out of the one loaded
 				' below.
 				flexGridTmp = New UC_DataGridView
+				flexINCPG.Clear()
+				flexINCPG.RowCount = 0
 
 				If passCount = 2 Then
 					If passIndex = 1 Then
@@ -359,6 +361,7 @@ Partial Friend Class VatRegisterForm
 						End With
 					End If
 					cmdXLS_Click(cmdXLS, New System.EventArgs())
+					collectionsReport.Dispose()
 					Exit For
 				End If
 
@@ -640,6 +643,7 @@ Partial Friend Class VatRegisterForm
 				otherSecondaryNet = otherSecondaryNet - otherSecondaryTax
 				otherSecondaryNet = otherSecondaryNet + otherSecondaryFlaggedTax
 
+				collectionsReport.Dispose()
 				collectionsReport = New ReportForm
 				collectionsReport.Visible = False
 				collectionsReport.ClientCode = ""
@@ -675,6 +679,7 @@ Partial Friend Class VatRegisterForm
 						collectionsBalance = Math.Round(collectionsTotal - (collectionsPaid + collectionsOther), 2)
 					End If
 				End With
+				collectionsReport.Dispose()
 
 				contiReport = New ContiReportForm
 				contiReport.Visible = False
@@ -703,6 +708,7 @@ Partial Friend Class VatRegisterForm
 					End If
 				End With
 
+				contiReport.Dispose()
 				collectionsNet = collectionsBalance - contiDeducted
 				contiNet = contiAmount - contiDeducted
 
@@ -763,7 +769,7 @@ Partial Friend Class VatRegisterForm
 						pageNumber = sheetPage
 					Else
 						Dim finalPage As Integer
-						If passIndex = passCount And TIPO_GRUPPO = StringTable.GetString2(291232) Then
+						If passIndex = passCount And passCount = 2 Then
 							firstPageText = (pageNumber + pagesBefore).ToString(StringTable.GetString2(894))
 							lastPageText = (Val(firstPageText) + (extraPages - pagesBefore)).ToString(StringTable.GetString2(894))
 							pageCountText = (extraPages - pagesBefore + 1).ToString(StringTable.GetString2(894))
@@ -1372,11 +1378,12 @@ Partial Friend Class VatRegisterForm
 				If nomeFile <> "" Then
 
 
-					Call ExcelExport.ExportGridToFile((oSaveFileDialog.FileName), myFlexGrid, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, 0, "", False, -1, 0)
+					Dim exported As Boolean = False
+					exported = ExcelExport.ExportGridToFile((oSaveFileDialog.FileName), myFlexGrid, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, 0, "", False, -1, 0)
 
 
 					' The prompt defaults to No, so pressing Enter leaves the file closed.
-					If QuickMastro.MsgBoxOverrides.MsgBox("Do you want open file?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
+					If exported AndAlso QuickMastro.MsgBoxOverrides.MsgBox("Do you want open file?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
 						Call AppHelpers.OpenFileExternally((oSaveFileDialog.FileName), "")
 					End If
 				End If
