@@ -24,6 +24,7 @@ Module DialogPrompts
 
         frmDATA.Text = Resources2.StringTable.GetString2(1315662)
         frmDATA.ShowDialog()
+        frmDATA.Dispose()
         ' The form hands back its input through ThemeName, so this is read after ShowDialog
         ' returns. Empty means cancelled.
         If (SessionState.AppState.ThemeName = "") Then
@@ -65,6 +66,7 @@ Module DialogPrompts
         If analytic = True Then
             SessionState.AppState.IsDebugMode = frmDATA.chkAnalitico.Checked
         End If
+        frmDATA.Dispose()
         If SessionState.AppState.ThemeName = "" Then
             result = 3
         Else
