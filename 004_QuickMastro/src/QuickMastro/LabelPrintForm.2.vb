@@ -27,7 +27,7 @@ Partial Public Class LabelPrintForm
                 If TypeOf ctrl Is TextBox Then
                     Dim myT As mrTextbox.mrTextbox = CType(ctrl, mrTextbox.mrTextbox)
                     Dim strtext As String = myT.Text
-                    Using fnt As Font = New Font(StringaServer, 12, FontStyle.Bold)
+                    Using fnt As Font = New Font(myT.Font.FontFamily, 12, FontStyle.Bold)
                         Using brush As SolidBrush = New SolidBrush(Color.Black)
                             ' Goes through screen coordinates into the picture box's own, so the
                             ' text lands where the field sits over the picture.
@@ -40,7 +40,7 @@ Partial Public Class LabelPrintForm
                 If TypeOf ctrl Is ComboBox Then
                     Dim myT As ComboBox = CType(ctrl, ComboBox)
                     Dim strtext As String = myT.Text
-                    Using fnt As Font = New Font(StringaServer, 12, FontStyle.Bold)
+                    Using fnt As Font = New Font(myT.Font.FontFamily, 12, FontStyle.Bold)
                         Using brush As SolidBrush = New SolidBrush(Color.Black)
                             Dim loc As Point = PictureBox1.PointToClient(myT.Parent.PointToScreen(myT.Location))
                             ' Combo text is drawn 6 px right and 4 px down from the control's
@@ -57,6 +57,7 @@ Partial Public Class LabelPrintForm
         End Using
 
         bmp.Save(StringaServer)
+        bmp.Dispose()
 
         Global.AmountTools.AppHelpers.OpenFileExternally(StringaServer, "link:strGIsBan|lnkGib_Stampa_PVS_903")
     End Sub
