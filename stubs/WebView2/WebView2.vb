@@ -63,9 +63,13 @@ Namespace Microsoft.Web.WebView2.WinForms
             End Set
         End Property
 
+        ' Raised when a page has loaded; this view loads at once, so it is raised before NavigateToString returns.
+        Public Event NavigationCompleted As EventHandler(Of Core.CoreWebView2NavigationCompletedEventArgs)
+
         Public Sub NavigateToString(htmlContent As String)
             _source = New Uri("about:blank")
             _view.Text = HtmlToText(htmlContent)
+            RaiseEvent NavigationCompleted(Me, New Core.CoreWebView2NavigationCompletedEventArgs())
         End Sub
 
         Public Function ExecuteScriptAsync(script As String) As Task(Of String)
@@ -84,5 +88,11 @@ Namespace Microsoft.Web.WebView2.WinForms
 
         Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
+    End Class
+End Namespace
+
+Namespace Microsoft.Web.WebView2.Core
+    Public Class CoreWebView2NavigationCompletedEventArgs
+        Inherits EventArgs
     End Class
 End Namespace

@@ -24,6 +24,7 @@ Partial Public Class frm_FTE_ServiziTelematici
                     For Each CurrentEntry As cls_ZIP.strctFilesReturn In ZipEntries
                         PreviewHtml &= CurrentEntry.sFileName & vbCrLf
                     Next
+                    WebView1.NavigateToString(System.Net.WebUtility.HtmlEncode(PreviewHtml))
                 Else
                     Dim Content As String = System.IO.File.ReadAllText(FilePath)
                 Dim Lines As String() = Nothing
@@ -51,7 +52,12 @@ Partial Public Class frm_FTE_ServiziTelematici
                     Dim JoinedLines As String = String.Join(Environment.NewLine, Lines)
                         JoinedLines = JoinedLines.Replace("activeXML.transformNode(activeXSL);", xmlTN)
                         Content = Content.Replace("http://www.sdi.fatturapa.it/schema/notifiche/NotificaDecorrenzaTermini_v1.0.xsl", xmlChristaian)
+                    Dim Navigated As New System.Threading.Tasks.TaskCompletionSource(Of Boolean)
+                    Dim NavigatedHandler As EventHandler(Of Microsoft.Web.WebView2.Core.CoreWebView2NavigationCompletedEventArgs) = Sub(s, e) Navigated.TrySetResult(True)
+                    AddHandler WebView1.NavigationCompleted, NavigatedHandler
                     WebView1.NavigateToString(Content & JoinedLines)
+                    Await Navigated.Task
+                    RemoveHandler WebView1.NavigationCompleted, NavigatedHandler
                     Dim ScriptResult As String = Await WebView1.ExecuteScriptAsync("$(""body > *:first-child"").text();")
                     ScriptResult = ScriptResult.Trim(vbCr.ToCharArray)
                     Dim FirstIndex As Integer = ScriptResult.ToUpper.IndexOf("<!DOCTYPE")
