@@ -23,7 +23,7 @@ Public Class PartH_QuickMastroTests
     End Function
 
     ' Agenda (home page, add button): the event is stored in the agenda table, the date as yyyyMMdd
-    ' and the first number 000000002 (one past the empty table's start), state A for an active event.
+    ' and the first number 000000001, state A for an active event.
     <Fact>
     Public Sub AgendaEventIsStoredWithItsDateTimeAndState()
         Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "agenda" & Guid.NewGuid().ToString("N") & ".mdf")
@@ -40,7 +40,7 @@ Public Class PartH_QuickMastroTests
         Assert.Equal("20240709", Apollo.ApolloAPI.sx_GetString("DATA").Trim())
         Assert.Equal("14:30", Apollo.ApolloAPI.sx_GetString("ORA").Trim())
         Assert.Equal("Riunione", Apollo.ApolloAPI.sx_GetString("OGGETTO").Trim())
-        Assert.Equal("000000002", Apollo.ApolloAPI.sx_GetString("PROG").Trim())
+        Assert.Equal("000000001", Apollo.ApolloAPI.sx_GetString("PROG").Trim())
         Assert.Equal("A", Apollo.ApolloAPI.sx_GetString("STATO").Trim())
         Apollo.ApolloAPI.sx_Close()
     End Sub

@@ -124,7 +124,7 @@ Public Class frmAddAgenda
                 sx_GoBottom()
                 Dim ZProg As String
                 If sx_Eof() <> 0 Then
-                    ZProg = "000000001"
+                    ZProg = "000000000"
                 Else
                     ZProg = sx_GetString("PROG").Trim()
                 End If
@@ -233,6 +233,7 @@ Public Class frmAddAgenda
             pubNewFileAllegato = load_Renamed.FileName.Trim()
             btnDelAllegato.Visible = True
         End If
+        load_Renamed.Dispose()
     End Sub
 End Class
 End Namespace
