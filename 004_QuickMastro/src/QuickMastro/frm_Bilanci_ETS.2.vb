@@ -88,6 +88,7 @@ Partial Public Class frm_Bilanci_ETS
 
         xFrm.ShowDialog(Me)
         xFrm.Close()
+        xFrm.Dispose()
 
         ' Trailing blanks are trimmed before the description is shown in the text box.
         SessionState.AppState.CurrentDescription = SessionState.AppState.CurrentDescription.TrimEnd()
@@ -217,9 +218,12 @@ Partial Public Class frm_Bilanci_ETS
                 Else
                 End If
 
-                Me.Visible = True
-                Me.Refresh()
+                If Not Me.IsDisposed Then
+                    Me.Visible = True
+                    Me.Refresh()
+                End If
             End With
+            xFrm.Dispose()
 
 
         End If
