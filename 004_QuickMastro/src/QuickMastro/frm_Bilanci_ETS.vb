@@ -121,7 +121,7 @@ Partial Public Class frm_Bilanci_ETS
             SFD.Filter = Wildcard
 
             ' From here on, a failing call is skipped and the next line runs. An export that fails
-            ' still leads to the open-file prompt.
+            ' shows its error and exits without the open-file prompt.
             On Error Resume Next
 
             result = SFD.ShowDialog() ' fa apparire la common dialog
@@ -138,27 +138,37 @@ Partial Public Class frm_Bilanci_ETS
 
                 If UCase(Trim(SFD.FileName)) = "" Then GoTo path_di_uscita
 
+                Err.Clear()
+                Dim esportato As Boolean = False
+
                 If index = 0 Then
-                    ExcelExport.ExportGridToFile(SFD.FileName, FlexSP, False, Titolo1, Titolo2, Titolo11, Titolo3, Titolo4, Nothing, False, 0, "", False, -1, 0)
+                    esportato = ExcelExport.ExportGridToFile(SFD.FileName, FlexSP, False, Titolo1, Titolo2, Titolo11, Titolo3, Titolo4, Nothing, False, 0, "", False, -1, 0)
                 End If
 
                 If index = 1 Then
 
-                    ExcelExport.ExportGridToFile(SFD.FileName, flexRendiconto, False, Titolo1, Titolo2, Titolo11, Titolo3, Titolo4, Nothing, False, 0, "", False, -1, 0)
+                    esportato = ExcelExport.ExportGridToFile(SFD.FileName, flexRendiconto, False, Titolo1, Titolo2, Titolo11, Titolo3, Titolo4, Nothing, False, 0, "", False, -1, 0)
 
                 End If
 
                 If index = 2 Then
 
-                    ExcelExport.ExportGridToFile(SFD.FileName, flexFigurativi, False, Titolo1, Titolo2, Titolo11, Titolo3, Titolo4, Nothing, False, 0, "", False, -1, 0)
+                    esportato = ExcelExport.ExportGridToFile(SFD.FileName, flexFigurativi, False, Titolo1, Titolo2, Titolo11, Titolo3, Titolo4, Nothing, False, 0, "", False, -1, 0)
 
                 End If
 
                 If index = 3 Then
 
-                    ExcelExport.ExportGridToFile(SFD.FileName, flexRendiCassa, False, Titolo1, Titolo2, Titolo11, Titolo3, Titolo4, Nothing, False, 0, "", False, -1, 0)
+                    esportato = ExcelExport.ExportGridToFile(SFD.FileName, flexRendiCassa, False, Titolo1, Titolo2, Titolo11, Titolo3, Titolo4, Nothing, False, 0, "", False, -1, 0)
 
                 End If
+
+                If Err.Number <> 0 Then
+                    MsgBox(Err.Description, MsgBoxStyle.Critical, passwordsblocco)
+                    GoTo path_di_uscita
+                End If
+                ' ExportGridToFile shows its own message when it returns False.
+                If Not esportato Then GoTo path_di_uscita
 
                 ' Uses DefaultButton2, so pressing Enter answers No and the file stays closed.
                 If MsgBox("Si desidera visualizzare il file di stampa ?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, passwordsblocco) = MsgBoxResult.Yes Then
