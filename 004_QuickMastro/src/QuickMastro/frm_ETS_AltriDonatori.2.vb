@@ -75,6 +75,7 @@ Partial Public Class frm_ETS_AltriDonatori
                         ' If the list closes without a selection, the code comes back empty and
                         ' the save is blocked. Otherwise the chosen code becomes pubCodAna.
                         pubCodAna = FRMLISTA.pubRET_CODANA.Trim
+                        FRMLISTA.Dispose()
                         If pubCodAna = "" Then
                             Return False
                         End If
