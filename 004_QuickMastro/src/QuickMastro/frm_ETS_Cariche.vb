@@ -56,7 +56,7 @@ Partial Public Class frm_ETS_Cariche
                     ' Replace removes every copy of the bad character at once, so the scan
                     ' restarts from the front.
                     pCodFis = pCodFis.Replace(pCodFis.Substring(bLoop, 1), "")
-                    bLoop = 0
+                    bLoop = -1
 
             End Select
             bLoop += 1
@@ -138,6 +138,7 @@ Partial Public Class frm_ETS_Cariche
                     frm.Text = Resources2.StringTable.GetString2(801508)
                     frm.ShowDialog()
                     pubCodAna = frm.pubRET_CODANA.Trim  '13.0.2425
+                    frm.Dispose()
                     ' Closing the list without picking an entry stops the save.
                     If pubCodAna = "" Then Return False
                 End If
