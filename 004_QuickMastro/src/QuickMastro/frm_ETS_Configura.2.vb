@@ -449,8 +449,9 @@ Partial Public Class frm_ETS_Configura
             fb = AppState.PendingResult + "1"
             fd = AppState.PathSeparatorPrefix & AppState.DefaultPageLabel & ".JPG"
 
-            Dim bm As New Bitmap(fb)
-            bm.Save(fd)
+            Using bm As New Bitmap(fb)
+                bm.Save(fd)
+            End Using
 
         Catch ex As Exception
             ' Any failure to read or write the image is only reported to the user and is not
