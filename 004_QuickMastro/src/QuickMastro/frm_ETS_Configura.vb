@@ -740,7 +740,7 @@ Partial Class frm_ETS_Configura
                         ' Searches for the separator followed by the tax code. In the list, the
                         ' text after a separator is a payment-method description.
                         Dim Pos As Integer = InStr(qModAbbonamento, Resources2.StringTable.GetString2(31402) & taxid)
-                        If Pos >= 0 Then
+                        If Pos > 0 Then
                             Dim PosEnd As Integer = InStr(Pos + 1, qModAbbonamento, Resources2.StringTable.GetString2(31402))
                             ' InStr returns 0 when no later separator exists, which is below Pos.
                             ' In that case the entry runs to the end of the list.
