@@ -397,7 +397,7 @@ Partial Public Class frm_ETS_ImportazioneAna
                                         sx_Replace(f_ETSANA_CODE_TESS_INT, 1024, ToDefaultBytes(stINTERNAZ))
                                         sx_Replace(f_ETSANA_CODE_TESS_NAZ, 1024, ToDefaultBytes(stNAZIONALE))
                                         sx_Replace(f_ETSANA_CAMPO1, 1024, ToDefaultBytes(stCAMPO1))
-                                        sx_Replace(f_ETSANA_CAMPO1, 1024, ToDefaultBytes(stCAMPO2))
+                                        sx_Replace(f_ETSANA_CAMPO2, 1024, ToDefaultBytes(stCAMPO2))
                                         sx_Replace(f_ETSANA_FIGLI, 1024, ToDefaultBytes(stFIGLI))
                                     End If
 
@@ -452,7 +452,7 @@ Partial Public Class frm_ETS_ImportazioneAna
                                     If esisteTESSERINO = True Then
 
                                         If stDTVALIDFINE.Trim = "" Then
-                                            If IsDate(stDTVALIDINIZIO) Then
+                                            If Not IsDate(stDTVALIDINIZIO) Then
                                                 stDTVALIDINIZIO = SessionState.AppState.CurrencyCode
                                             End If
                                             ' CDate parses with the current culture, so the
@@ -489,7 +489,7 @@ Partial Public Class frm_ETS_ImportazioneAna
                                         sx_Replace(f_ETSCOD_DTSCADENZA, 1024, ToDefaultBytes(stDTVALIDFINE))
                                         sx_Replace(f_ETSCOD_NUM_TESSERA, 1024, ToDefaultBytes(stNUM_TESSERA.Trim))
                                         sx_Replace(f_ETSCOD_CODICE_ABB, 1024, ToDefaultBytes(stCODTESSERA))
-                                        sx_Replace(f_ETSCOD_DTSCADENZAQUOTA, 1024, ToDefaultBytes(stDTVALIDSCADENZAQUOTA))
+                                        sx_Replace(f_ETSCOD_DTSCADENZAQUOTA, 1024, ToDefaultBytes(stQuotaTessera))
 
                                         'APRO
                                         sx_Select(Data.BatchRunner.Setting126)
@@ -508,7 +508,7 @@ Partial Public Class frm_ETS_ImportazioneAna
                                             sx_Replace(f_ETSANA_SESSO, 1024, ToDefaultBytes(stSESSO))
 
                                             sx_Replace(f_ETSANA_CAMPO1, 1024, ToDefaultBytes(stCAMPO1))
-                                            sx_Replace(f_ETSANA_CAMPO1, 1024, ToDefaultBytes(stCAMPO2))
+                                            sx_Replace(f_ETSANA_CAMPO2, 1024, ToDefaultBytes(stCAMPO2))
                                             sx_Replace(f_ETSANA_FIGLI, 1024, ToDefaultBytes(stFIGLI))
                                             '--------
 

@@ -20,6 +20,7 @@ Partial Public Class frm_ETS_ImportazioneAna
     Private ReadOnly f_ETSANA_CODE_TESS_INT As String = Resources2.StringTable.GetString2(807644)
     Private ReadOnly f_ETSANA_CODE_TESS_NAZ As String = Resources2.StringTable.GetString2(807658)
     Private ReadOnly f_ETSANA_CAMPO1 As String = Resources2.StringTable.GetString2(826808)
+    Private Const f_ETSANA_CAMPO2 As String = "ANMEMO15"
     Private ReadOnly f_ETSANA_FIGLI As String = Resources2.StringTable.GetString2(826824)
     ' Card table
     Private ReadOnly f_ETSCOD_CODCE As String = Resources2.StringTable.GetString2(800712)
