@@ -322,7 +322,7 @@ Partial Public Class frm_ETS_ImportazioneAna
 							' example, 15/03/2024 gives 14/03/2025. CDate parses using the current
 							' culture, so the dd/MM text assumes a day-first culture.
 							If DataFineSocio.Trim() = "" Then
-								If IsDate(DataInizioSocio) Then DataInizioSocio = SessionState.AppState.CurrencyCode
+								If Not IsDate(DataInizioSocio) Then DataInizioSocio = SessionState.AppState.CurrencyCode
 								Dim dt As Date = CDate(DataInizioSocio)
 								dt = dt.AddYears(1)
 								dt = dt.AddDays(-1)
