@@ -243,7 +243,7 @@ Partial Public Class frm_ETS_ImportazioneAna
                                 sx_Replace("TESS_INT", 1024, ToDefaultBytes(ETS_TesseraInternaz))
                                 sx_Replace("TESS_CSI", 1024, ToDefaultBytes(ETS_TesseraNazionale))
                                 sx_Replace("CAMPO1", 1024, ToDefaultBytes(ETS_Campo1))
-                                sx_Replace("CAMPO1", 1024, ToDefaultBytes(ETS_Campo2))
+                                sx_Replace("CAMPO2", 1024, ToDefaultBytes(ETS_Campo2))
                                 sx_Replace("FIGLI", 1024, ToDefaultBytes(ETS_Figli))
                             End If
 
@@ -308,7 +308,7 @@ Partial Public Class frm_ETS_ImportazioneAna
                                 sx_Replace("STATO", 1024, ToDefaultBytes(ETS_Stato))
                                 sx_Replace("DT_INI", 1024, ToDefaultBytes(ETS_DTINIZIO))
                                 sx_Replace("DT_FINE", 1024, ToDefaultBytes(ETS_DTFINE))
-                                sx_Replace("COD_AREA", 1024, ToDefaultBytes(ETS_Contratto))
+                                If ETS_Contratto.Trim <> "" Then sx_Replace("COD_AREA", 1024, ToDefaultBytes(ETS_Contratto))
 
                                 sx_Select(BatchRunner.Setting126)
                                 sx_SetOrder(sx_TagArea("ABC"))
