@@ -241,7 +241,7 @@ Partial Public Class frm_ETS_ImportazioneAna
                                         API.sx_Replace("@tesscr", 1024, ByteConverter.ToDefaultBytes(rlTESINTERN))
                                         API.sx_Replace("@tescnr", 1024, ByteConverter.ToDefaultBytes(rlTESNAZION))
                                         API.sx_Replace("@camp1", 1024, ByteConverter.ToDefaultBytes(rlCAMP1))
-                                        API.sx_Replace("@camp1", 1024, ByteConverter.ToDefaultBytes(rlCAMP2))
+                                        API.sx_Replace("@camp2", 1024, ByteConverter.ToDefaultBytes(rlCAMP2))
                                         API.sx_Replace("@figli", 1024, ByteConverter.ToDefaultBytes(rlFIGLI))
                                     End If
 
@@ -280,7 +280,7 @@ Partial Public Class frm_ETS_ImportazioneAna
                                     '-------------------------------------------------------------
                                     If FATTO = True Then
                                         If rlDTFINE.Trim = "" Then
-                                            If IsDate(rlDTINIZIO) Then
+                                            If Not IsDate(rlDTINIZIO) Then
                                                 rlDTINIZIO = AppState.CurrencyCode
                                             End If
                                             Dim curDATE As Date = CDate(rlDTINIZIO)
@@ -329,7 +329,7 @@ Partial Public Class frm_ETS_ImportazioneAna
                                             API.sx_Replace("@pob", 1024, ByteConverter.ToDefaultBytes(rlPOB))
                                             API.sx_Replace("@SEX", 1024, ByteConverter.ToDefaultBytes(rlSESSO))
                                             API.sx_Replace("@camp1", 1024, ByteConverter.ToDefaultBytes(rlCAMP1))
-                                            API.sx_Replace("@camp1", 1024, ByteConverter.ToDefaultBytes(rlCAMP2))
+                                            API.sx_Replace("@camp2", 1024, ByteConverter.ToDefaultBytes(rlCAMP2))
                                             API.sx_Replace("@figli", 1024, ByteConverter.ToDefaultBytes(rlFIGLI))
                                         End If
 
