@@ -27,7 +27,7 @@ Partial Public Class frm_ETS_Istruttori
             If vErrore <> "" Then
                 ' An invalid tax code only warns. OK carries on with the save and Cancel blocks
                 ' it.
-                If MsgBox(vErrore & Chr(13) & Txt_ddefe0f4f7d64d90afd6cd22bfe12fcb, MsgBoxStyle.Critical Or MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, C_TITOLO_MSGBOX) = MsgBoxResult.Cancel Then
+                If MsgBox(vErrore & Chr(13) & Txt_ddefe0f4f7d64d90afd6cd22bfe12fcb, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, C_TITOLO_MSGBOX) = MsgBoxResult.Cancel Then
                     Return False
                 End If
             End If
