@@ -63,7 +63,7 @@ Partial Public Class frm_ETS_Istruttori
 		End If
 
 		If DTP_EventoData_END.Value = DTP_EventoData_INI.Value Then
-			If DTP_EventoData_INI.Value < DTP_EventoOra_END.Value Then
+			If data_temp_final < data_temp Then
 				MsgBox("La data di Chiusura non può essere precedente a quella di Apertura", vbInformation, "ATTENZIONE")
 				Exit Sub
 			End If
@@ -292,10 +292,10 @@ Partial Public Class frm_ETS_Istruttori
 					If Mid(GGEv, 1, 1) = "T" Then Mid(GGEv, 1, 1) = "L"
 					If Mid(GGEv, 2, 1) = "T" Then Mid(GGEv, 2, 1) = "M"
 					If Mid(GGEv, 3, 1) = "T" Then Mid(GGEv, 3, 1) = "M"
-					If Mid(GGEv, 4, 1) = "T" Then Mid(GGEv, 4, 1) = "Me"
-					If Mid(GGEv, 5, 1) = "T" Then Mid(GGEv, 5, 1) = "G"
-					If Mid(GGEv, 6, 1) = "T" Then Mid(GGEv, 6, 1) = "T"
-					If Mid(GGEv, 7, 1) = "T" Then Mid(GGEv, 7, 1) = "S"
+					If Mid(GGEv, 4, 1) = "T" Then Mid(GGEv, 4, 1) = "G"
+					If Mid(GGEv, 5, 1) = "T" Then Mid(GGEv, 5, 1) = "V"
+					If Mid(GGEv, 6, 1) = "T" Then Mid(GGEv, 6, 1) = "S"
+					If Mid(GGEv, 7, 1) = "T" Then Mid(GGEv, 7, 1) = "D"
 					' Days left as "F" are shown as "_". For example, "TFTFFFF" becomes "L_M____".
 					GGEv = GGEv.Replace("F", "_")
 
