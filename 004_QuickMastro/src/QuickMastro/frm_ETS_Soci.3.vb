@@ -71,6 +71,7 @@ Partial Public Class frm_ETS_Soci
                     AF.ShowDialog()
                     'CODANA OTTENUTO
                     pubCodAna = AF.pubRET_CODANA.Trim
+                    AF.Dispose()
                     ' Closing the list without picking a record leaves the code empty and blocks
                     ' the save.
                     If pubCodAna = "" Then Return False
