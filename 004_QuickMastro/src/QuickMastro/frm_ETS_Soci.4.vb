@@ -105,9 +105,9 @@ Partial Public Class frm_ETS_Soci
             Dim wk_err_tmp1 As String = ""
             Dim wk_err_tmp2 As String = ""
 
-            ' Val stops at the first non-numeric character, so "€ 25,50" gives 25 and Str gives "
-            ' 25". Text with no number gives 0.
-            wk_importo_quota_str = Str(Val(txtQuota.Text.Replace("€", "")))
+            ' A comma is read as the decimal separator, so "€ 25,50" gives 25.5 and Str gives "
+            ' 25.5". Text with no number gives 0.
+            wk_importo_quota_str = Str(Val(txtQuota.Text.Replace("€", "").Replace(",", ".")))
 
             ' Each batch step gates the next. A failure skips all writes, but the tables are still
             ' closed and the attachment cleanup below still runs.
