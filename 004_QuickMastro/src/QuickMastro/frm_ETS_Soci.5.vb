@@ -287,7 +287,7 @@ Partial Public Class frm_ETS_Soci
             MsgBox("Intervallo IDAnagrafica non trovato/valido!", MsgBoxStyle.Critical, KEY_AZIENDA)
             Exit Sub
         End If
-        If Val(AppState.PATH_ALARM) < 7 Then
+        If Len(AppState.PATH_ALARM) < 7 Then
             MsgBox("Configurazione directory inesistente. Verificare la gestione allarmi nella configurazione ditta.", MsgBoxStyle.Critical, KEY_AZIENDA)
             Exit Sub
         End If
@@ -429,12 +429,12 @@ Partial Public Class frm_ETS_Soci
 
 
         If PreviousTabName <> "" Then
-            If PreviousTabName = TabPageMenuAnagrafica.Name And TabPageMenuAnagrafica.Name <> TabControlMenu.SelectedTab.Name Then
+            If PreviousTabName = TabPageMenuAnagrafica.Name And TabPageMenuAnagrafica.Name = e.TabPage.Name Then
                 If txtCognome.Text.Trim <> "" Or txtNome.Text.Trim <> "" Then
                     ' Answering No returns to the Anagrafica tab. Yes lets the switch go ahead
                     ' without saving here.
                     If MsgBox("Anagrafica non salvata, salvare prima le modifiche al Modulo ETS?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.Critical, KEY_AZIENDA) = MsgBoxResult.No Then
-                        TabControlMenu.SelectedTab = TabPageMenuAnagrafica
+                        e.Cancel = True
                     End If
                 End If
             End If
