@@ -78,6 +78,7 @@ Partial Public Class frm_ETS_Soci
             txtCodFatturante.Text = ""
             txtDeskFatturante.Text = ""
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub gridFigli_CellClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridFigli.CellClick
@@ -117,9 +118,9 @@ Partial Public Class frm_ETS_Soci
                 frm.ShowDialog()
 
                 Dim m_ResCodAna As String = frm.pubRET_CODANA
-                If pubCodAna <> "" Then
+                If m_ResCodAna <> "" Then
                     ' The member cannot be picked as one of their own parents.
-                    If frm.pubRET_CODANA.Trim = pubCodAna.Trim Then Exit Sub
+                    If pubCodAna <> "" AndAlso m_ResCodAna.Trim = pubCodAna.Trim Then Exit Sub
                     gridGenitori.TextMatrix(e.RowIndex, 0) = frm.pubRET_CODANA
                     gridGenitori.TextMatrix(e.RowIndex, 1) = frm.pubRET_COGNOME.TrimEnd
                     gridGenitori.TextMatrix(e.RowIndex, 2) = frm.pubRET_NOME.TrimEnd
