@@ -104,7 +104,7 @@ Partial Public Class frm_ETS_Sponsor
                         Dim sCurNumDoc As String = sLastNumDoc
                         ' Every due date gets the same installment amount, rounded to two
                         ' decimals.
-                        Dim sNewImporto As String = Str(Math.Round(Val(Me.txtSingolaRataNewAbb.Text), 2))
+                        Dim sNewImporto As String = Str(Math.Round(Val(Me.txtSingolaRataNewAbb.Text.Replace(Resources2.StringTable.GetString2(17202), "")), 2))
 
                         For Each sScadenza As String In listScadenze
                             Apollo.ApolloAPI.sx_AppendBlank()
@@ -182,7 +182,7 @@ Partial Public Class frm_ETS_Sponsor
                     '
                     If txtTotaleNewAbb.Text IsNot Nothing Then
                         If txtTotaleNewAbb.Text.Trim() <> "" Or sPass <> "" Then
-                            Dim sID_PAY As String = (cmbModPagamento.Text.TrimEnd + Space(10)).Substring(0, 3)
+                            Dim sID_PAY As String = (cmbModPagamento.Text.TrimEnd + Space(10)).Substring(0, 3).Trim()
                             If sID_PAY.Trim = "" Then
                                 Return
                             End If
@@ -279,6 +279,7 @@ Partial Public Class frm_ETS_Sponsor
 
                         Dim numMPCMB As Integer = cmbModPagamento.Items.Count
                         If sID_PAY > 0 Then
+                            sID_PAY = -1
                             For n As Integer = 0 To numMPCMB - 1
                                 If cmbModPagamento.Items.Item(n).ToString.StartsWith(_subscriptions.Item(i).sIndice.Trim()) Then
                                     '
@@ -291,7 +292,7 @@ Partial Public Class frm_ETS_Sponsor
                             '
                             '   A questo punto solleva i valori nella combo-box
                             '
-                            cmbModPagamento.SelectedIndex = sID_PAY
+                            If sID_PAY > -1 Then cmbModPagamento.SelectedIndex = sID_PAY
                         End If
                         ' ******************************************************************************************************
                         ' Imposta le date di inizio e fine abbonamento
@@ -398,6 +399,7 @@ Partial Public Class frm_ETS_Sponsor
                 Call LoadAbbonamenti()
 
             End If
+            askForm.Dispose()
 
         End If
 
