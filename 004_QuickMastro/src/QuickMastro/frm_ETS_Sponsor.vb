@@ -276,7 +276,14 @@ Partial Public Class frm_ETS_Sponsor
                 txtSOB.Text = frmListaAnag.pubRET_SOB
                 txtPOB.Text = frmListaAnag.pubRET_POB
                 txtDOB.Text = frmListaAnag.pubRET_DOB
-                If frmListaAnag.pubRET_DOB = "F" Then
+                Dim tSesso As String = ""
+                If BatchRunner.RunSecondaryTagSync("", True) = True Then
+                    If ApolloAPI.sx_Seek(RegistryCode) <> 0 Then
+                        tSesso = ApolloAPI.sx_GetString(CampoSesso).TrimEnd(Nothing)
+                    End If
+                    ApolloAPI.sx_Close()
+                End If
+                If tSesso = "F" Then
                     RBFemmina.Checked = True
                 Else
                     rbMaschio.Checked = True
