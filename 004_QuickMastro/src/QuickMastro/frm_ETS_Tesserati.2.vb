@@ -98,6 +98,7 @@ Partial Public Class frm_ETS_Tesserati
                         FrmCerca_Nominativo.Text = "Verificare omonimia prima del salvataggio"
                         FrmCerca_Nominativo.ShowDialog()
                         pubCodAna = FrmCerca_Nominativo.pubRET_CODANA.Trim
+                        FrmCerca_Nominativo.Dispose()
                         ' Closing the homonym list without choosing a record aborts the save;
                         ' otherwise the chosen code becomes pubCodAna for the new record.
                         If pubCodAna = "" Then Return False
