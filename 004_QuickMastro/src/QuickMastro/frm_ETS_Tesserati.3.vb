@@ -309,7 +309,7 @@ Partial Public Class frm_ETS_Tesserati
             sx_Replace("TESS_DECORDAL", 1024, ByteConverter.ToDefaultBytes(DecoDal))
             sx_Replace("TESS_DECORDAL", 1024, ByteConverter.ToDefaultBytes(DecoAl))
 
-            sx_Replace("TESS_CODTES", 1024, ByteConverter.ToDefaultBytes(txtTessera.Text.Trim))
+            sx_Replace("TESS_CODTES", 1024, ByteConverter.ToDefaultBytes(ANA_CODTESS))
             sx_Replace("TESS_CODABB", 1024, ByteConverter.ToDefaultBytes(TipoAbbonamento))
 
             sx_Replace("TESS_PROFESSIONE", 1024, ByteConverter.ToDefaultBytes(CodProf))
