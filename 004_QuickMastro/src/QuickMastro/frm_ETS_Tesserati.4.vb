@@ -78,7 +78,7 @@ Partial Public Class frm_ETS_Tesserati
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, vbExclamation, pub_prjName)
         End Try
     End Sub
 
@@ -98,7 +98,7 @@ Partial Public Class frm_ETS_Tesserati
         End If
 
         If e.ColumnIndex = _expiryColumnIndex Then
-            Dim frmScade As New frm_ETS_AskScade
+            Using frmScade As New frm_ETS_AskScade
             frmScade.LabelRate.Text = "Quest'Abbonamento scadrà il " & gridAbbonamenti.TextMatrix(e.RowIndex, 9).Trim & " vuoi unificare la scadenza?"
             frmScade.ShowDialog()
             Dim dataScadenza As Date = frmScade.DTP_Scadenza.Value
@@ -110,6 +110,7 @@ Partial Public Class frm_ETS_Tesserati
                 rll_ETS_UnificaScadenze(CodAbb, pubCodAna, ScadenzaComune)
                 LoadAbbonamenti()
             End If
+            End Using
         End If
 
     End Sub
@@ -289,10 +290,10 @@ Partial Public Class frm_ETS_Tesserati
 
 
                     Next
+                    MsgBox("Abbonamenti cancellati", vbInformation, pub_prjName)
                 End If
             End If
             sx_CloseAll()
-            MsgBox("Abbonamenti cancellati", vbInformation, pub_prjName)
         End If
 
     End Sub
