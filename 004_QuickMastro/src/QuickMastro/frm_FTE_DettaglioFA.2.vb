@@ -226,7 +226,7 @@ Partial Public Class frm_FTE_DettaglioFA
 
         ' secondo ciclo
         Me.DGW_FARC_VEN.TextMatrix(0, 0) = FarcSecondAccountCode
-        Me.DGW_FARC_VEN.TextMatrix(0, 1) = FarcDescription
+        Me.DGW_FARC_VEN.TextMatrix(0, 1) = FarcSecondDescription
 
     End Sub
 
@@ -269,12 +269,12 @@ Partial Public Class frm_FTE_DettaglioFA
                             ' fai_ven
                             Me.DGW_FAI_VEN.TextMatrix(ir, 0) = FaiSecondAccountCode
                             Me.DGW_FAI_VEN.TextMatrix(ir, 1) = FaiSecondDescription
-                            Me.DGW_FAI_VEN.TextMatrix(ir, 10) = DOC_TYPE & StringTable.GetString2(501044)
                             ' Columns 0 and 1 are replaced by the VAT account and its description,
                             ' and the last column is not copied.
                             For col As Integer = 2 To .ColumnCount - 2
                                 Me.DGW_FAI_VEN.TextMatrix(ir, col) = .TextMatrix(ir, col)
                             Next
+                            Me.DGW_FAI_VEN.TextMatrix(ir, 10) = DOC_TYPE & StringTable.GetString2(501044)
 
                             Dim imp, ivA As Double
                             ' Val reads a leading number with '.' as the decimal point and returns
