@@ -98,7 +98,7 @@ Partial Public Class frm_FTE_DettaglioFA
             End If
 
             DGW_FARC_VEN.TextMatrix(0, 0) = FarcSecondAccountCode
-            DGW_FARC_VEN.TextMatrix(0, 1) = FarcDescription
+            DGW_FARC_VEN.TextMatrix(0, 1) = FarcSecondDescription
 
         End If
 
