@@ -182,7 +182,7 @@ Partial Public Class frm_FTE_DettaglioFA
 			Dim sCausale As String = ""
 
 			If idxCol = 5 Then
-				Dim newFrm As New App.VatDetails.VatRateForm
+				Using newFrm As New App.VatDetails.VatRateForm
 				With newFrm
 					.Hide()
 					.IsClosing = False
@@ -202,6 +202,7 @@ Partial Public Class frm_FTE_DettaglioFA
 					sEsigibilita = .SelectedDescription
 					sCausale = .SelectedNatureCode
 				End With
+				End Using
 			Else
 				sEsigibilita = DGW_CONTI.TextMatrix(idxRow, 7)
 				sAliquotaIVA = DGW_CONTI.TextMatrix(e.RowIndex, 5)
@@ -263,14 +264,14 @@ Partial Public Class frm_FTE_DettaglioFA
 				' and dIVA stays 0, so the total equals the taxable amount.
 				DGW_CONTI.TextMatrix(idxRow, 7) = sEsigibilita
 				DGW_CONTI.TextMatrix(idxRow, 6) = ""
-				DGW_CONTI.CellBack(idxRow, e.ColumnIndex, idxRow, e.ColumnIndex) = Color.White
+				DGW_CONTI.CellBack(idxRow, 6, idxRow, 6) = Color.White
 			End If
 
 			DGW_CONTI.TextMatrix(idxRow, 8) = Formatting.AmountFormatter.FormatDecimal(iPrezzo + dIVA, 2)
 
 			Dim dNatura As String
 			If chkSbloccaCelle.Checked Then
-				If sNatura <> "NI" And sNatura = "N2" And sNatura <> "N6" And sNatura <> "" Then
+				If sNatura <> "NI" And sNatura <> "N2" And sNatura <> "N6" And sNatura <> "" Then
 					sNatura = "NI"
 					DGW_CONTI.TextMatrix(idxRow, 7) = sNatura
 				End If
