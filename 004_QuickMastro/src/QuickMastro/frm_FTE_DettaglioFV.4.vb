@@ -92,13 +92,13 @@ Partial Public Class frm_FTE_DettaglioFV
                         '        TD05	NOTA DI DEBITO																
                         '        TD06	PARCELLA																
 
-                        DGW_FAI_VEN.TextMatrix(i, 10) = DOC_TYPE & " su"
                         ' With the 12 columns set in INIT_DGW this copies columns 2 to 10. The
                         ' hidden reverse charge flag in column 11 is left out, and columns 0 and 1
                         ' keep the document code and description just written.
                         For K As Integer = 2 To objGrid.ColumnCount - 2
                             DGW_FAI_VEN.TextMatrix(i, K) = objGrid.TextMatrix(i, K)
                         Next K
+                        DGW_FAI_VEN.TextMatrix(i, 10) = DOC_TYPE & " su"
 
                         '--- imponibile
                         ImportoDettaglioCoINo = Val(objGrid.TextMatrix(i, 4))
@@ -459,6 +459,7 @@ Partial Public Class frm_FTE_DettaglioFV
             End If
         End If
         objOBJ.Close()
+        objOBJ.Dispose()
 
         '--- il codice conto deve essere di 7 caratteri
         If AppState.CurrentCode.Length <> 7 Then
