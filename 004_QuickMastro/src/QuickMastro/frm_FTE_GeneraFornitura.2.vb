@@ -103,12 +103,13 @@ Namespace QuickMastro
 
                     sFATTURAP12File.sIDFORNI = dgwLISTA.TextMatrix(idx, 14).Trim
 
-                    ' The separators are stripped before Val, so "1.234,56" becomes 123456. The
-                    ' sum is the value compared with the size limit below.
+                    ' Thousands points are stripped and the decimal comma becomes a point before
+                    ' Val, so "1.234,56" becomes 1234.56. The sum is the value compared with the
+                    ' size limit below.
                     Dim strValoreFattura As String = dgwLISTA.TextMatrix(idx, 13).Trim
                     strValoreFattura = strValoreFattura.Replace(Resources2.StringTable.GetString2(948518), "")
-                    strValoreFattura = strValoreFattura.Replace(",", "")
                     strValoreFattura = strValoreFattura.Replace(".", "")
+                    strValoreFattura = strValoreFattura.Replace(",", ".")
                     sizeFiles = sizeFiles + Val(strValoreFattura)
 
                     sFattureFiles.Add(sFATTURAP12File)
@@ -232,12 +233,12 @@ Namespace QuickMastro
 
                 Dim nomefornitura As String = System.IO.Path.GetFileName(pathZip)
 
-                ' By this point the output file is already on disk. Returning here leaves it
-                ' without a record, and for a single invoice a rerun stops at the existence check
-                ' above.
+                ' By this point the output file is already on disk, so it is removed before
+                ' returning here, leaving no file without a record.
                 If Data.BatchRunner.OpenAltFileWithRetry(Resources2.StringTable.GetString2(70)) = 0 Then
                     MsgBox(Resources2.StringTable.GetString2(849010), vbCritical, gDittaNome)
                     ApolloAPI.sx_CloseAll()
+                    If File.Exists(pathZip) Then File.Delete(pathZip)
                     Return (False)
                 End If
 
