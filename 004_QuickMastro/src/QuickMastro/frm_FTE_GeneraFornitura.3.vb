@@ -117,7 +117,7 @@ Partial Public Class frm_FTE_GeneraFornitura
                 End If
             End If
 
-            If e.ColumnIndex = _attachColumn Then
+            If e.ColumnIndex = _attachColumn AndAlso e.RowIndex >= 0 Then
                 Dim cMecc As String = dgwLISTA.TextMatrix(e.RowIndex, 1)
                 Dim NumPiefAssociato As String = dgwLISTA.TextMatrix(e.RowIndex, 14)
                 Dim mNomeFilePdf As String = dgwLISTA.TextMatrix(e.RowIndex, 16)
@@ -132,6 +132,7 @@ Partial Public Class frm_FTE_GeneraFornitura
                 If Not IO.File.Exists(mNomeFilePdf) Then
                     MsgBox("Attenzione! Il documento associato non risulta reperibile." + vbCrLf +
                            "Impossibile procedere alla sostituzione del file allegato. Il processo si è arrestato", MsgBoxStyle.Critical, ApplicationName)
+                    Exit Sub
                 End If
 
                 Dim mPathDocumento As String = System.IO.Path.GetDirectoryName(mNomeFilePdf)
@@ -166,6 +167,7 @@ Partial Public Class frm_FTE_GeneraFornitura
                             System.IO.File.Copy(mNomFileNuovo, mNomeFileAllBase, True)
                         Catch ex As Exception
                             MsgBox(ex.Message, MsgBoxStyle.OkOnly, "")
+                            Exit Sub
                         End Try
                     End If
 
@@ -211,6 +213,7 @@ Partial Public Class frm_FTE_GeneraFornitura
 
     Private Sub OpenRegistrationHelp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOpenFolderXML.Click
         MsgBox("Gestione non abilitata", MsgBoxStyle.Critical, ApplicationName)
+        Exit Sub
         Dim cADESSNUM As String = "ADESS_" + Format(pubNUMREGISTRO, "X")
         ' ShipToAddress must end with a path separator, because the folder name is appended
         ' directly.
