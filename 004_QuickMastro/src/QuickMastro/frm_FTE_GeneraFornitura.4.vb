@@ -11,7 +11,7 @@ Partial Public Class frm_FTE_GeneraFornitura
         SFD1.FileName = txtNomeFornitura.Text.Trim & Now.ToString("ddMMyyyy")
         SFD1.Filter = Resources2.StringTable.GetString2(45016)
         SFD1.Title = Resources2.StringTable.GetString2(16970)
-        On Error Resume Next
+        On Error GoTo ExportFailed
         Dim Rv = SFD1.ShowDialog()
         If Rv = System.Windows.Forms.DialogResult.OK And SFD1.FileName.Trim <> "" Then
 
@@ -25,6 +25,10 @@ Partial Public Class frm_FTE_GeneraFornitura
 
             End If
         End If
+        Exit Sub
+
+ExportFailed:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, ApplicationName)
 
     End Sub
 
