@@ -280,6 +280,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         ' Closed whether or not ShowDialog ran; the result has already been read into SessionState
         ' by this point.
         frmT.Close()
+        frmT.Dispose()
 
         ' The description is trimmed once here so every branch below writes it without trailing
         ' spaces. Both fields are then overwritten with whatever the shared state holds after the
