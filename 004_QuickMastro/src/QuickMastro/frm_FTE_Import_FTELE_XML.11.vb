@@ -64,6 +64,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 fDDT.pubRowGrigliaCaller = vRow
 
                 fDDT.ShowDialog(Me)
+                fDDT.Dispose()
 
                 ' The dialog is modal, so the grid row is refreshed only after it closes.
                 AggRigaX(vRow)
@@ -81,6 +82,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 fDDT.pubRowGrigliaCaller = vRow
 
                 fDDT.ShowDialog(Me)
+                fDDT.Dispose()
 
 
                 AggRigaX(vRow)
@@ -106,6 +108,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 fOSM.pubRowGrigliaCaller = vRow
 
                 fOSM.ShowDialog(Me)
+                fOSM.Dispose()
 
 
                 AggRigaX(vRow)
@@ -125,6 +128,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
 
                 fOSM.ShowDialog(Me)
+                fOSM.Dispose()
 
 
                 AggRigaX(vRow)
@@ -182,7 +186,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             Dim NaturaGiuridica_DB As String = Apollo.ApolloAPI.sx_GetString(GESTIONALE.PDC.colnum_PDC_NaturaGiuridica).Trim
             ' Only the first two characters of the legal nature are compared; a mismatch discards
             ' the account found.
-            If vAltroCodice.ToUpper.Substring(0, 2) <> NaturaGiuridica_DB.ToUpper.Substring(0, 2) Then vRitorno = ""
+            If Mid(vAltroCodice.ToUpper, 1, 2) <> Mid(NaturaGiuridica_DB.ToUpper, 1, 2) Then vRitorno = ""
 
         End If
         ' The area is closed whether or not the seek found a record.
