@@ -186,7 +186,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 Dim Str_Coda As String = ""
                 If PosSep > 0 Then Str_Coda = Desc_Righe(i).Substring(PosSep)
 
-                If Str_Conto <> "" Then
+                If Trim(Str_Conto) <> "" Then
                     Dim Str_Valore As String = StringTable.GetString2(1007464) + Str_Coda
                     If subnum > 1 Then
                         Str_Valore = StringTable.GetString2(507494) + subnum.ToString().Trim() + StringTable.GetString2(501044) + Str_Coda
@@ -363,6 +363,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             End If
         End If
 
+        Return True
     End Function
 End Class
 End Namespace
