@@ -264,6 +264,10 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.Setting144)
         Apollo.ApolloAPI.sx_GoBottom()
         Dim remittanceNumber As String = ""
+        If Apollo.ApolloAPI.sx_Eof() = 0 Then
+            remittanceNumber = Formatting.AmountFormatter.NormalizeTextSafe(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(135010)))
+        End If
+        remittanceNumber = CStr(Val(remittanceNumber) + 1)
 
         Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.Setting144)
         Apollo.ApolloAPI.sx_AppendBlank()
@@ -352,6 +356,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             PendingRecords.Add(entry)
         End If
 
+        Return True
     End Function
 
 End Class
