@@ -116,9 +116,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
             c_c_man_s = Formatting.AmountFormatter.IncrementWithLimits(c_c_man_s)
 
-            ' Reaching this value means no further number is available. The archive is closed and
-            ' nothing is appended.
-            If c_c_man_s = StringTable.GetString2(30804) Then
+            ' Reaching this value, for this number or the one after it, means no further number is
+            ' available. The archive is closed and nothing is appended.
+            If c_c_man_s = StringTable.GetString2(30804) OrElse Formatting.AmountFormatter.IncrementWithLimits(c_c_man_s) = StringTable.GetString2(30804) Then
                 ApolloAPI.sx_Close()
                 Exit Function
             End If
@@ -176,10 +176,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                     If fldCode <> "" Then
 
                         Dim rifRiga As String = StringTable.GetString2(1007530) & suffisso
-                        ' From the second payment on, the reference is a numeric sum rather than
-                        ' text. suffisso must then convert through CDbl, which raises
-                        ' InvalidCastException on an empty or non-numeric value.
-                        If pagamento > 1 Then rifRiga = CStr(CDbl(StringTable.GetString2(502932) & pagamento.ToString.Trim) + CDbl(StringTable.GetString2(944362)) + CDbl(StringTable.GetString2(480)) + CDbl(suffisso))
+                        ' From the second payment on, the reference is the payment's label
+                        ' joined as text with suffisso, which may be empty.
+                        If pagamento > 1 Then rifRiga = StringTable.GetString2(502932) & pagamento.ToString.Trim & StringTable.GetString2(944362) & StringTable.GetString2(480) & suffisso
                         ApolloAPI.sx_Replace(campoRif, 1024, ByteConverter.ToDefaultBytes(rifRiga))
 
                     End If
@@ -277,6 +276,8 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             ApolloAPI.sx_GoBottom()
 
             Dim prog_str As String = ""
+            If ApolloAPI.sx_Eof() = 0 Then prog_str = Formatting.AmountFormatter.NormalizeTextSafe(ApolloAPI.sx_GetString(StringTable.GetString2(135010)))
+            prog_str = CStr(Val(prog_str) + 1)
 
             ApolloAPI.sx_Select(Data.BatchRunner.Setting144)
             ApolloAPI.sx_AppendBlank()
@@ -468,6 +469,8 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             End If
 
         End If
+
+        Return True
 
     End Function
 
