@@ -365,7 +365,7 @@ Namespace QuickMastro
                         If Val(New String(rows(rowIndex).Part3)) > 0 Then computedTotal += Val(New String(rows(rowIndex).Part4))
                     Next
                     difference = Math.Round(documentTotal - computedTotal, 2)
-                    If Not (difference = 0) And difference < 0.05 Then
+                    If Not (difference = 0) And Math.Abs(difference) < 0.05 Then
                         Dim adjustedAmount As Double = Math.Round(Val(New String(rows(lastRow).Part2)) + difference, 2)
                         rows(lastRow).Part2 = Str(adjustedAmount)
                     End If
@@ -458,7 +458,7 @@ Namespace QuickMastro
                     withholdingRate = CDec(Val(withholding.AliquotaRitenuta))
                     If withholdingRate = 0 Then
                     Else
-                        withholdingTaxable = withholdingTaxable + Math.Round(withholdingAmount / (withholdingRate / 100), 2)
+                        withholdingTaxable = withholdingTaxable + Math.Round(CDec(Val(withholding.ImportoRitenuta)) / (withholdingRate / 100), 2)
                     End If
                 Next
                 If body.DatiGenerali.DatiGeneraliDocumento.DatiCassaPrevidenziale.Count > 0 Then cassaWithholdingAmount = CDec(Val(body.DatiGenerali.DatiGeneraliDocumento.DatiCassaPrevidenziale(0).Ritenuta))
@@ -516,7 +516,6 @@ Namespace QuickMastro
                         secondaryRows(secondaryCount).Part6 = vatSide
                         secondaryRows(secondaryCount).Part1 = summary.xxxCodConto
                         secondaryRows(secondaryCount).Part7 = summary.xxxDeskAgg & Space(14)
-                        rowDescriptions(secondaryCount) = summary.xxxDeskAgg & Space(14)
                         secondaryRows(secondaryCount).Part5 = summary.xxxVentilazione
                         secondaryRows(secondaryCount).Part2 = Str(Val(summary.ImponibileImporto))
                         secondaryRows(secondaryCount).Part4 = Str(Val(summary.Imposta))
@@ -567,7 +566,10 @@ Namespace QuickMastro
 
                         If Val(summary.xxxIndetraibile) <> 0 And Val(summary.AliquotaIVA) > 0 Then
                             hasNonDeductible = True
-                            If Not (rowCount + 1 < lastRow) Then MsgBox(StringTable.GetString2(1008110) & documentInfo, MsgBoxStyle.Critical, StringTable.GetString2(1720))
+                            If Not (rowCount + 1 < lastRow) Then
+                                MsgBox(StringTable.GetString2(1008110) & documentInfo, MsgBoxStyle.Critical, StringTable.GetString2(1720))
+                                Return StringTable.GetString2(1008530)
+                            End If
                             Dim originalRate As String = Trim(New String(rows(rowCount).Part3))
                             rows(rowCount).Part3 = StringTable.GetString2(342) & Trim(New String(rows(rowCount).Part3))
                             rowRates(rowCount) = New String(rows(rowCount).Part3)
@@ -1403,9 +1405,11 @@ Namespace QuickMastro
                                                 dueLines(0).Amount = adjustedDue
                                             End If
 
+                                            Dim dueLinesSaved As Boolean = False
                                             If chkScadenze.Checked And rbScadenzario.Checked And dueLines.Count > 0 Then
                                                 Dim yearSuffix As String = competenceYear.Substring(2)
                                                 SaveInvoiceLines(dueLines, protocolNumber, isCreditNote, documentNumber, registrationDate, documentDate, yearSuffix, registerIndex, dueTotal, supplierAccount)
+                                                dueLinesSaved = True
                                             End If
 
                                             If chkScadenze.Checked Then
@@ -1509,7 +1513,7 @@ Namespace QuickMastro
                                                     Catch ex As Exception
                                                         MsgBox(StringTable.GetString2(1008544) & ex.Message, MsgBoxStyle.Critical, StringTable.GetString2(1720))
                                                     End Try
-                                                    If dueLines.Count > 0 Then
+                                                    If dueLines.Count > 0 And Not dueLinesSaved Then
                                                         Dim yearSuffix As String = competenceYear.Substring(2)
                                                         SaveInvoiceLines(dueLines, protocolNumber, isCreditNote, documentNumber, registrationDate, documentDate, yearSuffix, registerIndex, dueTotal, supplierAccount)
                                                     End If
