@@ -55,9 +55,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 Else
                     If vNoChiave <> "" Then
                         MsgBox("Impossibile importare i dati. Presenti dei mapping non associati.", MsgBoxStyle.Critical + vbOKOnly, "Errore!")
-                        ' This leaves the whole loop, so later rows are not processed and the list
-                        ' is not reloaded, even if earlier rows were already deleted.
-                        Exit Sub
+                        ' This leaves the whole loop, so later rows are not processed; the list
+                        ' is still reloaded below if earlier rows were already deleted.
+                        Exit For
                     Else
                         Dim ins_Instr = False
                         ' In corrispettivi mode, a row whose code equals the previous row's code
