@@ -28,11 +28,12 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             ' A zero handle means the archive could not be opened, so nothing is imported and the
             ' function returns False without a message.
             If BatchRunner.AcquirePrimaryHandle("ARCHIVIO") <> 0 Then
+                Try
                 Dim sDtDa As Date
                 Dim sDtA As Date
 
                 ' Both range bounds must be dd/MM/yyyy, e.g. "05/03/2024" gives 5 March 2024. Any
-                ' other shape throws here, outside any Try.
+                ' other shape throws here; the archive is closed before the exception leaves.
                 sDtDa = New Date(CInt(AppState.CurrencyCode.Substring(6, 4)), CInt(AppState.CurrencyCode.Substring(3, 2)), CInt(AppState.CurrencyCode.Substring(0, 2)))
                 sDtA = New Date(CInt(AppState.CurrencySymbol.Substring(6, 4)), CInt(AppState.CurrencySymbol.Substring(3, 2)), CInt(AppState.CurrencySymbol.Substring(0, 2)))
 
@@ -180,12 +181,12 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                             Dim YOra As String = DataFileDaImportareStampa.Hour.ToString("00") + ":" + DataFileDaImportareStampa.Minute.ToString("00")
 
                             Dim spos As Integer
-                            spos = ListBoxImportFTE.FindString(XFileOriginale)
+                            spos = n
 
                             ' The item must actually leave the list; otherwise n stays put and the
                             ' same index is processed again.
                             ListBoxImportFTE.SelectedIndex = spos
-                            ListBoxImportFTE.Items.Remove(ListBoxImportFTE.SelectedItem)
+                            ListBoxImportFTE.Items.RemoveAt(spos)
 
                             ' This counts files taken off the list, including ones whose copy or
                             ' record below fails.
@@ -294,6 +295,10 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                     ' The result reflects only invoices imported; attaching receipts alone still
                     ' returns False.
                     If XElaborati > 0 Then ImportFteXmlBatch = True
+                Catch
+                    sx_Close()
+                    Throw
+                End Try
 
             End If
         End If
