@@ -18,14 +18,15 @@ Partial Public Class frm_FTE_Import_FTELE_XML
     Private Sub ValidateRegistrationDate(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtDataReg.Validating
         ' gestione txtDataReg
         Dim DataR As String = txtDataReg.Text.Trim
+        Dim typedIsDate As Boolean = IsDate(DataR)
         ' Text that is not a date is replaced with KeyInput, which must follow the same layout.
-        If Not IsDate(DataR) Then
+        If Not typedIsDate Then
             DataR = SessionState.AppState.KeyInput : txtDataReg.Text = DataR
         End If
         Dim dd, dd1, dd2 As DateTime
-        ' The text must be laid out as dd/MM/yyyy: characters 0-1 give the day, 3-4 the month and
-        ' 6-9 the year.
-        dd = New DateTime(CInt(DataR.Substring(6, 4)), CInt(DataR.Substring(3, 2)), CInt(DataR.Substring(0, 2))) ' data registrazione
+        ' Typed text is read as a date; KeyInput must be laid out as dd/MM/yyyy: characters 0-1 give
+        ' the day, 3-4 the month and 6-9 the year.
+        If typedIsDate Then dd = CDate(DataR).Date Else dd = New DateTime(CInt(DataR.Substring(6, 4)), CInt(DataR.Substring(3, 2)), CInt(DataR.Substring(0, 2))) ' data registrazione
         ' The fiscal year bounds are cut with the same fixed layout.
         dd1 = New DateTime(CInt(SessionState.AppState.DisplayFooterText.Substring(6, 4)), CInt(SessionState.AppState.DisplayFooterText.Substring(3, 2)), CInt(SessionState.AppState.DisplayFooterText.Substring(0, 2)))
         dd2 = New DateTime(CInt(SessionState.AppState.PeriodEndText.Substring(6, 4)), CInt(SessionState.AppState.PeriodEndText.Substring(3, 2)), CInt(SessionState.AppState.PeriodEndText.Substring(0, 2)))
