@@ -38,7 +38,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                     Dim DataFatt As String = DGWLista.TextMatrix(CInt(ln), BaseColumn + 3)
                     Dim Numero As String = DGWLista.TextMatrix(CInt(ln), BaseColumn + 4)
                     'si suppone che sia una stringa numerica...
-                    Dim Numero1 As String = Regex.Replace(Numero, "{[,\.]}", "")
+                    Dim Numero1 As String = Regex.Replace(Numero, "[,\.]", "")
                     Dim DimSpaces As Integer = Numero1.Length
                     ' Left-padding to 30 characters makes "7" sort before "12". Any space inside
                     ' the number also becomes a zero at the next line.
@@ -101,7 +101,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                         q = q & "(Esito=#RC#)"
                     End If
                     If chkEsitoBlank.Checked Then
-                        q = q & "(Esito#RC#or.Esito#NC#or.Esito#MC#))"
+                        q = q & "(Esito#RC#or.Esito#NC#or.Esito#MC#)))"
                     Else
                         q = q & "))"
                     End If
@@ -123,8 +123,8 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                     End If
                 End If
                 q = q & strChiaveRicerca
-                Dim gg1 As String = DataIniziale.Day.ToString("00") & "/" & DataIniziale.Month.ToString("00") & "/" & DataIniziale.Year.ToString("0000")
-                Dim gg2 As String = DataFinale.Day.ToString("00") & "/" & DataFinale.Month.ToString("00") & "/" & DataFinale.Year.ToString("0000")
+                Dim gg1 As String = DataIniziale.Year.ToString("0000") & DataIniziale.Month.ToString("00") & DataIniziale.Day.ToString("00")
+                Dim gg2 As String = DataFinale.Year.ToString("0000") & DataFinale.Month.ToString("00") & DataFinale.Day.ToString("00")
                 q = q & ".AND.Stringa10('YYYYMMDD',DataDoc)>='" & gg1 & "'"
                 q = q & ".AND.Stringa10('YYYYMMDD',DataDoc)<='" & gg2 & "'"
 
@@ -210,7 +210,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                             Dim DataTESTFattura As Date = New Date(CInt(DataDoc.Substring(6, 4)), CInt(DataDoc.Substring(3, 2)), CInt(DataDoc.Substring(0, 2)))
                             ' Every record is checked against the inclusive range here, whatever
                             ' the query matched.
-                            If DataTESTFattura >= DataIniziale And DataTESTFattura <= DataFinale Then
+                            If DataTESTFattura >= DataIniziale.Date And DataTESTFattura <= DataFinale Then
                                 If File.Exists(clsXML_Path) = True Then
                                     ' Only files that exist and fall in range are counted. RC is
                                     ' passed alongside as the total for progress.
