@@ -54,8 +54,8 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
             _validationFailed = False
 
-            ' The grid is hidden and read-only while loading. It is switched back only on the path
-            ' without an exception.
+            ' The grid is hidden and read-only while loading. It is switched back at the end, and
+            ' also when an exception is thrown.
             DGW_ABB_ALIQIVA.EditMode = DataGridViewEditMode.EditProgrammatically
             DGW_ABB_ALIQIVA.Visible = False
 
@@ -195,6 +195,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 End If
 
                 ' Cleared for every VAT record before the lookups below fill them.
+                strDeskConto = ""
                 strDeskConto2 = ""
                 strDeskConto3 = ""
                 strDeskConto4 = ""
@@ -304,6 +305,11 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             ' Every table is closed here, because the writes below reopen the tables they need.
             Call Apollo.ApolloAPI.sx_CloseAll()
 
+            'AGGIUNGO LE INFORMAZIONI SU FATTURA ELETTRONICA IMPORTAZIONE
+            If blnAggiungiContiPredFA = True Then
+                ' Saved only when at least one payment record was blank.
+                Call RegistraContiPredefinitiFA()
+            End If
 
             ' Only record 1 in the file is filled. txtCodCostoPred stays empty, so this load still
             ' highlights it and still shows the warning.
@@ -319,12 +325,6 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
                 End If
 
-            End If
-
-            'AGGIUNGO LE INFORMAZIONI SU FATTURA ELETTRONICA IMPORTAZIONE
-            If blnAggiungiContiPredFA = True Then
-                ' Saved only when at least one payment record was blank.
-                Call RegistraContiPredefinitiFA()
             End If
 
             'TXT MODPAG
@@ -394,7 +394,10 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             DGW_ABB_ALIQIVA.Visible = True
 
         Catch ex As Exception
-            ' An exception only shows its message and returns 99. The grid is left hidden.
+            ' An exception closes the open tables, shows the grid again, shows its message and returns 99.
+            Call Apollo.ApolloAPI.sx_CloseAll()
+            DGW_ABB_ALIQIVA.EditMode = DataGridViewEditMode.EditOnKeystroke
+            DGW_ABB_ALIQIVA.Visible = True
             MsgBox(ex.Message, vbCritical, Resources2.StringTable.GetString2(1001352))
             LoadContiPredefinitiFA = 99
         End Try
