@@ -532,9 +532,10 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                         End Try
 
                         Dim ultimoRiepIniziale As Integer = corpo.DatiBeniServizi.DatiRiepilogo.Count - 1
-                        ' The bound is read once, before any split. Entries inserted at the split
-                        ' below do not extend it.
-                        For ncorpo As Integer = 0 To ultimoRiepIniziale
+                        ' The bound grows by one at each split below, so entries after a split are
+                        ' still reached.
+                        Dim ncorpo As Integer = 0
+                        Do While ncorpo <= ultimoRiepIniziale
                             Dim XXX_IVA_200 = corpo.DatiBeniServizi.DatiRiepilogo(ncorpo)
                             Dim _aliquotaIVA_Deb As String = XXX_IVA_200.Natura
                             Dim _AliquotaIVA As String = XXX_IVA_200.AliquotaIVA
@@ -547,10 +548,10 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                             If Val(_AliquotaIVA) > 0 Then
                                 Dim codiceIVA As VatCodeEntry = listaCodIVA.Find(Function(x As VatCodeEntry) x.VatCode = _AliquotaIVA)
                                 If Not codiceIVA.VatCode Is Nothing Then
-                                    ' Without Trim, Str leaves a leading space here, so a code of
-                                    ' "22.00" is stored as " 22". That spaced value is what the
+                                    ' Str followed by Trim normalises the rate, so a code of
+                                    ' "22.00" is stored as "22". That value is what the
                                     ' account lookup below reads.
-                                    XXX_IVA_200.AliquotaIVA = Str(Val(codiceIVA.VatCode))
+                                    XXX_IVA_200.AliquotaIVA = Str(Val(codiceIVA.VatCode)).Trim
                                     codiceIVA_Det = True
                                     If Val(codIVA_Ind) > 0 And Val(codIVA_Ind) = Val(codiceIVA.VatCode) Or codIVA_Ind = Resources2.StringTable.GetString2(514) Then
                                         If Val(ix.ALIQ_INDE) > 0 Then
@@ -630,11 +631,12 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                                                         ' 1000 and article total 600 give the clone 600 and
                                                         ' the remainder 400.
                                                         corpo.DatiBeniServizi.DatiRiepilogo.Insert(ncorpo, XXX_IVA_200.Clone)
-                                                        ' Advancing ncorpo here means the For loop's own
+                                                        ' Advancing ncorpo here means the loop's own
                                                         ' step moves past the remainder entry, so the
                                                         ' remainder is not matched or split again in this
                                                         ' pass.
                                                         ncorpo = ncorpo + 1
+                                                        ultimoRiepIniziale = ultimoRiepIniziale + 1
                                                         XXX_IVA_200 = corpo.DatiBeniServizi.DatiRiepilogo(ncorpo)
                                                         Dim deTRAPPIOBIS As Double = Math.Round(Val(XXX_IVA_200.ImponibileImporto) - caClas.TotalAmount, 2)
                                                         Dim DetrEUroBis As Double = 0
@@ -715,7 +717,8 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
                             End If
 
-                        Next
+                            ncorpo = ncorpo + 1
+                        Loop
 
                         Dim ultimoRiep As Integer = corpo.DatiBeniServizi.DatiRiepilogo.Count - 1
                         ' Final pass over every summary entry, including those inserted by splits.
