@@ -52,7 +52,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             regpred = cmbMastroClientiReg4.SelectedIndex
             codricpred = txtCodRicavoPred4.Text
         End If
-        If clientData.DefaultCostCode.Trim = "" Then clientData.DefaultCostCode = codricpred
+        If clientData.DefaultCostCode Is Nothing OrElse clientData.DefaultCostCode.Trim = "" Then clientData.DefaultCostCode = codricpred
         ' regpred is a combo SelectedIndex used directly as a list index, so _entryListTwo must be
         ' in the same order as the combo items.
         _entryTwo = _entryListTwo(regpred)
