@@ -169,7 +169,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                             End If
                             Apollo.ApolloAPI.sx_AppendBlank()
 
-                            If Mid(xDart_Havere, 2, 2) = Resources2.StringTable.GetString2(110500) Then
+                            If Mid(xDart_Havere, 3) = Resources2.StringTable.GetString2(110500) Then
                                 xImponibileDa_Reg_IVA = Math.Round(xImponibileInit * (-1), 2)
                                 xImponibileDa_Reg_IVA_String = Formatting.AmountFormatter.FormatDecimalPlaces(xImponibileDa_Reg_IVA, 2)
                             Else
@@ -288,8 +288,10 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         Dim xColor(Me.DGWLista.RowCount) As System.Drawing.Color
 
         Dim xColwidth(Me.DGWLista.ColumnCount) As Long
+        Dim xColHidden(Me.DGWLista.ColumnCount) As Boolean
         For c As Integer = 0 To Me.DGWLista.ColumnCount - 1
             xColwidth(c) = Me.DGWLista.GetColWidth(c)
+            xColHidden(c) = Me.DGWLista.get_ColHidden(c)
         Next
 
         ' The grid is hidden while columns, widths and fonts are changed for printing, and shown
@@ -371,16 +373,16 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         Next
         Me.DGWLista.ColHidden(0) = False
         If Me.pubIsAcquisti Then
-            Me.DGWLista.ColHidden(Me.BaseColumn + 21) = False
-            Me.DGWLista.ColHidden(Me.BaseColumn + 22) = False
-            Me.DGWLista.ColHidden(Me.BaseColumn + 23) = False
+            Me.DGWLista.ColHidden(21) = xColHidden(21)
+            Me.DGWLista.ColHidden(22) = xColHidden(22)
+            Me.DGWLista.ColHidden(23) = xColHidden(23)
             Me.DGWLista.ColHidden(Me._columnIndexE) = False
             Me.DGWLista.ColHidden(Me._buttonColumnIndex) = False
             Me.DGWLista.ColHidden(Me.DetailColumnLimit) = False
         Else
-            Me.DGWLista.ColHidden(Me.BaseColumn + 6) = False
-            Me.DGWLista.ColHidden(Me.BaseColumn + 7) = False
-            Me.DGWLista.ColHidden(Me.BaseColumn + 8) = False
+            Me.DGWLista.ColHidden(6) = xColHidden(6)
+            Me.DGWLista.ColHidden(7) = xColHidden(7)
+            Me.DGWLista.ColHidden(8) = xColHidden(8)
             Me.DGWLista.ColHidden(Me._columnIndexE) = False
             Me.DGWLista.ColHidden(Me._buttonColumnIndex) = False
         End If
