@@ -53,6 +53,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         End If
 
         myForm.Close()
+        myForm.Dispose()
 
         ' Trailing spaces are dropped before the description reaches the grid.
         SessionState.AppState.CurrentDescription = SessionState.AppState.CurrentDescription.TrimEnd
@@ -115,6 +116,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         End If
 
         myForm.Close()
+        myForm.Dispose()
 
         SessionState.AppState.CurrentDescription = SessionState.AppState.CurrentDescription.TrimEnd
 
