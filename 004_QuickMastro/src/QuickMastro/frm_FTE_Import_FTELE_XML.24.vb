@@ -353,6 +353,8 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             ' path.
             MsgBox(exErrore.Message, MsgBoxStyle.Critical, What("Errore Inizializzazione FTELE"))
 
+            Apollo.ApolloAPI.sx_CloseAll()
+
             LoadContiPredefinitiCO = 99
 
         End Try
