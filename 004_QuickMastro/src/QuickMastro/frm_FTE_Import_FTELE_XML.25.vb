@@ -160,9 +160,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 ' rows.
                 FiscalDocuments.InvoiceLoader.Invoices.Clear()
             End With
-            ' Example: grid Top 40, Height 400, panel Height 100 gives (40 + 300) / 2 = 170; grid
+            ' Example: grid Top 40, Height 400, panel Height 100 gives 40 + 300 / 2 = 190; grid
             ' Width 800, panel Width 200 gives Left 300.
-            Me.PanelProgressBar.Top = CInt((Me.DGWLista.Top + (Me.DGWLista.Height - PanelProgressBar.Height)) / 2)
+            Me.PanelProgressBar.Top = Me.DGWLista.Top + CInt((Me.DGWLista.Height - PanelProgressBar.Height) / 2)
             Me.PanelProgressBar.Left = CInt((Me.DGWLista.Width - PanelProgressBar.Width) / 2)
         End If
     End Sub
