@@ -433,6 +433,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             ' Any error in the reads, lookups or grid fill ends here with 99. Controls filled
             ' before the error keep their values.
             MsgBoxOverrides.MsgBox(ex.Message, vbCritical, Resources2.StringTable.GetString2(1022772))
+            Apollo.ApolloAPI.sx_CloseAll()
             LoadContiPredefinitiDCO = 99
 
         End Try
