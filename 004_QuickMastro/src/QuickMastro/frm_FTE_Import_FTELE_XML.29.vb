@@ -12,7 +12,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
     Private Sub ImportXmlByDateRange()
 
-        Dim dtS As DateTime = DateTimePickerStart.Value
+        Dim dtS As DateTime = DateTimePickerStart.Value.Date
         Dim dtE As DateTime = DateTimePickerEnd.Value
 
         ' A start later than the end collapses the range to the start day, and the end picker
