@@ -87,7 +87,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 If sx_Eof() <> 0 Then Exit Do
                 ' Records after the written block are emptied first. Then every record with both
                 ' fields blank is deleted, and sx_Pack follows the loop.
-                If i > myLine Then
+                If i >= myLine Then
                     sx_Replace("M106_NOMEFLAGELE", 1024, ToDefaultBytes(""))
                     sx_Replace("M106_NOMESULGESTIONALE", 1024, ToDefaultBytes(""))
                 End If
@@ -201,6 +201,10 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         Catch ex As Exception
             ' Any failure ends the method here, and tables already written keep their changes.
             MsgBoxOverrides.MsgBox(ex.Message, vbCritical, "RegistraContiPredefinitiFV")
+            Try
+                sx_Close()
+            Catch
+            End Try
         End Try
 
     End Sub
