@@ -134,7 +134,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                         Dim valore_minimo As New DateTime(CInt(FTE_DT.Substring(6, 4)), CInt(FTE_DT.Substring(3, 2)), CInt(FTE_DT.Substring(0, 2)))
 
                         ' Both ends of the range are inclusive.
-                        If valore_minimo >= Adate And valore_minimo <= bDate Then
+                        If valore_minimo >= Adate.Date And valore_minimo <= bDate Then
                             If File.Exists(fullpath_femit) Then
 
                                 ' Only records whose file exists are counted. iProg can therefore
