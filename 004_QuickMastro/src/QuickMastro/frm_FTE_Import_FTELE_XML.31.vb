@@ -20,7 +20,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         Dim lRet As String = Resources2.StringTable.GetString2(210540)
 
         ' The text of the chosen combo must have at least three characters, or Substring throws.
-        Dim NumRegistroCONT As String = cmbMastroClientiReg1.Text.Substring(0, 3)
+        Dim NumRegistroCONT As String = If(cmbNumReg.SelectedIndex >= 1 AndAlso cmbNumReg.SelectedIndex <= 3, "", cmbMastroClientiReg1.Text.Substring(0, 3))
         Dim codContoA As String = Resources2.StringTable.GetString2(16796)
         Dim IndiceRegistroCONT As Integer = 1
 
@@ -62,6 +62,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         Dim ammontareImporComplessivamente As Double = 0
 
         Data.BatchRunner.RunSecondaryCapture("", True)
+        Try
 
         ' Only this capture's result decides whether rows are built. Otherwise no rows are added
         ' and the function returns " 0".
@@ -306,7 +307,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
                                 If Not trovato And (NaturaRiep.Trim <> "" And Aliq_iva1 <> "") Then
                                     ' Cancel returns at once. No rows reach DGWLista, and the
-                                    ' closing steps at the end of the function do not run.
+                                    ' closing steps in Finally still run.
                                     If (MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1002462) & doca.IVA.AliquotaIVA & Resources2.StringTable.GetString2(45662) & doca.Natura, MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))) = MsgBoxResult.Cancel Then
                                         Return lRet
                                     End If
@@ -423,9 +424,11 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
         End If
 
+        Finally
         Apollo.ApolloAPI.sx_CloseAll()
 
         PanelProgressBar.Visible = False
+        End Try
 
         lRet = Str(ammontareImporComplessivamente)
 
