@@ -148,7 +148,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                         Dim Ind As Integer
                         ' Removing the item shifts the later items down. This is why iFileXml is
                         ' not incremented on this path.
-                        Ind = ListBoxImportFTE.FindString(MyFile)
+                        Ind = iFileXml
                         ListBoxImportFTE.SelectedIndex = Ind
                         ListBoxImportFTE.Items.Remove(ListBoxImportFTE.SelectedItem)
 
