@@ -24,9 +24,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
         Dim ret As String = Resources2.StringTable.GetString2(210540)
 
-        ' Each register combo's text must have at least 3 characters, or Substring throws;
+        ' The selected register combo's text must have at least 3 characters, or Substring throws;
         ' register 1's text is read even when another is selected.
-        Dim SottoConto As String = cmbMastroClientiReg1.Text.Substring(0, 3)
+        Dim SottoConto As String = Microsoft.VisualBasic.Strings.Left(cmbMastroClientiReg1.Text, 3)
         Dim NumRegIVA As Int32 = 1
         Dim AvailCodRicPred As String = Resources2.StringTable.GetString2(16796)
         ' Indexes 0 to 3 select registers 1 to 4; any other index keeps the register 1 values set
@@ -144,9 +144,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                     End If
 
 
-                    ' CodContoRic lives per invoice, not per line, so an account picked from the
-                    ' rate grid for one line carries into later lines of the same invoice; the
-                    ' defaults below fill it only while it is still empty.
+                    ' CodContoRic is declared per invoice but cleared at the start of each line, so
+                    ' an account picked from the rate grid for one line does not carry into later
+                    ' lines; the defaults below fill it only while it is still empty.
                     Dim CodContoRic As String = DescriSulReg
                     Dim CodContoIVA As String = ""
                     Dim AliqIVA As String = ""
@@ -189,7 +189,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                     ' This assumes each invoice's Index equals its position in the list.
                     InvoiceLoader.Invoices(obj.RecordId).Amount = NumDoc
 
-                    If regSaltaRigaZero = True Then
+                    If regSaltaRigaZero = True AndAlso obj.GetLines() IsNot Nothing Then
 
                         Dim indiceRiga As Integer = 0
                         For Each row As InvoiceLoader.InvoiceLine In obj.GetLines()
@@ -203,14 +203,14 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                             If row.Natura Is Nothing Then row.Natura = ""
 
                             Dim TotImpoNaturaVendite As Double = 0
+                            CodContoRic = DescriSulReg
 
                             'SE CI L'HA carica con la SINGOLA ALIQIVA caso quadro ordinaria
                             If AvailCodRicPred = Resources2.StringTable.GetString2(16796) And CodContoRic = "" Then CodContoRic = txtCodRicavoPred_CO1.Text
                             If AvailCodRicPred = Resources2.StringTable.GetString2(16802) And CodContoRic = "" Then CodContoRic = txtCodRicavoPred_CO2.Text
                             If AvailCodRicPred = Resources2.StringTable.GetString2(46092) And CodContoRic = "" Then CodContoRic = txtCodRicavoPred_CO3.Text
-                            ' Unlike the three lines above, register 4 always resets to its
-                            ' default, even when an earlier line of this invoice chose a
-                            ' rate-specific account.
+                            ' CodContoRic was cleared for this line just above, so register 4
+                            ' takes its default here just as the three lines above do.
                             If AvailCodRicPred = Resources2.StringTable.GetString2(44972) Then CodContoRic = txtCodRicavoPred_CO4.Text
 
                             row.RevenueAccount = CodContoRic
@@ -324,8 +324,10 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                             If codTrovato = False And (codSQL.Trim <> "" And NumericRate <> "") Then
                                 Dim rispAllerta As MsgBoxResult = MsgBox(Resources2.StringTable.GetString2(1002462) & row.GetVatDetail().AliquotaIVA & Resources2.StringTable.GetString2(45662) & row.Natura, MsgBoxStyle.OkCancel + MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                                 If rispAllerta = MsgBoxResult.Cancel Then
-                                    ' Cancel returns at once: nothing is added to the grid, and
-                                    ' the close-all and panel hiding at the end do not run.
+                                    ' Cancel returns at once: nothing is added to the grid; the
+                                    ' tables are closed and the panel hidden first.
+                                    Apollo.ApolloAPI.sx_CloseAll()
+                                    PanelProgressBar.Visible = False
                                     Return ret
                                 End If
                             End If
@@ -333,10 +335,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
                             If NumericRate <> "" Then
 
-                                ' FindString matches by prefix and ignores case, so a rate is not
-                                ' added when an existing item already starts with it: "2" is not
-                                ' added once "22" is listed.
-                                Dim foundIndex As Integer = cmboxIVA_SRC.FindString(NumericRate)
+                                ' FindStringExact matches the whole item and ignores case, so a
+                                ' rate is added unless the same rate is already listed.
+                                Dim foundIndex As Integer = cmboxIVA_SRC.FindStringExact(NumericRate)
                                 If foundIndex = -1 Then
                                     cmboxIVA_SRC.Items.Add(NumericRate)
                                 End If
