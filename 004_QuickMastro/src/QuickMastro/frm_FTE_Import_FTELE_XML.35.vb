@@ -123,9 +123,9 @@ Namespace QuickMastro
                 IdDisposF = FTELE_CO.Trasmissione.Dispositivo.IdDispositivo.Trim.ToUpper
             End If
 
-            If txtIdDispositivoPrinc.Text.Trim <> "" Then
-                ' An empty device ID from the file makes Contains return True, so every non-blank
-                ' device field then matches. Because the four checks run in order and each match
+            If txtIdDispositivoPrinc.Text.Trim <> "" And IdDisposF <> "" Then
+                ' An empty device ID from the file would make Contains return True, so the checks
+                ' run only when the file gives one. Because the four checks run in order and each match
                 ' overwrites, the last matching device wins both the cash account and the revenue
                 ' account, replacing the choice made from cmbNumReg.
                 If txtIdDispositivoPrinc.Text.Contains(IdDisposF) Then
@@ -134,21 +134,21 @@ Namespace QuickMastro
                 End If
             End If
 
-            If txtIdDispositivo1.Text.Trim <> "" Then
+            If txtIdDispositivo1.Text.Trim <> "" And IdDisposF <> "" Then
                 If txtIdDispositivo1.Text.Contains(IdDisposF) Then
                     incasso = txtCodIncasso2.Text.Trim
                     IdDisposF0 = txtCodRicavoPred_CO2.Text.Trim
                 End If
             End If
 
-            If txtIdDispositivo2.Text.Trim <> "" Then
+            If txtIdDispositivo2.Text.Trim <> "" And IdDisposF <> "" Then
                 If txtIdDispositivo2.Text.Contains(IdDisposF) Then
                     incasso = txtCodIncasso3.Text.Trim
                     IdDisposF0 = txtCodRicavoPred_CO3.Text.Trim
                 End If
             End If
 
-            If txtIdDispositivo3.Text.Trim <> "" Then
+            If txtIdDispositivo3.Text.Trim <> "" And IdDisposF <> "" Then
                 If txtIdDispositivo3.Text.Contains(IdDisposF) Then
                     incasso = txtCodIncasso4.Text.Trim
                     IdDisposF0 = txtCodRicavoPred_CO4.Text.Trim
@@ -158,7 +158,7 @@ Namespace QuickMastro
             ' This pass fills only values the first pass left blank, such as a matching device
             ' with an empty revenue account. Here the first matching device with a value wins, in
             ' order 1 to 4.
-            If incasso = "" Or IdDisposF0 = "" Then
+            If IdDisposF <> "" And (incasso = "" Or IdDisposF0 = "") Then
                 If txtIdDispositivoPrinc.Text.Trim <> "" Then
                     If txtIdDispositivoPrinc.Text.Contains(IdDisposF) Then
                         If incasso = "" Then incasso = txtCodIncasso1.Text.Trim
@@ -470,7 +470,8 @@ Namespace QuickMastro
             End If
             numDoc = Formatting.AmountFormatter.IncrementWithLimits(numDoc)
             ' When the number limit is reached, the method stops before any record is appended.
-            If numDoc = Resources2.StringTable.GetString2(30804) Then Return t
+            If numDoc = Resources2.StringTable.GetString2(30804) Then Return Resources2.StringTable.GetString2(1002764)
+            If numIncassi > 1 AndAlso Formatting.AmountFormatter.IncrementWithLimits(numDoc) = Resources2.StringTable.GetString2(30804) Then Return Resources2.StringTable.GetString2(1002764)
 
             numDocOrig = numDoc
             numDocArchivio = numDoc
