@@ -410,13 +410,20 @@ Namespace QuickMastro
                 tipoDoc = Formatting.AmountFormatter.NormalizeTextSafe(ultimoCodice)
             End If
             tipoDoc = Formatting.AmountFormatter.IncrementWithLimits(tipoDoc)
-            ' This sentinel ends the import before any record is appended. It returns the same
-            ' empty text as a successful import.
-            If tipoDoc = Resources2.StringTable.GetString2(30804) Then Return ""
+            ' This sentinel ends the import before any record is appended, and the document is not
+            ' counted as imported.
+            If tipoDoc = Resources2.StringTable.GetString2(30804) Then Return Resources2.StringTable.GetString2(1008530)
 
             Dim codiceLetto As String = tipoDoc
             Dim codiceArchivio As String = tipoDoc
             newNumeroCodice = Formatting.AmountFormatter.FormatNumberText(tipoDoc)
+
+            Dim statoServizio As String = ""
+            If contaIncassi > 1 Then
+                ' leggo l'ultimo codice e assegno un nuovo progressivo
+                statoServizio = Formatting.AmountFormatter.IncrementWithLimits(tipoDoc)
+                If statoServizio = Resources2.StringTable.GetString2(30804) Then Return Resources2.StringTable.GetString2(1008530)
+            End If
 
             ' The replaces that follow fill this new blank record in the current work area.
             Apollo.ApolloAPI.sx_AppendBlank()
@@ -505,16 +512,11 @@ Namespace QuickMastro
 
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexThird)
 
-            Dim statoServizio As String = ""
-
             ' With more than one payment type, a second journal record moves each non-main payment
             ' off the main account. For example, cash 80 and card 20 give main account codCaus1;
             ' this record then gets row 0 on codCaus1 for 20 with the opposite sign and row 1 on
             ' codCaus2 for 20 with segno. A voucher amount would add rows 2 and 3.
             If contaIncassi > 1 Then
-                ' leggo l'ultimo codice e assegno un nuovo progressivo
-                statoServizio = Formatting.AmountFormatter.IncrementWithLimits(tipoDoc)
-                If statoServizio = Resources2.StringTable.GetString2(30804) Then Return ""
                 Dim newNumeroCodice2 As String = Formatting.AmountFormatter.FormatNumberText(statoServizio)
 
                 Apollo.ApolloAPI.sx_AppendBlank()
