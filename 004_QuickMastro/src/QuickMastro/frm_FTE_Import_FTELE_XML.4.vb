@@ -300,6 +300,7 @@ vediamo:
             ' empty.
             If Me.txtCodRicavoNonRit.Text.Trim = "" Then
                 sx_Select(BatchRunner.TertiaryPosition)
+                sx_GoTop()
                 Do Until sx_Eof
                     Dim strCodiceStr As String
                     Dim strTipoPdC As String
@@ -471,6 +472,7 @@ vediamo:
             End If
 
         Catch ex As Exception
+            sx_CloseAll()
             MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Critical, StringTable.GetString2(1002086))
             LoadContiPredefinitiFV = 99
         End Try
