@@ -130,13 +130,13 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
                                         DatiFornitoreXML.PensionFundNote = Resources2.StringTable.GetString2(360)
                                         Try
-                                            ' This checks only the first body and its first
-                                            ' pension fund entry, while the withholding check uses
-                                            ' body DettaglioIndex. A failure here shows a message,
+                                            ' This checks body DettaglioIndex and its first
+                                            ' pension fund entry, as the withholding check does.
+                                            ' A failure here shows a message,
                                             ' and posting continues with the default note.
-                                            If listaFATTURE(NumFatt).FTE_ORD.FatturaElettronicaBody(0).DatiGenerali.DatiGeneraliDocumento.DatiCassaPrevidenziale IsNot Nothing Then
-                                                If listaFATTURE(NumFatt).FTE_ORD.FatturaElettronicaBody(0).DatiGenerali.DatiGeneraliDocumento.DatiCassaPrevidenziale.Count > 0 Then
-                                                    If Val(listaFATTURE(NumFatt).FTE_ORD.FatturaElettronicaBody(0).DatiGenerali.DatiGeneraliDocumento.DatiCassaPrevidenziale.Item(0).ImportoContributoCassa) <> 0 Then
+                                            If listaFATTURE(NumFatt).FTE_ORD.FatturaElettronicaBody(DettaglioIndex).DatiGenerali.DatiGeneraliDocumento.DatiCassaPrevidenziale IsNot Nothing Then
+                                                If listaFATTURE(NumFatt).FTE_ORD.FatturaElettronicaBody(DettaglioIndex).DatiGenerali.DatiGeneraliDocumento.DatiCassaPrevidenziale.Count > 0 Then
+                                                    If Val(listaFATTURE(NumFatt).FTE_ORD.FatturaElettronicaBody(DettaglioIndex).DatiGenerali.DatiGeneraliDocumento.DatiCassaPrevidenziale.Item(0).ImportoContributoCassa) <> 0 Then
                                                         DatiFornitoreXML.PensionFundNote = Resources2.StringTable.GetString2(106)
                                                     End If
                                                 End If
