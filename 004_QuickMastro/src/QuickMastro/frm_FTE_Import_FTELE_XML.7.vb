@@ -114,6 +114,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                         chiaveAnagrafica = Apollo.ApolloAPI.sx_GetString(GetString2(103644))
                         codfor = Apollo.ApolloAPI.sx_GetString(GetString2(1002692))
                     End If
+                    pquery = ""
+                    pres = Apollo.ApolloAPI.sx_Query(pquery)
+                    Apollo.ApolloAPI.sx_SetFilter(GetString2(1003150))
                 Else
                     If Not sgl = "" Then
                         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(GetString2(151274)))
