@@ -78,6 +78,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
         If N_Err > 0 Then
             myDlgMesg.ShowDialog(Me)
+            myDlgMesg.Dispose()
             Return False
         End If
         DB1 = Nothing
