@@ -440,6 +440,9 @@ Partial Public Class frm_FTE_InversioneContabile
 
                     If MsgBox("Attenzione: il documento singolo verrà inviato oltre il termine massimo.|Effettuiamo l'invio?", MsgBoxStyle.YesNo, Me.Text) = vbYes Then
                         gg = 1
+                    Else
+                        Me.Visible = True
+                        Exit Sub
                     End If
 
                 End If
@@ -650,15 +653,14 @@ L0:
 
                                         If Not myFileFrom = myFileTo Then
 
-                                            ' A missing source file is skipped without notice but
-                                            ' still counted, so myTot is the number of selected
-                                            ' rows with distinct paths, not the number of files
+                                            ' A missing source file is skipped without notice and
+                                            ' not counted, so myTot is the number of files
                                             ' copied.
                                             If System.IO.File.Exists(myFileFrom) Then
                                                 System.IO.File.Copy(myFileFrom, myFileTo, True)
+                                                myTot = myTot + 1
                                             End If
 
-                                            myTot = myTot + 1
                                             mTotRighe = mTotRighe + 1
 
                                         End If
