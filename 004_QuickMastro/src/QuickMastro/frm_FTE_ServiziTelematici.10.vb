@@ -74,6 +74,7 @@ Partial Public Class frm_FTE_ServiziTelematici
     End Sub
 
     Private Async Sub OpenDocument(FilePath As String, Optional XmlSource As String = "")
+        Try
 
         ' Guards the Substring below, which would throw on an empty path.
         If FilePath.Trim <> "" Then
@@ -91,11 +92,15 @@ Partial Public Class frm_FTE_ServiziTelematici
             If FilePath.ToUpper.EndsWith(".XML") Or FilePath.ToUpper.EndsWith(".P7M") Then
 
                 Dim XmlViewer As New frm_ShowXML
+                Try
 
                 XmlViewer.pub_xml_filename = FilePath
 
                 Dim ok As Boolean = Await XmlViewer.LoadXml(XmlSource)
                 If ok Then XmlViewer.ShowDialog(Me)
+                Finally
+                    XmlViewer.Dispose()
+                End Try
             Else
                 Process.Start(FilePath)
             End If
@@ -103,6 +108,9 @@ Partial Public Class frm_FTE_ServiziTelematici
             MsgBox("Non trovo il file " & FilePath, MsgBoxStyle.Critical, My.Application.Info.Title)
         End If
 
+        Catch Failure As Exception
+            MsgBox(Failure.Message, MsgBoxStyle.Critical, My.Application.Info.Title)
+        End Try
     End Sub
 
 End Class
