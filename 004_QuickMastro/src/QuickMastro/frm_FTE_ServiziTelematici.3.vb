@@ -163,10 +163,10 @@ Partial Public Class frm_FTE_ServiziTelematici
                                 If ApolloAPI.sx_Seek(sNomeFileUpperCase.ToUpper) Then
                                     sCodiceFiscale = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(113442)).Trim
                                     Dim sPIVA As String = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(240000)).Trim
+                                    ApolloAPI.sx_Select(CShort(BatchRunner.AltUseStatus))
                                     ' This writes the value taken from the secondary match. If the
                                     ' secondary seek failed, it writes an empty string.
                                     ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(921680), 1024, ByteConverter.ToDefaultBytes(sPartitaIva))
-                                    ApolloAPI.sx_Select(CShort(BatchRunner.AltUseStatus))
                                     ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(113424), 1024, ByteConverter.ToDefaultBytes(siRec))
                                     ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(921698), 1024, ByteConverter.ToDefaultBytes(sPIVA))
                                 End If
