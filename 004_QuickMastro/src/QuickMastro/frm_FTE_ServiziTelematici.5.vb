@@ -172,6 +172,8 @@ Partial Public Class frm_FTE_ServiziTelematici
                         MsgBox(Resources2.StringTable.GetString2(1041692), vbInformation, Resources2.StringTable.GetString2(1720))
 
                     End If
+                Else
+                    Apollo.ApolloAPI.sx_CloseAll()
                 End If
             End If
         End If
@@ -236,7 +238,7 @@ Partial Public Class frm_FTE_ServiziTelematici
 
     Private Sub btnAllineaDati_Click(sender As Object, e As EventArgs) Handles btnRipristinoArchivi.Click
         ' DefaultButton2 makes No the default, so pressing Enter does not start the realignment.
-        If MsgBox(Resources2.StringTable.GetString2(1041790), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
+        If MsgBox(Resources2.StringTable.GetString2(1041790), MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
             ' RestoreDBF shows its own count and reloads the grid before RewriteMatchedRecords
             ' runs, so two messages appear.
             RestoreDBF()
@@ -314,9 +316,8 @@ Partial Public Class frm_FTE_ServiziTelematici
 
                 Dim cFieldPathFTE As String = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(949428)).Trim
                 Dim cFieldID As String = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(113442)).Trim
-                ' Only a match after the first character is replaced. A path that starts with the
-                ' searched text keeps it.
-                If cFieldPathFTE.IndexOf(Resources2.StringTable.GetString2(226704)) > 0 Then Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(949428), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(cFieldPathFTE.Replace(Resources2.StringTable.GetString2(226704), Resources2.StringTable.GetString2(584))))
+                ' A match anywhere in the path is replaced, including at the first character.
+                If cFieldPathFTE.IndexOf(Resources2.StringTable.GetString2(226704)) >= 0 Then Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(949428), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(cFieldPathFTE.Replace(Resources2.StringTable.GetString2(226704), Resources2.StringTable.GetString2(584))))
             Loop
             Apollo.ApolloAPI.sx_CloseAll()
         End If
