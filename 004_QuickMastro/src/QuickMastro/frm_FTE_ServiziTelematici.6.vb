@@ -152,8 +152,7 @@ Partial Public Class frm_FTE_ServiziTelematici
                                     Dim NumeroRecord_80076 As Long = ApolloAPI.sx_QueryRecCount()
                                     ' With two or more matches the second row takes the values
                                     ' below. With exactly one match, that row is duplicated and
-                                    ' the copy takes them. With no match, the writes go to
-                                    ' whatever row is current.
+                                    ' the copy takes them. With no match, nothing is written.
                                     If NumeroRecord_80076 > 1 Then
                                         ApolloAPI.sx_Skip(1)
                                     ElseIf NumeroRecord_80076 = 1 Then
@@ -172,8 +171,10 @@ Partial Public Class frm_FTE_ServiziTelematici
 
                                     End If
 
-                                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(870062), 1024, ByteConverter.ToDefaultBytes(risposta))
-                                    ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(113424), 1024, ByteConverter.ToDefaultBytes(NewProgressivoInvio))
+                                    If NumeroRecord_80076 > 0 Then
+                                        ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(870062), 1024, ByteConverter.ToDefaultBytes(risposta))
+                                        ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(113424), 1024, ByteConverter.ToDefaultBytes(NewProgressivoInvio))
+                                    End If
 
                                 End If
 
