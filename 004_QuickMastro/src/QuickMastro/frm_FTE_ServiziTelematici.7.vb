@@ -33,6 +33,7 @@ Partial Public Class frm_FTE_ServiziTelematici
             ' Each pass reopens both files, so the second pass scans the table as rewritten and
             ' packed by the first.
             For passo As Integer = 1 To 2
+                lst.Clear()
                 If BatchRunner.AcquireSecondaryHandle("") <> 0 Then
 
                     sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30080)))
