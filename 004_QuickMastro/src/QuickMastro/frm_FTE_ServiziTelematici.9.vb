@@ -118,7 +118,7 @@ Partial Public Class frm_FTE_ServiziTelematici
                                     sx_Commit()
 
                                     sx_Select(Data.BatchRunner.PrimaryResult)
-                                    sstr = "WHERE MATRICOLACAMERA = '" + or_matricola.Replace("'", "") + "' AND TIPOCOMUNICAZIONE = '" + or_id_struttura.Replace("'", "") + "' AND IDSTRUTTURA = '" + or_DataMovimentoCu.Replace("'", "") + "'"
+                                    sstr = "WHERE MATRICOLACAMERA = '" + or_matricola.Replace("'", "") + "' AND IDSTRUTTURA = '" + or_id_struttura.Replace("'", "") + "' AND DATAMOVIMENTOCU = '" + or_DataMovimentoCu.Replace("'", "") + "'"
                                     n_rec = sx_Query(sstr)
                                     i_rec = sx_QueryRecCount()
                                     Dim n_inter As String = ""
