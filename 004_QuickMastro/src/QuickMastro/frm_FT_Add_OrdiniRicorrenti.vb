@@ -237,7 +237,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
 
                     'pagina x pagina
 
-                    idx_riga = idx_riga + 15
+                    idx_riga = idx_riga + 16
                     indexcnt = indexcnt + 1
 
                     If idx_riga > conta Then Exit Do
