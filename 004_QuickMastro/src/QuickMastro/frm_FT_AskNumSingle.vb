@@ -34,10 +34,7 @@ Public Class frm_FT_AskNumSingle
             ' Enter confirms only with a positive number; Val of empty or non-numeric text is 0,
             ' so the dialog stays open.
             If Me.ActiveControl.Name = "txtNumOp" Or Me.ActiveControl.Name = "cmdOK" Then
-                If Val(txtNumOp.Text) > 0 Then
-                    pubResult = 1
-                    Me.Close()
-                End If
+                cmdOK_Click(Nothing, Nothing)
             End If
             ' Enter in the customer box runs the same search as the button.
             If Me.ActiveControl.Name = "txtCliente" Then
@@ -357,6 +354,7 @@ Public Class frm_FT_AskNumSingle
             End If
         End If
         frm.Close()
+        frm.Dispose()
 
         sDescrizione = Mid(SessionState.AppState.CurrentDescription, 1, 30)
         txtCliente.Text = SessionState.AppState.CurrentCode.Trim
@@ -402,6 +400,7 @@ Public Class frm_FT_AskNumSingle
                 ' it is positive.
                 txtNumOp.Text = .FilterText
                 .Close()
+                .Dispose()
             End With
         End If
         Me.Show()
