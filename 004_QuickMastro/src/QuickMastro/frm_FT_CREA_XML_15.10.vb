@@ -286,7 +286,7 @@ Partial Public Class frm_FT_CREA_XML_15
                 strTMP_Est = "ZIP" Or
                 strTMP_Est = "TIFF" Or
                 strTMP_Est = "TIF") Then
-                FatturaElettr_Body_Attach.AlgoritmoCompressione = strTMP_Est
+                If strTMP_Est = "ZIP" Then FatturaElettr_Body_Attach.AlgoritmoCompressione = strTMP_Est
             End If
             If (strTMP_Est <> "") Then
                 FatturaElettr_Body_Attach.FormatoAttachment = strTMP_Est
