@@ -34,9 +34,9 @@ Partial Public Class frm_FT_CREA_XML_15
     End Sub
 
     ''' <summary>
-    ''' Loads a simplified invoice file into the form. It returns False only when an exception is
-    ''' thrown. A non-empty result from the reader skips all field loading, but the function still
-    ''' refreshes frames and rows and returns True.
+    ''' Loads a simplified invoice file into the form. It returns False when an exception is
+    ''' thrown or the reader reports a problem. A non-empty result from the reader skips all field
+    ''' loading; the function still refreshes frames and rows, then shows the message and returns False.
     ''' </summary>
     Public Function ReadXML_SEMP(ByVal FilenameXML As String) As Boolean
         Dim pwRisult As String = ""
@@ -446,6 +446,12 @@ Partial Public Class frm_FT_CREA_XML_15
             ' These also run when the reader reported a problem and no fields were loaded.
             Call UpdateFrameVisibility()
             Call BuildInvoiceRows()
+
+            If pwRisult <> "" Then
+                MsgBox(pwRisult, vbCritical, Resources2.StringTable.GetString2(2244))
+                ReadXML_SEMP = False
+                Exit Function
+            End If
 
         Catch ex As Exception
             ' Any exception ends the load with False after the message is shown. Fields already
