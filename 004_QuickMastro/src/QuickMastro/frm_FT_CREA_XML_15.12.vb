@@ -129,7 +129,7 @@ Partial Public Class frm_FT_CREA_XML_15
 
                         ' A nonzero rate matches a slot by rate text. A zero rate matches by
                         ' nature, so zero-rate lines with different natures get separate slots.
-                        If (Trim(_gridObjects(i, 1)) = Trim(aliq_ric) And Val(aliq_ric) <> 0) Or (nat_ric = _gridObjects(i, 4) And Val(aliq_ric) = 0) Then
+                        If (Trim(_gridObjects(i, 1)) = Trim(aliq_ric) And Val(aliq_ric) <> 0) Or (nat_ric = _gridObjects(i, 4) And Val(aliq_ric) = 0 And Val(_gridObjects(i, 1)) = 0) Then
 
                             If Val(aliq_ric) > 0 Then
                                 ' Per-line tax is passed through DecNum before being added; for
