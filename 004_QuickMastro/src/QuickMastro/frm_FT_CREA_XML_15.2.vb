@@ -135,9 +135,9 @@ Partial Public Class frm_FT_CREA_XML_15
             End If
         Next 'fine ciclo i carartteri non ammessi
 
-        ' The length and digit test runs only when the identifier equals string 8586 exactly,
+        ' The length and digit test runs only when the recipient country equals string 8586 exactly,
         ' after the upper-casing above.
-        If txt_Cess_CodIdentificativo.Text = StringTable.GetString2(8586) Then
+        If txt_Cess_CodPaese.Text = StringTable.GetString2(8586) Then
             If Len(txt_Cess_CodIdentificativo.Text) = 11 And AmountTools.AppHelpers.EsSoloNumero(txt_Cess_CodIdentificativo.Text) Then
                 If txt_Cess_CodFiscale.Text = "" Then
                     If pubMassiva Then
@@ -491,10 +491,10 @@ Partial Public Class frm_FT_CREA_XML_15
         End If
 
 
-        ' If any of the three fields is filled, _textValue25 must be blank, and at least one of
+        ' If any of the three fields is filled, _textValue25 must be filled, and at least one of
         ' _textValue27 or _textValue28 must be filled.
         If Trim(_textValue27) <> "" Or Trim(_textValue28) <> "" Or Trim(_textValue25) <> "" Then
-            If Trim(_textValue25) <> "" Then
+            If Trim(_textValue25) = "" Then
                 If pubMassiva Then
                     pubMessagiMassivi = pubMessagiMassivi & StringTable.GetString2(870316) & txt_DatiGen_NumDoc.Text & StringTable.GetString2(59918) & txt_DatiGen_DataDoc.Text & StringTable.GetString2(873470)
                 Else
@@ -514,10 +514,10 @@ Partial Public Class frm_FT_CREA_XML_15
             End If
         End If
 
-        ' Same pattern as the group above: _textValue14 must be blank, and _textValue15 or
+        ' Same pattern as the group above: _textValue14 must be filled, and _textValue15 or
         ' _textValue16 must be filled.
         If Trim(_textValue15) <> "" Or Trim(_textValue16) <> "" Or Trim(_textValue14) <> "" Then
-            If Trim(_textValue14) <> "" Then
+            If Trim(_textValue14) = "" Then
                 If pubMassiva Then
                     pubMessagiMassivi = pubMessagiMassivi & StringTable.GetString2(870316) & txt_DatiGen_NumDoc.Text & StringTable.GetString2(59918) & txt_DatiGen_DataDoc.Text & StringTable.GetString2(874450)
                 Else
@@ -621,7 +621,6 @@ Partial Public Class frm_FT_CREA_XML_15
             NaturaOP = Trim(flexLinee.TextMatrix(i, 14))
             If NaturaOP = StringTable.GetString2(30576) Then
                 fisTra = True
-                Exit For
             End If
 
         Next i
@@ -812,9 +811,9 @@ Partial Public Class frm_FT_CREA_XML_15
             If AliquotaIVA <> "" Then
                 If NatOP = StringTable.GetString2(106) And FiscalDescrizione = StringTable.GetString2(8570) Then
                     If pubMassiva Then
-                        pubMessagiMassivi = pubMessagiMassivi & StringTable.GetString2(870316) & txt_DatiGen_NumDoc.Text & StringTable.GetString2(59918) & txt_DatiGen_DataDoc.Text & StringTable.GetString2(876804) & ssTabFatture.TabPages(3).Text & StringTable.GetString2(876922) & Str(i - 1) & StringTable.GetString2(876978)
+                        pubMessagiMassivi = pubMessagiMassivi & StringTable.GetString2(870316) & txt_DatiGen_NumDoc.Text & StringTable.GetString2(59918) & txt_DatiGen_DataDoc.Text & StringTable.GetString2(876804) & ssTabFatture.TabPages(3).Text & StringTable.GetString2(876922) & Str(i + 1) & StringTable.GetString2(876978)
                     Else
-                        MsgBox(StringTable.GetString2(877034) & ssTabFatture.TabPages(3).Text & StringTable.GetString2(877176) & Str(i - 1) & StringTable.GetString2(877234), 16, StringTable.GetString2(1720))
+                        MsgBox(StringTable.GetString2(877034) & ssTabFatture.TabPages(3).Text & StringTable.GetString2(877176) & Str(i + 1) & StringTable.GetString2(877234), 16, StringTable.GetString2(1720))
                     End If
                     myPass = False
                     GoTo EndControl
@@ -824,9 +823,9 @@ Partial Public Class frm_FT_CREA_XML_15
                 ' column 1 never matches the first-character test.
                 If FiscalDescrizione <> "" And AliquotaIVA <> StringTable.GetString2(31134) Then
                     If pubMassiva Then
-                        pubMessagiMassivi = pubMessagiMassivi & StringTable.GetString2(870316) & txt_DatiGen_NumDoc.Text & StringTable.GetString2(59918) & txt_DatiGen_DataDoc.Text & StringTable.GetString2(877290) & ssTabFatture.TabPages(3).Text & StringTable.GetString2(876922) & Str(i - 1) & StringTable.GetString2(876978)
+                        pubMessagiMassivi = pubMessagiMassivi & StringTable.GetString2(870316) & txt_DatiGen_NumDoc.Text & StringTable.GetString2(59918) & txt_DatiGen_DataDoc.Text & StringTable.GetString2(877290) & ssTabFatture.TabPages(3).Text & StringTable.GetString2(876922) & Str(i + 1) & StringTable.GetString2(876978)
                     Else
-                        MsgBox(StringTable.GetString2(877392) & ssTabFatture.TabPages(3).Text & StringTable.GetString2(877176) & Str(i - 1) & StringTable.GetString2(877234), 16, StringTable.GetString2(1720))
+                        MsgBox(StringTable.GetString2(877392) & ssTabFatture.TabPages(3).Text & StringTable.GetString2(877176) & Str(i + 1) & StringTable.GetString2(877234), 16, StringTable.GetString2(1720))
                     End If
                     myPass = False
                     GoTo EndControl
@@ -885,9 +884,9 @@ Partial Public Class frm_FT_CREA_XML_15
                     flexDDT.RemoveItem(i)
                 Else
                     If pubMassiva Then
-                        pubMessagiMassivi = pubMessagiMassivi & StringTable.GetString2(870316) & txt_DatiGen_NumDoc.Text & StringTable.GetString2(59918) & txt_DatiGen_DataDoc.Text & StringTable.GetString2(883258) & Str(i - 1) & StringTable.GetString2(876978)
+                        pubMessagiMassivi = pubMessagiMassivi & StringTable.GetString2(870316) & txt_DatiGen_NumDoc.Text & StringTable.GetString2(59918) & txt_DatiGen_DataDoc.Text & StringTable.GetString2(883258) & Str(i + 1) & StringTable.GetString2(876978)
                     Else
-                        MsgBox(StringTable.GetString2(883350) & Str(i - 1) & StringTable.GetString2(877234), 16, StringTable.GetString2(1720))
+                        MsgBox(StringTable.GetString2(883350) & Str(i + 1) & StringTable.GetString2(877234), 16, StringTable.GetString2(1720))
                     End If
                     myPass = False
                     Exit Function
