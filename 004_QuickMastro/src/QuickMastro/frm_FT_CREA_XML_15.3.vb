@@ -95,8 +95,8 @@ Partial Public Class frm_FT_CREA_XML_15
         flexConvenzione.RowCount = 0
         FlexCollegate.RowCount = 0
         flexDatiRitenute.RowCount = 0
-        ' The grid is emptied and then given exactly two rows, because the withholding loop writes
-        ' into rows 0 and 1 with TextMatrix instead of adding rows.
+        ' The grid is emptied and then given two rows. The withholding loop writes by index with
+        ' TextMatrix and adds a row only for a third or later entry.
         flexDatiRitenute.RowCount = 2
 
         Dim myUtilityStringa As New DateFormatter
@@ -312,6 +312,7 @@ Partial Public Class frm_FT_CREA_XML_15
                 End With
 
 
+                txt_DatiGen_RifFaseSAL.Text = ""
                 For Each My_Body As clsFatturaXML_Ordinaria_Write._FatturaElettronicaBody In FT.FatturaElettronicaBody
 
                     With My_Body
@@ -344,8 +345,8 @@ Partial Public Class frm_FT_CREA_XML_15
 
                         ' Withholding rows are written by index into the two rows created at the
                         ' top, not appended. Each body starts again at row 0. With several bodies,
-                        ' a later body overwrites an earlier one's rows, and only two entries per
-                        ' body have a row to go into.
+                        ' a later body overwrites an earlier one's rows. Further rows are added
+                        ' when a body has more than two entries.
                         i = -1
                         For Each DR As clsFatturaXML_Ordinaria_Write._FatturaElettronicaBody._DatiGenerali._DatiGeneraliDocumento._DatiRitenuta In .DatiGenerali.DatiGeneraliDocumento.DatiRitenuta
                             strTipoRitenuta = ""
@@ -390,6 +391,7 @@ Partial Public Class frm_FT_CREA_XML_15
 
 
                                 i += 1
+                                If i >= .RowCount Then .RowCount = i + 1
                                 ' Column order is type, amount, rate, reason, so amount and rate
                                 ' are the reverse of the order in which they are read.
                                 flexDatiRitenute.TextMatrix(i, 0) = strTipoRitenuta
@@ -433,7 +435,7 @@ Partial Public Class frm_FT_CREA_XML_15
                             Next
                             txt_DatiGen_AliqContrib.Text = DR.AlCassa
                             txt_DatiGen_ImpContrib.Text = DR.ImportoContributoCassa
-                            txt_DatiGen_ImponibContrib.Text = DR.ImportoContributoCassa
+                            txt_DatiGen_ImponibContrib.Text = DR.ImponibileCassa
 
                             txt_DatiGen_AliqIVACon.Text = DR.AliquotaIVA
                             strSoggettoARivalsa = DR.Ritenuta
@@ -784,10 +786,9 @@ Partial Public Class frm_FT_CREA_XML_15
 
                         For Each DR As clsFatturaXML_Ordinaria_Write._FatturaElettronicaBody._DatiGenerali._DatiSAL In .DatiGenerali.DatiSAL
 
-                            ' RiferimentoFase values are appended directly with no separator, onto
-                            ' whatever the box already contains, across all SAL entries and
-                            ' bodies.
-                            txt_DatiGen_RifFaseSAL.Text = txt_DatiGen_RifFaseSAL.Text & DR.RiferimentoFase
+                            ' RiferimentoFase values are joined with single spaces across all SAL
+                            ' entries and bodies; the box is emptied before the first body.
+                            txt_DatiGen_RifFaseSAL.Text = Trim(txt_DatiGen_RifFaseSAL.Text & " " & DR.RiferimentoFase)
 
                         Next
                         '  DATI SAL -------------------------------------------------------------------------------------------
@@ -857,7 +858,7 @@ Partial Public Class frm_FT_CREA_XML_15
                             ' formatter. The Mid statement writes the result back over those ten
                             ' characters without changing the string's length, so any time part
                             ' after them is kept.
-                            StrValue = myUtilityStringa.Format(Mid(strRecap, 1, 10), "YYYY-MM-DD")
+                            StrValue = myUtilityStringa.Format(Mid(strRecap, 1, 10), "DD/MM/YYYY")
                             Mid(strRecap, 1, 10) = StrValue
                             _textValue50 = strRecap
                         End If
@@ -885,8 +886,8 @@ Partial Public Class frm_FT_CREA_XML_15
                         strRecap = .DatiGenerali.DatiTrasporto.DataOraConsegna
                         If Trim(strRecap) <> "" Then
                             Dim appo As String = ""
-                            ' Same in-place rewrite of the first ten characters as for the pickup
-                            ' date, but here the pattern passed to the formatter is "DD/MM/YYYY".
+                            ' Same in-place rewrite of the first ten characters, with the same
+                            ' "DD/MM/YYYY" pattern, as for the pickup date.
                             appo = myUtilityStringa.Format(Mid(strRecap, 1, 10), "DD/MM/YYYY")
                             Mid(strRecap, 1, 10) = appo
                             _textValue52 = strRecap
