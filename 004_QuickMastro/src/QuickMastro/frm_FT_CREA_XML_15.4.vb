@@ -80,30 +80,27 @@ Partial Public Class frm_FT_CREA_XML_15
             If Trim(_textValue23) <> "" Then ftXML.FatturaElettronicaHeader.CedentePrestatore.StabileOrganizzazione.Nazione = _textValue23
         End If
 
-        ' REA data is written only when the number, the office and at least one of liquidation,
-        ' sole member or share capital are present.
+        ' REA data is written only when the number and the office are present.
         If Trim(txt_CedPre_NumREA.Text) <> "" And
-            Trim(txt_CedPre_ProvREA.Text) <> "" And
-           (chk_CedPre_InLiquidaz.CheckState = CheckState.Checked Or chk_CedPre_SocioUnico.CheckState = CheckState.Checked Or
-            Trim(txt_CedPre_CapitaleSociale.Text) <> "") Then
+            Trim(txt_CedPre_ProvREA.Text) <> "" Then
 
             ftXML.FatturaElettronicaHeader.CedentePrestatore.IscrizioneREA.Ufficio = txt_CedPre_ProvREA.Text
             ftXML.FatturaElettronicaHeader.CedentePrestatore.IscrizioneREA.NumeroREA = txt_CedPre_NumREA.Text
-            ' SocioUnico and StatoLiquidazione are written only inside this capital branch. With a
-            ' ticked checkbox but no capital, only Ufficio and NumeroREA reach the output.
+            ' CapitaleSociale is written only when filled; SocioUnico and StatoLiquidazione are
+            ' always written with the REA data.
             If Trim(txt_CedPre_CapitaleSociale.Text) <> "" Then
                 ftXML.FatturaElettronicaHeader.CedentePrestatore.IscrizioneREA.CapitaleSociale = txt_CedPre_CapitaleSociale.Text
-                ' Starts from the unticked value and switches to the other string table entry only
-                ' when the sole-member box is checked.
-                Dim socioUnico As String = Resources2.StringTable.GetString2(871306)
-                If chk_CedPre_SocioUnico.Checked = True Then socioUnico = Resources2.StringTable.GetString2(902242)
-                ftXML.FatturaElettronicaHeader.CedentePrestatore.IscrizioneREA.SocioUnico = socioUnico
-                ' StatoLiquidazione defaults to FORMATO_SL and becomes FORMATO_SM only when the
-                ' liquidation box is checked.
-                Dim statoLiquida As String = FORMATO_SL
-                If chk_CedPre_InLiquidaz.CheckState = CheckState.Checked Then statoLiquida = FORMATO_SM
-                ftXML.FatturaElettronicaHeader.CedentePrestatore.IscrizioneREA.StatoLiquidazione = statoLiquida
             End If
+            ' Starts from the unticked value and switches to the other string table entry only
+            ' when the sole-member box is checked.
+            Dim socioUnico As String = Resources2.StringTable.GetString2(871306)
+            If chk_CedPre_SocioUnico.Checked = True Then socioUnico = Resources2.StringTable.GetString2(902242)
+            ftXML.FatturaElettronicaHeader.CedentePrestatore.IscrizioneREA.SocioUnico = socioUnico
+            ' StatoLiquidazione defaults to FORMATO_SL and becomes FORMATO_SM only when the
+            ' liquidation box is checked.
+            Dim statoLiquida As String = FORMATO_SL
+            If chk_CedPre_InLiquidaz.CheckState = CheckState.Checked Then statoLiquida = FORMATO_SM
+            ftXML.FatturaElettronicaHeader.CedentePrestatore.IscrizioneREA.StatoLiquidazione = statoLiquida
         End If
         ' Contatti is written only when at least one of phone, fax or e-mail is filled.
         If Trim(txt_CedPre_Telefono.Text) <> "" Or Trim(txt_CedPre_Email.Text) <> "" Or Trim(txt_CedPre_FAX.Text) <> "" Then
@@ -318,10 +315,10 @@ Partial Public Class frm_FT_CREA_XML_15
         If txt_DatiGen_Art73.Checked = True Then fatturaBody.DatiGenerali.DatiGeneraliDocumento.Art73 = FORMATO_TD_SI
 
         ' Unlike the contract, agreement and receipt grids, this grid is skipped entirely when row
-        ' 0 has no line reference in column 0.
+        ' 0 has no IdDocumento in column 1.
         With flexOrdAcq
             If .RowCount - 1 >= 0 Then
-                If Trim(.TextMatrix(0, 0)) <> "" Then
+                If Trim(.TextMatrix(0, 1)) <> "" Then
                     For i As Long = 0 To .RowCount - 1
                         Dim datiOrdAcq As New clsFatturaXML_Ordinaria_Write._FatturaElettronicaBody._DatiGenerali._DatiOrdineAcquisto
                         ' A row needs an IdDocumento in column 1. The object created above is
