@@ -163,10 +163,9 @@ Partial Public Class frm_FT_CREA_XML_15
         ITpl = Trim$(txt_DatiGen_DataFTPrinc.Text)
         If ITpl <> "" Then
             If IsDate(ITpl) Then
-                ' ParseExact accepts only text laid out exactly as DEF_STR_DATE_FORMAT. The round
-                ' trip normalises that text; it does not convert other layouts that IsDate
-                ' accepts.
-                mydatatmp = DateTime.ParseExact(ITpl, DEF_STR_DATE_FORMAT, System.Globalization.CultureInfo.InvariantCulture).ToString(DEF_STR_DATE_FORMAT)
+                ' CDate reads any layout that IsDate accepts, and the result is written back
+                ' as DEF_STR_DATE_FORMAT.
+                mydatatmp = CDate(ITpl).ToString(DEF_STR_DATE_FORMAT)
             Else
                 mydatatmp = ""
             End If
