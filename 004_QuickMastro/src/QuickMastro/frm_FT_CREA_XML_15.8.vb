@@ -89,7 +89,7 @@ Partial Public Class frm_FT_CREA_XML_15
             ' From here nomeFile holds the full path, so folder is empty wherever the two are
             ' joined.
             folder = ""
-            On Error Resume Next
+            On Error GoTo L0
             txtURLFile.Text = Trim(nomeFile)
             Dim chosenPath As String = Trim(nomeFile)
             If nomeFile.Length > 100 Then
@@ -272,11 +272,12 @@ L0:
                 Dim semplificata As New clsFatturaXML_Semplificata_Write()
                 If pubIsSemplificata Then
                     CreaXML_SEMPLIFICATA(semplificata)
-                    ' No body means there is nothing to write. An interactive run stops here,
-                    ' while a batch run records a message.
+                    ' No body means there is nothing to write. Both runs stop here, and a batch
+                    ' run also records a message.
                     If semplificata.FatturaElettronicaBody.Count = 0 Then
                         If pubMassiva Then
                             pubMessagiMassivi = pubMessagiMassivi & Resources2.StringTable.GetString2(908504) & txt_DatiGen_NumDoc.Text & Resources2.StringTable.GetString2(59918) & txt_DatiGen_DataDoc.Text & Resources2.StringTable.GetString2(908580)
+                            Exit Sub
                         Else
                             MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(908622), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                             Exit Sub
@@ -287,6 +288,7 @@ L0:
                     If ordinaria.FatturaElettronicaBody.Count = 0 Then
                         If pubMassiva Then
                             pubMessagiMassivi = pubMessagiMassivi & Resources2.StringTable.GetString2(908504) & txt_DatiGen_NumDoc.Text & Resources2.StringTable.GetString2(59918) & txt_DatiGen_DataDoc.Text & Resources2.StringTable.GetString2(908580)
+                            Exit Sub
                         Else
                             MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(908622), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                             Exit Sub
