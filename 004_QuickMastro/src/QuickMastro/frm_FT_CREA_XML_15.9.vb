@@ -143,7 +143,6 @@ Partial Public Class frm_FT_CREA_XML_15
                 sx_AppendBlank()
                 sx_Replace("NUM_REGISTRO", 1024, ByteConverter.ToDefaultBytes(xNumRegistro))
                 sx_Replace("NUM_FATT", 1024, ByteConverter.ToDefaultBytes(sNumFattura))
-                sx_Replace("NUM_FATT", 1024, ByteConverter.ToDefaultBytes("999999999"))
                 sx_Replace("--PiuFtXML--", 1024, ByteConverter.ToDefaultBytes(NumProgressiveFTXML1))
                 sx_Replace("--NomeFileFTXML--", 1024, ByteConverter.ToDefaultBytes(xNomeArchivio))
                 sx_Replace("DATA_TXT", 1024, ByteConverter.ToDefaultBytes(sData))
