@@ -26,6 +26,7 @@ Partial Public Class frm_MenuHome
         ' This flag stops a second load from starting while one is already running.
         If _agendaLoading Then Exit Sub
         _agendaLoading = True
+        Try
 
         GB_AGENDA.Visible = False
         Dim DataGridInizio As String = ""
@@ -214,7 +215,7 @@ Partial Public Class frm_MenuHome
         ' Only records with VISTOTICK 'F' are kept, and only when active events are shown without
         ' closed ones.
         If chkEventiAttivi.Checked = True And chkChiusi.Checked = False Then
-            SQL = SQL & " and VISTOTICK = 'F' "
+            SQL = SQL & If(DataGridInizio <> "", " and", " where") & " VISTOTICK = 'F' "
         End If
 
         Apollo.ApolloAPI.sx_Query("")
@@ -306,8 +307,10 @@ Partial Public Class frm_MenuHome
         cmdDelete_Agenda.Enabled = True
 
         _agendaLoaded = True
+        Finally
         GB_AGENDA.Visible = True
         _agendaLoading = False
+        End Try
     End Sub
 
     Private Sub LoadHeaderInfo()
