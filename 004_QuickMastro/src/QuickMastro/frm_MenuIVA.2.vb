@@ -46,8 +46,13 @@ Partial Public Class frm_MenuIVA
         e.Graphics.TextRenderingHint = TextRenderingHint.AntiAlias
         ControlPaint.DrawBorder(e.Graphics, r, Color.DarkGray, ButtonBorderStyle.Solid)
         ' Must come after the border so the caption area hides the line drawn through it.
-        e.Graphics.FillRectangle(New SolidBrush(bkColor), rClearBack)
+        Using bkBr As Brush = New SolidBrush(bkColor)
+            e.Graphics.FillRectangle(bkBr, rClearBack)
+        End Using
         e.Graphics.DrawString(txt, fnt2, br, pt, StringFormat.GenericTypographic)
+        fnt2.Dispose()
+        br.Dispose()
+        pn.Dispose()
     End Sub
 
 End Class
