@@ -37,6 +37,7 @@ Namespace QuickMastro
 
                 dlg.ShowDialog()
                 If dlg._exitCode = 3 Then
+                    dlg.Dispose()
                     Exit While
                 End If
 
@@ -95,6 +96,10 @@ Namespace QuickMastro
                                     System.IO.File.Delete(printText)
                                 End If
                             End If
+                            If Err.Number <> 0 Then
+                                MsgBoxOverrides.MsgBox(Err.Description, MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
+                            End If
+                            On Error GoTo 0
                         Else
                             .CalcolaSintesiIVAPerformance()
 
@@ -107,10 +112,12 @@ Namespace QuickMastro
                                 ImpostaActiveForm(lst)
                             End If
 
+                            dlg.Dispose()
                             Exit While
                         End If
                     End If
                 End With
+                dlg.Dispose()
             End While
 
 ' Both the cancelled period prompt and the normal loop exit land here, so Menu_Exit always pairs
@@ -164,8 +171,8 @@ label_bottomFunc:
                 Dim rowCount As Integer = 0
                 Dim tempFile As String = System.IO.Path.GetRandomFileName()
                 ' The random name keeps its base but takes a different extension. The Excel file
-                ' below uses the same base with ".xls", so each pass gets a matching pair in the
-                ' temp folder.
+                ' below uses the same base with ".xls", so each pass gets a matching pair of names in
+                ' the temp folder.
                 tempFile = System.IO.Path.GetFileNameWithoutExtension(tempFile) & Resources2.StringTable.GetString2(268026)
                 tempFile = System.IO.Path.GetTempPath() & tempFile
                 Dim excelFile As String = System.IO.Path.GetFileNameWithoutExtension(tempFile) & ".xls"
@@ -216,6 +223,7 @@ label_bottomFunc:
                     ' message and the filter dialog reopens.
                     If tempFile <> "" And System.IO.File.Exists(tempFile) Then
                         CsvSupport.ExcelExport.SetPrintOptionsAndSave(tempFile, excelFile, True, ._rowLimit, 0)
+                        System.IO.File.Delete(tempFile)
                         AmountTools.AppHelpers.OpenFileExternally(excelFile, "")
                     Else
                         MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1092906), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
