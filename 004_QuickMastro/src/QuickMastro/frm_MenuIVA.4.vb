@@ -117,7 +117,7 @@ Partial Public Class frm_MenuIVA
                                 ' so "12" lands in the name.
                                 Dim saveFD As New SaveFileDialog With {.FileName = SessionState.AppState.LocationName & Resources2.StringTable.GetString2(227518) & register.RegisterType & Resources2.StringTable.GetString2(1308) & Str(register.RegisterNumber).Trim & Resources2.StringTable.GetString2(352618), .Title = Resources2.StringTable.GetString2(16970), .Filter = Resources2.StringTable.GetString2(103976)}
 
-                                On Error Resume Next
+                                Try
                                 Dim resSalvaPDF As DialogResult = saveFD.ShowDialog
                                 If resSalvaPDF = DialogResult.OK And saveFD.FileName.Trim <> "" Then
                                     Dim rowIndex As Integer = register.ExportRowIndex
@@ -137,6 +137,9 @@ Partial Public Class frm_MenuIVA
                                     End If
 
                                 End If
+                                Catch ex As Exception
+                                    MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
+                                End Try
                             End If
 
                         Else
@@ -277,9 +280,9 @@ EndRegister:
 
                             Dim saveFD As New SaveFileDialog With {.FileName = SessionState.AppState.LocationName & Resources2.StringTable.GetString2(227518) & register.RegisterType & Resources2.StringTable.GetString2(1308) & Str(register.RegisterNumber).Trim & Resources2.StringTable.GetString2(352618), .Title = Resources2.StringTable.GetString2(16970), .Filter = Resources2.StringTable.GetString2(103976)}
 
-                            ' The same rule as the first handler applies: from here on, errors
-                            ' continue with the next statement up to the restore at EndRegister.
-                            On Error Resume Next
+                            ' The same rule as the first handler applies: an error in the export
+                            ' is reported and the dialog reopens.
+                            Try
                             Dim resSalvaPDF As DialogResult = saveFD.ShowDialog
                             If resSalvaPDF = DialogResult.OK And saveFD.FileName.Trim <> "" Then
                                 Dim rowIndex As Integer = register.ExportRowIndex
@@ -295,6 +298,9 @@ EndRegister:
                                 End If
 
                             End If
+                            Catch ex As Exception
+                                MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
+                            End Try
                         End If
 
                     Else
@@ -429,10 +435,10 @@ EndRegister:
 
                                 Dim saveFD As New SaveFileDialog With {.FileName = SessionState.AppState.LocationName & Resources2.StringTable.GetString2(227518) & register.RegisterType & Resources2.StringTable.GetString2(1308) & Str(register.RegisterNumber).Trim & Resources2.StringTable.GetString2(352618), .Title = Resources2.StringTable.GetString2(16970), .Filter = Resources2.StringTable.GetString2(103976)}
 
-                                ' Errors from here on continue with the next statement, so a
-                                ' failed export returns to the dialog loop and EndRegister still
+                                ' An error in the export is reported, so a failed export returns
+                                ' to the dialog loop and EndRegister still
                                 ' runs.
-                                On Error Resume Next
+                                Try
                                 Dim resSalvaPDF As DialogResult = saveFD.ShowDialog
                                 If resSalvaPDF = DialogResult.OK And saveFD.FileName.Trim <> "" Then
                                     Dim rowIndex As Integer = register.ExportRowIndex
@@ -448,6 +454,9 @@ EndRegister:
                                     End If
 
                                 End If
+                                Catch ex As Exception
+                                    MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
+                                End Try
                             End If
 
                         Else
