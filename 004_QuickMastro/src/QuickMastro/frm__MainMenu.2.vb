@@ -193,7 +193,7 @@ Partial Public Class frm__MainMenu
         AppState.BatchNote = StringTable.GetString2(63552)
 
         Apollo.ApolloAPI.sx_Go(5)
-        If Not Apollo.ApolloAPI.sx_Eof Then
+        If Apollo.ApolloAPI.sx_Eof = 0 Then
             CTip = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(77994)).Trim
             If CTip = StringTable.GetString2(106) Then AppState.BatchNote = StringTable.GetString2(30576)
         End If
