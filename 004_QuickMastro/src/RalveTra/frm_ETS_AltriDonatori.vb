@@ -82,6 +82,10 @@ Partial Public Class frm_ETS_AltriDonatori
             If wTipoPagamento <> "" Then
                 wIndiceTipoPagamento = _deletedSubscriptions.FindIndex(Function(p) p.strCodice = wTipoPagamento)
             End If
+            If wIndiceTipoPagamento = -1 Then
+                MsgBoxOverrides.MsgBox("Scegliere un metodo di pagamento.", MsgBoxStyle.Exclamation, m_sAll)
+                Exit Sub
+            End If
 
             If Data.BatchRunner.ProcessTertiaryBatch2(m_DbApAna, True) = True Then
 
@@ -96,12 +100,12 @@ Partial Public Class frm_ETS_AltriDonatori
                 ' becomes "000042". Past 999999 the key grows to seven digits.
                 Dim wDOC_KEY2 As String = (Val(wDOC_KEY) + 1).ToString("000000")
 
-                ' Unlike the payment code, this code is not padded, so Substring throws on a code
+                ' Like the payment code, this code is padded, so Substring does not throw on a code
                 ' shorter than three characters.
-                Dim wCodiceAbb As String = wCodiceAbbonamento.Substring(0, 3)
-                ' Val reads only "." as a decimal point, so "€ 12.50" gives 12.5 but "12,50" gives
-                ' 12. Str adds a leading space for positive values, giving " 12.5".
-                Dim wTotale As String = Str(Val(txtTotaleNewAbb.Text.Replace("€ ", "")))
+                Dim wCodiceAbb As String = (wCodiceAbbonamento & Space(10)).Substring(0, 3)
+                ' Val reads only "." as a decimal point, so a comma is turned into a point first and
+                ' both "€ 12.50" and "12,50" give 12.5. Str adds a leading space for positive values, giving " 12.5".
+                Dim wTotale As String = Str(Val(txtTotaleNewAbb.Text.Replace("€ ", "").Replace(",", ".")))
                 Dim wNotaNewAbb As String = txtNoteNewAbb.Text.Trim
                 Dim wINI_NEWABB As String = DTP_INI_NEWABB.Value.Day.ToString("00") & "/" & DTP_INI_NEWABB.Value.Month.ToString("00") & "/" & DTP_INI_NEWABB.Value.Year.ToString("0000")
                 Dim wEND_NEWABB As String = DTP_END_NEWABB.Value.Day.ToString("00") & "/" & DTP_END_NEWABB.Value.Month.ToString("00") & "/" & DTP_END_NEWABB.Value.Year.ToString("0000")
@@ -127,9 +131,8 @@ Partial Public Class frm_ETS_AltriDonatori
                 ' e fine dell'abbonamento...
                 Dim wScadenze As String = ""
                 Dim wListaScadenze As New List(Of String)
-                ' If no payment entry matches, the list stays empty, so no installments are
-                ' written and no message is shown, but the header record appended above is already
-                ' saved.
+                ' With no scheduled dates the list stays empty, so no installments are written and
+                ' only the header record appended above is saved.
                 If wIndiceTipoPagamento > -1 Then
                     wScadenze = _deletedSubscriptions(wIndiceTipoPagamento).sGiorni
                     wListaScadenze = Mod_VARIE_ETS.rll_ETS_RitornaScadenze(wINI_NEWABB, wScadenze)
@@ -148,7 +151,7 @@ Partial Public Class frm_ETS_AltriDonatori
 
                         ' Every installment gets the same rounded amount, so the installments may
                         ' not add up to the total: 100 over 3 gives 33.33 each, 99.99 in all.
-                        Dim wSingolaRataSenzaAppendere As String = Str(Math.Round(Val(Me.txtSingolaRataNewAbb.Text), 2))
+                        Dim wSingolaRataSenzaAppendere As String = Str(Math.Round(Val(Me.txtSingolaRataNewAbb.Text.Replace("€ ", "").Replace(",", ".")), 2))
                         For Each wScadenza In wListaScadenze
                             Apollo.ApolloAPI.sx_AppendBlank()
                             ' The key is incremented before it is written, so the first
@@ -168,6 +171,9 @@ Partial Public Class frm_ETS_AltriDonatori
                         ' Reloads the record so the form shows what was just saved.
                         ModificaRecord(pubCODALTRI)
                     End If
+                Else
+                    MsgBoxOverrides.MsgBox("Salvataggio completato!", MsgBoxStyle.Information, m_sAll)
+                    ModificaRecord(pubCODALTRI)
                 End If
             End If
         End If
@@ -212,7 +218,7 @@ Partial Public Class frm_ETS_AltriDonatori
             If Me.txtTotaleNewAbb.Text IsNot Nothing Then
                 ' A non-empty agg lets the total be rebuilt even when the total box is empty.
                 If Me.txtTotaleNewAbb.Text.Trim <> "" Or agg <> "" Then
-                    Dim wCodPaga = (Me.cmbModPagamento.Text.TrimEnd & Space(10)).Substring(0, 3)
+                    Dim wCodPaga = (Me.cmbModPagamento.Text.TrimEnd & Space(10)).Substring(0, 3).Trim
                     If wCodPaga.Trim = "" Then Exit Sub
                     ' With no matching code wIndex is -1, so the indexing below throws and the
                     ' Catch reports it in a message box.
