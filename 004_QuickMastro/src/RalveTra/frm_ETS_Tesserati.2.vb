@@ -156,15 +156,15 @@ Partial Public Class frm_ETS_Tesserati
                 If txtTotaleNewAbb.Text IsNot Nothing Then
                     ' An empty total is skipped unless a direction is forced by the sender.
                     If txtTotaleNewAbb.Text.Trim <> "" Or sender <> "" Then
-                        Dim xTipoAbb As String = (cmbModPagamento.Text.TrimEnd & Space(10)).Substring(0, 3)
+                        Dim xTipoAbb As String = (cmbModPagamento.Text.TrimEnd & Space(10)).Substring(0, 3).Trim
                         If xTipoAbb.Trim = "" Then
                             Exit Sub
                         End If
                         Dim Indice As Int32 = _pendingSubscriptions.FindIndex(Function(p) p.strCodice = xTipoAbb)
                         Dim skD1 As String = DTP_INI_NEWABB.Value.Day.ToString("00") & "/" & DTP_INI_NEWABB.Value.Month.ToString("00") & "/" & DTP_INI_NEWABB.Value.Year.ToString("0000")
                         Dim skD2 As String = DTP_END_NEWABB.Value.Day.ToString("00") & "/" & DTP_END_NEWABB.Value.Month.ToString("00") & "/" & DTP_END_NEWABB.Value.Year.ToString("0000")
-                        Dim scad As String = _pendingSubscriptions(Indice).sGiorni
-                        Dim lstScadenze As List(Of String) = rll_ETS_RitornaScadenze(skD1, scad)
+                        Dim scad As String = If(Indice > -1, _pendingSubscriptions(Indice).sGiorni, "")
+                        Dim lstScadenze As List(Of String) = If(Indice > -1, rll_ETS_RitornaScadenze(skD1, scad), New List(Of String))
                         If lstScadenze.Count > 0 Then
                             If sender = Resources2.StringTable.GetString2(804024) Then
                                 Dim SingolaRata As String = Str(Val(txtSingolaRataNewAbb.Text.Replace("€", "")))
@@ -212,7 +212,7 @@ Partial Public Class frm_ETS_Tesserati
     Private Sub RenewEnrollment(sender As Object, e As MouseEventArgs)
         ' The renewal keeps the start day and month but moves them into the year of the current
         ' end date. The new period then runs one year from there.
-        Dim xMaxData As Date = New Date(Me.DTP_FineIscrizione.Value.Year, Me.DTP_InizioIscrizione.Value.Month, Me.DTP_InizioIscrizione.Value.Day)
+        Dim xMaxData As Date = New Date(Me.DTP_FineIscrizione.Value.Year, Me.DTP_InizioIscrizione.Value.Month, Math.Min(Me.DTP_InizioIscrizione.Value.Day, Date.DaysInMonth(Me.DTP_FineIscrizione.Value.Year, Me.DTP_InizioIscrizione.Value.Month)))
         Me.DTP_InizioIscrizione.Value = xMaxData
         Me.DTP_FineIscrizione.Value = xMaxData.AddYears(1)
         Me.DTP_ScadQuota.Value = Me.DTP_FineIscrizione.Value
@@ -260,6 +260,7 @@ Partial Public Class frm_ETS_Tesserati
             Me.txtCodFatturante.Text = ""
             Me.txtDeskFatturante.Text = ""
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub OnChildGridCellDelete(sender As Object, e As DataGridViewCellEventArgs) Handles gridFigli.CellClick
@@ -300,12 +301,13 @@ Partial Public Class frm_ETS_Tesserati
                 Dim xRET_CODANA As String = frm.pubRET_CODANA
                 ' Nothing is written when no record is displayed or when the chosen person is the
                 ' displayed record, so a person cannot be set as their own parent.
-                If Me.pubCodAna <> "" AndAlso frm.pubRET_CODANA.Trim <> Me.pubCodAna.Trim Then
+                If Me.pubCodAna <> "" AndAlso xRET_CODANA.Trim <> "" AndAlso frm.pubRET_CODANA.Trim <> Me.pubCodAna.Trim Then
                     Me.gridGenitori.TextMatrix(e.RowIndex, 0) = frm.pubRET_CODANA
                     Me.gridGenitori.TextMatrix(e.RowIndex, 1) = frm.pubRET_COGNOME.TrimEnd
                     Me.gridGenitori.TextMatrix(e.RowIndex, 2) = frm.pubRET_NOME.TrimEnd
                     Me.gridGenitori.TextMatrix(e.RowIndex, 3) = frm.pubRET_CODFISCALE.TrimEnd
                 End If
+                frm.Dispose()
             End If
         End If
     End Sub
