@@ -249,13 +249,14 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 TOTRITEN = TOTRITEN + Val(dri.ImportoRitenuta)
                 nPERRITEN = Val(dri.AliquotaRitenuta)
                 If nPERRITEN = 0 Then Continue For
-                ' Rebuilds the taxable base from the running withholding total and rate (200.00 at
+                ' Rebuilds the taxable base from each entry's withholding amount and rate (200.00 at
                 ' 20 gives 1000.00). A zero rate skips the division, so that entry adds to
                 ' TOTRITEN but not to nRITENUTA.
-                nRITENUTA = nRITENUTA + Math.Round(TOTRITEN / (nPERRITEN / 100), 2)
+                nRITENUTA = nRITENUTA + Math.Round(Val(dri.ImportoRitenuta) / (nPERRITEN / 100), 2)
             Next
 
             'CORREGGE PER ARROTONDAMENTI
+            nDOCUM = Val(invoice.DatiGenerali.DatiGeneraliDocumento.ImportoTotaleDocumento)
             Dim nDiff As Decimal = Math.Abs(nDOCUM - nRITENUTA)
             If nDiff < 0.05 And nDiff > 0 Then
                 nRITENUTA = nDOCUM
@@ -607,7 +608,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 TOTRITEN = TOTRITEN + Val(dri.ImportoRitenuta)
                 nPERRITEN = Val(dri.AliquotaRitenuta)
                 If nPERRITEN = 0 Then Continue For
-                nRITENUTA = nRITENUTA + Math.Round(TOTRITEN / (nPERRITEN / 100), 2)
+                nRITENUTA = nRITENUTA + Math.Round(Val(dri.ImportoRitenuta) / (nPERRITEN / 100), 2)
             Next
             'CORREGGE PER ARROTONDAMENTI
             nDiff = Math.Abs(nDOCUM - nRITENUTA)
@@ -1436,6 +1437,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                                     frmSaldo._creditAmount = nIMPORTO_INC
                                     If frmSaldo.LoadSettlement() Then frmSaldo.ShowDialog()
                                     frmSaldo.Close()
+                                    frmSaldo.Dispose()
                                     If Data.BatchRunner.RunTertiaryCapture(Resources2.StringTable.GetString2(70), True) Then
                                         Data.BatchRunner.RunOrderedPageBatch(Resources2.StringTable.GetString2(70), True)
                                     End If
