@@ -23,7 +23,7 @@ Partial Public Class frm_FTE_InversioneContabile
         ' digits become eight digits.
         DialogoFiles.FileName = Global.SessionState.AppState.DefaultFileName & "_" & Mid(Global.SessionState.AppState.CurrentDateTimeText, 1, 2) & Mid(Global.SessionState.AppState.CurrentDateTimeText, 4, 2) & Mid(Global.SessionState.AppState.CurrentDateTimeText, 7, 4)
         DialogoFiles.Filter = "Excel (*.xlsx)|*.xlsx"
-        On Error Resume Next
+        On Error GoTo ErroreExport
 
         Dim Risultato As DialogResult = DialogoFiles.ShowDialog()
         If (Risultato = Windows.Forms.DialogResult.OK) And (DialogoFiles.FileName.Trim <> "") Then
@@ -37,6 +37,8 @@ Partial Public Class frm_FTE_InversioneContabile
             End If
         End If
         Exit Sub
+ErroreExport:
+        MsgBoxOverrides.MsgBox(Err.Description, MsgBoxStyle.OkOnly, "")
     End Sub
 
     Private Sub HideSdiButtonInMdi(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -105,6 +107,7 @@ Partial Public Class frm_FTE_InversioneContabile
 
                 Dim idFatturaElettronica As String = dgvGriglia.Rows(rigaSelezionata).Cells(15).Value
                 Dim Flag_SDI As String = dgvGriglia.TextMatrix(rigaSelezionata, 25)
+                Dim Flag_SDI_Originale As String = Flag_SDI
                 ' A non-numeric cell throws here, before the flag is touched, and the empty Catch
                 ' ignores the key press.
                 Dim rigaDaAggiornare As Integer = dgvGriglia.TextMatrix(rigaSelezionata, 26)
@@ -128,9 +131,16 @@ Partial Public Class frm_FTE_InversioneContabile
                     Dim SQL As String = Global.SessionState.AppState.ClientCode & Global.SessionState.AppState.ClientRegion & Global.SessionState.AppState.SpacerTwenty & Global.SessionState.AppState.ReportNotesText & idFatturaElettronica & Global.Resources2.StringTable.GetString2(177556)
                     Dim Ritorno As Integer = Global.Data.BatchRunner.TryOpenUniqueFile(SQL, Global.Resources2.StringTable.GetString2(70), Global.Resources2.StringTable.GetString2(938404))
                     If Ritorno > 0 Then
-                        Apollo.ApolloAPI.sx_Go(rigaDaAggiornare)
-                        Apollo.ApolloAPI.sx_PutString(Global.Resources2.StringTable.GetString2(135248), Flag_SDI)
-                        Apollo.ApolloAPI.sx_Close()
+                        Try
+                            Apollo.ApolloAPI.sx_Go(rigaDaAggiornare)
+                            Apollo.ApolloAPI.sx_PutString(Global.Resources2.StringTable.GetString2(135248), Flag_SDI)
+                            Apollo.ApolloAPI.sx_Close()
+                        Catch exScrittura As Exception
+                            Apollo.ApolloAPI.sx_CloseAll()
+                            dgvGriglia.TextMatrix(rigaSelezionata, 25) = Flag_SDI_Originale
+                            MsgBoxOverrides.MsgBox(exScrittura.Message, MsgBoxStyle.OkOnly, "")
+                            Return
+                        End Try
                     End If
 
                     ' Copies the toggled flag to every other row whose column 26 holds the same
