@@ -16,6 +16,8 @@ Partial Public Class frm_FTE_ServiziTelematici
 
 	Private SelectedIndex As Integer
 
+	Private bSelezioneInCorso As Boolean
+
 	Private Sub InizializzaGriglia()
 
 		Try
@@ -208,8 +210,13 @@ Partial Public Class frm_FTE_ServiziTelematici
 					' Only children of root nodes are reassigned here. Root nodes and deeper nodes
 					' are not matched, and errors are ignored.
 					For i As Integer = 0 To nodo.GetNodeCount(False) - 1
-						If e.Node Is nodo.Nodes.Item(i) Then
-							Me.TreeViewForniture.SelectedNode = nodo.Nodes.Item(i)
+						If e.Node Is nodo.Nodes.Item(i) AndAlso Not bSelezioneInCorso Then
+							bSelezioneInCorso = True
+							Try
+								Me.TreeViewForniture.SelectedNode = nodo.Nodes.Item(i)
+							Finally
+								bSelezioneInCorso = False
+							End Try
 						End If
 					Next i
 				Next
