@@ -35,7 +35,7 @@ Partial Public Class frm_FT_CREA_XML_15
                 NumeroCarattere) Then
                 Dim IndexOfApostph As Integer
                 IndexOfApostph = InStr(NumeroCarattere, strStringa, Resources2.StringTable.GetString2(903714), CompareMethod.Binary)
-                If IndexOfApostph > NumeroCarattere Then
+                If IndexOfApostph >= NumeroCarattere + 2 Then
                     strFieldValue = Trim(Mid(strStringa, NumeroCarattere + 2, IndexOfApostph - (NumeroCarattere + 2)))
                     Dim strQuantita As String = Trim(Mid(strStringa, IndexOfApostph + 4, 10))
                     risultato = strFieldValue & Resources2.StringTable.GetString2(11550) & strQuantita & Resources2.StringTable.GetString2(11550) & Str(NumeroLinea)
@@ -58,19 +58,21 @@ Partial Public Class frm_FT_CREA_XML_15
         flexDDT.RowCount = 0
         flexDDT.EditMode = DataGridViewEditMode.EditOnEnter
 
-        ' The marker position comes once from element 0 and is reused for every row. The loop
+        ' The marker position is found again for each row. The loop
         ' starts at 1.
         NumeroCarattere = InStr(1, _lineItems(i).Field2, Resources2.StringTable.GetString2(1202), CompareMethod.Binary)
         If NumeroCarattere < 1 Then NumeroCarattere = Len(FieldName & Resources2.StringTable.GetString2(903672))
         For i = 1 To UBound(_lineItems, 1)
             If Not _lineItems(i).Field1 Is Nothing Then
                 If _lineItems(i).Field1.ToString.Trim = Resources2.StringTable.GetString2(30530).Trim Then
+                    NumeroCarattere = InStr(1, _lineItems(i).Field2, Resources2.StringTable.GetString2(1202), CompareMethod.Binary)
+                    If NumeroCarattere < 1 Then NumeroCarattere = Len(FieldName & Resources2.StringTable.GetString2(903672))
                     StringaRicerca = UpperCaseCleaned(Trim(Mid(_lineItems(i).Field2, 1, NumeroCarattere)))
                     strStringa = UpperCaseCleaned(_lineItems(i).Field2)
                     NumeroLinee = i
                     If StringaRicerca = Mid(FieldName & Resources2.StringTable.GetString2(903684), 1, NumeroCarattere) Or StringaRicerca = Mid(FieldName & Resources2.StringTable.GetString2(903700), 1, NumeroCarattere) Then
                         IndexOfApostph = InStr(NumeroCarattere, strStringa, Resources2.StringTable.GetString2(903714), CompareMethod.Binary)
-                        If IndexOfApostph > NumeroCarattere Then
+                        If IndexOfApostph >= NumeroCarattere + 2 Then
                             ' Unlike ParseLineEntry, this also removes the marker text from the
                             ' code.
                             strFieldValue = Trim(Mid(strStringa, NumeroCarattere + 2, IndexOfApostph - (NumeroCarattere + 2)).Replace(Resources2.StringTable.GetString2(1202), ""))
