@@ -67,9 +67,9 @@ Partial Public Class frm_FT_CREA_XML_15
                         End If
                         Dim AliqWE As String = Trim(flexLinee.TextMatrix(Nif06, 8))
                         ' VB evaluates And before Or. A nonzero value therefore matches a slot
-                        ' with the same code, and a zero value matches the slot holding the same
-                        ' column 13 value.
-                        If Trim(_gridObjects(Matr08, 1)) = Trim(ValIVA1) And Val(ValIVA1) <> 0 Or (NrLottoBS = _gridObjects(Matr08, 4) And Val(ValIVA1) = 0) Then
+                        ' with the same code, and a zero value matches the exempt slot holding the
+                        ' same column 13 value.
+                        If Trim(_gridObjects(Matr08, 1)) = Trim(ValIVA1) And Val(ValIVA1) <> 0 Or (NrLottoBS = _gridObjects(Matr08, 4) And Val(ValIVA1) = 0 And Val(_gridObjects(Matr08, 1)) = 0) Then
                             'TUTTO IN IMPONIBILE
                             If Val(ValIVA1) > 0 Then
                                 ' Column 9 acts as the rate and column 8 as the amount. For 22 and
@@ -347,6 +347,7 @@ Partial Public Class frm_FT_CREA_XML_15
                     flexIVA.TextMatrix(IndexAL, 1) = NaturaAliqIva
                     flexIVA.TextMatrix(IndexAL, 4) = ValImp
                     flexIVA.TextMatrix(IndexAL, 6) = Aliquv
+                    If Val(AliqIvaCon) > 0 Then flexIVA.TextMatrix(IndexAL, 5) = AppHelpers.FormatPaddedNumber(Str(AppHelpers.RoundAmount(CDec(ValorIva))), 2)
                 End If
             Else
                 Updated = False
