@@ -91,8 +91,8 @@ Partial Public Class frm_FT_CREA_XML_15
             End If
         Next
 
-        If txt_Cess_CodIdentificativo.Text = Resources2.StringTable.GetString2(8586) Then
-            ' Reached only when the identifier equals the 8586 value. The fiscal code is then
+        If txt_Cess_CodPaese.Text = Resources2.StringTable.GetString2(8586) Then
+            ' Reached only when the country equals the 8586 value. The fiscal code is then
             ' required only if the identifier is 11 characters long and passes verificapiva.
             If Len(txt_Cess_CodIdentificativo.Text) = 11 And TaxUtilities.VatRules.verificapiva(txt_Cess_CodIdentificativo.Text) = True Then  'Errore 00416
                 If txt_Cess_CodFiscale.Text = "" Then
