@@ -93,6 +93,7 @@ Friend Class ReceiptExportForm
 		SelectedCount = 0
 		ReceiptCount = 0
 		LineCount = 0
+		Array.Clear(OutputLines, 0, OutputLines.Length)
 		BatchRunner.RunPrimaryScan("", True)
 		' Any other operation code builds nothing, and the total shows 0.
 		If OperationCode = "E" Then
@@ -313,9 +314,8 @@ Friend Class ReceiptExportForm
 						ReceiptCount = ReceiptCount + 1
 						recordText = myLabels.FileHeaderSplit
 						recordText = recordText & PadNumber(ReceiptCount, 5)
-						' Client codes above 32767 overflow the Short conversion and raise an
-						' error.
-						recordText = recordText & PadNumber(CShort(Val(clientCode)), 6)
+						' The client code fills a six-digit zero-padded field.
+						recordText = recordText & Mid(Trim(Str(CLng(Val(clientCode)))).PadLeft(6, "0"c), 1, 6)
 						recordText = recordText & PadRight(invoiceCompact, 6)
 						recordText = recordText & PadRight(myLabels.Str_Contratto & contractCode, 6)
 						recordText = recordText & PadRight(creationDate, 6)
@@ -425,6 +425,16 @@ Friend Class ReceiptExportForm
 						OutputLines(LineCount) = recordText
 					End If
 				Next
+				Select Case TableIndex
+					Case 1
+						Apollo.ApolloAPI.sx_Select(BatchRunner.QuaternaryBatchIndex)
+					Case 2
+						Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
+					Case 3
+						Apollo.ApolloAPI.sx_Select(BatchRunner.Setting70)
+					Case 4
+						Apollo.ApolloAPI.sx_Select(BatchRunner.QuinaryCursor)
+				End Select
 			Else
 				Exit Do
 			End If
@@ -535,6 +545,7 @@ Friend Class ReceiptExportForm
 		FileClose(fileNumber)
 		Exit Function
 ErrorHandler: MsgBox(My.Application.Info.Title & " " & Err.Description, MsgBoxStyle.Information, My.Application.Info.Title)
+		SaveExportFile = Err.Number & " " & Err.Description
 	End Function
 	Private Sub PrepareSaveDialog()
 	End Sub
@@ -566,7 +577,7 @@ ErrorHandler: MsgBox(My.Application.Info.Title & " " & Err.Description, MsgBoxSt
 				Kill(filePath)
 			End If
 		End If
-		SaveExportFile()
+		If SaveExportFile() <> "" Then Exit Sub
 		MsgBox("Esportazione effettuata", MsgBoxStyle.Information, My.Application.Info.Title)
 	End Sub
 
