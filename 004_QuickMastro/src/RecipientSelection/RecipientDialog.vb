@@ -78,7 +78,7 @@ Friend Class RecipientDialog
     ''' </summary>
     Private Sub RecipientDialog_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        ExitCode = 0
+        ExitCode = 27
 
         '26/11/2020: Fix per non includere l'anno nell'inizio biennio
         Me.mskData1.Text = Mid(AppState.AlternatePeriodText, 1, 6) & (Val(Mid(AppState.AlternatePeriodText, 7, 4)) - 1).ToString("0000")
@@ -105,6 +105,7 @@ Friend Class RecipientDialog
             gs1.ShowDialog()
         End If
         gs1.Close()
+        gs1.Dispose()
         Me.cmbPercipiente.Text = AppState.CurrentCode
     End Sub
 
