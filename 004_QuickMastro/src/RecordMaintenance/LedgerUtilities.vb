@@ -259,6 +259,7 @@ Module LedgerUtilities
         Dim numRecFilterF As Integer
         Dim totIdNotul As Integer
         Dim totFatt As Integer
+        Dim recNotul As Integer
 
         If Not String.IsNullOrEmpty(Trim(idNotul)) Then
             If BatchRunner.ScanBetaTags(StringTable.GetString2(70), True) Then
@@ -276,6 +277,7 @@ Module LedgerUtilities
                     ApolloAPI.sx_Commit()
 
                     calcoloImpFatt = True
+                    recNotul = ApolloAPI.sx_RecNo()
 
                     idFattNotul = ApolloAPI.sx_GetString(StringTable.GetString2(1222830))
                     cFatTEMPANAG = Mid(ApolloAPI.sx_GetString(StringTable.GetString2(135150)), 1, 7)
@@ -315,6 +317,8 @@ Module LedgerUtilities
                     ' as an open row.
                     If totFatt > 1 Or (totIdNotul > 0 And totFatt > 0) Then
                         'CANCELLAZIONE FATTURA
+                        numRecFilterF = ApolloAPI.sx_Query("")
+                        ApolloAPI.sx_Go(recNotul)
                         ApolloAPI.sx_Delete()
                         ApolloAPI.sx_Pack()
                     End If
@@ -384,7 +388,7 @@ Module LedgerUtilities
                 ' Record numbers are collected first because the per-row query below moves the
                 ' record pointer. The list is filled from index 1 upward, and index 0 is never
                 ' used.
-                If ApolloAPI.sx_Eof() <> 0 Or numFilterConfig > UBound(listaFatture) Then Exit While
+                If ApolloAPI.sx_Eof() <> 0 Or numFilterConfig >= UBound(listaFatture) Then Exit While
                 numFilterConfig = numFilterConfig + 1
                 listaFatture(numFilterConfig) = ApolloAPI.sx_RecNo()
                 ApolloAPI.sx_Skip(1)
@@ -723,6 +727,8 @@ Module LedgerUtilities
                             ' the four codes. Any other type unlinks the row the same way.
                             tipoConto = ApolloAPI.sx_GetString(StringTable.GetString2(134900)).Trim() & Space(1)
                             If tipoConto <> StringTable.GetString2(279902) And tipoConto <> StringTable.GetString2(1223520) And tipoConto <> StringTable.GetString2(317530) And tipoConto <> StringTable.GetString2(1223536) Then
+                                ApolloAPI.sx_Select(BatchRunner.BetaCursor)
+                                numeroDoc = Mid(ApolloAPI.sx_GetString(StringTable.GetString2(135150)), 1, 7)
                                 griglia.AddItem(StringTable.GetString2(1223268) & AmountFormatter.NormalizeTextSafe(riferimento) & StringTable.GetString2(480) & numeroDoc & StringTable.GetString2(1223378), -1)
                                 ApolloAPI.sx_Select(BatchRunner.BetaCursor)
                                 ApolloAPI.sx_Replace(StringTable.GetString2(134854), 1024, ByteConverter.ToDefaultBytes(""))
@@ -780,12 +786,12 @@ Module LedgerUtilities
         Dim numeroFatt As String
         Dim numReg As Integer
 
-        ' The month is taken from characters 9–10 of CurrencyCode, minus one. For example, "03"
-        ' gives 2. "01" gives 0.
+        ' Characters 9–10 of CurrencyCode, the year start "dd/mm/yyyy", are the two-digit year;
+        ' minus one gives the previous year's file. For example, "01/01/2025" gives 24.
         proxMese = (Val(Mid(AppState.CurrencyCode, 9, 2)) - 1).ToString(StringTable.GetString2(498)) 'mese passato
 
         ' The file name is built from the same parts as the name used in PrepareCategoryTable,
-        ' differing only in the month number.
+        ' differing only in the year.
         fileName = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.ButtonDownloadText & proxMese & StringTable.GetString2(90252)
 
         ' A missing file is reported before any table is opened, so nothing is left open on this
