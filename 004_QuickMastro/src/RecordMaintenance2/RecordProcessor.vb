@@ -738,11 +738,11 @@ Namespace RecordMaintenance2
                     MsgBoxOverrides.MsgBox(StringTable.GetString2(1174192) + cFileIndice + StringTable.GetString2(1292502) + DataSelezione, MsgBoxStyle.Information, StringTable.GetString2(1720))
                 Else
                     ' Retries the open until it succeeds, showing a message after each failure.
-                    ' The loop has no other exit.
+                    ' Choosing Cancel in that message ends the merge with nothing copied.
                     Do
                         BatchRunner.Setting139 = sx_Use(cFileDati, StringTable.GetString2(1292732), 0, 3)
                         If BatchRunner.Setting139 <> 0 Then Exit Do
-                        MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) + cFileDati, MsgBoxStyle.Critical, StringTable.GetString2(1720))
+                        If MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) + cFileDati, MsgBoxStyle.RetryCancel Or MsgBoxStyle.Critical, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then Return nRet
                     Loop
                     sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
 
@@ -1184,6 +1184,7 @@ Let_Err:
 
                     If iTrovatoMov = 0 Or iTrovatoAcc = 0 Then
                         cProgress.Close()
+                        If iTrovatoMov = 0 Then cMovimento = cUltimoMov Else cMovimento = cUltimoAcc
                         MsgBoxOverrides.MsgBox(CStr(StringTable.GetString2(1293002) & StringTable.GetString2(1293140) + cMovimento + StringTable.GetString2(2238) + StringTable.GetString2(1293312)), MsgBoxStyle.Information, StringTable.GetString2(1720))
                         sx_CloseAll()
                         Return cRisultato
