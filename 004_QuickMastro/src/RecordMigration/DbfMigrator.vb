@@ -104,6 +104,12 @@ Friend Module DbfMigrator
             ' before the scan.
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
+            If Dir(nDocBaseCli, vbArchive) = "" Then
+                MsgBoxOverrides.MsgBox("Attenzione File " & nDocBaseCli & "  non Trovato - Verificare" & sCodice, vbInformation, StringTable.GetString2(1720))
+                Apollo.ApolloAPI.sx_CloseAll()
+                Exit Sub
+            End If
+
             Do
                 BatchRunner.Setting109 = CShort(BatchRunner.TryOpenUniqueFile(nDocBaseCli, StringTable.GetString2(70), StringTable.GetString2(396)))
                 If BatchRunner.Setting109 <> 0 Then
@@ -138,10 +144,9 @@ Friend Module DbfMigrator
                     End If
                     ' A reference ending in "0007" gives "ZZ0007".
                     SchRif = "ZZ" + Right(CampoRif, 4)
-                    ' Twelve comes off the month and the result is padded to two digits, so 14
-                    ' becomes "02"; a row chosen only by year with month 05 gives -7, written as
-                    ' "-07".
-                    MeseTXT = Trim(Str(Val(MeseTXT) - 12))
+                    ' Twelve comes off a month above 12 and the result is padded to two digits, so 14
+                    ' becomes "02"; a row chosen only by year keeps its month, so 05 stays "05".
+                    If Val(MeseTXT) > 12 Then MeseTXT = Trim(Str(Val(MeseTXT) - 12))
                     MeseTXT = Val(MeseTXT).ToString("00")
 
                     Apollo.ApolloAPI.sx_Select(BatchRunner.Setting109)
