@@ -32,7 +32,7 @@ Friend Class RegistrationDialog
         If _OptionRegistro_2.Checked Then SelectedValue = 3
         If _OptionRegistro_3.Checked Then SelectedValue = 4
 
-        If SelectedValue < 1 Then
+        If Val(SelectedValue) < 1 Then
             QuickMastro.MsgBoxOverrides.MsgBox("Precisare la scelta", vbInformation, "")
             Exit Sub
         Else
