@@ -232,9 +232,11 @@ Module ReportBuilder
             If Apollo.ApolloAPI.sx_Eof() <> 0 Then Exit Do
 
             curr_sez = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(79034))
-            ' The table is read in record order. Loading stops at the end, or at the first code
-            ' beginning with either marker character, and the rows after it are ignored.
+            ' The table is read in record order. Loading stops at the end, when the matrix is full,
+            ' or at the first code beginning with either marker character, and the rows after it
+            ' are ignored.
             If Mid(curr_sez, 1, 1) = StringTable.GetString2(58) Or Mid(curr_sez, 1, 1) = StringTable.GetString2(64) Then Exit Do
+            If rownr > UBound(matrice_conti, 1) Then Exit Do
 
             ' Padding to exactly 8 characters lets the equality tests with the codes cut from
             ' nCod4 and nCod4_totale match. A movement code shorter than 8 characters never
@@ -440,6 +442,7 @@ Module ReportBuilder
                                 ' returns True; otherwise it is dropped without a message.
                                 If trovato = False And AmountTools.AppHelpers.IsStateAllowed() Then
                                     num_errori = num_errori + 1
+                                    If num_errori > UBound(errori) Then ReDim Preserve errori(num_errori)
                                     errori(num_errori) = StringTable.GetString2(1176644) + esercizio_precedente + StringTable.GetString2(1158858) + segno + StringTable.GetString2(106850) + nCodConto
                                 End If
 
@@ -478,6 +481,7 @@ Module ReportBuilder
 
                                 If trovato = False And AmountTools.AppHelpers.IsStateAllowed() Then
                                     num_errori = num_errori + 1
+                                    If num_errori > UBound(errori) Then ReDim Preserve errori(num_errori)
                                     errori(num_errori) = StringTable.GetString2(1176850) + esercizio_precedente + StringTable.GetString2(1155884) + segno + StringTable.GetString2(106850) + nCodConto
                                 End If
                             End If
@@ -606,6 +610,7 @@ Module ReportBuilder
 
                             If trovato = False And AmountTools.AppHelpers.IsStateAllowed() Then
                                 num_errori = num_errori + 1
+                                If num_errori > UBound(errori) Then ReDim Preserve errori(num_errori)
                                 errori(num_errori) = StringTable.GetString2(1176850) + SessionState.AppState.ClientNote + StringTable.GetString2(1155884) + segno + StringTable.GetString2(106850) + nCodConto
                             End If
 
@@ -642,6 +647,7 @@ Module ReportBuilder
 
                             If trovato = False And AmountTools.AppHelpers.IsStateAllowed() Then
                                 num_errori = num_errori + 1
+                                If num_errori > UBound(errori) Then ReDim Preserve errori(num_errori)
                                 errori(num_errori) = StringTable.GetString2(1176850) + SessionState.AppState.ClientNote + StringTable.GetString2(1155884) + segno + StringTable.GetString2(106850) + nCodConto
                             End If
                         End If
@@ -1158,12 +1164,12 @@ Module ReportBuilder
             old_nCodConto = ""
             old_nCod4 = ""
 
-            curr_sez = Mid(matrice_conti(tipo_conto_sez, 1), 1, 1)
-            cur_sez = curr_sez
-
             If tipo_conto_sez > num_rows Then
                 Exit Do
             End If
+
+            curr_sez = Mid(matrice_conti(tipo_conto_sez, 1), 1, 1)
+            cur_sez = curr_sez
             tsoc = Space(15)
             tprecsoc = Space(15)
 
@@ -1442,6 +1448,7 @@ Module ReportBuilder
             frm.AddGridRow(StringTable.GetString2(1158438), "", False)
             frm.AddGridRow("", "", False)
             frm.ShowDialog()
+            frm.Dispose()
 
         End If
 
@@ -1460,6 +1467,8 @@ L0:
             Resume
         End If
 
+        Apollo.ApolloAPI.sx_CloseAll()
+        If formavanzamento IsNot Nothing AndAlso Not formavanzamento.IsDisposed Then formavanzamento.Close()
         BuildBalanceGrid = StringTable.GetString2(8578)
 
         Exit Function
