@@ -144,6 +144,7 @@ Namespace ReportPrinting
             If ApolloAPI.sx_Eof() <> 0 Then
                 QuickMastro.MsgBoxOverrides.MsgBox("Nessun dato da elaborare. Verificare che l'utente disopnga dei diritti di lettura sulle tabelle.", MsgBoxStyle.Exclamation, "Attenzione")
                 ApolloAPI.sx_Close()
+                lstopr.Close()
             Else
                 Do
                     imposobb = ApolloAPI.sx_GetDouble("IMPOSOBB")
@@ -216,7 +217,7 @@ Namespace ReportPrinting
                     ' TOTALI and the trailing rows are added after this call, so the sort never
                     ' moves them.
                     .Sort_Manuale(New Integer(0) {}, ListSortDirection.Ascending, 0)
-                    .AddItem("TOTALI" + TB + Aadd1(2).ToString("n0") + TB + Aadd1(3).ToString("n2") + TB + Aadd1(4).ToString("n2") + TB + Aadd1(5).ToString("n2") + TB + Aadd1(6).ToString("n2") + TB + Aadd1(7).ToString("n2") + TB + Aadd1(8).ToString("n2") + TB + Aadd1(9).ToString("n2"), -1)
+                    .AddItem("TOTALI" + TB + TB + Aadd1(2).ToString("n0") + TB + Aadd1(3).ToString("n2") + TB + Aadd1(4).ToString("n2") + TB + Aadd1(5).ToString("n2") + TB + Aadd1(6).ToString("n2") + TB + Aadd1(7).ToString("n2") + TB + Aadd1(8).ToString("n2") + TB + Aadd1(9).ToString("n2"), -1)
                     If PCON = "2" Then
                         .AddItem("N. RICAVI INSERITI" + TB + iRec.ToString("n0"), -1)
                     Else
@@ -378,6 +379,7 @@ Namespace ReportPrinting
                 If pROGtmp = 3 Then
                     ApolloAPI.sx_CloseAll()
                     kres = 0
+                    lstopr.Close()
                     GoTo ESCI_Det_Importi
                 End If
                 ApolloAPI.sx_Select(BatchRunner.Setting144)
