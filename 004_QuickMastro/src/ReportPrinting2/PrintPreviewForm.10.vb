@@ -76,7 +76,8 @@ Partial Friend Class PrintPreviewForm
 
         ' GetTempFileName creates an empty file and returns its name. The name is then uppercased
         ' and a substring replaced before the template copy is saved over it.
-        Dim random_name_ContainerExcel As String = Path.GetTempFileName().ToUpper.Replace(StringTable.GetString2(931020), StringTable.GetString2(37214))
+        Dim tempVuoto1 As String = Path.GetTempFileName()
+        Dim random_name_ContainerExcel As String = tempVuoto1.ToUpper.Replace(StringTable.GetString2(931020), StringTable.GetString2(37214))
         ' The template is saved to a temp copy and reloaded from it. This method never writes the
         ' template file itself.
         Dim ctnrl1 As ExcelFile = ExcelExport.LoadExcelFile(foglioStile)
@@ -108,8 +109,8 @@ Partial Friend Class PrintPreviewForm
             ' and 70 rows, 70 / 31 = 2.26, Int gives 2, and the remainder check raises it to 3
             ' pages. An empty grid still gives one page.
             Dim increasingIntervalloForDivision As Integer = _copyCount + 1
-            tot_pagine = CInt(Int((FlexStampa.RowCount - 1) / increasingIntervalloForDivision))
-            If tot_pagine < (FlexStampa.RowCount - 1) / increasingIntervalloForDivision Then
+            tot_pagine = CInt(Int(FlexStampa.RowCount / increasingIntervalloForDivision))
+            If tot_pagine < FlexStampa.RowCount / increasingIntervalloForDivision Then
                 tot_pagine = tot_pagine + 1
             End If
             If tot_pagine < 1 Then tot_pagine = 1
@@ -205,7 +206,7 @@ Partial Friend Class PrintPreviewForm
                 End If
             End If
             If DocumentType = StringTable.GetString2(55262) Or DocumentType = StringTable.GetString2(55270) Then
-                If Trim(PathForCodeThree) <> "" Then
+                If Trim(AppState.ClientNote) <> "" Then
                     tmp = tmp & StringTable.GetString2(666) & AppState.ClientNote
                 End If
             End If
@@ -433,8 +434,12 @@ Partial Friend Class PrintPreviewForm
 
         ' A second temp file receives the finished workbook. The first one holds only the template
         ' copy.
-        Dim d_r_f_t As String = Path.GetTempFileName().ToUpper.Replace(StringTable.GetString2(931020), StringTable.GetString2(37214))
+        Dim tempVuoto2 As String = Path.GetTempFileName()
+        Dim d_r_f_t As String = tempVuoto2.ToUpper.Replace(StringTable.GetString2(931020), StringTable.GetString2(37214))
         targetExcel_Finale.Save(d_r_f_t)
+        If Not String.Equals(tempVuoto1, random_name_ContainerExcel, StringComparison.OrdinalIgnoreCase) Then File.Delete(tempVuoto1)
+        File.Delete(random_name_ContainerExcel)
+        If Not String.Equals(tempVuoto2, d_r_f_t, StringComparison.OrdinalIgnoreCase) Then File.Delete(tempVuoto2)
         AppHelpers.ShellOpen(d_r_f_t, StringTable.GetString2(26292))
 
         Me.Close()
