@@ -190,8 +190,8 @@ Partial Class PrintPreviewForm
 
                 If sx_Seek(LSerie + LNomeFile) <> 0 Then
 
-                    l0 = sx_GetString("WORKFLOW+0").Trim
-                    l1 = sx_GetString("WORKFLOW+1").Trim
+                    l0 = sx_GetString("WORKNAME+0").Trim
+                    l1 = sx_GetString("WORKNAME+1").Trim
                     lFileP0 = sx_GetString("NOME TEMPLATE LAVORO").Trim
 
                     Dim lResultStr As String
