@@ -35,10 +35,15 @@ Partial Friend Class PrintPreviewForm
         '*** Carico file immagine
         If Dir(nomeImg) <> "" And nomeImg <> "" Then
             Dim fs As New FileStream(nomeImg, FileMode.Open, FileAccess.Read)
-            objImg = System.Drawing.Image.FromStream(fs)
-            '*** Chiudo file immagine
-            fs.Close()
-            fs.Dispose()
+            Try
+                objImg = System.Drawing.Image.FromStream(fs)
+            Catch ex As Exception
+                sRet = ex.Message : Return sRet
+            Finally
+                '*** Chiudo file immagine
+                fs.Close()
+                fs.Dispose()
+            End Try
         End If
 
         Try
@@ -291,7 +296,7 @@ Partial Friend Class PrintPreviewForm
                                 Else
                                     ' An unrecognised token is left in the cell. The start point
                                     ' still moves past posinizio, so the loop always ends.
-                                    ultimarigaletta = posinizio + posfine
+                                    ultimarigaletta = posfine + 5
                                 End If
                             Loop
                             ' The reset means each later cell must contain its own opening marker
@@ -306,6 +311,7 @@ Partial Friend Class PrintPreviewForm
             ' saved under a name built from BaseAddress. A BaseAddress with characters not allowed
             ' in file names makes Save throw, and the message is returned.
             Dim pth As String = Path.GetTempFileName().ToUpper
+            File.Delete(pth)
             Dim filedef As String = Path.GetFileName(pth)
             ' Both sides are upper-cased, so the case-sensitive Replace finds the generated name.
             ' The same BaseAddress always gives the same file, and a later run overwrites it.
