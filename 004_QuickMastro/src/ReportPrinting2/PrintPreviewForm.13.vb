@@ -145,6 +145,8 @@ Partial Friend Class PrintPreviewForm
                         gr.DrawImage(newImage, 0, 0, intPageWidth, (intPageHeight))
                     End Using
                     g.DrawImage(Bmap, 0, intPageHeight * (TotSomma - 1))
+                    Bmap.Dispose()
+                    newImage.Dispose()
                 End If
             Next i
 
@@ -200,12 +202,14 @@ Partial Friend Class PrintPreviewForm
             larghezza = scambio
         End If
         emtxt = CInt(altezza / stampaFont.Height)
+        stampaFont.Dispose()
         rect_string = New RectangleF(margineSinistro, margineSuperiore, larghezza, altezza)
         fmt = New StringFormat(StringFormatFlags.LineLimit)
         Try
             Dim img As Image = _printableDocument.pubImages(_pageIndex)
             Dim copia As New Bitmap(img)
             copia.SetResolution(e.Graphics.DpiX, e.Graphics.DpiY)
+            copia.Dispose()
 
             Dim sinistra As Integer = e.PageSettings.Margins.Left
             Dim alto As Integer = e.PageSettings.Margins.Top
