@@ -63,6 +63,7 @@ Partial Friend Class PrintPreviewForm
                 Item5 = ""
                 Item6 = ""
                 Item7 = ""
+                Item8 = ""
             End If
             ' The table is closed on both paths, before any substitution. From here on the loop
             ' works only on the fields held in memory.
@@ -148,7 +149,7 @@ Partial Friend Class PrintPreviewForm
                         ' matching token is found. Otherwise the index raises an exception.
                         replacement = Trim$(Aliases(0))
                     Case StringTable.GetString2(932394)
-                        replacement = Trim(Code(1))
+                        replacement = Trim$(Aliases(1))
                     Case StringTable.GetString2(932436)
                         replacement = Trim$(Lines(0))
                     Case StringTable.GetString2(932490)
@@ -191,7 +192,7 @@ Partial Friend Class PrintPreviewForm
                     ' is not expanded again.
                     startPos = tokenStart + replacementLength
                 Else
-                    startPos = tokenStart + tokenEnd
+                    startPos = tokenEnd + 1
                 End If
             Loop
         End If
