@@ -186,10 +186,10 @@ Partial Friend Class PrintPreviewForm
 
             .textBody.Text = prpTestoEMail
 
-            ' Either branch replaces the body assigned just above.
+            ' A branch that applies replaces the body assigned just above.
             If prpFlgAttach And UseBodyFile = False Then
                 .textBody.Text = Resources2.StringTable.GetString2(690152) & prpFromEmail & Resources2.StringTable.GetString2(928992)
-            Else
+            ElseIf UseBodyFile Then
                 .textBody.Text = _bodyText
             End If
 
@@ -250,6 +250,8 @@ Partial Friend Class PrintPreviewForm
 
         End If
 
+
+        x.Dispose()
 
         ' The PDF is removed only after the dialog closes; a failed delete is ignored and leaves
         ' the file in the temp folder.
