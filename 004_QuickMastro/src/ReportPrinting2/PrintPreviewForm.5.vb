@@ -107,7 +107,7 @@ Partial Class PrintPreviewForm
                 End If
                 ' Types that match none of these checks keep just BaseAddress.
                 If DocumentType = Resources2.StringTable.GetString2(55262) Or DocumentType = Resources2.StringTable.GetString2(55270) Then
-                    If Trim(PathForCodeThree) <> "" Then strTemp = strTemp & Resources2.StringTable.GetString2(666) & SessionState.AppState.ClientNote
+                    If Trim(SessionState.AppState.ClientNote) <> "" Then strTemp = strTemp & Resources2.StringTable.GetString2(666) & SessionState.AppState.ClientNote
                 End If
             End If
 
@@ -222,6 +222,7 @@ Partial Class PrintPreviewForm
             ' ShowDialog is modal, so the PDF is removed only after the user closes the email
             ' dialog.
             cEmail.ShowDialog()
+            cEmail.Dispose()
 
             Try
                 ' A failed delete is ignored, so the form still closes.
