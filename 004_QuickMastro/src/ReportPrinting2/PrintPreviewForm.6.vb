@@ -147,7 +147,7 @@ Partial Friend Class PrintPreviewForm
         ' every page.
         If CodeValues.DataHelper.FileExists(ImgTestataFileName) = True Then
             Dim ImgDataTestata As New FileStream(ImgTestataFileName, FileMode.Open, FileAccess.Read)
-            LogoTestata = Image.FromStream(ImgDataTestata)
+            LogoTestata = New Bitmap(Image.FromStream(ImgDataTestata))
             ImgDataTestata.Close()
             ImgDataTestata.Dispose()
             ImgTestataOK = True
@@ -191,8 +191,8 @@ Partial Friend Class PrintPreviewForm
 
             ' This is a ceiling division. For example, 25 rows at 10 per page gives Int(2.5) = 2,
             ' then 2 < 2.5 raises it to 3 pages.
-            NumeroPagine = Int((FlexStampa.RowCount - 1) / DimensioneRiga)
-            If NumeroPagine < ((FlexStampa.RowCount - 1) / DimensioneRiga) Then NumeroPagine = NumeroPagine + 1
+            NumeroPagine = Int(FlexStampa.RowCount / DimensioneRiga)
+            If NumeroPagine < (FlexStampa.RowCount / DimensioneRiga) Then NumeroPagine = NumeroPagine + 1
 
             ' At least one page is always produced, so header and footer fields print even when
             ' the grid has no item rows.
@@ -254,7 +254,7 @@ Partial Friend Class PrintPreviewForm
                         Dim Stemp As String
                         DTop = _gridCells(11, 2)
                         If _lockedX > 0 Then
-                            Stemp = Trim$(Str(Val(_gridCells(12, 2)) + _lockedX))
+                            Stemp = Trim$(Str(Val(_gridCells(11, 2)) + _lockedX))
                             DTop = Stemp
                         End If
 
@@ -602,10 +602,10 @@ Partial Friend Class PrintPreviewForm
                         If Trim(StrDaStamp) <> "" Then PrintCell(StrDaStamp, 65, StCurX, SAppX)
 
                         Dim str As String
-                        str = FlexStampa.TextMatrix(K, 3).Trim.Replace(".", ",")
+                        str = FlexStampa.TextMatrix(K, 3).Trim.Replace(",", ".")
                         Dim val1 As Decimal = Val(str)
                         Dim str2 As String
-                        str2 = FlexStampa.TextMatrix(K, 2).Replace(".", ",")
+                        str2 = FlexStampa.TextMatrix(K, 2).Replace(",", ".")
                         Dim val2 As Decimal = Val(str2)
 
                         StCurX = (Val(_gridCells(69, 1)) + (posRiga * ImgThickness))
