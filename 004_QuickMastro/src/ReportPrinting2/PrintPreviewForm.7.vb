@@ -180,9 +180,9 @@ Partial Friend Class PrintPreviewForm
                         ExcelExport.SetPrintOptionsAndSave(ExtraAttachmentPath, ImgFileDest, maggiori, 1, 0)
 
                     Else
-                        ' File.Copy without the overwrite argument throws IOException if the
-                        ' destination already exists.
-                        System.IO.File.Copy(ExtraAttachmentPath, ImgFileDest)
+                        ' File.Copy with the overwrite argument replaces the destination if it
+                        ' already exists.
+                        System.IO.File.Copy(ExtraAttachmentPath, ImgFileDest, True)
                     End If
                 End If
 
