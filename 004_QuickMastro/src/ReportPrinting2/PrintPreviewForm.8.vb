@@ -50,7 +50,7 @@ Partial Friend Class PrintPreviewForm
                 cmbPrinter.SelectedIndex = I
             End If
         Next
-        If cmbPrinter.SelectedIndex < 0 Then
+        If cmbPrinter.SelectedIndex < 0 AndAlso cmbPrinter.Items.Count > 0 Then
             cmbPrinter.SelectedIndex = 0
         End If
 
@@ -368,10 +368,8 @@ Partial Friend Class PrintPreviewForm
                 sx_Go(startRecord + rowIndex)
                 If sx_Eof() Or rowIndex > 200 Then Exit Do
 
-                ' The field must hold a number. This implicit conversion to Integer throws
-                ' InvalidCastException on other text, where Val in LoadRecordsWithSpecialFlag
-                ' returns 0.
-                rowCode = sx_GetString(StringTable.GetString2(930878)).Trim
+                ' Val gives 0 for empty or non-numeric text, as in LoadRecordsWithSpecialFlag.
+                rowCode = Val(sx_GetString(StringTable.GetString2(930878)).Trim)
                 rowType = sx_GetString(StringTable.GetString2(173004)).Trim
 
                 If rowCode >= 56 And rowCode <= 69 Or rowCode >= 38 And rowCode <= 43 Or rowCode = 46 Then
@@ -456,7 +454,7 @@ Partial Friend Class PrintPreviewForm
                 sx_Go(startRecord + rowIndex)
                 If sx_Eof() Or rowIndex > 200 Then Exit Do
 
-                rowCode = Trim(sx_GetString(StringTable.GetString2(930878)))
+                rowCode = Val(Trim(sx_GetString(StringTable.GetString2(930878))))
                 rowType = Trim(sx_GetString(StringTable.GetString2(173004)))
                 If rowCode >= 56 And rowCode <= 69 Or rowCode >= 38 And rowCode <= 43 Or rowCode = 46 Then
                     _gridCells(rowIndex, 1) = Trim(sx_GetString(StringTable.GetString2(173014)))
