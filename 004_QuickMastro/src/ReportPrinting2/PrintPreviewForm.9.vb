@@ -40,6 +40,7 @@ Partial Friend Class PrintPreviewForm
 		Else
 			' When the key is missing, the user is told and the form closes. The grid stays
 			' cleared and _copyCount stays 1.
+			Apollo.ApolloAPI.sx_Close()
 			QuickMastro.MsgBoxOverrides.MsgBox("Errore nella ricerca automatica dell'ordinamento impostato: " & orderKey, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Errore su Gestione Programmazione.")
 			Me.Close()
 			Exit Sub
@@ -110,6 +111,7 @@ Partial Friend Class PrintPreviewForm
 		If Apollo.ApolloAPI.sx_Seek(orderKey & Chr(3)) Then
 			baseRecord = Apollo.ApolloAPI.sx_RecNo() - 1
 		Else
+			Apollo.ApolloAPI.sx_Close()
 			QuickMastro.MsgBoxOverrides.MsgBox("Errore nella ricerca automatica dell'ordinamento impostato: " & orderKey, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Errore su Gestione Programmazione.")
 			Me.Close()
 			Exit Sub
@@ -175,6 +177,7 @@ Partial Friend Class PrintPreviewForm
 		If Apollo.ApolloAPI.sx_Seek(orderKey & Chr(3)) Then
 			baseRecord = Apollo.ApolloAPI.sx_RecNo() - 1
 		Else
+			Apollo.ApolloAPI.sx_Close()
 			QuickMastro.MsgBoxOverrides.MsgBox("Errore nella ricerca automatica dell'ordinamento impostato: " & orderKey, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Errore su Gestione Programmazione.")
 			Me.Close()
 			Exit Sub
