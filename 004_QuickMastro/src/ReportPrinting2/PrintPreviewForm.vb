@@ -66,7 +66,7 @@ Partial Friend Class PrintPreviewForm
     ''' reason.
     ''' </summary>
     <DllImport("winspool.drv", EntryPoint:="GetDefaultPrinter", CharSet:=CharSet.Auto, SetLastError:=True)>
-    Private Shared Function GetDefaultPrinter(ByVal p0 As String, ByRef p1 As Integer) As Boolean
+    Private Shared Function GetDefaultPrinter(<MarshalAs(UnmanagedType.VBByRefStr)> ByRef p0 As String, ByRef p1 As Integer) As Boolean
     End Function
 #End Region
 #Region "Variabili Formstampa"
