@@ -79,9 +79,9 @@ Module RecordProcessor
 				dataRif = sx_GetString(StringTable.GetString2(1302162))
 				scadenza = sx_GetString(campoScadenza).Trim
 
+				dtDecorrenza = ParseDate(decorrenza, False)
+				dtScadenza = ParseDate(scadenza, False)
 				If dtDecorrenza > #1/1/2000# And dtScadenza > #1/1/2000# Then
-					dtDecorrenza = ParseDate(decorrenza, False)
-					dtScadenza = ParseDate(scadenza, False)
 					dtDoc = ParseDate(dataDoc, False)
 					dtRif = ParseDate(dataRif, False)
 					distanza = DateDiff(DateInterval.Day, dtDecorrenza, dtScadenza)
@@ -157,7 +157,7 @@ Module RecordProcessor
 		End If
 		If DateDiff(DateInterval.Day, ParseDate(inizioCalcolo, False), ParseDate(fineCalcolo, False)) < 0 Then
 			inizioCalcolo = AppState.CurrencyCode
-			dataFine = AppState.CurrencySymbol
+			fineCalcolo = AppState.CurrencySymbol
 		End If
 		If DateDiff(DateInterval.Day, ParseDate(dataInizio, False), ParseDate(AppState.CurrencyCode, False)) >= 0 And DateDiff(DateInterval.Day, ParseDate(fineCalcolo, False), ParseDate(AppState.CurrencyCode, False)) <= 0 Then inizioCalcolo = AppState.CurrencyCode
 		If DateDiff(DateInterval.Day, ParseDate(fineCalcolo, False), ParseDate(dataFine, False)) < 0 Then fineCalcolo = dataFine
@@ -1035,9 +1035,9 @@ Module RecordProcessor
 			sx_GoTop()
 			Do While sx_Eof() = 0
 				Dim dataRiga As String = sx_GetString(StringTable.GetString2(258972)).Trim
-				If Not dataRiga.Contains("/") Then
-					' A date stored as ddmmyyyy gets slashes inserted. It needs at least 8
-					' characters, otherwise Substring throws.
+				If Not dataRiga.Contains("/") And dataRiga.Length >= 8 Then
+					' A date stored as ddmmyyyy gets slashes inserted. Shorter values are left
+					' as they are.
 					dataRiga = dataRiga.Substring(0, 2) & "/" & dataRiga.Substring(2, 2) & "/" & dataRiga.Substring(4, 4)
 				End If
 				Dim la_diff As Integer = DateDiff(DateInterval.Day, ParseDate(AppState.CurrencyCode, False), ParseDate(dataRiga, False))
