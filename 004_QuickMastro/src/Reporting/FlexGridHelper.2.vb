@@ -216,10 +216,12 @@ Partial Module FlexGridHelper
                     If Len(avere) < 15 Then avere = Space(15 - Len(avere)) + avere
                     If Len(s) < 15 Then s = Space(15 - Len(s)) + s
 
-                    ' Totals are added before the full check, so they keep growing after column 2
-                    ' stops taking rows.
-                    SecondAmount = SecondAmount + i
-                    Section2Fee = Section2Fee + d5
+                    ' Totals are added only while column 2 still takes rows, so they match the
+                    ' rows written.
+                    If _section2Full = 0 Then
+                        SecondAmount = SecondAmount + i
+                        Section2Fee = Section2Fee + d5
+                    End If
 
                     Dim er As String
                     er = Mid(ca, 1, 2) + StringTable.GetString2(666) + Mid(ca, 3, 2) + StringTable.GetString2(666) + Mid(ca, 5, 4)
