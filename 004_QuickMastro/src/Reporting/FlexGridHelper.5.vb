@@ -206,8 +206,8 @@ Namespace Reporting
                 .AddItem(StringTable.GetString2(1198820) & venduteAppFmt, -1)
                 .AddItem(StringTable.GetString2(1198844) & utileAppFmt, -1)
                 .AddItem(StringTable.GetString2(1198868) & firstAmountTotal, -1)
-                .AddItem(StringTable.GetString2(1198892) & objVB6.Format(giacenzaText, StringTable.GetString2(554766)), -1)
-                .AddItem(StringTable.GetString2(1198910) & objVB6.Format(stockImpText, StringTable.GetString2(554766)), -1)
+                .AddItem(StringTable.GetString2(1198892) & objVB6.Format(Val(giacenzaText), StringTable.GetString2(554766)), -1)
+                .AddItem(StringTable.GetString2(1198910) & objVB6.Format(Val(stockImpText), StringTable.GetString2(554766)), -1)
                 ' A negative stock is shown as a positive amount on the first row, with the second
                 ' row left as a bare label. For example, -5 is shown as 5. A value of zero or more
                 ' goes on the second row instead.
