@@ -148,7 +148,7 @@ Stampa_altro_giornale:
             xGrid.AddItem(c_tmp1 & vbTab & c_tmp1 & vbTab & c_tmp1 & vbTab & c_tmp1 & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "Totali" & vbTab & "Cassa corrente" & vbTab & c_app & vbTab & vbTab & c_tmp, -1)
 
             With xGrid
-                AppHelpers.StyleGridCells(xGrid, .RowCount - 1, 0, 6, 3, Nothing, Nothing, DataGridViewContentAlignment.NotSet)
+                AppHelpers.StyleGridCells(xGrid, .RowCount - 1, 0, .RowCount - 1, 6, Nothing, Nothing, DataGridViewContentAlignment.NotSet)
                 .CellBack(.RowCount - 1, 0, .RowCount - 1, 6) = Color.LightGray
             End With
             qTot_dare_iva = 0
