@@ -283,7 +283,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                                 esigibilitaRiga = esigibilitaRiga & Resources2.StringTable.GetString2(480) & esigibilita
                                 indetraibileRiga = indetraibileRiga & Resources2.StringTable.GetString2(480) & codIndetr
                                 ' Carica il combo con lE Aliquote senza restituire errore
-                                Dim xxx As Integer = cmboxIVA_SRC.FindString(_aliquotaIVA)
+                                Dim xxx As Integer = cmboxIVA_SRC.FindStringExact(_aliquotaIVA)
                                 If xxx = -1 Then
                                     cmboxIVA_SRC.Items.Add(_aliquotaIVA)
                                 End If
@@ -710,7 +710,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                                 indetraibileRiep = indetraibileRiep & Resources2.StringTable.GetString2(480) & _INDET
 
                                 ' Carica il combo con lE Aliquote senza restituire errore
-                                Dim xxx As Integer = cmboxIVA_SRC.FindString(_AliquotaIVA)
+                                Dim xxx As Integer = cmboxIVA_SRC.FindStringExact(_AliquotaIVA)
                                 If xxx = -1 Then
                                     cmboxIVA_SRC.Items.Add(_AliquotaIVA)
                                 End If
