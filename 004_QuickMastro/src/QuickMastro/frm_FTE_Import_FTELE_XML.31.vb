@@ -314,10 +314,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                                 End If
 
                                 If Aliq_iva1 <> "" Then
-                                    ' FindString is a case-insensitive prefix search. A rate is
-                                    ' not added when an existing item starts with it, e.g. "2"
-                                    ' when "22" is listed.
-                                    Dim index = cmboxIVA_SRC.FindString(Aliq_iva1)
+                                    ' FindStringExact matches the whole item and ignores case, so
+                                    ' a rate is added unless the same rate is already listed.
+                                    Dim index = cmboxIVA_SRC.FindStringExact(Aliq_iva1)
 
                                     If index = -1 Then
                                         cmboxIVA_SRC.Items.Add(Aliq_iva1)
