@@ -42,7 +42,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         Dim RegOutPrefix As String
         ' The ledger text must be at least 3 characters, or Substring throws. Register 1 is the
         ' default when SelectedIndex is outside 0 to 3.
-        RegOutPrefix = cmbMastroClientiReg1.Text.Substring(0, 3)
+        RegOutPrefix = If(cmbNumReg.SelectedIndex >= 1 AndAlso cmbNumReg.SelectedIndex <= 3, "", cmbMastroClientiReg1.Text.Substring(0, 3))
         RegOut = Resources2.StringTable.GetString2(16796)
         If cmbNumReg.SelectedIndex = 0 Then
             RegOutPrefix = cmbMastroClientiReg1.Text.Substring(0, 3)
