@@ -159,7 +159,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
             End With
 
-            PanelProgressBar.Top = (DGWLista.Top + (DGWLista.Height - PanelProgressBar.Height)) / 2
+            PanelProgressBar.Top = DGWLista.Top + (DGWLista.Height - PanelProgressBar.Height) / 2
             ' Example: grid width 600 and panel width 200 give a left edge of 200.
             PanelProgressBar.Left = (DGWLista.Width - PanelProgressBar.Width) / 2
 
