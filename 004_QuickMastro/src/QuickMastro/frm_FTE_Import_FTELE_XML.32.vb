@@ -104,9 +104,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                         End If
                     End If
                     If bScartato Then
-                        ' FindString matches the first item that starts with the path, ignoring
-                        ' case. Removing it keeps iItem pointing at the next file.
-                        ListBoxImportFTE.SelectedIndex = ListBoxImportFTE.FindString(sFileXML)
+                        ' The current file is the item at iItem. Removing it keeps iItem pointing
+                        ' at the next file.
+                        ListBoxImportFTE.SelectedIndex = iItem
                         ListBoxImportFTE.Items.Remove(ListBoxImportFTE.SelectedItem)
                         iNumImportatiOK += 1
                         sData = oControlloRec.sDataDoc
