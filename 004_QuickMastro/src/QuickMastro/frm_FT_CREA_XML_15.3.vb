@@ -8,9 +8,9 @@ Partial Public Class frm_FT_CREA_XML_15
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Fills the form from an electronic-invoice XML file. Returns False only when an exception is
-    ''' thrown while reading or filling; in that case fields filled before the failure keep their
-    ''' new values. A reader error message without an exception still yields True.
+    ''' Fills the form from an electronic-invoice XML file. Returns False when an exception is
+    ''' thrown while reading or filling, or when the reader reports an error (shown after the
+    ''' frames and rows are refreshed); fields filled before a failure keep their new values.
     ''' </summary>
     Public Function ReadXML(ByVal FilenameXML As String) As Boolean
         Dim Errore As String = ""
@@ -126,8 +126,8 @@ Partial Public Class frm_FT_CREA_XML_15
             strCodPaeseIdTrasmitt = ""
 
             ' A non-empty Errore means the reader failed. The form is left with the grids cleared
-            ' and the other fields unchanged, yet the method still returns True and Errore is
-            ' never shown.
+            ' and the other fields unchanged; Errore is shown at the end and the method returns
+            ' False.
             If Errore = "" Then
 
 
@@ -1456,6 +1456,11 @@ Partial Public Class frm_FT_CREA_XML_15
                 Me.chkShowScontoMagg.Checked = True
             End If
             BuildInvoiceRows()
+
+            If Errore <> "" Then
+                MsgBox(Errore, MsgBoxStyle.Critical, "Errore nella lettura del documento da XML !")
+                Return False
+            End If
 
         Catch ex As Exception
 
