@@ -255,10 +255,10 @@ Partial Public Class frm_FT_CREA_XML_15
             ValidateDocument = False
             Exit Function
         End If
-        ' Entered when any of the three values is filled. A filled _textValue25 always fails,
-        ' whatever the other two hold.
+        ' Entered when any of the three values is filled. A blank _textValue25 fails, whatever
+        ' the other two hold.
         If Trim(_textValue27) <> "" Or Trim(_textValue28) <> "" Or Trim(_textValue25) <> "" Then  'Errore 00431 - 00401 Errore 00402
-            If Trim(_textValue25) <> "" Then
+            If Trim(_textValue25) = "" Then
                 If pubMassiva = True Then
                     pubMessagiMassivi = pubMessagiMassivi & Resources2.StringTable.GetString2(870316) & txt_DatiGen_NumDoc.Text & Resources2.StringTable.GetString2(59918) & txt_DatiGen_DataDoc.Text & Resources2.StringTable.GetString2(873470)
                 Else
@@ -277,10 +277,10 @@ Partial Public Class frm_FT_CREA_XML_15
                 Exit Function
             End If
         End If
-        ' Entered when any of the three values is filled. A filled _textValue14 always fails,
-        ' whatever the other two hold.
+        ' Entered when any of the three values is filled. A blank _textValue14 fails, whatever
+        ' the other two hold.
         If Trim(_textValue15) <> "" Or Trim(_textValue16) <> "" Or Trim(_textValue14) <> "" Then  'Errore 00777 - 00429 - Errore 00778
-            If Trim(_textValue14) <> "" Then
+            If Trim(_textValue14) = "" Then
                 If pubMassiva = True Then
                     pubMessagiMassivi = pubMessagiMassivi & Resources2.StringTable.GetString2(870316) & txt_DatiGen_NumDoc.Text & Resources2.StringTable.GetString2(59918) & txt_DatiGen_DataDoc.Text & Resources2.StringTable.GetString2(874450)
                 Else
@@ -383,11 +383,11 @@ Partial Public Class frm_FT_CREA_XML_15
                 If cod <> "" Then
                     If Qta = Resources2.StringTable.GetString2(106) And Des = Resources2.StringTable.GetString2(8570) Then
                         If pubMassiva = True Then
-                            ' Str leaves a leading space for the sign, and the row is reported as
-                            ' i - 1. Grid row 3 therefore appears as " 2" in the message.
-                            pubMessagiMassivi = pubMessagiMassivi & Resources2.StringTable.GetString2(870316) & txt_DatiGen_NumDoc.Text & Resources2.StringTable.GetString2(59918) & txt_DatiGen_DataDoc.Text & Resources2.StringTable.GetString2(876804) & ssTabFatture.TabPages.Item(3).Text & Resources2.StringTable.GetString2(876922) & Str(i - 1) & Resources2.StringTable.GetString2(876978)
+                            ' Str leaves a leading space for the sign, and the row is reported
+                            ' one-based as i + 1, so grid index 2 appears as " 3".
+                            pubMessagiMassivi = pubMessagiMassivi & Resources2.StringTable.GetString2(870316) & txt_DatiGen_NumDoc.Text & Resources2.StringTable.GetString2(59918) & txt_DatiGen_DataDoc.Text & Resources2.StringTable.GetString2(876804) & ssTabFatture.TabPages.Item(3).Text & Resources2.StringTable.GetString2(876922) & Str(i + 1) & Resources2.StringTable.GetString2(876978)
                         Else
-                            MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(877034) & ssTabFatture.TabPages.Item(3).Text & Resources2.StringTable.GetString2(877176) & Str(i - 1) & Resources2.StringTable.GetString2(877234), vbCritical, Resources2.StringTable.GetString2(1720))
+                            MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(877034) & ssTabFatture.TabPages.Item(3).Text & Resources2.StringTable.GetString2(877176) & Str(i + 1) & Resources2.StringTable.GetString2(877234), vbCritical, Resources2.StringTable.GetString2(1720))
                         End If
                         ValidateDocument = False
                         Exit Function
@@ -397,9 +397,9 @@ Partial Public Class frm_FT_CREA_XML_15
                         ' quantity and description check.
                         If Des <> "" And cod <> Resources2.StringTable.GetString2(31134) Then
                             If pubMassiva = True Then
-                                pubMessagiMassivi = pubMessagiMassivi & Resources2.StringTable.GetString2(870316) & txt_DatiGen_NumDoc.Text & Resources2.StringTable.GetString2(59918) & txt_DatiGen_DataDoc.Text & Resources2.StringTable.GetString2(877290) & ssTabFatture.TabPages.Item(3).Text & Resources2.StringTable.GetString2(876922) & Str(i - 1) & Resources2.StringTable.GetString2(876978)
+                                pubMessagiMassivi = pubMessagiMassivi & Resources2.StringTable.GetString2(870316) & txt_DatiGen_NumDoc.Text & Resources2.StringTable.GetString2(59918) & txt_DatiGen_DataDoc.Text & Resources2.StringTable.GetString2(877290) & ssTabFatture.TabPages.Item(3).Text & Resources2.StringTable.GetString2(876922) & Str(i + 1) & Resources2.StringTable.GetString2(876978)
                             Else
-                                MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(877392) & ssTabFatture.TabPages.Item(3).Text & Resources2.StringTable.GetString2(877176) & Str(i - 1) & Resources2.StringTable.GetString2(877234), vbCritical, Resources2.StringTable.GetString2(1720))
+                                MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(877392) & ssTabFatture.TabPages.Item(3).Text & Resources2.StringTable.GetString2(877176) & Str(i + 1) & Resources2.StringTable.GetString2(877234), vbCritical, Resources2.StringTable.GetString2(1720))
                             End If
                             ValidateDocument = False
                             Exit Function
