@@ -71,26 +71,24 @@ Partial Public Class frm_FT_CREA_XML_15
                 If (Trim(_textValue23) <> "") Then ftXML.FatturaElettronicaHeader.CedentePrestatore.StabileOrganizzazione.Nazione = _textValue23
             End If
 
-            ' The REA block needs both a number and an office, plus at least one of: in
-            ' liquidation, single member, or share capital.
-            If (Trim(txt_CedPre_NumREA.Text) <> "") And (Trim(txt_CedPre_ProvREA.Text) <> "") And ((chk_CedPre_InLiquidaz.CheckState = CheckState.Checked) Or (chk_CedPre_SocioUnico.CheckState = CheckState.Checked) Or (Trim(txt_CedPre_CapitaleSociale.Text) <> "")) Then
+            ' The REA block needs both a number and an office.
+            If (Trim(txt_CedPre_NumREA.Text) <> "") And (Trim(txt_CedPre_ProvREA.Text) <> "") Then
                 ftXML.FatturaElettronicaHeader.CedentePrestatore.IscrizioneREA.Ufficio = txt_CedPre_ProvREA.Text
                 ftXML.FatturaElettronicaHeader.CedentePrestatore.IscrizioneREA.NumeroREA = txt_CedPre_NumREA.Text
 
-                ' SocioUnico and StatoLiquidazione are written only with a share capital. With
-                ' number "12345", office "MI", single member ticked and no capital, only Ufficio
-                ' and NumeroREA are sent.
+                ' SocioUnico is written only with a share capital; StatoLiquidazione always goes
+                ' with the REA data.
                 If (Trim(txt_CedPre_CapitaleSociale.Text) <> "") Then
                     ftXML.FatturaElettronicaHeader.CedentePrestatore.IscrizioneREA.CapitaleSociale = txt_CedPre_CapitaleSociale.Text
                     ' "SU" only when the single-member box is ticked, otherwise "TM".
                     Dim strSocio_Unico As String = "TM"
                     If chk_CedPre_SocioUnico.Checked Then strSocio_Unico = "SU"
                     ftXML.FatturaElettronicaHeader.CedentePrestatore.IscrizioneREA.SocioUnico = strSocio_Unico
-                    ' "LS" only when the in-liquidation box is ticked, otherwise "LN".
-                    Dim strStatoLiquidaz As String = "LN"
-                    If chk_CedPre_InLiquidaz.CheckState = CheckState.Checked Then strStatoLiquidaz = "LS"
-                    ftXML.FatturaElettronicaHeader.CedentePrestatore.IscrizioneREA.StatoLiquidazione = strStatoLiquidaz
                 End If
+                ' "LS" only when the in-liquidation box is ticked, otherwise "LN".
+                Dim strStatoLiquidaz As String = "LN"
+                If chk_CedPre_InLiquidaz.CheckState = CheckState.Checked Then strStatoLiquidaz = "LS"
+                ftXML.FatturaElettronicaHeader.CedentePrestatore.IscrizioneREA.StatoLiquidazione = strStatoLiquidaz
             End If
 
             ' The fiscal representative is written if any of the VAT code, company name or surname
