@@ -105,7 +105,7 @@ Partial Public Class frm_FTE_DettaglioFV
 
                 ' The dialog opens only when PopulateForm finds no match for the current code.
                 ' ExitRequested leaves the row unchanged.
-                Dim objSel_IND As New App.VatDetails.VatRateForm
+                Using objSel_IND As New App.VatDetails.VatRateForm
 
                 objSel_IND.Hide()
                 objSel_IND.IsClosing = False
@@ -123,6 +123,7 @@ Partial Public Class frm_FTE_DettaglioFV
                 strAliqInde = objSel_IND.SelectedCode
                 str_Forse = objSel_IND.SelectedDescription
                 strIDNatura = objSel_IND.SelectedNatureCode
+                End Using
 
             Else
 
@@ -199,13 +200,13 @@ Partial Public Class frm_FTE_DettaglioFV
                 ' column 6 is reset.
                 DGW_CONTI.TextMatrix(iRow, 7) = str_Forse
                 DGW_CONTI.TextMatrix(iRow, 6) = Resources2.StringTable.GetString2(1580)
-                DGW_CONTI.CellBack(iRow, e.ColumnIndex, iRow, e.ColumnIndex) = Color.White
+                DGW_CONTI.CellBack(iRow, 6, iRow, 6) = Color.White
 
             End If
 
             If chkSbloccaCelle.Checked = True Then
 
-                If str_TTDATIESIG <> Resources2.StringTable.GetString2(342) And str_TTDATIESIG = Resources2.StringTable.GetString2(64) And str_TTDATIESIG <> Resources2.StringTable.GetString2(106) And str_TTDATIESIG <> "" Then
+                If str_TTDATIESIG <> Resources2.StringTable.GetString2(342) And str_TTDATIESIG <> Resources2.StringTable.GetString2(64) And str_TTDATIESIG <> Resources2.StringTable.GetString2(106) And str_TTDATIESIG <> "" Then
                     str_TTDATIESIG = Resources2.StringTable.GetString2(342)
                     DGW_CONTI.TextMatrix(e.RowIndex, 7) = str_TTDATIESIG
                 End If
