@@ -96,6 +96,7 @@ Partial Public Class frm_FTE_DettaglioFA
 		' filled in.
 		If frmConto.LookupItemCode("") = "" Then If SessionState.AppState.CurrentDescription = "" Then frmConto.ShowDialog(Me)
 		frmConto.Close()
+		frmConto.Dispose()
 
 		' Any code that is not exactly seven characters, such as after a cancelled lookup, is
 		' stored as "000.000" with an empty description.
