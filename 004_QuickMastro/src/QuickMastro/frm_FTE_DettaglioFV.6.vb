@@ -18,12 +18,13 @@ Partial Public Class frm_FTE_DettaglioFV
     Private Async Sub OnShowXmlClicked(sender As Object, e As EventArgs) Handles btnShowXML.Click
 
         Try
-            Dim newForm = New frm_ShowXML()
+            Using newForm = New frm_ShowXML()
             newForm.pub_xml_filename = pubFullFileXMLURL
 
             ' Awaiting inside the Try sends load failures to the message box; the dialog opens
             ' only when loading reports success.
             If Await newForm.LoadXml("") Then newForm.ShowDialog(Me)
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Errore Visualizzazione Documento XML")
