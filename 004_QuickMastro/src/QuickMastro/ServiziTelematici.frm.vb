@@ -13,6 +13,7 @@ Partial Public Class frm_FTE_ServiziTelematici
     Inherits Form
 
     Private Async Sub ShowPreview(rowIndex As Integer)
+        Try
         Dim FilePath = dgwListaFilesEsiti.TextMatrix(rowIndex, 4).Trim
         Dim FileType = dgwListaFilesEsiti.TextMatrix(rowIndex, 2).Trim
         If Not FilePath = "" Then
@@ -92,6 +93,9 @@ Partial Public Class frm_FTE_ServiziTelematici
         Else
             MsgBox("Errore il file : " & FilePath & " non esiste!", MsgBoxStyle.Critical, "Errore preview")
         End If
+        Catch Failure As Exception
+            MsgBox(Failure.Message, MsgBoxStyle.Critical, My.Application.Info.Title)
+        End Try
     End Sub
 
 End Class
