@@ -698,12 +698,12 @@ Module RecordProcessor
 			Return risultato
 		End If
 
-		' Retries the open until it succeeds and shows a message after each failure; there is no
-		' other way out of this loop.
+		' Retries the open until it succeeds and shows a message after each failure; choosing
+		' Cancel in that message ends the reconciliation with nothing copied.
 		Do
 			BatchRunner.Setting139 = sx_Use(fileArchivio, StringTable.GetString2(1292732), 0, 3)
 			If BatchRunner.Setting139 <> 0 Then Exit Do
-			MsgBox(StringTable.GetString2(265868) & fileArchivio, MsgBoxStyle.Critical, StringTable.GetString2(1720))
+			If MsgBox(StringTable.GetString2(265868) & fileArchivio, MsgBoxStyle.RetryCancel Or MsgBoxStyle.Critical, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then Return risultato
 		Loop
 		sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
 
