@@ -272,8 +272,8 @@ Module ReportBuilder
         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
         rownr = 1
         rownr2 = 1
-        ' rownr counts stored rows and rownr2 the record position. Reading stops at the end, or at
-        ' a code starting with GetString2(396).
+        ' rownr counts stored rows and rownr2 the record position. Reading stops at the end, when
+        ' the matrix is full, or at a code starting with GetString2(396).
         Do
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
             Apollo.ApolloAPI.sx_Go(rownr2)
@@ -281,6 +281,7 @@ Module ReportBuilder
             If Apollo.ApolloAPI.sx_Eof() <> 0 Then Exit Do
             curr_sez = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(79034))
             If Mid(curr_sez, 1, 1) = StringTable.GetString2(396) Then Exit Do
+            If rownr > UBound(matrice_conti_est, 1) Then Exit Do
             continua = True
             If continua = True Then
                 matrice_conti_est(rownr, 1) = Mid(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(79034)) + Space(8), 1, 8)
