@@ -71,6 +71,7 @@ Partial Public Class frm_ETS_Istruttori
                         vFrm.Text = Txt_08a7764893d643a8a4aa6bf7b9d05128
                         vFrm.ShowDialog()
                         pubCodAna = vFrm.pubRET_CODANA.Trim
+                        vFrm.Dispose()
 
                         ' Closing the list without a selection leaves pubCodAna empty and blocks
                         ' the save. A chosen code stays in pubCodAna, so a later call skips this
