@@ -120,12 +120,13 @@ Partial Public Class frm_ETS_Soci
                 Dim m_ResCodAna As String = frm.pubRET_CODANA
                 If m_ResCodAna <> "" Then
                     ' The member cannot be picked as one of their own parents.
-                    If pubCodAna <> "" AndAlso m_ResCodAna.Trim = pubCodAna.Trim Then Exit Sub
+                    If pubCodAna <> "" AndAlso m_ResCodAna.Trim = pubCodAna.Trim Then frm.Dispose() : Exit Sub
                     gridGenitori.TextMatrix(e.RowIndex, 0) = frm.pubRET_CODANA
                     gridGenitori.TextMatrix(e.RowIndex, 1) = frm.pubRET_COGNOME.TrimEnd
                     gridGenitori.TextMatrix(e.RowIndex, 2) = frm.pubRET_NOME.TrimEnd
                     gridGenitori.TextMatrix(e.RowIndex, 3) = frm.pubRET_CODFISCALE.TrimEnd
                 End If
+                frm.Dispose()
             End If
 
         End If
