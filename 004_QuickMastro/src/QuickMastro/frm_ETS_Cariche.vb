@@ -97,7 +97,7 @@ Partial Public Class frm_ETS_Cariche
             Dim pMSGERR As String = AmountTools.AppHelpers.CheckFiscalCode(txtCodiceFiscale.Text.Trim)
             If pMSGERR <> "" Then
                 ' A bad tax code is only a warning: OK goes on with the save, Cancel stops it.
-                If MsgBox(pMSGERR & Resources2.StringTable.GetString2(801458), MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then Return False
+                If MsgBox(pMSGERR & Resources2.StringTable.GetString2(801458), MsgBoxStyle.OkCancel + MsgBoxStyle.Question, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then Return False
             End If
         End If
 
