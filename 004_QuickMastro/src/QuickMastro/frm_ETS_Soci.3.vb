@@ -30,7 +30,7 @@ Partial Public Class frm_ETS_Soci
             If sMessaggioErrore <> "" Then
                 ' A bad tax code is only a warning. OK accepts it and validation continues, while
                 ' Cancel stops the save.
-                If MsgBox(sMessaggioErrore & StringHost.ResourceStrings.GetString(801458), MsgBoxStyle.Critical Or MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, StringHost.ResourceStrings.GetString(1720)) = MsgBoxResult.Cancel Then Return False
+                If MsgBox(sMessaggioErrore & StringHost.ResourceStrings.GetString(801458), MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, StringHost.ResourceStrings.GetString(1720)) = MsgBoxResult.Cancel Then Return False
             End If
         End If
 
