@@ -33,7 +33,7 @@ Partial Public Class frm_ETS_AltriDonatori
             Dim sErrore As String
             sErrore = TaxUtilities.VatRules.ControllaCodiceFiscale(txtCodiceFiscale.Text.Trim)
             If sErrore <> "" Then
-                If MsgBox(sErrore + XsDati.ApplMessageText(801458), MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.Critical, XsDati.TitoloProgramma) = MsgBoxResult.Cancel Then
+                If MsgBox(sErrore + XsDati.ApplMessageText(801458), MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, XsDati.TitoloProgramma) = MsgBoxResult.Cancel Then
                     Return False
                 End If
             End If
