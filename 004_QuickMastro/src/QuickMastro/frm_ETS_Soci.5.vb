@@ -53,7 +53,13 @@ Partial Public Class frm_ETS_Soci
                     DTP_DOB.Value = New Date(1900, 1, 1)
                 End If
 
-                If lista.pubRET_DOB = "FEMMINA" Then
+                Dim tSesso As String = ""
+                If Global.Data.BatchRunner.RunSecondaryTagSync("", True) Then
+                    sx_Select(ARCHIVIO_ETSANA)
+                    If FindRecord("CODANA", pubCodAna) Then tSesso = sx_GetString("SESSO").Trim
+                    sx_Close()
+                End If
+                If tSesso = "F" Then
                     RBFemmina.Checked = True
                 Else
                     rbMaschio.Checked = True
