@@ -395,7 +395,7 @@ Partial Public Class frm_ETS_Tesserati
                 Call rll_ETS_ScriveQuotaIscrizione(pubCodQuota,
                                                    ANA_CODANA,
                                                    DefaultsCODUTE,
-                                                   Val(txtQuota.Text),
+                                                   Val(txtQuota.Text.Replace(",", ".")),
                                                    DTP_ScadQuota.Value,
                                                    cmbTipologia.Text.Trim)
             End If
