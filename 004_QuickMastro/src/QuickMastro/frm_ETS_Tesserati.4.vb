@@ -24,6 +24,7 @@ Partial Public Class frm_ETS_Tesserati
                         txtTotaleNewAbb.Text = Formatting.AmountFormatter.FormatDecimalPlaces(_subscriptionList2(I).dImporto, 2)
                         Dim idxListino As Integer = Val(_subscriptionList2(I).sIndice)
                         If idxListino > 0 Then
+                            idxListino = -1
                             For Z = 0 To cmbModPagamento.Items.Count - 1
                                 ' Replaces the list index with the position of the first payment
                                 ' mode whose text starts with sIndice.
@@ -31,7 +32,7 @@ Partial Public Class frm_ETS_Tesserati
                                     idxListino = Z : Exit For
                                 End If
                             Next
-                            cmbModPagamento.SelectedIndex = idxListino
+                            If idxListino > -1 Then cmbModPagamento.SelectedIndex = idxListino
                         End If
                         ' sGGMMINI and sGGMMEND hold the day in characters 0-1 and the month in
                         ' characters 3-4.
