@@ -96,7 +96,7 @@ Partial Public Class frm_ETS_Tesserati
                         ' Every instalment gets the same amount, rounded to two decimals. The
                         ' rounding remainder is not added to any row, so 100 over 3 is stored as
                         ' three rows of 33.33.
-                        Dim ImpScad As String = Str(Math.Round(Val(txtSingolaRataNewAbb.Text), 2))
+                        Dim ImpScad As String = Str(Math.Round(Val(txtSingolaRataNewAbb.Text.Replace("€", "")), 2))
                         For Each SngRata As String In lstScadenze
                             ApolloAPI.sx_AppendBlank()
 
