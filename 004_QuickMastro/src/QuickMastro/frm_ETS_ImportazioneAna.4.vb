@@ -281,7 +281,7 @@ Partial Public Class frm_ETS_ImportazioneAna
 							Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(807644), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(TesseraInternaz))
 							Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(807658), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(TesseraNazionale))
 							Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(826808), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Campo1))
-							Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(826808), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Campo2))
+							Apollo.ApolloAPI.sx_Replace(f_ETSANA_CAMPO2, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Campo2))
 							Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(826824), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Minorenne))
 						End If
 
@@ -358,7 +358,7 @@ Partial Public Class frm_ETS_ImportazioneAna
 								Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(801772), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(POB))
 								Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(299552), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Sesso))
 								Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(826808), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Campo1))
-								Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(826808), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Campo2))
+								Apollo.ApolloAPI.sx_Replace(f_ETSANA_CAMPO2, 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Campo2))
 								Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(826824), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Minorenne))
 							End If
 
