@@ -138,8 +138,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
             NumerottK = Formatting.AmountFormatter.IncrementWithLimits(NumerottK)
 
-            ' At the numbering limit, close and leave before anything is appended.
-            If NumerottK = StringTable.GetString2(30804) Then
+            ' At the numbering limit, for this number or the one after it, close and leave before
+            ' anything is appended.
+            If NumerottK = StringTable.GetString2(30804) OrElse Formatting.AmountFormatter.IncrementWithLimits(NumerottK) = StringTable.GetString2(30804) Then
                 Apollo.ApolloAPI.sx_Close()
                 Exit Function
             End If
@@ -210,8 +211,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             ' reference and the archive queue depend on both numbers.
             NumerottK = Formatting.AmountFormatter.IncrementWithLimits(NumerottK)
 
-            ' When the limit is reached here, the counterpart entry has already been appended, but
-            ' the VAT entry is not written.
+            ' The limit was checked for this number before the counterpart entry was appended.
             If NumerottK = StringTable.GetString2(30804) Then
                 Apollo.ApolloAPI.sx_Close()
                 Exit Function
@@ -284,6 +284,8 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting144)
             Apollo.ApolloAPI.sx_GoBottom()
             NumeroRiga = ""
+            If Apollo.ApolloAPI.sx_Eof() = 0 Then NumeroRiga = Formatting.AmountFormatter.NormalizeTextSafe(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135010)))
+            NumeroRiga = CStr(Val(NumeroRiga) + 1)
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting144)
             Apollo.ApolloAPI.sx_AppendBlank()
 
