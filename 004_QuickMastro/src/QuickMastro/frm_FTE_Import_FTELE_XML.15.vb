@@ -1071,6 +1071,8 @@ Namespace QuickMastro
                                             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting144)
                                             Apollo.ApolloAPI.sx_GoBottom()
                                             Dim sequenceText As String = ""
+                                            If Apollo.ApolloAPI.sx_Eof() = 0 Then sequenceText = AmountFormatter.NormalizeTextSafe(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135010)))
+                                            sequenceText = CStr(Val(sequenceText) + 1)
                                             Dim competenceMonth As String
                                             If Val(Mid(competenceDate, 7, 4)) > Val(Mid(registrationDate, 7, 4)) Then
                                                 competenceMonth = (Val(Mid(competenceDate, 4, 2)) + 12).ToString(StringTable.GetString2(498))
