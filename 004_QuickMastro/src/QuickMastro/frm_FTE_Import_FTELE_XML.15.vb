@@ -283,7 +283,10 @@ Namespace QuickMastro
 
                         If Val(line.xxxIndetraibile) <> 0 And Val(line.Aliquota) > 0 Then
                             hasNonDeductible = True
-                            If Not (rowCount + 1 < lastRow) Then MsgBox(StringTable.GetString2(1008110) & documentInfo, MsgBoxStyle.Critical, StringTable.GetString2(1720))
+                            If Not (rowCount + 1 < lastRow) Then
+                                MsgBox(StringTable.GetString2(1008110) & documentInfo, MsgBoxStyle.Critical, StringTable.GetString2(1720))
+                                Return StringTable.GetString2(1008530)
+                            End If
                             Dim originalRate As String = Trim(New String(rows(rowCount).Part3))
                             rows(rowCount).Part3 = StringTable.GetString2(342) & Trim(New String(rows(rowCount).Part3))
                             rowRates(rowCount) = New String(rows(rowCount).Part3)
