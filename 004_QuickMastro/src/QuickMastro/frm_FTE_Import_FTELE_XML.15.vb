@@ -1482,6 +1482,7 @@ Namespace QuickMastro
                                                                         allocationForm._creditAmount = settlementAmount
                                                                         If allocationForm.LoadSettlement() Then allocationForm.ShowDialog()
                                                                         allocationForm.Close()
+                                                                        allocationForm.Dispose()
                                                                         If Data.BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True) Then
                                                                             If Data.BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True) Then
                                                                             End If
