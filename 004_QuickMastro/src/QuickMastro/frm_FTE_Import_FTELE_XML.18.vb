@@ -212,6 +212,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             End If
         End If
         dt.Close()
+        dt.Dispose()
 
         ' Results come back only through SessionState: the code goes to column c, the description
         ' to column c + 1.
@@ -253,6 +254,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             End If
         End If
         dt.Close()
+        dt.Dispose()
         SessionState.AppState.CurrentDescription = SessionState.AppState.CurrentDescription.TrimEnd()
         If GRD.TextMatrix(R, c) <> SessionState.AppState.CurrentCode Then GRD.TextMatrix(R, c) = SessionState.AppState.CurrentCode
         GRD.TextMatrix(R, c + 1) = SessionState.AppState.CurrentDescription
