@@ -1077,6 +1077,8 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting144)
             Apollo.ApolloAPI.sx_GoBottom()
             Dim sPROGRESSIVO As String = ""
+            If Apollo.ApolloAPI.sx_Eof() = 0 Then sPROGRESSIVO = Formatting.AmountFormatter.NormalizeTextSafe(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(135010)))
+            sPROGRESSIVO = CStr(Val(sPROGRESSIVO) + 1)
             ' When the VAT date's year is after the registration year, its month is stored plus 12
             ' (month 01 becomes 13).
             If Val(Mid(DataIVA, 7, 4)) > Val(Mid(sDATAREG, 7, 4)) Then
