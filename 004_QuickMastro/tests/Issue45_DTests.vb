@@ -1,0 +1,76 @@
+Imports System.IO
+Imports System.Linq
+
+' Issue 45 (group D): the received e-invoices' import (QuickMastro.frm_FTE_Import_FTELE_XML), made
+' as its callers make it (New), on a temp company folder.
+<Collection("AppState")>
+Public Class Issue45_DTests
+    Implements IDisposable
+    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i45d" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+    Private ReadOnly saved As List(Of (Reflection.FieldInfo, Object)) = GetType(SessionState.AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso p.FieldType Is GetType(String)).Select(Function(p) (p, p.GetValue(Nothing))).ToList()
+
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+        Directory.CreateDirectory(dir & "AZ1")
+        SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
+        FileServices.FileSetup.rll_setfile()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Apollo.ApolloAPI.sx_CloseAll()
+        For Each v In saved : v.Item1.SetValue(Nothing, v.Item2) : Next
+        Try
+            Directory.Delete(dir, True)
+        Catch ex As IOException
+        End Try
+    End Sub
+
+    Private Shared Function Run(f As QuickMastro.frm_FTE_Import_FTELE_XML, name As String, ParamArray args As Object()) As Object
+        Return GetType(QuickMastro.frm_FTE_Import_FTELE_XML).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(f, args)
+    End Function
+
+    ' A registration date typed in short form (day and month of one digit), inside the accounting
+    ' year: the check takes it as a date and keeps it (out of the year it would become KeyInput).
+    <Fact>
+    Public Sub AShortRegistrationDateIsAcceptedAsTyped()
+        SessionState.AppState.DisplayFooterText = "01/01/2024" : SessionState.AppState.PeriodEndText = "31/12/2024" : SessionState.AppState.KeyInput = "01/01/2024"
+        Using f As New QuickMastro.frm_FTE_Import_FTELE_XML
+            f.txtDataReg.Text = "5/3/2024"
+            CoreTests.RunEntry(Sub() Run(f, "ValidateRegistrationDate", f.txtDataReg, New ComponentModel.CancelEventArgs()), Function(w) False)
+            Assert.Equal("5/3/2024", f.txtDataReg.Text)
+        End Using
+    End Sub
+
+    ' Saving the sales set-up with two flag names in its grid over a table that holds three: the
+    ' table keeps the two names of the grid and the third record goes.
+    <Fact>
+    Public Sub SavedFlagNamesLeaveNoStaleRecordBehind()
+        Dim db = dir & "AZ1" & "flagnomi.dbf"
+        Apollo.ApolloAPI.sx_Use(db, "FLG")
+        For Each v In {("A", "1"), ("B", "2"), ("C", "3")}
+            Apollo.ApolloAPI.sx_AppendBlank()
+            Apollo.ApolloAPI.sx_Replace("M106_NOMEFLAGELE", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(v.Item1))
+            Apollo.ApolloAPI.sx_Replace("M106_NOMESULGESTIONALE", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(v.Item2))
+        Next
+        Apollo.ApolloAPI.sx_Close()
+        SessionState.AppState.DefaultFilter = db
+        Using f As New QuickMastro.frm_FTE_Import_FTELE_XML
+            With f.gridCodiceValore
+                .Cols = 3 : .RowCount = 2
+                .TextMatrix(0, 0) = "X" : .TextMatrix(0, 1) = "10"
+                .TextMatrix(1, 0) = "Y" : .TextMatrix(1, 1) = "20"
+            End With
+            CoreTests.RunEntry(Sub() Run(f, "RegistraContiPredefinitiFV"), Function(w) False)
+        End Using
+        Apollo.ApolloAPI.sx_CloseAll()
+        Apollo.ApolloAPI.sx_Use(db, "FLG")
+        Dim names As New List(Of String)
+        Apollo.ApolloAPI.sx_GoTop()
+        Do Until Apollo.ApolloAPI.sx_Eof()
+            names.Add(Apollo.ApolloAPI.sx_GetString("M106_NOMEFLAGELE").Trim)
+            Apollo.ApolloAPI.sx_Skip(1)
+        Loop
+        Apollo.ApolloAPI.sx_Close()
+        Assert.Equal({"X", "Y"}, names)
+    End Sub
+End Class
