@@ -36,7 +36,7 @@ Public Class Issue45_DTests
         SessionState.AppState.DisplayFooterText = "01/01/2024" : SessionState.AppState.PeriodEndText = "31/12/2024" : SessionState.AppState.KeyInput = "01/01/2024"
         Using f As New QuickMastro.frm_FTE_Import_FTELE_XML
             f.txtDataReg.Text = "5/3/2024"
-            CoreTests.RunEntry(Sub() Run(f, "ValidateRegistrationDate", f.txtDataReg, New ComponentModel.CancelEventArgs()), Function(w) False)
+            CoreTests.RunEntry(Sub() Run(f, "ValidateRegistrationDate", f.txtDataReg, New ComponentModel.CancelEventArgs()), AddressOf CoreTests.CloseForm)
             Assert.Equal("5/3/2024", f.txtDataReg.Text)
         End Using
     End Sub
@@ -57,10 +57,9 @@ Public Class Issue45_DTests
         Using f As New QuickMastro.frm_FTE_Import_FTELE_XML
             With f.gridCodiceValore
                 .Cols = 3 : .RowCount = 2
-                .TextMatrix(0, 0) = "X" : .TextMatrix(0, 1) = "10"
-                .TextMatrix(1, 0) = "Y" : .TextMatrix(1, 1) = "20"
+                .TextMatrix(0, 0) = "X" : .TextMatrix(1, 0) = "Y" ' no account, so no account lookup opens
             End With
-            CoreTests.RunEntry(Sub() Run(f, "RegistraContiPredefinitiFV"), Function(w) False)
+            CoreTests.RunEntry(Sub() Run(f, "RegistraContiPredefinitiFV"), AddressOf CoreTests.CloseForm)
         End Using
         Apollo.ApolloAPI.sx_CloseAll()
         Apollo.ApolloAPI.sx_Use(db, "FLG")
