@@ -244,7 +244,7 @@ Partial Friend Class PrintPreviewForm
                                     Case Resources2.StringTable.GetString2(34368)
                                         parametro = Trim(Aliases(0))
                                     Case Resources2.StringTable.GetString2(34290)
-                                        parametro = Trim(Code(1))
+                                        parametro = Trim(Aliases(1))
                                     Case Resources2.StringTable.GetString2(33842)
                                         parametro = Trim(Lines(0))
                                     Case Resources2.StringTable.GetString2(33752)
