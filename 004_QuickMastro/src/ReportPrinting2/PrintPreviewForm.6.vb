@@ -169,6 +169,7 @@ Partial Friend Class PrintPreviewForm
                     graphicImg.DrawImage(ImgTemp, 0, 0, newWind, newHeig)
                 End Using
             End If
+            LogoPiede = New Bitmap(LogoPiede)
             ImgDataPiede.Close()
             ImgDataPiede.Dispose()
             ImgPiedeOK = True
