@@ -25,19 +25,6 @@ Public Class Issue45_FTests
         Directory.Delete(dir, True)
     End Sub
 
-    ' Adds records (field, value pairs) to a table, with one index tag on it.
-    Private Shared Sub Fill(table As String, tag As String, key As String, ParamArray rows As String()())
-        sx_Use(table, "T", 0, 3)
-        For Each r In rows
-            sx_AppendBlank()
-            For i = 0 To r.Length - 1 Step 2
-                sx_Replace(r(i), 1024, r(i + 1))
-            Next
-        Next
-        sx_IndexTag("", tag, key)
-        sx_Commit() : sx_CloseAll()
-    End Sub
-
     ' Clicks the realign button, answering its questions and messages with Yes/OK; returns the link
     ' field of every header record, by its file name.
     Private Shared Function Realign() As Collections.Generic.Dictionary(Of String, String)
@@ -67,11 +54,11 @@ Public Class Issue45_FTests
     <Fact>
     Public Sub RealignKeepsTheLinkOfAnEntryMovedUpByThePack()
         Dim sep = GetString2(1308), excluded = GetString2(793088)
-        Fill(SessionState.AppState.FaxNumber, GetString2(30080), GetString2(113442),
+        PartB1_AccountTests.Fill(SessionState.AppState.FaxNumber, GetString2(30080), GetString2(113442),
              {GetString2(113442), "K", GetString2(949428), "Y" & sep & "Q" & sep & "W", GetString2(240000), excluded},
              {GetString2(113442), "M", GetString2(949428), "ZZ" & sep & "A" & sep & "W", GetString2(240000), excluded})
         Dim zz = "ZZ" & sep & "A" & sep & "F.XML"
-        Fill(SessionState.AppState.StateName, GetString2(265860), GetString2(949428),
+        PartB1_AccountTests.Fill(SessionState.AppState.StateName, GetString2(265860), GetString2(949428),
              {GetString2(949428), "X1"}, {GetString2(949428), "X1"},
              {GetString2(949428), "Z", GetString2(113442), "K"},
              {GetString2(949428), zz, GetString2(113442), "M"})
@@ -87,7 +74,7 @@ Public Class Issue45_FTests
     <Fact>
     Public Sub RealignRewritesAPathThatStartsWithTheSearchedText()
         Dim stale = GetString2(226704) & "F1.XML"
-        Fill(SessionState.AppState.StateName, GetString2(265860), GetString2(949428), {GetString2(949428), stale})
+        PartB1_AccountTests.Fill(SessionState.AppState.StateName, GetString2(265860), GetString2(949428), {GetString2(949428), stale})
         Dim links = Realign()
         Assert.Equal({stale.Replace(GetString2(226704), GetString2(584))}, links.Keys.ToArray())
     End Sub
