@@ -81,10 +81,10 @@ Partial Module FlexGridHelper
             Next s1
             a.AddItem("", -1)
             riga = "TOTALE MESE"
-            a.AddItem(riga & vb9 & riga & vb9 & riga & vb9 & riga & vb9 & riga & vb9 & riga, 1)
+            a.AddItem(riga & vb9 & riga & vb9 & riga & vb9 & riga & vb9 & riga & vb9 & riga, -1)
             AmountTools.AppHelpers.StyleGridCells(a, a.RowCount - 1, 0, a.RowCount - 1, 5, Nothing, Nothing, DataGridViewContentAlignment.NotSet)
             riga = "TOTALE ANNO"
-            a.AddItem(riga & vb9 & riga & vb9 & riga & vb9 & riga & vb9 & riga & vb9 & riga, 1)
+            a.AddItem(riga & vb9 & riga & vb9 & riga & vb9 & riga & vb9 & riga & vb9 & riga, -1)
             AmountTools.AppHelpers.StyleGridCells(a, a.RowCount - 1, 0, a.RowCount - 1, 5, Nothing, Nothing, DataGridViewContentAlignment.NotSet)
             ' The second period starts the day after the stored date, so "30/06/2023" gives
             ' 01/07/2023 and no day is counted twice.
