@@ -164,7 +164,7 @@ Partial Module GridReportHelpers
         If Soli_Mastri_Strutturati_Conti_Terminali Or UBound(Righe_Selezionate) > 0 Then Codice_Conto_Selezionato = ""
 
         ' Slot 0 of each dimension is never filled. Rows 1 to 100 hold one account's matching
-        ' lines, so an account can list at most 100 lines before the index leaves the array.
+        ' lines, and the second dimension grows when an account has more.
         Dim Tabella_Mov(10, 100) As Object
         Dim Numero_Salto_Mastri, Numero_ConF, Numero_Pagina As Int32
         Numero_Salto_Mastri = 0 : Numero_ConF = 1 : Numero_Pagina = 0
@@ -305,7 +305,7 @@ Partial Module GridReportHelpers
                 CodFisc = Space(16)
                 CittaCF = Space(30)
                 IndirizzoCF = Space(15)
-                CAP = "Custom"
+                CAP = Space(5)
                 ProvC = Space(5)
                 NazIB = ""
                 TipoCF = ""
@@ -391,6 +391,7 @@ Partial Module GridReportHelpers
                     ' accounts stay in the grid.
                     If Not Sx_Found() Then
                         Sx_CloseAll()
+                        FormAvanzamento.Close()
                         Return 5
                     End If
                     Causale_Codice = Sx_GetString(StringTable.GetString2(538074))
@@ -413,6 +414,7 @@ Partial Module GridReportHelpers
                     If Descrizione_Saldo = Causale_Descrizione Or Trim(Descrizione_Saldo) = "" Then
                         TotaliDocumento = TotaliDocumento + Importo_11
                         ContaRiv = ContaRiv + 1
+                        If ContaRiv > UBound(Tabella_Mov, 2) Then ReDim Preserve Tabella_Mov(10, ContaRiv + 100)
                         Iva_N = 1
                     End If
                     If Iva_N = 1 Then
