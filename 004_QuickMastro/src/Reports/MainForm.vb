@@ -181,10 +181,11 @@ newcombomesi:
                                 Apollo.ApolloAPI.sx_Go(1)
                                 YearStartDate = Apollo.ApolloAPI.sx_GetString(StringTable.GetString(418414)).Trim  'data inizio
                                 YearEndDate = Apollo.ApolloAPI.sx_GetString(StringTable.GetString(418436)).Trim  'data fine
+                                YearClosedFlag = Apollo.ApolloAPI.sx_GetString(StringTable.GetString(418348)).Trim  'flag anno chiuso
                                 descrizione = Apollo.ApolloAPI.sx_GetString(StringTable.GetString(248404))  'DESCRIZIONEESERCIZIO
                                 Apollo.ApolloAPI.sx_Close()
                                 If IsDate(YearStartDate) And Ht8wyNXVdXhGjeZgmp4.ApplicationController.CheckDate(dataprimagiornopre) Then
-                                    externalexist = 1
+                                    If Val(Mid$(YearStartDate, 9, 2)) = Val(mese) Then externalexist = 1
                                 End If
                             End If
                         End If
@@ -267,7 +268,7 @@ newcombomesi:
             contr = sd.Choice
             ' Choice 4 changes the working date and restarts from newesercizio. Choices 5 and 27
             ' exit. Choices 1 to 3 open a section and restart. Any other choice rescans from
-            ' newcombomesi without resetting the counters.
+            ' newesercizio as well, resetting the counters.
             If contr = 4 Then
                 Dim eventin As New qYodNxfXoV6ov7pLYah.DataViewForm
                 eventin.mskData.Text = WorkDate
@@ -300,7 +301,7 @@ newcombomesi:
                 sezione3.Close()
                 GoTo newesercizio
             End If
-            GoTo newcombomesi
+            GoTo newesercizio
         Else
             If exist = 1 Then
                 If esercizioiniziale = 1 Then
@@ -318,8 +319,11 @@ newcombomesi:
         MyZIP.ProgressBar.Style = ProgressBarStyle.Marquee
         MyZIP.Show()
         MyZIP.Refresh()
+        Dim cartelleorig() As String = CType(cartelle.Clone(), String())
+        Dim criteriorig() As String = CType(criteri.Clone(), String())
         qN0tPMX6LxsgSkmYYs2.ArrayUtils.SortArray(cartelle, 0, numit)
         For conta = 1 To numit
+            criteri(conta) = criteriorig(Array.IndexOf(cartelleorig, cartelle(conta), 1, numit))
             cartelle(conta) = Trim(cartelle(conta))
             mese = RalveTra.myClassVB_6.Right(cartelle(conta), 2)
             matrice(conta, 0) = cartelle(conta)
@@ -332,6 +336,8 @@ newcombomesi:
             letto = DaGepvTXFDXt2LDGjsh.FileCheck.OpenTable(myf, "", StringTable.GetString(396))
             If letto = 0 Then
                 MsgBox(StringTable.GetString(261924) & myf, vbInformation, StringTable.GetString(1708))
+                prodesc = StringTable.GetString(480)
+                artdesc = StringTable.GetString(480)
             Else
                 Apollo.ApolloAPI.sx_Go(1)
                 prodesc = Apollo.ApolloAPI.sx_GetString(StringTable.GetString(261258))
