@@ -3,6 +3,7 @@ Friend Class LookupForm
     Public SelectedValue As String
     Public LabelText As String
     Public ExitCode As Short
+    Private selectionMade As Boolean
     Public Sub New()
         MyBase.New()
         Dim ip_ritorno As Int32
@@ -46,6 +47,7 @@ Friend Class LookupForm
         With FlexCee
             SelectedValue = .TextMatrix(.Row(), 1)
         End With
+        selectionMade = True
     End Sub
     Private Sub FLEX_RESOURCE_search_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
@@ -58,7 +60,7 @@ Friend Class LookupForm
         '-------------------------------------------------
         Select Case KeyCode
             Case System.Windows.Forms.Keys.Enter
-                If FlexCee.CellBackColor(ip_row, ip_col, ip_row, ip_col) = Color.DarkBlue Then
+                If FlexCee.Rows(ip_row).Cells(ip_col).Style.ForeColor = Color.DarkBlue Then
                     QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(269348), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
                     KeyCode = 0
                 Else
@@ -115,6 +117,12 @@ Friend Class LookupForm
         End With
     End Sub
     Private Sub FLEX_SEZIONALE_TESSERA_search_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+        Dim ip_ritorno As Int32 = FlexCee.FindRow((Trim(SelectedValue)), -1, 1, False, False)
+        If ip_ritorno > 0 Then
+            FlexCee.Row() = ip_ritorno
+            FlexCee.RowSel() = ip_ritorno
+            FlexCee.ShowCell(ip_ritorno, 0)
+        End If
     End Sub
     Private Sub Carica_Tabella()
         Dim tmp_DESCRI_LUNGA, Cod_altro, tmp_codice As String
@@ -147,15 +155,17 @@ Friend Class LookupForm
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
         Select Case UnloadMode
             Case System.Windows.Forms.CloseReason.UserClosing
-                Me.ExitCode = System.Windows.Forms.Keys.Escape
-                SelectedValue = ""
+                If Not selectionMade Then
+                    Me.ExitCode = System.Windows.Forms.Keys.Escape
+                    SelectedValue = ""
+                End If
         End Select
         ' Cancel is written back unchanged, so closing is never blocked.
         eventArgs.Cancel = Cancel
     End Sub
 
     Private Sub FlexCee_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles FlexCee.CellDoubleClick
-        If FlexCee.CellBackColor(e.RowIndex, e.ColumnIndex, e.RowIndex, e.ColumnIndex) = Color.DarkBlue Then
+        If FlexCee.Rows(e.RowIndex).Cells(e.ColumnIndex).Style.ForeColor = Color.DarkBlue Then
             QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(296216), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
         Else
             UC_TagliaIVa()
