@@ -25,8 +25,12 @@ Module SpreadsheetCacheModule
             Dim content As Byte() = System.IO.File.ReadAllBytes(path)
             Dim fileName As String = System.IO.Path.GetFileName(path)
             ' The named map is sized 1024 bytes larger than the content, but the view covers only
-            ' the content; a 20,000-byte file gets a 21,024-byte map. CreateNew throws if a map
-            ' with this name already exists.
+            ' the content; a 20,000-byte file gets a 21,024-byte map. A map already held under
+            ' this name is disposed first, so CreateNew can reuse the name.
+            If mappedFiles.ContainsKey(fileName) Then
+                mappedFiles(fileName).Item2.Dispose()
+                mappedFiles(fileName).Item1.Dispose()
+            End If
             Dim mappedFile As MemoryMappedFile = MemoryMappedFile.CreateNew(fileName, CLng(content.Length + 1024))
             Dim accessor As MemoryMappedViewAccessor = mappedFile.CreateViewAccessor(0, content.Length)
             accessor.WriteArray(Of Byte)(0, content, 0, content.Length)
@@ -42,7 +46,7 @@ Module SpreadsheetCacheModule
             Using stream = New IO.MemoryStream(buffer, 0, buffer.Length, False)
                 stream.Position = 0
                 Try
-                    workbook = ExcelFile.Load(stream, LoadOptions.XlsDefault)
+                    workbook = ExcelFile.Load(stream, If(System.IO.Path.GetExtension(path).Equals(".xlsx", StringComparison.OrdinalIgnoreCase), CType(LoadOptions.XlsxDefault, LoadOptions), LoadOptions.XlsDefault))
                 Catch ex As Exception
                     Console.WriteLine("   ✗ Errore caricamento: " & ex.Message)
                 End Try
@@ -54,7 +58,6 @@ Module SpreadsheetCacheModule
         Public Function CreateFile(ByVal path As String) As ExcelFile
             Dim workbook As ExcelFile = New ExcelFile()
             workbook.Save(path)
-            path = System.IO.Path.GetFileName(path)
             Return OpenFile(path)
         End Function
 
@@ -65,8 +68,8 @@ Module SpreadsheetCacheModule
         Public Function GetFile(ByVal path As String, Optional ByVal allowMissing As Boolean = False) As ExcelFile
             path = System.IO.Path.GetFileName(path)
             If Not mappedFiles.ContainsKey(path) Then
-                If System.IO.File.Exists(basePath & path) Then
-                    Return OpenFile(basePath & path)
+                If System.IO.File.Exists(System.IO.Path.Combine(basePath, path)) Then
+                    Return OpenFile(System.IO.Path.Combine(basePath, path))
                 End If
 
                 If Not allowMissing Then
@@ -81,9 +84,10 @@ Module SpreadsheetCacheModule
             Dim buffer As Byte() = New Byte(accessor.Capacity - 1) {}
             accessor.ReadArray(0, buffer, 0, buffer.Length)
 
+            ' OpenFile keeps an .xlsx file's own (zip, "PK") bytes; StoreFile always stores XLS.
             Using stream = New IO.MemoryStream(buffer)
                 stream.Position = 0
-                workbook = ExcelFile.Load(stream, LoadOptions.XlsDefault)
+                workbook = ExcelFile.Load(stream, If(buffer.Length > 1 AndAlso buffer(0) = &H50 AndAlso buffer(1) = &H4B, CType(LoadOptions.XlsxDefault, LoadOptions), LoadOptions.XlsDefault))
             End Using
 
             Return workbook
