@@ -741,8 +741,8 @@ Module ReportExporter
         dlg.Filter = GetString2(103976)
 
         ' From here any runtime error, whether in the dialog, the export or the open call, is
-        ' skipped and execution goes on with the next statement. OpenFileExternally still runs
-        ' even if the export failed.
+        ' skipped and execution goes on with the next statement. A failed export shows its own
+        ' message and returns False, and the file is then not opened.
         On Error Resume Next
         esito = dlg.ShowDialog()
         If esito = DialogResult.OK And dlg.FileName.Trim <> "" Then
@@ -752,8 +752,8 @@ Module ReportExporter
             If nomefile = "" Then
                 Exit Sub
             End If
-            ExcelExport.ExportGridToFile(dlg.FileName, ogg, True, titolo, sottotitolo, Nothing, intestazione, Nothing, Nothing, False, 0, "", False, -1, 0)
-            AppHelpers.OpenFileExternally(dlg.FileName, "")
+            Dim esportato As Boolean = ExcelExport.ExportGridToFile(dlg.FileName, ogg, True, titolo, sottotitolo, Nothing, intestazione, Nothing, Nothing, False, 0, "", False, -1, 0)
+            If esportato Then AppHelpers.OpenFileExternally(dlg.FileName, "")
         End If
 
     End Sub
