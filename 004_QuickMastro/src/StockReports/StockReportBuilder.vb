@@ -119,6 +119,9 @@ Module StockReportBuilder
 			' the caller passed them.
 			If status = 3 Then
 				Apollo.ApolloAPI.sx_CloseAll()
+				If showProgress=True Then
+					progress.Close()
+				End If
 				exit sub
 			End If
 			if showProgress=True Then
