@@ -41,6 +41,9 @@ Namespace TaxCalculator
             ' The summary always prints as a single page, because the image is scaled to the
             ' printable area.
             e.HasMorePages = False
+            frameImage.Dispose()
+            textBrush.Dispose()
+            printFont.Dispose()
         End Sub
 
         Private Function CaptureFiscalFrame(ByVal panel As Panel, ByVal maxWidth As Integer) As Image
