@@ -134,13 +134,13 @@ Partial Class TaxCalculatorForm
         Next
         For i% = 6 To 9
             StrField = "VARIRES" & Trim(Str(i%))
-            flexVarIres.TextMatrix(i%, 0) = sx_GetString(StrField)
+            flexDetraIRES.TextMatrix(i% - 6, 0) = sx_GetString(StrField)
             StrField = "IMPORTOIRE" & Trim(Str(i%))
-            flexVarIres.TextMatrix(i%, 1) = AmountFormatter.FormatDecimal(sx_GetDouble(StrField), 2)
+            flexDetraIRES.TextMatrix(i% - 6, 1) = AmountFormatter.FormatDecimal(sx_GetDouble(StrField), 2)
             StrField = "VARIRAP" & Trim(Str(i%))
-            flexVarIRAP.TextMatrix(i%, 0) = sx_GetString(StrField)
+            flexDetraIRAP.TextMatrix(i% - 6, 0) = sx_GetString(StrField)
             StrField = "IMPORTOIRAP" & Trim(Str(i%))
-            flexVarIRAP.TextMatrix(i%, 1) = AmountFormatter.FormatDecimal(sx_GetDouble(StrField), 2)
+            flexDetraIRAP.TextMatrix(i% - 6, 1) = AmountFormatter.FormatDecimal(sx_GetDouble(StrField), 2)
         Next
         txtAliqIRES.Text = AmountFormatter.FormatDecimal(sx_GetDouble("ALIQUOTA_IRES"), 2)
         txtAliqIRAP.Text = AmountFormatter.FormatDecimal(sx_GetDouble("ALIQUOTA_IRAP"), 2)
@@ -157,7 +157,7 @@ Partial Class TaxCalculatorForm
                 Next
         Else
             sx_Go(2)
-            If sx_Eof Then Exit Sub
+            If Not sx_Eof Then
 
             For i% = 1 To 5
                 StrField = "VARIRES" & Trim(Str(i%))
@@ -171,14 +171,15 @@ Partial Class TaxCalculatorForm
             Next
             For i% = 6 To 9
                 StrField = "VARIRES" & Trim(Str(i%))
-                flexDetraIRES.TextMatrix(i% + 8, 0) = sx_GetString(StrField)
+                flexDetraIRES.TextMatrix(i% - 6, 0) = sx_GetString(StrField)
                 StrField = "IMPORTOIRE" & Trim(Str(i%))
-                flexDetraIRES.TextMatrix(i% + 8, 1) = AmountFormatter.FormatDecimal(sx_GetDouble(StrField), 2)
+                flexDetraIRES.TextMatrix(i% - 6, 1) = AmountFormatter.FormatDecimal(sx_GetDouble(StrField), 2)
                 StrField = "VARIRAP" & Trim(Str(i%))
-                flexDetraIRAP.TextMatrix(i% + 8, 0) = sx_GetString(StrField)
+                flexDetraIRAP.TextMatrix(i% - 6, 0) = sx_GetString(StrField)
                 StrField = "IMPORTOIRAP" & Trim(Str(i%))
-                flexDetraIRAP.TextMatrix(i% + 8, 1) = AmountFormatter.FormatDecimal(sx_GetDouble(StrField), 2)
+                flexDetraIRAP.TextMatrix(i% - 6, 1) = AmountFormatter.FormatDecimal(sx_GetDouble(StrField), 2)
             Next
+            End If
         End If
             sx_Select(BatchRunner.FirstUseResult)
             ' Appends blank records until record 3 exists. With only record 1 present, two are
