@@ -51,8 +51,9 @@ Partial Friend Class TaxCalculatorForm
                     Next
                     mrc = UCase(Trim(MyRichTextBox.FileName))
                     If mrc <> "" Then
-                        Call ExcelExport.ExportGridToFile(MyRichTextBox.FileName, FlexApp, False, Me.Text, Nothing, Nothing, Nothing, Nothing, Nothing, True, 0, "", False, -1, 0)
-                        If MsgBoxOverrides.MsgBox(StringTable.GetString2(45114), MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
+                        ' ExportGridToFile shows its own message and returns False when the export fails.
+                        Dim saved As Boolean = ExcelExport.ExportGridToFile(MyRichTextBox.FileName, FlexApp, False, Me.Text, Nothing, Nothing, Nothing, Nothing, Nothing, True, 0, "", False, -1, 0)
+                        If saved AndAlso MsgBoxOverrides.MsgBox(StringTable.GetString2(45114), MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
                             AppHelpers.OpenFileExternally(MyRichTextBox.FileName, "")
                         End If
                     End If
