@@ -3,8 +3,8 @@ Friend Class TaxRateDialog
 	
 	
 	Public ResultText As String
-	Public HorizontalOffset As Integer = -1
-	Public VerticalOffset As Integer = -1
+	Public HorizontalOffset As Integer = 0
+	Public VerticalOffset As Integer = 0
 	
 	Public Sub New()
 		
@@ -31,7 +31,7 @@ Friend Class TaxRateDialog
 	
     Private Sub frmZoom_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Try
-            ' Zero keeps the CenterParent position; the default -1 still moves the form.
+            ' Zero, the default, keeps the CenterParent position.
             If HorizontalOffset <> 0 Then
 
 
