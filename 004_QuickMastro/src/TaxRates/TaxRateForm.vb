@@ -83,6 +83,8 @@ Partial Friend Class TaxRateForm 'PredocVisualizza
                 FlexConti.Visible = True
                 Exit Sub
             End If
+        Else
+            sx_Close()
         End If
         ' myCounter points one past the last stored code. With three codes stored at 1 to 3, it is
         ' 4 and becomes 3 here. If the capture was empty from the start, the block above is
@@ -259,9 +261,10 @@ Partial Friend Class TaxRateForm 'PredocVisualizza
                 ' Example: two matching rows of 100,00 and 50,00 leave the first row showing
                 ' 150,00, and the second row is removed.
                 .TextMatrix(i, 5) = sUM.Format(MySUM, "#,##0.00")
+                Dim k As Integer = 0
                 For j = 1 To 20
-                    If i + j > .RowCount - 1 Then Exit For
-                    If Trim(.TextMatrix(i + j, 5)) = "cancella" Then .RemoveItem(i + j) : i = i - 1
+                    If i + j - k > .RowCount - 1 Then Exit For
+                    If Trim(.TextMatrix(i + j - k, 5)) = "cancella" Then .RemoveItem(i + j - k) : k = k + 1
                 Next j
                 i = i + 1 : If i >= (.RowCount - 1) Then Exit Do
             Loop
@@ -413,8 +416,8 @@ Partial Friend Class TaxRateForm 'PredocVisualizza
             If Not .CurrentCell Is Nothing Then
                 Dim intCol As Integer = .CurrentCell.ColumnIndex
                 Dim intRow As Integer = .CurrentCell.RowIndex
-                SelectedCode = .TextMatrix(intRow, 0)
-                SelectedDescription = .TextMatrix(intRow, 1)
+                SelectedCode = .TextMatrix(intRow, 1)
+                SelectedDescription = .TextMatrix(intRow, 2)
                 SelectedDate = .TextMatrix(intRow, 3)
             End If
         End With
