@@ -168,6 +168,7 @@ Class RegimeSelectionForm
             framePrimario.Visible = True
             Me.FramePNF.Visible = False
             Me.FramePF.Visible = False
+            GB_REGIME.Visible = False
 
         End If
     End Sub
