@@ -155,6 +155,13 @@ Friend Class FiscalRepresentativeForm
         Dim Cancel As Boolean = e.Cancel
         With txt_SoggEmi_Nome
             .Text = AllCaps(.Text)
+
+            ' A non-blank first name clears the issuing party's organisation name.
+            If Trim(.Text) <> "" Then
+
+                txt_SoggEmi_Denominaz.Text = ""
+
+            End If
         End With
         e.Cancel = Cancel
     End Sub
