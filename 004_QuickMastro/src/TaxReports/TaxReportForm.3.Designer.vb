@@ -932,7 +932,7 @@ Partial Friend Class TaxReportForm
         Me.LabelAccontoIRES2.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.LabelAccontoIRES2.Size = New System.Drawing.Size(129, 17)
         Me.LabelAccontoIRES2.TabIndex = 79
-        Me.LabelAccontoIRES2.Text = "Accento IRES 1a rata"
+        Me.LabelAccontoIRES2.Text = "Accento IRES 2a rata"
         Me.LabelAccontoIRES2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'LabelAccontoIRES1
@@ -946,7 +946,7 @@ Partial Friend Class TaxReportForm
         Me.LabelAccontoIRES1.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.LabelAccontoIRES1.Size = New System.Drawing.Size(129, 17)
         Me.LabelAccontoIRES1.TabIndex = 78
-        Me.LabelAccontoIRES1.Text = "Accento IRES 2a rata"
+        Me.LabelAccontoIRES1.Text = "Accento IRES 1a rata"
         Me.LabelAccontoIRES1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'Label6
