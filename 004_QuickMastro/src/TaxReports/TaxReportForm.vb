@@ -60,6 +60,10 @@ Partial Friend Class TaxReportForm
 
         ' The whole panel is always fitted onto a single page.
         e.HasMorePages = False
+
+        myFont.Dispose()
+        myBrush.Dispose()
+        immMaster.Dispose()
     End Sub
 
     Private Function RenderPanelImage(panel As Panel, maxWidth As Integer) As Image
