@@ -108,6 +108,7 @@ Partial Friend Class DeclarationForm
                 If vInizio >= 4 And vInizio <= 6 Then myObject.chkTrim2.Checked = True
                 If vInizio >= 7 And vInizio <= 9 Then myObject.chkTrim3.Checked = True
                 If vInizio >= 10 And vInizio <= 12 Then
+                    myObject.chkTrim4.Checked = True
                 End If
             End If
         End If
