@@ -17,7 +17,9 @@ Partial Friend Class DeclarationForm
         If Mid$(_codeFormatB, 3, 1) = "S" Then drHeader = gridTRIM3
         If Mid$(_codeFormatB, 4, 1) = "S" Then drHeader = gridTRIM4
         If Mid$(_codeFormatB, 5, 1) = "S" Then
+            drHeader = gridTRIM5
         End If
+        If drHeader Is Nothing Then Exit Sub
 
         Dim dr1 As UC_FLEXGRID.UC_DataGridView
         Dim dr2 As UC_FLEXGRID.UC_DataGridView
