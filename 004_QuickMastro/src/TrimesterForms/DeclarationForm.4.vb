@@ -368,6 +368,7 @@ EndFunction:
 
             ' Clear both possible targets first, so only one side of row 4 and row 12 ever holds a
             ' value.
+            .TextMatrix(6 - indexOffset, 3) = " "
             .TextMatrix(6 - indexOffset, 5) = " "
             .TextMatrix(14 - indexOffset, 3) = " "
             .TextMatrix(14 - indexOffset, 5) = " "
