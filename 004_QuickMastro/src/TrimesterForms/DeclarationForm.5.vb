@@ -296,7 +296,7 @@ Partial Friend Class DeclarationForm
                 Dim progLista As String = progressivo_file
                 nomefile = fdg.FileName
                 '  PORTA IL DIRECTORY DEL FILE SELEZIONATO NELLA TRASMISSIONE TRIMESTRALE
-                Dim SalvoIntFile As String = System.IO.Path.GetDirectoryName(fdg.FileName) & UCase(txtCodPaese.Text.Trim & txtIdentificativoSogg.Text.Trim & StringTable.GetString2(1308) & txtTipologiaFile.Text.Trim & StringTable.GetString2(1308) & progressivo_file_incrementato)
+                Dim SalvoIntFile As String = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(fdg.FileName), UCase(txtCodPaese.Text.Trim & txtIdentificativoSogg.Text.Trim & StringTable.GetString2(1308) & txtTipologiaFile.Text.Trim & StringTable.GetString2(1308) & progressivo_file_incrementato) & ".zip")
                 ' The XML is always written under the name chosen in the dialog, and is zipped
                 ' afterwards if required.
                 WriteXmlFile(nomefile)
@@ -305,10 +305,12 @@ Partial Friend Class DeclarationForm
                     ' With zipping on, the list records the incremented number used in the file
                     ' name. Without it, the list records the number GetNextNumber returned.
                     progLista = progressivo_file_incrementato
-                    If CompressFolder(SalvoIntFile, nomefile) Then esito = True
-                    ' This delete runs whatever CompressFolder returned. When zipping is chosen,
-                    ' the XML is never kept next to the archive.
-                    System.IO.File.Delete(nomefile)
+                    If CompressFolder(SalvoIntFile, nomefile) Then
+                        esito = True
+                        ' This delete runs only when CompressFolder succeeded. When zipping
+                        ' succeeds, the XML is never kept next to the archive.
+                        System.IO.File.Delete(nomefile)
+                    End If
                 Else
                     ' Without zipping, success only means the file exists after writing.
                     If System.IO.File.Exists(nomefile) Then esito = True
@@ -326,7 +328,7 @@ Partial Friend Class DeclarationForm
                     ApolloAPI.sx_Close()
                     ' DefaultButton2 makes No the default, so pressing Enter does not open the
                     ' file.
-                    If QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(755052), MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
+                    If System.IO.File.Exists(nomefile) AndAlso QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(755052), MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
                         System.Diagnostics.Process.Start(StringTable.GetString2(755154), nomefile)
                     End If
                 End If
@@ -336,7 +338,7 @@ Partial Friend Class DeclarationForm
     End Sub
 
     ''' <summary>
-    ''' The folder of FilePathInput is the source, and pathToCreatedZipFile is the target. Returns
+    ''' The file FilePathInput is the source, and pathToCreatedZipFile is the target. Returns
     ''' True only when no exception was raised.
     ''' </summary>
     Private Function CompressFolder(ByRef pathToCreatedZipFile As String, ByRef FilePathInput As String) As Boolean
@@ -348,14 +350,17 @@ Partial Friend Class DeclarationForm
         Dim level As System.IO.Compression.CompressionLevel = Nothing
         level = System.IO.Compression.CompressionLevel.Optimal
         Try
-            ' CreateFromDirectory throws if the destination already exists, so an earlier archive
+            ' Creating the archive throws if the destination already exists, so an earlier archive
             ' with the same name is removed first. Any failure here or in the compression is shown
             ' to the user and turns into False.
             If System.IO.File.Exists(pathToCreatedZipFile) Then System.IO.File.Delete(pathToCreatedZipFile)
-            ' CreateFromDirectory archives the whole folder that holds the XML, not just the file.
-            ' Every other file already in that folder goes into the archive too, and passing True
-            ' puts the entries under the folder's own name.
-            System.IO.Compression.ZipFile.CreateFromDirectory(kh, pathToCreatedZipFile, level, True)
+            ' Only the XML goes into the archive, and its entry is placed under the folder's own
+            ' name.
+            Dim entryName As String = System.IO.Path.GetFileName(FilePathInput)
+            If System.IO.Path.GetFileName(kh) <> "" Then entryName = System.IO.Path.GetFileName(kh) & "/" & entryName
+            Using archive As System.IO.Compression.ZipArchive = System.IO.Compression.ZipFile.Open(pathToCreatedZipFile, System.IO.Compression.ZipArchiveMode.Create)
+                System.IO.Compression.ZipFileExtensions.CreateEntryFromFile(archive, FilePathInput, entryName, level)
+            End Using
         Catch ex As Exception
             QuickMastro.MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Critical, StringTable.GetString2(30804))
             esito = False
