@@ -23,8 +23,9 @@ Partial Friend Class DeclarationForm
         xmlDoc.XmlResolver = Nothing
 
         Try
-            Dim fileStream As New System.IO.FileStream(filePath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-            xmlDoc.Load(fileStream)
+            Using fileStream As New System.IO.FileStream(filePath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                xmlDoc.Load(fileStream)
+            End Using
 
             Dim perc1, perc2, perc3, perc4, perc5, Valore, ValoreRet, serv, percorso, RootPercorso, radice, PercorsoIntermediario, percorsoSoggetto As String
             Dim itemList As XmlNodeList, NomeTag, NomeTagQ, NomeTagP, ValoreQ, ValoreP, PercPagamento As String
