@@ -435,7 +435,7 @@ errsub:
                 Apollo.ApolloAPI.sx_PutDouble("IVAD", vpiva3)
             End If
         Else
-            If period = 12 Then
+            If period > 12 Then
                 codattpiuliberi = Me.gridTRIM5.TextMatrix(11, 3).Trim
                 Apollo.ApolloAPI.sx_Go(12)
             End If
