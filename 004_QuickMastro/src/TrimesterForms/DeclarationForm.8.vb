@@ -60,7 +60,7 @@ Namespace TrimesterForms
             ' value.
             If Trim$(nomeNodoElemento) <> "" Then
                 'tag principale
-                Pricipale = XMLPagam.CreateElement(Resources2.StringTable.GetString2(755206), nomeNodoElemento, _currentFileName)
+                Pricipale = XMLPagam.CreateElement(Resources2.StringTable.GetString2(755206), nomeNodoElemento, Resources2.StringTable.GetString2(752012))
                 Dim attributo2, attributo3 As XmlAttribute
 
                 If Trim$(nomeNodoAttributo) <> "" Then
@@ -114,7 +114,7 @@ Namespace TrimesterForms
         Private Sub txtCodCaricaDic_Validated(sender As Object, e As EventArgs) Handles txtCodCaricaDic.Validated
             ' Val reads only the leading number, so non-numeric text becomes 0 and is rejected
             ' unless the box is blank.
-            Dim codice As Integer = CInt(Val(txtCodCaricaDic.Text))
+            Dim codice As Integer = If(Math.Abs(Val(txtCodCaricaDic.Text)) < Integer.MaxValue, CInt(Val(txtCodCaricaDic.Text)), 0)
 
             ' And binds tighter than Or. The accepted values are 1–9, 11–15 or empty, and 10 is
             ' rejected.
