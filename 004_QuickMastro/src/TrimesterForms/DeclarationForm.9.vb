@@ -16,7 +16,9 @@ Partial Friend Class DeclarationForm
                 ' If the template image cannot be loaded, the error is shown and drawing goes on
                 ' against a 1x1 bitmap. The preview still opens, but this page comes out empty
                 ' instead of the whole print being aborted.
-                cpi = New Bitmap(Image.FromFile(SessionState.AppState.ConfirmDialogTitle))
+                Using img As Image = Image.FromFile(SessionState.AppState.ConfirmDialogTitle)
+                    cpi = New Bitmap(img)
+                End Using
             Catch ex As Exception
                 QuickMastro.MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Critical, StringTable.GetString2(2244))
                 cpi = New Bitmap(1, 1)
@@ -109,6 +111,7 @@ Partial Friend Class DeclarationForm
                 gr.DrawString(Space(20) & StringTable.GetString2(700), fnt, New SolidBrush(System.Drawing.Color.Black), 50, 50, frm)
                 gr.RotateTransform(-45.0F)
             End If
+            gr.Dispose()
 
             Dim conta As Integer
             Dim gg As Integer
@@ -307,7 +310,9 @@ Partial Friend Class DeclarationForm
                             End If
                         End With
                         Try
-                            immagine3_1 = New Bitmap(Image.FromFile(SessionState.AppState.PeriodPageImagePath))
+                            Using img As Image = Image.FromFile(SessionState.AppState.PeriodPageImagePath)
+                                immagine3_1 = New Bitmap(img)
+                            End Using
                         Catch ex As Exception
                             QuickMastro.MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Critical, StringTable.GetString2(2244))
                             immagine3_1 = New Bitmap(1, 1)
@@ -414,6 +419,7 @@ Partial Friend Class DeclarationForm
 
         stampa.BuildPreviewImage()
         stampa.ShowDialog(Me)
+        stampa.Dispose()
     End Sub
 
     ''' <summary>
@@ -425,13 +431,13 @@ Partial Friend Class DeclarationForm
         Dim stringa As String
         Dim dec1 As Decimal
         Dim parte_intera = Math.Truncate(importo)
-        ' Abs keeps the cents positive, so the sign is carried only by the integer part. For
-        ' -12.34, Truncate gives -12 and the cents are still 34.
+        ' Abs keeps the cents positive, so the sign is carried by the integer part, or by a "-"
+        ' put before it when that part is 0. For -12.34, Truncate gives -12 and the cents are still 34.
         dec1 = Math.Abs(importo) - (Math.Abs(parte_intera))
         Dim stringa1 As String = (dec1 * 100).ToString(StringTable.GetString2(498))
         ' The two cent digits are the first two characters of stringa1, with a separator string
         ' placed between them.
-        stringa = Math.Truncate(importo).ToString & StringTable.GetString2(17202) & Mid(stringa1, 1, 1) & StringTable.GetString2(480) & Mid(stringa1, 2, 1)
+        stringa = If(importo < 0 AndAlso parte_intera = 0, "-", "") & Math.Truncate(importo).ToString & StringTable.GetString2(17202) & Mid(stringa1, 1, 1) & StringTable.GetString2(480) & Mid(stringa1, 2, 1)
         Dim lunghezza As Integer = Len(stringa)
         ' The text is left-padded to 26 characters so that every amount takes the same number of
         ' characters around x, whatever its digit count. This assumes the built text is at most 26
@@ -441,8 +447,9 @@ Partial Friend Class DeclarationForm
         form.LineAlignment = StringAlignment.Near
         form.Alignment = StringAlignment.Center
         form.Trimming = StringTrimming.None
-        Dim f3 = New Font(StringTable.GetString2(76956), 22, FontStyle.Regular)
-        gr.DrawString(prova_stringa, f3, New SolidBrush(System.Drawing.Color.Black), x, y, form)
+        Using f3 = New Font(StringTable.GetString2(76956), 22, FontStyle.Regular), br As New SolidBrush(System.Drawing.Color.Black)
+            gr.DrawString(prova_stringa, f3, br, x, y, form)
+        End Using
     End Sub
 
 End Class
