@@ -22,7 +22,7 @@ Partial Friend Class VatAdjustmentForm
     Public TrimmedInterest As Decimal
     Public FiscalCode As String
     ''' <summary>
-    ''' True when the loaded period balance is a debit, that is, zero or above.
+    ''' True when the current period balance is a debit, that is, zero or above.
     ''' </summary>
     Private VersatoDebito As Boolean
 
@@ -207,7 +207,7 @@ Partial Friend Class VatAdjustmentForm
 
             lblIVACredDebito.Text = StringTable.GetString2(942274)
             txtIVACredDeb.ForeColor = Color.DarkGreen
-            ' VersatoDebito is taken from the loaded figures. cmdOK uses it to put the sign back
+            ' VersatoDebito is set here and again by each Ricalc. cmdOK uses it to put the sign back
             ' on the displayed amount.
             VersatoDebito = True
         Else
@@ -344,7 +344,9 @@ Partial Friend Class VatAdjustmentForm
         If A_Dovuto >= 0 Then
             lblIVACredDebito.Text = StringTable.GetString2(942274)
             txtIVACredDeb.ForeColor = ColorTranslator.FromOle(RGB(0, 155, 0))
+            VersatoDebito = True
         Else
+            VersatoDebito = False
             lblIVACredDebito.Text = StringTable.GetString2(942986)
             txtIVACredDeb.ForeColor = Color.Red
         End If
