@@ -263,7 +263,7 @@ ERR_handler:
                     percValue = 100
                 End If
                 If percValue > percprec + 5 Then
-                    labelfondo.Text = Str(Int(ProgressBar.Value / ProgressBar.Maximum * 100)) & " %"
+                    labelfondo.Text = Str(percValue) & " %"
                     percprec = percValue
                     FrameProgress.Refresh()
                 End If
@@ -296,7 +296,7 @@ ERR_handler:
                 If nCol >= 0 Then sCdc = AppHelpers.SanitizeUpperText(NormalizeDecimal(.TextMatrix(nRiga, nCol)))
             End With
 
-            PrezzoNetto = CDec(Val(sPrezzoNetto))
+            PrezzoNetto = CDec(Val(Replace(sPrezzoNetto, ",", ".")))
 
             bScrivi = True
 
