@@ -26,15 +26,16 @@ Partial Friend Class VatOptionsForm
             MsgBox("Data invalida, la data va indicata nel formato gg-mm-aaaa", MsgBoxStyle.Information, StringTable.GetString2(1720))
             txtFineAnno.Text = SessionState.AppState.CurrencySymbol
             Cancel = True
+        Else
+            Dim DateString As Object
+            Dim DateValue As Object
+            DateString = Trim(txtFineAnno.Text)
+            ' The start is one year before the day after the end date, so the period covers twelve
+            ' months: 30-06-2025 becomes 01-07-2025, then 01-07-2024.
+            DateValue = CStr(DateAdd(Microsoft.VisualBasic.DateInterval.Day, 1, CDate(DateString)))
+            DateValue = CStr(DateAdd(Microsoft.VisualBasic.DateInterval.Year, -1, CDate(DateValue)))
+            txtInizioAnno.Text = DateValue
         End If
-        Dim DateString As Object
-        Dim DateValue As Object
-        DateString = Trim(txtFineAnno.Text)
-        ' The start is one year before the day after the end date, so the period covers twelve
-        ' months: 30-06-2025 becomes 01-07-2025, then 01-07-2024.
-        DateValue = CStr(DateAdd(Microsoft.VisualBasic.DateInterval.Day, 1, CDate(DateString)))
-        DateValue = CStr(DateAdd(Microsoft.VisualBasic.DateInterval.Year, -1, CDate(DateValue)))
-        txtInizioAnno.Text = DateValue
         e.Cancel = Cancel
 
     End Sub
