@@ -10,8 +10,8 @@ Namespace VatDeclarationForms
         Inherits System.Windows.Forms.Form
 
         ''' <summary>
-        ''' Creates and configures a new company from this form. Returns -1 when a check fails
-        ''' before Me.Hide; the form then stays visible. Returns 0 when every step completes. Any
+        ''' Creates and configures a new company from this form. Returns -1 when a check or a step
+        ''' fails; the form then stays visible. Returns 0 when every step completes. Any
         ''' runtime error goes to ChkErr. There, Resume Next carries on with the statement after the
         ''' failing one, so later steps still run.
         ''' </summary>
@@ -118,7 +118,8 @@ Namespace VatDeclarationForms
             If File.Exists(filePath) Then
                 MsgBoxOverrides.MsgBox(StringTable.GetString2(424606) & c & StringTable.GetString2(424710), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                 Me.Show()
-                Exit Function
+                Directory.Delete(c, True)
+                Return -1
             End If
 
             ' On a -1 result, all open tables are closed before the form is shown again.
@@ -126,7 +127,8 @@ Namespace VatDeclarationForms
                 ApolloAPI.sx_CloseAll()
                 Me.Show()
                 MsgBoxOverrides.MsgBox(StringTable.GetString2(424978), MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
-                Exit Function
+                Directory.Delete(c, True)
+                Return -1
             End If
 
             ' Regime 4 with this chart-of-accounts code copies shared tables into the new company.
@@ -626,12 +628,12 @@ Primanota6:
             ApolloAPI.sx_Replace(StringTable.GetString2(264750), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(59736) & (Val(AppState.ClientNote) - 1).ToString(StringTable.GetString2(498))))
             ApolloAPI.sx_Close()
 
-            RunVatExport = 0
+            If RunVatExport <> -1 Then RunVatExport = 0
             Me.Show()
             Exit Function
 ChkErr:
-            ' The message carries the error description. The result becomes -1, but Resume Next
-            ' continues after the failing statement, so a later success path can set it back to 0.
+            ' The message carries the error description. The result becomes -1, and Resume Next
+            ' continues after the failing statement; the success path keeps the -1.
             MsgBoxOverrides.MsgBox(StringTable.GetString2(426286) & Err.Description, MsgBoxStyle.OkOnly, StringTable.GetString2(2244))
             RunVatExport = -1
             Resume Next
