@@ -170,7 +170,7 @@ Partial Friend Class VatOptionsForm
             intTemp = 1
 
             For col As Integer = 0 To iColonne
-                FlexGrid.ColAlignment(d) = DataGridViewContentAlignment.MiddleLeft
+                FlexGrid.ColAlignment(col) = DataGridViewContentAlignment.MiddleLeft
                 FlexGrid.ColWidth(col) = 120
 
 
@@ -183,7 +183,7 @@ Partial Friend Class VatOptionsForm
                         wLen = Len(wOldTextCella)
                         ' Drops the last four characters of the trimmed folder name, e.g.
                         ' "ROSSI001" (8 chars) becomes "ROSS".
-                        wOldTextCella = Mid(wOldTextCella + Space(3), 1, wLen - 4)
+                        wOldTextCella = Mid(wOldTextCella + Space(3), 1, Math.Max(wLen - 4, 0))
                         If wOldTextCella <> "" Then
                             ' A name still longer than 12 characters after trimming ends the
                             ' application instead of being shortened.
@@ -205,8 +205,8 @@ Partial Friend Class VatOptionsForm
                                 End If
 
                             End If
-                            intTemp = intTemp + 1
                         End If
+                        intTemp = intTemp + 1
 
                     End If
                 Next
