@@ -28,6 +28,7 @@ Partial Friend Class VatOptionsForm
         Dim SelezionatoNome As String = frmNewNome.SelectedDetail
         Dim RetIvaParams As String = frmNewNome.SelectedRegime
         frmNewNome.Close()
+        frmNewNome.Dispose()
 
         ' There is no Case Else, so an empty or unknown name changes nothing. Every SelectedIndex
         ' here depends on the item order in the combos, and comboRegIVA needs at least nine items
