@@ -335,6 +335,7 @@ Partial Friend Class VatDeskForm
             frm.ShowDialog()
         End If
         frm.Close()
+        frm.Dispose()
         ' Code and description are written only when the chosen code differs from the current
         ' text, so picking the same code again leaves the description as it was.
         If SessionState.AppState.CurrentCode <> txtCodCassa.Text Then
@@ -367,6 +368,7 @@ Partial Friend Class VatDeskForm
                 frm.ShowDialog()
             End If
             frm.Close()
+            frm.Dispose()
 
             ' Code and description are always overwritten from AppState, even when the code did
             ' not change. Cancel is never set, so validation never holds the focus.
