@@ -43,6 +43,7 @@ Partial Friend Class VatDeskForm
                 End If
                 ' Close runs even when the dialog was never shown.
                 .Close()
+                .Dispose()
                 ' Both boxes take whatever AppState holds after the lookup, so the text the user
                 ' typed is always overwritten, even when no dialog was shown.
                 txtDeskCliCEE.Text = AppState.CurrentDescription
@@ -73,6 +74,7 @@ Partial Friend Class VatDeskForm
                     .ShowDialog()
                 End If
                 .Close()
+                .Dispose()
                 txtDeskClienteExtraRevCharge.Text = AppState.CurrentDescription
                 Me.txtCodClienteExtraRevCharge.Text = AppState.CurrentCode
             End With
@@ -99,6 +101,7 @@ Partial Friend Class VatDeskForm
                     .ShowDialog()
                 End If
                 .Close()
+                .Dispose()
                 txtDeskClienteRevCharge.Text = AppState.CurrentDescription
                 Me.txtCodClienteRevCharge.Text = AppState.CurrentCode
             End With
@@ -125,6 +128,7 @@ Partial Friend Class VatDeskForm
                     .ShowDialog()
                 End If
                 .Close()
+                .Dispose()
                 txtDeskDogana.Text = AppState.CurrentDescription
                 Me.txtCodDogana.Text = AppState.CurrentCode
             End With
@@ -151,6 +155,7 @@ Partial Friend Class VatDeskForm
                     .ShowDialog()
                 End If
                 .Close()
+                .Dispose()
                 txtDeskIVACassaAcq.Text = AppState.CurrentDescription
                 Me.txtCodIVACassaAcq.Text = AppState.CurrentCode
             End With
@@ -177,6 +182,7 @@ Partial Friend Class VatDeskForm
                     .ShowDialog()
                 End If
                 .Close()
+                .Dispose()
                 txtDeskIVADifferita.Text = AppState.CurrentDescription
                 Me.txtCodIVADifferita.Text = AppState.CurrentCode
             End With
@@ -204,6 +210,7 @@ Partial Friend Class VatDeskForm
                     .ShowDialog()
                 End If
                 .Close()
+                .Dispose()
                 txtDeskManu1.Text = AppState.CurrentDescription
                 Me.txtCodManPropri1.Text = AppState.CurrentCode
             End With
@@ -231,6 +238,7 @@ Partial Friend Class VatDeskForm
                     .ShowDialog()
                 End If
                 .Close()
+                .Dispose()
                 txtDeskManu2.Text = AppState.CurrentDescription
                 Me.txtCodManPropri2.Text = AppState.CurrentCode
             End With
@@ -258,6 +266,7 @@ Partial Friend Class VatDeskForm
                     .ShowDialog()
                 End If
                 .Close()
+                .Dispose()
                 txtDeskPerdite.Text = AppState.CurrentDescription
                 Me.txtCodPerdite.Text = AppState.CurrentCode
             End With
@@ -298,6 +307,7 @@ Partial Friend Class VatDeskForm
                     .ShowDialog()
                 End If
                 .Close()
+                .Dispose()
                 txtDeskScadenzario.Text = AppState.CurrentDescription
                 Me.txtCodScadenzario.Text = AppState.CurrentCode
             End With
@@ -321,6 +331,7 @@ Partial Friend Class VatDeskForm
                     .ShowDialog()
                 End If
                 .Close()
+                .Dispose()
                 ' Here the code is written before the description, the reverse of the other
                 ' handlers.
                 Me.txtCodCosto74.Text = AppState.CurrentCode
@@ -350,6 +361,7 @@ Partial Friend Class VatDeskForm
                     .ShowDialog()
                 End If
                 .Close()
+                .Dispose()
                 lblScorporo.Text = AppState.CurrentDescription
                 Me.txtCodScorporo.Text = AppState.CurrentCode
             End With
@@ -376,6 +388,7 @@ Partial Friend Class VatDeskForm
                     .ShowDialog()
                 End If
                 .Close()
+                .Dispose()
                 txtDeskTransExtraRevCharge.Text = AppState.CurrentDescription
                 Me.txtCodTransExtraRevCharge.Text = AppState.CurrentCode
             End With
@@ -402,6 +415,7 @@ Partial Friend Class VatDeskForm
                     .ShowDialog()
                 End If
                 .Close()
+                .Dispose()
                 txtDeskTransitorio.Text = AppState.CurrentDescription
                 Me.txtCodTransitorio.Text = AppState.CurrentCode
             End With
@@ -428,6 +442,7 @@ Partial Friend Class VatDeskForm
                     .ShowDialog()
                 End If
                 .Close()
+                .Dispose()
                 txtDeskTransRevCharge.Text = AppState.CurrentDescription
                 Me.txtCodTransRevCharge.Text = AppState.CurrentCode
             End With
@@ -454,6 +469,7 @@ Partial Friend Class VatDeskForm
                     .ShowDialog()
                 End If
                 .Close()
+                .Dispose()
                 txtDeskTrasportiFAE.Text = AppState.CurrentDescription
                 Me.txtCodTrasportiFAE.Text = AppState.CurrentCode
             End With
@@ -491,6 +507,7 @@ Partial Friend Class VatDeskForm
                     .ShowDialog()
                 End If
                 .Close()
+                .Dispose()
                 lblINCASSIA.Text = AppState.CurrentDescription
                 Me.txtINCASSIA.Text = AppState.CurrentCode
             End With
