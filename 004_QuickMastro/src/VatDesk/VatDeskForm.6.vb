@@ -20,6 +20,7 @@ Partial Friend Class VatDeskForm
             FE.ShowDialog()
         End If
         FE.Close()
+        FE.Dispose()
         ' Read whether or not the dialog was shown.
         lblIVAVEN.Text = SessionState.AppState.CurrentDescription
         DirectCast(txtIVAVEN, TextBox).Text = SessionState.AppState.CurrentCode
