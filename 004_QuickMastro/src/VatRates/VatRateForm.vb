@@ -264,9 +264,9 @@ FlexPrevious_Error:
 			FlexConti.ShowCell(1, 0)
 		End If
 		FlexConti.Focus()
-		' If the row now current carries the code the form was given, the form closes at once and
-		' returns that row.
-		If Trim(FlexConti.Text) = Trim(_selectedCode) And Len(Trim(_selectedCode)) > 0 Then Close()
+		' While the list is active, if the row now current carries the code the form was given, the
+		' form closes at once and returns that row.
+		If VatGroup.Enabled = True And Trim(FlexConti.Text) = Trim(_selectedCode) And Len(Trim(_selectedCode)) > 0 Then Close()
 	End Sub
 
 	Public Sub SetupGrid()
