@@ -511,7 +511,7 @@ Friend Class VatEntryForm
 
             ' A file missing for a value is skipped without any message.
             If Dir(PathFileRegIva & StringTable.GetString2(90252)) <> "" Then
-' Retry point for both table opens. Only Cancel in the prompt ends the application. Any other
+' Retry point for the outer table open. Only Cancel in the prompt ends the application. Any other
 ' answer tries the open again, with no limit on retries.
 Riapri:
                 If ModoApertura = StringTable.GetString2(70) Then
@@ -685,6 +685,7 @@ Riapri:
                             If Esito = 3 Then
                                 sx_CloseAll()
                                 Close()
+                                Exit Sub
                             End If
                             ' The previous handle in Setting144 is closed before this value's file
                             ' is opened into it.
@@ -694,6 +695,7 @@ Riapri:
                             ' Same two-digit suffix as the outer file, with BatchRunner.StatusText
                             ' in place of ReportNotesText.
                             PathFileRegIva = AppState.ClientCode & AppState.ClientRegion & Trim(AppState.SpacerTwenty & BatchRunner.StatusText & i.ToString("00"))
+RiapriReg:
                             If ModoApertura = StringTable.GetString2(70) Then
                                 BatchRunner.Setting144 = sx_Use(PathFileRegIva, StringTable.GetString2(619900), 2, 3)
                             Else
@@ -704,9 +706,8 @@ Riapri:
                                     sx_CloseAll()
                                     AppHelpers.ExitApplication(False, "")
                                 End If
-                                ' This goes back to reopening the outer register file for the same
-                                ' value, not only the file that failed here.
-                                GoTo Riapri
+                                ' This goes back to reopening only the file that failed here.
+                                GoTo RiapriReg
                             End If
                             sx_Select(BatchRunner.Setting144)
                             sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
@@ -738,6 +739,8 @@ Riapri:
                                 Else
                                     AnnoRif = Mid(DataRif, 7, 4)
                                 End If
+                                AreaTemp = sx_GetString(StringTable.GetString2(135150))
+                                TipoMov = Mid(AreaTemp & Space(17), 17, 1)
                                 ' Registers numbered 21 and above take -1 on one movement code,
                                 ' those below 21 on another; any other code gives 1.
                                 If Not (RegistroNum < 21) Then
@@ -756,8 +759,6 @@ Riapri:
                                 AreaAttiva = sx_GetString(StringTable.GetString2(135150))
                                 X = Mid(AreaAttiva, 8, 9)
                                 ImportoInt = Int(Val(AmountFormatter.DecodeAmountText(X)))
-                                AreaTemp = sx_GetString(StringTable.GetString2(135150))
-                                TipoMov = Mid(AreaTemp & Space(17), 17, 1)
 
                                 ' Nine sub-entries, with field suffixes 1 to 9, are read per row.
                                 ' The arrays have 51 slots, but only 1 to 9 are used.
@@ -792,7 +793,7 @@ Riapri:
                                         ' the first match.
                                         For f = 1 To _registerCount
                                             If _registerCodes(f, 1) = Trim(arrRegistro(n)) Or Val(Trim(arrRegistro(n))) > 0 And Val(_registerCodes(f, 1)) = Val(Trim(arrRegistro(n))) Then
-                                                If _registerCodes(f, 2) = StringTable.GetString2(106) Or Val(Trim(arrRegistro(k))) > 0 Then
+                                                If _registerCodes(f, 2) = StringTable.GetString2(106) Or Val(Trim(arrRegistro(n))) > 0 Then
                                                     sTORemove = True
                                                 End If
                                                 Exit For
@@ -827,7 +828,7 @@ Riapri:
                             If Not Promo Then
                                 ' Str puts a leading space before non-negative numbers, so Imposta
                                 ' 7 appears as " 7".
-                                gridRegIVA.AddItem(StringTable.GetString2(619960) & DnotVAl & vbTab & Datas & vbTab & COD_IV & vbTab & NumDoc & vbTab & Denominazione & vbTab & Str(Imposta) & vbTab & DescrSogg & vbTab & ImpostaStr & vbTab & AmountStr, -1)
+                                gridRegIVA.AddItem(StringTable.GetString2(619960) & DnotVAl & vbTab & Datas & vbTab & COD_IV & vbTab & NumDoc & vbTab & Denominazione & vbTab & Str(Imposta) & vbTab & DescrSogg & vbTab & AmountStr & vbTab & ImpostaStr, -1)
                             End If
                         End If
                     End If
@@ -1099,7 +1100,7 @@ Riapri:
     End Sub
 
     Private Sub gridRegIVA_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles gridRegIVA.KeyPress
-        If eventArgs.KeyChar = ControlChars.Cr And UCase(Me.ActiveControl.Name) = "GRIDREGI" Then
+        If eventArgs.KeyChar = ControlChars.Cr And UCase(Me.ActiveControl.Name) = "GRIDREGIVA" Then
             ConfermaSelezione()
         End If
     End Sub
