@@ -22,7 +22,7 @@ Partial Friend Class VatRegisterForm
     Inherits Form
 
     ''' <summary>
-    ''' Rebuilds the grid from the month files between the two masked dates. It applies the status,
+    ''' Rebuilds the grid from the year files between the two masked dates. It applies the status,
     ''' search and amount filters, sorts by the registration key and appends one totals row.
     ''' </summary>
     Public Sub LoadRegisterData(ByVal pModello As String)
@@ -235,8 +235,8 @@ Partial Friend Class VatRegisterForm
         hm_1 = mskData1.Text
         hm_2 = mskData2.Text
 
-        ' Months come from characters 9–10 of the masked text. Val gives 0 if these are not
-        ' digits.
+        ' The files are kept per year: characters 9–10 of the masked text give the two-digit
+        ' year ("15/03/2024" gives 24). Val gives 0 if these are not digits.
         nDaMese = Val(Mid(hm_1, 9, 2))
         nAMese = Val(Mid(hm_2, 9, 2))
 
@@ -245,13 +245,13 @@ Partial Friend Class VatRegisterForm
         If AppHelpers.ToDate(hm_2, False) > AppHelpers.ToDate(AppState.CurrencySymbol, False) Then FoundErrorDates = True
         If AppHelpers.ToDate(hm_1, False) > AppHelpers.ToDate(AppState.CurrencySymbol, False) Then FoundErrorDates = True
 
-        ' If the end month is before the start month, only the start month is loaded.
+        ' If the end year is before the start year, only the start year is loaded.
         If nAMese < nDaMese Then nAMese = nDaMese
 
         CausaleRT = AppState.FormCaptionText
         sStringa = ""
-        ' Each month has its own files. All work areas are closed first, so areas left open from
-        ' the previous month cannot be selected by mistake.
+        ' Each year has its own files. All work areas are closed first, so areas left open from
+        ' the previous year cannot be selected by mistake.
         For rowK = nDaMese To nAMese
             sx_CloseAll()
 
@@ -267,7 +267,7 @@ Partial Friend Class VatRegisterForm
 
             Dim DataRegistrazione As String = ""
 
-            ' A month without a file is skipped with no message.
+            ' A year without a file is skipped with no message.
             If File.Exists(pathmsk3) Then
                 ' The alias gets a random suffix from 0 to 49.
                 workArea = BatchRunner.TryOpenUniqueFile(pathmsk3, "", StringTable.GetString2(227290) & New Random().Next(50).ToString())
@@ -281,7 +281,7 @@ Partial Friend Class VatRegisterForm
 
                     sx_Select(workArea)
                     Dim LastValore As String = Trim(sx_GetString(StringTable.GetString2(29616)))
-                    ' Record count of the month file, used only as the denominator for the
+                    ' Record count of the year file, used only as the denominator for the
                     ' progress percentage.
                     Dim nRecDurata As Long = sx_RecCount()
 
@@ -435,6 +435,9 @@ Partial Friend Class VatRegisterForm
                                     Dim n_Sezionale As Integer = 0
                                 Else
                                     MsgBoxOverrides.MsgBox(StringTable.GetString2(202428) & CurA_Data, MsgBoxStyle.Critical, StringTable.GetString2(1720))
+                                    CODICEDOM = ""
+                                    DESCDOMANDA = ""
+                                    CCC = ""
                                 End If
 
                                 Dim ns_Totale As String, ns_TotaleIvaa As String, ns_TotaleImponibile As String, ns_AliquotaIva As String
@@ -454,7 +457,7 @@ Partial Friend Class VatRegisterForm
                                     If vImportoMin > Val6 Then isClienteContainsText = False
                                 End If
                                 If vImportoMax <> 0 Then
-                                    If vImportoMin > Val6 Or vImportoMax < Val6 Then isClienteContainsText = False
+                                    If vImportoMax < Val6 Then isClienteContainsText = False
                                 End If
 
                                 If isClienteContainsText Then
@@ -555,7 +558,7 @@ Partial Friend Class VatRegisterForm
 
                         End While
 
-                        ' This skip follows an accepted record. End of file here ends the month.
+                        ' This skip follows an accepted record. End of file here ends the year.
                         sx_Select(workArea)
                         sx_Skip(1)
                         If sx_Eof() <> 0 Then Exit Do
@@ -564,7 +567,7 @@ Partial Friend Class VatRegisterForm
 
                 End If
 
-                ' The month file is closed before the next month opens its own area.
+                ' The year file is closed before the next year opens its own area.
                 sx_Select(workArea)
                 sx_Close()
 
