@@ -78,6 +78,7 @@ Partial Friend Class VatRegisterForm
                 ' when it appears.
                 frmg.SoloVisualizza()
                 frmg.ShowDialog()
+                frmg.Dispose()
             End If
         End With
     End Sub
@@ -136,7 +137,7 @@ EventExitSub:
 
         If IsDate(strData) = False Then
             MsgBox("Attenzione, data non corretta: " & strData, vbCritical, "")
-            mskData2.Text = AppState.CurrencyCode
+            mskData2.Text = AppState.CurrencySymbol
             Exit Sub
         End If
 
@@ -354,6 +355,7 @@ EventExitSub:
                     If winModScad.SetModCancella Then
                         winModScad.BringToFront()
                         winModScad.ShowDialog(Me)
+                        winModScad.Dispose()
 
                         ' The filter is re-run and the previous row reselected before the data is
                         ' reloaded with CurrentFilter.
