@@ -549,6 +549,7 @@ Friend Class VatRegisterForm
                     ' grid stays hidden.
                     If workArea = -1 Then
                         MsgBoxOverrides.MsgBox(StringTable.GetString2(201484) & _documentKind & StringTable.GetString2(201530) & AppState.ClientNote & StringTable.GetString2(201548), MsgBoxStyle.Critical, StringTable.GetString2(2244))
+                        Apollo.ApolloAPI.sx_CloseAll()
                         Exit Sub
                     End If
 
@@ -1117,6 +1118,7 @@ Errore:
                     invoiceForm.ShowDialog()
                 End If
             End If
+            cmdOk_Click(Nothing, Nothing)
         End With
     End Sub
 
