@@ -75,6 +75,7 @@ Namespace VatRegisterForms
             FTAdd.GetLastDocNum()
             FTAdd.ShowDialog()
             FTAdd.Close()
+            FTAdd.Dispose()
             ' Reapplies the current date range so newly added orders show in the grid; this also
             ' runs the range check again.
             ValidateDateRange(Nothing, Nothing)
@@ -213,6 +214,7 @@ Namespace VatRegisterForms
 
                                             Dim Ricor As New InvoiceForm
                                             Ricor.ActionKind = Val(CodArt)
+                                            ricrec = 0
                                             ricrec = Ricor.ImportInvoice(KeyUnivoca)
 
                                             ' RiTot adds up the counts returned by ImportInvoice;
@@ -350,7 +352,6 @@ ERR_VuotaArchivioCliFor:
             myDialog.FileName = AppState.DefaultFileName & "\RegistroIVA_" & Mid$(AppState.CurrentDateTimeText, 1, 2) & Mid$(AppState.CurrentDateTimeText, 4, 2) & Mid$(AppState.CurrentDateTimeText, 7, 4)
             myDialog.Filter = StringTable.GetString2(103976)
             myDialog.Title = StringTable.GetString2(16970)
-            On Error Resume Next
             Result = myDialog.ShowDialog
             If Result = DialogResult.OK And myDialog.FileName.Trim <> "" Then
                 OutName = myDialog.FileName
@@ -360,8 +361,13 @@ ERR_VuotaArchivioCliFor:
             End If
 
             ' The grid is reloaded even when the save dialog is cancelled or the export fails.
-            ConfigureVatGrid()
-            LoadRegistryReport()
+            Try
+                ConfigureVatGrid()
+                LoadRegistryReport()
+            Catch ex As Exception
+                MsgBoxOverrides.MsgBox(ex.Message,
+                       MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
+            End Try
         End Sub
 
         Private Sub HandleKeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
