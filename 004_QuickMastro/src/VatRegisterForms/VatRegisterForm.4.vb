@@ -20,10 +20,6 @@ Partial Class VatRegisterForm
 		' method, so it is not redrawn for each row.
 		gridRegIVA.Visible = False
 		
-		' The title uses PageIndex as it stood before the option buttons below update it.
-		Me.Text = StringTable.GetString2(219052) & CStr(PageIndex)
-		If chkTuttiRegistri.CheckState = CheckState.Checked Then Me.Text = StringTable.GetString2(219118)
-		
 		' When more than one option is checked, the last one tested wins. The all-registers box
 		' then forces PageIndex to 1.
 		If GetOptionRegister()(0).Checked = True Then
@@ -43,6 +39,10 @@ Partial Class VatRegisterForm
 		End If
 		
 		If chkTuttiRegistri.CheckState = CheckState.Checked Then PageIndex = 1
+		
+		' The title uses PageIndex as set by the option buttons above.
+		Me.Text = StringTable.GetString2(219052) & CStr(PageIndex)
+		If chkTuttiRegistri.CheckState = CheckState.Checked Then Me.Text = StringTable.GetString2(219118)
 		
 		Dim totalSecondText, totalLinesText, rowKey, secondAmountText, lineTotalText As String
 		Dim lineTotal As Decimal
@@ -148,7 +148,7 @@ Partial Class VatRegisterForm
 					include = 0
 				End If
 				
-				If Val(convertedTo) > 0 And chkConvertiti.Checked = True And chkNonConvertiti.Checked = False Then
+				If convertedTo = "" And chkConvertiti.Checked = True And chkNonConvertiti.Checked = False Then
 					include = 0
 				End If
 				
