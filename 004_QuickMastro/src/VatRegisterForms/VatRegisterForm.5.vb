@@ -33,10 +33,11 @@ Partial Class VatRegisterForm
                     txtCodArticolo.Text = ""
                     txtDeskArticolo.Text = ""
                 Else
-                    txtCodArticolo.Text = .AccountCode
+                    txtCodArticolo.Text = selectedCode
                     txtDeskArticolo.Text = .Description2
                 End If
                 .Close()
+                .Dispose()
             End With
             _isBusy = False
         End If
@@ -82,6 +83,7 @@ Partial Class VatRegisterForm
                 End If
             End If
             lookup.Close()
+            lookup.Dispose()
             txtCliente.Text = SessionState.AppState.CurrentCode.Trim()
             ' Only the first 30 characters of the description are kept.
             description = Mid(SessionState.AppState.CurrentDescription, 1, 30)
@@ -95,7 +97,7 @@ Partial Class VatRegisterForm
         Dim cancel As Boolean = e.Cancel
         Dim target As Object = Nothing
         If Trim(txtCodArticolo.Text) <> "" Then
-            CallByName(target, Resources2.StringTable.GetString2(219572), CallType.Let, 0)
+            If target IsNot Nothing Then CallByName(target, Resources2.StringTable.GetString2(219572), CallType.Let, 0)
             OpenArticleSearch()
         End If
         e.Cancel = cancel
