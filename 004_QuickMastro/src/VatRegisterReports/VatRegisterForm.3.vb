@@ -117,12 +117,12 @@ Partial Friend Class VatRegisterForm
 				If Not (C0 > .RowCount - 1) Then
 					Riga = .AddItems(Voci, C0)
 					.Rows(C0).DefaultCellStyle.Font = New System.Drawing.Font(
-						 ControlChars.Quote & "Courier New" & ControlChars.Quote,
+						 "Courier New",
 						 8.0!, System.Drawing.FontStyle.Bold)
 				Else
 					Riga = .AddItems(Voci, -1)
 					.Rows(.RowCount - 1).DefaultCellStyle.Font = New System.Drawing.Font(
-						 ControlChars.Quote & "Courier New" & ControlChars.Quote,
+						 "Courier New",
 						 8.0!, System.Drawing.FontStyle.Bold)
 					.RowHidden(.RowCount - 1) = False
 					Exit Do
@@ -144,7 +144,7 @@ Partial Friend Class VatRegisterForm
 			.AddItems(Voci, -1)
 			.RowHidden(.RowCount - 1) = False
 			.Rows(.RowCount - 1).DefaultCellStyle.Font = New System.Drawing.Font(
-				 ControlChars.Quote & "Courier New" & ControlChars.Quote, 8.0!,
+				 "Courier New", 8.0!,
 				 System.Drawing.FontStyle.Bold)
 
 		End With
