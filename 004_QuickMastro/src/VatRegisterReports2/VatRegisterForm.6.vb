@@ -207,6 +207,7 @@ Namespace VatRegisterReports2
                         newcontatore = 100
                     End If
                     If oldcontatore <> newcontatore Then
+                        ProgressBar.Value = CInt(Int(newcontatore / 100 * ProgressBar.Maximum))
                         labeltop.Text = StringTable.GetString2(118058) & DESK_CLIENTE
                         labelfondo.Text = Str(Int(ProgressBar.Value / ProgressBar.Maximum * 100)) & StringTable.GetString2(118050)
                         oldcontatore = newcontatore
