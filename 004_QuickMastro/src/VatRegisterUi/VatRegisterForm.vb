@@ -43,7 +43,11 @@ Partial Friend Class VatRegisterForm
     Private Sub cmdApplica_Click(sender As Object, e As EventArgs) Handles cmdApplica.Click
 
         ' A range whose start is after its end is refused, while equal dates pass. Text that CDate
-        ' cannot read raises an exception here, before any field changes.
+        ' cannot read is refused here, before any field changes.
+        If Not IsDate(mskData1.Text) OrElse Not IsDate(mskData2.Text) Then
+            QuickMastro.MsgBoxOverrides.MsgBox("", MsgBoxStyle.Information, "")
+            Exit Sub
+        End If
         If CDate(mskData1.Text) > CDate(mskData2.Text) Then
             QuickMastro.MsgBoxOverrides.MsgBox("", MsgBoxStyle.Information, "")
             Exit Sub
@@ -153,7 +157,8 @@ Partial Friend Class VatRegisterForm
                 FILESave = UCase(Trim(SDF1.FileName))
                 If FILESave <> "" Then
                     CSVFilename = SDF1.FileName
-                    CsvSupport.ExcelExport.ExportGridToFile(CSVFilename, NewGrid, False, Me.Text, Nothing, Nothing, Nothing, Nothing, Nothing, True, 0, "", False, -1, 0)
+                    ' ExportGridToFile shows its own message and returns False when no file is written.
+                    If CsvSupport.ExcelExport.ExportGridToFile(CSVFilename, NewGrid, False, Me.Text, Nothing, Nothing, Nothing, Nothing, Nothing, True, 0, "", False, -1, 0) = False Then Exit Sub
                     ' The default answer is No, so pressing Enter does not open the file.
                     If QuickMastro.MsgBoxOverrides.MsgBox("Esportazione avvenuta con successo" & vbLf & "Si desidera aprire il file generato?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "") = MsgBoxResult.Yes Then
                         AmountTools.AppHelpers.OpenFileExternally(SDF1.FileName, "")
@@ -675,6 +680,8 @@ Partial Friend Class VatRegisterForm
 
         End With
 
+        S.Dispose()
+
     End Sub
 
     Private Sub CercaArticolo()
@@ -723,6 +730,7 @@ Partial Friend Class VatRegisterForm
             End With
 
             SF1.Close()
+            SF1.Dispose()
 
             InEvent = False
         End If
@@ -767,6 +775,7 @@ Partial Friend Class VatRegisterForm
                 VL.CurrentIndex = DecimalPlacesIndex
                 VL.LoadInvoice()
                 VL.ShowDialog()
+                VL.Dispose()
 
                 ' The grid is reloaded so edits made in the document show up. The reload uses the
                 ' default archive "BC".
@@ -832,6 +841,7 @@ Partial Friend Class VatRegisterForm
                 End If
             End If
             SFc.Close()
+            SFc.Dispose()
 
             ' The code comes back from session state. If the lookup leaves it alone, the stripped
             ' input stays.
