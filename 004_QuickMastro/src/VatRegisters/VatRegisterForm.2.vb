@@ -100,9 +100,9 @@ Partial Friend Class VatRegisterForm
     Private Sub GenerateRegisters(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdApplica.Click
         Dim registro2 As Boolean
 
-        ' CDate throws on text that is not a valid date. Equal dates pass, so a one-day range is
-        ' allowed.
-        If CDate(mskData1.Text) > CDate(mskData2.Text) Then
+        ' Text that is not a valid date gets the same message as a reversed range. Equal dates
+        ' pass, so a one-day range is allowed.
+        If Not IsDate(mskData1.Text) OrElse Not IsDate(mskData2.Text) OrElse CDate(mskData1.Text) > CDate(mskData2.Text) Then
             MsgBox(StringTable.GetString2(115802), MsgBoxStyle.Information, StringTable.GetString2(1720))
         Else
 
