@@ -653,9 +653,8 @@ Namespace VatRegisters
                             'se il movimento è con lo stesso articolo
 
                             cRowToAdd = "" & vbTab & cDescrizione & vbTab & vbTab & vbTab & vbTab & vbTab & cArticolo & cNote01
-                            ' The string "2" converts to CheckState.Checked. When single row per
-                            ' article is on, detail rows are not added.
-                            If chkRigaSingola.CheckState = "2" Then
+                            ' When single row per article is on, detail rows are not added.
+                            If chkRigaSingola.CheckState = CheckState.Checked Then
                                 'con la riga singola per articolo non aggiungo la riga
                                 bBuildRow = True
                             End If
@@ -714,7 +713,7 @@ Namespace VatRegisters
             Dim ncnTotQtaFoot As String = cFormat.Format(nTotalQta, cFormatPriz)
 
             ' The footer row is built from the totals gathered once per article.
-            cRowToAdd = "Totali" & vbTab & ncVAFoot & vbTab & ncNTFoot & vbTab & ncESFoot & vbTab & ncES2Foot & vbTab &
+            cRowToAdd = "Totali" & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & ncVAFoot & vbTab & ncNTFoot & vbTab & ncESFoot & vbTab & ncES2Foot & vbTab &
                                                             ncVASTornFoot & vbTab & ncNTSTornFoot & vbTab & ncESSTornFoot & vbTab & ncES2STornFoot & vbTab &
                                                             ncVAGiacFoot & vbTab & ncNTGiacFoot & vbTab & ncESGiacFoot & vbTab & ncES2GiacFoot & vbTab &
                                                             ncVAPTFoot & vbTab & ncNTPTFoot & vbTab & ncESPTFoot & vbTab & ncES2PTFoot & vbTab &
