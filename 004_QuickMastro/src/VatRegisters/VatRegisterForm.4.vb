@@ -384,7 +384,7 @@ Partial Friend Class VatRegisterForm
                             sx_PutDouble(Resources2.StringTable.GetString2(29818), nRighe)
                             sx_Replace(Resources2.StringTable.GetString2(59848), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(""))
                             sx_Commit()
-                            a = a + 15
+                            a = a + 16
                             j = j + 1
                             If a > nRighe Then Exit Do
                         Loop
@@ -397,6 +397,8 @@ Partial Friend Class VatRegisterForm
                     ' progressive number again.
                     If riga >= .RowCount - 1 Then Exit Do
                     sx_CloseAll()
+                Else
+                    Exit Function
                 End If
             Loop
         End With
