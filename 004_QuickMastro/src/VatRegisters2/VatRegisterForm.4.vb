@@ -142,6 +142,7 @@ Partial Friend Class VatRegisterForm
             txtDeskArticolo.Text = Trim(searchForm.SecondaryCode)
         End If
 
+        searchForm.Dispose()
         searchForm = Nothing
 
         Me._isEnabledFlag = False
@@ -211,6 +212,7 @@ Partial Friend Class VatRegisterForm
         tmpMastro = AppState.CurrentReference
         customerText = paddingText & Space(100)
         mskDeskConto.Text = accountDescription
+        accountForm.Dispose()
 
     End Sub
 
