@@ -109,6 +109,7 @@ Partial Friend Class PriceListForm
 			End With
 			R.ShowDialog()
 			R.Close()
+			R.Dispose()
 		Else
             Call QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(215662), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
 		End If
@@ -304,7 +305,7 @@ Partial Friend Class PriceListForm
             ' Every consecutive record matching both customer and code gets the new price, and the
             ' loop stops at the first one that differs. With no match, a new record is appended
             ' instead.
-            If Apollo.ApolloAPI.sx_Seek(rsApollo_IDCLIENTE & rsApollo_CODICE) <> 0 Then
+            If Apollo.ApolloAPI.sx_Seek(Mid(rsApollo_IDCLIENTE & Space(7), 1, 7) & rsApollo_CODICE) <> 0 Then
                 Do While Apollo.ApolloAPI.sx_Eof = 0
                     rsApollo_SEQNOME = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(110632)).Trim()
                     sIntestazione = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44398))
