@@ -194,6 +194,8 @@ Partial Friend Class WithholdingForm
 
 
             sx_Close()
+        Else
+            Exit Sub
         End If
 
         ' Maintenance runs only after the table has been closed.
