@@ -64,12 +64,13 @@ Partial Friend Class WithholdingForm
         F1._selectedPercipient = ""
         F1.ShowDialog()
         ' Result 3 leaves before any table is opened, so there is nothing to close.
-        If F1._result = 3 Then Exit Sub
+        If F1._result = 3 Then F1.Dispose() : Exit Sub
         Me.Refresh()
         startDate = F1._startDate
         endDate = F1._endDate
         Dim SearchCom As String
         SearchCom = Trim(F1._selectedPercipient)
+        F1.Dispose()
         Dim Stampa_Lista_Regimi As Short
         Stampa_Lista_Regimi = 0
         Dim Frm As New FlexGridLookup2.GridLookupForm
@@ -147,6 +148,7 @@ Partial Friend Class WithholdingForm
         Me.Visible = False
         If PriceListImport.PriceListModule.ProcessPriceFiles(Stampa_Lista_Regimi, regimeTable, 1, tableIndex, startDate, endDate, foundRegime, Frm) = 3 Then
             Frm.Close()
+            Frm.Dispose()
             Me.Visible = True
             Me.Refresh()
             MsgBoxOverrides.MsgBox(StringTable.GetString2(721976), MsgBoxStyle.Information, StringTable.GetString2(1720))
@@ -168,6 +170,7 @@ Partial Friend Class WithholdingForm
         Me.Visible = True
         Me.Refresh()
         cmbPercipiente.Focus()
+        Frm.Dispose()
         Frm = Nothing
     End Sub
 
