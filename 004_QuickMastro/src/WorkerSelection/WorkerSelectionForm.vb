@@ -245,7 +245,7 @@ Partial Friend Class WorkerSelectionForm
         End If
         If ha = False Then
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("CODICEAGE"))
-            ha = Apollo.ApolloAPI.sx_Seek("AGEC" & Mid(model & Space(45), 1, 45))
+            ha = Apollo.ApolloAPI.sx_Seek("AGEC" & Mid(agentec2 & Space(45), 1, 45))
         End If
         If ha Then
             canvas8 = Apollo.ApolloAPI.sx_GetString("stgr.doc3").Trim
@@ -264,20 +264,22 @@ Partial Friend Class WorkerSelectionForm
                     If Trim(IND) = "" Then
                         codclifo = ""
                         Dim pos As Integer
+                        Dim dl As Integer = 3
                         Codart = model
                         ' The first part keeps the delimiter. For example, "ROSSI-MARIO" gives
                         ' "ROSSI-" as the heading and "MARIO" as IND.
                         pos = InStr(1, model, " - ", CompareMethod.Binary)
                         If pos = 0 Then
                             pos = InStr(1, model, "-", CompareMethod.Binary)
+                            dl = 1
                         End If
                         If pos > 0 Then
-                            Codart = Mid(model, 1, pos)
-                            codclifo = Mid(model, pos + 1, Len(model) - pos)
+                            Codart = Mid(model, 1, pos + dl - 1)
+                            codclifo = Mid(model, pos + dl)
                         End If
 
                         pos = InStr(1, Codart, " - ", CompareMethod.Binary)
-                        If pos > 0 Then Mid(Codart, pos, 1) = "-"
+                        If pos > 0 Then Codart = Mid(Codart, 1, pos - 1) & "-" & Mid(Codart, pos + 3)
 
                         intest8 = Trim(Codart)
                         IND = Trim(codclifo)
