@@ -21,7 +21,9 @@ Friend Class CleanupForm
         Select Case KeyAscii
             Case System.Windows.Forms.Keys.F9
                 ' F9 runs the same deletion as the Elimina button.
-                If idleCancella_Anno() = 0 Then
+                If Trim(lblAzienda.Text) = "" Then
+                    MsgBoxOverrides.MsgBox("Selezionare Azienda....", vbCritical + vbOKOnly, StringTable.GetString2(1720))
+                ElseIf idleCancella_Anno() = 0 Then
                     Me.Close()
                 End If
 
@@ -126,9 +128,8 @@ Friend Class CleanupForm
     ''' form then too.
     ''' </summary>
     Private Function idleCancella_Anno() As Integer
-        ' Any runtime error jumps to the handler below, which shows a message only for errors 13
-        ' and 73 and then resumes at the next statement, so deletion carries on past a failed
-        ' step.
+        ' Any runtime error jumps to the handler below. Errors 13 and 73 show a message and resume
+        ' at the next statement; any other error shows a message and returns its number.
         On Error GoTo ERR_lDeleteAziende
         Dim MsgTrovati As MsgBoxResult
         Dim sSaveDir As String
@@ -207,12 +208,14 @@ Friend Class CleanupForm
                 End If
 
                 sSaveDir = AppState.ClientCode & AppState.ClientRegion & DirAzienda & ".PWD"
-                If Dir(sSaveDir) <> "" Then
+                If Dir(sSaveDir, vbDirectory) <> "" Then
                     wFilespec = sSaveDir & StringTable.GetString2(313896) & DirAnno & StringTable.GetString2(313902)
-                    Kill(wFilespec)
-                    ' RmDir only succeeds on an empty folder. Otherwise the error goes to the
-                    ' handler and the loop continues.
+                    If Dir(wFilespec) <> "" Then Kill(wFilespec)
+                    ' RmDir only succeeds on an empty folder. Otherwise the error is ignored and
+                    ' the loop continues.
+                    On Error Resume Next
                     RmDir(sSaveDir)
+                    On Error GoTo ERR_lDeleteAziende
                 End If
 
                 Call DatabaseMaintenance.DeleteProjectFolders(DirAzienda, DirAnno, True)
@@ -248,8 +251,11 @@ Friend Class CleanupForm
 ERR_lDeleteAziende:
         If Err.Number = 13 Or Err.Number = 73 Then
             MsgBoxOverrides.MsgBox("Carattere non ammesso nella Selezione dell'Anno    " & Err.Description & Chr(13) & "Errore Riscontrato ---> ERR# " & Str(Err.Number) & StringTable.GetString2(480) & wFilespec, vbOKOnly, "LDeleteAziende")
+            Resume Next
         End If
-        Resume Next
+        idleCancella_Anno = Err.Number
+        MsgBoxOverrides.MsgBox(Err.Description & Chr(13) & "Errore Riscontrato ---> ERR# " & Str(Err.Number) & StringTable.GetString2(480) & wFilespec, vbCritical + vbOKOnly, "LDeleteAziende")
+        Exit Function
 
     End Function
 
@@ -329,7 +335,7 @@ ERR_lDeleteAziende:
             For I = 1 To T
                 aAnni(I, 0) = iFiles(I)
 
-                If WSelect <> "20" Then
+                If OptOnlyONE.Checked Then
                     Appo = AppState.ClientCode & AppState.ClientRegion & Trim(iFiles(I)) & "." & AppState.ReportBodyText & WSelect & StringTable.GetString2(90252)
                     K = BatchRunner.TryOpenUniqueFile(Appo, "", StringTable.GetString2(396))
                     If K = 0 Then MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) + Appo, vbOKOnly, "")
@@ -386,7 +392,7 @@ ERR_lDeleteAziende:
                                 ' 1, 8) recovers it.
                                 FlexGrid.TextMatrix(W, X) = UCase(Mid(wMese, 1, iMese) & Space(11 - (iMese))) & Mid(aAnni(Nr, 1), 1, 1)
                                 If aAnni(Nr, 1) = StringTable.GetString2(314376) Then
-                                    FlexGrid.CellBackColor = System.Drawing.ColorTranslator.FromOle(RGB(243, 200, 200))
+                                    FlexGrid(X, W).Style.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(243, 200, 200))
                                 End If
                             End If
                             Nr += 1
