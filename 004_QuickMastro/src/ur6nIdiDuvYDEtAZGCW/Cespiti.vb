@@ -54,7 +54,7 @@ Partial Friend Class FixedAssets
                 Exit Sub
             End If
 
-            Do While True
+            Do While j2 < NumeroSezioni
                 Dim sCespite As String
                 Dim mese As String
                 Dim xSezione As String
@@ -256,8 +256,8 @@ ProssimaSezione:
                                   Mid(AppState.CurrentDateTimeText, 7, 4)
                 fdFile.Filter = "PDF Files|*.pdf;"
 
-                ' From here on, errors in the dialog, the export and opening the file are skipped
-                ' and execution goes on with the next statement.
+                ' From here on, errors in the dialog and opening the file are skipped and execution
+                ' goes on with the next statement; a failed export, already reported, ends here.
                 On Error Resume Next
                 Dim xUrlPath As System.Windows.Forms.DialogResult
                 xUrlPath = fdFile.ShowDialog
@@ -272,7 +272,11 @@ ProssimaSezione:
                     Exit Sub
                 End If
 
-                ExcelExport.ExportGridToFile(fdFile.FileName, flexCespiti, True, xPiede, Nothing, Nothing, Intestazione, Nothing, Nothing, False, xIniADO, SottoTitolo, False, -1, 0)
+                If ExcelExport.ExportGridToFile(fdFile.FileName, flexCespiti, True, xPiede, Nothing, Nothing, Intestazione, Nothing, Nothing, False, xIniADO, SottoTitolo, False, -1, 0) = False Then
+                    cmbCespiti.Enabled = True
+                    RefreshCombo("")
+                    Exit Sub
+                End If
                 ' DefaultButton2 makes No the default, so pressing Enter does not open the file.
                 If MsgBox(StringTable.GetString2(45114), MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720)) _
                         = MsgBoxResult.Yes Then
