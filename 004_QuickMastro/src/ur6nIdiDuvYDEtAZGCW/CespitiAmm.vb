@@ -146,7 +146,7 @@ ERR_Form_Load:
             .ColWidth(4) = 70
             ' Column 1 is set back to left alignment after the loop above.
             .ColAlignment(1) = DataGridViewContentAlignment.MiddleLeft
-            CType(flexCespiti.Columns(1), DataGridViewTextBoxColumn).MaxInputLength = 60
+            CType(FlexIniCespiti.Columns(1), DataGridViewTextBoxColumn).MaxInputLength = 60
 
             .CellFont(0, 1, 0, 1, CInt(.DefaultCellStyle.Font.Size)) = FontStyle.Bold
             .CellAlign(0, 1, 0, 1) = DataGridViewContentAlignment.MiddleLeft
@@ -247,7 +247,7 @@ ERR_Form_Load:
             .ColWidth(3) = 70
             .ColWidth(4) = 70
             .ColAlignment(1) = DataGridViewContentAlignment.MiddleLeft
-            CType(flexCespiti.Columns(1), DataGridViewTextBoxColumn).MaxInputLength = 60
+            CType(FlexIniCespiti.Columns(1), DataGridViewTextBoxColumn).MaxInputLength = 60
 
             .CellFont(0, 1, 0, 1, CInt(.DefaultCellStyle.Font.Size)) = FontStyle.Bold
             .CellAlign(0, 1, 0, 1) = DataGridViewContentAlignment.MiddleLeft
