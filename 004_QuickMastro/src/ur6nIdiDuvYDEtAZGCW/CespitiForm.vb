@@ -270,8 +270,6 @@ Partial Friend Class FixedAssets
                                                         FlexTmp.CellBack(rowempty, 0, rowempty, FlexTmp.Cols - 1) = Color.LightGray
                                                         FlexTmp.TextMatrix(rowempty, finr) = ccCespite & rowempty.ToString(StringTable.GetString2(103462))
                                                     End If
-                                                Else
-                                                    FlexTmp.TextMatrix(y, finr) = ccCespite & y.ToString(StringTable.GetString2(103462))
                                                 End If
                                             End If
                                         Next
