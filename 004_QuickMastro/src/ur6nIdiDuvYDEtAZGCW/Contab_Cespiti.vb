@@ -149,8 +149,8 @@ Partial Friend Class FixedAssets
             Dim savedlg As New SaveFileDialog
             savedlg.FileName = SessionState.AppState.DefaultFileName & "\Cespiti_" & Mid(SessionState.AppState.CurrentDateTimeText, 7, 4)
             savedlg.Filter = "File Excel (*.xls)|*.xls"
-            ' From here on, any error from the dialog or the export is skipped silently. The open
-            ' prompt appears only when the export returns True.
+            ' From here on, any error from the dialog is skipped silently; the export shows its own
+            ' errors. The open prompt appears only when the export returns True.
             On Error Resume Next
             Dim RS As System.Windows.Forms.DialogResult = savedlg.ShowDialog
             If RS = System.Windows.Forms.DialogResult.OK And savedlg.FileName.Trim <> "" Then
@@ -213,10 +213,11 @@ Partial Friend Class FixedAssets
 
                         Call InitializeGrid()
                         ' A non-empty return is an error message. Here it is shown and the insert
-                        ' still goes on.
+                        ' stops.
                         RS = CsvSupport.ExcelExport.ReadWorksheetIntoGrid(SessionState.AppState.DefaultFile, kCodConto, flexCespiti)
                         If RS <> "" Then
                             MsgBox(RS, MsgBoxStyle.Critical, RagioneSociale)
+                            Exit Sub
                         End If
 
                         Call FormatGrid(flexCespiti, False)
@@ -254,7 +255,7 @@ Partial Friend Class FixedAssets
     End Sub
 
     ''' <summary>
-    ''' Toggles the disposal row. If the last row is marked "DISM" the mark is cleared and saved.
+    ''' Toggles the disposal row. If the last row is marked "DISM" that row is dropped and saved.
     ''' Otherwise blank rows are purged and, if the net amount is zero, a bold "DISM" row is
     ''' appended and saved.
     ''' </summary>
@@ -285,7 +286,7 @@ Partial Friend Class FixedAssets
                         RS = CsvSupport.ExcelExport.ReadWorksheetIntoGrid(SessionState.AppState.DefaultFile, cCod_Conto, flexCespiti)
                         If RS <> "" Then
                             MsgBox(RS, MsgBoxStyle.Critical, RagioneSociale)
-                            ' Unlike the insert handler, a load error stops here, so a partial
+                            ' As in the insert handler, a load error stops here, so a partial
                             ' grid is never saved.
                             Exit Sub
                         End If
@@ -308,6 +309,7 @@ Partial Friend Class FixedAssets
         ' The trimmed value is compared here, while the later check compares it untrimmed.
         If flexCespiti.TextMatrix(kRow, 1).Trim = "DISM" Then
             flexCespiti.TextMatrix(kRow, 1) = ""
+            indice = kRow - 1
             flexCespiti.RowCount = indice + 1
 
             With cmbCespiti
