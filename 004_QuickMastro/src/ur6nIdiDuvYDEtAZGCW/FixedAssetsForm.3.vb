@@ -386,7 +386,7 @@ Namespace ur6nIdiDuvYDEtAZGCW
                     msg = AmountFormatter.FormatDecimal(TotAmmortamento, 2)
                     .TextMatrix(UltimaRiga, 10) = msg
 
-                    Exit Sub
+                    GoTo Err_Report
                 End If
 
                 ' --------- inserisci nuova riga
@@ -434,6 +434,7 @@ Namespace ur6nIdiDuvYDEtAZGCW
                 End If
             End With
 
+Err_Report:
             If Err.Number <> 0 Then
                 ' myind is the last row the summing loop reached, not necessarily where the error
                 ' arose.
