@@ -51,6 +51,7 @@ Partial Friend Class FixedAssets
             riga = AppState.ClientCode & AppState.ClientRegion & Trim(AppState.SpacerTwenty & "CES" & AppState.ARTXLSX & uc) & ""
             If File.Exists(riga) Then
                 FileTrovato = 1
+                y = -1
                 Dim messaggio As String = ExcelExport.ReadSheetNames(riga, k, Myriga)
                 If messaggio <> "" Then
                     MsgBox(messaggio, MsgBoxStyle.Critical, msgTitle)
