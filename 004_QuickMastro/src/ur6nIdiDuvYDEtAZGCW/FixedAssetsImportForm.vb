@@ -41,8 +41,8 @@ Partial Friend Class FixedAssets
     End Sub
 
     Private Sub OnFormLoad(sender As Object, e As System.EventArgs) Handles MyBase.Load
-        ' Two characters from position 9 of the date text give the day; Val returns 0 if they are
-        ' not numeric.
+        ' Two characters from position 9 of the dd/mm/yyyy date text give the year's last two
+        ' digits; Val returns 0 if they are not numeric.
         Dim myGG As Integer = Val(Mid(SessionState.AppState.CurrentDateTimeText, 9, 2))
         Dim Imposta_Feb As String = Dir(SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Trim(SessionState.AppState.SpacerTwenty & Resources2.StringTable.GetString2(313918) & SessionState.AppState.FilePrefix & Resources2.StringTable.GetString2(362148)), vbNormal)
         Dim Imposta_Prec As String = Dir(SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Trim(SessionState.AppState.SpacerTwenty & Resources2.StringTable.GetString2(313918) & SessionState.AppState.FilePrefix & Resources2.StringTable.GetString2(362102)), vbNormal)
@@ -61,10 +61,9 @@ Partial Friend Class FixedAssets
                 Dim FileExt As String = Path.GetExtension(f)
                 Dim FileAdd As String = FileName & Resources2.StringTable.GetString2(362182)
                 Dim Path_Add As String = Path.Combine(Root, FileAdd)
-                ' File.Copy does not overwrite, so an existing target throws outside the Try and
-                ' aborts the load. A failed delete only shows a message and leaves both files in
-                ' place.
-                File.Copy(f, Path_Add)
+                ' File.Copy overwrites a target left by an earlier run. A failed delete only shows
+                ' a message and leaves both files in place.
+                File.Copy(f, Path_Add, True)
                 Try
                     File.Delete(f)
                 Catch exc As Exception
@@ -81,8 +80,7 @@ Partial Friend Class FixedAssets
 
         CorrFeb = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Trim(SessionState.AppState.SpacerTwenty & Resources2.StringTable.GetString2(313918) & SessionState.AppState.FilePrefix & myGG.ToString(Resources2.StringTable.GetString2(498))) & Resources2.StringTable.GetString2(362194)
 
-        ' The previous day is myGG - 1, so on day 1 this looks for day 0, not the last day of the
-        ' previous month.
+        ' myGG - 1 is the previous year, e.g. "23" for "24".
         CorrPrec = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & Trim(SessionState.AppState.SpacerTwenty & Resources2.StringTable.GetString2(313918) & SessionState.AppState.FilePrefix & (myGG - 1).ToString(Resources2.StringTable.GetString2(498))) & Resources2.StringTable.GetString2(362182)
 
         ' With Or rather than OrElse, the File.Exists checks run even when _fileOpened is False.
