@@ -60,6 +60,10 @@ Partial Friend Class FixedAssets
                         End If
 
                         FormatGrid(flexCespiti, False)
+                    Else
+                        LoadRecords("")
+                        MsgBox(Resources2.StringTable.GetString2(362988) & recy & Resources2.StringTable.GetString2(480) & recx & Resources2.StringTable.GetString2(363060), MsgBoxStyle.Information, CStr(Resources2.StringTable.GetString2(1720)))
+                        Exit Sub
                     End If
                 Else
                     ' recy and recx are still empty here, so the message holds no asset fields.
@@ -81,8 +85,7 @@ Partial Friend Class FixedAssets
         End If
 
         With flexCespiti
-            ' This is also reached when the text is non-blank but SelectedIndex is -1, and then
-            ' the grid was not reloaded first.
+            ' This is reached only after the grid was reloaded from the selected worksheet.
             .RemoveItem(_currentRow)
         End With
 
