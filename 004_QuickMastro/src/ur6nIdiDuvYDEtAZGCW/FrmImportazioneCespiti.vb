@@ -408,6 +408,9 @@ error_Renamed:
         ' point.
         If QuickMastro.MsgBoxOverrides.MsgBox(Err.Description & " (Proseguo)", MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical, "QuickMastro") = MsgBoxResult.Ok Then
             Resume Next
+        Else
+            If fsis IsNot Nothing Then fsis.Close()
+            flexCespiti.Visible = True
         End If
 
     End Sub
@@ -440,6 +443,7 @@ error_Renamed:
                 Call f2.ShowDialog()
                 selAll = f2.FondiContiChecked
                 research = f2.Confirmed
+                f2.Dispose()
 
                 If research Then
                     If ConfirmAndEditAssets(selAll) = True Then
