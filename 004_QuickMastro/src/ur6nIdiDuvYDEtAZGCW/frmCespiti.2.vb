@@ -151,27 +151,29 @@ Partial Friend Class FixedAssets
             ' Each sheet's figures are added to the totals only when the next sheet starts, so
             ' they lag by one sheet. They are skipped for the first sheet and after a sheet whose
             ' total was zero (MovTot).
-            If CodPrec = "" Or MovTot = True Then
+            If CodPrec = "" OrElse (MovTot = True AndAlso Mid(CodPrec, 1, Len(CodPrec) - 5) = Mid(K, 1, Len(K) - 5)) Then
 
                 CodPrec = K
             Else
 
-                TotRes = TotRes + FondoImp
-                TotAmm = TotAmm + AmmTot
-                TotImp = TotImp + Amm
-                TotFondo = TotFondo + AmmAmm
-                TotIva = TotIva + AmmIva
+                If MovTot = False Then
+                    TotRes = TotRes + FondoImp
+                    TotAmm = TotAmm + AmmTot
+                    TotImp = TotImp + Amm
+                    TotFondo = TotFondo + AmmAmm
+                    TotIva = TotIva + AmmIva
 
 
-                GenAmm = GenAmm + AmmTot
-                GenRes = GenRes + FondoImp
-                GenImp = GenImp + Amm
-                GenIva = GenIva + AmmIva
-                GenFondo = GenFondo + AmmAmm
+                    GenAmm = GenAmm + AmmTot
+                    GenRes = GenRes + FondoImp
+                    GenImp = GenImp + Amm
+                    GenIva = GenIva + AmmIva
+                    GenFondo = GenFondo + AmmAmm
+                End If
                 ' The group key is the sheet name without its last 5 characters. When the key
                 ' changes, the subtotal is written before the new sheet's rows. It already
-                ' includes the previous sheet, added just above.
-                If MovTot = False And Mid(CodPrec, 1, Len(CodPrec) - 5) <> Mid(K, 1, Len(K) - 5) Then
+                ' includes the previous sheet, added just above, unless that sheet's total was zero.
+                If Mid(CodPrec, 1, Len(CodPrec) - 5) <> Mid(K, 1, Len(K) - 5) Then
                     CodPrec = K
                     flexCespiti.Font = New System.Drawing.Font(_statusMessage, _fontSize)
 
@@ -200,8 +202,7 @@ Partial Friend Class FixedAssets
 
                 For Riga = 0 To .RowCount - 1
                     ' For this row type the total is column 7 plus column 10, not prorated. When
-                    ' it is zero, MovTot makes the next sheet start a new group without adding
-                    ' this one and without a subtotal.
+                    ' it is zero, MovTot makes the next sheet skip adding this one.
                     If Trim(.TextMatrix(Riga, 1)) = StringTable.GetString2(362598) Then
                         AmmTot = Formatting.AmountFormatter.ParseAmount((.TextMatrix(Riga, 7)))
                         AmmTot = AmmTot + Formatting.AmountFormatter.ParseAmount((.TextMatrix(Riga, 10)))
