@@ -87,6 +87,7 @@ Partial Friend Class FixedAssets
                                         ' removing nRecord-1 cannot shift the index of nRecord+1.
                                         flexCespiti.RemoveItem(nRecord + 1)
                                         flexCespiti.RemoveItem(nRecord - 1)
+                                        nRecord = nRecord - 1
                                     End If
                                 End If
                             Else
@@ -343,6 +344,7 @@ Partial Friend Class FixedAssets
                 flexCespiti.CurrentCell = flexCespiti.Item(0, 4)
 
                 .Close()
+                .Dispose()
             End With
 
         End If
