@@ -2,7 +2,7 @@ Namespace ur6nIdiDuvYDEtAZGCW
 Partial Friend Class FixedAssets
 	Inherits System.Windows.Forms.Form
 
-    Dim _archiveNames As List(Of String)
+    Dim _archiveNames As New List(Of String)
     Private Sub Import(Optional ByVal filePath As String = "")
         Dim yearPart, prefixPart, errorMessage As String
         Dim progress As New ProgressDialogs.ProgressForm
@@ -66,26 +66,28 @@ Partial Friend Class FixedAssets
                                 prefixPart = QuickMastro.DateFormatter.Left(fileName, 7)
                                 Dim sheetGrid As New UC_FLEXGRID.UC_DataGridView
                                 errorMessage = CsvSupport.ExcelExport.ReadWorksheetIntoGrid(filePath, fileName, sheetGrid)
-                                ' The first unreadable sheet ends the whole import with no
+                                ' The first unreadable sheet ends the whole import with a
                                 ' message. Groups added before it stay in _assetGroups.
                                 If errorMessage <> "" Then
                                     progress.Close()
+                                    QuickMastro.MsgBoxOverrides.MsgBox(errorMessage, MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                                     Exit Sub
                                 End If
                                 Call FormatGrid(sheetGrid, True)
                                 Dim description As String
                                 Dim listLine As String
-                                description = flexCespiti.TextMatrix(0, 1)
+                                description = sheetGrid.TextMatrix(0, 1)
                                 ' The fixed-width columns are 50 characters of description, then
                                 ' 10 characters of three spaces and the year (for example "   1998
                                 ' "), then 15 characters of sheet name.
                                 listLine = Mid(description & Space(60), 1, 50) & Mid(Space(3) & yearPart & Space(10), 1, 10) & Mid(fileName & Space(20), 1, 15)
+                                cmbCespiti.Items.Add(listLine)
 
                                 counter = counter + 1
                                 Dim newGroup As AssetGroup
                                 ' Sheets are grouped by exact name. FindIndex returns -1 when no
-                                ' group matches. _assetGroups is not cleared in Import, so
-                                ' importing again adds grids to existing groups.
+                                ' group matches. _assetGroups is not cleared here: the caller
+                                ' makes it once for all files, so a later file joins the groups.
                                 counter = _assetGroups.FindIndex(Function(grp) grp.Code = fileName)
                                 If counter >= 0 Then
                                     _assetGroups(counter).Grids.Add(sheetGrid)
@@ -106,6 +108,7 @@ Partial Friend Class FixedAssets
         Catch ex As Exception
             progress.Close()
             progress.Refresh()
+            QuickMastro.MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
         End Try
 
     End Sub
