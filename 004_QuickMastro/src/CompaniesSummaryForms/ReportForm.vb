@@ -715,8 +715,8 @@ Partial Friend Class ReportForm
                 Dim fName As String
                 fName = UCase(Trim(SaveDlg.FileName))
                 If fName <> "" Then
-                    ExcelExport.ExportGridToFile(SaveDlg.FileName, newGrid, False, "DETERMINAZIONE - ANNO FINANZIARIO: " & AppState.ImportPath, AppState.PaddedSpacer, Nothing, Nothing, Nothing, Nothing, False, 0, "", False, -1, 0)
-                    If RalveTra.MsgBoxOverrides.MsgBox(StringTable.GetString2(45114), MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo + MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
+                    Dim saved As Boolean = ExcelExport.ExportGridToFile(SaveDlg.FileName, newGrid, False, "DETERMINAZIONE - ANNO FINANZIARIO: " & AppState.ImportPath, AppState.PaddedSpacer, Nothing, Nothing, Nothing, Nothing, False, 0, "", False, -1, 0)
+                    If saved AndAlso RalveTra.MsgBoxOverrides.MsgBox(StringTable.GetString2(45114), MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo + MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
                         AppHelpers.OpenFileExternally(SaveDlg.FileName, "")
                     End If
                 End If
