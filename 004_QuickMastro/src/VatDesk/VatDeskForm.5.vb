@@ -32,6 +32,7 @@ Partial Class VatDeskForm
         Me.lblINCASSID.Text = AppState.CurrentDescription
         Me.txtINCASSID.Text = AppState.CurrentCode
         lookupForm.Close()
+        lookupForm.Dispose()
         Me._isBusy = False
     End Sub
 
@@ -47,6 +48,7 @@ Partial Class VatDeskForm
 
         If lookupForm.LookupItemCode(StringTable.GetString2(1580)) = "" Then lookupForm.ShowDialog()
         lookupForm.Close()
+        lookupForm.Dispose()
         Me.lblINCASSIA1.Text = AppState.CurrentDescription
         Me.txtINCASSIA1.Text = AppState.CurrentCode
         Me._isBusy = False
@@ -74,6 +76,7 @@ Partial Class VatDeskForm
 
         If lookupForm.LookupItemCode(StringTable.GetString2(1580)) = "" Then lookupForm.ShowDialog()
         lookupForm.Close()
+        lookupForm.Dispose()
 
         ' When the code comes back unchanged, neither the label nor the text box is written. The
         ' label then keeps its previous description, which may be empty if it was never filled.
@@ -97,6 +100,7 @@ Partial Class VatDeskForm
         Me.lblINCASSID1.Text = AppState.CurrentDescription
         Me.txtINCASSID1.Text = AppState.CurrentCode
         lookupForm.Close()
+        lookupForm.Dispose()
         Me._isBusy = False
     End Sub
 
@@ -113,6 +117,7 @@ Partial Class VatDeskForm
         Me.lblINCASSID2.Text = AppState.CurrentDescription
         Me.txtINCASSID2.Text = AppState.CurrentCode
         lookupForm.Close()
+        lookupForm.Dispose()
         Me._isBusy = False
     End Sub
     Private Sub ValidateIncassiD3(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtINCASSID3.Validating
@@ -128,6 +133,7 @@ Partial Class VatDeskForm
         Me.lblINCASSID3.Text = AppState.CurrentDescription
         Me.txtINCASSID3.Text = AppState.CurrentCode
         lookupForm.Close()
+        lookupForm.Dispose()
         Me._isBusy = False
     End Sub
     ''' <summary>
@@ -150,6 +156,7 @@ Partial Class VatDeskForm
 
         If lookupForm.LookupItemCode(StringTable.GetString2(1580)) = "" Then lookupForm.ShowDialog()
         lookupForm.Close()
+        lookupForm.Dispose()
         Me.lblINCASSIA2.Text = AppState.CurrentDescription
         Me.txtINCASSIA2.Text = AppState.CurrentCode
         Me._isBusy = False
@@ -165,6 +172,7 @@ Partial Class VatDeskForm
 
         If lookupForm.LookupItemCode(StringTable.GetString2(1580)) = "" Then lookupForm.ShowDialog()
         lookupForm.Close()
+        lookupForm.Dispose()
         Me.lblINCASSIA3.Text = AppState.CurrentDescription
         Me.txtINCASSIA3.Text = AppState.CurrentCode
         Me._isBusy = False
@@ -184,6 +192,7 @@ Partial Class VatDeskForm
 
         If lookupForm.LookupItemCode(StringTable.GetString2(1580)) = "" Then lookupForm.ShowDialog()
         lookupForm.Close()
+        lookupForm.Dispose()
         Me.lblIVAINDE.Text = AppState.CurrentDescription
         Me.txtIVAINDE.Text = AppState.CurrentCode
         Me._isBusy = False
@@ -204,6 +213,7 @@ Partial Class VatDeskForm
         lookupForm.ActionCode = ""
         If lookupForm.LookupItemCode(StringTable.GetString2(1580)) = "" Then lookupForm.ShowDialog()
         lookupForm.Close()
+        lookupForm.Dispose()
         Me.lblIVASaldo.Text = AppState.CurrentDescription
         Me.txtIVASaldo.Text = AppState.CurrentCode
     End Sub
