@@ -66,4 +66,19 @@ Public Class Issue47_DTests
         sx_GoTop()
         Assert.Equal(1.5, sx_GetDouble("PREZZO"))
     End Sub
+
+    ' Company setup (VatOptionsForm): an end date that is not a date, left while the session holds
+    ' no year end, is reported and kept refused (Cancel) instead of failing on CDate.
+    <Fact>
+    Public Sub CompanySetupRefusesAnEndDateThatIsNotADate()
+        AppState.CurrencySymbol = ""
+        Dim e As New ComponentModel.CancelEventArgs()
+        CoreTests.RunEntry(Sub()
+                               Using f As New VatDeclarationForms.VatOptionsForm
+                                   f.txtFineAnno.Text = "31-13-2024"
+                                   GetType(VatDeclarationForms.VatOptionsForm).GetMethod("OnFineAnnoValidating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.txtFineAnno, e})
+                               End Using
+                           End Sub, AddressOf CoreTests.CloseForm)
+        Assert.True(e.Cancel)
+    End Sub
 End Class
