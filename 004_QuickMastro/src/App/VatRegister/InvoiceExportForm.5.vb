@@ -1062,8 +1062,7 @@ Namespace App.VatRegister
                                 End If
                                 ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                                 ' When the customer code is not found, a message is shown but
-                                ' loading continues. The customer fields then still hold whatever
-                                ' the last found customer set.
+                                ' loading continues, with the customer fields left blank.
                                 If ApolloAPI.sx_Seek(Trim(codCliente)) <> 0 Then
                                     campoCliente1 = ApolloAPI.sx_GetString(StringTable.GetString2(31592))
                                     campoCliente2 = ApolloAPI.sx_GetString(StringTable.GetString2(31600))
@@ -1074,6 +1073,9 @@ Namespace App.VatRegister
                                     statoCliente = 0
                                 Else
                                     QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(202428) & codCliente, MsgBoxStyle.Critical, StringTable.GetString2(1720))
+                                    emailCliente2 = ""
+                                    emailCliente = ""
+                                    campoCliente = ""
                                 End If
                                 segno = 1
                                 If isNotaCredito Then segno = -1
