@@ -83,7 +83,7 @@ Namespace VatRegisterForms
 
         Private Sub ValidateDateRange(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdApplica.Click
             ' Data Ordine Valida
-            If CDate(mskData1.Text) > CDate(mskData2.Text) Then
+            If Not IsDate(mskData1.Text) OrElse Not IsDate(mskData2.Text) OrElse CDate(mskData1.Text) > CDate(mskData2.Text) Then
                 MsgBoxOverrides.MsgBox(StringTable.GetString2(115802),
                                    MsgBoxStyle.Information, StringTable.GetString2(1720))
                 Exit Sub
