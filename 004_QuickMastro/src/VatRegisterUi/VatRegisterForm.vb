@@ -724,7 +724,7 @@ Partial Friend Class VatRegisterForm
                     txtCodArticolo.Text = ""
                     txtDeskArticolo.Text = ""
                 Else
-                    txtCodArticolo.Text = .AccountCode
+                    txtCodArticolo.Text = RicMastroStr
                     txtDeskArticolo.Text = .Description2
                 End If
             End With
