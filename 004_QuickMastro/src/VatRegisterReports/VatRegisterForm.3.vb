@@ -185,10 +185,11 @@ Partial Friend Class VatRegisterForm
 					txtCodArticolo.Text = ""
 					txtDeskArticolo.Text = ""
 				Else
-					txtCodArticolo.Text = AppState.CurrentCode
+					txtCodArticolo.Text = CodArt
 					txtDeskArticolo.Text = Trim(AppState.CurrentDescription)
 				End If
 			End With
+			FrmSelDesk.Dispose()
 
 			_isLoading = False
 		End If
@@ -236,6 +237,7 @@ Partial Friend Class VatRegisterForm
 				FrmSearch.ShowDialog(Me)
 			End If
 		End If
+		FrmSearch.Dispose()
 		txtCliente.Text = AppState.CurrentCode
 		Cli = Mid(AppState.CurrentDescription, 1, 30)
 		s2 = AppState.CurrentReference
