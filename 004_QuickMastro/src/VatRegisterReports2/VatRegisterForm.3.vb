@@ -166,6 +166,7 @@ Partial Friend Class VatRegisterForm
 
         End With
         ManutCatalog.Close()
+        ManutCatalog.Dispose()
     End Sub
 
 	Private Sub OnFormActivated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
