@@ -70,6 +70,7 @@ Partial Friend Class VatRegisterForm
             If AppState.CurrentDescription = Resources2.StringTable.GetString2(30560) Then lookup.ShowDialog(Me)
         End If
         lookup.Close()
+        lookup.Dispose()
         txtCliente.Text = AppState.CurrentCode
         ' Only the first 30 characters are shown; a 45-character description keeps characters 1 to
         ' 30.
