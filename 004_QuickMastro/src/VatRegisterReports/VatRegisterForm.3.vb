@@ -272,7 +272,8 @@ Partial Friend Class VatRegisterForm
 			End If
 			NomeFile = saveFD.FileName
 
-			ExcelExport.ExportGridToFile(NomeFile, gridRegIVA, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, 0, "", False, -1, 0)
+			' ExportGridToFile shows its own message and returns False when no file is written.
+			If ExcelExport.ExportGridToFile(NomeFile, gridRegIVA, False, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, 0, "", False, -1, 0) = False Then Exit Sub
 
 			If QuickMastro.MsgBoxOverrides.MsgBox("Vuoi visualizzare il file?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
 				AppHelpers.OpenFileExternally(saveFD.FileName, "")
