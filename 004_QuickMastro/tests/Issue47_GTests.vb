@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Linq
 Imports System.Reflection
 Imports SessionState
 
@@ -7,6 +8,7 @@ Imports SessionState
 Public Class Issue47_GTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i47g_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+    Private ReadOnly _was As String() = {AppState.DefaultFile, AppState.CurrencySymbol, AppState.CurrencyCode}
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
@@ -17,13 +19,17 @@ Public Class Issue47_GTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        AppState.DefaultFile = _was(0) : AppState.CurrencySymbol = _was(1) : AppState.CurrencyCode = _was(2)
         Try : Directory.Delete(_dir, True) : Catch : End Try
     End Sub
 
-    ' Writes a sheet of the workbook whose rows hold the given column 1 texts.
-    Private Shared Sub Sheet(name As String, ParamArray col1() As String)
-        Dim g As New UC_FLEXGRID.UC_DataGridView With {.Cols = 14, .RowCount = col1.Length}
-        For r = 0 To col1.Length - 1 : g.TextMatrix(r, 1) = col1(r) : Next
+    ' Writes a sheet of the workbook; each row is given as its cells from column 0, split by "|".
+    Private Shared Sub Sheet(name As String, ParamArray rows() As String)
+        Dim g As New UC_FLEXGRID.UC_DataGridView With {.Cols = 14, .RowCount = rows.Length}
+        For r = 0 To rows.Length - 1
+            Dim c = rows(r).Split("|"c)
+            For k = 0 To c.Length - 1 : g.TextMatrix(r, k) = c(k) : Next
+        Next
         Assert.Equal("", CsvSupport.ExcelExport.WriteGridToWorksheet(AppState.DefaultFile, name, g, True, 0, True))
     End Sub
 
@@ -32,7 +38,7 @@ Public Class Issue47_GTests
     <Fact>
     Public Sub UndoingADisposalKeepsTheAssetRows()
         Sheet(Resources2.StringTable.GetString2(362392), "")
-        Sheet("CESP0001", "Bene", "", "", "", "#", "DISM")
+        Sheet("CESP0001", "|Bene", "", "", "", "|#", "|DISM")
         Using f As New ur6nIdiDuvYDEtAZGCW.FixedAssets
             f.cmbCespiti.Items.Add(Space(60) & "CESP0001") : f.cmbCespiti.SelectedIndex = 0
             Dim click = GetType(ur6nIdiDuvYDEtAZGCW.FixedAssets).GetMethod("ProcessAssetRows", BindingFlags.NonPublic Or BindingFlags.Instance)
@@ -42,5 +48,24 @@ Public Class Issue47_GTests
         Assert.Equal("", CsvSupport.ExcelExport.ReadWorksheetIntoGrid(AppState.DefaultFile, "CESP0001", back))
         Assert.Equal(5, back.RowCount)
         Assert.Equal("#", back.TextMatrix(4, 1).Trim)
+    End Sub
+
+    ' Asset list by group: a group whose last sheet has a zero total still gets its subtotal row
+    ' before the next group (there was none, and its totals ran on into the next group's).
+    <Fact>
+    Public Sub GroupAfterAZeroTotalSheetHasItsOwnSubtotal()
+        Dim cost As String = Resources2.StringTable.GetString2(362562), zero As String = Resources2.StringTable.GetString2(362598)
+        AppState.CurrencySymbol = "31/12/2024" : AppState.CurrencyCode = ""
+        Sheet("AAAAAAA_2022", "|" & cost & "|1000")
+        Sheet("AAAAAAA_2023", "|" & zero)
+        Sheet("BBBBBBB_2023", "|" & cost & "|500")
+        Using f As New ur6nIdiDuvYDEtAZGCW.FixedAssets
+            Dim t = GetType(ur6nIdiDuvYDEtAZGCW.FixedAssets), flags = BindingFlags.NonPublic Or BindingFlags.Instance
+            t.GetField("_fontSize", flags).SetValue(f, 10) : t.GetField("_statusMessage", flags).SetValue(f, "Arial")
+            CoreTests.RunEntry(Sub() t.GetMethod("BuildFixedAssetReport", flags).Invoke(f, Nothing), Function(x) False)
+            Dim col0 = Enumerable.Range(0, f.flexCespiti.RowCount).Select(Function(r) f.flexCespiti.TextMatrix(r, 0)).ToList()
+            Dim b As Integer = col0.FindIndex(Function(x) x.StartsWith("BBBBBBB_2023"))
+            Assert.StartsWith(Resources2.StringTable.GetString2(367576), col0(b - 2))
+        End Using
     End Sub
 End Class
