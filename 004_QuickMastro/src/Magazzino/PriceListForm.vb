@@ -210,7 +210,7 @@ Partial Friend Class PriceListForm
                                 sondPerc = Math.Round(caron + ndata, AppState.PaymentTermsDays)
                                 ' Every consecutive record with the same list and item code is
                                 ' updated. The loop stops at the first record that differs.
-                                If Apollo.ApolloAPI.sx_Seek(sListino & sCodart) Then
+                                If Apollo.ApolloAPI.sx_Seek(Mid(sListino & Space(7), 1, 7) & sCodart) Then
                                     Do While Not Apollo.ApolloAPI.sx_Eof
                                         sLetto = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(110632)).Trim()
                                         cValTrovato = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44398))
