@@ -140,10 +140,10 @@ Namespace Jec1TH0MDkIwd4SPply
                 If sPrice <> "" And iColInizio <= FlexConti_.Cols - 1 Then
 
                     Dim x_ As String = FlexConti_.Columns(iColInizio).HeaderText.ToString() & Space(7)
-                    ' The list key is the first seven characters of the header, trimmed, so a
-                    ' header such as D3-P3 gives D3-P3. It is joined with the item code padded to
-                    ' ten characters, e.g. D3-P3 and A100 give D3-P3A100 followed by six spaces.
-                    Dim NumeroListino_ As String = Trim(x_.Substring(0, 7))
+                    ' The list key is the first seven characters of the header, padded, so a
+                    ' header such as D3-P3 gives "D3-P3  ". It is joined with the item code padded
+                    ' to ten characters, e.g. D3-P3 and A100 give "D3-P3  A100" and six spaces.
+                    Dim NumeroListino_ As String = x_.Substring(0, 7)
 
                     sPrice = FlexConti_.TextMatrix(iRow, 1)
                     sPrice = Mid(sPrice & Space(10), 1, 10)
@@ -507,7 +507,7 @@ Namespace Jec1TH0MDkIwd4SPply
                 If sPrice <> "" And iCol <= FlexConti_.Cols - 1 Then
 
                     Dim x_ As String = FlexConti_.Columns(iCol).HeaderText.ToString() & Space(7)
-                    Dim NumeroListino_ As String = Trim(x_.Substring(0, 7))
+                    Dim NumeroListino_ As String = x_.Substring(0, 7)
                     sPrice = FlexConti_.TextMatrix(iRow, 1)
                     sPrice = Mid(sPrice & Space(10), 1, 10)
 
