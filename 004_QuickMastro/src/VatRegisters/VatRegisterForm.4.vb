@@ -35,10 +35,11 @@ Partial Friend Class VatRegisterForm
                 If resultCode = 27 Then
                     CType(txtCodArticolo, TextBox).Text = ""
                 Else
-                    CType(txtCodArticolo, TextBox).Text = .AccountCode
+                    CType(txtCodArticolo, TextBox).Text = code
                 End If
             End With
             priceList.Close()
+            priceList.Dispose()
             _isRefreshing = False
         End If
     End Sub
