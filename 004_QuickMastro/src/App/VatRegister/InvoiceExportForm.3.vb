@@ -244,8 +244,8 @@ Namespace App.VatRegister
 
                         sx_Select(BatchRunner.ThirdCursor2)
 
-                        ' When the seek fails, a message is shown but the row is still processed.
-                        ' CalcFOR, D9, D10 and D8 then keep their earlier values.
+                        ' When the seek fails, a message is shown but the row is still processed,
+                        ' with CalcFOR and D8 left blank (D9 and D10, unused, keep earlier values).
                         If sx_Seek(Trim(NumDoc)) Then
                             CalcFOR = sx_GetString(GetString2(31548))
                             D9 = sx_GetString(GetString2(31592))
@@ -253,6 +253,8 @@ Namespace App.VatRegister
                             D8 = sx_GetString(GetString2(127638)).Trim
                         Else
                             MsgBox(GetString2(202428) & NumDoc, MsgBoxStyle.Critical, GetString2(1720))
+                            CalcFOR = ""
+                            D8 = ""
                         End If
 
                         ' LastFatt is updated even when the seek failed, so the message appears
