@@ -6,7 +6,6 @@ Friend Class LookupForm
     Private selectionMade As Boolean
     Public Sub New()
         MyBase.New()
-        Dim ip_ritorno As Int32
 
         Me.InitializeComponent()
 
@@ -18,7 +17,7 @@ Friend Class LookupForm
 
         'Inserimento griglia FLEX
         With FlexCee
-            ' The grid stays hidden while it is filled and positioned, and is shown only at the
+            ' The grid stays hidden while it is filled, and is shown only at the
             ' end of the constructor.
             .Visible = False
             ' This runs after FitToScreen, so these two columns replace the four set there.
@@ -33,12 +32,6 @@ Friend Class LookupForm
             .FixedRows = (1)
         End With
         Call Carica_Tabella()
-        ip_ritorno = FlexCee.FindRow((Trim(SelectedValue)), -1, 1, False, False)
-        If ip_ritorno > 0 Then
-            FlexCee.Row() = ip_ritorno
-            FlexCee.RowSel() = ip_ritorno
-            FlexCee.ShowCell(ip_ritorno, 0)
-        End If
         FlexCee.Visible = True
     End Sub
 

@@ -44,11 +44,7 @@ Partial Friend Class VatRegisterForm
 
         ' A range whose start is after its end is refused, while equal dates pass. Text that CDate
         ' cannot read is refused here, before any field changes.
-        If Not IsDate(mskData1.Text) OrElse Not IsDate(mskData2.Text) Then
-            QuickMastro.MsgBoxOverrides.MsgBox("", MsgBoxStyle.Information, "")
-            Exit Sub
-        End If
-        If CDate(mskData1.Text) > CDate(mskData2.Text) Then
+        If Not IsDate(mskData1.Text) OrElse Not IsDate(mskData2.Text) OrElse CDate(mskData1.Text) > CDate(mskData2.Text) Then
             QuickMastro.MsgBoxOverrides.MsgBox("", MsgBoxStyle.Information, "")
             Exit Sub
         End If

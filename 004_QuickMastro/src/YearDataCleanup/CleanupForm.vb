@@ -21,11 +21,7 @@ Friend Class CleanupForm
         Select Case KeyAscii
             Case System.Windows.Forms.Keys.F9
                 ' F9 runs the same deletion as the Elimina button.
-                If Trim(lblAzienda.Text) = "" Then
-                    MsgBoxOverrides.MsgBox("Selezionare Azienda....", vbCritical + vbOKOnly, StringTable.GetString2(1720))
-                ElseIf idleCancella_Anno() = 0 Then
-                    Me.Close()
-                End If
+                cmdCancella_Click(cmdCancella, EventArgs.Empty)
 
                 KeyAscii = 0
         End Select

@@ -308,7 +308,6 @@ Partial Friend Class FixedAssets
         kRow = flexCespiti.RowCount - 1
         ' The trimmed value is compared here, while the later check compares it untrimmed.
         If flexCespiti.TextMatrix(kRow, 1).Trim = "DISM" Then
-            flexCespiti.TextMatrix(kRow, 1) = ""
             indice = kRow - 1
             flexCespiti.RowCount = indice + 1
 
