@@ -24,7 +24,7 @@ Partial Friend Class AccountCodeForm
         ' The form stays hidden for the whole run. Every exit path must either call Me.Show or
         ' Me.Close, or the window is left invisible.
         Me.Hide()
-        Dim frmF4 As New HaDSgBCDc04P9bw3a8S.ReportGridForm
+        Dim frmF4 As New MessageLists.ReportGridForm
         Dim frmAttesa As New ProgressDialogs.ProgressForm
 
         frmAttesa.labeltop.Text = "Attendi invio del documento"

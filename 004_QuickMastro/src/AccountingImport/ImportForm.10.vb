@@ -87,7 +87,7 @@ Partial Friend Class ImportForm
         '
         ' controlli colonna
         '
-        Dim frmCheckColumnsMovimenti As New HaDSgBCDc04P9bw3a8S.F_FinestraAttesa
+        Dim frmCheckColumnsMovimenti As New MessageLists.F_FinestraAttesa
         ' The summary grid starts empty with two columns, and rows are appended as each grid row
         ' is handled.
         frmCheckColumnsMovimenti.FlexGrid.RowCount = 0

@@ -100,7 +100,7 @@ Namespace AccountingImport
             ' The result stays True on every path except the unknown-operation exit.
             RunImport = True
 
-            Dim FrmErrImport As New HaDSgBCDc04P9bw3a8S.ImportErrorsForm
+            Dim FrmErrImport As New MessageLists.ImportErrorsForm
 
             FrmErrImport.FlexGrid.Cols = 2
 

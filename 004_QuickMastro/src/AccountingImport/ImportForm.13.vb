@@ -34,7 +34,7 @@ Partial Class ImportForm
         Dim paginaprova(200) As String
         Dim RowIndex As Integer, DocumentiScartati As Integer, GiorniDifferenza As Integer
         Dim TotaleDare As Decimal, TotaleAvere As Decimal
-        Dim report As HaDSgBCDc04P9bw3a8S.ContributorReports
+        Dim report As MessageLists.ContributorReports
 
         idxAppoggio = 0
         ' Columns are matched by their trimmed header text. If two columns carry the same header,
@@ -373,7 +373,7 @@ CONTROTROVATOIMPOSTE:
         Connections.LicenseVerifier.RunProcess(SessionState.AppState.WebsiteUrl, True, False, False)
         Connections.LicenseVerifier.RunProcess(SessionState.AppState.ReportNotesText, True, False, False)
         AccountBalancing.BalanceProcessor.RebalanceAccounts()
-        report = New HaDSgBCDc04P9bw3a8S.ContributorReports
+        report = New MessageLists.ContributorReports
         report.LoadAndShowData()
         Me.Visible = True
 

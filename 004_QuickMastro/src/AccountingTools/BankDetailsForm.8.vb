@@ -22,7 +22,7 @@ Partial Friend Class BankDetailsForm
 		' even if a later check aborts the save. The form is created hidden only for that call and
 		' then closed.
 		If chkRegMargAnalit.CheckState = System.Windows.Forms.CheckState.Checked Or chkRegMargForf.CheckState = System.Windows.Forms.CheckState.Checked Or chkRegMargGlob.CheckState = System.Windows.Forms.CheckState.Checked Then
-			Dim ObjAziendaGestContab_Frm As New HaDSgBCDc04P9bw3a8S.CompanyCoinsurersForm
+			Dim ObjAziendaGestContab_Frm As New MessageLists.CompanyCoinsurersForm
 			ObjAziendaGestContab_Frm.Visible = False
 			ObjAziendaGestContab_Frm.EnsureSettingRows()
 			ObjAziendaGestContab_Frm.Close()
@@ -505,7 +505,7 @@ Partial Friend Class BankDetailsForm
 		If _currentCode <> Resources2.StringTable.GetString2(106) And SessionState.AppState.IsInventoryTracked Then '***- AGGIUNTA GESTIONE COASSUNTORI
 			' The form hides while the co-insurer dialog is open and shows again afterwards.
 			Visible = False
-			Dim ObjAziendaCoassuntori_Frm As New HaDSgBCDc04P9bw3a8S.CompanyCoinsurersForm
+			Dim ObjAziendaCoassuntori_Frm As New MessageLists.CompanyCoinsurersForm
 			' The grid is loaded only for company type 4. When the grid has no rows, the dialog is
 			' not shown.
 			If SessionState.AppState.CacheMinutes = 4 Then

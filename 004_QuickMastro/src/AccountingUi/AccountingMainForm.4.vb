@@ -14,7 +14,7 @@ Imports AmountTools
 Imports Calculations
 Imports Data
 Imports Formatting
-Imports HaDSgBCDc04P9bw3a8S
+Imports MessageLists
 Imports ModeRouting
 Imports QuickMastro
 Imports Resources2

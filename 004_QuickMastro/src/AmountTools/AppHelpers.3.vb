@@ -7,7 +7,7 @@ Imports MigraDoc.Rendering
 Imports Newtonsoft.Json
 Imports System.Security.Cryptography
 Imports System.Text
-Imports HaDSgBCDc04P9bw3a8S
+Imports MessageLists
 Imports QuickMastro
 Imports Apollo.ApolloAPI
 Imports UC_FLEXGRID

@@ -1261,7 +1261,7 @@ Namespace ApolloReports
             ' The unclassified-account list is shown modally after the grid is complete, and the
             ' function still returns 0.
             If contaerrore > 0 Then
-                Dim elenco As New HaDSgBCDc04P9bw3a8S.MessageListForm
+                Dim elenco As New MessageLists.MessageListForm
                 elenco.AddGridRow(Resources2.StringTable.GetString2(1160210), "", False)
                 elenco.AddGridRow(Resources2.StringTable.GetString2(566496), "", False)
                 For contatore = 1 To contaerrore

@@ -44,7 +44,7 @@ Partial Friend Class ArticleEntryForm
                     BatchRunner.RunPrimaryIndexedBatch(GetString2(70), True)
                     ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(GetString2(30080)))
                     indice = 0
-                    Dim s1 As New HaDSgBCDc04P9bw3a8S.Storico
+                    Dim s1 As New MessageLists.Storico
 
                     With FlexConti
                         For i = 0 To .RowCount - 1

@@ -1354,7 +1354,7 @@ Esci434:
         ' The unmatched postings are shown framed by fixed explanatory rows.
         If j > 0 Then
 
-            Dim Campo As New HaDSgBCDc04P9bw3a8S.MessageLogForm
+            Dim Campo As New MessageLists.MessageLogForm
 
             Call Campo.AddGridRow(Resources2.StringTable.GetString2(1160210), "", False)
             Call Campo.AddGridRow(Resources2.StringTable.GetString2(566496), "", False)

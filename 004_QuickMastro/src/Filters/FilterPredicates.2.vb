@@ -1333,7 +1333,7 @@ Partial Friend Module FilterPredicates
             ' The dialog opens only when at least one account credited no item, and it lists
             ' messages 1 to iQt1 between fixed header and footer lines.
             If iQt1 > 0 Then
-                Dim oMsgForm As New HaDSgBCDc04P9bw3a8S.ReportMessagesForm
+                Dim oMsgForm As New MessageLists.ReportMessagesForm
                 ' bCauCod affects only the dialog's layout.
                 oMsgForm._useCenteredLayout = bCauCod
                 oMsgForm.AddGridRow(StringTable.GetString2(1160210), "", False)

@@ -894,7 +894,7 @@ do_over2:
             ' The warnings list appears only when at least one account had no layout row. It shows
             ' vettore(1) through vettore(intcol).
             If intcol > 0 Then
-                Dim frmAvvisi As New HaDSgBCDc04P9bw3a8S.MessageListForm()
+                Dim frmAvvisi As New MessageLists.MessageListForm()
                 frmAvvisi.AddGridRow(Resources2.StringTable.GetString2(1157396), "", False)
                 frmAvvisi.AddGridRow(Resources2.StringTable.GetString2(566496), "", False)
                 For Conta = 1 To intcol

@@ -51,7 +51,7 @@ Partial Friend Class ExportForm
             MsgBox("DBERR-509 Errore database - Codice Fiscale intermediario non rinvenuto - CARICAMENTO SCONTRINI INTERROTTO", vbCritical + vbOKOnly, "Attenzione")
             Return False
         Else
-            Dim f_chkCF As New HaDSgBCDc04P9bw3a8S.FormControllaCodiceFiscale
+            Dim f_chkCF As New MessageLists.FormControllaCodiceFiscale
             f_chkCF.FlexGrid.Clear()
             bValCTR = False
             cVal = m_Item(0).PlainText.Trim

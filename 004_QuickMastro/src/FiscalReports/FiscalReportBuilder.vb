@@ -1256,7 +1256,7 @@ Namespace FiscalReports
             ' The checkup form appears only when at least one ledger code found no matching detail
             ' account.
             If messageCount > 0 Then
-                Dim checkupForm As New HaDSgBCDc04P9bw3a8S.frmCheckup
+                Dim checkupForm As New MessageLists.frmCheckup
                 checkupForm.AddGridRow(StringTable.GetString2(1160210), "", False)
                 checkupForm.AddGridRow(StringTable.GetString2(566496), "", False)
                 For idx = 1 To messageCount

@@ -40,7 +40,7 @@ Module DatabaseMaintenance
                 BatchRunner.ScanBetaTags(GetString2(70), True)
                 ApolloAPI.sx_GoTop()
                 Dim fileaperto As Boolean = False
-                Dim reportForm As New HaDSgBCDc04P9bw3a8S.frmCheckup
+                Dim reportForm As New MessageLists.frmCheckup
                 reportForm.AddGridRow(GetString2(566496), "", False)
                 reportForm.AddGridRow(GetString2(1256636), "", False)
                 reportForm.AddGridRow(GetString2(1256672), "", False)

@@ -370,14 +370,14 @@ Partial Friend Class ImportForm
     ''' the next statement. The report dialog is still closed.
     ''' </summary>
     Private Sub OnStartImportClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdImporta.Click
-        Dim reportForm As HaDSgBCDc04P9bw3a8S.MessageListForm
+        Dim reportForm As MessageLists.MessageListForm
         On Error GoTo ApriMenu_Err
         ' Import does not start until a default ledger code has been set.
         If PredefinedMastro = "" Then
             MsgBox(Resources2.StringTable.GetString2(566264), MsgBoxStyle.Information, My.Resources.xPeapp)
             Exit Sub
         End If
-        reportForm = New HaDSgBCDc04P9bw3a8S.MessageListForm
+        reportForm = New MessageLists.MessageListForm
         Call reportForm.AddGridRow(Resources2.StringTable.GetString2(566436), "", False)
         Call reportForm.AddGridRow(Resources2.StringTable.GetString2(566496), "", False)
         If RunImport() = True Then

@@ -7,7 +7,7 @@ Imports Data
 Imports FileServices
 Imports FlexGridLookup2
 Imports Formatting
-Imports HaDSgBCDc04P9bw3a8S
+Imports MessageLists
 Imports ProgressDialogs
 Imports QuickMastro
 Imports Resources2
@@ -129,7 +129,7 @@ Namespace PriceListImport
 
             Dim TmpCodpag As Short = 0
             Dim fCodPag As Boolean
-            Dim Frm5555 As New HaDSgBCDc04P9bw3a8S.MessageListForm
+            Dim Frm5555 As New MessageLists.MessageListForm
 
             BatchRunner.ProcessTertiaryBatch4("", True)
             sx_SetOrder(sx_TagArea(StringTable.GetString2(46454)))

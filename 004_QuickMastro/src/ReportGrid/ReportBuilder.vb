@@ -1428,7 +1428,7 @@ Module ReportBuilder
         ' The unmatched movements are listed in the order they were found, framed by fixed text
         ' lines.
         If num_errori > 0 Then
-            Dim frm As New HaDSgBCDc04P9bw3a8S.FormErrori
+            Dim frm As New MessageLists.FormErrori
             frm.AddGridRow(StringTable.GetString2(1160210), "", False)
             frm.AddGridRow(StringTable.GetString2(566496), "", False)
             For rownr = 1 To num_errori

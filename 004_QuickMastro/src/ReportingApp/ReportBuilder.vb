@@ -8,7 +8,7 @@ Imports CsvSupport
 Imports Data
 Imports FileUtilities
 Imports Formatting
-Imports HaDSgBCDc04P9bw3a8S
+Imports MessageLists
 Imports NumberFormatting
 Imports ProgressDialogs
 Imports PromptDialogs

@@ -1253,7 +1253,7 @@ Namespace App.Reports
             ' current-year ones, between fixed heading and closing lines. ShowDialog blocks until
             ' the list is closed.
             If errorCount > 0 Then
-                Dim messagesForm As New HaDSgBCDc04P9bw3a8S.MessageListForm()
+                Dim messagesForm As New MessageLists.MessageListForm()
                 messagesForm._useCenteredLayout = centeredLayout
                 messagesForm.AddGridRow(StringTable.GetString2(1336110), "", False)
                 messagesForm.AddGridRow(StringTable.GetString2(566496), "", False)

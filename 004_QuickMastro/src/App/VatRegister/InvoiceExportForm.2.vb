@@ -367,7 +367,7 @@ Partial Friend Class InvoiceExportForm
         Dim wCheck As String
         Dim wNumRow As Short = 0
 
-        Dim wGridListVIEW As New HaDSgBCDc04P9bw3a8S.GridListForm
+        Dim wGridListVIEW As New MessageLists.GridListForm
         wGridListVIEW.FlexGrid.DefaultCellStyle.Font = New Font(StringTable.GetString2(63258), 10, FontStyle.Regular)
 
         wGridListVIEW.Text = StringTable.GetString2(920088)

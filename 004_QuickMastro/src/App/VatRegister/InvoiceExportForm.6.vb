@@ -99,7 +99,7 @@ Partial Friend Class InvoiceExportForm
 
     Public Sub RunCheckup()
         Dim quanticambiati As Integer = 0
-        Dim frmCheckup As New HaDSgBCDc04P9bw3a8S.frmCheckup
+        Dim frmCheckup As New MessageLists.frmCheckup
         Dim rnd As New Random
         ' The random suffix runs from 0 to 49.
         Dim openResult As Integer = BatchRunner.TryOpenUniqueFile(AppState.ItemUnit, "", "CHECKXML" & rnd.Next(50).ToString)

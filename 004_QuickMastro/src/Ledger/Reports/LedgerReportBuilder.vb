@@ -1144,7 +1144,7 @@ Namespace Ledger.Reports
 
             ' Conti senza voce di destinazione
             If numErrori > 0 Then
-                Dim frmErrori As New HaDSgBCDc04P9bw3a8S.MessageListForm
+                Dim frmErrori As New MessageLists.MessageListForm
                 With frmErrori
                     .AddGridRow(StringTable.GetString2(1160210), "", False)
                     .AddGridRow(StringTable.GetString2(566496), "", False)

@@ -1,7 +1,7 @@
 Imports AmountTools
 Imports CsvSupport
 Imports Data
-Imports HaDSgBCDc04P9bw3a8S
+Imports MessageLists
 Imports QuickMastro
 Imports Resources2
 Imports SessionState

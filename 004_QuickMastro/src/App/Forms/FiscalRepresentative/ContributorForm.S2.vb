@@ -2,7 +2,7 @@ Imports Resources2
 
 Namespace App.Forms.FiscalRepresentative
 ''' <summary>The review list of the party checks (ValidateAndSubmit): the program's error list form.</summary>
-Friend Class frmControlloPreWrite1 : Inherits HaDSgBCDc04P9bw3a8S.Form_Visual_Stampa_Anagrafica_Tabelle : End Class
+Friend Class frmControlloPreWrite1 : Inherits MessageLists.Form_Visual_Stampa_Anagrafica_Tabelle : End Class
 
 Partial Friend Class ContributorForm
     ' Keys of the form's string lists. The lists are lost, so objStr, ArrLoadStrings and

@@ -13,7 +13,7 @@ Imports RecordMaintenance
 Imports ApolloFormatting
 Imports QuickMastro
 
-Namespace HaDSgBCDc04P9bw3a8S
+Namespace MessageLists
 Partial Friend Class Form_Visual_Stampa_Anagrafica_Tabelle
 	Inherits System.Windows.Forms.Form
     Public _useCenteredLayout As Boolean = False

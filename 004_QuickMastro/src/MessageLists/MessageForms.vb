@@ -1,7 +1,7 @@
 ' The message and grid lists the program opens under these names are all this folder's error list form:
 ' each name brings its AddGridRow, FlexGrid, _useCenteredLayout, _resultCode, EnsureSettingRows,
 ' LoadAndShowData and ReleaseResources.
-Namespace HaDSgBCDc04P9bw3a8S
+Namespace MessageLists
     Friend Class MessageListForm : Inherits Form_Visual_Stampa_Anagrafica_Tabelle : End Class
     Friend Class frmCheckup : Inherits Form_Visual_Stampa_Anagrafica_Tabelle : End Class
     Friend Class GridListForm : Inherits Form_Visual_Stampa_Anagrafica_Tabelle : End Class

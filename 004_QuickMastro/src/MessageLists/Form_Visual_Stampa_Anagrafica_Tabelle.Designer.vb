@@ -1,4 +1,4 @@
-Namespace HaDSgBCDc04P9bw3a8S
+Namespace MessageLists
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Form_Visual_Stampa_Anagrafica_Tabelle
     Inherits System.Windows.Forms.Form
