@@ -416,7 +416,7 @@ ERRORE_DD:
         Dim i As Integer
 
 
-        Dim elenco = New MessageLists.hxctWaCuu6BOwomUayh
+        Dim elenco = New MessageLists.MappingCheckForm
 
         elenco.FlexGrid.RowCount = 0
         elenco.FlexGrid.Cols = 2

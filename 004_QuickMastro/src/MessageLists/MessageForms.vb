@@ -16,5 +16,5 @@ Namespace MessageLists
     Friend Class ReportMessagesForm : Inherits Form_Visual_Stampa_Anagrafica_Tabelle : End Class
     Friend Class ReportDialog : Inherits Form_Visual_Stampa_Anagrafica_Tabelle : End Class
     Friend Class ContributorReports : Inherits Form_Visual_Stampa_Anagrafica_Tabelle : End Class
-    Friend Class hxctWaCuu6BOwomUayh : Inherits Form_Visual_Stampa_Anagrafica_Tabelle : End Class
+    Friend Class MappingCheckForm : Inherits Form_Visual_Stampa_Anagrafica_Tabelle : End Class
 End Namespace

@@ -79,7 +79,7 @@ Friend Class TotalsForm
     Private Sub cmdAllinea_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdAllinea.Click
         Visible = False
 
-        Dim studi As New MessageLists.hxctWaCuu6BOwomUayh()
+        Dim studi As New MessageLists.MappingCheckForm()
         Call studi.ReleaseResources()
 
         Close()
