@@ -18,7 +18,7 @@ Public Class PartB2_AccountingTests
     ' year's dates, then reads its choices once it hides: 0 = print, with the page numbering asked.
     <Fact>
     Public Sub JournalBookConfirmReturnsTheChosenRangeAndNumbering()
-        Using frm As New T6Y7eoOoOPJm5adUgaJ.frmLibroGiornale()
+        Using frm As New JournalBook.frmLibroGiornale()
             frm.Show()
             Assert.Equal("01/01/2024", frm.mskData1.Text)
             frm.mskData2.Text = "30/06/2024"
@@ -36,7 +36,7 @@ Public Class PartB2_AccountingTests
     ' Exit reports 3, which ends the menu's loop without printing.
     <Fact>
     Public Sub JournalBookExitEndsTheLoop()
-        Using frm As New T6Y7eoOoOPJm5adUgaJ.frmLibroGiornale()
+        Using frm As New JournalBook.frmLibroGiornale()
             frm.Show()
             frm.cmdExit.PerformClick()
             Assert.Equal(3, frm.DialogResultCode)
@@ -46,7 +46,7 @@ Public Class PartB2_AccountingTests
     ' The draft option turns the confirm button into the draft one and opens the number range.
     <Fact>
     Public Sub JournalBookDraftOptionOpensTheNumberRange()
-        Using frm As New T6Y7eoOoOPJm5adUgaJ.frmLibroGiornale()
+        Using frm As New JournalBook.frmLibroGiornale()
             frm.Show()
             Assert.False(frm.FrameBrogliaccio.Enabled)
             frm.chkBrogliaccio.CheckState = Windows.Forms.CheckState.Checked

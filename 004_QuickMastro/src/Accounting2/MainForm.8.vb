@@ -215,7 +215,7 @@ Partial Friend Class MainForm
         ' Only result code 3 from the selection dialog ends this loop. Every report closes back
         ' into the selection dialog.
         Do
-            Dim FrmRegContab5 As New T6Y7eoOoOPJm5adUgaJ.frmLibroGiornale
+            Dim FrmRegContab5 As New JournalBook.frmLibroGiornale
             FrmRegContab5.StartDateText = SessionState.AppState.CurrencyCode
             FrmRegContab5.EndDateText = SessionState.AppState.CurrencySymbol
 

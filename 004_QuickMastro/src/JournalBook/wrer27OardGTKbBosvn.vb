@@ -1,4 +1,4 @@
-Namespace T6Y7eoOoOPJm5adUgaJ
+Namespace JournalBook
 Friend Class frmLibroGiornale
 	Inherits System.Windows.Forms.Form
 	Public UseThemeColors As Boolean = False

@@ -1,4 +1,4 @@
-Namespace T6Y7eoOoOPJm5adUgaJ
+Namespace JournalBook
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmLibroGiornale
 #Region "Windows Form Designer generated code "
