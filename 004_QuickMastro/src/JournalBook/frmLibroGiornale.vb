@@ -236,7 +236,7 @@ Friend Class frmLibroGiornale
     ''' KeyPreview is on, so this handler sees keys before the focused control does. Enter confirms
     ''' only when the control with TabIndex 1 (mskData2) is active. Esc cancels with code 3.
     ''' </summary>
-    Private Sub wrer27OardGTKbBosvn_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
+    Private Sub frmLibroGiornale_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         Dim KeyAscii As Short = CShort(Asc(eventArgs.KeyChar))
         If KeyAscii = 13 Then
             If Me.ActiveControl.TabIndex = 1 Then
@@ -258,7 +258,7 @@ Friend Class frmLibroGiornale
     ''' entries. LoadEndNumber must stay after the defaults, because it overwrites the "1" put in
     ''' txtEndNum.
     ''' </summary>
-    Private Sub wrer27OardGTKbBosvn_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+    Private Sub frmLibroGiornale_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         mskData1.Text = SessionState.AppState.CurrencyCode
         mskData2.Text = SessionState.AppState.CurrencySymbol
         txtNumPag.Text = "1"
@@ -270,7 +270,7 @@ Friend Class frmLibroGiornale
 		IncludeAllegati = False
 	End Sub
 
-	Private Sub wrer27OardGTKbBosvn_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+	Private Sub frmLibroGiornale_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 		Dim Cancel As Boolean = eventArgs.Cancel
 		Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
 		eventArgs.Cancel = Cancel
@@ -302,7 +302,7 @@ Friend Class frmLibroGiornale
 	''' Shown fires only on the first display, so UseThemeColors must be set before the form is
 	''' first shown.
 	''' </summary>
-	Private Sub wrer27OardGTKbBosvn_Shown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Shown
+	Private Sub frmLibroGiornale_Shown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Shown
 		If UseThemeColors Then
 			ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.MMqo4libsoi, SessionState.AppState.ItemCount, False)
 			Me.BackColor = SessionState.AppState.HeaderColor

@@ -658,7 +658,7 @@ Partial Class frmLibroGiornale
 		Me._StatusBar1_Panel1.Text = "Data di stampa"
 		Me._StatusBar1_Panel1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
 		'
-		'wrer27OardGTKbBosvn
+		'frmLibroGiornale
 		'
 		Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
 		Me.BackColor = System.Drawing.Color.Silver
@@ -678,7 +678,7 @@ Partial Class frmLibroGiornale
 		Me.Location = New System.Drawing.Point(3, 29)
 		Me.MaximizeBox = False
 		Me.MinimizeBox = False
-		Me.Name = "wrer27OardGTKbBosvn"
+		Me.Name = "frmLibroGiornale"
 		Me.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
 		Me.Text = "Conferma"
