@@ -29,12 +29,12 @@ Public Class Issue43_GTests
     <Fact>
     Public Sub PriceImportSavesOnlyThePriceColumns()
         AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Windows.Forms.Screen.PrimaryScreen}
-        Using f As New Jec1TH0MDkIwd4SPply.PriceListForm
+        Using f As New PriceListMaintenance.PriceListForm
             f.Show()
             f.FlexImport.Cols = 3
             f.FlexImport.RowCount = 1
             f.FlexImport.TextMatrix(0, 0) = "ART1" : f.FlexImport.TextMatrix(0, 1) = "7" : f.FlexImport.TextMatrix(0, 2) = "12,50"
-            Dim save = GetType(Jec1TH0MDkIwd4SPply.PriceListForm).GetMethod("SaveImportedPrices", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Dim save = GetType(PriceListMaintenance.PriceListForm).GetMethod("SaveImportedPrices", BindingFlags.NonPublic Or BindingFlags.Instance)
             CoreTests.RunEntry(Sub() save.Invoke(f, Nothing), Function(x) False)
         End Using
         Apollo.ApolloAPI.sx_CloseAll()

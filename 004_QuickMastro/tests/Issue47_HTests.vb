@@ -36,11 +36,11 @@ Public Class Issue47_HTests
         sx_AppendBlank() : sx_Replace("#110632", 1024, "C1") : sx_Replace("#44398", 1024, "A1".PadRight(13)) : sx_PutDouble("#31378", 5)
         sx_Commit() : sx_IndexTag(0, "#30350", "#110632+#44398") : sx_CloseAll()
         AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Screen.PrimaryScreen}
-        Using f As New Jec1TH0MDkIwd4SPply.PriceListForm
+        Using f As New PriceListMaintenance.PriceListForm
             f.FlexConti.Cols = 3 : f.FlexConti.RowCount = 1
             f.FlexConti.Columns(2).HeaderText = "C1"
             f.FlexConti.TextMatrix(0, 1) = "A1" : f.FlexConti.TextMatrix(0, 2) = "7"
-            Dim edit = GetType(Jec1TH0MDkIwd4SPply.PriceListForm).GetMethod("OnGridCellValueChanged", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Dim edit = GetType(PriceListMaintenance.PriceListForm).GetMethod("OnGridCellValueChanged", BindingFlags.NonPublic Or BindingFlags.Instance)
             CoreTests.RunEntry(Sub() edit.Invoke(f, {f.FlexConti, New DataGridViewCellEventArgs(2, 0)}), Function(x) False)
         End Using
         sx_CloseAll()

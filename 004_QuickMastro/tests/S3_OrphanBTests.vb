@@ -58,7 +58,7 @@ Public Class S3_OrphanBTests
     <Fact>
     Public Sub PriceListCustomPriceBoxFollowsTheCustomerOption()
         AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Screen.PrimaryScreen}
-        Using f As New Jec1TH0MDkIwd4SPply.PriceListForm
+        Using f As New PriceListMaintenance.PriceListForm
             f.Show()
             f.OptCliente_.Checked = True
             Dim shown As Boolean = f.chkCustomPrice.Visible

@@ -4,7 +4,7 @@ Imports Formatting
 Imports SessionState
 Imports ApolloFormatting
 
-Namespace Jec1TH0MDkIwd4SPply
+Namespace PriceListMaintenance
 Partial Friend Class PriceListForm
     Inherits System.Windows.Forms.Form
 

@@ -1,6 +1,6 @@
 Imports UC_FLEXGRID.UC_DataGridView
 
-Namespace Jec1TH0MDkIwd4SPply
+Namespace PriceListMaintenance
 Partial Friend Class PriceListForm
 	Inherits System.Windows.Forms.Form
 	'*************************************************************************

@@ -6,7 +6,7 @@ Imports AccountLookup
 Imports Resources2
 Imports SessionState
 
-Namespace Jec1TH0MDkIwd4SPply
+Namespace PriceListMaintenance
 Partial Friend Class PriceListForm
     Inherits System.Windows.Forms.Form
 

@@ -1,4 +1,4 @@
-Namespace Jec1TH0MDkIwd4SPply
+Namespace PriceListMaintenance
     Friend Partial Class PriceListForm
     	Inherits System.Windows.Forms.Form
     #Region "Codice generato da Progettazione Windows Form "

@@ -1,4 +1,4 @@
-Namespace Jec1TH0MDkIwd4SPply
+Namespace PriceListMaintenance
     Partial Friend Class PriceListForm
         Inherits System.Windows.Forms.Form
     #Region "Windows Form Designer generated code "

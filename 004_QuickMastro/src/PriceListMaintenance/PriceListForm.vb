@@ -1,7 +1,7 @@
 Imports MigraDoc.DocumentObjectModel
 Imports MigraDoc.Rendering
 
-Namespace Jec1TH0MDkIwd4SPply
+Namespace PriceListMaintenance
     <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
     Partial Class PriceListForm
         Inherits System.Windows.Forms.Form
