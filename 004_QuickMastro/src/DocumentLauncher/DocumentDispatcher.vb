@@ -260,7 +260,7 @@ Dim StrDoc As String = Trim(Descr) & GetString2(480)
       Or StrDoc = GetString2(506666) _
       Or StrDoc = GetString2(506678) _
       Or StrDoc = GetString2(506690) Then
-        With New MoxEClitGfq2SDslGdr.InvoiceEntryForm(StrDoc)
+        With New DailyReceiptsEntry.InvoiceEntryForm(StrDoc)
             .ProgressText = CodeDoc
             .DocumentType = StrDoc
             .ActionCode = GetString2(97196)
@@ -637,7 +637,7 @@ Dim StrDoc As String = GetString2(480)
     ' OpenDocumentLoop matches for this form fall through to the Tipo = 0 fallback.
     If StrDoc = GetString2(332382) Then
 
-        With New MoxEClitGfq2SDslGdr.InvoiceEntryForm(StrDoc)
+        With New DailyReceiptsEntry.InvoiceEntryForm(StrDoc)
 
             .ProgressText = StrCmd
             .DocumentType = StrDoc
@@ -804,7 +804,7 @@ Public Sub ShowSelectedDocument()
 
                                     If CodeDoc = GetString2(332382) Then
 
-                                        With New MoxEClitGfq2SDslGdr.InvoiceEntryForm(CodeDoc)
+                                        With New DailyReceiptsEntry.InvoiceEntryForm(CodeDoc)
                                             .DocumentType = CodeDoc
                                             .ActionCode = GetString2(135300)
                                             ' Start runs after DocumentType and ActionCode are

@@ -151,7 +151,7 @@ Friend Class OperationNavigatorForm
 							Select Case Comando2
 								Case Resources2.StringTable.GetString2(332382)
 									Hide()
-									Dim Frm As New MoxEClitGfq2SDslGdr.InvoiceEntryForm(Comando2)
+									Dim Frm As New DailyReceiptsEntry.InvoiceEntryForm(Comando2)
 									Frm.ProgressText = txtNumOp.Text
 									Frm.DocumentType = Comando2
 									Frm.ActionCode = OperationMode

@@ -65,7 +65,7 @@ trovaB:
                 If selectedType = "GAMMA" Then
                     Me.Enabled = False
 trova_gamma:
-                    Dim f As New MoxEClitGfq2SDslGdr.InvoiceEntryForm(selectedType)
+                    Dim f As New DailyReceiptsEntry.InvoiceEntryForm(selectedType)
                     With f
                         .DocumentType = selectedType
                         .ActionCode = "TITLE_3F"

@@ -9,7 +9,7 @@ Imports ModeRouting
 Imports QuickMastro
 Imports SessionState
 
-Namespace MoxEClitGfq2SDslGdr
+Namespace DailyReceiptsEntry
     Partial Friend Class InvoiceEntryForm
         Inherits Form
 

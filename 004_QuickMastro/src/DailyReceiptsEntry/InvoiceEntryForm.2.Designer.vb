@@ -1,4 +1,4 @@
-Namespace MoxEClitGfq2SDslGdr
+Namespace DailyReceiptsEntry
     Partial Class InvoiceEntryForm
         Inherits System.Windows.Forms.Form
 

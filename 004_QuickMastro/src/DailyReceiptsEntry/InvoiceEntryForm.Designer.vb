@@ -1,4 +1,4 @@
-Namespace MoxEClitGfq2SDslGdr
+Namespace DailyReceiptsEntry
     <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
     Partial Friend Class InvoiceEntryForm
         Inherits System.Windows.Forms.Form

@@ -3,7 +3,7 @@ Imports Formatting
 Imports ModeRouting
 Imports SessionState
 
-Namespace MoxEClitGfq2SDslGdr
+Namespace DailyReceiptsEntry
 Partial Friend Class InvoiceEntryForm
 	Inherits System.Windows.Forms.Form
 

@@ -9,7 +9,7 @@ Imports ModeRouting
 Imports PeriodSelection
 Imports Annotations
 
-Namespace MoxEClitGfq2SDslGdr
+Namespace DailyReceiptsEntry
 Partial Friend Class InvoiceEntryForm
     Inherits Form
 

@@ -6,7 +6,7 @@ Imports Formatting
 Imports App.VatDetails
 Imports SessionState
 
-Namespace MoxEClitGfq2SDslGdr
+Namespace DailyReceiptsEntry
 Partial Friend Class InvoiceEntryForm
     Inherits System.Windows.Forms.Form
 

@@ -12,7 +12,7 @@ Imports QuickMastro
 Imports Resources2
 Imports SessionState
 
-Namespace MoxEClitGfq2SDslGdr
+Namespace DailyReceiptsEntry
     Partial Friend Class InvoiceEntryForm
         Inherits Form
 

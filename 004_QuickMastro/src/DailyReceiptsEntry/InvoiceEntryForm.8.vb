@@ -2,7 +2,7 @@ Imports nmuCRfJm7iVxExdPVsn
 Imports DataFileTools
 Imports SessionState
 
-Namespace MoxEClitGfq2SDslGdr
+Namespace DailyReceiptsEntry
 
     Partial Friend Class InvoiceEntryForm
         Inherits System.Windows.Forms.Form

@@ -5,7 +5,7 @@ Imports ModeRouting
 Imports Resources2
 Imports SessionState
 
-Namespace MoxEClitGfq2SDslGdr
+Namespace DailyReceiptsEntry
 Partial Friend Class InvoiceEntryForm
     Inherits System.Windows.Forms.Form
 

@@ -1,4 +1,4 @@
-Namespace MoxEClitGfq2SDslGdr
+Namespace DailyReceiptsEntry
     ' Constants of the row routines (InvoiceEntryForm.Rows.vb), declared nowhere in the first commit: their
     ' text is unknown, so each is a placeholder naming the constant (as QuickMastro.ModConstant does).
     Partial Class InvoiceEntryForm

@@ -14,7 +14,7 @@ Imports Invoicing2
 Imports CodeUtils
 Imports AmountTools
 
-Namespace MoxEClitGfq2SDslGdr
+Namespace DailyReceiptsEntry
 Partial Friend Class InvoiceEntryForm
 	Inherits System.Windows.Forms.Form
 

@@ -1,6 +1,6 @@
 Imports mrBusinessRulesLayerNET
 
-Namespace MoxEClitGfq2SDslGdr
+Namespace DailyReceiptsEntry
     Partial Class InvoiceEntryForm
         Inherits System.Windows.Forms.Form
 
