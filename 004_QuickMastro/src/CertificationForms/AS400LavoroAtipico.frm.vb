@@ -142,7 +142,7 @@ Partial Class CertificationForm
 
 		iRigaGriglia = UBound(SelectedItems)
 		' ImportStatus holds whatever FillReportGrid returns for the selected items.
-		ImportStatus = LanUpcHhil4s3K5DlPU.GridReportHelpers.FillReportGrid(SelectedItems, FlexCertificazioni, sTipoInvioCU, sAnnoInvioCU, bPrimoInvioCU, IntValue, sTagliaFileCU) 'File per i dati delle certificazioni
+		ImportStatus = CertificationGrids.GridReportHelpers.FillReportGrid(SelectedItems, FlexCertificazioni, sTipoInvioCU, sAnnoInvioCU, bPrimoInvioCU, IntValue, sTagliaFileCU) 'File per i dati delle certificazioni
 
 	End Sub
 
@@ -243,7 +243,7 @@ Partial Class CertificationForm
                         sTipoCertif = aCodiFiscRAPP(nIndice)
                         sAnnoLav = txtAnnoCU.Text
 
-                        nNumCertLav = LanUpcHhil4s3K5DlPU.GridReportHelpers.FillGridMatches(flexLavAutonomi, sAnnoLav, sTipoCertif, iLavModificato)
+                        nNumCertLav = CertificationGrids.GridReportHelpers.FillGridMatches(flexLavAutonomi, sAnnoLav, sTipoCertif, iLavModificato)
 
                         If nNumCertLav > 0 Then nNumCertLavAutonomi = nNumCertLavAutonomi + nNumCertLav
                         ' A result of -1 is treated like zero: no total, no registry row.
@@ -268,7 +268,7 @@ Partial Class CertificationForm
 				sTipoCertif = FilingType
 				sAnnoLav = txtAnnoCU.Text
 
-				nNumCertLav = LanUpcHhil4s3K5DlPU.GridReportHelpers.FillGridMatches(flexLavAutonomi, sAnnoLav, sTipoCertif, 1)
+				nNumCertLav = CertificationGrids.GridReportHelpers.FillGridMatches(flexLavAutonomi, sAnnoLav, sTipoCertif, 1)
 				If nNumCertLav > 0 Then nNumCertLavAutonomi = nNumCertLavAutonomi + nNumCertLav
 
 				' With no certificates ImportStatus keeps the 0 set at the start instead of -3.

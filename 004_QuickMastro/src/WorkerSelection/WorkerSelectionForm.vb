@@ -155,7 +155,7 @@ Partial Friend Class WorkerSelectionForm
 
                 ' ind counts the agents read since the last row was added and goes back to 0 after
                 ' each row. Because a is at most 20000, this Short cannot overflow.
-                sag = LanUpcHhil4s3K5DlPU.GridReportHelpers.FillGridMatches(gridLavAutonomi, tipoFA, codcli, ind)
+                sag = CertificationGrids.GridReportHelpers.FillGridMatches(gridLavAutonomi, tipoFA, codcli, ind)
                 If sag > 0 Then numrow = numrow + sag
 
                 If sag <> -5 Then

@@ -1,4 +1,4 @@
-Namespace LanUpcHhil4s3K5DlPU
+Namespace CertificationGrids
     Partial Module GridReportHelpers
         ' Cell separator of the grid rows (AddItem) and the face the grid is drawn in (as GridForms).
         Private Const FiCol As String = vbTab

@@ -1,4 +1,4 @@
-Namespace LanUpcHhil4s3K5DlPU
+Namespace CertificationGrids
 Partial Module GridReportHelpers
 
 

@@ -1,4 +1,4 @@
-Namespace LanUpcHhil4s3K5DlPU
+Namespace CertificationGrids
     ''' <summary>
     ''' Field names of the two tables the template grid reads (records 1, 3 and 4): each name is the
     ''' part after the table prefix, upper-cased and cut to the 10 characters an xBase field name has.

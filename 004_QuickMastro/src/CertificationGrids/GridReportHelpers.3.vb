@@ -2,7 +2,7 @@ Imports Apollo.ApolloAPI
 Imports Data
 Imports Formatting
 
-Namespace LanUpcHhil4s3K5DlPU
+Namespace CertificationGrids
     Partial Module GridReportHelpers
 
         ''' <summary>
