@@ -16,7 +16,7 @@ Namespace CertificationGrids
         ' Format of the number appended to the activity row, and the two footer rows (their text is
         ' lost: blank rows that carry the grey fill).
         Private Const int_fmt As String = "0"
-        Private Const c24QhJXTJQ1Vx5K6zfu As String = "", c24QhJXTJQ1Vx5K6zfu9 As String = ""
+        Private Const FooterRow1 As String = "", FooterRow2 As String = ""
 
         ''' <summary>
         ''' Fills the certification grid (CertificationForm, CU tab) for the year: one block per

@@ -310,10 +310,10 @@ Namespace CertificationGrids
                 ' number of rows up to the last template line. In an empty grid that is 21.
                 MRighe_Off_Tms = DBGrid_Rate.RowCount
 
-                FillString = c24QhJXTJQ1Vx5K6zfu
+                FillString = FooterRow1
                 .AddItem(FillString, -1)
 
-                FillString = c24QhJXTJQ1Vx5K6zfu9
+                FillString = FooterRow2
                 .AddItem(FillString, -1)
 
                 ' The light grey fill covers only the last two rows, which are the footers, across
