@@ -39,9 +39,9 @@ Public Class Issue47_GTests
     Public Sub UndoingADisposalKeepsTheAssetRows()
         Sheet(Resources2.StringTable.GetString2(362392), "")
         Sheet("CESP0001", "|Bene", "", "", "", "|#", "|DISM")
-        Using f As New ur6nIdiDuvYDEtAZGCW.FixedAssets
+        Using f As New FixedAssetForms.FixedAssets
             f.cmbCespiti.Items.Add(Space(60) & "CESP0001") : f.cmbCespiti.SelectedIndex = 0
-            Dim click = GetType(ur6nIdiDuvYDEtAZGCW.FixedAssets).GetMethod("ProcessAssetRows", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Dim click = GetType(FixedAssetForms.FixedAssets).GetMethod("ProcessAssetRows", BindingFlags.NonPublic Or BindingFlags.Instance)
             CoreTests.RunEntry(Sub() click.Invoke(f, {Nothing, EventArgs.Empty}), Function(x) False)
         End Using
         Dim back As New UC_FLEXGRID.UC_DataGridView
@@ -59,8 +59,8 @@ Public Class Issue47_GTests
         Sheet("AAAAAAA_2022", "|" & cost & "|1000")
         Sheet("AAAAAAA_2023", "|" & zero)
         Sheet("BBBBBBB_2023", "|" & cost & "|500")
-        Using f As New ur6nIdiDuvYDEtAZGCW.FixedAssets
-            Dim t = GetType(ur6nIdiDuvYDEtAZGCW.FixedAssets), flags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Using f As New FixedAssetForms.FixedAssets
+            Dim t = GetType(FixedAssetForms.FixedAssets), flags = BindingFlags.NonPublic Or BindingFlags.Instance
             t.GetField("_fontSize", flags).SetValue(f, 10) : t.GetField("_statusMessage", flags).SetValue(f, "Arial")
             CoreTests.RunEntry(Sub() t.GetMethod("BuildFixedAssetReport", flags).Invoke(f, Nothing), Function(x) False)
             Dim col0 = Enumerable.Range(0, f.flexCespiti.RowCount).Select(Function(r) f.flexCespiti.TextMatrix(r, 0)).ToList()

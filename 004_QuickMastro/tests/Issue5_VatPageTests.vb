@@ -74,7 +74,7 @@ Public Class Issue5_VatPageTests
         WriteLedgers({"01", "Cassa", "10"})
         For Each t In {("btnRegCorrispettivi", "PrintDialogs.PrintOptionsForm", ""),
                        ("btnLibroInventari", "FixedAssetAnnotations.AnnotationForm", ""),
-                       ("cmdLibroCespiti", "ur6nIdiDuvYDEtAZGCW.FixedAssets", ""),
+                       ("cmdLibroCespiti", "FixedAssetForms.FixedAssets", ""),
                        ("btnPlafondIVA", "CeilingReports.CeilingForm", ""),
                        ("btnEsterometro", "App.Forms.FiscalRepresentative.ContributorForm", ""),
                        ("btnAnnotazioni", "Annotations.AnnotationForm", ""),

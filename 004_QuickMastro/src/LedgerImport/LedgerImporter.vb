@@ -554,7 +554,7 @@ Namespace LedgerImport
         End Property
 
         ' cerca e carica le ditte nel catcond
-        Public Function RunLedgerUpdate(ByRef cespiti As ur6nIdiDuvYDEtAZGCW.FixedAssets) As String
+        Public Function RunLedgerUpdate(ByRef cespiti As FixedAssetForms.FixedAssets) As String
 
             If Not IO.Directory.Exists(directorylavoro) Then
                 IO.Directory.CreateDirectory(directorylavoro)
@@ -644,7 +644,7 @@ Namespace LedgerImport
             barra.Close()
         End Function
 
-        Private Function ExportVersionFiles(ByVal versione As String, ByRef cespiti As ur6nIdiDuvYDEtAZGCW.FixedAssets) As Boolean
+        Private Function ExportVersionFiles(ByVal versione As String, ByRef cespiti As FixedAssetForms.FixedAssets) As Boolean
             Dim numerofogli As Integer
             Dim fogli As List(Of String)
             Dim cartella As String = AppState.ClientCode + AppState.ClientRegion + AppState.SpacerTwenty.Trim() + "/lavoro"

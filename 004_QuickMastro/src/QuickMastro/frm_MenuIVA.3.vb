@@ -286,7 +286,7 @@ label_bottomFunc:
         Private Sub OpenRecordsForm(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdLibroCespiti.ClickButtonArea
             If Not ApolloChecks.ApolloValidator.ValidateItemCode(Resources2.StringTable.GetString2(362164)) Then Return
             Con_Menu()
-            Dim pDlg As New ur6nIdiDuvYDEtAZGCW.FixedAssets()
+            Dim pDlg As New FixedAssetForms.FixedAssets()
             ImpostaActiveForm(pDlg)
             Menu_Exit()
         End Sub

@@ -9,7 +9,7 @@ Imports ProgressDialogs
 Imports QuickMastro
 Imports SessionState
 
-Namespace ur6nIdiDuvYDEtAZGCW
+Namespace FixedAssetForms
 Partial Friend Class FixedAssets
 	Inherits Form
 

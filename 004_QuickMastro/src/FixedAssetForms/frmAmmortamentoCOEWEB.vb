@@ -6,7 +6,7 @@ Imports SessionState
 Imports CsvSupport
 Imports QuickMastro
 
-Namespace ur6nIdiDuvYDEtAZGCW
+Namespace FixedAssetForms
 Partial Friend Class FixedAssets
     Inherits System.Windows.Forms.Form
 

@@ -6,7 +6,7 @@ Imports Reports.Export
 Imports Resources2
 Imports SessionState
 
-Namespace ur6nIdiDuvYDEtAZGCW
+Namespace FixedAssetForms
 Partial Friend Class FixedAssets
     Inherits System.Windows.Forms.Form
 

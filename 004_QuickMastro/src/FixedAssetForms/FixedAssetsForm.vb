@@ -7,7 +7,7 @@ Imports SessionState
 Imports ApolloFormatting
 Imports TaxRates
 Imports ProgressDialogs
-Namespace ur6nIdiDuvYDEtAZGCW
+Namespace FixedAssetForms
 Partial Friend Class FixedAssets
     Inherits System.Windows.Forms.Form
 #Region "Flex Scadenzario"

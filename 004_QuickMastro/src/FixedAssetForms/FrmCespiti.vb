@@ -3,7 +3,7 @@ Option Strict On
 Imports QuickMastro.MsgBoxOverrides
 
 
-Namespace ur6nIdiDuvYDEtAZGCW
+Namespace FixedAssetForms
 Partial Friend Class FixedAssets
     Inherits System.Windows.Forms.Form
 

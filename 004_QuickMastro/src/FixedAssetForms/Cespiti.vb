@@ -9,7 +9,7 @@ Imports ProgressDialogs
 Imports Resources2
 Imports SessionState
 
-Namespace ur6nIdiDuvYDEtAZGCW
+Namespace FixedAssetForms
 Partial Friend Class FixedAssets
     Inherits System.Windows.Forms.Form
 

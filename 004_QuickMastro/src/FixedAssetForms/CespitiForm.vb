@@ -11,7 +11,7 @@ Imports QuickMastro.MsgBoxOverrides
 Imports Resources2
 Imports SessionState
 
-Namespace ur6nIdiDuvYDEtAZGCW
+Namespace FixedAssetForms
 Partial Friend Class FixedAssets
     Inherits Form
 

@@ -6,7 +6,7 @@ Imports Formatting
 Imports SessionState
 Imports ControlTheming
 
-Namespace ur6nIdiDuvYDEtAZGCW
+Namespace FixedAssetForms
 Partial Friend Class FixedAssets
 	Inherits System.Windows.Forms.Form
 

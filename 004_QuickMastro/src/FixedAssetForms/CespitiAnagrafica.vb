@@ -6,7 +6,7 @@ Imports ProgressDialogs
 Imports CsvSupport
 Imports Activation
 
-Namespace ur6nIdiDuvYDEtAZGCW
+Namespace FixedAssetForms
 Partial Friend Class FixedAssets
     Inherits Form
 

@@ -7,7 +7,7 @@ Imports QuickMastro
 Imports Resources2
 Imports SessionState
 
-Namespace ur6nIdiDuvYDEtAZGCW
+Namespace FixedAssetForms
     Partial Friend Class FixedAssets
         Inherits System.Windows.Forms.Form
 

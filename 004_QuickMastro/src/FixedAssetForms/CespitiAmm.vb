@@ -1,4 +1,4 @@
-Namespace ur6nIdiDuvYDEtAZGCW
+Namespace FixedAssetForms
 Partial Friend Class FixedAssets
     Inherits System.Windows.Forms.Form
 

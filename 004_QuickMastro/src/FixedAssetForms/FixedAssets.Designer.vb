@@ -1,4 +1,4 @@
-Namespace ur6nIdiDuvYDEtAZGCW
+Namespace FixedAssetForms
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FixedAssets
     Inherits System.Windows.Forms.Form

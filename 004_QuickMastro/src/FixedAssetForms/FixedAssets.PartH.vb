@@ -1,4 +1,4 @@
-Namespace ur6nIdiDuvYDEtAZGCW
+Namespace FixedAssetForms
 Partial Friend Class FixedAssets
     ''' <summary>Titles of this book's message boxes: the program's name, or the company's.</summary>
     Private ReadOnly Property msgTitle As String

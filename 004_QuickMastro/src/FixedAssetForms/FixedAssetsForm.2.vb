@@ -6,7 +6,7 @@ Imports Formatting
 Imports CsvSupport
 Imports Reports.Export
 
-Namespace ur6nIdiDuvYDEtAZGCW
+Namespace FixedAssetForms
     Partial Friend Class FixedAssets
         Inherits Form
 

@@ -1,4 +1,4 @@
-Namespace ur6nIdiDuvYDEtAZGCW
+Namespace FixedAssetForms
 Partial Friend Class FixedAssets
     ''' <summary>The fixed-assets folder under the company folder (the one CespitiAmm and CespitiForm use).</summary>
     Private ReadOnly Property LNK As String

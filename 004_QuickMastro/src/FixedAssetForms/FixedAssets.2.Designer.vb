@@ -1,4 +1,4 @@
-Namespace ur6nIdiDuvYDEtAZGCW
+Namespace FixedAssetForms
 
     Partial Class FixedAssets
         Inherits System.Windows.Forms.Form

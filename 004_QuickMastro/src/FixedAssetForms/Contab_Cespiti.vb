@@ -1,6 +1,6 @@
 Imports QuickMastro
 
-Namespace ur6nIdiDuvYDEtAZGCW
+Namespace FixedAssetForms
 Partial Friend Class FixedAssets
     Inherits System.Windows.Forms.Form
 

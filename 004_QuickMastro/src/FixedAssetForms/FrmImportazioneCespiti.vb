@@ -5,7 +5,7 @@ Imports System.Windows.Forms.DataGridViewContentAlignment
 Imports System.IO
 Imports UC_FLEXGRID
 
-Namespace ur6nIdiDuvYDEtAZGCW
+Namespace FixedAssetForms
 Partial Friend Class FixedAssets
     Inherits System.Windows.Forms.Form
 
