@@ -1,4 +1,4 @@
-Namespace biDWIxpHP8ehC3x1xC8
+Namespace FixedAssetForms
 ''' <summary>
 ''' New fixed-asset dialog (FixedAssets "new asset" button): description, depreciation rate and
 ''' tangible/intangible kind. OK with a description gives okAddCespite True and a new asset code in

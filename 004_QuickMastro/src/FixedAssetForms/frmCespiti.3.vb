@@ -291,7 +291,7 @@ Partial Friend Class FixedAssets
             Dim n1 As String
 
             strdeprec = "15" '                                                     AMMORTAMENTO CESPITE
-            Dim frmNuovo As New biDWIxpHP8ehC3x1xC8.CespitiEditDialog
+            Dim frmNuovo As New FixedAssetForms.CespitiEditDialog
             With frmNuovo
                 .txtCespite.Text = ""
                 .txtAliquota.Text = AmountFormatter.FormatDecimal(strdeprec, 2)
