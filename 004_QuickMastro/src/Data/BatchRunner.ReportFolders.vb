@@ -1,6 +1,6 @@
 Namespace Data
 Partial Module BatchRunner
-    ' Openers called by the report folders (part F) that the first commit does not define; each
+    ' Openers called by the report folders that the first commit does not define; each
     ' opens the table of its own name the way the openers in BatchRunner.Openers.vb do, and
     ' leaves it selected.
     ' Work area of the withholding file App.AccountingReports.ContiReportForm opens itself (sx_Use).
