@@ -1,5 +1,5 @@
 ' Written from its callers (ETS forms, e-mail sending, accounting): the third-sector module's shared
-' types and the helpers whose rules the callers show. The e-mail template store is in Mod_VARIE_ETS.Loop2.vb;
+' types and the helpers whose rules the callers show. The e-mail template store is in Mod_VARIE_ETS.EmailTemplates.vb;
 ' the ETS record procedures (rll_ETS_*) are not here: their tables are not known from the callers.
 Imports System.Text.RegularExpressions
 
