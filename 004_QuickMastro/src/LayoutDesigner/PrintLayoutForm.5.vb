@@ -236,9 +236,9 @@ ErrHandler:
         ' The grid stays hidden while the file dialog is open and is shown again afterwards.
         flexLayout.Visible = False
         On Error GoTo Errore
-        Dim WsKri1Xlq As OpenFileDialog = New OpenFileDialog
+        Dim fileDialog As OpenFileDialog = New OpenFileDialog
         Dim WzHrzwa67G As DialogResult
-        With WsKri1Xlq
+        With fileDialog
             .FileName = ""
             .Filter = Resources2.StringTable.GetString2(177734)
             .Title = Resources2.StringTable.GetString2(177774)
@@ -246,9 +246,9 @@ ErrHandler:
         ' From here on every error is skipped silently, except that a failed copy is shown in a
         ' message. The Errore handler covers only the dialog setup above.
         On Error Resume Next
-        WzHrzwa67G = WsKri1Xlq.ShowDialog()
-        If WzHrzwa67G = DialogResult.OK And WsKri1Xlq.FileName.Trim <> "" Then
-            Dim FileNameTemp As String = WsKri1Xlq.FileName.Trim
+        WzHrzwa67G = fileDialog.ShowDialog()
+        If WzHrzwa67G = DialogResult.OK And fileDialog.FileName.Trim <> "" Then
+            Dim FileNameTemp As String = fileDialog.FileName.Trim
             Select Case index
             Case 0
                 StringTemp = AppState.SignatureLabel
@@ -285,9 +285,9 @@ Errore:
         ' If the folder under the application directory is missing, the dialog opens in a fixed
         ' fallback folder.
         If Dir(directory, FileAttribute.Directory) = "" Then directory = Resources2.StringTable.GetString2(178466)
-        Dim WsKri1Xlq As OpenFileDialog = New OpenFileDialog
+        Dim fileDialog As OpenFileDialog = New OpenFileDialog
         Dim WzHrzwa67G As DialogResult
-        With WsKri1Xlq
+        With fileDialog
             .InitialDirectory = directory
             .FileName = ""
             .Filter = Resources2.StringTable.GetString2(177734)
@@ -296,9 +296,9 @@ Errore:
         ' This replaces ErrHandler, so errors from the dialog onward are ignored, except a failed
         ' copy, which is reported. Only errors raised before this point reach the message below.
         On Error Resume Next
-        WzHrzwa67G = WsKri1Xlq.ShowDialog()
-        If WzHrzwa67G = DialogResult.OK And WsKri1Xlq.FileName.Trim <> "" Then
-            Dim FileNameTemp As String = WsKri1Xlq.FileName.Trim
+        WzHrzwa67G = fileDialog.ShowDialog()
+        If WzHrzwa67G = DialogResult.OK And fileDialog.FileName.Trim <> "" Then
+            Dim FileNameTemp As String = fileDialog.FileName.Trim
             Select Case index
             Case 0
                 StringTemp = AppState.NoteLabel
