@@ -10,7 +10,7 @@ Namespace EmailSender
     Partial Friend Class EmailSenderForm
         Inherits System.Windows.Forms.Form
 
-        Public UKK1gnl9LNG As Boolean
+        Public AutoSendPending As Boolean
 
         Private Sub OnFormKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
             Dim keyCode As Short = CShort(e.KeyCode)
@@ -281,11 +281,11 @@ L0:
         End Sub
 
         Private Sub OnDeferredReopen(ByVal sender As System.Object, ByVal e As System.EventArgs)
-            If UKK1gnl9LNG Then
+            If AutoSendPending Then
                 Me.Visible = False
                 Me.Refresh()
                 ' The flag is cleared before sending so that this handler starts only one send.
-                UKK1gnl9LNG = False
+                AutoSendPending = False
                 Call SendButtonClick(Nothing, Nothing)
             End If
         End Sub
