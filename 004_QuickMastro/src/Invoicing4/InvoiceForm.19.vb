@@ -190,7 +190,7 @@ ErrorHandler:
         Dim um As String
         Dim mq As String
         Dim rl As String
-        Dim lit, XpkOrQTe As Decimal
+        Dim lit, lineQuantity As Decimal
         Dim nhp As Boolean
         nhp = False
         BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
@@ -242,7 +242,7 @@ ErrorHandler:
                             If Trim(qe) <> "" And Trim(qe) <> Trim(StringTable.GetString2(31160)) And Trim(qe) <> Trim(StringTable.GetString2(30530)) Then
                                 ' The quantity is read from characters 161-167. Val stops at the
                                 ' first character that cannot be part of a number.
-                                XpkOrQTe = Val(Mid(um, 161, 7))
+                                lineQuantity = Val(Mid(um, 161, 7))
                                 sx_Select(BatchRunner.ScanOffsetPrimary)
                                 ' Items missing from the stock table are passed over without
                                 ' notice.
@@ -252,11 +252,11 @@ ErrorHandler:
                                         ' Trim. ModeIndex 2 yields the prefix followed by "2".
                                         ql = StringTable.GetString2(96678) + Trim(Str(ModeIndex))
                                         lit = sx_GetDouble(ql)
-                                        sx_PutDouble(ql, lit - XpkOrQTe)
+                                        sx_PutDouble(ql, lit - lineQuantity)
                                     Else
                                         mq = StringTable.GetString2(96696) + Trim(Str(ModeIndex))
                                         da = sx_GetDouble(mq)
-                                        sx_PutDouble(mq, da - XpkOrQTe)
+                                        sx_PutDouble(mq, da - lineQuantity)
                                     End If
                                     ' Each line is committed on its own, so earlier lines stay
                                     ' applied if a later step fails.
