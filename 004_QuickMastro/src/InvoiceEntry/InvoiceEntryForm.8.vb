@@ -4,7 +4,7 @@ Namespace InvoiceEntry
 Partial Friend Class InvoiceEntryForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub WWfFBKtseC2(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles mskDataReg.Validating
+    Private Sub ValidateRegistrationDate(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles mskDataReg.Validating
 
         Dim myRet As Integer
         Dim bCancel As Boolean = e.Cancel
