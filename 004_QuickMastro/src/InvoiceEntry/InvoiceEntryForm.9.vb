@@ -208,8 +208,8 @@ Partial Friend Class InvoiceEntryForm
                                         ' applied to column 2. For example, 10 on 250.00 gives
                                         ' 25.000 before RoundAmount.
                                         Dim NumDimCMs As Decimal = Val(Mid(.TextMatrix(i, 3), 2, 2))
-                                        Dim CsptaFqt As Decimal = Val(AmountFormatter.DecodeAmountText(.TextMatrix(i, 2)))
-                                        Dim VDfu As Decimal = CDbl(Math.Round((NumDimCMs / 100) * CsptaFqt, 3))
+                                        Dim ImportoRiga As Decimal = Val(AmountFormatter.DecodeAmountText(.TextMatrix(i, 2)))
+                                        Dim VDfu As Decimal = CDbl(Math.Round((NumDimCMs / 100) * ImportoRiga, 3))
                                         VDp = AppHelpers.RoundAmount(VDfu)
                                     End If
 
@@ -339,8 +339,8 @@ Partial Friend Class InvoiceEntryForm
                             ' and FlexFV receives it without the key character.
                             If CCoDDese.StartsWith(StringTable.GetString2(342)) AndAlso CCoDDese.Length > 1 AndAlso Val(CCoDDese.Substring(1)) > 0 Then
                                 CCoDDese = CCoDDese.Substring(1)
-                                Dim cmsnnFQt As Decimal = Val(AmountFormatter.DecodeAmountText(FlexFA.TextMatrix(i, 2)))
-                                Dim cmsFQt As Decimal = Fix(Val(CCoDDese) * cmsnnFQt * 10)
+                                Dim ImportoRiga As Decimal = Val(AmountFormatter.DecodeAmountText(FlexFA.TextMatrix(i, 2)))
+                                Dim cmsFQt As Decimal = Fix(Val(CCoDDese) * ImportoRiga * 10)
                                 cmsFQt = cmsFQt / 10
                                 Dim CwCsc As Decimal = CDbl(Math.Round(cmsFQt / 100, 3))
                                 Dim CwCscagg As Decimal = AppHelpers.RoundAmount(CwCsc)
