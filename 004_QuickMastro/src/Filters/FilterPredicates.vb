@@ -80,7 +80,7 @@ Namespace Filters
             Dim cTmpOrd1 As String
             Dim ImpegniApertura, ImpegniVariazione As Double
             Dim arrSaldi1 As Dictionary(Of String, strcFaSaldi)
-            Dim newFmROb As frm_ETS_ContiNonIncPg
+            Dim contiNonIncPgForm As frm_ETS_ContiNonIncPg
             Dim arrSaldiImp1 As Dictionary(Of String, strcFaSaldi)
             Dim xi1, xi2, xi3, xi4, xi5, xi6, xi7, xi8, xi9, xi10, xi11, xi12, xi13, xi14, xi15, xi16, xi17, xi18, xi19, xi20, xi21, xi22, xi23, xi24, xi25, xi26, wxi As Integer
             Dim DiffDare, DiffAvere As Double
@@ -286,16 +286,16 @@ Namespace Filters
             End If
             strDataScrittura = cDataFine
 
-            newFmROb = New frm_ETS_ContiNonIncPg
+            contiNonIncPgForm = New frm_ETS_ContiNonIncPg
             ' Accounts not in the layout are offered before grouping, and their balances are added
             ' to arrSaldi1 only when the user confirms. This must run before the mapping loop so
             ' the added balances get placed.
-            If newFmROb.ElaboraSaldi(arrSaldi1, arrConOrd2) > 0 Then
+            If contiNonIncPgForm.ElaboraSaldi(arrSaldi1, arrConOrd2) > 0 Then
                 frmProgress.Hide()
-                newFmROb.pubIsFromMenu = OrigineMenu
-                newFmROb.lblHelp2.Text = Resources2.StringTable.GetString2(942516) & cTmpOrd1 & Resources2.StringTable.GetString2(59918) & cDataFine
-                newFmROb.ShowDialog()
-                If newFmROb.pubConferma Then newFmROb.AggiungeSaldi(arrSaldi1, arrConOrd2)
+                contiNonIncPgForm.pubIsFromMenu = OrigineMenu
+                contiNonIncPgForm.lblHelp2.Text = Resources2.StringTable.GetString2(942516) & cTmpOrd1 & Resources2.StringTable.GetString2(59918) & cDataFine
+                contiNonIncPgForm.ShowDialog()
+                If contiNonIncPgForm.pubConferma Then contiNonIncPgForm.AggiungeSaldi(arrSaldi1, arrConOrd2)
                 frmProgress.Show()
             End If
 
