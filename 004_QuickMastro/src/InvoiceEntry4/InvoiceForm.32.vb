@@ -352,11 +352,11 @@ Partial Friend Class InvoiceForm
         ' positive column 4, and takes that row's price, column 7 and description as defaults.
         If Val(AmountFormatter.RoundToDecimals(defVal_Prezzo, 2)) = 0 Then
             For i = idx To 0 Step -1
-                Dim tmpPrezzo As String = Me.flexFatture.TextMatrix(i, 0).Trim()
-                Dim tmpPrdzao As String = Me.flexFatture.TextMatrix(i, 4).Trim()
+                Dim tmpCodice As String = Me.flexFatture.TextMatrix(i, 0).Trim()
+                Dim tmpPrezzo As String = Me.flexFatture.TextMatrix(i, 4).Trim()
 
-                If Trim(tmpPrezzo) <> "" And Val(AmountFormatter.RoundToDecimals(tmpPrdzao, 2)) > 0 Then
-                    defVal_Prezzo = tmpPrdzao
+                If Trim(tmpCodice) <> "" And Val(AmountFormatter.RoundToDecimals(tmpPrezzo, 2)) > 0 Then
+                    defVal_Prezzo = tmpPrezzo
                     defVal_Sconto = Me.flexFatture.TextMatrix(i, 7)
                     defVal_Descr = Me.flexFatture.TextMatrix(i, 1).TrimEnd()
                     idx = i
