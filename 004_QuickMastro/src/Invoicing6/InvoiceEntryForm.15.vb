@@ -172,20 +172,20 @@ Partial Friend Class InvoiceEntryForm
     End Sub
     Private Sub StatusLabelClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _StatusBar1_Panel1.Click, _StatusBar1_Panel2.Click, _StatusBar1_Panel3.Click, _StatusBar1_Panel4.Click, _StatusBar1_Panel5.Click, _StatusBar1_Panel6.Click, _StatusBar1_Panel7.Click, _StatusBar1_Panel8.Click, _StatusBar1_Panel9.Click, _StatusBar1_Panel10.Click, _StatusBar1_Panel11.Click, _StatusBar1_Panel12.Click, _StatusBar1_Panel13.Click, _StatusBar1_Panel14.Click
         Dim clsAppoggio As Object
-        Dim ArgloPgdcC As Object
+        Dim LabelPrefix As Object
         Dim controlObject As ToolStripStatusLabel
         controlObject = eventSender
         clsAppoggio = CreateObject("ShellExecute.clsZoomDocumenti")
         ' Takes the first three characters in upper case. The Space(3) padding keeps Mid valid for
         ' labels shorter than three characters.
-        ArgloPgdcC = UCase(Mid(controlObject.Text.Trim() & Space(3), 1, 3)).Trim()
-        If ArgloPgdcC = "[D]" Then
+        LabelPrefix = UCase(Mid(controlObject.Text.Trim() & Space(3), 1, 3)).Trim()
+        If LabelPrefix = "[D]" Then
             clsAppoggio.VFdwtuu3WNk(Resources2.StringTable.GetString2(87714))
         End If
         ' Matches labels like "(05) ...": "(05" gives Val("05") = 5, so "[(05]" is opened. A zero
         ' or non-numeric pair after the parenthesis is ignored.
-        If (Mid((ArgloPgdcC), 1, 1) = "(") And (Val(Mid((ArgloPgdcC), 2, 2)) > 0) Then
-            clsAppoggio.VFdwtuu3WNk("[" & Trim((ArgloPgdcC)) & "]")
+        If (Mid((LabelPrefix), 1, 1) = "(") And (Val(Mid((LabelPrefix), 2, 2)) > 0) Then
+            clsAppoggio.VFdwtuu3WNk("[" & Trim((LabelPrefix)) & "]")
         End If
     End Sub
     Private Sub NoActionTwo(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mskDataReg.TextChanged
