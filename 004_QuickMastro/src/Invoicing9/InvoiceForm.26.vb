@@ -13,7 +13,7 @@ Partial Friend Class InvoiceForm
 
 	Private Sub LoadInvoice()
 		chkNoScadAliq.Checked = False
-		Dim cGANamePrj As String
+		Dim NoteText As String
 		Dim cFilter As String
 		Dim CombancaUT As Decimal
 		Dim cWhat, cDescrivo As String
@@ -486,14 +486,14 @@ Partial Friend Class InvoiceForm
 
 
 		sx_Close()
-		cGANamePrj = Trim(txtNOTE3.Text)
+		NoteText = Trim(txtNOTE3.Text)
 		txtNOTE3.CtlEnabled = True
 		' The text is padded with spaces so that Mid always returns full-length pieces, even on a
 		' short note. When the first 13 characters match the marker, the note is locked and the 7
 		' characters from position 13 are used as the code.
-		If Mid(cGANamePrj & Space(40), 1, 13) = GetString2(97962) Then
+		If Mid(NoteText & Space(40), 1, 13) = GetString2(97962) Then
 			txtNOTE3.CtlEnabled = False
-			SplitMode = Mid(cGANamePrj & Space(50), 13, 7)
+			SplitMode = Mid(NoteText & Space(50), 13, 7)
 			ExchangeRateText = SplitMode
 			cGgConnagCodice = ""
 			Data.BatchRunner.RunPrimaryScanWithRetry("", True)
