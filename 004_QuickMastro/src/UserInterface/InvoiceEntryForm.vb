@@ -108,15 +108,15 @@ Namespace DailyReceiptsEntry
                 Dim totaleBarre As Decimal = 0
                 Dim subali As String = ""
                 Dim cBarra As String = ""
-                Dim qbazzecca2 As Integer
+                Dim rigaIniziale As Integer
                 contabpack = 0
-                qbazzecca2 = contarighe
+                rigaIniziale = contarighe
 
                 With Me.FlexConti
                     ' Starts where the previous pass stopped. When the loop runs to the end,
                     ' contabpack equals RowCount. When it exits on a change, contabpack is the
                     ' first row of the next invoice.
-                    For contabpack = qbazzecca2 To .RowCount - 1
+                    For contabpack = rigaIniziale To .RowCount - 1
                         If cBarra <> "" And cBarra <> Trim(.TextMatrix(contabpack, 0)) Then
 
                             Exit For
