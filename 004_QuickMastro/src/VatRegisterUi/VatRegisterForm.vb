@@ -804,7 +804,7 @@ Partial Friend Class VatRegisterForm
     Private Sub CercaFornitore()
         Dim CRicercaDesc As String
         Dim RicBarCode As String
-        Dim gdsess2rupg1 As String
+        Dim CRicercaRif As String
 
         If Not InEvent Then
             InEvent = True
@@ -846,7 +846,7 @@ Partial Friend Class VatRegisterForm
             ' The description is cut to 50 characters, the MaxLength of txtDeskFornitore.
             CRicercaDesc = Mid(SessionState.AppState.CurrentDescription, 1, 50)
 
-            gdsess2rupg1 = SessionState.AppState.CurrentReference
+            CRicercaRif = SessionState.AppState.CurrentReference
 
             txtDeskFornitore.Text = CRicercaDesc
 
