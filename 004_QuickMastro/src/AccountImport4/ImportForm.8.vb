@@ -550,8 +550,8 @@ Partial Friend Class ImportForm
                         ' Price times quantity, for example 2.5 × 4 gives "10". Str always uses
                         ' "." as the decimal separator and adds a leading space for positive
                         ' values, hence the Trim.
-                        Dim rd1pxrd2_rig As Decimal = CDec(Val(n7_prz) * Val(n7_qta))
-                        Dim rd1pxrd2_Ist As String = Str(rd1pxrd2_rig).Trim
+                        Dim valoreRiga As Decimal = CDec(Val(n7_prz) * Val(n7_qta))
+                        Dim valoreRigaStr As String = Str(valoreRiga).Trim
 
                         nPosizione = 7
 
@@ -574,7 +574,7 @@ Partial Friend Class ImportForm
                             .TextMatrix(iRArt, 4) = n7_des
                             .TextMatrix(iRArt, 5) = n7_cdb
                             .TextMatrix(iRArt, 6) = ""
-                            .TextMatrix(iRArt, 7) = rd1pxrd2_Ist
+                            .TextMatrix(iRArt, 7) = valoreRigaStr
                             .TextMatrix(iRArt, 8) = ""
                             .TextMatrix(iRArt, 9) = n7_dpr
                             .TextMatrix(iRArt, 10) = "JSN"
@@ -617,14 +617,14 @@ Partial Friend Class ImportForm
 
                         irgX += 1
 
-                        Dim rd1pxrdC_Red As String = objJToken05.SelectToken("codice").ToString.Trim
-                        Dim rd1pxrd2_Rdp As String = objJToken05.SelectToken("destinazione_prod").ToString.Trim
-                        Dim rd1pxrd2_Rri As String = objJToken05.SelectToken("riferimento_riga").ToString.Trim
-                        Dim rd1pxrd2_Qta As Decimal = Convert.ToDecimal(objJToken05.SelectToken("quantita"))
-                        Dim rd1pxrd2_Prz As Decimal = Convert.ToDecimal(objJToken05.SelectToken("prezzo"))
-                        Dim rd1pxrd2_Des As String = objJToken05.SelectToken("des_articolo").ToString()
-                        Dim rd1pxrd2_Cdb As String = objJToken05.SelectToken("descr_aggiuntiva").ToString()
-                        Dim rd1pxrd2_Igv As Decimal = Convert.ToDecimal(objJToken05.SelectToken("totimporto"))
+                        Dim rd_codice As String = objJToken05.SelectToken("codice").ToString.Trim
+                        Dim rd_dpr As String = objJToken05.SelectToken("destinazione_prod").ToString.Trim
+                        Dim rd_rri As String = objJToken05.SelectToken("riferimento_riga").ToString.Trim
+                        Dim rd_qta As Decimal = Convert.ToDecimal(objJToken05.SelectToken("quantita"))
+                        Dim rd_prz As Decimal = Convert.ToDecimal(objJToken05.SelectToken("prezzo"))
+                        Dim rd_des As String = objJToken05.SelectToken("des_articolo").ToString()
+                        Dim rd_cdb As String = objJToken05.SelectToken("descr_aggiuntiva").ToString()
+                        Dim rd_imp As Decimal = Convert.ToDecimal(objJToken05.SelectToken("totimporto"))
 
                         Dim q_mov As Decimal? = Nothing
                         If objJToken05.SelectToken("quantitamov") IsNot Nothing Then
@@ -633,14 +633,14 @@ Partial Friend Class ImportForm
 
                         ' Convert.ToInt16 limits the discount to the Short range. A larger value
                         ' throws.
-                        Dim rd1pxrd2_Sco As String = "JSN"
+                        Dim rd_sconto As String = "JSN"
                         If objJToken05.SelectToken("percentuale_dto") IsNot Nothing Then
-                            rd1pxrd2_Sco = Str(Convert.ToInt16(objJToken05.SelectToken("percentuale_dto")))
+                            rd_sconto = Str(Convert.ToInt16(objJToken05.SelectToken("percentuale_dto")))
                         End If
 
-                        Dim rd1pxrd2_rig As Decimal = CDec(Val(rd1pxrd2_Prz) * Val(rd1pxrd2_Qta))
-                        Dim rd1pxrd2_Ist As String = Str(rd1pxrd2_rig).Trim
-                        Dim rd1pxrd2_Imp As String = Str(rd1pxrd2_Igv).Trim
+                        Dim valoreRiga As Decimal = CDec(Val(rd_prz) * Val(rd_qta))
+                        Dim valoreRigaStr As String = Str(valoreRiga).Trim
+                        Dim rd_impStr As String = Str(rd_imp).Trim
 
                         ' Each order row holds at most 15 document lines. The 16th line opens a
                         ' new row and restarts the slot at 1, so a 40-line document fills three
@@ -675,13 +675,13 @@ Partial Friend Class ImportForm
                         ' (5-19), its quantity to 19+irgX (20-34), price times quantity to 34+irgX
                         ' (35-49), its description to 49+irgX (50-64) and "totimporto" to 64+irgX
                         ' (65-79). The pruning step after the loop reads only columns 5-19.
-                        .TextMatrix(iLastRow, 4 + irgX) = rd1pxrdC_Red
-                        .TextMatrix(iLastRow, 19 + irgX) = Str(rd1pxrd2_Qta).Trim
-                        .TextMatrix(iLastRow, 34 + irgX) = rd1pxrd2_Ist
-                        .TextMatrix(iLastRow, 49 + irgX) = rd1pxrd2_Des
-                        .TextMatrix(iLastRow, 64 + irgX) = rd1pxrd2_Imp
+                        .TextMatrix(iLastRow, 4 + irgX) = rd_codice
+                        .TextMatrix(iLastRow, 19 + irgX) = Str(rd_qta).Trim
+                        .TextMatrix(iLastRow, 34 + irgX) = valoreRigaStr
+                        .TextMatrix(iLastRow, 49 + irgX) = rd_des
+                        .TextMatrix(iLastRow, 64 + irgX) = rd_impStr
                         .TextMatrix(iLastRow, 79 + irgX) = If(q_mov.HasValue, Str(q_mov.Value).Trim, "")
-                        .TextMatrix(iLastRow, 94 + irgX) = rd1pxrd2_Sco.Trim
+                        .TextMatrix(iLastRow, 94 + irgX) = rd_sconto.Trim
 
                     Next
 
