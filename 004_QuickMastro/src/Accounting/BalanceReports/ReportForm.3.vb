@@ -42,8 +42,8 @@ Namespace Accounting.BalanceReports
             Dim TotQuotaResiduo, TotImpResiduo As Decimal
             Dim wCounter, WkRecCnt As Integer
             Dim TotRigheQuota, TotRighe, WkImpRitenuta, TotNetto, WkImpBollo, TotBollo, TotRitenuta, WkImpIva, WkImpLordo, TotTotale, TotLordo, TotAcconto, TotIncassato, TotAbbuono, TotResiduo As Decimal
-            Dim WkRegocSprg, WkDtrocZdp, WkDtrocZds, WkRegoaSprg, WkDtroaZdp, WkDtroaZds As Integer
-            Dim WkDtrocZdo, WkDtroaZdo As String
+            Dim WkAnnoFine, WkMeseFine, WkGiornoFine, WkAnnoInizio, WkMeseInizio, WkGiornoInizio As Integer
+            Dim WkDataFine, WkDataInizio As String
             Dim TotIva, TotIvaIncassata, WkIvaIncassata As Decimal
             Dim WkNotaCredito As String
             Dim SwSalta As Boolean
@@ -254,14 +254,14 @@ Namespace Accounting.BalanceReports
             ApplyColumnVisibility(Nothing, Nothing)
 
             lblTrovate.Text = "Ordinamento per data reg."
-            WkDtroaZdo = PeriodStart
-            WkDtrocZdo = PeriodEnd
-            WkDtroaZds = CInt(Val(Mid(WkDtroaZdo, 1, 2)))
-            WkDtroaZdp = CInt(Val(Mid(WkDtroaZdo, 4, 2)))
-            WkRegoaSprg = CInt(Val(Mid(WkDtroaZdo, 7, 4)))
-            WkDtrocZds = CInt(Val(Mid(WkDtrocZdo, 1, 2)))
-            WkDtrocZdp = CInt(Val(Mid(WkDtrocZdo, 4, 2)))
-            WkRegocSprg = CInt(Val(Mid(WkDtrocZdo, 7, 4)))
+            WkDataInizio = PeriodStart
+            WkDataFine = PeriodEnd
+            WkGiornoInizio = CInt(Val(Mid(WkDataInizio, 1, 2)))
+            WkMeseInizio = CInt(Val(Mid(WkDataInizio, 4, 2)))
+            WkAnnoInizio = CInt(Val(Mid(WkDataInizio, 7, 4)))
+            WkGiornoFine = CInt(Val(Mid(WkDataFine, 1, 2)))
+            WkMeseFine = CInt(Val(Mid(WkDataFine, 4, 2)))
+            WkAnnoFine = CInt(Val(Mid(WkDataFine, 7, 4)))
 
             TotResiduo = 0
             TotAbbuono = 0
@@ -453,8 +453,8 @@ Namespace Accounting.BalanceReports
                                 SwInPeriodo = 0
                                 ' The registration date must fall in the period with both ends
                                 ' included.
-                                If DateTime.Compare(AmountTools.AppHelpers.ParseDate(WkDataReg, False), AmountTools.AppHelpers.ParseDate(WkDtroaZdo, False)) >= 0 _
-                                    And DateTime.Compare(AmountTools.AppHelpers.ParseDate(WkDataReg, False), AmountTools.AppHelpers.ParseDate(WkDtrocZdo, False)) <= 0 Then SwInPeriodo = 1
+                                If DateTime.Compare(AmountTools.AppHelpers.ParseDate(WkDataReg, False), AmountTools.AppHelpers.ParseDate(WkDataInizio, False)) >= 0 _
+                                    And DateTime.Compare(AmountTools.AppHelpers.ParseDate(WkDataReg, False), AmountTools.AppHelpers.ParseDate(WkDataFine, False)) <= 0 Then SwInPeriodo = 1
 
                                 ' Each test below can only set the exclusion marker, never clear
                                 ' it. Any one failing filter drops the invoice.
