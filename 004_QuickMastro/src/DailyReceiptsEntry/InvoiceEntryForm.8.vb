@@ -14,10 +14,10 @@ Namespace DailyReceiptsEntry
             btnPrecNum.Text = StringTable.GetString2(60844)
             ' Val gives 0 for non-numeric text, so progress numbers of 1 or less keep the fixed
             ' label. For example, ProgressText "5" shows 4 here and 6 on the next button.
-            If Val(ProgressText) > 1 Then btnPrecNum.Text = (Val(ProgressText) - 1).ToString(AppState.BGloBecS1DI)
+            If Val(ProgressText) > 1 Then btnPrecNum.Text = (Val(ProgressText) - 1).ToString(AppState.ProgressiveNumberFormat)
 
 
-            btnNextNum.Text = (Val(ProgressText) + 1).ToString(AppState.BGloBecS1DI)
+            btnNextNum.Text = (Val(ProgressText) + 1).ToString(AppState.ProgressiveNumberFormat)
             AppState.ExportPath = ""
 
             Me.Text = StringTable.GetString2(506702)

@@ -358,7 +358,7 @@ ShowParentNote:
 
     ''' <summary>
     ''' Prepares the form for deleting a registration. Example: CurrentNumber "5" sets the buttons
-    ''' to 4 and 6, formatted with AppState.BGloBecS1DI. At 1 or below, or with non-numeric text,
+    ''' to 4 and 6, formatted with AppState.ProgressiveNumberFormat. At 1 or below, or with non-numeric text,
     ''' the previous button keeps its fixed caption and Val gives 0, so next reads 1.
     ''' </summary>
     Public Sub SetModCancella(arrHexNumOperaz() As String)
@@ -368,10 +368,10 @@ ShowParentNote:
         btnPrecNum.Text = StringTable.GetString2(60844)
         If Val(CurrentNumber) > 1 Then
 
-            btnPrecNum.Text = (Val(CurrentNumber) - 1).ToString(AppState.BGloBecS1DI)
+            btnPrecNum.Text = (Val(CurrentNumber) - 1).ToString(AppState.ProgressiveNumberFormat)
 
         End If
-        btnNextNum.Text = (Val(CurrentNumber) + 1).ToString(AppState.BGloBecS1DI)
+        btnNextNum.Text = (Val(CurrentNumber) + 1).ToString(AppState.ProgressiveNumberFormat)
 
         ' No number is left here until one of the navigation buttons is pressed.
         AppState.ExportPath = ""

@@ -145,9 +145,9 @@ Partial Friend Class InvoiceEntryForm
             Call sx_Close()
 
             'SETTA NUMERATORI PROGRESSIVI
-            CounterPlusOne = (Val(Conto) + 1).ToString(BGloBecS1DI)
-            CounterPlusTwo = (Val(CounterPlusOne) + 1).ToString(BGloBecS1DI)
-            CounterPlusThree = (Val(CounterPlusTwo) + 1).ToString(BGloBecS1DI)
+            CounterPlusOne = (Val(Conto) + 1).ToString(ProgressiveNumberFormat)
+            CounterPlusTwo = (Val(CounterPlusOne) + 1).ToString(ProgressiveNumberFormat)
+            CounterPlusThree = (Val(CounterPlusTwo) + 1).ToString(ProgressiveNumberFormat)
         Else
             QuickMastro.MsgBoxOverrides.MsgBox("ERRORE APERTURA PROGRESSIVI FATTURA", vbInformation, "Fatturazione")
         End If

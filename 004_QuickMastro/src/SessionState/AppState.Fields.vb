@@ -4,7 +4,7 @@ Namespace SessionState
     Partial Module AppState
         Public ColumnUnits(500) As String
         Public DateList(500) As String
-        Public AccountCategory, AccountCode3, AccountCode4, AccountingDate, AccountKind, AccountPrefix1, AccountPrefix2, AccountPrefix3, BGloBecS1DI, CounterFormat, FormatUscitaValue, _FORMATDATAESTESA As String
+        Public AccountCategory, AccountCode3, AccountCode4, AccountingDate, AccountKind, AccountPrefix1, AccountPrefix2, AccountPrefix3, ProgressiveNumberFormat, CounterFormat, FormatUscitaValue, _FORMATDATAESTESA As String
         Public AccountPrefix4, AccountPrefix5, AccountPrefix6, AccountPrefix7, AccountPrefix8, AccountRegistryCode, AccountTypeFilter, ActiveCompanyFlag As String
         Public ActiveSection, AddressFilter, AGmoBTwhZVJ, AliasFilter, AmountFilter, AnalisiEsercizioStr, APPSTOCK, aqCoBCO51nI As String
         Public AqloBwd4WrS, ArchiveBaseName, ArchiveCode, ArchiveFolderName, ArchiveFolderText, ArchivePrefix, ArchiveTablePath, ArchiveYear As String
