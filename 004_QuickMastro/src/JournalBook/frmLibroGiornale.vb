@@ -304,7 +304,7 @@ Friend Class frmLibroGiornale
 	''' </summary>
 	Private Sub frmLibroGiornale_Shown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Shown
 		If UseThemeColors Then
-			ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.MMqo4libsoi, SessionState.AppState.ItemCount, False)
+			ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.FormPositionX, SessionState.AppState.ItemCount, False)
 			Me.BackColor = SessionState.AppState.HeaderColor
 			If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then
 				ControlTheming.AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)

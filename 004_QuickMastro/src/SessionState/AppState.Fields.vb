@@ -114,7 +114,7 @@ Namespace SessionState
         Public LookupPrefix4, LookupPrefix5, LookupPrefix6, LookupPrefix7, LookupPrefix8, LookupReferencePrefix, LookupSeries, LookupSortField As Object
         Public LookupTable, LookupTitle, LookupType, MastroParam2, MastroParam3, MastroParam4, MastroParam5, MastroParam6 As Object
         Public MastroParam7, MastroParam8, MaxAmount, MaxCompanyLevel, MenuBackColorCode, MinAmount, MinimumNumber, MinimumTotal As Object
-        Public MinimumValue, MMqo4libsoi, ModuloCorrente, MsgRecConfirmDelete, MsgRecConfirmDeleteRows, MsgRecDelete, MsgRecDeleteRows As Object
+        Public MinimumValue, FormPositionX, ModuloCorrente, MsgRecConfirmDelete, MsgRecConfirmDeleteRows, MsgRecDelete, MsgRecDeleteRows As Object
         Public MsgRecInsert, MsgRecUpdate, msgResult, MsgRiordinaConfirm, NomeSfondoMaschere, NomeTabella_Causali, NomeTabella_CDC As Object
         Public NomeTabella_COMM, NomeTabella_Extra, NomeTabella_RIGHE, NomeTabella_TAB_LISTINI_COMM, NomeTabella_TESTATE, NomeTabella_TRIT, NotaRiga, Note As Object
         Public nr_days_to_go, nr_type_ver, ObsoletePrefix, OfficeName, OperationCode, OrderNote As Object
