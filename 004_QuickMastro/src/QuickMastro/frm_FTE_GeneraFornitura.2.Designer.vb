@@ -777,7 +777,7 @@ Partial Class frm_FTE_GeneraFornitura
         '
         'imgList
         '
-        Me.imgList.ImageStream = CType(resources.GetObject("ILR5lnLHBVV.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.imgList.ImageStream = CType(resources.GetObject("imgList.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.imgList.TransparentColor = System.Drawing.Color.Transparent
         Me.imgList.Images.SetKeyName(0, "")
         Me.imgList.Images.SetKeyName(1, "")
