@@ -16,7 +16,7 @@ Partial Public Class frm_ETS_Istruttori
         If chkCessazione.Checked = True Then
             ' Equal dates pass. Only an end before the start is rejected.
             If DTP_FineIscrizione.Value < DTP_InizioIscrizione.Value Then
-                MsgBox(Txt_150cec4880bf4370a2c8748c2cc40adc, MsgBoxStyle.Exclamation, C_TITOLO_MSGBOX)
+                MsgBox(C_MSG_FINE_PRIMA_DI_INIZIO, MsgBoxStyle.Exclamation, C_TITOLO_MSGBOX)
                 Return False
             End If
         End If
@@ -27,7 +27,7 @@ Partial Public Class frm_ETS_Istruttori
             If vErrore <> "" Then
                 ' An invalid tax code only warns. OK carries on with the save and Cancel blocks
                 ' it.
-                If MsgBox(vErrore & Chr(13) & Txt_ddefe0f4f7d64d90afd6cd22bfe12fcb, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, C_TITOLO_MSGBOX) = MsgBoxResult.Cancel Then
+                If MsgBox(vErrore & Chr(13) & C_MSG_CODFISCALE_CONFERMA, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, C_TITOLO_MSGBOX) = MsgBoxResult.Cancel Then
                     Return False
                 End If
             End If
@@ -50,11 +50,11 @@ Partial Public Class frm_ETS_Istruttori
                     vCodAna = rll_ETSANA_SEEK_CODANA("", txtCodiceFiscale.Text.Trim, txtCognome.Text.Trim, txtNome.Text.Trim, vCodUnivoco)
                     ' The sx_Close after End If runs whether or not a code was found.
                     If vCodAna <> "" Then
-                        sx_SetOrder(sx_TagArea(Txt_5d35d077d55d4fa8ab709df321676455))
+                        sx_SetOrder(sx_TagArea(C_TAG_CODICE))
                         If sx_Seek(vCodAna) Then
-                            vCodFiscale = sx_GetString(Txt_a466dc5346c2431781ca3a36b0582175).TrimEnd
-                            vCognome = sx_GetString(Txt_3252fc0969ac45a499bccefb5eeac4cd).TrimEnd
-                            vNome = sx_GetString(Txt_0901c8851ee2491e811e471380def7d0).TrimEnd
+                            vCodFiscale = sx_GetString(C_CAMPO_CODFISCALE).TrimEnd
+                            vCognome = sx_GetString(C_CAMPO_COGNOME).TrimEnd
+                            vNome = sx_GetString(C_CAMPO_NOME).TrimEnd
                         End If
                     End If : sx_Close()
 
@@ -68,7 +68,7 @@ Partial Public Class frm_ETS_Istruttori
                         '**Trovato Omonimo
                         vFrm.SetListaOmonimie()
 
-                        vFrm.Text = Txt_08a7764893d643a8a4aa6bf7b9d05128
+                        vFrm.Text = C_TITOLO_OMONIMI
                         vFrm.ShowDialog()
                         pubCodAna = vFrm.pubRET_CODANA.Trim
                         vFrm.Dispose()

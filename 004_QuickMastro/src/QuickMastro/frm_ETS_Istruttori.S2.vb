@@ -7,13 +7,13 @@ Namespace QuickMastro
 Partial Public Class frm_ETS_Istruttori
     Private Const C_ATTENZIONE_CAMPI_OBBLIGATORI_MANCANTI As String = "Campo obbligatorio mancante:"
     Private ReadOnly C_TITOLO_MSGBOX As String = StringTable.GetString2(1720)
-    Private ReadOnly Txt_150cec4880bf4370a2c8748c2cc40adc As String = StringTable.GetString2(807560)
-    Private ReadOnly Txt_ddefe0f4f7d64d90afd6cd22bfe12fcb As String = StringTable.GetString2(801458)
-    Private ReadOnly Txt_5d35d077d55d4fa8ab709df321676455 As String = StringTable.GetString2(30350)
-    Private ReadOnly Txt_a466dc5346c2431781ca3a36b0582175 As String = StringTable.GetString2(772846)
-    Private ReadOnly Txt_3252fc0969ac45a499bccefb5eeac4cd As String = StringTable.GetString2(460622)
-    Private ReadOnly Txt_0901c8851ee2491e811e471380def7d0 As String = StringTable.GetString2(460640)
-    Private ReadOnly Txt_08a7764893d643a8a4aa6bf7b9d05128 As String = StringTable.GetString2(801508)
+    Private ReadOnly C_MSG_FINE_PRIMA_DI_INIZIO As String = StringTable.GetString2(807560)
+    Private ReadOnly C_MSG_CODFISCALE_CONFERMA As String = StringTable.GetString2(801458)
+    Private ReadOnly C_TAG_CODICE As String = StringTable.GetString2(30350)
+    Private ReadOnly C_CAMPO_CODFISCALE As String = StringTable.GetString2(772846)
+    Private ReadOnly C_CAMPO_COGNOME As String = StringTable.GetString2(460622)
+    Private ReadOnly C_CAMPO_NOME As String = StringTable.GetString2(460640)
+    Private ReadOnly C_TITOLO_OMONIMI As String = StringTable.GetString2(801508)
     ''' <summary>Row colours of the events grid, by the index stored in Colore (cmbEventColor's index).</summary>
     Private Shared ReadOnly ETS_COLORS As String() = {"White", "LightYellow", "LightGreen", "LightBlue", "LightPink", "Orange", "LightGray", "Khaki"}
     Public Sub New()
