@@ -109,7 +109,7 @@ Friend Class VatRegisterForm
         End Select
         ' setta il form in alto
         Dim formArea As Rectangle
-        formArea = AppUtilities.C6xor8BnEVY(Me, 0, 0, True)
+        formArea = AppUtilities.PositionForm(Me, 0, 0, True)
 
     End Sub
 
