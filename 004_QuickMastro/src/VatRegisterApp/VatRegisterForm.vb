@@ -796,7 +796,7 @@ Friend Class VatRegisterForm
 
                                         If Trim(_rowLayouts(lineIndex).Field1) = "" Then
                                             _rowLayouts(lineIndex).Field3 = ""
-                                            _rowLayouts(lineIndex).COWIjdure66 = ""
+                                            _rowLayouts(lineIndex).Field4 = ""
                                             _rowLayouts(lineIndex).Field12 = ""
                                             _rowLayouts(lineIndex).Field6 = ""
                                             _rowLayouts(lineIndex).Field7 = StringTable.GetString2(1580)
@@ -809,10 +809,10 @@ Friend Class VatRegisterForm
                                             _rowLayouts(lineIndex).Field3 = AmountFormatter.FormatDecimal(CDec(Val(Mid(lineText, 84, 16))), 2)
 
                                             If Not Val(Mid(lineText, 100, 10)) = 0 Then
-                                                _rowLayouts(lineIndex).COWIjdure66 = CStr(Int(Val(Mid(lineText, 100, 10))))
+                                                _rowLayouts(lineIndex).Field4 = CStr(Int(Val(Mid(lineText, 100, 10))))
                                                 _rowLayouts(lineIndex).Field10 = AmountFormatter.FormatDecimal(CDec(Val(Mid(lineText, 137, 16))), 2)
                                             Else
-                                                _rowLayouts(lineIndex).COWIjdure66 = Trim(Mid(lineText, 100, 10))
+                                                _rowLayouts(lineIndex).Field4 = Trim(Mid(lineText, 100, 10))
                                                 _rowLayouts(lineIndex).Field10 = Mid(lineText, 137, 16)
                                             End If
 
