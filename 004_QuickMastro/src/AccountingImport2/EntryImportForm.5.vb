@@ -138,7 +138,7 @@ Partial Friend Class EntryImportForm
         _modelRows = New List(Of FileHelper.RecordEntry)()
 
         Dim recDaAggiungere As Integer = 0
-        Dim sibnrhH As Integer = 0
+        Dim indiceRiga As Integer = 0
 
         BatchRunner.RunPrimaryCapture("DB2", True)
         BatchRunner.RunSecondaryCapture("DB2", True)
@@ -226,12 +226,12 @@ Partial Friend Class EntryImportForm
 
                 Apollo.ApolloAPI.sx_AppendBlank()
 
-                Dim lensibnrhH As String = "360"
+                Dim valoreProvNum As String = "360"
 
                 ' PROVNUM is "360" unless CacheMinutes is 4, then "106".
-                If SessionState.AppState.CacheMinutes = 4 Then lensibnrhH = "106"
+                If SessionState.AppState.CacheMinutes = 4 Then valoreProvNum = "106"
 
-                Apollo.ApolloAPI.sx_Replace("PROVNUM", 1024, ByteConverter.ToDefaultBytes(lensibnrhH))
+                Apollo.ApolloAPI.sx_Replace("PROVNUM", 1024, ByteConverter.ToDefaultBytes(valoreProvNum))
 
 
 
@@ -264,29 +264,29 @@ Partial Friend Class EntryImportForm
                 Apollo.ApolloAPI.sx_Replace("PROVREG", 1024, ByteConverter.ToDefaultBytes(lunghezza_intestazione & Space(2)))
                 Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(94606), 1024, ByteConverter.ToDefaultBytes(""))
 
-                sibnrhH = 1
+                indiceRiga = 1
                 Do
 
-                    Dim indiceProv As Integer = sibnrhH - 1
+                    Dim indiceProv As Integer = indiceRiga - 1
 
-                    Dim Causale As String = Mid(New String(iAC(sibnrhH).Part1) & Space(7), 1, 7)
-                    Dim Conto As String = Mid(Trim(AmountTools.AppHelpers.FormatFixedWidth(New String(iAC(sibnrhH).Part2), 9)) & Space(9), 1, 9)
+                    Dim Causale As String = Mid(New String(iAC(indiceRiga).Part1) & Space(7), 1, 7)
+                    Dim Conto As String = Mid(Trim(AmountTools.AppHelpers.FormatFixedWidth(New String(iAC(indiceRiga).Part2), 9)) & Space(9), 1, 9)
                     Dim Dare_Avere As String
                     Dim Importo As String
                     Dim idFatture As String
 
-                    Dare_Avere = Mid(New String(iAC(sibnrhH).Part6) & Space(1), 1, 1)
+                    Dare_Avere = Mid(New String(iAC(indiceRiga).Part6) & Space(1), 1, 1)
 
                     If Dare_Avere = "D" Then
-                        totalContributoBASE = totalContributoBASE + Val(New String(iAC(sibnrhH).Part2))
+                        totalContributoBASE = totalContributoBASE + Val(New String(iAC(indiceRiga).Part2))
                     Else
-                        totalContributoALT = totalContributoALT + Val(New String(iAC(sibnrhH).Part2))
+                        totalContributoALT = totalContributoALT + Val(New String(iAC(indiceRiga).Part2))
                     End If
 
 
-                    Importo = Mid(New String(iAC(sibnrhH).Part7) & Space(14), 1, 14)
+                    Importo = Mid(New String(iAC(indiceRiga).Part7) & Space(14), 1, 14)
                     ' Only the first character of Part5 is stored, so "360" gives "3".
-                    idFatture = Mid(New String(iAC(sibnrhH).Part5) & Space(1), 1, 1)
+                    idFatture = Mid(New String(iAC(indiceRiga).Part5) & Space(1), 1, 1)
 
 
                     ' Each line is fixed width: 7 causale + 9 account + 1 sign + 14 amount + 1
@@ -295,9 +295,9 @@ Partial Friend Class EntryImportForm
                     Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(134940) & Trim(Str(indiceProv)), 1024, ByteConverter.ToDefaultBytes(""))
 
 
-                    sibnrhH = sibnrhH + 1
+                    indiceRiga = indiceRiga + 1
 
-                Loop While sibnrhH <= 9
+                Loop While indiceRiga <= 9
 
                 Apollo.ApolloAPI.sx_PutDouble("IMPORTO", 0)
 
