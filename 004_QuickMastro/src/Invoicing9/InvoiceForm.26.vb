@@ -38,11 +38,11 @@ Partial Friend Class InvoiceForm
 		Dim cDirectAliq As Decimal
 
 
-		Dim SmarrXseek As Boolean
+		Dim wasBusy As Boolean
 
 		' The previous busy flag is saved here and restored on both exits, so nested calls leave
 		' the caller's state as it was.
-		SmarrXseek = _isBusy
+		wasBusy = _isBusy
 		_isBusy = True
 		cLOOKCLI = ""
 
@@ -81,11 +81,11 @@ Partial Friend Class InvoiceForm
 			sx_Close()
 
 			FormattedNumber = ""
-			If (Not (SmarrXseek)) Then
+			If (Not (wasBusy)) Then
 				QuickMastro.MsgBoxOverrides.MsgBox(GetString2(97816) & InvoiceNumberBox.Text & GetString2(97910) & SearchMode.ToString, MsgBoxStyle.Critical, GetString2(1720))
 				Call InvoiceNumberBox.Focus()
 			End If
-			_isBusy = SmarrXseek
+			_isBusy = wasBusy
 
 			Exit Sub
 		Else
@@ -544,7 +544,7 @@ Partial Friend Class InvoiceForm
 		FlxOrd = flexPreventivi
 		Lookup.ScheduleHelper.FillGridRows(SearchMode, cDescrivo, FlxOrd)
 
-		_isBusy = SmarrXseek
+		_isBusy = wasBusy
 
 	End Sub
 End Class
