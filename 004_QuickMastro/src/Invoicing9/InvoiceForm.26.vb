@@ -34,7 +34,7 @@ Partial Friend Class InvoiceForm
 		Dim ImponRifContrib, ImponRifRiva, ImponRifRitaAcc As Decimal
 		Dim cGgConnagCodice, cGgNome, cGgLogoCatName As String
 
-		Dim cStruvo As String
+		Dim cFlagContrib As String
 		Dim cDirectAliq As Decimal
 
 
@@ -372,7 +372,7 @@ Partial Friend Class InvoiceForm
 
 					txtImponibileRivalsa.Text = FormatDecimal(WithholdingTotal, 2)
 					ClientNote = sx_GetString(GetString2(59848))
-					cStruvo = sx_GetString(GetString2(91712))
+					cFlagContrib = sx_GetString(GetString2(91712))
 
 					cdDato = sx_GetString(GetString2(91736))
 
@@ -384,9 +384,9 @@ Partial Friend Class InvoiceForm
 
 					If Val(Mid(cdDato, 3, 1)) = 1 Then chkRivContrib.Checked = True Else chkRivContrib.Checked = False
 
-					If Val(Mid(cStruvo, 1, 1)) = 1 Then chkContriRit.Checked = True Else chkContriRit.Checked = False
+					If Val(Mid(cFlagContrib, 1, 1)) = 1 Then chkContriRit.Checked = True Else chkContriRit.Checked = False
 
-					If Val(Mid(cStruvo, 2, 1)) = 1 Then chkContrIVA.Checked = True Else chkContrIVA.Checked = False
+					If Val(Mid(cFlagContrib, 2, 1)) = 1 Then chkContrIVA.Checked = True Else chkContrIVA.Checked = False
 
 					' The same field drives both this checkbox and split payment, each compared
 					' against its own value.
