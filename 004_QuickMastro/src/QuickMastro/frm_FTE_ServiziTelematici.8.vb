@@ -74,8 +74,8 @@ Partial Public Class frm_FTE_ServiziTelematici
         For intX = 0 To dgwLISTA.ColumnCount - 1
             ColHidden(intX) = dgwLISTA.ColHidden(intX)
             ' Checkbox columns are hidden so they don't appear in the Excel file.
-            If dgwLISTA.Columns(intX).GetType().ToString.Contains("UC_FLEXGRID.EdJ5NIH3gu3DataGridViewCheckBoxColumn") Then dgwLISTA.ColHidden(intX) = True
-            If dgwLISTA.Columns(intX).GetType().ToString.Contains("UC_FLEXGRID.OtUuGNgOXJbDataGridViewCheckBoxColumn") Then dgwLISTA.ColHidden(intX) = True
+            If dgwLISTA.Columns(intX).GetType().ToString.Contains("System.Windows.Forms.DataGridViewCheckBoxColumn") Then dgwLISTA.ColHidden(intX) = True
+            If dgwLISTA.Columns(intX).GetType().ToString.Contains("System.Windows.Forms.DataGridViewCheckBoxColumn") Then dgwLISTA.ColHidden(intX) = True
         Next
         ' Column 0 is always left out of the export.
         dgwLISTA.ColHidden(0) = True
