@@ -75,7 +75,6 @@ Partial Public Class frm_FTE_ServiziTelematici
             ColHidden(intX) = dgwLISTA.ColHidden(intX)
             ' Checkbox columns are hidden so they don't appear in the Excel file.
             If dgwLISTA.Columns(intX).GetType().ToString.Contains("System.Windows.Forms.DataGridViewCheckBoxColumn") Then dgwLISTA.ColHidden(intX) = True
-            If dgwLISTA.Columns(intX).GetType().ToString.Contains("System.Windows.Forms.DataGridViewCheckBoxColumn") Then dgwLISTA.ColHidden(intX) = True
         Next
         ' Column 0 is always left out of the export.
         dgwLISTA.ColHidden(0) = True
