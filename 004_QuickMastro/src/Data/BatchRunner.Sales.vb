@@ -1,6 +1,6 @@
 Namespace Data
 Partial Module BatchRunner
-    ' Openers part D's folders (invoice entry, billing, sales) call that the first commit does not
+    ' Openers the invoice entry, billing and sales folders call that the first commit does not
     ' define and whose callers name no area of an existing opener: each opens the table of its own
     ' name the way the other named openers do (OpenNamedTable, BatchRunner.Openers.vb).
     Public Function ApolloConnection(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
