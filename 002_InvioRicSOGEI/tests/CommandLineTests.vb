@@ -8,10 +8,10 @@ Imports Xunit
 ' These tests and JobsTests share the program's module values and its one My.Application: one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-' Issue 25: Form_Main started with a command line. The arguments go where the framework's Run puts
+' Form_Main started with a command line. The arguments go where the framework's Run puts
 ' the program's own (InternalCommandLine, read back by My.Application.CommandLineArgs). JobsTests'
 ' shared set-up starts the SOAP stand-in, which writes the PIN certificate, and points the settings at it.
-Public Class Issue25Tests
+Public Class CommandLineTests
     Implements IDisposable
 
     ReadOnly App As ConsoleApplicationBase = Global.InvioRicSOGEI.My.MyProject.Application
