@@ -112,17 +112,17 @@ Public Class Form_EsitoErrori
                     .Columns(4).HeaderCell.Value = "Accolti"
                     .Columns(5).HeaderCell.Value = "Errori"
                     .Columns(6).HeaderCell.Value = "Avvisi"
-                    For Each FruitArea In outObj.esitiPositivi
+                    For Each esito In outObj.esitiPositivi
                         Dim riga(0 To 6) As String
-                        riga(0) = FruitArea.protocollo
-                        riga(1) = FruitArea.dataInvio
-                        riga(2) = FruitArea.descrizione
-                        riga(3) = FruitArea.nInviati.ToString
-                        riga(4) = FruitArea.nAccolti.ToString
-                        riga(5) = FruitArea.nErrori.ToString
-                        riga(6) = FruitArea.nWarnings.ToString
+                        riga(0) = esito.protocollo
+                        riga(1) = esito.dataInvio
+                        riga(2) = esito.descrizione
+                        riga(3) = esito.nInviati.ToString
+                        riga(4) = esito.nAccolti.ToString
+                        riga(5) = esito.nErrori.ToString
+                        riga(6) = esito.nWarnings.ToString
                         DGWResult.Rows.Add(riga)
-                        FruitArea = Nothing
+                        esito = Nothing
                     Next
                     ' The detail button appears only after a successful outcome query.
                     BtnDettErrori.Visible = True
@@ -140,12 +140,12 @@ Public Class Form_EsitoErrori
                     .Columns(0).HeaderCell.Value = "Codice"
                     .Columns(1).HeaderCell.Value = "Descrizione"
                     BtnDettErrori.Visible = False
-                    For Each FruitArea In outObj.esitiNegativi
+                    For Each esito In outObj.esitiNegativi
                         Dim riga(0 To 1) As String
-                        riga(0) = FruitArea.codice
-                        riga(1) = FruitArea.descrizione
+                        riga(0) = esito.codice
+                        riga(1) = esito.descrizione
                         DGWResult.Rows.Add(riga)
-                        FruitArea = Nothing
+                        esito = Nothing
                     Next
                 End With
 
