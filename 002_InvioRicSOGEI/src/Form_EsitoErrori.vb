@@ -60,14 +60,12 @@ Public Class Form_EsitoErrori
                 rootObj.dataInizio = DTPInizio.Value.ToString("dd-MM-yyyy")
                 rootObj.dataFine = DTPFine.Value.ToString("dd-MM-yyyy")
             End If
-            Dim Opzionale As String = Nothing
             ''Pagina 10 alegato TECNICO
             '' 1.2.2 - Intermediari che trasmettono le dichiarazioni di più sostituti d'imposta
             If pubIntermediario = True Then
                 ' For an intermediary, opzionale1 carries pubSedeIntermediario and pubPincode
                 ' replaces the pinCode set above.
-                Opzionale = pubSedeIntermediario
-                rootObj.opzionale1 = Opzionale   '' ENTE
+                rootObj.opzionale1 = pubSedeIntermediario   '' ENTE
                 rootObj.pinCode = pubPincode
             End If
 
@@ -216,14 +214,12 @@ Public Class Form_EsitoErrori
             ' For receipt 12345 this gives ...\SMART.EUR\TMP\12345.zip.
             sPathFileZip = sPathFileCSVOUT & "\" + sProtocollo + ".zip"
 
-            Dim Opzionale As String = Nothing
             ''Pagina 10 alegato TECNICO
             '' 1.2.2 - Intermediari che trasmettono le dichiarazioni di più sostituti d'imposta
             If pubIntermediario = True Then
                 ' Same intermediary rule as the outcome query: opzionale1 carries
                 ' pubSedeIntermediario and pubPincode replaces pubPinCodeCriptato.
-                Opzionale = pubSedeIntermediario
-                rootObj.opzionale1 = Opzionale
+                rootObj.opzionale1 = pubSedeIntermediario
                 rootObj.pinCode = pubPincode
             End If
 
