@@ -34,12 +34,10 @@ Public Class Form_RicevutePDF
             client = New WebServiceRicevutePDF.RicevutaPdf730Client("RicevutaPdf730Port", pubWebServicePDFURL)
             inputVar.pinCode = pubPinCodeCriptato
             inputVar.protocollo = pubProtocollo
-            Dim strCodSedeIntermediario As String = Nothing
             ' Intermediary requests also send the office code in opzionale1 and use pubPincode in
             ' place of the encrypted PIN.
             If pubIntermediario = True Then
-                strCodSedeIntermediario = pubSedeIntermediario.Trim
-                inputVar.opzionale1 = strCodSedeIntermediario
+                inputVar.opzionale1 = pubSedeIntermediario.Trim
                 inputVar.pinCode = pubPincode
             End If
 
