@@ -3335,13 +3335,13 @@ Partial Public Class UC_DataGridView
                                 End If
                             Next
 
-                            Dim cultureNameTest As System.Globalization.NumberFormatInfo
-                            cultureNameTest = CType(Globalization.CultureInfo.InvariantCulture.NumberFormat.Clone(), System.Globalization.NumberFormatInfo)
+                            Dim numberFormat As System.Globalization.NumberFormatInfo
+                            numberFormat = CType(Globalization.CultureInfo.InvariantCulture.NumberFormat.Clone(), System.Globalization.NumberFormatInfo)
 
                             If Me._DecimalSeparator = "." Then
                                 'MODIF
-                                cultureNameTest.NumberDecimalSeparator = "."
-                                cultureNameTest.NumberGroupSeparator = ","
+                                numberFormat.NumberDecimalSeparator = "."
+                                numberFormat.NumberGroupSeparator = ","
                                 ' With "." as the decimal separator, commas are dropped as group
                                 ' marks and Val parses the rest. For example, "1,234.5" becomes
                                 ' 1234.5: "N2" gives "1,234.50", and no format gives Str's "
@@ -3362,15 +3362,15 @@ Partial Public Class UC_DataGridView
                                     End Try
                                     If useformat Then
                                         'lasciare la punteggiatura
-                                        nuovoTesto = Val(nuovoTesto).ToString(prvColNumFormat(c), cultureNameTest)
+                                        nuovoTesto = Val(nuovoTesto).ToString(prvColNumFormat(c), numberFormat)
                                     Else
                                         nuovoTesto = Str(Val(nuovoTesto))
                                     End If
                                 End If
                             Else
                                 'MODIF
-                                cultureNameTest.NumberDecimalSeparator = ","
-                                cultureNameTest.NumberGroupSeparator = "."
+                                numberFormat.NumberDecimalSeparator = ","
+                                numberFormat.NumberGroupSeparator = "."
                                 ' With "," as the decimal separator, dots are dropped. CType to
                                 ' Double then parses with the current culture. For example,
                                 ' "1.234,5" becomes 1234.5 under a comma-decimal culture, and "N2"
@@ -3390,7 +3390,7 @@ Partial Public Class UC_DataGridView
                                     End Try
                                     If useformat Then
                                         'lasciare la punteggiatura
-                                        nuovoTesto = CType(nuovoTesto, Double).ToString(prvColNumFormat(c), cultureNameTest)
+                                        nuovoTesto = CType(nuovoTesto, Double).ToString(prvColNumFormat(c), numberFormat)
                                     Else
                                         nuovoTesto = CType(nuovoTesto, Double).ToString()
                                     End If
