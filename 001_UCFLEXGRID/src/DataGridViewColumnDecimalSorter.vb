@@ -53,14 +53,14 @@ Public Class DataGridViewColumnDecimalSorter
             End If
 
             ' Val reads only the leading number, so "12abc" gives 12 and empty text gives 0.
-            Dim array3 As String = Val(valString)
-            Dim array4 As String = Val(val1String)
+            Dim numberText1 As String = Val(valString)
+            Dim numberText2 As String = Val(val1String)
 
 
             Dim val3Double As Double = 0
             Dim val4Double As Double = 0
             ' If either value fails to parse, the pair compares as equal.
-            If (Double.TryParse(array3, val3Double) AndAlso Double.TryParse(array4, val4Double)) Then
+            If (Double.TryParse(numberText1, val3Double) AndAlso Double.TryParse(numberText2, val4Double)) Then
                 If isAscending Then
                     Return val3Double.CompareTo(val4Double)
                 Else
