@@ -309,7 +309,7 @@ Partial Public Class UC_DataGridView
     Private _NextRow As Integer = -1
     Private _GridStyle As GridStyle
     Private _StopPaint As Boolean = False
-    Private myCS As String = ""
+    Private _ClipSeparators As String = ""
     Private Const WM_POINTERDOWN As Integer = &H246
     Private Const WM_LBUTTONDOWN As Integer = &H201
     Private Const WM_LBUTTONDBLCLK As Integer = &H203
@@ -1536,10 +1536,10 @@ Partial Public Class UC_DataGridView
     End Property
     Public Property ClipSeparators As String
         Get
-            Return myCS
+            Return _ClipSeparators
         End Get
         Set(ByVal value As String)
-            myCS = value
+            _ClipSeparators = value
 
         End Set
     End Property
