@@ -614,7 +614,7 @@ Partial Public Class UC_DataGridView
                     Try
                         For Each item As String In lstStrings
                             Dim NewRow As New DataGridViewRow()
-                            NewRow = CType(Me.Rows(iBeginCurrRow), DataGridViewRow).Clone
+                            NewRow = Me.Rows(iBeginCurrRow).Clone
                             iCurrCol = 0
                             For Each stritem As String In item.Split(vbTab)
                                 NewRow.Cells(iCurrCol).Value = stritem
@@ -2709,7 +2709,7 @@ Partial Public Class UC_DataGridView
                 Me.ClearRowsBorder()
 
                 'Column
-                Me.SetGridStyle = CInt(.SetGridStyle)
+                Me.SetGridStyle = .SetGridStyle
 
 
                 Me.RowCount = 0
