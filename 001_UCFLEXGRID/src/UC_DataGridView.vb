@@ -363,7 +363,7 @@ Partial Public Class UC_DataGridView
         Set(ByVal value As Integer)
 
             'NONE
-            If value = 0 Then
+            If value = GridStyle.None Then
                 ' With no borders, grid lines are painted in the background colour so they vanish.
                 MyBase.GridColor = Me.BackgroundColor
                 Me.BorderStyle = System.Windows.Forms.BorderStyle.None
@@ -374,7 +374,7 @@ Partial Public Class UC_DataGridView
             End If
 
             'EXCEL 
-            If value = 1 Then
+            If value = GridStyle.Excel Then
                 ' Copies the stored colour into the one the base control paints.
                 MyBase.GridColor = Me.GridColor
                 Me.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
@@ -386,7 +386,7 @@ Partial Public Class UC_DataGridView
             End If
 
             'EXCEL LINEA ORIZZONTALE
-            If value = 2 Then
+            If value = GridStyle.ExcelHorizLine Then
                 MyBase.GridColor = Me.GridColor
                 Me.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
                 Me.CellBorderStyle = DataGridViewCellBorderStyle.SingleVertical
@@ -400,7 +400,7 @@ Partial Public Class UC_DataGridView
             End If
 
             'EXCEL LINEA ORIZZONTALE Alternato
-            If value = 3 Then
+            If value = GridStyle.ExcelHorizLineAlternato Then
                 MyBase.GridColor = Me.GridColor
                 Me.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
                 Me.CellBorderStyle = DataGridViewCellBorderStyle.SingleVertical
@@ -418,7 +418,7 @@ Partial Public Class UC_DataGridView
             End If
 
             'EXCEL RIGHE LARGHE
-            If value = 4 Then
+            If value = GridStyle.ExcelWideBorder Then
                 ' 8 px of padding on every side. This style also turns on the wide-border painting
                 ' in CellPainting.
                 Me.DefaultCellStyle.Padding = New Padding(8, 8, 8, 8)
@@ -429,7 +429,7 @@ Partial Public Class UC_DataGridView
             End If
 
             'EXCEL BOX ALTERNATO
-            If value = 6 Then
+            If value = GridStyle.SingleAlternato Then
                 MyBase.GridColor = Me.GridColor
                 Me.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
                 Me.CellBorderStyle = DataGridViewCellBorderStyle.[Single]
@@ -444,7 +444,7 @@ Partial Public Class UC_DataGridView
             End If
 
             'EXCEL BOX STANDARD
-            If value = 7 Then
+            If value = GridStyle.SingleStd Then
                 MyBase.GridColor = Me.GridColor
                 Me.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
                 Me.CellBorderStyle = DataGridViewCellBorderStyle.[Single]
