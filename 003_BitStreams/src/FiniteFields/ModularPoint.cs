@@ -237,7 +237,7 @@ namespace FiniteFields
                     // For a nonzero root, flipping the low bit of word 1 makes Parity(root) equal
                     // parity. Because SauiITpog7 = cccibrBpdP * root, this is the same parity
                     // Compress stores.
-                    if ((UInt32)Parity(root) != parity) root.US7iJISQUB[1] ^= 1U;
+                    if (Parity(root) != parity) root.US7iJISQUB[1] ^= 1U;
                     point.SauiITpog7 = point.cccibrBpdP * root;
                 }
             }
