@@ -100,12 +100,11 @@ namespace FiniteFields
         [MethodImpl(MethodImplOptions.NoInlining)]
         public Fraction Expand(BigNumber encoded)
         {
-            BigNumber value = encoded;
             // The low bit is the parity, and the remaining bits feed cccibrBpdP.
-            uint parity = (uint)(value & (BigNumber)1U);
-            value >>= 1;
+            uint parity = (uint)(encoded & (BigNumber)1U);
+            encoded >>= 1;
             Fraction point = new Fraction(this);
-            myBiVc2Mik(value, point.cccibrBpdP.US7iJISQUB);
+            myBiVc2Mik(encoded, point.cccibrBpdP.US7iJISQUB);
             // A zero value with parity 0 rebuilds the identity by sharing cccibrBpdP as
             // SauiITpog7.
             if (point.cccibrBpdP.US7iJISQUB[0] != 0 || parity != 0) SolveY(point, parity);
