@@ -15,7 +15,7 @@ Partial Module BalanceProcessor
     Public Sub PostTransactions(ByVal work_vgl As String)
         ' Both totals are zeroed first, because the accumulation below adds to the stored
         ' values.
-        BatchRunner.RunTertiaryCapture(dbprinc, True)
+        BatchRunner.OpenReportTertiaryTable(dbprinc, True)
         sx_GoTop()
         While Not sx_Eof()
             sx_PutDouble(ordini_qtaissued, 0)
@@ -80,7 +80,7 @@ Partial Module BalanceProcessor
         w_giacentao = Space(7)
         w_lotto = Space(30)
 
-        BatchRunner.RunTertiaryCapture(dbprinc, True)
+        BatchRunner.OpenReportTertiaryTable(dbprinc, True)
         BatchRunner.RunSecondaryCapture("", True)
         Dim work_query As String = ""
         Dim w_numq, w_numriga As Integer

@@ -13,7 +13,7 @@ Partial Module BalanceProcessor
     ''' hold.
     ''' </summary>
     Public Sub RebalanceAccounts()
-        BatchRunner.RunTertiaryCapture(dbprinc, True)
+        BatchRunner.OpenReportTertiaryTable(dbprinc, True)
         sx_GoTop()
         While Not sx_Eof()
             sx_PutDouble(ordini_qtaissued, 0)
@@ -76,7 +76,7 @@ Partial Module BalanceProcessor
         w_giacentao = Space(7)
         w_lotto = Space(30)
 
-        BatchRunner.RunTertiaryCapture(dbprinc, True)
+        BatchRunner.OpenReportTertiaryTable(dbprinc, True)
         BatchRunner.RunSecondaryCapture("", True)
         sx_Select(BatchRunner.SecondaryPosition)
         sx_GoTop()

@@ -235,7 +235,7 @@ Partial Friend Class AccountCodeForm
                 cData = AppState.CurrencyCode
                 txtDataReg.Text = cData
 
-                Call BatchRunner.RunTertiaryCapture("", True)
+                Call BatchRunner.OpenReportTertiaryTable("", True)
                 Dim cMastro As String = ""
 
                 cMastro = cMastro1

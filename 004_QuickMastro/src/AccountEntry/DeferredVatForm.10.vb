@@ -132,7 +132,7 @@ Partial Friend Class DeferredVatForm
 
 		End If
 		' LEGGO IL CONTO SOSPESO DAL NUOVO RECORD DI CASSA
-		If Data.BatchRunner.RunTertiaryCapture("", True) Then
+		If Data.BatchRunner.OpenReportTertiaryTable("", True) Then
 
 			lookupDescription = AccountCode
 			' lookupCode is cleared before each lookup so the previous result is not reused.

@@ -44,7 +44,7 @@ Partial Class DeferredVatForm
 
         ' The grid is filled only when the capture succeeds. The dates and totals below are set
         ' either way.
-        If Data.BatchRunner.RunTertiaryCapture("", True) Then
+        If Data.BatchRunner.OpenReportTertiaryTable("", True) Then
             With FlexConti
                 .TextMatrix(0, 0) = headerAccounts(0)
             End With
@@ -212,7 +212,7 @@ Partial Class DeferredVatForm
 
         ActiveVatCode = ""
         CreditAmount = 0
-        If Data.BatchRunner.RunTertiaryCapture("", True) Then
+        If Data.BatchRunner.OpenReportTertiaryTable("", True) Then
             With FlexConti
                 .TextMatrix(0, 0) = headerAccounts(0)
 

@@ -208,7 +208,7 @@ Partial Friend Class DeferredVatForm
                                 ' A description is looked up only for rows with a non-empty
                                 ' account code. The proposed description is kept per row in
                                 ' _rowDescriptions.
-                                If Data.BatchRunner.RunTertiaryCapture("", True) Then
+                                If Data.BatchRunner.OpenReportTertiaryTable("", True) Then
                                     For indice = 0 To 8
                                         cDesConto = Trim(.TextMatrix(indice, 0))
                                         If cDesConto <> "" Then

@@ -137,7 +137,7 @@ Partial Friend Class DeferredVatForm
                                     .TextMatrix(3, 2) = Resources2.StringTable.GetString2(480)
                                     .TextMatrix(3, 3) = ImportoTotaleNETTO
                                 End If
-                                If Data.BatchRunner.RunTertiaryCapture("", True) Then
+                                If Data.BatchRunner.OpenReportTertiaryTable("", True) Then
                                     'Carica CONTI ASSOCIATI ALLE SPESE
                                     For i As Integer = 0 To 8
                                         qCtSpesa = Trim(.TextMatrix(i, 0))

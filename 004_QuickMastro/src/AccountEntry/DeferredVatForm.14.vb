@@ -65,7 +65,7 @@ Partial Friend Class DeferredVatForm
         mskDataDoc.Text = AppState.LastRunStamp
         Dim seekKey As String = AmountFormatter.FormatNumberText(DocumentSeries)
         Dim currentKey As String = ""
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         BatchRunner.ProcessThirdBatch("", True)
         Dim amount As Decimal
         Dim sign As String

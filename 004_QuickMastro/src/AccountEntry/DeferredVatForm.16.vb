@@ -376,7 +376,7 @@ Partial Friend Class DeferredVatForm
                 PaymentCode = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(318292))
                 Apollo.ApolloAPI.sx_Close()
             End If
-            If BatchRunner.RunTertiaryCapture("", True) Then
+            If BatchRunner.OpenReportTertiaryTable("", True) Then
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
                 For W_Ind = 0 To FlexConti.RowCount - 1
                     wCodiceF = FlexConti.TextMatrix(W_Ind, 0)

@@ -135,7 +135,7 @@ Partial Friend Class DeferredVatForm
                     Else
                         chkSuReddito.CheckState = System.Windows.Forms.CheckState.Unchecked
                     End If
-                    If Data.BatchRunner.RunTertiaryCapture("", True) Then
+                    If Data.BatchRunner.OpenReportTertiaryTable("", True) Then
                         lastFilledRow = 0
                         For rowIndex = 1 To 9
                             ' sx_GetString reads the selected work area, so the posting cursor is
@@ -253,7 +253,7 @@ Partial Friend Class DeferredVatForm
                     extraField2 = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(104088))
                     extraField3 = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(104096))
                     extraField4 = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(104104))
-                    If Data.BatchRunner.RunTertiaryCapture("", True) Then
+                    If Data.BatchRunner.OpenReportTertiaryTable("", True) Then
                         lastFilledRow = 0
                         For rowIndex = 1 To 9
                             accountKey = "PAGC" & Trim(Str(rowIndex))

@@ -157,7 +157,7 @@ Namespace AccountEntry
                         ApolloAPI.sx_Close()
                     End If
 
-                    BatchRunner.RunTertiaryCapture("", True)
+                    BatchRunner.OpenReportTertiaryTable("", True)
                     ' stato is reset only here, not between the three lookups.
                     stato = 0
                     descrOut = ""

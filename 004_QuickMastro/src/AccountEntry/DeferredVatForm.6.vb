@@ -48,7 +48,7 @@ Namespace AccountEntry
                 baseCode = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(318292)).Trim
                 accountCode = baseCode
                 Apollo.ApolloAPI.sx_Close()
-                BatchRunner.RunTertiaryCapture("", True)
+                BatchRunner.OpenReportTertiaryTable("", True)
                 BatchRunner.OpenDocumentArchive("", True)
                 ' A zero from sx_Seek means not found. Posting then stops for all remaining rows,
                 ' but grid lines already written for earlier rows stay.

@@ -361,7 +361,7 @@ Partial Friend Class DeferredVatForm
 
         End If
 
-        If BatchRunner.RunTertiaryCapture("", True) Then
+        If BatchRunner.OpenReportTertiaryTable("", True) Then
             ' The seeks below depend on the index order set here.
             sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
             Dim MyDataDoc As String = AppState.CurrentDateTimeText
@@ -483,7 +483,7 @@ Partial Friend Class DeferredVatForm
 
                 Next
             End With
-            ' This closes the area opened by RunTertiaryCapture, after the whole source grid has
+            ' This closes the area opened by OpenReportTertiaryTable, after the whole source grid has
             ' been read.
             sx_Close()
 

@@ -53,7 +53,7 @@ Namespace AccountFilterForms
             Aggiunte = 1
             rowCount = 1
             Data.BatchRunner.RunOrderedPageBatch("", True)
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
 
             ' If the key from the current row is not found, no rows are added, but both work areas
             ' are still closed below.

@@ -148,7 +148,7 @@ Partial Friend Class AccountFilterForm
         End If
         Saldoz = False
         BancaOld = ""
-        If BatchRunner.RunTertiaryCapture("", True) = True Then
+        If BatchRunner.OpenReportTertiaryTable("", True) = True Then
             ContoPulito = Trim(AppState.CurrentCode)
             ' The direct lookup runs only for a positive, purely numeric code written exactly as
             ' Val prints it: "1010010" passes, "0101001" does not because CStr(Val) gives

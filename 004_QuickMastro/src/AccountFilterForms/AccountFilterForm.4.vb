@@ -121,7 +121,7 @@ EsciFu:
         Dim NoteConto As String = ""
 
         CodiceConto = UCase(Trim(CodiceConto)) 'codice conto
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         If Trim(Filtro) <> "" Then
             QueryText = StringTable.GetString2(602824) & CodiceConto & StringTable.GetString2(602982) & Filtro & StringTable.GetString2(1978)
         Else

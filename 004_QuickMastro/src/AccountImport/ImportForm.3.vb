@@ -61,7 +61,7 @@ Partial Class ImportForm
         flexConti.Cols = flexConti.Cols + 1
         Call BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
         Call BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
-        Call BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+        Call BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
         labeltop.Text = "Verifica del file importato"
         Me.Text = "Verifica del file importato"
         labelfondo.Text = Str(Int(ProgressBar.Value / ProgressBar.Maximum * 100)) + "%"
@@ -484,7 +484,7 @@ Partial Class ImportForm
                     Connections.LicenseVerifier.RunProcess(SessionState.AppState.WebsiteUrl, False, False, False)
                     Call BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
                     Call BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
-                    Call BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+                    Call BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
                 End If
             End If
             ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)

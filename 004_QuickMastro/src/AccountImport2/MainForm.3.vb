@@ -142,7 +142,7 @@ Namespace AccountImport2
             End If
             sx_Close()
 
-            BatchRunner.RunTertiaryCapture(GetString2(70), True)
+            BatchRunner.OpenReportTertiaryTable(GetString2(70), True)
 
             Dim newPrefix As String
 
@@ -258,7 +258,7 @@ Namespace AccountImport2
             ' report target.
             Call LicenseVerifier.RunProcess(AppState.ReportTargetText, False, False, False)
 
-            Call BatchRunner.RunTertiaryCapture(GetString2(70), True)
+            Call BatchRunner.OpenReportTertiaryTable(GetString2(70), True)
             Call BatchRunner.RunOrderedPageBatch(GetString2(70), True)
 
             Do

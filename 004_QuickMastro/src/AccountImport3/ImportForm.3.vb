@@ -223,7 +223,7 @@ Namespace AccountImport3
                 ' PrimaryPosition in the row loop.
                 BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
                 BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
-                BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+                BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
                 labeltop.Text = StringTable.GetString2(130008)
                 Me.Text = StringTable.GetString2(130072)
                 ProgressBar.Value = 1

@@ -108,7 +108,7 @@ Partial Friend Class ImportForm
             ' iprec starts at -1 so the first pass always updates the bar.
             ipsp_c = 0 : iprec = -1 : iSaltati = 0
             Apollo.ApolloAPI.sx_CloseAll()
-            If BatchRunner.RunTertiaryCapture("", True) Then
+            If BatchRunner.OpenReportTertiaryTable("", True) Then
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(""))
                 For icp = 0 To .RowCount - 1
                     If iev > 1 Or iprec <> ipsp_c Then

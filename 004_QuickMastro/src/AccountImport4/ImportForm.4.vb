@@ -143,7 +143,7 @@ Namespace AccountImport4
 
                 BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
                 BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
-                BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+                BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
                 labeltop.Text = StringTable.GetString2(130008)
                 CType(Me, Form).Text = StringTable.GetString2(130072)
                 labelfondo.Text = Str(Int(ProgressBar.Value / ProgressBar.Maximum * 100)) & StringTable.GetString2(118050)
@@ -609,7 +609,7 @@ Namespace AccountImport4
                             Apollo.ApolloAPI.sx_Close()
 
                             LicenseVerifier.RunProcess(AppState.ReportTargetText, False, False, False)
-                            BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+                            BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
                         End If
 
                         ' The record in the primary area is written only for the two

@@ -257,7 +257,7 @@ Partial Friend Class AccountListForm
 
             If My.Forms.AskCeeForm.lblIvaC2 <> "" And My.Forms.AskCeeForm.OKPressed <> Keys.Escape Then
                 oldIvac2 = My.Forms.AskCeeForm.lblIvaC2
-                Call BatchRunner.RunTertiaryCapture("", True)
+                Call BatchRunner.OpenReportTertiaryTable("", True)
                 ' Nothing is written unless the account code is found. The area is closed on both
                 ' paths.
                 If ApolloAPI.sx_Seek(Codice) Then
@@ -582,7 +582,7 @@ Partial Friend Class AccountListForm
 
         Call BatchRunner.RunOrderedSetBatch("", True)
         Call BatchRunner.ProcessFirstBatch("", True)
-        Call BatchRunner.RunTertiaryCapture("", True)
+        Call BatchRunner.OpenReportTertiaryTable("", True)
 
         Dim cont As Integer
         Dim ArrayCodici As List(Of String) = New List(Of String)

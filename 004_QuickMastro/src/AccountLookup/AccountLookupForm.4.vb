@@ -72,7 +72,7 @@ Partial Friend Class AccountLookupForm
         Counter = 1
         bCicli = 1
         Data.BatchRunner.RunOrderedPageBatch("", True)
-        Data.BatchRunner.RunTertiaryCapture("", True)
+        Data.BatchRunner.OpenReportTertiaryTable("", True)
         vettore = New List(Of String)
         bListaItem = False
         'ricerca diretta

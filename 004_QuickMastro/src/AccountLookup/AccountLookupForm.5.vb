@@ -266,7 +266,7 @@ Partial Friend Class AccountLookupForm
         End If
 
         tmpControPartita = ""
-        Data.BatchRunner.RunTertiaryCapture("", True)
+        Data.BatchRunner.OpenReportTertiaryTable("", True)
         tmpCodice = Trim(SessionState.AppState.CurrentCode)
 
         ' A direct lookup needs a numeric code already in canonical form: "0012" and "12A" fail,

@@ -41,7 +41,7 @@ Partial Friend Class AccountLookupForm
         searchCode = UCase(Trim(searchCode))
         searchText = UCase(Trim(searchText))
 
-        Global.Data.BatchRunner.RunTertiaryCapture("", True)
+        Global.Data.BatchRunner.OpenReportTertiaryTable("", True)
         Global.Data.BatchRunner.RunOrderedPageBatch("", True)
         Dim q As String
         Dim rc As Boolean

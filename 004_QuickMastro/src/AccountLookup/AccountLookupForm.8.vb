@@ -49,7 +49,7 @@ Partial Class AccountLookupForm
     End If
     CORSIVO = ""
     searchCode = UCase(Trim(searchCode))
-    BatchRunner.RunTertiaryCapture("", True)
+    BatchRunner.OpenReportTertiaryTable("", True)
     Dim vrs As String
     If Trim(variantCode) <> "" Then
       vrs = StringTable.GetString2(602824) & searchCode & StringTable.GetString2(602982) & variantCode & StringTable.GetString2(1978)

@@ -54,7 +54,7 @@ Partial Class AccountLookupForm
     ''' grid, so any unsaved edits in the grid are lost.
     ''' </summary>
     Private Sub Gestione()
-        If Not BatchRunner.RunTertiaryCapture("Gestione", True) Then Exit Sub
+        If Not BatchRunner.OpenReportTertiaryTable("Gestione", True) Then Exit Sub
 
         ApolloAPI.sx_GoTop()
         Do While ApolloAPI.sx_Eof = 0
@@ -238,7 +238,7 @@ Partial Class AccountLookupForm
             CategoryHeaders(lnRow, 2) = ApolloAPI.sx_GetString("ecoDescrizLunga")
         Next lnRow
         ApolloAPI.sx_Close()
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
 
         ApolloAPI.sx_Select(BatchRunner.TertiaryPosition) : scntcod = Space(3) : ApolloAPI.sx_GoTop()
         Do
@@ -390,7 +390,7 @@ Partial Class AccountLookupForm
     ''' row whose code is not found by the seek is skipped without notice.
     ''' </summary>
     Private Sub btnRegistra_Click(sender As Object, e As EventArgs) Handles btnRegistra.Click
-        If Not BatchRunner.RunTertiaryCapture("Gestione", True) Then Exit Sub
+        If Not BatchRunner.OpenReportTertiaryTable("Gestione", True) Then Exit Sub
 
         Dim cnpad3 As String
         Dim npadre3 As String

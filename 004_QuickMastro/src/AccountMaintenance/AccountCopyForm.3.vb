@@ -38,7 +38,7 @@ Partial Class AccountCopyForm
         sx_numero = Val(txtNumConti.Text)
         BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
         BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
-        BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
 
         'pulizia grid
         flexConti.Visible = False
@@ -311,7 +311,7 @@ Partial Class AccountCopyForm
 
             'apertura tabelle
             '----------------
-            BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
 
 
             'esame righe grid

@@ -50,7 +50,7 @@ Partial Class AccountCopyForm
             Dim ElimDatiPN As Boolean
             ElimDatiPN = False
             BatchRunner.RunPrimaryIndexedBatch(GetString2(70), True)
-            BatchRunner.RunTertiaryCapture(GetString2(70), True)
+            BatchRunner.OpenReportTertiaryTable(GetString2(70), True)
             BatchRunner.RunOrderedPageBatch(GetString2(70), True)
             BatchRunner.RunAuxiliaryBatch("", True)
             myConti = 0

@@ -203,7 +203,7 @@ Partial Friend Class AccountCopyForm
 
         codIva = ""
 
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
 
         BatchRunner.RunOrderedPageBatch("", True)
 

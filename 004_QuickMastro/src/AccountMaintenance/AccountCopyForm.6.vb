@@ -319,7 +319,7 @@ Partial Friend Class AccountCopyForm
 
         Dim i_Delete As Integer = 0
 
-        BatchRunner.RunTertiaryCapture("SI", True)
+        BatchRunner.OpenReportTertiaryTable("SI", True)
         BatchRunner.RunOrderedPageBatch("SI", True)
 
         ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)

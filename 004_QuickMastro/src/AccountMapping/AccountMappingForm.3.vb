@@ -141,7 +141,7 @@ Partial Friend Class AccountMappingForm
         ' Second pass over the sub-accounts. It starts at the mastro key and walks forward while
         ' codes share the three-character prefix, so it relies on those records being consecutive
         ' in this order. It stops at the first other code or at end of file.
-        Data.BatchRunner.RunTertiaryCapture(cTable_CONTI, True)
+        Data.BatchRunner.OpenReportTertiaryTable(cTable_CONTI, True)
         If sx_Seek(cGruppo) Then
             Do
                 cConto = sx_GetString(mcCodSottoCONTO)

@@ -219,7 +219,7 @@ Partial Friend Class AccountOperationsForm
         dbg_NumRaggr = mskDataFiltro.Text
 
         stmp = _endCode
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
 
         Apollo.ApolloAPI.sx_GoTop()
         BatchRunner.ScanAlphaTags("", True)

@@ -176,7 +176,7 @@ Partial Friend Class AccountOperationsForm
         AmountFormatter.RebuildRecordFile()
         SDATAREG = mskDataFiltro.Text
         SDATAVAL = _endCode
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         sx_GoTop()
         BatchRunner.ScanAlphaTags("", True)
         sx_SetOrder(sx_TagArea("t35ute-ordx"))

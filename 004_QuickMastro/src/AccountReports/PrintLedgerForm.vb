@@ -422,7 +422,7 @@ ExportError:
         Me.ProgressBar.Value = 1
         Me.labelfondo.Text = Str(Int(Me.ProgressBar.Value / Me.ProgressBar.Maximum * 100)) & "%"
         Me.Refresh()
-        Call BatchRunner.RunTertiaryCapture("", True)
+        Call BatchRunner.OpenReportTertiaryTable("", True)
         Call BatchRunner.RunSecondPass2("", True)
         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(""))
 

@@ -359,7 +359,7 @@ Friend Class AccountExportImportForm
         numero_record = 1
 
         Call BatchRunner.RunOrderedPageBatch("", True)
-        Call BatchRunner.RunTertiaryCapture("", True)
+        Call BatchRunner.OpenReportTertiaryTable("", True)
         If ApolloAPI.sx_Seek(Chiave) Then
             RecnoIni = ApolloAPI.sx_RecNo()
             Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
@@ -755,7 +755,7 @@ Friend Class AccountExportImportForm
 
         AppState.CurrentDescription = "C"
         AppState.ShowAllAccounts = True
-        Call BatchRunner.RunTertiaryCapture("", True)
+        Call BatchRunner.OpenReportTertiaryTable("", True)
 
         Dim rv As Integer
         Dim param1 As Integer
@@ -1267,7 +1267,7 @@ Friend Class AccountExportImportForm
         Dim vLC_DRF_MAS As String = ""
 
         NewMastro = UCase(Trim(NewMastro))
-        Call BatchRunner.RunTertiaryCapture("", True)
+        Call BatchRunner.OpenReportTertiaryTable("", True)
         Dim d As String
         If Trim(NewDescri) <> "" Then
             d = StringTable.GetString2(602824) & NewMastro & StringTable.GetString2(602982) & NewDescri & StringTable.GetString2(1978)

@@ -488,7 +488,7 @@ Partial Friend Class AccountSelectionForm
         arraygson = New List(Of String)
         SessionState.AppState.CurrentDescription = ""
         CodiceC2 = ""
-        Data.BatchRunner.RunTertiaryCapture("", True)
+        Data.BatchRunner.OpenReportTertiaryTable("", True)
         ' A numeric starting code takes the seek path. Any other code is upper-cased and goes
         ' straight to the full scan.
         If Val(SessionState.AppState.CurrentCode) > 0 Then

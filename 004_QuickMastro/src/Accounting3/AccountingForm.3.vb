@@ -243,7 +243,7 @@ Namespace Accounting3
             Totale = 0
             Descrizione_Extra = ""
 
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
             Data.BatchRunner.RunOrderedPageBatch("", True)
             daRicord = StartDate
             aRicord = EndDate

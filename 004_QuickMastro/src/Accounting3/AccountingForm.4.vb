@@ -131,7 +131,7 @@ Partial Friend Class AccountingForm
             cChiave = cCodPrec
             cRif1 = cChiave
             cRif2 = cChiave
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
             RecordLookup.FindRecord(cChiave, cRif1, cRif2, True)
             Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
             Apollo.ApolloAPI.sx_Close()

@@ -310,7 +310,7 @@ Partial Friend Class AccountingForm
                         Dim codiceRicerca As String = DataDoc
                         Dim descrizioneTrovata As String = codiceRicerca
                         Dim codiceTrovato As String = codiceRicerca
-                        Data.BatchRunner.RunTertiaryCapture("", True)
+                        Data.BatchRunner.OpenReportTertiaryTable("", True)
                         CodeUtils.RecordLookup.FindRecord(codiceRicerca, descrizioneTrovata, codiceTrovato, True)
                         sx_Close()
 

@@ -360,7 +360,7 @@ Namespace Accounting4
                         sx_Close()
                     End If
 
-                    BatchRunner.RunTertiaryCapture("", True)
+                    BatchRunner.OpenReportTertiaryTable("", True)
 
                     resultCode = 0
                     ConoCAcc = ""

@@ -63,7 +63,7 @@ Partial Friend Class AccountForm
             zCodConto = headerCode
             Apollo.ApolloAPI.sx_Close()
 
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
             BatchRunner.RunSecondaryCapture("", True)
 
             ' When an account is not found, all areas are closed and the note is restored before

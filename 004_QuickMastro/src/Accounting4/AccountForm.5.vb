@@ -177,7 +177,7 @@ Partial Friend Class AccountForm
 
         sx_Close()
 
-        Data.BatchRunner.RunTertiaryCapture("", True)
+        Data.BatchRunner.OpenReportTertiaryTable("", True)
         sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30350)))
 
 

@@ -212,7 +212,7 @@ Partial Friend Class AccountForm
         mskDataDoc.Text = AppState.LastRunStamp
         Dim chiave As String = AmountFormatter.FormatNumberText(CurrentNumber)
 
-        BatchRunner.RunTertiaryCapture(nmuCRfJm7iVxExdPVsn.StringTable.GetString2(51220), True)
+        BatchRunner.OpenReportTertiaryTable(nmuCRfJm7iVxExdPVsn.StringTable.GetString2(51220), True)
         BatchRunner.RunSecondaryCapture(nmuCRfJm7iVxExdPVsn.StringTable.GetString2(51220), True)
         ' If the entry number is not found, all open areas are closed before the message, and the
         ' form closes without loading anything.

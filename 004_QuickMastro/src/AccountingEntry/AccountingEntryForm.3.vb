@@ -69,7 +69,7 @@ Partial Friend Class AccountingEntryForm
                     Case Else
                         chkSuReddito.Checked = False
                 End Select
-                BatchRunner.RunTertiaryCapture("", True)
+                BatchRunner.OpenReportTertiaryTable("", True)
                 Dim xInd As Integer = 1
                 Dim xCampo1 As String
                 Dim xCampo2 As String

@@ -145,7 +145,7 @@ Partial Friend Class AssetCodesForm
         ' lookups.
         Apollo.ApolloAPI.sx_Close()
 
-        Call Data.BatchRunner.RunTertiaryCapture("", True)
+        Call Data.BatchRunner.OpenReportTertiaryTable("", True)
 
         ' An empty code skips the seek. A code that is not found keeps its text but gets an empty
         ' description.

@@ -104,7 +104,7 @@ Partial Friend Class ImportForm
         LicenseVerifier.RunProcess(SessionState.AppState.ReportTargetText, True, False, False)
         BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
         BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
-        BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
 
         ' Marks every column slot as absent so the optional reads below (index > -1) skip columns
         ' missing from the header. Slots 1 and 2 are read without that check, so the header must

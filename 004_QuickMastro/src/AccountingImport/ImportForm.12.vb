@@ -123,7 +123,7 @@ Namespace AccountingImport
             ' positions.
             BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
             BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
-            BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
 
             ' Slots 0 to 50 start at -1, meaning the column is not present. The -1 checks in the
             ' row loop rely on this.

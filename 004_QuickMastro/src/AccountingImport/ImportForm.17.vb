@@ -174,7 +174,7 @@ Namespace AccountingImport
                 ' here replaces the operator name assigned above.
                 matKey = Mid(New String(Rows(0).Part1), 1, 7)
 
-                BatchRunner.RunTertiaryCapture("", True)
+                BatchRunner.OpenReportTertiaryTable("", True)
                 RecordLookup.FindRecord(matKey, tb3, un2, True)
                 Apollo.ApolloAPI.sx_Close()
                 ' un1 keeps the value FindRecord returned through un2. Both the key builders and

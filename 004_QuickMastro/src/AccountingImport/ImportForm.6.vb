@@ -208,7 +208,7 @@ Errr:
 
                     If VB.Trim(txtFiltroSplitPayment.Text = "") Then txtFiltroSplitPayment.Text = "6A"
 
-                    BatchRunner.RunTertiaryCapture("", True)
+                    BatchRunner.OpenReportTertiaryTable("", True)
                     ' The description of the default account is looked up and shown next to it.
                     Dim Ctdx As String = txtCodDefault.Text
                     Dim Desk As String = ""

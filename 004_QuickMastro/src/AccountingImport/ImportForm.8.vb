@@ -351,7 +351,7 @@ Partial Class ImportForm
         txtCodIVADefault.Text = My.Resources.RITENUTE
         txtCodDefault.Text = My.Resources.CONTROPARTITA_DI_DEFAULT
 
-        Call Data.BatchRunner.RunTertiaryCapture("", True)
+        Call Data.BatchRunner.OpenReportTertiaryTable("", True)
 
         ' The lookup reads the default code just set above, so the defaults must be assigned
         ' first. mTmp receives the description.

@@ -281,7 +281,7 @@ chiudi:
     Dim irow As Integer
     Dim xxconto As String = ""
     Dim descconto As String = ""
-    Call BatchRunner.RunTertiaryCapture("", True)
+    Call BatchRunner.OpenReportTertiaryTable("", True)
     Call sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
     For irow = 0 To FlexEC.RowCount - 1
       xxconto = Trim(FlexEC.TextMatrix(irow, 12))
@@ -301,7 +301,7 @@ chiudi:
     Dim xxPrice As Decimal
     Dim xxconto As String = ""
     Dim descconto As String = ""
-    Call BatchRunner.RunTertiaryCapture("", True)
+    Call BatchRunner.OpenReportTertiaryTable("", True)
     Call sx_SetSoftSeek(False)
     Call sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
     For irow = 0 To FlexEC.RowCount - 1

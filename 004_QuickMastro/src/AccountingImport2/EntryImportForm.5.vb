@@ -142,7 +142,7 @@ Partial Friend Class EntryImportForm
 
         BatchRunner.RunPrimaryCapture("DB2", True)
         BatchRunner.RunSecondaryCapture("DB2", True)
-        BatchRunner.RunTertiaryCapture("DB2", True)
+        BatchRunner.OpenReportTertiaryTable("DB2", True)
 
         Dim iAC(9) As RecordExporter.FixedCharLayoutOne
 

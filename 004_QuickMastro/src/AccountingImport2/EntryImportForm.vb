@@ -87,7 +87,7 @@ Partial Class EntryImportForm
             .ColWidth(4) = 320
         End With
 
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
 
         ' carico descrizioni conto
         Dim sCodConto As String

@@ -173,7 +173,7 @@ Module LedgerReports2
                 AppState.ClientNote = AnnoBreve
                 AppState.ArchiveKey = AppState.ClientNote
                 FileSetup.rll_setfile()
-                BatchRunner.RunTertiaryCapture("", True)
+                BatchRunner.OpenReportTertiaryTable("", True)
                 BatchRunner.OpenAccounts("", True)
 
                 TotRecord = sx_RecCount()

@@ -799,10 +799,10 @@ Partial Friend Class BankDetailsForm
         Next
 
         ' Closes every open table, including the one the bank rows were read from, before
-        ' RunTertiaryCapture opens the next one.
+        ' OpenReportTertiaryTable opens the next one.
         Apollo.ApolloAPI.sx_CloseAll()
 
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
 
 
         ' Each withholding code loaded above is looked up to show its description next to it. The

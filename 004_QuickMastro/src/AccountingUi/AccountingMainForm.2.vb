@@ -147,7 +147,7 @@ Partial Class AccountingMainForm
         settlementAccount = sx_GetString(Resources2.StringTable.GetString2(320646))
         advanceAccount = sx_GetString(Resources2.StringTable.GetString2(410266))
         sx_Close()
-        Data.BatchRunner.RunTertiaryCapture("", True)
+        Data.BatchRunner.OpenReportTertiaryTable("", True)
 
         ' FindRecord returns the account name through lookupName, so it is copied out after each
         ' call before the next lookup reuses it.

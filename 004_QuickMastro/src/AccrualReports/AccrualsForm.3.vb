@@ -144,7 +144,7 @@ Namespace AccrualReports
             ' as " 1" before the suffix.
             labelfondo.Text = Str(Int(ProgressBar.Value / ProgressBar.Maximum * 100)) & Resources2.StringTable.GetString2(118050)
 
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
             Data.BatchRunner.RunSecondaryCapture("", True)
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(534804)))
             Data.BatchRunner.RunThirdPass2("", True)

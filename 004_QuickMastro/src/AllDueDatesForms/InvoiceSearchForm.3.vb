@@ -285,7 +285,7 @@ Namespace AllDueDatesForms
 
             lblTrovate.Text = StringTable.GetString2(1580)
             ln_ImportoTot = 0
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
             BatchRunner.RunOrderedPageBatch("", True)
 
             ls_DataInizio = DateFromText

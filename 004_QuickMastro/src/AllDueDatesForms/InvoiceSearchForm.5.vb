@@ -347,7 +347,7 @@ Partial Friend Class InvoiceSearchForm
                         DescContoApe = strCodiceVer
                         descAccountRiga = strCodiceVer
 
-                        BatchRunner.RunTertiaryCapture("", True)
+                        BatchRunner.OpenReportTertiaryTable("", True)
                         RecordLookup.FindRecord(strCodiceVer, DescContoApe, descAccountRiga, True)
                         ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                         ApolloAPI.sx_Close()

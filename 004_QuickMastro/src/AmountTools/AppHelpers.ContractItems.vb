@@ -15,11 +15,11 @@ Partial Module AppHelpers
         Public Period As String = ""
     End Class
 
-    ''' <summary>Every client of the table RunTertiaryCapture opens: code (127532, first 7 characters, the key the
+    ''' <summary>Every client of the table OpenReportTertiaryTable opens: code (127532, first 7 characters, the key the
     ''' entry slots carry) and type (127542, the field FlexGridHelper's builders classify rows by).</summary>
     Public Function LoadContractItems() As List(Of ContractItem)
         Dim items As New List(Of ContractItem)
-        If Not Global.Data.BatchRunner.RunTertiaryCapture("", True) Then Return items
+        If Not Global.Data.BatchRunner.OpenReportTertiaryTable("", True) Then Return items
         Apollo.ApolloAPI.sx_GoTop()
         Do While Apollo.ApolloAPI.sx_Eof() = 0
             items.Add(New ContractItem With {.Code = Mid(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127532)) & Space(7), 1, 7), .Period = Trim(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127542)))})

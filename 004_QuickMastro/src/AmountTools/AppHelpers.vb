@@ -301,7 +301,7 @@ Partial Module AppHelpers
 
     Public Function CalculateBalance(ByVal a As Object) As Decimal
         CalculateBalance = 0
-        Data.BatchRunner.RunTertiaryCapture("", True)
+        Data.BatchRunner.OpenReportTertiaryTable("", True)
         If ApolloAPI.sx_Seek(a) Then
             Dim ast1000 As Decimal = ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(127554))
             Dim ast1900 As Decimal = ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(127564))

@@ -295,7 +295,7 @@ Partial Friend Class ArticleEntryForm
         ' Both Seek calls use the area opened here, so they must run before the Close below. When
         ' a Seek fails, txtDeskCosto keeps its earlier text, while txtDeskConta was already
         ' cleared.
-        Call BatchRunner.RunTertiaryCapture("", True)
+        Call BatchRunner.OpenReportTertiaryTable("", True)
 
         If (ApolloAPI.sx_Seek(DirectCast(txtCodConta, TextBox).Text)) Then
             DirectCast(txtDeskConta, TextBox).Text = ApolloAPI.sx_GetString(GetString2(44606)).Trim

@@ -179,7 +179,7 @@ Partial Friend Class ArticleEntryForm
         ' If no record matched, accountCode is still Nothing, and Trim turns that into "", so the
         ' lookup is skipped.
         If Trim(accountCode) <> "" Then
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
             If sx_Seek(accountCode) Then
                 Me.txtDeskConta.Text = sx_GetString(StringResources.GetString(44606)).Trim()
                 withholdingFlag = sx_GetString(StringResources.GetString(44948))

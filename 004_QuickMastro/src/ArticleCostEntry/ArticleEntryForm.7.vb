@@ -147,7 +147,7 @@ Partial Friend Class ArticleEntryForm
 
         ' The early exits above come before these calls, and the areas used below are closed at
         ' the end.
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         BatchRunner.ProcessPrimaryBatch4("", True)
         BatchRunner.RunPrimaryScan("", True)
 

@@ -200,7 +200,7 @@ Partial Friend Class ArticleEntryForm
             nAlterna = 2
             xCodArtPrec = ""
             nPolyVenProm = CShort(Len(SelectedCode))
-            Call Data.BatchRunner.RunTertiaryCapture("", True)
+            Call Data.BatchRunner.OpenReportTertiaryTable("", True)
             Call sx.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
             xCodArt = Space(3)
             nContaRighe = 1

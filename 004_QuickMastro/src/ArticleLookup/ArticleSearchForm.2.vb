@@ -78,7 +78,7 @@ Namespace ArticleLookup
 
             rowCount = 1
 
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
             Data.BatchRunner.RunPrimaryIndexedBatch("", True)
             Data.BatchRunner.ProcessPrimaryBatch4("", True)
             Data.BatchRunner.RunPrimaryScan("", True)

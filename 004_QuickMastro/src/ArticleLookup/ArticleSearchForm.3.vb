@@ -232,7 +232,7 @@ Partial Friend Class ArticleSearchForm
             Old_prod = ""
             tt = Len(AppState.CurrentCode)
 
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
             sx_Select(Data.BatchRunner.ScanOffsetPrimary)
 
             ClassArts = Space(3)

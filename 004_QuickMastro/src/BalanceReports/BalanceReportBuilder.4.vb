@@ -189,7 +189,7 @@ Partial Module BalanceReportBuilder
             Dim PdcLocal As New Dictionary(Of String, strcFaSaldi)
             Dim cma As strcFaSaldi
 
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
 
             Dim str_ As String
             Dim str1 As String

@@ -84,7 +84,7 @@ Partial Friend Class BalanceSheetForm
             Dim ARRIVO As List(Of String) = New List(Of String)
             Dim ARRIVO1 As List(Of String) = New List(Of String)
 
-            Global.Data.BatchRunner.RunTertiaryCapture("", True)
+            Global.Data.BatchRunner.OpenReportTertiaryTable("", True)
             Global.Data.BatchRunner.RunSecondaryCapture("", True)
             Try
 

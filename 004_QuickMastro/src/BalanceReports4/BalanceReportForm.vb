@@ -311,7 +311,7 @@ Friend Class BalanceReportForm
         ' First pass: the opening balances, posted before the query. Only accounts with a non-zero
         ' debit or credit are kept.
         BalanceProcessor.PostTransactions("SALDI_INIZIO")
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         Apollo.ApolloAPI.sx_Query("")
         Dim strSQLQuery As String = "Select Mis_Ord_PdC,Conto_Prima_2Lettere+Left_Str(Conto_Secondaria,6),Saldo_D_Inizio_Per,Saldo_A_Inizio_Per,D_Fin_Per_Prg,A_Fin_Per_Prg,D_Mese00_Prg,A_Mese00_Prg from tax_movconttaxriep"
 
@@ -351,7 +351,7 @@ Friend Class BalanceReportForm
         ' Second pass: the same query, after posting the progressive balances, into a separate set
         ' of arrays.
         BalanceProcessor.PostTransactions("SALDI_PROGRESSIVI")
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         Apollo.ApolloAPI.sx_Query("")
         strSQLQuery = "Select Mis_Ord_PdC,Conto_Prima_2Lettere+Left_Str(Conto_Secondaria,6),Saldo_D_Inizio_Per,Saldo_A_Inizio_Per,D_Fin_Per_Prg,A_Fin_Per_Prg,D_Mese00_Prg,A_Mese00_Prg from tax_movconttaxriep"
 
@@ -386,7 +386,7 @@ Friend Class BalanceReportForm
 
         BatchRunner.RunSecondaryCapture("", True)
         BatchRunner.RunOrderedCapture("", True)
-        BatchRunner.RunTertiaryCapture("PDC", True)
+        BatchRunner.OpenReportTertiaryTable("PDC", True)
         ' Delete every record whose key seeks as seven spaces, and pack after each delete, before
         ' the rows are counted and scanned; the loop stops at the first failed seek.
         Do While Apollo.ApolloAPI.sx_Seek(Space(7))

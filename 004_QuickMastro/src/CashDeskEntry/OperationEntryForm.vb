@@ -167,7 +167,7 @@ Partial Class OperationEntryForm
             End If
             sx_Close()
         End If
-        Call BatchRunner.RunTertiaryCapture("", True)
+        Call BatchRunner.OpenReportTertiaryTable("", True)
         n = 0
         sDescrizione = sDataUltimoGiornoMeseNumOp
         sCodice = sDataUltimoGiornoMeseNumOp
@@ -278,7 +278,7 @@ Partial Class OperationEntryForm
             sx_Replace("FileRecnoSta", 1024, ByteConverter.ToDefaultBytes(AppState.CurrentDateTimeText))
             sx_Close()
         End If
-        If BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True) Then
+        If BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True) Then
             Call sx_SetOrder(sx_TagArea("PRIMA010"))
             ' Aggiorna Dare P
             Call sx_Seek(Mid(sTestoApp, 1, 7))

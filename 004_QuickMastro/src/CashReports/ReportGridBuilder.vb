@@ -297,7 +297,7 @@ Namespace CashReports
                 codesCCount = 1
             End If
 
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
             Apollo.ApolloAPI.sx_GoTop()
             BatchRunner.ScanAlphaTags("", True)
 

@@ -117,7 +117,7 @@ Partial Friend Class ChartOfAccountsForm
                 xcReplace = CStr(_txtCodice_0.Text)
                 xz = _txtCodice_2.Text
                 xTempDett = _txtDescrizione_2.Text
-                BatchRunner.RunTertiaryCapture("", True)
+                BatchRunner.OpenReportTertiaryTable("", True)
                 If Sx_Seek(xcReplace) Then
                     xDare = CDec(Sx_GetDouble(StringTable.GetString2(127574)))
                     xAvere = CDec(Sx_GetDouble(StringTable.GetString2(127584)))
@@ -244,7 +244,7 @@ Partial Friend Class ChartOfAccountsForm
         txtDeskMastroPassivo.Text = xdeskTemp2
 
 
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         Conto = Space(30)
 
         Registro = 0

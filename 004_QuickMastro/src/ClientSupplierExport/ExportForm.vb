@@ -309,7 +309,7 @@ Partial Friend Class ExportForm
 
         '-- ALIMENTO TABELLA DI EXCEL
         BatchRunner.RunOrderedPageBatch("", True)
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
 
 
         Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
@@ -812,7 +812,7 @@ Partial Friend Class ExportForm
 
         '-- ALIMENTO TABELLA DI EXCEL
         BatchRunner.RunOrderedPageBatch("", True)
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
 
         Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("fortipo3"))

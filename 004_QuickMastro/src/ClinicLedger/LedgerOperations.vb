@@ -1379,7 +1379,7 @@ Namespace ClinicLedger
                 End If
             End If
             BatchRunner.RunOrderedPageBatch("", True)
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
             Apollo.ApolloAPI.sx_GoTop()
             BatchRunner.RunZoneSequence("", True)
             BatchRunner.ScanAlphaTags("", True)
@@ -2223,7 +2223,7 @@ Namespace ClinicLedger
             Dim lineIndex As Integer
             Dim workArea As Integer
             ApplyStatusAdjustments = True
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
             BatchRunner.ProcessThirdBatch("", True)
             BatchRunner.RunZoneSequence(StringTable.GetString2(70), True)
             Apollo.ApolloAPI.sx_GoTop()

@@ -203,7 +203,7 @@ Partial Class CollectionCodeForm
         FlexConti.Visible = True
         ' The tables are opened here before the seek. All of them are closed at the end of
         ' loading.
-        Call BatchRunner.RunTertiaryCapture("", True)
+        Call BatchRunner.OpenReportTertiaryTable("", True)
         Call BatchRunner.RunTertiaryBatch("", True)
 
         If sx_Seek(codunderart) Then

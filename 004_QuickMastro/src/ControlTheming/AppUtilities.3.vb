@@ -170,7 +170,7 @@ Partial Module AppUtilities
         ' Balances are rebuilt before the movements are captured, so the totals are read from
         ' updated data.
         Call BalanceProcessor.RebalanceAccounts()
-        Call BatchRunner.RunTertiaryCapture("", True)
+        Call BatchRunner.OpenReportTertiaryTable("", True)
         sx_GoTop()
         Dim RecordCount As Integer = sx_RecCount()
 

@@ -17,7 +17,7 @@ Partial Module AppUtilities
         Dim DtInizio As String = SessionState.AppState.CurrencyCode
         Dim DtFine As String = SessionState.AppState.CurrencySymbol
 
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         sx_GoTop()
 
         BatchRunner.ScanAlphaTags("", True)

@@ -86,7 +86,7 @@ Namespace ControlTheming
             progressForm = New ProgressDialogs.ProgressForm
             Call Data.BatchRunner.RunOrderedSetBatch("", True)
             Call Data.BatchRunner.ProcessFirstBatch("", True)
-            Call Data.BatchRunner.RunTertiaryCapture(Resources2.StringTable.GetString2(70), True)
+            Call Data.BatchRunner.OpenReportTertiaryTable(Resources2.StringTable.GetString2(70), True)
             rowCount = 0
             percent = 0
             ' lastPercent starts at 1 and percent at 0, so the first row always computes a

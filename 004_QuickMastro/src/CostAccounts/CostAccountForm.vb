@@ -392,7 +392,7 @@ Friend Class CostAccountForm
             planilocal = ""
             nlLong = Len(SessionState.AppState.CurrentCode)
 
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.MainArea)
             pcontbilanc = Space(3)
             intcod = 1

@@ -239,7 +239,7 @@ Partial Friend Class CostAllocationForm
 
         ' Descriptions are read only when the capture succeeds, and sx_Close is called only on
         ' that path. An account that sx_Seek cannot find keeps its previous description.
-        If Global.Data.BatchRunner.RunTertiaryCapture("", True) Then
+        If Global.Data.BatchRunner.OpenReportTertiaryTable("", True) Then
             If _accountBalances IsNot Nothing AndAlso _accountBalances.Count > 0 Then
                 For Each X In _accountBalances
                     Dim strCnt As String = X.Value.strConto

@@ -81,7 +81,7 @@ Partial Friend Class InvoiceEntryForm
         txtCodIVA.Text = VatCode
 
 
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
 
         ' Each lookup writes its field only when the seek succeeds. A missing code leaves the
         ' field as it was.

@@ -84,7 +84,7 @@ Partial Friend Class InvoiceEntryForm
 
         txtCodIVA.Text = VatCode
 
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         ' The description is set only when the code is found. Otherwise the field keeps its
         ' previous text.
         If Apollo.ApolloAPI.sx_Seek(VatCode) <> 0 Then
@@ -375,7 +375,7 @@ Partial Friend Class InvoiceEntryForm
 
         'Aggiorna Il deskrizione IVa 
         If Trim(FlexConti.TextMatrix(2, 9)) = "" Then
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
             If Apollo.ApolloAPI.sx_Seek(vatCodeValue) <> 0 Then vatDescription = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))
             Apollo.ApolloAPI.sx_Close()
             FlexConti.TextMatrix(2, 9) = vatCodeValue

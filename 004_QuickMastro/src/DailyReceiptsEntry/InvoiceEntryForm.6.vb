@@ -51,7 +51,7 @@ Partial Friend Class InvoiceEntryForm
 		FirstColumnValue = AppState.LastRunStamp 'data registrazione
 		FirstDate = AppState.LastRunStamp 'Data documento
 
-		If (Data.BatchRunner.RunTertiaryCapture("", True)) Then
+		If (Data.BatchRunner.OpenReportTertiaryTable("", True)) Then
 			Dim MyMatArray(10) As String
 			If (Data.BatchRunner.OpenSecondaryArea("", True)) Then
 				Dim Documento As String

@@ -8,7 +8,7 @@ Partial Module BatchRunner
     Public ReadOnly CampoMastroCodice As String = Resources2.StringTable.GetString2(79034)
     Public ReadOnly CampoMastroDescrizione As String = Resources2.StringTable.GetString2(79042)
     Public ReadOnly CampoMastroTipo As String = Resources2.StringTable.GetString2(79050)
-    ' Accounts table (RunTertiaryCapture): code, description, type, the two values and the four
+    ' Accounts table (OpenReportTertiaryTable): code, description, type, the two values and the four
     ' balance amounts (debit, credit, opening, matched).
     Public ReadOnly CampoClienteCodice As String = Resources2.StringTable.GetString2(127532)
     Public ReadOnly CampoClienteDescrizione As String = Resources2.StringTable.GetString2(44606)

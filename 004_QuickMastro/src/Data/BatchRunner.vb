@@ -22,7 +22,7 @@ Namespace Data
         ''' </summary>
         Public PrimaryPosition As Short
         ''' <summary>
-        ''' Zero means RunTertiaryCapture has no open work area, and its catch block closes the area
+        ''' Zero means OpenReportTertiaryTable has no open work area, and its catch block closes the area
         ''' only when this is positive.
         ''' </summary>
         Public TertiaryPosition As Short
@@ -513,7 +513,7 @@ L0:
         ''' Opens AppState.ReportTertiaryTable under the same rules as RunSecondaryCapture, with its
         ''' own tag name.
         ''' </summary>
-        Public Function RunTertiaryCapture(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Public Function OpenReportTertiaryTable(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
             Try
                 TertiaryPosition = 0
                 Dim failures As Integer = 0
@@ -539,7 +539,7 @@ L0:
                                         AppHelpers.ExitApplication(False, "")
                                     End If
                                 Else
-                                    RunTertiaryCapture = False
+                                    OpenReportTertiaryTable = False
                                     GoTo L0
                                 End If
 
@@ -564,7 +564,7 @@ L0:
                                         AppHelpers.ExitApplication(False, "")
                                     End If
                                 Else
-                                    RunTertiaryCapture = False
+                                    OpenReportTertiaryTable = False
                                     GoTo L0
                                 End If
 
@@ -581,10 +581,10 @@ L0:
                     Apollo.ApolloAPI.sx_Close()
                     TertiaryPosition = 0
                 End If
-                RunTertiaryCapture = False
+                OpenReportTertiaryTable = False
                 Exit Function
             End Try
-            RunTertiaryCapture = True
+            OpenReportTertiaryTable = True
 L0:
         End Function
 

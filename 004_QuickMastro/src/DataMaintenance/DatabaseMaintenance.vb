@@ -53,7 +53,7 @@ Module DatabaseMaintenance
         Form.Refresh()
 
 
-        Call Data.BatchRunner.RunTertiaryCapture(nomeFileNDCRFORG, True)
+        Call Data.BatchRunner.OpenReportTertiaryTable(nomeFileNDCRFORG, True)
         Call sx_SetOrder(sx_TagArea("C->IC_nADCRFOR1"))
 
         ' A Seek result of 0 means no match. Everything opened is closed before returning False.

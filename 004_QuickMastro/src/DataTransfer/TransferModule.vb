@@ -170,7 +170,7 @@ Module TransferModule
             Application.DoEvents()
 
             BatchRunner.RunSecondaryOrderPass("", True)
-            BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
 
             Myprogax.ProgressBar.Value = 30
             Myprogax.labelfondo.Text = Str(Int((Myprogax.ProgressBar.Value / Myprogax.ProgressBar.Maximum) * 100)) & StringTable.GetString2(118050)
@@ -814,7 +814,7 @@ Module TransferModule
 
         LicenseVerifier.RunProcess(AppState.ButtonCalculateText, False, False, False)
         BatchRunner.RunSecondaryOrderPass("", True)
-        BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
         BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
 
         lDSstud = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.WebsiteUrl & annomese & StringTable.GetString2(90252)

@@ -71,7 +71,7 @@ Module LedgerDatabase
 
     Public Sub UpdateAccountBalances(ByRef lsConti As List(Of classConti), Optional bNoCont As Boolean = False)
 
-        If Data.BatchRunner.RunTertiaryCapture(TAB_REGISTRO, True) Then
+        If Data.BatchRunner.OpenReportTertiaryTable(TAB_REGISTRO, True) Then
 
             sx_SetOrder(sx_TagArea(TAB_APPL_ORDER_NUM_REG))
 

@@ -89,7 +89,7 @@ Module DatabaseMigration
             BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
             ' Both captures run before the branch on a, so either branch works on the same two
             ' positions.
-            BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
             '******************************************************
             If a = 0 Then
                 ' Same year bands as the detail archive name, using MenuFileText, MenuCloseText,
@@ -493,7 +493,7 @@ Module DatabaseMigration
                 NiPTmp1 = AppState.ClientCode & AppState.ClientRegion & AppState.MenuOpenText & StringTable.GetString2(90252)
             End If
             BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
-            BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
             '******************************************************
             If a = 0 Then
                 ' Without the pre-2009 band, a serialized install below 2009 gets the
@@ -794,7 +794,7 @@ Module DatabaseMigration
         If MsgBox(StringTable.GetString2(1299338), MsgBoxStyle.Question + MsgBoxStyle.OkCancel, StringTable.GetString2(1720)) = MsgBoxResult.Ok Then
             '******************************************************
             BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
-            BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
             '******************************************************
             gg2 = AppState.ClientCode & AppState.ClientRegion & StringTable.GetString2(254760) & AppState.ButtonNoText & StringTable.GetString2(90252)
             NiPTmp1 = AppState.ClientCode & AppState.ClientRegion & StringTable.GetString2(254760) & AppState.ButtonApplyText & StringTable.GetString2(90252)

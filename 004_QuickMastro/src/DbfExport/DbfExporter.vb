@@ -535,7 +535,7 @@ Namespace DbfExport
             Apollo.ApolloAPI.sx_Close()
 
             w_resocep = 0
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
             Apollo.ApolloAPI.sx_Select(BatchRunner.Setting139)
             Apollo.ApolloAPI.sx_GoTop()
             Do While Not Apollo.ApolloAPI.sx_Eof()

@@ -148,7 +148,7 @@ Namespace ElectronicInvoiceImport
         ''' </summary>
         Public Function PurgeDuplicateRecords(ByVal strCodice As String) As Boolean
 
-            If BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True) Then
+            If BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True) Then
                 If BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True) Then
                     Dim buffer As String = StringTable.GetString2(1216548) & strCodice & StringTable.GetString2(151490)
                     Dim intA As Int32 = ApolloAPI.sx_Query(buffer)
@@ -1060,7 +1060,7 @@ Namespace ElectronicInvoiceImport
                     Return xxxCodice
                 End If
                 ' The found record is rewritten with its indexes closed. indexesClosed makes the
-                ' code below close this area and reopen it through RunTertiaryCapture after the
+                ' code below close this area and reopen it through OpenReportTertiaryTable after the
                 ' write.
                 ApolloAPI.sx_CloseIndexes()
                 indexesClosed = True
@@ -1080,7 +1080,7 @@ Namespace ElectronicInvoiceImport
                 ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                 ApolloAPI.sx_Close()
                 LicenseVerifier.RunProcess(AppState.ReportTargetText, False, False, False)
-                BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+                BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
             End If
 
             Dim partyType As String = StringTable.GetString2(16796)

@@ -119,7 +119,7 @@ Partial Friend Class ExportForm
             xTIPO_STAMPA = Resources2.StringTable.GetString2(132856) & Space(2)
         End If
 
-        Data.BatchRunner.RunTertiaryCapture("", True)
+        Data.BatchRunner.OpenReportTertiaryTable("", True)
         Data.BatchRunner.RunOrderedPageBatch("", True)
         Data.BatchRunner.RunPrimaryBatch("", True)
 

@@ -840,7 +840,7 @@ Namespace FiscalReports
                 excessAmount = 0
             End If
 
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
             firstAccountName = firstAccount
             secondAccountName = secondAccount
             firstAccountValue = 0

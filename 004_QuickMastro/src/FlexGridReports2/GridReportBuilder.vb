@@ -200,7 +200,7 @@ Namespace FlexGridReports2
             caput2 = 0
             ' FilterText must hold an integer, or CInt throws.
             nContoDa = CInt(sContoDa)
-            Global.Data.BatchRunner.RunTertiaryCapture("", True)
+            Global.Data.BatchRunner.OpenReportTertiaryTable("", True)
             ' sStrPeriodo chooses the order the account table is read in. The same choice is made
             ' again when the position is restored after the counter-entries.
             If sStrPeriodo = StringTable.GetString2(106) Then
@@ -221,7 +221,7 @@ Namespace FlexGridReports2
 
             nLivMovAtt = 0
             nPasso = 1
-            Global.Data.BatchRunner.RunTertiaryCapture("", True)
+            Global.Data.BatchRunner.OpenReportTertiaryTable("", True)
             Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
 
             ' The query limits accounts to the range from sContoDa to sContoA. The row check

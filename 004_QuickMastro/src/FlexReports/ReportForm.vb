@@ -633,7 +633,7 @@ ExportFailed:
         If ReportType = StringTable.GetString2(88) Then
             BatchRunner.RunSecondaryCapture("", True)
         Else
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
         End If
 
         With FlexReport

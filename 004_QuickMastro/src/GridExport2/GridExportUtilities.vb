@@ -192,7 +192,7 @@ Namespace GridExport2
             RebuildDatabaseFromGrid = True
             BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
             BatchRunner.RunSecondaryCapture("", True)
-            BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
 
             Dim sDescrCaus As String
             Dim nRecord As Integer
@@ -1388,7 +1388,7 @@ errori:
                                 ' The tertiary and detail tables are rewritten in full for each
                                 ' archive, not only the rows added by this run. Every non-blank
                                 ' code goes through TranslateCode.
-                                BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+                                BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
                                 Apollo.ApolloAPI.sx_GoTop()
                                 Do
                                     Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)

@@ -37,7 +37,7 @@ Module GridImportHelper
 
     Public Sub LinkGridRecords(ByVal uc As UC_FLEXGRID.UC_DataGridView, sNomeTabella As String, sNomeCampoTab1 As String, sTypeUpDown As String)
 
-        Data.BatchRunner.RunTertiaryCapture(TAB_REGISTRO, True)
+        Data.BatchRunner.OpenReportTertiaryTable(TAB_REGISTRO, True)
         Data.BatchRunner.RunOrderedPageBatch(TAB_REGISTRO, True)
 
         Dim sNuovo As String

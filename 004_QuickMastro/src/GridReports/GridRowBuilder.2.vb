@@ -409,7 +409,7 @@ Namespace GridReports
             End If
 
             Data.BatchRunner.RunOrderedPageBatch("", True)
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
             ApolloAPI.sx_GoTop()
             Data.BatchRunner.ScanAlphaTags("", True)
 

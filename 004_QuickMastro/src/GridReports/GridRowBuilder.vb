@@ -222,7 +222,7 @@ Partial Module GridRowBuilder
         lUnitaMisura = ApolloAPI.sx_GetString(StringTable.GetString2(104112)).Trim
         ApolloAPI.sx_Close()
         BatchRunner.RunOrderedPageBatch("", True)
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         BatchRunner.RunAuxiliaryBatch("", True)
         ' nRegIVA is saved before UpdatePriceSequences and put back afterwards, so it still holds the
         ' caller's register when the report is built.

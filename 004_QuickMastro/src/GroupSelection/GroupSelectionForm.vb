@@ -328,7 +328,7 @@ Namespace GroupSelection
 
             Call Data.BatchRunner.ProcessPrimaryBatch4("", True)
             Gruppo = Mid(Trim(Me.cmbGruppo.Text) & Space(15), 1, 15)
-            Call Data.BatchRunner.RunTertiaryCapture("", True)
+            Call Data.BatchRunner.OpenReportTertiaryTable("", True)
             Codice = Space(3)
             ' Colore flips on each new account code. Starting at 2 makes the first account plain
             ' and the second WhiteSmoke, alternating from there. Continuation lines keep their

@@ -643,7 +643,7 @@ Partial Friend Class GroupSelectionForm
         KeyAscii = ""
         Cond = Space(3)
 
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         BatchRunner.RunOrderedPageBatch("", True)
         Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
         Apollo.ApolloAPI.sx_GoTop()

@@ -52,7 +52,7 @@ Partial Class InvoiceEntryForm
         ' first pass does not run.
         _fileDescription = ""
 
-        If BatchRunner.RunTertiaryCapture("", True) Then
+        If BatchRunner.OpenReportTertiaryTable("", True) Then
 
             Dim wStr_2 As Object
             Dim mese2, sPeriodo, wStr_3, wCodRiga, wNumDoc, wNumDoc_2, w_DocLetto_2, wCodCONTO2, wPLAFOND2, wNumDoc_3, w_DocLetto_3, wpart As String
@@ -666,7 +666,7 @@ Partial Class InvoiceEntryForm
 
         End If
 
-        ' This runs after a normal load or when RunTertiaryCapture fails, but not after any of the
+        ' This runs after a normal load or when OpenReportTertiaryTable fails, but not after any of the
         ' early exits above.
         ToggleDeskView(True)
 

@@ -76,7 +76,7 @@ Partial Friend Class InvoiceEntryForm
         FlexGC.TextMatrix(1, 0) = ConfigValue7
         ' If the capture fails, every open table is closed and the method stops. The grids and
         ' fields are already cleared, but the customer and VAT fields are not filled.
-        If BatchRunner.RunTertiaryCapture("", True) = False Then Apollo.ApolloAPI.sx_CloseAll() : Exit Sub
+        If BatchRunner.OpenReportTertiaryTable("", True) = False Then Apollo.ApolloAPI.sx_CloseAll() : Exit Sub
         vv = txtCodCliente.Text
         v1 = vv
         v2 = ""

@@ -102,7 +102,7 @@ Partial Friend Class InvoiceEntryForm
         ' is never overwritten.
         If FlexFA.TextMatrix(0, 0).Trim = "" Then
             Dim gruppo As String = ""
-            If BatchRunner.RunTertiaryCapture("", True) Then
+            If BatchRunner.OpenReportTertiaryTable("", True) Then
                 If testo <> "" AndAlso ApolloAPI.sx_Seek(testo) <> 0 Then
                     gruppo = ApolloAPI.sx_GetString(StringTable.GetString2(44606)).TrimEnd
                 Else
@@ -169,7 +169,7 @@ Partial Friend Class InvoiceEntryForm
 
         If Trim(FlexFV.TextMatrix(0, 0)) = "" Then
             Dim grupp As String = ""
-            If BatchRunner.RunTertiaryCapture("", True) Then
+            If BatchRunner.OpenReportTertiaryTable("", True) Then
                 If testo <> "" Then
                     If ApolloAPI.sx_Seek(testo) <> 0 Then
                         grupp = ApolloAPI.sx_GetString(StringTable.GetString2(44606))

@@ -36,7 +36,7 @@ Partial Friend Class InvoiceEntryForm
             TotaleVLire_VU = 0
             TotaleVEuro_VU = 0
 
-            If BatchRunner.RunTertiaryCapture("", True) Then
+            If BatchRunner.OpenReportTertiaryTable("", True) Then
 
                 NewRighe = 0
 
@@ -251,7 +251,7 @@ Partial Friend Class InvoiceEntryForm
                                     FrmAcc.Close()
                                     FrmAcc.Dispose()
 
-                                    If Not BatchRunner.RunTertiaryCapture("", True) Then IsProgressPending = False : Exit Function
+                                    If Not BatchRunner.OpenReportTertiaryTable("", True) Then IsProgressPending = False : Exit Function
 
                                     cmUnMis = AppState.CurrentCode
                                     .TextMatrix(CmRowUnD, 0) = AppState.CurrentCode

@@ -61,7 +61,7 @@ Partial Class InvoiceEntryForm
 
             ' The Apollo work area opened here is closed (select, then close) before every modal
             ' dialog and every exit, so no dialog runs with it open.
-            If BatchRunner.RunTertiaryCapture("", True) Then
+            If BatchRunner.OpenReportTertiaryTable("", True) Then
 
                 ' Codes are only checked while the user is working in the grid itself.
                 If Me.Visible AndAlso Me.ActiveControl.Name = FlexConti.Name Then
@@ -267,7 +267,7 @@ Partial Class InvoiceEntryForm
                                             ' Reopens the work area after the dialog. If that
                                             ' fails, the routine stops with the target row
                                             ' unfilled.
-                                            If Not BatchRunner.RunTertiaryCapture("", True) Then
+                                            If Not BatchRunner.OpenReportTertiaryTable("", True) Then
                                                 IsAttachmentChanged = False
                                                 Exit Sub
                                             End If

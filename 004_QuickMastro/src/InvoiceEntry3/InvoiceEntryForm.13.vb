@@ -97,7 +97,7 @@ Partial Friend Class InvoiceEntryForm
         Else
             Account = ImmediateVatDate
         End If
-        If BatchRunner.RunTertiaryCapture("", True) Then
+        If BatchRunner.OpenReportTertiaryTable("", True) Then
             ' Both start as Account. The text boxes show whatever they hold after FindRecord.
             Dim COCIV As String = Account
             Dim DESCIVACG As String = Account

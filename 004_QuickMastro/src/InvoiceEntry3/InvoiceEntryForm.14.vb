@@ -51,7 +51,7 @@ Partial Friend Class InvoiceEntryForm
             RegistrationDate = SessionState.AppState.LastRunStamp
             DocumentDate = SessionState.AppState.LastRunStamp
             _currentRecordKey = ""
-            If Data.BatchRunner.RunTertiaryCapture("", True) Then
+            If Data.BatchRunner.OpenReportTertiaryTable("", True) Then
                 If Data.BatchRunner.OpenVatRegister("", True) Then
                     If Apollo.ApolloAPI.sx_Seek(SysProtIva) = 0 Then
                         ' All tables are closed before the message so that the form closes with
@@ -328,7 +328,7 @@ Partial Friend Class InvoiceEntryForm
                 ' after it. A warning appears only when totals are visible and the two differ.
                 If SessionState.AppState.CacheMinutes = 4 Or SessionState.AppState.IsVisibleTotals Then
                     SysCompenso = Val(Formatting.AmountFormatter.NormalizeDecimalText(txtCompensoRitAccto.Text))
-                    Data.BatchRunner.RunTertiaryCapture("", True)
+                    Data.BatchRunner.OpenReportTertiaryTable("", True)
                     Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("IIVA2"))
                     For I = 0 To 8
                         Dim SysVettoreProg1 As String = FlexConti.get_TextMatrix(I, 0).Trim()
@@ -412,7 +412,7 @@ Partial Friend Class InvoiceEntryForm
                 If _city <> "" Then cmdShowFTE.Visible = True
                 Call CheckNumberingAndNotify()
             End If
-            ' This also runs when RunTertiaryCapture fails and the whole load is skipped.
+            ' This also runs when OpenReportTertiaryTable fails and the whole load is skipped.
             ApplyDocumentType(True)
 
     End Sub

@@ -158,7 +158,7 @@ Namespace InvoiceEntry3
             Else
                 Account = ImmediateVatDate
             End If
-            If BatchRunner.RunTertiaryCapture("", True) Then
+            If BatchRunner.OpenReportTertiaryTable("", True) Then
                 ' All three start as Account, so the code is what the lookup receives.
                 Dim vatDescription As String = Account
                 Dim lookupKey As String = vatDescription

@@ -242,7 +242,7 @@ Namespace InvoiceEntry3
             '01/07/2008
             Z = ApolloAPI.sx_QueryRecCount()
 
-            If BatchRunner.RunTertiaryCapture("", True) Then
+            If BatchRunner.OpenReportTertiaryTable("", True) Then
 
                 If Z > 0 Then
                     Call ApolloAPI.sx_Select(BatchRunner.Setting144)

@@ -134,7 +134,7 @@ Partial Friend Class InvoiceEntryForm
         ' there is never overwritten.
         firstCell = FlexConti.TextMatrix(0, 0)
         If Trim(firstCell) = "" Then
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
 
             ' AndAlso keeps sx_Seek from running on a blank reference. When the seek is skipped or
             ' fails, a fixed key from the string table is tried instead. That key is then written

@@ -170,7 +170,7 @@ Partial Class InvoiceForm
 
 
         If ws = StringTable.GetString2(106) Then optENASARCO.Checked = True Else optContribIntegrativo.Checked = True
-        Data.BatchRunner.RunTertiaryCapture("", True)
+        Data.BatchRunner.OpenReportTertiaryTable("", True)
         sx_Seek(Trim(txtCodPagamento.Text))
         If sx_Found() <> 0 Then txtDeskCodPagamento.Text = sx_GetString(StringTable.GetString2(44606)).Trim Else txtDeskCodPagamento.Text = ""
         sx_Close()

@@ -352,7 +352,7 @@ Partial Friend Class InvoiceForm
 
         End If
 
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         ' This checks that the chosen payment code exists. The result is read through sx_Found
         ' below.
         Call sx_Seek(Trim(txtCodPagamento.Text))

@@ -195,7 +195,7 @@ Partial Friend Class InvoiceForm
         lblRivalsa.Text = StringTable.GetString2(672) & txtAliqRivalsa.Text & StringTable.GetString2(93468)
 
         txtCodPagamento.Text = _paymentCode
-        Data.BatchRunner.RunTertiaryCapture("", True)
+        Data.BatchRunner.OpenReportTertiaryTable("", True)
 
         ' A non-zero result means the code was found. Otherwise the description is cleared.
         If sx_Seek(Trim(txtCodPagamento.Text)) <> 0 Then

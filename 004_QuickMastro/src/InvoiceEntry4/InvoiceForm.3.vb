@@ -38,7 +38,7 @@ Partial Class InvoiceForm
         ' *
         ' * RICERCA CODICE DI PAGAMENTO IN INDIRIZZO
         ' *
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         ' A zero result means the code is missing from the table. The default code is restored and
         ' its description is cleared.
         If sx_Seek(Trim(Me.txtCodPagamento.Text)) = 0 Then

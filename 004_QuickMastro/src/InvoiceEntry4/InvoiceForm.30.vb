@@ -432,7 +432,7 @@ Partial Friend Class InvoiceForm
         Loop
         sx_Close()
 
-        Data.BatchRunner.RunTertiaryCapture("", True)
+        Data.BatchRunner.OpenReportTertiaryTable("", True)
         ' If the payment code is not found, the description is blanked rather than left from a
         ' previous document.
         If sx_Seek(Trim(txtCodPagamento.Text)) Then

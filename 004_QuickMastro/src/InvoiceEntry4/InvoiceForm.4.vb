@@ -776,7 +776,7 @@ Partial Friend Class InvoiceForm
         ' Runs after all rows are in the grid, so it sees the complete document.
         ResolveInvoiceLines()
         ' Opens the payment-terms area. The Seek below uses the code loaded from the document.
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
 
         If Apollo.ApolloAPI.sx_Seek(Trim(txtCodPagamento.Text)) <> 0 Then
 

@@ -358,7 +358,7 @@ Namespace InvoiceEntry7
 			FlexFV.TextMatrix(0, 0) = ApolloVatNumber
 			FlexGC.TextMatrix(1, 0) = ApolloVatNumber
 			' If this returns False, everything is closed and none of the lookups below run.
-			If RunTertiaryCapture("", True) = False Then
+			If OpenReportTertiaryTable("", True) = False Then
 				sx_CloseAll()
 				Exit Sub
 			End If

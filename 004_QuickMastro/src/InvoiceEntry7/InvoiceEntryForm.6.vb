@@ -306,7 +306,7 @@ Partial Friend Class InvoiceEntryForm
         ' The default ledger row is filled only when the first row of FlexFA is still blank, so a
         ' row the user entered is never overwritten.
         If firstCell = "" Then
-            If BatchRunner.RunTertiaryCapture("", True) Then
+            If BatchRunner.OpenReportTertiaryTable("", True) Then
                 If BilancioConto <> "" AndAlso ApolloAPI.sx_Seek(BilancioConto) Then
                     accountDescription = ApolloAPI.sx_GetString(StringTable.GetString2(44606)).TrimEnd
                 Else

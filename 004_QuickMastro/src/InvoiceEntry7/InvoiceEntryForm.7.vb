@@ -74,7 +74,7 @@ Partial Friend Class InvoiceEntryForm
         ' invoice that already has terms keeps them.
         If Trim(FlexFV.TextMatrix(0, 0)) = "" Then
             'MODIF 10-04-2006 POSSIBILITà DI INSERIMENTO BANCA DI DEFAULT
-            If BatchRunner.RunTertiaryCapture("", True) Then
+            If BatchRunner.OpenReportTertiaryTable("", True) Then
                 If p <> "" Then
                     If sx_Seek(p) Then
                         vDesc = sx_GetString(StringTable.GetString2(44606))

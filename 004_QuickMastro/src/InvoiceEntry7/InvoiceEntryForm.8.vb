@@ -49,7 +49,7 @@ Partial Class InvoiceEntryForm
             SubtotaleTA = 0
             SubtotaleV = 0
             SubtotaleVTA = 0
-            If BatchRunner.RunTertiaryCapture("", True) Then
+            If BatchRunner.OpenReportTertiaryTable("", True) Then
                 pi = 0
                 If Me.Visible AndAlso Me.ActiveControl.Name = FlexFA.Name Then
                     IsDirty = True
@@ -265,7 +265,7 @@ Partial Class InvoiceEntryForm
                                                 End If
                                                 frRicVarianti.Close()
                                                 frRicVarianti.Dispose()
-                                                If Not BatchRunner.RunTertiaryCapture("", True) Then IsDirty = False : Exit Function
+                                                If Not BatchRunner.OpenReportTertiaryTable("", True) Then IsDirty = False : Exit Function
                                                 'Ritorno variante
                                                 RecApolloCmbKey = AppState.CurrentCode
                                                 .TextMatrix(righePiene, 0) = AppState.CurrentCode

@@ -52,7 +52,7 @@ Partial Class InvoiceEntryForm
 
         Remarks = ""
         ' If this capture fails, only the reset form and the AppState.LastRunStamp dates remain.
-        If BatchRunner.RunTertiaryCapture("", True) Then
+        If BatchRunner.OpenReportTertiaryTable("", True) Then
             Dim h1, mesefiscale, cCodice, cRif1, cOrigine, cRif2, cTipoVen, cCodIvaV, cFlagV, cRif3, cTipoGC As String
             Dim cNum As String
             Dim cContrp As String

@@ -66,7 +66,7 @@ Partial Friend Class InvoiceEntryForm
         RegistrationDate = AppState.LastRunStamp
         DocumentDate = AppState.LastRunStamp
         _progressiveCode = ""
-        If BatchRunner.RunTertiaryCapture("Conti_Entry01", True) Then
+        If BatchRunner.OpenReportTertiaryTable("Conti_Entry01", True) Then
             Dim ivaConDetr As String
             Dim CodIva As String
             Dim zMeseProt As String

@@ -507,7 +507,7 @@ TornaQua:
                  monthText & "/" & _
                  yearText
 
-        If Data.BatchRunner.RunTertiaryCapture("", True) Then
+        If Data.BatchRunner.OpenReportTertiaryTable("", True) Then
             Dim vatDescription As String, searchCode As String, vatCode As String
             ' Code, search key and description all start as the chosen VAT code, and FindRecord
             ' then fills in the code and description.

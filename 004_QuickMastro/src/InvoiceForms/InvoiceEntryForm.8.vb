@@ -31,7 +31,7 @@ Partial Friend Class InvoiceEntryForm
             Dim RowCleanStr As Decimal = 0
             Dim NuovoRowCleanStr As Decimal = 0
 
-            If BatchRunner.RunTertiaryCapture("", True) = True Then
+            If BatchRunner.OpenReportTertiaryTable("", True) = True Then
                 Dim nuo As Integer = 0
                 Dim rigaCorrente As Integer
                 Dim colonnaCorrente As Integer
@@ -70,7 +70,7 @@ Partial Friend Class InvoiceEntryForm
                                         ' rate.
                                         If c1.SelectedDescription = "D" Then
                                             ' Every early exit selects and closes the tertiary
-                                            ' area opened by RunTertiaryCapture. It also clears
+                                            ' area opened by OpenReportTertiaryTable. It also clears
                                             ' both state flags so later recalculations are not
                                             ' blocked.
                                             ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
@@ -215,7 +215,7 @@ Partial Friend Class InvoiceEntryForm
                                         Maschera1.Close()
                                         Maschera1.Dispose()
 
-                                        If Not BatchRunner.RunTertiaryCapture("", True) Then
+                                        If Not BatchRunner.OpenReportTertiaryTable("", True) Then
                                             IsAttachmentChanged = False
                                             Exit Sub
                                         End If

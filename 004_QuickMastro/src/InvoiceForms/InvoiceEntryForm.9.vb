@@ -110,7 +110,7 @@ Partial Friend Class InvoiceEntryForm
     End If
 
     'cerco il codice
-    If BatchRunner.RunTertiaryCapture("", True) = True Then
+    If BatchRunner.OpenReportTertiaryTable("", True) = True Then
       With Me
         Dim strDES As String = SelectedVatCode
         ' The code is seeded with the description before the lookup, which may overwrite both.

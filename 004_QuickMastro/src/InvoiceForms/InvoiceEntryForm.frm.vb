@@ -342,7 +342,7 @@ Partial Friend Class InvoiceEntryForm
 		' The counterpart row is filled only when empty. If the account's reference is blank or
 		' not found, a default code is used, and the description stays blank if that also fails.
 		If Trim(h) = "" Then
-			BatchRunner.RunTertiaryCapture("", True)
+			BatchRunner.OpenReportTertiaryTable("", True)
 			If contab.Trim() <> "" AndAlso Apollo.ApolloAPI.sx_Seek(contab) Then
 				dwa = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))
 			Else

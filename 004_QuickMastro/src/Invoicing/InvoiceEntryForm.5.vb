@@ -199,7 +199,7 @@ Partial Friend Class InvoiceEntryForm
             ' Acquisisco i saldi per sede
             ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
             ApolloAPI.sx_Close()
-            If BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True) Then
+            If BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True) Then
                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
                 ' The customer balance uses the side from the first row's column 6 and the rounded
                 ' TotalAmount, not Totale, which may have been negated above.

@@ -91,7 +91,7 @@ Namespace Invoicing
                 ClientCode = ""
                 ' The cause lookup runs only when this returns True. Otherwise ClientCode stays
                 ' empty at this point.
-                If Data.BatchRunner.RunTertiaryCapture("", True) Then
+                If Data.BatchRunner.OpenReportTertiaryTable("", True) Then
                     ' The order 0 to 8 is the priority. The first cause code whose flag is F or Q
                     ' becomes the account, and the later ones are not checked.
                     For iy As Integer = 0 To 8

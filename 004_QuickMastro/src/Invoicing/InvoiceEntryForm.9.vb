@@ -293,7 +293,7 @@ Namespace Invoicing
                 ' lookupCode starts empty and is set only inside this block. After it, lookupCode
                 ' holds the result of the second lookup, and the seek at the VAT rate batch below
                 ' uses that value.
-                If Global.Data.BatchRunner.RunTertiaryCapture("", True) Then
+                If Global.Data.BatchRunner.OpenReportTertiaryTable("", True) Then
 
                     lookupIndex = 0
 

@@ -403,7 +403,7 @@ Partial Friend Class InvoiceForm
         ' The description is looked up only for a non-blank code, and a code that is not found
         ' blanks it.
         If Trim(txtCodPagamento.Text) <> "" Then
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
             Apollo.ApolloAPI.sx_Seek(Trim(txtCodPagamento.Text))
 
             If Apollo.ApolloAPI.sx_Found() <> 0 Then

@@ -124,7 +124,7 @@ Partial Friend Class InvoiceForm
 		' The description lookup runs only when a default code is set. If that code is not found,
 		' the description is cleared.
 		If Trim(txtCodPagamento.Text) <> "" Then
-			Data.BatchRunner.RunTertiaryCapture("", True)
+			Data.BatchRunner.OpenReportTertiaryTable("", True)
 			If Apollo.ApolloAPI.sx_Seek(Trim(txtCodPagamento.Text)) Then
 				txtDeskCodPagamento.Text = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606)).Trim
 			Else

@@ -308,7 +308,7 @@ Partial Friend Class InvoiceForm
             ' The payment description is looked up only when a payment code is present; an unknown
             ' code clears it.
             If Trim(txtCodPagamento.Text) <> "" Then
-                BatchRunner.RunTertiaryCapture("", True)
+                BatchRunner.OpenReportTertiaryTable("", True)
                 If ApolloAPI.sx_Seek(Trim(txtCodPagamento.Text)) <> 0 Then
                     txtDeskCodPagamento.Text = ApolloAPI.sx_GetString(StringTable.GetString2(44606)).Trim
                 Else

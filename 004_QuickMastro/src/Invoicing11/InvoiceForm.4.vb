@@ -183,7 +183,7 @@ Partial Class InvoiceForm
             cmbPagamento.Text = Mid(cmbPagamento.Text & Space(50), 1, 50)
         End If
 
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
 
         ' When the code is not found, the default code is used, the description is cleared and the
         ' combo text is rebuilt in the name-plus-code layout.

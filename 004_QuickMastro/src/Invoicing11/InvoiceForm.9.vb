@@ -282,7 +282,7 @@ Partial Friend Class InvoiceForm
         End If
 
         ''TROVO LA DESCRIZIONE DEI PAGAMENTI
-        Data.BatchRunner.RunTertiaryCapture("", True)
+        Data.BatchRunner.OpenReportTertiaryTable("", True)
 
         sx_Seek(Trim(txtCodPagamento.Text))
         ' An unknown code reverts to the default and clears the description. The default itself is

@@ -554,7 +554,7 @@ Partial Class InvoiceForm
         ' ApplyInvoiceAdjustments runs before the payment lookup and the recalculation below.
         ApplyInvoiceAdjustments()
         If Trim(txtCodPagamento.Text) <> "" Then
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
 
             ' The seek result is used as a Boolean, so any non-zero value counts as found.
             If ApolloAPI.sx_Seek(Trim(txtCodPagamento.Text)) Then

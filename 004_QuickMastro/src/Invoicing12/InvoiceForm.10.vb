@@ -14,7 +14,7 @@ Partial Friend Class InvoiceForm
         Dim rigoFin As Integer
         ' Each early exit below closes this area before showing its message, so no capture is left
         ' open while a dialog waits.
-        If Data.BatchRunner.RunTertiaryCapture("", True) Then
+        If Data.BatchRunner.OpenReportTertiaryTable("", True) Then
             If nRigCalc < 0 Then
                 nRigCalc = FlexFA2.CurrentCell.RowIndex
             End If
@@ -191,7 +191,7 @@ Partial Friend Class InvoiceForm
 
                                         FA.Close()
                                         FA.Dispose()
-                                        If Not Data.BatchRunner.RunTertiaryCapture("", True) Then
+                                        If Not Data.BatchRunner.OpenReportTertiaryTable("", True) Then
                                             Exit Function
                                         End If
 
@@ -327,7 +327,7 @@ Partial Friend Class InvoiceForm
                     ' leaves it empty, so the lookup runs again next time.
                     If CategoryName = "" Then
 
-                        If Data.BatchRunner.RunTertiaryCapture("", True) Then
+                        If Data.BatchRunner.OpenReportTertiaryTable("", True) Then
 
                             Dim VecchiDesc As String = BlankCellValue
                             Dim codicePrimario As String = VecchiDesc

@@ -58,7 +58,7 @@ Namespace Invoicing12
 
             ' When this capture fails, nothing else is loaded and the form only shows the cleared
             ' fields and default dates.
-            If BatchRunner.RunTertiaryCapture("", True) Then
+            If BatchRunner.OpenReportTertiaryTable("", True) Then
                 Dim ProtRaw As String, MeseTxt As String, AnnoTxt As String, ProtRaw2 As String, CodForn_1 As String, ProtRaw3 As String, TotFV As String, CodTmp As String, NumDocFA As String, NumDocFA2 As String, Flag2 As String
                 Dim im2 As Decimal
                 Dim NumDocFV As String, Flag3 As String, CodIVA_2 As String, Segno3 As String, NumDocGC As String, Flag4 As String, Nota As String

@@ -66,7 +66,7 @@ Partial Friend Class InvoiceForm
         FlexGC.TextMatrix(1, 0) = BlankCellValue
         ' If the capture fails, everything is closed and the rest of the reset, including lookups
         ' and dates, is skipped.
-        If Data.BatchRunner.RunTertiaryCapture("", True) = False Then
+        If Data.BatchRunner.OpenReportTertiaryTable("", True) = False Then
             sx_CloseAll()
             Exit Sub
         End If

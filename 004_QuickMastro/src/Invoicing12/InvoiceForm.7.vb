@@ -332,7 +332,7 @@ Partial Friend Class InvoiceForm
         ' Ledger rows are filled only while the first FlexFA row is empty. A later account change
         ' leaves an account already chosen there as it is.
         If CampoDiRicerca = "" Then
-            If RunTertiaryCapture("", True) Then 'leggo il file conti generali
+            If OpenReportTertiaryTable("", True) Then 'leggo il file conti generali
                 If Not Conto_FA = "" Then
                     ' If the seek fails, the account is still written with an empty description.
                     If sx_Seek(Conto_FA) Then

@@ -69,7 +69,7 @@ Namespace Invoicing12
             ' The grid defaults are filled only when the first cell of FlexFV is empty, so
             ' existing rows are kept.
             If Trim(FlexFV.TextMatrix(0, 0)) = "" Then
-                If BatchRunner.RunTertiaryCapture("", True) Then
+                If BatchRunner.OpenReportTertiaryTable("", True) Then
                     If vFG2 <> "" Then
                         If sx_Seek(vFG2) Then
                             vFG1 = sx_GetString("COD_STORICO")

@@ -31,7 +31,7 @@ Partial Class InvoiceForm
       partialSum1 = 0
       partialSum2 = 0
 
-      If Data.BatchRunner.RunTertiaryCapture("", True) Then
+      If Data.BatchRunner.OpenReportTertiaryTable("", True) Then
         markedCount = 0
 
         ' Lookup runs only when the grid has focus on a visible form. Other callers only get the

@@ -20,7 +20,7 @@ Partial Friend Class AccountEntryForm
         codconto = Trim(txtCodRicopiare.Text)
         backstr = codconto
 
-        Call Data.BatchRunner.RunTertiaryCapture("", True)
+        Call Data.BatchRunner.OpenReportTertiaryTable("", True)
         ' A seek result of 0 means no match. The table is closed before the message box so it is
         ' not left open while the dialog waits.
         If Apollo.ApolloAPI.sx_Seek(codconto) = 0 Then
@@ -240,7 +240,7 @@ Partial Friend Class AccountEntryForm
                 txtDescriAbbi.Text = ""
                 ' The first table is reopened only to look up the descriptions of the two linked
                 ' accounts; a failed seek leaves the description blank.
-                Call Data.BatchRunner.RunTertiaryCapture("", True)
+                Call Data.BatchRunner.OpenReportTertiaryTable("", True)
                 If Trim(txtContoAbbi.Text) <> "" Then
                     If Apollo.ApolloAPI.sx_Seek(txtContoAbbi.Text) <> 0 Then
                         txtDescriAbbi.Text = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606)).Trim

@@ -46,7 +46,7 @@ Namespace Invoicing2
             CERCADACONTO = CoConto
 
             ' Opens the account table. Each exit path must close it before leaving.
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
 
             ' A zero from sx_Seek means the key is not in the table. The table is closed before
             ' the message so it is not left open on exit.
@@ -528,7 +528,7 @@ Namespace Invoicing2
                 txtDeskAbbiMain.Text = "" : txtDescriAbbi.Text = ""
 
                 ' Reopens the account table to fetch descriptions of the linked accounts.
-                BatchRunner.RunTertiaryCapture("", True)
+                BatchRunner.OpenReportTertiaryTable("", True)
 
                 If Trim(txtContoAbbi.Text) <> "" Then
                     sx_Seek(txtContoAbbi.Text)

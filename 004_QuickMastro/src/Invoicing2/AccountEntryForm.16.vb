@@ -36,7 +36,7 @@ Partial Friend Class AccountEntryForm
         End If
 
         '---- Cerca il conto se e' stato scelto un codice gia' esistente
-        Data.BatchRunner.RunTertiaryCapture(Resources2.StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenReportTertiaryTable(Resources2.StringTable.GetString2(70), True)
         ' The account must already exist. This routine only updates it and never creates the
         ' ledger record.
         sx_Seek(ControlCod)

@@ -67,7 +67,7 @@ Partial Class AccountEntryForm
                 Exit Sub
             End If
 
-            BatchRunner.RunTertiaryCapture(TB_CO_DET, True)
+            BatchRunner.OpenReportTertiaryTable(TB_CO_DET, True)
 
             ' sx_Seek returns 0 when the code is not found. All work areas are closed before
             ' leaving, so none stays open.

@@ -128,7 +128,7 @@ Partial Friend Class AccountEntryForm
         Dim ContoLetto As String, DescriConto As String, CodComune As String
         Dim ClifoCorr As String, Trovato As Boolean = False
 
-        BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
         ' The key is three characters: one from the group and two from the master. The master is
         ' padded first so that a one-character master still gives two.
         Puntatore = Mid(mskGruppo.Text, 1, 1) + Mid(mskMastro.Text & StringTable.GetString2(498), 1, 2)

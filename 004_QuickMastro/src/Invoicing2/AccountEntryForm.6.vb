@@ -343,7 +343,7 @@ Namespace Invoicing2
                     Dim stampaDocumenti As Integer = 0
                     Dim abbinaContoDesk As String = txtContoAbbi.Text
                     Dim contoAbbinato As String = txtContoAbbi.Text
-                    Global.Data.BatchRunner.RunTertiaryCapture("", True)
+                    Global.Data.BatchRunner.OpenReportTertiaryTable("", True)
 
                     Dim descrConto1 As String = Resources2.StringTable.GetString2(36966)
                     Dim descrConto2 As String = Resources2.StringTable.GetString2(36966)
@@ -359,7 +359,7 @@ Namespace Invoicing2
                                                      condizpian1, condizpian2, schedaFissa, deskFixedScheda,
                                                      pianoFissa, stampaDocumenti,
                                                      errore, True)
-                    ' Reselects the area opened by RunTertiaryCapture so that sx_Close acts on
+                    ' Reselects the area opened by OpenReportTertiaryTable so that sx_Close acts on
                     ' that area and not on whichever one the lookup left current.
                     Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
                     Apollo.ApolloAPI.sx_Close()

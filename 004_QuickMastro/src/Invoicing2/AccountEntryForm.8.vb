@@ -85,7 +85,7 @@ startdup:
             End If
         End If
 
-        Call Data.BatchRunner.RunTertiaryCapture("S", True)
+        Call Data.BatchRunner.OpenReportTertiaryTable("S", True)
 
         ' Starting code; the loop below moves on until a code with no record is found, appending a
         ' blank record for it.

@@ -147,7 +147,7 @@ Partial Friend Class InvoiceForm
         ' The description is looked up only for a non-blank code. If the code is not found, the
         ' description is left empty.
         If Trim(txtCodPagamento.Text) <> "" Then
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
             Apollo.ApolloAPI.sx_Seek(Trim(txtCodPagamento.Text).ToString)
             If Apollo.ApolloAPI.sx_Found <> 0 Then
                 txtDeskCodPagamento.Text = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606)).Trim

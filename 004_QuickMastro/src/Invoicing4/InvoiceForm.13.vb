@@ -313,7 +313,7 @@ Partial Friend Class InvoiceForm
 
         ' Whatever code was chosen is checked against the payment table, and an unknown code falls
         ' back to the default with an empty description.
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         sx_Seek(Trim(txtCodPagamento.Text))
         If Not sx_Found() Then
             txtCodPagamento.Text = DefaultPaymentCode

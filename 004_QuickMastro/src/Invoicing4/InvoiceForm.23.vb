@@ -266,7 +266,7 @@ Sub LoadInvoiceData()
 	Me.txtCodPagamento.Text = DefaultPaymentCode
 	' A blank payment code skips the lookup; a code that is not found clears the description.
 	If Trim(Me.txtCodPagamento.Text) <> "" Then
-        Call BatchRunner.RunTertiaryCapture("", True)
+        Call BatchRunner.OpenReportTertiaryTable("", True)
 		If sx_Seek(Trim(Me.txtCodPagamento.Text)) <> 0 Then
             Me.txtDeskCodPagamento.Text = sx_GetString(StringTable.GetString2(44606)).Trim
 		Else

@@ -481,7 +481,7 @@ Partial Friend Class InvoiceForm
         ' The payment description is looked up only when a payment code exists. An unknown code
         ' clears the description.
         If Trim(txtCodPagamento.Text) <> "" Then
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
             If Sx_Seek(Trim(txtCodPagamento.Text)) <> 0 Then
                 txtDeskCodPagamento.Text = Sx_GetString(Resources2.StringTable.GetString2(44606)).Trim
             Else

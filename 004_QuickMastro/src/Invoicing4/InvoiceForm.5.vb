@@ -198,7 +198,7 @@ Partial Friend Class InvoiceForm
             txtCodPagamento.Text = DefaultPaymentCode
             cmbPagamento.Text = Mid(cmbPagamento.Text & Space(50), 1, 50)
         End If
-        Data.BatchRunner.RunTertiaryCapture("", True)
+        Data.BatchRunner.OpenReportTertiaryTable("", True)
         codPagamento = Trim(txtCodPagamento.Text)
         ' A seek result of 0 means the code is not in the payment file. The default code is
         ' restored and the description cleared.

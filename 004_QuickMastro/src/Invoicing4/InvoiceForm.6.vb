@@ -713,7 +713,7 @@ Partial Friend Class InvoiceForm
         Call LoadRowLookups() ' carica i calcoli
 
         If Trim(txtCodPagamento.Text) <> "" Then
-            Call BatchRunner.RunTertiaryCapture("", True)
+            Call BatchRunner.OpenReportTertiaryTable("", True)
             If ApolloAPI.sx_Seek(Trim(txtCodPagamento.Text)) Then
                 txtDeskCodPagamento.Text = ApolloAPI.sx_GetString(StringTable.GetString2(44606)).Trim
 

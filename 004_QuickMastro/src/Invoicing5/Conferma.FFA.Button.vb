@@ -38,7 +38,7 @@ Namespace Invoicing5
                 vatTotal = 0
                 ' Each exit inside this block selects TertiaryPosition and closes before leaving,
                 ' matching the close at the end.
-                If BatchRunner.RunTertiaryCapture("", True) Then
+                If BatchRunner.OpenReportTertiaryTable("", True) Then
                     outRow = 0
                     If Me.Visible = True Then
                         If Me.ActiveControl.Name = FlexFA.Name Then
@@ -225,7 +225,7 @@ Namespace Invoicing5
                                             AppState.DefaultRateCode = "20X"
                                             AppState.DefaultRegister = "E"
                                             AppState.DefaultFlag = "S"
-                                            ' The table opened by RunTertiaryCapture is closed
+                                            ' The table opened by OpenReportTertiaryTable is closed
                                             ' before the lookup dialog and reopened after it. If
                                             ' reopening fails the function returns False, leaving
                                             ' the generated row without an account.
@@ -245,7 +245,7 @@ Namespace Invoicing5
                                             End If
                                             NewForm.Close()
                                             NewForm.Dispose()
-                                            If BatchRunner.RunTertiaryCapture("", True) = False Then
+                                            If BatchRunner.OpenReportTertiaryTable("", True) = False Then
                                                 IsBusy = False
                                                 Exit Function
                                             End If
@@ -400,7 +400,7 @@ Namespace Invoicing5
                             End If
                         End If
                     End If
-                    ' This closes what RunTertiaryCapture opened, even when the form is hidden or
+                    ' This closes what OpenReportTertiaryTable opened, even when the form is hidden or
                     ' FlexFA lacks focus.
                     Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                     Apollo.ApolloAPI.sx_Close()

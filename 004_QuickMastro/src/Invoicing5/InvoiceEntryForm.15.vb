@@ -74,7 +74,7 @@ Partial Friend Class InvoiceEntryForm
 
         ' When this returns False, only ClearForm and ToggleDeskMode take effect and every field
         ' stays blank.
-        If BatchRunner.RunTertiaryCapture("", True) Then
+        If BatchRunner.OpenReportTertiaryTable("", True) Then
             Dim vv As String
             Dim annoIVA As String
             Dim AppoMeseDatoIvaReg As String

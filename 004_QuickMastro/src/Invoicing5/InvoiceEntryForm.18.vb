@@ -51,7 +51,7 @@ Namespace Invoicing5
                 extraTotal = 0
                 ' The recalculation runs only after the capture succeeds. The matching close
                 ' follows after the grid work.
-                If Data.BatchRunner.RunTertiaryCapture("", True) Then
+                If Data.BatchRunner.OpenReportTertiaryTable("", True) Then
                     If Me.Visible = True Then
                         If Me.ActiveControl.Name = FlexFV.Name Then
 
@@ -210,9 +210,9 @@ Namespace Invoicing5
                                             AppState.UnitCaption = "Unita"
                                             AppState.NoteCaption = "Nota"
                                             AppState.TaxCaption = "Imposte N."
-                                            ' The Apollo area opened by RunTertiaryCapture is
+                                            ' The Apollo area opened by OpenReportTertiaryTable is
                                             ' closed before the lookup dialog opens. It is
-                                            ' reopened at the next RunTertiaryCapture, and the
+                                            ' reopened at the next OpenReportTertiaryTable, and the
                                             ' function stops there if that fails.
                                             Call ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
                                             Call ApolloAPI.sx_Close()
@@ -228,7 +228,7 @@ Namespace Invoicing5
                                             lookupForm.Close()
                                             lookupForm.Dispose()
 
-                                            If Not Data.BatchRunner.RunTertiaryCapture("", True) Then
+                                            If Not Data.BatchRunner.OpenReportTertiaryTable("", True) Then
                                                 isRecalculating = False
                                                 Exit Function
                                             End If

@@ -105,7 +105,7 @@ Partial Friend Class InvoiceEntryForm
 
         ' On failure every Apollo table is closed and the rest is skipped; the grid cells filled
         ' just above keep their new values.
-        If Data.BatchRunner.RunTertiaryCapture("", True) = False Then
+        If Data.BatchRunner.OpenReportTertiaryTable("", True) = False Then
             Apollo.ApolloAPI.sx_CloseAll()
             Exit Sub
         End If

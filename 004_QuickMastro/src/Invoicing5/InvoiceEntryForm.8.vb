@@ -95,7 +95,7 @@ Partial Class InvoiceEntryForm
         ' not overwritten.
         Dim zzzCodiceFA As String = FlexFA.TextMatrix(0, 0).Trim()
         If zzzCodiceFA = "" Then
-            If BatchRunner.RunTertiaryCapture("", True) Then
+            If BatchRunner.OpenReportTertiaryTable("", True) Then
                 If zzzFileOrigine <> "" AndAlso ApolloAPI.sx_Seek(zzzFileOrigine) <> 0 Then
                     zzzRagSoc = ApolloAPI.sx_GetString(StringTable.GetString2(44606)).TrimEnd()
                 Else
@@ -106,7 +106,7 @@ Partial Class InvoiceEntryForm
                         zzzRagSoc = ApolloAPI.sx_GetString(StringTable.GetString2(44606)).TrimEnd()
                     End If
                 End If
-                ' Close is reached only when RunTertiaryCapture returns True.
+                ' Close is reached only when OpenReportTertiaryTable returns True.
                 ApolloAPI.sx_Close()
             End If
             FlexFA.TextMatrix(0, 0) = zzzFileOrigine
@@ -164,7 +164,7 @@ Partial Class InvoiceEntryForm
 
         ' Filled only while the first cell of the row is empty.
         If Trim(FlexFV.TextMatrix(0, 0)) = "" Then
-            If BatchRunner.RunTertiaryCapture("", True) Then
+            If BatchRunner.OpenReportTertiaryTable("", True) Then
                 If zzzFileOrigine <> "" AndAlso ApolloAPI.sx_Seek(zzzFileOrigine) <> 0 Then
                     zzzRagSocFT = ApolloAPI.sx_GetString(StringTable.GetString2(44606))
                 End If

@@ -81,7 +81,7 @@ Namespace Invoicing6
 
             ' The whole load depends on this call. When it returns False, only ToggleDeskFields at
             ' the end runs, and the form keeps whatever ResetInvoiceForm left.
-            If Data.BatchRunner.RunTertiaryCapture("", True) Then
+            If Data.BatchRunner.OpenReportTertiaryTable("", True) Then
                 ' When this returns False, the first pass is skipped. ProgressiveNumber,
                 ' AttachmentName, _currentKey and the VAT codes are then not read here and keep
                 ' their earlier values.

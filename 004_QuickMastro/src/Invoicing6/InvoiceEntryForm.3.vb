@@ -170,7 +170,7 @@ Partial Friend Class InvoiceEntryForm
 
         ' On failure every handle is closed and the reset stops here. The grid cells keep bare
         ' codes with no names or VAT rates, and the deferred-VAT option is left as it was.
-        If Data.BatchRunner.RunTertiaryCapture("", True) = False Then
+        If Data.BatchRunner.OpenReportTertiaryTable("", True) = False Then
 
             Apollo.ApolloAPI.sx_CloseAll()
             Exit Sub

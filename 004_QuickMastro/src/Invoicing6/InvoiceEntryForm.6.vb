@@ -226,7 +226,7 @@ Partial Friend Class InvoiceEntryForm
         ' account choice does not overwrite them.
         If tmpCodConto = "" Then
             Dim sEmail As String = ""
-            If BatchRunner.RunTertiaryCapture("", True) Then
+            If BatchRunner.OpenReportTertiaryTable("", True) Then
                 ' Both an empty reference and a failed seek fall through to the "FI" record.
                 If RagSoc2 <> "" AndAlso Apollo.ApolloAPI.sx_Seek(RagSoc2) Then
                     sEmail = Apollo.ApolloAPI.sx_GetString("EMAIL").TrimEnd
@@ -236,7 +236,7 @@ Partial Friend Class InvoiceEntryForm
                         sEmail = Apollo.ApolloAPI.sx_GetString("EMAIL").TrimEnd
                     End If
                 End If
-                ' The table is closed only when RunTertiaryCapture opened it.
+                ' The table is closed only when OpenReportTertiaryTable opened it.
                 Apollo.ApolloAPI.sx_Close()
 
             End If
@@ -296,7 +296,7 @@ Partial Friend Class InvoiceEntryForm
         ' Unlike the customer, the carrier has no "FI" fallback, and its e-mail is not trimmed.
         If Pivaspese = "" Then
             Dim sEmailSped As String = ""
-            If BatchRunner.RunTertiaryCapture("", True) Then
+            If BatchRunner.OpenReportTertiaryTable("", True) Then
                 If RagSoc3 <> "" AndAlso Apollo.ApolloAPI.sx_Seek(RagSoc3) Then
                     sEmailSped = Apollo.ApolloAPI.sx_GetString("EMAIL")
                 End If

@@ -49,7 +49,7 @@ Namespace Invoicing6
                 ' Every exit from inside this block first calls
                 ' sx_Select(BatchRunner.TertiaryPosition) and then sx_Close, and so does the
                 ' normal end of the block. Keep that pairing when adding an exit or a dialog.
-                If BatchRunner.RunTertiaryCapture("", True) Then
+                If BatchRunner.OpenReportTertiaryTable("", True) Then
 
                     If Me.ActiveControl.Name = FlexFA.Name Then
                         IsLoading = True
@@ -263,7 +263,7 @@ Namespace Invoicing6
                                         End If
 
                                         ' The work area is closed before the lookup dialog opens,
-                                        ' and it is reopened by RunTertiaryCapture after the
+                                        ' and it is reopened by OpenReportTertiaryTable after the
                                         ' dialog closes.
                                         Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
                                         Apollo.ApolloAPI.sx_Close()
@@ -302,7 +302,7 @@ Namespace Invoicing6
                                         ' If the work area cannot be reopened, the function
                                         ' returns False before the chosen account is written to
                                         ' the generated row.
-                                        If Not BatchRunner.RunTertiaryCapture("", True) Then IsLoading = False : Exit Function
+                                        If Not BatchRunner.OpenReportTertiaryTable("", True) Then IsLoading = False : Exit Function
 
                                         TestoRif = AppState.CurrentCode
                                         ' The account chosen in the lookup, or the sentinel if
@@ -603,7 +603,7 @@ Namespace Invoicing6
                                         End If
                                         FInputBox.Close()
 
-                                        If Not BatchRunner.RunTertiaryCapture("", True) Then IsLoading = False : Exit Function
+                                        If Not BatchRunner.OpenReportTertiaryTable("", True) Then IsLoading = False : Exit Function
 
                                         TestoRif = AppState.CurrentCode
                                         FlexFA_DOGANA.TextMatrix(c, 0) = AppState.CurrentCode
@@ -873,7 +873,7 @@ Namespace Invoicing6
                                         End If
                                         FInputBox.Close()
 
-                                        If Not BatchRunner.RunTertiaryCapture("", True) Then IsLoading = False : Exit Function
+                                        If Not BatchRunner.OpenReportTertiaryTable("", True) Then IsLoading = False : Exit Function
 
                                         TestoRif = AppState.CurrentCode
                                         DESCRITTUR.TextMatrix(c, 0) = AppState.CurrentCode
@@ -987,10 +987,10 @@ Namespace Invoicing6
             TotIVASpedizione = CDec(0)
             ' If either of the first two shipping rows has no account, both rows are refilled from
             ' _customsCode and _shipmentCustomsCode. The account cells are written only when
-            ' RunTertiaryCapture succeeds. Codes and descriptions in columns 3 and 4 are set in
+            ' OpenReportTertiaryTable succeeds. Codes and descriptions in columns 3 and 4 are set in
             ' either case.
             If FlexFA_SPEDIZ.TextMatrix(0, 0).Trim = "" Or FlexFA_SPEDIZ.TextMatrix(1, 0).Trim = "" Then
-                If BatchRunner.RunTertiaryCapture("", True) Then
+                If BatchRunner.OpenReportTertiaryTable("", True) Then
                     TestoRif = _customsCode
                     Dim OOC As String = TestoRif
                     Dim Rifer As String = ""

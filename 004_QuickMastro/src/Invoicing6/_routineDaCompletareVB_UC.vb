@@ -285,7 +285,7 @@ Partial Friend Class InvoiceEntryForm
 		txtDataIVA.Text = Mid(AppState.LastRunStamp, 1, 3) & d_meseProtocollo & StringTable.GetString2(190006) & d_annoProtocollo
 
 		' On failure the archive is closed and the VAT descriptions are left unchanged.
-		If BatchRunner.RunTertiaryCapture("", True) = False Then Call Apollo.ApolloAPI.sx_Close() : Exit Sub
+		If BatchRunner.OpenReportTertiaryTable("", True) = False Then Call Apollo.ApolloAPI.sx_Close() : Exit Sub
 		Dim cCodice As String = ""
 		Dim cDescrizione As String = ""
 		Call RecordLookup.FindRecord(Me._postalCode, cCodice, cDescrizione, True) : Me.txtCodIVAACQ.Text = Me._postalCode : Me.txtDeskIVAACQ.Text = cDescrizione

@@ -420,12 +420,12 @@ Partial Class InvoiceSettingsForm
 
         End If
 
-        ' This ends the record reads above before RunTertiaryCapture. The account-code lookups run
+        ' This ends the record reads above before OpenReportTertiaryTable. The account-code lookups run
         ' only after that call.
         Call sx_Close()
 
 
-        Call BatchRunner.RunTertiaryCapture("", True)
+        Call BatchRunner.OpenReportTertiaryTable("", True)
 
         Dim CodiceRicostruito As String
         Dim CodiceRicostruito1 As String

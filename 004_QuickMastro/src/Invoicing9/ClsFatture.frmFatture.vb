@@ -216,7 +216,7 @@ Partial Class InvoiceForm
             cmbPagamento.Text = Mid(cmbPagamento.Text & Space(50), 1, 50)
         End If
 
-        Data.BatchRunner.RunTertiaryCapture("", True)
+        Data.BatchRunner.OpenReportTertiaryTable("", True)
 
         ' A zero result means the code was not found, so the default code is used and the
         ' description is cleared.

@@ -215,7 +215,7 @@ Partial Friend Class InvoiceForm
 
         ' With a blank payment code the description box is left as it was.
         If Trim(txtCodPagamento.Text) <> "" Then
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
             sx_Seek(Trim(txtCodPagamento.Text))
             If sx_Found() Then
                 txtDeskCodPagamento.Text = sx_GetString(GetString2(44606)).Trim

@@ -288,7 +288,7 @@ Partial Friend Class InvoiceForm
             End If
         End If
 
-        Data.BatchRunner.RunTertiaryCapture("", True)
+        Data.BatchRunner.OpenReportTertiaryTable("", True)
         ' Whatever path set the code, an unknown code falls back to the default and clears its
         ' description.
         sx_Seek(Trim(txtCodPagamento.Text)) '###################################### verifica validita codice cod pagam

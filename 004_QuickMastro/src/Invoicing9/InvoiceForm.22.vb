@@ -422,7 +422,7 @@ Partial Class InvoiceForm
         txtCodPagamento.Text = _defaultPaymentCode
         If Trim(txtCodPagamento.Text) <> "" Then
 
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
 
             If sx_Seek(Trim(txtCodPagamento.Text)) <> 0 Then
 

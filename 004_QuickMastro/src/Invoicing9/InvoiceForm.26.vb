@@ -429,7 +429,7 @@ Partial Friend Class InvoiceForm
 		End If
 		' SCRIVO IL PAGAMENTO CHE CI SIA DA qualche parte
 		If Trim(txtCodPagamento.Text) <> "" Then
-			Data.BatchRunner.RunTertiaryCapture("", True)
+			Data.BatchRunner.OpenReportTertiaryTable("", True)
 			' The payment description is blanked when the code is not found.
 			If (sx_Seek(Trim(txtCodPagamento.Text)) <> 0) Then
 				txtDeskCodPagamento.Text = sx_GetString(GetString2(44606)).Trim()

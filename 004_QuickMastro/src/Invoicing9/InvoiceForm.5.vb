@@ -923,12 +923,12 @@ Partial Friend Class InvoiceForm
 
 		RefreshRowCodes()
 
-		' The payment description comes from a table opened by RunTertiaryCapture, and an unknown
+		' The payment description comes from a table opened by OpenReportTertiaryTable, and an unknown
 		' code clears it. Due dates are rebuilt only for types outside the three listed, so those
 		' keep the instalments read from the archive. The fourth type gets both.
 		If Trim(txtCodPagamento.Text) <> "" Then
 
-			Data.BatchRunner.RunTertiaryCapture("", True)
+			Data.BatchRunner.OpenReportTertiaryTable("", True)
 
 			If Apollo.ApolloAPI.sx_Seek(Trim(txtCodPagamento.Text)) <> 0 Then
 

@@ -28,7 +28,7 @@ Friend Class frmLibroGiornale
     ''' Reads the field from the last record and closes the table before filling txtEndNum.
     ''' </summary>
     Private Sub LoadEndNumber()
-        Data.BatchRunner.RunTertiaryCapture("", True)
+        Data.BatchRunner.OpenReportTertiaryTable("", True)
         Apollo.ApolloAPI.sx_GoBottom()
         Dim tmpData As String
         Dim tmpStr As String = Apollo.ApolloAPI.sx_GetString("FUSDFSOSEFSEDDIT_ANNO_PREC")

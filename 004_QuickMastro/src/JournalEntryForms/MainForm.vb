@@ -341,7 +341,7 @@ Friend Class MainForm
         currDes = FilterDate
         currMese = FilterCode
 
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         Apollo.ApolloAPI.sx_GoTop()
         BatchRunner.ScanAlphaTags("", True)
         NumRecord = Apollo.ApolloAPI.sx_RecCount()

@@ -275,7 +275,7 @@ RetryOpen:
             FlexGridMastri.Visible = False
             Me.Refresh()
 
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
 
             If _reportName = StringTable.GetString2(106) Then
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))

@@ -172,7 +172,7 @@ ripeti:
             grid.Visible = False
             Me.Refresh()
 
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
             ' The tertiary area is read in "Indice" order for the "Apt" report and in "TipoReg"
             ' order otherwise.
             If _reportName = "Apt" Then

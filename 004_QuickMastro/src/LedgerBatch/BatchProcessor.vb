@@ -40,7 +40,7 @@ Namespace LedgerBatch
             Data.BatchRunner.RunQuaternaryScan(Resources2.StringTable.GetString2(70), True)
             ApolloAPI.sx_Zap()
             ApolloAPI.sx_Pack()
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
             progrec = 16
             Dim f As New ProgressDialogs.ProgressForm
             f.labeltop.Text = Resources2.StringTable.GetString2(1315722)

@@ -420,7 +420,7 @@ gest:
         xCausale2 = Trim(txtCausale2.Text)
         xCausale2 = Mid(xCausale2 & Space(5), 1, 5)
 
-        Data.BatchRunner.RunTertiaryCapture("", True)
+        Data.BatchRunner.OpenReportTertiaryTable("", True)
         ApolloAPI.sx_GoTop()
         Data.BatchRunner.ScanAlphaTags("", True)
 

@@ -51,7 +51,7 @@ Namespace LedgerImport
             Dim dtchiusura As String
             dtapertura = AppState.CurrencyCode
             dtchiusura = AppState.CurrencySymbol
-            BatchRunner.RunTertiaryCapture("", True) ' step data base 
+            BatchRunner.OpenReportTertiaryTable("", True) ' step data base 
             sx_Select(BatchRunner.TertiaryPosition)
 
             Dim numerocontomastro As String

@@ -195,7 +195,7 @@ Namespace LedgerReports
             End If
             ShowFornitore = ""
             cWhatPart = ""
-            Call BatchRunner.RunTertiaryCapture("", True)
+            Call BatchRunner.OpenReportTertiaryTable("", True)
             Call sx_Select(BatchRunner.TertiaryPosition)
             ' A code shorter than 7 characters is used directly as the account code, with no
             ' master record, so the opening and total balances are 0. An empty code leaves
@@ -861,7 +861,7 @@ Namespace LedgerReports
             CodiceFornitore = frm.AccountCode
             DataInizio = frm.FirstDate
             DataFine = frm.LastDate
-            Call BatchRunner.RunTertiaryCapture("", True)
+            Call BatchRunner.OpenReportTertiaryTable("", True)
             Call sx_Select(BatchRunner.TertiaryPosition)
             ' Unlike the ledger routine, a short code always replaces the account code, so an
             ' empty code gives an empty account code.

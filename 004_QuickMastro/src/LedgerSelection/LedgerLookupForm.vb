@@ -409,7 +409,7 @@ Friend Class LedgerLookupForm
         AppState.CurrentDescription = "Ragione Sociale"
         PartitaIva = ""
 
-        Data.BatchRunner.RunTertiaryCapture("", True)
+        Data.BatchRunner.OpenReportTertiaryTable("", True)
         If Formatting.AmountFormatter.IsValidReference(AppState.CurrentCode) Then
             sx_Select(Data.BatchRunner.TertiaryPosition)
             If sx_Seek(AppState.CurrentCode) <> 0 Then

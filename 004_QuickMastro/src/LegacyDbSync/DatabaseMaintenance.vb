@@ -264,7 +264,7 @@ Module DatabaseMaintenance
             sx_CloseAll()
             Exit Sub
         End If
-        BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
         BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
         sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))
         ChiaveRic_ = Mid(Codice1_ + Space(18), 1, 18) & Mid(Codice2_ + Space(20), 1, 20) & Mid(Mastro_, 1, 1)

@@ -112,7 +112,7 @@ Module DatabaseMaintenance
         Fm_XSP164_Progr_Stato.Show()
         Fm_XSP164_Progr_Stato.Refresh()
         'LEVO LO SCONTO DAL CLIENTE
-        BatchRunner.RunTertiaryCapture(GetString2(70), True)
+        BatchRunner.OpenReportTertiaryTable(GetString2(70), True)
         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(GetString2(30350)))
         ' If the client is not found, the run stops before the discount or any operation is
         ' changed.

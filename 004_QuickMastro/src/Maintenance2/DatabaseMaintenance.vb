@@ -37,7 +37,7 @@ Module DatabaseMaintenance
         LicenseVerifier.RunProcess(AppState.ButtonCalculateText, False, False, False)
         BatchRunner.RunSecondaryOrderPass("", True)
 
-        If BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True) Then
+        If BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True) Then
             BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
             ' The loop body selects other work areas for the seek, replace and delete. The driving
             ' cursor is therefore reselected at the top of each pass and again before the Skip.
@@ -127,7 +127,7 @@ Module DatabaseMaintenance
         Loop
         sx_Close()
 
-        If BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True) Then
+        If BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True) Then
             Dim QueryChiave As String
             Dim Esisteo As Integer, NumElem As Integer
             ' And binds tighter than Or. With an empty CodAzienda this branch runs whatever J1
@@ -256,7 +256,7 @@ Module DatabaseMaintenance
         sx_Zap()
         sx_Close()
 
-        BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
         sx_GoTop()
         Do While True
             If sx_Eof() Then Exit Do
@@ -338,7 +338,7 @@ Module DatabaseMaintenance
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
         sx_GoTop()
         Do While Not sx_Eof()
             sx_PutDouble(StringTable.GetString2(127554), 0)
@@ -799,7 +799,7 @@ GestioneErrore:
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
         sx_GoTop()
         Do While Not sx_Eof()
             sx_PutDouble(StringTable.GetString2(127554), 0)
@@ -1145,7 +1145,7 @@ GestioneErrore:
         Loop
         sx_CloseAll()
 
-        BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
         sx_GoTop()
         Do While Not sx_Eof()
             sx_PutDouble(StringTable.GetString2(127554), 0)

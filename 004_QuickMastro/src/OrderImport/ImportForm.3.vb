@@ -341,7 +341,7 @@ errHand:
         Call FillEndpointTable()
 
 
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
 
         tmpDesRicavo = txtCodRicavoDefault.Text
         tmpCodRicavoDefault = tmpDesRicavo
@@ -363,7 +363,7 @@ errHand:
         txtDeskCodCostoArticoli.Text = tmpDesCosto
 
 
-        ' Closes the area opened by RunTertiaryCapture.
+        ' Closes the area opened by OpenReportTertiaryTable.
         sx_Close()
 
         PredefinedMastro = ""

@@ -75,7 +75,7 @@ Namespace OrderImport
 			'
 			Call Data.BatchRunner.RunSecondaryCapture("", True)
 			'
-			Call Data.BatchRunner.RunTertiaryCapture(Resources2.StringTable.GetString2(70), True)
+			Call Data.BatchRunner.OpenReportTertiaryTable(Resources2.StringTable.GetString2(70), True)
 			'
 			With flexClienti
 				' A new column is appended on each call and receives the account code of every

@@ -39,7 +39,7 @@ Partial Friend Class FlexGridForm
         ' The result is True unless a step below fails. Each failure sets False and exits after
         ' closing the areas it opened.
         LoadSettlement = True
-        If BatchRunner.RunTertiaryCapture("", True) = False Then
+        If BatchRunner.OpenReportTertiaryTable("", True) = False Then
             LoadSettlement = False
             Exit Function
         End If

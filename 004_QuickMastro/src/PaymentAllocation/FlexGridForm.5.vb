@@ -59,7 +59,7 @@ Namespace PaymentAllocation
 
             BatchRunner.RunZoneSequence(StringTable.GetString2(70), True)
             sx_CloseIndexes()
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
             BatchRunner.RunSecondaryCapture("", True)
             BatchRunner.RunBankSequence("", True)
 

@@ -193,7 +193,7 @@ Partial Friend Class PaymentScheduleForm
         Me.txtTotale.MaxNumber = AppState.Increment
         Me.txtTotale.MinNumber = AppState.limiteMinScontoMagg
 
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         Dim g As Integer = 0
 
         Dim descrizione As String = ApolloVersion

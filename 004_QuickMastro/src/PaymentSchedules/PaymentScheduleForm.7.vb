@@ -163,7 +163,7 @@ Namespace PaymentSchedules
                     lblForCli.Text = Resources2.StringTable.GetString2(27392)
                 End If
 
-                Data.BatchRunner.RunTertiaryCapture("", True)
+                Data.BatchRunner.OpenReportTertiaryTable("", True)
                 clientName = CustomerCode
                 clientCode = CustomerCode
                 CodeUtils.RecordLookup.LoadRecordBatch(clientCode, clientName, Resources2.StringTable.GetString2(36966), Resources2.StringTable.GetString2(36966), Resources2.StringTable.GetString2(36966), Resources2.StringTable.GetString2(36966), Resources2.StringTable.GetString2(36966), Resources2.StringTable.GetString2(36966), Resources2.StringTable.GetString2(36966), mode, Resources2.StringTable.GetString2(30326), True)

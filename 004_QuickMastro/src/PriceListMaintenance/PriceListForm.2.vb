@@ -217,7 +217,7 @@ Namespace PriceListMaintenance
             If OptCliente_.Checked Then
 
                 Call Data.BatchRunner.RunOrderedPageBatch("", True)
-                Call Data.BatchRunner.RunTertiaryCapture("", True)
+                Call Data.BatchRunner.OpenReportTertiaryTable("", True)
 
                 Dim CodeN As String = ""
                 If Apollo.ApolloAPI.sx_Seek(Trim(txtCliente.Text)) Then
@@ -261,7 +261,7 @@ Namespace PriceListMaintenance
 
             Else
                 Call Data.BatchRunner.RunOrderedPageBatch("", True)
-                Call Data.BatchRunner.RunTertiaryCapture("", True)
+                Call Data.BatchRunner.OpenReportTertiaryTable("", True)
                 Call Data.BatchRunner.RunSecondaryIndexedBatch("", True)
 
                 Call Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("T36")) 'Set order to Tag T

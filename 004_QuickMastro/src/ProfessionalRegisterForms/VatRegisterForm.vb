@@ -1043,7 +1043,7 @@ Partial Friend Class VatRegisterForm
 		End If
 
 		BatchRunner.RunOrderedPageBatch("", True)
-		BatchRunner.RunTertiaryCapture("", True)
+		BatchRunner.OpenReportTertiaryTable("", True)
 		Apollo.ApolloAPI.sx_GoTop()
 		BatchRunner.ScanAlphaTags("", True)
 

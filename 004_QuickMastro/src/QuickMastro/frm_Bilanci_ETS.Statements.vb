@@ -173,7 +173,7 @@ Partial Public Class frm_Bilanci_ETS
 
         ' Chart of accounts: description and statement line (CEE1) of each account.
         Dim chart As New Dictionary(Of String, String())
-        If Data.BatchRunner.RunTertiaryCapture("", False) Then
+        If Data.BatchRunner.OpenReportTertiaryTable("", False) Then
             sx_GoTop()
             Do While sx_Eof() = 0
                 chart(sx_GetString(StringTable.GetString2(649000)).Trim) = {sx_GetString(StringTable.GetString2(46662)).Trim, sx_GetString(StringTable.GetString2(131688)).Trim}

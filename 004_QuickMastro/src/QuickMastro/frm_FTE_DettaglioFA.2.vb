@@ -74,7 +74,7 @@ Partial Public Class frm_FTE_DettaglioFA
         ' The secondary result is not checked. Its position is closed further down whether or not
         ' the tertiary capture succeeds.
         BatchRunner.RunSecondaryCapture("", True)
-        If BatchRunner.RunTertiaryCapture("", True) Then
+        If BatchRunner.OpenReportTertiaryTable("", True) Then
 
             Dim strCODICE As String = FaiAccountCode
             RecordLookup.FindRecord(strCODICE, strCODICE, descrizioneAliquota, False)
@@ -177,7 +177,7 @@ Partial Public Class frm_FTE_DettaglioFA
         ' ------------------------------------------------------------------------
         Dim codiceAliquota As String = ""
         BatchRunner.RunSecondaryCapture("", True)
-        If BatchRunner.RunTertiaryCapture("", True) Then
+        If BatchRunner.OpenReportTertiaryTable("", True) Then
 
             Dim strCODICE As String = FarcAccountCode
             RecordLookup.FindRecord(strCODICE, strCODICE, FarcDescription, False)

@@ -57,7 +57,7 @@ Partial Public Class frm_FTE_DettaglioFA
             ' down, whatever this returns.
             BatchRunner.RunSecondaryCapture("", True)
             'RICERCO COD CLI NELLE CONTROPARTI SE L'HO IMPOSTATA
-            If BatchRunner.RunTertiaryCapture("", True) Then
+            If BatchRunner.OpenReportTertiaryTable("", True) Then
                 ' The parentheses turn the second argument into an expression. Even if that
                 ' parameter is ByRef, FarcAccountCode cannot be changed through it.
                 RecordLookup.FindRecord(FarcAccountCode, (FarcAccountCode), FarcDescription, False)
@@ -76,7 +76,7 @@ Partial Public Class frm_FTE_DettaglioFA
             sx_Select(BatchRunner.SecondaryPosition)
             sx_Close()
             txtCodClienteFARC_VEN.Text = FarcAccountCode
-            ' This is written again because the lookup above runs only when RunTertiaryCapture
+            ' This is written again because the lookup above runs only when OpenReportTertiaryTable
             ' returns True.
             txtDeskCliente_FARC_VEN.Text = FarcDescription
 

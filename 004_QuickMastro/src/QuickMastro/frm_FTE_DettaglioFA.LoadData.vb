@@ -54,7 +54,7 @@ Partial Public Class frm_FTE_DettaglioFA
 
         ' The account descriptions are read from the chart of accounts the two captures open.
         Data.BatchRunner.RunSecondaryCapture("", True)
-        Dim chartOpen As Boolean = Data.BatchRunner.RunTertiaryCapture("", True)
+        Dim chartOpen As Boolean = Data.BatchRunner.OpenReportTertiaryTable("", True)
         For i As Integer = 0 To rows.Count - 1
             Dim r As String() = rows(i)
             Dim code As String = If(r(0), "").Trim, codeFound As String = code, description As String = ""

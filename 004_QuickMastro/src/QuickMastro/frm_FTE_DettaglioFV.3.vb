@@ -248,7 +248,7 @@ Partial Public Class frm_FTE_DettaglioFV
                 ' in the loop and in the contribution block depends on them being open, so the
                 ' open and the close must stay paired around that code.
                 BatchRunner.RunSecondaryCapture("", True)
-                BatchRunner.RunTertiaryCapture("", True)
+                BatchRunner.OpenReportTertiaryTable("", True)
 
                 Dim TOT_IMP As Decimal = 0
                 Dim RowIVA As clsFatturaXML_Ordinaria._FatturaElettronicaBody._DatiBeniServizi._DatiRiepilogo
@@ -399,7 +399,7 @@ Partial Public Class frm_FTE_DettaglioFV
             With pubCallerForm.listaFATTURE(pubiIdxFT).FTE_SEMP.FatturaElettronicaBody(pubiIdxBody)
 
                 BatchRunner.RunSecondaryCapture("", True)
-                BatchRunner.RunTertiaryCapture("", True)
+                BatchRunner.OpenReportTertiaryTable("", True)
 
                 For Each RowIVA As clsFatturaXML_Semplificata._FatturaElettronicaBody._DatiBeniServizi In .DatiBeniServizi
 

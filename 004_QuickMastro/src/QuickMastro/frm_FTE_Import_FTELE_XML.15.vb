@@ -1483,7 +1483,7 @@ Namespace QuickMastro
                                                                         If allocationForm.LoadSettlement() Then allocationForm.ShowDialog()
                                                                         allocationForm.Close()
                                                                         allocationForm.Dispose()
-                                                                        If Data.BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True) Then
+                                                                        If Data.BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True) Then
                                                                             If Data.BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True) Then
                                                                             End If
                                                                         End If

@@ -62,7 +62,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             ' The fifth table is opened last, so sx_Go(1) and the reads below take the defaults
             ' from its record 1. Record 1 is also the record that is written back at 294 and 387.
             Data.BatchRunner.RunSecondaryCapture("", True)
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
             Data.BatchRunner.ProcessFifthBatch("", True)
 
             Apollo.ApolloAPI.sx_Go(1)

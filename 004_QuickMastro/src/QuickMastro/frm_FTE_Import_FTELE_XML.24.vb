@@ -95,7 +95,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             _validationFailed = False
 
             Data.BatchRunner.RunSecondaryCapture("", True)
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
             Data.BatchRunner.ProcessFifthBatch("", True)
 
             Dim strRicevuto As String

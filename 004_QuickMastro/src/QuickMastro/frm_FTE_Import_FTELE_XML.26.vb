@@ -92,7 +92,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
 
             Data.BatchRunner.RunSecondaryCapture("", True)
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
             Data.BatchRunner.ProcessFifthBatch("", True)
 
             ' Record 1 holds the cash and revenue defaults, record 2 the electronic payment

@@ -188,7 +188,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
         If Data.BatchRunner.AcquireTertiaryHandle("ATK_Fatture|Fatture elettroniche|Aggiornamento archivio fatture in corso...") <> 0 Then
             If Data.BatchRunner.UseOrWarn("ATK_Fatture|Fatture elettroniche|Aggiornamento archivio fatture in corso...", True) Then
-                If Data.BatchRunner.RunTertiaryCapture("", True) Then
+                If Data.BatchRunner.OpenReportTertiaryTable("", True) Then
 
                     Dim nResult As Integer = 0
                     Dim sActiveForm As String = "frm_FTE_Import_FTELE_XML"

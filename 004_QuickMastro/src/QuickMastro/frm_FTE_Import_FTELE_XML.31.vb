@@ -66,7 +66,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
         ' Only this capture's result decides whether rows are built. Otherwise no rows are added
         ' and the function returns " 0".
-        If Data.BatchRunner.RunTertiaryCapture("", True) Then
+        If Data.BatchRunner.OpenReportTertiaryTable("", True) Then
             With DGWLista
                 For Each doc As clsCORRI_XML In listaCORRISPETTIVI
 

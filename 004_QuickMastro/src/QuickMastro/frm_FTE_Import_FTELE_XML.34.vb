@@ -79,7 +79,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
         ' Rows are built only when the tertiary capture succeeds; otherwise the grid is left
         ' unchanged.
-        If BatchRunner.RunTertiaryCapture("", True) Then
+        If BatchRunner.OpenReportTertiaryTable("", True) Then
 
 
             With Me.DGWLista

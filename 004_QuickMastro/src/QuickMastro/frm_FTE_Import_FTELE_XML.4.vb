@@ -92,7 +92,7 @@ vediamo:
             ' Reset before the checks; it is set again only when a required account is missing.
             _validationFailed = False
             Call BatchRunner.RunSecondaryCapture("", True)
-            Call BatchRunner.RunTertiaryCapture("", True)
+            Call BatchRunner.OpenReportTertiaryTable("", True)
             Call BatchRunner.ProcessFifthBatch("", True)
 
             ' Rows 1 to 5 of the same field hold revenue accounts 1 to 4 and then the

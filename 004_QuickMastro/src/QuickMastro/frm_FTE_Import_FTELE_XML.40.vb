@@ -1440,7 +1440,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                                     If frmSaldo.LoadSettlement() Then frmSaldo.ShowDialog()
                                     frmSaldo.Close()
                                     frmSaldo.Dispose()
-                                    If Data.BatchRunner.RunTertiaryCapture(Resources2.StringTable.GetString2(70), True) Then
+                                    If Data.BatchRunner.OpenReportTertiaryTable(Resources2.StringTable.GetString2(70), True) Then
                                         Data.BatchRunner.RunOrderedPageBatch(Resources2.StringTable.GetString2(70), True)
                                     End If
                                 End If

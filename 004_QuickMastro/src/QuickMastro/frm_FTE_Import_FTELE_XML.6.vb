@@ -34,7 +34,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
             ' All three steps must succeed, or no row is processed, no message is shown and the
             ' function returns False.
-            If BatchRunner.RunTertiaryCapture(Resources2.StringTable.GetString2(70), True) Then
+            If BatchRunner.OpenReportTertiaryTable(Resources2.StringTable.GetString2(70), True) Then
                 If BatchRunner.RunOrderedPageBatch(Resources2.StringTable.GetString2(70), True) Then
                     If BatchRunner.AcquirePrimaryHandle(Resources2.StringTable.GetString2(70)) <> 0 Then
 

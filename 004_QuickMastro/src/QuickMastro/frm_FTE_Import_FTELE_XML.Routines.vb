@@ -328,7 +328,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
     Private Function ImportFteLines() As Boolean
         PendingRecords = New List(Of DataFileTools.FileHelper.RecordEntry)
         Dim conta As Long = 0, ultimo As Long = -1
-        If Data.BatchRunner.AcquireTertiaryHandle(Resources2.StringTable.GetString2(70)) <> 0 AndAlso Data.BatchRunner.RunTertiaryCapture("", True) Then
+        If Data.BatchRunner.AcquireTertiaryHandle(Resources2.StringTable.GetString2(70)) <> 0 AndAlso Data.BatchRunner.OpenReportTertiaryTable("", True) Then
             With DGWLista
                 For r As Integer = 0 To .RowCount - 1
                     ShowProgress(r, .RowCount)

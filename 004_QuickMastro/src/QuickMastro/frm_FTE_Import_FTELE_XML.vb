@@ -107,7 +107,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         DGW_ABB_ALIQIVA.EditMode = DataGridViewEditMode.EditProgrammatically
 
         Global.Data.BatchRunner.RunSecondaryCapture("", True)
-        Global.Data.BatchRunner.RunTertiaryCapture("", True)
+        Global.Data.BatchRunner.OpenReportTertiaryTable("", True)
         Global.Data.BatchRunner.ProcessFifthBatch("", True)
         ' Record 1 supplies the three default codes shown in the text boxes. The same table is
         ' then walked from record 1 in the loop below.

@@ -414,7 +414,7 @@ Namespace RecordMaintenance2
                 End If
 
                 BatchRunner.RunSecondaryCapture("", True)
-                BatchRunner.RunTertiaryCapture("PianoContab", True)
+                BatchRunner.OpenReportTertiaryTable("PianoContab", True)
                 BatchRunner.RunThirdPass2("PianoContab", True)
                 BatchRunner.RunThirdPass2("PianoContab", True)
                 sx_GoTop()
@@ -1191,7 +1191,7 @@ Let_Err:
                     End If
 
                     BatchRunner.RunSecondaryCapture("", True)
-                    BatchRunner.RunTertiaryCapture("PianoContab", True)
+                    BatchRunner.OpenReportTertiaryTable("PianoContab", True)
                     BatchRunner.RunThirdPass2("PianoContab", True)
                     BatchRunner.RunThirdPass2("PianoContab", True)
                     sx_GoTop()

@@ -400,7 +400,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
 
 
         If tmplen = 3 Then RunSecondaryCapture("", True)
-        If tmplen > 3 Then RunTertiaryCapture("", True)
+        If tmplen > 3 Then OpenReportTertiaryTable("", True)
 
         CodStr = Space(tmplen)
 

@@ -61,7 +61,7 @@ Namespace ReportPrinting
                 descobbl = "PATRIMONIALE"
                 scomp = ""
             Else
-                BatchRunner.RunTertiaryCapture("", True)
+                BatchRunner.OpenReportTertiaryTable("", True)
                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("STATOPA"))
                 If ApolloAPI.sx_Seek(descobbl) <> 0 Then
                     scomp = ApolloAPI.sx_GetString("COMPANN").Trim()
@@ -348,7 +348,7 @@ Namespace ReportPrinting
             ' Without emptying the table first, a second run would double them.
             ApolloAPI.sx_Zap()
             ApolloAPI.sx_Pack()
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("STATOPA"))
             limitaz = 17
             If PCON = "2" Then

@@ -399,7 +399,7 @@ Module RecordProcessor
 			' Tables are reopened in this order. The work areas LastIndexThird, TertiaryPosition
 			' and SecondCursor used below come from these calls.
 			BatchRunner.RunSecondaryCapture("", True)
-			BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True)
+			BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
 			BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True)
 			BatchRunner.RunSecondPass2(StringTable.GetString2(70), True)
 			sx_GoTop()
@@ -892,7 +892,7 @@ Module RecordProcessor
 		Dim nuoveRighe As Integer = 0
 		risultato = nuoveRighe
 		' If any table fails to open, all work areas are closed and 0 is returned.
-		If Not BatchRunner.RunTertiaryCapture(StringTable.GetString2(70), True) Then
+		If Not BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True) Then
 			sx_CloseAll()
 			Return risultato
 		End If

@@ -32,7 +32,7 @@ Partial Module FlexGridHelper
         cValoreIVAex = "ValoreIVAex" & Mid(AppState.CurrentDateTimeText, 7, 4)
         cNumPag = "NumPag" & Mid(AppState.CurrentDateTimeText, 7, 4)
         BatchRunner.AcquirePrimaryHandle("")
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         BatchRunner.OpenTables("", True)
         tipodoc = "C"
 Stampa_altro_giornale:

@@ -82,7 +82,7 @@ Partial Module FlexGridHelper
         Section1Count = 1 : Section2Count = 1 : Section3Count = 1
         FirstAmount = 0 : Section1Fee = 0 : SecondAmount = 0 : Section2Fee = 0 : Section3Amount = 0 : Section3Fee = 0
         _firstColumnFull = 0 : _selectedRow = 0 : _section2Full = 0
-        Global.Data.BatchRunner.RunTertiaryCapture("", True)
+        Global.Data.BatchRunner.OpenReportTertiaryTable("", True)
         For pass As Integer = 0 To 8
             Dim modo As Integer = SessionState.AppState.HeaderRowHeight + 1 + pass
             Dim esci As Integer = 0

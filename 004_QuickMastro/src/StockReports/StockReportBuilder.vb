@@ -109,7 +109,7 @@ Module StockReportBuilder
 			progress.Show()
 			progress.Refresh()
 		End If
-		BatchRunner.RunTertiaryCapture("", True)
+		BatchRunner.OpenReportTertiaryTable("", True)
 		BatchRunner.ProcessThirdBatch("", True)
 		For offset = 0 To lastOffset
 			register = firstRegister + offset

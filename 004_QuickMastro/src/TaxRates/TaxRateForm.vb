@@ -308,7 +308,7 @@ Partial Friend Class TaxRateForm 'PredocVisualizza
 
         Dim MySUM As New DateFormatter
 
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         sx_Select(BatchRunner.TertiaryPosition)
         sx_Seek(SelectedCode)
         If Len(Trim(SelectedCode)) = 7 And sx_Found() Then

@@ -226,7 +226,7 @@ ERR_handler:
         sCodMag = ""
 
         ' Both tables must be open before the loop, which switches between them with sx_Select.
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         BatchRunner.RunPrimaryScan("SCONTI", True)
 
         nRiga = 0

@@ -143,7 +143,7 @@ Partial Friend Class VatDeskForm
         ' open through the description lookups and is closed once they finish.
         Dim sAppoggio As String = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(264138)).Trim
         Apollo.ApolloAPI.sx_Close()
-        Data.BatchRunner.RunTertiaryCapture("", True)
+        Data.BatchRunner.OpenReportTertiaryTable("", True)
 
         Dim sDeskPerdite As String = sAppoggio
         ' The description starts as the code itself, so it is already set before the lookup runs.
@@ -270,7 +270,7 @@ Partial Friend Class VatDeskForm
         CodeUtils.RecordLookup.FindRecord(sTmp, sTmp, sKey, True)
         lblDeskCosto74.Text = sKey
 
-        ' Closes the table opened by RunTertiaryCapture.
+        ' Closes the table opened by OpenReportTertiaryTable.
         Apollo.ApolloAPI.sx_Close()
 
         ' The code table opened here is searched by sx_Seek. When a code is not found, its

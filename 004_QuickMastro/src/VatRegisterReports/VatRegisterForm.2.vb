@@ -106,7 +106,7 @@ Namespace VatRegisterReports
 
             If Me.chkBolleCarico.Checked = True Then
 
-                Call BatchRunner.RunTertiaryCapture("", True)
+                Call BatchRunner.OpenReportTertiaryTable("", True)
                 For SerNum = GiornoDa To GiornoA
                     SerieNum = SerNum.ToString("0")
                     ' One goods-in file exists per day number. The name is built from the client

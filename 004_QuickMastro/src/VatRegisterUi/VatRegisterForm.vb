@@ -386,7 +386,7 @@ Partial Friend Class VatRegisterForm
             AperturaPeriodo = True
         End If
 
-        Global.Data.BatchRunner.RunTertiaryCapture("", True)
+        Global.Data.BatchRunner.OpenReportTertiaryTable("", True)
         Global.Data.BatchRunner.RunOrderedPageBatch("", True)
         Global.Data.BatchRunner.PrepareScan("", True)
 

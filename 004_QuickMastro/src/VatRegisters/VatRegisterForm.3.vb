@@ -281,7 +281,7 @@ Namespace VatRegisters
             ''---------------------------------------------
 
             'Inizializzo i Files che mi servono
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
             BatchRunner.ProcessPrimaryBatch4("", True)
             BatchRunner.RunPrimaryScan("", True)
 

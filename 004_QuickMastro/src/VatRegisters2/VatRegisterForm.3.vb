@@ -190,7 +190,7 @@ Partial Friend Class VatRegisterForm
 
 
         If chkBolleCarico.Checked Then
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
             BatchRunner.ProcessPrimaryBatch4("", True)
             For intpd = iniziomese To finemese
                 tmpdata = Format(intpd, StringTable.GetString2(498))

@@ -238,7 +238,7 @@ Partial Friend Class WithholdingPaymentForm
             wDatoreFil = Apollo.ApolloAPI.sx_GetString("DATFL1_DATORE").Trim
             Apollo.ApolloAPI.sx_Close()
             '
-            Call BatchRunner.RunTertiaryCapture("", True)
+            Call BatchRunner.OpenReportTertiaryTable("", True)
             Dim wDATORE As String
             Dim wDATOREx As String
             Dim wDATI As String = Nothing

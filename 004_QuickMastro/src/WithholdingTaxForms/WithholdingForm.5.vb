@@ -106,7 +106,7 @@ Partial Friend Class WithholdingForm
 
         foundRegime = ""
         If SearchCom <> "" Then
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
             If Apollo.ApolloAPI.sx_Seek(SearchCom) Then
                 foundRegime = ""

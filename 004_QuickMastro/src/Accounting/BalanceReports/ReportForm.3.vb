@@ -282,7 +282,7 @@ Namespace Accounting.BalanceReports
             TotRighe = 0
             TotRigheQuota = 0
 
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
             Data.BatchRunner.RunSecondaryCapture("", True)
             ' If the zone sequence fails, every area is closed and the grid keeps only its empty
             ' layout, with no totals row.

@@ -108,7 +108,7 @@ Inherits System.Windows.Forms.Form
 
                 BatchRunner.RunSecondaryCapture("", True)
 
-                BatchRunner.RunTertiaryCapture("", True)
+                BatchRunner.OpenReportTertiaryTable("", True)
 
                 sx_GoTop()
                 BatchRunner.ScanAlphaTags("", True)

@@ -212,7 +212,7 @@ Friend Class TotalsForm
         'registra nuovi dati sul CODSTUD.DBM!!!
         With FlexStudi
             x = 0
-            Call BatchRunner.RunTertiaryCapture("70", True) 'CODSTUD.DBM 
+            Call BatchRunner.OpenReportTertiaryTable("70", True) 'CODSTUD.DBM 
 
             Do Until x > .RowCount - 1
                 ' Only rows whose column 5 starts with a nonzero number are saved. Val gives 0 for
@@ -290,7 +290,7 @@ Friend Class TotalsForm
         'registra nuovi dati sul CODSTUD.DBM!!!
         With flexUnico
             x = 0
-            Call BatchRunner.RunTertiaryCapture("70", True) 'CODSTUD.DBM 
+            Call BatchRunner.OpenReportTertiaryTable("70", True) 'CODSTUD.DBM 
 
             Do Until x > .RowCount - 1
                 If Val(Trim(.get_TextMatrix(x, 5))) <> 0 Then 'ONERO

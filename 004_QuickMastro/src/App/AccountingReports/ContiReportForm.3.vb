@@ -345,7 +345,7 @@ Partial Friend Class ContiReportForm
         TotIva = 0
         TotCosto = 0
 
-        Global.Data.BatchRunner.RunTertiaryCapture("", True)
+        Global.Data.BatchRunner.OpenReportTertiaryTable("", True)
         Global.Data.BatchRunner.RunSecondaryCapture("", True)
         Global.Data.BatchRunner.RunBankSequence("", True)
         Global.Data.BatchRunner.RunZoneSequence("", True)

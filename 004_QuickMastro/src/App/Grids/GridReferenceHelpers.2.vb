@@ -133,7 +133,7 @@ Namespace App.Grids
 
             BatchRunner.RunSecondaryCapture("", True)
             BatchRunner.RunOrderedPageBatch("", True)
-            BatchRunner.RunTertiaryCapture("", True)
+            BatchRunner.OpenReportTertiaryTable("", True)
             BatchRunner.ProcessFifthBatch("", True)
 
             ' A shared field may be passed by reference as reportType, so its value is saved

@@ -92,7 +92,7 @@ Partial Module GridReferenceHelpers
 
         End If
 
-        BatchRunner.RunTertiaryCapture("", True)
+        BatchRunner.OpenReportTertiaryTable("", True)
         BatchRunner.RunSecondaryCapture("", True)
 
         DataImporter.UpdatePriceSequences()

@@ -109,7 +109,7 @@ Partial Module GridReferenceHelpers
         CodiceIVAFatturaVS = sx_GetString(Resources2.StringTable.GetString2(410442)).Trim
         Call sx_Close()
         Call Data.BatchRunner.RunOrderedPageBatch("", True)
-        Call Data.BatchRunner.RunTertiaryCapture("", True)
+        Call Data.BatchRunner.OpenReportTertiaryTable("", True)
         Call Data.BatchRunner.PrepareTables("", True)
         Call DataImport2.DataImporter.UpdatePriceSequences()
 

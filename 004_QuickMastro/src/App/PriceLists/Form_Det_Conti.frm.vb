@@ -143,7 +143,7 @@ Partial Friend Class PriceListForm
 		rowsRead = 1
 		' All reading depends on this capture returning True. The tertiary area is closed only
 		' inside this branch.
-		If BatchRunner.RunTertiaryCapture("", True) = True Then
+		If BatchRunner.OpenReportTertiaryTable("", True) = True Then
 
 			BatchRunner.RunPrimaryIndexedBatch("", True)
 			BatchRunner.ProcessPrimaryBatch4("", True)

@@ -216,7 +216,7 @@ Namespace App.PriceLists
 
                 CRSTot = Len(AppState.CurrentCode)
 
-                If BatchRunner.RunTertiaryCapture("", True) Then
+                If BatchRunner.OpenReportTertiaryTable("", True) Then
 
                     Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
                     CR = Space$(3)

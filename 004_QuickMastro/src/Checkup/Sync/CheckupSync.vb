@@ -65,7 +65,7 @@ Namespace Checkup.Sync
             ' before any movement record is read.
             Apollo.ApolloAPI.sx_Zap()
             Apollo.ApolloAPI.sx_Pack()
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
 
             increm = 17
@@ -524,7 +524,7 @@ Namespace Checkup.Sync
             Data.BatchRunner.RunQuaternaryScan(Resources2.StringTable.GetString2(70), True)
             Apollo.ApolloAPI.sx_Zap()
             Apollo.ApolloAPI.sx_Pack()
-            Data.BatchRunner.RunTertiaryCapture("", True)
+            Data.BatchRunner.OpenReportTertiaryTable("", True)
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
 
             ' The passes cover cal2 16 to 19 and then 21 to 24, so 20 is never visited by this
@@ -839,7 +839,7 @@ Namespace Checkup.Sync
                 ' already in the summary table. Running it twice over the same files counts the
                 ' same records twice.
                 Data.BatchRunner.RunQuaternaryScan(Resources2.StringTable.GetString2(70), True)
-                Data.BatchRunner.RunTertiaryCapture("", True)
+                Data.BatchRunner.OpenReportTertiaryTable("", True)
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
                 increm = 17
                 frmStampeMastriCliente.labeltop.Text = Resources2.StringTable.GetString2(1178190)

@@ -211,7 +211,7 @@ Namespace App.Forms.FiscalRepresentative
             ' source and variation grids and the second fills the passive grids in the same call.
             ' The first branch uses modes 21 to 24 and the second uses 17 to 20.
             If OptionDTE.Checked Then
-                BatchRunner.RunTertiaryCapture("", True)
+                BatchRunner.OpenReportTertiaryTable("", True)
                 BatchRunner.RunOrderedPageBatch("", True)
                 BatchRunner.RunAuxiliaryBatch("", True)
 
@@ -918,7 +918,7 @@ Namespace App.Forms.FiscalRepresentative
             End If
 
             If OptionDTR.Checked Then
-                BatchRunner.RunTertiaryCapture("", True)
+                BatchRunner.OpenReportTertiaryTable("", True)
                 BatchRunner.RunOrderedPageBatch("", True)
                 BatchRunner.RunAuxiliaryBatch("", True)
 

@@ -133,7 +133,7 @@ Inizio_Ciclo:
             strRagSociale = ""
             strIndirizzo = ""
 
-            Call Global.Data.BatchRunner.RunTertiaryCapture("", True)
+            Call Global.Data.BatchRunner.OpenReportTertiaryTable("", True)
             ' The lookup is keyed on the document number from column 4. A zero result leaves name
             ' and address empty.
             If Apollo.ApolloAPI.sx_Seek(strNumPRDOC) <> 0 Then
