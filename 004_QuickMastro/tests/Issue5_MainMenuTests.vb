@@ -100,11 +100,11 @@ Public Class Issue5_MainMenuTests
         Try
             Data.BatchRunner.RunUnorderedBatch(GetString2(70), False)
             sx_AppendBlank() : sx_Replace(GetString2(79050), 1024, "ACME SRL") : sx_Commit() : sx_CloseAll()
-            Data.BatchRunner.ProcessFourthBatch(GetString2(70), False)
+            Data.BatchRunner.OpenReportCodeColumnTable(GetString2(70), False)
             For i = 1 To 3 : sx_AppendBlank() : sx_Replace("CODE", 1024, "X" & i) : Next
             sx_Commit() : sx_CloseAll()
             CoreTests.RunEntry(AddressOf menu.AzzeramentoArchiviContabiliToolStripMenuItem.PerformClick, AddressOf CoreTests.CloseForm)
-            Data.BatchRunner.ProcessFourthBatch(GetString2(70), False)
+            Data.BatchRunner.OpenReportCodeColumnTable(GetString2(70), False)
             Assert.Equal(13, sx_RecCount())
             sx_GoTop()
             Assert.Equal("", sx_GetString("CODE").Trim)

@@ -66,7 +66,7 @@ Partial Friend Class DeferredVatForm
         Dim seekKey As String = AmountFormatter.FormatNumberText(DocumentSeries)
         Dim currentKey As String = ""
         BatchRunner.OpenReportTertiaryTable("", True)
-        BatchRunner.ProcessThirdBatch("", True)
+        BatchRunner.OpenReportQuantityColumnTable("", True)
         Dim amount As Decimal
         Dim sign As String
         ' A blank key or a failed seek closes every work area and reports the missing number. The

@@ -37,7 +37,7 @@ Namespace AccountEntry
             If Not IsSilentMode And confirm Then
                 If MsgBox(StringTable.GetString2(319890), MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then Exit Function
             End If
-            If BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then
+            If BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True) Then
                 If sx_Seek(AmountFormatter.FormatNumberText(CompanyCode)) = 0 Then
                     sx_CloseAll()
                     MsgBox(StringTable.GetString2(319980) & CompanyCode & StringTable.GetString2(320054), vbCritical, StringTable.GetString2(1720))

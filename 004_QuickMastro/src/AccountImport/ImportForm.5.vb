@@ -299,7 +299,7 @@ Partial Friend Class ImportForm
             ' UpdateDocumentRow further down runs while this batch is open and the indexes are
             ' closed. The work area is selected and closed only after that loop, so keep the loop
             ' between these two steps.
-            BatchRunner.ProcessSecondBatch(Resources2.StringTable.GetString2(70), True)
+            BatchRunner.OpenReportDateColumnTable(Resources2.StringTable.GetString2(70), True)
             Apollo.ApolloAPI.sx_CloseIndexes()
 
             '********************************************************************

@@ -240,7 +240,7 @@ obbt32:
         End If
 
         _currentBlockCount = x
-        Data.BatchRunner.ProcessSecondBatch("", True)
+        Data.BatchRunner.OpenReportDateColumnTable("", True)
         Dim xApp As String
         Dim esiste As Boolean
         Dim inserted As Boolean

@@ -52,7 +52,7 @@ Partial Friend Class ImportForm
             Else
                 sx_Select(Data.BatchRunner.LastIndexSecond)
                 sx_Close()
-                Data.BatchRunner.ProcessSecondBatch(Resources2.StringTable.GetString2(70), True)
+                Data.BatchRunner.OpenReportDateColumnTable(Resources2.StringTable.GetString2(70), True)
                 sx_CloseIndexes()
                 ' Reuses the record number found above after the file is reopened, with indexes
                 ' closed.

@@ -581,7 +581,7 @@ Partial Friend Class AccountListForm
 
 
         Call BatchRunner.RunOrderedSetBatch("", True)
-        Call BatchRunner.ProcessFirstBatch("", True)
+        Call BatchRunner.OpenReportTextColumnTable("", True)
         Call BatchRunner.OpenReportTertiaryTable("", True)
 
         Dim cont As Integer

@@ -174,7 +174,7 @@ break1:
                 Loop
 
                 sx_Close()
-                BatchRunner.ProcessFirstBatch("", True)
+                BatchRunner.OpenReportTextColumnTable("", True)
                 Dim TerzaCateg As Integer
                 TerzaCateg = 1
                 Dim sRegistroCEEdareTerzaCateg As String
@@ -183,7 +183,7 @@ break1:
                 sRegistroCEEavereTerzaCateg = ""
                 Dim SoprarrivatoalCategoria3 As Boolean
                 SoprarrivatoalCategoria3 = False
-                ' Same walk as above on the table opened by ProcessFirstBatch, but here the marker
+                ' Same walk as above on the table opened by OpenReportTextColumnTable, but here the marker
                 ' only has to appear anywhere in x2.
                 Do While True
                     sx_Go(TerzaCateg)
@@ -310,7 +310,7 @@ break1:
                 If _pendingCategory = StringTable.GetString2(94) Or _pendingCategory = StringTable.GetString2(366) Then
                     BatchRunner.RunOrderedSetBatch("", True)
                 Else
-                    BatchRunner.ProcessFirstBatch("", True)
+                    BatchRunner.OpenReportTextColumnTable("", True)
                 End If
 
                 ' An empty code or a failed seek clears both fields. A record that is found but
@@ -347,7 +347,7 @@ break1:
                 If _pendingCategory = StringTable.GetString2(94) Or _pendingCategory = StringTable.GetString2(366) Then
                     BatchRunner.RunOrderedSetBatch("", True)
                 Else
-                    BatchRunner.ProcessFirstBatch("", True)
+                    BatchRunner.OpenReportTextColumnTable("", True)
                 End If
                 If InsCodCEE.Trim <> "" AndAlso sx_Seek(InsCodCEE) Then
                     Dim x5 As String

@@ -87,7 +87,7 @@ Partial Friend Class ImportForm
             .RowCount = 0
             .ColAlignment(0) = DataGridViewContentAlignment.MiddleLeft
 
-            BatchRunner.ProcessSecondBatch("", True)
+            BatchRunner.OpenReportDateColumnTable("", True)
             sx_Select(BatchRunner.LastIndexSecond)
 
             Dim Codiva1 As String = Space(3)

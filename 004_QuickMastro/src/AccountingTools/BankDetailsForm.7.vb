@@ -103,7 +103,7 @@ Partial Friend Class BankDetailsForm
         AppState.DeliveryNote = txtDeskReg3.Text
         AppState.PackingNote = txtDeskReg4.Text
 
-        BatchRunner.ProcessFourthBatch("", True)
+        BatchRunner.OpenReportCodeColumnTable("", True)
         ' The credit values come from record 1 or record 3, depending on the active company flag.
         If AppState.ActiveCompanyFlag = StringTable.GetString2(16796) Then
             Apollo.ApolloAPI.sx_Go(1)

@@ -461,7 +461,7 @@ Partial Friend Class BankDetailsForm
 		Activation2.ActivationHelper.ComputeExpiryDates()
 		' Opening VAT credits table: both credit fields are first zeroed, then written, on the
 		' record chosen by the VAT period.
-		Data.BatchRunner.ProcessFourthBatch(Resources2.StringTable.GetString2(70), True)
+		Data.BatchRunner.OpenReportCodeColumnTable(Resources2.StringTable.GetString2(70), True)
 		If sval4 = Resources2.StringTable.GetString2(16796) Then
 			Apollo.ApolloAPI.sx_Go(1 + 0)
 		Else

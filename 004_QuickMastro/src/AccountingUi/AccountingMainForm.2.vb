@@ -96,7 +96,7 @@ Partial Class AccountingMainForm
             archivePath = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & SessionState.AppState.SpacerTwenty & SessionState.AppState.FormNoteText & Mid$(yearText, 3, 2)
             Data.BatchRunner.LastIndexFourth = Data.BatchRunner.TryOpenUniqueFile(archivePath, Resources2.StringTable.GetString2(70), Resources2.StringTable.GetString2(396))
         Else
-            Data.BatchRunner.ProcessFourthBatch("", True)
+            Data.BatchRunner.OpenReportCodeColumnTable("", True)
         End If
 
         ' The period archive has one record per month, addressed by month number.

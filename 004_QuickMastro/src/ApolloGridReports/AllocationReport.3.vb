@@ -126,7 +126,7 @@ Partial Module AllocationReport
                 Riga = AppState.ClientCode + AppState.ClientRegion + AppState.SpacerTwenty + AppState.FormNoteText + Mid(TipoOperazione, 3, 2)
                 BatchRunner.LastIndexFourth = CShort(BatchRunner.TryOpenUniqueFile(Riga, StringTable.GetString2(70), StringTable.GetString2(396)))
             Else
-                BatchRunner.ProcessFourthBatch(StringTable.GetString2(70), True)
+                BatchRunner.OpenReportCodeColumnTable(StringTable.GetString2(70), True)
             End If
             sx_Select(BatchRunner.LastIndexFourth)
             If Val(Periodo) = 13 Then

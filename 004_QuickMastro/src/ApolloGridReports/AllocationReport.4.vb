@@ -157,7 +157,7 @@ Partial Module AllocationReport
             fileName = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.FormNoteText & Mid(yearText, 3, 2)
             BatchRunner.LastIndexFourth = CShort(BatchRunner.TryOpenUniqueFile(fileName, StringTable.GetString2(70), StringTable.GetString2(396)))
         Else
-            BatchRunner.ProcessFourthBatch(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportCodeColumnTable(StringTable.GetString2(70), True)
         End If
         sx_Select(BatchRunner.LastIndexFourth)
 

@@ -170,7 +170,7 @@ Partial Module AllocationReport
             ' negation is shown later in the combined total row (ftrf here, rpt after the second
             ' pass). partita is still the caller's value here.
             If Val(partita) <> 13 Then
-                BatchRunner.ProcessFourthBatch("", True)
+                BatchRunner.OpenReportCodeColumnTable("", True)
                 sx_Go(CInt(Val(partita)))
                 rtp = CDec(sx_GetDouble(StringTable.GetString2(787974)))
                 sx_Close()
@@ -205,7 +205,7 @@ Partial Module AllocationReport
             Grd.AddItem(StringTable.GetString2(480), -1)
             rtp = 0
             If Val(partita) <> 13 Then
-                BatchRunner.ProcessFourthBatch("", True)
+                BatchRunner.OpenReportCodeColumnTable("", True)
                 sx_Go(CInt(Val(partita)))
                 rtp = CDec(sx_GetDouble(StringTable.GetString2(787974)))
                 sx_Close()
@@ -278,7 +278,7 @@ Partial Module AllocationReport
                 nomeampcm = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.FormNoteText & Mid(Attivo_Passivo, 3, 2)
                 BatchRunner.LastIndexFourth = CShort(BatchRunner.TryOpenUniqueFile(nomeampcm, "", StringTable.GetString2(396)))
             Else
-                BatchRunner.ProcessFourthBatch("", True)
+                BatchRunner.OpenReportCodeColumnTable("", True)
             End If
             sx_Go(CInt(Val(partita)))
             movField1 = sx_GetString(StringTable.GetString2(942594))
@@ -323,7 +323,7 @@ Partial Module AllocationReport
                 ' block writes and commits.
                 BatchRunner.LastIndexFourth = CShort(BatchRunner.TryOpenUniqueFile(nomeampcm, StringTable.GetString2(70), StringTable.GetString2(396)))
             Else
-                BatchRunner.ProcessFourthBatch(StringTable.GetString2(70), True)
+                BatchRunner.OpenReportCodeColumnTable(StringTable.GetString2(70), True)
             End If
             sx_Go(CInt(Val(partita)))
             ' These two totals are stored with their sign reversed.

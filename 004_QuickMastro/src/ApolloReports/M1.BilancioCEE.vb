@@ -180,7 +180,7 @@ Namespace ApolloReports
             progress.labelfondo.Text = Str(Int((progress.ProgressBar.Value / progress.ProgressBar.Maximum) * 100)) & Resources2.StringTable.GetString2(118050)
             progress.Show()
             progress.Refresh()
-            Data.BatchRunner.ProcessFirstBatch("", True)
+            Data.BatchRunner.OpenReportTextColumnTable("", True)
             ApolloAPI.sx_Select(Data.BatchRunner.FirstCursor)
             contatore = 1
             ' The row index is the record number, and the loop stops at the first code starting

@@ -176,7 +176,7 @@ Partial Friend Class ArticleEntryForm
                 ' Val returns 0 for text not starting with a number, so "ES" triggers the lookup
                 ' and "22" does not; "0" also triggers it, a blank value never does.
                 If Val(_supplierFilter) = 0 And Trim(_supplierFilter) <> "" Then
-                    Call Data.BatchRunner.ProcessSecondBatch("", True)
+                    Call Data.BatchRunner.OpenReportDateColumnTable("", True)
                     Call sx.sx_SetOrder(sx.sx_TagArea(StringTable.GetString2(30080)))
                     If sx.sx_Seek(Trim(_supplierFilter)) <> 0 Then
                         _codiceEsenzione = sx.sx_GetString(StringTable.GetString2(30080)).Trim()

@@ -196,7 +196,7 @@ Partial Friend Class ArticleSearchForm
                 'ricerca sull'anagrafica per cercare codice sconto
                 If Val(ProductCode) = 0 And Trim(ProductCode) <> "" Then
 
-                    Data.BatchRunner.ProcessSecondBatch("", True)
+                    Data.BatchRunner.OpenReportDateColumnTable("", True)
 
                     sx_SetOrder(sx_TagArea(GetString2(30080)))
                     If sx_Seek(Trim(ProductCode)) <> 0 Then

@@ -127,7 +127,7 @@ Partial Friend Class ArticleSearchForm
                 ' starting with a letter or "0" itself. Only those values trigger the note lookup.
                 If Val(unitaMis3) = 0 And Trim(unitaMis3) <> "" Then
                     If FlexConti.Row >= 0 Then
-                        Call BatchRunner.ProcessSecondBatch("", True)
+                        Call BatchRunner.OpenReportDateColumnTable("", True)
                         Call sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
                         If sx_Seek(Trim(unitaMis3)) <> 0 Then
                             AppState.CurrentNote = sx_GetString(StringTable.GetString2(135572))
@@ -360,7 +360,7 @@ Partial Friend Class ArticleSearchForm
         With FlexConti
             ' Row 0 is skipped. At least one row after it must exist before any batch is opened.
             If .RowCount - 1 > 0 Then
-                Call BatchRunner.ProcessSecondBatch("", True)
+                Call BatchRunner.OpenReportDateColumnTable("", True)
                 Call BatchRunner.RunPrimaryIndexedBatch("", True)
                 Call BatchRunner.RunPrimaryScan("", True)
 

@@ -269,7 +269,7 @@ Module BalanceReportBuilder
         Fase.labelfondo.Text = Str(Int(Fase.ProgressBar.Value / Fase.ProgressBar.Maximum * 100)) & Resources2.StringTable.GetString2(118050)
         Fase.Show()
         Fase.Refresh()
-        Call Data.BatchRunner.ProcessFirstBatch("", True)
+        Call Data.BatchRunner.OpenReportTextColumnTable("", True)
         sx_Select(Data.BatchRunner.LastIndexFirst)
 
         i9 = 1
@@ -1407,7 +1407,7 @@ err_Esegui:
 
         ' Both tables are opened ordered so sx_Seek can find a code.
         Call Data.BatchRunner.RunOrderedSetBatch(Resources2.StringTable.GetString2(70), True)
-        Call Data.BatchRunner.ProcessFirstBatch(Resources2.StringTable.GetString2(70), True)
+        Call Data.BatchRunner.OpenReportTextColumnTable(Resources2.StringTable.GetString2(70), True)
 
         With a
             For i = 1 To .RowCount - 1

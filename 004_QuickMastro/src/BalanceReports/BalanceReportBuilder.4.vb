@@ -267,7 +267,7 @@ Partial Module BalanceReportBuilder
             ' All work areas are closed before the next batch opens its own cursor.
             ApolloAPI.sx_CloseAll()
 
-            BatchRunner.ProcessFirstBatch(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportTextColumnTable(StringTable.GetString2(70), True)
             ApolloAPI.sx_GoTop()
 
             Do

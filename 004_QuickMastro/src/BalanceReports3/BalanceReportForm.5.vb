@@ -422,7 +422,7 @@ Namespace BalanceReports3
             TTotX = 0
 
             Call BatchRunner.RunOrderedPageBatch("", True)
-            Call BatchRunner.ProcessThirdBatch("", True)
+            Call BatchRunner.OpenReportQuantityColumnTable("", True)
             Call BatchRunner.ScanBetaTags("", True)
 
             DataD1 = mskData1.Text
@@ -750,7 +750,7 @@ Namespace BalanceReports3
                         If FileAperto <> "" Then
                             ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
                             ApolloAPI.sx_Close()
-                            BatchRunner.ProcessThirdBatch("", True)
+                            BatchRunner.OpenReportQuantityColumnTable("", True)
                         End If
                         FileAperto = ""
                     End If
@@ -1205,7 +1205,7 @@ Namespace BalanceReports3
 
                     Next
 
-                    BatchRunner.ProcessSecondBatch("", True)
+                    BatchRunner.OpenReportDateColumnTable("", True)
 
                     elementi = 1
                     Do
@@ -1244,7 +1244,7 @@ Namespace BalanceReports3
                         elementi = elementi + 1
                     Loop
 
-                    ' The rate table opened by ProcessSecondBatch is closed once the descriptions
+                    ' The rate table opened by OpenReportDateColumnTable is closed once the descriptions
                     ' are read.
                     ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
                     ApolloAPI.sx_Close()

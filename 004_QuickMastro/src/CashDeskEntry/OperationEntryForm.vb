@@ -112,7 +112,7 @@ Partial Class OperationEntryForm
             Vetrecno(1, 2) = Val(NumOp)
             sx_Close()
         End If
-        If BatchRunner.ProcessThirdBatch("", True) Then
+        If BatchRunner.OpenReportQuantityColumnTable("", True) Then
             If sx_Seek(sTipOpe) = 0 Then
                 MsgBoxOverrides.MsgBox("NON ESISTE ANAGRAFICA RAGGRUPPAMENTO" & sTipOpe & " INSERIRE ANAGRAFICA PRIMA DI PROCEDERE.", MsgBoxStyle.Critical, StringTable.GetString2(1720))
                 sTipoConto = "ControlloAnagrafica"
@@ -205,7 +205,7 @@ Partial Class OperationEntryForm
         ' The number is taken again from the last record at save time, not from txtNumOp, so the
         ' value written can differ from the one shown. The check near the end reports the
         ' difference.
-        If BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then
+        If BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True) Then
             sx_GoBottom() ' Va in fondo
             Dim allineazero = sx_GetString("NumDoc")
             sNumOp = AmountFormatter.NormalizeTextSafe(allineazero)

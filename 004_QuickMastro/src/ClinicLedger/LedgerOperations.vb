@@ -749,7 +749,7 @@ Namespace ClinicLedger
             LicenseVerifier.RunProcess(AppState.ReportNotesText, False, False, False)
             BatchRunner.RunOrderedPageBatch("", True)
             BatchRunner.RunZoneSequence(StringTable.GetString2(70), True)
-            BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True)
             ' Each table from 17 to 24 is opened through ModeRouter.ApplyMode before its records
             ' are read.
             tableNumber = 17
@@ -1081,7 +1081,7 @@ Namespace ClinicLedger
             If AppState.IsInventoryTracked = True Then
                 FillGridFromQuery(grid)
 
-                BatchRunner.ProcessThirdBatch("", True)
+                BatchRunner.OpenReportQuantityColumnTable("", True)
                 ' With the indexes closed, the query rows come back in record order.
                 Apollo.ApolloAPI.sx_CloseIndexes()
                 queryText = StringTable.GetString2(1280832)
@@ -1110,7 +1110,7 @@ Namespace ClinicLedger
         Sub FillGridFromQuery(ByRef grid As UC_DataGridView)
             Dim rawPatient As String
             Dim patientLabel As String
-            BatchRunner.ProcessThirdBatch("", True)
+            BatchRunner.OpenReportQuantityColumnTable("", True)
             Apollo.ApolloAPI.sx_CloseIndexes()
             Dim queryText As String
             Dim doctorField As String
@@ -1773,7 +1773,7 @@ Namespace ClinicLedger
             Dim clientCode As String
             Dim yearCode As String
             Dim entityKey As String
-            BatchRunner.ProcessThirdBatch("", True)
+            BatchRunner.OpenReportQuantityColumnTable("", True)
             BatchRunner.RunBankSequence(StringTable.GetString2(70), True)
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
             Apollo.ApolloAPI.sx_GoTop()
@@ -1975,7 +1975,7 @@ Namespace ClinicLedger
             Dim entryCode As String
             Dim yearCode As String
             HasOpenBalance = True
-            BatchRunner.ProcessThirdBatch("", True)
+            BatchRunner.OpenReportQuantityColumnTable("", True)
             BatchRunner.RunBankSequence("", True)
             Apollo.ApolloAPI.sx_GoTop()
             Do
@@ -2224,7 +2224,7 @@ Namespace ClinicLedger
             Dim workArea As Integer
             ApplyStatusAdjustments = True
             BatchRunner.OpenReportTertiaryTable("", True)
-            BatchRunner.ProcessThirdBatch("", True)
+            BatchRunner.OpenReportQuantityColumnTable("", True)
             BatchRunner.RunZoneSequence(StringTable.GetString2(70), True)
             Apollo.ApolloAPI.sx_GoTop()
             Do

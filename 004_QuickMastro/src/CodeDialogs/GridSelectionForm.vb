@@ -236,7 +236,7 @@ Partial Friend Class GridSelectionForm
     Private Sub FillFromDefault()
         ' apre il file
         Data.BatchRunner.RunOrderedSetBatch("", True)
-        Data.BatchRunner.ProcessFirstBatch("", True)
+        Data.BatchRunner.OpenReportTextColumnTable("", True)
 
         Dim mstring_pord, p_Key, p_des, pTipo_Tabella, pP_Tabella_Primario As String
 

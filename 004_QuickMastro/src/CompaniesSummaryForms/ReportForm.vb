@@ -557,7 +557,7 @@ Partial Friend Class ReportForm
     End Sub
 
     Private Sub SumMonthlyAmounts(ByRef impQ1 As Decimal, ByRef impQ2 As Decimal, ByRef impQ3 As Decimal, ByRef impQ4 As Decimal, ByRef prevQ1 As Decimal, ByRef prevQ2 As Decimal, ByRef prevQ3 As Decimal, ByRef prevQ4 As Decimal, ByRef desQ1 As String, ByRef desQ2 As String, ByRef desQ3 As String, ByRef desQ4 As String, ByRef prevDic As Decimal, ByRef impDic As Decimal, ByRef impDic88 As Decimal)
-        BatchRunner.ProcessFourthBatch("", True)
+        BatchRunner.OpenReportCodeColumnTable("", True)
         Dim disponibile As Object
         Dim semestre As Object
         Dim previsione As Decimal
@@ -565,7 +565,7 @@ Partial Friend Class ReportForm
         Dim importo As Decimal
         '
         For mese As Integer = 1 To 12
-            ' Record number is taken as the month, so the table opened by ProcessFourthBatch must
+            ' Record number is taken as the month, so the table opened by OpenReportCodeColumnTable must
             ' hold January to December as records 1 to 12 in that order.
             Apollo.ApolloAPI.sx_Go(mese)
             importo = CDec(Apollo.ApolloAPI.sx_GetDouble("IMPORTO_IMPEGNO"))
@@ -607,7 +607,7 @@ Partial Friend Class ReportForm
                 impDic = importo
             End If
         Next
-        ' sx_Close works on the selected area, so the area left by ProcessFourthBatch is selected
+        ' sx_Close works on the selected area, so the area left by OpenReportCodeColumnTable is selected
         ' again before closing.
         Apollo.ApolloAPI.sx_Select(BatchRunner.LastIndexFourth)
         Apollo.ApolloAPI.sx_Close()

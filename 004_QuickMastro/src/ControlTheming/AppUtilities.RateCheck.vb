@@ -85,7 +85,7 @@ Namespace ControlTheming
             Apollo.ApolloAPI.sx_Close()
             progressForm = New ProgressDialogs.ProgressForm
             Call Data.BatchRunner.RunOrderedSetBatch("", True)
-            Call Data.BatchRunner.ProcessFirstBatch("", True)
+            Call Data.BatchRunner.OpenReportTextColumnTable("", True)
             Call Data.BatchRunner.OpenReportTertiaryTable(Resources2.StringTable.GetString2(70), True)
             rowCount = 0
             percent = 0

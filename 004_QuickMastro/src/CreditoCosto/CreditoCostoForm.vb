@@ -11,7 +11,7 @@ Partial Friend Class CreditoCostoForm
     Public IsCreditoEnabled As Boolean = False
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        BatchRunner.ProcessFourthBatch("OK", True)
+        BatchRunner.OpenReportCodeColumnTable("OK", True)
 
         Dim chiave As String
         If chiave = StringTable.GetString2(16796) Then
@@ -44,7 +44,7 @@ Partial Friend Class CreditoCostoForm
     Private Sub CreditoCostoForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
-        BatchRunner.ProcessFourthBatch("", True)
+        BatchRunner.OpenReportCodeColumnTable("", True)
 
         Dim l_CRO As Double
         Dim l_PREZZO As Double

@@ -239,7 +239,7 @@ Namespace DailyReceiptsEntry
                 ' Only on the first batch: the register number continues from the bottom record's
                 ' value.
                 If BatchRunner.LastIndexThird < 0 Then
-                    If Not BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then
+                    If Not BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True) Then
                         ApolloAPI.sx_CloseAll()
                         Me.Visible = False
                         CloseRequested = True

@@ -16,7 +16,7 @@ Partial Module BatchRunner
     ''' bMessage False, the limit is passed. Returns True only when the table is open and the order
     ''' is set.
     ''' </summary>
-    Function ProcessFirstBatch(Optional ByVal AliasStampa As String = "", Optional ByVal bMessage As Boolean = True) As Boolean
+    Function OpenReportTextColumnTable(Optional ByVal AliasStampa As String = "", Optional ByVal bMessage As Boolean = True) As Boolean
 
         Try
 
@@ -89,10 +89,10 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same steps and rules as ProcessFirstBatch, for the table behind AppState.ReportCodeColumn.
+    ''' Same steps and rules as OpenReportTextColumnTable, for the table behind AppState.ReportCodeColumn.
     ''' Its state lives in LastIndexFourth.
     ''' </summary>
-    Function ProcessFourthBatch(Optional ByVal AliasStampa As String = "", Optional ByVal bMessage As Boolean = True) As Boolean
+    Function OpenReportCodeColumnTable(Optional ByVal AliasStampa As String = "", Optional ByVal bMessage As Boolean = True) As Boolean
 
         Try
 
@@ -148,10 +148,10 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same retry rules as ProcessFirstBatch, for AppState.ReportDateColumn, with the differences
+    ''' Same retry rules as OpenReportTextColumnTable, for AppState.ReportDateColumn, with the differences
     ''' noted at the limit check and the final return.
     ''' </summary>
-    Function ProcessSecondBatch(Optional ByVal AliasStampa As String = "", Optional ByVal bMessage As Boolean = True) As Boolean
+    Function OpenReportDateColumnTable(Optional ByVal AliasStampa As String = "", Optional ByVal bMessage As Boolean = True) As Boolean
 
         Try
 
@@ -205,10 +205,10 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same steps and rules as ProcessFirstBatch, for the table behind
+    ''' Same steps and rules as OpenReportTextColumnTable, for the table behind
     ''' AppState.ReportQuantityColumn. Its state lives in LastIndexThird.
     ''' </summary>
-    Function ProcessThirdBatch(Optional ByVal AliasStampa As String = "", Optional ByVal bMessage As Boolean = True) As Boolean
+    Function OpenReportQuantityColumnTable(Optional ByVal AliasStampa As String = "", Optional ByVal bMessage As Boolean = True) As Boolean
 
         Try
 
@@ -264,7 +264,7 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same steps and rules as ProcessFirstBatch, for the table behind AppState.ReportAmountColumn.
+    ''' Same steps and rules as OpenReportTextColumnTable, for the table behind AppState.ReportAmountColumn.
     ''' Its state lives in LastIndexFifth.
     ''' </summary>
     Function ProcessFifthBatch(Optional ByVal AliasStampa As String = "", Optional ByVal bMessage As Boolean = True) As Boolean

@@ -37,7 +37,7 @@ Partial Friend Module DatabaseMaintenance
             Return updated
         End If
         updated = True
-        BatchRunner.ProcessSecondBatch("Please wait... updating archives", True)
+        BatchRunner.OpenReportDateColumnTable("Please wait... updating archives", True)
         sx_CloseIndexes()
         P = 1
         NewRiep = False

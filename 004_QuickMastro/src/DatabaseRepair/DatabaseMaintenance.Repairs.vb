@@ -204,7 +204,7 @@ Partial Module DatabaseMaintenance
     ''' overwritten whole by the template, and no old rows are kept.
     ''' </summary>
     Private Function CopyTemplateFile() As Boolean
-        If Data.BatchRunner.ProcessFirstBatch("", True) Then
+        If Data.BatchRunner.OpenReportTextColumnTable("", True) Then
             Dim fldcount As Integer, recCount As Integer, cmp As String, fn As String
             recCount = Apollo.ApolloAPI.sx_RecCount()
             fldcount = Apollo.ApolloAPI.sx_FieldCount()

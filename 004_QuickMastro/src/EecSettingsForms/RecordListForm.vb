@@ -100,7 +100,7 @@ Friend Class RecordListForm
 
         'Carico gli avvisi
         With Me.FlexCee
-            Data.BatchRunner.ProcessFirstBatch("", True)
+            Data.BatchRunner.OpenReportTextColumnTable("", True)
             Apollo.ApolloAPI.sx_IndexClose()
             Apollo.ApolloAPI.sx_Go(1)
             Do Until Apollo.ApolloAPI.sx_Eof
@@ -137,7 +137,7 @@ Friend Class RecordListForm
                 If .TextMatrix(e.RowIndex, 1) = "bilance" Then
                     Data.BatchRunner.RunOrderedSetBatch("IDX", True)
                 Else
-                    Data.BatchRunner.ProcessFirstBatch("IDX", True)
+                    Data.BatchRunner.OpenReportTextColumnTable("IDX", True)
                 End If
                 ' Column 0 holds the record number read at load time, so the row is found by
                 ' position, not by key. For example, "12" leads to sx_Go(12).

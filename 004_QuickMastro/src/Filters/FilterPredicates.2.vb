@@ -135,7 +135,7 @@ Partial Friend Module FilterPredicates
         oStat.Show()
         oStat.Refresh()
 
-        Data.BatchRunner.ProcessFirstBatch("", True)
+        Data.BatchRunner.OpenReportTextColumnTable("", True)
 
         iQt = 1
         Do While 1 = 1

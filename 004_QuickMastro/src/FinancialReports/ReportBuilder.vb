@@ -347,7 +347,7 @@ Module ReportBuilder
         ' appended after it.
         d1 = y1 - 1
 
-        BatchRunner.ProcessFirstBatch("", True)
+        BatchRunner.OpenReportTextColumnTable("", True)
 
         y1 = 1
         Do While True

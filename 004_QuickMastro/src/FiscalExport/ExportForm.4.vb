@@ -15,7 +15,7 @@ Partial Friend Class ExportForm
         With cmbAliqIVA
             .Items.Clear()
             .Items.Add("Normale")
-            BatchRunner.ProcessSecondBatch("", True)
+            BatchRunner.OpenReportDateColumnTable("", True)
             sx_GoTop()
             Dim IdxIVA As Integer = 0
             Do While sx_Eof() = False

@@ -153,7 +153,7 @@ Namespace FiscalReports
             ReDim accounts(500, 7)
             lastAccountCode = StringTable.GetString2(1283156)
 
-            BatchRunner.ProcessFirstBatch("", True)
+            BatchRunner.OpenReportTextColumnTable("", True)
             sx_Select(BatchRunner.LastIndexFirst)
             idx = 1
             accountIndex = 1

@@ -224,7 +224,7 @@ Partial Friend Class FixedAssets
         ' pack and total update still run after an error.
         On Error GoTo Fine
 
-        BatchRunner.ProcessThirdBatch("", True)
+        BatchRunner.OpenReportQuantityColumnTable("", True)
         Apollo.ApolloAPI.sx_GoTop()
         Dim causale As String
         Dim ct As Integer = 0

@@ -350,7 +350,7 @@ ExportFailed:
                 AppState.ClientNote = yearSuffix
                 AppState.ArchiveKey = AppState.ClientNote
                 FileSetup.rll_setfile()
-                BatchRunner.ProcessThirdBatch("", True)
+                BatchRunner.OpenReportQuantityColumnTable("", True)
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
                 recordCount = Apollo.ApolloAPI.sx_RecCount()
                 recordCounter = 0
@@ -494,7 +494,7 @@ ExportFailed:
                 If Val(filterCode) > 0 Then
                     fileCode = Mid(filterCode & Space(1), 1, 1)
                     fileCodeCopy = Mid(filterCode & Space(1), 1, 1)
-                    BatchRunner.ProcessThirdBatch("", True)
+                    BatchRunner.OpenReportQuantityColumnTable("", True)
                     Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
                     recordCount = Apollo.ApolloAPI.sx_RecCount()
                     recordCounter = 0

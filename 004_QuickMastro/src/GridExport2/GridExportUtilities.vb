@@ -822,7 +822,7 @@ errori:
             nRinumerati = 0
             tablesCopied = 0
             Connections.LicenseVerifier.RunProcess("", False, False, False)
-            BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True)
             sIndice = AppState.ClientCode & AppState.ClientRegion & Trim(AppState.SpacerTwenty) & AppState.ButtonApproveText & AppState.ClientNote & StringTable.GetString2(177568)
             If Dir(sIndice) <> "" Then Kill(sIndice)
             Do
@@ -1548,7 +1548,7 @@ errori:
             Dim nVoci As Integer
             Dim nI As Short
             Dim bRecord(15000) As Byte
-            BatchRunner.ProcessSecondBatch(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportDateColumnTable(StringTable.GetString2(70), True)
             Apollo.ApolloAPI.sx_GoTop()
             nVoci = 0
             nI = 1

@@ -1185,7 +1185,7 @@ Partial Module GridRowBuilder
                 If AppState.AllowDelete And nRegIVA = 23 Then lCalcPro = True
                 If AppState.AllowCreate And nRegIVA = 24 Then lCalcPro = True
                 If lCalcPro Then
-                    BatchRunner.ProcessSecondBatch("", True)
+                    BatchRunner.OpenReportDateColumnTable("", True)
                     ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
                     dg.AddItem(StringTable.GetString2(480), -1)
                     lTitolo = StringTable.GetString2(1296904)

@@ -29,7 +29,7 @@ Module IndexQueries
         End If
 
         ' Returns False without reading anything when the archives cannot be opened.
-        If BatchRunner.ProcessThirdBatch("", True) = True Then
+        If BatchRunner.OpenReportQuantityColumnTable("", True) = True Then
             Try
                 Ap.sx_Select(BatchRunner.LastIndexThird)
                 Ap.sx_SetOrder(Ap.sx_TagArea("DTOS"))

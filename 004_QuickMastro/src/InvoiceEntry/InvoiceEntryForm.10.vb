@@ -345,7 +345,7 @@ Partial Friend Class InvoiceEntryForm
         AppState.LastRunStamp = mskDataReg.Text
 
         ' If the journal table cannot be opened, the form closes with nothing written.
-        If Not BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then
+        If Not BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True) Then
             sx_CloseAll()
             Me.Visible = False
             Me.Close()

@@ -64,7 +64,7 @@ Partial Class InvoiceEntryForm
             ' If this pass does not run, DateText and DocumentDate keep LastRunStamp and
             ' NextDebitNumber/NextCreditNumber keep their previous values when they reach
             ' ApplyMode.
-            If BatchRunner.ProcessThirdBatch("", True) Then
+            If BatchRunner.OpenReportQuantityColumnTable("", True) Then
 
                 ' sx_Seek returns 0 when the key is not found. All areas are then closed and the
                 ' form is closed with HasErrors, IsPrinting and IsReadOnly set, so the caller can

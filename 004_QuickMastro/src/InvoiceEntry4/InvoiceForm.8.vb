@@ -297,7 +297,7 @@ Namespace InvoiceEntry4
 
                         If Mid(ivaCode, 1, 1) = StringTable.GetString2(46) Then
 
-                            BatchRunner.ProcessSecondBatch("", True)
+                            BatchRunner.OpenReportDateColumnTable("", True)
 
                             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("ArtDeposito"))
 

@@ -67,7 +67,7 @@ Partial Friend Class InvoiceForm
         Next
         _vatClasses.Clear()
         Dim i As Integer = 1
-        Data.BatchRunner.ProcessSecondBatch("", True)
+        Data.BatchRunner.OpenReportDateColumnTable("", True)
         Apollo.ApolloAPI.sx_GoTop()
         Do While Apollo.ApolloAPI.sx_Eof() = 0
             Dim code As String = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(30350)).Trim

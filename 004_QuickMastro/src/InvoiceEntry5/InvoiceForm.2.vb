@@ -142,7 +142,7 @@ Partial Friend Class InvoiceForm
             _lineTable(5, xx) = ""
         Next
         Dim XX1 As Integer = 1
-        Global.Data.BatchRunner.ProcessSecondBatch("", True)
+        Global.Data.BatchRunner.OpenReportDateColumnTable("", True)
         sx_GoTop()
 
         ' Records with a blank company name are skipped and take no row, so the kept rows stay

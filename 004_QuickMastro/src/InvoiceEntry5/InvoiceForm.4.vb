@@ -185,7 +185,7 @@ Partial Class InvoiceForm
                         ' and closed for each one. An unknown code warns and leaves sCatScIva
                         ' empty, so Val gives a rate of 0 and the row counts as non-taxable.
                         If Mid(sCatIVA, 1, 1) = StringTable.GetString2(46) Then
-                            BatchRunner.ProcessSecondBatch("", True)
+                            BatchRunner.OpenReportDateColumnTable("", True)
                             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
                             sCatSC = ""
                             sCatScIva = ""

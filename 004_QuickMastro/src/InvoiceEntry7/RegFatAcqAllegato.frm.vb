@@ -59,7 +59,7 @@ Partial Class InvoiceEntryForm
             Dim cContrpGC, cContoGC, cSegnoGC As String
             Dim nImportoGC As Decimal
 
-            If BatchRunner.ProcessThirdBatch("", True) Then
+            If BatchRunner.OpenReportQuantityColumnTable("", True) Then
                 'ACQUISTO : sostituisco i valori dal documento trovato
                 If sx_Seek(cDitta) = 0 Then
                     ' A missing purchase key ends the load before any field is filled. All areas

@@ -342,7 +342,7 @@ Partial Friend Class InvoiceEntryForm
             _previousDocumentNumber = sNumOp
             AppState.LastRunStamp = mskDataReg.Text
 
-            If BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then
+            If BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True) Then
                 ' When editing, the number on the form is reused. If a record with that number
                 ' already exists in the journal, the save is refused and the pending-changes flag
                 ' is dropped.
@@ -658,7 +658,7 @@ Partial Friend Class InvoiceEntryForm
                 sContoRit = sConto
                 ' The withholding entry gets its own operation number, allocated the same way as
                 ' the main one.
-                If BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then
+                If BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True) Then
                     ApolloAPI.sx_GoBottom()
                     sLastNum = ApolloAPI.sx_GetString(StringTable.GetString2(134854))
                     sNumOp = AmountFormatter.NormalizeTextSafe(sLastNum)

@@ -24,7 +24,7 @@ Partial Friend Class InvoiceEntryForm
             If MsgBoxOverrides.MsgBox(StringTable.GetString2(319890), MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.DefaultButton2, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then Return False
         End If
         Dim key As String = AmountFormatter.FormatNumberText(mskProgress.Text)
-        If Not BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then Return False
+        If Not BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True) Then Return False
         If ApolloAPI.sx_Seek(key) = 0 Then
             ApolloAPI.sx_CloseAll()
             MsgBoxOverrides.MsgBox(StringTable.GetString2(319980) & mskProgress.Text & StringTable.GetString2(320054), MsgBoxStyle.Critical, StringTable.GetString2(1720))

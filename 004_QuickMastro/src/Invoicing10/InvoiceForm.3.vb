@@ -33,7 +33,7 @@ Namespace Invoicing10
 			_vatRates.Clear()
 
 			I = 1
-			Data.BatchRunner.ProcessSecondBatch("", True)
+			Data.BatchRunner.OpenReportDateColumnTable("", True)
 
 			sx_GoTop()
 			Do While sx_Eof() = 0

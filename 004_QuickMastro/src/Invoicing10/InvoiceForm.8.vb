@@ -169,7 +169,7 @@ Namespace Invoicing10
                             End If
 
                             If Mid(CodIvaRiga, 1, 1) = StringTable.GetString2(46) Then
-                                BatchRunner.ProcessSecondBatch("", True)
+                                BatchRunner.OpenReportDateColumnTable("", True)
 
                                 Call Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
                                 StrTempListino = ""

@@ -193,7 +193,7 @@ Partial Friend Class InvoiceForm
         Next i
 
         i = 1
-        Data.BatchRunner.ProcessSecondBatch("", True)
+        Data.BatchRunner.OpenReportDateColumnTable("", True)
         ApolloAPI.sx_GoTop()
         Do Until ApolloAPI.sx_Eof() <> 0
             If i > 100 Then Exit Do

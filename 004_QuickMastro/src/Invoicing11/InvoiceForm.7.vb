@@ -247,7 +247,7 @@ Partial Friend Class InvoiceForm
                             Dim varGiorniScad As String = ""
                             Dim varModPagRata As String = ""
                             Dim varNomeCodPAgs As String = ""
-                            BatchRunner.ProcessSecondBatch("", True)
+                            BatchRunner.OpenReportDateColumnTable("", True)
                             sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
                             varGiorniScad = ""
                             varModPagRata = ""

@@ -70,7 +70,7 @@ Namespace Invoicing12
                 ' First pass: header fields and line notes for all four records. Every note must
                 ' be in the grids before the second pass, because FlexFA column 7 is worked out
                 ' from column 5.
-                If BatchRunner.ProcessThirdBatch("", True) Then
+                If BatchRunner.OpenReportQuantityColumnTable("", True) Then
                     ' A missing record here closes every area, marks the load as aborted and
                     ' confirmed, and closes the form.
                     If ApolloAPI.sx_Seek(Parco) = 0 Then

@@ -207,7 +207,7 @@ Namespace Invoicing2
                 If _operatorCode = "S" Or _operatorCode = "D" Then
                     BatchRunner.RunOrderedSetBatch("", True)
                 Else
-                    BatchRunner.ProcessFirstBatch("", True)
+                    BatchRunner.OpenReportTextColumnTable("", True)
                 End If
 
                 'DARE

@@ -453,7 +453,7 @@ Namespace Invoicing2
                     Global.Data.BatchRunner.RunOrderedSetBatch("", True)
                 Else
 
-                    Global.Data.BatchRunner.ProcessFirstBatch("", True)
+                    Global.Data.BatchRunner.OpenReportTextColumnTable("", True)
                 End If
 
                 ' prima and cedeb hold the codes read from the matched record, or empty strings

@@ -99,7 +99,7 @@ Partial Friend Class InvoiceEntryForm
         ' The lookup table is 1-based and grows past 100 entries when needed. Index 0 is never used.
         Dim i As Integer = 1
 
-        Call Data.BatchRunner.ProcessSecondBatch("", True)
+        Call Data.BatchRunner.OpenReportDateColumnTable("", True)
         Apollo.ApolloAPI.sx_GoTop()
         Do While Apollo.ApolloAPI.sx_Eof() = 0
             Dim Tipo As String = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(30350)).Trim
@@ -122,7 +122,7 @@ Partial Friend Class InvoiceEntryForm
             End If
             Apollo.ApolloAPI.sx_Skip(1)
         Loop
-        ' The cursor opened by ProcessSecondBatch is closed only after the whole table has been
+        ' The cursor opened by OpenReportDateColumnTable is closed only after the whole table has been
         ' read.
         Apollo.ApolloAPI.sx_Close()
     End Sub

@@ -213,7 +213,7 @@ Partial Friend Class InvoiceForm
 
         ' Rows with an empty code are skipped, so filled entries stay contiguous from index 1.
         Riga = 1
-        Data.BatchRunner.ProcessSecondBatch("", True)
+        Data.BatchRunner.OpenReportDateColumnTable("", True)
         Apollo.ApolloAPI.sx_GoTop()
         Do While Apollo.ApolloAPI.sx_Eof() = 0
             Codice = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(30350)).Trim()

@@ -279,7 +279,7 @@ Namespace Invoicing4
                             ' again for every such row.
                             If Mid(CodiceIva, 1, 1) = StringTable.GetString2(46) Then
 
-                                BatchRunner.ProcessSecondBatch("", True)
+                                BatchRunner.OpenReportDateColumnTable("", True)
                                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
 
                                 codiceinTB = ""

@@ -112,7 +112,7 @@ Partial Class InvoiceEntryForm
 
         'verifico se c'è commessa da cancellare
 
-        If BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then
+        If BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True) Then
             ' This sx_Seek is tested against 0 for "not found", while the call above is used as a
             ' Boolean.
             If sx_Seek(firstKey) = 0 Then

@@ -85,7 +85,7 @@ Partial Friend Class InvoiceEntryForm
             Dim AppoTypeView As String
             Dim AppoImporto As Decimal
 
-            If BatchRunner.ProcessThirdBatch("", True) Then
+            If BatchRunner.OpenReportQuantityColumnTable("", True) Then
                 ' All three records must exist: a miss on any of them closes every area, flags the
                 ' form as failed and closes it before anything further is shown.
                 If Apollo.ApolloAPI.sx_Seek(codice_x) = 0 Then

@@ -78,7 +78,7 @@ Partial Friend Class InvoiceEntryForm
         End If
 
         sMsg = ""
-        If BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then
+        If BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True) Then
             ' sx_Seek is compared with 0 for not found. Every exit closes all areas first so no
             ' table stays open.
             If sx_Seek(sFiltroOrdine) = 0 Then

@@ -85,7 +85,7 @@ Namespace Invoicing6
                 ' When this returns False, the first pass is skipped. ProgressiveNumber,
                 ' AttachmentName, _currentKey and the VAT codes are then not read here and keep
                 ' their earlier values.
-                If Data.BatchRunner.ProcessThirdBatch("", True) Then
+                If Data.BatchRunner.OpenReportQuantityColumnTable("", True) Then
                     ' A zero result from sx_Seek is treated as a missing record. All areas are
                     ' closed before the message, and the failure and both closing flags are set
                     ' before Close so the form shuts down as a failed load.

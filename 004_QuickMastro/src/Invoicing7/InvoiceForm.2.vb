@@ -192,7 +192,7 @@ Partial Class InvoiceForm
         ' i counts only records with a non-blank code, so blank records leave no gaps. Room is 100
         ' codes.
         i = 1
-        Data.BatchRunner.ProcessSecondBatch("", True)
+        Data.BatchRunner.OpenReportDateColumnTable("", True)
         sx_GoTop()
         Do While sx_Eof() = 0
             If i > 100 Then Exit Do

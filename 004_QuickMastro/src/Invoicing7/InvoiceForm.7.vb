@@ -206,7 +206,7 @@ Partial Friend Class InvoiceForm
                         ' permission flag is off, the rate is cleared to 0 and the row becomes
                         ' non-taxable. NettoCol keeps the rate for the grouping step.
                         If Mid(AliqueV, 1, 1) = StringTable.GetString2(46) Then
-                            Data.BatchRunner.ProcessSecondBatch("", True)
+                            Data.BatchRunner.OpenReportDateColumnTable("", True)
                             sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
                             Dim des_aliq As String = ""
                             Dim sta_aliq As String = ""

@@ -219,7 +219,7 @@ Partial Friend Class InvoiceForm
         c = 1
 
         ' Must run before the cursor calls below, which read the current table and then close it.
-        Call Data.BatchRunner.ProcessSecondBatch("", True)
+        Call Data.BatchRunner.OpenReportDateColumnTable("", True)
 
         Call ApolloAPI.sx_GoTop()
         Do Until ApolloAPI.sx_Eof()

@@ -301,7 +301,7 @@ Namespace Invoicing9
                             Prezzo2Tot = Prezzo2Tot + Prezzo2Riga
 
                             If Mid(CodIvaRiga, 1, 1) = StringTable.GetString2(46) Then
-                                BatchRunner.ProcessSecondBatch("", True)
+                                BatchRunner.OpenReportDateColumnTable("", True)
                                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
                                 TipoConto = ""
                                 AliqConto = ""

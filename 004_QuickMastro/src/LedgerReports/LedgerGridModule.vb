@@ -305,7 +305,7 @@ Namespace LedgerReports
                         Call FileSetup.rll_setfile()
                         Dim NotaCorrente As String = AppState.ClientNote
 
-                        Call BatchRunner.ProcessThirdBatch("", True)
+                        Call BatchRunner.OpenReportQuantityColumnTable("", True)
                         If OrdineAlternativo Then
                             Call sx_SetOrder(sx_TagArea(StringTable.GetString(190076)))
                         Else
@@ -931,7 +931,7 @@ Namespace LedgerReports
                     AppState.ArchiveYear = AppState.ClientNote
                     Call FileSetup.rll_setfile()
 
-                    Call BatchRunner.ProcessThirdBatch("", True)
+                    Call BatchRunner.OpenReportQuantityColumnTable("", True)
                     Call sx_SetOrder(sx_TagArea(StringTable.GetString(30080)))
                     ' Counts the whole file before the date query, so progress is relative to the
                     ' whole file.

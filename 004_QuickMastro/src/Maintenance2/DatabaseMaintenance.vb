@@ -307,7 +307,7 @@ Module DatabaseMaintenance
         AppState.DefaultTimeText = StringTable.GetString2(480)
 
         ' The table is emptied and refilled with exactly 13 blank records.
-        BatchRunner.ProcessFourthBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportCodeColumnTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Pack()
         For QPC = 1 To 13
@@ -776,7 +776,7 @@ GestioneErrore:
         sx_Zap()
         sx_Close()
 
-        BatchRunner.ProcessFourthBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportCodeColumnTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Pack()
         For QPC = 1 To 13
@@ -1115,7 +1115,7 @@ GestioneErrore:
         Dim CodAu As String, Pers As String, Person As String
         Dim Valore As String, CodMigrazione As String
 
-        BatchRunner.ProcessFourthBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportCodeColumnTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Pack()
         For QPC = 1 To 13

@@ -633,7 +633,7 @@ EventExitSub:
 
         EnsureSettingRows = False
 
-        If BatchRunner.ProcessSecondBatch("", True) Then
+        If BatchRunner.OpenReportDateColumnTable("", True) Then
 
             ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
             ApolloAPI.sx_GoTop()

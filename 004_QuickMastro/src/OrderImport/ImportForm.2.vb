@@ -151,7 +151,7 @@ Partial Friend Class ImportForm
 
         LastArt = ""
         LeftArt = ""
-        Global.Data.BatchRunner.ProcessSecondBatch("", True)
+        Global.Data.BatchRunner.OpenReportDateColumnTable("", True)
 
         ' Fixed header rows are skipped; every data row is checked.
         For i = flexProdotti.FixedRows To flexProdotti.RowCount - 1

@@ -344,7 +344,7 @@ errExit:
                 ' The code is already padded to 6 here, so "KG" matches a description like "KG
                 ' KG    ", which is then reduced to the code alone.
                 If xDescrizione.Contains(xCodice & xCodice) Then xDescrizione = xCodice
-                BatchRunner.ProcessSecondBatch(StringTable.GetString2(70), True)
+                BatchRunner.OpenReportDateColumnTable(StringTable.GetString2(70), True)
 
                 ' Indexes are closed before positioning so that the slot is reached by physical
                 ' record number, as found above.
@@ -364,7 +364,7 @@ errExit:
                 ApolloAPI.sx_Close()
                 ' Reopens the table with an empty argument after the write, leaving it as it was
                 ' before this call.
-                BatchRunner.ProcessSecondBatch("", True)
+                BatchRunner.OpenReportDateColumnTable("", True)
 
             End If
         End If

@@ -254,7 +254,7 @@ Partial Friend Class OrderMatchingForm
             ApolloAPI.sx_CloseAll()
 
             BatchRunner.Setting139 = BatchRunner.TryOpenUniqueFile(secondPath, "", "")
-            BatchRunner.ProcessFirstBatch("CONPD", True)
+            BatchRunner.OpenReportTextColumnTable("CONPD", True)
             ApolloAPI.sx_GoTop()
             Do While True
                 ApolloAPI.sx_Select(BatchRunner.LastIndexFirst)
@@ -336,7 +336,7 @@ Partial Friend Class OrderMatchingForm
         If frmAskRiclassi.txtcodbuono <> "" And Not (frmAskRiclassi.LastKey = 27) And CodCCFrom <> NewCodRiclassifica Then
             ' The prefix picks the table, following the split in LoadAccounts. Codes starting with
             ' ".", "-", ":" or "@" are in the RunOrderedSetBatch table, and all others are in the
-            ' ProcessFirstBatch table.
+            ' OpenReportTextColumnTable table.
             If Mid(ConCodConto, 1, 1) = "." Or Mid(ConCodConto, 1, 1) = "-" Or Mid(ConCodConto, 1, 1) = ":" Or Mid(ConCodConto, 1, 1) = "@" Then
 
                 BatchRunner.RunOrderedSetBatch("CONPD", True)
@@ -358,7 +358,7 @@ Partial Friend Class OrderMatchingForm
                 ApolloAPI.sx_Close()
 
             Else
-                BatchRunner.ProcessFirstBatch("CONPD", True)
+                BatchRunner.OpenReportTextColumnTable("CONPD", True)
 
                 num = 1
                 Do While True
@@ -503,7 +503,7 @@ Partial Friend Class OrderMatchingForm
         ApolloAPI.sx_Close()
 
         ' Rows from this second table are added with no prefix filter, whichever option is chosen.
-        BatchRunner.ProcessFirstBatch("", True)
+        BatchRunner.OpenReportTextColumnTable("", True)
         a = 1
         Do While True
             ApolloAPI.sx_Go(a)

@@ -45,7 +45,7 @@ Partial Friend Class FlexGridForm
         End If
 
         ' The tertiary area is already open here, so it is closed before leaving.
-        If BatchRunner.ProcessThirdBatch("", True) = False Then
+        If BatchRunner.OpenReportQuantityColumnTable("", True) = False Then
             ApolloAPI.sx_Select((BatchRunner.TertiaryPosition))
             ApolloAPI.sx_Close()
             LoadSettlement = False

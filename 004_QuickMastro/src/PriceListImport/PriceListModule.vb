@@ -626,7 +626,7 @@ ErrorHandler:
                         AppState.ArchiveKey = AppState.ClientNote
                         FileSetup.rll_setfile()
 
-                        BatchRunner.ProcessThirdBatch("", True)
+                        BatchRunner.OpenReportQuantityColumnTable("", True)
                         nRecTot = sx_RecCount()
                         nRecLetti = 0
                         nPerc = 0

@@ -134,7 +134,7 @@ Namespace ProcessRunner
                 wDescr = Space(30)
                 ' Each pass reads the current record before testing Eof, and the test after
                 ' sx_Skip ends the loop once the last record has been handled.
-                If BatchRunner.ProcessThirdBatch("", True) Then
+                If BatchRunner.OpenReportQuantityColumnTable("", True) Then
                     sx_GoTop()
                     Do
                         Dim wCausale As String = sx_GetString(GetString2(134900))
@@ -456,7 +456,7 @@ Namespace ProcessRunner
                 wDataFine = AppState.CurrentDateTimeText
                 wCodice = Space(7)
                 wDescr = Space(30)
-                If BatchRunner.ProcessThirdBatch("", True) Then
+                If BatchRunner.OpenReportQuantityColumnTable("", True) Then
                     sx_GoTop()
                     Do
                         wRiferimento = sx_GetString(GetString2(134854))
@@ -1132,7 +1132,7 @@ Namespace ProcessRunner
                     SS_Ripartiz = 0
                     SS_ContoRip = Space(7)
                     SS_DescrRip = Space(30)
-                    BatchRunner.ProcessThirdBatch("", True)
+                    BatchRunner.OpenReportQuantityColumnTable("", True)
                     sx_Select(BatchRunner.LastIndexThird)
                     sx_GoTop()
                     Do

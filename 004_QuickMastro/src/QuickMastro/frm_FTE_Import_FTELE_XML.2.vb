@@ -151,7 +151,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             'cancello array codici iva 
             _ivaAccountMappings.Clear()
 
-            Call Data.BatchRunner.ProcessSecondBatch("", True)
+            Call Data.BatchRunner.OpenReportDateColumnTable("", True)
 
             Apollo.ApolloAPI.sx_Go(1)
 
@@ -462,7 +462,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
             'MODIFICA/AGGIUNTA INTERO PER SINGOLA RIGA ARRAY CODICICONTO RELATIVO AL  CODICE IVA 
 
-            If Data.BatchRunner.ProcessSecondBatch(Resources2.StringTable.GetString2(70), True) Then
+            If Data.BatchRunner.OpenReportDateColumnTable(Resources2.StringTable.GetString2(70), True) Then
 
                 With gridAliqCosti
                     ' Each row searches the VAT records from record 1. Only the first record with

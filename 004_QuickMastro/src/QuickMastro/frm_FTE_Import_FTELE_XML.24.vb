@@ -200,7 +200,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             ' already exist before this runs; otherwise Clear throws and the method returns 99
             ' through the catch.
             _ivaAccountMappings.Clear()
-            Data.BatchRunner.ProcessSecondBatch("", True)
+            Data.BatchRunner.OpenReportDateColumnTable("", True)
 
             Apollo.ApolloAPI.sx_Go(1)
             Dim intTot_recorder = Apollo.ApolloAPI.sx_RecCount()

@@ -240,7 +240,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             _ivaAccountMappings.Clear()
 
 
-            Call Data.BatchRunner.ProcessSecondBatch("", True)
+            Call Data.BatchRunner.OpenReportDateColumnTable("", True)
 
             Apollo.ApolloAPI.sx_Go(1)
 

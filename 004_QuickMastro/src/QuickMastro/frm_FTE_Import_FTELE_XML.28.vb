@@ -126,7 +126,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
             'Registrazione aliquote ricavi in grid aliq.ricavi
             'Ricavi x aliquota
-            If Data.BatchRunner.ProcessSecondBatch(Resources2.StringTable.GetString2(70), True) Then
+            If Data.BatchRunner.OpenReportDateColumnTable(Resources2.StringTable.GetString2(70), True) Then
                 ' Only grid columns 0, 1, 3, 5 and 7 are saved. Rows with an empty rate code are
                 ' skipped.
                 With gridAliqRicaviCO

@@ -168,7 +168,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 sx_Close()
             End If
 
-            If Data.BatchRunner.ProcessSecondBatch(gc_MAIN_ROUTINE, True) Then
+            If Data.BatchRunner.OpenReportDateColumnTable(gc_MAIN_ROUTINE, True) Then
                 With gridAliqRicavi
                     For r As Integer = 0 To .RowCount - 1
                         Dim bKey As String = .TextMatrix(r, 0).Trim

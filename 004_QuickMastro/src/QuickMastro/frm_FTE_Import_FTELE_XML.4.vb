@@ -188,7 +188,7 @@ vediamo:
             ' already exist, or the call fails into the Catch and returns 99.
             _ivaAccountMappings.Clear()
 
-            Call BatchRunner.ProcessSecondBatch("", True)
+            Call BatchRunner.OpenReportDateColumnTable("", True)
 
             sx_Go(1)
 

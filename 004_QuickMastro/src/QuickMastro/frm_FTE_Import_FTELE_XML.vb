@@ -11,7 +11,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         listaCodIVA.Clear()
         cmboxIVA_TARGET.Items.Clear()
         Dim i As Integer
-        Global.Data.BatchRunner.ProcessSecondBatch("", True)
+        Global.Data.BatchRunner.OpenReportDateColumnTable("", True)
         Apollo.ApolloAPI.sx_GoTop()
         ' The current record is read before the first Eof check, and Eof is tested only after each
         ' skip.

@@ -208,7 +208,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
                         ' empty, so cod becomes 0 and the line counts as non-taxable.
                         If Mid(DDT, 1, 1) = Resources2.StringTable.GetString2(46) Then
 
-                            Global.Data.BatchRunner.ProcessSecondBatch("", True)
+                            Global.Data.BatchRunner.OpenReportDateColumnTable("", True)
                             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30080)))
                             ivaCod = ""
                             ivaAliq = ""
@@ -222,7 +222,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
                                 ivaCod = Resources2.StringTable.GetString2(30804)
                             End If
                             ' The area is closed after every lookup, so each flagged row reopens
-                            ' it through ProcessSecondBatch and sx_SetOrder.
+                            ' it through OpenReportDateColumnTable and sx_SetOrder.
                             Apollo.ApolloAPI.sx_Close()
 
                             lngBlocco = 0

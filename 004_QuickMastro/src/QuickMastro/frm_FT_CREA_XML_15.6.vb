@@ -68,7 +68,7 @@ Partial Public Class frm_FT_CREA_XML_15
             AliquotaTrovata = SelectIvaRate(txt_DatiGen_AliqIVACon.Text)
             txt_DatiGen_AliqIVACon.Text = AliquotaTrovata
 
-            Call Data.BatchRunner.ProcessSecondBatch("", True)
+            Call Data.BatchRunner.OpenReportDateColumnTable("", True)
 
             Call sx_SetOrder(sx_TagArea(MASTRO_IVA & ANAGRAFICA_IVA_ALI_NUMERO))
             ' The seek uses the code exactly as the dialog returned it, before the reformatting

@@ -26,7 +26,7 @@ Public Class frm_ListaIVA
     ''' is shown from the first code starting with what was typed.</summary>
     Public Sub Analisi_Lista()
         _list.Items.Clear()
-        If Data.BatchRunner.ProcessSecondBatch("", False) Then
+        If Data.BatchRunner.OpenReportDateColumnTable("", False) Then
             sx_GoTop()
             Do While Not sx_Eof()
                 Dim code As String = Trim(sx_GetString(FIELD_CODE))

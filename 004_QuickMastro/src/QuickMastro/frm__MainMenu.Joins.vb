@@ -56,7 +56,7 @@ Partial Public Class frm__MainMenu
         If EsisteTaskAttivo() Then Exit Sub
         If MsgBoxOverrides.MsgBox(AnnullareLeScrittureContabiliDiAperturaToolStripMenuItem.Text & " ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, Resources2.StringTable.GetString2(1720)) <> MsgBoxResult.Yes Then Exit Sub
         Dim numbers As New List(Of String)
-        Data.BatchRunner.ProcessThirdBatch("", True)
+        Data.BatchRunner.OpenReportQuantityColumnTable("", True)
         Apollo.ApolloAPI.sx_GoTop()
         Do While Apollo.ApolloAPI.sx_Eof() = 0
             If Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(134900)) = Resources2.StringTable.GetString2(282242) Then numbers.Add(Global.Formatting.AmountFormatter.NormalizeTextSafe(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(134854))))

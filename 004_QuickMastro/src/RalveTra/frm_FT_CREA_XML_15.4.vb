@@ -413,7 +413,7 @@ Partial Public Class frm_FT_CREA_XML_15
     Private Sub LoadParsedLines()
 
         ' The batch must run before the cursor is positioned at the first record.
-        Data.BatchRunner.ProcessSecondBatch("", True)
+        Data.BatchRunner.OpenReportDateColumnTable("", True)
 
         Dim Indx As Integer = 0
         sx_Go(1)

@@ -37,7 +37,7 @@ Friend Class ReceiptExportForm
 			VatRates(d) = ""
 			VatCodes(d) = ""
 		Next
-		BatchRunner.ProcessSecondBatch("", True)
+		BatchRunner.OpenReportDateColumnTable("", True)
 		Dim recordNumber As Short
 		recordNumber = 0
 		Dim fieldText As String

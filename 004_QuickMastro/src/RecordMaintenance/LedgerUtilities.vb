@@ -184,7 +184,7 @@ Module LedgerUtilities
 
             ' When the code equals ClientNote, the seek below runs in whichever area
             ' LastIndexThird holds after OpenLookupTable.
-            If fatturaIvaAnagra = AppState.ClientNote Then BatchRunner.ProcessThirdBatch("", True)
+            If fatturaIvaAnagra = AppState.ClientNote Then BatchRunner.OpenReportQuantityColumnTable("", True)
 
             If fatturaIvaAnagra <> AppState.ClientNote And Trim(fatturaIvaAnagra) <> "" Then
 
@@ -703,7 +703,7 @@ Module LedgerUtilities
         If BatchRunner.ScanBetaTags(StringTable.GetString2(70), True) Then
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(46454)))
             ApolloAPI.sx_GoTop()
-            If BatchRunner.ProcessThirdBatch("", True) Then
+            If BatchRunner.OpenReportQuantityColumnTable("", True) Then
                 ApolloAPI.sx_GoTop()
                 While True
                     ApolloAPI.sx_Select(BatchRunner.BetaCursor)

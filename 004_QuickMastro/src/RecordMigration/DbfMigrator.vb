@@ -62,7 +62,7 @@ Friend Module DbfMigrator
             Apollo.ApolloAPI.sx_Pack()
 
             '*** Riordino Reg. Conta
-            BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True)
             '*** Elimino le righe della Riclassificazione non utilizzate
             Apollo.ApolloAPI.sx_GoTop()
             Do

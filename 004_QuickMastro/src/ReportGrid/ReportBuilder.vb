@@ -268,7 +268,7 @@ Module ReportBuilder
         formavanzamento.Show()
         formavanzamento.Refresh()
 
-        Data.BatchRunner.ProcessFirstBatch("", True)
+        Data.BatchRunner.OpenReportTextColumnTable("", True)
         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
         rownr = 1
         rownr2 = 1

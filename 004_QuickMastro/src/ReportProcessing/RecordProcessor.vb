@@ -400,7 +400,7 @@ Module RecordProcessor
 			' and SecondCursor used below come from these calls.
 			BatchRunner.RunSecondaryCapture("", True)
 			BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
-			BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True)
+			BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True)
 			BatchRunner.RunSecondPass2(StringTable.GetString2(70), True)
 			sx_GoTop()
 			Do
@@ -896,7 +896,7 @@ Module RecordProcessor
 			sx_CloseAll()
 			Return risultato
 		End If
-		If Not BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then
+		If Not BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True) Then
 			sx_CloseAll()
 			Return risultato
 		End If
@@ -1049,7 +1049,7 @@ Module RecordProcessor
 			sx_Pack()
 			sx_Close()
 		End If
-		If BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True) Then
+		If BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True) Then
 			sx_GoTop()
 			Do While Not sx_Eof()
 				sx_Select(BatchRunner.LastIndexThird)
@@ -1090,7 +1090,7 @@ Module RecordProcessor
 		pb1.Show()
 		pb1.Refresh()
 
-		BatchRunner.ProcessThirdBatch(StringTable.GetString2(70), True)
+		BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True)
 		sx_GoTop()
 		righeCancellate = 0
 		Do While Not sx_Eof()

@@ -155,7 +155,7 @@ Namespace ReportingApp
                     flags(index) = StringTable.GetString2(360)
                 Next
 
-                BatchRunner.ProcessThirdBatch("", True)
+                BatchRunner.OpenReportQuantityColumnTable("", True)
                 ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
                 ApolloAPI.sx_GoTop()
                 ' The body runs once before the first Eof test, so the first record is read even
@@ -611,7 +611,7 @@ Namespace ReportingApp
             ' Holds at most 500 supplier rows (indexes 1 to 500). A 501st record would exceed the
             ' bound and throw.
             Dim suppliers(500, 5) As String
-            BatchRunner.ProcessFirstBatch("", True)
+            BatchRunner.OpenReportTextColumnTable("", True)
             ApolloAPI.sx_Select(BatchRunner.LastIndexFirst)
             ApolloAPI.sx_GoTop()
             rowIndex = 1

@@ -165,7 +165,7 @@ Module ReportExporter
         DESTINAZIONE = ""
         REFERENTE = ""
 
-        BatchRunner.ProcessFourthBatch(GetString2(70), True)
+        BatchRunner.OpenReportCodeColumnTable(GetString2(70), True)
 
         tot_imparz = 0
         tot_impimp = 0
@@ -415,7 +415,7 @@ Module ReportExporter
         ogg.AddItem(GetString2(480), -1)
         ogg.AddItem(GetString2(480), -1)
 
-        BatchRunner.ProcessFourthBatch("", True)
+        BatchRunner.OpenReportCodeColumnTable("", True)
 
         tot_dovuto = 0
         tot_versato = 0

@@ -110,7 +110,7 @@ Module StockReportBuilder
 			progress.Refresh()
 		End If
 		BatchRunner.OpenReportTertiaryTable("", True)
-		BatchRunner.ProcessThirdBatch("", True)
+		BatchRunner.OpenReportQuantityColumnTable("", True)
 		For offset = 0 To lastOffset
 			register = firstRegister + offset
 			status = 0

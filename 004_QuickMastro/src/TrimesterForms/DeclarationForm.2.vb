@@ -83,7 +83,7 @@ Partial Friend Class DeclarationForm
             ' range.
             BatchRunner.LastIndexFourth = CShort(BatchRunner.TryOpenUniqueFile(sSQL, "", StringTable.GetString2(396)))
         Else
-            BatchRunner.ProcessFourthBatch("", True)
+            BatchRunner.OpenReportCodeColumnTable("", True)
         End If
 
         BatchRunner.ProcessSecondaryBatch("", True)

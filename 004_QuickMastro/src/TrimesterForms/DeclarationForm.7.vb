@@ -347,7 +347,7 @@ errsub:
             i2 = 4
         End If
         ' Runs once, before any record is positioned or written.
-        BatchRunner.ProcessFourthBatch("QMExeProg", True)
+        BatchRunner.OpenReportCodeColumnTable("QMExeProg", True)
 
         Dim codattpiuliberi As String
         Dim dGrid As UC_FLEXGRID.UC_DataGridView = Nothing

@@ -94,7 +94,7 @@ Partial Friend Class VatAdjustmentForm
             sPath = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.FormNoteText & Mid(FiscalCode, 3, 2)
             BatchRunner.LastIndexFourth = CShort(BatchRunner.TryOpenUniqueFile(sPath, "", StringTable.GetString2(396)))
         Else
-            BatchRunner.ProcessFourthBatch("", True)
+            BatchRunner.OpenReportCodeColumnTable("", True)
         End If
 
         ApolloAPI.sx_Go(CInt(Val(PeriodCode)))
@@ -403,7 +403,7 @@ Partial Friend Class VatAdjustmentForm
             sPath = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.FormNoteText & Mid(FiscalCode, 3, 2)
             BatchRunner.LastIndexFourth = CShort(BatchRunner.TryOpenUniqueFile(sPath, StringTable.GetString2(70), StringTable.GetString2(396)))
         Else
-            BatchRunner.ProcessFourthBatch(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportCodeColumnTable(StringTable.GetString2(70), True)
         End If
 
         ApolloAPI.sx_Go(CInt(Val(PeriodCode)))

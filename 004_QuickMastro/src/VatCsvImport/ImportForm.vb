@@ -74,7 +74,7 @@ Friend Class ImportForm
 
 
         cmbAliqIVA.Items.Clear()
-        BatchRunner.ProcessSecondBatch("", True)
+        BatchRunner.OpenReportDateColumnTable("", True)
         sx_GoTop()
         ' Blank rates are skipped, so combo positions do not match table record positions.
         Do While sx_Eof() = 0

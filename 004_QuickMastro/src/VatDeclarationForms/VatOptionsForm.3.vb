@@ -494,7 +494,7 @@ Primanota6:
             ApolloAPI.sx_Close()
 
             vPeriodo = Mid(comboPeriodoIVA.Text, 1, 1)
-            Data.BatchRunner.ProcessFourthBatch(StringTable.GetString2(70), True)
+            Data.BatchRunner.OpenReportCodeColumnTable(StringTable.GetString2(70), True)
             ' The carried-forward credits go to record 1 for this period code, otherwise to record
             ' 3.
             If vPeriodo = StringTable.GetString2(16796) Then

@@ -68,12 +68,12 @@ Friend Class VatEntryForm
     End Sub
 
     ''' <summary>
-    ''' Stores every non-empty code from the table opened by ProcessSecondBatch in _registerCodes,
+    ''' Stores every non-empty code from the table opened by OpenReportDateColumnTable in _registerCodes,
     ''' starting at row 1. Column 2 holds the text returned by a Microsoft.VisualBasic.Strings
     ''' member, named at run time, applied to sDataR. The table is closed at the end.
     ''' </summary>
     Private Sub LoadRegisterCodes()
-        BatchRunner.ProcessSecondBatch("", True)
+        BatchRunner.OpenReportDateColumnTable("", True)
 
         Dim ConoID As Short
         Dim OldID As Object

@@ -1206,7 +1206,7 @@ Namespace App.Grids
                     If AppState.AllowCreate And reportType = 24 Then showAdvanceDetails = True
 
                     If showAdvanceDetails Then
-                        BatchRunner.ProcessSecondBatch("", True)
+                        BatchRunner.OpenReportDateColumnTable("", True)
                         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
                         sectionAmount = 0
                         sectionForeign = 0

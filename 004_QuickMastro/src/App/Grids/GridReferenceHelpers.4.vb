@@ -66,7 +66,7 @@ Partial Module GridReferenceHelpers
         ' at the first blank slot. Slot 0 is never written; the list grows past 100 codes as needed.
         ReDim ListaCodIVA(100)
 
-        Call Data.BatchRunner.ProcessSecondBatch("", True)
+        Call Data.BatchRunner.OpenReportDateColumnTable("", True)
         ContListaIVA = 1
         Call sx_Select(Data.BatchRunner.LastIndexSecond)
         Call sx_GoTop()

@@ -186,7 +186,7 @@ Namespace App.PriceLists
                     ' Val reads only leading digits, so this lookup runs for a non-blank barcode
                     ' whose leading number is zero, e.g. "X12" or "000".
                     If Val(Barcode) = 0 And Trim(Barcode) <> "" Then
-                        Call BatchRunner.ProcessSecondBatch("", True)
+                        Call BatchRunner.OpenReportDateColumnTable("", True)
                         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(GetString2(30080)))
                         If Apollo.ApolloAPI.sx_Seek(Trim(Barcode)) Then
                             FoundCode = Apollo.ApolloAPI.sx_GetString(GetString2(135572)).Trim

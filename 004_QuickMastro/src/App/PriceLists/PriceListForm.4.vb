@@ -100,7 +100,7 @@ Partial Friend Class PriceListForm
                         ' overrides any prefix match.
                         If Val(RigaDesc) = 0 And Trim$(RigaDesc) <> "" Then
                             If FlexConti.Row >= 0 Then
-                                BatchRunner.ProcessSecondBatch("", True)
+                                BatchRunner.OpenReportDateColumnTable("", True)
                                 Sx_SetOrder(Sx_TagArea(StringTable.GetString2(30080)))
                                 If Sx_Seek(Trim$(RigaDesc)) <> 0 Then FoundCode = Sx_GetString(StringTable.GetString2(135572)).Trim
                                 Sx_Close()
@@ -161,7 +161,7 @@ Partial Friend Class PriceListForm
         With FlexConti
             If .RowCount > 0 Then
                 ' The three areas are opened once for the whole loop and closed after it.
-                BatchRunner.ProcessSecondBatch("", True)
+                BatchRunner.OpenReportDateColumnTable("", True)
                 BatchRunner.RunPrimaryIndexedBatch("", True)
                 BatchRunner.RunPrimaryScan("", True)
                 For i = 0 To .RowCount - 1

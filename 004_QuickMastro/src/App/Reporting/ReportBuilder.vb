@@ -155,7 +155,7 @@ Namespace App.Reporting
                             End If
                         End If
                     End If
-                    ' Points the session at this month so rll_setfile and ProcessFirstBatch open
+                    ' Points the session at this month so rll_setfile and OpenReportTextColumnTable open
                     ' that month's movement tables. The client note takes characters 9-10 of the
                     ' end date.
                     AppState.CurrencyCode = startDate
@@ -164,7 +164,7 @@ Namespace App.Reporting
                     AppState.ClientNote = Mid(AppState.CurrencySymbol, 9, 2)
                     AppState.ArchiveKey = AppState.ClientNote
                     FileServices.FileSetup.rll_setfile()
-                    Data.BatchRunner.ProcessFirstBatch("", True)
+                    Data.BatchRunner.OpenReportTextColumnTable("", True)
                     For tableIndex = 1 To 8
                         ' With a HeaderRowHeight of 15, for example, the eight passes use tables
                         ' 17 to 24, which are exactly the two ranges tested below. A different
@@ -429,9 +429,9 @@ Namespace App.Reporting
                 Next
             Next
 
-            ' ProcessSecondBatch opens the asset master used by the seeks below. The order tag
+            ' OpenReportDateColumnTable opens the asset master used by the seeks below. The order tag
             ' must be set before seeking by code.
-            Data.BatchRunner.ProcessSecondBatch("", True)
+            Data.BatchRunner.OpenReportDateColumnTable("", True)
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
             For itemIndex = 1 To 100
                 assetCode = Trim(assetCodes(itemIndex))
@@ -868,7 +868,7 @@ uscita:
                     AppState.ClientNote = Mid(AppState.CurrencySymbol, 9, 2)
                     AppState.ArchiveKey = AppState.ClientNote
                     FileServices.FileSetup.rll_setfile()
-                    Data.BatchRunner.ProcessFirstBatch("", True)
+                    Data.BatchRunner.OpenReportTextColumnTable("", True)
                     For tableIndex = 1 To 8
                         tableNumber = AppState.HeaderRowHeight + tableIndex + 1
                         modeResult = 0
@@ -1089,7 +1089,7 @@ uscita:
                 Next
             Next
 
-            Data.BatchRunner.ProcessSecondBatch("", True)
+            Data.BatchRunner.OpenReportDateColumnTable("", True)
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
             For itemIndex = 1 To 100
                 assetCode = Trim(assetCodes(itemIndex))

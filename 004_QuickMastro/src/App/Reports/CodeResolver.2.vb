@@ -179,7 +179,7 @@ Namespace App.Reports
             progress.Show()
             progress.Refresh()
 
-            Data.BatchRunner.ProcessFirstBatch("", True)
+            Data.BatchRunner.OpenReportTextColumnTable("", True)
             ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
             recordIndex = 1
             incomeRow = 1

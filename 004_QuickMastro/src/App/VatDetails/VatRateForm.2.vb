@@ -115,7 +115,7 @@ Partial Friend Class VatRateForm
             ' The record number comes from column 3. Val turns non-numeric text into 0, and CShort
             ' throws an OverflowException above 32767.
             _codeNumber = CShort(Val(FlexConti.TextMatrix(FlexConti.CurrentCell.RowIndex, 3)))
-            Call BatchRunner.ProcessSecondBatch(StringTable.GetString(70), True)
+            Call BatchRunner.OpenReportDateColumnTable(StringTable.GetString(70), True)
 
             ApolloAPI.sx_CloseIndexes()
             ApolloAPI.sx_Go(_codeNumber)

@@ -18,7 +18,7 @@ Partial Class VatRateForm
         Dim ShippingCodeStringList As List(Of String) = New List(Of String)
 
         ' If the batch cannot be opened, the grid is left exactly as it was and no cleanup runs.
-        If Not Data.BatchRunner.ProcessSecondBatch("", True) Then Exit Sub
+        If Not Data.BatchRunner.OpenReportDateColumnTable("", True) Then Exit Sub
 
         contractCode = Space(3)
         sx_GoTop()
@@ -229,7 +229,7 @@ Partial Class VatRateForm
     Private Function CleanRecordText() As Boolean
 
         ' A different batch argument from the one used by the load opens the records for writing.
-        If Not Data.BatchRunner.ProcessSecondBatch(StringTable.GetString2(70), True) Then Return False
+        If Not Data.BatchRunner.OpenReportDateColumnTable(StringTable.GetString2(70), True) Then Return False
 
         Dim contractCode As String = Space(3)
 

@@ -69,7 +69,7 @@ Partial Friend Class VatRateForm
 
 				Dim rnRecordNew As Integer = 0
 
-				BatchRunner.ProcessSecondBatch(cFILEATECO, True)
+				BatchRunner.OpenReportDateColumnTable(cFILEATECO, True)
 				' The table is padded to 80 records so every sx_Go target up to 79 exists.
 				Do Until sx_RecCount() >= 80
 					sx_AppendBlank()
@@ -85,7 +85,7 @@ Partial Friend Class VatRateForm
 
                         If Trim(m_CodIVA) = Trim(UCase(CStr(txtaliquota.Text))) Then
 							MsgBoxOverrides.MsgBox("Aliquota già inserita!" & vbCrLf & "Inserimento non possibile!", vbCritical, SyranorTitle)
-							' Every early exit after ProcessSecondBatch closes the table first.
+							' Every early exit after OpenReportDateColumnTable closes the table first.
 							sx_Close()
 							ValidateVatRate = False
 							txtaliquota.Focus()

@@ -411,7 +411,7 @@ Namespace Billing.InvoiceEntry
             Next
 
             maxLen = 1
-            Global.Data.BatchRunner.ProcessSecondBatch("", True)
+            Global.Data.BatchRunner.OpenReportDateColumnTable("", True)
             Apollo.ApolloAPI.sx_GoTop()
             Do While Apollo.ApolloAPI.sx_Eof() = 0
                 If maxLen > 100 Then Exit Do

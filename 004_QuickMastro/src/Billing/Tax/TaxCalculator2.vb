@@ -70,7 +70,7 @@ Module TaxCalculator2
             cf = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.FormNoteText & Mid(anno, 3, 2)
             BatchRunner.LastIndexFourth = BatchRunner.TryOpenUniqueFile(cf, "", StringTable.GetString2(396))
         Else
-            BatchRunner.ProcessFourthBatch("", True)
+            BatchRunner.OpenReportCodeColumnTable("", True)
         End If
         Apollo.ApolloAPI.sx_Go(Val(mese))
         credito = Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(270480))

@@ -72,7 +72,7 @@ Partial Class VatRegisterForm
         With cmbCodIVA
             .Items.Clear()
             .Items.Add("")
-            BatchRunner.ProcessSecondBatch("", True)
+            BatchRunner.OpenReportDateColumnTable("", True)
             Dim recordNumber As Integer = 1
             ' Records are read from 1 until sx_Eof reports the end. Blank codes are skipped, and
             ' repeated codes are added again.

@@ -215,7 +215,7 @@ Namespace Ledger.Reports
             frmABBB.Refresh()
 
             ' Voci dello stato patrimoniale
-            Data.BatchRunner.ProcessFirstBatch("", True)
+            Data.BatchRunner.OpenReportTextColumnTable("", True)
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
             wierroz = 1
             contaTl = 1

@@ -85,7 +85,7 @@ Partial Friend Class ContributorForm
          mailAddress As String, mailIndex, recordNumber, entryCount As Integer
         Dim hasInvalidAddress As Boolean = False
 
-        Data.BatchRunner.ProcessSecondBatch("", True)
+        Data.BatchRunner.OpenReportDateColumnTable("", True)
         entryCount = 0
         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
         docRef = Space(3)

@@ -74,7 +74,7 @@ Namespace App.Forms.FiscalRepresentative
             Dim linkedCodes(250) As String
             Dim secondaryCodes(250) As String
             ' sx_GoTop and the loop below act on whichever area is current after this call.
-            BatchRunner.ProcessSecondBatch("", True)
+            BatchRunner.OpenReportDateColumnTable("", True)
 
             Apollo.ApolloAPI.sx_GoTop()
             recordCount = Apollo.ApolloAPI.sx_RecCount()

@@ -15,7 +15,7 @@ Partial Friend Class ContributorForm
         NomeSocieta = (ApolloAPI.sx_GetString(StringTable.GetString2(389292)))
         IndirizzoSocieta = (ApolloAPI.sx_GetString(StringTable.GetString2(389306)))
         ApolloAPI.sx_Close()
-        Call Data.BatchRunner.ProcessFourthBatch("", True)
+        Call Data.BatchRunner.OpenReportCodeColumnTable("", True)
         ' The record is chosen by the currency code: record 1 when it matches, otherwise record 3.
         If (AppState.CurrencyCode = StringTable.GetString2(16796)) Then
             ApolloAPI.sx_Go(1)
