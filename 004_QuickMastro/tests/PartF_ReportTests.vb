@@ -104,7 +104,7 @@ Public Class PartF_ReportTests
         For Each n In {"ReportSequenceColumn", "ReportIdColumn", "ReportNoteColumn", "ReportTypeColumn", "ReportCategoryColumn", "ReportBranchColumn", "ReportAccountColumn", "ReportRegionColumn", "ReportOwnerColumn"}
             GetType(SessionState.AppState).GetField(n).SetValue(Nothing, IO.Path.GetTempFileName())
         Next
-        Data.BatchRunner.RunTertiaryPass(Resources2.StringTable.GetString2(70), False)
+        Data.BatchRunner.OpenReportIdColumnTable(Resources2.StringTable.GetString2(70), False)
         For Each r In {({"15042024", "22", "      900       198 A"}), ({"28022024", "10", "       50         5 D"})}
             Apollo.ApolloAPI.sx_AppendBlank()
             Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(134882), 1024, r(0))

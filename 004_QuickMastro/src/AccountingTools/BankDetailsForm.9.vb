@@ -125,12 +125,12 @@ Partial Friend Class BankDetailsForm
         ' TPP sums the filtered count over eight tables, each closed before the next opens. A
         ' single match in any of them locks chkIVAdiCassa.
         TPP = 0
-        Data.BatchRunner.RunTertiaryPass("", True)
+        Data.BatchRunner.OpenReportIdColumnTable("", True)
         Apollo.ApolloAPI.sx_SetFilter(filterText)
         TPP = TPP + Apollo.ApolloAPI.sx_QueryRecCount()
         Apollo.ApolloAPI.sx_CloseAll()
 
-        Data.BatchRunner.RunQuaternaryPass("", True)
+        Data.BatchRunner.OpenReportNoteColumnTable("", True)
         Apollo.ApolloAPI.sx_SetFilter(filterText)
         TPP = TPP + Apollo.ApolloAPI.sx_QueryRecCount()
         Apollo.ApolloAPI.sx_CloseAll()

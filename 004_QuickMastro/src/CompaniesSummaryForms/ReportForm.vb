@@ -463,8 +463,8 @@ Partial Friend Class ReportForm
 
         For nTentativi = 1 To 4
             Select Case nTentativi
-                Case 1 : BatchRunner.RunTertiaryPass("", True)
-                Case 2 : BatchRunner.RunQuaternaryPass("", True)
+                Case 1 : BatchRunner.OpenReportIdColumnTable("", True)
+                Case 2 : BatchRunner.OpenReportNoteColumnTable("", True)
                 Case 3 : BatchRunner.RunPrimaryScan2("", True)
                 Case 4 : BatchRunner.RunSecondaryScan("", True)
             End Select

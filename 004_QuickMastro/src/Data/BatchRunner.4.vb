@@ -6,7 +6,7 @@ Partial Module BatchRunner
     ''' When mode equals string-table entry 70 it uses the append lock; any other mode uses the read
     ''' lock. Returns True once the table is open and its order is set.
     ''' </summary>
-    Public Function RunPrimaryPass(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
+    Public Function OpenReportNameColumnTable(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
         Try
             ' Clear the cursor first, so a value left from an earlier call cannot make the Catch
             ' close a work area.
@@ -122,10 +122,10 @@ Partial Module BatchRunner
     End Sub
 
     ''' <summary>
-    ''' Same steps as RunPrimaryPass, for the ReportSequenceColumn table held in SecondaryCursor4,
+    ''' Same steps as OpenReportNameColumnTable, for the ReportSequenceColumn table held in SecondaryCursor4,
     ''' with its own alias string.
     ''' </summary>
-    Public Function RunSecondaryPass(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
+    Public Function OpenReportSequenceColumnTable(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
         Try
             SecondaryCursor4 = 0
 
@@ -184,10 +184,10 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same steps as RunPrimaryPass, for the ReportIdColumn table held in Setting21, with its own
+    ''' Same steps as OpenReportNameColumnTable, for the ReportIdColumn table held in Setting21, with its own
     ''' alias string.
     ''' </summary>
-    Public Function RunTertiaryPass(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
+    Public Function OpenReportIdColumnTable(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
         Try
             Setting21 = 0
 
@@ -246,10 +246,10 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same steps as RunPrimaryPass, for the ReportNoteColumn table held in QuaternaryCursor3, with
+    ''' Same steps as OpenReportNameColumnTable, for the ReportNoteColumn table held in QuaternaryCursor3, with
     ''' its own alias string.
     ''' </summary>
-    Public Function RunQuaternaryPass(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
+    Public Function OpenReportNoteColumnTable(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
         Try
             QuaternaryCursor3 = 0
 

@@ -39,7 +39,7 @@ Partial Friend Class InvoiceEntryForm
             InvoiceNumberBox.Text = Val(enteredNumber).ToString(StringTable.GetString2(894))
             InvoiceNumber = InvoiceNumberBox.Text
             _dataLoaded = 0
-            Call BatchRunner.RunPrimaryPass("", 1)
+            Call BatchRunner.OpenReportNameColumnTable("", 1)
 
             If InvoiceNumberBox.Text.Trim = "" OrElse sx_Seek(InvoiceNumberBox.Text) = 0 Then
 
@@ -99,7 +99,7 @@ Partial Friend Class InvoiceEntryForm
 
         _dataLoaded = 1
 
-        Call BatchRunner.RunPrimaryPass("", 1)
+        Call BatchRunner.OpenReportNameColumnTable("", 1)
 
         If sx_Seek(InvoiceNumberBox.Text) = 0 Then
             sx_Close()

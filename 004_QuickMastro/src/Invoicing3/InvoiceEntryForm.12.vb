@@ -212,7 +212,7 @@ Namespace Invoicing3
             If f.IsConfirmed Then
                 ' Storing and posting happen only for an existing document number and only after
                 ' the receipt dialog is confirmed.
-                If DocumentNumber <> "" AndAlso Global.Data.BatchRunner.RunPrimaryPass(StringTable.GetString2(70), True) Then
+                If DocumentNumber <> "" AndAlso Global.Data.BatchRunner.OpenReportNameColumnTable(StringTable.GetString2(70), True) Then
                     If sx_Seek(DocumentNumber) Then
                         Dim cKey As String
                         ' Records sharing the document key follow the seek position, so the loop

@@ -208,7 +208,7 @@ Partial Friend Class InvoiceEntryForm
 		_dataLoaded = True
 		
 		SessionState.AppState.DosArea = "2" ' Setto il DosArea delle ricerche generali a 2
-		Data.BatchRunner.RunPrimaryPass("", True) ' Carico tutto lo storico
+		Data.BatchRunner.OpenReportNameColumnTable("", True) ' Carico tutto lo storico
 		
 		Dim NumDoc As String
 		

@@ -104,7 +104,7 @@ Partial Friend Class InvoiceEntryForm
         ' current record.
         i = 1
         j = 1
-        BatchRunner.RunPrimaryPass("TesFai2", True)
+        BatchRunner.OpenReportNameColumnTable("TesFai2", True)
 
         Dim Sotto As Int32
         Dim cBL As String

@@ -68,7 +68,7 @@ Partial Friend Class InvoiceEntryForm
 		' Val returns 0 for an empty or non-numeric string, so a missing number takes this branch
 		' too.
 		If VB.Val(Me.InvoiceNumber) = 0 Then
-			Data.BatchRunner.RunPrimaryPass(Resources2.StringTable.GetString2(70), True)
+			Data.BatchRunner.OpenReportNameColumnTable(Resources2.StringTable.GetString2(70), True)
 			Apollo.ApolloAPI.sx_GoBottom()
 			Dim lastNumber As String
 			lastNumber = Trim(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(29616)))

@@ -129,7 +129,7 @@ Partial Friend Class InvoiceEntryForm
 
         Dim firstLine As Integer = 1
         Dim recordNumber As Integer = 1
-        BatchRunner.RunPrimaryPass(GetString2(70), True)
+        BatchRunner.OpenReportNameColumnTable(GetString2(70), True)
         Do
             ' An invoice can occupy several records (numbered by recordNumber), so seek-and-delete
             ' repeats until no record with this number is left. Only then are the new records
@@ -272,7 +272,7 @@ Partial Friend Class InvoiceEntryForm
         If MsgBoxOverrides.MsgBox(GetString2(233518) & InvoiceNumberBox.Text, vbOKCancel + vbQuestion + vbDefaultButton2, GetString2(1720)) = vbCancel Then Exit Sub
         _dataLoaded = True
 
-        BatchRunner.RunPrimaryPass(GetString2(70), True)
+        BatchRunner.OpenReportNameColumnTable(GetString2(70), True)
 
         Dim rc, nofrsp As Integer
         Dim dateLiteral As String
@@ -296,7 +296,7 @@ Partial Friend Class InvoiceEntryForm
             lastNumber = sx_GetString(GetString2(59848)).Trim
             sx_CloseAll()
 
-            BatchRunner.RunPrimaryPass(GetString2(70), True)
+            BatchRunner.OpenReportNameColumnTable(GetString2(70), True)
             ' Every record of this invoice number is removed, the same way the save clears old
             ' records.
             Do

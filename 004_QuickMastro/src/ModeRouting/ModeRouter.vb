@@ -22,7 +22,7 @@ Module ModeRouter
 
             BatchRunner.StatusText = AppState.ButtonBackText
             BatchRunner.ErrorText = AppState.ReportSequenceColumn
-            BatchRunner.RunSecondaryPass(d, True)
+            BatchRunner.OpenReportSequenceColumnTable(d, True)
             ' Setting144 is read only after the pass has run, so it takes the cursor value that
             ' pass left; keep this order in every branch.
             BatchRunner.Setting144 = BatchRunner.SecondaryCursor4
@@ -30,13 +30,13 @@ Module ModeRouter
         ElseIf (a = 17) Then ' dettaglio x singolo object cod di collegamento object
             BatchRunner.StatusText = AppState.ButtonFinishText
             BatchRunner.ErrorText = AppState.ReportIdColumn
-            BatchRunner.RunTertiaryPass(d, True)
+            BatchRunner.OpenReportIdColumnTable(d, True)
             BatchRunner.Setting144 = BatchRunner.Setting21
 
         ElseIf (a = 18) Then '****** dettaglio cod articolo riga x riga per movimenti ordine
             BatchRunner.StatusText = AppState.ButtonOpenText
             BatchRunner.ErrorText = AppState.ReportNoteColumn
-            BatchRunner.RunQuaternaryPass(d, True)
+            BatchRunner.OpenReportNoteColumnTable(d, True)
             BatchRunner.Setting144 = BatchRunner.QuaternaryCursor3
 
         ElseIf (a = 19) Then '*** dettaglio x categoria riga x riga per movimenti ordine
