@@ -135,17 +135,17 @@ Partial Friend Class BankDetailsForm
         TPP = TPP + Apollo.ApolloAPI.sx_QueryRecCount()
         Apollo.ApolloAPI.sx_CloseAll()
 
-        Data.BatchRunner.RunPrimaryScan2("", True)
+        Data.BatchRunner.OpenReportTypeColumnTable("", True)
         Apollo.ApolloAPI.sx_SetFilter(filterText)
         TPP = TPP + Apollo.ApolloAPI.sx_QueryRecCount()
         Apollo.ApolloAPI.sx_CloseAll()
 
-        Data.BatchRunner.RunSecondaryScan("", True)
+        Data.BatchRunner.OpenReportCategoryColumnTable("", True)
         Apollo.ApolloAPI.sx_SetFilter(filterText)
         TPP = TPP + Apollo.ApolloAPI.sx_QueryRecCount()
         Apollo.ApolloAPI.sx_CloseAll()
 
-        Data.BatchRunner.RunTertiaryScan("", True)
+        Data.BatchRunner.OpenReportBranchColumnTable("", True)
         Apollo.ApolloAPI.sx_SetFilter(filterText)
         TPP = TPP + Apollo.ApolloAPI.sx_QueryRecCount()
 
@@ -155,7 +155,7 @@ Partial Friend Class BankDetailsForm
         _periodIndex = Apollo.ApolloAPI.sx_QueryRecCount()
         Apollo.ApolloAPI.sx_CloseAll()
 
-        Data.BatchRunner.RunQuaternaryScan2("", True)
+        Data.BatchRunner.OpenReportSectionColumnTable("", True)
         Apollo.ApolloAPI.sx_SetFilter(filterText)
         TPP = TPP + Apollo.ApolloAPI.sx_QueryRecCount()
 
@@ -164,7 +164,7 @@ Partial Friend Class BankDetailsForm
         Apollo.ApolloAPI.sx_CloseAll()
 
 
-        Data.BatchRunner.RunQuinaryScan("", True)
+        Data.BatchRunner.OpenReportRegionColumnTable("", True)
 
         Apollo.ApolloAPI.sx_SetFilter(filterText)
         TPP = TPP + Apollo.ApolloAPI.sx_QueryRecCount()

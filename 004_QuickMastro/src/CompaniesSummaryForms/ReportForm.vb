@@ -417,9 +417,9 @@ Partial Friend Class ReportForm
 
         For nTentativi = 1 To 4
             Select Case nTentativi
-                Case 1 : BatchRunner.RunTertiaryScan("", True)
-                Case 2 : BatchRunner.RunQuaternaryScan2("", True)
-                Case 3 : BatchRunner.RunQuinaryScan("", True)
+                Case 1 : BatchRunner.OpenReportBranchColumnTable("", True)
+                Case 2 : BatchRunner.OpenReportSectionColumnTable("", True)
+                Case 3 : BatchRunner.OpenReportRegionColumnTable("", True)
                 Case 4 : BatchRunner.RunFirstPass("", True)
             End Select
             ' Order does not change the counts. Every record from GoTop to Eof is visited once in
@@ -465,8 +465,8 @@ Partial Friend Class ReportForm
             Select Case nTentativi
                 Case 1 : BatchRunner.OpenReportIdColumnTable("", True)
                 Case 2 : BatchRunner.OpenReportNoteColumnTable("", True)
-                Case 3 : BatchRunner.RunPrimaryScan2("", True)
-                Case 4 : BatchRunner.RunSecondaryScan("", True)
+                Case 3 : BatchRunner.OpenReportTypeColumnTable("", True)
+                Case 4 : BatchRunner.OpenReportCategoryColumnTable("", True)
             End Select
 
             Apollo.ApolloAPI.sx_GoTop()

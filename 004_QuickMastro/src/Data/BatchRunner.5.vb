@@ -11,7 +11,7 @@ Namespace Data
         ''' of failures. With showPrompt True it keeps retrying until the table opens or the user
         ''' cancels, and cancelling closes the application.
         ''' </summary>
-        Function RunPrimaryScan2(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
+        Function OpenReportTypeColumnTable(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
             Try
                 ' Cleared first so the Catch below cannot close a handle left over from an earlier
                 ' call.
@@ -82,9 +82,9 @@ Namespace Data
         End Function
 
         ''' <summary>
-        ''' Same steps as RunPrimaryScan2, for the report-category table and ScanIndexSecondary.
+        ''' Same steps as OpenReportTypeColumnTable, for the report-category table and ScanIndexSecondary.
         ''' </summary>
-        Function RunSecondaryScan(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
+        Function OpenReportCategoryColumnTable(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
             Try
                 ' Cleared so the Catch only closes a table opened during this call.
                 ScanIndexSecondary = 0
@@ -129,9 +129,9 @@ Namespace Data
         End Function
 
         ''' <summary>
-        ''' Same steps as RunPrimaryScan2, for the report-branch table and ScanIndexTertiary.
+        ''' Same steps as OpenReportTypeColumnTable, for the report-branch table and ScanIndexTertiary.
         ''' </summary>
-        Function RunTertiaryScan(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
+        Function OpenReportBranchColumnTable(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
             Try
                 ' Cleared so the Catch only closes a table opened during this call.
                 ScanIndexTertiary = 0
@@ -176,9 +176,9 @@ Namespace Data
         End Function
 
         ''' <summary>
-        ''' Same steps as RunPrimaryScan2, for the report-section table and ScanIndexQuaternary.
+        ''' Same steps as OpenReportTypeColumnTable, for the report-section table and ScanIndexQuaternary.
         ''' </summary>
-        Function RunQuaternaryScan2(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
+        Function OpenReportSectionColumnTable(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
             Try
                 ' Cleared so the Catch only closes a table opened during this call.
                 ScanIndexQuaternary = 0
@@ -223,9 +223,9 @@ Namespace Data
         End Function
 
         ''' <summary>
-        ''' Same steps as RunPrimaryScan2, for the report-region table and ScanIndexQuinary.
+        ''' Same steps as OpenReportTypeColumnTable, for the report-region table and ScanIndexQuinary.
         ''' </summary>
-        Function RunQuinaryScan(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
+        Function OpenReportRegionColumnTable(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
             Try
                 ' Cleared so the Catch only closes a table opened during this call.
                 ScanIndexQuinary = 0

@@ -42,30 +42,30 @@ Module ModeRouter
         ElseIf (a = 19) Then '*** dettaglio x categoria riga x riga per movimenti ordine
             BatchRunner.StatusText = AppState.ButtonCloseText
             BatchRunner.ErrorText = AppState.ReportTypeColumn
-            BatchRunner.RunPrimaryScan2(d, True)
+            BatchRunner.OpenReportTypeColumnTable(d, True)
             BatchRunner.Setting144 = BatchRunner.ScanIndexPrimary
 
         ElseIf (a = 20) Then '*** dettaglio x sottocategoria o calssificazione riga x riga x movimenti ordine
             BatchRunner.StatusText = AppState.ButtonPrintText
             BatchRunner.ErrorText = AppState.ReportCategoryColumn
-            BatchRunner.RunSecondaryScan(d, True)
+            BatchRunner.OpenReportCategoryColumnTable(d, True)
             BatchRunner.Setting144 = BatchRunner.ScanIndexSecondary
         ElseIf (a = 21) Then 'riassuntiva il rag. riassuntiva deve contenere le categorie
             BatchRunner.StatusText = AppState.ButtonBrowseText
             BatchRunner.ErrorText = AppState.ReportBranchColumn
-            BatchRunner.RunTertiaryScan(d, True)
+            BatchRunner.OpenReportBranchColumnTable(d, True)
             BatchRunner.Setting144 = BatchRunner.ScanIndexTertiary
 
         ElseIf (a = 22) Then 'dettaglio x singolo conto cod di collegamento object
             BatchRunner.StatusText = AppState.ButtonRefreshText
             BatchRunner.ErrorText = AppState.ReportAccountColumn
-            BatchRunner.RunQuaternaryScan2(d, True)
+            BatchRunner.OpenReportSectionColumnTable(d, True)
             BatchRunner.Setting144 = BatchRunner.ScanIndexQuaternary
 
         ElseIf (a = 23) Then '****** dettaglio cod conto riga x riga per movimenti 
             BatchRunner.StatusText = AppState.ButtonExportText
             BatchRunner.ErrorText = AppState.ReportRegionColumn
-            BatchRunner.RunQuinaryScan(d, True)
+            BatchRunner.OpenReportRegionColumnTable(d, True)
             BatchRunner.Setting144 = BatchRunner.ScanIndexQuinary
 
         ElseIf (a = 24) Then '*** dettaglio x categoria conto riga x riga per movimenti 

@@ -97,19 +97,19 @@ Module ReportExporter
         sx_Close()
 
         lfin = 0
-        BatchRunner.RunTertiaryScan("", True)
+        BatchRunner.OpenReportBranchColumnTable("", True)
         sx_GoBottom()
         totalfin = sx_GetDouble(GetString2(135022))
         totalfin = sx_RecCount
         sx_Close()
 
-        BatchRunner.RunQuaternaryScan2("", True)
+        BatchRunner.OpenReportSectionColumnTable("", True)
         sx_GoBottom()
         impfin = sx_GetDouble(GetString2(135022))
         impfin = sx_RecCount
         sx_Close()
 
-        BatchRunner.RunQuinaryScan("", True)
+        BatchRunner.OpenReportRegionColumnTable("", True)
         quotefin = sx_GetDouble(GetString2(135022))
         quotefin = sx_RecCount
         sx_Close()

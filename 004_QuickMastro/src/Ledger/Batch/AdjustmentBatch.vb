@@ -395,7 +395,7 @@ Module AdjustmentBatch
             Case 4
                 formato = StringTable.GetString2(62418)
         End Select
-        BatchRunner.RunSecondaryScan("", True)
+        BatchRunner.OpenReportCategoryColumnTable("", True)
         Dim filtro As String = ""
         ' The agent clause is built only inside the date branch, so an agent without both dates
         ' adds no filter here.
@@ -932,7 +932,7 @@ Module AdjustmentBatch
         Loop
 
         If tipo = StringTable.GetString2(61156) Then
-            BatchRunner.RunSecondaryScan("", True)
+            BatchRunner.OpenReportCategoryColumnTable("", True)
         Else
             area = ScheduleHelper.ResolveActionCode(StringTable.GetString2(55262), CShort(settore), "")
             If area = -1 Then
