@@ -63,15 +63,15 @@ Public Class PartF_ReportTests
         IO.File.Delete(t)
     End Sub
     ' The stock-table rewrite the balance close runs (Reports.Export.ExportTasks): the table opened by
-    ' RunThirdPass and then the one opened by RunFourthPass2 are each rewritten in the order of the
+    ' OpenReportExtraColumnCTable and then the one opened by OpenReportExtraColumnDTable are each rewritten in the order of the
     ' first three characters of the order code followed by the article code.
     <Fact>
     Public Sub SortedExportRewritesBothTablesInKeyOrder()
         Dim f As String() = {Resources2.StringTable.GetString2(599924), Resources2.StringTable.GetString2(599934), Resources2.StringTable.GetString2(599944)}
         SessionState.AppState.ReportExtraColumnC = IO.Path.GetTempFileName()
         SessionState.AppState.ReportExtraColumnD = IO.Path.GetTempFileName()
-        Data.BatchRunner.RunThirdPass(Resources2.StringTable.GetString2(70), False)
-        Data.BatchRunner.RunFourthPass2(Resources2.StringTable.GetString2(70), False)
+        Data.BatchRunner.OpenReportExtraColumnCTable(Resources2.StringTable.GetString2(70), False)
+        Data.BatchRunner.OpenReportExtraColumnDTable(Resources2.StringTable.GetString2(70), False)
         Dim areas As Short() = {Data.BatchRunner.Setting28, Data.BatchRunner.FourthPassCursor}
         For Each a In areas
             Apollo.ApolloAPI.sx_Select(a)

@@ -174,7 +174,7 @@ Partial Friend Class BankDetailsForm
         Apollo.ApolloAPI.sx_CloseAll()
 
 
-        Data.BatchRunner.RunFirstPass("", True)
+        Data.BatchRunner.OpenReportOwnerColumnTable("", True)
 
         Apollo.ApolloAPI.sx_SetFilter(filterText)
         TPP = TPP + Apollo.ApolloAPI.sx_QueryRecCount()
@@ -190,7 +190,7 @@ Partial Friend Class BankDetailsForm
         If NumIVAMens > 1 Then chkRegMargAnalit.Enabled = False : chkRegMargForf.Enabled = False : chkRegMargGlob.Enabled = False : chkRegAgenzieViaggio.Enabled = False : chkPlafondMobile.Enabled = False : chkPlafondFisso.Enabled = False : chkIVAFORFETTARIA.Enabled = False
         ' The table is opened again after CloseAll. sx_RecCount counts every record, so any record
         ' at all locks chkAutotrasportatori and txtIVADiff.
-        Data.BatchRunner.RunFirstPass("", True)
+        Data.BatchRunner.OpenReportOwnerColumnTable("", True)
         TASO = Apollo.ApolloAPI.sx_RecCount()
         If TASO > 0 Then chkAutotrasportatori.Enabled = False : txtIVADiff.CtlEnabled = False
 

@@ -420,7 +420,7 @@ Partial Friend Class ReportForm
                 Case 1 : BatchRunner.OpenReportBranchColumnTable("", True)
                 Case 2 : BatchRunner.OpenReportSectionColumnTable("", True)
                 Case 3 : BatchRunner.OpenReportRegionColumnTable("", True)
-                Case 4 : BatchRunner.RunFirstPass("", True)
+                Case 4 : BatchRunner.OpenReportOwnerColumnTable("", True)
             End Select
             ' Order does not change the counts. Every record from GoTop to Eof is visited once in
             ' each of the four areas.

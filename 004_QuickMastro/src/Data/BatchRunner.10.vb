@@ -97,7 +97,7 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same retry, limit and prompt rules as RunFirstPass, applied to AppState.ReportExtraColumnX
+    ''' Same retry, limit and prompt rules as OpenReportOwnerColumnTable, applied to AppState.ReportExtraColumnX
     ''' with SecondCursor.
     ''' </summary>
     Public Function RunSecondPass2(Optional ByVal tent As String = "", Optional ByVal be_quiet As Boolean = True) As Boolean
@@ -160,7 +160,7 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same retry, limit and prompt rules as RunFirstPass, applied to AppState.ReportExtraColumnU
+    ''' Same retry, limit and prompt rules as OpenReportOwnerColumnTable, applied to AppState.ReportExtraColumnU
     ''' with Setting47.
     ''' </summary>
     Public Function RunThirdPass2(Optional ByVal tent As String = "", Optional ByVal be_quiet As Boolean = True) As Boolean
@@ -292,7 +292,7 @@ Partial Module BatchRunner
     End Sub
 
     ''' <summary>
-    ''' Same retry, limit and prompt rules as RunFirstPass, applied to AppState.ReportExtraColumnW
+    ''' Same retry, limit and prompt rules as OpenReportOwnerColumnTable, applied to AppState.ReportExtraColumnW
     ''' with FourthCursor.
     ''' </summary>
     Public Function RunFourthPass(Optional ByVal tent As String = "", Optional ByVal be_quiet As Boolean = True) As Boolean

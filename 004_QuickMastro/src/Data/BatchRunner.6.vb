@@ -10,7 +10,7 @@ Partial Module BatchRunner
     ''' lock succeeds or the prompt is cancelled. With myshowerror False it gives up after the first
     ''' round of failures. Returns False on that silent give-up or on any exception.
     ''' </summary>
-    Public Function RunFirstPass(Optional ByVal MyTagName As String = "", Optional ByVal myshowerror As Boolean = True) As Boolean
+    Public Function OpenReportOwnerColumnTable(Optional ByVal MyTagName As String = "", Optional ByVal myshowerror As Boolean = True) As Boolean
         Try
             ' Clearing the cursor first stops the Catch from closing a work area left over from an
             ' earlier call when the exception comes before any new value reaches it.
@@ -68,10 +68,10 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same lock, retry and order rules as RunFirstPass, for AppState.ReportExtraColumnA and
+    ''' Same lock, retry and order rules as OpenReportOwnerColumnTable, for AppState.ReportExtraColumnA and
     ''' SecondPassCursor.
     ''' </summary>
-    Public Function RunSecondPass(Optional ByVal MyTagName As String = "", Optional ByVal myshowerror As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnATable(Optional ByVal MyTagName As String = "", Optional ByVal myshowerror As Boolean = True) As Boolean
         Try
             SecondPassCursor = 0
             Dim mynumtry As Integer = 0
@@ -109,10 +109,10 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same lock, retry and order rules as RunFirstPass, for AppState.ReportExtraColumnC and
+    ''' Same lock, retry and order rules as OpenReportOwnerColumnTable, for AppState.ReportExtraColumnC and
     ''' Setting28.
     ''' </summary>
-    Public Function RunThirdPass(Optional ByVal MyTagName As String = "", Optional ByVal myshowerror As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnCTable(Optional ByVal MyTagName As String = "", Optional ByVal myshowerror As Boolean = True) As Boolean
         Try
             Setting28 = 0
             Dim mynumtry As Integer = 0
@@ -150,10 +150,10 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same lock, retry and order rules as RunFirstPass, for AppState.ReportExtraColumnD and
+    ''' Same lock, retry and order rules as OpenReportOwnerColumnTable, for AppState.ReportExtraColumnD and
     ''' FourthPassCursor.
     ''' </summary>
-    Public Function RunFourthPass2(Optional ByVal MyTagName As String = "", Optional ByVal myshowerror As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnDTable(Optional ByVal MyTagName As String = "", Optional ByVal myshowerror As Boolean = True) As Boolean
         Try
             FourthPassCursor = 0
             Dim mynumtry As Integer = 0
@@ -191,10 +191,10 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same lock, retry and order rules as RunFirstPass, for AppState.ReportExtraColumnB and
+    ''' Same lock, retry and order rules as OpenReportOwnerColumnTable, for AppState.ReportExtraColumnB and
     ''' SecondCursor3.
     ''' </summary>
-    Public Function RunFifthPass(Optional ByVal MyTagName As String = "", Optional ByVal myshowerror As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnBTable(Optional ByVal MyTagName As String = "", Optional ByVal myshowerror As Boolean = True) As Boolean
         Try
             SecondCursor3 = 0
             Dim mynumtry As Integer = 0

@@ -160,7 +160,7 @@ Module ImportModule
             If StatoA <> 0 Then
                 Causale = Causale1
                 If StatoA = 1 Then
-                    BatchRunner.RunFifthPass(StringTable.GetString2(70), True)
+                    BatchRunner.OpenReportExtraColumnBTable(StringTable.GetString2(70), True)
                     StatoA = 2
                 End If
                 For i = 1 To 9
@@ -275,7 +275,7 @@ Module ImportModule
             If StatoC <> 0 Then
                 Causale = Causale3
                 If StatoC = 1 Then
-                    BatchRunner.RunFourthPass2(StringTable.GetString2(70), True)
+                    BatchRunner.OpenReportExtraColumnDTable(StringTable.GetString2(70), True)
                     StatoC = 2
                 End If
                 For i = 1 To 9
@@ -326,7 +326,7 @@ Module ImportModule
             If StatoD <> 0 Then
                 Causale = Causale4
                 If StatoD = 1 Then
-                    BatchRunner.RunThirdPass(StringTable.GetString2(70), True)
+                    BatchRunner.OpenReportExtraColumnCTable(StringTable.GetString2(70), True)
                     StatoD = 2
                 End If
                 For i = 1 To 9
@@ -509,13 +509,13 @@ Module ImportModule
                 ' StatoC = 1 makes pass C open its table.
                 Importo = Math.Abs(Math.Round(TotB - TotA, 2))
                 If TotB < TotA Then
-                    BatchRunner.RunThirdPass(StringTable.GetString2(70), True)
+                    BatchRunner.OpenReportExtraColumnCTable(StringTable.GetString2(70), True)
                     sx_AppendBlank()
                     sx_Replace(StringTable.GetString2(599924), 1024, ByteConverter.ToDefaultBytes(Conto2))
                     sx_PutDouble(StringTable.GetString2(599944), CDbl(Importo))
                     sx_Close()
                 Else
-                    BatchRunner.RunFourthPass2(StringTable.GetString2(70), True)
+                    BatchRunner.OpenReportExtraColumnDTable(StringTable.GetString2(70), True)
                     sx_AppendBlank()
                     sx_Replace(StringTable.GetString2(599924), 1024, ByteConverter.ToDefaultBytes(Conto2))
                     sx_PutDouble(StringTable.GetString2(599944), CDbl(Importo))
@@ -577,7 +577,7 @@ Module ImportModule
     Public Sub CountStaleRecords(ByRef cRecIns As Integer)
 
         cRecIns = 0
-        BatchRunner.RunFirstPass(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportOwnerColumnTable(StringTable.GetString2(70), True)
         sx_GoTop()
         Do While Not sx_Eof()
             sx_Select(BatchRunner.FirstCursor)
@@ -601,11 +601,11 @@ Module ImportModule
     ''' </summary>
     Public Sub PostDifferences()
         BatchRunner.RunOrderedCapture("", True)
-        BatchRunner.RunThirdPass(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnCTable(StringTable.GetString2(70), True)
         sx_Zap()
-        BatchRunner.RunFourthPass2(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnDTable(StringTable.GetString2(70), True)
         sx_Zap()
-        BatchRunner.RunFifthPass(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnBTable(StringTable.GetString2(70), True)
         sx_Zap()
         BatchRunner.RunPrimaryOrderPass(StringTable.GetString2(70), True)
         sx_Zap()

@@ -316,7 +316,7 @@ Module DatabaseMaintenance
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.RunFifthPass(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnBTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()
@@ -377,7 +377,7 @@ Module DatabaseMaintenance
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.RunFifthPass(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnBTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()
@@ -831,7 +831,7 @@ GestioneErrore:
         sx_Zap()
         sx_Close()
 
-        BatchRunner.RunFifthPass(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnBTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 
@@ -1124,7 +1124,7 @@ GestioneErrore:
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.RunFifthPass(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnBTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()
@@ -1174,7 +1174,7 @@ GestioneErrore:
         sx_Zap()
         sx_Close()
 
-        BatchRunner.RunFifthPass(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnBTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 

@@ -71,7 +71,7 @@ Module ModeRouter
         ElseIf (a = 24) Then '*** dettaglio x categoria conto riga x riga per movimenti 
             BatchRunner.StatusText = AppState.ButtonSaveText
             BatchRunner.ErrorText = AppState.ReportOwnerColumn
-            BatchRunner.RunFirstPass(d, True)
+            BatchRunner.OpenReportOwnerColumnTable(d, True)
             BatchRunner.Setting144 = BatchRunner.FirstCursor
 
         Else

@@ -41,7 +41,7 @@ Friend Module DbfMigrator
         Dim TABTXT As String
         Dim li As Integer
 
-        If BatchRunner.RunFirstPass(StringTable.GetString2(70), True) Then
+        If BatchRunner.OpenReportOwnerColumnTable(StringTable.GetString2(70), True) Then
 
             Apollo.ApolloAPI.sx_GoTop()
             Do

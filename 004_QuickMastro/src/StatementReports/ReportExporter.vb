@@ -114,7 +114,7 @@ Module ReportExporter
         quotefin = sx_RecCount
         sx_Close()
 
-        BatchRunner.RunFirstPass("", True)
+        BatchRunner.OpenReportOwnerColumnTable("", True)
         passfin = sx_GetDouble(GetString2(135022))
         passfin = sx_RecCount
         sx_Close()
