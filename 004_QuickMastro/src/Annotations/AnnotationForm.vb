@@ -81,7 +81,7 @@ Friend Class AnnotationForm
                 BatchRunner.SecondCursor4 = CShort(BatchRunner.TryOpenUniqueFile(gwherestring, "ALIAS_NAME", "DRIVER_NAME"))
                 sx_SetOrder(sx_TagArea("TAG_NAME"))
             Else
-                BatchRunner.ProcessSecondQueue("ALIAS_NAME", True)
+                BatchRunner.OpenReportExtraColumnMTable("ALIAS_NAME", True)
             End If
 
             sx_GoTop()
@@ -313,7 +313,7 @@ Friend Class AnnotationForm
             BatchRunner.SecondCursor4 = CShort(BatchRunner.TryOpenUniqueFile(gwherestring, "", "DRIVER_NAME"))
             sx_SetOrder(sx_TagArea("TAG_NAME"))
         Else
-            BatchRunner.ProcessSecondQueue("", True)
+            BatchRunner.OpenReportExtraColumnMTable("", True)
         End If
 
 
@@ -472,7 +472,7 @@ Friend Class AnnotationForm
             BatchRunner.SecondCursor4 = CShort(BatchRunner.TryOpenUniqueFile(gwherestring, "", "DRIVER_NAME"))
             sx_SetOrder(sx_TagArea("TAG_NAME"))
         Else
-            BatchRunner.ProcessSecondQueue("", True)
+            BatchRunner.OpenReportExtraColumnMTable("", True)
         End If
 
         sx_Select(BatchRunner.SecondCursor4)
@@ -651,7 +651,7 @@ Friend Class AnnotationForm
             BatchRunner.SecondCursor4 = CShort(BatchRunner.TryOpenUniqueFile(gwherestring, "ALIAS_NAME", "DRIVER_NAME"))
             sx_SetOrder(sx_TagArea("TAG_NAME"))
         Else
-            BatchRunner.ProcessSecondQueue("ALIAS_NAME", True)
+            BatchRunner.OpenReportExtraColumnMTable("ALIAS_NAME", True)
         End If
         ' A new block continues the numbering after the last record's HKey. If the bottom record
         ' has HKey "41", the first saved line gets key 42 and the next one 43. On an empty table

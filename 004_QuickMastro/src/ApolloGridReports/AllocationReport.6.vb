@@ -304,7 +304,7 @@ Partial Module AllocationReport
                 nomeampcm = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.ButtonGoText & Mid(Attivo_Passivo, 3, 2)
                 BatchRunner.FourthCursor = CShort(BatchRunner.TryOpenUniqueFile(nomeampcm, "", StringTable.GetString2(396)))
             Else
-                BatchRunner.ProcessThirdQueue("", True)
+                BatchRunner.OpenReportExtraColumnQTable("", True)
             End If
             sx_Go(CInt(Val(partita)))
             vatField1 = sx_GetString(StringTable.GetString2(1195208))

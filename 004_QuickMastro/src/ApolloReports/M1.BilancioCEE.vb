@@ -231,7 +231,7 @@ Namespace ApolloReports
                 Kill(testo)
             End If
 
-            Data.BatchRunner.ProcessFourthQueue(Resources2.StringTable.GetString2(70), True)
+            Data.BatchRunner.OpenReportExtraColumnRTable(Resources2.StringTable.GetString2(70), True)
             nomeArchivio = SessionState.AppState.ButtonDeleteText & SessionState.AppState.ArchiveKey
             ' A result of 0 only shows a message; processing continues.
             esitoIndice = ApolloAPI.sx_IndexTag(nomeArchivio, Resources2.StringTable.GetString2(30350), Resources2.StringTable.GetString2(1333714), 0, 0, "")

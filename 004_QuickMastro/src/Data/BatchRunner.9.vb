@@ -10,7 +10,7 @@ Partial Module BatchRunner
 	''' table order. Returns True only after the lock call has returned False. Returns False on an
 	''' exception, or when c is False and a round of attempts runs out.
 	''' </summary>
-	Public Function ProcessFirstQueue(Optional a As String = "", Optional c As Boolean = True) As Boolean
+	Public Function OpenReportExtraColumnPTable(Optional a As String = "", Optional c As Boolean = True) As Boolean
 		
 		Try
 			
@@ -99,9 +99,9 @@ Partial Module BatchRunner
 		
 	End Function
 	''' <summary>
-	''' Same steps as ProcessFirstQueue, for ReportExtraColumnM with SecondCursor4.
+	''' Same steps as OpenReportExtraColumnPTable, for ReportExtraColumnM with SecondCursor4.
 	''' </summary>
-	Public Function ProcessSecondQueue(Optional a As String = "", Optional c As Boolean = True) As Boolean
+	Public Function OpenReportExtraColumnMTable(Optional a As String = "", Optional c As Boolean = True) As Boolean
 		
 		Try
 			
@@ -176,9 +176,9 @@ Partial Module BatchRunner
 		
 	End Function
 	''' <summary>
-	''' Same steps as ProcessFirstQueue, for ReportExtraColumnQ with FourthCursor.
+	''' Same steps as OpenReportExtraColumnPTable, for ReportExtraColumnQ with FourthCursor.
 	''' </summary>
-	Public Function ProcessThirdQueue(Optional a As String = "", Optional c As Boolean = True) As Boolean
+	Public Function OpenReportExtraColumnQTable(Optional a As String = "", Optional c As Boolean = True) As Boolean
 		
 		Try
 			
@@ -253,9 +253,9 @@ Partial Module BatchRunner
 		
 	End Function
 	''' <summary>
-	''' Same steps as ProcessFirstQueue, for ReportExtraColumnR with FifthCursor.
+	''' Same steps as OpenReportExtraColumnPTable, for ReportExtraColumnR with FifthCursor.
 	''' </summary>
-	Public Function ProcessFourthQueue(Optional a As String = "", Optional c As Boolean = True) As Boolean
+	Public Function OpenReportExtraColumnRTable(Optional a As String = "", Optional c As Boolean = True) As Boolean
 		
 		Try
 			
@@ -329,7 +329,7 @@ Partial Module BatchRunner
 		
 	End Function
 	''' <summary>
-	''' Same steps as ProcessFirstQueue, for ReportExtraColumnW with Setting43.
+	''' Same steps as OpenReportExtraColumnPTable, for ReportExtraColumnW with Setting43.
 	''' </summary>
 	Public Function ProcessFifthQueue(Optional a As String = "", Optional c As Boolean = True) As Boolean
 		

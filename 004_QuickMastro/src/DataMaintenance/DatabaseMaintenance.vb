@@ -148,7 +148,7 @@ Module DatabaseMaintenance
             DataFileTools.FileHelper.ExportRecords(CStr(ArchivioId), ArticoliEscludere)
         End If
 
-        Call Data.BatchRunner.ProcessFirstQueue(nomeFileNCRFORG, True)
+        Call Data.BatchRunner.OpenReportExtraColumnPTable(nomeFileNCRFORG, True)
 
         Call sx_GoTop()
 

@@ -236,7 +236,7 @@ Namespace FiscalReports
                 Kill(importFilePath)
             End If
 
-            BatchRunner.ProcessFourthQueue(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportExtraColumnRTable(StringTable.GetString2(70), True)
             sx_Select(BatchRunner.FifthCursor)
             ' A zero result from tagging only shows a message, and the build continues.
             tagResult = sx_IndexTag("", StringTable.GetString2(1283292), StringTable.GetString2(1333714), 0, 0, "")

@@ -152,7 +152,7 @@ Partial Class AnnotationForm
             Data.BatchRunner.SecondCursor4 = Data.BatchRunner.TryOpenUniqueFile(percorso, "", StringTable.GetString2(396))
             sx_SetOrder(sx_TagArea("REGISTRI"))
         Else
-            Data.BatchRunner.ProcessSecondQueue("", True)
+            Data.BatchRunner.OpenReportExtraColumnMTable("", True)
         End If
 
 
@@ -262,7 +262,7 @@ Partial Class AnnotationForm
             Data.BatchRunner.SecondCursor4 = Data.BatchRunner.TryOpenUniqueFile(percorso, "", StringTable.GetString2(396))
             sx_SetOrder(sx_TagArea("REGISTRI"))
         Else
-            Data.BatchRunner.ProcessSecondQueue("", True)
+            Data.BatchRunner.OpenReportExtraColumnMTable("", True)
         End If
 
         ' When appending, the next number is the last record's document number plus one, e.g.

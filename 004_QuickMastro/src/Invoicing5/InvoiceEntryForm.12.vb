@@ -772,7 +772,7 @@ Namespace Invoicing5
                         ' when the table is empty. Only the first description is filled, so at
                         ' most one row is written.
                         Dim progressivo As Integer = 1
-                        If BatchRunner.ProcessSecondQueue(StringTable.GetString2(70), True) Then
+                        If BatchRunner.OpenReportExtraColumnMTable(StringTable.GetString2(70), True) Then
                             ApolloAPI.sx_GoBottom()
                             If Not ApolloAPI.sx_Eof Then
                                 Dim sUltimo As String = ApolloAPI.sx_GetString(StringTable.GetString2(258990))

@@ -812,7 +812,7 @@ Partial Friend Class InvoiceEntryForm
             Dim intRiga As Integer = 1
             ' Due rows continue from the last stored line number plus 1, and start at 1 on an
             ' empty table.
-            If Data.BatchRunner.ProcessSecondQueue(StringTable.GetString2(70), True) Then
+            If Data.BatchRunner.OpenReportExtraColumnMTable(StringTable.GetString2(70), True) Then
                 ApolloAPI.sx_GoBottom()
                 If Not ApolloAPI.sx_Eof() Then
                     Dim sUltimaRiga As String = ApolloAPI.sx_GetString(StringTable.GetString2(258990))

@@ -970,7 +970,7 @@ Namespace Invoicing6
                                     Dim noteNumber As Integer = 1
                                     ' If the register cannot be opened, the note is skipped and
                                     ' the save still completes.
-                                    If BatchRunner.ProcessSecondQueue(Resources2.StringTable.GetString2(70), True) Then
+                                    If BatchRunner.OpenReportExtraColumnMTable(Resources2.StringTable.GetString2(70), True) Then
                                         Apollo.ApolloAPI.sx_GoBottom()
                                         If Not Apollo.ApolloAPI.sx_Eof() Then
                                             Dim lastNoteNumber As String = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(258990))

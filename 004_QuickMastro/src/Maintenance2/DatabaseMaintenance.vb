@@ -321,7 +321,7 @@ Module DatabaseMaintenance
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.ProcessThirdQueue(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnQTable(StringTable.GetString2(70), True)
         sx_GoTop()
         Do While Not sx_Eof()
             For QPC = 1 To 10
@@ -785,7 +785,7 @@ GestioneErrore:
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.ProcessThirdQueue(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnQTable(StringTable.GetString2(70), True)
         sx_GoTop()
         Do While Not sx_Eof()
             For QPC = 1 To 10
@@ -1129,7 +1129,7 @@ GestioneErrore:
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.ProcessThirdQueue(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnQTable(StringTable.GetString2(70), True)
         sx_GoTop()
         Do While Not sx_Eof()
             For QPC = 1 To 10

@@ -667,7 +667,7 @@ Namespace ReportingApp
             tempFile = AppState.ReportExtraColumnR & StringTable.GetString2(177568)
             ' A stale file of this name is removed before the work table is opened again.
             If Dir(tempFile) <> "" Then Kill(tempFile)
-            BatchRunner.ProcessFourthQueue(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportExtraColumnRTable(StringTable.GetString2(70), True)
             Dim indexPath As String = AppState.IndexFilePath
             tagResult = ApolloAPI.sx_IndexTag(indexPath, StringTable.GetString2(1283292), StringTable.GetString2(1283304), 0, 0, "")
             If tagResult = 0 Then MsgBoxOverrides.MsgBox(StringTable.GetString2(1283374) & AppState.ReportExtraColumnR, MsgBoxStyle.Critical, StringTable.GetString2(1720))

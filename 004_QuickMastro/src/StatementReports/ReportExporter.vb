@@ -224,7 +224,7 @@ Module ReportExporter
                 appconto = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.ButtonGoText & Mid(AppState.CurrencyCode, 9, 2)
                 BatchRunner.FourthCursor = CShort(BatchRunner.TryOpenUniqueFile(appconto, "", GetString2(396)))
             Else
-                BatchRunner.ProcessThirdQueue("", True)
+                BatchRunner.OpenReportExtraColumnQTable("", True)
             End If
 
             sx_Go(i)
@@ -430,7 +430,7 @@ Module ReportExporter
                 appconto = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.ButtonGoText & Mid(AppState.CurrencyCode, 9, 2)
                 BatchRunner.FourthCursor = CShort(BatchRunner.TryOpenUniqueFile(appconto, "", GetString2(396)))
             Else
-                BatchRunner.ProcessThirdQueue("", True)
+                BatchRunner.OpenReportExtraColumnQTable("", True)
             End If
 
             sx_Go(i)

@@ -74,7 +74,7 @@ Partial Friend Class VatAdjustmentForm
             sPath = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.ButtonGoText & Mid(FiscalCode, 3, 2)
             BatchRunner.FourthCursor = CShort(BatchRunner.TryOpenUniqueFile(sPath, "", StringTable.GetString2(396)))
         Else
-            BatchRunner.ProcessThirdQueue("", True)
+            BatchRunner.OpenReportExtraColumnQTable("", True)
         End If
 
         ' The record number equals the period number, and record 13 follows period 12.
@@ -387,7 +387,7 @@ Partial Friend Class VatAdjustmentForm
             ' The opens here differ from those in LoadFromArchive by their second argument.
             BatchRunner.FourthCursor = CShort(BatchRunner.TryOpenUniqueFile(sPath, StringTable.GetString2(70), StringTable.GetString2(396)))
         Else
-            BatchRunner.ProcessThirdQueue(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportExtraColumnQTable(StringTable.GetString2(70), True)
         End If
 
         ApolloAPI.sx_Go(CInt(Val(PeriodCode)))

@@ -57,7 +57,7 @@ Module TaxCalculator2
             End If
             BatchRunner.FourthCursor = BatchRunner.TryOpenUniqueFile(cf, "", StringTable.GetString2(396))
         Else
-            BatchRunner.ProcessThirdQueue("", True)
+            BatchRunner.OpenReportExtraColumnQTable("", True)
         End If
         ' The record number is the month number, so "03" reads record 3.
         Apollo.ApolloAPI.sx_Go(Val(mese))

@@ -286,7 +286,7 @@ Namespace Ledger.Reports
             If System.IO.File.Exists(fileIndice) Then
                 Kill(fileIndice)
             End If
-            Data.BatchRunner.ProcessFourthQueue(StringTable.GetString2(70), True)
+            Data.BatchRunner.OpenReportExtraColumnRTable(StringTable.GetString2(70), True)
             nomeIndice = AppState.ButtonDeleteText & AppState.ArchiveKey
             esitoIndice = Apollo.ApolloAPI.sx_IndexTag(nomeIndice, StringTable.GetString2(30350), StringTable.GetString2(1333714), 0, 0, "")
             If esitoIndice = 0 Then
