@@ -236,7 +236,7 @@ Partial Friend Class DeferredVatForm
                 If CachedCustomerName <> "" Then
                     chkRisconti.Checked = True
                     frameRatei.Visible = True
-                    If BatchRunner.RunSecondPass2("", True) Then
+                    If BatchRunner.OpenReportExtraColumnXTable("", True) Then
                         If ApolloAPI.sx_Seek(CachedCustomerName) <> 0 Then
                             ' The saved schedule has nine period slots mapped to grid rows 0–8. A
                             ' blank or non-date end value falls back to AppState.CurrencySymbol.

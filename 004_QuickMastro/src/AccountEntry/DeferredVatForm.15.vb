@@ -135,7 +135,7 @@ ErroreEsportazione:
 
         CachedCustomerName = Trim(CachedCustomerName)
 
-        If BatchRunner.RunSecondPass2("CONTIT", True) Then
+        If BatchRunner.OpenReportExtraColumnXTable("CONTIT", True) Then
             If CachedCustomerName <> "" Then
                 ' Any record left under the cached name is removed first. The table is packed only
                 ' when the session is validated.

@@ -505,7 +505,7 @@ Namespace AccountEntry
                     End If
                     If duplicateKey <> "" Then
                         'Se eiste una dubbia registrazione la elimino.
-                        If BatchRunner.RunSecondPass2("Zk641koLu", True) = True Then
+                        If BatchRunner.OpenReportExtraColumnXTable("Zk641koLu", True) = True Then
                             'Se la trovo la cancello prima di riscriverla !.
                             If sx_Seek(duplicateKey) <> 0 Then
                                 sx_Delete()

@@ -78,7 +78,7 @@ Namespace AccountEntry
                 sx_Close()
                 ' A missing linked record is tolerated; only a found one is deleted.
                 If sLinkedCode <> "" Then
-                    If BatchRunner.RunSecondPass2(StringTable.GetString2(70), True) Then
+                    If BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True) Then
                         If sx_Seek(sLinkedCode) <> 0 Then
                             sx_Delete()
                             If AppState.IsValidated Then sx_Pack()

@@ -223,7 +223,7 @@ ExportError:
                         key = conto & " " & RowBack & " " & Numero
                         If MsgBoxOverrides.MsgBox("La riga selezionata sarà eliminata. Vuoi proseguire? " & key & vbCrLf & "LA riga eliminata non potrà essere più recuperata.", _
                                    MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "") = MsgBoxResult.Yes Then
-                            Call BatchRunner.RunSecondPass2("", True)
+                            Call BatchRunner.OpenReportExtraColumnXTable("", True)
                             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(""))
                             ' Deletes every record matching the column 14 key, not just one. Each
                             ' pass seeks again, and the loop ends only when the seek fails.
@@ -423,7 +423,7 @@ ExportError:
         Me.labelfondo.Text = Str(Int(Me.ProgressBar.Value / Me.ProgressBar.Maximum * 100)) & "%"
         Me.Refresh()
         Call BatchRunner.OpenReportTertiaryTable("", True)
-        Call BatchRunner.RunSecondPass2("", True)
+        Call BatchRunner.OpenReportExtraColumnXTable("", True)
         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(""))
 
         Dim TotRecTrov As Integer = ApolloAPI.sx_RecCount()

@@ -241,7 +241,7 @@ Partial Friend Class AccountForm
         End If
 
         If vTestaCoge <> "" Then
-            If Data.BatchRunner.RunSecondPass2(Resources2.StringTable.GetString2(70), True) Then
+            If Data.BatchRunner.OpenReportExtraColumnXTable(Resources2.StringTable.GetString2(70), True) Then
                 If Apollo.ApolloAPI.sx_Seek(vTestaCoge) Then
                     Apollo.ApolloAPI.sx_Delete()
                     ' The deleted header is packed away only when IsValidated. Otherwise it stays

@@ -27,7 +27,7 @@ Partial Module BalanceReportBuilder
             ' equals CurrencySymbol's date.
             If AppHelpers.ParseDate(AppState.SpecialInstructions, False) = AppHelpers.ParseDate(AppState.CurrencySymbol, False) Then
 
-                BatchRunner.RunSecondPass2("", True)
+                BatchRunner.OpenReportExtraColumnXTable("", True)
 
                 'Fatture 
                 nRec = sx_RecCount()

@@ -16,7 +16,7 @@ Partial Module BatchRunner
     ''' the failure limit is passed. Otherwise it returns True once the lock helper returns False
     ''' and the order is set.
     ''' </summary>
-    Public Function RunFirstPass2(Optional ByVal tent As String = "", Optional ByVal be_quiet As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnVTable(Optional ByVal tent As String = "", Optional ByVal be_quiet As Boolean = True) As Boolean
         Try
             Dim cont As Integer = 0
             Dim ris As Boolean
@@ -100,7 +100,7 @@ Partial Module BatchRunner
     ''' Same retry, limit and prompt rules as OpenReportOwnerColumnTable, applied to AppState.ReportExtraColumnX
     ''' with SecondCursor.
     ''' </summary>
-    Public Function RunSecondPass2(Optional ByVal tent As String = "", Optional ByVal be_quiet As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnXTable(Optional ByVal tent As String = "", Optional ByVal be_quiet As Boolean = True) As Boolean
         Try
             Dim cont As Integer = 0
             Dim ris As Boolean

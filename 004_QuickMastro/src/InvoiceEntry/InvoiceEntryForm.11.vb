@@ -778,7 +778,7 @@ Partial Friend Class InvoiceEntryForm
         Else
             _fileDescription = Trim(_fileDescription)
             If _fileDescription <> "" Then
-                If Data.BatchRunner.RunSecondPass2(StringTable.GetString2(70), True) = True Then
+                If Data.BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True) = True Then
                     If ApolloAPI.sx_Seek(_fileDescription) <> 0 Then
                         ApolloAPI.sx_Delete()
                         If AppState.IsValidated = True Then

@@ -317,7 +317,7 @@ Namespace InvoiceEntry
 
                 ' The linked record is looked up only when the entry carries a document number.
                 If iNDoc <> "" Then
-                    If Data.BatchRunner.RunSecondPass2(GetString2(70), True) Then
+                    If Data.BatchRunner.OpenReportExtraColumnXTable(GetString2(70), True) Then
                         If Apollo.ApolloAPI.sx_Seek(iNDoc) Then
                             Call Apollo.ApolloAPI.sx_Delete()
                             If SessionState.AppState.IsValidated Then Call Apollo.ApolloAPI.sx_Pack()

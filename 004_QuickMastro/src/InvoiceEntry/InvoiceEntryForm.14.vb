@@ -608,7 +608,7 @@ Partial Class InvoiceEntryForm
 
                 ' If this batch does not run, chkRatei keeps its previous state rather than being
                 ' cleared.
-                If BatchRunner.RunSecondPass2("", True) Then
+                If BatchRunner.OpenReportExtraColumnXTable("", True) Then
 
                     ' A missing instalment record still ends with chkRatei checked, after the
                     ' message is shown.

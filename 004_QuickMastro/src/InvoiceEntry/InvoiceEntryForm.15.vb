@@ -263,7 +263,7 @@ Partial Friend Class InvoiceEntryForm
         '   *****************************************
         '   * INIZIALIZZAZIONE DB
         '   *****************************************
-        BatchRunner.RunSecondPass2(ARCHIVIORATEI, True)
+        BatchRunner.OpenReportExtraColumnXTable(ARCHIVIORATEI, True)
 
         ' An existing key is kept. Its old record is deleted and rewritten, and the file is packed
         ' only when AppState.IsValidated.

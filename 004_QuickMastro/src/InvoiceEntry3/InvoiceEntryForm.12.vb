@@ -204,7 +204,7 @@ Partial Class InvoiceEntryForm
             End If
             ' An empty buffer key means there is no print-buffer record to remove.
             If sChiaveBuffer <> "" Then
-                If BatchRunner.RunSecondPass2(StringTable.GetString2(70), True) Then
+                If BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True) Then
 
                     Dim trovato As Boolean = ApolloAPI.sx_Seek(sChiaveBuffer)
                     If trovato Then

@@ -376,7 +376,7 @@ Partial Friend Class InvoiceEntryForm
                 ' Accrual periods load only when ESTIVA_MASTROCLIFOR was non-blank. chkRatei is
                 ' checked whenever the table opens, even if the seek finds nothing.
                 If _currentRecordKey <> "" Then
-                    If Data.BatchRunner.RunSecondPass2("", True) Then
+                    If Data.BatchRunner.OpenReportExtraColumnXTable("", True) Then
                         If Apollo.ApolloAPI.sx_Seek(_currentRecordKey) <> 0 Then
                             For I = 1 To 9
                                 Dim ___DTAINIZIO As String = Apollo.ApolloAPI.sx_GetString("RATEIEST.DTAINIZIO" + Trim(Str(I)))

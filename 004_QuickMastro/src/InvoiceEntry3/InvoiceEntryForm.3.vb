@@ -38,7 +38,7 @@ Partial Friend Class InvoiceEntryForm
 
         ' Nothing below runs unless the record table opens, so a failed open saves nothing and
         ' shows no message.
-        If Data.BatchRunner.RunSecondPass2(Resources2.StringTable.GetString2(70), True) = True Then
+        If Data.BatchRunner.OpenReportExtraColumnXTable(Resources2.StringTable.GetString2(70), True) = True Then
 
             ' An existing key means an edit: the old record is deleted and its key reused, so the
             ' entry keeps its number.

@@ -752,7 +752,7 @@ Partial Friend Class InvoiceEntryForm
             ' has set it. Pack runs only when AppState.IsValidated is set.
             Remarks = Trim(Remarks)
             If Remarks <> "" Then
-                If BatchRunner.RunSecondPass2(StringTable.GetString2(70), True) = True Then
+                If BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True) = True Then
                     If ApolloAPI.sx_Seek(Remarks) Then
                         ApolloAPI.sx_Delete()
                         If AppState.IsValidated Then ApolloAPI.sx_Pack()

@@ -303,7 +303,7 @@ Partial Friend Class InvoiceEntryForm
             ' The link value was read before the header was deleted. The related record is removed
             ' only when that value is non-empty.
             If efa_Url <> "" Then
-                If BatchRunner.RunSecondPass2(StringTable.GetString2(70), True) Then
+                If BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True) Then
                     If Apollo.ApolloAPI.sx_Seek(efa_Url) Then
                         Apollo.ApolloAPI.sx_Delete()
                         If AppState.IsValidated = True Then Apollo.ApolloAPI.sx_Pack()

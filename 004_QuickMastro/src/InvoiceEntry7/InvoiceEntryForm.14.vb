@@ -209,7 +209,7 @@ Partial Friend Class InvoiceEntryForm
 
         Remarks = Trim(Remarks)
 
-        BatchRunner.RunSecondPass2("TEMPMOVI", True)
+        BatchRunner.OpenReportExtraColumnXTable("TEMPMOVI", True)
 
         Dim l_numero As String
 

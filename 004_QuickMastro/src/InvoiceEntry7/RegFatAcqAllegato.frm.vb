@@ -486,7 +486,7 @@ Partial Class InvoiceEntryForm
                 cmdShowAllegato.Visible = True
             End If
             If Remarks <> "" Then
-                If BatchRunner.RunSecondPass2("", True) Then
+                If BatchRunner.OpenReportExtraColumnXTable("", True) Then
                     If sx_Seek(Remarks) <> 0 Then
                         For ni = 1 To 9
                             data1 = sx_GetString(StringTable.GetString2(322452) & Trim(Str(ni)))

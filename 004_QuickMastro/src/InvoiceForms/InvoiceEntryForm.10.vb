@@ -341,7 +341,7 @@ Partial Friend Class InvoiceEntryForm
             ' checked whenever the table opens, even if the seek fails. If the table does not
             ' open, chkRatei is left unchanged.
             If _progressiveCode <> "" Then
-                If BatchRunner.RunSecondPass2("rate_entry01", True) Then
+                If BatchRunner.OpenReportExtraColumnXTable("rate_entry01", True) Then
                     If sx_Seek(_progressiveCode) <> 0 Then
                         For k = 1 To 9
                             Dim xScad As String = sx_GetString(StringTable.GetString2(322452) & Trim(Str(k)))

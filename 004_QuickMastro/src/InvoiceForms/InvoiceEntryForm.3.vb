@@ -31,7 +31,7 @@ Partial Friend Class InvoiceEntryForm
         ' Trimming makes an all-blank progressive count as empty, so a new key is generated.
         _progressiveCode = Trim(_progressiveCode)
 
-        If BatchRunner.RunSecondPass2(StringTable.GetString2(70), True) Then
+        If BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True) Then
             If _progressiveCode <> "" Then
                 ' The existing record is deleted so the rewrite below replaces it under the same
                 ' key. Packing happens only when IsValidated is set.

@@ -219,7 +219,7 @@ Partial Friend Class InvoiceForm
         ' An empty key after trimming means a new document.
         _currentKey = Trim(_currentKey)
 
-        Call Data.BatchRunner.RunSecondPass2(StringTable.GetString2(70), True)
+        Call Data.BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True)
 
         ' When editing, the old record is removed and its key reused, so the saved document keeps
         ' the same link.

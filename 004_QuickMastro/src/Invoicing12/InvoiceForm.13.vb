@@ -919,7 +919,7 @@ Namespace Invoicing12
             Else
                 _currentKey = Trim(_currentKey)
                 If _currentKey <> "" Then
-                    If Data.BatchRunner.RunSecondPass2(StringTable.GetString2(70), True) Then
+                    If Data.BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True) Then
                         If ApolloAPI.sx_Seek(_currentKey) Then
                             ApolloAPI.sx_Delete()
                             If AppState.IsValidated Then

@@ -616,7 +616,7 @@ Namespace Invoicing12
                 ' Accrual periods load only when the first record carries a key. With no key the
                 ' box is unchecked and the grid still gets filled below.
                 If _currentKey <> "" Then
-                    If BatchRunner.RunSecondPass2("", True) Then
+                    If BatchRunner.OpenReportExtraColumnXTable("", True) Then
                         If ApolloAPI.sx_Seek(_currentKey) <> 0 Then
                             For ConAcc = 1 To 9
                                 ' Start and end dates for indexes 1 to 9 fill FlexRatei rows 0 to

@@ -736,7 +736,7 @@ Namespace Invoicing5
                     Else
                         RecordKey = Trim(RecordKey)
                         If RecordKey <> "" Then
-                            If BatchRunner.RunSecondPass2(StringTable.GetString2(70), True) Then
+                            If BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True) Then
                                 If ApolloAPI.sx_Seek(RecordKey) <> 0 Then
                                     ApolloAPI.sx_Delete()
                                     If AppState.IsValidated Then ApolloAPI.sx_Pack()

@@ -329,7 +329,7 @@ Partial Class InvoiceEntryForm
 
                 'vedo se c'è articolo da cancellare
                 If commessa <> "" Then
-                    If BatchRunner.RunSecondPass2(StringTable.GetString2(70), True) Then
+                    If BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True) Then
                         If sx_Seek(commessa) Then
                             sx_Delete()
                             If AppState.IsValidated Then

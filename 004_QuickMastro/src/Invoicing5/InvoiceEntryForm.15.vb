@@ -580,7 +580,7 @@ Partial Friend Class InvoiceEntryForm
             If RecordKey <> "" Then
 
 
-                If BatchRunner.RunSecondPass2("", True) = True Then
+                If BatchRunner.OpenReportExtraColumnXTable("", True) = True Then
                     If Apollo.ApolloAPI.sx_Seek(RecordKey) <> 0 Then
                         For ctr = 1 To 9
                             allegatoGenerico = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(322452) & Trim(Str$(ctr)))

@@ -164,7 +164,7 @@ Partial Friend Class InvoiceEntryForm
         Dim IMPTOT As Decimal
 
         RecordKey = Trim(RecordKey)
-        Data.BatchRunner.RunSecondPass2(PIANO_CONTI, True)
+        Data.BatchRunner.OpenReportExtraColumnXTable(PIANO_CONTI, True)
 
         If RecordKey <> "" Then
             ' An existing key is reused: the old record is deleted and a new one is appended with

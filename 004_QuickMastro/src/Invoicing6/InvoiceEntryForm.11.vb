@@ -288,7 +288,7 @@ Partial Friend Class InvoiceEntryForm
             End If
             ' With no document date there is nothing to seek, so this step is skipped.
             If sDataDocNew <> "" Then
-                If BatchRunner.RunSecondPass2(StringTable.GetString2(70), True) Then
+                If BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True) Then
                     If sx_Seek(sDataDocNew) Then
                         sx_Delete()
                         If AppState.IsValidated Then

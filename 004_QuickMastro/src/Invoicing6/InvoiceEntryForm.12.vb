@@ -581,7 +581,7 @@ Namespace Invoicing6
                 ' even if the key is not found. If the area fails to open, chkRatei keeps its
                 ' current state.
                 If _currentKey <> "" Then
-                    If Data.BatchRunner.RunSecondPass2("", True) Then
+                    If Data.BatchRunner.OpenReportExtraColumnXTable("", True) Then
                         If sx_Seek(_currentKey) <> 0 Then
                             PuntatoreRecord = 1
                             Do

@@ -212,7 +212,7 @@ Partial Friend Class InvoiceEntryForm
 
         _currentKey = Trim(_currentKey)
 
-        BatchRunner.RunSecondPass2("IVA_RIGA", True)
+        BatchRunner.OpenReportExtraColumnXTable("IVA_RIGA", True)
 
         If _currentKey <> "" Then
             ' When editing, the old row is deleted before the new one is appended. Packing happens

@@ -500,7 +500,7 @@ Module DatabaseMaintenance
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.RunSecondPass2(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()
@@ -1071,7 +1071,7 @@ GestioneErrore:
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.RunSecondPass2(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()
@@ -1453,7 +1453,7 @@ GestioneErrore:
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.RunSecondPass2(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()

@@ -401,7 +401,7 @@ Partial Friend Class Form_Visual_Stampa_Anagrafica_Tabelle
         BatchRunner.OpenSecondaryTable("", True)
         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(""))
 
-        BatchRunner.RunSecondPass2("", True)
+        BatchRunner.OpenReportExtraColumnXTable("", True)
         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(""))
         ApolloAPI.sx_GoTop()
 

@@ -47,7 +47,7 @@ Module RecordProcessor
 		Dim idx As Integer
 		Dim contatore As Integer = 0
 
-		BatchRunner.RunSecondPass2(StringTable.GetString2(70), True)
+		BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True)
 		sx_GoTop()
 
 		Do
@@ -267,7 +267,7 @@ Module RecordProcessor
 
 		Dim ct1 As New DateFormatter
 
-		BatchRunner.RunSecondPass2(StringTable.GetString2(70), True)
+		BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True)
 		sx_GoTop()
 
 		Do
@@ -401,7 +401,7 @@ Module RecordProcessor
 			BatchRunner.RunSecondaryCapture("", True)
 			BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
 			BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True)
-			BatchRunner.RunSecondPass2(StringTable.GetString2(70), True)
+			BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True)
 			sx_GoTop()
 			Do
 				sx_Select(BatchRunner.SecondCursor)
@@ -707,7 +707,7 @@ Module RecordProcessor
 		Loop
 		sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
 
-		BatchRunner.RunSecondPass2(StringTable.GetString2(70), True)
+		BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True)
 		sx_Select(BatchRunner.Setting139)
 		sx_GoTop()
 
@@ -806,7 +806,7 @@ Module RecordProcessor
 
 		sx_CloseAll()
 
-		BatchRunner.RunSecondPass2(StringTable.GetString2(70), True)
+		BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True)
 		sx_GoTop()
 
 		Do
@@ -900,7 +900,7 @@ Module RecordProcessor
 			sx_CloseAll()
 			Return risultato
 		End If
-		If Not BatchRunner.RunSecondPass2(StringTable.GetString2(70), True) Then
+		If Not BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True) Then
 			sx_CloseAll()
 			Return risultato
 		End If
@@ -1031,7 +1031,7 @@ Module RecordProcessor
 	Public Sub PurgeExpiredRecords()
 		Dim tipoRiga As String
 
-		If BatchRunner.RunSecondPass2(StringTable.GetString2(70), True) Then
+		If BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True) Then
 			sx_GoTop()
 			Do While sx_Eof() = 0
 				Dim dataRiga As String = sx_GetString(StringTable.GetString2(258972)).Trim

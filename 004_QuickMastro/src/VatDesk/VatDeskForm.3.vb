@@ -28,7 +28,7 @@ Partial Friend Class VatDeskForm
         End If
 
         '------------------------------------------------------------------------------- PLANCIA
-        Data.BatchRunner.RunSecondPass2("", True)
+        Data.BatchRunner.OpenReportExtraColumnXTable("", True)
         ' The record count must be read before sx_Close. The master-account fields are only ever
         ' enabled here, when the table is empty, and never disabled, so their earlier state holds
         ' when there are records.
