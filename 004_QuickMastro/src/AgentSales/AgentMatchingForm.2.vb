@@ -186,8 +186,8 @@ Partial Friend Class AgentMatchingForm
             ProgressBarVendite.Refresh()
 
             Select Case i
-                Case 1 : Call BatchRunner.ProcessQuaternaryBatch3(StringTable.GetString2(70), True)
-                Case 2 : Call BatchRunner.ProcessSecondaryBatch(StringTable.GetString2(70), True)
+                Case 1 : Call BatchRunner.OpenReportExtraColumnAETable(StringTable.GetString2(70), True)
+                Case 2 : Call BatchRunner.OpenReportExtraColumnAATable(StringTable.GetString2(70), True)
                 Case 3 : Call BatchRunner.ProcessTertiaryBatch(StringTable.GetString2(70), True)
                 Case 4 : Call BatchRunner.ProcessQuinaryBatch2(StringTable.GetString2(70), True)
             End Select
@@ -305,8 +305,8 @@ Partial Friend Class AgentMatchingForm
                     Agente = Trim(.TextMatrix(i, 1))
                     Appo = StringTable.GetString2(188812) & Agente & StringTable.GetString2(1978)
 
-                    Call BatchRunner.ProcessQuaternaryBatch3("", True) : Call sx_SetFilter(Appo) : X3 = sx_Query(Appo) : ElementiSostituiti = sx_QueryRecCount() : Call sx_Close()
-                    Call BatchRunner.ProcessSecondaryBatch("", True) : Call sx_SetFilter(Appo) : X3 = sx_Query(Appo) : ElementiDaReplac = sx_QueryRecCount() : Call sx_Close()
+                    Call BatchRunner.OpenReportExtraColumnAETable("", True) : Call sx_SetFilter(Appo) : X3 = sx_Query(Appo) : ElementiSostituiti = sx_QueryRecCount() : Call sx_Close()
+                    Call BatchRunner.OpenReportExtraColumnAATable("", True) : Call sx_SetFilter(Appo) : X3 = sx_Query(Appo) : ElementiDaReplac = sx_QueryRecCount() : Call sx_Close()
                     Call BatchRunner.ProcessTertiaryBatch("", True) : Call sx_SetFilter(Appo) : X3 = sx_Query(Appo) : ElementiDaEleggere = sx_QueryRecCount() : Call sx_Close()
                     Call BatchRunner.ProcessQuinaryBatch2("", True) : Call sx_SetFilter(Appo) : X3 = sx_Query(Appo) : ElementiAltri = sx_QueryRecCount() : Call sx_Close()
 

@@ -127,9 +127,9 @@ Namespace AgentSales
             For iTipoRic = 1 To 4
                 Select Case iTipoRic
                     Case 1
-                        BatchRunner.ProcessQuaternaryBatch3("", True)
+                        BatchRunner.OpenReportExtraColumnAETable("", True)
                     Case 2
-                        BatchRunner.ProcessSecondaryBatch("", True)
+                        BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
                         BatchRunner.ProcessTertiaryBatch("", True)
                     Case 4

@@ -257,9 +257,9 @@ Partial Friend Class AgentMatchingForm
 
         Select Case FieldIdxValue
             Case 1
-                BatchRunner.ProcessQuaternaryBatch3(Resources2.StringTable.GetString2(70), True)
+                BatchRunner.OpenReportExtraColumnAETable(Resources2.StringTable.GetString2(70), True)
             Case 2
-                BatchRunner.ProcessSecondaryBatch(Resources2.StringTable.GetString2(70), True)
+                BatchRunner.OpenReportExtraColumnAATable(Resources2.StringTable.GetString2(70), True)
             Case 3
                 BatchRunner.ProcessTertiaryBatch(Resources2.StringTable.GetString2(70), True)
             Case 4

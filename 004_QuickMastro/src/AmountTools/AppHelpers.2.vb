@@ -338,10 +338,10 @@ Partial Module AppHelpers
                 Select Case Val(typeCode)
                     Case 1
                         ' CONTO in DARE della prima nota = Anagrafica CLIENTI
-                        BatchRunner.ProcessQuaternaryBatch3("", True)
+                        BatchRunner.OpenReportExtraColumnAETable("", True)
                     Case 2
                         ' CONTO in AVERE della prima nota = Anagrafica FORNITORI 
-                        BatchRunner.ProcessSecondaryBatch("", True)
+                        BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
                         ' piano dei conti
                         BatchRunner.ProcessTertiaryBatch("", True)
@@ -349,7 +349,7 @@ Partial Module AppHelpers
                         ' Destinazioni 
                         BatchRunner.ProcessQuinaryBatch2("", True)
                     Case Else
-                        BatchRunner.ProcessQuaternaryBatch3("", True)
+                        BatchRunner.OpenReportExtraColumnAETable("", True)
                 End Select
             Else
                 Select Case Val(typeCode)

@@ -353,9 +353,9 @@ Partial Module AppHelpers
             endValues(index) = 0
             Select Case index
                 Case 1
-                    Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                    Data.BatchRunner.OpenReportExtraColumnAETable("", True)
                 Case 2
-                    Data.BatchRunner.ProcessSecondaryBatch("", True)
+                    Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                 Case 3
                     Data.BatchRunner.ProcessTertiaryBatch("", True)
                 Case 4

@@ -279,9 +279,9 @@ Friend Class VatRegisterForm
                 Modifica(K) = ""
                 Select Case K
                     Case 1
-                        Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                        Data.BatchRunner.OpenReportExtraColumnAETable("", True)
                     Case 2
-                        Data.BatchRunner.ProcessSecondaryBatch("", True)
+                        Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
                         Data.BatchRunner.ProcessTertiaryBatch("", True)
                     Case 4

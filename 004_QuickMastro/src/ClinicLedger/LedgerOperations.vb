@@ -1149,15 +1149,15 @@ Namespace ClinicLedger
                 ' that Val reads as 0, uses the batch of case 1.
                 Select Case Val(indexText)
                     Case 1
-                        BatchRunner.ProcessQuaternaryBatch3("", True)
+                        BatchRunner.OpenReportExtraColumnAETable("", True)
                     Case 2
-                        BatchRunner.ProcessSecondaryBatch("", True)
+                        BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
                         BatchRunner.ProcessTertiaryBatch("", True)
                     Case 4
                         BatchRunner.ProcessQuinaryBatch2("", True)
                     Case Else
-                        BatchRunner.ProcessQuaternaryBatch3("", True)
+                        BatchRunner.OpenReportExtraColumnAETable("", True)
                 End Select
                 recordCount = Apollo.ApolloAPI.sx_RecCount()
                 Apollo.ApolloAPI.sx_Go(1)
@@ -2327,15 +2327,15 @@ Namespace ClinicLedger
                 Apollo.ApolloAPI.sx_Close()
                 Select Case Val(indexText)
                     Case 1
-                        BatchRunner.ProcessQuaternaryBatch3("", True)
+                        BatchRunner.OpenReportExtraColumnAETable("", True)
                     Case 2
-                        BatchRunner.ProcessSecondaryBatch("", True)
+                        BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
                         BatchRunner.ProcessTertiaryBatch("", True)
                     Case 4
                         BatchRunner.ProcessQuinaryBatch2("", True)
                     Case Else
-                        BatchRunner.ProcessQuaternaryBatch3("", True)
+                        BatchRunner.OpenReportExtraColumnAETable("", True)
                 End Select
                 recordCount = Apollo.ApolloAPI.sx_RecCount()
                 Apollo.ApolloAPI.sx_Go(1)

@@ -216,7 +216,7 @@ Partial Class ImportForm
                         ' this step but still goes on to the seek.
                         Select Case SequenceNumber
                             Case 1
-                                Data.BatchRunner.ProcessQuinaryBatch3("", True)
+                                Data.BatchRunner.OpenReportExtraColumnADTable("", True)
                             Case 2
                                 Data.BatchRunner.AcquireOrderLock("")
                             Case 3
@@ -227,9 +227,9 @@ Partial Class ImportForm
                     Else
                         Select Case SequenceNumber
                             Case 1
-                                Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                                Data.BatchRunner.OpenReportExtraColumnAETable("", True)
                             Case 2
-                                Data.BatchRunner.ProcessSecondaryBatch("", True)
+                                Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                             Case 3
                                 Data.BatchRunner.ProcessTertiaryBatch("", True)
                             Case 4

@@ -5,7 +5,7 @@ Partial Module BatchRunner
     ''' held. Returns True once it is open and ordered. Returns False when a round of tries runs out
     ''' and askUser is False, or when any exception is thrown.
     ''' </summary>
-    Public Function ProcessPrimaryBatch3(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnSTable(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
 
         Try
             ' Cleared first so the Catch block can tell whether this call got as far as holding an
@@ -84,10 +84,10 @@ Partial Module BatchRunner
 
     End Function
     ''' <summary>
-    ''' Same steps as ProcessPrimaryBatch3 for ReportExtraColumnAA, tracked in SecondaryBatchIndex.
+    ''' Same steps as OpenReportExtraColumnSTable for ReportExtraColumnAA, tracked in SecondaryBatchIndex.
     ''' It returns True only when the table is open and ordered.
     ''' </summary>
-    Public Function ProcessSecondaryBatch(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnAATable(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
 
         Try
             SecondaryBatchIndex = 0
@@ -146,7 +146,7 @@ Partial Module BatchRunner
     ''' Same steps for ReportExtraColumnAB, tracked in Setting53. It returns False on a silent
     ''' give-up or any exception.
     ''' </summary>
-    Public Function ProcessTertiaryBatch3(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnABTable(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
 
         Try
             Setting53 = 0
@@ -204,7 +204,7 @@ Partial Module BatchRunner
     ''' <summary>
     ''' Same steps for ReportExtraColumnAE, tracked in QuaternaryBatchIndex.
     ''' </summary>
-    Public Function ProcessQuaternaryBatch3(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnAETable(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
 
         Try
             QuaternaryBatchIndex = 0
@@ -261,7 +261,7 @@ Partial Module BatchRunner
     ''' <summary>
     ''' Same steps for ReportExtraColumnAD, tracked in QuinaryBatchIndex.
     ''' </summary>
-    Public Function ProcessQuinaryBatch3(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnADTable(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
 
         Try
             QuinaryBatchIndex = 0

@@ -170,7 +170,7 @@ Module DatabaseMaintenance
         sx_Zap()
         sx_CloseAll()
 
-        Call Data.BatchRunner.ProcessPrimaryBatch3(nomeFileNCRFORP, True)
+        Call Data.BatchRunner.OpenReportExtraColumnSTable(nomeFileNCRFORP, True)
 
         Call sx_GoTop()
         sx_Zap()

@@ -92,13 +92,13 @@ Partial Module DatabaseMaintenance
         ' Each sx_ read applies to the table opened just before it, so every open, read and close
         ' group must stay together and in this order. The reads come after the restores so they
         ' see the restored files.
-        BatchRunner.ProcessQuaternaryBatch3("", True)
+        BatchRunner.OpenReportExtraColumnAETable("", True)
         MajorVersion = Apollo.ApolloAPI.sx_FieldWidth(StringTable.GetString2(91334))
         MinorVersion = Apollo.ApolloAPI.sx_FieldWidth(StringTable.GetString2(1172002))
         RetryDelay = Apollo.ApolloAPI.sx_FieldWidth(StringTable.GetString2(29694))
         PatchLevel = Apollo.ApolloAPI.sx_FieldCount()
         Apollo.ApolloAPI.sx_Close()
-        BatchRunner.ProcessQuinaryBatch3("", True)
+        BatchRunner.OpenReportExtraColumnADTable("", True)
         TimeoutTicks = Apollo.ApolloAPI.sx_FieldWidth(StringTable.GetString2(29694))
         ReleaseStage = Apollo.ApolloAPI.sx_FieldCount()
         Apollo.ApolloAPI.sx_Close()

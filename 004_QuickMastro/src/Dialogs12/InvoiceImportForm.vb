@@ -314,7 +314,7 @@ Friend Class InvoiceImportForm
                     If Anno = SessionState.AppState.ClientNote Then
                         Select Case ImportKind
                             Case 1
-                                Data.BatchRunner.ProcessQuinaryBatch3("", True)
+                                Data.BatchRunner.OpenReportExtraColumnADTable("", True)
                             Case 2
                                 Data.BatchRunner.AcquireOrderLock("")
                             Case 3
@@ -860,7 +860,7 @@ Exit_ImportData:
                 If Anno = SessionState.AppState.ClientNote Then
                     Select Case ImportKind
                         Case 1
-                            Data.BatchRunner.ProcessQuinaryBatch3(StringTable.GetString2(70), True)
+                            Data.BatchRunner.OpenReportExtraColumnADTable(StringTable.GetString2(70), True)
                         Case 2
                             Data.BatchRunner.AcquireOrderLock(StringTable.GetString2(70))
                         Case 3

@@ -48,8 +48,8 @@ Partial Friend Class PrintLayoutForm
         ' current.
         Select Case BaseIndex
 
-            Case 1 : Data.BatchRunner.ProcessQuaternaryBatch3("", True)
-            Case 2 : Data.BatchRunner.ProcessSecondaryBatch("", True)
+            Case 1 : Data.BatchRunner.OpenReportExtraColumnAETable("", True)
+            Case 2 : Data.BatchRunner.OpenReportExtraColumnAATable("", True)
             Case 3 : Data.BatchRunner.ProcessTertiaryBatch("", True)
             Case 4 : Data.BatchRunner.ProcessQuinaryBatch2("", True)
 

@@ -16,9 +16,9 @@ Partial Class PrintLayoutForm
         ' skips straight to the bottom of whatever is open.
         Select Case LayoutRow + 1
             Case 1
-                Call Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                Call Data.BatchRunner.OpenReportExtraColumnAETable("", True)
             Case 2
-                Call Data.BatchRunner.ProcessSecondaryBatch("", True)
+                Call Data.BatchRunner.OpenReportExtraColumnAATable("", True)
             Case 3
                 Call Data.BatchRunner.ProcessTertiaryBatch("", True)
             Case 4

@@ -1290,7 +1290,7 @@ errori:
                                     Select Case nGruppo
                                         Case 1
                                             sSuffisso = AppState.ButtonIgnoreText
-                                            BatchRunner.ProcessQuaternaryBatch3(StringTable.GetString2(70), True)
+                                            BatchRunner.OpenReportExtraColumnAETable(StringTable.GetString2(70), True)
                                             qDestinazione = BatchRunner.QuaternaryBatchIndex
                                             If copyGroup1 Then bCopia = True
                                         Case 2

@@ -28,14 +28,14 @@ Partial Friend Class InvoiceEntryForm
                 sx_Go(1)
                 CodIvaProp = sx_GetString(StringTable.GetString2(77974)).Trim
                 sx_Close()     ' chiudo db
-                BatchRunner.ProcessQuaternaryBatch3(StringTable.GetString2(70), True)
+                BatchRunner.OpenReportExtraColumnAETable(StringTable.GetString2(70), True)
 
             Case StringTable.GetString2(318346)
                 BatchRunner.RunTertiaryScan2("", True)
                 sx_Go(2)
                 CodIvaProp = sx_GetString(StringTable.GetString2(77974)).Trim
                 sx_Close()     ' chiudo db
-                BatchRunner.ProcessSecondaryBatch(StringTable.GetString2(70), True)
+                BatchRunner.OpenReportExtraColumnAATable(StringTable.GetString2(70), True)
             Case StringTable.GetString2(318358)
                 BatchRunner.RunTertiaryScan2("", True)
                 sx_Go(3)
@@ -49,7 +49,7 @@ Partial Friend Class InvoiceEntryForm
                 sx_Close()     ' chiudo db
                 BatchRunner.ProcessQuinaryBatch2(StringTable.GetString2(70), True)
             Case Else
-                BatchRunner.ProcessQuaternaryBatch3(StringTable.GetString2(70), True)
+                BatchRunner.OpenReportExtraColumnAETable(StringTable.GetString2(70), True)
         End Select
         ' This reads the last record of whichever table the chosen batch call opened, not the scan
         ' table closed above.

@@ -369,9 +369,9 @@ Namespace InvoiceEntry4
                 ' Only modes 1 to 4 open a document file.
                 Select Case OperationMode
                     Case 1
-                        BatchRunner.ProcessQuaternaryBatch3(StringTable.GetString2(70), True)
+                        BatchRunner.OpenReportExtraColumnAETable(StringTable.GetString2(70), True)
                     Case 2
-                        BatchRunner.ProcessSecondaryBatch(StringTable.GetString2(70), True)
+                        BatchRunner.OpenReportExtraColumnAATable(StringTable.GetString2(70), True)
                     Case 3
                         BatchRunner.ProcessTertiaryBatch(StringTable.GetString2(70), True)
                     Case 4

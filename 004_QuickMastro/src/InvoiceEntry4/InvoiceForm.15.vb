@@ -148,7 +148,7 @@ Partial Friend Class InvoiceForm
         BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
         Select Case OperationMode
             Case 1
-                BatchRunner.ProcessQuinaryBatch3("", True)
+                BatchRunner.OpenReportExtraColumnADTable("", True)
             Case 2
                 BatchRunner.AcquireOrderLock("")
             Case 3

@@ -77,7 +77,7 @@ Namespace InvoiceEntry4
                 Call BatchRunner.RunOrderedPageBatch("", True)
                 Select Case OperationMode
                     Case 1
-                        Call BatchRunner.ProcessQuinaryBatch3("", True)
+                        Call BatchRunner.OpenReportExtraColumnADTable("", True)
                     Case 2
                         Call BatchRunner.AcquireOrderLock("")
                     Case 3
@@ -242,7 +242,7 @@ lpNext:
                 End If
                 Select Case OperationMode
                     Case 1
-                        Call BatchRunner.ProcessQuinaryBatch3("", True)
+                        Call BatchRunner.OpenReportExtraColumnADTable("", True)
                     Case 2
                         Call BatchRunner.AcquireOrderLock("")
                     Case 3

@@ -20,9 +20,9 @@ Partial Class InvoiceForm
         Else
             Select Case OperationMode
                 Case 1
-                    Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                    Data.BatchRunner.OpenReportExtraColumnAETable("", True)
                 Case 2
-                    Data.BatchRunner.ProcessSecondaryBatch("", True)
+                    Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                 Case 3
                     Data.BatchRunner.ProcessTertiaryBatch("", True)
                 Case 4
@@ -51,9 +51,9 @@ Partial Class InvoiceForm
                 If Dir(SessionState.AppState.ReportDestinationText, FileAttribute.Archive) <> "" Then
                     Select Case OperationMode
                         Case 1
-                            Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                            Data.BatchRunner.OpenReportExtraColumnAETable("", True)
                         Case 2
-                            Data.BatchRunner.ProcessSecondaryBatch("", True)
+                            Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                         Case 3
                             Data.BatchRunner.ProcessTertiaryBatch("", True)
                         Case 4
@@ -207,9 +207,9 @@ Partial Class InvoiceForm
             If TipoProg = SessionState.AppState.ClientNote Then
                 Select Case OperationMode
                     Case 1
-                        Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                        Data.BatchRunner.OpenReportExtraColumnAETable("", True)
                     Case 2
-                        Data.BatchRunner.ProcessSecondaryBatch("", True)
+                        Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
                         Data.BatchRunner.ProcessTertiaryBatch("", True)
                     Case 4

@@ -103,9 +103,9 @@ Partial Friend Class InvoiceForm
         ' Values outside 1 to 4 open nothing here.
         Select Case Me.OperationMode
 			Case 1
-				Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+				Data.BatchRunner.OpenReportExtraColumnAETable("", True)
 			Case 2
-				Data.BatchRunner.ProcessSecondaryBatch("", True)
+				Data.BatchRunner.OpenReportExtraColumnAATable("", True)
 			Case 3
 				Data.BatchRunner.ProcessTertiaryBatch("", True)
 			Case 4

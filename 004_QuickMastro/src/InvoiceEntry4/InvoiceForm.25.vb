@@ -86,7 +86,7 @@ Partial Friend Class InvoiceForm
             ' the reads below act on whatever is current.
             Select Case OperationMode
                 Case 1
-                    Data.BatchRunner.ProcessQuaternaryBatch3(StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnAETable(StringTable.GetString2(70), True)
                 Case 2
                     Data.BatchRunner.SoloLett1(StringTable.GetString2(70), True)
                 Case 3

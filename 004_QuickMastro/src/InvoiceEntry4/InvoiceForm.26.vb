@@ -287,9 +287,9 @@ Partial Friend Class InvoiceForm
         ' act on it.
         Select Case OperationMode
             Case 1
-                BatchRunner.ProcessQuaternaryBatch3(GetString2(70), True)
+                BatchRunner.OpenReportExtraColumnAETable(GetString2(70), True)
             Case 2
-                BatchRunner.ProcessSecondaryBatch(GetString2(70), True)
+                BatchRunner.OpenReportExtraColumnAATable(GetString2(70), True)
             Case 3
                 BatchRunner.ProcessTertiaryBatch(GetString2(70), True)
             Case 4

@@ -228,9 +228,9 @@ Namespace InvoiceEntry4
                 ' Values outside 1 to 4 open no invoice table here.
                 Select Case OperationMode
                     Case 1
-                        Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                        Data.BatchRunner.OpenReportExtraColumnAETable("", True)
                     Case 2
-                        Data.BatchRunner.ProcessSecondaryBatch("", True)
+                        Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
                         Data.BatchRunner.ProcessTertiaryBatch("", True)
                     Case 4

@@ -44,7 +44,7 @@ Partial Friend Class InvoiceForm
         SkipDateValidation = True
         Select Case OperationMode
             Case 1
-                Data.BatchRunner.ProcessQuaternaryBatch3(Localization.StringTable.GetString(70), True)
+                Data.BatchRunner.OpenReportExtraColumnAETable(Localization.StringTable.GetString(70), True)
             Case 2
                 Data.BatchRunner.ProcessSecondaryArea(Localization.StringTable.GetString(70), True)
             Case 3
@@ -92,7 +92,7 @@ Partial Friend Class InvoiceForm
         DeductInvoiceAmounts()
         Select Case OperationMode
             Case 1
-                Data.BatchRunner.ProcessQuaternaryBatch3(Localization.StringTable.GetString(70), True)
+                Data.BatchRunner.OpenReportExtraColumnAETable(Localization.StringTable.GetString(70), True)
             Case 2
                 Data.BatchRunner.ProcessSecondaryArea(Localization.StringTable.GetString(70), True)
             Case 3
@@ -130,7 +130,7 @@ Partial Friend Class InvoiceForm
             If System.IO.File.Exists(SessionState.AppState.ReportDestinationText) Then
                 Select Case OperationMode
                     Case 1
-                        Call Data.BatchRunner.ProcessQuinaryBatch3(Localization.StringTable.GetString(70), True)
+                        Call Data.BatchRunner.OpenReportExtraColumnADTable(Localization.StringTable.GetString(70), True)
                     Case 2
                         Call Data.BatchRunner.AcquireOrderLock(Localization.StringTable.GetString(70))
                     Case 3

@@ -82,9 +82,9 @@ Errore:
                 SkipDateValidation = False
                 Select Case OperationMode
                     Case 1
-                        Call Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                        Call Data.BatchRunner.OpenReportExtraColumnAETable("", True)
                     Case 2
-                        Call Data.BatchRunner.ProcessSecondaryBatch("", True)
+                        Call Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
                         Call Data.BatchRunner.ProcessTertiaryBatch("", True)
                     Case 4

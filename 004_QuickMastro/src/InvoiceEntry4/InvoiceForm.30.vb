@@ -22,9 +22,9 @@ Partial Friend Class InvoiceForm
         ' nothing here.
         Select Case OperationMode
             Case 1
-                Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                Data.BatchRunner.OpenReportExtraColumnAETable("", True)
             Case 2
-                Data.BatchRunner.ProcessSecondaryBatch("", True)
+                Data.BatchRunner.OpenReportExtraColumnAATable("", True)
             Case 3
                 Data.BatchRunner.ProcessTertiaryBatch("", True)
             Case 4

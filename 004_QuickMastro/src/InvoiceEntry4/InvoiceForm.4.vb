@@ -127,9 +127,9 @@ Partial Friend Class InvoiceForm
             If DatiAggiuntivi = AppState.ClientNote Then
                 Select Case OperationMode
                     Case 1
-                        BatchRunner.ProcessQuaternaryBatch3("", True)
+                        BatchRunner.OpenReportExtraColumnAETable("", True)
                     Case 2
-                        BatchRunner.ProcessSecondaryBatch("", True)
+                        BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
                         BatchRunner.ProcessTertiaryBatch("", True)
                     Case 4
@@ -164,7 +164,7 @@ Partial Friend Class InvoiceForm
             If DatiAggiuntivi = AppState.ClientNote Then
                 Select Case OperationMode
                     Case 1
-                        BatchRunner.ProcessQuinaryBatch3("", True)
+                        BatchRunner.OpenReportExtraColumnADTable("", True)
                     Case 2
                         BatchRunner.AcquireOrderLock("")
                     Case 3

@@ -42,7 +42,7 @@ Partial Friend Class InvoiceForm
                     ' Values of OperationMode outside 1 to 4 open no area here.
                     Select Case OperationMode
                         Case 1
-                            Data.BatchRunner.ProcessQuinaryBatch3(Resources2.StringTable.GetString2(70), True)
+                            Data.BatchRunner.OpenReportExtraColumnADTable(Resources2.StringTable.GetString2(70), True)
                         Case 2
                             Data.BatchRunner.AcquireOrderLock(Resources2.StringTable.GetString2(70))
                         Case 3

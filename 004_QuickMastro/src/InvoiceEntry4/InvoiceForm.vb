@@ -103,9 +103,9 @@ VAI:
         ' Modes 1 to 4 each open their own register; any other value opens none.
         Select Case OperationMode
             Case 1
-                Call BatchRunner.ProcessQuaternaryBatch3(StringTable.GetString2(70), True)
+                Call BatchRunner.OpenReportExtraColumnAETable(StringTable.GetString2(70), True)
             Case 2
-                Call BatchRunner.ProcessSecondaryBatch(StringTable.GetString2(70), True)
+                Call BatchRunner.OpenReportExtraColumnAATable(StringTable.GetString2(70), True)
             Case 3
                 Call BatchRunner.ProcessTertiaryBatch(StringTable.GetString2(70), True)
             Case 4
@@ -176,9 +176,9 @@ VAI:
 
         Select Case OperationMode
             Case 1
-                Call BatchRunner.ProcessQuaternaryBatch3("", True)
+                Call BatchRunner.OpenReportExtraColumnAETable("", True)
             Case 2
-                Call BatchRunner.ProcessSecondaryBatch("", True)
+                Call BatchRunner.OpenReportExtraColumnAATable("", True)
             Case 3
                 Call BatchRunner.ProcessTertiaryBatch("", True)
             Case 4

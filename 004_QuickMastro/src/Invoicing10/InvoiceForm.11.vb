@@ -242,9 +242,9 @@ Namespace Invoicing10
                     ' that follow work on whichever table that batch leaves selected.
                     Select Case ActionMode
                         Case 1
-                            BatchRunner.ProcessQuaternaryBatch3("NUMFAF", True)
+                            BatchRunner.OpenReportExtraColumnAETable("NUMFAF", True)
                         Case 2
-                            BatchRunner.ProcessSecondaryBatch("NUMFAF", True)
+                            BatchRunner.OpenReportExtraColumnAATable("NUMFAF", True)
                         Case 3
                             BatchRunner.ProcessTertiaryBatch("NUMFAF", True)
                         Case 4

@@ -163,7 +163,7 @@ Partial Friend Class InvoiceForm
         BatchRunner.RunPrimaryScan(GetString2(70), True)
         Select Case ActionMode
             Case 1
-                BatchRunner.ProcessQuinaryBatch3("", True)
+                BatchRunner.OpenReportExtraColumnADTable("", True)
             Case 2
                 BatchRunner.AcquireOrderLock("")
             Case 3

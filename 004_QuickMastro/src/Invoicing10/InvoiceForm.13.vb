@@ -154,7 +154,7 @@ Partial Class InvoiceForm
             If System.IO.File.Exists(AppState.ReportDestinationText) = True Then
                 BatchRunner.RunOrderedPageBatch("", True)
                 Select Case ActionMode
-                    Case 1 : BatchRunner.ProcessQuinaryBatch3("", True)
+                    Case 1 : BatchRunner.OpenReportExtraColumnADTable("", True)
                     Case 2 : BatchRunner.AcquireOrderLock("")
                     Case 3 : BatchRunner.ProcessQuaternaryBatch("", True)
                     Case 4 : BatchRunner.RunScanSequence("", True)
@@ -298,7 +298,7 @@ Partial Class InvoiceForm
             FileSetup.rll_setfile()
             If System.IO.File.Exists(AppState.ReportDestinationText) = True Then
                 Select Case ActionMode
-                    Case 1 : BatchRunner.ProcessQuinaryBatch3("", True)
+                    Case 1 : BatchRunner.OpenReportExtraColumnADTable("", True)
                     Case 2 : BatchRunner.AcquireOrderLock("")
                     Case 3 : BatchRunner.ProcessQuaternaryBatch("", True)
                     Case 4 : BatchRunner.RunScanSequence("", True)

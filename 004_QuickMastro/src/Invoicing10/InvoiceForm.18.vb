@@ -353,7 +353,7 @@ ER0:
 
         Select Case ActionMode
             Case 1
-                Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                Data.BatchRunner.OpenReportExtraColumnAETable("", True)
             Case 2
                 Data.BatchRunner.InietttacNC_NewFatt("", True)
             Case 3

@@ -92,10 +92,10 @@ Partial Friend Class InvoiceForm
             ' ActionMode 1 to 4 picks the document table whose last record supplies the number.
             Select Case ActionMode
                 Case 1
-                    Data.BatchRunner.ProcessQuaternaryBatch3(Resources2.StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnAETable(Resources2.StringTable.GetString2(70), True)
 
                 Case 2
-                    Data.BatchRunner.ProcessSecondaryBatch(Resources2.StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnAATable(Resources2.StringTable.GetString2(70), True)
 
                 Case 3
                     Data.BatchRunner.ProcessTertiaryBatch(Resources2.StringTable.GetString2(70), True)

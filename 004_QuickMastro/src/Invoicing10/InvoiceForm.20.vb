@@ -164,9 +164,9 @@ Namespace Invoicing10
 
             Select Case ActionMode
                 Case 1
-                    Call Data.BatchRunner.ProcessQuaternaryBatch3(Resources2.StringTable.GetString2(70), True)
+                    Call Data.BatchRunner.OpenReportExtraColumnAETable(Resources2.StringTable.GetString2(70), True)
                 Case 2
-                    Call Data.BatchRunner.ProcessSecondaryBatch(Resources2.StringTable.GetString2(70), True)
+                    Call Data.BatchRunner.OpenReportExtraColumnAATable(Resources2.StringTable.GetString2(70), True)
                 Case 3
                     Call Data.BatchRunner.ProcessTertiaryBatch(Resources2.StringTable.GetString2(70), True)
                 Case 4

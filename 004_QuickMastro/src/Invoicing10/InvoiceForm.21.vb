@@ -162,9 +162,9 @@ Partial Friend Class InvoiceForm
         If NUMF <> "" Then
             Select Case ActionMode
                 Case 1 'a FATTURE
-                    Call Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                    Call Data.BatchRunner.OpenReportExtraColumnAETable("", True)
                 Case 2 'a N.C.
-                    Call Data.BatchRunner.ProcessSecondaryBatch("", True)
+                    Call Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                 Case 3 'a PF
                     Call Data.BatchRunner.ProcessTertiaryBatch("", True)
                 Case 4 'a DESTINAZIONE SPECIALE TMP

@@ -32,9 +32,9 @@ Partial Friend Class InvoiceForm
             ' ActionMode 1-4 picks the table to open. Any other value opens none.
             Select Case ActionMode
                 Case 1
-                    Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                    Data.BatchRunner.OpenReportExtraColumnAETable("", True)
                 Case 2
-                    Data.BatchRunner.ProcessSecondaryBatch("", True)
+                    Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                 Case 3
                     Data.BatchRunner.ProcessTertiaryBatch("", True)
                 Case 4
@@ -87,9 +87,9 @@ Partial Friend Class InvoiceForm
                 DeductFromBalances()
                 Select Case ActionMode
                     Case 1
-                        Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                        Data.BatchRunner.OpenReportExtraColumnAETable("", True)
                     Case 2
-                        Data.BatchRunner.ProcessSecondaryBatch("", True)
+                        Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
                         Data.BatchRunner.ProcessTertiaryBatch("", True)
                     Case 4
@@ -129,7 +129,7 @@ Partial Friend Class InvoiceForm
                     If System.IO.File.Exists(SessionState.AppState.ReportDestinationText) Then
                         Select Case ActionMode
                             Case 1
-                                Data.BatchRunner.ProcessQuinaryBatch3("", True)
+                                Data.BatchRunner.OpenReportExtraColumnADTable("", True)
                             Case 2
                                 Data.BatchRunner.AcquireOrderLock("")
                             Case 3

@@ -77,10 +77,10 @@ L0:
             ' opens none.
             Select Case ActionMode
                 Case 1
-                    Call Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                    Call Data.BatchRunner.OpenReportExtraColumnAETable("", True)
 
                 Case 2
-                    Call Data.BatchRunner.ProcessSecondaryBatch("", True)
+                    Call Data.BatchRunner.OpenReportExtraColumnAATable("", True)
 
                 Case 3
                     Call Data.BatchRunner.ProcessTertiaryBatch("", True)

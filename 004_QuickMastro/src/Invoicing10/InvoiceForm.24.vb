@@ -41,9 +41,9 @@ Namespace Invoicing10
             ' sx_Seek. Values other than 1 to 4 open nothing here.
             Select Case Me.ActionMode
                 Case 1
-                    Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                    Data.BatchRunner.OpenReportExtraColumnAETable("", True)
                 Case 2
-                    Data.BatchRunner.ProcessSecondaryBatch("", True)
+                    Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                 Case 3
                     Data.BatchRunner.ProcessTertiaryBatch("", True)
                 Case 4

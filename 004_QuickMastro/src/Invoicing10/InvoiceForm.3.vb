@@ -360,7 +360,7 @@ NUMERO_FATTURA_DA_ASSEGNARE:
 
 				Select Case ActionMode
 					Case 1
-						Data.BatchRunner.ProcessQuaternaryBatch3(GetString2(70), True)
+						Data.BatchRunner.OpenReportExtraColumnAETable(GetString2(70), True)
 					Case 2
 						Data.BatchRunner.ProcessRegister2Batch(GetString2(70), True)
 					Case 3
@@ -417,7 +417,7 @@ CONTINUA_INSERISCI_NUOVA_FATTURA:
 
 			Select Case ActionMode
 				Case 1
-					Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+					Data.BatchRunner.OpenReportExtraColumnAETable("", True)
 				Case 2
 					Data.BatchRunner.ProcessRegister2Batch("", True)
 				Case 3

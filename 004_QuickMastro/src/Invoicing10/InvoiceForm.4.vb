@@ -19,9 +19,9 @@ Partial Friend Class InvoiceForm
         Select Case ActionMode
 
             Case 1
-                Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                Data.BatchRunner.OpenReportExtraColumnAETable("", True)
             Case 2
-                Data.BatchRunner.ProcessSecondaryBatch("", True)
+                Data.BatchRunner.OpenReportExtraColumnAATable("", True)
             Case 3
                 Data.BatchRunner.ProcessTertiaryBatch("", True)
             Case 4
@@ -54,9 +54,9 @@ Partial Friend Class InvoiceForm
             If (Dir(SessionState.AppState.ReportDestinationText, FileAttribute.Archive) <> "") Then
                 Select Case ActionMode
                     Case 1
-                        Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                        Data.BatchRunner.OpenReportExtraColumnAETable("", True)
                     Case 2
-                        Data.BatchRunner.ProcessSecondaryBatch("", True)
+                        Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
                         Data.BatchRunner.ProcessTertiaryBatch("", True)
                     Case 4

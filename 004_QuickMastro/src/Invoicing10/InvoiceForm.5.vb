@@ -116,9 +116,9 @@ Namespace Invoicing10
                 If archiveCode = AppState.ClientNote Then
                     Select Case ActionMode
                         Case 1
-                            BatchRunner.ProcessQuaternaryBatch3("", True)
+                            BatchRunner.OpenReportExtraColumnAETable("", True)
                         Case 2
-                            BatchRunner.ProcessSecondaryBatch("", True)
+                            BatchRunner.OpenReportExtraColumnAATable("", True)
                         Case 3
                             BatchRunner.ProcessTertiaryBatch("", True)
                         Case 4
@@ -150,7 +150,7 @@ Namespace Invoicing10
                 If archiveCode = AppState.ClientNote Then
                     Select Case ActionMode
                         Case 1
-                            BatchRunner.ProcessQuinaryBatch3("", True)
+                            BatchRunner.OpenReportExtraColumnADTable("", True)
                         Case 2
                             BatchRunner.AcquireOrderLock("")
                         Case 3

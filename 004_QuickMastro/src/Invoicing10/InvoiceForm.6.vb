@@ -59,7 +59,7 @@ Namespace Invoicing10
                         ' open call is made here.
                         Select Case ActionMode
                             Case 1
-                                Data.BatchRunner.ProcessQuinaryBatch3(Resources2.StringTable.GetString2(70), True)
+                                Data.BatchRunner.OpenReportExtraColumnADTable(Resources2.StringTable.GetString2(70), True)
                             Case 2
                                 Data.BatchRunner.AcquireOrderLock(Resources2.StringTable.GetString2(70))
                             Case 3

@@ -281,8 +281,8 @@ Partial Friend Class InvoiceForm
 		'TOLTO I CASI AL DI FUORI DELLE ANAGRAFICHE.
 		Select Case ActionMode
 			'quando sarà aperta dal punto giusto questa condizione sarà superflua.
-			Case 1 : Data.BatchRunner.ProcessQuaternaryBatch3("", True)
-			Case 2 : Data.BatchRunner.ProcessSecondaryBatch("", True)
+			Case 1 : Data.BatchRunner.OpenReportExtraColumnAETable("", True)
+			Case 2 : Data.BatchRunner.OpenReportExtraColumnAATable("", True)
 			Case 3 : Data.BatchRunner.ProcessTertiaryBatch("", True)
 			Case 4 : Data.BatchRunner.ProcessQuinaryBatch2("", True)
 		End Select

@@ -325,7 +325,7 @@ Partial Friend Class InvoiceForm
                 ' in the loop below.
                 Select Case ActionKind
                     Case 1
-                        Data.BatchRunner.ProcessQuinaryBatch3("", True)
+                        Data.BatchRunner.OpenReportExtraColumnADTable("", True)
                     Case 2
                         Data.BatchRunner.AcquireOrderLock("")
                     Case 3

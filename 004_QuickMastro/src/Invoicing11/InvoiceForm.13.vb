@@ -80,7 +80,7 @@ Namespace Invoicing11
 
                     Select Case ActionKind
                         Case 1
-                            BatchRunner.ProcessQuinaryBatch3("", True)
+                            BatchRunner.OpenReportExtraColumnADTable("", True)
                         Case 2
                             BatchRunner.AcquireOrderLock("")
                         Case 3

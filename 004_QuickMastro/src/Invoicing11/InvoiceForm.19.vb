@@ -133,7 +133,7 @@ Partial Friend Class InvoiceForm
             ' ActionKind 1 to 4 picks the source table. The same mapping is repeated below to
             ' reselect it after other tables are used.
             Select Case ActionKind
-                Case 1 : Data.BatchRunner.ProcessQuinaryBatch3("", True)
+                Case 1 : Data.BatchRunner.OpenReportExtraColumnADTable("", True)
                 Case 2 : Data.BatchRunner.AcquireOrderLock("")
                 Case 3 : Data.BatchRunner.ProcessQuaternaryBatch("", True)
                 Case 4 : Data.BatchRunner.RunScanSequence("", True)

@@ -144,9 +144,9 @@ Partial Class InvoiceForm
             If year = AppState.ClientNote Then
                 Select Case ActionKind
                     Case 1
-                        BatchRunner.ProcessQuaternaryBatch3("", True)
+                        BatchRunner.OpenReportExtraColumnAETable("", True)
                     Case 2
-                        BatchRunner.ProcessSecondaryBatch("", True)
+                        BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
                         BatchRunner.ProcessTertiaryBatch("", True)
                     Case 4
@@ -174,7 +174,7 @@ Partial Class InvoiceForm
             If year = AppState.ClientNote Then
                 Select Case ActionKind
                     Case 1
-                        BatchRunner.ProcessQuinaryBatch3("", True)
+                        BatchRunner.OpenReportExtraColumnADTable("", True)
                     Case 2
                         BatchRunner.AcquireOrderLock("")
                     Case 3

@@ -176,7 +176,7 @@ Partial Friend Class InvoiceForm
         ' come from whichever table this opens.
         Select Case ModeIndex
             Case 1
-                Data.BatchRunner.ProcessQuinaryBatch3("", True)
+                Data.BatchRunner.OpenReportExtraColumnADTable("", True)
             Case 2
                 Data.BatchRunner.AcquireOrderLock("")
             Case 3

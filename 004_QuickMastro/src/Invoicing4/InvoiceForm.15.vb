@@ -245,7 +245,7 @@ Namespace Invoicing4
                 Dim lNumRiga As Integer = 1
                 Select Case ModeIndex
                     Case 1
-                        BatchRunner.ProcessQuinaryBatch3(StringTable.GetString2(70), True)
+                        BatchRunner.OpenReportExtraColumnADTable(StringTable.GetString2(70), True)
                     Case 2
                         BatchRunner.AcquireOrderLock(StringTable.GetString2(70))
                     Case 3

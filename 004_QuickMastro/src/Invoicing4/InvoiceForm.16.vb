@@ -115,7 +115,7 @@ Partial Friend Class InvoiceForm
         Data.BatchRunner.RunPrimaryScan(Resources2.StringTable.GetString2(70), True)
         Select Case ModeIndex
             Case 1
-                Data.BatchRunner.ProcessQuinaryBatch3("", True)
+                Data.BatchRunner.OpenReportExtraColumnADTable("", True)
             Case 2
                 Data.BatchRunner.AcquireOrderLock("")
             Case 3

@@ -377,7 +377,7 @@ Partial Friend Class InvoiceForm
         BatchRunner.RunOrderedPageBatch("", True)
 
         Select Case ModeIndex
-          Case 1 : BatchRunner.ProcessQuinaryBatch3("", True)
+          Case 1 : BatchRunner.OpenReportExtraColumnADTable("", True)
           Case 2 : BatchRunner.AcquireOrderLock("")
           Case 3 : BatchRunner.ProcessQuaternaryBatch("", True)
           Case 4 : BatchRunner.RunScanSequence("", True)

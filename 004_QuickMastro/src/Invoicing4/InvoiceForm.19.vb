@@ -65,7 +65,7 @@ Partial Friend Class InvoiceForm
 
                 Select Case ModeIndex
                     Case 1
-                        BatchRunner.ProcessQuinaryBatch3("", True)
+                        BatchRunner.OpenReportExtraColumnADTable("", True)
                     Case 2
                         BatchRunner.AcquireOrderLock("")
                     Case 3

@@ -79,7 +79,7 @@ Partial Friend Class InvoiceForm
         StatusBar1.Items(7).Text = ""
         Select Case ModeIndex
             Case 1
-                Data.BatchRunner.ProcessQuinaryBatch3("", True)
+                Data.BatchRunner.OpenReportExtraColumnADTable("", True)
             Case 2
                 Data.BatchRunner.AcquireOrderLock("")
             Case 3

@@ -183,7 +183,7 @@ Sub LoadInvoiceData()
 	If Val(InvoiceNumber) = 0 Then
         Select Case ModeIndex
             Case 1
-                Call BatchRunner.ProcessQuinaryBatch3(StringTable.GetString2(70), True)
+                Call BatchRunner.OpenReportExtraColumnADTable(StringTable.GetString2(70), True)
             Case 2
                 Call BatchRunner.AcquireOrderLock(StringTable.GetString2(70))
             Case 3

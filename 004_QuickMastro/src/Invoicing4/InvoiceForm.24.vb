@@ -199,7 +199,7 @@ Namespace Invoicing4
             ' step, and the same mapping is used for selection inside the page loop.
             Select Case ModeIndex
                 Case 1
-                    Data.BatchRunner.ProcessQuinaryBatch3(Resources2.StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnADTable(Resources2.StringTable.GetString2(70), True)
                 Case 2
                     Data.BatchRunner.AcquireOrderLock(Resources2.StringTable.GetString2(70))
                 Case 3

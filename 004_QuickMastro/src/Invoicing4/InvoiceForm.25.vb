@@ -216,7 +216,7 @@ Partial Friend Class InvoiceForm
 
         Select Case ModeIndex
             Case 1
-                Call Data.BatchRunner.ProcessQuinaryBatch3("", True)
+                Call Data.BatchRunner.OpenReportExtraColumnADTable("", True)
             Case 2
                 Call Data.BatchRunner.AcquireOrderLock("")
             Case 3

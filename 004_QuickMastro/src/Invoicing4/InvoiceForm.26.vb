@@ -37,7 +37,7 @@ Partial Friend Class InvoiceForm
 		
 		Select Case ModeIndex
 			Case 1
-				Data.BatchRunner.ProcessQuinaryBatch3("", True)
+				Data.BatchRunner.OpenReportExtraColumnADTable("", True)
 			Case 2
 				Data.BatchRunner.AcquireOrderLock("")
 			Case 3
@@ -73,7 +73,7 @@ Partial Friend Class InvoiceForm
 		
 		Select Case ModeIndex
 			Case 1
-				Data.BatchRunner.ProcessQuinaryBatch3("", True)
+				Data.BatchRunner.OpenReportExtraColumnADTable("", True)
 			Case 2
 				Data.BatchRunner.AcquireOrderLock("")
 			Case 3
@@ -118,7 +118,7 @@ Partial Friend Class InvoiceForm
 			If System.IO.File.Exists(SessionState.AppState.ReportDestinationText) Then
 				Select Case ModeIndex
 					Case 1
-						Data.BatchRunner.ProcessQuinaryBatch3("", True)
+						Data.BatchRunner.OpenReportExtraColumnADTable("", True)
 					Case 2
 						Data.BatchRunner.AcquireOrderLock("")
 					Case 3
@@ -313,7 +313,7 @@ Partial Friend Class InvoiceForm
 				
 				Select Case ModeIndex
 					Case 1
-						Data.BatchRunner.ProcessQuinaryBatch3("", True)
+						Data.BatchRunner.OpenReportExtraColumnADTable("", True)
 					Case 2
 						Data.BatchRunner.AcquireOrderLock("")
 					Case 3

@@ -76,7 +76,7 @@ Partial Friend Class InvoiceForm
         ' nothing here.
         Select Case ModeIndex
             Case 1
-                Data.BatchRunner.ProcessQuinaryBatch3("", True)
+                Data.BatchRunner.OpenReportExtraColumnADTable("", True)
             Case 2
                 Data.BatchRunner.AcquireOrderLock("")
             Case 3

@@ -326,7 +326,7 @@ Partial Friend Class InvoiceForm
         ' the Apollo calls.
         Select Case ModeIndex
             Case 1
-                Data.BatchRunner.ProcessQuinaryBatch3("", True)
+                Data.BatchRunner.OpenReportExtraColumnADTable("", True)
             Case 2
                 Data.BatchRunner.AcquireOrderLock("")
             Case 3

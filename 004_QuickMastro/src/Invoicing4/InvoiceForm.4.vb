@@ -35,7 +35,7 @@ Partial Class InvoiceForm
             ' ModeIndex 1 to 4 picks which register is opened for the checks below. Any other
             ' value opens none.
             Select Case ModeIndex
-                Case 1 : Data.BatchRunner.ProcessQuinaryBatch3(Resources2.StringTable.GetString2(70), True)
+                Case 1 : Data.BatchRunner.OpenReportExtraColumnADTable(Resources2.StringTable.GetString2(70), True)
                 Case 2 : Data.BatchRunner.AcquireOrderLock(Resources2.StringTable.GetString2(70))
                 Case 3 : Data.BatchRunner.ProcessQuaternaryBatch(Resources2.StringTable.GetString2(70), True)
                 Case 4 : Data.BatchRunner.RunScanSequence(Resources2.StringTable.GetString2(70), True)
@@ -84,7 +84,7 @@ Partial Class InvoiceForm
     ''' </summary>
     Private Function GetNextInvoiceNumber() As String
         Select Case ModeIndex
-            Case 1 : Data.BatchRunner.ProcessQuinaryBatch3("", True)
+            Case 1 : Data.BatchRunner.OpenReportExtraColumnADTable("", True)
             Case 2 : Data.BatchRunner.AcquireOrderLock("")
             Case 3 : Data.BatchRunner.ProcessQuaternaryBatch("", True)
             Case 4 : Data.BatchRunner.RunScanSequence("", True)
@@ -179,7 +179,7 @@ Partial Class InvoiceForm
             Exit Sub
         End If
         Select Case ModeIndex
-            Case 1 : Data.BatchRunner.ProcessQuinaryBatch3("", True)
+            Case 1 : Data.BatchRunner.OpenReportExtraColumnADTable("", True)
             Case 2 : Data.BatchRunner.AcquireOrderLock("")
             Case 3 : Data.BatchRunner.ProcessQuaternaryBatch("", True)
             Case 4 : Data.BatchRunner.RunScanSequence("", True)
@@ -206,7 +206,7 @@ Partial Class InvoiceForm
             ' The earlier archive is searched only if its file exists.
             If Dir(SessionState.AppState.ReportDestinationText, FileAttribute.Archive) <> "" Then
                 Select Case ModeIndex
-                    Case 1 : Data.BatchRunner.ProcessQuinaryBatch3("", True)
+                    Case 1 : Data.BatchRunner.OpenReportExtraColumnADTable("", True)
                     Case 2 : Data.BatchRunner.AcquireOrderLock("")
                     Case 3 : Data.BatchRunner.ProcessQuaternaryBatch("", True)
                     Case 4 : Data.BatchRunner.RunScanSequence("", True)

@@ -25,7 +25,7 @@ Partial Friend Class InvoiceForm
             If suffix = SessionState.AppState.ClientNote Then
                 Select Case ModeIndex
                     Case 1
-                        Data.BatchRunner.ProcessQuinaryBatch3("", True)
+                        Data.BatchRunner.OpenReportExtraColumnADTable("", True)
                     Case 2
                         Data.BatchRunner.AcquireOrderLock("")
                     Case 3

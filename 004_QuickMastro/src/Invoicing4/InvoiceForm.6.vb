@@ -152,9 +152,9 @@ Partial Friend Class InvoiceForm
 
                     Select Case ModeIndex
                         Case 1
-                            Call BatchRunner.ProcessQuaternaryBatch3("", True)
+                            Call BatchRunner.OpenReportExtraColumnAETable("", True)
                         Case 2
-                            Call BatchRunner.ProcessSecondaryBatch("", True)
+                            Call BatchRunner.OpenReportExtraColumnAATable("", True)
                         Case 3
                             Call BatchRunner.ProcessTertiaryBatch("", True)
                         Case 4
@@ -195,7 +195,7 @@ Partial Friend Class InvoiceForm
                     ' 4=DDT-- 3=FT IMMEDIATA -- 2=NC -- 1=PREVENTIVO
                     Select Case ModeIndex
                         Case 1
-                            Call BatchRunner.ProcessQuinaryBatch3("", True)
+                            Call BatchRunner.OpenReportExtraColumnADTable("", True)
                         Case 2
                             Call BatchRunner.AcquireOrderLock("")
                         Case 3

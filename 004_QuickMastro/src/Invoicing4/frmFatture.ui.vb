@@ -361,7 +361,7 @@ Partial Friend Class InvoiceForm
                     ' A ModeIndex outside 1 to 4 opens nothing before the seek.
                     Select Case ModeIndex
                         Case 1
-                            ProcessQuinaryBatch3(GetString2(70), True)
+                            OpenReportExtraColumnADTable(GetString2(70), True)
                         Case 2
                             AcquireOrderLock(GetString2(70))
                         Case 3

@@ -78,7 +78,7 @@ Partial Friend Class InvoiceForm
 
                 Select Case BranchId
                     Case 1
-                        Call BatchRunner.ProcessQuinaryBatch3("", True)
+                        Call BatchRunner.OpenReportExtraColumnADTable("", True)
                     Case 2
                         Call BatchRunner.AcquireOrderLock("")
                     Case 3

@@ -40,9 +40,9 @@ Partial Friend Class InvoiceSettingsForm
 
         Select Case ID
             Case 0
-                Global.Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                Global.Data.BatchRunner.OpenReportExtraColumnAETable("", True)
             Case 1
-                Global.Data.BatchRunner.ProcessSecondaryBatch("", True)
+                Global.Data.BatchRunner.OpenReportExtraColumnAATable("", True)
             Case 2
                 Global.Data.BatchRunner.ProcessTertiaryBatch("", True)
             Case 3

@@ -33,9 +33,9 @@ Partial Friend Class InvoiceSettingsForm
         ' this or the next two selections.
         Select Case _printerIndex + 1
             Case 1
-                BatchRunner.ProcessQuaternaryBatch3("", True)
+                BatchRunner.OpenReportExtraColumnAETable("", True)
             Case 2
-                BatchRunner.ProcessSecondaryBatch("", True)
+                BatchRunner.OpenReportExtraColumnAATable("", True)
             Case 3
                 BatchRunner.ProcessTertiaryBatch("", True)
             Case 4
@@ -47,7 +47,7 @@ Partial Friend Class InvoiceSettingsForm
 
         Select Case _printerIndex + 1
             Case 1
-                BatchRunner.ProcessQuinaryBatch3("", True)
+                BatchRunner.OpenReportExtraColumnADTable("", True)
             Case 2
                 BatchRunner.AcquireOrderLock("")
             Case 3

@@ -382,7 +382,7 @@ Partial Friend Class InvoiceForm
 
                 Select Case SearchMode
                     Case 1
-                        Call BatchRunner.ProcessQuinaryBatch3("", True)
+                        Call BatchRunner.OpenReportExtraColumnADTable("", True)
                     Case 2
                         Call BatchRunner.AcquireOrderLock("")
                     Case 3

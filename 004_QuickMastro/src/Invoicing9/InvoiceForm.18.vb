@@ -62,7 +62,7 @@ Partial Friend Class InvoiceForm
             FileSetup.rll_setfile()
             If System.IO.File.Exists(AppState.ReportDestinationText) Then
                 Select Case SearchMode
-                    Case 1 : BatchRunner.ProcessQuinaryBatch3("", True)
+                    Case 1 : BatchRunner.OpenReportExtraColumnADTable("", True)
                     Case 2 : BatchRunner.AcquireOrderLock("")
                     Case 3 : BatchRunner.ProcessQuaternaryBatch("", True)
                     Case 4 : BatchRunner.RunScanSequence("", True)

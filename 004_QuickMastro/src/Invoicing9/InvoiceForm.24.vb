@@ -198,7 +198,7 @@ Partial Friend Class InvoiceForm
             ' SearchMode values outside 1–4 open no document area.
             Select Case SearchMode
                 Case 1
-                    Call Data.BatchRunner.ProcessQuinaryBatch3("", True)
+                    Call Data.BatchRunner.OpenReportExtraColumnADTable("", True)
                 Case 2
                     Call Data.BatchRunner.AcquireOrderLock("")
                 Case 3

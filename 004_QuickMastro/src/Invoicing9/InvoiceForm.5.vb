@@ -129,10 +129,10 @@ Partial Friend Class InvoiceForm
 				Select Case SearchMode
 
 					Case 1
-						Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+						Data.BatchRunner.OpenReportExtraColumnAETable("", True)
 
 					Case 2
-						Data.BatchRunner.ProcessSecondaryBatch("", True)
+						Data.BatchRunner.OpenReportExtraColumnAATable("", True)
 
 					Case 3
 						Data.BatchRunner.ProcessTertiaryBatch("", True)
@@ -191,7 +191,7 @@ Partial Friend Class InvoiceForm
 				Select Case SearchMode
 
 					Case 1
-						Data.BatchRunner.ProcessQuinaryBatch3("", True)
+						Data.BatchRunner.OpenReportExtraColumnADTable("", True)
 
 					Case 2
 						Data.BatchRunner.AcquireOrderLock("")

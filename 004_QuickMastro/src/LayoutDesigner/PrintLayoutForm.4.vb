@@ -432,7 +432,7 @@ NoSfondo:
 
 			Case 1
 
-				Data.BatchRunner.ProcessQuinaryBatch3("", True)
+				Data.BatchRunner.OpenReportExtraColumnADTable("", True)
 
 			Case 2
 

@@ -99,7 +99,7 @@ Partial Friend Class PrintLayoutForm
         ' GoBottom.
         Select Case i + 1
             Case 1
-                BatchRunner.ProcessQuinaryBatch3("", True)
+                BatchRunner.OpenReportExtraColumnADTable("", True)
             Case 2
                 BatchRunner.AcquireOrderLock("")
             Case 3

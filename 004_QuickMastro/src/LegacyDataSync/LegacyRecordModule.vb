@@ -49,9 +49,9 @@ Module LegacyRecordModule
             For qll = 1 To 4
                 Select Case qll
                     Case 1
-                        Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                        Data.BatchRunner.OpenReportExtraColumnAETable("", True)
                     Case 2
-                        Data.BatchRunner.ProcessSecondaryBatch("", True)
+                        Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
                         Data.BatchRunner.ProcessTertiaryBatch("", True)
                     Case 4
@@ -70,7 +70,7 @@ Module LegacyRecordModule
                 End If
                 Select Case qll
                     Case 1
-                        Data.BatchRunner.ProcessQuinaryBatch3("", True)
+                        Data.BatchRunner.OpenReportExtraColumnADTable("", True)
                     Case 2
                         Data.BatchRunner.AcquireOrderLock("")
                     Case 3

@@ -336,8 +336,8 @@ Module ScheduleHelper
         ' Each test runs on its own, so if several matched, the last one would set the result.
         If bound = Resources2.StringTable.GetString2(54278) Then
             Select Case tipoConto
-                Case 1 : Data.BatchRunner.ProcessQuaternaryBatch3(utile_flex, True) : ResolveActionCode = Data.BatchRunner.QuaternaryBatchIndex
-                Case 2 : Data.BatchRunner.ProcessSecondaryBatch(utile_flex, True) : ResolveActionCode = Data.BatchRunner.SecondaryCursor3
+                Case 1 : Data.BatchRunner.OpenReportExtraColumnAETable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.QuaternaryBatchIndex
+                Case 2 : Data.BatchRunner.OpenReportExtraColumnAATable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.SecondaryCursor3
                 Case 3 : Data.BatchRunner.ProcessTertiaryBatch(utile_flex, True) : ResolveActionCode = Data.BatchRunner.Setting70
                 Case 4 : Data.BatchRunner.ProcessQuinaryBatch2(utile_flex, True) : ResolveActionCode = Data.BatchRunner.QuinaryCursor
             End Select
@@ -345,7 +345,7 @@ Module ScheduleHelper
 
         If bound = Resources2.StringTable.GetString2(54286) Then
             Select Case tipoConto
-                Case 1 : Data.BatchRunner.ProcessQuinaryBatch3(utile_flex, True) : ResolveActionCode = Data.BatchRunner.QuinaryBatchIndex
+                Case 1 : Data.BatchRunner.OpenReportExtraColumnADTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.QuinaryBatchIndex
                 Case 2 : Data.BatchRunner.AcquireOrderLock(utile_flex) : ResolveActionCode = Data.BatchRunner.Setting68
                 Case 3 : Data.BatchRunner.ProcessQuaternaryBatch(utile_flex, True) : ResolveActionCode = Data.BatchRunner.QuaternaryCursor
                 Case 4 : Data.BatchRunner.RunScanSequence(utile_flex, True) : ResolveActionCode = Data.BatchRunner.ScanCursor
@@ -443,7 +443,7 @@ Module ScheduleHelper
         If sdb = Resources2.StringTable.GetString2(54286) Then
             Select Case livello
                 Case 1
-                    Data.BatchRunner.ProcessQuinaryBatch3(Resources2.StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnADTable(Resources2.StringTable.GetString2(70), True)
                 Case 2
                     Data.BatchRunner.AcquireOrderLock(Resources2.StringTable.GetString2(70))
                 Case 3

@@ -228,7 +228,7 @@ Module DatabaseMaintenance
             sx_CloseAll()
         End If
 
-        If BatchRunner.ProcessPrimaryBatch3(StringTable.GetString2(70), True) Then
+        If BatchRunner.OpenReportExtraColumnSTable(StringTable.GetString2(70), True) Then
             sx_Zap()
             sx_Commit()
             sx_CloseAll()
@@ -445,12 +445,12 @@ Module DatabaseMaintenance
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.ProcessPrimaryBatch3(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnSTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.ProcessSecondaryBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAATable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()
@@ -933,7 +933,7 @@ GestioneErrore:
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.ProcessPrimaryBatch3(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnSTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()
@@ -943,15 +943,15 @@ GestioneErrore:
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.ProcessSecondaryBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAATable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 
-        BatchRunner.ProcessQuaternaryBatch3(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAETable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 
-        BatchRunner.ProcessQuinaryBatch3(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnADTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 
@@ -1324,7 +1324,7 @@ GestioneErrore:
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.ProcessPrimaryBatch3(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnSTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()
@@ -1334,11 +1334,11 @@ GestioneErrore:
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.ProcessQuaternaryBatch3(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAETable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 
-        BatchRunner.ProcessQuinaryBatch3(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnADTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 
@@ -1472,7 +1472,7 @@ GestioneErrore:
         Loop
         sx_CloseAll()
 
-        BatchRunner.ProcessSecondaryBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAATable(StringTable.GetString2(70), True)
         sx_Go(1)
         sx_Replace(StringTable.GetString2(1134870), 1024, ByteConverter.ToDefaultBytes(""))
         sx_Replace(StringTable.GetString2(1134894), 1024, ByteConverter.ToDefaultBytes(""))

@@ -465,7 +465,7 @@ Partial Friend Class Form_Visual_Stampa_Anagrafica_Tabelle
 
     Public Function ReadCounters() As Object
 
-        BatchRunner.ProcessQuaternaryBatch3("", True)
+        BatchRunner.OpenReportExtraColumnAETable("", True)
 
         Dim Counter4, Counter3, Counter2 As String
         Dim Counter1 As String = ApolloAPI.sx_GetString("")

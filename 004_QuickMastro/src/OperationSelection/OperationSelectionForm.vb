@@ -217,9 +217,9 @@ Friend Class OperationSelectionForm
 			If _reportCode = "CONTRATTI_PREVENTIVI" Then
 				Select Case _reportKind
 					Case 1
-						Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+						Data.BatchRunner.OpenReportExtraColumnAETable("", True)
 					Case 2
-						Data.BatchRunner.ProcessSecondaryBatch("", True)
+						Data.BatchRunner.OpenReportExtraColumnAATable("", True)
 					Case 3
 						Data.BatchRunner.ProcessTertiaryBatch("", True)
 					Case 4
@@ -229,7 +229,7 @@ Friend Class OperationSelectionForm
 			If _reportCode = "MANDATO_DI_OPERAZIONE_DIVERSO" Then
 				Select Case _reportKind
 					Case 1
-						Data.BatchRunner.ProcessQuinaryBatch3("", True)
+						Data.BatchRunner.OpenReportExtraColumnADTable("", True)
 					Case 2
 						Data.BatchRunner.AcquireOrderLock("")
 					Case 3
@@ -324,9 +324,9 @@ ErrSub:
 		If _reportCode = "CONTRATTI_PREVENTIVI" Then
 			Select Case _reportKind
 				Case 1
-					Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+					Data.BatchRunner.OpenReportExtraColumnAETable("", True)
 				Case 2
-					Data.BatchRunner.ProcessSecondaryBatch("", True)
+					Data.BatchRunner.OpenReportExtraColumnAATable("", True)
 				Case 3
 					Data.BatchRunner.ProcessTertiaryBatch("", True)
 				Case 4
@@ -336,7 +336,7 @@ ErrSub:
 		If _reportCode = "MANDATO_DI_OPERAZIONE_DIVERSO" Then
 			Select Case _reportKind
 				Case 1
-					Data.BatchRunner.ProcessQuinaryBatch3("", True)
+					Data.BatchRunner.OpenReportExtraColumnADTable("", True)
 				Case 2
 					Data.BatchRunner.AcquireOrderLock("")
 				Case 3
@@ -426,9 +426,9 @@ ErrSub:
 		If _reportCode = "CONTRATTI_PREVENTIVI" Then
 			Select Case _reportKind
 				Case 1
-					Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+					Data.BatchRunner.OpenReportExtraColumnAETable("", True)
 				Case 2
-					Data.BatchRunner.ProcessSecondaryBatch("", True)
+					Data.BatchRunner.OpenReportExtraColumnAATable("", True)
 				Case 3
 					Data.BatchRunner.ProcessTertiaryBatch("", True)
 				Case 4
@@ -438,7 +438,7 @@ ErrSub:
 		If _reportCode = "MANDATO_DI_OPERAZIONE_DIVERSO" Then
 			Select Case _reportKind
 				Case 1
-					Data.BatchRunner.ProcessQuinaryBatch3("", True)
+					Data.BatchRunner.OpenReportExtraColumnADTable("", True)
 				Case 2
 					Data.BatchRunner.AcquireOrderLock("")
 				Case 3

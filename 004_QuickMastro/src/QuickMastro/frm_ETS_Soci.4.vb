@@ -111,7 +111,7 @@ Partial Public Class frm_ETS_Soci
 
             ' Each batch step gates the next. A failure skips all writes, but the tables are still
             ' closed and the attachment cleanup below still runs.
-            If BatchRunner.ProcessSecondaryBatch(nome_Tabella_ETSANA, True) Then
+            If BatchRunner.OpenReportExtraColumnAATable(nome_Tabella_ETSANA, True) Then
                 If BatchRunner.RunPrimaryTagSync(nome_Tabella_ETSANA, True) Then
                     If BatchRunner.ProcessQuinaryBatch(nome_Tabella_ETSANA, True) Then
                         If BatchRunner.ProcessTertiaryBatch2(nome_Tabella_ETSANA, True) Then

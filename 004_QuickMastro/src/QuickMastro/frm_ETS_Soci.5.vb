@@ -307,7 +307,7 @@ Partial Public Class frm_ETS_Soci
 
         If BatchRunner.RunPrimaryTagSync(CUR_DIR_FILEDATI, True) = True Then
 
-            If BatchRunner.ProcessSecondaryBatch(CUR_DIR_FILEDATI, True) Then
+            If BatchRunner.OpenReportExtraColumnAATable(CUR_DIR_FILEDATI, True) Then
                 For i = start To quant
                     ' The ID is formatted with FMT_CODANA to match the key form used by the seek
                     ' and the note key.

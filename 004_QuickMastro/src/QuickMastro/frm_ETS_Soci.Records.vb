@@ -93,7 +93,7 @@ Partial Public Class frm_ETS_Soci
         ResetForm()
         pubIsNewRecord = False
         pubCodSoci = strCodice
-        If Global.Data.BatchRunner.ProcessSecondaryBatch("", True) Then
+        If Global.Data.BatchRunner.OpenReportExtraColumnAATable("", True) Then
             sx_Select(ARCHIVIO_ETSSOC)
             If FindRecord("CODSOC", strCodice) Then
                 pubCodAna = sx_GetString("CODANA").Trim
@@ -179,7 +179,7 @@ Partial Public Class frm_ETS_Soci
         gridLista.RowCount = 0
         Dim filtro As String = txtFiltroTesto.Text.Trim.ToUpper
         Dim tipo As String = If(cmbTipologiaFiltro.SelectedIndex > 0, (cmbTipologiaFiltro.Text & "   ").Substring(0, 3).Trim, "")
-        If Not Global.Data.BatchRunner.ProcessSecondaryBatch("", True) Then Exit Sub
+        If Not Global.Data.BatchRunner.OpenReportExtraColumnAATable("", True) Then Exit Sub
         If Not Global.Data.BatchRunner.RunSecondaryTagSync("", True) Then sx_Select(ARCHIVIO_ETSSOC) : sx_Close() : Exit Sub
         sx_Select(ARCHIVIO_ETSSOC)
         sx_GoTop()

@@ -62,7 +62,7 @@ Public Class frm_FT_AskNumSingle
         ' but the caption is still set.
         If pubTipoDOC = "VE" Then
             Select Case pubNUMREGISTRO
-                Case 1 : Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                Case 1 : Data.BatchRunner.OpenReportExtraColumnAETable("", True)
                 Case 2 : Data.BatchRunner.RunSecondaryBatch("", True)
                 Case 3 : Data.BatchRunner.ProcessTertiaryBatch("", True)
                 Case 4 : Data.BatchRunner.ProcessQuinaryBatch2("", True)
@@ -72,7 +72,7 @@ Public Class frm_FT_AskNumSingle
 
         If pubTipoDOC = Resources2.StringTable.GetString2(54286) Then
             Select Case pubNUMREGISTRO
-                Case 1 : Data.BatchRunner.ProcessQuinaryBatch3("", True)
+                Case 1 : Data.BatchRunner.OpenReportExtraColumnADTable("", True)
                 Case 2 : Data.BatchRunner.AcquireOrderLock("")
                 Case 3 : Data.BatchRunner.ProcessQuaternaryBatch("", True)
                 Case 4 : Data.BatchRunner.RunScanSequence("", True)
@@ -269,7 +269,7 @@ Public Class frm_FT_AskNumSingle
         If Val(txtNumOp.Text) > 0 Then
             If pubTipoDOC = "VE" Then
                 Select Case pubNUMREGISTRO
-                    Case 1 : Data.BatchRunner.ProcessQuaternaryBatch3("", True)
+                    Case 1 : Data.BatchRunner.OpenReportExtraColumnAETable("", True)
                     Case 2 : Data.BatchRunner.RunSecondaryBatch("", True)
                     Case 3 : Data.BatchRunner.ProcessTertiaryBatch("", True)
                     Case 4 : Data.BatchRunner.ProcessQuinaryBatch2("", True)

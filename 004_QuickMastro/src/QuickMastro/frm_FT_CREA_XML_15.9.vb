@@ -160,9 +160,9 @@ Partial Public Class frm_FT_CREA_XML_15
             ' whatever file is still open.
             Select Case pubNUMREGISTRO
                 Case 1
-                    BatchRunner.ProcessQuaternaryBatch3("0", True)
+                    BatchRunner.OpenReportExtraColumnAETable("0", True)
                 Case 2
-                    BatchRunner.ProcessSecondaryBatch("0", True)
+                    BatchRunner.OpenReportExtraColumnAATable("0", True)
                 Case 3
                     BatchRunner.ProcessTertiaryBatch("0", True)
                 Case 4

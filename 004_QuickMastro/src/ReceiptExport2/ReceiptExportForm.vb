@@ -99,7 +99,7 @@ Friend Class ReceiptExportForm
 		If OperationCode = "E" Then
 			Select Case TableIndex
 				Case 1
-					BatchRunner.ProcessQuaternaryBatch3("", True)
+					BatchRunner.OpenReportExtraColumnAETable("", True)
 				Case 2
 					BatchRunner.ProcessSecondaryBatch2("", True)
 				Case 3
@@ -168,7 +168,7 @@ Friend Class ReceiptExportForm
 		headerKey = clientCode & "LANNOLIO" & yearCode
 		Select Case TableIndex
 			Case 1
-				BatchRunner.ProcessQuinaryBatch3("", True)
+				BatchRunner.OpenReportExtraColumnADTable("", True)
 			Case 2
 				BatchRunner.AcquireOrderLock("")
 			Case 3

@@ -73,7 +73,7 @@ Partial Module FlexGridHelper
 
         ' The sx_ calls below act on whatever table this batch leaves current, so it must run
         ' first.
-        Global.Data.BatchRunner.ProcessSecondaryBatch(StringTable.GetString2(70), True)
+        Global.Data.BatchRunner.OpenReportExtraColumnAATable(StringTable.GetString2(70), True)
 
         ' Moves to record 1. An empty table reports Eof, and a blank record is appended so that
         ' the replacements always have a target. Every call therefore overwrites the same single

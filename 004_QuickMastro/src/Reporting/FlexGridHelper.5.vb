@@ -66,7 +66,7 @@ Namespace Reporting
 
             ' The record count below is read only after this call, so the padding reflects the
             ' table as this call leaves it.
-            Data.BatchRunner.ProcessSecondaryBatch(StringTable.GetString2(70), True)
+            Data.BatchRunner.OpenReportExtraColumnAATable(StringTable.GetString2(70), True)
 
             Dim recCount As Integer = ApolloAPI.sx_RecCount()
 

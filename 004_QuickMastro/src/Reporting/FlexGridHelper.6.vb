@@ -51,7 +51,7 @@ Partial Module FlexGridHelper
             piuprivato = QuickMastro.DateFormatter.Format(Val(mstip16) - Val(mstip15), StringTable.GetString2(1197314))
         End If
 
-        Call Data.BatchRunner.ProcessSecondaryBatch(StringTable.GetString2(70), True)
+        Call Data.BatchRunner.OpenReportExtraColumnAATable(StringTable.GetString2(70), True)
 
         ' On an empty table, moving to record 1 leaves the cursor at end of file. A blank record
         ' is appended so the replacements below always have a record to write into.

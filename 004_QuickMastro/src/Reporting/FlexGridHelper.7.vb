@@ -66,7 +66,7 @@ Partial Module FlexGridHelper
         Dim ISU As New QuickMastro.DateFormatter
         ' This call runs before any sx_ call. The record count, padding, positioning and writes
         ' below all act on the work area that is current after it.
-        Call Global.Data.BatchRunner.ProcessSecondaryBatch(StringTable.GetString2(70), True)
+        Call Global.Data.BatchRunner.OpenReportExtraColumnAATable(StringTable.GetString2(70), True)
         Dim ev As Integer
         Dim dApollo As Integer = ApolloAPI.sx_RecCount()
         ' The table is padded to at least 13 records, so that sx_Go(recordIndex + 1) lands on an

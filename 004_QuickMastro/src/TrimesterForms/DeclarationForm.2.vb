@@ -86,7 +86,7 @@ Partial Friend Class DeclarationForm
             BatchRunner.OpenReportCodeColumnTable("", True)
         End If
 
-        BatchRunner.ProcessSecondaryBatch("", True)
+        BatchRunner.OpenReportExtraColumnAATable("", True)
 
         'sezione VP
         '****************************************************************************************************

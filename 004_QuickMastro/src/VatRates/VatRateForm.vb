@@ -24,10 +24,10 @@ Friend Class VatRateForm
 			Dim rc1, rc2, rc3, rc4 As Object
 			Dim xIva As String
 			Dim xCount As Integer
-			Data.BatchRunner.ProcessQuaternaryBatch3(StringResources.StringTable.GetString(70), True)
+			Data.BatchRunner.OpenReportExtraColumnAETable(StringResources.StringTable.GetString(70), True)
 			rc2 = Apollo.ApolloAPI.sx_RecCount()
 			Apollo.ApolloAPI.sx_Close()
-			Data.BatchRunner.ProcessSecondaryBatch(StringResources.StringTable.GetString(70), True)
+			Data.BatchRunner.OpenReportExtraColumnAATable(StringResources.StringTable.GetString(70), True)
 			rc1 = Apollo.ApolloAPI.sx_RecCount()
 			Apollo.ApolloAPI.sx_Close()
 			Data.BatchRunner.ProcessTertiaryBatch(StringResources.StringTable.GetString(70), True)
@@ -131,10 +131,10 @@ Friend Class VatRateForm
 		' The usage check runs only for codes starting with this character. A total above 1 blocks
 		' editing.
 		If Mid(Trim(Descrizione) & Space(1), 1, 1) = StringResources.StringTable.GetString(46) Then
-			Data.BatchRunner.ProcessQuaternaryBatch3(StringResources.StringTable.GetString(70), True)
+			Data.BatchRunner.OpenReportExtraColumnAETable(StringResources.StringTable.GetString(70), True)
 			rc1 = Apollo.ApolloAPI.sx_RecCount()
 			Apollo.ApolloAPI.sx_Close()
-			Data.BatchRunner.ProcessSecondaryBatch(StringResources.StringTable.GetString(70), True)
+			Data.BatchRunner.OpenReportExtraColumnAATable(StringResources.StringTable.GetString(70), True)
 			rc2 = Apollo.ApolloAPI.sx_RecCount()
 			Apollo.ApolloAPI.sx_Close()
 			Data.BatchRunner.ProcessTertiaryBatch(StringResources.StringTable.GetString(70), True)

@@ -115,12 +115,12 @@ Namespace VatRegisterReports2
 
                 If GetRegisterOption()(0).Checked Then
                     _printYear = 1
-                    BatchRunner.ProcessQuaternaryBatch3("", True)
+                    BatchRunner.OpenReportExtraColumnAETable("", True)
                 End If
 
                 If GetRegisterOption()(1).Checked Then
                     _printYear = 2
-                    BatchRunner.ProcessSecondaryBatch("", True)
+                    BatchRunner.OpenReportExtraColumnAATable("", True)
                 End If
 
                 If GetRegisterOption()(2).Checked Then
@@ -144,10 +144,10 @@ Namespace VatRegisterReports2
                 primoOrdine = 1
                 ultimoOrdine = 4
 
-                BatchRunner.ProcessQuaternaryBatch3("", True)
+                BatchRunner.OpenReportExtraColumnAETable("", True)
                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
 
-                BatchRunner.ProcessSecondaryBatch("", True)
+                BatchRunner.OpenReportExtraColumnAATable("", True)
                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
 
                 BatchRunner.ProcessTertiaryBatch("", True)

@@ -200,7 +200,7 @@ MyExit1:
             ' nothing before the seek.
             Select Case ActionMode2
                 Case 1
-                    BatchRunner.ProcessQuinaryBatch3("PROSPECL", True)
+                    BatchRunner.OpenReportExtraColumnADTable("PROSPECL", True)
                 Case 2
                     BatchRunner.AcquireOrderLock("PROSPECL")
                 Case 3

@@ -125,9 +125,9 @@ Partial Friend Class InvoiceExportForm
                     ' none.
                     Select Case ActionMode2
                         Case 1
-                            BatchRunner.ProcessQuaternaryBatch3(StringTable.GetString2(70), True)
+                            BatchRunner.OpenReportExtraColumnAETable(StringTable.GetString2(70), True)
                         Case 2
-                            BatchRunner.ProcessSecondaryBatch(StringTable.GetString2(70), True)
+                            BatchRunner.OpenReportExtraColumnAATable(StringTable.GetString2(70), True)
                         Case 3
                             BatchRunner.ProcessTertiaryBatch(StringTable.GetString2(70), True)
                         Case 4

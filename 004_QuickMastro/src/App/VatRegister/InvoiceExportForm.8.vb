@@ -136,9 +136,9 @@ Partial Friend Class InvoiceExportForm
                         ' Each register number opens its own document table.
                         Select Case ActionMode2
                             Case 1
-                                Data.BatchRunner.ProcessQuaternaryBatch3(Resources2.StringTable.GetString2(70), True)
+                                Data.BatchRunner.OpenReportExtraColumnAETable(Resources2.StringTable.GetString2(70), True)
                             Case 2
-                                Data.BatchRunner.ProcessSecondaryBatch(Resources2.StringTable.GetString2(70), True)
+                                Data.BatchRunner.OpenReportExtraColumnAATable(Resources2.StringTable.GetString2(70), True)
                             Case 3
                                 Data.BatchRunner.ProcessTertiaryBatch(Resources2.StringTable.GetString2(70), True)
                             Case 4
@@ -218,7 +218,7 @@ Partial Friend Class InvoiceExportForm
                     ' Each register number opens its own table before the seek.
                     Select Case ActionMode2
                         Case 1
-                            Data.BatchRunner.ProcessQuinaryBatch3(Resources2.StringTable.GetString2(70), True)
+                            Data.BatchRunner.OpenReportExtraColumnADTable(Resources2.StringTable.GetString2(70), True)
                         Case 2
                             Data.BatchRunner.AcquireOrderLock(Resources2.StringTable.GetString2(70))
                         Case 3
