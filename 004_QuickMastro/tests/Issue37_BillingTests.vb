@@ -38,7 +38,7 @@ Public Class Issue37_BillingTests
         AppState.ReportExtraColumnAC = _dir & "memo.dbf"
         PartB1_AccountTests.Fill(AppState.ReportExtraColumnAC, G(30350), G(29616))
         sx_Use(AppState.ReportExtraColumnAC, "M", 0, 3) : sx_IndexTag(0, G(190076), G(29616)) : sx_CloseAll()
-        Data.BatchRunner.RunSecondaryScan2(G(70), False)
+        Data.BatchRunner.OpenReportExtraColumnACTable(G(70), False)
         Using f As New Billing.InvoiceEntry.InvoiceEntryForm()
             f.ConfigureInvoiceGrid()
             f.flexFatture.RowCount = 17

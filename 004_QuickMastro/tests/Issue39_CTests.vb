@@ -24,7 +24,7 @@ Public Class Issue39_CTests
         FileServices.FileSetup.rll_setfile()
         SessionState.AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Windows.Forms.Screen.PrimaryScreen}
         Try
-            Data.BatchRunner.RunTertiaryScan2(GetString2(70), False)
+            Data.BatchRunner.OpenReportExtraColumnAGTable(GetString2(70), False)
             sx_AppendBlank() : sx_PutDouble(GetString2(60746), 12) : sx_Commit() : sx_CloseAll()
             Using f As New DocumentLayout.PrintLayoutForm
                 CoreTests.RunEntry(Sub()

@@ -97,7 +97,7 @@ Partial Friend Class ImportForm
             chkInvertiColli.CheckState = CheckState.Unchecked
         End If
 
-        BatchRunner.RunTertiaryScan2("", True)
+        BatchRunner.OpenReportExtraColumnAGTable("", True)
 
 
         txtNumDecimali.Text = sx_GetInteger(291)
@@ -193,7 +193,7 @@ Partial Friend Class ImportForm
 
     Private Sub LoadRegistrySettings()
 
-        BatchRunner.RunTertiaryScan2("", True)
+        BatchRunner.OpenReportExtraColumnAGTable("", True)
 
         ' Requires a selected register, since Items.Item(-1) throws. Val takes the leading number
         ' of the item text, so item "3" reads the header from record 11 and the options from

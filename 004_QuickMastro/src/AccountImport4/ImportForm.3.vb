@@ -367,7 +367,7 @@ Private Sub RunApolloReplace(ByVal sender As System.Object, ByVal e As System.Ev
     ' Nothing is written while the form is hidden, so changing Checked during setup does not touch
     ' the stored record.
     If Me.Visible Then
-        If BatchRunner.RunTertiaryScan2(StringTable.GetString2(70), True) Then
+        If BatchRunner.OpenReportExtraColumnAGTable(StringTable.GetString2(70), True) Then
             sx_Go(5)
             If Not sx_Eof() Then
 

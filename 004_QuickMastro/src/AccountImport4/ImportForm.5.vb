@@ -65,7 +65,7 @@ Partial Friend Class ImportForm
 			
 			.Sort_Manuale(New Integer() {1}, System.ComponentModel.ListSortDirection.Ascending, 0)
 			
-			BatchRunner.RunPrimaryScan(Resources2.StringTable.GetString2(70), True)
+			BatchRunner.OpenReportExtraColumnAFTable(Resources2.StringTable.GetString2(70), True)
 			
 			nriga = 0
 			am_progressbar = 0

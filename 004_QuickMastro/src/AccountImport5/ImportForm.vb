@@ -64,7 +64,7 @@ Friend Class ImportForm
                 ' DefaultButton2 makes No the default answer, so pressing Enter does not delete.
                 If MsgBoxOverrides.MsgBox("Attenzione, stai per eliminare un messaggio! Continuare?", MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question + MsgBoxStyle.YesNo, StringTable.GetString2(1720)) = MsgBoxResult.Yes Then
 
-                    Call BatchRunner.RunSecondaryScan2(StringTable.GetString2(70), True)
+                    Call BatchRunner.OpenReportExtraColumnACTable(StringTable.GetString2(70), True)
                     Call ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("chiave"))
                     ' ------  CANCELLO IL RECORD RELATIVO AL PROMEMORIA  ------
                     For x = 0 To .RowCount - 1
@@ -111,7 +111,7 @@ Friend Class ImportForm
             Dim vchiave As String
 
             conta = 0
-            Call BatchRunner.RunSecondaryScan2(StringTable.GetString2(70), True)
+            Call BatchRunner.OpenReportExtraColumnACTable(StringTable.GetString2(70), True)
             Call ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("chiave"))
 
             clienteprec = ""
@@ -276,7 +276,7 @@ Friend Class ImportForm
         End With
 
         Call BatchRunner.RunOrderedPageBatch("", True)
-        Call BatchRunner.RunSecondaryScan2("", True)
+        Call BatchRunner.OpenReportExtraColumnACTable("", True)
 
         Call ApolloAPI.sx_GoTop()
 

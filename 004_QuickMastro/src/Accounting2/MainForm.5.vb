@@ -252,7 +252,7 @@ Partial Class MainForm
         ApolloAPI.sx_Close()
 
         'Estrazione percentuali di sconto rilevate da riga note (prima riga note ftve)
-        Call BatchRunner.RunTertiaryScan2("", True)
+        Call BatchRunner.OpenReportExtraColumnAGTable("", True)
 
         ' Stops at the first missing record, so slots after it keep whatever values they held
         ' before this load.
@@ -439,7 +439,7 @@ Partial Class MainForm
 
             End If
 
-            BatchRunner.RunQuaternaryScan(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportExtraColumnAHTable(StringTable.GetString2(70), True)
             ApolloAPI.sx_Go(2)
             If ApolloAPI.sx_Eof() Then
                 ApolloAPI.sx_AppendBlank()

@@ -155,7 +155,7 @@ Partial Friend Class AccountingForm
 
         Dim RifOrdId As String = ""
 
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 
 
         ' References for records 1 to 4 are read once, before the loop, because the location-name

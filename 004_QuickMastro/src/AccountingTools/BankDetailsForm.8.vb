@@ -485,7 +485,7 @@ Partial Friend Class BankDetailsForm
 		Apollo.ApolloAPI.sx_Close()
 		' Every record, from the first until Eof, gets the deferred-VAT code. The loop steps with
 		' sx_Skip, so the record count decides how many writes happen.
-		Data.BatchRunner.RunTertiaryScan2(Resources2.StringTable.GetString2(70), True)
+		Data.BatchRunner.OpenReportExtraColumnAGTable(Resources2.StringTable.GetString2(70), True)
 		Apollo.ApolloAPI.sx_Go(1)
 		Do Until Apollo.ApolloAPI.sx_Eof()
 			If chkIVAEsigDiff.Checked Then

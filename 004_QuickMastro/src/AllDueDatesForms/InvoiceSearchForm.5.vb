@@ -234,7 +234,7 @@ Partial Friend Class InvoiceSearchForm
         ' Field values are read from records 1 to 4 of this scan before the row loop starts. The
         ' Select Case below uses them in place of opening a file when the sub-account matches
         ' ClientNote.
-        BatchRunner.RunTertiaryScan2("", True)
+        BatchRunner.OpenReportExtraColumnAGTable("", True)
         ApolloAPI.sx_Go(1)
         stringaVuota = Trim(ApolloAPI.sx_GetString(StringTable.GetString2(77974)))
         ApolloAPI.sx_Go(2)

@@ -345,7 +345,7 @@ Partial Module AppHelpers
         report._useCenteredLayout = True
         hasDifferences = False
 
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
         For index = 1 To 4
             sx_Select(Data.BatchRunner.ScanOffsetTertiary)
             sx_Go(index)

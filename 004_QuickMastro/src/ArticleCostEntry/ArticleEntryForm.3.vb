@@ -40,7 +40,7 @@ Partial Friend Class ArticleEntryForm
             MsgBoxStyle.Question, GetString2(43366)) = MsgBoxResult.Ok Then
 
                 _isBusy = True
-                If (BatchRunner.RunPrimaryScan(GetString2(70), True)) Then
+                If (BatchRunner.OpenReportExtraColumnAFTable(GetString2(70), True)) Then
                     BatchRunner.RunPrimaryIndexedBatch(GetString2(70), True)
                     ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(GetString2(30080)))
                     indice = 0

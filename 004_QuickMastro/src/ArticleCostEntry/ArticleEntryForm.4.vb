@@ -77,7 +77,7 @@ Partial Friend Class ArticleEntryForm
             DirectCast(.Columns(0), DataGridViewTextBoxColumn).MaxInputLength = 70
             .FixedRows = 0
         End With
-        BatchRunner.RunPrimaryScan("", True)
+        BatchRunner.OpenReportExtraColumnAFTable("", True)
         ' Keys are exactly 13 characters: "AB12" is padded with 9 spaces, and longer codes are cut
         ' to 13.
         If sx_Seek(Mid$(Trim(Me.txtCodArticolo.Text) & Space(13), 1, 13)) Then
@@ -309,7 +309,7 @@ Partial Friend Class ArticleEntryForm
     ''' txtImporto with this value.
     ''' </summary>
     Private Sub LoadImportDecimals(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Load
-        BatchRunner.RunTertiaryScan2("", True)
+        BatchRunner.OpenReportExtraColumnAGTable("", True)
         sx_Go(DecimalPlaces)
         _importDecimals = sx_GetInteger(StringResources.GetString(45150))
         sx_Close()

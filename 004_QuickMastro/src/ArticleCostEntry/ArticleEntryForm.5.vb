@@ -92,7 +92,7 @@ SCRIVI_TESTATA_DOCUMENTO:
 
         ' Returns False if the table cannot be opened, because the result was set to False at the
         ' start.
-        If Not BatchRunner.RunPrimaryScan("SS_BASE", True) Then
+        If Not BatchRunner.OpenReportExtraColumnAFTable("SS_BASE", True) Then
             Exit Function
         End If
 
@@ -281,7 +281,7 @@ SCRIVI_TESTATA_DOCUMENTO:
         End If
         ' Outside adding mode, a code already in the table is cleared and validation is cancelled.
         If Trim(txtCodArticolo.Text) <> "" And _isAddingArticle = False Then
-            BatchRunner.RunPrimaryScan("", True)
+            BatchRunner.OpenReportExtraColumnAFTable("", True)
             If sx_Seek(Mid(Trim(txtCodArticolo.Text) & Space(13), 1, 13)) <> 0 Then
                 sx_Close()
                 MsgBox(MSG446, MsgBoxStyle.Information, AVVISO)

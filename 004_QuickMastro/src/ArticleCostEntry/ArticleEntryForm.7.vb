@@ -149,7 +149,7 @@ Partial Friend Class ArticleEntryForm
         ' the end.
         BatchRunner.OpenReportTertiaryTable("", True)
         BatchRunner.ProcessPrimaryBatch4("", True)
-        BatchRunner.RunPrimaryScan("", True)
+        BatchRunner.OpenReportExtraColumnAFTable("", True)
 
         Dim wOk_project As String
 

@@ -49,7 +49,7 @@ Partial Friend Class ArticleEntryForm
         '
         If SearchMode = -1 Then
             '
-            Call Data.BatchRunner.RunTertiaryScan2("", True)
+            Call Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
             ' This runs only while SearchMode is -1: one record decides mode 2 (EAN) or 1 (code),
             ' and the checkbox mirrors the choice.
             Call sx.sx_Go(CInt(DecimalPlaces))
@@ -104,7 +104,7 @@ Partial Friend Class ArticleEntryForm
         End If
         _filtroGruppoAttivo = xFilRifCatM
         '
-        Call Data.BatchRunner.RunPrimaryScan("", True)
+        Call Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
         Call sx.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
         If SearchMode = 2 Then
             Call sx.sx_SetOrder(sx.sx_TagArea(StringTable.GetString2(46454)))

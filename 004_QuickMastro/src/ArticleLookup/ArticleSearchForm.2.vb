@@ -81,7 +81,7 @@ Namespace ArticleLookup
             Data.BatchRunner.OpenReportTertiaryTable("", True)
             Data.BatchRunner.RunPrimaryIndexedBatch("", True)
             Data.BatchRunner.ProcessPrimaryBatch4("", True)
-            Data.BatchRunner.RunPrimaryScan("", True)
+            Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
 
             ' Each grid mode picks its own index on the primary work area. This decides both the
             ' seek key layout and the order in which Skip walks the records.

@@ -15,7 +15,7 @@ Partial Friend Class ArticleSearchForm
         ' A mode of -1 means it has not been chosen yet. The stored setting is read once, sets the
         ' EAN checkbox and picks mode 2 or 1, and later calls skip this.
         If _gridMode = -1 Then
-            Data.BatchRunner.RunTertiaryScan2("", True)
+            Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
             sx_Go(_itemCount)
 
             If sx_GetString(GetString2(47106)) = GetString2(16796) Then
@@ -96,7 +96,7 @@ Partial Friend Class ArticleSearchForm
         _filterByGroup = byGroup
 
         Data.BatchRunner.RunPrimaryIndexedBatch("", True)
-        Data.BatchRunner.RunPrimaryScan("", True)
+        Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
 
         filtro = UCase(Trim(Me.txtFiltro.Text))
         tiporic = ""

@@ -60,7 +60,7 @@ Partial Friend Class ArticleSearchForm
             Exit Sub
         End If
         If FlexConti.Row >= 0 Then
-            BatchRunner.RunPrimaryScan("", True)
+            BatchRunner.OpenReportExtraColumnAFTable("", True)
 
             Dim CodArt As String
             Dim DesArt As String
@@ -362,7 +362,7 @@ Partial Friend Class ArticleSearchForm
             If .RowCount - 1 > 0 Then
                 Call BatchRunner.OpenReportDateColumnTable("", True)
                 Call BatchRunner.RunPrimaryIndexedBatch("", True)
-                Call BatchRunner.RunPrimaryScan("", True)
+                Call BatchRunner.OpenReportExtraColumnAFTable("", True)
 
                 For rs_Appoggio = 1 To .RowCount - 1
                     Call sx_Select(BatchRunner.ScanOffsetPrimary)

@@ -120,7 +120,7 @@ Partial Friend Class ArticleSearchForm
         If _gridMode = -1 Then '--- gestione griglia ricerca VARIANTe
             ' Open the source, move to record _itemCount, read one field to choose the mode, then
             ' close before building the grid.
-            Data.BatchRunner.RunTertiaryScan2("", True)
+            Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 
             Call Apollo.ApolloAPI.sx_Go(_itemCount)
             If Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(47106)) = Resources2.StringTable.GetString2(16796) Then _gridMode = 2 Else _gridMode = 1

@@ -339,7 +339,7 @@ Partial Friend Class MainForm
                 Call sx_Close()
             End If
         End If
-        Call Data.BatchRunner.RunTertiaryScan2("", True)
+        Call Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
         Dim il As Integer
         ' This reads at most four records and stops at end of file, so slots after the last record
         ' keep their previous values. A zero scale becomes 1, so the scale factors are never 0.

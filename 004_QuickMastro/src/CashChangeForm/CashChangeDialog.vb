@@ -55,7 +55,7 @@ Friend Class CashChangeDialog
         ' unchanged value skips the write.
         If ValOld <> Val(Me.txtChange_Val.Text) Then
 
-            BatchRunner.RunTertiaryScan2("ConvN.001", True)
+            BatchRunner.OpenReportExtraColumnAGTable("ConvN.001", True)
 
             Apollo.ApolloAPI.sx_Go(ChannelIndex)
 

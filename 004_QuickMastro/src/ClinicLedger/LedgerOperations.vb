@@ -1141,7 +1141,7 @@ Namespace ClinicLedger
                 Dim newTag As String = ""
                 Dim recordCount As Long
                 Dim label As String
-                BatchRunner.RunTertiaryScan2("", True)
+                BatchRunner.OpenReportExtraColumnAGTable("", True)
                 Apollo.ApolloAPI.sx_Go(CInt(Val(indexText)))
                 label = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(77974)).Trim()
                 Apollo.ApolloAPI.sx_Close()
@@ -2321,7 +2321,7 @@ Namespace ClinicLedger
                 Dim newTag As String = ""
                 Dim recordCount As Integer
                 Dim label As String
-                BatchRunner.RunTertiaryScan2("", True)
+                BatchRunner.OpenReportExtraColumnAGTable("", True)
                 Apollo.ApolloAPI.sx_Go(CInt(Val(indexText)))
                 label = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(77974)).Trim()
                 Apollo.ApolloAPI.sx_Close()

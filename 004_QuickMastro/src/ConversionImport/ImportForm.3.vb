@@ -107,7 +107,7 @@ Inherits System.Windows.Forms.Form
 
     _selectedDocuments = New List(Of String)
     _excludedDocuments = New List(Of String)
-    BatchRunner.RunTertiaryScan2("", True)
+    BatchRunner.OpenReportExtraColumnAGTable("", True)
 
     'apro la base dati
     ApolloAPI.sx_Go(SequenceNumber)

@@ -360,7 +360,7 @@ Friend Class MainForm
         Dim formatter As New QuickMastro.DateFormatter
         ' Each loader runs the scan again because each one ends with sx_Close on the selected
         ' area.
-        Call BatchRunner.RunQuaternaryScan("", True)
+        Call BatchRunner.OpenReportExtraColumnAHTable("", True)
 
         Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetQuaternary)
         ' Tag2 order is what the Seek and the initial-letter test below depend on.
@@ -811,7 +811,7 @@ Friend Class MainForm
         End With
 
         Dim formatter As New QuickMastro.DateFormatter
-        Call BatchRunner.RunQuaternaryScan("", True)
+        Call BatchRunner.OpenReportExtraColumnAHTable("", True)
 
         Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetQuaternary)
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("Tag2"))

@@ -11,7 +11,7 @@ Partial Module BatchRunner
     ''' Opens the ReportExtraColumnAF work file into ScanOffsetPrimary and retries while it stays
     ''' locked. Returns False on an exception, or when the limit is passed with showPrompt False.
     ''' </summary>
-    Public Function RunPrimaryScan(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnAFTable(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
         Try
             ' The catch block treats a value above 0 as an area this call opened. Resetting it
             ' first means a leftover value from an earlier run cannot cause a close here.
@@ -81,9 +81,9 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same steps as RunPrimaryScan, for ReportExtraColumnAC and ScanOffsetSecondary.
+    ''' Same steps as OpenReportExtraColumnAFTable, for ReportExtraColumnAC and ScanOffsetSecondary.
     ''' </summary>
-    Public Function RunSecondaryScan2(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnACTable(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
         Try
             ScanOffsetSecondary = 0
             Dim failureCount As Integer = 0
@@ -131,9 +131,9 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same steps as RunPrimaryScan, for ReportExtraColumnAG and ScanOffsetTertiary.
+    ''' Same steps as OpenReportExtraColumnAFTable, for ReportExtraColumnAG and ScanOffsetTertiary.
     ''' </summary>
-    Public Function RunTertiaryScan2(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnAGTable(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
         Try
             ScanOffsetTertiary = 0
             Dim failureCount As Integer = 0
@@ -181,9 +181,9 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same steps as RunPrimaryScan, for ReportExtraColumnAH and ScanOffsetQuaternary.
+    ''' Same steps as OpenReportExtraColumnAFTable, for ReportExtraColumnAH and ScanOffsetQuaternary.
     ''' </summary>
-    Public Function RunQuaternaryScan(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnAHTable(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
         Try
             ScanOffsetQuaternary = 0
             Dim failureCount As Integer = 0
@@ -231,9 +231,9 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same steps as RunPrimaryScan, for ReportExtraColumnAK and ScanOffsetQuinary.
+    ''' Same steps as OpenReportExtraColumnAFTable, for ReportExtraColumnAK and ScanOffsetQuinary.
     ''' </summary>
-    Public Function RunQuinaryScan2(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnAKTable(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
         Try
             ScanOffsetQuinary = 0
             Dim failureCount As Integer = 0

@@ -176,7 +176,7 @@ Module DatabaseMaintenance
         sx_Zap()
         sx_CloseAll()
 
-        Call Data.BatchRunner.RunQuaternaryScan(nomeFileNCRFORT, True)
+        Call Data.BatchRunner.OpenReportExtraColumnAHTable(nomeFileNCRFORT, True)
 
         Call sx_GoTop()
         sx_Zap()

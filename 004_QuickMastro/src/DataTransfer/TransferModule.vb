@@ -48,7 +48,7 @@ Module TransferModule
         If MsgBox(StringTable.GetString2(1299472), MsgBoxStyle.Question + MsgBoxStyle.YesNo, StringTable.GetString2(1720)) = MsgBoxResult.No Then
             Exit Function
         End If
-        BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
         ' The previous year comes from ClientNote and is formatted with the format string from the
         ' table before it becomes part of the file name.
         annomese = (Val(AppState.ClientNote) - 1).ToString(StringTable.GetString2(498))
@@ -650,7 +650,7 @@ Module TransferModule
         If Not System.IO.File.Exists(lDScli) Then
             Exit Function
         End If
-        BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
         lDSelign = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.ButtonNoneText & lanno & StringTable.GetString2(90252)
         If Not System.IO.File.Exists(lDSelign) Then
             ApolloAPI.sx_CloseAll()

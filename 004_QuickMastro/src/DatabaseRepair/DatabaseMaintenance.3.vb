@@ -105,10 +105,10 @@ Partial Module DatabaseMaintenance
         BatchRunner.OpenSecondaryTable("", True)
         UpdateWindow = Apollo.ApolloAPI.sx_FieldCount()
         Apollo.ApolloAPI.sx_Close()
-        BatchRunner.RunTertiaryScan2("", True)
+        BatchRunner.OpenReportExtraColumnAGTable("", True)
         BuildLimit = Apollo.ApolloAPI.sx_FieldCount()
         Apollo.ApolloAPI.sx_Close()
-        BatchRunner.RunPrimaryScan("", True)
+        BatchRunner.OpenReportExtraColumnAFTable("", True)
         SyncCounter = Apollo.ApolloAPI.sx_FieldWidth(StringTable.GetString2(1172018))
         Apollo.ApolloAPI.sx_Close()
 

@@ -186,7 +186,7 @@ Partial Module DatabaseMaintenance
     ''' </summary>
     <MethodImpl(MethodImplOptions.NoInlining Or MethodImplOptions.NoOptimization)> Public Function RepairPairedTables() As Boolean
         RepairPairedTables = False
-        If Data.BatchRunner.RunQuinaryScan2(Resources2.StringTable.GetString2(70), True) Then
+        If Data.BatchRunner.OpenReportExtraColumnAKTable(Resources2.StringTable.GetString2(70), True) Then
             sx_Go(1)
             Dim xfieldcount As Integer = sx_RecCount()
             Dim conta As Integer = sx_FieldCount()

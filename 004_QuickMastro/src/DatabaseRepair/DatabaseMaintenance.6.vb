@@ -16,7 +16,7 @@ Partial Module DatabaseMaintenance
         ' Val reads only the leading number, and an empty or non-numeric version gives 0. For
         ' example, "12.70" gives 12.7, which is below 12.71 and converts, while "12.71" does not.
         If Val(DatabaseVersion) < 12.71 Then
-            If BatchRunner.RunTertiaryScan2(StringTable.GetString2(70), True) Then
+            If BatchRunner.OpenReportExtraColumnAGTable(StringTable.GetString2(70), True) Then
                 Apollo.ApolloAPI.sx_GoTop()
                 Do
                     Dim tmp_ApoStr001 As String = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(117822))
@@ -220,7 +220,7 @@ Partial Module DatabaseMaintenance
     ''' </summary>
     Private Function RebuildSmallTable() As Boolean
         Dim ritorno As Boolean = False
-        BatchRunner.RunPrimaryScan("", True)
+        BatchRunner.OpenReportExtraColumnAFTable("", True)
         Dim NumCpo As Integer
         Dim nWrkUse As Integer
         Dim cFilOriDBF As String
@@ -272,7 +272,7 @@ Partial Module DatabaseMaintenance
             ' Tables that started with fewer than 35 fields also get a fixed value written into
             ' one field of every record.
             If FieldCount < 35 Then
-                BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+                BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
                 '
                 Apollo.ApolloAPI.sx_GoTop()
 

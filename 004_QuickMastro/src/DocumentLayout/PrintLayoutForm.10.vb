@@ -45,7 +45,7 @@ Partial Friend Class PrintLayoutForm
             Intest1 = StringTable.GetString2(180964) & Trim(TipoQry + 1)
         End If
 
-        Call Data.BatchRunner.RunQuinaryScan2(StringTable.GetString2(70), True)
+        Call Data.BatchRunner.OpenReportExtraColumnAKTable(StringTable.GetString2(70), True)
 
         sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
 

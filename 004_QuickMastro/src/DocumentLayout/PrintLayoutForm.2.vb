@@ -84,7 +84,7 @@ Partial Friend Class PrintLayoutForm
         ' Nothing.
         If chkXLS_FT.Checked Then key = GetString2(180964) & Trim(CStr(layoutType + 1))
 
-        Call BatchRunner.RunQuinaryScan2(GetString2(70), True)
+        Call BatchRunner.OpenReportExtraColumnAKTable(GetString2(70), True)
 
         ' The whole source block must exist: at least sourceOffset + 200 records, or nothing is
         ' copied.
@@ -226,7 +226,7 @@ Partial Friend Class PrintLayoutForm
         Dim ContaItems As Short
         ContaItems = BaseIndex - 1
 
-        Call BatchRunner.RunTertiaryScan2(GetString2(70), True)
+        Call BatchRunner.OpenReportExtraColumnAGTable(GetString2(70), True)
 
         ' The record written is number BaseIndex, which is record 1 with the constructor default.
         sx_Go(ContaItems + 1)

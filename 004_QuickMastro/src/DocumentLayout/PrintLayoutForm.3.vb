@@ -35,7 +35,7 @@ Namespace DocumentLayout
 			Dim l_modify As Boolean
 			Dim rec_c As Integer
 			Dim rec_base As Integer
-			RunQuinaryScan2(Resources2.StringTable.GetString2(70), True)
+			OpenReportExtraColumnAKTable(Resources2.StringTable.GetString2(70), True)
 			Sx_SetOrder(Sx_TagArea(Resources2.StringTable.GetString2(30080)))
 			rec_c = Sx_Seek(strKey & Resources2.StringTable.GetString2(67118))
 

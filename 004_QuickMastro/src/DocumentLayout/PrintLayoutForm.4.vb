@@ -117,7 +117,7 @@ Errorhandler:
 
 	Public Sub LoadDocument(ByVal a As Integer)
 
-		Data.BatchRunner.RunTertiaryScan2("", True)
+		Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 
 		' The argument a is zero-based and sx_Go receives a + 1, so a = 0 moves to record 1.
 		sx_Go(a + 1)

@@ -222,7 +222,7 @@ Capito_1:
         End If
         'interessata file AZI
         If ExportStatus = bseGen.STRAZ020_FATTURA_TITLE Then
-            BatchRunner.RunQuinaryScan2(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportExtraColumnAKTable(StringTable.GetString2(70), True)
         Else
             MsgBoxOverrides.MsgBox(StringTable.GetString2(178812), MsgBoxStyle.Information, STR_ATTENZIONE)
             Exit Sub

@@ -19,7 +19,7 @@ Partial Friend Class PrintLayoutForm
     ''' </summary>
     Private Sub LoadLayoutSettings(ByRef layoutSlot As Short)
 
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
         Dim outputMode As Object
         Try
         ' The slot counts from zero and the record from one, so slot 0 reads record 1. The same

@@ -34,7 +34,7 @@ Partial Class PrintLayoutForm
         ' The first table is closed before the layout table is opened, so the writes below go to
         ' the table opened on the next line.
         sx_Close()
-        Call Data.BatchRunner.RunTertiaryScan2(StringTable.GetString2(70), True)
+        Call Data.BatchRunner.OpenReportExtraColumnAGTable(StringTable.GetString2(70), True)
 
         ' The record number is BaseIndex, and LayoutRow + 1 undoes the minus one above, so
         ' BaseIndex 3 edits record 3.

@@ -151,7 +151,7 @@ Partial Class PrintLayoutForm
 
         Dim recStart As Integer = 0
 
-        Data.BatchRunner.RunQuinaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAKTable("", True)
 
         'ordino la tabella in base al tipo
         ap.sx_SetOrder(ap.sx_TagArea(Resources2.StringTable.GetString2(30080)))

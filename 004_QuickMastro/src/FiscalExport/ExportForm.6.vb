@@ -5,7 +5,7 @@ Partial Friend Class ExportForm
 	
 	Private Sub LoadFormData()
 		' Each read opens a batch, moves to a record and closes before the next batch opens.
-		Data.BatchRunner.RunTertiaryScan2("", True)
+		Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
       ' CurrentStep is the record number read from this first batch, so as an Int16 it is at most
       ' 32767.
       Apollo.ApolloAPI.sx_Go(CurrentStep)

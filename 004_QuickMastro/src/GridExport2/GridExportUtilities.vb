@@ -1420,7 +1420,7 @@ errori:
                                 Loop
                                 Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                                 Apollo.ApolloAPI.sx_Close()
-                                BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+                                BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
                                 sAnno = VB.Right(cDocu, 2)
                                 sPercorso = AppState.ClientCode & AppState.ClientRegion & Trim(sNumero) & StringTable.GetString2(313882) & AppState.ButtonNoneText & sAnno & StringTable.GetString2(90252)
                                 qCollegati = BatchRunner.TryOpenUniqueFile(sPercorso, StringTable.GetString2(70), StringTable.GetString2(1222730))

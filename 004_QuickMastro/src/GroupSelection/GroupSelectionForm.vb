@@ -335,7 +335,7 @@ Namespace GroupSelection
             ' account's shade.
             Dim Colore As Short = 2
             ContoPrec = ""
-            Call Data.BatchRunner.RunPrimaryScan("", True)
+            Call Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
             Call Apollo.ApolloAPI.sx_GoTop()
 
             Dim SaltaRiga As Boolean
@@ -680,7 +680,7 @@ Namespace GroupSelection
             Me.FlexConti.Visible = False
             CaricaGruppi()
 
-            Call Data.BatchRunner.RunPrimaryScan("", True)
+            Call Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
             Dim Recn As Integer = Apollo.ApolloAPI.sx_RecCount()
             Call Apollo.ApolloAPI.sx_Close()
             ' Warns before loading when the account table is large, since CaricaGruppo reads every

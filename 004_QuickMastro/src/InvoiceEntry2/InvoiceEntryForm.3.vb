@@ -206,7 +206,7 @@ Partial Class InvoiceEntryForm
         groupKey = Mid$(Trim$(cmbGruppo.Text) & Space(15), 1, 15)
         If Trim$(groupKey) <> "" Then
             BatchRunner.ProcessPrimaryBatch4("", True)
-            BatchRunner.RunPrimaryScan("", True)
+            BatchRunner.OpenReportExtraColumnAFTable("", True)
             Apollo.ApolloAPI.sx_GoTop()
             With flexFatture
                 ' The grid is hidden while filling and shown again after the work areas are

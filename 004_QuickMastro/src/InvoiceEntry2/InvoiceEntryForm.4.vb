@@ -386,7 +386,7 @@ Partial Friend Class InvoiceEntryForm
         FitToMainScreen()
         ConfigureGrid()
         ClearInvoiceForm()
-        BatchRunner.RunTertiaryScan2("", True)
+        BatchRunner.OpenReportExtraColumnAGTable("", True)
         ApolloAPI.sx_Go(1)
 
         x = ApolloAPI.sx_GetDouble(StringTable.GetString2(60746))

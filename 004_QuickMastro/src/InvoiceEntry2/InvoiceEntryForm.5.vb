@@ -213,7 +213,7 @@ Partial Friend Class InvoiceEntryForm
 			End Select
 
 			With Me.flexFatture
-				Call Data.BatchRunner.RunPrimaryScan(Resources2.StringTable.GetString(70), True)
+				Call Data.BatchRunner.OpenReportExtraColumnAFTable(Resources2.StringTable.GetString(70), True)
 				For gridRow = 0 To .RowCount - 1
 					' The code is padded to 13 characters, the same width as Field1, to form the
 					' seek key.

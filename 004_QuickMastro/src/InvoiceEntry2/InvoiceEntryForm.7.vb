@@ -97,7 +97,7 @@ Partial Friend Class InvoiceEntryForm
 
         ' Both work areas opened here are closed at the end of the method.
         BatchRunner.RunPrimaryIndexedBatch("", True)
-        BatchRunner.RunPrimaryScan("", True)
+        BatchRunner.OpenReportExtraColumnAFTable("", True)
         For Ind = 1 To cmd
             If RTrovato Then
                 LilForn = AppState.ColumnHeaders(Ind)

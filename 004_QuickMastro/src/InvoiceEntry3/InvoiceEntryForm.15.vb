@@ -24,26 +24,26 @@ Partial Friend Class InvoiceEntryForm
         ' " before it is compared.
         Select Case Mid(DocumentType2 & Space(4), 1, 4)
             Case StringTable.GetString2(318334)
-                BatchRunner.RunTertiaryScan2("", True)
+                BatchRunner.OpenReportExtraColumnAGTable("", True)
                 sx_Go(1)
                 CodIvaProp = sx_GetString(StringTable.GetString2(77974)).Trim
                 sx_Close()     ' chiudo db
                 BatchRunner.OpenReportExtraColumnAETable(StringTable.GetString2(70), True)
 
             Case StringTable.GetString2(318346)
-                BatchRunner.RunTertiaryScan2("", True)
+                BatchRunner.OpenReportExtraColumnAGTable("", True)
                 sx_Go(2)
                 CodIvaProp = sx_GetString(StringTable.GetString2(77974)).Trim
                 sx_Close()     ' chiudo db
                 BatchRunner.OpenReportExtraColumnAATable(StringTable.GetString2(70), True)
             Case StringTable.GetString2(318358)
-                BatchRunner.RunTertiaryScan2("", True)
+                BatchRunner.OpenReportExtraColumnAGTable("", True)
                 sx_Go(3)
                 CodIvaProp = sx_GetString(StringTable.GetString2(77974)).Trim
                 sx_Close()     ' chiudo db
                 BatchRunner.ProcessTertiaryBatch(StringTable.GetString2(70), True)
             Case StringTable.GetString2(318370)
-                BatchRunner.RunTertiaryScan2("", True)
+                BatchRunner.OpenReportExtraColumnAGTable("", True)
                 sx_Go(4)
                 CodIvaProp = sx_GetString(StringTable.GetString2(77974)).Trim
                 sx_Close()     ' chiudo db

@@ -69,7 +69,7 @@ Partial Class InvoiceForm
         _paymentCode = sx_GetString(StringTable.GetString2(93816))
         sx_Close()
 
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
         ' Settings are read from the record whose number equals OperationMode, so each mode keeps
         ' its own defaults.
         sx_Go(OperationMode)

@@ -351,7 +351,7 @@ Namespace InvoiceEntry4
             ' Otherwise the value is stored trimmed and upper-cased.
             If stringa.Trim <> _companyCode.Trim And stringa <> lsTemp Then
 
-                Call Data.BatchRunner.RunTertiaryScan2(Resources2.StringTable.GetString2(70), True)
+                Call Data.BatchRunner.OpenReportExtraColumnAGTable(Resources2.StringTable.GetString2(70), True)
 
                 ' The record written is the one whose number equals OperationMode.
                 Apollo.ApolloAPI.sx_Go(CInt(Val(OperationMode)))

@@ -184,7 +184,7 @@ Namespace InvoiceEntry4
                     ' match it falls back to the item file price, and a missing item gets price 0
                     ' with a message.
                     If iSingolo = 0 And chkMultiConListini.Checked Then
-                        BatchRunner.RunPrimaryScan("", True)
+                        BatchRunner.OpenReportExtraColumnAFTable("", True)
                         BatchRunner.RunPrimaryIndexedBatch("", True)
                         For cms = 0 To .RowCount - 1
                             ' Mid of the value plus padding gives exactly 13 characters,
@@ -793,7 +793,7 @@ Namespace InvoiceEntry4
                 If _isInstallmentsSet Then ExecuteBatch()
 
                 With flexFatture
-                    Call BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+                    Call BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
 
                     ' Adds each article's quantity to a per-mode sales counter, e.g. mode 2 with
                     ' quantity 3 adds 3 to CampoMemo02. Credit notes add the same positive

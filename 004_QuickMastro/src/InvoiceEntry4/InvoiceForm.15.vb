@@ -145,7 +145,7 @@ Partial Friend Class InvoiceForm
         Dim matchField As String
         Dim rowCode As String
         Dim warned As Boolean = False
-        BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
         Select Case OperationMode
             Case 1
                 BatchRunner.OpenReportExtraColumnADTable("", True)

@@ -126,7 +126,7 @@ Partial Friend Class InvoiceForm
     Private Sub LoadInvoiceRows()
         Dim i, nRif As Integer
         Dim sValue, Indirizzo1, nCivico, BuffIndirizzo As String
-        BatchRunner.RunTertiaryScan2("", True)
+        BatchRunner.OpenReportExtraColumnAGTable("", True)
         ' OperationMode is used as the record number to read.
         nRif = OperationMode
         sx_Go(CInt(Val(nRif)))

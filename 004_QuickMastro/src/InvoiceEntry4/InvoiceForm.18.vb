@@ -216,7 +216,7 @@ lpNext:
                 codes(index) = ""
                 archives(index) = ""
             Next
-            Call BatchRunner.RunTertiaryScan2("", True)
+            Call BatchRunner.OpenReportExtraColumnAGTable("", True)
             ' The record read is chosen by OperationMode, or by OperationMode + 4 for the user
             ' matching string 54286.
             sx_Go(OperationMode)

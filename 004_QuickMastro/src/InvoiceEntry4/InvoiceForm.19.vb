@@ -31,7 +31,7 @@ Partial Friend Class InvoiceForm
 		
 		warningShown = False
 		
-		Call BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+		Call BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
 		tableHandle = ScheduleHelper.ResolveActionCode(StringTable.GetString2(50548), OperationMode, StringTable.GetString2(390))
 		
 		If tableHandle = -1 Then

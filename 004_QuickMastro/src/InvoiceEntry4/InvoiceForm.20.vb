@@ -125,7 +125,7 @@ Partial Friend Class InvoiceForm
 
         Call Data.BatchRunner.RunPrimaryIndexedBatch("", True)
 
-        Call Data.BatchRunner.RunPrimaryScan("", True)
+        Call Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
 
         For iSel = 1 To iMacchina
             If bAdd Then

@@ -259,7 +259,7 @@ Partial Friend Class InvoiceForm
     ''' second replaces discount codes in column 11 with the matching article's values.
     ''' </summary>
     Private Sub ResolveInvoiceLines()
-        Call BatchRunner.RunPrimaryScan("", True)
+        Call BatchRunner.OpenReportExtraColumnAFTable("", True)
         Dim appo As String, impo As String, wcod As String
         Dim StScArt As Decimal
         Dim SconArt As String

@@ -30,7 +30,7 @@ Partial Friend Class InvoiceForm
             i = i + 1
         Loop Until i > 30 'max 30 fatture
 
-        BatchRunner.RunTertiaryScan2("", True)
+        BatchRunner.OpenReportExtraColumnAGTable("", True)
         sx_Go(OperationMode)
         Dim PARTIVA_INT As String
         If COD_TIPO_FATT = StringTable.GetString2(50548) Or COD_TIPO_FATT = StringTable.GetString2(50566) Then

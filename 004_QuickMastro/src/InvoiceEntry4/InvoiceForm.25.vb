@@ -32,7 +32,7 @@ Partial Friend Class InvoiceForm
             QuantityLabel.Text = StringTable.GetString2(93780)
         End If
 
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 
         ' The settings record read here is the one whose position equals OperationMode.
         Dim xI As Integer = OperationMode
@@ -116,7 +116,7 @@ Partial Friend Class InvoiceForm
 
 
         'carichiamo la percentuale della ritenuta d'acconto
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
         sx_Go(OperationMode)
 
         _isAlternate = False

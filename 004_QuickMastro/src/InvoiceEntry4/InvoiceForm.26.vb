@@ -771,7 +771,7 @@ Partial Friend Class InvoiceForm
         ' Invoices add to the sales field and credit notes to the returns field. Keys are padded
         ' to 13 characters, matching the stored row code width.
         With flexFatture
-            BatchRunner.RunPrimaryScan(GetString2(70), True)
+            BatchRunner.OpenReportExtraColumnAFTable(GetString2(70), True)
 
             For j8 = 0 To .RowCount - 1
 

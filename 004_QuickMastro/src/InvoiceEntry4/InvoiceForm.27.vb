@@ -214,7 +214,7 @@ Namespace InvoiceEntry4
         End Sub
 
         Private Sub DeductInvoiceAmounts()
-            Data.BatchRunner.RunPrimaryScan("TipoArt", True)
+            Data.BatchRunner.OpenReportExtraColumnAFTable("TipoArt", True)
             Dim Magazzino As String
             Dim jkl_Giacenza As String
             Dim mTmp As String

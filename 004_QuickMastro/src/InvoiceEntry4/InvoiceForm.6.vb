@@ -260,7 +260,7 @@ Partial Friend Class InvoiceForm
     ''' OperationMode.
     ''' </summary>
     Private Sub SaveAliquotSettings()
-        Data.BatchRunner.RunTertiaryScan2(Resources2.StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable(Resources2.StringTable.GetString2(70), True)
         ' OperationMode is used here as a record number, not as a mode selector.
         sx_Go(OperationMode)
         '--------------------------------------------

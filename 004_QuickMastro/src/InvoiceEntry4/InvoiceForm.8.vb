@@ -201,7 +201,7 @@ Namespace InvoiceEntry4
                 Next
 
                 If IndexArray > 0 Then
-                    BatchRunner.RunPrimaryScan("", True)
+                    BatchRunner.OpenReportExtraColumnAFTable("", True)
                     For n = 0 To IndexArray - 1
 
                         If Apollo.ApolloAPI.sx_Seek(AppArray(n, 1)) Then

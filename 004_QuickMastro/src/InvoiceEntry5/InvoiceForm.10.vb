@@ -114,7 +114,7 @@ Partial Friend Class InvoiceForm
             flexFatture.set_TextMatrix(MyRowDoc, 0, xCodDoc)
             ' Both tables are opened here and closed together after the loop.
             Data.BatchRunner.RunPrimaryIndexedBatch("", True)
-            Data.BatchRunner.RunPrimaryScan("", True)
+            Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
 
             For ix = 1 To numDocSel
                 If SelMultipla Then

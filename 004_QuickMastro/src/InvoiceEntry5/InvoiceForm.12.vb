@@ -113,7 +113,7 @@ Partial Friend Class InvoiceForm
         Dim invoiceDate As String
         Dim tableHandle As Integer
 
-        Data.BatchRunner.RunPrimaryScan(Resources2.StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenReportExtraColumnAFTable(Resources2.StringTable.GetString2(70), True)
 
         invoiceNumber = InvoiceNumberBox.Text
         invoiceDate = txtDataDoc.Text

@@ -226,7 +226,7 @@ Partial Friend Class InvoiceForm
 
 
         With Me.flexFatture
-            BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
             Dim _numRighe As Integer
             Dim Tot_Errore As Integer
             ' Unlike the save loop, this pass reads every row up to RowCount - 1.

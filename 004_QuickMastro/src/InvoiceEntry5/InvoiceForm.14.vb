@@ -211,7 +211,7 @@ Namespace InvoiceEntry5
                     ' The document areas are closed before the article table is opened.
                     sx_CloseAll()
                     With flexFatture
-                        Data.BatchRunner.RunPrimaryScan(Resources2.StringTable.GetString2(70), True)
+                        Data.BatchRunner.OpenReportExtraColumnAFTable(Resources2.StringTable.GetString2(70), True)
                         ' Unlike the copy loop, this pass covers every grid row, including the
                         ' last.
                         For rowIdx = 0 To .RowCount - 1

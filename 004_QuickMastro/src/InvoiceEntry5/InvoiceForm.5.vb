@@ -196,7 +196,7 @@ Partial Friend Class InvoiceForm
             QuantityLabel.Text = Resources2.StringTable.GetString2(93780)
         End If
 
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
         ' The customer name comes from record 8 plus the registration number, and the cursor then
         ' moves to the registration's own record before the next read.
         Apollo.ApolloAPI.sx_Go(8 + RegistrationNumber)
@@ -259,7 +259,7 @@ Partial Friend Class InvoiceForm
             QuantityLabel.Text = Resources2.StringTable.GetString2(93780)
         End If
 
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
         Apollo.ApolloAPI.sx_Go(8 + RegistrationNumber)
         _customerName = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(77072))
         Apollo.ApolloAPI.sx_Go(RegistrationNumber)

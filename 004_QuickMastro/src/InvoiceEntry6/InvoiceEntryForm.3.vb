@@ -143,7 +143,7 @@ Partial Friend Class InvoiceEntryForm
         txtTotFattura.DecimalPlaces = SessionState.AppState.PaymentTermsDays
         FitToScreen()
         ResetForm()
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
         ' The value is read before sx_Close releases the work area.
         Dim recordValue As Integer = CInt(Apollo.ApolloAPI.sx_GetDouble(My.Resources.Apollo_477))
         Apollo.ApolloAPI.sx_Close()

@@ -178,7 +178,7 @@ Partial Friend Class InvoiceEntryForm
 
 
         With flexFatture
-            If BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True) Then
+            If BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True) Then
                 For gridRow = 0 To .RowCount - 1
                     ' The code is padded or cut to 13 characters, the same width as the code field
                     ' in the saved lines.

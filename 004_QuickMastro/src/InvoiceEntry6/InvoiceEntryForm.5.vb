@@ -270,7 +270,7 @@ Namespace InvoiceEntry6
 
         Private Sub AdjustBalances()
 
-            BatchRunner.RunPrimaryScan(StringTable.GetString(70), True)
+            BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString(70), True)
 
             Dim docNumber = InvoiceNumberBox.Text
             If docNumber <> "" Then

@@ -113,7 +113,7 @@ Partial Friend Class InvoiceEntryForm
         nRett = riga
 
         Data.BatchRunner.RunPrimaryIndexedBatch("", True)
-        Data.BatchRunner.RunPrimaryScan("", True)
+        Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
 
         Dim J As Integer
 

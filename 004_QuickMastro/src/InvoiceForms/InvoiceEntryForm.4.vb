@@ -243,7 +243,7 @@ Partial Friend Class InvoiceEntryForm
         ' The rest runs only when ProcessRowUpdate leaves AA at 1.
         If AA = 1 Then
             If checkPayments Then
-                If Data.BatchRunner.RunTertiaryScan2(Trim(""), True) Then
+                If Data.BatchRunner.OpenReportExtraColumnAGTable(Trim(""), True) Then
                     ApolloAPI.sx_Go(1)
                     NumeroPagati = ApolloAPI.sx_GetInteger(Resources2.StringTable.GetString2(60746))
                     ApolloAPI.sx_Close()

@@ -228,7 +228,7 @@ Partial Class InvoiceForm
         ' Writes only when the entry differs from both the stored serial and the proposal.
         ' codSeriale must not be Nothing here, because Trim is called on it.
         If rifStr.Trim() <> codSeriale.Trim() And rifStr <> codice Then
-            Data.BatchRunner.RunTertiaryScan2(StringTable.GetString2(70), True)
+            Data.BatchRunner.OpenReportExtraColumnAGTable(StringTable.GetString2(70), True)
             ' ActionMode serves as the record number to update.
             Apollo.ApolloAPI.sx_Go(CInt(Val(ActionMode)))
             ' The value is stored upper-cased and trimmed, and the area is closed right after the

@@ -93,7 +93,7 @@ Namespace Invoicing10
                     With flexFatture
 
                         If singleCustomer = 0 And chkMultiConListini.Checked Then
-                            BatchRunner.RunPrimaryScan("", True)
+                            BatchRunner.OpenReportExtraColumnAFTable("", True)
                             BatchRunner.RunPrimaryIndexedBatch("", True)
 
                             For priceRow = 0 To .RowCount - 1
@@ -439,7 +439,7 @@ Namespace Invoicing10
                     If SlotsChanged Then PostDocumentBalances()
 
                     With flexFatture
-                        BatchRunner.RunPrimaryScan("NUMFAF", True)
+                        BatchRunner.OpenReportExtraColumnAFTable("NUMFAF", True)
 
                         For priceRow = 0 To .RowCount - 1
 

@@ -160,7 +160,7 @@ Partial Friend Class InvoiceForm
         Dim decData_Lv As Decimal, StrParPro_Lv As Decimal, StrValAnag_Lv As Decimal
         Dim stmpCod As String
         Dim mess_fine As Boolean = False
-        BatchRunner.RunPrimaryScan(GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAFTable(GetString2(70), True)
         Select Case ActionMode
             Case 1
                 BatchRunner.OpenReportExtraColumnADTable("", True)

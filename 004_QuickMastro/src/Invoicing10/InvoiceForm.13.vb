@@ -279,7 +279,7 @@ Partial Class InvoiceForm
             slotYears(idx) = ""
         Next idx
 
-        Call BatchRunner.RunTertiaryScan2("", True) 'azzera campi per no search
+        Call BatchRunner.OpenReportExtraColumnAGTable("", True) 'azzera campi per no search
         Call sx_Go(ActionMode)
         If CustomerName = GetString2(54286) Then Call sx_Go(ActionMode + 4)
         InvoiceKind = sx_GetInteger(GetString2(60746))

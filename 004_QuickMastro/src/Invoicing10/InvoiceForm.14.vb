@@ -20,7 +20,7 @@ Partial Friend Class InvoiceForm
         Dim saltaArticolo As Boolean
 
         saltaArticolo = False
-        Data.BatchRunner.RunPrimaryScan(Resources2.StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenReportExtraColumnAFTable(Resources2.StringTable.GetString2(70), True)
         '*** Get control keys
         nKey_Periodica = Lookup.ScheduleHelper.ResolveActionCode(Resources2.StringTable.GetString2(50548), ActionMode, Resources2.StringTable.GetString2(390))
 

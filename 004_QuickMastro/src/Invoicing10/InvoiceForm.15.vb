@@ -133,7 +133,7 @@ Private Function LoadInvoiceRows(_iRiga As Short, _bl_FromButton As Boolean) As 
     flexFatture.TextMatrix(wRiga, 0) = CodiceScelto
 
     Data.BatchRunner.RunPrimaryIndexedBatch("", True)
-    Data.BatchRunner.RunPrimaryScan("", True)
+    Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
 
     For n0 = 1 To NSc
 

@@ -294,7 +294,7 @@ Partial Friend Class InvoiceForm
         Dim newO As String
         Dim d1 As Integer
         Dim sottoCod As String
-        Data.BatchRunner.RunPrimaryScan("", True)
+        Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
 
         With flexFatture
             For d1 = 0 To .RowCount - 1

@@ -45,7 +45,7 @@ Partial Friend Class InvoiceForm
             yearCodes(i) = ""
         Next
 
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
         sx_Go(ActionMode)
         ' In these two modes the current record moves to ActionMode + 8, so InvoiceKind is read
         ' from that record rather than from record ActionMode.

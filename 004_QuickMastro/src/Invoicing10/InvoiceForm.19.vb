@@ -43,7 +43,7 @@ Partial Friend Class InvoiceForm
 
         LoadVatRecords()
         frameAllegati.Visible = False
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 
         rs = ActionMode
         ' Positions on the record numbered by ActionMode, so each document kind keeps its own
@@ -120,7 +120,7 @@ Partial Friend Class InvoiceForm
 
         End If
 
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 
         Apollo.ApolloAPI.sx_Go(CType(ActionMode, Integer))
 

@@ -335,7 +335,7 @@ Namespace Invoicing10
 
             'aggiorna i totali dei clienti
             With flexFatture
-                Data.BatchRunner.RunPrimaryScan(Resources2.StringTable.GetString2(70), True)
+                Data.BatchRunner.OpenReportExtraColumnAFTable(Resources2.StringTable.GetString2(70), True)
                 For LoopRighe = 0 To .RowCount - 1
                     UltimoCampo = Mid(Trim(.TextMatrix(LoopRighe, 0)) & Space(13), 1, 13)
                     Impo1 = 0

@@ -156,7 +156,7 @@ Partial Friend Class InvoiceForm
 
     Private Sub DeductFromBalances()
 
-        Call Data.BatchRunner.RunPrimaryScan(NOME_ARCHIVIO, True)
+        Call Data.BatchRunner.OpenReportExtraColumnAFTable(NOME_ARCHIVIO, True)
         Dim NUMF As String = Trim(CType(InvoiceNumberBox, TextBox).Text)
         ' With a blank number nothing is deducted; the opened areas are only closed.
         If NUMF <> "" Then

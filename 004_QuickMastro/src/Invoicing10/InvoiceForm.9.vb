@@ -233,7 +233,7 @@ Partial Friend Class InvoiceForm
 		_priceList = sx_GetString(StringTable.GetString2(93816))
 		sx_Close()
 		'sbianca dati pagamento
-		Call Data.BatchRunner.RunTertiaryScan2("", True)
+		Call Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 		'go to action pack
 		sx_Go(ActionMode)
 		If sx_GetString(StringTable.GetString2(47106)) = StringTable.GetString2(16796) Then

@@ -353,7 +353,7 @@ Partial Friend Class InvoiceForm
         Apollo.ApolloAPI.sx_Go(1)
         _defaultPaymentCode = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(93816))
         Apollo.ApolloAPI.sx_Close()
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
         ' Records 8 + ActionKind and ActionKind of the same table are read in turn. The table is
         ' closed only once all the fields have been read.
         Apollo.ApolloAPI.sx_Go(8 + ActionKind)

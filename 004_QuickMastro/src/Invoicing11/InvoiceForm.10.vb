@@ -274,7 +274,7 @@ Partial Friend Class InvoiceForm
         ' The record is written only when the input differs both from the stored value and from
         ' the shown default.
         If s <> "" And s.Trim() <> SearchResult.Trim() And s <> OldDataDoc Then
-            Call Data.BatchRunner.RunTertiaryScan2(Resources2.StringTable.GetString2(70), True)
+            Call Data.BatchRunner.OpenReportExtraColumnAGTable(Resources2.StringTable.GetString2(70), True)
             ' The target record is 8 plus ActionKind, e.g. ActionKind 2 writes record 10.
             Apollo.ApolloAPI.sx_Go(8 + Val(ActionKind))
             Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(77052), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(s.ToUpper.Trim()))

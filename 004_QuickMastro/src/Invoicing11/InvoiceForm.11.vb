@@ -18,7 +18,7 @@ Partial Friend Class InvoiceForm
 
         tmpPromemoria = False
 
-        BatchRunner.RunPrimaryScan(GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAFTable(GetString2(70), True)
         Select Case ActionKind
             Case 1
                 BatchRunner.OpenReportExtraColumnADTable("", True)

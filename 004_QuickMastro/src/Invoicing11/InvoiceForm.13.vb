@@ -38,7 +38,7 @@ Namespace Invoicing11
             Next indice
 
             aaa = 0
-            BatchRunner.RunTertiaryScan2("", True)
+            BatchRunner.OpenReportExtraColumnAGTable("", True)
 
             sx_Go(ActionKind)
 
@@ -261,7 +261,7 @@ gesterr:
             Dim Opsum As String
             Dim tenercuradoPrimaOrig As Boolean = False
 
-            BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
             Dim gioco As Short = ScheduleHelper.ResolveActionCode(StringTable.GetString2(50548), ActionKind, StringTable.GetString2(390))
 
             If gioco = -1 Then

@@ -122,7 +122,7 @@ Partial Friend Class InvoiceForm
             iRowSupp = nRiga
             flexFatture.TextMatrix(iRowSupp, 0) = cCodArti
             BatchRunner.RunPrimaryIndexedBatch("", True)
-            BatchRunner.RunPrimaryScan("", True)
+            BatchRunner.OpenReportExtraColumnAFTable("", True)
 
             For iArticolo = 1 To nQtaRicevute
                 'Vado alla riga di partenza

@@ -16,7 +16,7 @@ Partial Friend Class InvoiceForm
 		Dim sValore As String
 		'conto quanto è aperto
 		
-		Data.BatchRunner.RunPrimaryScan("", True)
+		Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
 		
         Dim r As Integer
         With flexFatture

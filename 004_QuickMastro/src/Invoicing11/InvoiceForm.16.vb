@@ -33,7 +33,7 @@ Namespace Invoicing11
                 years(index) = ""
             Next
 
-            Data.BatchRunner.RunTertiaryScan2("", True)
+            Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 
             sx_Go(ActionKind)
 

@@ -34,7 +34,7 @@ Partial Friend Class InvoiceForm
 			QuantityLabel2.Text = Resources2.StringTable.GetString2(93780)
 		End If
 		
-		Data.BatchRunner.RunTertiaryScan2("", True)
+		Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 		' The register settings record is the one whose record number equals ActionKind.
 		Apollo.ApolloAPI.sx_Go(CInt(Val(CStr(ActionKind))))
 		
@@ -95,7 +95,7 @@ Partial Friend Class InvoiceForm
 			End If
 		End If
 		
-		Data.BatchRunner.RunTertiaryScan2("", True)
+		Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 		Apollo.ApolloAPI.sx_Go(CInt(ActionKind))
 		
 		IsTaxExempt = False

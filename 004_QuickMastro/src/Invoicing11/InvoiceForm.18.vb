@@ -427,7 +427,7 @@ Partial Friend Class InvoiceForm
             ApplyRowAdjustments() 'Storicizza
         End If
 
-        BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
         Dim scanRow As Integer
         For scanRow = 0 To flexFatture.RowCount - 1
             Dim itemKey As String

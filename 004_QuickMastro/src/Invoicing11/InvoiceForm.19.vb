@@ -125,7 +125,7 @@ Partial Friend Class InvoiceForm
     End Sub
     Private Sub CancelInvoiceAmounts()
 
-        Data.BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
 
         Dim accountField, detailField, itemCode, itemText As String, itemIndex, slot As Integer, currentNumber As String, counter As Integer
         Dim invoiceNumber As String = Trim(InvoiceNumberTextBox.Text)

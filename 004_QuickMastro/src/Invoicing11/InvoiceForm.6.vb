@@ -138,7 +138,7 @@ Partial Friend Class InvoiceForm
 		ncodcli = txtCliente.Text
 		NumeroFatture = InvoiceNumberTextBox.Text
 		
-		Call BatchRunner.RunSecondaryScan2(StringTable.GetString2(70), True)
+		Call BatchRunner.OpenReportExtraColumnACTable(StringTable.GetString2(70), True)
 		
 		sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
 		' The key is the invoice number followed by the customer code. The loop below stops at the

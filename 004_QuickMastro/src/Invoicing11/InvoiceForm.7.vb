@@ -157,7 +157,7 @@ Partial Friend Class InvoiceForm
                 ' seek does not find keep their old cache entry and are queued again on the next
                 ' call.
                 If varNRow > 0 Then
-                    BatchRunner.RunPrimaryScan("", True)
+                    BatchRunner.OpenReportExtraColumnAFTable("", True)
                     Dim varNum As Integer
                     Dim varDataScad As String
                     For varI = 0 To varNRow - 1

@@ -88,7 +88,7 @@ Partial Friend Class InvoiceForm
                 End If
 
                 If clientMode = 0 And chkMultiConListini.Checked = True Then
-                    Call BatchRunner.RunPrimaryScan("", True)
+                    Call BatchRunner.OpenReportExtraColumnAFTable("", True)
                     Call BatchRunner.RunPrimaryIndexedBatch("", True)
                     For rowLoop = 0 To flexFatture.RowCount - 1
                         ' Se trovata un rigo aggiorna i dati dell' articolo.
@@ -510,7 +510,7 @@ Partial Friend Class InvoiceForm
                 ' ** Aggiornamento Giacenze
                 ' ********************************************************
 
-                Call BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+                Call BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
                 For rowLoop = 0 To flexFatture.RowCount - 1
                     ' Se trovata un rigo aggiorna i dati dell' articolo.
                     Alph = Mid(Trim(flexFatture.get_TextMatrix(rowLoop, 0)) & Space(13), 1, 13)

@@ -23,7 +23,7 @@ Partial Friend Class AccountEntryForm
 
 		IsModified = False
 		IsDuplicateFound = False
-		Data.BatchRunner.RunTertiaryScan2("", True)
+		Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 		' Records 1 to 9 are checked, and the flag is never cleared inside the loop, so one match
 		' is enough to set it.
 		For xIndex As Short = 1 To 9

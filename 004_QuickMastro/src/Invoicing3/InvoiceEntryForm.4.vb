@@ -184,7 +184,7 @@ Partial Friend Class InvoiceEntryForm
 		_documentCode = Apollo.ApolloAPI.sx_GetString("93816")
 		Apollo.ApolloAPI.sx_Close()
 		
-		Data.BatchRunner.RunTertiaryScan2("", True)
+		Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 		Apollo.ApolloAPI.sx_Go(1)
 		_currentCustomer = Apollo.ApolloAPI.sx_GetString("77052").Trim()
 		

@@ -223,7 +223,7 @@ Partial Friend Class InvoiceEntryForm
 
         ApolloAPI.sx_CloseAll()
         With flexFatture
-            BatchRunner.RunPrimaryScan("TesFai2", True)
+            BatchRunner.OpenReportExtraColumnAFTable("TesFai2", True)
             Dim cCodice As String
             Dim iImporto As Decimal
             For i = 0 To .RowCount - 1

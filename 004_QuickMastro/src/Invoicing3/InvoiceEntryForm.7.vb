@@ -174,7 +174,7 @@ Partial Class InvoiceEntryForm
 
             flexFatture.TextMatrix(sngDoc, 0) = strCodeTemp
 
-            Data.BatchRunner.RunPrimaryScan("", True)
+            Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
 
             '-----------------------------------------------------------------
             '---Elaboro tutte le righe successive a quella del codice impostato
@@ -330,7 +330,7 @@ Partial Class InvoiceEntryForm
 
 
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
-            ' This closes the area opened by RunPrimaryScan. It runs on every path except the
+            ' This closes the area opened by OpenReportExtraColumnAFTable. It runs on every path except the
             ' early exit on result 27.
             Apollo.ApolloAPI.sx_Close()
 
@@ -353,7 +353,7 @@ Partial Class InvoiceEntryForm
             '-----------------------------------------------------------------
             '---Elaboro tutte le righe successive a quella del codice impostato
             '-----------------------------------------------------------------
-            Data.BatchRunner.RunPrimaryScan("", True)
+            Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
             For sngDoc = 0 To .RowCount - 1
                 ' The code is padded to 13 characters, the same key width used by the lookup in
                 ' EditInvoiceRow.

@@ -42,7 +42,7 @@ Partial Friend Class InvoiceEntryForm
 		Else
 			QuantityLabel.Text = Resources2.StringTable.GetString2(93780)
 		End If
-		Data.BatchRunner.RunTertiaryScan2("", True)
+		Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 		Dim documentTypeValue As Integer
 		documentTypeValue = Me._documentType
 		Apollo.ApolloAPI.sx_Go(CInt(VB.Val(documentTypeValue)))
@@ -86,7 +86,7 @@ Partial Friend Class InvoiceEntryForm
 				Exit Sub
 			End If
 		End If
-		Data.BatchRunner.RunTertiaryScan2("", True)
+		Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 		Dim totalText As String
 		Dim totalAmount As Decimal
 		Apollo.ApolloAPI.sx_Go(Me._documentType)

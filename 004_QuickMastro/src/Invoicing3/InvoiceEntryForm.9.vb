@@ -209,7 +209,7 @@ Partial Friend Class InvoiceEntryForm
 
         'CARICO GIACENZE/ORDINATO SULL'ARTICOLO
         With flexFatture
-            BatchRunner.RunPrimaryScan(GetString2(70), True)
+            BatchRunner.OpenReportExtraColumnAFTable(GetString2(70), True)
             For articleRow As Integer = 0 To .RowCount - 1
                 ' The code is padded to 13 characters, the same width it has in the line record,
                 ' so the seek compares keys of equal length.

@@ -60,7 +60,7 @@ Partial Friend Class InvoiceForm
         DefaultPaymentCode = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(93816))
         Apollo.ApolloAPI.sx_Close()
 
-        Call Data.BatchRunner.RunTertiaryScan2("", True)
+        Call Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
         ' The settings record read here is the one whose record number equals ModeIndex.
         Apollo.ApolloAPI.sx_Go(ModeIndex)
         If Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(47106)) = Resources2.StringTable.GetString2(16796) Then chkRicercaEan.Checked = True Else chkRicercaEan.Checked = False

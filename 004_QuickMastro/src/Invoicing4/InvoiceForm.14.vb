@@ -276,7 +276,7 @@ Namespace Invoicing4
             ' The serial is stored only when it differs from the default both trimmed and as
             ' padded text.
             If lstr_Seriale.Trim <> _defaultVatCode.Trim And lstr_Seriale <> lstr_SerialeDefault Then
-                Data.BatchRunner.RunTertiaryScan2(Resources2.StringTable.GetString2(70), True)
+                Data.BatchRunner.OpenReportExtraColumnAGTable(Resources2.StringTable.GetString2(70), True)
                 ' ModeIndex is used as the record number to update.
                 sx_Go(Val(ModeIndex))
                 ' The serial is stored in upper case with no surrounding spaces.

@@ -92,7 +92,7 @@ Namespace Invoicing4
                 With flexFatture
 
                     If xx = 0 And chkMultiConListini.Checked Then
-                        BatchRunner.RunPrimaryScan("", True)
+                        BatchRunner.OpenReportExtraColumnAFTable("", True)
                         BatchRunner.RunPrimaryIndexedBatch("", True)
                         For xxx As Integer = 0 To .RowCount - 1
                             ' Codes are padded or cut to 13 characters to form the lookup key.
@@ -556,7 +556,7 @@ Namespace Invoicing4
                 End If
 
                 With flexFatture
-                    BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+                    BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
                     ' Sales counters are updated after the invoice is stored. A missing item only
                     ' shows a message and does not undo the invoice.
                     For xxx As Integer = 0 To .RowCount - 1

@@ -112,7 +112,7 @@ Partial Friend Class InvoiceForm
         Dim rowQuantity, secondaryValue, primaryValue As Decimal
         Dim documentType As String
         Dim warningShown As Boolean = False
-        Data.BatchRunner.RunPrimaryScan(Resources2.StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenReportExtraColumnAFTable(Resources2.StringTable.GetString2(70), True)
         Select Case ModeIndex
             Case 1
                 Data.BatchRunner.OpenReportExtraColumnADTable("", True)

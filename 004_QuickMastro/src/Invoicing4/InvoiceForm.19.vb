@@ -39,7 +39,7 @@ Partial Friend Class InvoiceForm
             archiveKeys(sss) = ""
         Next
 
-        BatchRunner.RunTertiaryScan2("", True)
+        BatchRunner.OpenReportExtraColumnAGTable("", True)
         sx_Go(ModeIndex)
         If CurrentDocumentNumber = StringTable.GetString2(54286) Then sx_Go(ModeIndex + 4)
         cly = sx_GetInteger(StringTable.GetString2(60746))
@@ -193,7 +193,7 @@ ErrorHandler:
         Dim lit, lineQuantity As Decimal
         Dim nhp As Boolean
         nhp = False
-        BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
         Dim z As Short = ScheduleHelper.ResolveActionCode(StringTable.GetString2(50548), ModeIndex, StringTable.GetString2(390))
         ' A result of -1 stops here, before any balance is touched.
         If z = -1 Then

@@ -185,7 +185,7 @@ Partial Friend Class InvoiceForm
                 SelectedRow = nRow
                 flexFatture.TextMatrix(SelectedRow, 0) = rsCodArt
                 BatchRunner.RunPrimaryIndexedBatch("", True)
-                BatchRunner.RunPrimaryScan("", True)
+                BatchRunner.OpenReportExtraColumnAFTable("", True)
                 For iRow = 1 To RowCount
                     If AddOnChangePrice Then
                         ' In multi-select mode the codes come from AppState.ColumnHeaders starting

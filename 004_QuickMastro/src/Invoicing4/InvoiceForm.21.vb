@@ -175,7 +175,7 @@ Partial Friend Class InvoiceForm
         Dim iRow As Integer
         Dim iIndice As Integer
 
-        BatchRunner.RunPrimaryScan("", True)
+        BatchRunner.OpenReportExtraColumnAFTable("", True)
 
         With flexFatture
             For iRow = 0 To .RowCount - 1

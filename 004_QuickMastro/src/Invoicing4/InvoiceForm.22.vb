@@ -161,7 +161,7 @@ Partial Friend Class InvoiceForm
             g(qq) = ""
         Next
 
-        BatchRunner.RunTertiaryScan2("", True)
+        BatchRunner.OpenReportExtraColumnAGTable("", True)
         sx_Go(ModeIndex)
 
         If a = StringTable.GetString2(50548) Or a = StringTable.GetString2(50566) Then

@@ -151,7 +151,7 @@ Sub LoadInvoiceData()
 	Else
 		Me.QuantityLabel.Text = StringTable.GetString2(93780)
 	End If
-    Call BatchRunner.RunTertiaryScan2("", True)
+    Call BatchRunner.OpenReportExtraColumnAGTable("", True)
     registerNumber = ModeIndex
     Call sx_Go(CInt(Val(registerNumber)))
 	' Every flag field in this method is compared against the same string, 16796; any other stored
@@ -200,7 +200,7 @@ Sub LoadInvoiceData()
         ' keeps what ResetForm set.
         If Val(InvoiceNumber) = 0 Then Exit Sub
 	End If
-    Call BatchRunner.RunTertiaryScan2("", True)
+    Call BatchRunner.OpenReportExtraColumnAGTable("", True)
 	Call sx_Go(ModeIndex)
 	IsReverseCharge = False
 	If sx_GetString(StringTable.GetString2(77336)) = StringTable.GetString2(106) Then

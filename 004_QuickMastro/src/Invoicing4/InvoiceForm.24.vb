@@ -466,7 +466,7 @@ Namespace Invoicing4
             If _hasSurcharge Then ReverseDocumentQuantities()
 
             With flexFatture
-                Data.BatchRunner.RunPrimaryScan(Resources2.StringTable.GetString2(70), True)
+                Data.BatchRunner.OpenReportExtraColumnAFTable(Resources2.StringTable.GetString2(70), True)
                 ' Unlike the copy loop above, this loop visits every grid row, the last one
                 ' included. Blank codes and the codes in strings 31160 and 30530 move no stock.
                 ' The code is padded to 13 characters, the same width as the code slot in the line

@@ -203,7 +203,7 @@ Partial Friend Class InvoiceForm
 
     Private Sub DeductInvoiceAmounts()
 
-        Call Data.BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+        Call Data.BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
 
         Dim invoiceNumber As String
 

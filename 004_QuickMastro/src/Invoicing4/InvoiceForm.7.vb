@@ -177,7 +177,7 @@ Partial Class InvoiceForm
     ''' Writes the rate fields into the record whose number equals ModeIndex.
     ''' </summary>
     Private Sub SaveRatesToRecord()
-        Data.BatchRunner.RunTertiaryScan2(Resources2.StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable(Resources2.StringTable.GetString2(70), True)
         Call sx_Go(ModeIndex)
         Dim tipoPrev As String
         Dim aliqIva As String

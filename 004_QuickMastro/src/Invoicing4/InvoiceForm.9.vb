@@ -188,7 +188,7 @@ Namespace Invoicing4
                     Next
 
                     If NumRig2 > 0 Then
-                        BatchRunner.RunPrimaryScan("", True)
+                        BatchRunner.OpenReportExtraColumnAFTable("", True)
                         For NumRig = 0 To NumRig2 - 1
                             ' When a code is not found, the cache row keeps its old code. The
                             ' weight check further down then fails, and the row counts zero

@@ -60,7 +60,7 @@ Namespace Invoicing7
 
                     With flexFatture
 
-                        Call Data.BatchRunner.RunPrimaryScan("", True)
+                        Call Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
                         Call Data.BatchRunner.RunPrimaryIndexedBatch("", True)
 
                         For j = 0 To .RowCount - 1

@@ -37,7 +37,7 @@ Partial Friend Class InvoiceForm
             panoramici(k) = ""
         Next k
 
-        Call BatchRunner.RunTertiaryScan2("", True)
+        Call BatchRunner.OpenReportExtraColumnAGTable("", True)
         sx_Go(BranchId)
         If StatusCode = "Nuovo_IMMMM::::::::::::::" Then
             sx_Go(BranchId + 4)

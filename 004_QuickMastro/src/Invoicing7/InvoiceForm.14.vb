@@ -108,7 +108,7 @@ Partial Friend Class InvoiceForm
             flexFatture.TextMatrix(riga, 0) = CodArt
 
             BatchRunner.RunPrimaryIndexedBatch("", True)
-            BatchRunner.RunPrimaryScan("", True)
+            BatchRunner.OpenReportExtraColumnAFTable("", True)
             Dim i As Integer
             For i = 1 To NumArt
                 ' A is moved to the current row so that the first record of each selected article

@@ -277,7 +277,7 @@ Namespace Invoicing7
 
         Private Sub ReconcileGridRows()
 
-            Data.BatchRunner.RunPrimaryScan("", True)
+            Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
 
             ' Apertura file per la lettura dei prezzi da cariato
 

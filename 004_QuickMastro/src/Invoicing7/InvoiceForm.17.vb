@@ -32,7 +32,7 @@ Namespace Invoicing7
                 FT_Num(i) = ""
             Next
 
-            Global.Data.BatchRunner.RunTertiaryScan2("", True)
+            Global.Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
             Apollo.ApolloAPI.sx_Go(BranchId)
 
             If tipoMovimento = Resources2.StringTable.GetString2(50548) Or tipoMovimento = Resources2.StringTable.GetString2(50566) Then
@@ -405,7 +405,7 @@ ErrorHandler:
                 QuantityLabel.Text = Resources2.StringTable.GetString2(93780)
             End If
 
-            Global.Data.BatchRunner.RunTertiaryScan2("", True)
+            Global.Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
             numReg = BranchId
             ' This is the same record 8 + BranchId that SetupView reads.
             Apollo.ApolloAPI.sx_Go(8 + numReg)

@@ -133,7 +133,7 @@ Partial Friend Class InvoiceForm
                 Next
                 Dim nivato As Integer
                 If nIVa > 0 Then
-                    Data.BatchRunner.RunPrimaryScan("", True)
+                    Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
                     nivato = nIVa - 1
                     For r = 0 To nivato
                         ' A code that is not found leaves its cache row unchanged. Its cached code

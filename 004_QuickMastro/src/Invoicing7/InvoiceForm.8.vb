@@ -313,7 +313,7 @@ Partial Class InvoiceForm
 		ApolloAPI.sx_Go(1)
 		_companyName = ApolloAPI.sx_GetString("ALFA->SERIE")
 		ApolloAPI.sx_Close()
-		Call Data.BatchRunner.RunTertiaryScan2("", True)
+		Call Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 		' Record 8 + BranchId holds this document type's name, default number and flag; record
 		' BranchId holds the footer lines and the EAN search flag.
 		ApolloAPI.sx_Go(8 + BranchId)

@@ -39,7 +39,7 @@ Partial Class InvoiceSettingsForm
         AppState.IsBusy = Status
 
         Call LoadPaymentMethods()
-        Call BatchRunner.RunTertiaryScan2("", True)
+        Call BatchRunner.OpenReportExtraColumnAGTable("", True)
 
         Call sx_Go(REG_NO + 1)
         Me.txtNomeRegistro.Text = Trim$(sx_GetString(StringTable.GetString2(77014)))

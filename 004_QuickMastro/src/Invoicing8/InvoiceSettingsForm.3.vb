@@ -60,7 +60,7 @@ Partial Friend Class InvoiceSettingsForm
         End If
         Apollo.ApolloAPI.sx_Close()
 
-        Global.Data.BatchRunner.RunTertiaryScan2(Resources2.StringTable.GetString2(70), True)
+        Global.Data.BatchRunner.OpenReportExtraColumnAGTable(Resources2.StringTable.GetString2(70), True)
 
         ' Rows 1 to 4 each belong to one register. The copies field is also kept on rows 5 to 8
         ' and 9 to 12, so register 2 (ID 1) writes its invoice, delivery and order copies to rows
@@ -391,7 +391,7 @@ Partial Friend Class InvoiceSettingsForm
         End If
 
         '56.3
-        Global.Data.BatchRunner.RunTertiaryScan2("", True)
+        Global.Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
         For ff As Integer = 1 To 4
             Apollo.ApolloAPI.sx_Go(ff)
             If Apollo.ApolloAPI.sx_Eof() <> 0 Then

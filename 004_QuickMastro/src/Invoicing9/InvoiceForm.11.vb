@@ -69,7 +69,7 @@ Partial Friend Class InvoiceForm
         _defaultPaymentCode = sx_GetString(GetString2(93816))
         sx_Close()
 
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 
         ' Reads record 8 + SearchMode, and the next sx_Go reads record SearchMode, so SearchMode
         ' must point at valid records in both places.

@@ -271,7 +271,7 @@ Partial Friend Class InvoiceForm
         DatX = Trim(InputBox(GetString2(216306), GetString2(56162), DataIniz))
         ' Writes only when the entry differs from both the current key and the offered default.
         If DatX <> "" And DatX.Trim <> CurrentRowKey.Trim And DatX <> DataIniz Then
-            BatchRunner.RunTertiaryScan2(GetString2(70), True)
+            BatchRunner.OpenReportExtraColumnAGTable(GetString2(70), True)
             ' The target record is 8 plus SearchMode.
             sx_Go(8 + Val(SearchMode))
             ' Stored trimmed and upper-case.

@@ -98,7 +98,7 @@ Partial Friend Class InvoiceForm
                     '------------------------------------------------------------------------------
                     '---------------- Verifica Tipo Listini per le Linee
                     If x0 = 0 And chkMultiConListini.Checked Then
-                        BatchRunner.RunPrimaryScan("", True)
+                        BatchRunner.OpenReportExtraColumnAFTable("", True)
                         BatchRunner.RunPrimaryIndexedBatch("", True)
                         For r = 0 To .RowCount - 1
                             CodClie = Mid(Trim(.TextMatrix(r, 0)) & Space(13), 1, 13)

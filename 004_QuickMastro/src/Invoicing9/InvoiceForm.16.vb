@@ -28,7 +28,7 @@ Partial Class InvoiceForm
 
         wFind = False
 
-        Data.BatchRunner.RunPrimaryScan(Resources2.StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenReportExtraColumnAFTable(Resources2.StringTable.GetString2(70), True)
         Select Case SearchMode
             Case 1
                 Data.BatchRunner.OpenReportExtraColumnADTable("", True)

@@ -32,7 +32,7 @@ Partial Friend Class InvoiceForm
             MatriceDataDoc(i) = ""
         Next i
         '
-        BatchRunner.RunTertiaryScan2("", True)
+        BatchRunner.OpenReportExtraColumnAGTable("", True)
         '
         Apollo.ApolloAPI.sx_Go(Me.SearchMode)
         '
@@ -173,7 +173,7 @@ wrapErr:
         Dim qta, qta0, qta30 As Decimal
         Dim strappo1 As String
         Dim eraBase As Boolean = False
-        Call BatchRunner.RunPrimaryScan("z0", True)
+        Call BatchRunner.OpenReportExtraColumnAFTable("z0", True)
         '
         Dim xNumPagina As Short
         xNumPagina = ScheduleHelper.ResolveActionCode("IDPDVE", Me.SearchMode, gsBOTH) : If xNumPagina = -1 Then MsgBox("errore in ricerca pagina", MsgBoxStyle.Critical, ksErrorTitle) : Exit Sub

@@ -102,7 +102,7 @@ Partial Friend Class InvoiceForm
             flexFatture.TextMatrix(rowup, 0) = mskCodSC
 
             BatchRunner.RunPrimaryIndexedBatch("", True)
-            BatchRunner.RunPrimaryScan("", True)
+            BatchRunner.OpenReportExtraColumnAFTable("", True)
             Dim strConto$
             Dim h%
             For h = 1 To trec

@@ -217,7 +217,7 @@ Partial Friend Class InvoiceForm
         Dim descRiga As String
         Dim descON1 As String
 
-        Call BatchRunner.RunPrimaryScan("", True)
+        Call BatchRunner.OpenReportExtraColumnAFTable("", True)
 
         With flexFatture
 

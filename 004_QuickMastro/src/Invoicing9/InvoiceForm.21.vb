@@ -153,7 +153,7 @@ L0:
 			docNumbers(idx) = ""
 			docYears(idx) = ""
 		Next
-		Data.BatchRunner.RunTertiaryScan2("", True)
+		Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 		sx_Go(SearchMode)
 		If docType = Resources2.StringTable.GetString2(50548) Or docType = Resources2.StringTable.GetString2(50566) Then
 			' VatCode and extraCode are read from record SearchMode + 8 only for these two

@@ -243,7 +243,7 @@ Partial Class InvoiceForm
         End If
 
 
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 
         Dim temp As Integer = (SearchMode)
         ' Positions on the settings record whose number equals the register in SearchMode.
@@ -328,7 +328,7 @@ Partial Class InvoiceForm
 
         End If
 
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 
         Call sx_Go(SearchMode)
 

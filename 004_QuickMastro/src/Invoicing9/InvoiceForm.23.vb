@@ -502,7 +502,7 @@ Partial Friend Class InvoiceForm
         End If
 
         With Me.flexFatture
-            Call Data.BatchRunner.RunPrimaryScan(Resources2.StringTable.GetString2(70), True)
+            Call Data.BatchRunner.OpenReportExtraColumnAFTable(Resources2.StringTable.GetString2(70), True)
             For i1 As Integer = 0 To .RowCount - 1
 
                 ' The code is padded to 13 characters, the same width as the code field in the

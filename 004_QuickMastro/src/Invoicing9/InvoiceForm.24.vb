@@ -189,7 +189,7 @@ Partial Friend Class InvoiceForm
     ''' </summary>
     Private Sub SubtractStockLines()
 
-        Call Data.BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+        Call Data.BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
 
         Dim N_DOC As String = Trim(InvoiceNumberBox.Text)
 

@@ -96,7 +96,7 @@ Partial Friend Class InvoiceForm
         Dim txtContrib As String
         Dim txtRit As String
         Dim txtIVA As String
-        Data.BatchRunner.RunTertiaryScan2(Resources2.StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable(Resources2.StringTable.GetString2(70), True)
         ' Here SearchMode is used as the record position, not as the scan choice it is in
         ' ImportInvoiceNumbers.
         sx_Go(SearchMode)
@@ -186,7 +186,7 @@ Partial Friend Class InvoiceForm
         txCliente = txtCliente.Text
         txNumFT = InvoiceNumberBox.Text
 
-        Data.BatchRunner.RunSecondaryScan2(Resources2.StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenReportExtraColumnACTable(Resources2.StringTable.GetString2(70), True)
         sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30080)))
         ' The seek key is the invoice number followed by the client text, both untrimmed.
         If sx_Seek(InvoiceNumberBox.Text & txCliente) <> 0 Then

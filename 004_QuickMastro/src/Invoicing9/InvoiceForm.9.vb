@@ -220,7 +220,7 @@ Namespace Invoicing9
                     Next
 
                     If FirstArrIndex > 0 Then
-                        BatchRunner.RunPrimaryScan("", True)
+                        BatchRunner.OpenReportExtraColumnAFTable("", True)
 
                         For cy = 0 To FirstArrIndex - 1
                             ' sx_Seek returns nonzero on a hit. A code that isn't found leaves its

@@ -231,7 +231,7 @@ Partial Friend Class PrintLayoutForm
         Dim codeX As Integer
         Dim sx_Test As Short = CShort(_currentIndex - 1)
 
-        Call Data.BatchRunner.RunTertiaryScan2(Resources2.StringTable.GetString2(70), True)              'apro tr_lotti.dbf
+        Call Data.BatchRunner.OpenReportExtraColumnAGTable(Resources2.StringTable.GetString2(70), True)              'apro tr_lotti.dbf
         ' The flag row is _currentIndex + 4, so the starting index 1 updates record 5.
         Call sx_Go(sx_Test + 5)
 

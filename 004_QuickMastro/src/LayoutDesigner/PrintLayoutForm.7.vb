@@ -11,7 +11,7 @@ Partial Friend Class PrintLayoutForm
 	
     Private Sub LoadSettings(ByRef a As Short)
 
-        BatchRunner.RunTertiaryScan2("", True)
+        BatchRunner.OpenReportExtraColumnAGTable("", True)
         ' The record number is the zero-based index plus 5, so for _currentIndex 1 the record is
         ' 6. SaveSettings writes to the same record and must use the same offset.
         ApolloAPI.sx_Go(a + 5)
@@ -119,7 +119,7 @@ Partial Friend Class PrintLayoutForm
 
         ' This reopens the settings table that LoadSettings reads, because the table above was
         ' closed.
-        BatchRunner.RunTertiaryScan2(Resources2.StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAGTable(Resources2.StringTable.GetString2(70), True)
 
         ' This must be the same record LoadSettings read, at index plus 5.
         ApolloAPI.sx_Go(i + 5)

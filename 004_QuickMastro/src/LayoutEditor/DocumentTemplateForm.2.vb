@@ -241,7 +241,7 @@ Partial Friend Class DocumentTemplateForm
         ' _alignment is set to 1 in the constructor, so posix is 0 and record 9 is written.
         Dim posix As Int16 = _alignment - 1
 
-        BatchRunner.RunTertiaryScan2(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAGTable(StringTable.GetString2(70), True)
         sx_Go(posix + 9)
         ' Spreadsheet mode stores "0" in this field, and standard mode clears it.
         If chkXLS_FT.Checked Then

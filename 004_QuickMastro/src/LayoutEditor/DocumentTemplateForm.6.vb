@@ -34,7 +34,7 @@ Partial Friend Class DocumentTemplateForm
         End If
         '
         If _companyName = GetString2(50556) Then
-            Call Data.BatchRunner.RunQuinaryScan2(GetString2(70), True)
+            Call Data.BatchRunner.OpenReportExtraColumnAKTable(GetString2(70), True)
             Obj = Me.flexLayout
         Else
             QuickMastro.MsgBoxOverrides.MsgBox(GetString2(178812), MsgBoxStyle.Information, GetString2(1720))
@@ -294,7 +294,7 @@ Partial Friend Class DocumentTemplateForm
     Private Sub LoadLayout(ByRef j As Short)
         ' The table stays open until the last field is read; every sx_GetString must come before
         ' the sx_Close below.
-        Call Data.BatchRunner.RunTertiaryScan2("", True)
+        Call Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
         Call sx_Go(j + 9)
         ' Slot j + 1 of RecentFiles keeps the saved layout index.
         SessionState.AppState.RecentFiles(j + 1) = sx_GetDouble(GetString2(60746))

@@ -19,7 +19,7 @@ Partial Friend Class DocumentTemplateForm
 		Pi = _alignment - 1
 		almeno_uno = False
 		
-		Call BatchRunner.RunTertiaryScan2(StringTable.GetString2(70), True)
+		Call BatchRunner.OpenReportExtraColumnAGTable(StringTable.GetString2(70), True)
 		' The attribute record is chosen by offset: Pi 0 goes to record 9, and Pi 2 goes to record
 		' 11.
 		Call sx_Go(Pi + 9) 'layout attributi

@@ -33,11 +33,11 @@ Namespace LedgerBatch
                 ped1(i) = Resources2.StringTable.GetString2(360)
                 agg1(i) = ""
             Next
-            ' sx_Zap and sx_Pack act on whichever area RunQuaternaryScan leaves selected. The
+            ' sx_Zap and sx_Pack act on whichever area OpenReportExtraColumnAHTable leaves selected. The
             ' totals further down are read from the summary rows and added to, so those rows must
             ' start empty or earlier runs would be counted again.
             Data.BatchRunner.RunOrderedPageBatch("", True)
-            Data.BatchRunner.RunQuaternaryScan(Resources2.StringTable.GetString2(70), True)
+            Data.BatchRunner.OpenReportExtraColumnAHTable(Resources2.StringTable.GetString2(70), True)
             ApolloAPI.sx_Zap()
             ApolloAPI.sx_Pack()
             Data.BatchRunner.OpenReportTertiaryTable("", True)
@@ -447,7 +447,7 @@ Riprova:
                 riga = 0
                 pagina = 1
                 WriteReportSection(riga, pagina, NUMPAGG)
-                Data.BatchRunner.RunQuaternaryScan("", True)
+                Data.BatchRunner.OpenReportExtraColumnAHTable("", True)
                 ' The summary rows are printed in the order of the tag named by entry 30080, not
                 ' in the order they were appended.
                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30080)))

@@ -113,13 +113,13 @@ Module LegacyRecordModule
     End Function
     Public Function RebuildImportTables() As Boolean
         Dim done As Boolean = False
-        Data.BatchRunner.RunQuinaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAKTable("", True)
         Dim recordIndex As Integer
         Dim file_maschere As String
         Dim source_file As String
         '------------------------------------------------------------------
         Dim tag_maschere As Integer
-        ' This counts the area just opened by RunQuinaryScan2, and the same count gates the first
+        ' This counts the area just opened by OpenReportExtraColumnAKTable, and the same count gates the first
         ' rebuild.
         Dim ric_tot_eleme As Integer = Apollo.ApolloAPI.sx_RecCount()
         '
@@ -153,7 +153,7 @@ Module LegacyRecordModule
             Apollo.ApolloAPI.sx_Zap()
             '------------------------------------------
             '
-            Data.BatchRunner.RunQuinaryScan2("", True)
+            Data.BatchRunner.OpenReportExtraColumnAKTable("", True)
             '--------------------
             recordIndex = 1
             '
@@ -241,7 +241,7 @@ Module LegacyRecordModule
         ' Nothing above refreshes it, so this patch runs only when that row held the placeholder
         ' at that earlier point.
         If maskKey = "DIVENTA UN MENU" Then
-            Data.BatchRunner.RunQuinaryScan2(Resources2.StringTable.GetString2(70), True)
+            Data.BatchRunner.OpenReportExtraColumnAKTable(Resources2.StringTable.GetString2(70), True)
             ' The fixed record numbers step by 200, so imp(k) = 106 + 200 * (k - 1). That gives
             ' imp(1) = 106 and imp(18) = 3506, and slots 0 and 19 to 20 stay unused.
             imp(1) = 106

@@ -84,7 +84,7 @@ Partial Friend Class PriceListForm
                 nriga = 3
                 nFlexcol = 0
                 nValo = -1
-                Data.BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+                Data.BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
                 For nFlexRow = 0 To FlexConti.RowCount - 1
                     sCodart = Trim(FlexConti.TextMatrix(nFlexRow, 1))
                     'Progress Bar

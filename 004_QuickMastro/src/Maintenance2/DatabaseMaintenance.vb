@@ -234,7 +234,7 @@ Module DatabaseMaintenance
             sx_CloseAll()
         End If
 
-        If BatchRunner.RunQuaternaryScan(StringTable.GetString2(70), True) Then
+        If BatchRunner.OpenReportExtraColumnAHTable(StringTable.GetString2(70), True) Then
             sx_Zap()
             sx_Commit()
             sx_CloseAll()
@@ -455,7 +455,7 @@ Module DatabaseMaintenance
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.RunQuaternaryScan(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAHTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()
@@ -938,7 +938,7 @@ GestioneErrore:
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.RunQuaternaryScan(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAHTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()
@@ -1028,7 +1028,7 @@ GestioneErrore:
         sx_Close()
 
         ' Refilled with 12 blank records, not the 13 used for the table reset further up.
-        BatchRunner.RunTertiaryScan2(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAGTable(StringTable.GetString2(70), True)
         sx_Zap()
         For QPC = 1 To 12
             sx_AppendBlank()
@@ -1329,7 +1329,7 @@ GestioneErrore:
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.RunQuaternaryScan(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAHTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()
@@ -1414,7 +1414,7 @@ GestioneErrore:
         sx_Zap()
         sx_Close()
 
-        BatchRunner.RunTertiaryScan2(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAGTable(StringTable.GetString2(70), True)
         ' Only records 13 to 16 are changed. The loop stops at the first missing record, so a
         ' shorter table is left as it is.
         For QPC = 13 To 16

@@ -280,7 +280,7 @@ Partial Friend Class Form_Visual_Stampa_Anagrafica_Tabelle
         Dim ImportOk, OwnerOk, GapsFound As Boolean
         Dim OkPrint As Boolean = True
 
-        BatchRunner.RunPrimaryScan("", True)
+        BatchRunner.OpenReportExtraColumnAFTable("", True)
 
         Kc = ApolloAPI.sx_RecCount()
 

@@ -76,7 +76,7 @@ Partial Class ImportForm
         strCodRicavoDefault = Trim(txtCodRicavoDefault.Text)
         strCodCostoDefault = Trim(txtCodCostoArticoli.Text)
 
-        BatchRunner.RunTertiaryScan2("W_PARAM", True)
+        BatchRunner.OpenReportExtraColumnAGTable("W_PARAM", True)
 
 
         ' The record number is offset by 8 from ImportPhase, so phase 2 uses record 10.
@@ -134,7 +134,7 @@ Partial Class ImportForm
         strCodIVADefault = Trim(txtCodIVADefault.Text)
         strCodRicavoDefault = Trim(txtCodRicavoDefault.Text)
 
-        BatchRunner.RunTertiaryScan2("", True)
+        BatchRunner.OpenReportExtraColumnAGTable("", True)
 
         sx_Go(8 + ImportPhase)
 
@@ -165,7 +165,7 @@ Partial Class ImportForm
         ' + "/" + segment + "/data". The new address is saved at once, so later runs reuse it.
         If Not strPathDest.Contains(authTask.Result) Then
             strPathDest = strLoginUrl.Replace("/wp-login.php", "") + "/" + authTask.Result + "/data"
-            BatchRunner.RunTertiaryScan2("W_PARAM", True)
+            BatchRunner.OpenReportExtraColumnAGTable("W_PARAM", True)
             sx_Go(8 + ImportPhase)
             sx_Replace("URLWEB", 1024, ByteConverter.ToDefaultBytes(strPathDest))
             sx_Close()
@@ -280,7 +280,7 @@ errHand:
 
         Me.Text = "Parametri Negozio On Line x Cliente : " & Str(ImportPhase)
 
-        BatchRunner.RunTertiaryScan2("", True)
+        BatchRunner.OpenReportExtraColumnAGTable("", True)
 
         sx_Go(8 + ImportPhase)
 

@@ -132,7 +132,7 @@ Partial Friend Class ImportForm
         Dim mArrAliquote(100) As String
         Dim mListinoOriginario As Boolean = False
         If chkForzaAggProdotti.Checked Then mListinoOriginario = True
-        If BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True) Then
+        If BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True) Then
 
             For xRigaDaInserire = 0 To flexProdotti.RowCount - 1
 

@@ -31,7 +31,7 @@ Partial Friend Class PriceListForm
         ' becomes "AB" plus 13 spaces.
         GruppoArt = Mid$(Trim(cmbGruppiArti.Text) & Space(15), 1, 15)
         aLines = New List(Of String)
-        BatchRunner.RunPrimaryScan("", True)
+        BatchRunner.OpenReportExtraColumnAFTable("", True)
         Apollo.ApolloAPI.sx_GoTop()
         Dim flexing = FlexConti
         labeltop.Visible = True

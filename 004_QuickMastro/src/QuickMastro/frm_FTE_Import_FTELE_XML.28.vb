@@ -52,7 +52,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
             ' Each record holds one customer ledger. Records 1 and 2 also hold two accounts each
             ' in the same pair of fields. Nothing is written if the table fails to open.
-            If Data.BatchRunner.RunTertiaryScan2(Resources2.StringTable.GetString2(70), True) Then
+            If Data.BatchRunner.OpenReportExtraColumnAGTable(Resources2.StringTable.GetString2(70), True) Then
 
                 Apollo.ApolloAPI.sx_Go(1)
                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(77678), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtCodRicContributi.Text)) 'Conto 1

@@ -99,7 +99,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             sx_Pack()
             sx_Close()
 
-            If Data.BatchRunner.RunTertiaryScan2(gc_MAIN_ROUTINE, True) Then
+            If Data.BatchRunner.OpenReportExtraColumnAGTable(gc_MAIN_ROUTINE, True) Then
                 ' Record n stores the master from cmbMastroClientiRegn, and records 1 and 2 also
                 ' carry the withholding and stamp codes.
                 sx_Go(1)

@@ -77,7 +77,7 @@ vediamo:
 
             'apro tabella di parametri
 
-            Call BatchRunner.RunTertiaryScan2("", True)
+            Call BatchRunner.OpenReportExtraColumnAGTable("", True)
             ' Row 1 supplies contributions and withholdings; row 2 supplies stamp duty, read from
             ' the same field as contributions.
             sx_Go(1)

@@ -74,7 +74,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
 
 
         Global.Data.BatchRunner.RunPrimaryIndexedBatch("", True)
-        Global.Data.BatchRunner.RunPrimaryScan("", True)
+        Global.Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
         If sx_Seek(CLI) <> 0 Then
             UNITA = sx_GetString(StringTable.GetString2(31190)).Trim
             ' Articles whose unit starts with 31202 are filled by AddArticleWithComponents, and the

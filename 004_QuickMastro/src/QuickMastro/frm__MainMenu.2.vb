@@ -153,7 +153,7 @@ Partial Public Class frm__MainMenu
         AppState.ReportHeading = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(410766)).Trim
         Apollo.ApolloAPI.sx_Close()
 
-        BatchRunner.RunTertiaryScan2("", True)
+        BatchRunner.OpenReportExtraColumnAGTable("", True)
         ' Reads up to four records and stops at the first end-of-file. Slots with no record keep
         ' whatever AppState already held.
         For I As Integer = 1 To 4
@@ -285,7 +285,7 @@ Partial Public Class frm__MainMenu
                 AppState.IsAdminUser = False
                 CTip = StringTable.GetString2(1580)
             End If
-            BatchRunner.RunQuaternaryScan(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportExtraColumnAHTable(StringTable.GetString2(70), True)
             Apollo.ApolloAPI.sx_Go(2)
             If Apollo.ApolloAPI.sx_Eof <> 0 Then Apollo.ApolloAPI.sx_AppendBlank()
             Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(308424), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(CTip))

@@ -231,7 +231,7 @@ Partial Public Class frm_FT_CREA_XML_15
         _isInitializing = False
         pubMassiva = False
         ResetForm()
-        Global.Data.BatchRunner.RunTertiaryScan2("", True)
+        Global.Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
         ' Only entries 1 to 4 are filled, so pubNUMREGISTRO must fall in that range when column 3
         ' is formatted.
         For i As Integer = 1 To 4

@@ -103,7 +103,7 @@ Friend Class ReceiptFileForm
 
         Dim formatter As New DateFormatter
 
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
         ApolloAPI.sx_Go(_connectionNumber)
 
         _siaCode = ApolloAPI.sx_GetString("U01.PZ73C.TUD0H").Trim() 'Codice SIA
@@ -264,7 +264,7 @@ Friend Class ReceiptFileForm
     Private Sub SaveSettings()
         Dim formatter As New DateFormatter
 
-        Data.BatchRunner.RunTertiaryScan2("E", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("E", True)
         ApolloAPI.sx_Go(_connectionNumber)
 
         ApolloAPI.sx_Replace("U01.PZ73C.TUD0H", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtCodSIA_1.Text)) 'codice SIA

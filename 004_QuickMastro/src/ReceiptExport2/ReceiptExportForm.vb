@@ -94,7 +94,7 @@ Friend Class ReceiptExportForm
 		ReceiptCount = 0
 		LineCount = 0
 		Array.Clear(OutputLines, 0, OutputLines.Length)
-		BatchRunner.RunPrimaryScan("", True)
+		BatchRunner.OpenReportExtraColumnAFTable("", True)
 		' Any other operation code builds nothing, and the total shows 0.
 		If OperationCode = "E" Then
 			Select Case TableIndex

@@ -133,7 +133,7 @@ Namespace ReportPrinting
             End With
 
             rows = New List(Of String)()
-            BatchRunner.RunQuaternaryScan("", True)
+            BatchRunner.OpenReportExtraColumnAHTable("", True)
             ApolloAPI.sx_Select(BatchRunner.ScanOffsetQuaternary)
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("NUMOBB"))
             ApolloAPI.sx_GoTop()
@@ -343,7 +343,7 @@ Namespace ReportPrinting
             CampiTotMese(12) = "TOTPMESE12"
             BatchRunner.RunOrderedPageBatch("", True)
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("STATOPA"))
-            BatchRunner.RunQuaternaryScan(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportExtraColumnAHTable(StringTable.GetString2(70), True)
             ' Every movement below is added onto the totals already stored for its account.
             ' Without emptying the table first, a second run would double them.
             ApolloAPI.sx_Zap()

@@ -33,7 +33,7 @@ Partial Friend Class PrintPreviewForm
         ' carries on, so a failure never aborts the whole print.
         On Error GoTo ErrStampa
 
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 
         ' The three printer names are taken in call order: proforma, purchase invoice, then
         ' customer quote and order. Reordering these calls swaps the printers between document

@@ -17,7 +17,7 @@ Partial Friend Class PrintPreviewForm
         Dim defaultPrinter As String
 
 
-        Data.BatchRunner.RunTertiaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
         sx_Go(Category)
         PrinterOne = sx_GetString(StringTable.GetString2(77094)).Trim()
         PrinterTwo = sx_GetString(StringTable.GetString2(77114)).Trim()
@@ -259,7 +259,7 @@ Partial Friend Class PrintPreviewForm
         startRecord = 0
 
         'apro il file e aseriziono la riga del testdato
-        Data.BatchRunner.RunQuinaryScan2("", True)
+        Data.BatchRunner.OpenReportExtraColumnAKTable("", True)
         sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
         If sx_Seek(areaKey & StringTable.GetString2(67118)) <> 0 Then
             ' Subtracting one makes startRecord + 1 land on the found record. A hit at record 41

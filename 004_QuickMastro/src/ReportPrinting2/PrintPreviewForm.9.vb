@@ -29,7 +29,7 @@ Partial Friend Class PrintPreviewForm
 		If _batchNote <> "" Then orderKey = "ZON_" & Trim(CStr(Category))
 		baseRecord = 0
 		_copyCount = 1
-		BatchRunner.RunQuinaryScan2("", True)
+		BatchRunner.OpenReportExtraColumnAKTable("", True)
 		Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("ORD"))
 		' Seeks the order key followed by Chr(3). On a hit, baseRecord is one before the found
 		' record, so row 1 reads that record. For example, a hit on record 120 gives baseRecord

@@ -227,7 +227,7 @@ ERR_handler:
 
         ' Both tables must be open before the loop, which switches between them with sx_Select.
         BatchRunner.OpenReportTertiaryTable("", True)
-        BatchRunner.RunPrimaryScan("SCONTI", True)
+        BatchRunner.OpenReportExtraColumnAFTable("SCONTI", True)
 
         nRiga = 0
         If chkIgnoraRiga.Checked Then nRiga = 1

@@ -509,7 +509,7 @@ Primanota6:
             ApolloAPI.sx_Commit()
             ApolloAPI.sx_Close()
 
-            Data.BatchRunner.RunTertiaryScan2(StringTable.GetString2(70), True)
+            Data.BatchRunner.OpenReportExtraColumnAGTable(StringTable.GetString2(70), True)
             ' Walks records from 1 until Eof, so an empty table exits on the first step. Each
             ' record is stamped with the two-digit year and the deferred-VAT flag.
             vRiga = 0
@@ -600,7 +600,7 @@ Primanota6:
             End If
 
             ' These values are written to records 1 to 4 only when the open call returns True.
-            If Data.BatchRunner.RunTertiaryScan2(StringTable.GetString2(70), True) Then
+            If Data.BatchRunner.OpenReportExtraColumnAGTable(StringTable.GetString2(70), True) Then
                 For j As Integer = 1 To 4
                     ApolloAPI.sx_Go(j)
                     ApolloAPI.sx_Replace(StringTable.GetString2(77266), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(1580)))

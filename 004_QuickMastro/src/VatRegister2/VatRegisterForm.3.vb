@@ -55,7 +55,7 @@ Partial Friend Class VatRegisterForm
 
         gridRegIVA.Visible = False
 
-        BatchRunner.RunTertiaryScan2("__Table1", True)
+        BatchRunner.OpenReportExtraColumnAGTable("__Table1", True)
 
         Dim FileToImportEsiste As Integer = 0
         Dim varPosizionePerimetroTelematico As String = DataHelper.DecodeField(sx_GetString(StringTable.GetString2(117822)))

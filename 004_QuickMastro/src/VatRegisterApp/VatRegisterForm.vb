@@ -298,7 +298,7 @@ Friend Class VatRegisterForm
 
         _resultCode = StringTable.GetString2(1580)
         txtCliente.Text = clientCode
-        BatchRunner.RunTertiaryScan2("", True)
+        BatchRunner.OpenReportExtraColumnAGTable("", True)
         ' Register settings are read from the record at position _selectedSheet + 8 of the scanned
         ' table. Sheet 3, for example, reads record 11.
         Apollo.ApolloAPI.sx_Go(_selectedSheet + 8)

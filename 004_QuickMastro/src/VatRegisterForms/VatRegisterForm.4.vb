@@ -59,7 +59,7 @@ Partial Class VatRegisterForm
 		
 		Dim customerFilter As String = Trim(txtCliente.Text)
 		
-		BatchRunner.RunTertiaryScan2("", True)
+		BatchRunner.OpenReportExtraColumnAGTable("", True)
 		
 		' PageIndex is also used as the record number read here. The header values and
 		' PeriodLength must be read before sx_Close.

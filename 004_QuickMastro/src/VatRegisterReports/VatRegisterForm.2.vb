@@ -55,7 +55,7 @@ Namespace VatRegisterReports
             If Me._OptRegNum_2.Checked = True Then FromYear = 3
             If Me._OptRegNum_3.Checked = True Then FromYear = 4
 
-            Call BatchRunner.RunTertiaryScan2("", True)
+            Call BatchRunner.OpenReportExtraColumnAGTable("", True)
             sx_Go(FromYear)
             IsFISCALE = DataHelper.DecodeField(sx_GetString(StringTable.GetString2(117822)))
             NMagCom = DataHelper.DecodeField(sx_GetString(StringTable.GetString2(117842)))

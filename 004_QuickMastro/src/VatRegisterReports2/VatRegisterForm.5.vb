@@ -10,7 +10,7 @@ Partial Friend Class VatRegisterForm
 
 Public Sub UpdateAmounts()
 
-  If Data.BatchRunner.RunPrimaryScan(Resources2.StringTable.GetString2(70), True) Then
+  If Data.BatchRunner.OpenReportExtraColumnAFTable(Resources2.StringTable.GetString2(70), True) Then
 
 
     Dim ctrlno As String

@@ -88,7 +88,7 @@ Namespace VatRegisterReports2
                 Gruppo = ""
             End If
 
-            BatchRunner.RunTertiaryScan2("", True)
+            BatchRunner.OpenReportExtraColumnAGTable("", True)
 
             ' The settings are read from the record at _printYear before the register options
             ' below change _printYear.
@@ -158,7 +158,7 @@ Namespace VatRegisterReports2
             End If
 
             BatchRunner.ProcessPrimaryBatch4("", True)
-            BatchRunner.RunPrimaryScan("", True)
+            BatchRunner.OpenReportExtraColumnAFTable("", True)
 
             ssTabRegIVA.Visible = False
 

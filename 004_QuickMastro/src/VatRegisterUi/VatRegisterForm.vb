@@ -246,7 +246,7 @@ Partial Friend Class VatRegisterForm
             Me.Text = "Registro IVA Vendite N. " & Str(DecimalPlacesIndex).Trim
         End If
 
-        Global.Data.BatchRunner.RunTertiaryScan2("", True)
+        Global.Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 
         ' This positions on the record numbered by the chosen register (1 to 4). The values that
         ' follow are read in sequence before the area is closed.

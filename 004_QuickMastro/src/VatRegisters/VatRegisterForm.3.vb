@@ -283,7 +283,7 @@ Namespace VatRegisters
             'Inizializzo i Files che mi servono
             BatchRunner.OpenReportTertiaryTable("", True)
             BatchRunner.ProcessPrimaryBatch4("", True)
-            BatchRunner.RunPrimaryScan("", True)
+            BatchRunner.OpenReportExtraColumnAFTable("", True)
 
             Dim nTotRec As Integer = sx_RecCount()
             ' With the filter on, the record count is taken from the query so the progress

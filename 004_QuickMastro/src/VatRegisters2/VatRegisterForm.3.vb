@@ -131,7 +131,7 @@ Partial Friend Class VatRegisterForm
             groupKey = ""
         End If
 
-        BatchRunner.RunTertiaryScan2("", True)
+        BatchRunner.OpenReportExtraColumnAGTable("", True)
         ' The extra parentheses pass a copy, so this call cannot change _registerNumber. The
         ' header record number equals the register number, 1 to 4.
         ApolloAPI.sx_Go((_registerNumber))

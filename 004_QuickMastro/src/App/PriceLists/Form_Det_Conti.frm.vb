@@ -147,7 +147,7 @@ Partial Friend Class PriceListForm
 
 			BatchRunner.RunPrimaryIndexedBatch("", True)
 			BatchRunner.ProcessPrimaryBatch4("", True)
-			BatchRunner.RunPrimaryScan("", True)
+			BatchRunner.OpenReportExtraColumnAFTable("", True)
 
 			Dim rows As List(Of String)
 			Dim opened As Boolean

@@ -115,7 +115,7 @@ Partial Friend Class PriceListForm
 		' mode already set by the barcode box is kept.
 		If SearchMode = -1 Then
 			
-			Global.Data.BatchRunner.RunTertiaryScan2("", True)
+			Global.Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
 			
 			Apollo.ApolloAPI.sx_Go(DecimalPlaces)
 			

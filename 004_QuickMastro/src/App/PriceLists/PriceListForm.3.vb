@@ -84,7 +84,7 @@ Namespace App.PriceLists
             _isUpdating = filtroGruppo
             Call BatchRunner.RunPrimaryIndexedBatch("", True)
 
-            Call BatchRunner.RunPrimaryScan("", True)
+            Call BatchRunner.OpenReportExtraColumnAFTable("", True)
 
             xx = UCase$(Trim$(txtFiltro.Text))
 

@@ -38,7 +38,7 @@ Partial Friend Class PriceListForm
             Description = StringTable.GetString2(480)
             ItemCode = StringTable.GetString2(480)
             If FlexConti.CurrentCell IsNot Nothing Then
-                If BatchRunner.RunPrimaryScan("", True) Then
+                If BatchRunner.OpenReportExtraColumnAFTable("", True) Then
                     Dim RCod As String
                     Dim RCod2 As String
                     With FlexConti
@@ -163,7 +163,7 @@ Partial Friend Class PriceListForm
                 ' The three areas are opened once for the whole loop and closed after it.
                 BatchRunner.OpenReportDateColumnTable("", True)
                 BatchRunner.RunPrimaryIndexedBatch("", True)
-                BatchRunner.RunPrimaryScan("", True)
+                BatchRunner.OpenReportExtraColumnAFTable("", True)
                 For i = 0 To .RowCount - 1
                     ' Lookups inside the loop switch areas, so the primary area is reselected at
                     ' the start of each row.

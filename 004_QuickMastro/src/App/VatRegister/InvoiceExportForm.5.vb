@@ -117,7 +117,7 @@ Namespace App.VatRegister
 
             ' _isSorted decides whether the header record is read here and the DescrDS suffix is
             ' added to four column headers.
-            BatchRunner.RunTertiaryScan2("", True)
+            BatchRunner.OpenReportExtraColumnAGTable("", True)
             If _isSorted Then
                 ApolloAPI.sx_Go(ActionMode2)
                 DescrDS = ApolloAPI.sx_GetString(StringTable.GetString2(77854)).Trim()

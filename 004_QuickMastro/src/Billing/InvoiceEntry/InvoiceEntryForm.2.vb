@@ -133,7 +133,7 @@ w_edit:
             InitializeGrid()
             ClearForm()
 
-            Data.BatchRunner.RunTertiaryScan2("", True)
+            Data.BatchRunner.OpenReportExtraColumnAGTable("", True)
             Apollo.ApolloAPI.sx_Go(1)
             LastMemoNumber = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(77616))
 

@@ -98,7 +98,7 @@ Partial Friend Class InvoiceEntryForm
                 uab = row
                 .TextMatrix(uab, 0) = NewCod
                 Call BatchRunner.RunPrimaryIndexedBatch("", True)
-                Call BatchRunner.RunPrimaryScan("", True)
+                Call BatchRunner.OpenReportExtraColumnAFTable("", True)
 
                 ' A count of zero or less skips the loop. In that case the returned row is
                 ' whatever NextCurrentRow already held.

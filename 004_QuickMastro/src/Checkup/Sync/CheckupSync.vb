@@ -60,8 +60,8 @@ Namespace Checkup.Sync
             Data.BatchRunner.RunOrderedPageBatch("", True)
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
             Data.BatchRunner.RunSecondaryBatch("", True)
-            Data.BatchRunner.RunQuaternaryScan(Resources2.StringTable.GetString2(70), True)
-            ' Zap and Pack empty whichever area RunQuaternaryScan left selected, and this happens
+            Data.BatchRunner.OpenReportExtraColumnAHTable(Resources2.StringTable.GetString2(70), True)
+            ' Zap and Pack empty whichever area OpenReportExtraColumnAHTable left selected, and this happens
             ' before any movement record is read.
             Apollo.ApolloAPI.sx_Zap()
             Apollo.ApolloAPI.sx_Pack()
@@ -521,7 +521,7 @@ Namespace Checkup.Sync
 
             Data.BatchRunner.RunOrderedPageBatch("", True)
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
-            Data.BatchRunner.RunQuaternaryScan(Resources2.StringTable.GetString2(70), True)
+            Data.BatchRunner.OpenReportExtraColumnAHTable(Resources2.StringTable.GetString2(70), True)
             Apollo.ApolloAPI.sx_Zap()
             Apollo.ApolloAPI.sx_Pack()
             Data.BatchRunner.OpenReportTertiaryTable("", True)
@@ -838,7 +838,7 @@ Namespace Checkup.Sync
                 ' Nothing is zapped in this routine, so amounts are added on top of the rows
                 ' already in the summary table. Running it twice over the same files counts the
                 ' same records twice.
-                Data.BatchRunner.RunQuaternaryScan(Resources2.StringTable.GetString2(70), True)
+                Data.BatchRunner.OpenReportExtraColumnAHTable(Resources2.StringTable.GetString2(70), True)
                 Data.BatchRunner.OpenReportTertiaryTable("", True)
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
                 increm = 17

@@ -31,7 +31,7 @@ Module AdjustmentBatch
         Dim stato As Object
         Dim wInd As Integer = 0
         Dim wOrdine As Short = 1
-        BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
 
         Do
             ' Rows are reached by record number. Deleted rows are only marked until sx_Pack, so
@@ -129,7 +129,7 @@ Module AdjustmentBatch
         ' the end.
         ApolloAPI.sx_CommitLevel(2)
         ' If the primary scan cannot be opened, nothing is cleared or rebuilt.
-        If BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True) Then
+        If BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True) Then
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
             'si azzerano tutte le giacenze
             ClearBalances(azzera22, azzera10, azzera5, azzeraSc)
@@ -777,7 +777,7 @@ Module AdjustmentBatch
         Dim escluso(4) As Boolean
         ' Reads one flag per sector from records 1 to 4. A sector whose flag equals the given
         ' value is still scanned but adds nothing.
-        BatchRunner.RunTertiaryScan2("", True)
+        BatchRunner.OpenReportExtraColumnAGTable("", True)
         settore = 1
         Do
             escluso(settore) = False
@@ -893,7 +893,7 @@ Module AdjustmentBatch
         Dim filtroSc, filtro5, filtro10, filtro22, filtroDescr As String
         Dim area, settore As Integer
         On Error GoTo ErrHandler
-        BatchRunner.RunPrimaryScan(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAFTable(StringTable.GetString2(70), True)
         Dim riferimento As String
         Dim prezzo, netto, eccedenza, percentuale As Decimal
         Dim importo, codice, riga As String
