@@ -27,7 +27,7 @@ Partial Class AccountCodeForm
         End If
 
 
-        Data.BatchRunner.RunPrimaryBatch(StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenReportExtraColumnALTable(StringTable.GetString2(70), True)
         sx_CloseIndexes()
         allegato = StringTable.GetString2(265734)
 
@@ -40,7 +40,7 @@ Partial Class AccountCodeForm
         sx_CloseAll()
 
         LicenseVerifier.RunProcess(AppState.ButtonInvoiceText, False, False, False)
-        Data.BatchRunner.RunPrimaryBatch(StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenReportExtraColumnALTable(StringTable.GetString2(70), True)
         sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))
         sx_GoTop()
         indRit = 0

@@ -259,7 +259,7 @@ Partial Friend Class ImportForm
 		_savedList1 = New List(Of String)
 		_keyList = New List(Of String)
 		
-		BatchRunner.RunTertiaryBatch("", True)
+		BatchRunner.OpenReportExtraColumnAMTable("", True)
 		
 		If sx_Seek(".f1_cod_fam1") <> 0 Then
 			Do

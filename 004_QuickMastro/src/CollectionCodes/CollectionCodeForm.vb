@@ -96,7 +96,7 @@ Partial Class CollectionCodeForm
         Dim sCodArt As String, sCoIncasso As String
 
         ' If the batch does not start, nothing is written and no message appears.
-        If Not BatchRunner.RunTertiaryBatch(StringTable.GetString2(70), True) Then
+        If Not BatchRunner.OpenReportExtraColumnAMTable(StringTable.GetString2(70), True) Then
             Exit Sub
         End If
 
@@ -204,7 +204,7 @@ Partial Class CollectionCodeForm
         ' The tables are opened here before the seek. All of them are closed at the end of
         ' loading.
         Call BatchRunner.OpenReportTertiaryTable("", True)
-        Call BatchRunner.RunTertiaryBatch("", True)
+        Call BatchRunner.OpenReportExtraColumnAMTable("", True)
 
         If sx_Seek(codunderart) Then
             Do
@@ -302,7 +302,7 @@ Partial Class CollectionCodeForm
                         sCurrentTemplate = Trim(FlexConti.TextMatrix(nCurrentRowIndex, 1))
                         sCurrentAsset = FlexConti.TextMatrix(nCurrentRowIndex, 0)
 
-                        Call BatchRunner.RunTertiaryBatch(StringTable.GetString2(70), True)
+                        Call BatchRunner.OpenReportExtraColumnAMTable(StringTable.GetString2(70), True)
                         If sCurrentAsset <> "" Then
                             ' The key is built the same way as on save, with the article padded to
                             ' 50 characters, so only that article's record under codunderart is

@@ -13,7 +13,7 @@ Partial Module BatchRunner
     ''' Returns True on success. Returns False on an exception, or when the retry limit is reached
     ''' and showPrompt is False. The other four functions follow the same pattern.
     ''' </summary>
-    Function RunPrimaryBatch(Optional accessMode As String = "", Optional showPrompt As Boolean = True) As Boolean
+    Function OpenReportExtraColumnALTable(Optional accessMode As String = "", Optional showPrompt As Boolean = True) As Boolean
         Try
             ' Must be cleared first, so the catch block does not close a handle left over from an
             ' earlier call.
@@ -81,9 +81,9 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same as RunPrimaryBatch, for AppState.ReportExtraColumnAJ into SecondaryCursor5.
+    ''' Same as OpenReportExtraColumnALTable, for AppState.ReportExtraColumnAJ into SecondaryCursor5.
     ''' </summary>
-    Function RunSecondaryBatch(Optional accessMode As String = "", Optional showPrompt As Boolean = True) As Boolean
+    Function OpenReportExtraColumnAJTable(Optional accessMode As String = "", Optional showPrompt As Boolean = True) As Boolean
         Try
             ' Cleared first so the catch block's "above 0" test sees only this call's open.
             SecondaryCursor5 = 0
@@ -139,9 +139,9 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same as RunPrimaryBatch, for AppState.ReportExtraColumnAM into TertiaryCursor.
+    ''' Same as OpenReportExtraColumnALTable, for AppState.ReportExtraColumnAM into TertiaryCursor.
     ''' </summary>
-    Function RunTertiaryBatch(Optional accessMode As String = "", Optional showPrompt As Boolean = True) As Boolean
+    Function OpenReportExtraColumnAMTable(Optional accessMode As String = "", Optional showPrompt As Boolean = True) As Boolean
         Try
             TertiaryCursor = 0
             Dim failures As Integer = 0
@@ -195,7 +195,7 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same as RunPrimaryBatch, for AppState.ReportExtraColumnAI into Counter64.
+    ''' Same as OpenReportExtraColumnALTable, for AppState.ReportExtraColumnAI into Counter64.
     ''' </summary>
     Function RunPrimaryIndexedBatch(Optional accessMode As String = "", Optional showPrompt As Boolean = True) As Boolean
         Try
@@ -251,7 +251,7 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same as RunPrimaryBatch, for AppState.ReportExtraColumnAN into Counter65.
+    ''' Same as OpenReportExtraColumnALTable, for AppState.ReportExtraColumnAN into Counter65.
     ''' </summary>
     Function RunSecondaryIndexedBatch(Optional accessMode As String = "", Optional showPrompt As Boolean = True) As Boolean
         Try

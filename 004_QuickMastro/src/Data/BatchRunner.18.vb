@@ -1,7 +1,7 @@
 Namespace Data
 Partial Module BatchRunner
     ''' <summary>
-    ''' One state field per lock routine, from One for receipts in RunPrimaryBatch to Seven for the
+    ''' One state field per lock routine, from One for receipts in OpenReportExtraColumnALTable to Seven for the
     ''' cash register counter in RunSeptenaryBatch. Each routine resets and passes only its own
     ''' field.
     ''' </summary>
@@ -74,7 +74,7 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same rules as RunPrimaryBatch, applied to the document numbering lock file and
+    ''' Same rules as OpenReportExtraColumnALTable, applied to the document numbering lock file and
     ''' BlockCursorTwo.
     ''' </summary>
     Public Function RunSecondaryBatch2(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
@@ -122,7 +122,7 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same rules as RunPrimaryBatch, applied to the series lock file and BlockCursorThree.
+    ''' Same rules as OpenReportExtraColumnALTable, applied to the series lock file and BlockCursorThree.
     ''' </summary>
     Public Function RunTertiaryBatch2(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
         Try
@@ -169,7 +169,7 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same rules as RunPrimaryBatch, applied to the status lock file and BlockCursorFour.
+    ''' Same rules as OpenReportExtraColumnALTable, applied to the status lock file and BlockCursorFour.
     ''' </summary>
     Public Function RunQuaternaryBatch(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
         Try
@@ -217,7 +217,7 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same rules as RunPrimaryBatch, applied to the customer payments lock file and
+    ''' Same rules as OpenReportExtraColumnALTable, applied to the customer payments lock file and
     ''' BlockCursorFive.
     ''' </summary>
     Public Function RunQuinaryBatch(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
@@ -266,7 +266,7 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same rules as RunPrimaryBatch, applied to the ledgers lock file and BlockCursorSix.
+    ''' Same rules as OpenReportExtraColumnALTable, applied to the ledgers lock file and BlockCursorSix.
     ''' </summary>
     Public Function RunSenaryBatch(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
         Try
@@ -313,7 +313,7 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same rules as RunPrimaryBatch, applied to the cash register counter lock file and
+    ''' Same rules as OpenReportExtraColumnALTable, applied to the cash register counter lock file and
     ''' BlockCursorSeven.
     ''' </summary>
     Public Function RunSeptenaryBatch(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean

@@ -411,7 +411,7 @@ Friend Class InvoiceImportForm
 
                 If Modo = StringTable.GetString2(55262) Then
                     If Anno = SessionState.AppState.ClientNote Then
-                        Data.BatchRunner.RunPrimaryBatch("", True)
+                        Data.BatchRunner.OpenReportExtraColumnALTable("", True)
                     Else
                         NomeFileArchivio = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & SessionState.AppState.SpacerTwenty & SessionState.AppState.ButtonInvoiceText & Anno & StringTable.GetString2(90252)
                         If Dir(NomeFileArchivio) = "" Then
@@ -957,7 +957,7 @@ Exit_ImportData:
 
             If Modo = StringTable.GetString2(55262) Then
                 If Anno = SessionState.AppState.ClientNote Then
-                    Data.BatchRunner.RunPrimaryBatch(StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnALTable(StringTable.GetString2(70), True)
                 Else
                     NomeFileArchivio = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & SessionState.AppState.SpacerTwenty & SessionState.AppState.ButtonInvoiceText & Anno & StringTable.GetString2(90252)
                     If Dir(NomeFileArchivio) = "" Then

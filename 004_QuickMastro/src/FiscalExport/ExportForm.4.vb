@@ -248,7 +248,7 @@ Partial Friend Class ExportForm
         cmbModPagNoTraccia.Items.Add(" - ")
         Dim sModPagamento As String
         Dim iConta As Integer
-        BatchRunner.RunTertiaryBatch("", True)
+        BatchRunner.OpenReportExtraColumnAMTable("", True)
         If sx_Seek("MODPAGSP") Then
             iConta = 0
             ' Stops at the first record whose key is not MODPAGSP. This relies on those records

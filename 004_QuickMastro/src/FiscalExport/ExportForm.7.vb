@@ -121,7 +121,7 @@ Partial Friend Class ExportForm
 
         Data.BatchRunner.OpenReportTertiaryTable("", True)
         Data.BatchRunner.RunOrderedPageBatch("", True)
-        Data.BatchRunner.RunPrimaryBatch("", True)
+        Data.BatchRunner.OpenReportExtraColumnALTable("", True)
 
         sQuery = Resources2.StringTable.GetString2(251548) & xTIPO_STAMPA & Resources2.StringTable.GetString2(1978)
 

@@ -24,7 +24,7 @@ Partial Class InvoiceEntryForm
         End If
         orderText = orderNumber.ToString("0")
         orderKey = orderText
-        If BatchRunner.RunPrimaryBatch("STACO", True) Then
+        If BatchRunner.OpenReportExtraColumnALTable("STACO", True) Then
             firstSlot = 1
             isFirst = True
             ' The "N" format adds group separators and two decimals, so this key depends on the

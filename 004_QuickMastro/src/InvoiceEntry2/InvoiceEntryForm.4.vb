@@ -21,7 +21,7 @@ Partial Friend Class InvoiceEntryForm
         Dim sRif As String
         Dim sColA As String
 
-        BatchRunner.RunPrimaryBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnALTable(StringTable.GetString2(70), True)
 
         ' Index 0 is never read. DocumentSeries and DocumentNumbers are parallel arrays, and
         ' entries from 1 up share an index. Blank numbers are skipped without a message.

@@ -137,7 +137,7 @@ Namespace InvoiceEntry3
                     ApolloAPI.sx_Select(BatchRunner.Setting144)
                     ApolloAPI.sx_Close()
 
-                    Call BatchRunner.RunSecondaryBatch("", True)
+                    Call BatchRunner.OpenReportExtraColumnAJTable("", True)
 
                     Dim iPartitaIVA As String
 

@@ -328,7 +328,7 @@ Partial Friend Class InvoiceForm
             txtCodPagamento.Text = _paymentCode
 
             If Trim(cmbPagamento.Text) <> vbNullString Then
-                BatchRunner.RunTertiaryBatch("", True)
+                BatchRunner.OpenReportExtraColumnAMTable("", True)
 
                 If sx_Seek(StringTable.GetString2(79058)) Then
 

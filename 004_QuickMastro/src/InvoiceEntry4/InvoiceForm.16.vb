@@ -178,7 +178,7 @@ Partial Class InvoiceForm
         LoadPaymentMethods()
 
         cmbVettore.Items.Clear() : cmbVettore.Text = ""
-        Data.BatchRunner.RunTertiaryBatch("", True)
+        Data.BatchRunner.OpenReportExtraColumnAMTable("", True)
         Dim carrierKey As String
         carrierKey = Mid(StringTable.GetString2(93348) + Space(5), 1, 5)
         If sx_Seek(StringTable.GetString2(93348)) Then
@@ -220,7 +220,7 @@ Partial Class InvoiceForm
     ''' </summary>
     Private Sub LoadPaymentMethods()
         cmbPagamento.Items.Clear() : cmbPagamento.Text = ""
-        Data.BatchRunner.RunTertiaryBatch("", True)
+        Data.BatchRunner.OpenReportExtraColumnAMTable("", True)
 
         If sx_Seek(StringTable.GetString2(79058)) Then
 

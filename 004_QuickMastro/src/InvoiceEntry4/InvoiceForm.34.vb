@@ -203,7 +203,7 @@ Partial Class InvoiceForm
         ' stored condition.
         scond = Mid(cmbPagamento.Text, 1, 43)
 
-        BatchRunner.RunTertiaryBatch("", True)
+        BatchRunner.OpenReportExtraColumnAMTable("", True)
 
         'Apre il cursore sul file PAGAMENTI e cerca la condizione di pagamento
         If sx_Seek("") Then

@@ -39,7 +39,7 @@ Partial Friend Class InvoiceForm
         Cliente = txtCliente.Text
         NumeroFT = InvoiceNumberTextBox.Text
 
-        Call BatchRunner.RunPrimaryBatch(StringTable.GetString2(70), True)
+        Call BatchRunner.OpenReportExtraColumnALTable(StringTable.GetString2(70), True)
         sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
         ' The key is invoice number followed by customer. The loop below relies on matching
         ' records being adjacent and stops at the first one that differs.
@@ -149,7 +149,7 @@ Partial Friend Class InvoiceForm
                 ColorLine = ColorLine + 15
             Loop
         End If
-        ' Closes every open area, including the one opened by RunPrimaryBatch.
+        ' Closes every open area, including the one opened by OpenReportExtraColumnALTable.
         sx_CloseAll()
 
         Call RecalculateInvoiceTotals(False)
@@ -165,7 +165,7 @@ Partial Friend Class InvoiceForm
         ' Blank text saves nothing.
         If Trim(Mid(cmbPagamento.Text & Space(50), 1, 50)) = "" Then Exit Sub
 
-        Call BatchRunner.RunTertiaryBatch(StringTable.GetString2(70), True)
+        Call BatchRunner.OpenReportExtraColumnAMTable(StringTable.GetString2(70), True)
         ' If the payment group has no record at all, the first one is appended after this block.
         If sx_Seek(StringTable.GetString2(79058)) <> 0 Then
             Dim Str01 As String
@@ -229,7 +229,7 @@ Partial Friend Class InvoiceForm
         Dim Str01 As String
         Dim Esiste As Boolean = False
 
-        Call BatchRunner.RunTertiaryBatch(StringTable.GetString2(70), True)
+        Call BatchRunner.OpenReportExtraColumnAMTable(StringTable.GetString2(70), True)
         ' If no carrier record exists at all, the first pass appends immediately.
         If sx_Seek(StringTable.GetString2(93348)) <> 0 Then Esiste = True
         Do

@@ -27,7 +27,7 @@ Partial Friend Class InvoiceForm
             Dim docDate As String
 
             lastNumber = Trim(GetLastInvoiceNumber())
-            Data.BatchRunner.RunPrimaryBatch(Resources2.StringTable.GetString2(70), True)
+            Data.BatchRunner.OpenReportExtraColumnALTable(Resources2.StringTable.GetString2(70), True)
 
             docDate = txtDataDoc.Text
             ' The date text is read by position: characters 1-2, 4-5 and 7-10.
@@ -83,7 +83,7 @@ Partial Friend Class InvoiceForm
                     Call AdjustRelatedBalances()
 
                     'cerco i movimenti contabili 
-                    Data.BatchRunner.RunPrimaryBatch(Resources2.StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnALTable(Resources2.StringTable.GetString2(70), True)
 
                     ' The loop seeks the same key after each delete and ends only when no record
                     ' with that key is found.
@@ -223,7 +223,7 @@ Partial Friend Class InvoiceForm
         Dim recCount As Decimal
         Dim queryResult As Decimal
 
-        Data.BatchRunner.RunPrimaryBatch("", True)
+        Data.BatchRunner.OpenReportExtraColumnALTable("", True)
         dateText = Resources2.StringTable.GetString2(54502) & SessionState.AppState.ArchiveKey
         dateFilter = Resources2.StringTable.GetString2(1978) + vb.Mid(dateText, 1, 2) + Resources2.StringTable.GetString2(684) + vb.Mid(dateText, 4, 2) + Resources2.StringTable.GetString2(684) + vb.Mid(dateText, 7, 4) + Resources2.StringTable.GetString2(1978)
         filter = Resources2.StringTable.GetString2(54522) & dateFilter & Resources2.StringTable.GetString2(55328) & Format(RegistrationNumber, Resources2.StringTable.GetString2(1580)) & Resources2.StringTable.GetString2(55372)

@@ -114,7 +114,7 @@ Partial Friend Class InvoiceForm
         SuggestNextInvoiceNumber()
 
         NumFat = Me.InvoiceNumberBox.Text
-        BatchRunner.RunPrimaryBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnALTable(StringTable.GetString2(70), True)
         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
         Dim X As String

@@ -105,7 +105,7 @@ Namespace InvoiceEntry5
                     firstRow = 1
                     pageNo = 1
                     docNumber = InvoiceNumberBox.Text
-                    Data.BatchRunner.RunPrimaryBatch(Resources2.StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnALTable(Resources2.StringTable.GetString2(70), True)
                     sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30350)))
                     If rowCount > 0 Then
                         ' Characters 7 to 10 of the date text are used as the year. For text in

@@ -141,7 +141,7 @@ Partial Friend Class InvoiceForm
         cmbPagamento.Items.Clear()
 
 
-        Data.BatchRunner.RunTertiaryBatch("", True)
+        Data.BatchRunner.OpenReportExtraColumnAMTable("", True)
 
         If Apollo.ApolloAPI.sx_Seek(Resources2.StringTable.GetString2(79058)) <> 0 Then 'prima categoria dopo intestazione cli/for
             Dim loopcontor As Integer = 0
@@ -300,7 +300,7 @@ Partial Friend Class InvoiceForm
             InvoiceNumberBox.Text = Val(InvoiceNumberBox.Text).ToString("000")
             OperationNumber = InvoiceNumberBox.Text
             _isLoading = False
-            Data.BatchRunner.RunPrimaryBatch("", True)
+            Data.BatchRunner.OpenReportExtraColumnALTable("", True)
 
             ' The lookup key is the registration number formatted with the resource format string,
             ' then characters 7 to 10 of the date box, then the padded number. A zero from sx_Seek

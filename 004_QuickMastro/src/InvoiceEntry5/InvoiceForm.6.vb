@@ -43,7 +43,7 @@ Partial Friend Class InvoiceForm
 
         Dim cod_pag As String
 
-        Call BatchRunner.RunPrimaryBatch("", True)
+        Call BatchRunner.OpenReportExtraColumnALTable("", True)
 
         ' The key joins the formatted registration number, the four characters from position 7 of
         ' the document date, and the invoice number. The date text must keep that layout for the
@@ -333,7 +333,7 @@ Partial Friend Class InvoiceForm
         Dim risQuery As Integer
         Dim nRecord As Integer
 
-        Call BatchRunner.RunPrimaryBatch("", True)
+        Call BatchRunner.OpenReportExtraColumnALTable("", True)
 
         strKey = StringTable.GetString2(54502) & AppState.ClientNote
 

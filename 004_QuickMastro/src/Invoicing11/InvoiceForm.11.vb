@@ -271,7 +271,7 @@ Partial Friend Class InvoiceForm
 
         cmbVettore.Items.Clear()
         cmbVettore.Text = ""
-        BatchRunner.RunTertiaryBatch("", True)
+        BatchRunner.OpenReportExtraColumnAMTable("", True)
         If sx_Seek(GetString2(93348)) Then
             Do While True
                 ' The list stops at end of file or at the first record of another type. This
@@ -311,7 +311,7 @@ Partial Friend Class InvoiceForm
     Private Sub LoadPaymentMethods()
         cmbPagamento.Items.Clear()
         cmbPagamento.Text = ""
-        BatchRunner.RunTertiaryBatch("", True)
+        BatchRunner.OpenReportExtraColumnAMTable("", True)
         If sx_Seek(GetString2(79058)) Then
             Dim tmpIndice As Integer = 0
             Dim tmpButton As String

@@ -225,7 +225,7 @@ Partial Class InvoiceForm
         '   e se queste sono calcolabili tramite i relativi valori classici
 
         strCodicePagamentoPost = Mid(cmbPagamento.Text, 1, 43)
-        Call BatchRunner.RunTertiaryBatch("", True)
+        Call BatchRunner.OpenReportExtraColumnAMTable("", True)
 
         If sx_Seek(StringTable.GetString2(79058)) Then
 

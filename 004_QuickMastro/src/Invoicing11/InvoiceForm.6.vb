@@ -284,7 +284,7 @@ Partial Friend Class InvoiceForm
 		
 		If Trim(Mid(cmbPagamento.Text & Space(50), 1, 50)) = "" Then Exit Sub
 		
-		Call BatchRunner.RunTertiaryBatch(StringTable.GetString2(70), True)
+		Call BatchRunner.OpenReportExtraColumnAMTable(StringTable.GetString2(70), True)
 		
 		' If the category has no records yet, the first one is appended in the Else below.
 		If sx_Seek(StringTable.GetString2(79058)) Then
@@ -353,7 +353,7 @@ Partial Friend Class InvoiceForm
 		
 		flag = False
 		
-		Call BatchRunner.RunTertiaryBatch(StringTable.GetString2(70), True)
+		Call BatchRunner.OpenReportExtraColumnAMTable(StringTable.GetString2(70), True)
 		
 		If sx_Seek(StringTable.GetString2(93348)) Then
 			flag = True

@@ -262,7 +262,7 @@ Partial Friend Class InvoiceForm
 
             ''CERCO DESCRIZIONE
             If Trim(cmbPagamento.Text) <> "" Then
-                Data.BatchRunner.RunTertiaryBatch("", True)
+                Data.BatchRunner.OpenReportExtraColumnAMTable("", True)
                 If sx_Seek(Resources2.StringTable.GetString2(79058)) Then
                     ' The scan stops at end of file or when the group key changes, so it relies on
                     ' the group's records following the seek contiguously.

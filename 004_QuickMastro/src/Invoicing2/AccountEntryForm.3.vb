@@ -317,7 +317,7 @@ Partial Friend Class AccountEntryForm
 	End Sub
 
 	Private Sub OnPaymentDropDown(sender As Object, e As EventArgs) Handles cmdRegModPag.Click
-		Data.BatchRunner.RunTertiaryBatch(GetString2(70), True)
+		Data.BatchRunner.OpenReportExtraColumnAMTable(GetString2(70), True)
 		' When the seek finds no record of this type, the first one is appended after this block.
 		If sx_Seek(GetString2(79058)) <> 0 Then
 			Do
@@ -420,7 +420,7 @@ Partial Friend Class AccountEntryForm
 	Private Sub SaveCarrier(sender As Object, e As EventArgs) Handles cmdVettore.Click
 		Dim newItem As String
 		Dim isNew As Boolean = False
-		Data.BatchRunner.RunTertiaryBatch(GetString2(70), True)
+		Data.BatchRunner.OpenReportExtraColumnAMTable(GetString2(70), True)
 		' Unlike the payment list, a carrier is appended even when no record of this type exists
 		' yet.
 		If sx_Seek(GetString2(93348)) <> 0 Then

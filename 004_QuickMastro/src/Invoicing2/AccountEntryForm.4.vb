@@ -292,7 +292,7 @@ Partial Friend Class AccountEntryForm
         End If
 
         cmbPagamento.Items.Clear()
-        Data.BatchRunner.RunTertiaryBatch("", True)
+        Data.BatchRunner.OpenReportExtraColumnAMTable("", True)
 
         ' The seek lands on the first "#PG" record, and the loop stops at the first record with a
         ' different F_SIGLA. This only collects every "#PG" row if they are contiguous in the open
@@ -403,7 +403,7 @@ Partial Friend Class AccountEntryForm
 
         ' This reopens the table because the payment load above closed it. The same contiguous-key
         ' rule applies here to "#VT".
-        Data.BatchRunner.RunTertiaryBatch("", True)
+        Data.BatchRunner.OpenReportExtraColumnAMTable("", True)
 
         If Apollo.ApolloAPI.sx_Seek("#VT") <> 0 Then
 

@@ -290,7 +290,7 @@ Partial Friend Class InvoiceForm
             txtCodPagamento.Text = DefaultPaymentCode
             If Trim(cmbPagamento.Text) <> "" Then
 
-                BatchRunner.RunTertiaryBatch("", True)
+                BatchRunner.OpenReportExtraColumnAMTable("", True)
                 If sx_Seek(StringTable.GetString2(79058)) Then
                     Do
                         ' The scan stops at end of file or at the first record outside the seeked

@@ -178,14 +178,14 @@ Partial Friend Class InvoiceForm
         txtTotSconto.Text = GetString2(1580)
 
 
-        ' Each lookup runs RunTertiaryBatch before it seeks and calls sx_Close afterwards, so the
+        ' Each lookup runs OpenReportExtraColumnAMTable before it seeks and calls sx_Close afterwards, so the
         ' two lookups must run one after the other, not interleaved.
         LoadPaymentTerms()
 
 
         cmbVettore.Items.Clear()
         cmbVettore.Text = ""
-        RunTertiaryBatch("", True)
+        OpenReportExtraColumnAMTable("", True)
 
         ' This reads consecutive records from the first match for as long as the key field still
         ' equals the key, so all records for a key must sit together in index order. sx_Close runs
@@ -234,7 +234,7 @@ Partial Friend Class InvoiceForm
     Private Sub LoadPaymentTerms()
         cmbPagamento.Items.Clear()
         cmbPagamento.Text = ""
-        RunTertiaryBatch("", True)
+        OpenReportExtraColumnAMTable("", True)
 
         If Apollo.ApolloAPI.sx_Seek(GetString2(79058)) Then
             Dim ix As Integer = 0

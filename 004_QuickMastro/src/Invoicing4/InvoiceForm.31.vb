@@ -26,7 +26,7 @@ Partial Friend Class InvoiceForm
         Dim sDecoIntr As String = ""
 
         sTipoPag = Mid$(cmbPagamento.Text, 1, 43)
-        Data.BatchRunner.RunTertiaryBatch("", True)
+        Data.BatchRunner.OpenReportExtraColumnAMTable("", True)
         If ApolloAPI.sx_Seek("Codici") Then
             nPos = 0
             ' Stops at end of file or at the first record whose key no longer matches the seeked

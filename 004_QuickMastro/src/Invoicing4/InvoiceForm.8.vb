@@ -184,7 +184,7 @@ Partial Friend Class InvoiceForm
         ' seek below.
         If Trim(Mid(cmbPagamento.Text & Space(50), 1, 50)) = "" Then Exit Sub
 
-        Call BatchRunner.RunTertiaryBatch(StringTable.GetString2(70), True)
+        Call BatchRunner.OpenReportExtraColumnAMTable(StringTable.GetString2(70), True)
 
         ' When the table holds no record of this type, the entry is appended as the first one.
         If sx_Seek(StringTable.GetString2(79058)) <> 0 Then
@@ -243,7 +243,7 @@ Partial Friend Class InvoiceForm
         If cmbVettore.Text = "" Then Exit Sub
 
         pre = False
-        Call BatchRunner.RunTertiaryBatch(StringTable.GetString2(70), True)
+        Call BatchRunner.OpenReportExtraColumnAMTable(StringTable.GetString2(70), True)
         ' As with payment terms, a carrier is still appended when no record of this type exists,
         ' because pre then skips the search loop.
         If sx_Seek(StringTable.GetString2(93348)) <> 0 Then pre = True

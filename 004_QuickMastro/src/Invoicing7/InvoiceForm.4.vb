@@ -54,7 +54,7 @@ Partial Class InvoiceForm
             ' When yearFolder equals ClientNote, no path is built or checked here; opening the
             ' table is left to the BatchRunner call.
             If yearFolder = SessionState.AppState.ClientNote Then
-                Data.BatchRunner.RunPrimaryBatch("", True)
+                Data.BatchRunner.OpenReportExtraColumnALTable("", True)
             Else
                 Dim invoicePath As String = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & SessionState.AppState.SpacerTwenty & SessionState.AppState.ButtonInvoiceText & yearFolder & Resources2.StringTable.GetString2(90252)
                 If Dir(invoicePath) = "" Then

@@ -149,7 +149,7 @@ Partial Friend Class InvoiceSettingsForm
     Private Sub LoadPaymentMethods()
         Dim tmpRec As Object
         Me.cmbPagamento.Items.Clear()
-        BatchRunner.RunTertiaryBatch("", True)
+        BatchRunner.OpenReportExtraColumnAMTable("", True)
 
         ' Without a matching seek the list stays empty. The loop reads only the run of records
         ' whose key field equals the sought key, and stops at the first different key or at end of

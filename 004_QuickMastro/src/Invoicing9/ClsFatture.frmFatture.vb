@@ -262,7 +262,7 @@ Partial Class InvoiceForm
         ' Only the first 43 characters are the description, so any code appended after them is
         ' excluded from the lookup key.
         codPag = Mid(cmbPagamento.Text, 1, 43)
-        Data.BatchRunner.RunTertiaryBatch("", True)
+        Data.BatchRunner.OpenReportExtraColumnAMTable("", True)
 
         If ApolloAPI.sx_Seek("Codici") Then
             xcnt = 0

@@ -271,7 +271,7 @@ Partial Friend Class InvoiceForm
         If Trim(txtCodPagamento.Text) = "" Then
             txtCodPagamento.Text = _defaultPaymentCode
             If (Trim(cmbPagamento.Text) <> "") Then
-                Data.BatchRunner.RunTertiaryBatch("", True)
+                Data.BatchRunner.OpenReportExtraColumnAMTable("", True)
                 If sx_Seek(Resources2.StringTable.GetString2(79058)) Then
                     ' The scan stops at end of file or when the group field no longer equals the
                     ' seeked key.

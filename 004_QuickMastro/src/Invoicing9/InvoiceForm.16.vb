@@ -286,7 +286,7 @@ Partial Class InvoiceForm
         Call LoadPaymentTerms()                                                                'Legge Modalità di pagamento
         cmbVettore.Items.Clear()
         cmbVettore.Text = ""
-        Data.BatchRunner.RunTertiaryBatch("", True)
+        Data.BatchRunner.OpenReportExtraColumnAMTable("", True)
 
         If sx_Seek(Resources2.StringTable.GetString2(93348)) Then
             ' The loop stops at the first record with a different group, so the records for this
@@ -324,7 +324,7 @@ Partial Class InvoiceForm
     cmbPagamento.Items.Clear()
     cmbPagamento.Text = ""
 
-    Data.BatchRunner.RunTertiaryBatch("", True)
+    Data.BatchRunner.OpenReportExtraColumnAMTable("", True)
         ' If the seek fails, the lists stay empty and _paymentCount keeps its previous value.
         If sx_Seek(Resources2.StringTable.GetString2(79058)) Then
             Dim i As Integer

@@ -17,7 +17,7 @@ Partial Friend Class InvoiceForm
 		' characters of spaces saves nothing.
 		If Trim(Mid(cmbPagamento.Text & Space(50), 1, 50)) = "" Then Exit Sub
 
-		BatchRunner.RunTertiaryBatch(Resources2.StringTable.GetString2(70), True)
+		BatchRunner.OpenReportExtraColumnAMTable(Resources2.StringTable.GetString2(70), True)
 
 		If ApolloAPI.sx_Seek(Resources2.StringTable.GetString2(79058)) Then
 
@@ -112,7 +112,7 @@ Partial Friend Class InvoiceForm
 
 		If cmbVettore.Text = "" Then Exit Sub
 
-		BatchRunner.RunTertiaryBatch(Resources2.StringTable.GetString2(70), True)
+		BatchRunner.OpenReportExtraColumnAMTable(Resources2.StringTable.GetString2(70), True)
 
 		If ApolloAPI.sx_Seek(Resources2.StringTable.GetString2(93348)) Then
 

@@ -331,7 +331,7 @@ Module ScheduleHelper
         ' -1 is returned when bound matches none of the values, or when tipoConto is outside 1 to
         ' 4 in a matched branch.
         ResolveActionCode = -1
-        If bound = Resources2.StringTable.GetString2(55262) Then Data.BatchRunner.RunPrimaryBatch(utile_flex, True) : ResolveActionCode = Data.BatchRunner.PrimaryBatchIndex
+        If bound = Resources2.StringTable.GetString2(55262) Then Data.BatchRunner.OpenReportExtraColumnALTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.PrimaryBatchIndex
         If bound = Resources2.StringTable.GetString2(55270) Then Data.BatchRunner.RunTertiaryBatch2(utile_flex, True) : ResolveActionCode = Data.BatchRunner.BlockCursorThree
         ' Each test runs on its own, so if several matched, the last one would set the result.
         If bound = Resources2.StringTable.GetString2(54278) Then
@@ -408,7 +408,7 @@ Module ScheduleHelper
     ''' </summary>
     Public Sub ApplyRecordAction(ByVal sdb As String, ByVal livello As Short, ByVal c_voce_finale As String)
         If sdb = Resources2.StringTable.GetString2(55262) Then
-            Data.BatchRunner.RunPrimaryBatch(Resources2.StringTable.GetString2(70), True)
+            Data.BatchRunner.OpenReportExtraColumnALTable(Resources2.StringTable.GetString2(70), True)
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(190076)))
         End If
 

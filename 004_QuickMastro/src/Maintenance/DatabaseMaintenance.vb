@@ -304,7 +304,7 @@ Module DatabaseMaintenance
 
     Public Sub PurgeExpiredRecords()
 
-        BatchRunner.RunPrimaryBatch(GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnALTable(GetString2(70), True)
         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(GetString2(46454)))
         ApolloAPI.sx_GoTop()
 

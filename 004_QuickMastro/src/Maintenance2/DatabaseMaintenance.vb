@@ -465,7 +465,7 @@ Module DatabaseMaintenance
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.RunSecondaryBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAJTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()
@@ -1015,7 +1015,7 @@ GestioneErrore:
         sx_Zap()
         sx_Close()
 
-        BatchRunner.RunPrimaryBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnALTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_CloseAll()
 
@@ -1040,7 +1040,7 @@ GestioneErrore:
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.RunSecondaryBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAJTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()
@@ -1398,7 +1398,7 @@ GestioneErrore:
         sx_Zap()
         sx_Close()
 
-        BatchRunner.RunPrimaryBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnALTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 
@@ -1430,7 +1430,7 @@ GestioneErrore:
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.RunSecondaryBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAJTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()

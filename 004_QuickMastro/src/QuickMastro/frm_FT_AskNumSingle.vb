@@ -63,7 +63,7 @@ Public Class frm_FT_AskNumSingle
         If pubTipoDOC = "VE" Then
             Select Case pubNUMREGISTRO
                 Case 1 : Data.BatchRunner.OpenReportExtraColumnAETable("", True)
-                Case 2 : Data.BatchRunner.RunSecondaryBatch("", True)
+                Case 2 : Data.BatchRunner.OpenReportExtraColumnAJTable("", True)
                 Case 3 : Data.BatchRunner.ProcessTertiaryBatch("", True)
                 Case 4 : Data.BatchRunner.ProcessQuinaryBatch2("", True)
             End Select
@@ -193,7 +193,7 @@ Public Class frm_FT_AskNumSingle
     '--------------------------
     Private Function MuteStr_ReadMaxDocFromAssegno() As String
 
-        Data.BatchRunner.RunPrimaryBatch("", True)
+        Data.BatchRunner.OpenReportExtraColumnALTable("", True)
 
         Dim sQuery As String
         Dim LASTDATE_AR As String
@@ -270,7 +270,7 @@ Public Class frm_FT_AskNumSingle
             If pubTipoDOC = "VE" Then
                 Select Case pubNUMREGISTRO
                     Case 1 : Data.BatchRunner.OpenReportExtraColumnAETable("", True)
-                    Case 2 : Data.BatchRunner.RunSecondaryBatch("", True)
+                    Case 2 : Data.BatchRunner.OpenReportExtraColumnAJTable("", True)
                     Case 3 : Data.BatchRunner.ProcessTertiaryBatch("", True)
                     Case 4 : Data.BatchRunner.ProcessQuinaryBatch2("", True)
                 End Select

@@ -59,7 +59,7 @@ Namespace Checkup.Sync
 
             Data.BatchRunner.RunOrderedPageBatch("", True)
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
-            Data.BatchRunner.RunSecondaryBatch("", True)
+            Data.BatchRunner.OpenReportExtraColumnAJTable("", True)
             Data.BatchRunner.OpenReportExtraColumnAHTable(Resources2.StringTable.GetString2(70), True)
             ' Zap and Pack empty whichever area OpenReportExtraColumnAHTable left selected, and this happens
             ' before any movement record is read.
