@@ -115,11 +115,11 @@ Partial Class AccountCodeForm
                 Case 1
                     Data.BatchRunner.RunOrderFive(StringTable.GetString2(70), True)
                 Case 2
-                    Data.BatchRunner.ProcessPrimaryArea(StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnBBTable(StringTable.GetString2(70), True)
                 Case 3
-                    Data.BatchRunner.ProcessSecondaryArea(StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnBFTable(StringTable.GetString2(70), True)
                 Case 4
-                    Data.BatchRunner.ProcessTertiaryArea(StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnBGTable(StringTable.GetString2(70), True)
             End Select
             sx_CloseIndexes()
             allegato = StringTable.GetString2(265734)
@@ -137,11 +137,11 @@ Partial Class AccountCodeForm
                 Case 1
                     Data.BatchRunner.RunOrderFive(StringTable.GetString2(70), True)
                 Case 2
-                    Data.BatchRunner.ProcessPrimaryArea(StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnBBTable(StringTable.GetString2(70), True)
                 Case 3
-                    Data.BatchRunner.ProcessSecondaryArea(StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnBFTable(StringTable.GetString2(70), True)
                 Case 4
-                    Data.BatchRunner.ProcessTertiaryArea(StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnBGTable(StringTable.GetString2(70), True)
             End Select
 
             sx_GoTop()

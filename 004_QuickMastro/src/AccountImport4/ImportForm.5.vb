@@ -347,14 +347,14 @@ Partial Friend Class ImportForm
 					
 				Case 2
 					
-					BatchRunner.ProcessPrimaryArea(Resources2.StringTable.GetString2(70), True)
+					BatchRunner.OpenReportExtraColumnBBTable(Resources2.StringTable.GetString2(70), True)
 					
 				Case 3
 					
-					BatchRunner.ProcessSecondaryArea(Resources2.StringTable.GetString2(70), True)
+					BatchRunner.OpenReportExtraColumnBFTable(Resources2.StringTable.GetString2(70), True)
 				Case 4
 					
-					BatchRunner.ProcessTertiaryArea(Resources2.StringTable.GetString2(70), True)
+					BatchRunner.OpenReportExtraColumnBGTable(Resources2.StringTable.GetString2(70), True)
 					
 			End Select
 			

@@ -11,7 +11,7 @@ Partial Module BatchRunner
     ''' reached. Returns False on that limit or on any exception; a user cancel closes all areas and
     ''' exits the application.
     ''' </summary>
-    Public Function ProcessPrimaryArea(Optional accessMode As String = "", Optional askUser As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnBBTable(Optional accessMode As String = "", Optional askUser As Boolean = True) As Boolean
         Try
             ' Cleared first so the Catch block never acts on a value left over from an earlier
             ' call.
@@ -83,9 +83,9 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same steps as ProcessPrimaryArea, for ReportExtraColumnBF and SecondaryCursor2.
+    ''' Same steps as OpenReportExtraColumnBBTable, for ReportExtraColumnBF and SecondaryCursor2.
     ''' </summary>
-    Public Function ProcessSecondaryArea(Optional accessMode As String = "", Optional askUser As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnBFTable(Optional accessMode As String = "", Optional askUser As Boolean = True) As Boolean
         Try
             SecondaryCursor2 = 0
             Dim retryCount As Integer = 0
@@ -133,9 +133,9 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same steps as ProcessPrimaryArea, for ReportExtraColumnBG and Setting84.
+    ''' Same steps as OpenReportExtraColumnBBTable, for ReportExtraColumnBG and Setting84.
     ''' </summary>
-    Public Function ProcessTertiaryArea(Optional accessMode As String = "", Optional askUser As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnBGTable(Optional accessMode As String = "", Optional askUser As Boolean = True) As Boolean
         Try
             Setting84 = 0
             Dim retryCount As Integer = 0
@@ -183,10 +183,10 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same steps as ProcessPrimaryArea, for ReportExtraColumnBI. This function fills
+    ''' Same steps as OpenReportExtraColumnBBTable, for ReportExtraColumnBI. This function fills
     ''' QuinaryCursor2, not QuaternaryCursor.
     ''' </summary>
-    Public Function ProcessQuaternaryArea(Optional accessMode As String = "", Optional askUser As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnBITable(Optional accessMode As String = "", Optional askUser As Boolean = True) As Boolean
         Try
             QuinaryCursor2 = 0
             Dim retryCount As Integer = 0
@@ -234,10 +234,10 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same steps as ProcessPrimaryArea, for ReportExtraColumnBH. This function fills
+    ''' Same steps as OpenReportExtraColumnBBTable, for ReportExtraColumnBH. This function fills
     ''' QuaternaryCursor, not QuinaryCursor2.
     ''' </summary>
-    Public Function ProcessQuinaryArea(Optional accessMode As String = "", Optional askUser As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnBHTable(Optional accessMode As String = "", Optional askUser As Boolean = True) As Boolean
         Try
             QuaternaryCursor = 0
             Dim retryCount As Integer = 0

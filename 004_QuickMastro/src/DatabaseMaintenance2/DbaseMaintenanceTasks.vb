@@ -482,7 +482,7 @@ Namespace DatabaseMaintenance2
                 GoTo exsub
             End If
 
-            Call Data.BatchRunner.ProcessTertiaryArea(StringTable.GetString2(70), True)
+            Call Data.BatchRunner.OpenReportExtraColumnBGTable(StringTable.GetString2(70), True)
 
             Call sx_CloseIndexes()
 
@@ -500,7 +500,7 @@ Namespace DatabaseMaintenance2
 
             Call Connections.LicenseVerifier.RunProcess(AppState.RatesTableName, False, False, False)
 
-            Call Data.BatchRunner.ProcessTertiaryArea(StringTable.GetString2(70), True)
+            Call Data.BatchRunner.OpenReportExtraColumnBGTable(StringTable.GetString2(70), True)
 
             Call sx_SetOrder(sx_TagArea(StringTable.GetString2(46454)))
             Call sx_GoTop()
@@ -643,7 +643,7 @@ exsub:
                 GoTo exsub
             End If
 
-            Call Data.BatchRunner.ProcessQuaternaryArea(StringTable.GetString2(70), True)
+            Call Data.BatchRunner.OpenReportExtraColumnBITable(StringTable.GetString2(70), True)
 
             Call sx_CloseIndexes()
 
@@ -661,7 +661,7 @@ exsub:
 
             Call Connections.LicenseVerifier.RunProcess(AppState.ButtonLockText, False, False, False)
 
-            Call Data.BatchRunner.ProcessQuaternaryArea(StringTable.GetString2(70), True)
+            Call Data.BatchRunner.OpenReportExtraColumnBITable(StringTable.GetString2(70), True)
 
             Call sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
             Call sx_GoTop()

@@ -349,11 +349,11 @@ Friend Class InvoiceImportForm
                             Case 1
                                 Data.BatchRunner.RunOrderFive("", True)
                             Case 2
-                                Data.BatchRunner.ProcessPrimaryArea("", True)
+                                Data.BatchRunner.OpenReportExtraColumnBBTable("", True)
                             Case 3
-                                Data.BatchRunner.ProcessSecondaryArea("", True)
+                                Data.BatchRunner.OpenReportExtraColumnBFTable("", True)
                             Case 4
-                                Data.BatchRunner.ProcessTertiaryArea("", True)
+                                Data.BatchRunner.OpenReportExtraColumnBGTable("", True)
                         End Select
                     Else
                         Select Case ImportKind
@@ -895,11 +895,11 @@ Exit_ImportData:
                         Case 1
                             Data.BatchRunner.RunOrderFive(StringTable.GetString2(70), True)
                         Case 2
-                            Data.BatchRunner.ProcessPrimaryArea(StringTable.GetString2(70), True)
+                            Data.BatchRunner.OpenReportExtraColumnBBTable(StringTable.GetString2(70), True)
                         Case 3
-                            Data.BatchRunner.ProcessSecondaryArea(StringTable.GetString2(70), True)
+                            Data.BatchRunner.OpenReportExtraColumnBFTable(StringTable.GetString2(70), True)
                         Case 4
-                            Data.BatchRunner.ProcessTertiaryArea(StringTable.GetString2(70), True)
+                            Data.BatchRunner.OpenReportExtraColumnBGTable(StringTable.GetString2(70), True)
                     End Select
                 Else
                     Select Case ImportKind

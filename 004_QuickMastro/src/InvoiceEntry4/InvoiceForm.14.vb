@@ -698,7 +698,7 @@ Namespace InvoiceEntry4
 
                     Call sx_Close()
 
-                    Call BatchRunner.ProcessQuaternaryArea(StringTable.GetString2(70), True)
+                    Call BatchRunner.OpenReportExtraColumnBITable(StringTable.GetString2(70), True)
 
                     ' Credit notes store instalment amounts negated, e.g. 200.00 becomes -200.00.
                     ' Invoices keep the sign.

@@ -288,7 +288,7 @@ Partial Friend Class InvoiceForm
         End With
         Call Apollo.ApolloAPI.sx_Close()
 
-        Call BatchRunner.ProcessQuinaryArea("", True)
+        Call BatchRunner.OpenReportExtraColumnBHTable("", True)
         Call Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
         With flexFatture
             For i = 0 To .RowCount - 1

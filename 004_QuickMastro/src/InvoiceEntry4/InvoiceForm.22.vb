@@ -53,9 +53,9 @@ Namespace InvoiceEntry4
                     If Ordinamento = "OrderBY" Then
                         Select Case OperationMode
                             Case 1 : Data.BatchRunner.RunOrderFive("", True)
-                            Case 2 : Data.BatchRunner.ProcessPrimaryArea("", True)
-                            Case 3 : Data.BatchRunner.ProcessSecondaryArea("", True)
-                            Case 4 : Data.BatchRunner.ProcessTertiaryArea("", True)
+                            Case 2 : Data.BatchRunner.OpenReportExtraColumnBBTable("", True)
+                            Case 3 : Data.BatchRunner.OpenReportExtraColumnBFTable("", True)
+                            Case 4 : Data.BatchRunner.OpenReportExtraColumnBGTable("", True)
                         End Select
                     Else
                         Select Case OperationMode

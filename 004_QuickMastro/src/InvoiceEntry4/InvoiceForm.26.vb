@@ -608,7 +608,7 @@ Partial Friend Class InvoiceForm
         ' message near the end.
         Dim documentKey As String = OperationMode.ToString(GetString2(1580)) & AppState.ClientNote & Trim(InvoiceNumberTextBox.Text)
 
-        BatchRunner.ProcessQuaternaryArea(GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnBITable(GetString2(70), True)
 
         sx_SetOrder(sx_TagArea(GetString2(30080)))
 
@@ -675,7 +675,7 @@ Partial Friend Class InvoiceForm
             End If
             sx_Close()
 
-            BatchRunner.ProcessQuaternaryArea(GetString2(70), True)
+            BatchRunner.OpenReportExtraColumnBITable(GetString2(70), True)
 
             Dim Tot_rt1 As Integer
             Tot_rt1 = 1

@@ -46,7 +46,7 @@ Partial Friend Class InvoiceForm
             Case 1
                 Data.BatchRunner.OpenReportExtraColumnAETable(Localization.StringTable.GetString(70), True)
             Case 2
-                Data.BatchRunner.ProcessSecondaryArea(Localization.StringTable.GetString(70), True)
+                Data.BatchRunner.OpenReportExtraColumnBFTable(Localization.StringTable.GetString(70), True)
             Case 3
                 Data.BatchRunner.ProcessTertiaryBatch(Localization.StringTable.GetString(70), True)
             Case 4
@@ -94,7 +94,7 @@ Partial Friend Class InvoiceForm
             Case 1
                 Data.BatchRunner.OpenReportExtraColumnAETable(Localization.StringTable.GetString(70), True)
             Case 2
-                Data.BatchRunner.ProcessSecondaryArea(Localization.StringTable.GetString(70), True)
+                Data.BatchRunner.OpenReportExtraColumnBFTable(Localization.StringTable.GetString(70), True)
             Case 3
                 Data.BatchRunner.ProcessTertiaryBatch(Localization.StringTable.GetString(70), True)
             Case 4
@@ -219,7 +219,7 @@ Partial Friend Class InvoiceForm
         ' The key is mode text, year and trimmed number, matching the layout used by the area
         ' opened below.
         Dim deleteKey As String = OperationMode.ToString(Localization.StringTable.GetString(1580)) & SessionState.AppState.ClientNote & Trim(InvoiceNumberTextBox.Text)
-        If Data.BatchRunner.ProcessQuaternaryArea(Localization.StringTable.GetString(70), True) Then
+        If Data.BatchRunner.OpenReportExtraColumnBITable(Localization.StringTable.GetString(70), True) Then
             Do
                 If sx_Seek(deleteKey) Then
                     sx_Delete()

@@ -467,7 +467,7 @@ Partial Friend Class InvoiceForm
         End If
         ' Runs only for deferred VAT, after the flag has been loaded above.
         If chkIVAEsigDiff.Checked Then ClearTrailingBlock()
-        Data.BatchRunner.ProcessQuinaryArea("", True)
+        Data.BatchRunner.OpenReportExtraColumnBHTable("", True)
         ' The tag order has to be set before the seeks in the loop below, which look up by partita
         ' key.
         sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30080)))

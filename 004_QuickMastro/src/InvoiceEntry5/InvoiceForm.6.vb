@@ -275,7 +275,7 @@ Partial Friend Class InvoiceForm
 
             ' Conversioni delle descrizioni aggiuntive di fattura
             '-------------------------------------------------------------------------
-            Call BatchRunner.ProcessQuinaryArea("", True)
+            Call BatchRunner.OpenReportExtraColumnBHTable("", True)
             ' This pass runs after the invoice file is closed and uses the area opened just above,
             ' ordered by the tag from string 30080.
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))

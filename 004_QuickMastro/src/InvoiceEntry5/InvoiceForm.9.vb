@@ -79,11 +79,11 @@ Partial Friend Class InvoiceForm
                         Case 1
                             Call Data.BatchRunner.RunOrderFive("", True)
                         Case 2
-                            Call Data.BatchRunner.ProcessPrimaryArea("", True)
+                            Call Data.BatchRunner.OpenReportExtraColumnBBTable("", True)
                         Case 3
-                            Call Data.BatchRunner.ProcessSecondaryArea("", True)
+                            Call Data.BatchRunner.OpenReportExtraColumnBFTable("", True)
                         Case 4
-                            Call Data.BatchRunner.ProcessTertiaryArea("", True)
+                            Call Data.BatchRunner.OpenReportExtraColumnBGTable("", True)
                     End Select
                 Else
                     Select Case RegistrationNumber

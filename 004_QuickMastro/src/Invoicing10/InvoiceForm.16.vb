@@ -321,7 +321,7 @@ Partial Friend Class InvoiceForm
         Dim prgSucc As String
         Dim sucChiave As String
 
-        Data.BatchRunner.ProcessQuinaryArea("", True)
+        Data.BatchRunner.OpenReportExtraColumnBHTable("", True)
         sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30080)))
 
         With flexFatture

@@ -231,7 +231,7 @@ Partial Friend Class InvoiceForm
                 chiave = ActionMode.ToString("0") & SessionState.AppState.ClientNote & Trim(InvoiceNumberBox.Text)
 
                 ' Counter records are deleted only when the area opens.
-                If Data.BatchRunner.ProcessQuaternaryArea("", True) Then
+                If Data.BatchRunner.OpenReportExtraColumnBITable("", True) Then
                     Do While sx_Seek(chiave)
                         sx_Delete()
                         sx_Pack()

@@ -271,7 +271,7 @@ Namespace Invoicing10
                     cmdShowAllegato.Visible = True
                 End If
 
-                Data.BatchRunner.ProcessQuinaryArea("", True)
+                Data.BatchRunner.OpenReportExtraColumnBHTable("", True)
                 ' The tag order has to be set before the row scan below uses this area.
                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30080)))
 

@@ -33,11 +33,11 @@ Partial Class InvoiceForm
             Case 1
                 Data.BatchRunner.RunOrderFive("", True)
             Case 2
-                Data.BatchRunner.ProcessPrimaryArea("", True)
+                Data.BatchRunner.OpenReportExtraColumnBBTable("", True)
             Case 3
-                Data.BatchRunner.ProcessSecondaryArea("", True)
+                Data.BatchRunner.OpenReportExtraColumnBFTable("", True)
             Case 4
-                Data.BatchRunner.ProcessTertiaryArea("", True)
+                Data.BatchRunner.OpenReportExtraColumnBGTable("", True)
         End Select
         Dim query As String
         query = "PROGRE>'FT" & SessionState.AppState.ClientNote & "20' and PROGRE+ANNO+RIGA<='ZZZZZZZZZZ' " & "order by PROGRE+ANNO+RIGA asc"

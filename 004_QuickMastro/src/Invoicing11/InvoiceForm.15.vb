@@ -46,7 +46,7 @@ Partial Friend Class InvoiceForm
 
 		'adesso cerca quanto è stato pagato
 		
-		Data.BatchRunner.ProcessQuinaryArea("", True)
+		Data.BatchRunner.OpenReportExtraColumnBHTable("", True)
 		' The index order is set before the seeks so they search by that tag.
 		sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
 		With flexFatture
@@ -138,11 +138,11 @@ Partial Friend Class InvoiceForm
                         Case 1
                             Data.BatchRunner.RunOrderFive("", True)
                         Case 2
-                            Data.BatchRunner.ProcessPrimaryArea("", True)
+                            Data.BatchRunner.OpenReportExtraColumnBBTable("", True)
                         Case 3
-                            Data.BatchRunner.ProcessSecondaryArea("", True)
+                            Data.BatchRunner.OpenReportExtraColumnBFTable("", True)
                         Case 4
-                            Data.BatchRunner.ProcessTertiaryArea("", True)
+                            Data.BatchRunner.OpenReportExtraColumnBGTable("", True)
                     End Select
                 Else
                     Select Case ActionKind

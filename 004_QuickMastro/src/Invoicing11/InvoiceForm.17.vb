@@ -74,11 +74,11 @@ Partial Friend Class InvoiceForm
 				Case 1
 					Data.BatchRunner.RunOrderFive(Resources2.StringTable.GetString2(70), True)
 				Case 2
-					Data.BatchRunner.ProcessPrimaryArea(Resources2.StringTable.GetString2(70), True)
+					Data.BatchRunner.OpenReportExtraColumnBBTable(Resources2.StringTable.GetString2(70), True)
 				Case 3
-					Data.BatchRunner.ProcessSecondaryArea(Resources2.StringTable.GetString2(70), True)
+					Data.BatchRunner.OpenReportExtraColumnBFTable(Resources2.StringTable.GetString2(70), True)
 				Case 4
-					Data.BatchRunner.ProcessTertiaryArea(Resources2.StringTable.GetString2(70), True)
+					Data.BatchRunner.OpenReportExtraColumnBGTable(Resources2.StringTable.GetString2(70), True)
 			End Select
 			Apollo.ApolloAPI.sx_GoBottom()
 			Dim lastNumber As String

@@ -187,11 +187,11 @@ Partial Friend Class InvoiceForm
             Case 1
                 BatchRunner.RunOrderFive(StringTable.GetString2(70), True)
             Case 2
-                BatchRunner.ProcessPrimaryArea(StringTable.GetString2(70), True)
+                BatchRunner.OpenReportExtraColumnBBTable(StringTable.GetString2(70), True)
             Case 3
-                BatchRunner.ProcessSecondaryArea(StringTable.GetString2(70), True)
+                BatchRunner.OpenReportExtraColumnBFTable(StringTable.GetString2(70), True)
             Case 4
-                BatchRunner.ProcessTertiaryArea(StringTable.GetString2(70), True)
+                BatchRunner.OpenReportExtraColumnBGTable(StringTable.GetString2(70), True)
         End Select
         'TOGLI DALLE FAITURE IL DOC CON QUEL NUMERO... IN CASO E' UN CODICE DOPPIO
         Do While ApolloAPI.sx_Seek(InvoiceNumberTextBox.Text) <> 0

@@ -39,11 +39,11 @@ Partial Friend Class InvoiceForm
             Case 1
                 Call Data.BatchRunner.RunOrderFive(Resources2.StringTable.GetString2(70), True)
             Case 2
-                Call Data.BatchRunner.ProcessPrimaryArea(Resources2.StringTable.GetString2(70), True)
+                Call Data.BatchRunner.OpenReportExtraColumnBBTable(Resources2.StringTable.GetString2(70), True)
             Case 3
-                Call Data.BatchRunner.ProcessSecondaryArea(Resources2.StringTable.GetString2(70), True)
+                Call Data.BatchRunner.OpenReportExtraColumnBFTable(Resources2.StringTable.GetString2(70), True)
             Case 4
-                Call Data.BatchRunner.ProcessTertiaryArea(Resources2.StringTable.GetString2(70), True)
+                Call Data.BatchRunner.OpenReportExtraColumnBGTable(Resources2.StringTable.GetString2(70), True)
         End Select
 
         periodText = SessionState.AppState.CurrencyCode
@@ -82,11 +82,11 @@ Partial Friend Class InvoiceForm
             Case 1
                 Call Data.BatchRunner.RunOrderFive(Resources2.StringTable.GetString2(70), True)
             Case 2
-                Call Data.BatchRunner.ProcessPrimaryArea(Resources2.StringTable.GetString2(70), True)
+                Call Data.BatchRunner.OpenReportExtraColumnBBTable(Resources2.StringTable.GetString2(70), True)
             Case 3
-                Call Data.BatchRunner.ProcessSecondaryArea(Resources2.StringTable.GetString2(70), True)
+                Call Data.BatchRunner.OpenReportExtraColumnBFTable(Resources2.StringTable.GetString2(70), True)
             Case 4
-                Call Data.BatchRunner.ProcessTertiaryArea(Resources2.StringTable.GetString2(70), True)
+                Call Data.BatchRunner.OpenReportExtraColumnBGTable(Resources2.StringTable.GetString2(70), True)
         End Select
 
         ' Each match is deleted and packed before the next seek, so the loop ends only when no
@@ -116,11 +116,11 @@ Partial Friend Class InvoiceForm
                     Case 1
                         Call Data.BatchRunner.RunOrderFive(Resources2.StringTable.GetString2(70), True)
                     Case 2
-                        Call Data.BatchRunner.ProcessPrimaryArea(Resources2.StringTable.GetString2(70), True)
+                        Call Data.BatchRunner.OpenReportExtraColumnBBTable(Resources2.StringTable.GetString2(70), True)
                     Case 3
-                        Call Data.BatchRunner.ProcessSecondaryArea(Resources2.StringTable.GetString2(70), True)
+                        Call Data.BatchRunner.OpenReportExtraColumnBFTable(Resources2.StringTable.GetString2(70), True)
                     Case 4
-                        Call Data.BatchRunner.ProcessTertiaryArea(Resources2.StringTable.GetString2(70), True)
+                        Call Data.BatchRunner.OpenReportExtraColumnBGTable(Resources2.StringTable.GetString2(70), True)
                 End Select
 
                 sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(61350)))

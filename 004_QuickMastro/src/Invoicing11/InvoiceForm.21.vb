@@ -29,9 +29,9 @@ Partial Friend Class InvoiceForm
         ' open none here.
         Select Case ActionKind
             Case 1 : BatchRunner.RunOrderFive("", True)
-            Case 2 : BatchRunner.ProcessPrimaryArea("", True)
-            Case 3 : BatchRunner.ProcessSecondaryArea("", True)
-            Case 4 : BatchRunner.ProcessTertiaryArea("", True)
+            Case 2 : BatchRunner.OpenReportExtraColumnBBTable("", True)
+            Case 3 : BatchRunner.OpenReportExtraColumnBFTable("", True)
+            Case 4 : BatchRunner.OpenReportExtraColumnBGTable("", True)
         End Select
 
         Dim filterText As String
@@ -325,7 +325,7 @@ Partial Friend Class InvoiceForm
             Else
                 cmdEraseAllegato.Visible = True : cmdShowAllegato.Visible = True
             End If
-            BatchRunner.ProcessQuinaryArea("", True)
+            BatchRunner.OpenReportExtraColumnBHTable("", True)
             ' The index tag is set before the article seeks below, which search by that order.
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
 

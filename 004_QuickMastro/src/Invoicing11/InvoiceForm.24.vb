@@ -11,11 +11,11 @@ Partial Friend Class InvoiceForm
             Case 1
                 Data.BatchRunner.RunOrderFive("", True)
             Case 2
-                Data.BatchRunner.ProcessPrimaryArea("", True)
+                Data.BatchRunner.OpenReportExtraColumnBBTable("", True)
             Case 3
-                Data.BatchRunner.ProcessSecondaryArea("", True)
+                Data.BatchRunner.OpenReportExtraColumnBFTable("", True)
             Case 4
-                Data.BatchRunner.ProcessTertiaryArea("", True)
+                Data.BatchRunner.OpenReportExtraColumnBGTable("", True)
         End Select
 
         Dim str2 As String
@@ -279,7 +279,7 @@ Partial Friend Class InvoiceForm
         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondPassCursor)
         Apollo.ApolloAPI.sx_Close()
 
-        Data.BatchRunner.ProcessQuinaryArea("", True)
+        Data.BatchRunner.OpenReportExtraColumnBHTable("", True)
 
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("NU"))
 

@@ -40,9 +40,9 @@ INSNUMDOC:
 
         Select Case ActionKind
             Case 1 : BatchRunner.RunOrderFive(StringTable.GetString2(70), True)
-            Case 2 : BatchRunner.ProcessPrimaryArea(StringTable.GetString2(70), True)
-            Case 3 : BatchRunner.ProcessSecondaryArea(StringTable.GetString2(70), True)
-            Case 4 : BatchRunner.ProcessTertiaryArea(StringTable.GetString2(70), True)
+            Case 2 : BatchRunner.OpenReportExtraColumnBBTable(StringTable.GetString2(70), True)
+            Case 3 : BatchRunner.OpenReportExtraColumnBFTable(StringTable.GetString2(70), True)
+            Case 4 : BatchRunner.OpenReportExtraColumnBGTable(StringTable.GetString2(70), True)
         End Select
 
         If sx_Seek((NuovoNumero)) Then
@@ -105,9 +105,9 @@ OK_QUI:
 
         Select Case ActionKind
             Case 1 : BatchRunner.RunOrderFive("", True)
-            Case 2 : BatchRunner.ProcessPrimaryArea("", True)
-            Case 3 : BatchRunner.ProcessSecondaryArea("", True)
-            Case 4 : BatchRunner.ProcessTertiaryArea("", True)
+            Case 2 : BatchRunner.OpenReportExtraColumnBBTable("", True)
+            Case 3 : BatchRunner.OpenReportExtraColumnBFTable("", True)
+            Case 4 : BatchRunner.OpenReportExtraColumnBGTable("", True)
         End Select
 
         sx_SetOrder(sx_TagArea("CODICE"))
@@ -232,9 +232,9 @@ OK_QUI:
 
             Select Case ActionKind
                 Case 1 : BatchRunner.RunOrderFive("", True)
-                Case 2 : BatchRunner.ProcessPrimaryArea("", True)
-                Case 3 : BatchRunner.ProcessSecondaryArea("", True)
-                Case 4 : BatchRunner.ProcessTertiaryArea("", True)
+                Case 2 : BatchRunner.OpenReportExtraColumnBBTable("", True)
+                Case 3 : BatchRunner.OpenReportExtraColumnBFTable("", True)
+                Case 4 : BatchRunner.OpenReportExtraColumnBGTable("", True)
             End Select
 
             sx_GoTop()
@@ -270,9 +270,9 @@ OK_QUI:
 
                     Select Case ActionKind
                         Case 1 : BatchRunner.RunOrderFive("", True)
-                        Case 2 : BatchRunner.ProcessPrimaryArea("", True)
-                        Case 3 : BatchRunner.ProcessSecondaryArea("", True)
-                        Case 4 : BatchRunner.ProcessTertiaryArea("", True)
+                        Case 2 : BatchRunner.OpenReportExtraColumnBBTable("", True)
+                        Case 3 : BatchRunner.OpenReportExtraColumnBFTable("", True)
+                        Case 4 : BatchRunner.OpenReportExtraColumnBGTable("", True)
                     End Select
 
                     sx_GoTop()

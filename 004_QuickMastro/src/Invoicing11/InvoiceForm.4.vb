@@ -32,11 +32,11 @@ Partial Class InvoiceForm
                     Case 1
                         Call BatchRunner.RunOrderFive("", True)
                     Case 2
-                        Call BatchRunner.ProcessPrimaryArea("", True)
+                        Call BatchRunner.OpenReportExtraColumnBBTable("", True)
                     Case 3
-                        Call BatchRunner.ProcessSecondaryArea("", True)
+                        Call BatchRunner.OpenReportExtraColumnBFTable("", True)
                     Case 4
-                        Call BatchRunner.ProcessTertiaryArea("", True)
+                        Call BatchRunner.OpenReportExtraColumnBGTable("", True)
                 End Select
             Else
                 Select Case ActionKind

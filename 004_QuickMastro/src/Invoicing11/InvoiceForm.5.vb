@@ -402,11 +402,11 @@ Partial Friend Class InvoiceForm
                     Case 1
                         Data.BatchRunner.RunOrderFive(GetString2(70), True)
                     Case 2
-                        Data.BatchRunner.ProcessPrimaryArea(GetString2(70), True)
+                        Data.BatchRunner.OpenReportExtraColumnBBTable(GetString2(70), True)
                     Case 3
-                        Data.BatchRunner.ProcessSecondaryArea(GetString2(70), True)
+                        Data.BatchRunner.OpenReportExtraColumnBFTable(GetString2(70), True)
                     Case 4
-                        Data.BatchRunner.ProcessTertiaryArea(GetString2(70), True)
+                        Data.BatchRunner.OpenReportExtraColumnBGTable(GetString2(70), True)
 
                 End Select
 

@@ -241,11 +241,11 @@ Partial Friend Class InvoiceForm
                     Case 1
                         Call BatchRunner.RunOrderFive(StringTable.GetString2(70), True)
                     Case 2
-                        Call BatchRunner.ProcessPrimaryArea(StringTable.GetString2(70), True)
+                        Call BatchRunner.OpenReportExtraColumnBBTable(StringTable.GetString2(70), True)
                     Case 3
-                        Call BatchRunner.ProcessSecondaryArea(StringTable.GetString2(70), True)
+                        Call BatchRunner.OpenReportExtraColumnBFTable(StringTable.GetString2(70), True)
                     Case 4
-                        Call BatchRunner.ProcessTertiaryArea(StringTable.GetString2(70), True)
+                        Call BatchRunner.OpenReportExtraColumnBGTable(StringTable.GetString2(70), True)
                 End Select
 
                 Dim filterDate As String = StringTable.GetString2(54502) & AppState.ClientNote

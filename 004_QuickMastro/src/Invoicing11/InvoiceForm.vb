@@ -89,11 +89,11 @@ Partial Friend Class InvoiceForm
             Case 1
                 Data.BatchRunner.RunOrderFive("", True)
             Case 2
-                Data.BatchRunner.ProcessPrimaryArea("", True)
+                Data.BatchRunner.OpenReportExtraColumnBBTable("", True)
             Case 3
-                Data.BatchRunner.ProcessSecondaryArea("", True)
+                Data.BatchRunner.OpenReportExtraColumnBFTable("", True)
             Case 4
-                Data.BatchRunner.ProcessTertiaryArea("", True)
+                Data.BatchRunner.OpenReportExtraColumnBGTable("", True)
         End Select
         Apollo.ApolloAPI.sx_GoBottom()
         InvoiceNumberTextBox.Text = (Val(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(29616))) + 1).ToString(StringTable.GetString2(894))

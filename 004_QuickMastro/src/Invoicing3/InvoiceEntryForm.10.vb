@@ -234,7 +234,7 @@ Partial Friend Class InvoiceEntryForm
         sx_Close()
 
         ' Opens the area and sets the index order for the lookups below.
-        Call BatchRunner.ProcessQuinaryArea("", 1)
+        Call BatchRunner.OpenReportExtraColumnBHTable("", 1)
 
         sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
 

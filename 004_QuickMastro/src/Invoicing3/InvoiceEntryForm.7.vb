@@ -373,7 +373,7 @@ Partial Class InvoiceEntryForm
             Next
             Apollo.ApolloAPI.sx_Close()
             '------------------------MEMO VALORI DA RIGA ---> RIGHE FATTURA (DATI UMF)
-            Data.BatchRunner.ProcessQuinaryArea("", True)
+            Data.BatchRunner.OpenReportExtraColumnBHTable("", True)
             ' The tag order is set before any seek on this area.
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30080)))
 

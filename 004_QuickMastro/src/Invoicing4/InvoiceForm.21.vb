@@ -196,7 +196,7 @@ Partial Friend Class InvoiceForm
         End With
         sx_Close()
 
-        BatchRunner.ProcessQuinaryArea("", True)
+        BatchRunner.OpenReportExtraColumnBHTable("", True)
 
         ' The order is set once before the loop, and each seek selects the quaternary cursor
         ' again.
@@ -294,11 +294,11 @@ Partial Friend Class InvoiceForm
                         Case 1
                             Call BatchRunner.RunOrderFive("", True)
                         Case 2
-                            Call BatchRunner.ProcessPrimaryArea("", True)
+                            Call BatchRunner.OpenReportExtraColumnBBTable("", True)
                         Case 3
-                            Call BatchRunner.ProcessSecondaryArea("", True)
+                            Call BatchRunner.OpenReportExtraColumnBFTable("", True)
                         Case 4
-                            Call BatchRunner.ProcessTertiaryArea("", True)
+                            Call BatchRunner.OpenReportExtraColumnBGTable("", True)
                     End Select
                 Else
                     Select Case ModeIndex

@@ -204,9 +204,9 @@ Partial Friend Class InvoiceForm
                 If a = StringTable.GetString2(50548) Then
                     Select Case ModeIndex
                         Case 1 : BatchRunner.RunOrderFive("", True)
-                        Case 2 : BatchRunner.ProcessPrimaryArea("", True)
-                        Case 3 : BatchRunner.ProcessSecondaryArea("", True)
-                        Case 4 : BatchRunner.ProcessTertiaryArea("", True)
+                        Case 2 : BatchRunner.OpenReportExtraColumnBBTable("", True)
+                        Case 3 : BatchRunner.OpenReportExtraColumnBFTable("", True)
+                        Case 4 : BatchRunner.OpenReportExtraColumnBGTable("", True)
                     End Select
                 Else
                     Select Case ModeIndex

@@ -502,7 +502,7 @@ Partial Friend Class InvoiceForm
         End If
 
 
-        Data.BatchRunner.ProcessQuinaryArea("", True)
+        Data.BatchRunner.OpenReportExtraColumnBHTable("", True)
 
         ' The index order must be set before the seeks in the loop below.
         Sx_SetOrder(Sx_TagArea(Resources2.StringTable.GetString2(30080)))

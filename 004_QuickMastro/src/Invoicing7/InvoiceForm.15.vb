@@ -308,7 +308,7 @@ Namespace Invoicing7
 
             Apollo.ApolloAPI.sx_Close()
             'ricerca diretta su codice
-            Data.BatchRunner.ProcessQuinaryArea("", True)
+            Data.BatchRunner.OpenReportExtraColumnBHTable("", True)
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("TAG_COD_2"))
 
             Dim prezzo As Decimal

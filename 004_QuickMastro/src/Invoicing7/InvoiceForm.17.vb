@@ -89,11 +89,11 @@ Namespace Invoicing7
                             Case 1
                                 Global.Data.BatchRunner.RunOrderFive("", True)
                             Case 2
-                                Global.Data.BatchRunner.ProcessPrimaryArea("", True)
+                                Global.Data.BatchRunner.OpenReportExtraColumnBBTable("", True)
                             Case 3
-                                Global.Data.BatchRunner.ProcessSecondaryArea("", True)
+                                Global.Data.BatchRunner.OpenReportExtraColumnBFTable("", True)
                             Case 4
-                                Global.Data.BatchRunner.ProcessTertiaryArea("", True)
+                                Global.Data.BatchRunner.OpenReportExtraColumnBGTable("", True)
                         End Select
                     Else
                         Select Case BranchId

@@ -231,7 +231,7 @@ Partial Friend Class InvoiceForm
 
             ' Registration lookups run on a separate area, ordered by the named tag before any
             ' seek.
-            Data.BatchRunner.ProcessQuinaryArea("", True)
+            Data.BatchRunner.OpenReportExtraColumnBHTable("", True)
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
             With flexFatture
                 For i = 0 To .RowCount - 1

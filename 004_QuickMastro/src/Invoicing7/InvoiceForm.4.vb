@@ -79,9 +79,9 @@ Partial Class InvoiceForm
                     ' Only BranchId values 1 to 4 select a table; any other value matches no Case.
                     Select Case BranchId
                         Case 1 : Data.BatchRunner.RunOrderFive("", True)
-                        Case 2 : Data.BatchRunner.ProcessPrimaryArea("", True)
-                        Case 3 : Data.BatchRunner.ProcessSecondaryArea("", True)
-                        Case 4 : Data.BatchRunner.ProcessTertiaryArea("", True)
+                        Case 2 : Data.BatchRunner.OpenReportExtraColumnBBTable("", True)
+                        Case 3 : Data.BatchRunner.OpenReportExtraColumnBFTable("", True)
+                        Case 4 : Data.BatchRunner.OpenReportExtraColumnBGTable("", True)
                     End Select
                 Else
                     Select Case BranchId

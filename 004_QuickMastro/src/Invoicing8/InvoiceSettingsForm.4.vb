@@ -62,11 +62,11 @@ Partial Friend Class InvoiceSettingsForm
             Case 1
                 BatchRunner.RunOrderFive("", True)
             Case 2
-                BatchRunner.ProcessPrimaryArea("", True)
+                BatchRunner.OpenReportExtraColumnBBTable("", True)
             Case 3
-                BatchRunner.ProcessSecondaryArea("", True)
+                BatchRunner.OpenReportExtraColumnBFTable("", True)
             Case 4
-                BatchRunner.ProcessTertiaryArea("", True)
+                BatchRunner.OpenReportExtraColumnBGTable("", True)
         End Select
         conta3 = Apollo.ApolloAPI.sx_RecCount()
         Apollo.ApolloAPI.sx_Close()

@@ -242,7 +242,7 @@ Partial Friend Class InvoiceForm
         End With
 
         sx_Close()
-        Call BatchRunner.ProcessQuinaryArea("", True)
+        Call BatchRunner.OpenReportExtraColumnBHTable("", True)
 
         ' The index order must be set before the seeks in the loop below.
         sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
@@ -364,11 +364,11 @@ Partial Friend Class InvoiceForm
                         Case 1
                             Call BatchRunner.RunOrderFive("", True)
                         Case 2
-                            Call BatchRunner.ProcessPrimaryArea("", True)
+                            Call BatchRunner.OpenReportExtraColumnBBTable("", True)
                         Case 3
-                            Call BatchRunner.ProcessSecondaryArea("", True)
+                            Call BatchRunner.OpenReportExtraColumnBFTable("", True)
                         Case 4
-                            Call BatchRunner.ProcessTertiaryArea("", True)
+                            Call BatchRunner.OpenReportExtraColumnBGTable("", True)
                     End Select
 
                 Else

@@ -451,7 +451,7 @@ Partial Friend Class InvoiceForm
 
 		End If
 
-		Data.BatchRunner.ProcessQuinaryArea("", True)
+		Data.BatchRunner.OpenReportExtraColumnBHTable("", True)
 
 		sx_SetOrder(sx_TagArea(GetString2(30080)))
 		FlxFat = flexFatture

@@ -257,7 +257,7 @@ A100:
         ApolloAPI.sx_Select(Data.BatchRunner.SecondPassCursor)
         ApolloAPI.sx_Close()
 
-        Data.BatchRunner.ProcessQuinaryArea("", True)
+        Data.BatchRunner.OpenReportExtraColumnBHTable("", True)
         ' The order must be set before the seeks in the pass below.
         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30080)))
 

@@ -389,9 +389,9 @@ Err_cmd:
         ' query.
         Select Case iLayoutselct + 1
             Case 1 : BatchRunner.RunOrderFive("", True)
-            Case 2 : BatchRunner.ProcessPrimaryArea("", True)
-            Case 3 : BatchRunner.ProcessSecondaryArea("", True)
-            Case 4 : BatchRunner.ProcessTertiaryArea("", True)
+            Case 2 : BatchRunner.OpenReportExtraColumnBBTable("", True)
+            Case 3 : BatchRunner.OpenReportExtraColumnBFTable("", True)
+            Case 4 : BatchRunner.OpenReportExtraColumnBGTable("", True)
         End Select
 
         ' Indexes are closed before Sx_Query runs on the layout table.

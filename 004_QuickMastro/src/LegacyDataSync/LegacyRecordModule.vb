@@ -91,11 +91,11 @@ Module LegacyRecordModule
                     Case 1
                         Data.BatchRunner.RunOrderFive("", True)
                     Case 2
-                        Data.BatchRunner.ProcessPrimaryArea("", True)
+                        Data.BatchRunner.OpenReportExtraColumnBBTable("", True)
                     Case 3
-                        Data.BatchRunner.ProcessSecondaryArea("", True)
+                        Data.BatchRunner.OpenReportExtraColumnBFTable("", True)
                     Case 4
-                        Data.BatchRunner.ProcessTertiaryArea("", True)
+                        Data.BatchRunner.OpenReportExtraColumnBGTable("", True)
                 End Select
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("SERNUMDOR"))
                 If Apollo.ApolloAPI.sx_Seek(fiscalYear) <> 0 Then

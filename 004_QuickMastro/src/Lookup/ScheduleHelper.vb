@@ -158,11 +158,11 @@ Module ScheduleHelper
             Case 1
                 Data.BatchRunner.RunOrderFive("", True)
             Case 2
-                Data.BatchRunner.ProcessPrimaryArea("", True)
+                Data.BatchRunner.OpenReportExtraColumnBBTable("", True)
             Case 3
-                Data.BatchRunner.ProcessSecondaryArea("", True)
+                Data.BatchRunner.OpenReportExtraColumnBFTable("", True)
             Case 4
-                Data.BatchRunner.ProcessTertiaryArea("", True)
+                Data.BatchRunner.OpenReportExtraColumnBGTable("", True)
         End Select
         Dim cmd As String = Resources2.StringTable.GetString2(1218728) & stringa_cod_voce & Resources2.StringTable.GetString2(1978)
 
@@ -189,11 +189,11 @@ Module ScheduleHelper
             Case 1
                 Data.BatchRunner.RunOrderFive(Resources2.StringTable.GetString2(70), True)
             Case 2
-                Data.BatchRunner.ProcessPrimaryArea(Resources2.StringTable.GetString2(70), True)
+                Data.BatchRunner.OpenReportExtraColumnBBTable(Resources2.StringTable.GetString2(70), True)
             Case 3
-                Data.BatchRunner.ProcessSecondaryArea(Resources2.StringTable.GetString2(70), True)
+                Data.BatchRunner.OpenReportExtraColumnBFTable(Resources2.StringTable.GetString2(70), True)
             Case 4
-                Data.BatchRunner.ProcessTertiaryArea(Resources2.StringTable.GetString2(70), True)
+                Data.BatchRunner.OpenReportExtraColumnBGTable(Resources2.StringTable.GetString2(70), True)
         End Select
         Dim CtrB As Object
         Dim Ctrx As Object
@@ -215,11 +215,11 @@ Module ScheduleHelper
             Case 1
                 Data.BatchRunner.RunOrderFive(Resources2.StringTable.GetString2(70), True)
             Case 2
-                Data.BatchRunner.ProcessPrimaryArea(Resources2.StringTable.GetString2(70), True)
+                Data.BatchRunner.OpenReportExtraColumnBBTable(Resources2.StringTable.GetString2(70), True)
             Case 3
-                Data.BatchRunner.ProcessSecondaryArea(Resources2.StringTable.GetString2(70), True)
+                Data.BatchRunner.OpenReportExtraColumnBFTable(Resources2.StringTable.GetString2(70), True)
             Case 4
-                Data.BatchRunner.ProcessTertiaryArea(Resources2.StringTable.GetString2(70), True)
+                Data.BatchRunner.OpenReportExtraColumnBGTable(Resources2.StringTable.GetString2(70), True)
         End Select
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(92264)))
 
@@ -356,11 +356,11 @@ Module ScheduleHelper
             Select Case tipoConto
                 Case 1 : Data.BatchRunner.RunOrderFive(utile_flex, True)
                     ResolveActionCode = Data.BatchRunner.ScanCursorFive
-                Case 2 : Data.BatchRunner.ProcessPrimaryArea(utile_flex, True)
+                Case 2 : Data.BatchRunner.OpenReportExtraColumnBBTable(utile_flex, True)
                     ResolveActionCode = Data.BatchRunner.PrimaryCursor2
-                Case 3 : Data.BatchRunner.ProcessSecondaryArea(utile_flex, True)
+                Case 3 : Data.BatchRunner.OpenReportExtraColumnBFTable(utile_flex, True)
                     ResolveActionCode = Data.BatchRunner.SecondaryCursor2
-                Case 4 : Data.BatchRunner.ProcessTertiaryArea(utile_flex, True)
+                Case 4 : Data.BatchRunner.OpenReportExtraColumnBGTable(utile_flex, True)
                     ResolveActionCode = Data.BatchRunner.Setting84
             End Select
         End If
@@ -417,11 +417,11 @@ Module ScheduleHelper
                 Case 1
                     Data.BatchRunner.RunOrderFive(Resources2.StringTable.GetString2(70), True)
                 Case 2
-                    Data.BatchRunner.ProcessPrimaryArea(Resources2.StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnBBTable(Resources2.StringTable.GetString2(70), True)
                 Case 3
-                    Data.BatchRunner.ProcessSecondaryArea(Resources2.StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnBFTable(Resources2.StringTable.GetString2(70), True)
                 Case 4
-                    Data.BatchRunner.ProcessTertiaryArea(Resources2.StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnBGTable(Resources2.StringTable.GetString2(70), True)
             End Select
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(61350)))
         End If

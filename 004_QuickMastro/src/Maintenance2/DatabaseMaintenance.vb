@@ -983,19 +983,19 @@ GestioneErrore:
         sx_Zap()
         sx_Close()
 
-        BatchRunner.ProcessPrimaryArea(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnBBTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 
-        BatchRunner.ProcessSecondaryArea(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnBFTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 
-        BatchRunner.ProcessTertiaryArea(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnBGTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 
-        BatchRunner.ProcessQuaternaryArea(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnBITable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 
@@ -1181,7 +1181,7 @@ GestioneErrore:
         BatchRunner.RunSixthPass(StringTable.GetString2(70), True)
         sx_Zap()
 
-        BatchRunner.ProcessQuaternaryArea(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnBITable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_CloseAll()
 
@@ -1370,15 +1370,15 @@ GestioneErrore:
         sx_Zap()
         sx_Close()
 
-        BatchRunner.ProcessPrimaryArea(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnBBTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 
-        BatchRunner.ProcessSecondaryArea(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnBFTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 
-        BatchRunner.ProcessTertiaryArea(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnBGTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 

@@ -243,11 +243,11 @@ Friend Class OperationSelectionForm
 					Case 1
 						Data.BatchRunner.RunOrderFive("", True)
 					Case 2
-						Data.BatchRunner.ProcessPrimaryArea("", True)
+						Data.BatchRunner.OpenReportExtraColumnBBTable("", True)
 					Case 3
-						Data.BatchRunner.ProcessSecondaryArea("", True)
+						Data.BatchRunner.OpenReportExtraColumnBFTable("", True)
 					Case 4
-						Data.BatchRunner.ProcessTertiaryArea("", True)
+						Data.BatchRunner.OpenReportExtraColumnBGTable("", True)
 				End Select
 			End If
 			If _reportCode = "PATTO_DI_AUTOCERTIFICAZIONE" Then
@@ -350,11 +350,11 @@ ErrSub:
 				Case 1
 					Data.BatchRunner.RunOrderFive("", True)
 				Case 2
-					Data.BatchRunner.ProcessPrimaryArea("", True)
+					Data.BatchRunner.OpenReportExtraColumnBBTable("", True)
 				Case 3
-					Data.BatchRunner.ProcessSecondaryArea("", True)
+					Data.BatchRunner.OpenReportExtraColumnBFTable("", True)
 				Case 4
-					Data.BatchRunner.ProcessTertiaryArea("", True)
+					Data.BatchRunner.OpenReportExtraColumnBGTable("", True)
 			End Select
 		End If
 		If _reportCode = "PATTO_DI_AUTOCERTIFICAZIONE" Then
@@ -452,11 +452,11 @@ ErrSub:
 				Case 1
 					Data.BatchRunner.RunOrderFive("", True)
 				Case 2
-					Data.BatchRunner.ProcessPrimaryArea("", True)
+					Data.BatchRunner.OpenReportExtraColumnBBTable("", True)
 				Case 3
-					Data.BatchRunner.ProcessSecondaryArea("", True)
+					Data.BatchRunner.OpenReportExtraColumnBFTable("", True)
 				Case 4
-					Data.BatchRunner.ProcessTertiaryArea("", True)
+					Data.BatchRunner.OpenReportExtraColumnBGTable("", True)
 			End Select
 		End If
 		If _reportCode = "PATTO_DI_AUTOCERTIFICAZIONE" Then

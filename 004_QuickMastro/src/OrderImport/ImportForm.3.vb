@@ -393,11 +393,11 @@ errHand:
             Case 1
                 BatchRunner.RunOrderFive("", True)
             Case 2
-                BatchRunner.ProcessPrimaryArea("", True)
+                BatchRunner.OpenReportExtraColumnBBTable("", True)
             Case 3
-                BatchRunner.ProcessSecondaryArea("", True)
+                BatchRunner.OpenReportExtraColumnBFTable("", True)
             Case 4
-                BatchRunner.ProcessTertiaryArea("", True)
+                BatchRunner.OpenReportExtraColumnBGTable("", True)
         End Select
 
         sx_SetOrder(sx_TagArea("KCKCIC"))

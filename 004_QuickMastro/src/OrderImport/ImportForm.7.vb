@@ -68,11 +68,11 @@ Namespace OrderImport
                         Case 1
                             Data.BatchRunner.RunOrderFive(StringTable.GetString2(70), True)
                         Case 2
-                            Data.BatchRunner.ProcessPrimaryArea(StringTable.GetString2(70), True)
+                            Data.BatchRunner.OpenReportExtraColumnBBTable(StringTable.GetString2(70), True)
                         Case 3
-                            Data.BatchRunner.ProcessSecondaryArea(StringTable.GetString2(70), True)
+                            Data.BatchRunner.OpenReportExtraColumnBFTable(StringTable.GetString2(70), True)
                         Case 4
-                            Data.BatchRunner.ProcessTertiaryArea(StringTable.GetString2(70), True)
+                            Data.BatchRunner.OpenReportExtraColumnBGTable(StringTable.GetString2(70), True)
                     End Select
 
                     ' i starts at 0, the Integer default, so row 0 is also checked. Skipped or

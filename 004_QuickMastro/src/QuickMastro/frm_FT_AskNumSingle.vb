@@ -83,9 +83,9 @@ Public Class frm_FT_AskNumSingle
         If pubTipoDOC = Resources2.StringTable.GetString2(50548) Then
             Select Case pubNUMREGISTRO
                 Case 1 : Data.BatchRunner.RunOrderFive("", True)
-                Case 2 : Data.BatchRunner.ProcessPrimaryArea("", True)
-                Case 3 : Data.BatchRunner.ProcessSecondaryArea("", True)
-                Case 4 : Data.BatchRunner.ProcessTertiaryArea("", True)
+                Case 2 : Data.BatchRunner.OpenReportExtraColumnBBTable("", True)
+                Case 3 : Data.BatchRunner.OpenReportExtraColumnBFTable("", True)
+                Case 4 : Data.BatchRunner.OpenReportExtraColumnBGTable("", True)
             End Select
             LabelNumDoc.Text = "Ordine n."
         End If

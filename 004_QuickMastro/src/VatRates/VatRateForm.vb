@@ -44,7 +44,7 @@ Friend Class VatRateForm
 					Exit Sub
 				End If
 			End If
-			Data.BatchRunner.ProcessQuinaryArea(StringResources.StringTable.GetString(70), True)
+			Data.BatchRunner.OpenReportExtraColumnBHTable(StringResources.StringTable.GetString(70), True)
 			' The code is taken from the current row trimmed and in upper case, without the
 			' 6-character padding SalvaIva applies.
 			xIva = Trim(UCase(FlexConti.TextMatrix(FlexConti.CurrentCell.RowIndex, 0)))
@@ -376,7 +376,7 @@ FlexPrevious_Error:
 
 		' The grid is emptied first so a reload after save or delete does not duplicate rows.
 		FlexConti.RowCount = 0
-		Data.BatchRunner.ProcessQuinaryArea("", True)
+		Data.BatchRunner.OpenReportExtraColumnBHTable("", True)
 		Dim Iva As String
 		Dim perc As String
 		Dim desc As String
@@ -424,7 +424,7 @@ FlexPrevious_Error:
 		Descrizione = Formatting.AmountFormatter.FormatDecimal(PercSconto)
 
 		'********************************************************************************************************
-		Data.BatchRunner.ProcessQuinaryArea(StringResources.StringTable.GetString(70), True)
+		Data.BatchRunner.OpenReportExtraColumnBHTable(StringResources.StringTable.GetString(70), True)
 		' This order is set before the branch, so the modify path also seeks Key under this tag.
 		Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringResources.StringTable.GetString(30350)))
 		If xAggiungi = True Then

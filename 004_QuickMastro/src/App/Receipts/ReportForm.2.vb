@@ -102,7 +102,7 @@ Partial Friend Class ReportForm
         Dim strsql, string_comm As String
         Dim nrE As Integer
         strsql = CompanyCode & AccountPrefix
-        Data.BatchRunner.ProcessQuaternaryArea(StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenReportExtraColumnBITable(StringTable.GetString2(70), True)
         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
         ' Seek is repeated after each delete and pack, so every record with this key is removed,
         ' not only the first.
@@ -113,7 +113,7 @@ Partial Friend Class ReportForm
         ' Areas are closed and reopened so the numbering query below does not work on the area
         ' left by the deletion loop.
         Apollo.ApolloAPI.sx_CloseAll()
-        Data.BatchRunner.ProcessQuaternaryArea(StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenReportExtraColumnBITable(StringTable.GetString2(70), True)
         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuinaryCursor2)
         string_comm = "ANAGRAFICA=" & CurrentIndex.ToString(StringTable.GetString2(1580)) & StringTable.GetString2(1978)
         nrE = Apollo.ApolloAPI.sx_Query(string_comm)

@@ -66,7 +66,7 @@ Namespace App.Receipts
                 QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(207558), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
             Else
                 BatchRunner.ProcessTertiaryRecords("", True)
-                BatchRunner.ProcessQuaternaryArea(Resources2.StringTable.GetString2(70), True)
+                BatchRunner.OpenReportExtraColumnBITable(Resources2.StringTable.GetString2(70), True)
                 BatchRunner.RunOrderedPageBatch("", True)
 
                 anteprima.ReportTitle = Resources2.StringTable.GetString2(207618)

@@ -59,7 +59,7 @@ Partial Friend Class ReportForm
         End If
 
         Call BatchRunner.ProcessTertiaryRecords("", True)
-        Call BatchRunner.ProcessQuaternaryArea(StringTable.GetString2(70), True)
+        Call BatchRunner.OpenReportExtraColumnBITable(StringTable.GetString2(70), True)
         Call BatchRunner.RunOrderedPageBatch("", True)
 
         _pdf.ReportTitle = StringTable.GetString2(207618)

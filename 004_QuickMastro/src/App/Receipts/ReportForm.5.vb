@@ -187,7 +187,7 @@ Partial Friend Class ReportForm
 		
 		Call Data.BatchRunner.ProcessTertiaryRecords("", True)
 		Call Data.BatchRunner.RunOrderedPageBatch("", True)
-		Call Data.BatchRunner.ProcessQuaternaryArea("", True)
+		Call Data.BatchRunner.OpenReportExtraColumnBITable("", True)
 		Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuinaryCursor2)
 		sMsg = "Select top 0 * From FATELBTES Where cd_cfbtesin='" & Me.CurrentIndex.ToString(Resources2.StringTable.GetString2(1580)) & "'"
 		'**Richieste filtri aggiuntivi

@@ -110,7 +110,7 @@ Partial Friend Class ReportForm
         End If
 
         BatchRunner.ProcessTertiaryRecords("", True)
-        BatchRunner.ProcessQuaternaryArea(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnBITable(StringTable.GetString2(70), True)
         BatchRunner.RunOrderedPageBatch("", True)
 
         Dim StampaRiga As Boolean = False
@@ -305,7 +305,7 @@ Partial Friend Class ReportForm
                     ' ProcessSelectedRecords builds its key from the same two columns in the same
                     ' order.
                     Dim NumeroProg As String = CompanyCode & AccountPrefix
-                    BatchRunner.ProcessQuaternaryArea(StringTable.GetString2(70), True)
+                    BatchRunner.OpenReportExtraColumnBITable(StringTable.GetString2(70), True)
                     ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("PGNum"))
                     ' Seek runs again after every delete, so every record matching NumeroProg is
                     ' removed, not only the first one. The loop ends when no record has that key.

@@ -147,7 +147,7 @@ Partial Friend Class ReportForm
 
         Call BatchRunner.ProcessTertiaryRecords("", True)
         Call BatchRunner.RunOrderedPageBatch("", True)
-        Call BatchRunner.ProcessQuaternaryArea("", True)
+        Call BatchRunner.OpenReportExtraColumnBITable("", True)
 
         Call Apollo.ApolloAPI.sx_Select(BatchRunner.QuinaryCursor2)
         Dim Query, Query4, Play, Personalizzata, QueryTesta, Query_AUS_Pag_C_F As String
