@@ -23,7 +23,7 @@ Module DistinctValueReports
             strSottoconto(i) = ""
         Next
 
-        If BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True) Then
+        If BatchRunner.OpenNextNumeroLockFileTable(StringTable.GetString2(70), True) Then
 
             sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))
 
@@ -86,7 +86,7 @@ Module DistinctValueReports
             aApp(i, 2) = 0                    '<--- avere
         Next
 
-        If BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True) Then
+        If BatchRunner.OpenNextNumeroLockFileTable(StringTable.GetString2(70), True) Then
 
             sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))
 
@@ -184,7 +184,7 @@ Module DistinctValueReports
             aApp(i, 2) = 0                    '<--- avere
         Next
 
-        If BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True) Then
+        If BatchRunner.OpenNextNumeroLockFileTable(StringTable.GetString2(70), True) Then
 
             sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))
 
@@ -293,7 +293,7 @@ aro_vai:
 
         sx_GoTop()
 
-        If Not BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True) Then
+        If Not BatchRunner.OpenNextNumeroLockFileTable(StringTable.GetString2(70), True) Then
             sx_CloseAll()
             Exit Sub
         End If
@@ -360,7 +360,7 @@ aro_vai:
         If MsgBoxOverrides.MsgBox(StringTable.GetString2(1226116), MsgBoxStyle.YesNo, StringTable.GetString2(1720)) = MsgBoxResult.No Then FiltroW &= StringTable.GetString2(1226202)
         If MsgBoxOverrides.MsgBox(StringTable.GetString2(1226240), MsgBoxStyle.YesNo, StringTable.GetString2(1720)) = MsgBoxResult.No Then FiltroW &= StringTable.GetString2(1226328)
 
-        If Not BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True) Then Return 0
+        If Not BatchRunner.OpenNextNumeroLockFileTable(StringTable.GetString2(70), True) Then Return 0
 
         sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))
 

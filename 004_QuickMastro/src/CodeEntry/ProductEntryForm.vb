@@ -53,7 +53,7 @@ Friend Class ProductEntryForm
 
         ' Records are written only when this call returns True. Otherwise nothing is saved and no
         ' message is shown.
-        If Data.BatchRunner.RunSecondaryBatch2("", True) Then
+        If Data.BatchRunner.OpenNextNumeroLockFileTable("", True) Then
             sx_SetOrder(sx_TagArea("FAffe01"))
             Try
             For i = 1 To mNumColli
@@ -158,7 +158,7 @@ Friend Class ProductEntryForm
         mNumero = ""
 
         If pCodArt <> "" Then
-            Data.BatchRunner.RunSecondaryBatch2("", True)
+            Data.BatchRunner.OpenNextNumeroLockFileTable("", True)
             sx_SetOrder(sx_TagArea("FAff01"))
             sx_SetFilter("CODART =" & FilterLiteral(pCodArt))
             sx_GoBottom()

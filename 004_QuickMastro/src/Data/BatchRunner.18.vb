@@ -14,7 +14,7 @@ Partial Module BatchRunner
     ''' in BlockCursorOne. Returns False when showPrompt is False and the retry count passes
     ''' _maxFailures, or when an exception is raised. Every other path returns True.
     ''' </summary>
-    Public Function RunPrimaryBatch2(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
+    Public Function OpenIncassiLockFileTable(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
         Try
             ' Cleared before the attempts start so that no value left by an earlier call is passed
             ' to the lock routine.
@@ -77,7 +77,7 @@ Partial Module BatchRunner
     ''' Same rules as OpenReportExtraColumnALTable, applied to the document numbering lock file and
     ''' BlockCursorTwo.
     ''' </summary>
-    Public Function RunSecondaryBatch2(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
+    Public Function OpenNextNumeroLockFileTable(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
         Try
             BlockCursorTwo = 0
             Dim cont As Int32 = 0
@@ -124,7 +124,7 @@ Partial Module BatchRunner
     ''' <summary>
     ''' Same rules as OpenReportExtraColumnALTable, applied to the series lock file and BlockCursorThree.
     ''' </summary>
-    Public Function RunTertiaryBatch2(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
+    Public Function OpenTabSerieLockFileTable(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
         Try
             BlockCursorThree = 0
 
@@ -171,7 +171,7 @@ Partial Module BatchRunner
     ''' <summary>
     ''' Same rules as OpenReportExtraColumnALTable, applied to the status lock file and BlockCursorFour.
     ''' </summary>
-    Public Function RunQuaternaryBatch(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
+    Public Function OpenStatusLockFileTable(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
         Try
             BlockCursorFour = 0
 
@@ -220,7 +220,7 @@ Partial Module BatchRunner
     ''' Same rules as OpenReportExtraColumnALTable, applied to the customer payments lock file and
     ''' BlockCursorFive.
     ''' </summary>
-    Public Function RunQuinaryBatch(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
+    Public Function OpenCliPagamesLockFileTable(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
         Try
             BlockCursorFive = 0
 

@@ -425,7 +425,7 @@ Module TransferModule
             LicenseVerifier.RunProcess(AppState.WebsiteUrl, False, False, False)
 
             Dim aaaf1 As Boolean = False
-            BatchRunner.RunQuaternaryBatch(StringTable.GetString2(70), True)
+            BatchRunner.OpenStatusLockFileTable(StringTable.GetString2(70), True)
             lDSelign = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & AppState.ListBoxDefault & wannoora & StringTable.GetString2(90252)
             If Not System.IO.File.Exists(lDSelign) Then
                 ApolloAPI.sx_CloseAll()

@@ -82,7 +82,7 @@ Partial Friend Class InvoiceEntryForm
 
 					strMagazz = Me.InvoiceNumberBox.Text
 					
-					Data.BatchRunner.RunSecondaryBatch2(Resources2.StringTable.GetString2(70), True)
+					Data.BatchRunner.OpenNextNumeroLockFileTable(Resources2.StringTable.GetString2(70), True)
 					' The index order must be set before the seeks below, because each seek
 					' matches against that order's key.
 					sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(61350)))

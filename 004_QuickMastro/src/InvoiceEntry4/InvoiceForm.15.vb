@@ -79,7 +79,7 @@ Partial Friend Class InvoiceForm
                     Else
                         documentType = StringTable.GetString2(110500)
                     End If
-                    BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True)
+                    BatchRunner.OpenNextNumeroLockFileTable(StringTable.GetString2(70), True)
                     Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(61350)))
                     lastItem = itemCount - 1
                     For itemIndex = 0 To lastItem

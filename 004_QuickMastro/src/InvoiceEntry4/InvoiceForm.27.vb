@@ -74,7 +74,7 @@ Namespace InvoiceEntry4
             Dim DOCTXT As String = If(optFattura.Checked, RagionerialeSql.DbasTxtNames.TXT_LAV, RagionerialeSql.DbasTxtNames.TXT_IMP)
             Dim ArticoliAssociatiAlDocumento(10000) As String
             ArticoliAssociatiAlDocumento(0) = ""
-            Data.BatchRunner.RunSecondaryBatch2("TipoArt", True)
+            Data.BatchRunner.OpenNextNumeroLockFileTable("TipoArt", True)
             sx_SetOrder(sx_TagArea(2))
             ' Every record keyed to this customer, document and number is deleted and packed
             ' before the rows are rebuilt further down.
@@ -170,7 +170,7 @@ Namespace InvoiceEntry4
                             End If
                         Next
 
-                        Data.BatchRunner.RunSecondaryBatch2("TipoArt", True)
+                        Data.BatchRunner.OpenNextNumeroLockFileTable("TipoArt", True)
                         sx_SetOrder(sx_TagArea(2))
                         For nCTRL = 0 To riga - 1
                             ' Pads or cuts the code to exactly 15 characters to match the index

@@ -253,7 +253,7 @@ Partial Friend Class InvoiceForm
         Dim queryResult As Integer
         Dim arrNumOrdini(10000) As String
 
-        Data.BatchRunner.RunSecondaryBatch2(Localization.StringTable.GetString(70), True)
+        Data.BatchRunner.OpenNextNumeroLockFileTable(Localization.StringTable.GetString(70), True)
         sx_SetOrder(sx_TagArea(Localization.StringTable.GetString(61350)))
         Dim filterText As String = Localization.StringTable.GetString(62956) & objTDG & Localization.StringTable.GetString(62982) & objNumDoc & Localization.StringTable.GetString(63026) & TipoDoc & Localization.StringTable.GetString(97556)
         sx_SetFilter(filterText)

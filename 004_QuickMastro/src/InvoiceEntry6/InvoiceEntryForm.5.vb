@@ -18,7 +18,7 @@ Namespace InvoiceEntry6
 
             ' Rows already stored for this document number, note code and index are deleted first,
             ' so saving the same invoice twice rebuilds its movements instead of adding to them.
-            If BatchRunner.RunSecondaryBatch2(StringTable.GetString(70), True) Then
+            If BatchRunner.OpenNextNumeroLockFileTable(StringTable.GetString(70), True) Then
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString(61350)))
                 Dim filterExpr As String = StringTable.GetString(62956) & documentNumber &
                                 StringTable.GetString(62982) & noteCode &
@@ -103,7 +103,7 @@ Namespace InvoiceEntry6
                         Else
                             docType = StringTable.GetString(61164)
                         End If
-                        If BatchRunner.RunSecondaryBatch2(StringTable.GetString(70), True) Then
+                        If BatchRunner.OpenNextNumeroLockFileTable(StringTable.GetString(70), True) Then
                             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString(61350)))
                             For currentRow = 0 To itemCount - 1
                                 ' The key is padded or cut to exactly 15 characters so it matches
@@ -229,7 +229,7 @@ Namespace InvoiceEntry6
         End Function
 
         Private Sub RemoveInvoiceRows(ByVal documentNumber As String, ByVal noteCode As String, ByVal indexText As String)
-            BatchRunner.RunSecondaryBatch2(StringTable.GetString(70), True)
+            BatchRunner.OpenNextNumeroLockFileTable(StringTable.GetString(70), True)
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString(61350)))
             Dim filterExpr = StringTable.GetString(62956) & documentNumber &
                               StringTable.GetString(62982) & noteCode &

@@ -107,7 +107,7 @@ Partial Friend Class InvoiceForm
                         End If
                     Next
                     If optFattura.Checked Then setKey = GetString2(54278) Else setKey = GetString2(110500)
-                    BatchRunner.RunSecondaryBatch2(GetString2(70), True)
+                    BatchRunner.OpenNextNumeroLockFileTable(GetString2(70), True)
                     sx_SetOrder(sx_TagArea(GetString2(61350)))
                     For idx = 0 To entries - 1
                         ' Pads or cuts the code to exactly 15 characters so it lines up with the

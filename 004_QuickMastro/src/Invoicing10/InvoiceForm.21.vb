@@ -19,7 +19,7 @@ Partial Friend Class InvoiceForm
         V(0) = ""
 
         'verifico se è presente riga per fatture in doc 
-        Call Data.BatchRunner.RunSecondaryBatch2(NOME_ARCHIVIO, True)
+        Call Data.BatchRunner.OpenNextNumeroLockFileTable(NOME_ARCHIVIO, True)
         'apro doc e file di appoggio x la strutt di stampa
 
         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("34"))
@@ -110,7 +110,7 @@ Partial Friend Class InvoiceForm
 
                     Dim importo As Decimal
                     Dim COD_IVA As String
-                    Call Data.BatchRunner.RunSecondaryBatch2(NOME_ARCHIVIO, True)
+                    Call Data.BatchRunner.OpenNextNumeroLockFileTable(NOME_ARCHIVIO, True)
 
                     ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("34"))
                     For j = 0 To nIva - 1

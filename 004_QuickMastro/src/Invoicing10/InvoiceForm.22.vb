@@ -257,7 +257,7 @@ Partial Friend Class InvoiceForm
         Dim QUORIR As String, ralfa As String, ri(10000) As String, qurcount As Integer
 
 
-        Data.BatchRunner.RunSecondaryBatch2("", True)
+        Data.BatchRunner.OpenNextNumeroLockFileTable("", True)
         sx_SetOrder(sx_TagArea("prodriga"))
         ' Single quotes are stripped from a and c so they cannot end the literal early.
         QUORIR = "tipomov = '" & Replace(a, "'", "") & "' .and. (numero= '" & Replace(c, "'", "") & "') .and. (Cod= '" & d & "')"

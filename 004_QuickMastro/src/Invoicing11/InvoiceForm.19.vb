@@ -15,7 +15,7 @@ Partial Friend Class InvoiceForm
         Dim keys(10000) As String
 
         keys(0) = ""
-        Data.BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenNextNumeroLockFileTable(StringTable.GetString2(70), True)
         sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))
         Dim filter As String = StringTable.GetString2(62956) & rangeStart & StringTable.GetString2(62982) & rangeEnd & StringTable.GetString2(63026) & periodCode & StringTable.GetString2(97556)
         sx_SetFilter(filter)
@@ -84,7 +84,7 @@ Partial Friend Class InvoiceForm
                         cellText = .TextMatrix(row, 1) : position = InStr(1, cellText, StringTable.GetString2(59996)) : If position > 0 Then items(count, 0) = Mid$(cellText, position + Len(StringTable.GetString2(59996)), 15) : items(count, 1) = .TextMatrix(row, 2) : count += 1
                     Next
 
-                    Data.BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True) : sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))
+                    Data.BatchRunner.OpenNextNumeroLockFileTable(StringTable.GetString2(70), True) : sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))
 
                     For index = 0 To count - 1
                         ' Pads or cuts the key to exactly 15 characters so the seek matches the

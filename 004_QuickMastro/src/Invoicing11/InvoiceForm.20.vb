@@ -240,7 +240,7 @@ Partial Friend Class InvoiceForm
         Dim keyValue As String
         Dim values(10000) As String
 
-        Call Data.BatchRunner.RunSecondaryBatch2(Resources2.StringTable.GetString2(70), True)
+        Call Data.BatchRunner.OpenNextNumeroLockFileTable(Resources2.StringTable.GetString2(70), True)
         sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(61350)))
         filterText = Resources2.StringTable.GetString2(62956) & invoiceNumber & Resources2.StringTable.GetString2(62982) & yearText & Resources2.StringTable.GetString2(63026) & kindText & Resources2.StringTable.GetString2(97556)
 

@@ -138,7 +138,7 @@ Partial Friend Class AccountEntryForm
             txtStabOrgNaz.Text = ""
         End If
 
-        Global.Data.BatchRunner.RunQuaternaryBatch(Resources2.StringTable.GetString2(70), True)
+        Global.Data.BatchRunner.OpenStatusLockFileTable(Resources2.StringTable.GetString2(70), True)
         ' Keeps one record per account code: an existing one is overwritten in place, otherwise a
         ' blank one is appended.
         If Apollo.ApolloAPI.sx_Seek(acod) = False Then

@@ -129,7 +129,7 @@ Fine_Lettura_Piano_dei_Conti:
     End Function
 
     Private Sub LoadOrganizationDetails(corrispondenza As String)
-        Data.BatchRunner.RunQuaternaryBatch(Resources2.StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenStatusLockFileTable(Resources2.StringTable.GetString2(70), True)
         '************************************
         If sx_Seek(corrispondenza) Then
             txtStabOrgIndirizzo.Text = sx_GetString(Resources2.StringTable.GetString2(395312))

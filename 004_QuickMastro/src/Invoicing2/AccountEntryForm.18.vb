@@ -218,7 +218,7 @@ Partial Class AccountEntryForm
 
             If SubjectType = CP Or SubjectType = CO Then
 
-                BatchRunner.RunQuaternaryBatch(TB_CO_DET, True)
+                BatchRunner.OpenStatusLockFileTable(TB_CO_DET, True)
 
                 If ApolloAPI.sx_Seek(xMastroToCheck) Then
 

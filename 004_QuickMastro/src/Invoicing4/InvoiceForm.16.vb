@@ -56,7 +56,7 @@ Partial Friend Class InvoiceForm
                     Else
                         docType = Resources2.StringTable.GetString2(94856)
                     End If
-                    Data.BatchRunner.RunSecondaryBatch2(Resources2.StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenNextNumeroLockFileTable(Resources2.StringTable.GetString2(70), True)
                     Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(61350)))
                     For k = 0 To count - 1
                         ' The key is forced to exactly 15 characters, e.g. "AB12" becomes "AB12"

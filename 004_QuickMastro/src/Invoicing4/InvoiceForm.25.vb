@@ -14,7 +14,7 @@ Partial Friend Class InvoiceForm
 
         ' An empty first slot means no records were found, and the report call below is skipped.
         docTypes(0) = ""
-        Call Data.BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True)
+        Call Data.BatchRunner.OpenNextNumeroLockFileTable(StringTable.GetString2(70), True)
         sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))
 
         Dim filterExpr As String
@@ -141,7 +141,7 @@ Partial Friend Class InvoiceForm
                     End If
 
                     ' The table was closed after the purge, so it is opened again before writing.
-                    Call Data.BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True)
+                    Call Data.BatchRunner.OpenNextNumeroLockFileTable(StringTable.GetString2(70), True)
                     sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))
 
                     Dim seekKey As String

@@ -237,7 +237,7 @@ Partial Friend Class InvoiceForm
 		Dim TextString As String
 		Dim Tot As Integer
 		Dim AZT(10000) As String
-		Data.BatchRunner.RunSecondaryBatch2("", True)
+		Data.BatchRunner.OpenNextNumeroLockFileTable("", True)
 		
 		
 		

@@ -194,7 +194,7 @@ Namespace Invoicing7
 
                     PrimaRiga = 1
                     ProgPagina = 1
-                    Call Data.BatchRunner.RunTertiaryBatch2(Resources2.StringTable.GetString2(70), True)
+                    Call Data.BatchRunner.OpenTabSerieLockFileTable(Resources2.StringTable.GetString2(70), True)
 
                     ' If the archive is empty, the number comes from the text box. Otherwise it is
                     ' the last record's number plus one, so a last number of 41 gives 42.

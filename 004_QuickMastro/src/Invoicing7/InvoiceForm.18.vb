@@ -149,7 +149,7 @@ Partial Friend Class InvoiceForm
         ' Takes characters 7 to 10 of the document date as the year. This assumes a two-digit day
         ' and month, each followed by a separator.
         yearText = Mid(txtDataDoc.Text, 7, 4)
-        Data.BatchRunner.RunTertiaryBatch2(StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenTabSerieLockFileTable(StringTable.GetString2(70), True)
         Do
             ' Removes every record already stored under this branch, year and number, so saving
             ' again replaces the earlier records instead of adding to them.

@@ -38,7 +38,7 @@ Partial Friend Class InvoiceForm
 			End If
 
 			_isBusy = True
-			BatchRunner.RunTertiaryBatch2(StringTable.GetString2(70), True)
+			BatchRunner.OpenTabSerieLockFileTable(StringTable.GetString2(70), True)
 			Dim DataRif As String = AppState.CurrencyCode
 			' Takes characters 1–2, 4–5 and 7–10 of the value and rejoins them with "/", so it
 			' expects a dd/mm/yyyy layout.
@@ -63,7 +63,7 @@ Partial Friend Class InvoiceForm
 					Apollo.ApolloAPI.sx_CloseAll()
 					' The year is characters 7–10 of txtDataDoc.
 					Dim AnnoDoc As String = Mid(txtDataDoc.Text, 7, 4)
-					BatchRunner.RunTertiaryBatch2(StringTable.GetString2(70), True)
+					BatchRunner.OpenTabSerieLockFileTable(StringTable.GetString2(70), True)
 					' The key is the branch padded to four digits plus year plus number (branch 7
 					' gives "0007…"). The loop deletes every matching record.
 					Do While Apollo.ApolloAPI.sx_Seek(BranchId.ToString("0000") & AnnoDoc & InvoiceNumberTextBox.Text) <> 0
@@ -83,7 +83,7 @@ Partial Friend Class InvoiceForm
 						FileSetup.rll_setfile()
 						If File.Exists(AppState.ReportDestinationText) Then
 							AnnoDoc = StringTable.GetString2(59736) & AppState.ArchiveKey
-							BatchRunner.RunTertiaryBatch2(StringTable.GetString2(70), True)
+							BatchRunner.OpenTabSerieLockFileTable(StringTable.GetString2(70), True)
 							Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(61350)))
 							If Apollo.ApolloAPI.sx_Seek(BranchId.ToString("0000") & AnnoDoc & NumDoc) <> 0 Then
 								Trovato = True
@@ -184,7 +184,7 @@ Partial Friend Class InvoiceForm
 
 				AnnoDoc = Mid(txtDataDoc.Text, 7, 4)
 
-				BatchRunner.RunTertiaryBatch2("", True)
+				BatchRunner.OpenTabSerieLockFileTable("", True)
 
 				If InvoiceNumberTextBox.Text.Trim = "" OrElse Apollo.ApolloAPI.sx_Seek(BranchId.ToString("0000") & AnnoDoc & InvoiceNumberTextBox.Text) = 0 Then
 					Apollo.ApolloAPI.sx_Close()

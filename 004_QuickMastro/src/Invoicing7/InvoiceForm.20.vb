@@ -38,7 +38,7 @@ Partial Friend Class InvoiceForm
         ' Takes four characters starting at position 7 of the document date. These become the part
         ' of the seek key between the formatted branch and the invoice number.
         Dim vAnno As String = Mid(txtDataDoc.Text, 7, 4)
-        Data.BatchRunner.RunTertiaryBatch2("", True)
+        Data.BatchRunner.OpenTabSerieLockFileTable("", True)
 
         If Apollo.ApolloAPI.sx_Seek(BranchId.ToString(StringTable.GetString2(1580)) & vAnno & InvoiceNumberTextBox.Text) = 0 Then
             Apollo.ApolloAPI.sx_Close()

@@ -50,7 +50,7 @@ Friend Partial Class InvoiceForm
         ' dd/mm/yyyy text.
         Dim Ag As String = Mid(txtDataDoc.Text, 7, 4)
 
-        Data.BatchRunner.RunTertiaryBatch2(StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenTabSerieLockFileTable(StringTable.GetString2(70), True)
 
         ' The seek key is the four-digit branch, the year from the date, then the six-digit
         ' number. For example, branch 3 and number 42 give "0003", then the year, then "000042". A
@@ -97,7 +97,7 @@ Friend Partial Class InvoiceForm
 
     Private Function FindNextFreeNumber() As String
         FindNextFreeNumber = ""
-        Data.BatchRunner.RunTertiaryBatch2("", True)
+        Data.BatchRunner.OpenTabSerieLockFileTable("", True)
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
         Apollo.ApolloAPI.sx_GoTop()
         Dim Attuale As String

@@ -251,7 +251,7 @@ Partial Class InvoiceForm
 		Dim SQLord As String
 		Dim SQLdate As String
 		
-		Call Data.BatchRunner.RunTertiaryBatch2("", True)
+		Call Data.BatchRunner.OpenTabSerieLockFileTable("", True)
 		
 		GGOrd = Resources2.StringTable.GetString2(54502) & SessionState.AppState.ClientNote
 		

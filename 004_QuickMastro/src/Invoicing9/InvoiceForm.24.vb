@@ -39,7 +39,7 @@ Partial Friend Class InvoiceForm
 
         matX(0) = ""
 
-        Call Data.BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True)
+        Call Data.BatchRunner.OpenNextNumeroLockFileTable(StringTable.GetString2(70), True)
         sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))
         Dim str_filtro As String = StringTable.GetString2(62956) & codice & StringTable.GetString2(62982) & numero & StringTable.GetString2(63026) & tipo & StringTable.GetString2(97556)
         sx_SetFilter(str_filtro)
@@ -131,7 +131,7 @@ Partial Friend Class InvoiceForm
                         End If
                     Next
 
-                    Call Data.BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True)
+                    Call Data.BatchRunner.OpenNextNumeroLockFileTable(StringTable.GetString2(70), True)
                     sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))
                     For j = 0 To y - 1
 

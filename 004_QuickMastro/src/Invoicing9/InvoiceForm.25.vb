@@ -223,7 +223,7 @@ Partial Friend Class InvoiceForm
 		Dim id As Integer
 		Dim ressx As Integer
 		Dim xfiltro As String
-		Data.BatchRunner.RunSecondaryBatch2(Resources2.StringTable.GetString2(70), True)
+		Data.BatchRunner.OpenNextNumeroLockFileTable(Resources2.StringTable.GetString2(70), True)
 		Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(61350)))
 		xfiltro = Resources2.StringTable.GetString2(62956) & docNumber & Resources2.StringTable.GetString2(62982) & clientCode & Resources2.StringTable.GetString2(63026) & modeText & Resources2.StringTable.GetString2(97556)
 		Apollo.ApolloAPI.sx_SetFilter(xfiltro)

@@ -196,7 +196,7 @@ Module DatabaseMaintenance
             sx_CloseAll()
         End If
 
-        If BatchRunner.RunQuaternaryBatch(StringTable.GetString2(70), True) Then
+        If BatchRunner.OpenStatusLockFileTable(StringTable.GetString2(70), True) Then
             ' With no company given the whole table is emptied. Otherwise only codes whose first
             ' letter belongs to the given type are deleted. The pack runs on both paths; after a
             ' zap it has nothing left to remove.
@@ -1019,7 +1019,7 @@ GestioneErrore:
         sx_Zap()
         sx_CloseAll()
 
-        BatchRunner.RunSecondaryBatch2(StringTable.GetString2(70), True)
+        BatchRunner.OpenNextNumeroLockFileTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_CloseAll()
 

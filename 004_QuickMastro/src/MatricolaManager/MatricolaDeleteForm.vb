@@ -38,7 +38,7 @@ Friend Class MatricolaDeleteForm
 		tx = ""
 		tx_matricola = Trim(txtCodMatricola.Text)
 
-		BatchRunner.RunSecondaryBatch2("ROOT", True)
+		BatchRunner.OpenNextNumeroLockFileTable("ROOT", True)
 		Call sx_SetOrder(sx_TagArea("TAG_MATRICOLA"))
 		' Str keeps a leading space for non-negative numbers, so a 6-character serial puts " 6" in
 		' the filter.
@@ -96,7 +96,7 @@ Friend Class MatricolaDeleteForm
 			MsgBox("Prodotto non esistente in archivio", MsgBoxStyle.Critical)
 			Exit Function
 		End If
-		BatchRunner.RunSecondaryBatch2("ROOT", True)
+		BatchRunner.OpenNextNumeroLockFileTable("ROOT", True)
 		Call sx_SetOrder(sx_TagArea("TAG_MATRICOLA"))
 		tx_len = Str(Len(tx_matricola))
 		tx = "$001 + %gtag%kif.len($001_F),%gtag%limit($001_F)=" & tx_len & ";" & _

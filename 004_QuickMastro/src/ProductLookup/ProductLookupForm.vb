@@ -194,7 +194,7 @@ Partial Friend Class ProductLookupForm
             ' of the method.
             .Visible = False
             CodArticolo = Trim(txtCodArticolo.Text)
-            Data.BatchRunner.RunSecondaryBatch2("", True)
+            Data.BatchRunner.OpenNextNumeroLockFileTable("", True)
             ' Quotes are stripped from the code so it cannot end the SQL literal early. Only
             ' deposit 10 is read.
             WHERE = "(Articolo='" & Replace(CodArticolo, "'", "") & "' AND CodDeposito=10) "

@@ -231,7 +231,7 @@ Public Class frm_FT_AskNumSingle
     '--------------------------
     Private Function MuteStr_ReadMaxDocFromApertura() As String
 
-        Data.BatchRunner.RunTertiaryBatch2("", True)
+        Data.BatchRunner.OpenTabSerieLockFileTable("", True)
 
         Dim sQuery As String
         Dim LASTDATE_AR As String

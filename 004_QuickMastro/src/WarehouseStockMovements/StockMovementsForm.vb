@@ -187,7 +187,7 @@ Handles cmdRicalcola.Click
 
          ' Trim removes the padding to 13 characters that LookupArticle writes back into the box.
          C_Articolo = Trim(txtCodArticolo.Text)
-         Global.Data.BatchRunner.RunSecondaryBatch2("", True)
+         Global.Data.BatchRunner.OpenNextNumeroLockFileTable("", True)
          Filtro = ""
          Filtro_Carico = ""
          Filtro_Scarico = ""
