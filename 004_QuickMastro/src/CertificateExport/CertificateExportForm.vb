@@ -59,7 +59,7 @@ Partial Friend Class CertificateExportForm
     Private Sub carica_cmbPercipiente()
         cmbPercipiente.Items.Clear()
         cmbPercipiente.Items.Add("TUTTI")
-        BatchRunner.ProcessPrimaryBatch2("", True)
+        BatchRunner.OpenSecondFolderPathTable("", True)
         Dim Percipiente As String
         Dim PercFind As String
         If Len(Trim(PercFind)) > 0 Then
@@ -67,7 +67,7 @@ Partial Friend Class CertificateExportForm
             If Not sx_Found() Then
                 sx_Close()
                 PriceListModule.ImportPriceList(True, False)
-                BatchRunner.ProcessPrimaryBatch2("", True)
+                BatchRunner.OpenSecondFolderPathTable("", True)
             End If
         End If
         ' Every record from the top becomes a combo entry after "TUTTI". The table is closed once

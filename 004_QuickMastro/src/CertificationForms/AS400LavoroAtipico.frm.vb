@@ -196,8 +196,8 @@ Partial Class CertificationForm
 					Next
 				Else
 					iRighe = 0
-					Data.BatchRunner.ProcessPrimaryBatch2("", True)
-					Data.BatchRunner.ProcessTertiaryBatch4("", True)
+					Data.BatchRunner.OpenSecondFolderPathTable("", True)
+					Data.BatchRunner.OpenFifthFolderPathTable("", True)
 					sx_SetOrder(sx_TagArea(StringTable.GetString2(46454)))
 
 					Dim sAnnoQuery As String = Trim(txtAnnoCU.Text)
@@ -314,7 +314,7 @@ Partial Class CertificationForm
 
         ClearDependentFields()
 
-        Data.BatchRunner.ProcessPrimaryBatch2("", True)
+        Data.BatchRunner.OpenSecondFolderPathTable("", True)
 
         ' The key is padded or cut to exactly 30 characters; a 16-character code gets 14 spaces.
         If sx_Seek(Mid(sTipoCertif + Space(30), 1, 30)) <> 0 Then

@@ -283,7 +283,7 @@ Partial Friend Class CertificationForm
             ' Codes of 10 characters or fewer skip the registry update entirely.
             If Len(CodFiscSosti) > 10 Then
                 Dim ret As Boolean
-                BatchRunner.ProcessPrimaryBatch2("anagrafe", True)
+                BatchRunner.OpenSecondFolderPathTable("anagrafe", True)
 
                 ApolloAPI.sx_Select(BatchRunner.PrimaryCursor4)
                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("Codfisc"))

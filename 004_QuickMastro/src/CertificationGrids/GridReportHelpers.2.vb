@@ -52,9 +52,9 @@ Partial Module GridReportHelpers
         gridRow = 1
         addCount = 0
 
-        Data.BatchRunner.ProcessPrimaryBatch2("", True)
+        Data.BatchRunner.OpenSecondFolderPathTable("", True)
         Data.BatchRunner.ProcessSecondaryBatch2("", True)
-        Data.BatchRunner.ProcessTertiaryBatch4("", True)
+        Data.BatchRunner.OpenFifthFolderPathTable("", True)
 
         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor)
         ' The seek below uses this order, so documentKey must be a key of this index.

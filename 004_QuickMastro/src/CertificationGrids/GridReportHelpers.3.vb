@@ -160,9 +160,9 @@ Namespace CertificationGrids
             LastRowCompReplacement = 1
             RowAlreadyInAlternativesCounter = 0
 
-            BatchRunner.ProcessPrimaryBatch2("", True)
+            BatchRunner.OpenSecondFolderPathTable("", True)
             BatchRunner.ProcessSecondaryBatch2("", True)
-            BatchRunner.ProcessTertiaryBatch4("", True)
+            BatchRunner.OpenFifthFolderPathTable("", True)
 
             sx_Select(BatchRunner.SecondaryCursor)
             sx_SetOrder(sx_TagArea(StringTable.GetString2(46454))) '		PDM_PN+CPL_CODE

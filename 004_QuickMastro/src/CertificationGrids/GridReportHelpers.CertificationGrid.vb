@@ -34,7 +34,7 @@ Namespace CertificationGrids
                     If Trim(c) <> "" Then codes.Add(Trim(c))
                 Next
             End If
-            Data.BatchRunner.ProcessPrimaryBatch2("", True)
+            Data.BatchRunner.OpenSecondFolderPathTable("", True)
             If codes.Count = 0 AndAlso allSubjects Then
                 Apollo.ApolloAPI.sx_GoTop()
                 Do While Apollo.ApolloAPI.sx_Eof() = 0

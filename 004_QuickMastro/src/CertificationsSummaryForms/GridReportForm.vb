@@ -229,9 +229,9 @@ Friend Class GridReportForm
             lastRow = 0
             pageNo = 1
             Pag = 0
-            ProcessPrimaryBatch2("", True)
+            OpenSecondFolderPathTable("", True)
             ProcessSecondaryBatch2("", True)
-            ProcessTertiaryBatch4("", True)
+            OpenFifthFolderPathTable("", True)
             ' The three batches are prepared first. The loop then walks PrimaryCursor4 from the
             ' top.
             sx_Select(PrimaryCursor4)

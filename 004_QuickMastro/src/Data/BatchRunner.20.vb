@@ -15,7 +15,7 @@ Partial Module BatchRunner
   ''' the read lock otherwise. With prompt off it returns False once the limit is passed. With
   ''' prompt on it keeps retrying and ends only on success or when the user cancels.
   ''' </summary>
-  Public Function ProcessPrimaryBatch2(Optional ByVal mode As String = "", Optional ByVal prompt As Boolean = True) As Boolean
+  Public Function OpenSecondFolderPathTable(Optional ByVal mode As String = "", Optional ByVal prompt As Boolean = True) As Boolean
     Try
 
       ' Reset first so the Catch closes an area only if one was recorded during this call.
@@ -73,9 +73,9 @@ Partial Module BatchRunner
   End Function
 
   ''' <summary>
-  ''' Same retry pattern as ProcessPrimaryBatch2, applied to ThirdFolderPath and SecondaryCursor.
+  ''' Same retry pattern as OpenSecondFolderPathTable, applied to ThirdFolderPath and SecondaryCursor.
   ''' </summary>
-  Public Function ProcessSecondaryBatch4(Optional ByVal mode As String = "", Optional ByVal prompt As Boolean = True) As Boolean
+  Public Function OpenThirdFolderPathTable(Optional ByVal mode As String = "", Optional ByVal prompt As Boolean = True) As Boolean
     Try
       SecondaryCursor = 0
       Dim i As Integer = 0
@@ -161,9 +161,9 @@ Partial Module BatchRunner
   End Sub
 
   ''' <summary>
-  ''' Same retry pattern as ProcessPrimaryBatch2, applied to FifthFolderPath and Setting91.
+  ''' Same retry pattern as OpenSecondFolderPathTable, applied to FifthFolderPath and Setting91.
   ''' </summary>
-  Public Function ProcessTertiaryBatch4(Optional ByVal mode As String = "", Optional ByVal prompt As Boolean = True) As Boolean
+  Public Function OpenFifthFolderPathTable(Optional ByVal mode As String = "", Optional ByVal prompt As Boolean = True) As Boolean
     Try
       Setting91 = 0
 

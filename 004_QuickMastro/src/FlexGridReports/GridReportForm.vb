@@ -434,7 +434,7 @@ Friend Class GridReportForm
                     End If
                     ' This block runs only when the secondary open above succeeded, so IdCollegato
                     ' has been read from the cancelled line.
-                    If SecondarioAperto AndAlso BatchRunner.ProcessTertiaryBatch4("S", True) Then
+                    If SecondarioAperto AndAlso BatchRunner.OpenFifthFolderPathTable("S", True) Then
                         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("ID"))
                         ' Str puts a leading space before a non-negative number, so Trim is needed
                         ' to match the ID key. For example, Str(42) is " 42" and the seek uses
@@ -442,7 +442,7 @@ Friend Class GridReportForm
                         If ApolloAPI.sx_Seek(Str(IdCollegato).Trim) Then
                             ApolloAPI.sx_Delete()
                             ' Pack physically removes the record that sx_Delete marked, in the
-                            ' table opened by ProcessTertiaryBatch4.
+                            ' table opened by OpenFifthFolderPathTable.
                             ApolloAPI.sx_Pack()
                         End If
                         ApolloAPI.sx_Close()

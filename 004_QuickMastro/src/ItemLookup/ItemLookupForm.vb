@@ -193,7 +193,7 @@ Friend Class ItemLookupForm
             ' sottrae il primo carattere .
             xTemp = Mid(XCerca + Space(20), 2, Len(XCerca) - 1)
 
-            BatchRunner.ProcessPrimaryBatch2("", True)
+            BatchRunner.OpenSecondFolderPathTable("", True)
 
             sx_SetOrder(sx_TagArea("CODDIC"))
             ' Soft seek is on only for this prefix search and is turned off again at 436.
@@ -230,7 +230,7 @@ Friend Class ItemLookupForm
 
         'Seleziono il dbf che mi tornerà tutti i sottoconti corrispondenti
         ' alla ricerca dell'utente
-        BatchRunner.ProcessPrimaryBatch2("", True)
+        BatchRunner.OpenSecondFolderPathTable("", True)
 
         sx_SetOrder(sx_TagArea("DICODCON"))
 
@@ -539,7 +539,7 @@ Friend Class ItemLookupForm
 
         rifPosizRicerca = 1
 
-        BatchRunner.ProcessPrimaryBatch2("", True)
+        BatchRunner.OpenSecondFolderPathTable("", True)
 
         If sx_RecCount() > 0 Then
 

@@ -66,7 +66,7 @@ Friend Class MonthSelectionForm
         ' Zap empties the whole selected table, not only marked records.
         sx_Zap()
         sx_Close()
-        BatchRunner.ProcessTertiaryBatch4("csd", True)
+        BatchRunner.OpenFifthFolderPathTable("csd", True)
 
         Dim Collegato1, Collegato2 As Integer
         Dim DataMov, Descrizione As Object

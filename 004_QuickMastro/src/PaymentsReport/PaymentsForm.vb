@@ -355,7 +355,7 @@ Friend Class PaymentsForm
         ' The seek keys below assume the Tag3 order starts with IDREGGIUR followed by the
         ' month/model code. The lookup by NUMREG relies on Tag5.
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("Tag5"))
-        Data.BatchRunner.ProcessTertiaryBatch4("Riga", True)
+        Data.BatchRunner.OpenFifthFolderPathTable("Riga", True)
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("Tag3"))
 
         ' A month outside 1 to 12, or a non-numeric one, seeks on the register alone. Otherwise
@@ -659,7 +659,7 @@ ForceExit:
     Private Sub DeleteMovement(ByRef ProgReg As Short)
 
         If Not Data.BatchRunner.ProcessSecondaryBatch2("Riga", True) Then Exit Sub
-        If Not Data.BatchRunner.ProcessTertiaryBatch4("Riga", True) Then Exit Sub
+        If Not Data.BatchRunner.OpenFifthFolderPathTable("Riga", True) Then Exit Sub
         Dim NumReg As Integer
         Dim lCausale As String
         Dim lDataReg As String

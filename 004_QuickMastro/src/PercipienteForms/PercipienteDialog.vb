@@ -34,7 +34,7 @@ Friend Class PercipienteDialog
         'inizializzo combo dei percipienti
         cmbPercipiente.Items.Clear()
 
-        BatchRunner.ProcessPrimaryBatch2("", True)
+        BatchRunner.OpenSecondFolderPathTable("", True)
 
         'verifico che abbia trovato un percipiente valido
         If Len(Trim(strCodPerc)) > 0 Then
@@ -44,7 +44,7 @@ Friend Class PercipienteDialog
 
                 Call PriceListModule.ImportPriceList(True, False)
 
-                BatchRunner.ProcessPrimaryBatch2("", True)
+                BatchRunner.OpenSecondFolderPathTable("", True)
 
             End If
         End If

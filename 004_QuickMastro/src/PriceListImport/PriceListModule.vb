@@ -67,7 +67,7 @@ Namespace PriceListImport
 
             Dim cCodCli As String
 
-            If BatchRunner.ProcessPrimaryBatch2(StringTable.GetString2(70), True) Then
+            If BatchRunner.OpenSecondFolderPathTable(StringTable.GetString2(70), True) Then
 
                 'PRIMA CI "RIPULISCO" IL FILE DA EVENTUALI CLIENTI INESISTENTI PER MOTIVI
                 'DISASTROSI.
@@ -78,7 +78,7 @@ Namespace PriceListImport
                 BatchRunner.ProcessSecondaryBatch2(StringTable.GetString2(70), True)
                 sx_SetOrder(sx_TagArea(StringTable.GetString2(46454)))
                 sx_Pack()
-                BatchRunner.ProcessTertiaryBatch4(StringTable.GetString2(70), True)
+                BatchRunner.OpenFifthFolderPathTable(StringTable.GetString2(70), True)
                 sx_SetOrder(sx_TagArea(StringTable.GetString2(46454)))
                 sx_Pack()
 
@@ -131,9 +131,9 @@ Namespace PriceListImport
             Dim fCodPag As Boolean
             Dim Frm5555 As New MessageLists.MessageListForm
 
-            BatchRunner.ProcessTertiaryBatch4("", True)
+            BatchRunner.OpenFifthFolderPathTable("", True)
             sx_SetOrder(sx_TagArea(StringTable.GetString2(46454)))
-            BatchRunner.ProcessPrimaryBatch2("", True)
+            BatchRunner.OpenSecondFolderPathTable("", True)
             sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
             sx_GoTop()
             BatchRunner.RunOrderedPageBatch("", True)
@@ -219,7 +219,7 @@ Namespace PriceListImport
 
             AppHelpers.RemoveDuplicateRecords()
 
-            If BatchRunner.ProcessPrimaryBatch2(StringTable.GetString2(70), True) Then
+            If BatchRunner.OpenSecondFolderPathTable(StringTable.GetString2(70), True) Then
 
                 If BatchRunner.RunOrderedPageBatch("", True) Then
                     sx_GoTop()
@@ -363,7 +363,7 @@ Namespace PriceListImport
                                     ' Each reference table is committed and closed before the next
                                     ' is opened.
                                     sx_Close()
-                                    BatchRunner.ProcessTertiaryBatch4(StringTable.GetString2(70), True)
+                                    BatchRunner.OpenFifthFolderPathTable(StringTable.GetString2(70), True)
                                     Do While True
                                         If sx_Eof() <> 0 Then Exit Do
                                         cRifCod = sx_GetString(StringTable.GetString2(538064)).Trim
@@ -399,7 +399,7 @@ Namespace PriceListImport
             FrmStatus.Close()
 
             'ELIMINO I CODICI DOPPI
-            If BatchRunner.ProcessPrimaryBatch2(StringTable.GetString2(70), True) Then
+            If BatchRunner.OpenSecondFolderPathTable(StringTable.GetString2(70), True) Then
 
                 sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
                 sx_GoTop()

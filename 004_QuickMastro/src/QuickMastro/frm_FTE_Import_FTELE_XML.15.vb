@@ -1311,7 +1311,7 @@ Namespace QuickMastro
 
                                             '########## ANAGRAFICA E MODELLO RITENUTE
                                             If hasWithholding Then
-                                                If Data.BatchRunner.ProcessPrimaryBatch2(StringTable.GetString2(70), True) Then
+                                                If Data.BatchRunner.OpenSecondFolderPathTable(StringTable.GetString2(70), True) Then
                                                     If Len(fiscalCode) > 10 Then
                                                         Try
                                                             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(46454)))

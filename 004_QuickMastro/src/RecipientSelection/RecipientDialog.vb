@@ -24,7 +24,7 @@ Friend Class RecipientDialog
     Private Sub LoadRecipients()
 
         Me.cmbPercipiente.Items.Clear()
-        Data.BatchRunner.ProcessPrimaryBatch2("", True)
+        Data.BatchRunner.OpenSecondFolderPathTable("", True)
 
         Dim strCodice As String
         If Len(Trim(strCodice)) > 0 Then
@@ -32,7 +32,7 @@ Friend Class RecipientDialog
             If Not sx_Found() Then
                 sx_Close()
                 PriceListImport.PriceListModule.ImportPriceList(True, False)
-                Data.BatchRunner.ProcessPrimaryBatch2("", True)
+                Data.BatchRunner.OpenSecondFolderPathTable("", True)
             End If
         End If
 

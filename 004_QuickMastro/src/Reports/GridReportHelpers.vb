@@ -169,9 +169,9 @@ Partial Module GridReportHelpers
         Dim Numero_Salto_Mastri, Numero_ConF, Numero_Pagina As Int32
         Numero_Salto_Mastri = 0 : Numero_ConF = 1 : Numero_Pagina = 0
 
-        Call BatchRunner.ProcessPrimaryBatch2("", True)
+        Call BatchRunner.OpenSecondFolderPathTable("", True)
         Call BatchRunner.ProcessSecondaryBatch2("", True)
-        Call BatchRunner.ProcessTertiaryBatch4("", True)
+        Call BatchRunner.OpenFifthFolderPathTable("", True)
 
         Sx_Select(BatchRunner.SecondaryCursor)
         Sx_SetOrder(Sx_TagArea("IK_Ma"))

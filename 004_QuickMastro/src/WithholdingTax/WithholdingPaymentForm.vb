@@ -126,7 +126,7 @@ Partial Friend Class WithholdingPaymentForm
         React = Apollo.ApolloAPI.sx_GetInteger("VRF_DIFFI")
         React = React + 1
         '
-        BatchRunner.ProcessTertiaryBatch4("DATVRF", True)
+        BatchRunner.OpenFifthFolderPathTable("DATVRF", True)
         '
         Apollo.ApolloAPI.sx_AppendBlank()
         Apollo.ApolloAPI.sx_Replace("PARAB1-TIPO", 1024, ByteConverter.ToDefaultBytes(RecipientName))

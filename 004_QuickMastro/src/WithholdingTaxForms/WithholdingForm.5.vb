@@ -360,7 +360,7 @@ Partial Friend Class WithholdingForm
         bRaggFatt = False
 
         cmbPercipiente.Items.Clear()
-        Data.BatchRunner.ProcessPrimaryBatch2("", True)
+        Data.BatchRunner.OpenSecondFolderPathTable("", True)
         Dim RecordCount As Long
         RecordCount = Apollo.ApolloAPI.sx_RecCount
 

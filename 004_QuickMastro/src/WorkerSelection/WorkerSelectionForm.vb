@@ -108,8 +108,8 @@ Partial Friend Class WorkerSelectionForm
             arraycodice(c) = ""
         Next
         a = 0
-        Data.BatchRunner.ProcessPrimaryBatch2("", True)
-        Data.BatchRunner.ProcessTertiaryBatch4("", True)
+        Data.BatchRunner.OpenSecondFolderPathTable("", True)
+        Data.BatchRunner.OpenFifthFolderPathTable("", True)
 
         ''''''''''''Leggo tutti gli agenti''''''''''''
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("CODICE"))
@@ -189,7 +189,7 @@ Partial Friend Class WorkerSelectionForm
         ''Dati Anagrafici
         ''''''''''''''''''''''''''''''''''''''''
         '''''''''''''Dati Clienti''''''''''''''''''
-        Data.BatchRunner.ProcessPrimaryBatch2("", True)
+        Data.BatchRunner.OpenSecondFolderPathTable("", True)
         ' If the seek fails, every field stays Nothing and the row is still added, with those
         ' fields empty.
         If Apollo.ApolloAPI.sx_Seek(Mid(codclifo & Space(30), 1, 30)) Then

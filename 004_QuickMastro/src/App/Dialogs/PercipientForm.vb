@@ -31,7 +31,7 @@ Partial Friend Class PercipientForm
             Dim tstr As String = ""
             ' The list gets names only when this call returns True; otherwise only the blank entry
             ' stays.
-            If Global.Data.BatchRunner.ProcessPrimaryBatch2("", True) = True Then
+            If Global.Data.BatchRunner.OpenSecondFolderPathTable("", True) = True Then
                 Apollo.ApolloAPI.sx_GoTop()
                 Do While Apollo.ApolloAPI.sx_Eof = False
                     Dim percipient As String = Apollo.ApolloAPI.sx_GetString("Percipienti")

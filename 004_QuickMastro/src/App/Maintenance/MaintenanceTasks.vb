@@ -275,7 +275,7 @@ L5:
 
         Public Sub RepairTables()
 
-            Call BatchRunner.ProcessTertiaryBatch4(StringTable.GetString2(70), True)
+            Call BatchRunner.OpenFifthFolderPathTable(StringTable.GetString2(70), True)
 
             Call ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
 
