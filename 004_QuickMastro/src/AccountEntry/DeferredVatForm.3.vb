@@ -241,7 +241,7 @@ Partial Friend Class DeferredVatForm
                 ' All work areas are closed whether or not the seek found the type.
                 Apollo.ApolloAPI.sx_CloseAll()
             Else 'documento FATTURA
-                Data.BatchRunner.ProcessPrimaryRecords("", True)
+                Data.BatchRunner.OpenReportSummaryTextTable("", True)
                 If Apollo.ApolloAPI.sx_Seek(docType) <> 0 Then
                     bodyField = Apollo.ApolloAPI.sx_GetString("pBdy")
                     serviceText = Apollo.ApolloAPI.sx_GetString("pSrv").TrimEnd()

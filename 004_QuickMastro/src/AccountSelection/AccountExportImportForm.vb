@@ -205,7 +205,7 @@ Friend Class AccountExportImportForm
             If .RowCount - 1 <= 0 Then
                 Exit Sub
             End If
-            Call BatchRunner.ProcessSecondaryRecords("CG", True)
+            Call BatchRunner.OpenReportRowHeaderTable("CG", True)
             Call ApolloAPI.sx_Select(BatchRunner.SecondaryCursor6)
             Call ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("IDCONTO"))
             For kj = 0 To .RowCount - 1
@@ -504,7 +504,7 @@ Friend Class AccountExportImportForm
         numero_record = 1
         conta = 1
 
-        Call BatchRunner.ProcessSecondaryRecords("", True)
+        Call BatchRunner.OpenReportRowHeaderTable("", True)
         If ApolloAPI.sx_Seek(Mastro) Then
             RecnoIni = ApolloAPI.sx_RecNo()
             Call ApolloAPI.sx_Select(BatchRunner.SecondaryCursor6)
@@ -639,7 +639,7 @@ Friend Class AccountExportImportForm
         Tutti = True
         If Tutti Or modo = "CG" Then
             LenChiave = CShort(Len(AppState.CurrentCode))
-            Call BatchRunner.ProcessSecondaryRecords("", True)
+            Call BatchRunner.OpenReportRowHeaderTable("", True)
             vCodice = Space(3)
             numero_record = 1
             _batchStart = numero_record

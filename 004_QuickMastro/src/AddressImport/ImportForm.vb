@@ -191,7 +191,7 @@ MsgError:
 	Private Sub SaveRecords()
 		FlexConti.Visible = False
 		Try
-		Global.Data.BatchRunner.ProcessTertiaryRecords("SQL_OLEDB", True)
+		Global.Data.BatchRunner.OpenReportLabelTextTable("SQL_OLEDB", True)
 		sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30350)))
 		Dim RubrCnt As String
 		Dim rg As Integer

@@ -128,7 +128,7 @@ Friend Class BankLookupForm
             ' Kept so SaveBank can remove this record even if its ABI or CAB is changed in the
             ' form.
             editingKey = FlexConti.TextMatrix(rowIndex, 0)
-            Data.BatchRunner.ProcessTertiaryRecords("", True)
+            Data.BatchRunner.OpenReportLabelTextTable("", True)
             sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
             If sx_Seek(editingKey) Then
                 txtRagioneBanca.Text = sx_GetString(StringTable.GetString2(29926)).Trim
@@ -155,7 +155,7 @@ Friend Class BankLookupForm
         If rowIndex >= 0 And rowIndex < FlexConti.RowCount Then
             If MsgBoxOverrides.MsgBox(StringTable.GetString2(193934) & FlexConti.TextMatrix(rowIndex, 1), vbQuestion + vbYesNo + vbDefaultButton2, StringTable.GetString2(1720)) = vbYes Then
                 deleteKey = FlexConti.TextMatrix(rowIndex, 0)
-                Data.BatchRunner.ProcessTertiaryRecords(StringTable.GetString2(70), True)
+                Data.BatchRunner.OpenReportLabelTextTable(StringTable.GetString2(70), True)
                 sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
                 If sx_Seek(deleteKey) Then
                     sx_Delete()
@@ -180,7 +180,7 @@ Friend Class BankLookupForm
         'AZZERA BANCA
         '-----------------------------------------------------------------
         If MsgBoxOverrides.MsgBox(StringTable.GetString2(194066), vbCritical + vbYesNo + vbDefaultButton2, StringTable.GetString2(1720)) = vbYes Then
-            Data.BatchRunner.ProcessTertiaryRecords(StringTable.GetString2(70), True)
+            Data.BatchRunner.OpenReportLabelTextTable(StringTable.GetString2(70), True)
             ' sx_Zap removes every bank record. The confirmation defaults to No.
             sx_Zap()
             sx_Close()
@@ -252,7 +252,7 @@ Friend Class BankLookupForm
         ' For example, ABI "12345" and CAB "67890" give the key "1234567890". The key is built
         ' from the text as typed.
         bankKey = txtABIBanca.Text & txtCABBanca.Text
-        Data.BatchRunner.ProcessTertiaryRecords(StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenReportLabelTextTable(StringTable.GetString2(70), True)
         sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
         If editingKey <> "" Then
             ' The record being edited is removed first, so a change to its ABI or CAB replaces it
@@ -269,7 +269,7 @@ Friend Class BankLookupForm
         End If
         ' The table is closed and opened again before the new record is appended.
         sx_CloseAll()
-        Data.BatchRunner.ProcessTertiaryRecords(StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenReportLabelTextTable(StringTable.GetString2(70), True)
         sx_AppendBlank()
 
         ' Name, city, address and province are stored in upper case; ABI, CAB and CAP are stored
@@ -328,7 +328,7 @@ Friend Class BankLookupForm
 
         'INIZIALIZZO IL CONTATORE DELLE RIGHE INSERITE IN GRIGLIA
         loadedCount = 1
-        Data.BatchRunner.ProcessTertiaryRecords("", True)
+        Data.BatchRunner.OpenReportLabelTextTable("", True)
         rows = New List(Of String)
         If sx_Seek(startKey) Then
             recordNumber = sx_RecNo()
@@ -478,7 +478,7 @@ Friend Class BankLookupForm
         SearchKey = AbiValue & CabValue
         blankKey = ""
 
-        Data.BatchRunner.ProcessTertiaryRecords("", True)
+        Data.BatchRunner.OpenReportLabelTextTable("", True)
         Dim notFound As Boolean
         If Trim(searchCode) <> "" Then
             sx_Select(Data.BatchRunner.Setting142)

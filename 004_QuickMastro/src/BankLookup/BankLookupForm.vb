@@ -129,7 +129,7 @@ Partial Friend Class BankLookupForm
             _editKey = Me.FlexConti.TextMatrix(H, 0) 'Tag
 
             'Apertura archivio banche
-            Call BatchRunner.ProcessTertiaryRecords("", True)
+            Call BatchRunner.OpenReportLabelTextTable("", True)
             Call sx_SetOrder(sx_TagArea("BANC02"))
             If sx_Seek(_editKey) <> 0 Then
                 'dati principali
@@ -162,7 +162,7 @@ Partial Friend Class BankLookupForm
                 varAppo = Me.FlexConti.TextMatrix(H, 0)
 
                 'Apre file principale
-                Call BatchRunner.ProcessTertiaryRecords("", True)
+                Call BatchRunner.OpenReportLabelTextTable("", True)
 
                 Call sx_SetOrder(sx_TagArea("BANC02"))
                 'se trova il record lo cancella e lo elimina
@@ -196,7 +196,7 @@ Partial Friend Class BankLookupForm
         If MsgBoxOverrides.MsgBox("Attenzione! Sei sicuro di voler annullare tutte le causali?", MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.DefaultButton2, MasterNew.Messaggio) = MsgBoxResult.Yes Then
 
             'Apre file principale
-            Call BatchRunner.ProcessTertiaryRecords("", True)
+            Call BatchRunner.OpenReportLabelTextTable("", True)
 
             ' Empties the whole bank file; only the confirmation above guards it.
             Call sx_Zap()
@@ -297,7 +297,7 @@ Partial Friend Class BankLookupForm
             'settaggio variabili > Tag
             varTag = Me.txtABIBanca.Text & Me.txtCABBanca.Text
 
-            Call BatchRunner.ProcessTertiaryRecords("", True)
+            Call BatchRunner.OpenReportLabelTextTable("", True)
 
             ' ABI and CAB together form the BANC02 key. Saving onto a key that already exists
             ' replaces that record. For example, editing 0306909606 into 0100003200 deletes both
@@ -328,7 +328,7 @@ Partial Friend Class BankLookupForm
             Call sx_CloseAll()
 
             'Reopen
-            Call BatchRunner.ProcessTertiaryRecords("", True)
+            Call BatchRunner.OpenReportLabelTextTable("", True)
 
             Call sx_AppendBlank()
 
@@ -418,7 +418,7 @@ Partial Friend Class BankLookupForm
         'Numero record partenza
         varRigaCorrente = 1
 
-        Call BatchRunner.ProcessTertiaryRecords("", True)
+        Call BatchRunner.OpenReportLabelTextTable("", True)
 
         ' If the current row's key is not found, nothing is added, and the file is still closed
         ' below.
@@ -622,7 +622,7 @@ Partial Friend Class BankLookupForm
 
         varSpazio = ""
 
-        Call BatchRunner.ProcessTertiaryRecords("", True)
+        Call BatchRunner.OpenReportLabelTextTable("", True)
 
         Dim fullReload As Boolean
 

@@ -99,7 +99,7 @@ Partial Module BatchRunner
     ''' file is open. It returns False on a runtime error, or when _flagMessage is False and the
     ''' retries run out.
     ''' </summary>
-    Public Function ProcessPrimaryRecords(Optional Msg As String = "", Optional _flagMessage As Boolean = True) As Boolean
+    Public Function OpenReportSummaryTextTable(Optional Msg As String = "", Optional _flagMessage As Boolean = True) As Boolean
 
         On Error GoTo PrimaryDB_Err
 
@@ -138,7 +138,7 @@ Partial Module BatchRunner
                                 Call AppHelpers.ExitApplication(False, "")
                             End If
                         Else
-                            ProcessPrimaryRecords = False
+                            OpenReportSummaryTextTable = False
                             Exit Function
                         End If
                     End If
@@ -164,7 +164,7 @@ Partial Module BatchRunner
                                 Call AppHelpers.ExitApplication(False, "")
                             End If
                         Else
-                            ProcessPrimaryRecords = False
+                            OpenReportSummaryTextTable = False
                             Exit Function
                         End If
                     End If
@@ -178,7 +178,7 @@ Partial Module BatchRunner
         ' after a runtime error.
         Call Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
-        ProcessPrimaryRecords = True
+        OpenReportSummaryTextTable = True
         Exit Function
 
 PrimaryDB_Err:
@@ -189,16 +189,16 @@ PrimaryDB_Err:
             PrimaryCursor3 = 0
         End If
 
-        ProcessPrimaryRecords = False
+        OpenReportSummaryTextTable = False
         Exit Function
 
     End Function
 
     ''' <summary>
-    ''' Same steps as ProcessPrimaryRecords for the file named by AppState.ReportRowHeader, with the
+    ''' Same steps as OpenReportSummaryTextTable for the file named by AppState.ReportRowHeader, with the
     ''' area kept in SecondaryCursor6.
     ''' </summary>
-    Function ProcessSecondaryRecords(Optional Msg As String = "", Optional _flagMessage As Boolean = True) As Boolean
+    Function OpenReportRowHeaderTable(Optional Msg As String = "", Optional _flagMessage As Boolean = True) As Boolean
 
         On Error GoTo SecondaryDB_Err
 
@@ -233,7 +233,7 @@ PrimaryDB_Err:
                                 Call AppHelpers.ExitApplication(False, "")
                             End If
                         Else
-                            ProcessSecondaryRecords = False
+                            OpenReportRowHeaderTable = False
                             Exit Function
                         End If
                     End If
@@ -264,7 +264,7 @@ PrimaryDB_Err:
                                 Call AppHelpers.ExitApplication(False, "")
                             End If
                         Else
-                            ProcessSecondaryRecords = False
+                            OpenReportRowHeaderTable = False
                             Exit Function
                         End If
                     End If
@@ -276,7 +276,7 @@ PrimaryDB_Err:
 
         Call Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
-        ProcessSecondaryRecords = True
+        OpenReportRowHeaderTable = True
         Exit Function
 
 SecondaryDB_Err:
@@ -285,16 +285,16 @@ SecondaryDB_Err:
             SecondaryCursor6 = 0
         End If
 
-        ProcessSecondaryRecords = False
+        OpenReportRowHeaderTable = False
         Exit Function
 
     End Function
 
     ''' <summary>
-    ''' Same steps as ProcessPrimaryRecords for the file named by AppState.ReportLabelText, with the
+    ''' Same steps as OpenReportSummaryTextTable for the file named by AppState.ReportLabelText, with the
     ''' area kept in Setting142.
     ''' </summary>
-    Function ProcessTertiaryRecords(Optional Msg As String = "", Optional _flagMessage As Boolean = True) As Boolean
+    Function OpenReportLabelTextTable(Optional Msg As String = "", Optional _flagMessage As Boolean = True) As Boolean
 
         On Error GoTo TertiaryDB_Err
 
@@ -323,7 +323,7 @@ SecondaryDB_Err:
                                 Call AppHelpers.ExitApplication(False, "")
                             End If
                         Else
-                            ProcessTertiaryRecords = False
+                            OpenReportLabelTextTable = False
                             Exit Function
                         End If
                     End If
@@ -349,7 +349,7 @@ SecondaryDB_Err:
                                 Call AppHelpers.ExitApplication(False, "")
                             End If
                         Else
-                            ProcessTertiaryRecords = False
+                            OpenReportLabelTextTable = False
                             Exit Function
                         End If
                     End If
@@ -361,7 +361,7 @@ SecondaryDB_Err:
 
         Call Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
-        ProcessTertiaryRecords = True
+        OpenReportLabelTextTable = True
         Exit Function
 
 TertiaryDB_Err:
@@ -370,16 +370,16 @@ TertiaryDB_Err:
             Setting142 = 0
         End If
 
-        ProcessTertiaryRecords = False
+        OpenReportLabelTextTable = False
         Exit Function
 
     End Function
 
     ''' <summary>
-    ''' Same steps as ProcessPrimaryRecords for the file named by AppState.ReportSubtotalText, with
+    ''' Same steps as OpenReportSummaryTextTable for the file named by AppState.ReportSubtotalText, with
     ''' the area kept in QuaternaryCursor2.
     ''' </summary>
-    Function ProcessQuaternaryRecords(Optional Msg As String = "", Optional _flagMessage As Boolean = True) As Boolean
+    Function OpenReportSubtotalTextTable(Optional Msg As String = "", Optional _flagMessage As Boolean = True) As Boolean
 
         On Error GoTo QuaternaryDB_Err
 
@@ -408,7 +408,7 @@ TertiaryDB_Err:
                                 Call AppHelpers.ExitApplication(False, "")
                             End If
                         Else
-                            ProcessQuaternaryRecords = False
+                            OpenReportSubtotalTextTable = False
                             Exit Function
                         End If
                     End If
@@ -434,7 +434,7 @@ TertiaryDB_Err:
                                 Call AppHelpers.ExitApplication(False, "")
                             End If
                         Else
-                            ProcessQuaternaryRecords = False
+                            OpenReportSubtotalTextTable = False
                             Exit Function
                         End If
                     End If
@@ -446,7 +446,7 @@ TertiaryDB_Err:
 
         Call Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
-        ProcessQuaternaryRecords = True
+        OpenReportSubtotalTextTable = True
         Exit Function
 
 QuaternaryDB_Err:
@@ -455,7 +455,7 @@ QuaternaryDB_Err:
             QuaternaryCursor2 = 0
         End If
 
-        ProcessQuaternaryRecords = False
+        OpenReportSubtotalTextTable = False
         Exit Function
 
     End Function

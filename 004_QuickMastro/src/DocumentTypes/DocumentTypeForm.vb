@@ -208,7 +208,7 @@ Partial Friend Class DocumentTypeForm
         Apollo.ApolloAPI.sx_Close()
 
         ' This second source has no BCA filter, so its codes are added as read.
-        Data.BatchRunner.ProcessPrimaryRecords("", True)
+        Data.BatchRunner.OpenReportSummaryTextTable("", True)
         Apollo.ApolloAPI.sx_GoTop()
 
         If (Not Apollo.ApolloAPI.sx_Eof()) <> 0 Then

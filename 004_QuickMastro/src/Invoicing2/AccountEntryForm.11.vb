@@ -141,7 +141,7 @@ If chkAllBlacks.CheckState = CheckState.Checked Then stateCode = ""
 stateCode = Trim(UCase(stateCode))
 cmbBlackList.Items.Clear()
 
-BatchRunner.ProcessQuaternaryRecords("", True)
+BatchRunner.OpenReportSubtotalTextTable("", True)
 sx_GoTop()
 While sx_Eof() = 0
 Dim description As Object = sx_GetString(StringTable.GetString2(269390)).Trim

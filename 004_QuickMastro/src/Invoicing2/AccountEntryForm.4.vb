@@ -238,7 +238,7 @@ Partial Friend Class AccountEntryForm
 
         cmbBlackList.Items.Clear()
 
-        Data.BatchRunner.ProcessQuaternaryRecords("", True)
+        Data.BatchRunner.OpenReportSubtotalTextTable("", True)
 
         Apollo.ApolloAPI.sx_GoTop()
 

@@ -17,7 +17,7 @@ Module DatabaseMaintenance
             Exit Function
         End If
 
-        BatchRunner.ProcessSecondaryRecords(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportRowHeaderTable(StringTable.GetString2(70), True)
         sx_Select(BatchRunner.SecondaryCursor6)
         sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
         AssignMissingCodes()
@@ -25,7 +25,7 @@ Module DatabaseMaintenance
 
         ' AssignMissingCodes and sx_CloseAll leave every table closed, so the table is reopened
         ' before sx_Reindex.
-        BatchRunner.ProcessSecondaryRecords(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportRowHeaderTable(StringTable.GetString2(70), True)
 
         sx_Reindex()
         sx_Close()
@@ -163,7 +163,7 @@ Module DatabaseMaintenance
             Exit Function
         End If
 
-        BatchRunner.ProcessSecondaryRecords(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportRowHeaderTable(StringTable.GetString2(70), True)
         sx_Select(BatchRunner.SecondaryCursor6) : sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
         Filtro_ = StringTable.GetString2(1133720) + AppState.ArchiveKey + StringTable.GetString2(1978)
         sx_SetFilter(Filtro_)
@@ -250,7 +250,7 @@ Module DatabaseMaintenance
         End If
         sx_Close()
 
-        BatchRunner.ProcessSecondaryRecords(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportRowHeaderTable(StringTable.GetString2(70), True)
         sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
         If sx_Seek(Chiave) Then ' cerco rec
             sx_GetRecord(Rec_)

@@ -65,7 +65,7 @@ Namespace App.Receipts
             If flexGriglia.RowCount = 0 Then
                 QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(207558), MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
             Else
-                BatchRunner.ProcessTertiaryRecords("", True)
+                BatchRunner.OpenReportLabelTextTable("", True)
                 BatchRunner.OpenReportExtraColumnBITable(Resources2.StringTable.GetString2(70), True)
                 BatchRunner.RunOrderedPageBatch("", True)
 
@@ -427,7 +427,7 @@ Namespace App.Receipts
                 txtImportoRIBA.Text = AmountFormatter.FormatDecimal(importo, 2)
             End With
 
-            BatchRunner.ProcessTertiaryRecords("", True)
+            BatchRunner.OpenReportLabelTextTable("", True)
             ' This uses the same ABI + CAB key as the report. If the seek misses, the bank label
             ' keeps the blank set at the start.
             chiaveBanca = txtABIBanca.Text & txtCABBanca.Text

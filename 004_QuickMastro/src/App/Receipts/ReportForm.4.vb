@@ -58,7 +58,7 @@ Partial Friend Class ReportForm
             Exit Sub
         End If
 
-        Call BatchRunner.ProcessTertiaryRecords("", True)
+        Call BatchRunner.OpenReportLabelTextTable("", True)
         Call BatchRunner.OpenReportExtraColumnBITable(StringTable.GetString2(70), True)
         Call BatchRunner.RunOrderedPageBatch("", True)
 

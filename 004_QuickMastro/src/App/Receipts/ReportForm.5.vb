@@ -185,7 +185,7 @@ Partial Friend Class ReportForm
 			
 		End With
 		
-		Call Data.BatchRunner.ProcessTertiaryRecords("", True)
+		Call Data.BatchRunner.OpenReportLabelTextTable("", True)
 		Call Data.BatchRunner.RunOrderedPageBatch("", True)
 		Call Data.BatchRunner.OpenReportExtraColumnBITable("", True)
 		Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuinaryCursor2)

@@ -109,7 +109,7 @@ Partial Friend Class ReportForm
             Exit Sub
         End If
 
-        BatchRunner.ProcessTertiaryRecords("", True)
+        BatchRunner.OpenReportLabelTextTable("", True)
         BatchRunner.OpenReportExtraColumnBITable(StringTable.GetString2(70), True)
         BatchRunner.RunOrderedPageBatch("", True)
 

@@ -145,7 +145,7 @@ Partial Friend Class ReportForm
             .Row = 0
         End With
 
-        Call BatchRunner.ProcessTertiaryRecords("", True)
+        Call BatchRunner.OpenReportLabelTextTable("", True)
         Call BatchRunner.RunOrderedPageBatch("", True)
         Call BatchRunner.OpenReportExtraColumnBITable("", True)
 

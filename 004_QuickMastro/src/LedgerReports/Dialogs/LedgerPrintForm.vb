@@ -366,9 +366,9 @@ Partial Friend Class LedgerPrintForm
             Apollo.ApolloAPI.sx_Skip(1)
         Loop
         Apollo.ApolloAPI.sx_Close()
-        ' This set is read only when ProcessPrimaryRecords returns True. The Do loop runs only if
+        ' This set is read only when OpenReportSummaryTextTable returns True. The Do loop runs only if
         ' the first read is not already at the end.
-        If BatchRunner.ProcessPrimaryRecords("", True) Then
+        If BatchRunner.OpenReportSummaryTextTable("", True) Then
             Apollo.ApolloAPI.sx_GoTop()
             If Not Apollo.ApolloAPI.sx_Eof Then
                 Do

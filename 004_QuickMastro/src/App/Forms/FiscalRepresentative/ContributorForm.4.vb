@@ -181,7 +181,7 @@ Partial Friend Class ContributorForm
         Dim errorCode As Object
         Dim rowIndex As Object
 
-        Data.BatchRunner.ProcessQuaternaryRecords("", True)
+        Data.BatchRunner.OpenReportSubtotalTextTable("", True)
         Apollo.ApolloAPI.sx_GoTop()
         rowIndex = 1
         Do Until Apollo.ApolloAPI.sx_Eof()
