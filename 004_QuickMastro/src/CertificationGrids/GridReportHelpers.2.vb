@@ -53,7 +53,7 @@ Partial Module GridReportHelpers
         addCount = 0
 
         Data.BatchRunner.OpenSecondFolderPathTable("", True)
-        Data.BatchRunner.ProcessSecondaryBatch2("", True)
+        Data.BatchRunner.OpenSecondaryTablePathTable("", True)
         Data.BatchRunner.OpenFifthFolderPathTable("", True)
 
         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor)

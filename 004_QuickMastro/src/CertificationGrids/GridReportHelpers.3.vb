@@ -161,7 +161,7 @@ Namespace CertificationGrids
             RowAlreadyInAlternativesCounter = 0
 
             BatchRunner.OpenSecondFolderPathTable("", True)
-            BatchRunner.ProcessSecondaryBatch2("", True)
+            BatchRunner.OpenSecondaryTablePathTable("", True)
             BatchRunner.OpenFifthFolderPathTable("", True)
 
             sx_Select(BatchRunner.SecondaryCursor)

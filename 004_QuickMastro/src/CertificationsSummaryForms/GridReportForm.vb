@@ -230,7 +230,7 @@ Friend Class GridReportForm
             pageNo = 1
             Pag = 0
             OpenSecondFolderPathTable("", True)
-            ProcessSecondaryBatch2("", True)
+            OpenSecondaryTablePathTable("", True)
             OpenFifthFolderPathTable("", True)
             ' The three batches are prepared first. The loop then walks PrimaryCursor4 from the
             ' top.

@@ -13,7 +13,7 @@ Partial Module BatchRunner
     ''' interactive mode lock failures never produce False; it keeps retrying unless the user
     ''' cancels.
     ''' </summary>
-    Public Function ProcessPrimaryBatch(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
+    Public Function OpenPrimaryTablePathTable(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
 
         Try
             ' Assigning Nothing to a Short stores 0, which the Catch block treats as no handle to
@@ -81,10 +81,10 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same steps as ProcessPrimaryBatch, for the secondary table path and SecondaryCursor. Keep the
+    ''' Same steps as OpenPrimaryTablePathTable, for the secondary table path and SecondaryCursor. Keep the
     ''' five routines in step when changing one.
     ''' </summary>
-    Public Function ProcessSecondaryBatch2(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
+    Public Function OpenSecondaryTablePathTable(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
 
         Try
             SecondaryCursor = Nothing
@@ -136,9 +136,9 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same steps as ProcessPrimaryBatch, for the tertiary table path and Setting132.
+    ''' Same steps as OpenPrimaryTablePathTable, for the tertiary table path and Setting132.
     ''' </summary>
-    Public Function ProcessTertiaryBatch2(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
+    Public Function OpenTertiaryTablePathTable(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
 
         Try
             Setting132 = Nothing
@@ -190,9 +190,9 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same steps as ProcessPrimaryBatch, for the quaternary table path and Setting133.
+    ''' Same steps as OpenPrimaryTablePathTable, for the quaternary table path and Setting133.
     ''' </summary>
-    Public Function ProcessQuaternaryBatch2(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
+    Public Function OpenQuaternaryTablePathTable(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
 
         Try
             Setting133 = Nothing
@@ -244,9 +244,9 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same steps as ProcessPrimaryBatch, for the quinary table path and Setting134.
+    ''' Same steps as OpenPrimaryTablePathTable, for the quinary table path and Setting134.
     ''' </summary>
-    Public Function ProcessQuinaryBatch(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
+    Public Function OpenQuinaryTablePathTable(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
 
         Try
             Setting134 = Nothing

@@ -333,7 +333,7 @@ Partial Module DatabaseMaintenance
     Private Function ReimportSmallTable() As Boolean
         Dim ritorno As Boolean = False
         '
-        If BatchRunner.ProcessQuinaryBatch("", True) Then
+        If BatchRunner.OpenQuinaryTablePathTable("", True) Then
             Dim NumCpo As Integer
             Dim nWrkUse As Integer
             Dim cFilOriDBF As String

@@ -62,7 +62,7 @@ Partial Module DatabaseMaintenance
     ''' This works like the payment repair. It rebuilds when there are fewer than 11 fields.
     ''' </summary>
     Private Function RepairSecondaryTable() As Boolean
-        If Data.BatchRunner.ProcessTertiaryBatch2("", True) Then
+        If Data.BatchRunner.OpenTertiaryTablePathTable("", True) Then
             Dim fldcount As Integer, qq As Integer, cmp As String, fn As String
             fldcount = Apollo.ApolloAPI.sx_FieldCount()
             If fldcount < 11 Then
@@ -173,7 +173,7 @@ Partial Module DatabaseMaintenance
     ''' This rebuilds the audit table when it has fewer than 18 fields.
     ''' </summary>
     Private Function RepairAuditTable() As Boolean
-        If Data.BatchRunner.ProcessPrimaryBatch("", True) Then
+        If Data.BatchRunner.OpenPrimaryTablePathTable("", True) Then
             Dim fldcount As Integer, qq As Integer, cmp As String, fn As String
             fldcount = Apollo.ApolloAPI.sx_FieldCount()
             If fldcount < 18 Then

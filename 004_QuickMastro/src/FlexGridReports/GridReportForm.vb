@@ -243,7 +243,7 @@ Friend Class GridReportForm
         DataDaConvertire2 = Data2
         DataConvertita2 = DataDaConvertire2.Year.ToString("0000") & DataDaConvertire2.Month.ToString("00") & DataDaConvertire2.Day.ToString("00")
 
-        BatchRunner.ProcessSecondaryBatch2("", True)
+        BatchRunner.OpenSecondaryTablePathTable("", True)
 
         Dim wqParam As String = ""
         wqParam = "(dtos({da data reg}) >= '" & DataConvertita & "')"
@@ -392,7 +392,7 @@ Friend Class GridReportForm
                 End With
 
                 If MsgBoxOverrides.MsgBox("Confermi l'annullamento della riga del " & Progressivo & " num. " & CamParam1 & " per " & CamParam3 & " - " & CamParam2, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, "QuickMastro") = MsgBoxResult.Ok Then
-                    Dim SecondarioAperto As Boolean = BatchRunner.ProcessSecondaryBatch2("S", True)
+                    Dim SecondarioAperto As Boolean = BatchRunner.OpenSecondaryTablePathTable("S", True)
                     If SecondarioAperto Then
                         ApolloAPI.sx_CloseIndexes()
                         ' sx_Go moves by record number. The number comes from column 10, which was

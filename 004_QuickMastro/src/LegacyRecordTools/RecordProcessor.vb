@@ -14,7 +14,7 @@ Module RecordProcessor
     ''' </summary>
     Public Sub ProcessRecords()
 
-        Global.Data.BatchRunner.ProcessSecondaryBatch2(StringTable.GetString2(70), True)
+        Global.Data.BatchRunner.OpenSecondaryTablePathTable(StringTable.GetString2(70), True)
         Dim RecDati, ContatoreImballi As String
         Dim ContRecDati, CaricoLicId, CaricoData, CaricoDataScadenza As Object
         Dim CaricoArtCodice, CaricoArtDescrizione As Object

@@ -60,7 +60,7 @@ Friend Class MonthSelectionForm
             AnnoDaEliminare = Format(Val(AnnoDaEliminare), "0000")
         End If
 
-        BatchRunner.ProcessSecondaryBatch2("csd", True)
+        BatchRunner.OpenSecondaryTablePathTable("csd", True)
         sx_GoTop()
         BatchRunner.WaitForPrimaryUse("csd")
         ' Zap empties the whole selected table, not only marked records.

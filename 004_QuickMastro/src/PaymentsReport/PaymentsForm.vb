@@ -351,7 +351,7 @@ Friend Class PaymentsForm
         ' Empties the work area selected at this point before the rebuild.
         Apollo.ApolloAPI.sx_Zap()
 
-        Data.BatchRunner.ProcessSecondaryBatch2("Riga", True)
+        Data.BatchRunner.OpenSecondaryTablePathTable("Riga", True)
         ' The seek keys below assume the Tag3 order starts with IDREGGIUR followed by the
         ' month/model code. The lookup by NUMREG relies on Tag5.
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("Tag5"))
@@ -658,7 +658,7 @@ ForceExit:
     ''' </summary>
     Private Sub DeleteMovement(ByRef ProgReg As Short)
 
-        If Not Data.BatchRunner.ProcessSecondaryBatch2("Riga", True) Then Exit Sub
+        If Not Data.BatchRunner.OpenSecondaryTablePathTable("Riga", True) Then Exit Sub
         If Not Data.BatchRunner.OpenFifthFolderPathTable("Riga", True) Then Exit Sub
         Dim NumReg As Integer
         Dim lCausale As String

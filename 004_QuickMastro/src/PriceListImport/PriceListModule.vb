@@ -75,7 +75,7 @@ Namespace PriceListImport
                 ' Each table is packed so records already marked deleted are gone before the scan
                 ' below.
                 sx_Pack()
-                BatchRunner.ProcessSecondaryBatch2(StringTable.GetString2(70), True)
+                BatchRunner.OpenSecondaryTablePathTable(StringTable.GetString2(70), True)
                 sx_SetOrder(sx_TagArea(StringTable.GetString2(46454)))
                 sx_Pack()
                 BatchRunner.OpenFifthFolderPathTable(StringTable.GetString2(70), True)
@@ -342,7 +342,7 @@ Namespace PriceListImport
                                 ' When the code changed, references in the secondary and tertiary
                                 ' tables are moved to the new code.
                                 If Trim(VecchioCodCon) <> Trim(cCodCli) Then
-                                    BatchRunner.ProcessSecondaryBatch2(StringTable.GetString2(70), True)
+                                    BatchRunner.OpenSecondaryTablePathTable(StringTable.GetString2(70), True)
                                     Do While True
                                         If sx_Eof() <> 0 Then Exit Do
                                         cRifCod = sx_GetString(StringTable.GetString2(463068)).Trim

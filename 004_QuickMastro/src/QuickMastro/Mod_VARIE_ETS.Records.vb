@@ -1,10 +1,10 @@
 ' The ETS record procedures the member, card-holder, sponsor, donor, office and import screens call
 ' (written from those callers and the tables they write themselves):
 '  - member table: area Setting126 (RunSecondaryTagSync), fields as the import writes them;
-'  - subscriptions: area Setting132 (ProcessTertiaryBatch2), instalments: area Setting134
-'    (ProcessQuinaryBatch), with the field keys SaveNewSubscription writes;
+'  - subscriptions: area Setting132 (OpenTertiaryTablePathTable), instalments: area Setting134
+'    (OpenQuinaryTablePathTable), with the field keys SaveNewSubscription writes;
 '  - notes: area Setting125 (RunPrimaryTagSync), keyed by field #801900;
-'  - instructors' events: area Setting133 (ProcessQuaternaryBatch2), keyed by EventID;
+'  - instructors' events: area Setting133 (OpenQuaternaryTablePathTable), keyed by EventID;
 '  - attachments: files under EtsAllegatiDir, one folder per archive key.
 Imports Apollo.ApolloAPI
 Imports ApolloFormatting
@@ -96,7 +96,7 @@ Partial Public Module Mod_VARIE_ETS
 
     ''' <summary>Appends a new subscription record with the next code (last code + 1) and returns that code.</summary>
     Public Function rll_ETS_AppendNewCodAbbonamento() As String
-        OpenIfClosed(Global.Data.BatchRunner.Setting132, AddressOf Global.Data.BatchRunner.ProcessTertiaryBatch2)
+        OpenIfClosed(Global.Data.BatchRunner.Setting132, AddressOf Global.Data.BatchRunner.OpenTertiaryTablePathTable)
         Dim prev As Integer = sx_Select(Global.Data.BatchRunner.Setting132)
         Dim maxCod As Double = 0
         sx_GoTop()
@@ -116,8 +116,8 @@ Partial Public Module Mod_VARIE_ETS
     ''' due date, note) and its single instalment falling due on scadenza.
     ''' </summary>
     Public Sub rll_ETS_ScriveQuotaIscrizione(codQuota As String, codAna As String, nota As String, importo As Double, scadenza As Date, tipologia As String)
-        OpenIfClosed(Global.Data.BatchRunner.Setting132, AddressOf Global.Data.BatchRunner.ProcessTertiaryBatch2)
-        OpenIfClosed(Global.Data.BatchRunner.Setting134, AddressOf Global.Data.BatchRunner.ProcessQuinaryBatch)
+        OpenIfClosed(Global.Data.BatchRunner.Setting132, AddressOf Global.Data.BatchRunner.OpenTertiaryTablePathTable)
+        OpenIfClosed(Global.Data.BatchRunner.Setting134, AddressOf Global.Data.BatchRunner.OpenQuinaryTablePathTable)
         Dim prev As Integer = sx_Select(Global.Data.BatchRunner.Setting132)
         Dim dScad As String = scadenza.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
         If Not GoToCode(F_ABB_COD, codQuota) Then sx_AppendBlank() : Put(F_ABB_COD, codQuota)
@@ -224,8 +224,8 @@ Partial Public Module Mod_VARIE_ETS
     ''' <summary>Fills the grid laid out by rll_ETS_SetGrigliaAbbonamenti with person codAna's subscriptions, a row per instalment.</summary>
     Public Sub rll_ETS_LoadAbbonamenti(grid As UC_FLEXGRID.UC_DataGridView, codAna As String)
         grid.RowCount = 0
-        If Not Global.Data.BatchRunner.ProcessTertiaryBatch2("", True) Then Exit Sub
-        If Not Global.Data.BatchRunner.ProcessQuinaryBatch("", True) Then CloseArea(Global.Data.BatchRunner.Setting132) : Exit Sub
+        If Not Global.Data.BatchRunner.OpenTertiaryTablePathTable("", True) Then Exit Sub
+        If Not Global.Data.BatchRunner.OpenQuinaryTablePathTable("", True) Then CloseArea(Global.Data.BatchRunner.Setting132) : Exit Sub
         Dim abb As New List(Of String())
         sx_Select(Global.Data.BatchRunner.Setting132)
         sx_GoTop()
@@ -260,12 +260,12 @@ Partial Public Module Mod_VARIE_ETS
     ''' <summary>Deletes subscription codAbb of person codAna and all its instalments.</summary>
     Public Sub rll_ETS_CancellaAbbonamento(codAbb As String, codAna As String, Optional owner As Object = Nothing)
         If codAbb.Trim = "" Then Exit Sub
-        If Global.Data.BatchRunner.ProcessTertiaryBatch2(StringTable.GetString2(70), True) Then
+        If Global.Data.BatchRunner.OpenTertiaryTablePathTable(StringTable.GetString2(70), True) Then
             sx_Select(Global.Data.BatchRunner.Setting132)
             DeleteWhere(F_ABB_COD, codAbb, codAna)
             CloseArea(Global.Data.BatchRunner.Setting132)
         End If
-        If Global.Data.BatchRunner.ProcessQuinaryBatch(StringTable.GetString2(70), True) Then
+        If Global.Data.BatchRunner.OpenQuinaryTablePathTable(StringTable.GetString2(70), True) Then
             sx_Select(Global.Data.BatchRunner.Setting134)
             DeleteWhere(F_ABB_COD, codAbb)
             CloseArea(Global.Data.BatchRunner.Setting134)
@@ -274,7 +274,7 @@ Partial Public Module Mod_VARIE_ETS
 
     ''' <summary>Gives every instalment of subscription codAbb (person codAna) the one due date scadenza (dd/MM/yyyy).</summary>
     Public Sub rll_ETS_UnificaScadenze(codAbb As String, codAna As String, scadenza As String)
-        If Not Global.Data.BatchRunner.ProcessQuinaryBatch(StringTable.GetString2(70), True) Then Exit Sub
+        If Not Global.Data.BatchRunner.OpenQuinaryTablePathTable(StringTable.GetString2(70), True) Then Exit Sub
         sx_Select(Global.Data.BatchRunner.Setting134)
         sx_GoTop()
         Do Until sx_Eof()
@@ -353,7 +353,7 @@ Partial Public Module Mod_VARIE_ETS
 
     ''' <summary>Deletes event codEvento from the instructors' event table (area Setting133).</summary>
     Public Sub rll_ETS_CancellaEvento(codEvento As String)
-        If codEvento.Trim = "" OrElse Not Global.Data.BatchRunner.ProcessQuaternaryBatch2(StringTable.GetString2(70), True) Then Exit Sub
+        If codEvento.Trim = "" OrElse Not Global.Data.BatchRunner.OpenQuaternaryTablePathTable(StringTable.GetString2(70), True) Then Exit Sub
         sx_Select(Global.Data.BatchRunner.Setting133)
         DeleteWhere("EventID", codEvento)
         CloseArea(Global.Data.BatchRunner.Setting133)

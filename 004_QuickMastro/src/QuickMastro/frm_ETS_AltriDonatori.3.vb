@@ -87,7 +87,7 @@ Partial Public Class frm_ETS_AltriDonatori
                 Exit Sub
             End If
 
-            If Data.BatchRunner.ProcessTertiaryBatch2(m_DbApAna, True) = True Then
+            If Data.BatchRunner.OpenTertiaryTablePathTable(m_DbApAna, True) = True Then
 
                 '...prendo l'ultimo DOC_KEY relativo agli abbonamenti per dare un progressivo univoco che incrementerò
                 ' su ogni record nel caso dovessi inserire +abbonamenti per un singolo Codice Fiscale...
@@ -141,7 +141,7 @@ Partial Public Class frm_ETS_AltriDonatori
                 'se l'abbonamento è cadenzato (es. semestrale, trimestrale, ecc...), imposto una scadenza all'interno
                 ' della 'singola rata'
                 If wListaScadenze.Count > 0 Then
-                    If Data.BatchRunner.ProcessQuinaryBatch(m_DbApAna, True) = True Then
+                    If Data.BatchRunner.OpenQuinaryTablePathTable(m_DbApAna, True) = True Then
                         '...prendo l'ultimo DOC_KEY relativo agli abbonamenti per dare un progressivo univoco che incrementerò
                         ' su ogni record nel caso dovessi inserire +abbonamenti per un singolo Codice Fiscale...
                         Dim wDOC_KEY222 As String = "1"

@@ -68,8 +68,8 @@ Partial Public Class frm_ETS_ImportazioneAna
                     End If
 
                     If Data.BatchRunner.RunPrimaryTagSync(cETSANA, True) = True Then
-                        If Data.BatchRunner.ProcessQuinaryBatch(cETSANA, True) = True Then
-                            If Data.BatchRunner.ProcessTertiaryBatch2(cETSANA, True) = True Then
+                        If Data.BatchRunner.OpenQuinaryTablePathTable(cETSANA, True) = True Then
+                            If Data.BatchRunner.OpenTertiaryTablePathTable(cETSANA, True) = True Then
 
                                 ' This is the denominator for the percentage. Without a skipped
                                 ' header, the last record reaches RowCount and the value can pass

@@ -58,8 +58,8 @@ Partial Public Class frm_ETS_ImportazioneAna
                         End If
                     End If
                     If BatchRunner.RunPrimaryTagSync(StringTable.GetString2(70), True) Then
-                        If BatchRunner.ProcessQuinaryBatch(StringTable.GetString2(70), True) Then
-                            If BatchRunner.ProcessTertiaryBatch2(StringTable.GetString2(70), True) Then
+                        If BatchRunner.OpenQuinaryTablePathTable(StringTable.GetString2(70), True) Then
+                            If BatchRunner.OpenTertiaryTablePathTable(StringTable.GetString2(70), True) Then
                                 ' This is the base for the percentage. With the header row
                                 ' skipped, ln ends at TotRec (100%). Without skipping, ln ends one
                                 ' higher and the clamp below holds the value at 100.

@@ -89,7 +89,7 @@ Partial Public Class frm_ETS_Istruttori
 		' Day flags run Monday to Sunday. For example, Monday plus Friday gives "TFFFTFF".
 		Dim GGEv As String = String.Format("{0}{1}{2}{3}{4}{5}{6}", GGEv_L, GGEv_M, GGEv_Me, GGEv_G, GGEv_V, GGEv_S, GGEv_D)
 #End Region
-		If Data.BatchRunner.ProcessQuaternaryBatch2("ok", True) = True Then
+		If Data.BatchRunner.OpenQuaternaryTablePathTable("ok", True) = True Then
 			sx_SetOrder(sx_TagArea("PKEventi"))
 			' A non-empty event code means an edit. The record must be found, otherwise the table
 			' is closed and nothing is written.
@@ -257,7 +257,7 @@ Partial Public Class frm_ETS_Istruttori
 	Private Sub LoadEventGrid()
 		gridEventi.Clear()
 
-		If Data.BatchRunner.ProcessQuaternaryBatch2("", True) = True Then
+		If Data.BatchRunner.OpenQuaternaryTablePathTable("", True) = True Then
 
 			' Single quotes in the code are doubled so the value stays inside the SQL literal.
 			Dim _SQL As String = "select EventID, Evento, Titolo, DescEvento, DataEvento_INI, DataEvento_END, OraEvento_INI, OraEvento_END, esluiFerie, GGEv, Colore from ETS_Istruttori_Eventi where CodAna = '" & Replace(pubCodAna, "'", "''") & "' order by DataEvento_INI desc"

@@ -37,7 +37,7 @@ Partial Public Class frm_ETS_Istruttori
     Private Sub OpenEvento_forModify(ByVal cod_eve As String)
         GB_Eventi.Text = "Modifica Evento (F9 per salvare)"
 
-        If Data.BatchRunner.ProcessQuaternaryBatch2("", True) Then
+        If Data.BatchRunner.OpenQuaternaryTablePathTable("", True) Then
             If cod_eve <> "" AndAlso sx_Seek(cod_eve) <> 0 Then
                 _currentEventCode = cod_eve
                 txtTitolo_Evento.Text = sx_GetString(Resources2.StringTable.GetString2(256444)).TrimEnd()

@@ -113,8 +113,8 @@ Partial Public Class frm_ETS_Soci
             ' closed and the attachment cleanup below still runs.
             If BatchRunner.OpenReportExtraColumnAATable(nome_Tabella_ETSANA, True) Then
                 If BatchRunner.RunPrimaryTagSync(nome_Tabella_ETSANA, True) Then
-                    If BatchRunner.ProcessQuinaryBatch(nome_Tabella_ETSANA, True) Then
-                        If BatchRunner.ProcessTertiaryBatch2(nome_Tabella_ETSANA, True) Then
+                    If BatchRunner.OpenQuinaryTablePathTable(nome_Tabella_ETSANA, True) Then
+                        If BatchRunner.OpenTertiaryTablePathTable(nome_Tabella_ETSANA, True) Then
 
                             ' A new fee code is taken only for a positive amount, and only when
                             ' renewal is ticked or no code exists yet.

@@ -148,7 +148,7 @@ Partial Public Class frm_ETS_Soci
             If FindRecord("CHIAVE", CF_ETS_NOTA_SOCI & strCodice) Then txtNote.Text = sx_GetString("NOTA").TrimEnd
             sx_Close()
         End If
-        If pubCodQuota <> "" AndAlso Global.Data.BatchRunner.ProcessTertiaryBatch2("", True) Then
+        If pubCodQuota <> "" AndAlso Global.Data.BatchRunner.OpenTertiaryTablePathTable("", True) Then
             sx_Select(Global.Data.BatchRunner.Setting132)
             If FindRecord(Resources2.StringTable.GetString2(802548), pubCodQuota) Then
                 txtQuota.Text = Formatting.AmountFormatter.FormatDecimalPlaces(Val(sx_GetString(Resources2.StringTable.GetString2(110704))), 2)

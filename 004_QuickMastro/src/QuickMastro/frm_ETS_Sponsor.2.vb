@@ -29,8 +29,8 @@ Partial Public Class frm_ETS_Sponsor
         If sCurCodABB <> "" And sCodANAG <> "" Then
             ' Both batch calls must return True before anything is written. The Else below belongs
             ' only to this first check.
-            If Data.BatchRunner.ProcessTertiaryBatch2(Resources2.StringTable.GetString2(70), True) Then
-                If Data.BatchRunner.ProcessQuinaryBatch(Resources2.StringTable.GetString2(70), True) Then
+            If Data.BatchRunner.OpenTertiaryTablePathTable(Resources2.StringTable.GetString2(70), True) Then
+                If Data.BatchRunner.OpenQuinaryTablePathTable(Resources2.StringTable.GetString2(70), True) Then
                     ' Padding with ten spaces keeps Substring(0, 3) from throwing on short or
                     ' empty text. The payment mode code is the first three characters, trimmed.
                     ' For example, "B" becomes "B" and "BON - Bonifico" becomes "BON".

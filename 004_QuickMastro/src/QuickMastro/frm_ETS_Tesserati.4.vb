@@ -246,7 +246,7 @@ Partial Public Class frm_ETS_Tesserati
         Dim endID As Integer = Val(txtEndID.Text)
         Dim NomeFilePDF As String = ""
         ' The per-member deletion runs only when all three batch calls succeed.
-        If Data.BatchRunner.ProcessTertiaryBatch2("TES_ETS", True) Then
+        If Data.BatchRunner.OpenTertiaryTablePathTable("TES_ETS", True) Then
             If Data.BatchRunner.RunPrimaryTagSync("TES_ETS", True) Then
                 If Data.BatchRunner.SyncThirdStream("TES_ETS", True) Then
                     For I = startID To endID

@@ -28,8 +28,8 @@ Partial Public Class frm_ETS_Tesserati
 
         Dim NewAbbonamento As String = cmbListaAbbonamenti.Text.Trim
         If NewAbbonamento <> "" And pLabNumeroTessera <> "" Then
-            If Data.BatchRunner.ProcessTertiaryBatch2(Resources2.StringTable.GetString2(70), True) = True Then
-                If Data.BatchRunner.ProcessQuinaryBatch(Resources2.StringTable.GetString2(70), True) Then
+            If Data.BatchRunner.OpenTertiaryTablePathTable(Resources2.StringTable.GetString2(70), True) = True Then
+                If Data.BatchRunner.OpenQuinaryTablePathTable(Resources2.StringTable.GetString2(70), True) Then
                     ' Padding with ten spaces makes Substring(0, 3) safe for short or empty text,
                     ' so the code is the first three characters of the payment mode, trimmed.
                     Dim xTipoAbb As String = (cmbModPagamento.Text.TrimEnd & Space(10)).Substring(0, 3).Trim

@@ -208,7 +208,7 @@ Partial Public Class frm_ETS_Tesserati
             If FindRecord("CODANA", CodArchivioTesseratiNoteDB & codTessera) Then txtNote.Text = sx_GetString("AZIONE").TrimEnd
             sx_Close()
         End If
-        If pubCodQuota <> "" AndAlso Global.Data.BatchRunner.ProcessTertiaryBatch2("", True) Then
+        If pubCodQuota <> "" AndAlso Global.Data.BatchRunner.OpenTertiaryTablePathTable("", True) Then
             sx_Select(Global.Data.BatchRunner.Setting132)
             If FindRecord(Resources2.StringTable.GetString2(802548), pubCodQuota) Then
                 txtQuota.Text = Formatting.AmountFormatter.FormatDecimalPlaces(Val(sx_GetString(Resources2.StringTable.GetString2(110704))), 2)
@@ -230,7 +230,7 @@ Partial Public Class frm_ETS_Tesserati
         Dim tipo As String = If(cmbTipologiaFiltro.SelectedIndex > 0, (cmbTipologiaFiltro.Text & "   ").Substring(0, 3).Trim, "")
         Dim abb As String = If(cmbAbbonamentoFiltro.SelectedIndex > 0, (cmbAbbonamentoFiltro.Text & "   ").Substring(0, 3).Trim, "")
         Dim conAbb As New HashSet(Of String)
-        If abb <> "" AndAlso Global.Data.BatchRunner.ProcessTertiaryBatch2("", True) Then
+        If abb <> "" AndAlso Global.Data.BatchRunner.OpenTertiaryTablePathTable("", True) Then
             sx_Select(Global.Data.BatchRunner.Setting132)
             sx_GoTop()
             Do Until sx_Eof()

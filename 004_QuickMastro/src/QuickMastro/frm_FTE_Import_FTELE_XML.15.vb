@@ -1331,7 +1331,7 @@ Namespace QuickMastro
                                                     Apollo.ApolloAPI.sx_Close()
                                                 End If
 
-                                                If Data.BatchRunner.ProcessSecondaryBatch2(StringTable.GetString2(70), True) Then
+                                                If Data.BatchRunner.OpenSecondaryTablePathTable(StringTable.GetString2(70), True) Then
                                                     Dim totalText As String = Trim(Str(documentTotal))
                                                     Dim vatText As String = Trim(Str(totalVat))
                                                     Dim nextId As Integer = 0

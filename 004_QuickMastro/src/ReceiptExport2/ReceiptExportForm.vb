@@ -101,7 +101,7 @@ Friend Class ReceiptExportForm
 				Case 1
 					BatchRunner.OpenReportExtraColumnAETable("", True)
 				Case 2
-					BatchRunner.ProcessSecondaryBatch2("", True)
+					BatchRunner.OpenSecondaryTablePathTable("", True)
 				Case 3
 					BatchRunner.ProcessTertiaryBatch("", True)
 				Case 4

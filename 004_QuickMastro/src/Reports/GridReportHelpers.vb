@@ -170,7 +170,7 @@ Partial Module GridReportHelpers
         Numero_Salto_Mastri = 0 : Numero_ConF = 1 : Numero_Pagina = 0
 
         Call BatchRunner.OpenSecondFolderPathTable("", True)
-        Call BatchRunner.ProcessSecondaryBatch2("", True)
+        Call BatchRunner.OpenSecondaryTablePathTable("", True)
         Call BatchRunner.OpenFifthFolderPathTable("", True)
 
         Sx_Select(BatchRunner.SecondaryCursor)

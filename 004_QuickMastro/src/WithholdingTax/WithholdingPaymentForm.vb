@@ -117,7 +117,7 @@ Partial Friend Class WithholdingPaymentForm
 
         wValoreIntFR = AmountFormatter.DecodeAmountText(txtInteressi.Text)
         '
-        BatchRunner.ProcessSecondaryBatch2("DATVRF", True)
+        BatchRunner.OpenSecondaryTablePathTable("DATVRF", True)
         '
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("PARAB1-I1"))  'x Trovare Ultimo Progressivo in AC_GENER
         ' The last record in PARAB1-I1 order gives the highest number, so the new record takes

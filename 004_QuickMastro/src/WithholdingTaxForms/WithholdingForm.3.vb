@@ -22,7 +22,7 @@ Partial Class WithholdingForm
         t2 = ""
         ' Fields are filled only when this returns True. Otherwise the form keeps its current
         ' values and t2 stays empty.
-        If BatchRunner.ProcessSecondaryBatch2("", True) = True Then
+        If BatchRunner.OpenSecondaryTablePathTable("", True) = True Then
             Call sx_Go(mynumDOC)
             txtDataDoc.Text = sx_GetString(278)
             cmbPercipiente.Text = sx_GetString(295)

@@ -124,7 +124,7 @@ Partial Friend Class WithholdingForm
         ExtContrCarPercipiente = DecodeAmountText(txtContrCaricoPercipiente.Text)
 
         ' Fields are written only when this call returns True.
-        If BatchRunner.ProcessSecondaryBatch2(GetString2(70), True) Then
+        If BatchRunner.OpenSecondaryTablePathTable(GetString2(70), True) Then
             If FormMode = GetString2(135300) Then
                 sx_SetOrder(sx_TagArea(GetString2(61350)))
                 ' If the key is found, its record number is kept. Otherwise a blank record is

@@ -279,7 +279,7 @@ L5:
 
             Call ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
 
-            Call BatchRunner.ProcessSecondaryBatch2(StringTable.GetString2(70), True)
+            Call BatchRunner.OpenSecondaryTablePathTable(StringTable.GetString2(70), True)
 
             Call ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(92264)))
 

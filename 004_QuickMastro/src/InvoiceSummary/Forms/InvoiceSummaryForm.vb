@@ -331,7 +331,7 @@ ErroreEsportazione:
         ' it further down.
         ApolloAPI.sx_Zap()
 
-        BatchRunner.ProcessSecondaryBatch2("RITENUTE", True)
+        BatchRunner.OpenSecondaryTablePathTable("RITENUTE", True)
         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("KEY_LIQ"))
         ApolloAPI.sx_GoTop()
 Ciclo1:
@@ -365,7 +365,7 @@ Ciclo1:
         If Mid(numero, 1, 1) = "D" And j = 0 Then
             ApolloAPI.sx_Close()
             RecordProcessor.ProcessRecords()
-            BatchRunner.ProcessSecondaryBatch2("RITENUTE", True)
+            BatchRunner.OpenSecondaryTablePathTable("RITENUTE", True)
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("KEY_LIQ"))
             ApolloAPI.sx_GoTop()
             GoTo Ciclo1
@@ -480,7 +480,7 @@ Fuori:
                     ' Marks the first ticked row's record as paid before the dialog opens,
                     ' whatever the dialog's outcome. DAVERE becomes "D" plus its second character,
                     ' so "A1" becomes "D1", and anything after the second character is dropped.
-                    BatchRunner.ProcessSecondaryBatch2("RITENUTE", True)
+                    BatchRunner.OpenSecondaryTablePathTable("RITENUTE", True)
                     For j = 0 To .RowCount - 1
                         ' Column 9 holds the record number written by SomTOT.
                         nRecord = Val(.TextMatrix(j, 9))
