@@ -88,7 +88,7 @@ Namespace AccountEntry
                 End If
                 If sAccountType = StringTable.GetString2(320474) Then
                     If sAccountCode.Trim <> "" Then
-                        If BatchRunner.ProcessFirstBatch2(StringTable.GetString2(70), True) Then
+                        If BatchRunner.OpenFirstFileNameTable(StringTable.GetString2(70), True) Then
                             If sx_Seek(sAccountCode) <> 0 Then
                                 sx_Replace(StringTable.GetString2(320488), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(480)))
                                 sx_Commit()
@@ -165,7 +165,7 @@ Namespace AccountEntry
                 ' when `IsModified` is set.
                 If Not IsModified Then LedgerDatabase.UpdateAccountBalances(col, True)
                 If sAccountType = StringTable.GetString2(320530) Then
-                    If BatchRunner.ProcessFirstBatch2(StringTable.GetString2(70), True) Then
+                    If BatchRunner.OpenFirstFileNameTable(StringTable.GetString2(70), True) Then
                         If sx_Seek(sAccountCode) <> 0 Then sx_Replace(StringTable.GetString2(320488), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(360)))
                         sx_Close()
                     End If

@@ -255,7 +255,7 @@ Partial Friend Class AccountForm
         End If
         If vAReddito = Resources2.StringTable.GetString2(320474) Then
             If vCollegato.Trim <> "" Then
-                If Data.BatchRunner.ProcessFirstBatch2(Resources2.StringTable.GetString2(70), True) Then
+                If Data.BatchRunner.OpenFirstFileNameTable(Resources2.StringTable.GetString2(70), True) Then
                     If Apollo.ApolloAPI.sx_Seek(vCollegato) Then
                         Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(320488), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(480)))
                         Apollo.ApolloAPI.sx_Commit()

@@ -13,7 +13,7 @@ Partial Module BatchRunner
     ''' Locks and opens the first file, retrying while the lock call returns True. Returns False on
     ''' any exception, or when retries run out and chiediEuro is False.
     ''' </summary>
-    Public Function ProcessFirstBatch2(Optional ByVal indice As String = "", Optional ByVal chiediEuro As Boolean = True) As Boolean
+    Public Function OpenFirstFileNameTable(Optional ByVal indice As String = "", Optional ByVal chiediEuro As Boolean = True) As Boolean
         '-----------------------------------------------
         'SBLOCCO E APERTURA FILES DB
         '-----------------------------------------------
@@ -77,9 +77,9 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same as ProcessFirstBatch2, for the second file and SecondPosition.
+    ''' Same as OpenFirstFileNameTable, for the second file and SecondPosition.
     ''' </summary>
-    Public Function ProcessSecondBatch2(Optional ByVal indice As String = "", Optional ByVal chiediEuro As Boolean = True) As Boolean
+    Public Function OpenSecondFileNameTable(Optional ByVal indice As String = "", Optional ByVal chiediEuro As Boolean = True) As Boolean
         '-----------------------------------------------
         'SBLOCCO E APERTURA FILES DB
         '-----------------------------------------------

@@ -301,7 +301,7 @@ Partial Module DatabaseMaintenance
     Private Function ExportMatchingRows() As Boolean
         Dim ritorno As Boolean = False
 
-        If BatchRunner.ProcessSecondBatch2("", True) Then
+        If BatchRunner.OpenSecondFileNameTable("", True) Then
             Apollo.ApolloAPI.sx_GoTop()
             Do
                 If Apollo.ApolloAPI.sx_Eof() Then Exit Do

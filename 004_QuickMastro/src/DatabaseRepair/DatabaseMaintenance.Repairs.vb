@@ -15,7 +15,7 @@ Partial Module DatabaseMaintenance
     ''' whenever a rebuild was attempted.
     ''' </summary>
     Private Function RepairPaymentTable() As Boolean
-        If Data.BatchRunner.ProcessFirstBatch2("", True) Then
+        If Data.BatchRunner.OpenFirstFileNameTable("", True) Then
             Dim fldcount As Integer, qq As Integer, cmp As String, fn As String
             fldcount = Apollo.ApolloAPI.sx_FieldCount()
             If fldcount < 10 Then

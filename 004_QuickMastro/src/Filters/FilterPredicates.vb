@@ -125,7 +125,7 @@ Namespace Filters
             frmProgress.labelfondo.Text = Str(Int(frmProgress.ProgressBar.Value / frmProgress.ProgressBar.Maximum * 100)) & Resources2.StringTable.GetString2(118050)
             frmProgress.Show()
             frmProgress.Refresh()
-            If Data.BatchRunner.ProcessSecondBatch2("", True) Then
+            If Data.BatchRunner.OpenSecondFileNameTable("", True) Then
                 mrecX = 1
                 Do
                     ' The area is selected before each Go so reads come from this table. Records
