@@ -188,8 +188,8 @@ Partial Friend Class AgentMatchingForm
             Select Case i
                 Case 1 : Call BatchRunner.OpenReportExtraColumnAETable(StringTable.GetString2(70), True)
                 Case 2 : Call BatchRunner.OpenReportExtraColumnAATable(StringTable.GetString2(70), True)
-                Case 3 : Call BatchRunner.ProcessTertiaryBatch(StringTable.GetString2(70), True)
-                Case 4 : Call BatchRunner.ProcessQuinaryBatch2(StringTable.GetString2(70), True)
+                Case 3 : Call BatchRunner.OpenReportExtraColumnASTable(StringTable.GetString2(70), True)
+                Case 4 : Call BatchRunner.OpenReportExtraColumnATTable(StringTable.GetString2(70), True)
             End Select
 
             Call sx_GoTop()
@@ -307,8 +307,8 @@ Partial Friend Class AgentMatchingForm
 
                     Call BatchRunner.OpenReportExtraColumnAETable("", True) : Call sx_SetFilter(Appo) : X3 = sx_Query(Appo) : ElementiSostituiti = sx_QueryRecCount() : Call sx_Close()
                     Call BatchRunner.OpenReportExtraColumnAATable("", True) : Call sx_SetFilter(Appo) : X3 = sx_Query(Appo) : ElementiDaReplac = sx_QueryRecCount() : Call sx_Close()
-                    Call BatchRunner.ProcessTertiaryBatch("", True) : Call sx_SetFilter(Appo) : X3 = sx_Query(Appo) : ElementiDaEleggere = sx_QueryRecCount() : Call sx_Close()
-                    Call BatchRunner.ProcessQuinaryBatch2("", True) : Call sx_SetFilter(Appo) : X3 = sx_Query(Appo) : ElementiAltri = sx_QueryRecCount() : Call sx_Close()
+                    Call BatchRunner.OpenReportExtraColumnASTable("", True) : Call sx_SetFilter(Appo) : X3 = sx_Query(Appo) : ElementiDaEleggere = sx_QueryRecCount() : Call sx_Close()
+                    Call BatchRunner.OpenReportExtraColumnATTable("", True) : Call sx_SetFilter(Appo) : X3 = sx_Query(Appo) : ElementiAltri = sx_QueryRecCount() : Call sx_Close()
 
                     ' Any document in any of the four tables that still uses the agent aborts the
                     ' whole run. Agents marked earlier in the grid have already been through the

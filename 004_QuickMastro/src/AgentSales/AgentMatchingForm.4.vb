@@ -131,9 +131,9 @@ Namespace AgentSales
                     Case 2
                         BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
-                        BatchRunner.ProcessTertiaryBatch("", True)
+                        BatchRunner.OpenReportExtraColumnASTable("", True)
                     Case 4
-                        BatchRunner.ProcessQuinaryBatch2("", True)
+                        BatchRunner.OpenReportExtraColumnATTable("", True)
                 End Select
 
                 ApolloAPI.sx_GoTop()

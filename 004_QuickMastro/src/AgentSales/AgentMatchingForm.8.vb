@@ -261,9 +261,9 @@ Partial Friend Class AgentMatchingForm
             Case 2
                 BatchRunner.OpenReportExtraColumnAATable(Resources2.StringTable.GetString2(70), True)
             Case 3
-                BatchRunner.ProcessTertiaryBatch(Resources2.StringTable.GetString2(70), True)
+                BatchRunner.OpenReportExtraColumnASTable(Resources2.StringTable.GetString2(70), True)
             Case 4
-                BatchRunner.ProcessQuinaryBatch2(Resources2.StringTable.GetString2(70), True)
+                BatchRunner.OpenReportExtraColumnATTable(Resources2.StringTable.GetString2(70), True)
         End Select
 
         ' A nonzero seek result means the customer was found. When it is not found, nothing is

@@ -344,10 +344,10 @@ Partial Module AppHelpers
                         BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
                         ' piano dei conti
-                        BatchRunner.ProcessTertiaryBatch("", True)
+                        BatchRunner.OpenReportExtraColumnASTable("", True)
                     Case 4
                         ' Destinazioni 
-                        BatchRunner.ProcessQuinaryBatch2("", True)
+                        BatchRunner.OpenReportExtraColumnATTable("", True)
                     Case Else
                         BatchRunner.OpenReportExtraColumnAETable("", True)
                 End Select

@@ -357,9 +357,9 @@ Partial Module AppHelpers
                 Case 2
                     Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                 Case 3
-                    Data.BatchRunner.ProcessTertiaryBatch("", True)
+                    Data.BatchRunner.OpenReportExtraColumnASTable("", True)
                 Case 4
-                    Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                    Data.BatchRunner.OpenReportExtraColumnATTable("", True)
             End Select
             sx_GoBottom()
             endValues(index) = sx_GetString(Resources2.StringTable.GetString2(29616)).Trim

@@ -126,7 +126,7 @@ Partial Friend Class ArticleEntryForm
 		' Duplicates are dropped only when they sit next to each other, so the list has each group
 		' once only if the rows come ordered by group. Empty group values before the first
 		' non-empty one are never added.
-		Data.BatchRunner.ProcessPrimaryBatch4("", True)
+		Data.BatchRunner.OpenReportExtraColumnAOTable("", True)
 		sx_GoTop()
 		Do Until sx_Eof() <> 0
 			i = sx_GetString(Resources2.StringTable.GetString2(46262))

@@ -148,7 +148,7 @@ Partial Friend Class ArticleEntryForm
         ' The early exits above come before these calls, and the areas used below are closed at
         ' the end.
         BatchRunner.OpenReportTertiaryTable("", True)
-        BatchRunner.ProcessPrimaryBatch4("", True)
+        BatchRunner.OpenReportExtraColumnAOTable("", True)
         BatchRunner.OpenReportExtraColumnAFTable("", True)
 
         Dim wOk_project As String

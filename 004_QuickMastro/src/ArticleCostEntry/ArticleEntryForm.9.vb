@@ -95,7 +95,7 @@ Partial Friend Class ArticleEntryForm
         FlexConti.RowCount = 0
         '
         SessionState.AppState.CurrentDescription = StringTable.GetString2(30560)
-        Call Data.BatchRunner.ProcessPrimaryBatch4("", True)
+        Call Data.BatchRunner.OpenReportExtraColumnAOTable("", True)
         '
         Call sx.sx_GoTop()
         '

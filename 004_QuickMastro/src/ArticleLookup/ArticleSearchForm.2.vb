@@ -80,7 +80,7 @@ Namespace ArticleLookup
 
             Data.BatchRunner.OpenReportTertiaryTable("", True)
             Data.BatchRunner.RunPrimaryIndexedBatch("", True)
-            Data.BatchRunner.ProcessPrimaryBatch4("", True)
+            Data.BatchRunner.OpenReportExtraColumnAOTable("", True)
             Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
 
             ' Each grid mode picks its own index on the primary work area. This decides both the

@@ -90,7 +90,7 @@ Partial Friend Class ArticleSearchForm
             oldGruppo = Mid(Trim(Me.cmbGruppo.Text) & Space(15), 1, 15)
 
 
-            Data.BatchRunner.ProcessPrimaryBatch4("", True)
+            Data.BatchRunner.OpenReportExtraColumnAOTable("", True)
             sx_GoTop()
         End If
         _filterByGroup = byGroup

@@ -283,9 +283,9 @@ Friend Class VatRegisterForm
                     Case 2
                         Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
-                        Data.BatchRunner.ProcessTertiaryBatch("", True)
+                        Data.BatchRunner.OpenReportExtraColumnASTable("", True)
                     Case 4
-                        Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                        Data.BatchRunner.OpenReportExtraColumnATTable("", True)
                 End Select
                 C = ApolloAPI.sx_RecCount()
                 ApolloAPI.sx_Go(1)

@@ -1153,9 +1153,9 @@ Namespace ClinicLedger
                     Case 2
                         BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
-                        BatchRunner.ProcessTertiaryBatch("", True)
+                        BatchRunner.OpenReportExtraColumnASTable("", True)
                     Case 4
-                        BatchRunner.ProcessQuinaryBatch2("", True)
+                        BatchRunner.OpenReportExtraColumnATTable("", True)
                     Case Else
                         BatchRunner.OpenReportExtraColumnAETable("", True)
                 End Select
@@ -2331,9 +2331,9 @@ Namespace ClinicLedger
                     Case 2
                         BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
-                        BatchRunner.ProcessTertiaryBatch("", True)
+                        BatchRunner.OpenReportExtraColumnASTable("", True)
                     Case 4
-                        BatchRunner.ProcessQuinaryBatch2("", True)
+                        BatchRunner.OpenReportExtraColumnATTable("", True)
                     Case Else
                         BatchRunner.OpenReportExtraColumnAETable("", True)
                 End Select

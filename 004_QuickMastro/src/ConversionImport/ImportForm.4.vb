@@ -220,7 +220,7 @@ Partial Class ImportForm
                             Case 2
                                 Data.BatchRunner.AcquireOrderLock("")
                             Case 3
-                                Data.BatchRunner.ProcessQuaternaryBatch("", True)
+                                Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
                             Case 4
                                 Data.BatchRunner.RunScanSequence("", True)
                         End Select
@@ -231,9 +231,9 @@ Partial Class ImportForm
                             Case 2
                                 Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                             Case 3
-                                Data.BatchRunner.ProcessTertiaryBatch("", True)
+                                Data.BatchRunner.OpenReportExtraColumnASTable("", True)
                             Case 4
-                                Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                                Data.BatchRunner.OpenReportExtraColumnATTable("", True)
                         End Select
                     End If
 

@@ -330,7 +330,7 @@ Friend Class CostAccountForm
             vecchio = ""
             cmbGruppo.Items.Add(sTmp)
 
-            Data.BatchRunner.ProcessPrimaryBatch4("", True)
+            Data.BatchRunner.OpenReportExtraColumnAOTable("", True)
             Apollo.ApolloAPI.sx_GoTop()
             Do
                 If Apollo.ApolloAPI.sx_Eof() Then Exit Do
@@ -376,7 +376,7 @@ Friend Class CostAccountForm
             ' account code this gives a 28-character seek key. For example, group "VEN" becomes
             ' "VEN" followed by 12 spaces, then the account code.
             gruppinew = Mid(Trim(cmbGruppo.Text) & Space(15), 1, 15)
-            Data.BatchRunner.ProcessPrimaryBatch4("", True)
+            Data.BatchRunner.OpenReportExtraColumnAOTable("", True)
         End If
         filterByGroup = bNoSearch
 

@@ -11,7 +11,7 @@ Partial Module BatchRunner
     ''' append lock, otherwise the read lock. When c is False, hitting the limit returns False
     ''' instead of asking the user; an exception also returns False; every other path returns True.
     ''' </summary>
-    Public Function ProcessPrimaryBatch4(Optional a As String = "", Optional c As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnAOTable(Optional a As String = "", Optional c As Boolean = True) As Boolean
         Try
 
             PrimaryCursor = 0
@@ -65,9 +65,9 @@ Partial Module BatchRunner
 
 
     ''' <summary>
-    ''' Same pattern as ProcessPrimaryBatch4, for ReportExtraColumnAR under alias EE4_TP.
+    ''' Same pattern as OpenReportExtraColumnAOTable, for ReportExtraColumnAR under alias EE4_TP.
     ''' </summary>
-    Public Function ProcessSecondaryBatch3(Optional a As String = "", Optional c As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnARTable(Optional a As String = "", Optional c As Boolean = True) As Boolean
         Try
 
             SecondaryCursor3 = 0
@@ -154,10 +154,10 @@ Partial Module BatchRunner
 
 
     ''' <summary>
-    ''' Same pattern as ProcessPrimaryBatch4, for ReportExtraColumnAS under alias APP2_TP, storing
+    ''' Same pattern as OpenReportExtraColumnAOTable, for ReportExtraColumnAS under alias APP2_TP, storing
     ''' the handle in Setting70.
     ''' </summary>
-    Public Function ProcessTertiaryBatch(Optional a As String = "", Optional c As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnASTable(Optional a As String = "", Optional c As Boolean = True) As Boolean
         Try
 
             Setting70 = 0
@@ -207,7 +207,7 @@ Partial Module BatchRunner
     ''' Same pattern, for ReportExtraColumnAP under alias QUE_TP. It differs in two ways: it logs
     ''' each time the limit is reached, and it closes the opened table on an exception.
     ''' </summary>
-    Public Function ProcessQuaternaryBatch(Optional a As String = "", Optional c As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnAPTable(Optional a As String = "", Optional c As Boolean = True) As Boolean
         Try
 
             QuaternaryCursor = 0
@@ -268,9 +268,9 @@ Partial Module BatchRunner
 
 
     ''' <summary>
-    ''' Same pattern as ProcessPrimaryBatch4, for ReportExtraColumnAT under alias EE3_TP.
+    ''' Same pattern as OpenReportExtraColumnAOTable, for ReportExtraColumnAT under alias EE3_TP.
     ''' </summary>
-    Public Function ProcessQuinaryBatch2(Optional a As String = "", Optional c As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnATTable(Optional a As String = "", Optional c As Boolean = True) As Boolean
         Try
 
             QuinaryCursor = 0

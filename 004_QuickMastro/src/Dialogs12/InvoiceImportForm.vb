@@ -318,7 +318,7 @@ Friend Class InvoiceImportForm
                             Case 2
                                 Data.BatchRunner.AcquireOrderLock("")
                             Case 3
-                                Data.BatchRunner.ProcessQuaternaryBatch("", True)
+                                Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
                             Case 4
                                 Data.BatchRunner.RunScanSequence("", True)
                         End Select
@@ -864,7 +864,7 @@ Exit_ImportData:
                         Case 2
                             Data.BatchRunner.AcquireOrderLock(StringTable.GetString2(70))
                         Case 3
-                            Data.BatchRunner.ProcessQuaternaryBatch(StringTable.GetString2(70), True)
+                            Data.BatchRunner.OpenReportExtraColumnAPTable(StringTable.GetString2(70), True)
                         Case 4
                             Data.BatchRunner.RunScanSequence(StringTable.GetString2(70), True)
                     End Select

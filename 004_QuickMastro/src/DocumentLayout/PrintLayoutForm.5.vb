@@ -50,8 +50,8 @@ Partial Friend Class PrintLayoutForm
 
             Case 1 : Data.BatchRunner.OpenReportExtraColumnAETable("", True)
             Case 2 : Data.BatchRunner.OpenReportExtraColumnAATable("", True)
-            Case 3 : Data.BatchRunner.ProcessTertiaryBatch("", True)
-            Case 4 : Data.BatchRunner.ProcessQuinaryBatch2("", True)
+            Case 3 : Data.BatchRunner.OpenReportExtraColumnASTable("", True)
+            Case 4 : Data.BatchRunner.OpenReportExtraColumnATTable("", True)
 
         End Select
 

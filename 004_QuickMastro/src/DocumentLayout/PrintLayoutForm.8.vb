@@ -20,9 +20,9 @@ Partial Class PrintLayoutForm
             Case 2
                 Call Data.BatchRunner.OpenReportExtraColumnAATable("", True)
             Case 3
-                Call Data.BatchRunner.ProcessTertiaryBatch("", True)
+                Call Data.BatchRunner.OpenReportExtraColumnASTable("", True)
             Case 4
-                Call Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                Call Data.BatchRunner.OpenReportExtraColumnATTable("", True)
         End Select
 
         sx_GoBottom()

@@ -39,9 +39,9 @@ Partial Class ExportForm
             Case 2
                 Call Data.BatchRunner.OpenReportExtraColumnAATable("", True)
             Case 3
-                Call Data.BatchRunner.ProcessTertiaryBatch("", True)
+                Call Data.BatchRunner.OpenReportExtraColumnASTable("", True)
             Case 4
-                Call Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                Call Data.BatchRunner.OpenReportExtraColumnATTable("", True)
         End Select
 
         numrecord = Apollo.ApolloAPI.sx_RecCount()

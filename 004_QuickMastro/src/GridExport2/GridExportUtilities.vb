@@ -1295,17 +1295,17 @@ errori:
                                             If copyGroup1 Then bCopia = True
                                         Case 2
                                             sSuffisso = AppState.ButtonGridText
-                                            BatchRunner.ProcessSecondaryBatch3(StringTable.GetString2(70), True)
+                                            BatchRunner.OpenReportExtraColumnARTable(StringTable.GetString2(70), True)
                                             qDestinazione = BatchRunner.SecondaryCursor3
                                             If copyGroup2 Then bCopia = True
                                         Case 3
                                             sSuffisso = AppState.ButtonTodayText
-                                            BatchRunner.ProcessTertiaryBatch(StringTable.GetString2(70), True)
+                                            BatchRunner.OpenReportExtraColumnASTable(StringTable.GetString2(70), True)
                                             qDestinazione = BatchRunner.Setting70
                                             If copyGroup3 Then bCopia = True
                                         Case 4
                                             sSuffisso = AppState.ButtonWeekText
-                                            BatchRunner.ProcessQuinaryBatch2(StringTable.GetString2(70), True)
+                                            BatchRunner.OpenReportExtraColumnATTable(StringTable.GetString2(70), True)
                                             qDestinazione = BatchRunner.QuinaryCursor
                                             If copyGroup4 Then bCopia = True
                                     End Select

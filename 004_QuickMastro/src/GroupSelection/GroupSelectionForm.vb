@@ -168,7 +168,7 @@ Namespace GroupSelection
                     ' Same 15-character key as SalvaGruppo. The combo text is already upper-cased
                     ' by cmdOk and cmbGruppo_KeyPress.
                     Dim cf As String = Mid(Trim(Me.cmbGruppo.Text) & Space(15), 1, 15)
-                    Call Data.BatchRunner.ProcessPrimaryBatch4(StringTable.GetString2(70), True)
+                    Call Data.BatchRunner.OpenReportExtraColumnAOTable(StringTable.GetString2(70), True)
                     Call Apollo.ApolloAPI.sx_GoTop()
                     riga = 0
                     ' Deletes only the run of records matching the key, starting at the seek
@@ -287,7 +287,7 @@ Namespace GroupSelection
             Me.cmbGruppo.Items.Clear()
             Gprec = ""
 
-            Call Data.BatchRunner.ProcessPrimaryBatch4("", True)
+            Call Data.BatchRunner.OpenReportExtraColumnAOTable("", True)
             Call Apollo.ApolloAPI.sx_GoTop()
             While Not CBool(Apollo.ApolloAPI.sx_Eof())
                 SxString = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(46262))
@@ -326,7 +326,7 @@ Namespace GroupSelection
             Dim Descrizione, ContoPrec, Codice, Gruppo As String
             Dim Spazi As String = ""
 
-            Call Data.BatchRunner.ProcessPrimaryBatch4("", True)
+            Call Data.BatchRunner.OpenReportExtraColumnAOTable("", True)
             Gruppo = Mid(Trim(Me.cmbGruppo.Text) & Space(15), 1, 15)
             Call Data.BatchRunner.OpenReportTertiaryTable("", True)
             Codice = Space(3)
@@ -442,7 +442,7 @@ Namespace GroupSelection
 
             If FlexConti.RowCount > 0 Then
                 ThisGroup = Mid(Trim(Me.cmbGruppo.Text) & Space(15), 1, 15)
-                Call Data.BatchRunner.ProcessPrimaryBatch4("", True)
+                Call Data.BatchRunner.OpenReportExtraColumnAOTable("", True)
 
                 With Me.FlexConti
                     For riga = 0 To .RowCount - 1
@@ -633,7 +633,7 @@ Namespace GroupSelection
                 ' For example, "SALES" becomes "SALES" plus 10 spaces. It must match the width
                 ' used by CaricaGruppo and cmdErase, or seeks will miss.
                 cf = Mid(Trim(Me.cmbGruppo.Text) & Space(15), 1, 15).ToUpper
-                Call Data.BatchRunner.ProcessPrimaryBatch4(StringTable.GetString2(70), True)
+                Call Data.BatchRunner.OpenReportExtraColumnAOTable(StringTable.GetString2(70), True)
                 Call Apollo.ApolloAPI.sx_GoTop()
                 ' Seek lands on the first record with this key. Records with the same key follow
                 ' one another, so the loop stops at the first different key.

@@ -200,7 +200,7 @@ Partial Friend Class InvoiceEntryForm
         Dim previousGroup As String, groupName As String
         cmbGruppo.Items.Clear()
         previousGroup = ""
-        BatchRunner.ProcessPrimaryBatch4("", True)
+        BatchRunner.OpenReportExtraColumnAOTable("", True)
         sx_GoTop()
         Do While sx_Eof = 0
             groupName = sx_GetString(E_GRU)

@@ -205,7 +205,7 @@ Partial Class InvoiceEntryForm
         ' the index key. For example, "ABC" becomes "ABC" followed by 12 spaces.
         groupKey = Mid$(Trim$(cmbGruppo.Text) & Space(15), 1, 15)
         If Trim$(groupKey) <> "" Then
-            BatchRunner.ProcessPrimaryBatch4("", True)
+            BatchRunner.OpenReportExtraColumnAOTable("", True)
             BatchRunner.OpenReportExtraColumnAFTable("", True)
             Apollo.ApolloAPI.sx_GoTop()
             With flexFatture

@@ -41,13 +41,13 @@ Partial Friend Class InvoiceEntryForm
                 sx_Go(3)
                 CodIvaProp = sx_GetString(StringTable.GetString2(77974)).Trim
                 sx_Close()     ' chiudo db
-                BatchRunner.ProcessTertiaryBatch(StringTable.GetString2(70), True)
+                BatchRunner.OpenReportExtraColumnASTable(StringTable.GetString2(70), True)
             Case StringTable.GetString2(318370)
                 BatchRunner.OpenReportExtraColumnAGTable("", True)
                 sx_Go(4)
                 CodIvaProp = sx_GetString(StringTable.GetString2(77974)).Trim
                 sx_Close()     ' chiudo db
-                BatchRunner.ProcessQuinaryBatch2(StringTable.GetString2(70), True)
+                BatchRunner.OpenReportExtraColumnATTable(StringTable.GetString2(70), True)
             Case Else
                 BatchRunner.OpenReportExtraColumnAETable(StringTable.GetString2(70), True)
         End Select

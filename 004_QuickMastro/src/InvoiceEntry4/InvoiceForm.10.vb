@@ -193,9 +193,9 @@ Partial Class InvoiceForm
             Case 2
                 Data.BatchRunner.OpenReportExtraColumnAATable("", True)
             Case 3
-                Data.BatchRunner.ProcessTertiaryBatch("", True)
+                Data.BatchRunner.OpenReportExtraColumnASTable("", True)
             Case 4
-                Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                Data.BatchRunner.OpenReportExtraColumnATTable("", True)
         End Select
 
         _recordCount = sx_RecCount()

@@ -373,9 +373,9 @@ Namespace InvoiceEntry4
                     Case 2
                         BatchRunner.OpenReportExtraColumnAATable(StringTable.GetString2(70), True)
                     Case 3
-                        BatchRunner.ProcessTertiaryBatch(StringTable.GetString2(70), True)
+                        BatchRunner.OpenReportExtraColumnASTable(StringTable.GetString2(70), True)
                     Case 4
-                        BatchRunner.ProcessQuinaryBatch2(StringTable.GetString2(70), True)
+                        BatchRunner.OpenReportExtraColumnATTable(StringTable.GetString2(70), True)
                 End Select
 
                 ' The new number is the last record's number + 1, padded to 8 digits, e.g.

@@ -152,7 +152,7 @@ Partial Friend Class InvoiceForm
             Case 2
                 BatchRunner.AcquireOrderLock("")
             Case 3
-                BatchRunner.ProcessQuaternaryBatch("", True)
+                BatchRunner.OpenReportExtraColumnAPTable("", True)
             Case 4
                 BatchRunner.RunScanSequence("", True)
         End Select

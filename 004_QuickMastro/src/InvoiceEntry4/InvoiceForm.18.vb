@@ -81,7 +81,7 @@ Namespace InvoiceEntry4
                     Case 2
                         Call BatchRunner.AcquireOrderLock("")
                     Case 3
-                        Call BatchRunner.ProcessQuaternaryBatch("", True)
+                        Call BatchRunner.OpenReportExtraColumnAPTable("", True)
                     Case 4
                         Call BatchRunner.RunScanSequence("", True)
                 End Select
@@ -246,7 +246,7 @@ lpNext:
                     Case 2
                         Call BatchRunner.AcquireOrderLock("")
                     Case 3
-                        Call BatchRunner.ProcessQuaternaryBatch("", True)
+                        Call BatchRunner.OpenReportExtraColumnAPTable("", True)
                     Case 4
                         Call BatchRunner.RunScanSequence("", True)
                 End Select

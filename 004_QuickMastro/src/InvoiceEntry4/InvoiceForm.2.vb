@@ -24,9 +24,9 @@ Partial Class InvoiceForm
                 Case 2
                     Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                 Case 3
-                    Data.BatchRunner.ProcessTertiaryBatch("", True)
+                    Data.BatchRunner.OpenReportExtraColumnASTable("", True)
                 Case 4
-                    Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                    Data.BatchRunner.OpenReportExtraColumnATTable("", True)
             End Select
             sx_GoTop()
             sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30080)))
@@ -55,9 +55,9 @@ Partial Class InvoiceForm
                         Case 2
                             Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                         Case 3
-                            Data.BatchRunner.ProcessTertiaryBatch("", True)
+                            Data.BatchRunner.OpenReportExtraColumnASTable("", True)
                         Case 4
-                            Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                            Data.BatchRunner.OpenReportExtraColumnATTable("", True)
                     End Select
                     sx_GoTop()
                     If sx_Eof() Then
@@ -211,9 +211,9 @@ Partial Class InvoiceForm
                     Case 2
                         Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
-                        Data.BatchRunner.ProcessTertiaryBatch("", True)
+                        Data.BatchRunner.OpenReportExtraColumnASTable("", True)
                     Case 4
-                        Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                        Data.BatchRunner.OpenReportExtraColumnATTable("", True)
                 End Select
             Else
                 Select Case OperationMode

@@ -107,9 +107,9 @@ Partial Friend Class InvoiceForm
 			Case 2
 				Data.BatchRunner.OpenReportExtraColumnAATable("", True)
 			Case 3
-				Data.BatchRunner.ProcessTertiaryBatch("", True)
+				Data.BatchRunner.OpenReportExtraColumnASTable("", True)
 			Case 4
-				Data.BatchRunner.ProcessQuinaryBatch2("", True)
+				Data.BatchRunner.OpenReportExtraColumnATTable("", True)
 		End Select
 		
 		' The count and the move to the bottom must come before sx_Close, which ends access to the

@@ -90,9 +90,9 @@ Partial Friend Class InvoiceForm
                 Case 2
                     Data.BatchRunner.SoloLett1(StringTable.GetString2(70), True)
                 Case 3
-                    Data.BatchRunner.ProcessTertiaryBatch(StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnASTable(StringTable.GetString2(70), True)
                 Case 4
-                    Data.BatchRunner.ProcessQuinaryBatch2(StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnATTable(StringTable.GetString2(70), True)
             End Select
 
             ' The last record of the register supplies the number shown on the form.

@@ -291,9 +291,9 @@ Partial Friend Class InvoiceForm
             Case 2
                 BatchRunner.OpenReportExtraColumnAATable(GetString2(70), True)
             Case 3
-                BatchRunner.ProcessTertiaryBatch(GetString2(70), True)
+                BatchRunner.OpenReportExtraColumnASTable(GetString2(70), True)
             Case 4
-                BatchRunner.ProcessQuinaryBatch2(GetString2(70), True)
+                BatchRunner.OpenReportExtraColumnATTable(GetString2(70), True)
         End Select
 
         'Cancello tutto per quella fattura

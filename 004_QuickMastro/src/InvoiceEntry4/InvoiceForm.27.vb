@@ -232,9 +232,9 @@ Namespace InvoiceEntry4
                     Case 2
                         Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
-                        Data.BatchRunner.ProcessTertiaryBatch("", True)
+                        Data.BatchRunner.OpenReportExtraColumnASTable("", True)
                     Case 4
-                        Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                        Data.BatchRunner.OpenReportExtraColumnATTable("", True)
                 End Select
                 If sx_Seek(NumeroFattura) = 0 Then
                     sx_CloseAll()

@@ -48,9 +48,9 @@ Partial Friend Class InvoiceForm
             Case 2
                 Data.BatchRunner.OpenReportExtraColumnBFTable(Localization.StringTable.GetString(70), True)
             Case 3
-                Data.BatchRunner.ProcessTertiaryBatch(Localization.StringTable.GetString(70), True)
+                Data.BatchRunner.OpenReportExtraColumnASTable(Localization.StringTable.GetString(70), True)
             Case 4
-                Data.BatchRunner.ProcessQuinaryBatch2(Localization.StringTable.GetString(70), True)
+                Data.BatchRunner.OpenReportExtraColumnATTable(Localization.StringTable.GetString(70), True)
         End Select
         dateText = SessionState.AppState.CurrencyCode
         ' Takes characters 1–2, 4–5 and 7–10 of the value. A 10-character text like "31.12.2024"
@@ -96,9 +96,9 @@ Partial Friend Class InvoiceForm
             Case 2
                 Data.BatchRunner.OpenReportExtraColumnBFTable(Localization.StringTable.GetString(70), True)
             Case 3
-                Data.BatchRunner.ProcessTertiaryBatch(Localization.StringTable.GetString(70), True)
+                Data.BatchRunner.OpenReportExtraColumnASTable(Localization.StringTable.GetString(70), True)
             Case 4
-                Data.BatchRunner.ProcessQuinaryBatch2(Localization.StringTable.GetString(70), True)
+                Data.BatchRunner.OpenReportExtraColumnATTable(Localization.StringTable.GetString(70), True)
         End Select
         'Trying deleting doublicate
         Do
@@ -134,7 +134,7 @@ Partial Friend Class InvoiceForm
                     Case 2
                         Call Data.BatchRunner.AcquireOrderLock(Localization.StringTable.GetString(70))
                     Case 3
-                        Call Data.BatchRunner.ProcessQuaternaryBatch(Localization.StringTable.GetString(70), True)
+                        Call Data.BatchRunner.OpenReportExtraColumnAPTable(Localization.StringTable.GetString(70), True)
                     Case 4
                         Call Data.BatchRunner.RunScanSequence(Localization.StringTable.GetString(70), True)
                 End Select

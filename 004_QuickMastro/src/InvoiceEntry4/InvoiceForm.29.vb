@@ -86,9 +86,9 @@ Errore:
                     Case 2
                         Call Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
-                        Call Data.BatchRunner.ProcessTertiaryBatch("", True)
+                        Call Data.BatchRunner.OpenReportExtraColumnASTable("", True)
                     Case 4
-                        Call Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                        Call Data.BatchRunner.OpenReportExtraColumnATTable("", True)
                 End Select
                 ' sx_Seek returns 0 when the number is not found. The area is closed on both
                 ' branches.

@@ -26,9 +26,9 @@ Partial Friend Class InvoiceForm
             Case 2
                 Data.BatchRunner.OpenReportExtraColumnAATable("", True)
             Case 3
-                Data.BatchRunner.ProcessTertiaryBatch("", True)
+                Data.BatchRunner.OpenReportExtraColumnASTable("", True)
             Case 4
-                Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                Data.BatchRunner.OpenReportExtraColumnATTable("", True)
         End Select
 
         ' A result of 0 means no record has this key. The area is closed and the flag restored

@@ -131,9 +131,9 @@ Partial Friend Class InvoiceForm
                     Case 2
                         BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
-                        BatchRunner.ProcessTertiaryBatch("", True)
+                        BatchRunner.OpenReportExtraColumnASTable("", True)
                     Case 4
-                        BatchRunner.ProcessQuinaryBatch2("", True)
+                        BatchRunner.OpenReportExtraColumnATTable("", True)
                 End Select
             Else
                 Select Case OperationMode
@@ -168,7 +168,7 @@ Partial Friend Class InvoiceForm
                     Case 2
                         BatchRunner.AcquireOrderLock("")
                     Case 3
-                        BatchRunner.ProcessQuaternaryBatch("", True)
+                        BatchRunner.OpenReportExtraColumnAPTable("", True)
                     Case 4
                         BatchRunner.RunScanSequence("", True)
                 End Select

@@ -107,9 +107,9 @@ VAI:
             Case 2
                 Call BatchRunner.OpenReportExtraColumnAATable(StringTable.GetString2(70), True)
             Case 3
-                Call BatchRunner.ProcessTertiaryBatch(StringTable.GetString2(70), True)
+                Call BatchRunner.OpenReportExtraColumnASTable(StringTable.GetString2(70), True)
             Case 4
-                Call BatchRunner.ProcessQuinaryBatch2(StringTable.GetString2(70), True)
+                Call BatchRunner.OpenReportExtraColumnATTable(StringTable.GetString2(70), True)
         End Select
 
         ' The number is accepted only when it is not taken and the number before it exists. For
@@ -180,9 +180,9 @@ VAI:
             Case 2
                 Call BatchRunner.OpenReportExtraColumnAATable("", True)
             Case 3
-                Call BatchRunner.ProcessTertiaryBatch("", True)
+                Call BatchRunner.OpenReportExtraColumnASTable("", True)
             Case 4
-                Call BatchRunner.ProcessQuinaryBatch2("", True)
+                Call BatchRunner.OpenReportExtraColumnATTable("", True)
         End Select
 
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))

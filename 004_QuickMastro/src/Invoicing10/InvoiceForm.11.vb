@@ -246,9 +246,9 @@ Namespace Invoicing10
                         Case 2
                             BatchRunner.OpenReportExtraColumnAATable("NUMFAF", True)
                         Case 3
-                            BatchRunner.ProcessTertiaryBatch("NUMFAF", True)
+                            BatchRunner.OpenReportExtraColumnASTable("NUMFAF", True)
                         Case 4
-                            BatchRunner.ProcessQuinaryBatch2("NUMFAF", True)
+                            BatchRunner.OpenReportExtraColumnATTable("NUMFAF", True)
                     End Select
 
                     ' The last record of the numbering table supplies the previous number and

@@ -156,7 +156,7 @@ Partial Class InvoiceForm
                 Select Case ActionMode
                     Case 1 : BatchRunner.OpenReportExtraColumnADTable("", True)
                     Case 2 : BatchRunner.AcquireOrderLock("")
-                    Case 3 : BatchRunner.ProcessQuaternaryBatch("", True)
+                    Case 3 : BatchRunner.OpenReportExtraColumnAPTable("", True)
                     Case 4 : BatchRunner.RunScanSequence("", True)
                 End Select
 
@@ -300,7 +300,7 @@ Partial Class InvoiceForm
                 Select Case ActionMode
                     Case 1 : BatchRunner.OpenReportExtraColumnADTable("", True)
                     Case 2 : BatchRunner.AcquireOrderLock("")
-                    Case 3 : BatchRunner.ProcessQuaternaryBatch("", True)
+                    Case 3 : BatchRunner.OpenReportExtraColumnAPTable("", True)
                     Case 4 : BatchRunner.RunScanSequence("", True)
                 End Select
 

@@ -357,9 +357,9 @@ ER0:
             Case 2
                 Data.BatchRunner.InietttacNC_NewFatt("", True)
             Case 3
-                Data.BatchRunner.ProcessTertiaryBatch("", True)
+                Data.BatchRunner.OpenReportExtraColumnASTable("", True)
             Case 4
-                Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                Data.BatchRunner.OpenReportExtraColumnATTable("", True)
         End Select
         ' The new number is the last record's NUMDOC + 1, for example 41 becomes 42. If the area
         ' is empty, _documentNumber is used instead, or 1 when it is blank or zero; only that case

@@ -98,10 +98,10 @@ Partial Friend Class InvoiceForm
                     Data.BatchRunner.OpenReportExtraColumnAATable(Resources2.StringTable.GetString2(70), True)
 
                 Case 3
-                    Data.BatchRunner.ProcessTertiaryBatch(Resources2.StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnASTable(Resources2.StringTable.GetString2(70), True)
 
                 Case 4
-                    Data.BatchRunner.ProcessQuinaryBatch2(Resources2.StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnATTable(Resources2.StringTable.GetString2(70), True)
             End Select
 
             Apollo.ApolloAPI.sx_GoBottom()

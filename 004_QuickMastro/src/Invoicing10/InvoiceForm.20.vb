@@ -168,9 +168,9 @@ Namespace Invoicing10
                 Case 2
                     Call Data.BatchRunner.OpenReportExtraColumnAATable(Resources2.StringTable.GetString2(70), True)
                 Case 3
-                    Call Data.BatchRunner.ProcessTertiaryBatch(Resources2.StringTable.GetString2(70), True)
+                    Call Data.BatchRunner.OpenReportExtraColumnASTable(Resources2.StringTable.GetString2(70), True)
                 Case 4
-                    Call Data.BatchRunner.ProcessQuinaryBatch2(Resources2.StringTable.GetString2(70), True)
+                    Call Data.BatchRunner.OpenReportExtraColumnATTable(Resources2.StringTable.GetString2(70), True)
             End Select
 
             ' Removes every existing record with this number, since one document can span several

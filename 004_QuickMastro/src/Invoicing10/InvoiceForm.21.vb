@@ -166,9 +166,9 @@ Partial Friend Class InvoiceForm
                 Case 2 'a N.C.
                     Call Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                 Case 3 'a PF
-                    Call Data.BatchRunner.ProcessTertiaryBatch("", True)
+                    Call Data.BatchRunner.OpenReportExtraColumnASTable("", True)
                 Case 4 'a DESTINAZIONE SPECIALE TMP
-                    Call Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                    Call Data.BatchRunner.OpenReportExtraColumnATTable("", True)
             End Select
             ' When the invoice is missing, every area is closed before leaving, so nothing opened
             ' above stays open; the warning is skipped when _suppressWarnings is set.

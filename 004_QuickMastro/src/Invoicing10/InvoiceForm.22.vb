@@ -36,9 +36,9 @@ Partial Friend Class InvoiceForm
                 Case 2
                     Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                 Case 3
-                    Data.BatchRunner.ProcessTertiaryBatch("", True)
+                    Data.BatchRunner.OpenReportExtraColumnASTable("", True)
                 Case 4
-                    Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                    Data.BatchRunner.OpenReportExtraColumnATTable("", True)
             End Select
             '--------------------------------------------------------------
             isdir = SessionState.AppState.CurrencyCode
@@ -91,9 +91,9 @@ Partial Friend Class InvoiceForm
                     Case 2
                         Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
-                        Data.BatchRunner.ProcessTertiaryBatch("", True)
+                        Data.BatchRunner.OpenReportExtraColumnASTable("", True)
                     Case 4
-                        Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                        Data.BatchRunner.OpenReportExtraColumnATTable("", True)
                 End Select
 
                 ' The loop repeats until no record with this number remains, so duplicate headers
@@ -133,7 +133,7 @@ Partial Friend Class InvoiceForm
                             Case 2
                                 Data.BatchRunner.AcquireOrderLock("")
                             Case 3
-                                Data.BatchRunner.ProcessQuaternaryBatch("", True)
+                                Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
                             Case 4
                                 Data.BatchRunner.RunScanSequence("", True)
                         End Select

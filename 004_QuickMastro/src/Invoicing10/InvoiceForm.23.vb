@@ -83,10 +83,10 @@ L0:
                     Call Data.BatchRunner.OpenReportExtraColumnAATable("", True)
 
                 Case 3
-                    Call Data.BatchRunner.ProcessTertiaryBatch("", True)
+                    Call Data.BatchRunner.OpenReportExtraColumnASTable("", True)
 
                 Case 4
-                    Call Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                    Call Data.BatchRunner.OpenReportExtraColumnATTable("", True)
 
             End Select
 

@@ -45,9 +45,9 @@ Namespace Invoicing10
                 Case 2
                     Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                 Case 3
-                    Data.BatchRunner.ProcessTertiaryBatch("", True)
+                    Data.BatchRunner.OpenReportExtraColumnASTable("", True)
                 Case 4
-                    Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                    Data.BatchRunner.OpenReportExtraColumnATTable("", True)
             End Select
 
             ' A zero result from sx_Seek is treated as no match; the area is closed before any

@@ -364,9 +364,9 @@ NUMERO_FATTURA_DA_ASSEGNARE:
 					Case 2
 						Data.BatchRunner.ProcessRegister2Batch(GetString2(70), True)
 					Case 3
-						Data.BatchRunner.ProcessTertiaryBatch(GetString2(70), True)
+						Data.BatchRunner.OpenReportExtraColumnASTable(GetString2(70), True)
 					Case 4
-						Data.BatchRunner.ProcessQuinaryBatch2(GetString2(70), True)
+						Data.BatchRunner.OpenReportExtraColumnATTable(GetString2(70), True)
 				End Select
 
 				If sx_Seek(NUMEROInput) Then
@@ -421,9 +421,9 @@ CONTINUA_INSERISCI_NUOVA_FATTURA:
 				Case 2
 					Data.BatchRunner.ProcessRegister2Batch("", True)
 				Case 3
-					Data.BatchRunner.ProcessTertiaryBatch("", True)
+					Data.BatchRunner.OpenReportExtraColumnASTable("", True)
 				Case 4
-					Data.BatchRunner.ProcessQuinaryBatch2("", True)
+					Data.BatchRunner.OpenReportExtraColumnATTable("", True)
 			End Select
 
 			sx_SetOrder(sx_TagArea(GetString2(30350)))

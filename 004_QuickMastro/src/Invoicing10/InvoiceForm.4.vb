@@ -23,9 +23,9 @@ Partial Friend Class InvoiceForm
             Case 2
                 Data.BatchRunner.OpenReportExtraColumnAATable("", True)
             Case 3
-                Data.BatchRunner.ProcessTertiaryBatch("", True)
+                Data.BatchRunner.OpenReportExtraColumnASTable("", True)
             Case 4
-                Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                Data.BatchRunner.OpenReportExtraColumnATTable("", True)
 
         End Select
         sx_GoTop()
@@ -58,9 +58,9 @@ Partial Friend Class InvoiceForm
                     Case 2
                         Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
-                        Data.BatchRunner.ProcessTertiaryBatch("", True)
+                        Data.BatchRunner.OpenReportExtraColumnASTable("", True)
                     Case 4
-                        Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                        Data.BatchRunner.OpenReportExtraColumnATTable("", True)
                 End Select
                 sx_GoTop()
 

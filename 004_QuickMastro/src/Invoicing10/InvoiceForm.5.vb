@@ -120,9 +120,9 @@ Namespace Invoicing10
                         Case 2
                             BatchRunner.OpenReportExtraColumnAATable("", True)
                         Case 3
-                            BatchRunner.ProcessTertiaryBatch("", True)
+                            BatchRunner.OpenReportExtraColumnASTable("", True)
                         Case 4
-                            BatchRunner.ProcessQuinaryBatch2("", True)
+                            BatchRunner.OpenReportExtraColumnATTable("", True)
                     End Select
                 Else
                     Select Case ActionMode
@@ -154,7 +154,7 @@ Namespace Invoicing10
                         Case 2
                             BatchRunner.AcquireOrderLock("")
                         Case 3
-                            BatchRunner.ProcessQuaternaryBatch("", True)
+                            BatchRunner.OpenReportExtraColumnAPTable("", True)
                         Case 4
                             BatchRunner.RunScanSequence("", True)
                     End Select

@@ -63,7 +63,7 @@ Namespace Invoicing10
                             Case 2
                                 Data.BatchRunner.AcquireOrderLock(Resources2.StringTable.GetString2(70))
                             Case 3
-                                Data.BatchRunner.ProcessQuaternaryBatch(Resources2.StringTable.GetString2(70), True)
+                                Data.BatchRunner.OpenReportExtraColumnAPTable(Resources2.StringTable.GetString2(70), True)
                             Case 4
                                 Data.BatchRunner.RunScanSequence(Resources2.StringTable.GetString2(70), True)
                         End Select

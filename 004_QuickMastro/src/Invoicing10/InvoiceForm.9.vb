@@ -283,8 +283,8 @@ Partial Friend Class InvoiceForm
 			'quando sarà aperta dal punto giusto questa condizione sarà superflua.
 			Case 1 : Data.BatchRunner.OpenReportExtraColumnAETable("", True)
 			Case 2 : Data.BatchRunner.OpenReportExtraColumnAATable("", True)
-			Case 3 : Data.BatchRunner.ProcessTertiaryBatch("", True)
-			Case 4 : Data.BatchRunner.ProcessQuinaryBatch2("", True)
+			Case 3 : Data.BatchRunner.OpenReportExtraColumnASTable("", True)
+			Case 4 : Data.BatchRunner.OpenReportExtraColumnATTable("", True)
 		End Select
 		'- CALCOLA IL NUMERO SUCCESSIVO QUI DURANTE IL CARICAMENTO ALTRIMENTI VA A VUOTO COL COMBO SELEZIONATO
 		RecordCount = sx_RecCount()

@@ -84,7 +84,7 @@ Namespace Invoicing11
                         Case 2
                             BatchRunner.AcquireOrderLock("")
                         Case 3
-                            BatchRunner.ProcessQuaternaryBatch("", True)
+                            BatchRunner.OpenReportExtraColumnAPTable("", True)
                         Case 4
                             BatchRunner.RunScanSequence("", True)
                     End Select

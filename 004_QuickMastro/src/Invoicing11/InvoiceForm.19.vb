@@ -135,7 +135,7 @@ Partial Friend Class InvoiceForm
             Select Case ActionKind
                 Case 1 : Data.BatchRunner.OpenReportExtraColumnADTable("", True)
                 Case 2 : Data.BatchRunner.AcquireOrderLock("")
-                Case 3 : Data.BatchRunner.ProcessQuaternaryBatch("", True)
+                Case 3 : Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
                 Case 4 : Data.BatchRunner.RunScanSequence("", True)
             End Select
             If sx_Seek(invoiceNumber) = 0 Then

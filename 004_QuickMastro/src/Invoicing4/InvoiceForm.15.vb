@@ -249,7 +249,7 @@ Namespace Invoicing4
                     Case 2
                         BatchRunner.AcquireOrderLock(StringTable.GetString2(70))
                     Case 3
-                        BatchRunner.ProcessQuaternaryBatch(StringTable.GetString2(70), True)
+                        BatchRunner.OpenReportExtraColumnAPTable(StringTable.GetString2(70), True)
                     Case 4
                         BatchRunner.RunScanSequence(StringTable.GetString2(70), True)
                 End Select

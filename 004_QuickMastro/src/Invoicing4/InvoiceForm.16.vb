@@ -119,7 +119,7 @@ Partial Friend Class InvoiceForm
             Case 2
                 Data.BatchRunner.AcquireOrderLock("")
             Case 3
-                Data.BatchRunner.ProcessQuaternaryBatch("", True)
+                Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
             Case 4
                 Data.BatchRunner.RunScanSequence("", True)
         End Select

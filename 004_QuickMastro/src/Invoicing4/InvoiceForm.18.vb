@@ -379,7 +379,7 @@ Partial Friend Class InvoiceForm
         Select Case ModeIndex
           Case 1 : BatchRunner.OpenReportExtraColumnADTable("", True)
           Case 2 : BatchRunner.AcquireOrderLock("")
-          Case 3 : BatchRunner.ProcessQuaternaryBatch("", True)
+          Case 3 : BatchRunner.OpenReportExtraColumnAPTable("", True)
           Case 4 : BatchRunner.RunScanSequence("", True)
         End Select
 

@@ -187,7 +187,7 @@ Sub LoadInvoiceData()
             Case 2
                 Call BatchRunner.AcquireOrderLock(StringTable.GetString2(70))
             Case 3
-                Call BatchRunner.ProcessQuaternaryBatch(StringTable.GetString2(70), True)
+                Call BatchRunner.OpenReportExtraColumnAPTable(StringTable.GetString2(70), True)
             Case 4
                 Call BatchRunner.RunScanSequence(StringTable.GetString2(70), True)
         End Select

@@ -41,7 +41,7 @@ Partial Friend Class InvoiceForm
 			Case 2
 				Data.BatchRunner.AcquireOrderLock("")
 			Case 3
-				Data.BatchRunner.ProcessQuaternaryBatch("", True)
+				Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
 			Case 4
 				Data.BatchRunner.RunScanSequence("", True)
 		End Select
@@ -77,7 +77,7 @@ Partial Friend Class InvoiceForm
 			Case 2
 				Data.BatchRunner.AcquireOrderLock("")
 			Case 3
-				Data.BatchRunner.ProcessQuaternaryBatch("", True)
+				Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
 			Case 4
 				Data.BatchRunner.RunScanSequence("", True)
 		End Select
@@ -122,7 +122,7 @@ Partial Friend Class InvoiceForm
 					Case 2
 						Data.BatchRunner.AcquireOrderLock("")
 					Case 3
-						Data.BatchRunner.ProcessQuaternaryBatch("", True)
+						Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
 					Case 4
 						Data.BatchRunner.RunScanSequence("", True)
 				End Select
@@ -317,7 +317,7 @@ Partial Friend Class InvoiceForm
 					Case 2
 						Data.BatchRunner.AcquireOrderLock("")
 					Case 3
-						Data.BatchRunner.ProcessQuaternaryBatch("", True)
+						Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
 					Case 4
 						Data.BatchRunner.RunScanSequence("", True)
 				End Select

@@ -37,7 +37,7 @@ Partial Class InvoiceForm
             Select Case ModeIndex
                 Case 1 : Data.BatchRunner.OpenReportExtraColumnADTable(Resources2.StringTable.GetString2(70), True)
                 Case 2 : Data.BatchRunner.AcquireOrderLock(Resources2.StringTable.GetString2(70))
-                Case 3 : Data.BatchRunner.ProcessQuaternaryBatch(Resources2.StringTable.GetString2(70), True)
+                Case 3 : Data.BatchRunner.OpenReportExtraColumnAPTable(Resources2.StringTable.GetString2(70), True)
                 Case 4 : Data.BatchRunner.RunScanSequence(Resources2.StringTable.GetString2(70), True)
             End Select
 
@@ -86,7 +86,7 @@ Partial Class InvoiceForm
         Select Case ModeIndex
             Case 1 : Data.BatchRunner.OpenReportExtraColumnADTable("", True)
             Case 2 : Data.BatchRunner.AcquireOrderLock("")
-            Case 3 : Data.BatchRunner.ProcessQuaternaryBatch("", True)
+            Case 3 : Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
             Case 4 : Data.BatchRunner.RunScanSequence("", True)
         End Select
         sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30350)))
@@ -181,7 +181,7 @@ Partial Class InvoiceForm
         Select Case ModeIndex
             Case 1 : Data.BatchRunner.OpenReportExtraColumnADTable("", True)
             Case 2 : Data.BatchRunner.AcquireOrderLock("")
-            Case 3 : Data.BatchRunner.ProcessQuaternaryBatch("", True)
+            Case 3 : Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
             Case 4 : Data.BatchRunner.RunScanSequence("", True)
         End Select
         sx_GoTop()
@@ -208,7 +208,7 @@ Partial Class InvoiceForm
                 Select Case ModeIndex
                     Case 1 : Data.BatchRunner.OpenReportExtraColumnADTable("", True)
                     Case 2 : Data.BatchRunner.AcquireOrderLock("")
-                    Case 3 : Data.BatchRunner.ProcessQuaternaryBatch("", True)
+                    Case 3 : Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
                     Case 4 : Data.BatchRunner.RunScanSequence("", True)
                 End Select
                 sx_GoTop()

@@ -156,9 +156,9 @@ Partial Friend Class InvoiceForm
                         Case 2
                             Call BatchRunner.OpenReportExtraColumnAATable("", True)
                         Case 3
-                            Call BatchRunner.ProcessTertiaryBatch("", True)
+                            Call BatchRunner.OpenReportExtraColumnASTable("", True)
                         Case 4
-                            Call BatchRunner.ProcessQuinaryBatch2("", True)
+                            Call BatchRunner.OpenReportExtraColumnATTable("", True)
                     End Select
                 Case Else
                     Select Case ModeIndex
@@ -199,7 +199,7 @@ Partial Friend Class InvoiceForm
                         Case 2
                             Call BatchRunner.AcquireOrderLock("")
                         Case 3
-                            Call BatchRunner.ProcessQuaternaryBatch("", True)
+                            Call BatchRunner.OpenReportExtraColumnAPTable("", True)
                         Case 4
                             Call BatchRunner.RunScanSequence("", True)
                     End Select

@@ -365,7 +365,7 @@ Partial Friend Class InvoiceForm
                         Case 2
                             AcquireOrderLock(GetString2(70))
                         Case 3
-                            ProcessQuaternaryBatch(GetString2(70), True)
+                            OpenReportExtraColumnAPTable(GetString2(70), True)
                         Case 4
                             RunScanSequence(GetString2(70), True)
                     End Select

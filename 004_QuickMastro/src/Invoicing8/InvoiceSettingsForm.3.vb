@@ -44,9 +44,9 @@ Partial Friend Class InvoiceSettingsForm
             Case 1
                 Global.Data.BatchRunner.OpenReportExtraColumnAATable("", True)
             Case 2
-                Global.Data.BatchRunner.ProcessTertiaryBatch("", True)
+                Global.Data.BatchRunner.OpenReportExtraColumnASTable("", True)
             Case 3
-                Global.Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                Global.Data.BatchRunner.OpenReportExtraColumnATTable("", True)
         End Select
 
         ' NumFC is the number field of the last record. It stays 0 on an empty table, or when that

@@ -37,9 +37,9 @@ Partial Friend Class InvoiceSettingsForm
             Case 2
                 BatchRunner.OpenReportExtraColumnAATable("", True)
             Case 3
-                BatchRunner.ProcessTertiaryBatch("", True)
+                BatchRunner.OpenReportExtraColumnASTable("", True)
             Case 4
-                BatchRunner.ProcessQuinaryBatch2("", True)
+                BatchRunner.OpenReportExtraColumnATTable("", True)
         End Select
         ' The count is read before the table is closed. The three counts are added up further on.
         conta1 = Apollo.ApolloAPI.sx_RecCount()
@@ -51,7 +51,7 @@ Partial Friend Class InvoiceSettingsForm
             Case 2
                 BatchRunner.AcquireOrderLock("")
             Case 3
-                BatchRunner.ProcessQuaternaryBatch("", True)
+                BatchRunner.OpenReportExtraColumnAPTable("", True)
             Case 4
                 BatchRunner.RunScanSequence("", True)
         End Select

@@ -386,7 +386,7 @@ Partial Friend Class InvoiceForm
                     Case 2
                         Call BatchRunner.AcquireOrderLock("")
                     Case 3
-                        Call BatchRunner.ProcessQuaternaryBatch("", True)
+                        Call BatchRunner.OpenReportExtraColumnAPTable("", True)
                     Case 4
                         Call BatchRunner.RunScanSequence("", True)
                 End Select

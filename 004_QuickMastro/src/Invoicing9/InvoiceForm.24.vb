@@ -202,7 +202,7 @@ Partial Friend Class InvoiceForm
                 Case 2
                     Call Data.BatchRunner.AcquireOrderLock("")
                 Case 3
-                    Call Data.BatchRunner.ProcessQuaternaryBatch("", True)
+                    Call Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
                 Case 4
                     Call Data.BatchRunner.RunScanSequence("", True)
             End Select

@@ -135,10 +135,10 @@ Partial Friend Class InvoiceForm
 						Data.BatchRunner.OpenReportExtraColumnAATable("", True)
 
 					Case 3
-						Data.BatchRunner.ProcessTertiaryBatch("", True)
+						Data.BatchRunner.OpenReportExtraColumnASTable("", True)
 
 					Case 4
-						Data.BatchRunner.ProcessQuinaryBatch2("", True)
+						Data.BatchRunner.OpenReportExtraColumnATTable("", True)
 
 				End Select
 
@@ -197,7 +197,7 @@ Partial Friend Class InvoiceForm
 						Data.BatchRunner.AcquireOrderLock("")
 
 					Case 3
-						Data.BatchRunner.ProcessQuaternaryBatch("", True)
+						Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
 
 					Case 4
 						Data.BatchRunner.RunScanSequence("", True)

@@ -440,7 +440,7 @@ NoSfondo:
 
 			Case 3
 
-				Data.BatchRunner.ProcessQuaternaryBatch("", True)
+				Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
 
 			Case 4
 

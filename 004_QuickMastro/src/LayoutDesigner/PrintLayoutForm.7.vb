@@ -103,7 +103,7 @@ Partial Friend Class PrintLayoutForm
             Case 2
                 BatchRunner.AcquireOrderLock("")
             Case 3
-                BatchRunner.ProcessQuaternaryBatch("", True)
+                BatchRunner.OpenReportExtraColumnAPTable("", True)
             Case 4
                 BatchRunner.RunScanSequence("", True)
         End Select

@@ -53,9 +53,9 @@ Module LegacyRecordModule
                     Case 2
                         Data.BatchRunner.OpenReportExtraColumnAATable("", True)
                     Case 3
-                        Data.BatchRunner.ProcessTertiaryBatch("", True)
+                        Data.BatchRunner.OpenReportExtraColumnASTable("", True)
                     Case 4
-                        Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                        Data.BatchRunner.OpenReportExtraColumnATTable("", True)
                 End Select
                 '*******************************************************************
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("SERNUMDOR"))
@@ -74,7 +74,7 @@ Module LegacyRecordModule
                     Case 2
                         Data.BatchRunner.AcquireOrderLock("")
                     Case 3
-                        Data.BatchRunner.ProcessQuaternaryBatch("", True)
+                        Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
                     Case 4
                         Data.BatchRunner.RunScanSequence("", True)
                 End Select

@@ -338,8 +338,8 @@ Module ScheduleHelper
             Select Case tipoConto
                 Case 1 : Data.BatchRunner.OpenReportExtraColumnAETable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.QuaternaryBatchIndex
                 Case 2 : Data.BatchRunner.OpenReportExtraColumnAATable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.SecondaryCursor3
-                Case 3 : Data.BatchRunner.ProcessTertiaryBatch(utile_flex, True) : ResolveActionCode = Data.BatchRunner.Setting70
-                Case 4 : Data.BatchRunner.ProcessQuinaryBatch2(utile_flex, True) : ResolveActionCode = Data.BatchRunner.QuinaryCursor
+                Case 3 : Data.BatchRunner.OpenReportExtraColumnASTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.Setting70
+                Case 4 : Data.BatchRunner.OpenReportExtraColumnATTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.QuinaryCursor
             End Select
         End If
 
@@ -347,7 +347,7 @@ Module ScheduleHelper
             Select Case tipoConto
                 Case 1 : Data.BatchRunner.OpenReportExtraColumnADTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.QuinaryBatchIndex
                 Case 2 : Data.BatchRunner.AcquireOrderLock(utile_flex) : ResolveActionCode = Data.BatchRunner.Setting68
-                Case 3 : Data.BatchRunner.ProcessQuaternaryBatch(utile_flex, True) : ResolveActionCode = Data.BatchRunner.QuaternaryCursor
+                Case 3 : Data.BatchRunner.OpenReportExtraColumnAPTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.QuaternaryCursor
                 Case 4 : Data.BatchRunner.RunScanSequence(utile_flex, True) : ResolveActionCode = Data.BatchRunner.ScanCursor
             End Select
         End If
@@ -447,7 +447,7 @@ Module ScheduleHelper
                 Case 2
                     Data.BatchRunner.AcquireOrderLock(Resources2.StringTable.GetString2(70))
                 Case 3
-                    Data.BatchRunner.ProcessQuaternaryBatch(Resources2.StringTable.GetString2(70), True)
+                    Data.BatchRunner.OpenReportExtraColumnAPTable(Resources2.StringTable.GetString2(70), True)
                 Case 4
                     Data.BatchRunner.RunScanSequence(Resources2.StringTable.GetString2(70), True)
             End Select

@@ -963,15 +963,15 @@ GestioneErrore:
         sx_Zap()
         sx_Close()
 
-        BatchRunner.ProcessTertiaryBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnASTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 
-        BatchRunner.ProcessQuaternaryBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAPTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 
-        BatchRunner.ProcessQuinaryBatch2(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnATTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 
@@ -1350,15 +1350,15 @@ GestioneErrore:
         sx_Zap()
         sx_Close()
 
-        BatchRunner.ProcessTertiaryBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnASTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 
-        BatchRunner.ProcessQuaternaryBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnAPTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 
-        BatchRunner.ProcessQuinaryBatch2(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnATTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Close()
 

@@ -475,11 +475,11 @@ Partial Friend Class Form_Visual_Stampa_Anagrafica_Tabelle
         Counter2 = ApolloAPI.sx_GetString("")
         ApolloAPI.sx_Close()
 
-        BatchRunner.ProcessTertiaryBatch("", True)
+        BatchRunner.OpenReportExtraColumnASTable("", True)
         Counter3 = ApolloAPI.sx_GetString("")
         ApolloAPI.sx_Close()
 
-        BatchRunner.ProcessQuinaryBatch2("", True)
+        BatchRunner.OpenReportExtraColumnATTable("", True)
         Counter4 = ApolloAPI.sx_GetString("")
         ApolloAPI.sx_Close()
 

@@ -221,9 +221,9 @@ Friend Class OperationSelectionForm
 					Case 2
 						Data.BatchRunner.OpenReportExtraColumnAATable("", True)
 					Case 3
-						Data.BatchRunner.ProcessTertiaryBatch("", True)
+						Data.BatchRunner.OpenReportExtraColumnASTable("", True)
 					Case 4
-						Data.BatchRunner.ProcessQuinaryBatch2("", True)
+						Data.BatchRunner.OpenReportExtraColumnATTable("", True)
 				End Select
 			End If
 			If _reportCode = "MANDATO_DI_OPERAZIONE_DIVERSO" Then
@@ -233,7 +233,7 @@ Friend Class OperationSelectionForm
 					Case 2
 						Data.BatchRunner.AcquireOrderLock("")
 					Case 3
-						Data.BatchRunner.ProcessQuaternaryBatch("", True)
+						Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
 					Case 4
 						Data.BatchRunner.RunScanSequence("", True)
 				End Select
@@ -328,9 +328,9 @@ ErrSub:
 				Case 2
 					Data.BatchRunner.OpenReportExtraColumnAATable("", True)
 				Case 3
-					Data.BatchRunner.ProcessTertiaryBatch("", True)
+					Data.BatchRunner.OpenReportExtraColumnASTable("", True)
 				Case 4
-					Data.BatchRunner.ProcessQuinaryBatch2("", True)
+					Data.BatchRunner.OpenReportExtraColumnATTable("", True)
 			End Select
 		End If
 		If _reportCode = "MANDATO_DI_OPERAZIONE_DIVERSO" Then
@@ -340,7 +340,7 @@ ErrSub:
 				Case 2
 					Data.BatchRunner.AcquireOrderLock("")
 				Case 3
-					Data.BatchRunner.ProcessQuaternaryBatch("", True)
+					Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
 				Case 4
 					Data.BatchRunner.RunScanSequence("", True)
 			End Select
@@ -430,9 +430,9 @@ ErrSub:
 				Case 2
 					Data.BatchRunner.OpenReportExtraColumnAATable("", True)
 				Case 3
-					Data.BatchRunner.ProcessTertiaryBatch("", True)
+					Data.BatchRunner.OpenReportExtraColumnASTable("", True)
 				Case 4
-					Data.BatchRunner.ProcessQuinaryBatch2("", True)
+					Data.BatchRunner.OpenReportExtraColumnATTable("", True)
 			End Select
 		End If
 		If _reportCode = "MANDATO_DI_OPERAZIONE_DIVERSO" Then
@@ -442,7 +442,7 @@ ErrSub:
 				Case 2
 					Data.BatchRunner.AcquireOrderLock("")
 				Case 3
-					Data.BatchRunner.ProcessQuaternaryBatch("", True)
+					Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
 				Case 4
 					Data.BatchRunner.RunScanSequence("", True)
 			End Select

@@ -21,7 +21,7 @@ Partial Friend Class PriceListForm
 
         RifDocumTst = "" : Qta = ""
 
-        BatchRunner.ProcessPrimaryBatch4("", True)
+        BatchRunner.OpenReportExtraColumnAOTable("", True)
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
         Dim GruppoArt$

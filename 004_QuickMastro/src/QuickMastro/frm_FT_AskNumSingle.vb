@@ -64,8 +64,8 @@ Public Class frm_FT_AskNumSingle
             Select Case pubNUMREGISTRO
                 Case 1 : Data.BatchRunner.OpenReportExtraColumnAETable("", True)
                 Case 2 : Data.BatchRunner.OpenReportExtraColumnAJTable("", True)
-                Case 3 : Data.BatchRunner.ProcessTertiaryBatch("", True)
-                Case 4 : Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                Case 3 : Data.BatchRunner.OpenReportExtraColumnASTable("", True)
+                Case 4 : Data.BatchRunner.OpenReportExtraColumnATTable("", True)
             End Select
             LabelNumDoc.Text = "Preventivo n."
         End If
@@ -74,7 +74,7 @@ Public Class frm_FT_AskNumSingle
             Select Case pubNUMREGISTRO
                 Case 1 : Data.BatchRunner.OpenReportExtraColumnADTable("", True)
                 Case 2 : Data.BatchRunner.AcquireOrderLock("")
-                Case 3 : Data.BatchRunner.ProcessQuaternaryBatch("", True)
+                Case 3 : Data.BatchRunner.OpenReportExtraColumnAPTable("", True)
                 Case 4 : Data.BatchRunner.RunScanSequence("", True)
             End Select
             LabelNumDoc.Text = "Ordine Centrale n."
@@ -271,8 +271,8 @@ Public Class frm_FT_AskNumSingle
                 Select Case pubNUMREGISTRO
                     Case 1 : Data.BatchRunner.OpenReportExtraColumnAETable("", True)
                     Case 2 : Data.BatchRunner.OpenReportExtraColumnAJTable("", True)
-                    Case 3 : Data.BatchRunner.ProcessTertiaryBatch("", True)
-                    Case 4 : Data.BatchRunner.ProcessQuinaryBatch2("", True)
+                    Case 3 : Data.BatchRunner.OpenReportExtraColumnASTable("", True)
+                    Case 4 : Data.BatchRunner.OpenReportExtraColumnATTable("", True)
                 End Select
                 ' If the typed number is not found, pubIsSemplificata keeps its previous value.
                 If ApolloAPI.sx_Seek(txtNumOp.Text.Trim) <> 0 Then

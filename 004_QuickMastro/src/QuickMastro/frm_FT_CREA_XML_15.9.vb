@@ -164,9 +164,9 @@ Partial Public Class frm_FT_CREA_XML_15
                 Case 2
                     BatchRunner.OpenReportExtraColumnAATable("0", True)
                 Case 3
-                    BatchRunner.ProcessTertiaryBatch("0", True)
+                    BatchRunner.OpenReportExtraColumnASTable("0", True)
                 Case 4
-                    BatchRunner.ProcessQuinaryBatch2("0", True)
+                    BatchRunner.OpenReportExtraColumnATTable("0", True)
             End Select
 
             '   insrisce il numero di progressivo nelle fatture emesse

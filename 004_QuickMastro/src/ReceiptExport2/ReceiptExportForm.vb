@@ -103,9 +103,9 @@ Friend Class ReceiptExportForm
 				Case 2
 					BatchRunner.OpenSecondaryTablePathTable("", True)
 				Case 3
-					BatchRunner.ProcessTertiaryBatch("", True)
+					BatchRunner.OpenReportExtraColumnASTable("", True)
 				Case 4
-					BatchRunner.ProcessQuinaryBatch2("", True)
+					BatchRunner.OpenReportExtraColumnATTable("", True)
 			End Select
 			Dim cellText As String
 			With grid
@@ -172,7 +172,7 @@ Friend Class ReceiptExportForm
 			Case 2
 				BatchRunner.AcquireOrderLock("")
 			Case 3
-				BatchRunner.ProcessQuaternaryBatch("", True)
+				BatchRunner.OpenReportExtraColumnAPTable("", True)
 			Case 4
 				BatchRunner.RunScanSequence("", True)
 		End Select

@@ -87,7 +87,7 @@ Partial Class VatRegisterForm
 		totalSecond = 0
 		
 		BatchRunner.RunOrderedPageBatch("", True)
-		BatchRunner.ProcessPrimaryBatch4("", True)
+		BatchRunner.OpenReportExtraColumnAOTable("", True)
 		BatchRunner.RunSecondaryScanWithRetry("", True)
 		
 		ApolloAPI.sx_GoTop()

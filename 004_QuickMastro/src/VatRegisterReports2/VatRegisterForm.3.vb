@@ -269,7 +269,7 @@ Partial Friend Class VatRegisterForm
         Dim ControlloGruppo As String
         ControlloGruppo = ""
 
-        BatchRunner.ProcessPrimaryBatch4(TAPROclf, True)
+        BatchRunner.OpenReportExtraColumnAOTable(TAPROclf, True)
 
 		Apollo.ApolloAPI.sx_GoTop()
 

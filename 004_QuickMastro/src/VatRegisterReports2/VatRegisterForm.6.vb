@@ -125,12 +125,12 @@ Namespace VatRegisterReports2
 
                 If GetRegisterOption()(2).Checked Then
                     _printYear = 3
-                    BatchRunner.ProcessTertiaryBatch("", True)
+                    BatchRunner.OpenReportExtraColumnASTable("", True)
                 End If
 
                 If GetRegisterOption()(3).Checked Then
                     _printYear = 4
-                    BatchRunner.ProcessQuinaryBatch2("", True)
+                    BatchRunner.OpenReportExtraColumnATTable("", True)
                 End If
 
                 ' The order tag applies to the area left current by the batch call above.
@@ -150,14 +150,14 @@ Namespace VatRegisterReports2
                 BatchRunner.OpenReportExtraColumnAATable("", True)
                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
 
-                BatchRunner.ProcessTertiaryBatch("", True)
+                BatchRunner.OpenReportExtraColumnASTable("", True)
                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
 
-                BatchRunner.ProcessQuinaryBatch2("", True)
+                BatchRunner.OpenReportExtraColumnATTable("", True)
                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
             End If
 
-            BatchRunner.ProcessPrimaryBatch4("", True)
+            BatchRunner.OpenReportExtraColumnAOTable("", True)
             BatchRunner.OpenReportExtraColumnAFTable("", True)
 
             ssTabRegIVA.Visible = False

@@ -243,7 +243,7 @@ Partial Friend Class VatRegisterForm
 
         campoSPrec = ""
 
-        Call BatchRunner.ProcessPrimaryBatch4("", True)
+        Call BatchRunner.OpenReportExtraColumnAOTable("", True)
 
         ApolloAPI.sx_GoTop()
 

@@ -282,7 +282,7 @@ Namespace VatRegisters
 
             'Inizializzo i Files che mi servono
             BatchRunner.OpenReportTertiaryTable("", True)
-            BatchRunner.ProcessPrimaryBatch4("", True)
+            BatchRunner.OpenReportExtraColumnAOTable("", True)
             BatchRunner.OpenReportExtraColumnAFTable("", True)
 
             Dim nTotRec As Integer = sx_RecCount()

@@ -371,7 +371,7 @@ Partial Friend Class VatRegisterForm
         ' Only consecutive repeats are skipped. A group that shows up again later in the batch is
         ' added a second time. A blank group in the first row matches the initial "" and is never
         ' added.
-        BatchRunner.ProcessPrimaryBatch4("", True)
+        BatchRunner.OpenReportExtraColumnAOTable("", True)
         ApolloAPI.sx_GoTop()
         While ApolloAPI.sx_Eof() = 0
             newIdArt = ApolloAPI.sx_GetString(StringTable.GetString2(46262))

@@ -191,7 +191,7 @@ Partial Friend Class VatRegisterForm
 
         If chkBolleCarico.Checked Then
             BatchRunner.OpenReportTertiaryTable("", True)
-            BatchRunner.ProcessPrimaryBatch4("", True)
+            BatchRunner.OpenReportExtraColumnAOTable("", True)
             For intpd = iniziomese To finemese
                 tmpdata = Format(intpd, StringTable.GetString2(498))
                 ' The file name is client code, region, spacer, source prefix, formatted index and
@@ -529,7 +529,7 @@ Partial Friend Class VatRegisterForm
 
 
             ' Closes every area, lookup areas included. Each following block starts by calling
-            ' ProcessPrimaryBatch4 before its group seeks on BatchRunner.PrimaryCursor.
+            ' OpenReportExtraColumnAOTable before its group seeks on BatchRunner.PrimaryCursor.
             ApolloAPI.sx_CloseAll()
 
         End If
@@ -537,7 +537,7 @@ Partial Friend Class VatRegisterForm
 
         If chkOrdini.Checked Then
 
-            BatchRunner.ProcessPrimaryBatch4("", True)
+            BatchRunner.OpenReportExtraColumnAOTable("", True)
 
             Select Case _registerNumber
                 Case 1
@@ -836,7 +836,7 @@ Partial Friend Class VatRegisterForm
 
         If chkDDT.Checked Then 'ddt
 
-            BatchRunner.ProcessPrimaryBatch4("", True)
+            BatchRunner.OpenReportExtraColumnAOTable("", True)
 
             Select Case _registerNumber
                 Case 1
@@ -1109,7 +1109,7 @@ Partial Friend Class VatRegisterForm
 
         If ChkFatture.Checked Then
 
-            BatchRunner.ProcessPrimaryBatch4("", True)
+            BatchRunner.OpenReportExtraColumnAOTable("", True)
 
             Select Case _registerNumber
                 Case 1

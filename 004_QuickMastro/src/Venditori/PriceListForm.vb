@@ -192,7 +192,7 @@ Partial Friend Class PriceListForm
         Apollo.ApolloAPI.sx_Close()
 		rsApollo_SEQNOME_PRE = ""
 		cmbGruppiArti.Items.Clear()
-		Call Data.BatchRunner.ProcessPrimaryBatch4("", True)
+		Call Data.BatchRunner.OpenReportExtraColumnAOTable("", True)
         Apollo.ApolloAPI.sx_GoTop()
         Do While Apollo.ApolloAPI.sx_Eof = 0
             rsApollo_SEQNOME = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(46262))

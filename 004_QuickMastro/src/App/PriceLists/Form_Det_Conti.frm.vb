@@ -146,7 +146,7 @@ Partial Friend Class PriceListForm
 		If BatchRunner.OpenReportTertiaryTable("", True) = True Then
 
 			BatchRunner.RunPrimaryIndexedBatch("", True)
-			BatchRunner.ProcessPrimaryBatch4("", True)
+			BatchRunner.OpenReportExtraColumnAOTable("", True)
 			BatchRunner.OpenReportExtraColumnAFTable("", True)
 
 			Dim rows As List(Of String)

@@ -76,7 +76,7 @@ Namespace App.PriceLists
                 cdGruppo = Mid$(Trim$(cmbGruppo.Text) & Space$(15), 1, 15)
             End If
 
-            Call BatchRunner.ProcessPrimaryBatch4("", True)
+            Call BatchRunner.OpenReportExtraColumnAOTable("", True)
 
             'vado al primo record
             Apollo.ApolloAPI.sx_GoTop()

@@ -27,7 +27,7 @@ Partial Friend Class PriceListForm
 
         cmbGruppo.Items.Clear()
         cmbGruppo.Items.Add(groupName)
-        Call Global.Data.BatchRunner.ProcessPrimaryBatch4("", True)
+        Call Global.Data.BatchRunner.OpenReportExtraColumnAOTable("", True)
 
         sx_GoTop()
 

@@ -204,7 +204,7 @@ MyExit1:
                 Case 2
                     BatchRunner.AcquireOrderLock("PROSPECL")
                 Case 3
-                    BatchRunner.ProcessQuaternaryBatch("PROSPECL", True)
+                    BatchRunner.OpenReportExtraColumnAPTable("PROSPECL", True)
                 Case 4
                     BatchRunner.RunScanSequence("PROSPECL", True)
             End Select

@@ -129,9 +129,9 @@ Partial Friend Class InvoiceExportForm
                         Case 2
                             BatchRunner.OpenReportExtraColumnAATable(StringTable.GetString2(70), True)
                         Case 3
-                            BatchRunner.ProcessTertiaryBatch(StringTable.GetString2(70), True)
+                            BatchRunner.OpenReportExtraColumnASTable(StringTable.GetString2(70), True)
                         Case 4
-                            BatchRunner.ProcessQuinaryBatch2(StringTable.GetString2(70), True)
+                            BatchRunner.OpenReportExtraColumnATTable(StringTable.GetString2(70), True)
                     End Select
 
                     Dim sql As String = StringTable.GetString2(922662) & Trim(CodValore) & StringTable.GetString2(1978)

@@ -140,9 +140,9 @@ Partial Friend Class InvoiceExportForm
                             Case 2
                                 Data.BatchRunner.OpenReportExtraColumnAATable(Resources2.StringTable.GetString2(70), True)
                             Case 3
-                                Data.BatchRunner.ProcessTertiaryBatch(Resources2.StringTable.GetString2(70), True)
+                                Data.BatchRunner.OpenReportExtraColumnASTable(Resources2.StringTable.GetString2(70), True)
                             Case 4
-                                Data.BatchRunner.ProcessQuinaryBatch2(Resources2.StringTable.GetString2(70), True)
+                                Data.BatchRunner.OpenReportExtraColumnATTable(Resources2.StringTable.GetString2(70), True)
                         End Select
                         ' The document record gets the surviving progressive in field 870062, or
                         ' an empty string when no other attachment remained.
@@ -222,7 +222,7 @@ Partial Friend Class InvoiceExportForm
                         Case 2
                             Data.BatchRunner.AcquireOrderLock(Resources2.StringTable.GetString2(70))
                         Case 3
-                            Data.BatchRunner.ProcessQuaternaryBatch(Resources2.StringTable.GetString2(70), True)
+                            Data.BatchRunner.OpenReportExtraColumnAPTable(Resources2.StringTable.GetString2(70), True)
                         Case 4
                             Data.BatchRunner.RunScanSequence(Resources2.StringTable.GetString2(70), True)
                     End Select
