@@ -72,7 +72,7 @@ Public Class PartF_ReportTests
         SessionState.AppState.ReportExtraColumnD = IO.Path.GetTempFileName()
         Data.BatchRunner.OpenReportExtraColumnCTable(Resources2.StringTable.GetString2(70), False)
         Data.BatchRunner.OpenReportExtraColumnDTable(Resources2.StringTable.GetString2(70), False)
-        Dim areas As Short() = {Data.BatchRunner.Setting28, Data.BatchRunner.FourthPassCursor}
+        Dim areas As Short() = {Data.BatchRunner.ReportExtraColumnCArea, Data.BatchRunner.FourthPassCursor}
         For Each a In areas
             Apollo.ApolloAPI.sx_Select(a)
             For Each r In {({"ZZZ1", "B"}), ({"AAA9", "C"}), ({"ZZZ0", "A"})}

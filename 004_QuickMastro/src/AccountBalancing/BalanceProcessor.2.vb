@@ -100,11 +100,11 @@ Partial Module BalanceProcessor
             w_numq = sx_Query(work_query)
             w_numriga = sx_QueryRecCount()
         End If
-        sx_Select(BatchRunner.SecondaryPosition)
+        sx_Select(BatchRunner.ReportOutputTextArea)
         sx_GoTop()
 
         While True
-            sx_Select(BatchRunner.SecondaryPosition)
+            sx_Select(BatchRunner.ReportOutputTextArea)
             codart = sx_GetString(ordini_articolo)
             descart = sx_GetString(ordini_desc)
             work_codart = sx_GetString(articolo_codice)
@@ -138,12 +138,12 @@ Partial Module BalanceProcessor
                     w_qta(i) = Mid(appo_numeric, 32, 1)
                 Next
 
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 For i = 1 To 10
                     ' Only blank and STOCK slots are passed over; there is no seven-character
                     ' length check here.
                     If Mid(w_bkord(i), 1, 7) <> Space(7) And Trim(w_bkord(i)) <> "STOCK" Then
-                        sx_Select(BatchRunner.TertiaryPosition)
+                        sx_Select(BatchRunner.ReportTertiaryTableArea)
                         If sx_Seek(Mid(w_bkord(i), 1, 7)) = 0 Then
                             ' A missing warehouse only shows a message and the run goes on with
                             ' the next slot.
@@ -207,7 +207,7 @@ Partial Module BalanceProcessor
                 ' The main reference follows the same rules as the slots and is applied after
                 ' them.
                 If Mid(appo_numericz, 1, 7) <> Space(7) Then
-                    sx_Select(BatchRunner.TertiaryPosition)
+                    sx_Select(BatchRunner.ReportTertiaryTableArea)
                     If sx_Seek(Mid(appo_numericz, 1, 7)) = 0 Then
                         MsgBoxOverrides.MsgBox("Magazzino " & AmountFormatter.NormalizeText(codart) & " Riferimento " & appo_numericz & " non trovato in sede di ricalcolo giacenza articolo", vbCritical, strBoxTitle)
                     Else
@@ -256,13 +256,13 @@ Partial Module BalanceProcessor
             End If
             ' The seeks left the warehouse table selected, so the article table must be reselected
             ' before skipping.
-            sx_Select(BatchRunner.SecondaryPosition)
+            sx_Select(BatchRunner.ReportOutputTextArea)
             sx_Skip(1)
             If sx_Eof() Then Exit While
         End While
-        sx_Select(BatchRunner.SecondaryPosition)
+        sx_Select(BatchRunner.ReportOutputTextArea)
         sx_Close()
-        sx_Select(BatchRunner.TertiaryPosition)
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
         sx_Close()
         sx_CloseAll()
     End Sub

@@ -78,10 +78,10 @@ Partial Module BalanceProcessor
 
         BatchRunner.OpenReportTertiaryTable(dbprinc, True)
         BatchRunner.RunSecondaryCapture("", True)
-        sx_Select(BatchRunner.SecondaryPosition)
+        sx_Select(BatchRunner.ReportOutputTextArea)
         sx_GoTop()
         While True
-            sx_Select(BatchRunner.SecondaryPosition)
+            sx_Select(BatchRunner.ReportOutputTextArea)
             codart = sx_GetString(ordini_articolo)
             descart = sx_GetString(ordini_desc)
             work_codart = sx_GetString(articolo_codice)
@@ -107,12 +107,12 @@ Partial Module BalanceProcessor
                 w_numord(i) = Mid(appo_numeric, 18, 14)
                 w_qta(i) = Mid(appo_numeric, 32, 1)
             Next
-            sx_Select(BatchRunner.TertiaryPosition)
+            sx_Select(BatchRunner.ReportTertiaryTableArea)
             For i = 1 To 10
                 ' A slot is used only when its reference is not blank, is not STOCK and is seven
                 ' characters long after trimming.
                 If Mid(w_bkord(i), 1, 7) <> Space(7) And Trim(w_bkord(i)) <> "STOCK" And Len(w_bkord(i).Trim) = 7 Then
-                    sx_Select(BatchRunner.TertiaryPosition)
+                    sx_Select(BatchRunner.ReportTertiaryTableArea)
                     ' A zero from sx_Seek is treated as not found. Answering No closes all tables
                     ' and leaves the sub.
                     If sx_Seek(Mid(w_bkord(i), 1, 7)) = 0 Then
@@ -157,7 +157,7 @@ Partial Module BalanceProcessor
             ' The main reference is applied after the ten slots, with no STOCK or length check. A
             ' missing warehouse only shows a message and gives no choice to stop.
             If Mid(appo_numericz, 1, 7) <> Space(7) Then
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 If sx_Seek(Mid(appo_numericz, 1, 7)) = 0 Then
                     MsgBoxOverrides.MsgBox("Magazzino " & AmountFormatter.NormalizeTextSafe(codart) & " Riferimento " & appo_numericz & " non trovato in sede di ricalcolo giacenza articolo", vbCritical, strBoxTitle)
                 Else
@@ -188,15 +188,15 @@ Partial Module BalanceProcessor
             End If
             ' The seeks left the warehouse table selected, so the article table must be reselected
             ' before skipping.
-            sx_Select(BatchRunner.SecondaryPosition)
+            sx_Select(BatchRunner.ReportOutputTextArea)
             sx_Skip(1)
             ' The end test follows the skip, so the loop exits only after the last article is
             ' processed.
             If sx_Eof() Then Exit While
         End While
-        sx_Select(BatchRunner.SecondaryPosition)
+        sx_Select(BatchRunner.ReportOutputTextArea)
         sx_Close()
-        sx_Select(BatchRunner.TertiaryPosition)
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
         sx_Close()
         sx_CloseAll()
     End Sub

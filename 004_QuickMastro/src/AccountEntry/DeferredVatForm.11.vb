@@ -164,9 +164,9 @@ Partial Class DeferredVatForm
 
                 End If
             Next
-            ' Selects the work area at TertiaryPosition first, so the close acts on that area.
+            ' Selects the work area at ReportTertiaryTableArea first, so the close acts on that area.
             ' This runs only when the capture succeeded.
-            ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             ApolloAPI.sx_Close()
         End If
 
@@ -285,7 +285,7 @@ Partial Class DeferredVatForm
                     _rowDescriptions(cont + 1) = ""
                 End If
             Next
-            ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             ApolloAPI.sx_Close()
         End If
 

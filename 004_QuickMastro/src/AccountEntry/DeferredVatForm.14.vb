@@ -186,7 +186,7 @@ Partial Friend Class DeferredVatForm
             Loop
             ' Closes the detail area and then the tertiary area, both opened before the seek.
             ApolloAPI.sx_Close()
-            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             ApolloAPI.sx_Close()
             Dim vatKey As String
             Dim collectedValue, creditValue As Decimal

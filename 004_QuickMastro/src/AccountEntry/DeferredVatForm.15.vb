@@ -250,7 +250,7 @@ ErroreEsportazione:
             End With
 
             sx_Commit()
-            sx_Select(BatchRunner.SecondCursor)
+            sx_Select(BatchRunner.ReportExtraColumnXArea)
             sx_Close()
 
             If BatchRunner.TryOpenTable("CONTIT", True) Then

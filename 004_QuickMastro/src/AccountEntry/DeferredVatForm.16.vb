@@ -387,7 +387,7 @@ Partial Friend Class DeferredVatForm
                     If wCodiceF.Trim <> "" Then
 
                         'Sempre per conto....
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                         ' Only the first 7 characters of the code are used for the lookup. A
                         ' missing account is reported but the scan goes on.
                         If Apollo.ApolloAPI.sx_Seek(Mid(wCodiceF, 1, 7)) = 0 Then
@@ -416,7 +416,7 @@ Partial Friend Class DeferredVatForm
                                 Else
                                     MsgBox("Attenzione, conto compenso terzi,deve essere di AVERE" & Chr(13) _
                                            & "Intestazione = ", vbInformation)
-                                    Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                     Apollo.ApolloAPI.sx_Close()
                                     Return False
                                 End If
@@ -432,7 +432,7 @@ Partial Friend Class DeferredVatForm
                                 Else
                                     MsgBox("Attenzione, conto Magazzino, deve essere DARE" & Chr(13) & _
                                            "Partite Doppie = ", vbInformation)
-                                    Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                     Apollo.ApolloAPI.sx_Close()
                                     Return False
                                 End If
@@ -440,7 +440,7 @@ Partial Friend Class DeferredVatForm
                         End If
                     End If
                 Next
-                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 Apollo.ApolloAPI.sx_Close()
             End If
         Else

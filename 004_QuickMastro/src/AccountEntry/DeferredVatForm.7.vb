@@ -402,7 +402,7 @@ Partial Friend Class DeferredVatForm
                         If imp <> 0 Then
                             '--------------- Salva sul conto cliente
 
-                            sx_Select(BatchRunner.TertiaryPosition)
+                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                             If sx_Seek(CodConto) <> 0 Then  'il conto Cliente ovvero sottoconto raggruppamento c/c, c/do, c/er?
                                 DesConto = sx_GetString(StringTable.GetString2(127532))
                                 ContTrovato = sx_GetString(StringTable.GetString2(44606)).Trim                'Se trova salva su questo
@@ -438,7 +438,7 @@ Partial Friend Class DeferredVatForm
                                 DesConto = ""
                                 DesAnagra = StringTable.GetString2(9034)
 
-                                sx_Select(BatchRunner.TertiaryPosition)
+                                sx_Select(BatchRunner.ReportTertiaryTableArea)
                                 If sx_Seek(Anagra) <> 0 Then
                                     DesConto = sx_GetString(StringTable.GetString2(44606)).Trim
                                 End If

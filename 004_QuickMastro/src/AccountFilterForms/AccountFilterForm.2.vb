@@ -63,12 +63,12 @@ Namespace AccountFilterForms
                 ' The record number is saved before the index order is changed, so sx_Go can put
                 ' the pointer back on the same record under the new order.
                 actionrec = Apollo.ApolloAPI.sx_RecNo()
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 If SortMode = 2 Then
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                     Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30080)))
                 Else
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                     Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
                 End If
                 Apollo.ApolloAPI.sx_Go(actionrec)
@@ -77,7 +77,7 @@ Namespace AccountFilterForms
                 Descrizione = Trim(txtFiltroDescrizione.Text)
                 Do
 
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                     If direzione = 1 Then
                         ' The skip happens before reading, so the anchor record, which is already
                         ' in the grid, is not added again.
@@ -94,7 +94,7 @@ Namespace AccountFilterForms
                         End If
                     End If
                     TipoConto = Space(10) 'Tipo Conto 
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                     Ndoc = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127532)) 'N.doc
                     CodInt = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606)) ' Cod.Int
                     DataDoc = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127542)) 'Data Documento
@@ -209,7 +209,7 @@ Namespace AccountFilterForms
                 Loop
             End If
             ' Both work areas are closed after every call, including when the seek failed.
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
             Apollo.ApolloAPI.sx_Close()

@@ -154,7 +154,7 @@ Partial Friend Class AccountFilterForm
             ' Val prints it: "1010010" passes, "0101001" does not because CStr(Val) gives
             ' "101001". A marker search never takes this path.
             If Val(AppState.CurrentCode) > 0 And ContoPulito = CStr(Val(ContoPulito)) And Not Segnala Then
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ApolloAPI.sx_Seek(AppState.CurrentCode)
                 ' Only a found seven-character code counts as a direct hit; anything else falls
                 ' through to loading the list.
@@ -261,20 +261,20 @@ Partial Friend Class AccountFilterForm
                     _cachedValue = RecVis
                     If mode = StringTable.GetString2(16796) Then
                         Mancante = False
-                        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
                         If Not ApolloAPI.sx_Seek(Trim(AppState.CurrentCode)) Then Mancante = True
                         If Mancante Then ApolloAPI.sx_GoTop()
 
                     Else
-                        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                         If SortMode = 2 Then
                             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
                         Else
                             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
                         End If
 
-                        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                         ApolloAPI.sx_GoTop()
                     End If
 
@@ -294,7 +294,7 @@ Partial Friend Class AccountFilterForm
 
                         ' The bank lookup below selects ThirdCursor2, so the tertiary area and its
                         ' order are selected again on every row before its fields are read.
-                        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                         If SortMode = 2 Then
                             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
                         Else
@@ -407,7 +407,7 @@ Partial Friend Class AccountFilterForm
                         ' reaches 51, that is after 50 rows have been collected, leaving the
                         ' cursor on the last record read.
                         If RecVis >= _cachedValue + 50 Then Exit Do
-                        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                         ApolloAPI.sx_Skip(1)
                         If ApolloAPI.sx_Eof <> 0 Then
 
@@ -431,7 +431,7 @@ Partial Friend Class AccountFilterForm
                     ApolloAPI.sx_Close()
                 End If
             End If
-            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             ApolloAPI.sx_Close()
         End If
         IsNavigating = True

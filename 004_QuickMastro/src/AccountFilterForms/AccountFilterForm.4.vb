@@ -136,11 +136,11 @@ EsciFu:
             BatchRunner.RunOrderedPageBatch("", True)
             ContoClientec = Space(3)
             idx = 1
-            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             ApolloAPI.sx_GoTop()
             Do While Not ApolloAPI.sx_Eof()
                 NoteConto = Space(10)
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ContoClientec = ApolloAPI.sx_GetString(StringTable.GetString2(127532))
                 RagSocconto = ApolloAPI.sx_GetString(StringTable.GetString2(44606))
                 TipoConto = ApolloAPI.sx_GetString(StringTable.GetString2(127542))
@@ -217,14 +217,14 @@ EsciFu:
 
                 End If
 
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ApolloAPI.sx_Skip(1)
             Loop
             ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
             ApolloAPI.sx_Close()
             SearchAccounts = True
         End If
-        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
         ApolloAPI.sx_Close()
         With FlexConti
             .ColSel = 2

@@ -186,7 +186,7 @@ Partial Class ImportForm
                 wsCodiceNuovo = wsCodiceTrovato
                 WsNoteEstere = ""
                 WsCodiceStatoEstero = ""
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
                 If sx_Seek(wsCodiceNuovo) = 0 Then
                     MsgBox("Il codice: " & wsCodiceNuovo & StringTable.GetString2(131100), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Spesometro")
@@ -202,14 +202,14 @@ Partial Class ImportForm
             Else
                 If wsErrore = False Then
                     wsNuovoSoggetto = False
-                    ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                    ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                     sx_SetOrder(sx_TagArea("NomeDestinatario"))
                     ' The name index is searched with the name padded to 45 characters. The loop
                     ' stops at the first record whose name differs or at end of file, and then
                     ' treats the subject as new.
                     If sx_Seek(Mid(wsNominativo & Space(45), 1, 45)) <> 0 Then
                         Do
-                            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                             wsCodiceNuovo = sx_GetString("codicefiscale").Trim
                             Dim wsDenominazione As String
                             Dim wsTitoloTrovato As String
@@ -251,7 +251,7 @@ Partial Class ImportForm
                                         End If
                                     End If
 
-                                    ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                    ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                     wsNuovoSoggetto = False
                                     Exit Do
                                 Else
@@ -282,13 +282,13 @@ Partial Class ImportForm
                     ' in the secondary area. The notes and country code found there are copied to
                     ' the new record.
                     If wsPiva <> "" And Len(wsPiva) = 3 Then
-                        ApolloAPI.sx_Select(BatchRunner.SecondaryPosition)
+                        ApolloAPI.sx_Select(BatchRunner.ReportOutputTextArea)
                         If sx_Seek(wsPiva) <> 0 Then
                             WsNoteEstere = sx_GetString("note").Trim
                             WsCodiceStatoEstero = sx_GetString("CodiceStato").Trim
                             wsCodiceNuovo = wsPiva & "NC"
 
-                            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                             sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
 
                             ' Looks for a code for the new foreign subject, starting from the
@@ -334,7 +334,7 @@ Partial Class ImportForm
                     End If
                 End If
             End If
-            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             ' The resolved code is stored in the added last column for every row, including rows
             ' whose master data is not written.
             flexConti.TextMatrix(i, flexConti.Cols - 1) = wsCodiceNuovo
@@ -487,7 +487,7 @@ Partial Class ImportForm
                     Call BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
                 End If
             End If
-            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             wsRigheElaborate = wsRigheElaborate + 1
         Next i
         ' All areas are closed before the invoices are imported.

@@ -321,7 +321,7 @@ Partial Friend Class ImportForm
                 UpdateDocumentRow(cliente, descrizione)
             Next
 
-            Apollo.ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportDateColumnArea)
             Apollo.ApolloAPI.sx_Close()
 
             LicenseVerifier.RunProcess(AppState.FormSubheadText, False, False, False)

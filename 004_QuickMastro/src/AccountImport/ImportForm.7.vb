@@ -152,10 +152,10 @@ Partial Friend Class ImportForm
         ' Pads or truncates the code to the field's 6 characters so the equality test can match.
         ' For example, "12" becomes "12" followed by four spaces.
         documentCode = Mid(documentCode & Space(6), 1, 6)
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportDateColumnArea)
         Apollo.ApolloAPI.sx_GoTop()
         Do While Not Apollo.ApolloAPI.sx_Eof()
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportDateColumnArea)
             'prima col per vedere che sia il record giusto
             currentCode = Apollo.ApolloAPI.sx_GetString("IDTATT")
             Dim accessValue As String
@@ -169,7 +169,7 @@ Partial Friend Class ImportForm
         Loop
         'effettivo inserimento
         If notFound Then
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportDateColumnArea)
             If Val(documentCode) = 0 Then
                 offset = 39
             Else
@@ -178,7 +178,7 @@ Partial Friend Class ImportForm
             Dim recordNumber As Integer
             recordNumber = 0
             For slot = 1 To 40
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportDateColumnArea)
                 Apollo.ApolloAPI.sx_Go(offset + slot)
                 ' A table shorter than the slot range ends the search early, and the code is
                 ' treated as having no free slot.
@@ -186,7 +186,7 @@ Partial Friend Class ImportForm
                 'device Available
                 slotCode = Apollo.ApolloAPI.sx_GetString("IDTATT")
                 If Len(Trim(slotCode)) = 0 Then
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportDateColumnArea)
                     recordNumber = Apollo.ApolloAPI.sx_RecNo()
                     Exit For
                 End If
@@ -197,7 +197,7 @@ Partial Friend Class ImportForm
                 QuickMastro.MsgBoxOverrides.MsgBox("Allegati fattura - raggiunto limite massimo", MsgBoxStyle.Critical, "ATTENZIONE")
                 Exit Sub
             End If
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportDateColumnArea)
             Apollo.ApolloAPI.sx_Go(recordNumber)
             Apollo.ApolloAPI.sx_Replace("IDTATT", 1024, ByteConverter.ToDefaultBytes(UCase(documentCode)))
             Apollo.ApolloAPI.sx_Replace("TYPSACC", 1024, ByteConverter.ToDefaultBytes(Trim(accessType)))

@@ -250,7 +250,7 @@ Namespace AccountImport2
             Dim doUpdate As Boolean
             Dim isNew As Boolean
 
-            ' The loop later selects BatchRunner.ThirdCursor2 and TertiaryPosition, so
+            ' The loop later selects BatchRunner.ThirdCursor2 and ReportTertiaryTableArea, so
             ' these calls must follow sx_CloseAll and the index rebuild.
             Call sx_CloseAll()
             Call RebuildIndexFiles()
@@ -616,7 +616,7 @@ Namespace AccountImport2
 
                     If doUpdate Then
 
-                        Call sx_Select(BatchRunner.TertiaryPosition)
+                        Call sx_Select(BatchRunner.ReportTertiaryTableArea)
                         Call sx_SetOrder(sx_TagArea(GetString2(30350)))
 
                         isNew = False

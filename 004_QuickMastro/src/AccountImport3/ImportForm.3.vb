@@ -219,7 +219,7 @@ Namespace AccountImport3
                 .Cols = .Cols + 1
                 If .Cols < 45 Then .Cols = 45
 
-                ' These batch calls run before any seek on SecondaryPosition, TertiaryPosition or
+                ' These batch calls run before any seek on ReportOutputTextArea, ReportTertiaryTableArea or
                 ' PrimaryPosition in the row loop.
                 BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
                 BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
@@ -357,7 +357,7 @@ Namespace AccountImport3
                             Descrizione = ""
                             Partita = ""
                             residuo = ""
-                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
                             ' A code that is missing from either area only produces a message. The
                             ' row goes on with whatever codice, Descrizione, Partita and residuo
@@ -378,14 +378,14 @@ Namespace AccountImport3
 
                         Else
                             semaforo1 = False
-                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
                             ' The seek key is padded to 45 characters, but a match is only
                             ' confirmed on the first 50. The loop walks consecutive records and
                             ' stops at the first whose full description differs.
                             If Apollo.ApolloAPI.sx_Seek(Mid(DesC & Space(45), 1, 45)) <> 0 Then
                                 Do
-                                    Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                     Bradip = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(127532)).Trim()
                                     desTrovata = UCase(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606)).Trim())
                                     ctadavs = UCase(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(127542)).Trim())
@@ -421,7 +421,7 @@ Namespace AccountImport3
                                                     End If
                                                 End If
                                             End If
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             semaforo1 = False
                                             Exit Do
                                         End If
@@ -458,7 +458,7 @@ Namespace AccountImport3
                                 If CodMastro.Length = 7 Then CodMastro = CodMastro.Substring(0, 3)
 
                                 If Not CodMastro = "" And Len(CodMastro) = 3 Then
-                                    Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryPosition)
+                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportOutputTextArea)
                                     ' A group code that does not exist aborts the import. When it
                                     ' exists, its fields are copied into the new sub-account at
                                     ' the write step below.
@@ -468,7 +468,7 @@ Namespace AccountImport3
                                         Partita = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(254324)).Trim()
                                         residuo = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(254346)).Trim()
                                         Bradip = CodMastro & StringTable.GetString2(131712)
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
                                         ' This probes successive codes under the group. A code
                                         ' with no record gets a new blank record stamped with it.
@@ -513,7 +513,7 @@ Namespace AccountImport3
 
                         End If
                         strdata = Trim(.TextMatrix(i, 6))
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                         ' Column 6 of this row now holds the resolved code, so any later read of
                         ' column 6 in the same row returns the code and not the value from the
                         ' file.
@@ -658,7 +658,7 @@ Namespace AccountImport3
                     End If
                     ' The next row starts with the tertiary area selected, as the sub-account
                     ' write at 428 expects.
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                     indice = indice + 1
                 Next
                 ' All areas are closed before ImportMovements, which does not rely on any area

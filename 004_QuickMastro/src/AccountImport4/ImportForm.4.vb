@@ -301,7 +301,7 @@ Namespace AccountImport4
                             kMas3 = ""
                             kMas4 = ""
 
-                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                             Apollo.ApolloAPI.sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
 
                             If Apollo.ApolloAPI.sx_Seek(GTCf) = 0 Then
@@ -323,7 +323,7 @@ Namespace AccountImport4
                             fNuovo = False
                             kCol6 = KCodIvApp
 
-                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                             Apollo.ApolloAPI.sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
 
                             ' This is a name search on the padded first 45 characters of the name.
@@ -331,7 +331,7 @@ Namespace AccountImport4
                             ' is accepted, a different name appears, or the file ends.
                             If Apollo.ApolloAPI.sx_Seek(Mid(KContoS & Space(45), 1, 45)) <> 0 Then
                                 Do
-                                    Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
                                     GTCf = sx_GetString(StringTable.GetString2(127532)).Trim
                                     DenK0 = UCase(sx_GetString(StringTable.GetString2(44606)).Trim)
@@ -392,7 +392,7 @@ Namespace AccountImport4
                                                 End If
                                             End If
 
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
                                             ' A record that matches without conflict is reused.
                                             ' After a conflict the scan moves on to the next
@@ -476,7 +476,7 @@ Namespace AccountImport4
                                     Else
                                         ' With no tax codes, the search falls back to a name query
                                         ' on the tertiary area.
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         Apollo.ApolloAPI.sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
                                         kQuery = StringTable.GetString2(151502)
                                         kQuery = kQuery & StringTable.GetString2(151536) & AppHelpers.EscapeQueryValue(KContoS) & StringTable.GetString2(151490)
@@ -499,7 +499,7 @@ Namespace AccountImport4
                                 ' If it is missing, or no ledger record is found for it, the run
                                 ' aborts with a message.
                                 If ksottoconto <> "" And Len(ksottoconto) = 3 Then
-                                    Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryPosition)
+                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportOutputTextArea)
 
                                     If Apollo.ApolloAPI.sx_Seek(ksottoconto) <> 0 Then
                                         kMas1 = sx_GetString(StringTable.GetString2(131688)).Trim
@@ -511,7 +511,7 @@ Namespace AccountImport4
                                         ' GetString2(131712) suffix.
                                         GTCf = ksottoconto & StringTable.GetString2(131712)
 
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         Apollo.ApolloAPI.sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
 
                                         ' This searches for a free code under the ledger account.
@@ -570,7 +570,7 @@ Namespace AccountImport4
                             End If
                         End If
 
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                         .TextMatrix(i, .Cols - 1) = GTCf
 
                         ' New-account fields are written to the record left current by the search
@@ -759,7 +759,7 @@ Namespace AccountImport4
 
                     ' The tertiary area is selected again so that every row starts from the same
                     ' area.
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                     nelem = nelem + 1
                 Next
 

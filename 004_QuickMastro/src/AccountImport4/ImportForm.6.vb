@@ -260,7 +260,7 @@ obbt32:
         Next
 
         ' The work area opened for the second batch is closed before RunProcess runs.
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportDateColumnArea)
         Apollo.ApolloAPI.sx_Close()
         If esiste Then
             Connections.LicenseVerifier.RunProcess(SessionState.AppState.FormSubheadText, False, False, False)

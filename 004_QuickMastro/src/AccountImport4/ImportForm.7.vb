@@ -13,10 +13,10 @@ Partial Friend Class ImportForm
         ' Pads or cuts the code to the 6-character field width so it can match the stored value,
         ' e.g. "123" becomes "123   ".
         ContoImport = Mid(ContoImport & Space(6), 1, 6)
-        sx_Select(Data.BatchRunner.LastIndexSecond)
+        sx_Select(Data.BatchRunner.ReportDateColumnArea)
         sx_GoTop()
         While Not sx_Eof()
-            sx_Select(Data.BatchRunner.LastIndexSecond)
+            sx_Select(Data.BatchRunner.ReportDateColumnArea)
             itmY = sx_GetString(Resources2.StringTable.GetString2(135564))
             Dim ItmY1 As String = sx_GetString(Resources2.StringTable.GetString2(135572)).Trim
             ' Trovato becomes False when the code already exists, so True later means "add it".
@@ -36,13 +36,13 @@ Partial Friend Class ImportForm
             End If
             Dim RecNuovoConto As Int16 = 0
             For JR = 1 To 40
-                sx_Select(Data.BatchRunner.LastIndexSecond)
+                sx_Select(Data.BatchRunner.ReportDateColumnArea)
                 sx_Go(jj + JR)
                 ' Hitting end of file leaves RecNuovoConto at 0, which reports the table as full.
                 If sx_Eof() <> 0 Then Exit For
                 repar = sx_GetString(Resources2.StringTable.GetString2(135564))
                 If Len(Trim(repar)) = 0 Then
-                    sx_Select(Data.BatchRunner.LastIndexSecond)
+                    sx_Select(Data.BatchRunner.ReportDateColumnArea)
                     RecNuovoConto = sx_RecNo()
                     Exit For
                 End If
@@ -50,7 +50,7 @@ Partial Friend Class ImportForm
             If RecNuovoConto = 0 Then
                 QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(153368), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
             Else
-                sx_Select(Data.BatchRunner.LastIndexSecond)
+                sx_Select(Data.BatchRunner.ReportDateColumnArea)
                 sx_Close()
                 Data.BatchRunner.OpenReportDateColumnTable(Resources2.StringTable.GetString2(70), True)
                 sx_CloseIndexes()

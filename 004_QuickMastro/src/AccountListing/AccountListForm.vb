@@ -588,7 +588,7 @@ Partial Friend Class AccountListForm
         Dim ArrayCodici As List(Of String) = New List(Of String)
 
         cont = 0
-        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
         spaz = Space(3)
 
@@ -608,7 +608,7 @@ Partial Friend Class AccountListForm
 
             ' Lookups below switch the selected area, so the main cursor is selected again before
             ' each read.
-            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
             spaz = ApolloAPI.sx_GetString("131260")
             coll1_Des = ApolloAPI.sx_GetString("52102").Trim
@@ -734,13 +734,13 @@ Partial Friend Class AccountListForm
 
             ' The Skip must act on the main cursor, not on whichever lookup area the Seek left
             ' selected.
-            Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition) : Call ApolloAPI.sx_Skip(1)
+            Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea) : Call ApolloAPI.sx_Skip(1)
             If ApolloAPI.sx_Eof() <> 0 Then Exit Do
 
         Loop
 
         ' All three areas are closed before the grid is filled.
-        Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition) : Call ApolloAPI.sx_Close()
+        Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea) : Call ApolloAPI.sx_Close()
         Call ApolloAPI.sx_Select(BatchRunner.FifthCursor2) : Call ApolloAPI.sx_Close()
         Call ApolloAPI.sx_Select(BatchRunner.AlternateCursor) : Call ApolloAPI.sx_Close()
         FlexConti.AddItems(ArrayCodici, -1)

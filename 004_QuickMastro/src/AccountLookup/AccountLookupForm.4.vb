@@ -80,12 +80,12 @@ Partial Friend Class AccountLookupForm
             ' The record number is saved before the index order changes, and sx_Go returns to the
             ' same record so skipping continues from it in the new order.
             OldPos = Apollo.ApolloAPI.sx_RecNo
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             If SortMode = 2 Then
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30080)))
             Else
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
             End If
             Apollo.ApolloAPI.sx_Go(OldPos)
@@ -93,7 +93,7 @@ Partial Friend Class AccountLookupForm
             filtroDescrizione = Trim$(txtFiltroDescrizione.Text)
             Do
                 Dim IdFrazionario As String = ""
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 If direzione = 1 Then
                     ' The cursor moves before anything is read, so the start record itself is
                     ' never added again.
@@ -110,7 +110,7 @@ Partial Friend Class AccountLookupForm
                     End If
                 End If
                 cfCliente = Space$(10)
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 Selidcodice = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127532)).Trim
                 descrizione = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606))
                 tipoRedazione = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127542))
@@ -188,7 +188,7 @@ Partial Friend Class AccountLookupForm
                             noteConto = ""
                             ' Only these two types have a secondary record to look up by code.
                             If tipoRedazione = Resources2.StringTable.GetString2(58) Or tipoRedazione = Resources2.StringTable.GetString2(330) Then
-                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryPosition)
+                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportOutputTextArea)
 
                                 ' A missing secondary record blanks these fields for this row.
                                 If Apollo.ApolloAPI.sx_Seek(Selidcodice) Then
@@ -236,7 +236,7 @@ Partial Friend Class AccountLookupForm
                                 etichetta = CachedRows.Item(foundItem).Label.Trim
                             End If
 
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 
                             ' Net amount = (first + third) - (second + fourth). For example, 100 +
                             ' 20 - (30 + 5) = 85. Val turns blank or non-numeric text into 0, and
@@ -329,9 +329,9 @@ Partial Friend Class AccountLookupForm
         End If
         ' Both work areas are closed on every call that reaches here, whether the seek succeeded
         ' or not.
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
         Apollo.ApolloAPI.sx_Close()
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryPosition)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportOutputTextArea)
         Apollo.ApolloAPI.sx_Close()
     End Sub
 

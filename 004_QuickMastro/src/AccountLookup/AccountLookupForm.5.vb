@@ -273,7 +273,7 @@ Partial Friend Class AccountLookupForm
         ' because CStr(Val(...)) yields "12". It also needs that none of the three marker searches
         ' ran.
         If Formatting.AmountFormatter.IsValidReference(SessionState.AppState.CurrentCode) And tmpCodice = CStr(Val(tmpCodice)) And Not SottoContoFromDescrizioneEsteso And Not SottoContoFromDescrizione And Not SottoContoFromDescrizioneCompleta Then
-            ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             ' And does not short-circuit, so the seek runs and moves the pointer even when the
             ' code is not exactly 7 characters. Only 7-character codes are accepted here.
             If ApolloAPI.sx_Seek(SessionState.AppState.CurrentCode) And Len(Trim(SessionState.AppState.CurrentCode)) = 7 Then
@@ -439,7 +439,7 @@ Partial Friend Class AccountLookupForm
 
             If mode = Resources2.StringTable.GetString2(16796) Or mode = Resources2.StringTable.GetString2(46092) Then
                 Dim daInizio As Boolean = False
-                ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 ' A failed seek or a blank code starts from the top. Otherwise the scan starts at
                 ' the seek position.
                 If ApolloAPI.sx_Seek(Trim(SessionState.AppState.CurrentCode)) = 0 Or Trim(SessionState.AppState.CurrentCode) = "" Then daInizio = True
@@ -461,13 +461,13 @@ Partial Friend Class AccountLookupForm
 
                     ApolloAPI.sx_GoTop()
                 Else
-                    ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                    ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                     If SortMode = 2 Then
                         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30080))) 'descrizione
                     Else
                         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350))) 'N.Conto
                     End If
-                    ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                    ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                     ApolloAPI.sx_GoTop()
                 End If
             End If
@@ -475,7 +475,7 @@ Partial Friend Class AccountLookupForm
             If codiceIniziale.StartsWith(Resources2.StringTable.GetString2(17202)) Or codiceIniziale.StartsWith(Resources2.StringTable.GetString2(584)) Then
                 Me._isSearching = True
             Else
-                ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 If SortMode = 2 Then
                     ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30080))) 'descrizione
                 Else
@@ -484,7 +484,7 @@ Partial Friend Class AccountLookupForm
                 tb = Trim(txtFiltroDescrizione.Text)
                 ' An empty code scans from the top of the tertiary table.
                 If lunghezza = 0 Then
-                    ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                    ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                     ApolloAPI.sx_GoTop()
                 End If
             End If
@@ -522,15 +522,15 @@ Partial Friend Class AccountLookupForm
                 If codiceIniziale.StartsWith(Resources2.StringTable.GetString2(17202)) Or codiceIniziale.StartsWith(Resources2.StringTable.GetString2(584)) Then
                     ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
                     Prefix = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(103644)).Trim
-                    ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                    ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                     ApolloAPI.sx_Seek(Prefix)
                 Else
-                    ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                    ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 End If
 
                 tmpControPartita = Space(10)
 
-                ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 
                 Prefix = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127532)).Trim
                 DescrizioneRigo = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606))
@@ -670,7 +670,7 @@ Partial Friend Class AccountLookupForm
                             ' A code missing from CachedRows gives index -1 and an empty label.
                             keyIndex = CachedRows.FindIndex(Function(key As Ledger.Numbering.DocumentNumbering.NumberingKey) key.Prefix = Prefix.Trim)
                             If Not keyIndex < 0 Then etichetta = CachedRows(keyIndex).Label.Trim
-                            ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                            ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 
                             aggiungi = True
                             If chkRecordLiberi.Checked = False And Trim(DescrizioneRigo) = Trim(Resources2.StringTable.GetString2(127722)) Then aggiungi = False
@@ -706,7 +706,7 @@ Partial Friend Class AccountLookupForm
                 If codiceIniziale.StartsWith(Resources2.StringTable.GetString2(17202)) Or codiceIniziale.StartsWith(Resources2.StringTable.GetString2(584)) Then
                     ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
                 Else
-                    ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                    ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 End If
 
                 ApolloAPI.sx_Skip(1)
@@ -725,7 +725,7 @@ Partial Friend Class AccountLookupForm
             ApolloAPI.sx_Select(Data.BatchRunner.ThirdCursor2)
             ApolloAPI.sx_Close()
         End If
-        ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+        ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
         ApolloAPI.sx_Close()
 
         ' The code is returned only when the direct lookup did not force the list, the grid is

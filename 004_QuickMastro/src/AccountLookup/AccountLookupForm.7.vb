@@ -75,7 +75,7 @@ Partial Friend Class AccountLookupForm
                     End If
                     dsc = Space(10)
 
-                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportTertiaryTableArea)
                     If Apollo.ApolloAPI.sx_Seek(tm1) Then
                         cap = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606))
                         und = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127542))
@@ -182,7 +182,7 @@ Partial Friend Class AccountLookupForm
                                         End If
                                     End With
 
-                                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
+                                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportTertiaryTableArea)
 
                                     Dim jui3 As Double = Val(imo) + Val(dm1) - (Val(ac1) + Val(ac2))
                                     Dim qty3 As String = Format(jui3, Resources2.StringTable.GetString2(127652))
@@ -210,7 +210,7 @@ Partial Friend Class AccountLookupForm
         Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ThirdCursor2)
         Apollo.ApolloAPI.sx_Close()
 
-        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
+        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportTertiaryTableArea)
         Apollo.ApolloAPI.sx_Close()
 
 

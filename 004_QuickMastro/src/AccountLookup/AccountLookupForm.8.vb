@@ -70,11 +70,11 @@ Partial Class AccountLookupForm
       BatchRunner.RunOrderedPageBatch("", True)
       keyFilter.Prefix = Space(3)
       NUM = 1
-      ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+      ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
       ApolloAPI.sx_GoTop()
       While Not ApolloAPI.sx_Eof()
         CORSIVO = Space(10)
-        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
         keyFilter.Prefix = ApolloAPI.sx_GetString(StringTable.GetString2(127532))
         DESRIF = ApolloAPI.sx_GetString(StringTable.GetString2(44606))
         TIPO = ApolloAPI.sx_GetString(StringTable.GetString2(127542))
@@ -182,7 +182,7 @@ Partial Class AccountLookupForm
             If index >= 0 Then
               PROVASCO = CachedRows(index).Label.Trim
             End If
-            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             DISPONIB = Val(PRE_GR) + Val(PRE_AZ) - (Val(PR3_GR) + Val(PR3_AZ))
             Dim UTPZNEW As String = Format(DISPONIB, StringTable.GetString2(127652))
             RIGA = keyFilter.Prefix & StringTable.GetString2(11550) & DESRIF & StringTable.GetString2(11550) & UTPZNEW & StringTable.GetString2(11550) & Listino & StringTable.GetString2(11550) & CORSIVO &
@@ -198,7 +198,7 @@ Partial Class AccountLookupForm
             End If
           End If
         End If
-        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
         ApolloAPI.sx_Skip(1)
       End While
       ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
@@ -206,7 +206,7 @@ Partial Class AccountLookupForm
       flexConti.AddItems(LISTAGG, -1)
       SearchAccounts = True
     End If
-    ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+    ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
     ApolloAPI.sx_Close()
 
     Dim RIGA1 As Integer

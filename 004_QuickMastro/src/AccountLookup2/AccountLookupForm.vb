@@ -240,11 +240,11 @@ Partial Class AccountLookupForm
         ApolloAPI.sx_Close()
         BatchRunner.OpenReportTertiaryTable("", True)
 
-        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition) : scntcod = Space(3) : ApolloAPI.sx_GoTop()
+        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea) : scntcod = Space(3) : ApolloAPI.sx_GoTop()
         Do
             perOme = Space(30)
             sApri = Space(30)
-            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             scntcod = ApolloAPI.sx_GetString("cntCodice")
 
             ecoalSottocateg = ApolloAPI.sx_GetString("ecoalSottocateg").Trim
@@ -279,14 +279,14 @@ Partial Class AccountLookupForm
 
             End If
 
-            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             ApolloAPI.sx_Skip(1)
 
             ' The end test comes after the skip, so the body always runs at least once.
             If ApolloAPI.sx_Eof() Then Exit Do
         Loop
 
-        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition) : ApolloAPI.sx_Close()
+        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea) : ApolloAPI.sx_Close()
 
         With FlexConti
             .Visible = False

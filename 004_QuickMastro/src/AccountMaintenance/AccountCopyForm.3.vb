@@ -52,7 +52,7 @@ Partial Class AccountCopyForm
         'codice mastro ed opzioni suddivisione conto
         '-------------------------------------------
         a = Trim(txtMastroAdd.Text)
-        sx_Select(BatchRunner.SecondaryPosition)
+        sx_Select(BatchRunner.ReportOutputTextArea)
         sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
 
         ' The master code must exist in the secondary table, because its type and classification
@@ -120,7 +120,7 @@ Partial Class AccountCopyForm
             pk_conto = a + conto_sottoconto
 
             'controllo esistenza contoprovvisorio locale
-            sx_Select(BatchRunner.TertiaryPosition)
+            sx_Select(BatchRunner.ReportTertiaryTableArea)
             sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
 
             ' Walks forward from the candidate code until the tertiary table has no record with
@@ -161,7 +161,7 @@ Partial Class AccountCopyForm
 
             'scrittura conto sottoconto provvisorio
             '--------------------------------------
-            sx_Select(BatchRunner.TertiaryPosition)
+            sx_Select(BatchRunner.ReportTertiaryTableArea)
             sx_Replace(StringTable.GetString2(127532), 1024, ByteConverter.ToDefaultBytes(pk_conto))
             sx_Replace(StringTable.GetString2(44606), 1024, ByteConverter.ToDefaultBytes(conto_prov))
             ' A new sub-account starts with every amount at zero and copies the master's type and
@@ -200,7 +200,7 @@ Partial Class AccountCopyForm
 
             End If
 
-            sx_Select(BatchRunner.TertiaryPosition)
+            sx_Select(BatchRunner.ReportTertiaryTableArea)
             'registrazione temporanea conto sottoconto 
             conti += 1
 
@@ -346,7 +346,7 @@ Partial Class AccountCopyForm
                     pp = Mid(AppState.CurrentDateTimeText, 1, 2) + Mid(AppState.CurrentDateTimeText, 4, 2) + Mid(AppState.CurrentDateTimeText, 7, 4)
 
 
-                    sx_Select(BatchRunner.TertiaryPosition)
+                    sx_Select(BatchRunner.ReportTertiaryTableArea)
                     sx_error = sx_Seek(los_conto)
                     ' A selected account missing from the tertiary table stops the run. Rows
                     ' committed before it keep their new codes.
@@ -374,7 +374,7 @@ Partial Class AccountCopyForm
 
             'Esecuzione aggiornamento mov contabile
             '--------------------------------------
-            sx_Select(BatchRunner.TertiaryPosition)
+            sx_Select(BatchRunner.ReportTertiaryTableArea)
 
             ' The table is packed only when the session is validated.
             If AppState.IsValidated = True Then

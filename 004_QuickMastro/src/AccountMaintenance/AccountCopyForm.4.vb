@@ -77,9 +77,9 @@ Partial Class AccountCopyForm
                     ElimDatiPN = HasLedgerReferences(myBuffer)
                     ' HasLedgerReferences leaves its own area selected, so the account area must
                     ' be selected again before this seek.
-                    sx_Select(BatchRunner.TertiaryPosition)
+                    sx_Select(BatchRunner.ReportTertiaryTableArea)
                     If sx_Seek(myBuffer) = 0 Then
-                        sx_Select(BatchRunner.TertiaryPosition)
+                        sx_Select(BatchRunner.ReportTertiaryTableArea)
                         If AppState.IsValidated Then sx_Pack()
                         sx_Select(BatchRunner.DetailArea)
                         If AppState.IsValidated Then sx_Pack()
@@ -108,7 +108,7 @@ Partial Class AccountCopyForm
                             ' in place and moves on to the next row.
                             If MsgBox(GetString2(528836) & myBuffer & GetString2(480) & myDescrizione & GetString2(528882), MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, GetString2(1720)) = MsgBoxResult.No Then
                                 'non elimino
-                                sx_Select(BatchRunner.TertiaryPosition)
+                                sx_Select(BatchRunner.ReportTertiaryTableArea)
                                 If AppState.IsValidated Then sx_Pack()
                                 sx_Select(BatchRunner.DetailArea)
                                 If AppState.IsValidated Then sx_Pack()
@@ -129,7 +129,7 @@ Partial Class AccountCopyForm
                             ' form the code of the account that would follow this one.
                             mySalvaMastro = AmountFormatter.IncrementNumber(myContoSel, False)
                             myConto = myMastro & mySalvaMastro
-                            sx_Select(BatchRunner.TertiaryPosition)
+                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                             ' When the next account number exists, this record is kept and
                             ' blanked, with zeroed amounts and a date stamp. Otherwise it is
                             ' deleted outright.
@@ -150,7 +150,7 @@ Partial Class AccountCopyForm
                                     sx_PutDouble(GetString2(127614), 0)
                                     sx_Commit()
                                 Else
-                                    sx_Select(BatchRunner.TertiaryPosition)
+                                    sx_Select(BatchRunner.ReportTertiaryTableArea)
                                     If AppState.IsValidated Then sx_Pack()
                                     sx_Select(BatchRunner.DetailArea)
                                     If AppState.IsValidated Then sx_Pack()
@@ -205,7 +205,7 @@ Partial Class AccountCopyForm
                 End If
             Next
 
-            sx_Select(BatchRunner.TertiaryPosition)
+            sx_Select(BatchRunner.ReportTertiaryTableArea)
             If AppState.IsValidated Then sx_Pack()
             sx_Select(BatchRunner.DetailArea)
             If AppState.IsValidated Then sx_Pack()

@@ -211,7 +211,7 @@ Partial Friend Class AccountCopyForm
 
         xRow = 1
 
-        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
         Dim XStrMastro As String = StringTable.GetString2(530846) & xMastro & StringTable.GetString2(1978)
 
@@ -235,7 +235,7 @@ Partial Friend Class AccountCopyForm
                 codIva = Space(10)
 
 
-                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 'Variabili di archivio        
 
                 xConto = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(127532))
@@ -295,7 +295,7 @@ Partial Friend Class AccountCopyForm
                 ' The client/supplier lookup may have left another work area current, so the
                 ' accounts query is selected again before Skip, or Skip would move the wrong
                 ' table.
-                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
                 Apollo.ApolloAPI.sx_Skip(1)
 
@@ -309,7 +309,7 @@ Partial Friend Class AccountCopyForm
         ' Each work area is selected before sx_Close, because the close acts on the current area.
         Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
         Apollo.ApolloAPI.sx_Close()
-        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
         Apollo.ApolloAPI.sx_Close()
 
         ' AccountCategory is overwritten for every record, so the kind ends up as the category of

@@ -322,7 +322,7 @@ Partial Friend Class AccountCopyForm
         BatchRunner.OpenReportTertiaryTable("SI", True)
         BatchRunner.RunOrderedPageBatch("SI", True)
 
-        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
         sKeyMastro = "Left(TD_VOCECON,3)=" & Chr(34) & sMastroCompleto & Chr(34)
         If sMastroCompleto = "387" Then
@@ -335,7 +335,7 @@ Partial Friend Class AccountCopyForm
         If recount > 0 Then
             ApolloAPI.sx_GoBottom()
             Do While Not ApolloAPI.sx_Eof()
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 Dim sVoce As String = ApolloAPI.sx_GetString("TD_VOCECON")
                 Dim sSer As String = ApolloAPI.sx_GetString("TD_VOCESER")
                 Dim sTipoConto As String = ApolloAPI.sx_GetString("TD_VODAAVE")
@@ -360,12 +360,12 @@ Partial Friend Class AccountCopyForm
 
                 ' The seek switched work areas, so the tertiary area is reselected before stepping
                 ' back one record.
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ApolloAPI.sx_Skip(-1)
                 If ApolloAPI.sx_Bof() <> 0 Then Exit Do
             Loop
         End If
-        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
         ' Deleted records are only marked. They are physically removed by Pack, which runs only
         ' when the session is validated.
         If AppState.IsValidated Then ApolloAPI.sx_Pack()

@@ -412,7 +412,7 @@ Partial Friend Class AccountOperationsForm
 
                 ' The payment description is looked up by cpaCli. It is 25 blanks when the code is
                 ' not found.
-                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 If Apollo.ApolloAPI.sx_Seek(cpaCli) Then
                     DesPAg = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))
                     DesPAg = DesPAg.Trim

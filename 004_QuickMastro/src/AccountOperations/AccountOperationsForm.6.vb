@@ -303,7 +303,7 @@ Partial Friend Class AccountOperationsForm
                 STOTDOC = sx_GetInteger("TOTDOCOP")
 
 
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 If sx_Seek(SCLIFOR) <> 0 Then
                     SRAGSOC = sx_GetString(fld1286).Trim()
                 Else

@@ -430,7 +430,7 @@ ExportError:
         Dim actProgress As Integer = 0
         Dim per As Integer = 0
         Dim TotProgress As Integer = 0
-        ApolloAPI.sx_Select(BatchRunner.SecondCursor)
+        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnXArea)
         ' Paired with sx_SetTurboRead(0) after the loop. Both apply to the main cursor.
         ApolloAPI.sx_SetTurboRead(-1)
         ' The start date, laid out dd/mm/yyyy, is turned into yyyymmdd, then yyyymm, then yyyy.
@@ -468,7 +468,7 @@ ExportError:
                 End If
             End If
 
-            ApolloAPI.sx_Select(BatchRunner.SecondCursor)
+            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnXArea)
             If ApolloAPI.sx_Eof() <> 0 Then Exit Do
 
             kounter = kounter + 1
@@ -515,7 +515,7 @@ ExportError:
 
             ' Opening and closing the detail file moves the selected work area, so the main cursor
             ' is selected again before its fields are read.
-            ApolloAPI.sx_Select(BatchRunner.SecondCursor)
+            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnXArea)
             Dim day1 As Integer = CInt(Val(Mid(myData1, 1, 2)))
             Dim month1 As Integer = CInt(Val(Mid(myData1, 4, 2)))
             Dim year1 As Integer = CInt(Val(Mid(myData1, 7, 4)))
@@ -569,7 +569,7 @@ ExportError:
                         RecordLookup.FindRecord(lookupCode, lookupKey, accountDescription, True)
                         ' RecordLookup.FindRecord may leave another area selected, so the main
                         ' cursor is selected again before its fields are read or skipped.
-                        ApolloAPI.sx_Select(BatchRunner.SecondCursor)
+                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnXArea)
                         Dim debitText As String = ""
                         Dim creditText As String = ""
                         Dim prevValue As Decimal
@@ -634,11 +634,11 @@ ExportError:
                     End If
                 Next
             End If
-            ApolloAPI.sx_Select(BatchRunner.SecondCursor)
+            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnXArea)
             ApolloAPI.sx_Skip(1)
             If ApolloAPI.sx_Eof() <> 0 Then Exit Do
         Loop
-        ApolloAPI.sx_Select(BatchRunner.SecondCursor)
+        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnXArea)
         ApolloAPI.sx_SetTurboRead(0)
         ' Every open area is closed here, so printing and deleting each open their own again
         ' before reading.

@@ -362,19 +362,19 @@ Friend Class AccountExportImportForm
         Call BatchRunner.OpenReportTertiaryTable("", True)
         If ApolloAPI.sx_Seek(Chiave) Then
             RecnoIni = ApolloAPI.sx_RecNo()
-            Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             If _ledgerOrder = 2 Then
-                Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 Call ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("descrizione"))
             Else
-                Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 Call ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("IDCONTO"))
             End If
             ApolloAPI.sx_Go(RecnoIni)
             Importa = True
             FiltraDescrizione = Trim(txtFiltroDescrizione.Text)
             Do
-                Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 If passo = 1 Then
                     ApolloAPI.sx_Skip(1)
                     If ApolloAPI.sx_Eof() <> 0 Then
@@ -391,7 +391,7 @@ Friend Class AccountExportImportForm
                 End If
 
                 Mastro = Space(10)
-                Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 IDConto = ApolloAPI.sx_GetString("IDCONTO")
                 vAcronimoConto = ApolloAPI.sx_GetString("ACRONIMOCONTO")
                 vTipoConto = ApolloAPI.sx_GetString("TIPOCONTO")
@@ -460,7 +460,7 @@ Friend Class AccountExportImportForm
             Loop
         End If
 
-        Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+        Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
         Call ApolloAPI.sx_Close()
         Call ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
         Call ApolloAPI.sx_Close()
@@ -796,17 +796,17 @@ Friend Class AccountExportImportForm
             Dim OkSeek As Boolean
             If modo = "CG" Then
                 OkSeek = False
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 If Not ApolloAPI.sx_Seek(Trim(AppState.CurrentCode)) Then OkSeek = True
                 If OkSeek Then ApolloAPI.sx_GoTop()
             Else
-                Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 If _ledgerOrder = 2 Then
                     Call ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("descrizione"))
                 Else
                     Call ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("IDCONTO"))
                 End If
-                Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ApolloAPI.sx_GoTop()
             End If
 
@@ -832,7 +832,7 @@ Friend Class AccountExportImportForm
 
             no_desc_par = UCase(Trim(FiltraDescrizione))
 
-            Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             If _ledgerOrder = 2 Then
                 Call ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("descrizione"))
             Else
@@ -866,7 +866,7 @@ Friend Class AccountExportImportForm
                     End If
                 End If
                 Mastro = Space(10)
-                Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 vIDconto = ApolloAPI.sx_GetString("IDCONTO")
                 vAcronimoConto = ApolloAPI.sx_GetString("ACRONIMOCONTO")
                 vTipoConto = ApolloAPI.sx_GetString("TIPOCONTO")
@@ -925,7 +925,7 @@ Friend Class AccountExportImportForm
                 End If
 
                 If numero_record >= _batchStart + 10000 Then Exit Do ' 1 step di 10000; altrimenti il grid diventa ingestibile
-                Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
                 ApolloAPI.sx_Skip(1)
                 If ApolloAPI.sx_Eof() <> 0 Then
@@ -942,7 +942,7 @@ Friend Class AccountExportImportForm
             Call ApolloAPI.sx_Close()
 
         End If
-        Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+        Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
         Call ApolloAPI.sx_Close()
 
         _ledgerLoading = True
@@ -1285,11 +1285,11 @@ Friend Class AccountExportImportForm
             Call BatchRunner.RunOrderedPageBatch("", True)
             IDConto = Space(3)
             record_num = 1
-            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             ApolloAPI.sx_GoTop()
             Do While Not ApolloAPI.sx_Eof()
                 vLC_DRF_MAS = Space(10)
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 IDConto = ApolloAPI.sx_GetString("IDCONTO")
                 vAcronimoConto = ApolloAPI.sx_GetString("ACRONIMOCONTO")
                 vTipoConto = ApolloAPI.sx_GetString("TIPOCONTO")
@@ -1351,7 +1351,7 @@ Friend Class AccountExportImportForm
                     End If
                 End If
 
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ApolloAPI.sx_Skip(1)
             Loop
             Call ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
@@ -1359,7 +1359,7 @@ Friend Class AccountExportImportForm
             Esito = True
         End If
 
-        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
         ApolloAPI.sx_Close()
 
         With FlexConti

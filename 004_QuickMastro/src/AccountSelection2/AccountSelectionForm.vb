@@ -492,7 +492,7 @@ Partial Friend Class AccountSelectionForm
         ' A numeric starting code takes the seek path. Any other code is upper-cased and goes
         ' straight to the full scan.
         If Val(SessionState.AppState.CurrentCode) > 0 Then
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             ' sx_Seek returns nonzero when the key is found; the reads below take the record it
             ' lands on.
             If Apollo.ApolloAPI.sx_Seek(SessionState.AppState.CurrentCode) <> 0 Then
@@ -562,7 +562,7 @@ Partial Friend Class AccountSelectionForm
 
             ' Records are walked by record number from 1 with sx_Go until Eof.
             llGlobal = 1
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_Go(llGlobal)
             Dim contatore As Integer = 0
             Do While Not Apollo.ApolloAPI.sx_Eof
@@ -571,7 +571,7 @@ Partial Friend Class AccountSelectionForm
 
                 ' The Seek further down switches the work area to ThirdCursor2, so the tertiary
                 ' area is selected again before each read and before each sx_Go.
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 codicereperire = Apollo.ApolloAPI.sx_GetString(Data.BatchRunner.CampoClienteCodice)
                 ContoDescrizione = Apollo.ApolloAPI.sx_GetString(Data.BatchRunner.CampoClienteDescrizione)
                 tipoMastro = Apollo.ApolloAPI.sx_GetString(Data.BatchRunner.CampoClienteMastro)
@@ -636,7 +636,7 @@ Partial Friend Class AccountSelectionForm
                 End If
 
                 llGlobal = llGlobal + 1
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 Apollo.ApolloAPI.sx_Go(llGlobal)
             Loop
 
@@ -645,7 +645,7 @@ Partial Friend Class AccountSelectionForm
         End If
         ' The tertiary area is closed on every path. The detail area is closed earlier, inside
         ' whichever path opened it.
-        Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+        Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
         Apollo.ApolloAPI.sx_Close()
 
         If arraygson.Count > 0 Then

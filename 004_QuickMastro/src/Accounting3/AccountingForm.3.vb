@@ -459,7 +459,7 @@ Namespace Accounting3
                     Else
                         If Mid(Tipo_Documento, 1, 1) = StringTable.GetString2(88) Then
                             Descrizione_Conto = ""
-                            ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                            ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                             If ApolloAPI.sx_Seek(Codice_Conto) <> 0 Then Descrizione_Conto = ApolloAPI.sx_GetString(StringTable.GetString2(44606))
                             Descrizione_Conto2 = ""
                             Codice_Export = ""
@@ -606,7 +606,7 @@ Namespace Accounting3
                                 End If
                             Next Progr_Estratti
 
-                            ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                            ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                             ' Codes are checked in order, and the first one that yields either
                             ' direction sets Segno. If none does, Segno is left unchanged by this
                             ' loop.

@@ -133,7 +133,7 @@ Partial Friend Class AccountingForm
             cRif2 = cChiave
             BatchRunner.OpenReportTertiaryTable("", True)
             RecordLookup.FindRecord(cChiave, cRif1, cRif2, True)
-            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_Close()
             xDescrEstesa = xDescrEstesa & "" & cRif2 & "" & cRif1
 

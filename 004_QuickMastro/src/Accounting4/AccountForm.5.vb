@@ -242,7 +242,7 @@ Partial Friend Class AccountForm
                     If appImporto <> 0 Then
 
                         'Apro il piano dei Conti
-                        sx_Select(Data.BatchRunner.TertiaryPosition)
+                        sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                         If sx_Seek(idConto) <> 0 Then
                             'Focalizzo il conto bancario
                             'Carico le descrizioni
@@ -274,7 +274,7 @@ Partial Friend Class AccountForm
                             Dim descrBanca As String = ""
                             Dim descrControPartita As String = ""
 
-                            sx_Select(Data.BatchRunner.TertiaryPosition)
+                            sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                             ' Descriptions stay empty when an account code is not found.
                             If sx_Seek(sContoApp) <> 0 Then
                                 descrBanca = sx_GetString(Resources2.StringTable.GetString2(44606)).Trim

@@ -346,7 +346,7 @@ Partial Friend Class AccountForm
         btnNextNum.Text = succ
         ' Both areas opened above are closed here, before the grid is styled.
         sx_Close()
-        sx_Select(BatchRunner.TertiaryPosition)
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
         sx_Close()
         With FlexConti
             .DefaultCellStyle.ForeColor = Color.Black

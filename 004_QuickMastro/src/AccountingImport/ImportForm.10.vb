@@ -417,7 +417,7 @@ Partial Friend Class ImportForm
                         w_codliber3 = ""
                         w_codliber4 = ""
 
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
                         If Apollo.ApolloAPI.sx_Seek(w_CodiceInterno_CS) = 0 Then
@@ -440,7 +440,7 @@ Partial Friend Class ImportForm
 
                         w_NuovoConto = False
 
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
 
                         ' The seek key is the name padded or cut to 45 characters. Different names
@@ -456,7 +456,7 @@ Partial Friend Class ImportForm
                             ' search with w_NuovoConto False, and w_CodiceInterno_CS holds the
                             ' code of that last visited record. Reaching EOF asks for a new code.
                             Do
-                                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                 w_CodiceInterno_CS = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(127532)).Trim()
                                 w_ragsoc_archivio = UCase(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))).Trim()
                                 w_tipo_archivio = UCase(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(127542))).Trim()
@@ -512,7 +512,7 @@ Partial Friend Class ImportForm
 
                                         ' The tertiary area stays on the matched record, and with
                                         ' w_NuovoConto False nothing is rewritten there.
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         w_NuovoConto = False
                                         Exit Do
                                     End If
@@ -545,7 +545,7 @@ Partial Friend Class ImportForm
 
                                 ' No SetOrder here, so the seek uses whatever order the secondary
                                 ' area already has.
-                                Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryPosition)
+                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportOutputTextArea)
 
                                 If Apollo.ApolloAPI.sx_Seek(w_CodCF) Then
                                     w_codliber1 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(131688)).Trim()
@@ -556,7 +556,7 @@ Partial Friend Class ImportForm
 
                                     w_CodiceInterno_CS = w_CodCF & StringTable.GetString2(131712)
 
-                                    Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                     Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
                                     ' Finds the first free code under the 3-character root. A code
@@ -612,7 +612,7 @@ Partial Friend Class ImportForm
                     ' act on the current record of the tertiary area: the one found or appended by
                     ' the code loop for a new account, or the one found by the code seek for an
                     ' existing internal code.
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
                     frmCheckColumnsMovimenti.AddGridRow(w_CodiceInterno_CS & StringTable.GetString2(480) & w_punto & StringTable.GetString2(480) & w_tipo_conto & StringTable.GetString2(480) & w_tipo_archivio & StringTable.GetString2(11550) & W_NomeCli, "", False)
 
@@ -850,7 +850,7 @@ Partial Friend Class ImportForm
                     End If
                 End If
 
-                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 w_Ultimo += 1
             Next
 

@@ -434,7 +434,7 @@ Namespace AccountingImport
                                 wsTipoMarca = ""
                                 wsPPerc = ""
 
-                                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
                                 If ApolloAPI.sx_Seek(CodProd) = 0 Then
 
@@ -467,7 +467,7 @@ Namespace AccountingImport
                                 TrovatoDESCR = False
                                 Trovato = False
 
-                                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
                                 ' The description index is searched on exactly 45 characters. A
                                 ' 60-character description is looked up by its first 45, so the
@@ -476,7 +476,7 @@ Namespace AccountingImport
 
                                     Do
 
-                                        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
                                         CodProd = ApolloAPI.sx_GetString(StringTable.GetString2(127532)).Trim
 
@@ -536,7 +536,7 @@ Namespace AccountingImport
 
                                                 End If
 
-                                                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
                                                 ' TrovatoDESCR is False here, so the matched record
                                                 ' is reused as it is and not rewritten below.
@@ -585,7 +585,7 @@ Namespace AccountingImport
                                     ' characters. Any other length stops the import.
                                     If Mark <> "" And Len(Mark) = 3 Then
 
-                                        ApolloAPI.sx_Select(BatchRunner.SecondaryPosition)
+                                        ApolloAPI.sx_Select(BatchRunner.ReportOutputTextArea)
                                         ' The prefix record supplies the family, unit, brand type,
                                         ' percentage and the Su value written to the new record,
                                         ' and it replaces LetSu.
@@ -598,7 +598,7 @@ Namespace AccountingImport
 
                                             CodProd = Mark & StringTable.GetString2(131712)
 
-                                            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
                                             ' This tries codes made of the prefix plus a counter
@@ -661,7 +661,7 @@ Namespace AccountingImport
 
                             End If
 
-                            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
                             ' Every processed code is listed in the result form, with its kind,
                             ' flow, Su and description.
@@ -815,7 +815,7 @@ Namespace AccountingImport
 
                         End If
 
-                        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
                         ' This counts one step per pass; the progress calculation above divides it
                         ' by TotRighe.

@@ -88,14 +88,14 @@ Partial Friend Class ImportForm
             .ColAlignment(0) = DataGridViewContentAlignment.MiddleLeft
 
             BatchRunner.OpenReportDateColumnTable("", True)
-            sx_Select(BatchRunner.LastIndexSecond)
+            sx_Select(BatchRunner.ReportDateColumnArea)
 
             Dim Codiva1 As String = Space(3)
             sx_GoTop()
             Do While Not sx_Eof()
                 ' The work area is selected again on every pass, so the reads and the Skip below
                 ' always act on the secondary batch.
-                sx_Select(BatchRunner.LastIndexSecond)
+                sx_Select(BatchRunner.ReportDateColumnArea)
 
                 Codiva1 = sx_GetString(StringTable.GetString2(135564)).Trim()
                 Dim codiConto As String = sx_GetString(StringTable.GetString2(135572)).Trim()
@@ -145,7 +145,7 @@ Partial Friend Class ImportForm
                 sx_Skip(1)
             Loop
 
-            sx_Select(BatchRunner.LastIndexSecond)
+            sx_Select(BatchRunner.ReportDateColumnArea)
             sx_Close()
         End With
 

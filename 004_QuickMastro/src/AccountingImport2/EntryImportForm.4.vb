@@ -206,7 +206,7 @@ Partial Friend Class EntryImportForm
 
                     ' The work area is switched after a hit and before the fields are read, so a
                     ' later pass seeks after this select.
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 
                     t_Rilievo_R20 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(127532))
                     t_Nota2 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))

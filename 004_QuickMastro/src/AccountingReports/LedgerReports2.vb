@@ -283,7 +283,7 @@ Module LedgerReports2
                                     ' values stay in place.
                                     If ContoPrec <> Conto Then
                                         ContoPrec = Conto
-                                        sx_Select(BatchRunner.TertiaryPosition)
+                                        sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         If sx_Seek(Conto) <> 0 Then
                                             DescrConto = sx_GetString(StringTable.GetString2(44606))
                                             ValoreConto1 = fm.Format(sx_GetDouble(StringTable.GetString2(127594)), StringTable.GetString2(607444))
@@ -456,7 +456,7 @@ Module LedgerReports2
                 sx_Select(BatchRunner.LastIndexThird)
                 sx_SetTurboRead(0)
                 sx_Close()
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 sx_Close()
             End If
 

@@ -482,7 +482,7 @@ Namespace AllDueDatesForms
                     ls_FilTipo = Trim(Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31600)))
                 Else
                     If Mid(ls_Theader, 1, 1) = StringTable.GetString2(88) Then
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                         If Apollo.ApolloAPI.sx_Seek(ls_Causale) <> 0 Then
                             ls_descriz = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))
                             ls_Iva = ""

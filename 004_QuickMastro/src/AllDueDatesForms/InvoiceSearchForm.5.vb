@@ -349,7 +349,7 @@ Partial Friend Class InvoiceSearchForm
 
                         BatchRunner.OpenReportTertiaryTable("", True)
                         RecordLookup.FindRecord(strCodiceVer, DescContoApe, descAccountRiga, True)
-                        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                         ApolloAPI.sx_Close()
 
                         StringaNota = StringaNota & StringTable.GetString2(480) & descAccountRiga & StringTable.GetString2(480) & DescContoApe

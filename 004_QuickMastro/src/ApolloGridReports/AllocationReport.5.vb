@@ -46,7 +46,7 @@ Partial Module AllocationReport
         If (Mid(tempcodice, 1, 2) = "04" And Val(Mid(tempcodice + Space(5), 3, 3)) > 0) Then tempcodice = Trim(Mid(tempcodice, 3))
 
 
-        sx_Select(BatchRunner.LastIndexSecond)
+        sx_Select(BatchRunner.ReportDateColumnArea)
         nscod = Space(3)
         sx_GoTop()
 
@@ -74,7 +74,7 @@ Partial Module AllocationReport
             If nscod <> "" And tempcodice = nscod Then digpref = cDescr
             sx_Skip(1)
         Loop
-        sx_Select(BatchRunner.LastIndexSecond)
+        sx_Select(BatchRunner.ReportDateColumnArea)
 
         Return digpref
     End Function

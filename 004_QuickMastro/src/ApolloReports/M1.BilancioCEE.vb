@@ -181,13 +181,13 @@ Namespace ApolloReports
             progress.Show()
             progress.Refresh()
             Data.BatchRunner.OpenReportTextColumnTable("", True)
-            ApolloAPI.sx_Select(Data.BatchRunner.FirstCursor)
+            ApolloAPI.sx_Select(Data.BatchRunner.ReportOwnerColumnArea)
             contatore = 1
             ' The row index is the record number, and the loop stops at the first code starting
             ' with GetString2(396). bilancio1 therefore holds records 1 to LgCBil1 with no gaps,
             ' and nothing after that code is loaded.
             Do
-                ApolloAPI.sx_Select(Data.BatchRunner.FirstCursor)
+                ApolloAPI.sx_Select(Data.BatchRunner.ReportOwnerColumnArea)
                 ApolloAPI.sx_Go(contatore)
                 If ApolloAPI.sx_Eof() <> 0 Then
                     Exit Do
@@ -209,7 +209,7 @@ Namespace ApolloReports
                 bilancio1(contatore, 8) = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(1170224)).Trim
                 contatore = contatore + 1
             Loop
-            ApolloAPI.sx_Select(Data.BatchRunner.FirstCursor)
+            ApolloAPI.sx_Select(Data.BatchRunner.ReportOwnerColumnArea)
             ApolloAPI.sx_Close()
             LgCBil1 = contatore - 1
             ' AltuN is 2 or 99 here. With 99, the branches testing "AltuN = 0 Or AltuN = 99" work

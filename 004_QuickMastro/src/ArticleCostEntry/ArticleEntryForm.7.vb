@@ -355,7 +355,7 @@ Partial Friend Class ArticleEntryForm
                 If Trim(pSaldoSuAree) <> "" And wflag Then
                     If Trim(pSaldoAreaCassa) <> "" Then
 
-                        sx_Select(BatchRunner.TertiaryPosition)
+                        sx_Select(BatchRunner.ReportTertiaryTableArea)
 
                         ' Left blank when the cause code is blank or not found.
                         If sx_Seek(pSaldoAreaCassa) <> 0 Then
@@ -520,7 +520,7 @@ Partial Friend Class ArticleEntryForm
         End If
 
         'RICHIUDO TABELLE AGGIUNTIVE SE APERTE
-        sx_Select(BatchRunner.TertiaryPosition)
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
         ' Every path past the boundary checks reaches these closes, including a seek miss.
         sx_Close()
         sx_Select(BatchRunner.PrimaryCursor)

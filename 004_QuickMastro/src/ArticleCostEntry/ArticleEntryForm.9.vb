@@ -372,13 +372,13 @@ Partial Friend Class ArticleEntryForm
                     ' Only codes with a numeric value above zero are looked up; the key is padded
                     ' or cut to 7 characters.
                     If Val(xCodCollegato1) > 0 Then
-                        Call sx.sx_Select(Data.BatchRunner.TertiaryPosition)
+                        Call sx.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                         If sx.sx_Seek(Mid(xCodCollegato1 + Space(10), 1, 7)) <> 0 Then
                             ValoreStringa = sx.sx_GetString(StringTable.GetString2(46662))
                         End If
                     End If
                     If Trim(xCodCollegato2) <> "" Then
-                        Call sx.sx_Select(Data.BatchRunner.TertiaryPosition)
+                        Call sx.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                         If sx.sx_Seek(Mid(xCodCollegato2 + Space(10), 1, 7)) <> 0 Then
                             xDescCollegata = sx.sx_GetString(StringTable.GetString2(46662))
                         End If
@@ -470,7 +470,7 @@ Partial Friend Class ArticleEntryForm
                 End If
             End If
             '
-            Call sx.sx_Select(Data.BatchRunner.TertiaryPosition)
+            Call sx.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             Call sx.sx_Close()
             '
         End If

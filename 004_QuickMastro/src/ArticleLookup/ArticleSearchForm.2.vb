@@ -239,7 +239,7 @@ Namespace ArticleLookup
                     ' Records with a blank article code are never shown or counted.
                     If textMatch And Trim(articleCode) <> "" Then
 
-                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                         If Apollo.ApolloAPI.sx_Seek(priceListCode) <> 0 Then
                             priceListName = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(46662)).Trim()
                         Else
@@ -379,7 +379,7 @@ Namespace ArticleLookup
 
             ' The four work areas are closed whether or not the seek succeeded, so each load
             ' starts from fresh work areas.
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_Close()
 
             Apollo.ApolloAPI.sx_Select(CShort(Data.BatchRunner.Counter64))

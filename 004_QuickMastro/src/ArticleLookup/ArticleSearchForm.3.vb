@@ -421,7 +421,7 @@ Partial Friend Class ArticleSearchForm
 
                 If ck_comp = True And Trim(ClassArts) <> "" And ck_gruppo = True Then
 
-                    sx_Select(Data.BatchRunner.TertiaryPosition)
+                    sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 
                     ' When the discount code has no record, the campaign cell stays blank.
                     If sx_Seek(CodSconto) <> 0 Then

@@ -453,7 +453,7 @@ Partial Friend Class ArticleSearchForm
                             ' This note lookup runs after the prefix checks, so a found note
                             ' replaces any tooltip set just above.
                             If Val(unitaMis3) = 0 And Trim(unitaMis3) <> "" Then
-                                Call sx_Select(BatchRunner.LastIndexSecond)
+                                Call sx_Select(BatchRunner.ReportDateColumnArea)
                                 Call sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
                                 If sx_Seek(Trim(unitaMis3)) <> 0 Then
                                     AppState.ColumnTooltips(NumRecord) = sx_GetString(StringTable.GetString2(135572)).Trim

@@ -270,12 +270,12 @@ Module BalanceReportBuilder
         Fase.Show()
         Fase.Refresh()
         Call Data.BatchRunner.OpenReportTextColumnTable("", True)
-        sx_Select(Data.BatchRunner.LastIndexFirst)
+        sx_Select(Data.BatchRunner.ReportTextColumnArea)
 
         i9 = 1
         Do
 
-            sx_Select(Data.BatchRunner.LastIndexFirst)
+            sx_Select(Data.BatchRunner.ReportTextColumnArea)
 
             sx_Go(i9)
             If sx_Eof() Then Exit Do
@@ -291,7 +291,7 @@ Module BalanceReportBuilder
             TotSaldiDiff(i9, 6) = sx_GetString(Resources2.StringTable.GetString2(256386))
             i9 = i9 + 1
         Loop
-        sx_Select(Data.BatchRunner.LastIndexFirst)
+        sx_Select(Data.BatchRunner.ReportTextColumnArea)
         sx_Close()
         nDiff = i9 - 1
 
@@ -1438,7 +1438,7 @@ err_Esegui:
 
                         Else
 
-                            sx_Select(Data.BatchRunner.LastIndexFirst)
+                            sx_Select(Data.BatchRunner.ReportTextColumnArea)
 
                             If sx_Seek(Codice) Then
 
@@ -1460,7 +1460,7 @@ err_Esegui:
 
         sx_Select(Data.BatchRunner.FifthCursor2)
         sx_Close()
-        sx_Select(Data.BatchRunner.LastIndexFirst)
+        sx_Select(Data.BatchRunner.ReportTextColumnArea)
         sx_Close()
 
         Exit Function

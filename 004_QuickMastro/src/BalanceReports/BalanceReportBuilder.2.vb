@@ -107,7 +107,7 @@ Partial Module BalanceReportBuilder
 				Exit While
 			End If
 		End While
-		' Both ledger tables are closed here. From this point on, only SecondaryPosition is read.
+		' Both ledger tables are closed here. From this point on, only ReportOutputTextArea is read.
 		sx_Select(Data.BatchRunner.DeltaCursor)
 		sx_Close()
 		sx_Select(Data.BatchRunner.EpsilonCursor)
@@ -157,7 +157,7 @@ Partial Module BalanceReportBuilder
 				sldContoSingolo = 0.0
 				'add 1st new row
 				Dim tmpDescrizioneRigo As String = ""
-				sx_Select(Data.BatchRunner.SecondaryPosition)
+				sx_Select(Data.BatchRunner.ReportOutputTextArea)
 				' If the prefix is not found, the heading has no description.
 				If sx_Seek(ii.Key.Substring(0, 3)) <> 0 Then
 					tmpDescrizioneRigo = sx_GetString(Resources2.StringTable.GetString2(79042))
@@ -215,7 +215,7 @@ Partial Module BalanceReportBuilder
 				End If
 				sldContoSingolo = 0.0
 				Dim tmpDescrizioneRigoMastro As String = ""
-				sx_Select(Data.BatchRunner.SecondaryPosition)
+				sx_Select(Data.BatchRunner.ReportOutputTextArea)
 				If sx_Seek(ii.Key.Substring(0, 3)) <> 0 Then
 					tmpDescrizioneRigoMastro = sx_GetString(Resources2.StringTable.GetString2(79042))
 				End If

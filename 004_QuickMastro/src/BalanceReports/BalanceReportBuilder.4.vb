@@ -271,7 +271,7 @@ Partial Module BalanceReportBuilder
             ApolloAPI.sx_GoTop()
 
             Do
-                ApolloAPI.sx_Select(BatchRunner.LastIndexFirst)
+                ApolloAPI.sx_Select(BatchRunner.ReportTextColumnArea)
                 If ApolloAPI.sx_Eof() <> 0 Then Exit Do
                 cm3 = New CostCenterRow
                 cm3.ReferenceCode = (ApolloAPI.sx_GetString(StringTable.GetString2(256366))).Trim

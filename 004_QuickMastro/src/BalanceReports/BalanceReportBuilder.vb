@@ -218,7 +218,7 @@ Namespace BalanceReports
                             ' report entirely.
                             If parave = StringTable.GetString2(94) Then
                                 If daeg > aves Then
-                                    sx_Select(Data.BatchRunner.Setting28)
+                                    sx_Select(Data.BatchRunner.ReportExtraColumnCArea)
                                     sx_AppendBlank()
                                     importo = daeg - aves
                                 Else
@@ -232,7 +232,7 @@ Namespace BalanceReports
                             End If
                             If parave = StringTable.GetString2(70) Then
                                 If daeg > aves Then
-                                    sx_Select(Data.BatchRunner.SecondCursor3)
+                                    sx_Select(Data.BatchRunner.ReportExtraColumnBArea)
                                     sx_AppendBlank()
                                     importo = daeg - aves
                                 Else
@@ -295,7 +295,7 @@ Namespace BalanceReports
             ' section is always built.
             If reportType = StringTable.GetString2(738048) Then
                 Do 'inizio ciclo principale su indmovsa
-                    sx_Select(Data.BatchRunner.Setting28)
+                    sx_Select(Data.BatchRunner.ReportExtraColumnCArea)
                     sx_Go(saldoda)
                     If sx_Eof() Or fase <> 0 Then
                         linea = Space(65)
@@ -380,7 +380,7 @@ Namespace BalanceReports
                             strc2 = 0
                         End If
                         If fase = 1 And c0 = 0 Then
-                            sx_Select(Data.BatchRunner.SecondaryPosition)
+                            sx_Select(Data.BatchRunner.ReportOutputTextArea)
                             ' If the group prefix is not found, the heading is printed with an
                             ' empty-string description.
                             If sx_Seek(Mid(numconto, 1, 3)) Then
@@ -407,7 +407,7 @@ Namespace BalanceReports
                             strc4 = 0
                         End If
                         If fase1 = 1 And c00 = 0 Then
-                            sx_Select(Data.BatchRunner.SecondaryPosition)
+                            sx_Select(Data.BatchRunner.ReportOutputTextArea)
                             If sx_Seek(Mid(cdataesp, 1, 3)) Then
                                 descr = sx_GetString(StringTable.GetString2(79042))
                             Else
@@ -477,7 +477,7 @@ Namespace BalanceReports
                 ' rowCount is taken before the summary and the second section are added. For other
                 ' report types it is left unchanged.
                 rowCount = grid.RowCount
-                sx_Select(Data.BatchRunner.Setting28)
+                sx_Select(Data.BatchRunner.ReportExtraColumnCArea)
                 sx_Close()
                 sx_Select(Data.BatchRunner.FourthPassCursor)
                 sx_Close()
@@ -527,7 +527,7 @@ Namespace BalanceReports
                     End With
                     intesta = 7
                 End If
-                sx_Select(Data.BatchRunner.SecondCursor3)
+                sx_Select(Data.BatchRunner.ReportExtraColumnBArea)
                 sx_Go(saldoda1)
                 If sx_Eof() Or fase <> 0 Then
                     linea4 = Space(65)
@@ -604,7 +604,7 @@ Namespace BalanceReports
                         strc2 = 0
                     End If
                     If fase = 1 And c0 = 0 Then
-                        sx_Select(Data.BatchRunner.SecondaryPosition)
+                        sx_Select(Data.BatchRunner.ReportOutputTextArea)
                         If sx_Seek(Mid(numconto, 1, 3)) Then
                             descr = sx_GetString(StringTable.GetString2(79042))
                         Else
@@ -629,7 +629,7 @@ Namespace BalanceReports
                         strc4 = 0
                     End If
                     If fase1 = 1 And c00 = 0 Then
-                        sx_Select(Data.BatchRunner.SecondaryPosition)
+                        sx_Select(Data.BatchRunner.ReportOutputTextArea)
                         If sx_Seek(Mid(cdataesp, 1, 3)) Then
                             descr = sx_GetString(StringTable.GetString2(79042))
                         Else

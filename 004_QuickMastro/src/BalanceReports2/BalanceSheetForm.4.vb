@@ -187,7 +187,7 @@ Partial Friend Class BalanceSheetForm
             Finally
             ' sx_Close acts on the selected work area, so each area is selected right before it is
             ' closed. Both are closed after the rows are loaded, or when loading stops early.
-            ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportTertiaryTableArea)
             ApolloAPI.sx_Close()
             ApolloAPI.sx_Select(Global.Data.BatchRunner.LastIndexThird)
             ApolloAPI.sx_Close()

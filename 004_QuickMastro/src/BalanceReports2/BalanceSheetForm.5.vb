@@ -178,7 +178,7 @@ Partial Friend Class BalanceSheetForm
 
             Dim desc As String = ""
 
-            Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportTertiaryTableArea)
             ' If the seek fails, desc stays empty and the header still prints.
             If Apollo.ApolloAPI.sx_Seek(CodicePiano) <> 0 Then desc = Apollo.ApolloAPI.sx_GetString("hiesvtwaoq").Trim()
 
@@ -252,7 +252,7 @@ Partial Friend Class BalanceSheetForm
                 ' with no description.
                 If desc1 = "" Then
 
-                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportTertiaryTableArea)
                     If Apollo.ApolloAPI.sx_Seek(Hh.Description) <> 0 Then desc1 = Apollo.ApolloAPI.sx_GetString("hiesvtwaoq").Trim()
 
                 End If

@@ -1217,7 +1217,7 @@ Namespace BalanceReports3
                         If Mid(Trim(RegIVAFinale(elementi)) + Space(6), 1, 1) <> StringTable.GetString2(342) Then
 
                             descAliq = ""
-                            ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
+                            ApolloAPI.sx_Select(BatchRunner.ReportDateColumnArea)
                             codTab = Space(3)
                             ApolloAPI.sx_GoTop()
 
@@ -1237,7 +1237,7 @@ Namespace BalanceReports3
                                 ApolloAPI.sx_Skip(1)
                             Loop
 
-                            ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
+                            ApolloAPI.sx_Select(BatchRunner.ReportDateColumnArea)
                             DescRegIVAFinale(elementi) = descAliq
                         End If
 
@@ -1246,7 +1246,7 @@ Namespace BalanceReports3
 
                     ' The rate table opened by OpenReportDateColumnTable is closed once the descriptions
                     ' are read.
-                    ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
+                    ApolloAPI.sx_Select(BatchRunner.ReportDateColumnArea)
                     ApolloAPI.sx_Close()
 
                     .Visible = True

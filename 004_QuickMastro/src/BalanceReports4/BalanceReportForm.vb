@@ -421,9 +421,9 @@ Friend Class BalanceReportForm
 
             ' Reselect the tertiary area before the end test and the reads, because the lookup
             ' further down leaves the secondary area selected.
-            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             If Apollo.ApolloAPI.sx_Eof() Then Exit Do
-            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             myPdcAccount = Apollo.ApolloAPI.sx_GetString("CONTO")
 
             Dim StrFiltro As String = Trim(txtFiltro.Text)
@@ -448,7 +448,7 @@ Friend Class BalanceReportForm
                 myMovimentoDare = CDec(Apollo.ApolloAPI.sx_GetDouble("DARE"))
                 myMovimentoAvere = CDec(Apollo.ApolloAPI.sx_GetDouble("AVERE"))
 
-                Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryPosition)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportOutputTextArea)
                 myTypeDACR = ""
                 myDescrDACR = ""
                 If Apollo.ApolloAPI.sx_Seek(myTypePdC & myPdcDescr) Then
@@ -550,7 +550,7 @@ Friend Class BalanceReportForm
 
             ' Reselect the tertiary area before skipping, since the category seek moved the
             ' current area to the secondary one.
-            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_Skip(1)
             intContaRecord += 1
             If Apollo.ApolloAPI.sx_Eof() Then Exit Do

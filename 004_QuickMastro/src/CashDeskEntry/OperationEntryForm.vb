@@ -182,7 +182,7 @@ Partial Class OperationEntryForm
         Call RecordLookup.LoadRecordBatch(sCodice, sDescrizione, StringTable.GetString2(36966), StringTable.GetString2(36966), StringTable.GetString2(36966), StringTable.GetString2(36966), StringTable.GetString2(36966), StringTable.GetString2(36966), StringTable.GetString2(36966), n, sTestoAggiuntivo, True)
         txtCodCliForni.Text = sCodice
         txtDeskCliForni.Text = sDescrizione
-        sx_Select(BatchRunner.TertiaryPosition)
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
         sx_Close()
     End Sub
 	
@@ -315,7 +315,7 @@ Partial Class OperationEntryForm
                     sx_PutDouble("ImporDare", d)
                 End If
             End If
-            sx_Select(BatchRunner.TertiaryPosition)
+            sx_Select(BatchRunner.ReportTertiaryTableArea)
             sx_Close()
         End If
         ' This only informs the user. The document has already been written with sNumOp.

@@ -671,7 +671,7 @@ Namespace CashReports
                     End If
                 End If
 
-                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ' An item code not found in the item area prints as 25 blanks.
                 If Apollo.ApolloAPI.sx_Seek(itemCode) <> 0 Then
                     itemDescription = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))

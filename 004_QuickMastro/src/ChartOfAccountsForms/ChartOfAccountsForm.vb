@@ -264,7 +264,7 @@ Partial Friend Class ChartOfAccountsForm
         RecordLookup.LoadRecordBatch(xMastroPassivo, Conto, StringTable.GetString2(264960), StringTable.GetString2(264970), StringTable.GetString2(264980), StringTable.GetString2(264990), StringTable.GetString2(265000), StringTable.GetString2(265010), StringTable.GetString2(265020), Registro, "", True)
         _txtCodice_2.Text = xMastroPassivo
         _txtDeskConto_2.Text = Conto
-        Sx_Select(BatchRunner.TertiaryPosition)
+        Sx_Select(BatchRunner.ReportTertiaryTableArea)
 
         Sx_Close()
 

@@ -312,7 +312,7 @@ Partial Friend Class ExportForm
         BatchRunner.OpenReportTertiaryTable("", True)
 
 
-        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
         ' Records are visited in fortipo3 key order; the separator and heading rows below are
         ' added each time fortipo changes from one listed record to the next.
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("fortipo3"))
@@ -469,7 +469,7 @@ Partial Friend Class ExportForm
 
                 ' The register area must be current before its fields are read, since the previous
                 ' pass ends with the lookup area possibly selected.
-                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 wKeyTipoPar = Apollo.ApolloAPI.sx_GetString("fortipo3").Trim
                 CodiceClifor = Trim(Apollo.ApolloAPI.sx_GetString("forcod").Trim)
                 FornitoreCliente = Apollo.ApolloAPI.sx_GetString("fortipo").Trim
@@ -687,7 +687,7 @@ Partial Friend Class ExportForm
                 ' The register area must be reselected before skipping, because the lookup area
                 ' was selected inside the branch; without it the skip would move the lookup area
                 ' instead.
-                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
                 ' The body runs before the first end-of-file test, so the top record is processed
                 ' once even when the area is empty.
@@ -814,7 +814,7 @@ Partial Friend Class ExportForm
         BatchRunner.RunOrderedPageBatch("", True)
         BatchRunner.OpenReportTertiaryTable("", True)
 
-        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("fortipo3"))
         Apollo.ApolloAPI.sx_GoTop()
         TotalRecords = Apollo.ApolloAPI.sx_RecCount
@@ -972,7 +972,7 @@ Partial Friend Class ExportForm
                     End If
                 End If
 
-                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 wKeyTipoPar = Apollo.ApolloAPI.sx_GetString("fortipo3").Trim
                 CodiceClifor = Trim(Apollo.ApolloAPI.sx_GetString("forcod").Trim)
                 FornitoreCliente = Apollo.ApolloAPI.sx_GetString("fortipo").Trim
@@ -1158,7 +1158,7 @@ Partial Friend Class ExportForm
                 End If
 
 
-                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
 
                 Call Apollo.ApolloAPI.sx_Skip(1)

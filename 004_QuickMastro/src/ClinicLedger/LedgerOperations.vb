@@ -1667,7 +1667,7 @@ Namespace ClinicLedger
                         creditTotal = creditTotal + rowAmount
                     End If
                 End If
-                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 If Apollo.ApolloAPI.sx_Seek(serviceCode) <> 0 Then
                     serviceName = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))
                 Else
@@ -2280,7 +2280,7 @@ Namespace ClinicLedger
                                         lineAmount = CDec(Math.Round(Val(AmountFormatter.DecodeAmountText(Mid(lineText, 8, 9))), 2))
                                         lineSign = Mid(lineText, 17, 1)
                                         includedAmount = 0
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         If Apollo.ApolloAPI.sx_Seek(lineCode) <> 0 Then
                                             lineType = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44948)).Trim()
                                             If lineType <> StringTable.GetString2(44978) Then

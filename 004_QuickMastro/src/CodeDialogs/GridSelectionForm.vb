@@ -240,7 +240,7 @@ Partial Friend Class GridSelectionForm
 
         Dim mstring_pord, p_Key, p_des, pTipo_Tabella, pP_Tabella_Primario As String
 
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTextColumnArea)
         Apollo.ApolloAPI.sx_GoTop()
         While True
 
@@ -249,7 +249,7 @@ Partial Friend Class GridSelectionForm
             If _filterMode = Resources2.StringTable.GetString2(94) Or _filterMode = Resources2.StringTable.GetString2(366) Then
                 Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor2)
             Else
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTextColumnArea)
             End If
 
             p_Key = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(254814))
@@ -293,7 +293,7 @@ Partial Friend Class GridSelectionForm
         ' sx_Close acts on the selected cursor, so each cursor is selected before it is closed.
         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor2)
         Apollo.ApolloAPI.sx_Close()
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTextColumnArea)
         Apollo.ApolloAPI.sx_Close()
 
     End Sub

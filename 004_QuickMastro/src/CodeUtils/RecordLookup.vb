@@ -35,7 +35,7 @@ Module RecordLookup
         '------------------ Si posiziona sull'archivio sul primo discrimine ogni volta che entra
 
         If qOpen = True Then BatchRunner.RunSecondaryCapture("", True)
-        sx_Select(BatchRunner.TertiaryPosition)
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
 
         Dim mmastro As String = Space(3)
 
@@ -54,7 +54,7 @@ Module RecordLookup
         If sx_Seek(Trim(num)) Then
             ' Only the first matching record is read; the loop always exits after one pass.
             While Not sx_Eof()
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 mmastro = sx_GetString(PIACONM)
                 mdescconto = sx_GetString(PIACONRAGSOC).Trim
                 mtipcontabile = sx_GetString(PIACONTIP)
@@ -64,7 +64,7 @@ Module RecordLookup
                 mserialefiscale = sx_GetString(StringTable.GetString2(127584))
 
                 'cerca il s/conto 
-                sx_Select(BatchRunner.SecondaryPosition)
+                sx_Select(BatchRunner.ReportOutputTextArea)
                 ' The group is the first three characters of the account code.
                 If sx_Seek(Mid(mmastro, 1, 3)) Then
                     mnumconto = sx_GetString(MASNUM)
@@ -72,12 +72,12 @@ Module RecordLookup
                 Else
                     ' On this path mcodice keeps its incoming value and mragsoc stays empty.
                     MsgBoxOverrides.MsgBox("Attenzione Mastro " & Mid(mmastro, 1, 3) & " inesistente", MsgBoxStyle.Exclamation, "Errore")
-                    If qOpen = True Then sx_Select(BatchRunner.SecondaryPosition) : sx_Close()
-                    sx_Select(BatchRunner.TertiaryPosition)
+                    If qOpen = True Then sx_Select(BatchRunner.ReportOutputTextArea) : sx_Close()
+                    sx_Select(BatchRunner.ReportTertiaryTableArea)
                     Exit Sub
                 End If
 
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 Exit While
             End While
         Else
@@ -99,8 +99,8 @@ Module RecordLookup
         mcodice = mmastro
         mragsoc = mdescconto
 
-        If qOpen = True Then sx_Select(BatchRunner.SecondaryPosition) : sx_Close()
-        sx_Select(BatchRunner.TertiaryPosition)
+        If qOpen = True Then sx_Select(BatchRunner.ReportOutputTextArea) : sx_Close()
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
 
     End Sub
 
@@ -134,9 +134,9 @@ Module RecordLookup
         ' Tables are opened and the secondary area closed on every call; qOpen only controls
         ' whether messages are shown.
         BatchRunner.RunSecondaryCapture("", True)
-        sx_Select(BatchRunner.TertiaryPosition)
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
 
-        sx_Select(BatchRunner.TertiaryPosition)
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
 
         ' The key here is mcodice, not num; num is overwritten with the account code that is
         ' found.
@@ -156,7 +156,7 @@ Module RecordLookup
 
         If sx_Seek(Trim(mcodice)) Then
             While Not sx_Eof()
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 num = sx_GetString(PIACONM)
                 mdescconto = sx_GetString(PIACONRAGSOC).Trim
                 mclintra = sx_GetString(PIACONTIP)
@@ -173,8 +173,8 @@ Module RecordLookup
                     ' only when mcodiva holds the table value.
                     If mmastro = Space(3) Then
                         MsgBoxOverrides.MsgBox("Attenzione Mastro " & mmastro & " non compatibile", MsgBoxStyle.Exclamation, "Errore")
-                        sx_Select(BatchRunner.SecondaryPosition) : sx_Close()
-                        sx_Select(BatchRunner.TertiaryPosition)
+                        sx_Select(BatchRunner.ReportOutputTextArea) : sx_Close()
+                        sx_Select(BatchRunner.ReportTertiaryTableArea)
                         Exit Sub
 
                     End If
@@ -186,26 +186,26 @@ Module RecordLookup
                     If Mid(num, 1, 1) = "6" Or Mid(num, 1, 1) = "3" Then AppState.gDivisaAcq = sx_GetString(PIACONDIVISA).Trim
 
                     'cerca il s/conto 
-                    sx_Select(BatchRunner.SecondaryPosition)
+                    sx_Select(BatchRunner.ReportOutputTextArea)
                     sx_Seek(Mid(num, 1, 3))
                     If Not sx_Found() Then
                         If qOpen = True Then
                             MsgBoxOverrides.MsgBox("Attenzione Mastro " & Mid(num, 1, 3) & " inesistente", 16, "Errore")
                         End If
 
-                        sx_Select(BatchRunner.SecondaryPosition) : sx_Close()
-                        sx_Select(BatchRunner.TertiaryPosition)
+                        sx_Select(BatchRunner.ReportOutputTextArea) : sx_Close()
+                        sx_Select(BatchRunner.ReportTertiaryTableArea)
                         Exit Sub
                     Else
                         mnumconto = sx_GetString(MASNUM).Trim
                     End If
 
-                    sx_Select(BatchRunner.TertiaryPosition)
+                    sx_Select(BatchRunner.ReportTertiaryTableArea)
 
                 Else
 
                     mErrori = 3
-                    sx_Select(BatchRunner.SecondaryPosition) : sx_Close()
+                    sx_Select(BatchRunner.ReportOutputTextArea) : sx_Close()
                     Exit Sub
 
                 End If
@@ -218,7 +218,7 @@ Module RecordLookup
 
         End If
 
-        sx_Select(BatchRunner.TertiaryPosition)
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
         If Not sx_Eof() Then
         Else
             ' num and the name fall back to blank strings of 7 and 30 characters when no record
@@ -232,11 +232,11 @@ Module RecordLookup
         ' account code out.
         mcodice = mdescconto
 
-        sx_Select(BatchRunner.SecondaryPosition)
+        sx_Select(BatchRunner.ReportOutputTextArea)
         sx_Close()
 
 
-        sx_Select(BatchRunner.TertiaryPosition)
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
 
     End Sub
 
@@ -259,7 +259,7 @@ Module RecordLookup
         ' Cleared first so an early exit on a missing group returns an empty name.
         rdescconto = ""
         BatchRunner.RunSecondaryCapture("", True)
-        sx_Select(BatchRunner.TertiaryPosition)
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
 
         Dim mmastro As String = Space(3)
 
@@ -277,7 +277,7 @@ Module RecordLookup
 
         If sx_Found() Then
             While Not sx_Eof()
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 mmastro = sx_GetString(PIACONM)
                 mdescconto = sx_GetString(PIACONRAGSOC).Trim
                 mtipcontabile = sx_GetString(PIACONTIP)
@@ -292,19 +292,19 @@ Module RecordLookup
                 If Mid(mmastro, 1, 1) = "1" And (mcodiva = "6" Or Trim(mcodiva) = "") Then mcodiva = "6"
 
                 'cerca il s/conto 
-                sx_Select(BatchRunner.SecondaryPosition)
+                sx_Select(BatchRunner.ReportOutputTextArea)
                 sx_Seek(Mid(mmastro, 1, 3))
 
                 If Not sx_Found() Then
                     MsgBoxOverrides.MsgBox("Attenzione Mastro " & Mid(mmastro, 1, 3) & " inesistente", MsgBoxStyle.Exclamation, "Errore")
-                    sx_Select(BatchRunner.SecondaryPosition) : sx_Close()
-                    sx_Select(BatchRunner.TertiaryPosition)
+                    sx_Select(BatchRunner.ReportOutputTextArea) : sx_Close()
+                    sx_Select(BatchRunner.ReportTertiaryTableArea)
                     Exit Sub
                 Else
                     mnumconto = sx_GetString(MASNUM)
                 End If
 
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 Exit While
             End While
 
@@ -329,10 +329,10 @@ Module RecordLookup
         mcodice = mmastro
         rdescconto = mdescconto
 
-        sx_Select(BatchRunner.SecondaryPosition)
+        sx_Select(BatchRunner.ReportOutputTextArea)
         sx_Close()
 
-        sx_Select(BatchRunner.TertiaryPosition)
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
 
     End Sub
 
@@ -354,7 +354,7 @@ Module RecordLookup
         Dim mserialefiscale As String
 
         BatchRunner.RunSecondaryCapture("", True)
-        sx_Select(BatchRunner.TertiaryPosition)
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
 
         Dim mmastro As String = Space(3)
         rcodice = num
@@ -371,7 +371,7 @@ Module RecordLookup
         sx_Seek(Trim(rcodice))
         If sx_Found() Then
             While Not sx_Eof()
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 mmastro = sx_GetString(PIACONM)
                 mdescconto = sx_GetString(PIACONRAGSOC).Trim
                 mtipcontabile = sx_GetString(PIACONTIP)
@@ -380,12 +380,12 @@ Module RecordLookup
                 mcausalecontrpart = sx_GetString(PIACONCAUSALECONTR)
                 mserialefiscale = sx_GetString(StringTable.GetString2(127584))
 
-                sx_Select(BatchRunner.SecondaryPosition)
+                sx_Select(BatchRunner.ReportOutputTextArea)
                 sx_Seek(Mid(mmastro, 1, 3))
                 If Not sx_Found() Then
                     MsgBoxOverrides.MsgBox("Attenzione Mastro inesistente", MsgBoxStyle.Exclamation, "Errore")
-                    sx_Select(BatchRunner.SecondaryPosition) : sx_Close()
-                    sx_Select(BatchRunner.TertiaryPosition)
+                    sx_Select(BatchRunner.ReportOutputTextArea) : sx_Close()
+                    sx_Select(BatchRunner.ReportTertiaryTableArea)
                     Exit Sub
                 Else
                     mnumconto = sx_GetString(MASNUM).Trim
@@ -393,7 +393,7 @@ Module RecordLookup
                     mnumeroconto = sx_GetDouble(MASNUMMAX)
                 End If
 
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 Exit While
             End While
         End If
@@ -410,10 +410,10 @@ Module RecordLookup
         rdescconto = mdescconto
         rnumeroconto = mnumeroconto
 
-        sx_Select(BatchRunner.SecondaryPosition)
+        sx_Select(BatchRunner.ReportOutputTextArea)
         sx_Close()
 
-        sx_Select(BatchRunner.TertiaryPosition)
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
 
     End Sub
 

@@ -221,7 +221,7 @@ Partial Class CollectionCodeForm
                 Dim sDesArt As String = ""
                 ' This switches to the tertiary table to find the description of the row's code.
                 ' If no record is found, the description stays empty.
-                Call sx_Select(BatchRunner.TertiaryPosition)
+                Call sx_Select(BatchRunner.ReportTertiaryTableArea)
                 If sx_Seek(sCodIncasso) Then
                     sDesArt = sx_GetString(artDescrizione).Trim
                 End If

@@ -217,10 +217,10 @@ Partial Module AppUtilities
 
             End If
 
-            sx_Select(BatchRunner.TertiaryPosition)
+            sx_Select(BatchRunner.ReportTertiaryTableArea)
             If sx_Eof() Then Exit Do
 
-            sx_Select(BatchRunner.TertiaryPosition)
+            sx_Select(BatchRunner.ReportTertiaryTableArea)
 
             Dim num As String = sx_GetString(StringTable.GetString2(649000))
 
@@ -251,7 +251,7 @@ Partial Module AppUtilities
                 creditOther = creditOther + creditAmount
             End If
 
-            sx_Select(BatchRunner.TertiaryPosition)
+            sx_Select(BatchRunner.ReportTertiaryTableArea)
 
             sx_Skip(1)
             Count = Count + 1

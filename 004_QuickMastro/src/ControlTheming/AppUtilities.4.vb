@@ -188,7 +188,7 @@ Partial Module AppUtilities
                     End If
                 End If
 
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 If sx_Seek(Cont) <> 0 Then
                     DescConto = sx_GetString(StringTable.GetString2(44606)).Trim()
                 Else

@@ -93,7 +93,7 @@ Namespace ControlTheming
             ' percentage. A computed 1 then matches lastPercent, so the form first appears at 2
             ' percent when there are more than 100 rows.
             lastPercent = 1
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             totalRows = Apollo.ApolloAPI.sx_RecCount()
             Apollo.ApolloAPI.sx_GoTop()
             While True
@@ -122,7 +122,7 @@ Namespace ControlTheming
                 ' pass that ends the loop.
                 If Apollo.ApolloAPI.sx_Eof Then Exit While
                 ' Field reads must come from the order types area.
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 orderTypeCode = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127532))
                 typeFlag = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606)).Trim
                 extraField = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127542))
@@ -150,7 +150,7 @@ Namespace ControlTheming
                     If rateType = Resources2.StringTable.GetString2(94) Then
                         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor2)
                     Else
-                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
+                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTextColumnArea)
                     End If
                     ' A flag is cleared only when its register is non-blank, is found, and passes
                     ' the test. A blank register is always reported as missing.
@@ -218,7 +218,7 @@ Namespace ControlTheming
                 End If
                 ' The seeks moved the selection to a register table. Skip must act on the order
                 ' types cursor.
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 Apollo.ApolloAPI.sx_Skip(1)
             End While
             ' This closes every open area, including those opened by the batch runner calls.

@@ -510,7 +510,7 @@ Friend Class CostAccountForm
                 If filtroOk And Trim(pcontbilanc) <> "" Then
                     ' The unit of measure is looked up by the record's account in the account
                     ' area. It is left empty when no match is found.
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                     If Apollo.ApolloAPI.sx_Seek(adb) Then
                         UnitaDiMisura = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(46662)).Trim
                     Else

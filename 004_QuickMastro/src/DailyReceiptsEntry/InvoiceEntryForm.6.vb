@@ -304,7 +304,7 @@ Partial Friend Class InvoiceEntryForm
 			lblRegIVA.Text = CStr(NProt - AppState.HeaderRowHeight)
 
 			' Looks up the main account's description the same way as the line codes.
-			Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+			Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 			StrConto = Me.mskConto.Text.Trim
 			Valore = StrConto
 			Call RecordLookup.LoadRecordBatch(StrConto, Valore, nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), Prog, "", True)

@@ -98,16 +98,16 @@ Partial Module BatchRunner
 
     ''' <summary>
     ''' Same retry, limit and prompt rules as OpenReportOwnerColumnTable, applied to AppState.ReportExtraColumnX
-    ''' with SecondCursor.
+    ''' with ReportExtraColumnXArea.
     ''' </summary>
     Public Function OpenReportExtraColumnXTable(Optional ByVal tent As String = "", Optional ByVal be_quiet As Boolean = True) As Boolean
         Try
             Dim cont As Integer = 0
             Dim ris As Boolean
-            SecondCursor = 0
+            ReportExtraColumnXArea = 0
             If tent = StringTable.GetString2(70) Then
                 Do
-                    ris = TryLockFileForAppend(AppState.ReportExtraColumnX, SecondCursor, StringTable.GetString2(1265064), "", 0)
+                    ris = TryLockFileForAppend(AppState.ReportExtraColumnX, ReportExtraColumnXArea, StringTable.GetString2(1265064), "", 0)
                     If ris = True Then
                         cont += 1
                         If cont > _maxFailures Then
@@ -128,7 +128,7 @@ Partial Module BatchRunner
                 Loop
             Else
                 Do
-                    ris = TryLockFileForRead(AppState.ReportExtraColumnX, SecondCursor, StringTable.GetString2(1265064), "", 0)
+                    ris = TryLockFileForRead(AppState.ReportExtraColumnX, ReportExtraColumnXArea, StringTable.GetString2(1265064), "", 0)
                     If ris = True Then
                         cont += 1
                         If cont > _maxFailures Then
@@ -150,9 +150,9 @@ Partial Module BatchRunner
             End If
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
         Catch ex As Exception
-            If SecondCursor > 0 Then
+            If ReportExtraColumnXArea > 0 Then
                 ApolloAPI.sx_Close()
-                SecondCursor = 0
+                ReportExtraColumnXArea = 0
             End If
             Return False
         End Try

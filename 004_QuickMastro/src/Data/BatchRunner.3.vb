@@ -10,7 +10,7 @@ Partial Module BatchRunner
     ''' Receives the value set by the open calls below. The catch block reads it to decide whether
     ''' to close an area.
     ''' </summary>
-    Public LastIndexFirst As Short
+    Public ReportTextColumnArea As Short
     ''' <summary>
     ''' Opens the first table, retrying until the open succeeds, the user chooses Cancel, or, with
     ''' bMessage False, the limit is passed. Returns True only when the table is open and the order
@@ -22,7 +22,7 @@ Partial Module BatchRunner
 
             ' Cleared before the first try so that the catch block, which closes an area only when
             ' this value is above zero, does not act on a value left by an earlier call.
-            LastIndexFirst = 0
+            ReportTextColumnArea = 0
             Dim i As Integer = 0
 
             ' When AliasStampa matches GetString2(70) the table goes through TryLockFileForAppend.
@@ -31,7 +31,7 @@ Partial Module BatchRunner
 
                 ' The loop repeats while TryLockFileForAppend returns True, so True means the try
                 ' failed. The first False ends the loop and the table counts as open.
-                While TryLockFileForAppend(AppState.ReportTextColumn, LastIndexFirst, GetString2(1264766), "", 0) = True
+                While TryLockFileForAppend(AppState.ReportTextColumn, ReportTextColumnArea, GetString2(1264766), "", 0) = True
                     i += 1
                     If i > _maxFailures Then
                         Call AppHelpers.WriteLog(GetString2(1264684) + AppState.ReportTextColumn + GetString2(1264562) + _maxFailures.ToString() + System.Environment.NewLine, True, "")
@@ -55,7 +55,7 @@ Partial Module BatchRunner
                 End While
             Else
                 ' Same retry rules as the append branch above; only the open call differs.
-                While TryLockFileForRead(AppState.ReportTextColumn, LastIndexFirst, GetString2(1264766), "", 0) = True
+                While TryLockFileForRead(AppState.ReportTextColumn, ReportTextColumnArea, GetString2(1264766), "", 0) = True
                     i += 1
                     If i > _maxFailures Then
                         Call AppHelpers.WriteLog(GetString2(1264684) + AppState.ReportTextColumn + GetString2(1264562) + _maxFailures.ToString() + System.Environment.NewLine, True, "")
@@ -77,9 +77,9 @@ Partial Module BatchRunner
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(GetString2(30350)))
         Catch ex As Exception
             ' At zero nothing is closed and the method just returns False.
-            If LastIndexFirst > 0 Then
+            If ReportTextColumnArea > 0 Then
                 Call Apollo.ApolloAPI.sx_Close()
-                LastIndexFirst = 0
+                ReportTextColumnArea = 0
             End If
             Return False
         End Try
@@ -155,12 +155,12 @@ Partial Module BatchRunner
 
         Try
 
-            LastIndexSecond = 0
+            ReportDateColumnArea = 0
             Dim i As Integer = 0
 
             If AliasStampa = GetString2(70) Then
 
-                While TryLockFileForAppend(AppState.ReportDateColumn, LastIndexSecond, GetString2(1264774), "", 0) = True
+                While TryLockFileForAppend(AppState.ReportDateColumn, ReportDateColumnArea, GetString2(1264774), "", 0) = True
                     i += 1
                     If i > _maxFailures Then
                         ' Unlike the other batches, this one writes no log and does not reset the
@@ -177,7 +177,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While TryLockFileForRead(AppState.ReportDateColumn, LastIndexSecond, GetString2(1264774), "", 0) = True
+                While TryLockFileForRead(AppState.ReportDateColumn, ReportDateColumnArea, GetString2(1264774), "", 0) = True
                     i += 1
                     If i > _maxFailures Then
                         If bMessage = True Then
@@ -192,9 +192,9 @@ Partial Module BatchRunner
                 End While
             End If
         Catch ex As Exception
-            If LastIndexSecond > 0 Then
+            If ReportDateColumnArea > 0 Then
                 Call Apollo.ApolloAPI.sx_Close()
-                LastIndexSecond = 0
+                ReportDateColumnArea = 0
             End If
             Return False
         End Try

@@ -122,17 +122,17 @@ Partial Module BatchRunner
     End Sub
 
     ''' <summary>
-    ''' Same steps as OpenReportNameColumnTable, for the ReportSequenceColumn table held in SecondaryCursor4,
+    ''' Same steps as OpenReportNameColumnTable, for the ReportSequenceColumn table held in ReportSequenceColumnArea,
     ''' with its own alias string.
     ''' </summary>
     Public Function OpenReportSequenceColumnTable(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
         Try
-            SecondaryCursor4 = 0
+            ReportSequenceColumnArea = 0
 
             Dim attempts As Integer = 0
 
             If mode = Resources2.StringTable.GetString2(70) Then
-                While TryLockFileForAppend(SessionState.AppState.ReportSequenceColumn, SecondaryCursor4, Resources2.StringTable.GetString2(1264814), "", 0)
+                While TryLockFileForAppend(SessionState.AppState.ReportSequenceColumn, ReportSequenceColumnArea, Resources2.StringTable.GetString2(1264814), "", 0)
                     attempts = attempts + 1
                     If attempts > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) & SessionState.AppState.ReportSequenceColumn & Resources2.StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
@@ -150,7 +150,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While TryLockFileForRead(SessionState.AppState.ReportSequenceColumn, SecondaryCursor4, Resources2.StringTable.GetString2(1264814), "", 0)
+                While TryLockFileForRead(SessionState.AppState.ReportSequenceColumn, ReportSequenceColumnArea, Resources2.StringTable.GetString2(1264814), "", 0)
                     attempts = attempts + 1
                     If attempts > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) & SessionState.AppState.ReportSequenceColumn & Resources2.StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
@@ -172,9 +172,9 @@ Partial Module BatchRunner
 
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
         Catch ex As Exception
-            If SecondaryCursor4 > 0 Then
+            If ReportSequenceColumnArea > 0 Then
                 Apollo.ApolloAPI.sx_Close()
-                SecondaryCursor4 = 0
+                ReportSequenceColumnArea = 0
             End If
 
             Return False
@@ -184,17 +184,17 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same steps as OpenReportNameColumnTable, for the ReportIdColumn table held in Setting21, with its own
+    ''' Same steps as OpenReportNameColumnTable, for the ReportIdColumn table held in ReportIdColumnArea, with its own
     ''' alias string.
     ''' </summary>
     Public Function OpenReportIdColumnTable(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
         Try
-            Setting21 = 0
+            ReportIdColumnArea = 0
 
             Dim attempts As Integer = 0
 
             If mode = Resources2.StringTable.GetString2(70) Then
-                While TryLockFileForAppend(SessionState.AppState.ReportIdColumn, Setting21, Resources2.StringTable.GetString2(1180378), "", 0)
+                While TryLockFileForAppend(SessionState.AppState.ReportIdColumn, ReportIdColumnArea, Resources2.StringTable.GetString2(1180378), "", 0)
                     attempts = attempts + 1
                     If attempts > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) & SessionState.AppState.ReportIdColumn & Resources2.StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
@@ -212,7 +212,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While TryLockFileForRead(SessionState.AppState.ReportIdColumn, Setting21, Resources2.StringTable.GetString2(1180378), "", 0)
+                While TryLockFileForRead(SessionState.AppState.ReportIdColumn, ReportIdColumnArea, Resources2.StringTable.GetString2(1180378), "", 0)
                     attempts = attempts + 1
                     If attempts > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) & SessionState.AppState.ReportIdColumn & Resources2.StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
@@ -234,9 +234,9 @@ Partial Module BatchRunner
 
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
         Catch ex As Exception
-            If Setting21 > 0 Then
+            If ReportIdColumnArea > 0 Then
                 Apollo.ApolloAPI.sx_Close()
-                Setting21 = 0
+                ReportIdColumnArea = 0
             End If
 
             Return False
@@ -246,17 +246,17 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same steps as OpenReportNameColumnTable, for the ReportNoteColumn table held in QuaternaryCursor3, with
+    ''' Same steps as OpenReportNameColumnTable, for the ReportNoteColumn table held in ReportNoteColumnArea, with
     ''' its own alias string.
     ''' </summary>
     Public Function OpenReportNoteColumnTable(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
         Try
-            QuaternaryCursor3 = 0
+            ReportNoteColumnArea = 0
 
             Dim attempts As Integer = 0
 
             If mode = Resources2.StringTable.GetString2(70) Then
-                While TryLockFileForAppend(SessionState.AppState.ReportNoteColumn, QuaternaryCursor3, Resources2.StringTable.GetString2(1264824), "", 0)
+                While TryLockFileForAppend(SessionState.AppState.ReportNoteColumn, ReportNoteColumnArea, Resources2.StringTable.GetString2(1264824), "", 0)
                     attempts = attempts + 1
                     If attempts > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) & SessionState.AppState.ReportNoteColumn & Resources2.StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
@@ -274,7 +274,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While TryLockFileForRead(SessionState.AppState.ReportNoteColumn, QuaternaryCursor3, Resources2.StringTable.GetString2(1264824), "", 0)
+                While TryLockFileForRead(SessionState.AppState.ReportNoteColumn, ReportNoteColumnArea, Resources2.StringTable.GetString2(1264824), "", 0)
                     attempts = attempts + 1
                     If attempts > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) & SessionState.AppState.ReportNoteColumn & Resources2.StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
@@ -296,9 +296,9 @@ Partial Module BatchRunner
 
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
         Catch ex As Exception
-            If QuaternaryCursor3 > 0 Then
+            If ReportNoteColumnArea > 0 Then
                 Apollo.ApolloAPI.sx_Close()
-                QuaternaryCursor3 = 0
+                ReportNoteColumnArea = 0
             End If
 
             Return False

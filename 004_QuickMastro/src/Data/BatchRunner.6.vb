@@ -6,7 +6,7 @@ Imports SessionState
 Namespace Data
 Partial Module BatchRunner
     ''' <summary>
-    ''' Locks the table named by AppState.ReportOwnerColumn into FirstCursor, retrying until the
+    ''' Locks the table named by AppState.ReportOwnerColumn into ReportOwnerColumnArea, retrying until the
     ''' lock succeeds or the prompt is cancelled. With myshowerror False it gives up after the first
     ''' round of failures. Returns False on that silent give-up or on any exception.
     ''' </summary>
@@ -14,14 +14,14 @@ Partial Module BatchRunner
         Try
             ' Clearing the cursor first stops the Catch from closing a work area left over from an
             ' earlier call when the exception comes before any new value reaches it.
-            FirstCursor = 0
+            ReportOwnerColumnArea = 0
             Dim mynumtry As Integer = 0
             ' A matching tag name takes the append lock, and any other value takes the read lock.
             ' Both branches share the same retry, log and prompt rules.
             If MyTagName = StringTable.GetString2(70) Then
                 ' TryLockFileForAppend returning True means the lock was not obtained, so the loop
                 ' repeats until it returns False. This loop adds no wait between attempts.
-                Do While TryLockFileForAppend(AppState.ReportOwnerColumn, FirstCursor, StringTable.GetString2(1264874), "", 0) = True
+                Do While TryLockFileForAppend(AppState.ReportOwnerColumn, ReportOwnerColumnArea, StringTable.GetString2(1264874), "", 0) = True
                     mynumtry += 1
                     ' The check fires on the attempt after _maxFailures failures. With
                     ' _maxFailures = 3, the fourth failure in a row logs and prompts; with 0, the
@@ -45,7 +45,7 @@ Partial Module BatchRunner
                 Loop
             Else
                 ' Same retry, log and prompt rules as the append branch, but with the read lock.
-                Do While TryLockFileForRead(AppState.ReportOwnerColumn, FirstCursor, StringTable.GetString2(1264874), "", 0) = True
+                Do While TryLockFileForRead(AppState.ReportOwnerColumn, ReportOwnerColumnArea, StringTable.GetString2(1264874), "", 0) = True
                     mynumtry += 1
                     If mynumtry > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) & AppState.ReportOwnerColumn & StringTable.GetString2(1264562) & _maxFailures.ToString & vbCrLf, True, "")
@@ -61,7 +61,7 @@ Partial Module BatchRunner
             ' This is reached only once a lock attempt has returned False. It sets the active
             ' index order by tag, so later access to this table follows that order.
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
-        Catch ex As Exception : If FirstCursor > 0 Then ApolloAPI.sx_Close() : FirstCursor = 0
+        Catch ex As Exception : If ReportOwnerColumnArea > 0 Then ApolloAPI.sx_Close() : ReportOwnerColumnArea = 0
             Return False
         End Try
         ' True means the lock loop ended and the order was set without an exception.
@@ -110,14 +110,14 @@ Partial Module BatchRunner
     End Function
     ''' <summary>
     ''' Same lock, retry and order rules as OpenReportOwnerColumnTable, for AppState.ReportExtraColumnC and
-    ''' Setting28.
+    ''' ReportExtraColumnCArea.
     ''' </summary>
     Public Function OpenReportExtraColumnCTable(Optional ByVal MyTagName As String = "", Optional ByVal myshowerror As Boolean = True) As Boolean
         Try
-            Setting28 = 0
+            ReportExtraColumnCArea = 0
             Dim mynumtry As Integer = 0
             If MyTagName = StringTable.GetString2(70) Then
-                Do While TryLockFileForAppend(AppState.ReportExtraColumnC, Setting28, StringTable.GetString2(1221570), "", 0) = True
+                Do While TryLockFileForAppend(AppState.ReportExtraColumnC, ReportExtraColumnCArea, StringTable.GetString2(1221570), "", 0) = True
                     mynumtry += 1
                     If mynumtry > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) & AppState.ReportExtraColumnC & StringTable.GetString2(1264562) & _maxFailures.ToString & vbCrLf, True, "")
@@ -130,7 +130,7 @@ Partial Module BatchRunner
                     End If
                 Loop
             Else
-                Do While TryLockFileForRead(AppState.ReportExtraColumnC, Setting28, StringTable.GetString2(1221570), "", 0) = True
+                Do While TryLockFileForRead(AppState.ReportExtraColumnC, ReportExtraColumnCArea, StringTable.GetString2(1221570), "", 0) = True
                     mynumtry += 1
                     If mynumtry > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) & AppState.ReportExtraColumnC & StringTable.GetString2(1264562) & _maxFailures.ToString & vbCrLf, True, "")
@@ -144,7 +144,7 @@ Partial Module BatchRunner
                 Loop
             End If
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
-        Catch ex As Exception : If Setting28 > 0 Then ApolloAPI.sx_Close() : Setting28 = 0
+        Catch ex As Exception : If ReportExtraColumnCArea > 0 Then ApolloAPI.sx_Close() : ReportExtraColumnCArea = 0
             Return False
         End Try
         Return True
@@ -192,14 +192,14 @@ Partial Module BatchRunner
     End Function
     ''' <summary>
     ''' Same lock, retry and order rules as OpenReportOwnerColumnTable, for AppState.ReportExtraColumnB and
-    ''' SecondCursor3.
+    ''' ReportExtraColumnBArea.
     ''' </summary>
     Public Function OpenReportExtraColumnBTable(Optional ByVal MyTagName As String = "", Optional ByVal myshowerror As Boolean = True) As Boolean
         Try
-            SecondCursor3 = 0
+            ReportExtraColumnBArea = 0
             Dim mynumtry As Integer = 0
             If MyTagName = StringTable.GetString2(70) Then
-                Do While TryLockFileForAppend(AppState.ReportExtraColumnB, SecondCursor3, StringTable.GetString2(1264894), "", 0) = True
+                Do While TryLockFileForAppend(AppState.ReportExtraColumnB, ReportExtraColumnBArea, StringTable.GetString2(1264894), "", 0) = True
                     mynumtry += 1
                     If mynumtry > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) & AppState.ReportExtraColumnB & StringTable.GetString2(1264562) & _maxFailures.ToString & vbCrLf, True, "")
@@ -212,7 +212,7 @@ Partial Module BatchRunner
                     End If
                 Loop
             Else
-                Do While TryLockFileForRead(AppState.ReportExtraColumnB, SecondCursor3, StringTable.GetString2(1264894), "", 0) = True
+                Do While TryLockFileForRead(AppState.ReportExtraColumnB, ReportExtraColumnBArea, StringTable.GetString2(1264894), "", 0) = True
                     mynumtry += 1
                     If mynumtry > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) & AppState.ReportExtraColumnB & StringTable.GetString2(1264562) & _maxFailures.ToString & vbCrLf, True, "")
@@ -226,7 +226,7 @@ Partial Module BatchRunner
                 Loop
             End If
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
-        Catch ex As Exception : If SecondCursor3 > 0 Then ApolloAPI.sx_Close() : SecondCursor3 = 0
+        Catch ex As Exception : If ReportExtraColumnBArea > 0 Then ApolloAPI.sx_Close() : ReportExtraColumnBArea = 0
             Return False
         End Try
         Return True

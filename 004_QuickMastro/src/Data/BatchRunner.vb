@@ -15,7 +15,7 @@ Namespace Data
         ''' Zero means RunSecondaryCapture has no open work area, and its catch block closes the
         ''' area only when this is positive.
         ''' </summary>
-        Public SecondaryPosition As Short
+        Public ReportOutputTextArea As Short
         ''' <summary>
         ''' Zero means RunOrderedCapture has no open work area, and its catch block closes the area
         ''' only when this is positive.
@@ -25,29 +25,29 @@ Namespace Data
         ''' Zero means OpenReportTertiaryTable has no open work area, and its catch block closes the area
         ''' only when this is positive.
         ''' </summary>
-        Public TertiaryPosition As Short
+        Public ReportTertiaryTableArea As Short
         Public SecondCursor2 As Short
         Public FourthCursor2 As Short
         Public FifthCursor2 As Short
         Public Setting10 As Short
         Public LastIndexFourth As Short
-        Public LastIndexSecond As Short
+        Public ReportDateColumnArea As Short
         Public Setting13 As Short
         Public LastIndexThird As Short
         Public LastIndexFifth As Short
         Public Setting16 As Short
-        Public SecondaryCursor4 As Short
+        Public ReportSequenceColumnArea As Short
         Public ScanIndexQuaternary As Short
         Public Setting19 As Short
-        Public QuaternaryCursor3 As Short
-        Public Setting21 As Short
+        Public ReportNoteColumnArea As Short
+        Public ReportIdColumnArea As Short
         Public ScanIndexPrimary As Short
         Public Setting23 As Short
         Public ScanIndexQuinary As Short
-        Public FirstCursor As Short
+        Public ReportOwnerColumnArea As Short
         Public SecondaryPageCursor As Short
-        Public SecondCursor3 As Short
-        Public Setting28 As Short
+        Public ReportExtraColumnBArea As Short
+        Public ReportExtraColumnCArea As Short
         Public Setting29 As Short
         Public Setting30 As Short
         Public PrimaryPageCursor As Short
@@ -61,7 +61,7 @@ Namespace Data
         Public DeltaCursor As Short
         Public FirstCursor3 As Short
         Public SecondCursor4 As Short
-        Public SecondCursor As Short
+        Public ReportExtraColumnXArea As Short
         Public Setting43 As Short
         Public FourthCursor As Short
         Public FifthCursor As Short
@@ -434,7 +434,7 @@ L0:
         ''' </summary>
         Public Function RunSecondaryCapture(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
             Try
-                SecondaryPosition = 0
+                ReportOutputTextArea = 0
                 Dim failures As Integer = 0
                 Dim position As Integer
                 Dim tagName As String
@@ -442,11 +442,11 @@ L0:
                 Dim isLocked As Boolean
                 If mode = StringTable.GetString2(70) Then
                     Do
-                        position = SecondaryPosition
+                        position = ReportOutputTextArea
                         tagName = StringTable.GetString2(847800)
                         lockCode = 0
                         isLocked = TryLockFileForAppend(AppState.ReportOutputText, position, tagName, "", lockCode)
-                        SecondaryPosition = CShort(position)
+                        ReportOutputTextArea = CShort(position)
                         If isLocked Then
                             failures += 1
                             If failures > _maxFailures Then
@@ -471,11 +471,11 @@ L0:
                     Loop
                 Else
                     Do
-                        position = SecondaryPosition
+                        position = ReportOutputTextArea
                         tagName = StringTable.GetString2(847800)
                         lockCode = 0
                         isLocked = TryLockFileForRead(AppState.ReportOutputText, position, tagName, "", lockCode)
-                        SecondaryPosition = CShort(position)
+                        ReportOutputTextArea = CShort(position)
                         If isLocked Then
                             failures += 1
                             If failures > _maxFailures Then
@@ -498,9 +498,9 @@ L0:
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
             Catch ex As Exception
-                If SecondaryPosition > 0 Then
+                If ReportOutputTextArea > 0 Then
                     Apollo.ApolloAPI.sx_Close()
-                    SecondaryPosition = 0
+                    ReportOutputTextArea = 0
                 End If
                 RunSecondaryCapture = False
                 Exit Function
@@ -515,7 +515,7 @@ L0:
         ''' </summary>
         Public Function OpenReportTertiaryTable(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
             Try
-                TertiaryPosition = 0
+                ReportTertiaryTableArea = 0
                 Dim failures As Integer = 0
                 Dim position As Integer
                 Dim tagName As String
@@ -523,11 +523,11 @@ L0:
                 Dim isLocked As Boolean
                 If mode = StringTable.GetString2(70) Then
                     Do
-                        position = TertiaryPosition
+                        position = ReportTertiaryTableArea
                         tagName = StringTable.GetString2(1264734)
                         lockCode = 0
                         isLocked = TryLockFileForAppend(AppState.ReportTertiaryTable, position, tagName, "", lockCode)
-                        TertiaryPosition = CShort(position)
+                        ReportTertiaryTableArea = CShort(position)
                         If isLocked Then
                             failures += 1
                             If failures > _maxFailures Then
@@ -550,11 +550,11 @@ L0:
                     Loop
                 Else
                     Do
-                        position = TertiaryPosition
+                        position = ReportTertiaryTableArea
                         tagName = StringTable.GetString2(1264734)
                         lockCode = 0
                         isLocked = TryLockFileForRead(AppState.ReportTertiaryTable, position, tagName, "", lockCode)
-                        TertiaryPosition = CShort(position)
+                        ReportTertiaryTableArea = CShort(position)
                         If isLocked Then
                             failures += 1
                             If failures > _maxFailures Then
@@ -577,9 +577,9 @@ L0:
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
             Catch ex As Exception
-                If TertiaryPosition > 0 Then
+                If ReportTertiaryTableArea > 0 Then
                     Apollo.ApolloAPI.sx_Close()
-                    TertiaryPosition = 0
+                    ReportTertiaryTableArea = 0
                 End If
                 OpenReportTertiaryTable = False
                 Exit Function

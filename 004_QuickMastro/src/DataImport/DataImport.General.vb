@@ -170,7 +170,7 @@ Module ImportModule
                     ArrImporto(i) = 0
                     ArrFlag(i) = StringTable.GetString2(360)
                     If StatoA <> 0 Then
-                        sx_Select(BatchRunner.SecondCursor3)
+                        sx_Select(BatchRunner.ReportExtraColumnBArea)
                         sx_Go(CInt(RecA))
                         ' Past the last row, ResA is posted back on Conto1 with the other sign. It
                         ' goes out one RoundingStep line at a time while it exceeds Increment, and
@@ -189,7 +189,7 @@ Module ImportModule
                                     RecA = 0
                                     StatoA = 0
                                     Fase = 2
-                                    sx_Select(BatchRunner.SecondCursor3)
+                                    sx_Select(BatchRunner.ReportExtraColumnBArea)
                                     sx_Close()
                                 End If
                                 ArrImporto(i) = Importo
@@ -336,7 +336,7 @@ Module ImportModule
                     ArrImporto(i) = 0
                     ArrFlag(i) = StringTable.GetString2(360)
                     If StatoD <> 0 Then
-                        sx_Select(BatchRunner.Setting28)
+                        sx_Select(BatchRunner.ReportExtraColumnCArea)
                         sx_Go(CInt(RecD))
                         ' This pass also treats a record number beyond sx_RecCount as the end of
                         ' the table.
@@ -353,7 +353,7 @@ Module ImportModule
                                     StatoD = 0
                                     RecD = 0
                                     Fase = 6
-                                    sx_Select(BatchRunner.Setting28)
+                                    sx_Select(BatchRunner.ReportExtraColumnCArea)
                                     sx_Close()
                                 End If
                                 ArrImporto(i) = Importo
@@ -580,7 +580,7 @@ Module ImportModule
         BatchRunner.OpenReportOwnerColumnTable(StringTable.GetString2(70), True)
         sx_GoTop()
         Do While Not sx_Eof()
-            sx_Select(BatchRunner.FirstCursor)
+            sx_Select(BatchRunner.ReportOwnerColumnArea)
             Dim nr As String
             Dim n As String = sx_GetString(StringTable.GetString2(134882))
             nr = sx_GetString(StringTable.GetString2(135036))
@@ -638,7 +638,7 @@ Module ImportModule
                         ' When importo exceeds avere the row goes to the table that pass D reads;
                         ' otherwise it goes to pass C's table.
                         If importo > avere Then
-                            sx_Select(BatchRunner.Setting28)
+                            sx_Select(BatchRunner.ReportExtraColumnCArea)
                             sx_AppendBlank()
                             nBase = importo - avere
                         Else
@@ -655,7 +655,7 @@ Module ImportModule
                         ' Here the row goes to pass A's table when importo exceeds avere, and to
                         ' pass B's table otherwise.
                         If importo > avere Then
-                            sx_Select(BatchRunner.SecondCursor3)
+                            sx_Select(BatchRunner.ReportExtraColumnBArea)
                             sx_AppendBlank()
                             nBase = importo - avere
                         Else

@@ -76,7 +76,7 @@ Module DatabaseMaintenance
             sx_PutDouble("C->nDCRFORGV", Disp)
         End If
 
-        sx_Select(Data.BatchRunner.TertiaryPosition)
+        sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
         sx_Close()
 
         Form.ProgressBar.Value = 10

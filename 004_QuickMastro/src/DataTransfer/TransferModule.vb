@@ -257,7 +257,7 @@ Module TransferModule
                 Dim wIscai As Integer = 0
                 Dim trovosto As Boolean = False
 
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ' Rows whose codClRip equals this marker are never looked up, and at 269 they are
                 ' not appended either, so the pass skips them entirely.
                 If codClRip <> StringTable.GetString2(127722) Then
@@ -267,7 +267,7 @@ Module TransferModule
                 End If
                 If trovosto Then
                     wIscai = 0
-                    ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                    ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                     Dim CODCLI As String
                     Dim cod_cli_rip As String
                     Dim CODVIA As String
@@ -335,7 +335,7 @@ Module TransferModule
                     wCODCORS = Mid(AppState.CurrentDateTimeText, 1, 2) & Mid(AppState.CurrentDateTimeText, 4, 2) & Mid(AppState.CurrentDateTimeText, 7, 4)
                     ApolloAPI.sx_Select(BatchRunner.SecondaryPageCursor)
                     ApolloAPI.sx_GetRecord(buffer2)
-                    ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                    ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                     If wIscai = 2 Then
                         ApolloAPI.sx_AppendBlank()
                         dwgDGV.AddItem(StringTable.GetString2(1300778) & bCODSTUD & StringTable.GetString2(480) & codClRip, -1)
@@ -556,10 +556,10 @@ Module TransferModule
                 End If
             End If
             wIscai = 0
-            ApolloAPI.sx_Select(BatchRunner.SecondaryPosition)
+            ApolloAPI.sx_Select(BatchRunner.ReportOutputTextArea)
             If ApolloAPI.sx_Seek(bCODSTUD) Then
                 wIscai = 0
-                ApolloAPI.sx_Select(BatchRunner.SecondaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportOutputTextArea)
                 Dim bCODStudSto As String
                 Dim lDSStudSto As String
                 Dim bcodRidSto As String
@@ -602,7 +602,7 @@ Module TransferModule
             If wIscai = 1 Or wIscai = 2 Then
                 ApolloAPI.sx_Select(ctrComet)
                 ApolloAPI.sx_GetRecord(buffer2)
-                ApolloAPI.sx_Select(BatchRunner.SecondaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportOutputTextArea)
                 If wIscai = 2 Then
                     ApolloAPI.sx_AppendBlank()
                     dwgDGV.AddItem(StringTable.GetString2(1301618) & bCODSTUD & StringTable.GetString2(480) & lDSstud, -1)
@@ -889,12 +889,12 @@ Module TransferModule
             Dim vCODCALC As String
             Dim xrisp_calc As Integer
 
-            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             ' And does not short-circuit, so the seek always runs, even for rows carrying the
             ' marker value. Only its outcome is ignored for those rows.
             If ApolloAPI.sx_Seek(bCODCO) And bCODCLI <> StringTable.GetString2(127722) Then
                 carico_studente = 0
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 vCODSTUD = ApolloAPI.sx_GetString(StringTable.GetString2(127532))
                 vCODCLI = ApolloAPI.sx_GetString(StringTable.GetString2(44606)).Trim
                 vDSCLI = ApolloAPI.sx_GetString(StringTable.GetString2(127542))
@@ -936,7 +936,7 @@ Module TransferModule
                 wcodletto = Mid(AppState.CurrentDateTimeText, 1, 2) &
                             Mid(AppState.CurrentDateTimeText, 4, 2) &
                             Mid(AppState.CurrentDateTimeText, 7, 4)
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ApolloAPI.sx_Replace(StringTable.GetString2(132070), 1024, ByteConverter.ToDefaultBytes(CODMARC))
                 ApolloAPI.sx_Replace(StringTable.GetString2(702594), 1024, ByteConverter.ToDefaultBytes(bCODCF))
                 ApolloAPI.sx_Replace(StringTable.GetString2(1302094), 1024, ByteConverter.ToDefaultBytes(bCODCALC))

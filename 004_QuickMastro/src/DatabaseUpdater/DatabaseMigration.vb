@@ -10,7 +10,7 @@ Imports ApolloFormatting
 Namespace DatabaseUpdater
 ''' <summary>
 ''' Routines that copy code fields, and in RunPartialUpdate name fields, into the working table at
-''' BatchRunner.SecondaryPosition and its detail table at BatchRunner.TertiaryPosition. Working
+''' BatchRunner.ReportOutputTextArea and its detail table at BatchRunner.ReportTertiaryTableArea. Working
 ''' records are matched by the code read with key 79034. Detail records are matched by CODICE 1,
 ''' whose first three characters carry that code.
 ''' </summary>
@@ -110,7 +110,7 @@ Module DatabaseMigration
                 BatchRunner.Setting103 = BatchRunner.TryOpenUniqueFile(gg2, "", StringTable.GetString2(396))
 
                 sx_Go(1)
-                sx_Select(BatchRunner.SecondaryPosition)
+                sx_Select(BatchRunner.ReportOutputTextArea)
                 sx_GoTop()
 
                 ntotum = sx_RecCount()
@@ -154,7 +154,7 @@ Module DatabaseMigration
                     End If
 
                     '*************************************************************
-                    sx_Select(BatchRunner.SecondaryPosition)
+                    sx_Select(BatchRunner.ReportOutputTextArea)
                     ' Every sx_ call here takes no area argument, so the area is selected again
                     ' before each read or write that follows a switch.
                     wwwrecco = sx_GetString(StringTable.GetString2(79034)) ' matricola
@@ -211,7 +211,7 @@ Module DatabaseMigration
                     End If
                     ' Only working records whose code matched a key get the stamped pair.
                     If jjj <> StringTable.GetString2(480) Then
-                        sx_Select(BatchRunner.SecondaryPosition)
+                        sx_Select(BatchRunner.ReportOutputTextArea)
                         sx_Replace(StringTable.GetString2(131136), 1024, ByteConverter.ToDefaultBytes(jjj))
                         sx_Replace(StringTable.GetString2(131148), 1024, ByteConverter.ToDefaultBytes(kkk))
                         sx_Commit()
@@ -232,7 +232,7 @@ Module DatabaseMigration
                     kkk = sx_GetString(StringTable.GetString2(131148))
 
 
-                    sx_Select(BatchRunner.SecondaryPosition)
+                    sx_Select(BatchRunner.ReportOutputTextArea)
                     ' The archive pair replaces the stamped one only on the working record with
                     ' the same code.
                     If sx_Seek(wwwrecco) Then
@@ -242,7 +242,7 @@ Module DatabaseMigration
                     End If
 
                     'Sostituzione Elementi della Banda
-                    sx_Select(BatchRunner.TertiaryPosition)
+                    sx_Select(BatchRunner.ReportTertiaryTableArea)
                     sx_GoTop()
                     ' Detail records for one code are treated as a contiguous run starting at the
                     ' seek hit. The walk stops at end of file or at the first record whose CODICE
@@ -250,14 +250,14 @@ Module DatabaseMigration
                     ' code of any other length updates the seek hit alone.
                     If sx_Seek(wwwrecco) Then
                         Do
-                            sx_Select(BatchRunner.TertiaryPosition)
+                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                             sx_Replace(StringTable.GetString2(131136), 1024, ByteConverter.ToDefaultBytes(jjj))
                             sx_Replace(StringTable.GetString2(131148), 1024, ByteConverter.ToDefaultBytes(kkk))
                             sx_Commit()
-                            sx_Select(BatchRunner.TertiaryPosition)
+                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                             sx_Skip(1)
                             If sx_Eof() Then Exit Do
-                            sx_Select(BatchRunner.TertiaryPosition)
+                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                             RES1 = sx_GetString(StringTable.GetString2(127532)) 'CODICE 1
                             If wwwrecco <> Mid(RES1, 1, 3) Then Exit Do
                         Loop
@@ -270,17 +270,17 @@ Module DatabaseMigration
                 Loop
 
                 ' The archive is closed as soon as its pass ends; the detail pass below touches
-                ' only TertiaryPosition.
+                ' only ReportTertiaryTableArea.
                 sx_Select(BatchRunner.Setting103)
                 sx_Close()
 
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ' contypates counts record numbers from 1, and the walk ends once sx_Go moves past
                 ' the last one.
                 Dim contypates As Integer = 1
                 sx_Go(contypates)
                 Do
-                    sx_Select(BatchRunner.TertiaryPosition)
+                    sx_Select(BatchRunner.ReportTertiaryTableArea)
                     If sx_Eof() Then Exit Do
                     wwwrecco = sx_GetString(StringTable.GetString2(127532)) 'CODICE 1
                     If Mid(wwwrecco, 1, 1) = StringTable.GetString2(16796) Then
@@ -310,7 +310,7 @@ Module DatabaseMigration
 
                     contypates = contypates + 1
 
-                    sx_Select(BatchRunner.TertiaryPosition)
+                    sx_Select(BatchRunner.ReportTertiaryTableArea)
                     sx_Go(contypates)
                 Loop
                 '********************************************************************************
@@ -346,7 +346,7 @@ Module DatabaseMigration
                     jjj = sx_GetString(StringTable.GetString2(131136))
                     kkk = sx_GetString(StringTable.GetString2(131148))
 
-                    sx_Select(BatchRunner.TertiaryPosition)
+                    sx_Select(BatchRunner.ReportTertiaryTableArea)
                     sx_GoTop()
                     ' This archive is keyed by the full CODICE 1, so each archive record updates
                     ' at most one detail record and no run is walked.
@@ -365,7 +365,7 @@ Module DatabaseMigration
             Else
                 gg2 = AppState.ReportOutputText & StringTable.GetString2(90252)
 
-                sx_Select(BatchRunner.SecondaryPosition)
+                sx_Select(BatchRunner.ReportOutputTextArea)
                 sx_GoTop()
 
                 ntotum = sx_RecCount()
@@ -393,7 +393,7 @@ Module DatabaseMigration
                         End If
                     End If
                     '*************************************************************
-                    sx_Select(BatchRunner.SecondaryPosition)
+                    sx_Select(BatchRunner.ReportOutputTextArea)
                     wwwrecco = sx_GetString(StringTable.GetString2(79034)) ' matricola
                     RES2 = sx_GetString(StringTable.GetString2(79042))
                     jjj = sx_GetString(StringTable.GetString2(131136))
@@ -402,30 +402,30 @@ Module DatabaseMigration
                     ' written to every detail record in the run, together with the two code
                     ' fields.
                     cod = CStr(sx_GetDouble(StringTable.GetString2(637460)))
-                    sx_Select(BatchRunner.TertiaryPosition)
+                    sx_Select(BatchRunner.ReportTertiaryTableArea)
                     sx_Seek(wwwrecco)
                     If sx_Found() Then
                         Do
-                            sx_Select(BatchRunner.TertiaryPosition)
+                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                             sx_Replace(StringTable.GetString2(131136), 1024, ByteConverter.ToDefaultBytes(jjj))
                             sx_Replace(StringTable.GetString2(131148), 1024, ByteConverter.ToDefaultBytes(kkk))
                             sx_PutDouble(StringTable.GetString2(127614), cod)
                             sx_Commit()
-                            sx_Select(BatchRunner.TertiaryPosition)
+                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                             sx_Skip(1)
                             If sx_Eof() Then Exit Do
-                            sx_Select(BatchRunner.TertiaryPosition)
+                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                             RES1 = sx_GetString(StringTable.GetString2(127532)) 'CODICE 1
                             ' Same three-character run rule as the archive pass: the first detail
                             ' record whose CODICE 1 starts with another code ends the run.
                             If wwwrecco <> Mid(RES1, 1, 3) Then Exit Do
                         Loop
                     End If
-                    sx_Select(BatchRunner.SecondaryPosition)
+                    sx_Select(BatchRunner.ReportOutputTextArea)
                     sx_Skip(1)
                     If sx_Eof() Then Exit Do
                 Loop
-                sx_Select(BatchRunner.SecondaryPosition)
+                sx_Select(BatchRunner.ReportOutputTextArea)
                 sx_Close()
                 sbb.Close()
             End If
@@ -522,7 +522,7 @@ Module DatabaseMigration
                     End If
                 Loop
                 sx_Go(1)
-                sx_Select(BatchRunner.SecondaryPosition)
+                sx_Select(BatchRunner.ReportOutputTextArea)
                 sx_GoTop()
 
                 ntotum = sx_RecCount()
@@ -550,7 +550,7 @@ Module DatabaseMigration
                         End If
                     End If
                     '*************************************************************
-                    sx_Select(BatchRunner.SecondaryPosition)
+                    sx_Select(BatchRunner.ReportOutputTextArea)
                     wwwrecco = sx_GetString(StringTable.GetString2(79034)) 'matricola
 
                     jjj = StringTable.GetString2(480) : kkk = StringTable.GetString2(480)
@@ -579,7 +579,7 @@ Module DatabaseMigration
                         GG2SW = kkk
                     End If
                     If jjj <> StringTable.GetString2(480) Then
-                        sx_Select(BatchRunner.SecondaryPosition)
+                        sx_Select(BatchRunner.ReportOutputTextArea)
                         sx_Replace(StringTable.GetString2(254324), 1024, ByteConverter.ToDefaultBytes(jjj))
                         sx_Replace(StringTable.GetString2(254346), 1024, ByteConverter.ToDefaultBytes(kkk))
                         sx_Commit()
@@ -605,7 +605,7 @@ Module DatabaseMigration
                     kkk = sx_GetString(StringTable.GetString2(254346))
 
 
-                    sx_Select(BatchRunner.SecondaryPosition)
+                    sx_Select(BatchRunner.ReportOutputTextArea)
                     If (sx_Seek(wwwrecco)) Then
                         nome1 = sx_GetString(StringTable.GetString2(79050))
                         ' Archive values are written only while the working record's field read
@@ -623,20 +623,20 @@ Module DatabaseMigration
                     End If
                     '*************************************************************
                     'Sostituzione Elementi della Banda
-                    sx_Select(BatchRunner.TertiaryPosition)
+                    sx_Select(BatchRunner.ReportTertiaryTableArea)
                     ' This seek does not depend on the one above: when the code is missing from
                     ' the working table, the archive values still reach its detail records.
                     sx_GoTop()
                     If sx_Seek(wwwrecco) Then
                         Do
-                            sx_Select(BatchRunner.TertiaryPosition)
+                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                             sx_Replace(StringTable.GetString2(254324), 1024, ByteConverter.ToDefaultBytes(jjj))
                             sx_Replace(StringTable.GetString2(254346), 1024, ByteConverter.ToDefaultBytes(kkk))
                             sx_Commit()
-                            sx_Select(BatchRunner.TertiaryPosition)
+                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                             sx_Skip(1)
                             If sx_Eof() Then Exit Do
-                            sx_Select(BatchRunner.TertiaryPosition)
+                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                             cod1 = sx_GetString(StringTable.GetString2(127532)) 'CODICE 1
                             ' Same three-character run rule; a code that is not three characters
                             ' long updates only the seek hit.
@@ -652,10 +652,10 @@ Module DatabaseMigration
                 sx_Select(BatchRunner.Setting103)
                 sx_Close()
 
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 Dim contypates As Integer = 1
                 Do
-                    sx_Select(BatchRunner.TertiaryPosition)
+                    sx_Select(BatchRunner.ReportTertiaryTableArea)
 
                     ' contypates counts record numbers from 1, so every detail record is visited
                     ' in turn until sx_Go passes the last one.
@@ -699,7 +699,7 @@ Module DatabaseMigration
             Else
                 gg2 = AppState.ReportOutputText & StringTable.GetString2(90252)
 
-                sx_Select(BatchRunner.SecondaryPosition)
+                sx_Select(BatchRunner.ReportOutputTextArea)
                 sx_GoTop()
 
                 ntotum = sx_RecCount()
@@ -727,34 +727,34 @@ Module DatabaseMigration
                         End If
                     End If
                     '*************************************************************
-                    sx_Select(BatchRunner.SecondaryPosition)
+                    sx_Select(BatchRunner.ReportOutputTextArea)
                     wwwrecco = sx_GetString(StringTable.GetString2(79034)) 'matricola
                     RES1 = sx_GetString(StringTable.GetString2(79042))
                     jjj = sx_GetString(StringTable.GetString2(254324))
                     kkk = sx_GetString(StringTable.GetString2(254346))
                     cod = CStr(sx_GetDouble(StringTable.GetString2(637460)))
-                    sx_Select(BatchRunner.TertiaryPosition)
+                    sx_Select(BatchRunner.ReportTertiaryTableArea)
                     sx_Seek(wwwrecco)
                     If sx_Found() Then
                         Do
-                            sx_Select(BatchRunner.TertiaryPosition)
+                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                             sx_Replace(StringTable.GetString2(254324), 1024, ByteConverter.ToDefaultBytes(jjj))
                             sx_Replace(StringTable.GetString2(254346), 1024, ByteConverter.ToDefaultBytes(kkk))
                             sx_PutDouble(StringTable.GetString2(127614), cod)
                             sx_Commit()
-                            sx_Select(BatchRunner.TertiaryPosition)
+                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                             sx_Skip(1)
                             If sx_Eof() Then Exit Do
-                            sx_Select(BatchRunner.TertiaryPosition)
+                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                             cod1 = sx_GetString(StringTable.GetString2(127532)) 'CODICE 1
                             If wwwrecco <> Mid(cod1, 1, 3) Then Exit Do
                         Loop
                     End If
-                    sx_Select(BatchRunner.SecondaryPosition)
+                    sx_Select(BatchRunner.ReportOutputTextArea)
                     sx_Skip(1)
                     If sx_Eof() Then Exit Do
                 Loop
-                sx_Select(BatchRunner.SecondaryPosition)
+                sx_Select(BatchRunner.ReportOutputTextArea)
                 sx_Close()
                 sbb.Close()
             End If
@@ -847,7 +847,7 @@ Module DatabaseMigration
                 nome1 = sx_GetString(StringTable.GetString2(151282))
                 nome2 = sx_GetString(StringTable.GetString2(151304))
 
-                sx_Select(BatchRunner.SecondaryPosition)
+                sx_Select(BatchRunner.ReportOutputTextArea)
                 ' All four fields go together, so a working record and its detail run end with the
                 ' same code and name values.
                 If (sx_Seek(wwwrecco)) Then
@@ -858,19 +858,19 @@ Module DatabaseMigration
                     sx_Commit()
                 End If
                 'Sostituzione Elementi della Banda
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 If sx_Seek(wwwrecco) Then
                     Do
-                        sx_Select(BatchRunner.TertiaryPosition)
+                        sx_Select(BatchRunner.ReportTertiaryTableArea)
                         sx_Replace(StringTable.GetString2(131136), 1024, ByteConverter.ToDefaultBytes(jjj))
                         sx_Replace(StringTable.GetString2(131148), 1024, ByteConverter.ToDefaultBytes(kkk))
                         sx_Replace(StringTable.GetString2(151282), 1024, ByteConverter.ToDefaultBytes(nome1))
                         sx_Replace(StringTable.GetString2(151304), 1024, ByteConverter.ToDefaultBytes(nome2))
                         sx_Commit()
-                        sx_Select(BatchRunner.TertiaryPosition)
+                        sx_Select(BatchRunner.ReportTertiaryTableArea)
                         sx_Skip(1)
                         If sx_Eof() Then Exit Do
-                        sx_Select(BatchRunner.TertiaryPosition)
+                        sx_Select(BatchRunner.ReportTertiaryTableArea)
                         cod = sx_GetString(StringTable.GetString2(127532)) 'CODICE 1
                         ' Same run rule; without it the remaining detail records of other codes
                         ' would receive this archive record's four values.
@@ -920,7 +920,7 @@ Module DatabaseMigration
                 nome1 = sx_GetString(StringTable.GetString2(151282))
                 nome2 = sx_GetString(StringTable.GetString2(151304))
 
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ' Keyed by the full CODICE 1: one detail record per archive record, with no run to
                 ' walk.
                 If sx_Seek(wwwrecco) Then

@@ -615,7 +615,7 @@ Namespace DbfExport
                     ' prefix in its field.
                     For wb = 1 To 9
                         If x_AliIvaDes(wb) = StringTable.GetString2(64) Then
-                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                             Apollo.ApolloAPI.sx_Seek(x_Articolo(wb))
                             If Apollo.ApolloAPI.sx_Found Then
                                 w_plgdoc = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(131136))
@@ -631,7 +631,7 @@ Namespace DbfExport
                 Loop
             End If
 
-            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_Close()
 
             BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)

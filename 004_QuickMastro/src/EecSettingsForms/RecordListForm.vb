@@ -122,7 +122,7 @@ Friend Class RecordListForm
                 Apollo.ApolloAPI.sx_Skip(1)
             Loop
         End With
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTextColumnArea)
         Apollo.ApolloAPI.sx_Close()
 
     End Sub

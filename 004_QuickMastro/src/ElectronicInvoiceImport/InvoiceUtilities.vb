@@ -158,7 +158,7 @@ Namespace ElectronicInvoiceImport
                             ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                             If ApolloAPI.sx_Eof() <> 0 Then Exit Do
                             Dim sFile As String = ApolloAPI.sx_GetString(StringTable.GetString2(103644))
-                            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                             ' sx_Seek returns 0 when the key is absent.
                             If ApolloAPI.sx_Seek(sFile) = 0 Then
                                 ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
@@ -958,7 +958,7 @@ Namespace ElectronicInvoiceImport
             End If
 
             If trovato Then
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
 
                 Dim qbuffer As String
@@ -1021,7 +1021,7 @@ Namespace ElectronicInvoiceImport
                 ' This branch runs when no usable identifier exists. It also runs when the first
                 ' name query already set Maxrec, and in that case this repeated query is what sets
                 ' accountFound.
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
 
                 Dim qbuffer As String
@@ -1047,7 +1047,7 @@ Namespace ElectronicInvoiceImport
                 accountFound = newFound
             End If
 
-            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
             Dim indexesClosed As Boolean = False
             If Not accountFound Then
@@ -1077,7 +1077,7 @@ Namespace ElectronicInvoiceImport
             ApolloAPI.sx_Commit()
 
             If indexesClosed Then
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ApolloAPI.sx_Close()
                 LicenseVerifier.RunProcess(AppState.ReportTargetText, False, False, False)
                 BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)

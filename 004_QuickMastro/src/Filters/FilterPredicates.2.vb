@@ -139,7 +139,7 @@ Partial Friend Module FilterPredicates
 
         iQt = 1
         Do While 1 = 1
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTextColumnArea)
             Apollo.ApolloAPI.sx_Go(iQt)
             If Not Apollo.ApolloAPI.sx_Eof = 0 Then Exit Do
             Dim cn As New Record
@@ -154,7 +154,7 @@ Partial Friend Module FilterPredicates
             aDtl2.Add(cn)
             iQt = iQt + 1
         Loop
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTextColumnArea)
         Apollo.ApolloAPI.sx_Close()
 
         oStat.ProgressBar.Value = 8

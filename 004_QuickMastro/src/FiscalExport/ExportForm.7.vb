@@ -329,7 +329,7 @@ Partial Friend Class ExportForm
                 nSalta = False
             End If
 
-            sx_Select(Data.BatchRunner.TertiaryPosition)
+            sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             CodeUtils.RecordLookup.FindRecord(sTipo_mov, cAnagForlif, cAnagCoNome, True)
             cCFanagrafica = sTipo_mov
             cAnagPiva = cAnagCoNome

@@ -154,11 +154,11 @@ Namespace FiscalReports
             lastAccountCode = StringTable.GetString2(1283156)
 
             BatchRunner.OpenReportTextColumnTable("", True)
-            sx_Select(BatchRunner.LastIndexFirst)
+            sx_Select(BatchRunner.ReportTextColumnArea)
             idx = 1
             accountIndex = 1
             Do
-                sx_Select(BatchRunner.LastIndexFirst)
+                sx_Select(BatchRunner.ReportTextColumnArea)
                 sx_Go(idx)
                 If sx_Eof() Then Exit Do
                 ' The code is padded so the Mid calls never fall short. Only plan rows that begin
@@ -180,7 +180,7 @@ Namespace FiscalReports
                 End If
                 idx = idx + 1
             Loop
-            sx_Select(BatchRunner.LastIndexFirst)
+            sx_Select(BatchRunner.ReportTextColumnArea)
             sx_Close()
             ' This is the number of marked plan rows. With zero rows, every account loop below is
             ' skipped.

@@ -154,7 +154,7 @@ Namespace FixedAssetAnnotations
 
                                 If BeneAcquisizione > BeneRiBassato Then
 
-                                    ApolloAPI.sx_Select(BatchRunner.Setting28)
+                                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnCArea)
                                     ApolloAPI.sx_AppendBlank()
                                     dImportoBene = BeneAcquisizione - BeneRiBassato
                                 Else
@@ -173,7 +173,7 @@ Namespace FixedAssetAnnotations
 
                                 If BeneAcquisizione > BeneRiBassato Then
 
-                                    ApolloAPI.sx_Select(BatchRunner.SecondCursor3)
+                                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBArea)
                                     ApolloAPI.sx_AppendBlank()
                                     dImportoBene = BeneAcquisizione - BeneRiBassato
                                 Else
@@ -247,7 +247,7 @@ Namespace FixedAssetAnnotations
             ' leaves the subtotal at 0.
             Do While True
 
-                ApolloAPI.sx_Select(BatchRunner.Setting28)
+                ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnCArea)
                 ApolloAPI.sx_Go(iRecIniziale)
 
                 If ApolloAPI.sx_Eof() Then Exit Do
@@ -314,7 +314,7 @@ Namespace FixedAssetAnnotations
 
             FlexIniCespiti.TextMatrix(iRigaTotale, 1) = myClassVB_6Upz.Format(IniziCeduti_Minusval, StringTable.GetString2(554766))
 
-            ApolloAPI.sx_Select(BatchRunner.Setting28)
+            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnCArea)
             ApolloAPI.sx_Close()
             ApolloAPI.sx_Select(BatchRunner.FourthPassCursor)
             ApolloAPI.sx_Close()
@@ -342,7 +342,7 @@ Namespace FixedAssetAnnotations
 
                 Do While True
 
-                    ApolloAPI.sx_Select(BatchRunner.SecondCursor3)
+                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBArea)
                     ApolloAPI.sx_Go(iRecIniziale)
 
                     If ApolloAPI.sx_Eof() Then
@@ -411,7 +411,7 @@ Namespace FixedAssetAnnotations
             End If
 
             'QUI CHIUDO I FILE DEI BENI CEDUTI
-            ApolloAPI.sx_Select(BatchRunner.SecondCursor3)
+            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBArea)
             ApolloAPI.sx_Close()
             ApolloAPI.sx_Select(BatchRunner.PrimaryPageCursor)
             ApolloAPI.sx_Close()

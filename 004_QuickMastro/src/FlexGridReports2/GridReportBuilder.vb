@@ -222,7 +222,7 @@ Namespace FlexGridReports2
             nLivMovAtt = 0
             nPasso = 1
             Global.Data.BatchRunner.OpenReportTertiaryTable("", True)
-            Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportTertiaryTableArea)
 
             ' The query limits accounts to the range from sContoDa to sContoA. The row check
             ' inside the loop compares only prefixes of the account code.
@@ -292,12 +292,12 @@ Namespace FlexGridReports2
 
                 nLivMov = nLivMovAtt
                 nNuovoConto = 1
-                Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportTertiaryTableArea)
                 nRecNoMovCont = Apollo.ApolloAPI.sx_RecNo()
                 sCodiceCorrente = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(127532))
                 sDescrizione = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))
                 bSaltaConto = False
-                Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportTertiaryTableArea)
                 sCodiceConto = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(127532))
                 sDescrizioneConto = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))
                 lDareValuta = Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(127574))
@@ -483,7 +483,7 @@ Namespace FlexGridReports2
                                     ' restored after the loop, so the outer loop continues from
                                     ' the same account.
                                     If bStampaContropartite Then
-                                        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportTertiaryTableArea)
                                         nRecNoPiani = Apollo.ApolloAPI.sx_RecNo()
                                         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
                                         sNumContro = ""
@@ -521,7 +521,7 @@ Namespace FlexGridReports2
                                                         sAvereContro = oFormatter.Format(nImporto, StringTable.GetString2(60400))
                                                     End If
                                                     sDescrContro = ""
-                                                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
+                                                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportTertiaryTableArea)
                                                     If Apollo.ApolloAPI.sx_Seek(sContoContro) <> 0 Then sDescrContro = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))
                                                     sEtichetta = StringTable.GetString2(1332586)
                                                     ' Splits the movement row just added and takes field
@@ -538,7 +538,7 @@ Namespace FlexGridReports2
                                                 End If
                                             End If
                                         Next
-                                        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportTertiaryTableArea)
                                         If sStrPeriodo = StringTable.GetString2(106) Then
                                             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
                                         Else
@@ -665,10 +665,10 @@ Namespace FlexGridReports2
                     nSaldoPrecStampato = 0
                     nMovStampati = 0
                     nLivMovCont = 1
-                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportTertiaryTableArea)
                     Apollo.ApolloAPI.sx_Skip(1)
                 End If
-                Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportTertiaryTableArea)
                 If Apollo.ApolloAPI.sx_Eof() <> 0 Or nInterrompi = 1 Then
                     Exit Do
                 End If

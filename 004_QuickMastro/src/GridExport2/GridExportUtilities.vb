@@ -131,14 +131,14 @@ Namespace GridExport2
                                 Do
                                     ' sx_ calls act on the selected work area. The archive is
                                     ' selected again before each read or skip, because the seek
-                                    ' below switches to SecondaryPosition.
+                                    ' below switches to ReportOutputTextArea.
                                     Apollo.ApolloAPI.sx_Select(pArea)
                                     If Apollo.ApolloAPI.sx_Eof() <> 0 Then Exit Do
                                     Apollo.ApolloAPI.sx_Select(pArea)
                                     sCodice = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(79034))
                                     sDescr = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(79042)).Trim()
                                     bDiverso = True
-                                    Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryPosition)
+                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportOutputTextArea)
                                     ' An account absent from the table counts as a mismatch, the
                                     ' same as one with a different description.
                                     If Apollo.ApolloAPI.sx_Seek(sCodice) <> 0 Then
@@ -215,8 +215,8 @@ Namespace GridExport2
             Do
                 ' Retries until the mapping table opens or the user cancels. Cancel closes every
                 ' area and returns False.
-                BatchRunner.Setting28 = BatchRunner.TryOpenUniqueFile(AppState.ReportExtraColumnC, StringTable.GetString2(70), StringTable.GetString2(1221570))
-                If BatchRunner.Setting28 <> 0 Then Exit Do
+                BatchRunner.ReportExtraColumnCArea = BatchRunner.TryOpenUniqueFile(AppState.ReportExtraColumnC, StringTable.GetString2(70), StringTable.GetString2(1221570))
+                If BatchRunner.ReportExtraColumnCArea <> 0 Then Exit Do
                 If MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) & AppState.ReportExtraColumnC, vbRetryCancel Or vbExclamation, StringTable.GetString2(1720)) = vbCancel Then
                     RebuildDatabaseFromGrid = False
                     Apollo.ApolloAPI.sx_CloseAll()
@@ -359,7 +359,7 @@ Namespace GridExport2
                                     ' and makes the result False. One missing from the table is
                                     ' copied into it and also counts as accepted.
                                     bMancante = True
-                                    Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryPosition)
+                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportOutputTextArea)
                                     If Apollo.ApolloAPI.sx_Seek(sCodice) <> 0 Then
                                         sDescrTab = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(79042)).Trim()
                                         If sDescrTab = sDescr Then bMancante = False
@@ -373,7 +373,7 @@ Namespace GridExport2
                                         sCampo6 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44948))
                                         nImporto1 = CDec(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(127594)))
                                         nImporto2 = CDec(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(254880)))
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportOutputTextArea)
                                         Apollo.ApolloAPI.sx_AppendBlank()
                                         Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(79034), 1024, ByteConverter.ToDefaultBytes(sCampo1))
                                         Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(79042), 1024, ByteConverter.ToDefaultBytes(sCampo2))
@@ -410,13 +410,13 @@ Namespace GridExport2
                                     sConto = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))
                                     sNuovoCodice = ""
                                     sCodice = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(127542))
-                                    Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                     Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(46454)))
                                     ' A movement needs a new code only when its account-plus-code
                                     ' pair is absent from the tertiary table and its account
                                     ' differs from the value read with 127722.
                                     If Not Apollo.ApolloAPI.sx_Seek(sConto & sCodiceMov) And Trim(sConto) <> StringTable.GetString2(127722) Then
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
                                         ' The candidate keeps the first three characters of the
                                         ' movement code and adds a fixed suffix. The loop below
@@ -425,7 +425,7 @@ Namespace GridExport2
                                         ' lands on a record whose account holds the 127722 value.
                                         sCandidato = Mid(sCodiceMov, 1, 3) & StringTable.GetString2(131712)
                                         Do
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             If Not Apollo.ApolloAPI.sx_Seek(sCandidato) Then Exit Do
                                             sDescrCaus = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606)).Trim()
                                             ' A record whose account field holds the 127722 value
@@ -447,7 +447,7 @@ Namespace GridExport2
                                             End If
                                             sCandidato = Mid(sCandidato, 1, 3) & sProgressivo
                                         Loop
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30080)))
                                         sNuovoCodice = ""
                                         ' In account order, this looks for an existing code under
@@ -458,7 +458,7 @@ Namespace GridExport2
                                         ' the candidate is used.
                                         If Apollo.ApolloAPI.sx_Seek(sConto) <> 0 Then
                                             Do
-                                                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                                 If Apollo.ApolloAPI.sx_Eof() <> 0 Then Exit Do
                                                 sCodTab = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(127532))
                                                 sContoTab = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))
@@ -470,7 +470,7 @@ Namespace GridExport2
                                                     sNuovoCodice = sCodTab
                                                     Exit Do
                                                 End If
-                                                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                                 Apollo.ApolloAPI.sx_Skip(1)
                                             Loop
                                         Else
@@ -484,7 +484,7 @@ Namespace GridExport2
                                             Apollo.ApolloAPI.sx_Select(qMovimenti)
                                             Apollo.ApolloAPI.sx_GetRecord(bRecord)
                                             Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             ' nRecord is nonzero only when the candidate search
                                             ' stopped on a reusable record. That record is then
                                             ' overwritten instead of a new one being appended.
@@ -509,8 +509,8 @@ Namespace GridExport2
                                         End If
                                         ' Every remapped movement gets an old-to-new row here,
                                         ' including movements mapped onto an existing code.
-                                        ' TranslateCode later reads these rows through Setting28.
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.Setting28)
+                                        ' TranslateCode later reads these rows through ReportExtraColumnCArea.
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnCArea)
                                         Apollo.ApolloAPI.sx_AppendBlank()
                                         Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(599924), 1024, ByteConverter.ToDefaultBytes(sCodiceMov))
                                         Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(599934), 1024, ByteConverter.ToDefaultBytes(sNuovoCodice))
@@ -540,13 +540,13 @@ Namespace GridExport2
             End With
             ' The shared areas are closed one by one, then the mapping table's index file is
             ' removed again.
-            Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryPosition)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportOutputTextArea)
             Apollo.ApolloAPI.sx_Close()
-            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
             Apollo.ApolloAPI.sx_Close()
-            Apollo.ApolloAPI.sx_Select(BatchRunner.Setting28)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnCArea)
             Apollo.ApolloAPI.sx_Close()
             sIndice = AppState.ClientCode & AppState.ClientRegion & Trim(AppState.SpacerTwenty) & AppState.ButtonApproveText & AppState.ClientNote & StringTable.GetString2(177568)
             If Dir(sIndice) <> "" Then Kill(sIndice)
@@ -1102,8 +1102,8 @@ errori:
                                 sIndice = AppState.ClientCode & AppState.ClientRegion & Trim(AppState.SpacerTwenty) & AppState.ButtonApproveText & AppState.ClientNote & StringTable.GetString2(177568)
                                 If Dir(sIndice) <> "" Then Kill(sIndice)
                                 Do
-                                    BatchRunner.Setting28 = BatchRunner.TryOpenUniqueFile(AppState.ReportExtraColumnC, StringTable.GetString2(70), StringTable.GetString2(1221570))
-                                    If BatchRunner.Setting28 <> 0 Then Exit Do
+                                    BatchRunner.ReportExtraColumnCArea = BatchRunner.TryOpenUniqueFile(AppState.ReportExtraColumnC, StringTable.GetString2(70), StringTable.GetString2(1221570))
+                                    If BatchRunner.ReportExtraColumnCArea <> 0 Then Exit Do
                                     If MsgBoxOverrides.MsgBox(StringTable.GetString2(265868) & AppState.ReportExtraColumnC, vbRetryCancel Or vbExclamation, StringTable.GetString2(1720)) = vbCancel Then
                                         Apollo.ApolloAPI.sx_CloseAll()
                                         frmProgBar.Close()
@@ -1391,7 +1391,7 @@ errori:
                                 BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
                                 Apollo.ApolloAPI.sx_GoTop()
                                 Do
-                                    Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                     If Apollo.ApolloAPI.sx_Eof() <> 0 Then Exit Do
                                     sCodice = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(1222706)).Trim()
                                     If sCodice <> "" Then
@@ -1399,10 +1399,10 @@ errori:
                                         Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(1222706), 1024, ByteConverter.ToDefaultBytes(sCodiceNuovo))
                                         Apollo.ApolloAPI.sx_Commit()
                                     End If
-                                    Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                     Apollo.ApolloAPI.sx_Skip(1)
                                 Loop
-                                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                 Apollo.ApolloAPI.sx_Close()
                                 BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
                                 Apollo.ApolloAPI.sx_GoTop()
@@ -1506,10 +1506,10 @@ errori:
             If sCodice = "" Then
                 Return sCodice
             Else
-                ' The seek uses whatever order Setting28 has current, so that table must be open
-                ' and ordered by the old code. The call also leaves Setting28 selected, which is
+                ' The seek uses whatever order ReportExtraColumnCArea has current, so that table must be open
+                ' and ordered by the old code. The call also leaves ReportExtraColumnCArea selected, which is
                 ' why every caller selects its own area again before its next sx_ call.
-                Apollo.ApolloAPI.sx_Select(BatchRunner.Setting28)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnCArea)
                 If Apollo.ApolloAPI.sx_Seek(sCodice) <> 0 Then
                     ' A code that is found comes back padded or cut to 7 characters, e.g. "AB12"
                     ' becomes "AB12   ". A code that is not found comes back trimmed and otherwise
@@ -1553,7 +1553,7 @@ errori:
             nVoci = 0
             nI = 1
             Do
-                Apollo.ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportDateColumnArea)
                 If Apollo.ApolloAPI.sx_Eof() <> 0 Then Exit Do
                 aElenco(nI, 1) = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135564)).Trim()
                 Apollo.ApolloAPI.sx_Skip(1)
@@ -1621,20 +1621,20 @@ errori:
                                     Else
                                         nRecord = 40
                                     End If
-                                    Apollo.ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
+                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportDateColumnArea)
                                     Apollo.ApolloAPI.sx_Go(nRecord)
                                     For nI = 1 To 39
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportDateColumnArea)
                                         If Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135564)).Trim() = "" Then
                                             Apollo.ApolloAPI.sx_Select(qOrigine)
                                             Apollo.ApolloAPI.sx_GetRecord(bRecord)
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportDateColumnArea)
                                             Apollo.ApolloAPI.sx_CloseIndexes()
                                             Apollo.ApolloAPI.sx_PutRecord(bRecord)
                                             Apollo.ApolloAPI.sx_Commit()
                                             Exit For
                                         End If
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportDateColumnArea)
                                         Apollo.ApolloAPI.sx_Skip(1)
                                         If Apollo.ApolloAPI.sx_Eof() <> 0 Then Exit For
                                     Next

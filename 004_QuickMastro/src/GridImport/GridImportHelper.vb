@@ -67,7 +67,7 @@ Module GridImportHelper
 
                     sNumeratore = sPrefisso & ""
 
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 
                     ' Steps the key while it exists with a non-empty number; the first free key,
                     ' or one with an empty number, becomes the new number.
@@ -98,7 +98,7 @@ Module GridImportHelper
                         ' appended record, which then gets the new number.
                         sx_GetRecord(buffer)
 
-                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 
                         sx_AppendBlank()
 

@@ -455,7 +455,7 @@ Namespace GridReports
                     End If
 
                     sRiga = Space(132)
-                    ' The previous record may have left TertiaryPosition or CausalDetailArea
+                    ' The previous record may have left ReportTertiaryTableArea or CausalDetailArea
                     ' selected, so the scan area is selected again before the Eof test.
                     ApolloAPI.sx_Select(Data.BatchRunner.AlphaCursor)
 
@@ -864,9 +864,9 @@ Namespace GridReports
                     End If
                 End If
 
-                ' A causale that is not found gets 25 spaces as its description. TertiaryPosition
+                ' A causale that is not found gets 25 spaces as its description. ReportTertiaryTableArea
                 ' remains selected after this lookup.
-                ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 If ApolloAPI.sx_Seek(sCausCont) <> 0 Then
                     sDescrizioneCausale = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606))
                 Else

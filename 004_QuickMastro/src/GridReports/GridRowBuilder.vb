@@ -694,7 +694,7 @@ Partial Module GridRowBuilder
                                     lMeseRif = StringTable.GetString2(313896) & Mid(lMeseTmp, 1, 1)
                                 End If
                             End If
-                            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                             lConto = contoRiga(n)
                             lCodConto = contoRiga(n)
                             RecordLookup.FindRecord(lConto, lCodConto, lDesConto, True)
@@ -1212,7 +1212,7 @@ Partial Module GridRowBuilder
                         ' in the pro-rata table.
                         If Val(codIvaTot(k)) = 0 And lIniz2 = StringTable.GetString2(46) Then
                             lCodice = Trim(codIvaTot(k))
-                            ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
+                            ApolloAPI.sx_Select(BatchRunner.ReportDateColumnArea)
                             lPercInd = ""
                             lPercDet = ""
                             lDesCod = ""

@@ -349,7 +349,7 @@ Namespace GroupSelection
                 Dettaglio = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(30308))
                 SottoCodice = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31298))
                 Riferimento = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31342))
-                Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 If Apollo.ApolloAPI.sx_Seek(Riferimento) <> 0 Then
                     DescrRif = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(46662)).Trim
                 Else
@@ -424,7 +424,7 @@ Namespace GroupSelection
             Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
             Call Apollo.ApolloAPI.sx_Close()
 
-            Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             Call Apollo.ApolloAPI.sx_Close()
 
             Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.PrimaryCursor)

@@ -645,14 +645,14 @@ Partial Friend Class GroupSelectionForm
 
         BatchRunner.OpenReportTertiaryTable("", True)
         BatchRunner.RunOrderedPageBatch("", True)
-        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
         Apollo.ApolloAPI.sx_GoTop()
         Dim retElenco As New List(Of String)
         While Apollo.ApolloAPI.sx_Eof = 0
             Descrizione = Space(10)
             ' The tertiary area is reselected on each pass because the seek below may leave
             ' another area current.
-            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             cond = Apollo.ApolloAPI.sx_GetString(FILEBILA_00_FLAGQUADRO)
             conto = Apollo.ApolloAPI.sx_GetString(FILEBILA_00_COD)
             codConto = Apollo.ApolloAPI.sx_GetString(FILEBILA_00_CODCONTO)
@@ -691,7 +691,7 @@ Partial Friend Class GroupSelectionForm
             ' The seek above may have switched the current area to the ordered page table. The
             ' tertiary area has to be selected again before Skip, or the loop would advance the
             ' wrong table.
-            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_Skip(1)
         End While
 
@@ -699,7 +699,7 @@ Partial Friend Class GroupSelectionForm
         Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
         Apollo.ApolloAPI.sx_Close()
 
-        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
         Apollo.ApolloAPI.sx_Close()
 
         If retElenco.Count > 0 Then FlexConti.AddItems(retElenco, -1)

@@ -582,7 +582,7 @@ Partial Class InvoiceEntryForm
             Call RecordLookup.FindRecord(_salesVatCode, wCodSecondario, w_TMP, True)
             txtDeskIVAVEN.Text = w_TMP
             '
-            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_Close()
 
 

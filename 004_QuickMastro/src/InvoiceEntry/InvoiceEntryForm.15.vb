@@ -382,7 +382,7 @@ Partial Friend Class InvoiceEntryForm
             ' update the movement. If the movement is not found, the saved installments stay in
             ' place.
             sx_Commit()
-            sx_Select(BatchRunner.SecondCursor)
+            sx_Select(BatchRunner.ReportExtraColumnXArea)
             sx_Close()
             BatchRunner.ReopenArchive(ARCHIVIORATEI, True)
             '   *************************************************

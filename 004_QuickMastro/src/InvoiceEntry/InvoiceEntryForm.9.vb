@@ -109,7 +109,7 @@ Partial Friend Class InvoiceEntryForm
                                     ' nothing else is recalculated.
                                     If Frmsc.SelectedDescription = StringTable.GetString2(30560) Then
                                         Frmsc.Dispose()
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         Apollo.ApolloAPI.sx_Close()
                                         QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(487762) & CmDX & StringTable.GetString2(487788), MsgBoxStyle.Information, StringTable.GetString2(1720)) : FlexFA.TextMatrix(i, 3) = StringTable.GetString2(480)
 
@@ -122,7 +122,7 @@ Partial Friend Class InvoiceEntryForm
                                     ' Only rows 0 to 7 may carry a discount code, because rows
                                     ' from 8 down to 5 receive the generated discount rows.
                                     If i > 7 Then
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         Apollo.ApolloAPI.sx_Close()
                                         Dim FrmMIMB As New MessageDialog
                                         FrmMIMB.lblTesto.Text = StringTable.GetString2(487866)
@@ -135,7 +135,7 @@ Partial Friend Class InvoiceEntryForm
                                     End If
 
                                     If AppState.IsSecureMode = True And Mid(DefaultDocType & Space(3), 1, 3) = StringTable.GetString2(332372) Then
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         Apollo.ApolloAPI.sx_Close()
                                         Dim FrmMIMB As New MessageDialog
                                         FrmMIMB.lblTesto.Text = StringTable.GetString2(487956)
@@ -148,7 +148,7 @@ Partial Friend Class InvoiceEntryForm
                                     End If
 
                                     If AppState.IsReportLocked = True Or AppState.IsConnected = True Then
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         Apollo.ApolloAPI.sx_Close()
                                         Dim FrmMIMB As New MessageDialog
                                         FrmMIMB.lblTesto.Text = StringTable.GetString2(488150)
@@ -224,7 +224,7 @@ Partial Friend Class InvoiceEntryForm
                                     ' The tertiary table is closed before the lookup dialog and
                                     ' reopened just after. If reopening fails, the function leaves
                                     ' with False.
-                                    Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                     Apollo.ApolloAPI.sx_Close()
 
                                     Dim FrmAcc As New AccountLookupForm
@@ -424,7 +424,7 @@ Partial Friend Class InvoiceEntryForm
 
                 ' The tertiary table is closed whenever the capture at the top succeeded, whether
                 ' or not the grid was recalculated.
-                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 Apollo.ApolloAPI.sx_Close()
 
             End If

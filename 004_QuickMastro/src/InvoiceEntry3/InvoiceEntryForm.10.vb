@@ -120,7 +120,7 @@ Partial Class InvoiceEntryForm
                                             ' these paths.
                                             If Wenat.SelectedDescription = StringTable.GetString2(30560) Then
                                                 Wenat.Dispose()
-                                                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                                 Apollo.ApolloAPI.sx_Close()
                                                 QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(487762) & Rigapra & StringTable.GetString2(487788), MsgBoxStyle.Information, StringTable.GetString2(1720))
                                                 .TextMatrix(iRow, 3) = StringTable.GetString2(480)
@@ -134,7 +134,7 @@ Partial Class InvoiceEntryForm
                                             ' A source row past index 7 leaves no room for the
                                             ' split row, which goes in rows 5 to 8.
                                             If iRow > 7 Then
-                                                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                                 Apollo.ApolloAPI.sx_Close()
                                                 dlgRows = New MessageDialog
                                                 dlgRows.lblTesto.Text = StringTable.GetString2(487866)
@@ -146,7 +146,7 @@ Partial Class InvoiceEntryForm
                                             End If
 
                                             If AppState.IsSecureMode And Mid(DocumentType2 & Space(3), 1, 3) = StringTable.GetString2(332372) Then
-                                                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                                 Apollo.ApolloAPI.sx_Close()
                                                 dlgSecure = New MessageDialog
                                                 dlgSecure.lblTesto.Text = StringTable.GetString2(487956)
@@ -158,7 +158,7 @@ Partial Class InvoiceEntryForm
                                             End If
 
                                             If AppState.IsReportLocked Or AppState.IsConnected Then
-                                                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                                 Apollo.ApolloAPI.sx_Close()
                                                 dlgLocked = New MessageDialog
                                                 dlgLocked.lblTesto.Text = StringTable.GetString2(488150)
@@ -235,7 +235,7 @@ Partial Class InvoiceEntryForm
 
                                             ' The work area must be closed before the lookup
                                             ' dialog and reopened afterwards.
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             Apollo.ApolloAPI.sx_Close()
 
                                             ' The shared lookup form reads all its settings from
@@ -373,7 +373,7 @@ Partial Class InvoiceEntryForm
 
                 ' Closes the work area on the normal path. It runs even when the grid was not
                 ' active.
-                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 Apollo.ApolloAPI.sx_Close()
 
             End If

@@ -282,12 +282,12 @@ Partial Friend Class InvoiceEntryForm
                 SysTypeDoc = Account
                 SysNumerator = SysTypeDoc
                 SysFather = SysTypeDoc
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 CodeUtils.RecordLookup.FindRecord(SysNumerator, SysFather, SysTypeDoc, True)
 
                 txtCodiceIVA.Text = SysFather
                 txtDescrizioneIVA.Text = SysTypeDoc.TrimEnd()
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 Apollo.ApolloAPI.sx_Close()
                 ' Account is written back unchanged below, so the tax code lookup above leaves it
                 ' as it was.

@@ -150,7 +150,7 @@ Partial Friend Class InvoiceEntryForm
             Next i
 
             sx_Commit()
-            sx_Select(Data.BatchRunner.SecondCursor)
+            sx_Select(Data.BatchRunner.ReportExtraColumnXArea)
             sx_Close()
 
 

@@ -339,7 +339,7 @@ Namespace InvoiceEntry3
 
                 ' Both work areas are closed on every path that gets past the mode check,
                 ' including when no record matched.
-                Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 Call ApolloAPI.sx_Close()
 
             End If

@@ -350,7 +350,7 @@ Partial Friend Class InvoiceEntryForm
         ' The movement is committed before the amortisation table is opened. If the partita is not
         ' found below, the written movement stays and only a message is shown.
         sx_Commit()
-        sx_Select(BatchRunner.SecondCursor)
+        sx_Select(BatchRunner.ReportExtraColumnXArea)
         sx_Close()
 
         BatchRunner.OpenAmortizationTable("TEMPMOVI", True)

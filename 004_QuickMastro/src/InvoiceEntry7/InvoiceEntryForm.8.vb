@@ -110,7 +110,7 @@ Partial Class InvoiceEntryForm
                                         ' user is told, the cell is cleared and the function
                                         ' returns False.
                                         If vatNotFound Then
-                                            Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             Call ApolloAPI.sx_Close()
                                             MsgBoxOverrides.MsgBox(StringTable.GetString2(487762) & strCodeArt & StringTable.GetString2(487788), MsgBoxStyle.Information, StringTable.GetString2(1720))
                                             FlexFA.TextMatrix(k, 3) = StringTable.GetString2(480)
@@ -125,7 +125,7 @@ Partial Class InvoiceEntryForm
                                             ' because row 8 is the fallback target for the
                                             ' generated extra row.
                                             If k > 7 Then
-                                                Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                                Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                                 Call ApolloAPI.sx_Close()
                                                 Dim frmMsg As MessageDialog = New MessageDialog()
                                                 frmMsg.lblTesto.Text = StringTable.GetString2(487866)
@@ -139,7 +139,7 @@ Partial Class InvoiceEntryForm
                                                 'Neanche arrivo a consentire di applicare un ARTICOLO eccezione con riferimento "extrabar" anche ad una riga riferimento "descrizione".
                                                 If AppState.IsSecureMode Then
                                                     If Mid(ContoText & Space(3), 1, 3) = StringTable.GetString2(332372) Then
-                                                        Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                                        Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                                         Call ApolloAPI.sx_Close()
                                                         Dim frmMsg2 As MessageDialog = New MessageDialog()
                                                         frmMsg2.lblTesto.Text = StringTable.GetString2(487956)
@@ -153,7 +153,7 @@ Partial Class InvoiceEntryForm
                                                 End If
                                                 '
                                                 If AppState.IsReportLocked Or AppState.IsConnected Then
-                                                    Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                                    Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                                     Call ApolloAPI.sx_Close()
                                                     Dim frmMsg3 As MessageDialog = New MessageDialog()
                                                     frmMsg3.lblTesto.Text = StringTable.GetString2(488150)
@@ -236,7 +236,7 @@ Partial Class InvoiceEntryForm
                                                 ' runs and reopened afterwards. If reopening fails,
                                                 ' the function returns False before the result is
                                                 ' written.
-                                                Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                                Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                                 Call ApolloAPI.sx_Close()
                                                 Dim frRicVarianti As AccountLookupForm = New AccountLookupForm()
 
@@ -440,7 +440,7 @@ Partial Class InvoiceEntryForm
                     End If
                 End If
 
-                Call ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Call ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 Call ApolloAPI.sx_Close()
             End If
         End If

@@ -469,7 +469,7 @@ Partial Class InvoiceEntryForm
             RecordLookup.FindRecord(CurrentIvaCodeVen, cCodTrovato, cDescTrovata, True)
             txtDeskIVAVEN.Text = cDescTrovata
 
-            sx_Select(BatchRunner.TertiaryPosition)
+            sx_Select(BatchRunner.ReportTertiaryTableArea)
             sx_Close()
             ' Both dates are written again after all lookups, so the form ends with the purchase
             ' record values.

@@ -292,7 +292,7 @@ Partial Friend Class InvoiceEntryForm
             xDescrizione = SelectedVatCode
             xSezIva = xDescrizione
             xCodiceIva = xDescrizione
-            sx_Select(BatchRunner.TertiaryPosition)
+            sx_Select(BatchRunner.ReportTertiaryTableArea)
             RecordLookup.FindRecord(xSezIva, xCodiceIva, xDescrizione, True)
             txtCodiceIVA.Text = xCodiceIva
             txtDescrizioneIVA.Text = xDescrizione.TrimEnd
@@ -308,7 +308,7 @@ Partial Friend Class InvoiceEntryForm
             ' whose account starts with either of the two prefixes, and every other row keeps the
             ' default note. The withholding total is recomputed only here.
             If AppState.CacheMinutes = 4 Then
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
                 For j As Integer = 0 To 8
                     DescAmmort = ""
@@ -323,8 +323,8 @@ Partial Friend Class InvoiceEntryForm
                 Next
                 ComputeWithholdingTotal()
             End If
-            ' TertiaryPosition is closed whether or not the asset branch ran.
-            sx_Select(BatchRunner.TertiaryPosition)
+            ' ReportTertiaryTableArea is closed whether or not the asset branch ran.
+            sx_Select(BatchRunner.ReportTertiaryTableArea)
             sx_Close()
             If _importMode = StringTable.GetString2(64) Then
                 chkIVADiCassa.Checked = True

@@ -145,7 +145,7 @@ Partial Friend Class InvoiceEntryForm
                 End If
             Next i
             sx_Commit()
-            sx_Select(BatchRunner.SecondCursor)
+            sx_Select(BatchRunner.ReportExtraColumnXArea)
             sx_Close()
 
 

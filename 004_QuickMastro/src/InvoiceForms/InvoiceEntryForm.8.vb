@@ -73,7 +73,7 @@ Partial Friend Class InvoiceEntryForm
                                             ' area opened by OpenReportTertiaryTable. It also clears
                                             ' both state flags so later recalculations are not
                                             ' blocked.
-                                            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             ApolloAPI.sx_Close()
                                             MsgBox("Il codice " & CodiceDaRic1 & " indicato non è valido, volevi indicare una percentuale?", MsgBoxStyle.Information)
                                             griglia.TextMatrix(ctr, 3) = ""
@@ -85,7 +85,7 @@ Partial Friend Class InvoiceEntryForm
                                             ' the balancing row. Reaching index 8 or beyond clears
                                             ' the code of the previous row, not this one.
                                             If ctr > 7 Then
-                                                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                                 ApolloAPI.sx_Close()
                                                 Dim Form27 As New MessageDialog
                                                 Form27.lblTesto.Text = "Si può dividere una fattura in massimo 8 rate, non è possibile proseguire oltre"
@@ -99,7 +99,7 @@ Partial Friend Class InvoiceEntryForm
                                             ' three characters of the document type) cannot be
                                             ' split into instalments.
                                             If (AppState.IsSecureMode = True And Mid(DocumentTypeCode & Space(3), 1, 3) = "C  ") Then
-                                                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                                 ApolloAPI.sx_Close()
                                                 Dim Form27 As New MessageDialog
                                                 Form27.lblTesto.Text = "Non è possibile inserire una nota di credito con una fattura a rate, non è permesso inserire una nuova riga"
@@ -110,7 +110,7 @@ Partial Friend Class InvoiceEntryForm
                                                 Exit Sub
                                             End If
                                             If (AppState.IsReportLocked = True Or AppState.IsConnected = True) Then
-                                                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                                 ApolloAPI.sx_Close()
                                                 Dim Form27 As New MessageDialog
                                                 Form27.lblTesto.Text = "Non è possibile aggiungere i trasporti per i documenti non ancora riportati su conti di accompagnamento"
@@ -186,7 +186,7 @@ Partial Friend Class InvoiceEntryForm
                                         ' The tertiary area is closed before the lookup form
                                         ' opens. It is reopened right after, and if reopening
                                         ' fails the method leaves before the totals are refreshed.
-                                        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         ApolloAPI.sx_Close()
                                         Dim Maschera1 As New AccountLookupForm
                                         ' The lookup reads its parameters from AppState and writes
@@ -292,7 +292,7 @@ Partial Friend Class InvoiceEntryForm
                         Next
                     End If
                 End If
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ApolloAPI.sx_Close()
             End If
             ' The totals always cover rows 0 to 8, including the balancing row. Each cell is

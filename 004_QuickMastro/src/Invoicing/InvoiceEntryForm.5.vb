@@ -246,7 +246,7 @@ Partial Friend Class InvoiceEntryForm
                         End If
                     End If
                 Next
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ApolloAPI.sx_Close()
             End If
             If BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True) Then

@@ -313,7 +313,7 @@ Namespace Invoicing
 
                     ' The tertiary work area is closed here, before the VAT rate batch opens its
                     ' own.
-                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportTertiaryTableArea)
                     Apollo.ApolloAPI.sx_Close()
 
                 End If

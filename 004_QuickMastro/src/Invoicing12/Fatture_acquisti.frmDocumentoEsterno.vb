@@ -332,7 +332,7 @@ Partial Friend Class InvoiceForm
 
         Next i
         Call sx_Commit()
-        Call sx_Select(Data.BatchRunner.SecondCursor)
+        Call sx_Select(Data.BatchRunner.ReportExtraColumnXArea)
         Call sx_Close()
         Call Data.BatchRunner.OpenPrimaryTable(StringTable.GetString2(70), True)
 

@@ -60,7 +60,7 @@ Partial Friend Class InvoiceForm
                                         ' Rows from index 8 on are refused here, because row 8 is
                                         ' where the last linked row is placed.
                                         If contaRigo > 7 Then
-                                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                             Apollo.ApolloAPI.sx_Close()
                                             Dim MsgBox1 As New Dialogs.MessageDialog
                                             MsgBox1.lblTesto.Text = StringTable.GetString2(487866)
@@ -75,7 +75,7 @@ Partial Friend Class InvoiceForm
 
                                         If SessionState.AppState.IsSecureMode And Mid(ContextCode & Space(3), 1, 3) = StringTable.GetString2(332372) Then
 
-                                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                             Apollo.ApolloAPI.sx_Close()
 
                                             Dim MsgBox1 As New Dialogs.MessageDialog
@@ -89,7 +89,7 @@ Partial Friend Class InvoiceForm
 
 
                                         If SessionState.AppState.IsReportLocked Or SessionState.AppState.IsConnected Then
-                                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                             Apollo.ApolloAPI.sx_Close()
 
                                             Dim MsgBox1 As New Dialogs.MessageDialog
@@ -163,7 +163,7 @@ Partial Friend Class InvoiceForm
                                         ' code in row 0, column 0 is used instead.
                                         If CallByName(DescSpesaSanitaria, StringTable.GetString2(488788), CallType.Get) = "" Then DescSpesaSanitaria = Trim(FlexFA2.TextMatrix(0, 0))
 
-                                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                         Apollo.ApolloAPI.sx_Close()
 
                                         Dim FA As New AccountLookup.AccountLookupForm
@@ -265,7 +265,7 @@ Partial Friend Class InvoiceForm
                     End If
                 End If
             Next
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_Close()
         End If
 

@@ -597,7 +597,7 @@ Namespace Invoicing12
                 RecordLookup.FindRecord(SalesVatCode, Codice, desk1, True)
                 txtCodIVAVEN.Text = SalesVatCode
                 txtDeskIVAVEN.Text = desk1
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ApolloAPI.sx_Close()
                 ' Both dates are written again after the lookups, so the values from the first
                 ' pass are the ones displayed.

@@ -157,7 +157,7 @@ Partial Class InvoiceForm
         End If
 
         ' This runs whenever the capture call succeeded, whether or not the grid was edited.
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
         Apollo.ApolloAPI.sx_Close()
       End If
     End If

@@ -117,7 +117,7 @@ Partial Friend Class AccountEntryForm
 
             End If
 
-            sx_Select(Data.BatchRunner.TertiaryPosition)
+            sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             'Chiude tutti gli indici aperti
             sx_Close()
 

@@ -202,7 +202,7 @@ Partial Friend Class AccountEntryForm
                 Exit Sub
             End If
             sx_Close()
-            Call sx_Select(BatchRunner.TertiaryPosition)
+            Call sx_Select(BatchRunner.ReportTertiaryTableArea)
             CodComune = StringTable.GetString2(131712)
         End If
         Call sx_Close()

@@ -361,7 +361,7 @@ Namespace Invoicing2
                                                      errore, True)
                     ' Reselects the area opened by OpenReportTertiaryTable so that sx_Close acts on
                     ' that area and not on whichever one the lookup left current.
-                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportTertiaryTableArea)
                     Apollo.ApolloAPI.sx_Close()
                     ' Both description boxes take the trimmed abbinaContoDesk value left after the
                     ' lookup.

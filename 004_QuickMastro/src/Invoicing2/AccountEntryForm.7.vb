@@ -107,7 +107,7 @@ Partial Friend Class AccountEntryForm
 		' Val turns an empty key into 0, so a year whose file is missing or has no match never
 		' wins.
 		If Val(Mid(ULTIMA_ELAB, 4, 4)) > Val(Mid(PRIMA_ELAB, 4, 4)) Then O_data = ULTIMA_ELAB Else O_data = PRIMA_ELAB
-		sx_Select(Data.BatchRunner.TertiaryPosition)
+		sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 		sx_SetOrder(sx_TagArea("SALDI_CLI"))
 		num_ser = sx_Query(STRINGA)
 		num_c = sx_QueryRecCount()
@@ -151,7 +151,7 @@ Partial Friend Class AccountEntryForm
 			' 9999 is the largest four-digit number, so the numbering restarts from the stored
 			' starting-value row.
 			If Val(SUFF) = 9999 Then
-				sx_Select(Data.BatchRunner.TertiaryPosition)
+				sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 				sx_SetOrder(sx_TagArea("digit"))
 				num_ser = sx_Query(STRINGA)
 				num_c = sx_QueryRecCount()

@@ -347,7 +347,7 @@ startdup:
 
         ' The master table opened above is still open; selecting it again makes the sub-fund work
         ' below act on it and not on the closed registry table.
-        Call sx_Select(Data.BatchRunner.TertiaryPosition)
+        Call sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 
         If lgAdd = True Then
 

@@ -36,7 +36,7 @@ Namespace Invoicing5
             If Not IsLocked And Not IsBusy Then
                 taxableTotal = 0
                 vatTotal = 0
-                ' Each exit inside this block selects TertiaryPosition and closes before leaving,
+                ' Each exit inside this block selects ReportTertiaryTableArea and closes before leaving,
                 ' matching the close at the end.
                 If BatchRunner.OpenReportTertiaryTable("", True) Then
                     outRow = 0
@@ -95,7 +95,7 @@ Namespace Invoicing5
                                             ' code is not in the table. Column 3 is cleared and
                                             ' focus is sent back to it.
                                             If codeNotFound Then
-                                                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                                 Apollo.ApolloAPI.sx_Close()
                                                 MsgBox("Codice " & strCodiceAiuto & " non presente in tabella !", MsgBoxStyle.Information, StringTable.GetString2(1720))
                                                 FlexFA.TextMatrix(row, 3) = StringTable.GetString2(480)
@@ -108,7 +108,7 @@ Namespace Invoicing5
                                             ' rows, so a percentage code there is refused and its
                                             ' column 3 is cleared.
                                             If (row > 7) Then
-                                                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                                 Apollo.ApolloAPI.sx_Close()
                                                 Dim MessageForm As New MessageDialog
                                                 MessageForm.lblTesto.Text = "Prima di Conferma : righe non più permesse"
@@ -120,7 +120,7 @@ Namespace Invoicing5
                                                 Exit Function
                                             End If
                                             If AppState.IsSecureMode And Mid(CurrentUser & Space(3), 1, 3) = "20X" Then
-                                                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                                 Apollo.ApolloAPI.sx_Close()
                                                 Dim MessageForm As New MessageDialog
                                                 MessageForm.lblTesto.Text = "Prima di Conferma : Percentuale non ammessa su acconto"
@@ -132,7 +132,7 @@ Namespace Invoicing5
                                                 Exit Function
                                             End If
                                             If AppState.IsReportLocked Or AppState.IsConnected Then
-                                                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                                 Apollo.ApolloAPI.sx_Close()
                                                 Dim MessageForm As New MessageDialog
                                                 MessageForm.lblTesto.Text = "Tentativo di erosione imponibile Amazon>> Licenza SUSPEND"
@@ -229,7 +229,7 @@ Namespace Invoicing5
                                             ' before the lookup dialog and reopened after it. If
                                             ' reopening fails the function returns False, leaving
                                             ' the generated row without an account.
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             Apollo.ApolloAPI.sx_Close()
                                             NewForm.ActionCode = ""
 
@@ -402,7 +402,7 @@ Namespace Invoicing5
                     End If
                     ' This closes what OpenReportTertiaryTable opened, even when the form is hidden or
                     ' FlexFA lacks focus.
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                     Apollo.ApolloAPI.sx_Close()
                 End If
             End If

@@ -552,7 +552,7 @@ Partial Friend Class InvoiceEntryForm
             txtCodIVAVEN.Text = SalesVatCode
             txtDeskIVAVEN.Text = chiave1
 
-            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_Close()
 
             mskDataReg.Text = RegistrationDate

@@ -270,7 +270,7 @@ Partial Friend Class InvoiceEntryForm
         Next
 
         sx_Commit()
-        sx_Select(Data.BatchRunner.SecondCursor)
+        sx_Select(Data.BatchRunner.ReportExtraColumnXArea)
         sx_Close()
 
         Data.BatchRunner.OpenTable(PIANO_CONTI, True)

@@ -101,7 +101,7 @@ Namespace Invoicing5
                                             rateForm.Dispose()
                                             '
                                             If rateNotFound Then
-                                                Call ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                                Call ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                                 Call ApolloAPI.sx_Close()
                                                 MsgBoxOverrides.MsgBox("Codice pers. (" & rateText & ") non trovato", MsgBoxStyle.Information, "Nota Bene")
                                                 FlexFV.TextMatrix(row, 3) = ""
@@ -112,7 +112,7 @@ Namespace Invoicing5
                                             End If
                                             '
                                             If row > 7 Then
-                                                Call ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                                Call ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                                 Call ApolloAPI.sx_Close()
                                                 orderDialog = New MessageDialog
                                                 orderDialog.lblTesto.Text = "L'Articolo va inserito PRIMA degli Importi"
@@ -125,7 +125,7 @@ Namespace Invoicing5
                                             End If
                                             '
                                             If AppState.IsReportLocked Or AppState.IsConnected Then
-                                                Call ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                                Call ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                                 Call ApolloAPI.sx_Close()
                                                 accountDialog = New MessageDialog
                                                 accountDialog.lblTesto.Text = "Immettere CONTO o CAPITOLO PRIMA degli Articoli"
@@ -214,7 +214,7 @@ Namespace Invoicing5
                                             ' closed before the lookup dialog opens. It is
                                             ' reopened at the next OpenReportTertiaryTable, and the
                                             ' function stops there if that fails.
-                                            Call ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                            Call ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                             Call ApolloAPI.sx_Close()
                                             lookupForm.ActionCode = ""
                                             '
@@ -338,7 +338,7 @@ Namespace Invoicing5
                             End If
                         End If
                     End If
-                    Call ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                    Call ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                     Call ApolloAPI.sx_Close()
                 End If
                 '

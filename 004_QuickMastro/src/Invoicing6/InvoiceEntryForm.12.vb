@@ -545,7 +545,7 @@ Namespace Invoicing6
                 Me.txtCodIVAACQ3.Text = codiceTrovato
                 Me.txtDeskIVAACQ3.Text = descrizioneTrovata
 
-                sx_Select(Data.BatchRunner.TertiaryPosition)
+                sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 sx_Close()
                 ' This default equals the case for 17, so any ProgressiveNumber outside 17-20 gets
                 ' this document type.

@@ -324,7 +324,7 @@ Partial Friend Class InvoiceEntryForm
             sx_Commit()
 
             ' Closes the second cursor before IVA_RIGA is reopened to look up the account.
-            sx_Select(BatchRunner.SecondCursor)
+            sx_Select(BatchRunner.ReportExtraColumnXArea)
             sx_Close()
 
             Call BatchRunner.SetAreaWork("IVA_RIGA", True)

@@ -47,7 +47,7 @@ Namespace Invoicing6
             ' IsLoading and SkipValidation before returning False.
             If Me.Visible AndAlso Not SkipValidation And Not IsLoading Then
                 ' Every exit from inside this block first calls
-                ' sx_Select(BatchRunner.TertiaryPosition) and then sx_Close, and so does the
+                ' sx_Select(BatchRunner.ReportTertiaryTableArea) and then sx_Close, and so does the
                 ' normal end of the block. Keep that pairing when adding an exit or a dialog.
                 If BatchRunner.OpenReportTertiaryTable("", True) Then
 
@@ -109,7 +109,7 @@ Namespace Invoicing6
                                         FrmIva.PopulateForm()
 
                                         If FrmIva.SelectedDescription = StringTable.GetString2(30560) Then
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             Apollo.ApolloAPI.sx_Close()
 
                                             MsgBox(StringTable.GetString2(487762) & Codice & StringTable.GetString2(487788), MsgBoxStyle.Information, StringTable.GetString2(1720))
@@ -128,7 +128,7 @@ Namespace Invoicing6
                                         ' entered on a row beyond 7 is rejected before any cell is
                                         ' written.
                                         If r > 7 Then
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             Apollo.ApolloAPI.sx_Close()
 
                                             Dim FrmX As New MessageDialog
@@ -148,7 +148,7 @@ Namespace Invoicing6
                                         ' first three characters of DocumentType equal
                                         ' GetString2(332372).
                                         If AppState.IsSecureMode And Mid(DocumentType & Space(3), 1, 3) = StringTable.GetString2(332372) Then
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             Apollo.ApolloAPI.sx_Close()
 
                                             Dim FrmX As New MessageDialog
@@ -168,7 +168,7 @@ Namespace Invoicing6
                                         ' Percentage codes are refused while
                                         ' AppState.IsReportLocked or AppState.IsConnected is set.
                                         If AppState.IsReportLocked Or AppState.IsConnected Then
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             Apollo.ApolloAPI.sx_Close()
 
 
@@ -265,7 +265,7 @@ Namespace Invoicing6
                                         ' The work area is closed before the lookup dialog opens,
                                         ' and it is reopened by OpenReportTertiaryTable after the
                                         ' dialog closes.
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         Apollo.ApolloAPI.sx_Close()
 
                                         Dim FInputBox As New AccountLookupForm
@@ -459,7 +459,7 @@ Namespace Invoicing6
                                         FrmIva.PopulateForm()
 
                                         If FrmIva.SelectedDescription = StringTable.GetString2(30560) Then
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             Apollo.ApolloAPI.sx_Close()
 
                                             MsgBox(StringTable.GetString2(487762) & Codice & StringTable.GetString2(487788), MsgBoxStyle.Information, StringTable.GetString2(1720))
@@ -476,7 +476,7 @@ Namespace Invoicing6
 
 
                                         If r > 7 Then
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             Apollo.ApolloAPI.sx_Close()
 
 
@@ -495,7 +495,7 @@ Namespace Invoicing6
                                         End If
 
                                         If AppState.IsSecureMode And Mid(DocumentType & Space(3), 1, 3) = StringTable.GetString2(332372) Then
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             Apollo.ApolloAPI.sx_Close()
 
                                             Dim FrmX As New MessageDialog
@@ -513,7 +513,7 @@ Namespace Invoicing6
                                         End If
 
                                         If AppState.IsReportLocked Or AppState.IsConnected Then
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             Apollo.ApolloAPI.sx_Close()
 
                                             Dim FrmX As New MessageDialog
@@ -576,7 +576,7 @@ Namespace Invoicing6
                                             CodiceRif = Trim(FlexFA_DOGANA.TextMatrix(0, 0))
                                         End If
 
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         Apollo.ApolloAPI.sx_Close()
 
                                         Dim FInputBox As New AccountLookupForm
@@ -730,7 +730,7 @@ Namespace Invoicing6
                                         FrmIva.PopulateForm()
 
                                         If FrmIva.SelectedDescription = StringTable.GetString2(30560) Then
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             Apollo.ApolloAPI.sx_Close()
 
                                             MsgBox(StringTable.GetString2(487762) & Codice & StringTable.GetString2(487788), MsgBoxStyle.Information, StringTable.GetString2(1720))
@@ -747,7 +747,7 @@ Namespace Invoicing6
 
 
                                         If r > 7 Then
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             Apollo.ApolloAPI.sx_Close()
 
 
@@ -765,7 +765,7 @@ Namespace Invoicing6
                                         End If
 
                                         If AppState.IsSecureMode And Mid(DocumentType & Space(3), 1, 3) = StringTable.GetString2(332372) Then
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             Apollo.ApolloAPI.sx_Close()
 
                                             Dim FrmX As New MessageDialog
@@ -782,7 +782,7 @@ Namespace Invoicing6
                                         End If
 
                                         If AppState.IsReportLocked Or AppState.IsConnected Then
-                                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             Apollo.ApolloAPI.sx_Close()
 
                                             Dim FrmX As New MessageDialog
@@ -845,7 +845,7 @@ Namespace Invoicing6
                                             CodiceRif = Trim(DESCRITTUR.TextMatrix(0, 0))
                                         End If
 
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         Apollo.ApolloAPI.sx_Close()
 
                                         Dim FInputBox As New AccountLookupForm
@@ -949,7 +949,7 @@ Namespace Invoicing6
                         Next
                     End If
                     ' The work area is closed even when no grid had focus.
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                     Apollo.ApolloAPI.sx_Close()
                 End If
             End If

@@ -361,7 +361,7 @@ Friend Class MainForm
         CurrMeseIntero = 1
         NumRiga = 0
         Do
-            ' The loop switches to TertiaryPosition for the account lookup, so the alpha cursor is
+            ' The loop switches to ReportTertiaryTableArea for the account lookup, so the alpha cursor is
             ' selected again before each Eof check.
             Apollo.ApolloAPI.sx_Select(BatchRunner.AlphaCursor)
             If Apollo.ApolloAPI.sx_Eof() Then
@@ -464,7 +464,7 @@ Friend Class MainForm
                     End If
                 End If
 
-                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ' If the account is not found, the description stays at 25 spaces.
                 If Apollo.ApolloAPI.sx_Seek(conto) <> 0 Then
                     descrizioneConto = Apollo.ApolloAPI.sx_GetString("description")

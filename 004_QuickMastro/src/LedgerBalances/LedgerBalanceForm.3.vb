@@ -294,7 +294,7 @@ RetryOpen:
 
             lineCount = 0
 
-            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
             recordCount = Apollo.ApolloAPI.sx_RecCount()
             recordIndex = 0
@@ -338,11 +338,11 @@ RetryOpen:
                 blockStart = lineCount
                 firstLine = 1
 
-                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 contoCode = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(127532))
                 accountName = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))
                 skipAccount = False
-                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 accountCode = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(127532))
                 accountNameCopy = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))
                 dare = CDec(Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(127574)))
@@ -747,7 +747,7 @@ RetryOpen:
                 ' The reads above leave an archive area selected. The account table must be
                 ' selected again before skipping, otherwise the skip would move the archive cursor
                 ' instead of the account.
-                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 Apollo.ApolloAPI.sx_Skip(1)
                 If Apollo.ApolloAPI.sx_Eof() Or stopFlag = 1 Then Exit Do
 

@@ -183,7 +183,7 @@ ripeti:
 
             ApolloAPI.sx_GoTop()
             iRigaCorr = 0
-            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             iRecOK = ApolloAPI.sx_RecCount()
             iCounter = 0
             iStop = 0
@@ -237,11 +237,11 @@ ripeti:
                 cSaldoAvere = 0
                 iRigaInizio = iRigaCorr
                 iPrima = 1
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 sCodiceLetto = ApolloAPI.sx_GetString("cod")
                 sDescConto = ApolloAPI.sx_GetString("numrec")
                 bSkip = False
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 sCodice0 = ApolloAPI.sx_GetString("cod")
                 sDescrizione = ApolloAPI.sx_GetString("numrec")
                 imp_acr = ApolloAPI.sx_GetDouble("importo")
@@ -667,7 +667,7 @@ ripeti:
                 End If 'codice valido
                 ' The tertiary area must be selected again before the skip, because reading the
                 ' entries left a year area selected. Skipping there would advance the wrong table.
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ApolloAPI.sx_Skip(1)
                 If ApolloAPI.sx_Eof() Or iStop = 1 Then
                     Exit Do

@@ -236,9 +236,9 @@ Riprova:
                     ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
                     ApolloAPI.sx_Seek(tipoorganizz)
                     If Not ApolloAPI.sx_Found() Then
-                        ' Only pass 16 goes straight to TertiaryPosition. Every later pass first
-                        ' tries SecondaryArea, and only falls back to TertiaryPosition after the
-                        ' user confirms. On pass 16 a miss in TertiaryPosition ends the whole
+                        ' Only pass 16 goes straight to ReportTertiaryTableArea. Every later pass first
+                        ' tries SecondaryArea, and only falls back to ReportTertiaryTableArea after the
+                        ' user confirms. On pass 16 a miss in ReportTertiaryTableArea ends the whole
                         ' batch with pred = -1.
                         If progAtt > 16 Then
                             ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
@@ -253,7 +253,7 @@ Riprova:
                                     f.Close()
                                     Exit Sub
                                 Else
-                                    ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                    ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                     ApolloAPI.sx_Seek(tipoorganizz)
 
                                     nomefile1 = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606))
@@ -280,7 +280,7 @@ Riprova:
                                 End If
                             End If
                         Else
-                            ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                            ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                             ApolloAPI.sx_Seek(tipoorganizz)
                             If ApolloAPI.sx_Found() <> 0 Then
                                 nomefile1 = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606))
@@ -433,7 +433,7 @@ Riprova:
             End If
             ' The lookup and summary areas stay open across both groups of passes and are closed
             ' only once all eight passes are done.
-            ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             ApolloAPI.sx_Close()
             ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
             ApolloAPI.sx_Close()

@@ -533,7 +533,7 @@ gest:
                 xdocNum = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(134854))
                 xProgres = CInt(ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(134974)))
                 xAllegato = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(97532)).Trim()
-                ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 ' The account name comes from the tertiary area. It is 25 spaces when the account
                 ' is not found there.
                 If ApolloAPI.sx_Seek(xContoCon) <> 0 Then

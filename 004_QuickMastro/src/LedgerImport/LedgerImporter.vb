@@ -52,7 +52,7 @@ Namespace LedgerImport
             dtapertura = AppState.CurrencyCode
             dtchiusura = AppState.CurrencySymbol
             BatchRunner.OpenReportTertiaryTable("", True) ' step data base 
-            sx_Select(BatchRunner.TertiaryPosition)
+            sx_Select(BatchRunner.ReportTertiaryTableArea)
 
             Dim numerocontomastro As String
             Dim tdpstat As Decimal
@@ -290,7 +290,7 @@ Namespace LedgerImport
                                             descrconto = ""
                                             percentuale = ""
                                             percentuale2 = ""
-                                            sx_Select(BatchRunner.TertiaryPosition)
+                                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                                             If sx_Seek(codconto) <> 0 Then
 
                                                 descrconto = sx_GetString("K$3_0_0")
@@ -457,7 +457,7 @@ Namespace LedgerImport
                                 sx_Close()
                             End If
                             descranagrafica = Space(20)
-                            sx_Select(BatchRunner.LastIndexSecond)
+                            sx_Select(BatchRunner.ReportDateColumnArea)
                             If sx_Seek(codiceanagrafica) <> 0 Then descranagrafica = Trim(sx_GetString("K$4_1_0"))
                             formatodata = New DateFormatter()
                             sx_Select(BatchRunner.LastIndexThird)
@@ -495,10 +495,10 @@ Namespace LedgerImport
                     sx_Close()
                     BatchRunner.LastIndexThird = -1
                 End If
-                If BatchRunner.LastIndexSecond > 0 Then
-                    sx_Select(BatchRunner.LastIndexSecond)
+                If BatchRunner.ReportDateColumnArea > 0 Then
+                    sx_Select(BatchRunner.ReportDateColumnArea)
                     sx_Close()
-                    BatchRunner.LastIndexSecond = -1
+                    BatchRunner.ReportDateColumnArea = -1
                 End If
 
                 ' This compares strings. It orders correctly only while both values are four-digit
@@ -511,7 +511,7 @@ Namespace LedgerImport
 
             Loop
 
-            sx_Select(BatchRunner.TertiaryPosition)
+            sx_Select(BatchRunner.ReportTertiaryTableArea)
             sx_Close()
             ' Restores the archive key saved at 98, which was switched per year at 178.
             AppState.ClientNote = archiviosalvato

@@ -196,7 +196,7 @@ Namespace LedgerReports
             ShowFornitore = ""
             cWhatPart = ""
             Call BatchRunner.OpenReportTertiaryTable("", True)
-            Call sx_Select(BatchRunner.TertiaryPosition)
+            Call sx_Select(BatchRunner.ReportTertiaryTableArea)
             ' A code shorter than 7 characters is used directly as the account code, with no
             ' master record, so the opening and total balances are 0. An empty code leaves
             ' frm.FirstAccount in place.
@@ -231,7 +231,7 @@ Namespace LedgerReports
                             cWhatPart = StringTable.GetString(1333100) & Trim(sx_GetString(StringTable.GetString(31600)))
                         End If
                         sx_Close()
-                        Call sx_Select(BatchRunner.TertiaryPosition)
+                        Call sx_Select(BatchRunner.ReportTertiaryTableArea)
                     End If
                 End If
             End If
@@ -254,7 +254,7 @@ Namespace LedgerReports
             Else
                 SegnoTotale = StringTable.GetString(64)
             End If
-            Call sx_Select(BatchRunner.TertiaryPosition)
+            Call sx_Select(BatchRunner.ReportTertiaryTableArea)
             Call sx_Close()
             If frm.ShowMaterial Then
                 frm.FlexGridMastri.ColHidden(13) = False
@@ -862,7 +862,7 @@ Namespace LedgerReports
             DataInizio = frm.FirstDate
             DataFine = frm.LastDate
             Call BatchRunner.OpenReportTertiaryTable("", True)
-            Call sx_Select(BatchRunner.TertiaryPosition)
+            Call sx_Select(BatchRunner.ReportTertiaryTableArea)
             ' Unlike the ledger routine, a short code always replaces the account code, so an
             ' empty code gives an empty account code.
             If Len(CodiceFornitore) < 7 Then
@@ -901,7 +901,7 @@ Namespace LedgerReports
             Else
                 SegnoTotale = StringTable.GetString(64)
             End If
-            Call sx_Select(BatchRunner.TertiaryPosition)
+            Call sx_Select(BatchRunner.ReportTertiaryTableArea)
             Call sx_Close()
             AnnoInizio = Mid(DataInizio, 7, 4)
             AnnoFine = Mid(DataFine, 7, 4)

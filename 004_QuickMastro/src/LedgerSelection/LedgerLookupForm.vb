@@ -411,7 +411,7 @@ Friend Class LedgerLookupForm
 
         Data.BatchRunner.OpenReportTertiaryTable("", True)
         If Formatting.AmountFormatter.IsValidReference(AppState.CurrentCode) Then
-            sx_Select(Data.BatchRunner.TertiaryPosition)
+            sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             If sx_Seek(AppState.CurrentCode) <> 0 Then
                 GeLCod = sx_GetString("vtr_natura")
             Else
@@ -477,7 +477,7 @@ Friend Class LedgerLookupForm
             Data.BatchRunner.RunOrderedPageBatch("", True)
             Cli = Space(3)
             RecOrd = 1
-            sx_Select(Data.BatchRunner.TertiaryPosition)
+            sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             Dim cmdSql As String = ""
             ' The ledger-specific query is put in front only when LedgerFilter1 is exactly three
             ' letters or digits; otherwise cmdSql starts empty.
@@ -496,7 +496,7 @@ Friend Class LedgerLookupForm
                 ' The tertiary cursor is selected again on every pass because the detail seek
                 ' below switches the current cursor. Without it, sx_Eof would test the detail
                 ' cursor.
-                sx_Select(Data.BatchRunner.TertiaryPosition)
+                sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 If sx_Eof() <> 0 Then
                     Exit Do
                 End If
@@ -547,7 +547,7 @@ Friend Class LedgerLookupForm
                 RecOrd = RecOrd + 1
                 ' The skip must advance the tertiary cursor, not the detail cursor left selected
                 ' by the seek above.
-                sx_Select(Data.BatchRunner.TertiaryPosition)
+                sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 sx_Skip(1)
                 perc1 += 1
                 ' The progress panel is repainted once every 150 records or so rather than on
@@ -561,7 +561,7 @@ Friend Class LedgerLookupForm
             sx_Select(Data.BatchRunner.ThirdCursor2)
             sx_Close()
         End If
-        sx_Select(Data.BatchRunner.TertiaryPosition)
+        sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
         sx_Close()
         If sc.Count > 0 Then
             FlexConti.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None

@@ -49,7 +49,7 @@ Module DatabaseMaintenance
         LookupCode = ""
         VN_ = False
 
-        sx_Select(BatchRunner.TertiaryPosition) : sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
+        sx_Select(BatchRunner.ReportTertiaryTableArea) : sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
         Chiave_ = Codice
         Nuovo_ = StringTable.GetString2(486)
         UltResSe = Chiave_ + Nuovo_
@@ -99,7 +99,7 @@ Module DatabaseMaintenance
             End If
 
             sx_Close()
-            sx_Select(BatchRunner.TertiaryPosition)
+            sx_Select(BatchRunner.ReportTertiaryTableArea)
             Nuovo_ = StringTable.GetString2(131712)
         End If
 
@@ -273,7 +273,7 @@ Module DatabaseMaintenance
             ' four-character progressive.
             Mastro_ = Codice & StringTable.GetString2(131712)
             Do
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ' A free code gets a new blank record, a taken code whose type is the marker is
                 ' reused, and any other taken code moves on to the next number.
                 If Not sx_Seek(Mastro_) Then
@@ -302,7 +302,7 @@ Module DatabaseMaintenance
             ' code is missing.
             sx_Select(BatchRunner.ThirdCursor2)
             Mastro_ = sx_GetString(StringTable.GetString2(103644)).Trim()
-            sx_Select(BatchRunner.TertiaryPosition)
+            sx_Select(BatchRunner.ReportTertiaryTableArea)
             If Not sx_Seek(Mastro_) Then sx_AppendBlank()
         End If
 
@@ -313,7 +313,7 @@ Module DatabaseMaintenance
         sx_Replace(StringTable.GetString2(425522), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(106)))
         sx_Replace(StringTable.GetString2(602782), 1024, ByteConverter.ToDefaultBytes(Vuoto_))
         sx_Commit()
-        sx_Select(BatchRunner.TertiaryPosition)
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
         sx_Replace(StringTable.GetString2(127532), 1024, ByteConverter.ToDefaultBytes(Mastro_))
         sx_Replace(StringTable.GetString2(44606), 1024, ByteConverter.ToDefaultBytes(UCase(Stato_)))
         sx_Replace(StringTable.GetString2(127554), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(1580)))

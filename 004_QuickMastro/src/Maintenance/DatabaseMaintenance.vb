@@ -132,7 +132,7 @@ Module DatabaseMaintenance
             sc2 = sc2 - sconto
             ApolloAPI.sx_PutDouble(GetString2(127584), sc2)
         End If
-        ApolloAPI.sx_Select(BatchRunner.TertiaryPosition) : ApolloAPI.sx_Close()
+        ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea) : ApolloAPI.sx_Close()
 
         Fm_XSP164_Progr_Stato.ProgressBar.Value = 10
         Fm_XSP164_Progr_Stato.labelfondo.Text = Str$(Int(Fm_XSP164_Progr_Stato.ProgressBar.Value / Fm_XSP164_Progr_Stato.ProgressBar.Maximum * 100)) + GetString2(118050)

@@ -64,7 +64,7 @@ Module DatabaseMaintenance
                         ' upper-cased type equals CodAzienda exactly are processed.
                         If CodAzienda = "" Or CodAzienda = TipoAss Then
                             If AssG_QtaSett = 0 And AssG_QtaChiu = 0 Then
-                                sx_Select(BatchRunner.TertiaryPosition)
+                                sx_Select(BatchRunner.ReportTertiaryTableArea)
                                 ' A seek result of zero means the cause was not found. In that
                                 ' case nothing is marked or deleted in that work area.
                                 If sx_Seek(AssG_IdCau) <> 0 Then

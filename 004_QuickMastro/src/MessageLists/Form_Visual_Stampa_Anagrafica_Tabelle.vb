@@ -411,28 +411,28 @@ Partial Friend Class Form_Visual_Stampa_Anagrafica_Tabelle
         ' found, that pass is skipped.
         If ApolloAPI.sx_Seek(AppState.ClientNote) <> 0 Then
             Do
-                ApolloAPI.sx_Select(BatchRunner.SecondCursor)
+                ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnXArea)
                 If ApolloAPI.sx_Eof() <> 0 Then Exit Do
 
                 RecordKey = ApolloAPI.sx_GetString("")
                 ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
-                ' Records in SecondCursor with no match in LastIndexThird are deleted and listed.
+                ' Records in ReportExtraColumnXArea with no match in LastIndexThird are deleted and listed.
                 If ApolloAPI.sx_Seek(RecordKey) = 0 Then
-                    ApolloAPI.sx_Select(BatchRunner.SecondCursor)
+                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnXArea)
                     ApolloAPI.sx_Delete()
                     ' Index 0 inserts at the top, so later findings show above earlier ones.
                     FlexGrid.AddItem("" & RecordKey & "", 0)
                     IsChanged = True
                 End If
 
-                ApolloAPI.sx_Select(BatchRunner.SecondCursor)
+                ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnXArea)
                 ApolloAPI.sx_Skip(1)
             Loop
         End If
 
-        ApolloAPI.sx_Select(BatchRunner.SecondCursor)
+        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnXArea)
         ' Pack runs between the two passes, so records deleted in the first pass are gone before
-        ' the second pass seeks into SecondCursor.
+        ' the second pass seeks into ReportExtraColumnXArea.
         ApolloAPI.sx_Pack()
 
         ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
@@ -442,8 +442,8 @@ Partial Friend Class Form_Visual_Stampa_Anagrafica_Tabelle
                 If ApolloAPI.sx_Eof() <> 0 Then Exit Do
 
                 RecordKey = ApolloAPI.sx_GetString("")
-                ApolloAPI.sx_Select(BatchRunner.SecondCursor)
-                ' Records in LastIndexThird with no match in SecondCursor keep their row but get a
+                ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnXArea)
+                ' Records in LastIndexThird with no match in ReportExtraColumnXArea keep their row but get a
                 ' blanked field, and are listed.
                 If ApolloAPI.sx_Seek(RecordKey) = 0 Then
                     ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
@@ -635,7 +635,7 @@ EventExitSub:
 
         If BatchRunner.OpenReportDateColumnTable("", True) Then
 
-            ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
+            ApolloAPI.sx_Select(BatchRunner.ReportDateColumnArea)
             ApolloAPI.sx_GoTop()
 
             Do While Not ApolloAPI.sx_Eof()
@@ -672,7 +672,7 @@ EventExitSub:
                     inserisciCampiCliforFattoreG("")
                 End If
             End If
-            ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
+            ApolloAPI.sx_Select(BatchRunner.ReportDateColumnArea)
             ApolloAPI.sx_Close()
 
             LicenseVerifier.RunProcess(AppState.FormSubheadText, False, False, False)
@@ -682,9 +682,9 @@ EventExitSub:
 
     Private Sub inserisciCampiCliforFattoreG(ByVal p_campo As String)
 
-        ' The area is selected again before the append, so the row goes to the LastIndexSecond
+        ' The area is selected again before the append, so the row goes to the ReportDateColumnArea
         ' table.
-        ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
+        ApolloAPI.sx_Select(BatchRunner.ReportDateColumnArea)
 
         ApolloAPI.sx_AppendBlank()
 

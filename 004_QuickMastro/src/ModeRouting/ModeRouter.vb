@@ -25,19 +25,19 @@ Module ModeRouter
             BatchRunner.OpenReportSequenceColumnTable(d, True)
             ' Setting144 is read only after the pass has run, so it takes the cursor value that
             ' pass left; keep this order in every branch.
-            BatchRunner.Setting144 = BatchRunner.SecondaryCursor4
+            BatchRunner.Setting144 = BatchRunner.ReportSequenceColumnArea
 
         ElseIf (a = 17) Then ' dettaglio x singolo object cod di collegamento object
             BatchRunner.StatusText = AppState.ButtonFinishText
             BatchRunner.ErrorText = AppState.ReportIdColumn
             BatchRunner.OpenReportIdColumnTable(d, True)
-            BatchRunner.Setting144 = BatchRunner.Setting21
+            BatchRunner.Setting144 = BatchRunner.ReportIdColumnArea
 
         ElseIf (a = 18) Then '****** dettaglio cod articolo riga x riga per movimenti ordine
             BatchRunner.StatusText = AppState.ButtonOpenText
             BatchRunner.ErrorText = AppState.ReportNoteColumn
             BatchRunner.OpenReportNoteColumnTable(d, True)
-            BatchRunner.Setting144 = BatchRunner.QuaternaryCursor3
+            BatchRunner.Setting144 = BatchRunner.ReportNoteColumnArea
 
         ElseIf (a = 19) Then '*** dettaglio x categoria riga x riga per movimenti ordine
             BatchRunner.StatusText = AppState.ButtonCloseText
@@ -72,7 +72,7 @@ Module ModeRouter
             BatchRunner.StatusText = AppState.ButtonSaveText
             BatchRunner.ErrorText = AppState.ReportOwnerColumn
             BatchRunner.OpenReportOwnerColumnTable(d, True)
-            BatchRunner.Setting144 = BatchRunner.FirstCursor
+            BatchRunner.Setting144 = BatchRunner.ReportOwnerColumnArea
 
         Else
             ' The code 0 that ParseModeCode gives for an unrecognized command lands here.

@@ -300,7 +300,7 @@ errExit:
         ' Codes are padded or cut to 6 characters, e.g. "PZ" becomes "PZ" plus 4 spaces.
         xCodice = Mid(xCodice & Space(6), 1, 6)
 
-        ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
+        ApolloAPI.sx_Select(BatchRunner.ReportDateColumnArea)
         ApolloAPI.sx_GoTop()
         Do While Not ApolloAPI.sx_Eof()
             myCodice = ApolloAPI.sx_GetString(StringTable.GetString2(135564))
@@ -323,12 +323,12 @@ errExit:
             ' Codes with a nonzero numeric value take the first blank slot among records 1 to 40;
             ' others, "0" included, take records 40 to 79. End of file stops the search early.
             For k = 1 To 40
-                ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
+                ApolloAPI.sx_Select(BatchRunner.ReportDateColumnArea)
                 ApolloAPI.sx_Go(i + k)
                 If ApolloAPI.sx_Eof() Then Exit For
                 xRecno0 = ApolloAPI.sx_GetString(StringTable.GetString2(135564))
                 If Len(Trim(xRecno0)) = 0 Then
-                    ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
+                    ApolloAPI.sx_Select(BatchRunner.ReportDateColumnArea)
                     xLastValidRecno = ApolloAPI.sx_RecNo()
                     Exit For
                 End If
@@ -338,7 +338,7 @@ errExit:
                 QuickMastro.MsgBoxOverrides.MsgBox("Attenzione " & vbCrLf & " Non è possibile registrare la U.M. .", vbCritical, StringTable.GetString2(1720))
                 Exit Sub
             Else
-                ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
+                ApolloAPI.sx_Select(BatchRunner.ReportDateColumnArea)
                 ApolloAPI.sx_Close()
 
                 ' The code is already padded to 6 here, so "KG" matches a description like "KG

@@ -180,7 +180,7 @@ Namespace OrderImport
 						nSottoConto = CSETT
 						pNazionePiva = ""
 						pCodUfficio = ""
-						Call ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+						Call ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 						ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
 						' A seek result of 0 means not found. The account is reported and
 						' processing goes on with empty pNazionePiva and pCodUfficio.
@@ -206,7 +206,7 @@ Namespace OrderImport
 						'----------------------------------------------------------------------------------------
 						pNewClienteFornitoreDB = False
 						Call ApolloAPI.sx_SetSoftSeek(0)
-						Call ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+						Call ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 						ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(46454)))
 						' With soft seek off, the seek succeeds only when the key is found. The
 						' key is the name padded or cut to 45 characters, followed by
@@ -214,7 +214,7 @@ Namespace OrderImport
 						' the prefix.
 						If ApolloAPI.sx_Seek(Mid(cN & Space(45), 1, 45) & PredefinedMastro) <> 0 Then
 							Do
-								ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+								ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 								nSottoConto = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127532)).Trim
 								FldRieSoc1 = UCase(ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606))).Trim
 								' Names are compared on their first 50 characters, padded with
@@ -246,7 +246,7 @@ Namespace OrderImport
 											End If
 										End If
 									End If
-									Call ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+									Call ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 									' A name match gets the stored account code. Whether master
 									' data is written still depends on NTrovatoAnag.
 									pNewClienteFornitoreDB = False
@@ -275,12 +275,12 @@ Namespace OrderImport
 							'QUI LEGGE CODICE sottoscrittore e prende i relativi campi
 							'-----------------------------------------------------------------------------------------------------------------------
 							If cSottoscrittore <> "" And Len(cSottoscrittore) = 3 Then
-								Call ApolloAPI.sx_Select(Data.BatchRunner.SecondaryPosition)
+								Call ApolloAPI.sx_Select(Data.BatchRunner.ReportOutputTextArea)
 								If ApolloAPI.sx_Seek(cSottoscrittore) <> 0 Then
 									pNazionePiva = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(131688)).Trim
 									pCodUfficio = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(131700)).Trim
 									nSottoConto = cSottoscrittore & Resources2.StringTable.GetString2(131712)
-									Call ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+									Call ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 									ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
 									' This loop probes candidate codes in order. A free code gets
 									' a new blank ledger record stamped with it. An existing
@@ -328,7 +328,7 @@ Namespace OrderImport
 					' no branch assigned one.
 					.TextMatrix(xR, .Cols - 1) = nSottoConto
 					ClientCodeColumn = .Cols - 1
-					Call ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+					Call ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 					' This writes to the current ledger record. That is the appended blank or the
 					' reused marker record.
 					If pNewClienteFornitoreDB = True Then
@@ -403,7 +403,7 @@ Namespace OrderImport
 						Call ApolloAPI.sx_Commit()
 					End If
 					' The tertiary table is left selected for the next row.
-					Call ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+					Call ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 				Next
 				'
 				Call ApolloAPI.sx_CloseAll()

@@ -257,7 +257,7 @@ Partial Friend Class OrderMatchingForm
             BatchRunner.OpenReportTextColumnTable("CONPD", True)
             ApolloAPI.sx_GoTop()
             Do While True
-                ApolloAPI.sx_Select(BatchRunner.LastIndexFirst)
+                ApolloAPI.sx_Select(BatchRunner.ReportTextColumnArea)
                 If ApolloAPI.sx_Eof() <> 0 Then Exit Do
                 code = ApolloAPI.sx_GetString("CONTCODC")
                 field1 = ApolloAPI.sx_GetString("RICLEC")
@@ -282,7 +282,7 @@ Partial Friend Class OrderMatchingForm
                     End If
                     ApolloAPI.sx_Skip(1)
                 Loop
-                ApolloAPI.sx_Select(BatchRunner.LastIndexFirst)
+                ApolloAPI.sx_Select(BatchRunner.ReportTextColumnArea)
                 ApolloAPI.sx_Skip(1)
             Loop
             ApolloAPI.sx_CloseAll()

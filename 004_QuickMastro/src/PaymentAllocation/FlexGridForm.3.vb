@@ -46,14 +46,14 @@ Partial Friend Class FlexGridForm
 
         ' The tertiary area is already open here, so it is closed before leaving.
         If BatchRunner.OpenReportQuantityColumnTable("", True) = False Then
-            ApolloAPI.sx_Select((BatchRunner.TertiaryPosition))
+            ApolloAPI.sx_Select((BatchRunner.ReportTertiaryTableArea))
             ApolloAPI.sx_Close()
             LoadSettlement = False
             Exit Function
         End If
 
         If ApolloAPI.sx_Seek(AmountFormatter.FormatNumberText((DocumentCode))) = 0 Then
-            ApolloAPI.sx_Select((BatchRunner.TertiaryPosition))
+            ApolloAPI.sx_Select((BatchRunner.ReportTertiaryTableArea))
             ApolloAPI.sx_Close()
             ApolloAPI.sx_Select((BatchRunner.LastIndexThird))
             ApolloAPI.sx_Close()
@@ -126,7 +126,7 @@ Partial Friend Class FlexGridForm
         ' sx_Close closes the selected area, so each area is selected before it is closed.
         ApolloAPI.sx_Select((BatchRunner.LastIndexThird))
         ApolloAPI.sx_Close()
-        ApolloAPI.sx_Select((BatchRunner.TertiaryPosition))
+        ApolloAPI.sx_Select((BatchRunner.ReportTertiaryTableArea))
         ApolloAPI.sx_Close()
         Dim j As Integer
         Dim impoo As Double

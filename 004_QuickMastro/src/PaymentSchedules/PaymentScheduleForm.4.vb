@@ -234,7 +234,7 @@ Partial Friend Class PaymentScheduleForm
         txtCodCliForni.Text = cod
         txtDeskCliForni.Text = descrizione
 
-        sx_Select(BatchRunner.TertiaryPosition)
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
         sx_Close()
 
         Dim sp As Decimal = 0

@@ -239,7 +239,7 @@ Namespace PriceListMaintenance
                     Dim D7 As String = Trim(Apollo.ApolloAPI.sx_GetString("D7"))
                     Dim Codice As String = Apollo.ApolloAPI.sx_GetString("CODICE")
 
-                    Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                    Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                     ' A column is added only when the CODICE read from the customer area is not blank.
                     ' Otherwise the message is shown and loading goes on with no customer column.
                     If Trim(Codice) <> "" Then
@@ -293,7 +293,7 @@ Namespace PriceListMaintenance
                 Else
 
                     'Seleziona nel caso di Tutte le agenzie
-                    Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                    Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 
                     Dim sCodTab As String = "1 = 1" 'vuol dire tutti
 

@@ -1175,7 +1175,7 @@ Partial Friend Class VatRegisterForm
 				' Party address details are looked up only for included records whose account is
 				' of the active or passive kind. All other rows get entry 480 as party text.
 				If includeFlag = 1 And (codeKind = StringTable.GetString2(58) Or codeKind = StringTable.GetString2(330)) Then
-					Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryPosition)
+					Apollo.ApolloAPI.sx_Select(BatchRunner.ReportOutputTextArea)
 					If Apollo.ApolloAPI.sx_Seek(accountCode) <> 0 Then
 						partyCode = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31592)).Trim()
 						partyText = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31608)).Trim()
@@ -1248,7 +1248,7 @@ Partial Friend Class VatRegisterForm
 				End If
 			End If
 
-			Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+			Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 			If Apollo.ApolloAPI.sx_Seek(accountCode) <> 0 Then
 				accountName = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))
 			Else

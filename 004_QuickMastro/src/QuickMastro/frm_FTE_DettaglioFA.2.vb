@@ -92,12 +92,12 @@ Partial Public Class frm_FTE_DettaglioFA
 
             ' The tertiary position is closed only when it was opened, and always before the
             ' secondary one.
-            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_Close()
 
         End If
 
-        Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryPosition)
+        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportOutputTextArea)
         Apollo.ApolloAPI.sx_Close()
         txtCodClienteFAI_VEN.Text = FaiAccountCode
         ' When the tertiary capture fails, descrizioneAliquota is still empty, so the customer
@@ -191,12 +191,12 @@ Partial Public Class frm_FTE_DettaglioFA
                 RecordLookup.FindRecord(strCODICE, strCODICE, SupplierDescription, False)
             End If
 
-            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_Close()
 
         End If
 
-        Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryPosition)
+        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportOutputTextArea)
         Apollo.ApolloAPI.sx_Close()
 
         txtCodClienteFARC_VEN.Text = FarcAccountCode

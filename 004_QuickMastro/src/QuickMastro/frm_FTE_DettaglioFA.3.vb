@@ -53,7 +53,7 @@ Partial Public Class frm_FTE_DettaglioFA
             FarcSecondAccountCode = sx_GetString(Resources2.StringTable.GetString2(410504))
             sx_Close()
 
-            ' The result is not checked. SecondaryPosition is still selected and closed further
+            ' The result is not checked. ReportOutputTextArea is still selected and closed further
             ' down, whatever this returns.
             BatchRunner.RunSecondaryCapture("", True)
             'RICERCO COD CLI NELLE CONTROPARTI SE L'HO IMPOSTATA
@@ -70,10 +70,10 @@ Partial Public Class frm_FTE_DettaglioFA
                 End If
                 ' Each sx_Close here follows an sx_Select of a BatchRunner position. Keep each
                 ' pair together and in this order.
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 sx_Close()
             End If
-            sx_Select(BatchRunner.SecondaryPosition)
+            sx_Select(BatchRunner.ReportOutputTextArea)
             sx_Close()
             txtCodClienteFARC_VEN.Text = FarcAccountCode
             ' This is written again because the lookup above runs only when OpenReportTertiaryTable

@@ -65,8 +65,8 @@ Partial Public Class frm_FTE_DettaglioFA
                               Formatting.AmountFormatter.FormatDecimal(CDec(Val(r(3))), 2) & Chr(9) & r(4) & Chr(9) & r(5) & Chr(9) & r(6) & Chr(9) &
                               Formatting.AmountFormatter.FormatDecimal(total, 2) & Chr(9) & r(7) & Chr(9) & r(8) & Chr(9) & mark, -1)
         Next
-        If chartOpen Then sx_Select(Data.BatchRunner.TertiaryPosition) : sx_Close()
-        sx_Select(Data.BatchRunner.SecondaryPosition)
+        If chartOpen Then sx_Select(Data.BatchRunner.ReportTertiaryTableArea) : sx_Close()
+        sx_Select(Data.BatchRunner.ReportOutputTextArea)
         sx_Close()
 
         If ft.IsFAI Then LoadFaiDetails()

@@ -379,17 +379,17 @@ Partial Public Class frm_FTE_DettaglioFV
                     ' The tertiary area is selected before this lookup, so the contribution code
                     ' resolves there. The row account lookups inside the loop run without an
                     ' explicit select.
-                    ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                    ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                     RecordLookup.FindRecord(strCod, temp_cod, temp_desc, False)
                     Me.txtDeskCodContrib.Text = temp_desc
                     Me.txtCodContributi.Text = strCod
 
                 End If
 
-                ApolloAPI.sx_Select(BatchRunner.SecondaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportOutputTextArea)
                 ApolloAPI.sx_Close()
 
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ApolloAPI.sx_Close()
 
             End With
@@ -485,10 +485,10 @@ Partial Public Class frm_FTE_DettaglioFV
 
                 Next
 
-                ApolloAPI.sx_Select(BatchRunner.SecondaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportOutputTextArea)
                 ApolloAPI.sx_Close()
 
-                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ApolloAPI.sx_Close()
 
             End With

@@ -1471,9 +1471,9 @@ Namespace QuickMastro
                                                                 postedCount = postedCount + 1
                                                                 If AppState.CacheMinutes = 4 And settlementAmount > 0 Then
                                                                     If Val(AppState.ClientNote) >= 11 Then
-                                                                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                                                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                                                         Apollo.ApolloAPI.sx_Close()
-                                                                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryPosition)
+                                                                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportOutputTextArea)
                                                                         Apollo.ApolloAPI.sx_Close()
                                                                         Dim allocationForm As New PaymentAllocation.FlexGridForm
                                                                         allocationForm.DocumentType = settlementRegister

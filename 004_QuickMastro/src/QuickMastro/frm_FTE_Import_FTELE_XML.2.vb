@@ -105,7 +105,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
                 ' The account lookup runs against the tertiary table. The fifth table is selected
                 ' again at 132 before the next sx_Go.
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 
                 ' Reset on every record, so a record with no usable code never shows the previous
                 ' record's account.
@@ -166,7 +166,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             Do While Not Apollo.ApolloAPI.sx_Eof()
                 'Carico griglie ALIQ IVA/CONTI
 
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportDateColumnArea)
                 strCodIVA = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(135564))
                 strDeskIVA = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(135572)).Trim
                 strCodAux = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(30632)).Trim
@@ -202,7 +202,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
                 ' The lookups run on the tertiary table. The VAT table is selected again at 217
                 ' before sx_Skip, or the skip would move the wrong table.
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 
                 strCod = strCodConto1
                 strDesk = strCodConto1
@@ -231,7 +231,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                     intPos = intPos + 1
                 End With
 
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportDateColumnArea)
                 Apollo.ApolloAPI.sx_Skip(1)
             Loop
 
@@ -252,7 +252,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
             End With
 
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 
             'CARICO CONTO COSTO PREDEFINITO
             strCod = txtCodCostoPred.Text

@@ -13,7 +13,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         Dim b_ As String
         ' Both work areas get the same filter before any seek. After each query is cleared below,
         ' the filter is set again.
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
         Apollo.ApolloAPI.sx_SetFilter(Resources2.StringTable.GetString2(1003150))
         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryArea)
         Apollo.ApolloAPI.sx_SetFilter(Resources2.StringTable.GetString2(1003150))
@@ -95,7 +95,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         ' MastroPrefix must have at least one character, or Substring throws.
         Dim cTipo As String = cPreCod.Substring(0, 1)
         If chiama30616 = True Then
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30080)))
             Dim q As Integer, or1 As String = UCase(Trim(clientData.CompanyName))
             Dim s As Integer, sQ As String
@@ -141,7 +141,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                             End If
                         End If
                     Else
-                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30080)))
                         or1 = UCase(Trim(clientData.CompanyName))
                         sQ = Resources2.StringTable.GetString2(784280) & cPreCod & Resources2.StringTable.GetString2(151490)
@@ -156,7 +156,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             End If
             ' An empty query drops the restriction left by the searches above. The filter is then
             ' set again, so the later seeks run over the whole filtered area.
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             sQ = ""
             q = Apollo.ApolloAPI.sx_Query(sQ)
             Apollo.ApolloAPI.sx_SetFilter(Resources2.StringTable.GetString2(1003150))
@@ -244,7 +244,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         End If
 
 
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
         Dim acc = False
 

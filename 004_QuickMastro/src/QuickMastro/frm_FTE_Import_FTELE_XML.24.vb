@@ -219,7 +219,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                     Dim strCodContoRicavoDistinta4_CO As String
                     ' Selected again on every pass for the same reason: the previous pass ended
                     ' its lookups on the tertiary area.
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportDateColumnArea)
                     strAPPO_ALIQP_IVA = Apollo.ApolloAPI.sx_GetString("ALIQP_IVA")
                     strDESK_IVA = Apollo.ApolloAPI.sx_GetString("DESK_IVA").Trim
                     strCodIVACO = Apollo.ApolloAPI.sx_GetString("CODICEIVA").Trim
@@ -249,7 +249,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                     Dim strDeskConto3_CR = ""
                     Dim strDeskConto4_CR = ""
 
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 
                     CodeUtils.RecordLookup.FindRecord(strCodContoRicavoDistinta1_CO, strCodContoRicavoDistinta1_CO, strDeskConto1_CR, False)
                     CodeUtils.RecordLookup.FindRecord(strCodContoRicavoDistinta2_CO, strCodContoRicavoDistinta2_CO, strDeskConto2_CR, False)
@@ -275,7 +275,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 ' The lookups above switch to the tertiary area, so the rate table is selected
                 ' again here. Without this, sx_Skip would advance the account table instead, and
                 ' the loop could repeat the same rate or never reach Eof.
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportDateColumnArea)
                 Apollo.ApolloAPI.sx_Skip(1)
             End While
             Apollo.ApolloAPI.sx_Close()

@@ -272,7 +272,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
                 ' The loop condition and Skip both work on the VAT area, so it is selected again
                 ' at the top of every pass before any field is read.
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportDateColumnArea)
 
                 strCodIva = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(135564))
                 StrDescIva = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(135572)).Trim
@@ -309,7 +309,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
                 ' The account descriptions are looked up in the account area, so the FindRecord
                 ' calls below run against it and not against the VAT table.
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 
                 strCodice_CK = strCodConto1
                 strCodice_AA = strCodConto1
@@ -349,7 +349,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
                 ' Reselect the VAT area before skipping. The lookups above left the account area
                 ' selected, and Skip would otherwise move that cursor instead.
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportDateColumnArea)
                 Apollo.ApolloAPI.sx_Skip(1)
             Loop
 

@@ -358,7 +358,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
                                 AliqRiep = Aliq_iva1
 
-                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 
                                 Dim aliq_perc0 = ""
 

@@ -381,7 +381,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                             AliqIVA = NumericRate
 
                             'AVVIO PRINCIPALE>>>>>
-                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
 
                             Dim NumDebug As String = Str(TotImpoNaturaVendite + Val(BoxNumImponibileParziale)).Trim

@@ -133,7 +133,7 @@ vediamo:
                 Dim strDeskCodIBAN = sx_GetString(StringTable.GetString2(1001674)).Trim
                 Dim strABIBanca = sx_GetString(StringTable.GetString2(1001696)).Trim
 
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
 
                 ' Reset on every pass so an empty code shows the fixed text rather than the
                 ' previous record's description.
@@ -207,7 +207,7 @@ vediamo:
             Dim jj = 0
 
             Do While sx_Eof <> True
-                sx_Select(BatchRunner.LastIndexSecond)
+                sx_Select(BatchRunner.ReportDateColumnArea)
                 Dim strCodiceIVA = sx_GetString(StringTable.GetString2(135564))
                 Dim strDeskCodIVA = sx_GetString(StringTable.GetString2(135572)).Trim
                 Dim strmastroIVA = sx_GetString(StringTable.GetString2(30632)).Trim
@@ -238,7 +238,7 @@ vediamo:
 
                 'desco i cod conto
 
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
 
                 strCONTO = strCODCONTO_1
                 Call RecordLookup.FindRecord(strCONTO, strCONTO, strDescrC, False)
@@ -265,7 +265,7 @@ vediamo:
                 End With
 
                 jj += 1
-                sx_Select(BatchRunner.LastIndexSecond)
+                sx_Select(BatchRunner.ReportDateColumnArea)
                 sx_Skip(1)
             Loop
             sx_Close()
@@ -299,7 +299,7 @@ vediamo:
             ' code has the given prefix and whose type matches; if none is found, the field stays
             ' empty.
             If Me.txtCodRicavoNonRit.Text.Trim = "" Then
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 sx_GoTop()
                 Do Until sx_Eof
                     Dim strCodiceStr As String
@@ -320,7 +320,7 @@ vediamo:
 
             ' Reselected because the scan above may have left another area selected; every
             ' FindRecord below runs against this area.
-            sx_Select(BatchRunner.TertiaryPosition)
+            sx_Select(BatchRunner.ReportTertiaryTableArea)
 
             strCONTO = Me.txtCodRicavoNonRit.Text
             Call RecordLookup.FindRecord(strCONTO, strCONTO, strDescrC, False)

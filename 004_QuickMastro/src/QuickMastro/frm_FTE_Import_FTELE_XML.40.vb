@@ -319,9 +319,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                     Dim sCOD_CONTO As String = line.xxxCodConto
                     Dim nIMPON_NO_RIT As Decimal = Val(line.ImponibileImporto)
                     If Mid(sCOD_CONTO, 1, 1) = Resources2.StringTable.GetString2(46092) Or Mid(sCOD_CONTO, 1, 1) = Resources2.StringTable.GetString2(44972) Then
-                        ' The seek runs in the TertiaryPosition area. The flag read is stored on
+                        ' The seek runs in the ReportTertiaryTableArea area. The flag read is stored on
                         ' the line itself, and the second pass below relies on that stored value.
-                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                         If Apollo.ApolloAPI.sx_Seek(sCOD_CONTO) Then
                             line.xxxRITACC = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44948)).Trim
                             ' The "nRITENUTA > nRIT_FIN" test runs before the add, so the last
@@ -1428,7 +1428,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                                 If Val(SessionState.AppState.ClientNote) >= 11 Then
                                     ' The two areas are closed before the allocation dialog and
                                     ' reopened by the batch calls after it.
-                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                     Apollo.ApolloAPI.sx_Close()
                                     Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryArea)
                                     Apollo.ApolloAPI.sx_Close()

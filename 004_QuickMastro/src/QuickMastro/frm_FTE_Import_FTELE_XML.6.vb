@@ -228,10 +228,10 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
                         ' Both tables are packed and everything is closed before RunUnorderedBatch
                         ' reopens a table for the counter update.
-                        sx_Select(BatchRunner.TertiaryPosition)
+                        sx_Select(BatchRunner.ReportTertiaryTableArea)
                         sx_Pack()
 
-                        sx_Select(BatchRunner.SecondaryPosition)
+                        sx_Select(BatchRunner.ReportOutputTextArea)
                         sx_Pack()
                         sx_CloseAll()
 

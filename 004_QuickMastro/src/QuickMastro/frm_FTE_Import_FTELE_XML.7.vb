@@ -7,7 +7,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
     ''' <summary>
     ''' Returns "" on success, or an error text ending with the key when a matched key is not found
-    ''' in TertiaryPosition; on that path nothing more is written and AccountKey is left unchanged.
+    ''' in ReportTertiaryTableArea; on that path nothing more is written and AccountKey is left unchanged.
     ''' </summary>
     Private Function ImportRecord(ByRef datiCorrentiFattura As IAccountContext) As String
         ' Blank every Nothing field first, because later code calls TrimEnd, ToUpper and Trim on
@@ -32,7 +32,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             datiCorrentiFattura.CompanyName = datiCorrentiFattura.LastName.TrimEnd.ToUpper & GetString2(17202) & datiCorrentiFattura.FirstName.TrimEnd.ToUpper
         End If
 
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
         Apollo.ApolloAPI.sx_SetFilter(GetString2(1003150))
 
         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.RegistryArea)
@@ -62,7 +62,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         If aggPrevisionale = True Then
             ' This runs only when a stored key was given but not found; an empty stored key goes
             ' straight to the VAT and fiscal code search.
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(GetString2(30080)))
             Dim ricerca_SA As String = Strings.UCase(Strings.Trim(datiCorrentiFattura.CompanyName))
             Dim tquery As String = GetString2(784280) & _currentRecord.Prefix & GetString2(151490)
@@ -72,7 +72,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             If rec > 0 Then
                 chiaveAnagrafica = Apollo.ApolloAPI.sx_GetString(GetString2(127532))
             End If
-            ' The query is cleared and the filter set again, so later seeks on TertiaryPosition do
+            ' The query is cleared and the filter set again, so later seeks on ReportTertiaryTableArea do
             ' not run on this query's result.
             tquery = ""
             res = Apollo.ApolloAPI.sx_Query(tquery)
@@ -148,7 +148,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 'probabilmente, soprattutto negli enti pubblici, facebook o altri social network senza pi e senza cf non esistono.
                 'Prima verifichiamo che la chiave semplice non esista:
                 '1) Controllo su denominazione - direttamente sottocodice
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(GetString2(30080)))
                 Dim ricerca_SA As String = Strings.UCase(Strings.Trim(datiCorrentiFattura.CompanyName))
                 Dim tquery As String = GetString2(784280) & tipoSottocodice & GetString2(151490)
@@ -177,7 +177,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         End If
 
         'Ora cerchiamo la chiave
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(GetString2(30350)))
         If trovato = False Then
             Apollo.ApolloAPI.sx_AppendBlank()

@@ -221,7 +221,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         Apollo.ApolloAPI.sx_Close()
 
         ' The three description lookups run with the tertiary work area selected.
-        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.TertiaryPosition)
+        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportTertiaryTableArea)
         Dim arg1 As String = txtCodIVA_INDETRAIB.Text
 
         CodeUtils.RecordLookup.FindRecord(arg1, arg1, newrow, False)

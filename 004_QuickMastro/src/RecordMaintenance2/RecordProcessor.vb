@@ -517,7 +517,7 @@ Namespace RecordMaintenance2
                                 End If
 
                                 iNuovo = 1
-                                sx_Select(BatchRunner.TertiaryPosition)
+                                sx_Select(BatchRunner.ReportTertiaryTableArea)
                                 sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
                                 If sx_Seek(cChiaveRicerca) <> 0 Then
                                     Do
@@ -548,7 +548,7 @@ Namespace RecordMaintenance2
                                         ' An increment that returns -1 ends the whole run with no
                                         ' message.
                                         cCodMov = cPrefisso + StringTable.GetString2(131712)
-                                        sx_Select(BatchRunner.TertiaryPosition)
+                                        sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
                                         Do
                                             If Not sx_Seek(cCodMov) Then
@@ -574,7 +574,7 @@ Namespace RecordMaintenance2
                                     End If
                                 End If
 
-                                sx_Select(BatchRunner.TertiaryPosition)
+                                sx_Select(BatchRunner.ReportTertiaryTableArea)
                                 ' Only a new or reused account gets the search key, zeroed totals,
                                 ' and the account and sub-account of the prefix's record. A
                                 ' matched account is left as found.
@@ -595,7 +595,7 @@ Namespace RecordMaintenance2
                                     sx_Commit()
                                 End If
 
-                                sx_Select(BatchRunner.TertiaryPosition)
+                                sx_Select(BatchRunner.ReportTertiaryTableArea)
                                 sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
                                 sx_GoTop()
                                 ' The card's account must already exist. Otherwise the run stops
@@ -1247,7 +1247,7 @@ Let_Err:
                             End If
 
                             iNuovo = 1
-                            sx_Select(BatchRunner.TertiaryPosition)
+                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                             sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
                             If sx_Seek(cChiaveRicerca) <> 0 Then
                                 Do
@@ -1268,7 +1268,7 @@ Let_Err:
                             If iNuovo = 1 Then
                                 If cPrefisso <> "" And Len(cPrefisso) = 3 Then
                                     cCodMov = cPrefisso + StringTable.GetString2(131712)
-                                    sx_Select(BatchRunner.TertiaryPosition)
+                                    sx_Select(BatchRunner.ReportTertiaryTableArea)
                                     sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
                                     Do
                                         If Not sx_Seek(cCodMov) Then
@@ -1294,7 +1294,7 @@ Let_Err:
                                 End If
                             End If
 
-                            sx_Select(BatchRunner.TertiaryPosition)
+                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                             If iNuovo = 1 Then
                                 sx_Replace(StringTable.GetString2(44606), 1024, ByteConverter.ToDefaultBytes(cChiaveRicerca))
                                 sx_PutDouble(StringTable.GetString2(127554), 0)

@@ -11,7 +11,7 @@ Namespace RecordMaintenance3
 ''' </summary>
 Module RecordMergeModule
 ''' <summary>
-''' Runs the merge pass over Setting28, FourthPassCursor, SecondCursor3 and PrimaryPageCursor in that
+''' Runs the merge pass over ReportExtraColumnCArea, FourthPassCursor, ReportExtraColumnBArea and PrimaryPageCursor in that
 ''' order, packing each table when its pass ends. Only the merge for the two accepted reference
 ''' types is applied here.
 ''' </summary>
@@ -27,11 +27,11 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
         Dim Tipo As String
 
 
-        ' Runs before any table is read. SecondaryPosition, which the seeks below use, is closed
+        ' Runs before any table is read. ReportOutputTextArea, which the seeks below use, is closed
         ' at the end of the method.
         RunSecondaryCapture("", True)
 
-        sx_Select(Setting28)
+        sx_Select(ReportExtraColumnCArea)
         sx_GoTop()
 
         CodStr = Space(3)
@@ -42,14 +42,14 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
         Do While Not sx_Eof()
             ' The seek below changes the selected work area, so each iteration must select the
             ' stock table again before it reads or moves.
-            sx_Select(Setting28)
+            sx_Select(ReportExtraColumnCArea)
 
             CodiceIniziale = sx_GetString(Resources2.StringTable.GetString2(599924))
             DesrizioneIniziale = sx_GetString(Resources2.StringTable.GetString2(599934))
             Qta = sx_GetDouble(Resources2.StringTable.GetString2(599944))
             RiordinaTutto = False
 
-            sx_Select(SecondaryPosition)
+            sx_Select(ReportOutputTextArea)
             ' The reference lookup uses the first three characters of the code. A code shorter
             ' than that seeks a shorter key.
             sx_Seek(Mid(CodiceIniziale, 1, 3))
@@ -71,8 +71,8 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
 
                     Do
                         ' Reselected on every pass because the first pass follows reads on
-                        ' SecondaryPosition.
-                        sx_Select(Setting28)
+                        ' ReportOutputTextArea.
+                        sx_Select(ReportExtraColumnCArea)
                         ' The first record of the run is marked deleted as well. Its quantity is
                         ' already in newQta, and the merged record replaces it. Marked records are
                         ' removed only by the Pack after the pass.
@@ -98,7 +98,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
                     Loop
 
 
-                    sx_Select(Setting28)
+                    sx_Select(ReportExtraColumnCArea)
                     ' Saved before AppendBlank, which moves the cursor to the new record. The Go
                     ' below returns to the first record after the run.
                     tmp = sx_RecNo()
@@ -117,7 +117,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
                 End If
             End If
 
-            sx_Select(Setting28)
+            sx_Select(ReportExtraColumnCArea)
             ' When the inner loop stopped on a record with a new prefix, the cursor already sits
             ' on the next unprocessed record, so skipping here would pass over it.
             If Not RiordinaTutto Then sx_Skip(1)
@@ -135,7 +135,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
         progress.Show()
         progress.Refresh()
 
-        sx_Select(Setting28)
+        sx_Select(ReportExtraColumnCArea)
         ' The pack follows the progress update, so the window shows the table as finished while
         ' its deleted records are still being removed.
         sx_Pack()
@@ -149,7 +149,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
         ' that are left.
         tmp1 = sx_RecCount()
 
-        ' Same merge pass as for Setting28, applied to FourthPassCursor.
+        ' Same merge pass as for ReportExtraColumnCArea, applied to FourthPassCursor.
         Do While Not sx_Eof()
             sx_Select(FourthPassCursor)
 
@@ -159,7 +159,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
             RiordinaTutto = False
 
 
-            sx_Select(SecondaryPosition)
+            sx_Select(ReportOutputTextArea)
             sx_Seek(Mid(CodiceIniziale, 1, 3))
             If Not sx_Found() Then
                 QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(251568) + CodiceIniziale, MsgBoxStyle.OkOnly, "")
@@ -222,16 +222,16 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
         sx_Select(FourthPassCursor)
         sx_Pack()
 
-        sx_Select(SecondCursor3)
+        sx_Select(ReportExtraColumnBArea)
 
         sx_GoTop()
 
         CodStr = Space(3)
         tmp1 = sx_RecCount()
 
-        ' Same merge pass, applied to SecondCursor3.
+        ' Same merge pass, applied to ReportExtraColumnBArea.
         Do While Not sx_Eof()
-            sx_Select(SecondCursor3)
+            sx_Select(ReportExtraColumnBArea)
 
             CodiceIniziale = sx_GetString(Resources2.StringTable.GetString2(599924))
             DesrizioneIniziale = sx_GetString(Resources2.StringTable.GetString2(599934))
@@ -239,7 +239,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
             RiordinaTutto = False
 
 
-            sx_Select(SecondaryPosition)
+            sx_Select(ReportOutputTextArea)
             sx_Seek(Mid(CodiceIniziale, 1, 3))
             If Not sx_Found() Then
                 QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(251568) + CodiceIniziale, MsgBoxStyle.OkOnly, "")
@@ -255,7 +255,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
 
                     Do
 
-                        sx_Select(SecondCursor3)
+                        sx_Select(ReportExtraColumnBArea)
                         sx_Delete()
                         sx_Skip(1)
 
@@ -271,7 +271,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
                         newQta = newQta + Qta
                     Loop
 
-                    sx_Select(SecondCursor3)
+                    sx_Select(ReportExtraColumnBArea)
 
                     tmp = sx_RecNo()
                     sx_AppendBlank()
@@ -284,7 +284,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
                 End If
             End If
 
-            sx_Select(SecondCursor3)
+            sx_Select(ReportExtraColumnBArea)
             If Not RiordinaTutto Then sx_Skip(1)
 
             If sx_RecNo() > tmp1 Or sx_Eof() Then Exit Do
@@ -296,7 +296,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
         progress.Show()
         progress.Refresh()
 
-        sx_Select(SecondCursor3)
+        sx_Select(ReportExtraColumnBArea)
         sx_Pack()
 
         sx_Select(PrimaryPageCursor)
@@ -317,7 +317,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
             RiordinaTutto = False
 
 
-            sx_Select(SecondaryPosition)
+            sx_Select(ReportOutputTextArea)
             sx_Seek(Mid(CodiceIniziale, 1, 3))
             If Not sx_Found() Then
                 QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(251568) + CodiceIniziale, MsgBoxStyle.OkOnly, "")
@@ -372,7 +372,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
         sx_Select(PrimaryPageCursor)
         sx_Pack()
 
-        sx_Select(SecondaryPosition)
+        sx_Select(ReportOutputTextArea)
         ' Closes the reference work area that every pass above relied on for its seeks.
         sx_Close()
 
@@ -404,14 +404,14 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
 
         CodStr = Space(tmplen)
 
-        sx_Select(Setting28)
+        sx_Select(ReportExtraColumnCArea)
         ' Counted before GoTop and before any append, so merged records added at the end fall
         ' beyond tmp1 and are never reread.
         tmp1 = sx_RecCount()
         sx_GoTop()
 
         Do While Not sx_Eof()
-            sx_Select(Setting28)
+            sx_Select(ReportExtraColumnCArea)
 
             CodiceIniziale = sx_GetString(Resources2.StringTable.GetString2(599924))
             DesrizioneIniziale = sx_GetString(Resources2.StringTable.GetString2(599934))
@@ -419,9 +419,9 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
             RiordinaTutto = False
 
             If tmplen = 3 Then
-                sx_Select(SecondaryPosition)
+                sx_Select(ReportOutputTextArea)
             Else
-                sx_Select(TertiaryPosition)
+                sx_Select(ReportTertiaryTableArea)
             End If
 
             ' The key is the first tmplen characters of the code, which is three here.
@@ -441,7 +441,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
                 newQta = Qta
 
                 Do
-                    sx_Select(Setting28)
+                    sx_Select(ReportExtraColumnCArea)
                     ' Marks the first record and each matching follower as deleted. They are
                     ' removed by the Pack after the pass.
                     sx_Delete()
@@ -460,7 +460,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
                     newQta = newQta + Qta
                 Loop
 
-                sx_Select(Setting28)
+                sx_Select(ReportExtraColumnCArea)
                 tmp = sx_RecNo()
                 sx_AppendBlank()
                 sx_Replace(Resources2.StringTable.GetString2(599924), 1024, ToDefaultBytes(CodStr))
@@ -472,7 +472,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
 
             End If
 
-            sx_Select(Setting28)
+            sx_Select(ReportExtraColumnCArea)
             ' Skips only when no record with a new prefix is already waiting under the cursor.
             If Not RiordinaTutto Then sx_Skip(1)
 
@@ -487,7 +487,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
         progress.Show()
         progress.Refresh()
 
-        sx_Select(Setting28)
+        sx_Select(ReportExtraColumnCArea)
         ' Pack runs only after the whole pass, because record numbers must not shift while tmp and
         ' tmp1 are in use.
         sx_Pack()
@@ -509,7 +509,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
             Qta = sx_GetDouble(Resources2.StringTable.GetString2(599944))
             RiordinaTutto = False
 
-            If tmplen = 3 Then sx_Select(SecondaryPosition) Else sx_Select(TertiaryPosition)
+            If tmplen = 3 Then sx_Select(ReportOutputTextArea) Else sx_Select(ReportTertiaryTableArea)
 
             sx_Seek(Mid(CodiceIniziale, 1, tmplen))
             If Not sx_Found() Then
@@ -564,23 +564,23 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
         sx_Select(FourthPassCursor)
         sx_Pack()
 
-        sx_Select(SecondCursor3)
+        sx_Select(ReportExtraColumnBArea)
         sx_GoTop()
 
         CodStr = Space(tmplen)
 
         tmp1 = sx_RecCount()
 
-        ' Same prefix merge, applied to SecondCursor3.
+        ' Same prefix merge, applied to ReportExtraColumnBArea.
         Do While Not sx_Eof()
-            sx_Select(SecondCursor3)
+            sx_Select(ReportExtraColumnBArea)
 
             CodiceIniziale = sx_GetString(Resources2.StringTable.GetString2(599924))
             DesrizioneIniziale = sx_GetString(Resources2.StringTable.GetString2(599934))
             Qta = sx_GetDouble(Resources2.StringTable.GetString2(599944))
             RiordinaTutto = False
 
-            If tmplen = 3 Then sx_Select(SecondaryPosition) Else sx_Select(TertiaryPosition)
+            If tmplen = 3 Then sx_Select(ReportOutputTextArea) Else sx_Select(ReportTertiaryTableArea)
 
             sx_Seek(Mid(CodiceIniziale, 1, tmplen))
             If Not sx_Found() Then
@@ -598,7 +598,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
                 RiordinaTutto = False
 
                 Do
-                    sx_Select(SecondCursor3)
+                    sx_Select(ReportExtraColumnBArea)
                     sx_Delete()
                     sx_Skip(1)
                     If sx_Eof() Or sx_RecNo() > tmp1 Then Exit Do
@@ -611,7 +611,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
                     newQta = newQta + Qta
                 Loop
 
-                sx_Select(SecondCursor3)
+                sx_Select(ReportExtraColumnBArea)
                 tmp = sx_RecNo()
                 sx_AppendBlank()
                 sx_Replace(Resources2.StringTable.GetString2(599924), 1024, ToDefaultBytes(CodStr))
@@ -621,7 +621,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
 
             End If
 
-            sx_Select(SecondCursor3)
+            sx_Select(ReportExtraColumnBArea)
 
             If Not RiordinaTutto Then sx_Skip(1)
 
@@ -634,7 +634,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
         progress.Show()
         progress.Refresh()
 
-        sx_Select(SecondCursor3)
+        sx_Select(ReportExtraColumnBArea)
         sx_Pack()
 
         sx_Select(PrimaryPageCursor)
@@ -653,7 +653,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
             Qta = sx_GetDouble(Resources2.StringTable.GetString2(599944))
             RiordinaTutto = False
 
-            If tmplen = 3 Then sx_Select(SecondaryPosition) Else sx_Select(TertiaryPosition)
+            If tmplen = 3 Then sx_Select(ReportOutputTextArea) Else sx_Select(ReportTertiaryTableArea)
 
             sx_Seek(Mid(CodiceIniziale, 1, tmplen))
             If Not sx_Found() Then
@@ -701,7 +701,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
         sx_Select(PrimaryPageCursor)
         sx_Pack()
 
-        If tmplen = 3 Then sx_Select(SecondaryPosition) Else sx_Select(TertiaryPosition)
+        If tmplen = 3 Then sx_Select(ReportOutputTextArea) Else sx_Select(ReportTertiaryTableArea)
         sx_Close()
 
 

@@ -45,7 +45,7 @@ Friend Module DbfMigrator
 
             Apollo.ApolloAPI.sx_GoTop()
             Do
-                Apollo.ApolloAPI.sx_Select(BatchRunner.FirstCursor)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportOwnerColumnArea)
                 If Apollo.ApolloAPI.sx_Eof() Then Exit Do
                 Riga = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135010))
                 zDes = AmountFormatter.NormalizeText(Riga)
@@ -55,7 +55,7 @@ Friend Module DbfMigrator
                     Apollo.ApolloAPI.sx_Delete()
                 End If
                 ' The cursor is reselected so the skip always moves the scanned area.
-                Apollo.ApolloAPI.sx_Select(BatchRunner.FirstCursor)
+                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportOwnerColumnArea)
                 Apollo.ApolloAPI.sx_Skip(1)
             Loop
             ' Deleted rows stay in the table until this pack, which runs once after the scan.
@@ -154,7 +154,7 @@ Friend Module DbfMigrator
                     ' the area that receives the copy.
                     Apollo.ApolloAPI.sx_GetRecord(refReg)
 
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.FirstCursor)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportOwnerColumnArea)
                     zCod = AmountFormatter.FormatNumberText(SchRif)
                     Apollo.ApolloAPI.sx_AppendBlank()
                     ' The copied record fills the blank row first, then only the code and month
@@ -236,7 +236,7 @@ Friend Module DbfMigrator
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_Select(BatchRunner.LastIndexThird)
             Apollo.ApolloAPI.sx_Close()
-            Apollo.ApolloAPI.sx_Select(BatchRunner.FirstCursor)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportOwnerColumnArea)
             Apollo.ApolloAPI.sx_Close()
 
             ' The confirmation depends only on the last reference value being between 1 and 9998;

@@ -269,13 +269,13 @@ Module ReportBuilder
         formavanzamento.Refresh()
 
         Data.BatchRunner.OpenReportTextColumnTable("", True)
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTextColumnArea)
         rownr = 1
         rownr2 = 1
         ' rownr counts stored rows and rownr2 the record position. Reading stops at the end, when
         ' the matrix is full, or at a code starting with GetString2(396).
         Do
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTextColumnArea)
             Apollo.ApolloAPI.sx_Go(rownr2)
 
             If Apollo.ApolloAPI.sx_Eof() <> 0 Then Exit Do
@@ -297,7 +297,7 @@ Module ReportBuilder
             End If
             rownr2 = rownr2 + 1
         Loop
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTextColumnArea)
         Apollo.ApolloAPI.sx_Close()
         num_rows_est = rownr - 1
 

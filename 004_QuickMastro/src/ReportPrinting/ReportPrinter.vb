@@ -498,7 +498,7 @@ Namespace ReportPrinting
                         If limitaz > 16 Then
                             ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                             ' An account missing from AnagraficaArea asks the user. Cancel stops
-                            ' with result -1; OK takes the COMPANN text from TertiaryPosition and
+                            ' with result -1; OK takes the COMPANN text from ReportTertiaryTableArea and
                             ' sets codAlt and codExt to spaces, so the DESCONT filter below treats
                             ' codAlt as blank.
                             If ApolloAPI.sx_Seek(conto) = 0 Then
@@ -508,7 +508,7 @@ Namespace ReportPrinting
                                     lstopr.Close()
                                     GoTo ESCI_Det_Importi
                                 End If
-                                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                 ApolloAPI.sx_Seek(conto)
                                 descConto = ApolloAPI.sx_GetString("COMPANN")
                                 codAlt = Space(11)
@@ -519,7 +519,7 @@ Namespace ReportPrinting
                                 codExt = ApolloAPI.sx_GetString(StringTable.GetString2(31600))
                             End If
                         Else
-                            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                             If ApolloAPI.sx_Seek(conto) <> 0 Then
                                 descConto = ApolloAPI.sx_GetString("COMPANN")
                                 codAlt = Space(11)
@@ -541,7 +541,7 @@ Namespace ReportPrinting
                                 lstopr.Close()
                                 GoTo ESCI_Det_Importi
                             End If
-                            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                             ApolloAPI.sx_Seek(conto)
                             descConto = ApolloAPI.sx_GetString("COMPANN")
                             codAlt = Space(11)
@@ -641,7 +641,7 @@ Namespace ReportPrinting
                 ApolloAPI.sx_Close()
             Next
 
-            ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+            ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             ApolloAPI.sx_Close()
             ApolloAPI.sx_Select(BatchRunner.ScanOffsetQuaternary)
             ApolloAPI.sx_Close()

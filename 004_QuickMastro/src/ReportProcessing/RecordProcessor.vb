@@ -53,7 +53,7 @@ Module RecordProcessor
 		Do
 			' sx_ calls act on the selected work area, so the cursor is selected again before
 			' every read or skip.
-			sx_Select(BatchRunner.SecondCursor)
+			sx_Select(BatchRunner.ReportExtraColumnXArea)
 			If sx_Eof() <> 0 Then Exit Do
 
 			' Field names are a prefix plus the slot number. Str(3) gives " 3" with a leading
@@ -125,7 +125,7 @@ Module RecordProcessor
 
 			Next idx
 
-			sx_Select(BatchRunner.SecondCursor)
+			sx_Select(BatchRunner.ReportExtraColumnXArea)
 			sx_Skip(1)
 		Loop
 
@@ -271,7 +271,7 @@ Module RecordProcessor
 		sx_GoTop()
 
 		Do
-			sx_Select(BatchRunner.SecondCursor)
+			sx_Select(BatchRunner.ReportExtraColumnXArea)
 			If sx_Eof() <> 0 Then Exit Do
 
 			chiaveRiga = sx_GetString(StringTable.GetString2(320102)).Trim
@@ -329,7 +329,7 @@ Module RecordProcessor
 					testoMaturato = AmountFormatter.FormatDecimalPlaces(quotaMaturata, 2)
 					valResiduo = quotaResidua
 					residuo = AmountFormatter.FormatDecimalPlaces(valResiduo, 2)
-					sx_Select(BatchRunner.SecondCursor)
+					sx_Select(BatchRunner.ReportExtraColumnXArea)
 					sx_Replace(campoMaturato, 1024, ByteConverter.ToDefaultBytes(testoMaturato))
 					sx_Replace(campoResiduo, 1024, ByteConverter.ToDefaultBytes(residuo))
 					' The key's first two characters are compared with characters 9-10 of
@@ -346,7 +346,7 @@ Module RecordProcessor
 					If riferimento = "" And valPagato = 0 And quotaMaturata = 0 And valResiduo = valImporto Then chiusoTotale = 1
 				End If
 			Next
-			sx_Select(BatchRunner.SecondCursor)
+			sx_Select(BatchRunner.ReportExtraColumnXArea)
 			sx_Skip(1)
 		Loop
 		sx_CloseAll()
@@ -396,15 +396,15 @@ Module RecordProcessor
 				sx_CloseAll()
 				Return RISULTATO
 			End If
-			' Tables are reopened in this order. The work areas LastIndexThird, TertiaryPosition
-			' and SecondCursor used below come from these calls.
+			' Tables are reopened in this order. The work areas LastIndexThird, ReportTertiaryTableArea
+			' and ReportExtraColumnXArea used below come from these calls.
 			BatchRunner.RunSecondaryCapture("", True)
 			BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
 			BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True)
 			BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True)
 			sx_GoTop()
 			Do
-				sx_Select(BatchRunner.SecondCursor)
+				sx_Select(BatchRunner.ReportExtraColumnXArea)
 				If sx_Eof() <> 0 Then Exit Do
 
 				CurrentKey = sx_GetString(StringTable.GetString2(320102)).Trim
@@ -425,7 +425,7 @@ Module RecordProcessor
 				End If
 
 				For idx = 1 To 9
-					sx_Select(BatchRunner.SecondCursor)
+					sx_Select(BatchRunner.ReportExtraColumnXArea)
 					campoCodice = StringTable.GetString2(93328) & Trim(Str(idx))
 					campoImporto = StringTable.GetString2(322758) & Trim(Str(idx))
 					campoDecorrenza = StringTable.GetString2(322452) & Trim(Str(idx))
@@ -470,7 +470,7 @@ Module RecordProcessor
 							conto2 = contoBanca2
 						End If
 						nuovoConto = 1
-						sx_Select(BatchRunner.TertiaryPosition)
+						sx_Select(BatchRunner.ReportTertiaryTableArea)
 						sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
 						' Looks up by the first 45 characters of the description. An existing
 						' account is reused when it is under the same mastro and its description
@@ -493,7 +493,7 @@ Module RecordProcessor
 						If nuovoConto = 1 Then
 							If mastro <> "" And Len(mastro) = 3 Then
 								codiceConto = mastro & StringTable.GetString2(131712)
-								sx_Select(BatchRunner.TertiaryPosition)
+								sx_Select(BatchRunner.ReportTertiaryTableArea)
 								sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
 								' Starting from the base code, the 4-digit progressive is
 								' increased until a free code or an entry with the matching status
@@ -524,7 +524,7 @@ Module RecordProcessor
 								Return RISULTATO
 							End If
 						End If
-						sx_Select(BatchRunner.TertiaryPosition)
+						sx_Select(BatchRunner.ReportTertiaryTableArea)
 						' Fields are initialised only for a new account. A reused account keeps
 						' its values, and only its code is used.
 						If nuovoConto = 1 Then
@@ -600,14 +600,14 @@ Module RecordProcessor
 						sx_Replace(StringTable.GetString2(135280), 1024, ByteConverter.ToDefaultBytes(rifRighe(idx)))
 						sx_Commit()
 						Qnt = Qnt + 1
-						sx_Select(BatchRunner.SecondCursor)
+						sx_Select(BatchRunner.ReportExtraColumnXArea)
 						' The slot is linked to its account so that ReconcileRecords can later
 						' post accrued amounts to it.
 						sx_Replace(campoCollegamento, 1024, ByteConverter.ToDefaultBytes(codiceConto))
 						sx_Commit()
 					End If
 				Next
-				sx_Select(BatchRunner.SecondCursor)
+				sx_Select(BatchRunner.ReportExtraColumnXArea)
 				sx_Skip(1)
 			Loop
 
@@ -739,12 +739,12 @@ Module RecordProcessor
 			If contaRighe = 1 Then
 				sx_Select(BatchRunner.Setting139)
 				sx_GetRecord(RecordBuffer)
-				sx_Select(BatchRunner.SecondCursor)
+				sx_Select(BatchRunner.ReportExtraColumnXArea)
 				sx_AppendBlank()
 				sx_PutRecord(RecordBuffer)
 				sx_Commit()
 
-				' From here on, reads and writes act on the appended copy in SecondCursor, not on
+				' From here on, reads and writes act on the appended copy in ReportExtraColumnXArea, not on
 				' the archive.
 				For idx = 1 To 9
 					campoCodice = StringTable.GetString2(93328) & Trim(Str(idx))
@@ -783,7 +783,7 @@ Module RecordProcessor
 					Else
 						' The slot is blanked in the copy; its residual and link fields are left
 						' as they were copied.
-						sx_Select(BatchRunner.SecondCursor)
+						sx_Select(BatchRunner.ReportExtraColumnXArea)
 						campoPagato = StringTable.GetString2(322780) & Trim(Str(idx))
 						campoMaturato = StringTable.GetString2(322802) & Trim(Str(idx))
 						campoSegno = StringTable.GetString2(322742) & Trim(Str(idx))
@@ -810,7 +810,7 @@ Module RecordProcessor
 		sx_GoTop()
 
 		Do
-			sx_Select(BatchRunner.SecondCursor)
+			sx_Select(BatchRunner.ReportExtraColumnXArea)
 			If sx_Eof() <> 0 Then Exit Do
 
 			CurrentKey = sx_GetString(StringTable.GetString2(320102)).Trim
@@ -875,7 +875,7 @@ Module RecordProcessor
 								testoMaturato = AmountFormatter.FormatDecimalPlaces(quotaMaturata, 2)
 							End If
 						End If
-						sx_Select(BatchRunner.SecondCursor)
+						sx_Select(BatchRunner.ReportExtraColumnXArea)
 						sx_Replace(campoMaturato, 1024, ByteConverter.ToDefaultBytes(testoMaturato))
 						sx_Replace(campoResiduo, 1024, ByteConverter.ToDefaultBytes(residuo))
 						sx_Commit()
@@ -883,7 +883,7 @@ Module RecordProcessor
 				Next
 			End If
 
-			sx_Select(BatchRunner.SecondCursor)
+			sx_Select(BatchRunner.ReportExtraColumnXArea)
 			sx_Skip(1)
 		Loop
 
@@ -905,16 +905,16 @@ Module RecordProcessor
 			Return risultato
 		End If
 
-		sx_Select(BatchRunner.SecondCursor)
+		sx_Select(BatchRunner.ReportExtraColumnXArea)
 		sx_GoTop()
 		Do
-			sx_Select(BatchRunner.SecondCursor)
+			sx_Select(BatchRunner.ReportExtraColumnXArea)
 			If sx_Eof() <> 0 Then Exit Do
 
 			CurrentKey = sx_GetString(StringTable.GetString2(320102)).Trim
 			If Mid(CStr(CurrentKey), 1, 2) <> Mid(AppState.CurrencyCode, 9, 2) Then
 				For idx = 1 To 9
-					sx_Select(BatchRunner.SecondCursor)
+					sx_Select(BatchRunner.ReportExtraColumnXArea)
 					campoCodice = StringTable.GetString2(93328) & Trim(Str(idx))
 					campoImporto = StringTable.GetString2(322758) & Trim(Str(idx))
 					campoDecorrenza2 = StringTable.GetString2(322452) & Trim(Str(idx))
@@ -946,7 +946,7 @@ Module RecordProcessor
 					End If
 
 					If importoMaturato <> 0 And scadenza <> "" And collegamento <> "" Then
-						sx_Select(BatchRunner.TertiaryPosition)
+						sx_Select(BatchRunner.ReportTertiaryTableArea)
 						sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
 						sx_GoTop()
 						' A linked account that is missing stops the whole run, and movements
@@ -1014,7 +1014,7 @@ Module RecordProcessor
 				Next
 			End If
 
-			sx_Select(BatchRunner.SecondCursor)
+			sx_Select(BatchRunner.ReportExtraColumnXArea)
 			sx_Skip(1)
 		Loop
 

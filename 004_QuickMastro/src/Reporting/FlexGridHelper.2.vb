@@ -57,7 +57,7 @@ Partial Module FlexGridHelper
                 ' shorter.
                 chiave7 = Mid(a + Space(7), 1, 7)
 
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 If sx_Seek(chiave7) Then
                     ' The 45 spaces appended here let Mid(protoc, 1, 45) below always yield
                     ' exactly 45 characters.
@@ -74,7 +74,7 @@ Partial Module FlexGridHelper
                     Dim ls As String = AmountFormatter.NormalizeTextSafe(ec)
 
 
-                    ' The seek moved the current area to TertiaryPosition, so Setting144 is
+                    ' The seek moved the current area to ReportTertiaryTableArea, so Setting144 is
                     ' reselected before its fields are formatted.
                     sx_Select(BatchRunner.Setting144)
 
@@ -192,7 +192,7 @@ Partial Module FlexGridHelper
                 Dim chiave7 As String
                 chiave7 = Mid(a + Space(7), 1, 7)
 
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 If sx_Seek(chiave7) Then
                     protoc = sx_GetString(StringTable.GetString2(44606)) + Space(45)
                     tipoFatt = sx_GetString(StringTable.GetString2(127542))

@@ -612,12 +612,12 @@ Namespace ReportingApp
             ' bound and throw.
             Dim suppliers(500, 5) As String
             BatchRunner.OpenReportTextColumnTable("", True)
-            ApolloAPI.sx_Select(BatchRunner.LastIndexFirst)
+            ApolloAPI.sx_Select(BatchRunner.ReportTextColumnArea)
             ApolloAPI.sx_GoTop()
             rowIndex = 1
             ' One row is read before the first Eof test, so rowCount is at least 1.
             Do
-                ApolloAPI.sx_Select(BatchRunner.LastIndexFirst)
+                ApolloAPI.sx_Select(BatchRunner.ReportTextColumnArea)
                 suppliers(rowIndex, 1) = Trim(ApolloAPI.sx_GetString(StringTable.GetString2(79034)))
                 suppliers(rowIndex, 2) = ApolloAPI.sx_GetString(StringTable.GetString2(254814))
                 supplierSerial = ApolloAPI.sx_GetString(StringTable.GetString2(254822))
@@ -629,7 +629,7 @@ Namespace ReportingApp
                 ApolloAPI.sx_Skip(1)
                 If ApolloAPI.sx_Eof() <> 0 Then Exit Do
             Loop
-            ApolloAPI.sx_Select(BatchRunner.LastIndexFirst)
+            ApolloAPI.sx_Select(BatchRunner.ReportTextColumnArea)
             ApolloAPI.sx_Close()
             rowCount = CShort(rowIndex - 1)
             status = 0

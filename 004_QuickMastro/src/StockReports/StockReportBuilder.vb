@@ -390,7 +390,7 @@ Module StockReportBuilder
 			Apollo.ApolloAPI.sx_Select(BatchRunner.Setting144)
 			Apollo.ApolloAPI.sx_Close()
 		Next
-		Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+		Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 		Apollo.ApolloAPI.sx_Close()
 		If showProgress=True Then
 			progress.ProgressBar.Value() = 15

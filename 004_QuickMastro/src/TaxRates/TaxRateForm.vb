@@ -309,7 +309,7 @@ Partial Friend Class TaxRateForm 'PredocVisualizza
         Dim MySUM As New DateFormatter
 
         BatchRunner.OpenReportTertiaryTable("", True)
-        sx_Select(BatchRunner.TertiaryPosition)
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
         sx_Seek(SelectedCode)
         If Len(Trim(SelectedCode)) = 7 And sx_Found() Then
             SelectedCode = sx_GetString("conto")
@@ -346,11 +346,11 @@ Partial Friend Class TaxRateForm 'PredocVisualizza
             myMastro = Space(3)
             myReg = 1
             With FlexConti
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 sx_Go(myReg)
                 Do While (Not sx_Eof())
                     myValoreDiff = Space(10)
-                    sx_Select(BatchRunner.TertiaryPosition)
+                    sx_Select(BatchRunner.ReportTertiaryTableArea)
                     myMastro = sx_GetString("conto")
                     myconto = sx_GetString("descrizione")
                     myimpcom = sx_GetString("controp")
@@ -396,12 +396,12 @@ Partial Friend Class TaxRateForm 'PredocVisualizza
                     End If
                     ' Records are read by position from 1 until Eof.
                     myReg = myReg + 1
-                    sx_Select(BatchRunner.TertiaryPosition)
+                    sx_Select(BatchRunner.ReportTertiaryTableArea)
                     sx_Go(myReg)
                 Loop
             End With
         End If
-        sx_Select(BatchRunner.TertiaryPosition)
+        sx_Select(BatchRunner.ReportTertiaryTableArea)
 
         sx_Close()
         FlexConti.Focus()

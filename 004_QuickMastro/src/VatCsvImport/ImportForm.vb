@@ -321,7 +321,7 @@ ERR_handler:
                     Exit Function
                 End If
             Else
-                sx_Select(BatchRunner.TertiaryPosition)
+                sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ' Keys are padded with spaces and cut to 7 characters before the seek. A code that
                 ' is not found, or whose trimmed length is not exactly 7, falls back to the
                 ' default. For example, "MAG12" is sought as "MAG12  " and then replaced with

@@ -95,11 +95,11 @@ Friend Class VatEntryForm
         Dim Str As Object
 
         ConoID = 0
-        sx_Select(BatchRunner.LastIndexSecond)
+        sx_Select(BatchRunner.ReportDateColumnArea)
         Str = Space(3)
         sx_GoTop()
         While Not sx_Eof()
-            sx_Select(BatchRunner.LastIndexSecond)
+            sx_Select(BatchRunner.ReportDateColumnArea)
             Str = sx_GetString(StringTable.GetString2(135564)).Trim()
             sKY = sx_GetString(StringTable.GetString2(135572)).Trim()
             sTipoMov = sx_GetString(StringTable.GetString2(30632)).Trim()
@@ -126,7 +126,7 @@ Friend Class VatEntryForm
             sx_Skip(1)
         End While
         _registerCount = ConoID
-        sx_Select(BatchRunner.LastIndexSecond)
+        sx_Select(BatchRunner.ReportDateColumnArea)
         sx_Close()
     End Sub
 

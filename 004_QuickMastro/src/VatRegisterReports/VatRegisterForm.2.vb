@@ -174,7 +174,7 @@ Namespace VatRegisterReports
                                         ' Another cursor is selected for the lookup, so the
                                         ' goods-in cursor must be selected again before reading
                                         ' on.
-                                        Call sx_Select(BatchRunner.TertiaryPosition)
+                                        Call sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         If sx_Seek(supporto) <> 0 Then UMComo = sx_GetString(StringTable.GetString2(46662)).Trim()
                                         Call sx_Select(BatchRunner.ScanCursorOne)
                                     End If

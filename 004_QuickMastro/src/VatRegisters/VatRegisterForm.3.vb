@@ -570,14 +570,14 @@ Namespace VatRegisters
                         End If
                         ' Val gives 0 for "0" or for non-numeric text, and then no lookup is made.
                         If Val(cNumDocTrasf) > 0 Then
-                            sx_Select(BatchRunner.TertiaryPosition)
+                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                             ' Document keys are the first 7 characters, padded with spaces.
                             If sx_Seek(Mid(cNumDocTrasf & Space(10), 1, 7)) <> 0 Then
                                 cNumFat = sx_GetString(Apollo.VO_FieldsListAcq.List_DF)
                             End If
                         End If
                         If Trim(cNredoc) <> "" Then
-                            sx_Select(BatchRunner.TertiaryPosition)
+                            sx_Select(BatchRunner.ReportTertiaryTableArea)
                             If sx_Seek(Mid(cNredoc & Space(10), 1, 7)) <> 0 Then
                                 cNumFatRedoc = sx_GetString(Apollo.VO_FieldsListAcq.List_DF)
                             End If

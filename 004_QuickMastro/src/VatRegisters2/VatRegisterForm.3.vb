@@ -274,7 +274,7 @@ Partial Friend Class VatRegisterForm
                                 ' checked. It stays empty when the seek finds nothing. The other
                                 ' sources read it straight from the document record.
                                 If showAccount Then
-                                    ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                    ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                     If ApolloAPI.sx_Seek(cli) <> 0 Then
                                         anagforn = ApolloAPI.sx_GetString(StringTable.GetString2(46662)).Trim
 

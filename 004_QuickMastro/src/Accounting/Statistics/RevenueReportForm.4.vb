@@ -237,7 +237,7 @@ Inherits System.Windows.Forms.Form
 
                                             If OptionConto.Checked Then
 
-                                                sx_Select(BatchRunner.TertiaryPosition)
+                                                sx_Select(BatchRunner.ReportTertiaryTableArea)
 
                                                 'CONTI
                                                 If sx_Seek(tb3) <> 0 Then
@@ -246,7 +246,7 @@ Inherits System.Windows.Forms.Form
 
                                                 End If
                                             Else
-                                                sx_Select(BatchRunner.SecondaryPosition)
+                                                sx_Select(BatchRunner.ReportOutputTextArea)
 
                                                 If sx_Seek(Mid(tb3, 1, 3)) <> 0 Then
 

@@ -706,7 +706,7 @@ Namespace App.Grids
                                 End If
                                 ' The account description is read from the tertiary area, and the
                                 ' customer area is selected again afterwards.
-                                ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                 docAccount = rateAccounts(rateIdx)
                                 lookupAccount = rateAccounts(rateIdx)
                                 RecordLookup.FindRecord(docAccount, lookupAccount, accountDescription, False)
@@ -1225,7 +1225,7 @@ Namespace App.Grids
                             ' percentages and its description.
                             If Val(groupKeys(groupIndex)) = 0 And advanceInitial = StringTable.GetString2(46) Then
                                 advanceCode = Trim(groupKeys(groupIndex))
-                                ApolloAPI.sx_Select(BatchRunner.LastIndexSecond)
+                                ApolloAPI.sx_Select(BatchRunner.ReportDateColumnArea)
                                 percentA = ""
                                 percentB = ""
                                 advanceDescription = ""

@@ -531,7 +531,7 @@ Partial Module GridReferenceHelpers
                                 End If
 
 
-                                sx_Select(BatchRunner.TertiaryPosition)
+                                sx_Select(BatchRunner.ReportTertiaryTableArea)
                                 codice_conto = np5(k)
                                 per = np5(k)
                                 ' Cleared before the lookup, so a line whose lookup sets no type

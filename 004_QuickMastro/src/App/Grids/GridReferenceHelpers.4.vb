@@ -68,7 +68,7 @@ Partial Module GridReferenceHelpers
 
         Call Data.BatchRunner.OpenReportDateColumnTable("", True)
         ContListaIVA = 1
-        Call sx_Select(Data.BatchRunner.LastIndexSecond)
+        Call sx_Select(Data.BatchRunner.ReportDateColumnArea)
         Call sx_GoTop()
         Do While Not sx_Eof()
             ' The slot is pre-filled on every row, but ContListaIVA only advances when the row
@@ -76,7 +76,7 @@ Partial Module GridReferenceHelpers
             ' row.
             If ContListaIVA > UBound(ListaCodIVA) Then ReDim Preserve ListaCodIVA(ContListaIVA)
             ListaCodIVA(ContListaIVA) = Resources2.StringTable.GetString2(480)
-            Call sx_Select(Data.BatchRunner.LastIndexSecond)
+            Call sx_Select(Data.BatchRunner.ReportDateColumnArea)
             val1 = sx_GetString(Resources2.StringTable.GetString2(135564)).Trim
             val2 = sx_GetString(Resources2.StringTable.GetString2(135572)).Trim
             val3 = sx_GetString(Resources2.StringTable.GetString2(30632)).Trim
@@ -605,7 +605,7 @@ Partial Module GridReferenceHelpers
                             DescrIva = ""
                             ' A code that is not found leaves DescrIva, DescrRefr and CAUS_IVA
                             ' empty, and the row is still added with blank descriptions.
-                            Call sx_Select(Data.BatchRunner.TertiaryPosition)
+                            Call sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                             If sx_Seek(CodiceIvaX) <> 0 Then
                                 DescrIva = sx_GetString(Resources2.StringTable.GetString2(44606)).Trim
                             End If

@@ -323,7 +323,7 @@ Partial Friend Class PriceListForm
 					' Rows with a blank code are dropped before any row text is built, and they do
 					' not count toward the batch size.
 					If matchesFilter And Trim$(code) <> "" Then
-						Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+						Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 						' When the discount group is not found, its description is left empty
 						' instead of stopping the row.
 						If Apollo.ApolloAPI.sx_Seek(discountGroup) <> 0 Then
@@ -499,7 +499,7 @@ Partial Friend Class PriceListForm
 				End If
 
 			End If
-			Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+			Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 			Apollo.ApolloAPI.sx_Close()
 
 		End If

@@ -382,7 +382,7 @@ Namespace App.PriceLists
                         End If
 
                         If trovat And Trim(CR) <> "" And trovatoC Then
-                            Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                             ' deCodOpe stays empty when descrOpe has no match in the tertiary
                             ' area.
                             If Apollo.ApolloAPI.sx_Seek(descrOpe) Then
@@ -460,7 +460,7 @@ Namespace App.PriceLists
                             End If
                         End If
                     Loop
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                     Apollo.ApolloAPI.sx_Close()
                     If ListRigheToAdd.Count > 0 Then
                         FlexConti.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None

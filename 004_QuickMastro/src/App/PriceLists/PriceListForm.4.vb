@@ -231,7 +231,7 @@ Partial Friend Class PriceListForm
                             If Val(RigaDesc) = 0 And Trim$(RigaDesc) <> "" Then
                                 ' The secondary area is only selected here, because it stays open
                                 ' for the whole loop.
-                                Sx_Select(BatchRunner.LastIndexSecond)
+                                Sx_Select(BatchRunner.ReportDateColumnArea)
                                 Sx_SetOrder(Sx_TagArea(StringTable.GetString2(30080)))
                                 If Sx_Seek(Trim$(RigaDesc)) <> 0 Then AppState.ColumnTooltips(index) = Sx_GetString(StringTable.GetString2(135572)).Trim
                             End If
@@ -266,7 +266,7 @@ Partial Friend Class PriceListForm
                 Sx_Close()
                 Sx_Select(CShort(BatchRunner.Counter64))
                 Sx_Close()
-                Sx_Select(BatchRunner.LastIndexSecond)
+                Sx_Select(BatchRunner.ReportDateColumnArea)
                 Sx_Close()
             End If
         End With

@@ -438,7 +438,7 @@ Namespace App.Reporting
                 ' This stops at the first slot whose code is blank. Every slot after a blank one
                 ' keeps an empty type and is left out of totals and detail rows.
                 If assetCode = "" Then Exit For
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportDateColumnArea)
                 If Apollo.ApolloAPI.sx_Seek(assetCode) <> 0 Then
                     assetName = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135564)).Trim
                     assetKind = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135572)).Trim
@@ -1096,7 +1096,7 @@ uscita:
                 ' This stops at the first blank code, so every slot after it keeps an empty type
                 ' and is left out.
                 If assetCode = "" Then Exit For
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportDateColumnArea)
                 If Apollo.ApolloAPI.sx_Seek(assetCode) <> 0 Then
                     assetName = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135564)).Trim
                     assetKind = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(135572)).Trim

@@ -180,11 +180,11 @@ Namespace App.Reports
             progress.Refresh()
 
             Data.BatchRunner.OpenReportTextColumnTable("", True)
-            ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
+            ApolloAPI.sx_Select(Data.BatchRunner.ReportTextColumnArea)
             recordIndex = 1
             incomeRow = 1
             Do
-                ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
+                ApolloAPI.sx_Select(Data.BatchRunner.ReportTextColumnArea)
                 ApolloAPI.sx_Go(recordIndex)
                 If ApolloAPI.sx_Eof() <> 0 Then Exit Do
                 ' Income accounts are the records whose code starts with the GetString2(396)
@@ -206,7 +206,7 @@ Namespace App.Reports
                 End If
                 recordIndex = recordIndex + 1
             Loop
-            ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
+            ApolloAPI.sx_Select(Data.BatchRunner.ReportTextColumnArea)
             ApolloAPI.sx_Close()
             incomeCount = incomeRow - 1
 

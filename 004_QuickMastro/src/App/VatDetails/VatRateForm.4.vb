@@ -54,7 +54,7 @@ Partial Class VatRateForm
 
         While Not sx_Eof()
 
-            sx_Select(Data.BatchRunner.LastIndexSecond)
+            sx_Select(Data.BatchRunner.ReportDateColumnArea)
 
             recordNumber = sx_RecNo()
 
@@ -173,7 +173,7 @@ Partial Class VatRateForm
 
         End While
         ' The second index is reselected before closing, as it is at the top of each pass.
-        sx_Select(Data.BatchRunner.LastIndexSecond)
+        sx_Select(Data.BatchRunner.ReportDateColumnArea)
         sx_Close()
 
         ' When connected and no row carried the default code, one default row is added so it is

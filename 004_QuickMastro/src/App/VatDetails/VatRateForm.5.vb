@@ -161,7 +161,7 @@ Partial Friend Class VatRateForm
                 sx_Replace("NaturaCodIVA", 1024, ByteConverter.ToDefaultBytes(Mid(cmb_NaturaCodIVA.Text & Space(5), 1, 5)))    ' NaturaCodIVA
                 sx_Commit()
 
-				sx_Select(BatchRunner.LastIndexSecond)
+				sx_Select(BatchRunner.ReportDateColumnArea)
 				sx_CloseAll()
                 LicenseVerifier.RunProcess(AppState.FormSubheadText, False, False, False)
                 ' The grid is emptied before reloading so rows from the rewritten table are not

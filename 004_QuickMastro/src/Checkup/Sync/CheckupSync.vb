@@ -338,35 +338,35 @@ Namespace Checkup.Sync
                                     If Apollo.ApolloAPI.sx_Seek(scod_cadenzato) = 0 Then
                                         ' Here it is a miss in SecondaryArea that brings up the
                                         ' prompt. OK takes the name and coordinate from
-                                        ' TertiaryPosition with blank fiscal fields, and Cancel
+                                        ' ReportTertiaryTableArea with blank fiscal fields, and Cancel
                                         ' ends the run with -1.
                                         If QuickMastro.MsgBoxOverrides.MsgBox((Resources2.StringTable.GetString2(1178656) & scod_cadenzato & Resources2.StringTable.GetString2(1178820)) + msg_coda, MsgBoxStyle.OkCancel, "") = MsgBoxResult.Cancel Then
                                             Apollo.ApolloAPI.sx_CloseAll()
                                             frmStampeMastriCliente.Close()
                                             Return -1
                                         End If
-                                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                         Apollo.ApolloAPI.sx_Seek(scod_cadenzato)
                                         fendi_ragsoc = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606))
                                         fendi_coordinate = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127542))
                                         ' The two fiscal fields are filled with blanks of their
                                         ' fixed widths, 11 and 16 characters, when the name comes
-                                        ' from TertiaryPosition.
+                                        ' from ReportTertiaryTableArea.
                                         fendi_roma = Space(11)
                                         fendi_iva = Space(16)
                                     Else
                                         ' With a hit, the name and both fiscal fields come from
                                         ' SecondaryArea's current record, and the coordinate comes
-                                        ' from TertiaryPosition.
+                                        ' from ReportTertiaryTableArea.
                                         fendi_ragsoc = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31548))
                                         fendi_roma = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31592))
                                         fendi_iva = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31600))
-                                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                         Apollo.ApolloAPI.sx_Seek(scod_cadenzato)
                                         fendi_coordinate = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127542))
                                     End If
                                 Else
-                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                     If Apollo.ApolloAPI.sx_Seek(scod_cadenzato) <> 0 Then
                                         fendi_ragsoc = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606))
                                         fendi_coordinate = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127542))
@@ -442,9 +442,9 @@ Namespace Checkup.Sync
                 Next z
                 If increm = 17 Then increm = 21 Else Exit Do
             Loop
-            ' On a normal end, the summary, TertiaryPosition and SecondaryArea are closed one by
+            ' On a normal end, the summary, ReportTertiaryTableArea and SecondaryArea are closed one by
             ' one before CloseAll and the progress form is closed.
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
             Apollo.ApolloAPI.sx_Close()
@@ -651,10 +651,10 @@ Namespace Checkup.Sync
                         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
                         Apollo.ApolloAPI.sx_Seek(scod_cadenzato)
                         If Not Apollo.ApolloAPI.sx_Found() Then
-                            ' On the first pass (increm 16), a code must exist in TertiaryPosition
+                            ' On the first pass (increm 16), a code must exist in ReportTertiaryTableArea
                             ' or the run stops with -1. On the second pass, a code missing from
                             ' SecondaryArea is offered to the user, and OK falls back to the
-                            ' TertiaryPosition name with blank fiscal fields.
+                            ' ReportTertiaryTableArea name with blank fiscal fields.
                             If increm > 16 Then
                                 Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
                                 If Apollo.ApolloAPI.sx_Seek(scod_cadenzato) = 0 Then
@@ -663,7 +663,7 @@ Namespace Checkup.Sync
                                         frmStampeMastriCliente.Close()
                                         Return -1
                                     End If
-                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                     Apollo.ApolloAPI.sx_Seek(scod_cadenzato)
                                     fendi_ragsoc = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606))
                                     fendi_roma = Space(11)
@@ -674,7 +674,7 @@ Namespace Checkup.Sync
                                     fendi_iva = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31600))
                                 End If
                             Else
-                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                 If Apollo.ApolloAPI.sx_Seek(scod_cadenzato) <> 0 Then
                                     fendi_ragsoc = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606))
                                     fendi_roma = Space(11)
@@ -754,7 +754,7 @@ Namespace Checkup.Sync
                 Next z
                 If increm = 16 Then increm = 21 Else Exit Do
             Loop
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
             Apollo.ApolloAPI.sx_Close()
@@ -1075,7 +1075,7 @@ Namespace Checkup.Sync
                                 If cal2 > 16 Then
                                     Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
                                     ' A code missing from SecondaryArea is offered to the user. OK
-                                    ' takes the name and coordinate from TertiaryPosition with
+                                    ' takes the name and coordinate from ReportTertiaryTableArea with
                                     ' blank fiscal fields, and Cancel ends the run with -1.
                                     If Apollo.ApolloAPI.sx_Seek(scod_cadenzato) = 0 Then
                                         If QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1178656) & scod_cadenzato & Resources2.StringTable.GetString2(1178820) & msg_coda, MsgBoxStyle.OkCancel, "") = MsgBoxResult.Cancel Then
@@ -1084,7 +1084,7 @@ Namespace Checkup.Sync
                                             ImportDataset = -1
                                             Exit Function
                                         End If
-                                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                         Apollo.ApolloAPI.sx_Seek(scod_cadenzato)
                                         fendi_ragsoc = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606))
                                         fendi_coordinate = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127542))
@@ -1094,12 +1094,12 @@ Namespace Checkup.Sync
                                         fendi_ragsoc = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31548))
                                         fendi_roma = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31592))
                                         fendi_iva = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31600))
-                                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                         Apollo.ApolloAPI.sx_Seek(scod_cadenzato)
                                         fendi_coordinate = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127542))
                                     End If
                                 Else
-                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                                     If Apollo.ApolloAPI.sx_Seek(scod_cadenzato) <> 0 Then
                                         fendi_ragsoc = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(44606))
                                         fendi_coordinate = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(127542))
@@ -1163,7 +1163,7 @@ Namespace Checkup.Sync
                     Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting144)
                     Apollo.ApolloAPI.sx_Close()
                 Next z
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 Apollo.ApolloAPI.sx_Close()
                 Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
                 Apollo.ApolloAPI.sx_Close()

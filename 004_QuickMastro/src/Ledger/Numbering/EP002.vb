@@ -55,7 +55,7 @@ Public Function GetNextDocumentNumber(ByVal key As NumberingKey, ByRef found As 
     End If
     ' The neighbouring year tables were closed above. This switches back to the current table's
     ' work area before querying it.
-    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
     Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
     queryResult = Apollo.ApolloAPI.sx_Query(filter)
     recordCount = Apollo.ApolloAPI.sx_QueryRecCount()
@@ -112,7 +112,7 @@ Public Function GetNextDocumentNumber(ByVal key As NumberingKey, ByRef found As 
         ' instead of counting on. This happens when the counter is full or the caller passes
         ' forceLookup.
         If Val(counterText) = 9999 Or forceLookup Then
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryPosition)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30080)))
             filter = Resources2.StringTable.GetString2(213322) & key.Prefix & Resources2.StringTable.GetString2(1319744)
             queryResult = Apollo.ApolloAPI.sx_Query(filter)

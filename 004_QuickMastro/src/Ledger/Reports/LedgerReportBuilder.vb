@@ -216,11 +216,11 @@ Namespace Ledger.Reports
 
             ' Voci dello stato patrimoniale
             Data.BatchRunner.OpenReportTextColumnTable("", True)
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTextColumnArea)
             wierroz = 1
             contaTl = 1
             Do
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTextColumnArea)
                 Apollo.ApolloAPI.sx_Go(wierroz)
                 If Apollo.ApolloAPI.sx_Eof() <> 0 Then
                     Exit Do
@@ -244,7 +244,7 @@ Namespace Ledger.Reports
                 End If
                 wierroz = wierroz + 1
             Loop
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexFirst)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTextColumnArea)
             Apollo.ApolloAPI.sx_Close()
             numVociTl = contaTl - 1
             esitoScelta = 0

@@ -7,7 +7,7 @@ Imports ApolloFormatting
 Namespace Reports.Export
 Module ExportTasks
     ''' <summary>
-    ''' Rewrites the Setting28 table and then the FourthPassCursor table, each sorted by SortKey. An empty
+    ''' Rewrites the ReportExtraColumnCArea table and then the FourthPassCursor table, each sorted by SortKey. An empty
     ''' table gives an empty list, so nothing is appended.
     ''' </summary>
     Sub ExportSortedRecords()
@@ -15,11 +15,11 @@ Module ExportTasks
         Dim lista As List(Of REORDER_DATASET) = New List(Of REORDER_DATASET)
 
         lista.Clear()
-        sx_Select(BatchRunner.Setting28)
+        sx_Select(BatchRunner.ReportExtraColumnCArea)
         sx_GoTop()
         Dim RecCount = sx_RecCount()
         While Not sx_Eof()
-            sx_Select(BatchRunner.Setting28)
+            sx_Select(BatchRunner.ReportExtraColumnCArea)
 
             Dim ORD = sx_GetString(StringTable.GetString2(599924))
             Dim COD_ART = sx_GetString(StringTable.GetString2(599934))
@@ -81,18 +81,18 @@ Module ExportTasks
     End Sub
 
     ''' <summary>
-    ''' Does the same for SecondCursor3 and then PrimaryPageCursor.
+    ''' Does the same for ReportExtraColumnBArea and then PrimaryPageCursor.
     ''' </summary>
     Sub ExportAlternateRecords()
 
         Dim lista As List(Of REORDER_DATASET) = New List(Of REORDER_DATASET)
 
         lista.Clear()
-        sx_Select(BatchRunner.SecondCursor3)
+        sx_Select(BatchRunner.ReportExtraColumnBArea)
         sx_GoTop()
         Dim RecCount = sx_RecCount()
         While Not sx_Eof()
-            sx_Select(BatchRunner.SecondCursor3)
+            sx_Select(BatchRunner.ReportExtraColumnBArea)
 
             Dim ORD = sx_GetString(StringTable.GetString2(599924))
             Dim COD_ART = sx_GetString(StringTable.GetString2(599934))

@@ -71,15 +71,15 @@ Partial Class ContributorForm
             IsVenditaInsolutoRiba = True
         End If
         Select Case protocollo
-            Case 16 : Data.BatchRunner.Setting144 = Data.BatchRunner.SecondaryCursor4
-            Case 17 : Data.BatchRunner.Setting144 = Data.BatchRunner.Setting21
-            Case 18 : Data.BatchRunner.Setting144 = Data.BatchRunner.QuaternaryCursor3
+            Case 16 : Data.BatchRunner.Setting144 = Data.BatchRunner.ReportSequenceColumnArea
+            Case 17 : Data.BatchRunner.Setting144 = Data.BatchRunner.ReportIdColumnArea
+            Case 18 : Data.BatchRunner.Setting144 = Data.BatchRunner.ReportNoteColumnArea
             Case 19 : Data.BatchRunner.Setting144 = Data.BatchRunner.ScanIndexPrimary
             Case 20 : Data.BatchRunner.Setting144 = Data.BatchRunner.ScanIndexSecondary
             Case 21 : Data.BatchRunner.Setting144 = Data.BatchRunner.ScanIndexTertiary
             Case 22 : Data.BatchRunner.Setting144 = Data.BatchRunner.ScanIndexQuaternary
             Case 23 : Data.BatchRunner.Setting144 = Data.BatchRunner.ScanIndexQuinary
-            Case 24 : Data.BatchRunner.Setting144 = Data.BatchRunner.FirstCursor
+            Case 24 : Data.BatchRunner.Setting144 = Data.BatchRunner.ReportOwnerColumnArea
         End Select
         Dim pianoDeiContiCondizioniVend(10) As Object
         Dim tipoContoRigo(10) As String
@@ -394,7 +394,7 @@ Partial Class ContributorForm
                         cnn = GetString2(30576)
                         ' cnn stays GetString2(30576) unless the account exists and its field is
                         ' positive.
-                        sx_Select(Data.BatchRunner.TertiaryPosition)
+                        sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                         If sx_Seek(contoRigo) Then
                             AA6 = Val(sx_GetString(GetString2(127614)))
                             ' Only the first account found replaces the initial value, so later

@@ -87,13 +87,13 @@ Partial Friend Class ContributorForm
 
         Data.BatchRunner.OpenReportDateColumnTable("", True)
         entryCount = 0
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportDateColumnArea)
         docRef = Space(3)
         Apollo.ApolloAPI.sx_GoTop()
         Do While Not (Apollo.ApolloAPI.sx_Eof())
             ' The work area is selected again on each pass so the reads and the skip always act on
             ' this table.
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportDateColumnArea)
             docRef = Apollo.ApolloAPI.sx_GetString("DPRIF")
             docNumber = Apollo.ApolloAPI.sx_GetString("DPDOC").Trim
             invoiceDate = Apollo.ApolloAPI.sx_GetString("DDFAT").Trim
@@ -140,7 +140,7 @@ Partial Friend Class ContributorForm
         ' Neither array is cleared here, so rows above the count and earlier addresses remain from
         ' any previous load.
         _dataRowCount = entryCount
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.LastIndexSecond)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportDateColumnArea)
         Apollo.ApolloAPI.sx_Close()
         If hasInvalidAddress = True Then QuickMastro.MsgBoxOverrides.MsgBox("Non tutti gli indirizzi sono validi." & vbCrLf & "Sono stati omessi!", MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
     End Sub

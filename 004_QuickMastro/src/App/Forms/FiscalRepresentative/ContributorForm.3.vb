@@ -594,7 +594,7 @@ Namespace App.Forms.FiscalRepresentative
                             accountFlag = StringTable.GetString2(58)
 
                             If Mid(lineAccounts(1) & Space(1), 1, 1) = StringTable.GetString2(44972) Then
-                                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                 If Apollo.ApolloAPI.sx_Seek(lineAccounts(1)) Then
                                     accountFlag = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(386382)).Trim
                                     If accountFlag <> StringTable.GetString2(58) Then accountFlag = StringTable.GetString2(106)
@@ -612,7 +612,7 @@ Namespace App.Forms.FiscalRepresentative
                                     RunExport = -1
                                     Exit Function
                                 End If
-                                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                 Apollo.ApolloAPI.sx_Seek(accountCode)
                                 companyName = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))
                                 vatNumber = Space(11)
@@ -1246,7 +1246,7 @@ Namespace App.Forms.FiscalRepresentative
                                     RunExport = -1
                                     Exit Function
                                 End If
-                                Apollo.ApolloAPI.sx_Select(BatchRunner.TertiaryPosition)
+                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                 Apollo.ApolloAPI.sx_Seek(accountCode)
                                 companyName = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(44606))
                                 vatNumber = Space(11)
