@@ -133,7 +133,7 @@ Partial Friend Class ImportForm
 				
 				If CBool(bErr) Then
 					
-					sx_Select(BatchRunner.ScanOffsetPrimary)
+					sx_Select(BatchRunner.ReportExtraColumnAFArea)
 					
 					' The seek key is the code cut or padded to 13 characters, so "AB" is searched
 					' as "AB" plus 11 spaces.
@@ -186,7 +186,7 @@ Partial Friend Class ImportForm
 						
 						If cod_prod = sPrefisso Then
 							sTempCod = nPrefisso.ToString("d9")
-							sx_Select(BatchRunner.ScanOffsetPrimary)
+							sx_Select(BatchRunner.ReportExtraColumnAFArea)
 							sx_AppendBlank()
 							sx_Replace(".f1_cod_ute", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(UCase(cod_prod)))
 							sx_Replace(".f1_codice", 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(sTempCod))
@@ -235,7 +235,7 @@ Partial Friend Class ImportForm
 			
 		End With
 		
-		sx_Select(BatchRunner.ScanOffsetPrimary)
+		sx_Select(BatchRunner.ReportExtraColumnAFArea)
 		
 		
 		sx_Close()

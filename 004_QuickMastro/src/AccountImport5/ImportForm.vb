@@ -309,7 +309,7 @@ Friend Class ImportForm
 
         Do While True
 
-            Call ApolloAPI.sx_Select(BatchRunner.ScanOffsetSecondary)
+            Call ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnACArea)
             If ApolloAPI.sx_Eof() <> 0 Then Exit Do
 
             cliente = Trim(cliente)
@@ -365,7 +365,7 @@ Friend Class ImportForm
 
                 ' The ThirdCursor2 seek above changed the selected area, so the scan area must be
                 ' selected again before reading the Venote fields.
-                Call ApolloAPI.sx_Select(BatchRunner.ScanOffsetSecondary)
+                Call ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnACArea)
 
                 ' This always runs 16 times. y is 1 to 16 whatever fuori holds, so fuori only
                 ' shifts x and never changes which Venote field is read.
@@ -427,7 +427,7 @@ Friend Class ImportForm
             nrecord = nrecord + 1
 
             ' Select the scan area again before Skip, so the scan cursor moves and not ThirdCursor2.
-            Call ApolloAPI.sx_Select(BatchRunner.ScanOffsetSecondary)
+            Call ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnACArea)
             Call ApolloAPI.sx_Skip(1)
             If ApolloAPI.sx_Eof() <> 0 Then Exit Do
 

@@ -225,7 +225,7 @@ Partial Friend Class AgentMatchingForm
                             ' Seeking the customer moved the cursor to DBaziende, so the
                             ' document table for this pass is selected again before the
                             ' Replace and the skip, or they would act on the customer table.
-                            Case 1 : Call sx_Select(BatchRunner.QuaternaryBatchIndex)
+                            Case 1 : Call sx_Select(BatchRunner.ReportExtraColumnAEArea)
                             Case 2 : Call sx_Select(BatchRunner.SecondaryCursor3)
                             Case 3 : Call sx_Select(BatchRunner.Setting70)
                             Case 4 : Call sx_Select(BatchRunner.QuinaryCursor)
@@ -242,7 +242,7 @@ Partial Friend Class AgentMatchingForm
             Loop
 
             Select Case i
-                Case 1 : Call sx_Select(BatchRunner.QuaternaryBatchIndex)
+                Case 1 : Call sx_Select(BatchRunner.ReportExtraColumnAEArea)
                 Case 2 : Call sx_Select(BatchRunner.SecondaryCursor3)
                 Case 3 : Call sx_Select(BatchRunner.Setting70)
                 Case 4 : Call sx_Select(BatchRunner.QuinaryCursor)

@@ -306,7 +306,7 @@ Namespace AgentSales
 
                 Select Case iTipoRic
                     Case 1
-                        ApolloAPI.sx_Select(BatchRunner.QuaternaryBatchIndex)
+                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                     Case 2
                         ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
                     Case 3

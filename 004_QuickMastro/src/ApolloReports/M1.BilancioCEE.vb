@@ -391,7 +391,7 @@ Namespace ApolloReports
                         If m5 <> Space(Len(m5)) Or m6 <> Space(Len(m6)) Then
                             If tontoddMM > tontoavereMM Then Eaa = m5 Else Eaa = m6
                             tontaavoled = 0
-                            ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                            ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
 
                             If ApolloAPI.sx_Seek(Trim(Eaa) & Trim(m)) <> 0 Then
                                 tontaavoled = Val(ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(1283452)))
@@ -545,7 +545,7 @@ Namespace ApolloReports
 
                         If m5 <> Space(Len(m5)) Or m6 <> Space(Len(m6)) Then
                             If tontoddMM > tontoavereMM Then Eaa = m5 Else Eaa = m6
-                            ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                            ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                             tontaavoled = 0
                             If ApolloAPI.sx_Seek(Trim(Eaa) & Trim(m)) <> 0 Then
                                 tontaavoled = Val(ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(599944)))
@@ -987,7 +987,7 @@ Namespace ApolloReports
                 s = Resources2.StringTable.GetString2(11550) & dini & Resources2.StringTable.GetString2(1339882) & SessionState.AppState.ClientNote & Resources2.StringTable.GetString2(1339882) & Trim(Str(Val(SessionState.AppState.ClientNote - 1))) & Resources2.StringTable.GetString2(1339904)
                 gr.AddItem(s, -1)
                 gr.AddItem("", -1)
-                ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                 ApolloAPI.sx_GoTop()
                 Do
                     v = ""
@@ -1017,16 +1017,16 @@ Namespace ApolloReports
                     w = w + 1
 
                     If Bilancio(y, 1) <> "" And Mid(v, 1, 1) <> Resources2.StringTable.GetString2(366) Then
-                        ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                        ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                         ApolloAPI.sx_GoTop()
-                        ' The detail loop walks FifthCursor from the seek position for as long as
+                        ' The detail loop walks ReportExtraColumnRArea from the seek position for as long as
                         ' the item code stays the same. It therefore relies on the index keeping
                         ' each item's detail rows together. ultimoConto stops the same code from
                         ' being detailed twice in a row.
                         If ApolloAPI.sx_Seek(Trim(Bilancio(y, 1))) And Bilancio(y, 1) <> ultimoConto Then
                             ultimoConto = Bilancio(y, 1)
                             Do
-                                ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                                ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                                 If ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(599924)).Trim <> Trim(Bilancio(y, 1)) Or ApolloAPI.sx_Eof() Then Exit Do
                                 contoDett = Trim(ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(599934)))
                                 svalore = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(599944))
@@ -1057,7 +1057,7 @@ Namespace ApolloReports
                                     gr.AddItem(Space(10) & Mid(m1 & Space(78), 1, 78) & Resources2.StringTable.GetString2(11550) & Space(15) & Resources2.StringTable.GetString2(11550) + CFd + Resources2.StringTable.GetString2(11550) + Cfa + Resources2.StringTable.GetString2(11550) + BilancioOrd + Resources2.StringTable.GetString2(11550) + contoDett + Resources2.StringTable.GetString2(11550) + Bilancio(y, 8) + Resources2.StringTable.GetString2(11550) + Bilancio(y, 1), -1)
                                     w = w + 1
                                 End If
-                                ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                                ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                                 ApolloAPI.sx_Skip(1)
                             Loop
                         End If
@@ -1114,12 +1114,12 @@ Namespace ApolloReports
                             End If
                         End If
                         If Bilancio(y, 1) <> "" And Mid(v, 1, 1) = Resources2.StringTable.GetString2(366) Then
-                            ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                            ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                             ApolloAPI.sx_GoTop()
                             If ApolloAPI.sx_Seek(Trim(Bilancio(y, 1))) And Bilancio(y, 1) <> ultimoConto Then
                                 ultimoConto = Bilancio(y, 1)
                                 Do
-                                    ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                                    ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                                     If ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(599924)).Trim <> Trim(Bilancio(y, 1)) Or ApolloAPI.sx_Eof() Then Exit Do
                                     contoDett = Trim(ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(599934)))
                                     svalore = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(599944))
@@ -1138,7 +1138,7 @@ Namespace ApolloReports
                                         w = w + 1
                                     End If
 
-                                    ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                                    ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                                     ApolloAPI.sx_Skip(1)
                                 Loop
                             End If
@@ -1198,12 +1198,12 @@ Namespace ApolloReports
                 ' ultimoConto carries over from the listings above, so an item that was detailed
                 ' last is not detailed again.
                 If bilancio1(x, 1) <> "" Then
-                    ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                    ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                     ApolloAPI.sx_GoTop()
                     If ApolloAPI.sx_Seek(Trim(bilancio1(x, 1))) And bilancio1(x, 1) <> ultimoConto Then
                         ultimoConto = bilancio1(x, 1)
                         Do
-                            ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                            ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                             If ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(599924)).Trim <> Trim(bilancio1(x, 1)) Then Exit Do
                             contoDett = Trim(ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(599934)))
                             svalore = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(599944))
@@ -1220,7 +1220,7 @@ Namespace ApolloReports
                                 gr.AddItem(Space(10) & Mid(s, 1, 78) & Resources2.StringTable.GetString2(11550) & Space(15) & Resources2.StringTable.GetString2(11550) + CFd + Resources2.StringTable.GetString2(519852) + contoDett + Resources2.StringTable.GetString2(11550) + bilancio1(x, 8) + Resources2.StringTable.GetString2(11550) + bilancio1(x, 1), -1)
                                 w = w + 1
                             End If
-                            ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                            ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                             ApolloAPI.sx_Skip(1)
                         Loop
                     End If

@@ -60,7 +60,7 @@ Partial Friend Class ArticleEntryForm
                                 ' 3 characters or fewer is kept whole.
                                 If (nrec > 3) Then KODICE = Mid(TESTO, 1, nrec - 3)
                                 TESTO = Mid(KODICE & Space(13), 1, 13)
-                                ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                                ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                 Dim doll As String = GetString2(43396)
                                 ApolloAPI.sx_SetFilter(doll)
                                 ApolloAPI.sx_GoTop()
@@ -82,7 +82,7 @@ Partial Friend Class ArticleEntryForm
 
                                 ' The filter is cleared before the Seek below and before the next
                                 ' row's scan, which sets it again.
-                                ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                                ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                 doll = ""
                                 ApolloAPI.sx_SetFilter(doll)
                                 ' INVERSO stays True only while nothing blocks deletion. The first
@@ -94,7 +94,7 @@ Partial Friend Class ArticleEntryForm
                                     indice = indice + 1
                                     s1.AddGridRow(TESTO + GetString2(43444) + doc + GetString2(43572), "", False)
                                 Else
-                                    ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                     If (ApolloAPI.sx_Seek(Mid(TESTO + Space(13), 1, 13))) Then
 
                                         Dim clnn1 As Decimal = ApolloAPI.sx_GetDouble(GetString2(43632))
@@ -210,7 +210,7 @@ Partial Friend Class ArticleEntryForm
 
                     ' Both areas are packed and closed once, after all rows, because the loop
                     ' reuses them for every row.
-                    ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                     ApolloAPI.sx_Pack()
                     ApolloAPI.sx_Close()
                     ApolloAPI.sx_Select(BatchRunner.Counter64)

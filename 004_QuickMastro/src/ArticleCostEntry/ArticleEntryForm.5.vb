@@ -190,7 +190,7 @@ SCRIVI_TESTATA_DOCUMENTO:
             End If
         Next N_rec
 
-        sx_Select(BatchRunner.ScanOffsetPrimary)
+        sx_Select(BatchRunner.ReportExtraColumnAFArea)
         sx_Close()
         ' Clears the selection and reloads the grid so it shows the rows just written.
         SelectedCode = ""

@@ -176,7 +176,7 @@ Partial Friend Class ArticleEntryForm
             End If
 
             'GESTIONE FILTRI
-            sx_Select(BatchRunner.ScanOffsetPrimary)
+            sx_Select(BatchRunner.ReportExtraColumnAFArea)
             sx_SetFilter(w_filtro_key)
 
             vPosArea = sx_Query(w_filtro_key)
@@ -184,7 +184,7 @@ Partial Friend Class ArticleEntryForm
         End If
 
         If Me.SearchMode = 2 Then
-            sx_Select(BatchRunner.ScanOffsetPrimary)
+            sx_Select(BatchRunner.ReportExtraColumnAFArea)
 
             sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(46454)))
 
@@ -196,7 +196,7 @@ Partial Friend Class ArticleEntryForm
             sx_SetFilter(w_filtro_key)
 
         Else
-            sx_Select(BatchRunner.ScanOffsetPrimary)
+            sx_Select(BatchRunner.ReportExtraColumnAFArea)
 
             sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30350)))
 
@@ -205,7 +205,7 @@ Partial Friend Class ArticleEntryForm
         'FINE GESTIONE DEI FILTRI
 
         'PREPARO LA QUERY SUL CONTO PRECEDENTE
-        sx_Select(BatchRunner.ScanOffsetPrimary)
+        sx_Select(BatchRunner.ReportExtraColumnAFArea)
         arrOut = New List(Of String)
 
         ' If the anchor key is not found, nothing is loaded, but the areas are still closed below.
@@ -213,7 +213,7 @@ Partial Friend Class ArticleEntryForm
 
             Dim wRecord = sx_RecNo()
 
-            sx_Select(BatchRunner.ScanOffsetPrimary)
+            sx_Select(BatchRunner.ReportExtraColumnAFArea)
 
             Dim vNN As Boolean
 
@@ -225,7 +225,7 @@ Partial Friend Class ArticleEntryForm
             While True
 
                 'MUOVO IL RECORD CONTO
-                sx_Select(BatchRunner.ScanOffsetPrimary)
+                sx_Select(BatchRunner.ReportExtraColumnAFArea)
 
                 ' Only nRighe = 1 steps forward; any other value steps backward. The skip happens
                 ' before the read, so the anchor record itself is never added again.
@@ -247,7 +247,7 @@ Partial Friend Class ArticleEntryForm
 
                 '---------------------------------------
                 w_moltiplicazione = Space(10)
-                sx_Select(BatchRunner.ScanOffsetPrimary)
+                sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 pSaldoSuAree = sx_GetString(Resources2.StringTable.GetString2(31266))
                 pSaldoSuConto = sx_GetString(Resources2.StringTable.GetString2(31282))
                 pSaldoArea = sx_GetDouble(Resources2.StringTable.GetString2(28878))
@@ -347,7 +347,7 @@ Partial Friend Class ArticleEntryForm
                 End If
 
 
-                sx_Select(BatchRunner.ScanOffsetPrimary)
+                sx_Select(BatchRunner.ReportExtraColumnAFArea)
 
                 wDescrizioneConto = ""
                 ' Records with a blank customer code, or excluded by group, are not added and do
@@ -526,7 +526,7 @@ Partial Friend Class ArticleEntryForm
         sx_Select(BatchRunner.PrimaryCursor)
         sx_Close()
 
-        sx_Select(BatchRunner.ScanOffsetPrimary)
+        sx_Select(BatchRunner.ReportExtraColumnAFArea)
 
         sx_Close()
 

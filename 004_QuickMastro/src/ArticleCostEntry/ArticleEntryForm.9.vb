@@ -105,7 +105,7 @@ Partial Friend Class ArticleEntryForm
         _filtroGruppoAttivo = xFilRifCatM
         '
         Call Data.BatchRunner.OpenReportExtraColumnAFTable("", True)
-        Call sx.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+        Call sx.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
         If SearchMode = 2 Then
             Call sx.sx_SetOrder(sx.sx_TagArea(StringTable.GetString2(46454)))
             xChiavart = Mid(SelectedCode + Space(15), 1, 15)
@@ -150,7 +150,7 @@ Partial Friend Class ArticleEntryForm
                 End If
             End If
             '
-            Call sx.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            Call sx.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             ' The query runs only for non-blank filter text, which is uppercased first.
             nNumRec = sx.sx_Query(xFiltroSql)
             nRecCount = sx.sx_QueryRecCount()
@@ -184,7 +184,7 @@ Partial Friend Class ArticleEntryForm
                     Call sx.sx_Close()
                 End If
                 '
-                Call sx.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                Call sx.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             Else
                 '
                 xLRicPrec = True
@@ -201,7 +201,7 @@ Partial Friend Class ArticleEntryForm
             xCodArtPrec = ""
             nPolyVenProm = CShort(Len(SelectedCode))
             Call Data.BatchRunner.OpenReportTertiaryTable("", True)
-            Call sx.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            Call sx.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             xCodArt = Space(3)
             nContaRighe = 1
             ' Counting starts at 1 and _recordCount takes that value, so the scan stops once
@@ -212,17 +212,17 @@ Partial Friend Class ArticleEntryForm
                 ' se porto il codice nella prima posizione di visualizz
                 ' allora ricerco parzialmente a sinistra ...
                 xTrov = False
-                Call sx.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                Call sx.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 If xChiavart.Trim() = "" OrElse Not sx.sx_Seek(xChiavart) Then
                     xTrov = True
                     Call sx.sx_GoTop()
                 End If
             Else
-                Call sx.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                Call sx.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 Call sx.sx_GoTop()
             End If
             '
-            Call sx.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            Call sx.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             nNumRec = sx.sx_Query(xFiltroSql)
             '
             Do While nPolyVenProm > 0
@@ -246,7 +246,7 @@ Partial Friend Class ArticleEntryForm
             Do While Not sx.sx_Eof()
                 '
                 xRigaFlexC = Space(10)
-                Call sx.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                Call sx.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 xCodArt = sx.sx_GetString(StringTable.GetString2(31266))
                 xDescArticolo = sx.sx_GetString(StringTable.GetString2(31282))
                 nPrezzo = CDec(sx.sx_GetDouble(StringTable.GetString2(28878)))
@@ -359,7 +359,7 @@ Partial Friend Class ArticleEntryForm
                     End If
                     ' The scan reads and skips on the primary area, so it is selected again after
                     ' the group lookup.
-                    Call sx.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                    Call sx.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 End If
                 ' Only the D-slot total is tested, not the grand total. With D slots summing to -1
                 ' and K slots to +5 the row is kept although its total is 4; any D total above
@@ -441,7 +441,7 @@ Partial Friend Class ArticleEntryForm
                 If nContaRighe >= _recordCount + pubMaxRows Then
                     Exit Do
                 End If
-                Call sx.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                Call sx.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 Call sx.sx_Skip(1)
                 If sx.sx_Eof() <> 0 Then
                     ' se non trovo nulla da EAN/COD, Provo su DESC
@@ -476,7 +476,7 @@ Partial Friend Class ArticleEntryForm
         End If
         ' Each close acts on the area selected just before it, so every sx_Close needs its
         ' sx_Select first.
-        Call sx.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+        Call sx.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
         Call sx.sx_Close()
         Call sx.sx_Select(Data.BatchRunner.PrimaryCursor)
         Call sx.sx_Close()

@@ -86,7 +86,7 @@ Namespace ArticleLookup
             ' Each grid mode picks its own index on the primary work area. This decides both the
             ' seek key layout and the order in which Skip walks the records.
             If _gridMode = 2 Then
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(""))
 
                 searchCode = Mid(searchCode & Space(15), 1, 15)
@@ -94,11 +94,11 @@ Namespace ArticleLookup
                 Apollo.ApolloAPI.sx_SetFilter(filterExpr)
             End If
             If _gridMode = 3 Then
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("CODICE"))
             End If
             If _gridMode = 1 Then
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("CODARTFOR"))
                 searchCode = Mid(searchCode & Space(13), 1, 13)
             End If
@@ -108,7 +108,7 @@ Namespace ArticleLookup
 
                 recNo = Apollo.ApolloAPI.sx_RecNo()
 
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 found = True
 
                 filterText = Trim(txtFiltro.Text)
@@ -118,7 +118,7 @@ Namespace ArticleLookup
                 Do
                     ' The price list, group and price-list-name lookups switch the current work
                     ' area. Re-selecting here makes Skip, Eof and Bof act on the primary table.
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                     If direction = 1 Then
                         Apollo.ApolloAPI.sx_Skip(1)
                         If Apollo.ApolloAPI.sx_Eof() <> 0 Then
@@ -134,7 +134,7 @@ Namespace ArticleLookup
                     End If
                     padding = Space(10)
 
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                     articleCode = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31266))
                     description = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31282))
                     price = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(28878))
@@ -222,7 +222,7 @@ Namespace ArticleLookup
 
                     ' The primary area must be current again before the next Skip. The row values
                     ' were already read.
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
                     ' This is a case-insensitive substring match on the description. An empty
                     ' filter accepts every record.
@@ -388,7 +388,7 @@ Namespace ArticleLookup
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.PrimaryCursor)
             Apollo.ApolloAPI.sx_Close()
 
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             Apollo.ApolloAPI.sx_Close()
 
         End Sub

@@ -101,7 +101,7 @@ Partial Friend Class ArticleSearchForm
         filtro = UCase(Trim(Me.txtFiltro.Text))
         tiporic = ""
 
-        sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+        sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
 
         'faccio un filtro se impostato 2 oppure 3
@@ -207,7 +207,7 @@ Partial Friend Class ArticleSearchForm
                 End If
 
                 '... SE Trovato cerco sconto
-                sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
             Else
 
@@ -233,7 +233,7 @@ Partial Friend Class ArticleSearchForm
             tt = Len(AppState.CurrentCode)
 
             Data.BatchRunner.OpenReportTertiaryTable("", True)
-            sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
             ClassArts = Space(3)
             idxRow = 1
@@ -241,18 +241,18 @@ Partial Friend Class ArticleSearchForm
             _lastSelectedRow = idxRow
             If seekMode = GetString2(16796) Then
                 Dim rrc As Boolean = False
-                sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 If Not sx_Seek(CodArt) Then
                     rrc = True
                     sx_GoTop()
                 End If
             Else
-                sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 sx_GoTop()
             End If
 
 
-            sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             ' This tries ever shorter prefixes of the current code until a seek hits. For "AB123"
             ' it tries "AB123", "AB12", "AB1", "AB", "A". When seekMode equals GetString2(16796)
             ' the loop never exits early, tt reaches 0 and the scan starts from the top.
@@ -274,7 +274,7 @@ Partial Friend Class ArticleSearchForm
 
                 R6 = Space(10)
 
-                sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 ClassArts = sx_GetString(GetString2(31266))
                 R8 = sx_GetString(GetString2(31190)).Trim
                 R7 = sx_GetString(GetString2(31282))
@@ -287,7 +287,7 @@ Partial Friend Class ArticleSearchForm
 
                 R6 = Space(10)
 
-                sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 ClassArts = sx_GetString(GetString2(31266))
                 R7 = sx_GetString(GetString2(31282))
                 price = sx_GetDouble(GetString2(28878))
@@ -400,7 +400,7 @@ Partial Friend Class ArticleSearchForm
                     ck_gruppo = True
                 End If
 
-                sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
                 If filtro <> "" Then
                     If InStr(1, R7, filtro, CompareMethod.Text) > 0 Then
@@ -550,7 +550,7 @@ Partial Friend Class ArticleSearchForm
                 ' listed rows.
                 If idxRow >= _lastSelectedRow + 50 Then Exit Do
 
-                sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 sx_Skip(1)
 
                 ' At end of file with RowCount at 1 and a current code set, the code is cleared

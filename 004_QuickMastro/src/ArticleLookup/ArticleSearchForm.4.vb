@@ -365,7 +365,7 @@ Partial Friend Class ArticleSearchForm
                 Call BatchRunner.OpenReportExtraColumnAFTable("", True)
 
                 For rs_Appoggio = 1 To .RowCount - 1
-                    Call sx_Select(BatchRunner.ScanOffsetPrimary)
+                    Call sx_Select(BatchRunner.ReportExtraColumnAFArea)
                     ' Only rows whose column 0 holds the marker string are collected. NumRecord
                     ' counts them from 1, which matches the 1-based use of the AppState arrays.
                     If .TextMatrix(rs_Appoggio, 0) = StringTable.GetString2(8578) Then
@@ -463,7 +463,7 @@ Partial Friend Class ArticleSearchForm
                             ' The seeks above can leave another work area selected. The primary
                             ' area is selected again before each later step so that every read and
                             ' every next row starts from the same area.
-                            Call sx_Select(BatchRunner.ScanOffsetPrimary)
+                            Call sx_Select(BatchRunner.ReportExtraColumnAFArea)
                             ' A customer price replaces the first list price only when a record
                             ' exists for the customer code followed by the article code. A blank
                             ' customer code still seeks, using the article code alone.
@@ -479,7 +479,7 @@ Partial Friend Class ArticleSearchForm
                             End If
 
 
-                            Call sx_Select(BatchRunner.ScanOffsetPrimary)
+                            Call sx_Select(BatchRunner.ReportExtraColumnAFArea)
                             AppState.CellValues(NumRecord) = DesArticolo
                             AppState.CellAmounts(NumRecord) = PrezzoDi1
                             AppState.ColumnFormats(NumRecord) = unitaMis3
@@ -497,7 +497,7 @@ Partial Friend Class ArticleSearchForm
                         Exit For
 
                     End If
-                    Call sx_Select(BatchRunner.ScanOffsetPrimary)
+                    Call sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 Next
                 Call sx_CloseAll()
             End If

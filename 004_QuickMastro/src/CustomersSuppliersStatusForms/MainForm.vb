@@ -362,7 +362,7 @@ Friend Class MainForm
         ' area.
         Call BatchRunner.OpenReportExtraColumnAHTable("", True)
 
-        Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetQuaternary)
+        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAHArea)
         ' Tag2 order is what the Seek and the initial-letter test below depend on.
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("Tag2"))
         Apollo.ApolloAPI.sx_GoTop()
@@ -813,7 +813,7 @@ Friend Class MainForm
         Dim formatter As New QuickMastro.DateFormatter
         Call BatchRunner.OpenReportExtraColumnAHTable("", True)
 
-        Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetQuaternary)
+        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAHArea)
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("Tag2"))
         Apollo.ApolloAPI.sx_GoTop()
 

@@ -10,7 +10,7 @@ Partial Module BatchRunner
         Try
             ' Cleared first so the Catch block can tell whether this call got as far as holding an
             ' area.
-            PrimaryBatchIndex = 0
+            ReportExtraColumnSArea = 0
 
             Dim cont As Integer = 0
             ' The mode picks the lock: a match with string 70 opens for appending, anything else
@@ -18,7 +18,7 @@ Partial Module BatchRunner
             If mode = Resources2.StringTable.GetString2(70) Then
                 ' The loop repeats while the lock call returns True, so True means the table could
                 ' not be taken yet. There is no pause between tries.
-                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnS, PrimaryBatchIndex, Resources2.StringTable.GetString2(1265114), "", 0)
+                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnS, ReportExtraColumnSArea, Resources2.StringTable.GetString2(1265114), "", 0)
                     cont += 1
                     ' cont counts failed tries, so the limit is passed on try _maxFailures + 1.
                     ' With _maxFailures at 3, the log entry and prompt come after the fourth
@@ -50,7 +50,7 @@ Partial Module BatchRunner
             Else
                 ' Read branch; it counts, logs, prompts and gives up exactly like the append
                 ' branch.
-                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnS, PrimaryBatchIndex, Resources2.StringTable.GetString2(1265114), "", 0)
+                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnS, ReportExtraColumnSArea, Resources2.StringTable.GetString2(1265114), "", 0)
                     cont += 1
                     If cont > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnS + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -73,9 +73,9 @@ Partial Module BatchRunner
         Catch ex As Exception
             ' A value above zero means this attempt left an area behind, so it is closed and the
             ' field goes back to zero, the mark for not open.
-            If PrimaryBatchIndex > 0 Then
+            If ReportExtraColumnSArea > 0 Then
                 Apollo.ApolloAPI.sx_Close()
-                PrimaryBatchIndex = 0
+                ReportExtraColumnSArea = 0
             End If
             Return False
         End Try
@@ -84,17 +84,17 @@ Partial Module BatchRunner
 
     End Function
     ''' <summary>
-    ''' Same steps as OpenReportExtraColumnSTable for ReportExtraColumnAA, tracked in SecondaryBatchIndex.
+    ''' Same steps as OpenReportExtraColumnSTable for ReportExtraColumnAA, tracked in ReportExtraColumnAAArea.
     ''' It returns True only when the table is open and ordered.
     ''' </summary>
     Public Function OpenReportExtraColumnAATable(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
 
         Try
-            SecondaryBatchIndex = 0
+            ReportExtraColumnAAArea = 0
 
             Dim cont As Integer = 0
             If mode = Resources2.StringTable.GetString2(70) Then
-                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnAA, SecondaryBatchIndex, Resources2.StringTable.GetString2(1265124), "", 0)
+                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnAA, ReportExtraColumnAAArea, Resources2.StringTable.GetString2(1265124), "", 0)
                     cont += 1
                     If cont > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAA + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -111,7 +111,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnAA, SecondaryBatchIndex, Resources2.StringTable.GetString2(1265124), "", 0)
+                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnAA, ReportExtraColumnAAArea, Resources2.StringTable.GetString2(1265124), "", 0)
                     cont += 1
                     If cont > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAA + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -132,9 +132,9 @@ Partial Module BatchRunner
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
         Catch ex As Exception
             ' Closes only an area this call left open.
-            If SecondaryBatchIndex > 0 Then
+            If ReportExtraColumnAAArea > 0 Then
                 Apollo.ApolloAPI.sx_Close()
-                SecondaryBatchIndex = 0
+                ReportExtraColumnAAArea = 0
             End If
             Return False
         End Try
@@ -143,17 +143,17 @@ Partial Module BatchRunner
 
     End Function
     ''' <summary>
-    ''' Same steps for ReportExtraColumnAB, tracked in Setting53. It returns False on a silent
+    ''' Same steps for ReportExtraColumnAB, tracked in ReportExtraColumnABArea. It returns False on a silent
     ''' give-up or any exception.
     ''' </summary>
     Public Function OpenReportExtraColumnABTable(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
 
         Try
-            Setting53 = 0
+            ReportExtraColumnABArea = 0
 
             Dim cont As Integer = 0
             If mode = Resources2.StringTable.GetString2(70) Then
-                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnAB, Setting53, Resources2.StringTable.GetString2(1265134), "", 0)
+                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnAB, ReportExtraColumnABArea, Resources2.StringTable.GetString2(1265134), "", 0)
                     cont += 1
                     If cont > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAB + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -170,7 +170,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnAB, Setting53, Resources2.StringTable.GetString2(1265134), "", 0)
+                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnAB, ReportExtraColumnABArea, Resources2.StringTable.GetString2(1265134), "", 0)
                     cont += 1
                     If cont > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAB + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -191,9 +191,9 @@ Partial Module BatchRunner
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
         Catch ex As Exception
             ' Closes only an area this call left open.
-            If Setting53 > 0 Then
+            If ReportExtraColumnABArea > 0 Then
                 Apollo.ApolloAPI.sx_Close()
-                Setting53 = 0
+                ReportExtraColumnABArea = 0
             End If
             Return False
         End Try
@@ -202,16 +202,16 @@ Partial Module BatchRunner
 
     End Function
     ''' <summary>
-    ''' Same steps for ReportExtraColumnAE, tracked in QuaternaryBatchIndex.
+    ''' Same steps for ReportExtraColumnAE, tracked in ReportExtraColumnAEArea.
     ''' </summary>
     Public Function OpenReportExtraColumnAETable(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
 
         Try
-            QuaternaryBatchIndex = 0
+            ReportExtraColumnAEArea = 0
 
             Dim cont As Integer = 0
             If mode = Resources2.StringTable.GetString2(70) Then
-                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnAE, QuaternaryBatchIndex, Resources2.StringTable.GetString2(699142), "", 0)
+                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnAE, ReportExtraColumnAEArea, Resources2.StringTable.GetString2(699142), "", 0)
                     cont += 1
                     If cont > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAE + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -228,7 +228,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnAE, QuaternaryBatchIndex, Resources2.StringTable.GetString2(699142), "", 0)
+                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnAE, ReportExtraColumnAEArea, Resources2.StringTable.GetString2(699142), "", 0)
                     cont += 1
                     If cont > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAE + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -248,9 +248,9 @@ Partial Module BatchRunner
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
         Catch ex As Exception
             ' Closes only an area this call left open.
-            If QuaternaryBatchIndex > 0 Then
+            If ReportExtraColumnAEArea > 0 Then
                 Apollo.ApolloAPI.sx_Close()
-                QuaternaryBatchIndex = 0
+                ReportExtraColumnAEArea = 0
             End If
             Return False
         End Try
@@ -259,16 +259,16 @@ Partial Module BatchRunner
 
     End Function
     ''' <summary>
-    ''' Same steps for ReportExtraColumnAD, tracked in QuinaryBatchIndex.
+    ''' Same steps for ReportExtraColumnAD, tracked in ReportExtraColumnADArea.
     ''' </summary>
     Public Function OpenReportExtraColumnADTable(Optional ByVal mode As String = "", Optional ByVal askUser As Boolean = True) As Boolean
 
         Try
-            QuinaryBatchIndex = 0
+            ReportExtraColumnADArea = 0
 
             Dim cont As Integer = 0
             If mode = Resources2.StringTable.GetString2(70) Then
-                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnAD, QuinaryBatchIndex, Resources2.StringTable.GetString2(699152), "", 0)
+                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnAD, ReportExtraColumnADArea, Resources2.StringTable.GetString2(699152), "", 0)
                     cont += 1
                     If cont > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAD + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -285,7 +285,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnAD, QuinaryBatchIndex, Resources2.StringTable.GetString2(699152), "", 0)
+                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnAD, ReportExtraColumnADArea, Resources2.StringTable.GetString2(699152), "", 0)
                     cont += 1
                     If cont > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnAD + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -305,9 +305,9 @@ Partial Module BatchRunner
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30350)))
         Catch ex As Exception
             ' Closes only an area this call left open.
-            If QuinaryBatchIndex > 0 Then
+            If ReportExtraColumnADArea > 0 Then
                 Apollo.ApolloAPI.sx_Close()
-                QuinaryBatchIndex = 0
+                ReportExtraColumnADArea = 0
             End If
             Return False
         End Try

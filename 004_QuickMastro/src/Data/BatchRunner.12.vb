@@ -8,14 +8,14 @@ Namespace Data
 Partial Module BatchRunner
 
     ''' <summary>
-    ''' Opens the ReportExtraColumnAF work file into ScanOffsetPrimary and retries while it stays
+    ''' Opens the ReportExtraColumnAF work file into ReportExtraColumnAFArea and retries while it stays
     ''' locked. Returns False on an exception, or when the limit is passed with showPrompt False.
     ''' </summary>
     Public Function OpenReportExtraColumnAFTable(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
         Try
             ' The catch block treats a value above 0 as an area this call opened. Resetting it
             ' first means a leftover value from an earlier run cannot cause a close here.
-            ScanOffsetPrimary = 0
+            ReportExtraColumnAFArea = 0
             Dim failureCount As Integer = 0
             ' Only a mode equal to GetString2(70) takes the append path. Any other value,
             ' including the empty default, takes the read path with the same retry rules.
@@ -23,7 +23,7 @@ Partial Module BatchRunner
                 ' The loop runs while this call returns True, so each True counts as one failed
                 ' attempt and only a False return ends the wait. With no cancel and showPrompt
                 ' True, the wait has no upper bound.
-                While (TryLockFileForAppend(AppState.ReportExtraColumnAF, ScanOffsetPrimary, GetString2(1265144), "", 0))
+                While (TryLockFileForAppend(AppState.ReportExtraColumnAF, ReportExtraColumnAFArea, GetString2(1265144), "", 0))
                     failureCount += 1
                     If failureCount > _maxFailures Then
                         WriteLog(GetString2(1264684) & AppState.ReportExtraColumnAF & GetString2(1264562) & _maxFailures.ToString & Environment.NewLine, True, "")
@@ -49,7 +49,7 @@ Partial Module BatchRunner
                 End While
             Else
                 ' Same as the append loop, but using TryLockFileForRead.
-                While (TryLockFileForRead(AppState.ReportExtraColumnAF, ScanOffsetPrimary, GetString2(1265144), "", 0))
+                While (TryLockFileForRead(AppState.ReportExtraColumnAF, ReportExtraColumnAFArea, GetString2(1265144), "", 0))
                     failureCount += 1
                     If failureCount > _maxFailures Then
                         WriteLog(GetString2(1264684) & AppState.ReportExtraColumnAF & GetString2(1264562) & _maxFailures.ToString & Environment.NewLine, True, "")
@@ -71,9 +71,9 @@ Partial Module BatchRunner
         Catch ex As Exception
             ' Every exception is caught and reported only as False. The cause is not logged, and a
             ' zero offset means nothing is closed.
-            If ScanOffsetPrimary > 0 Then
+            If ReportExtraColumnAFArea > 0 Then
                 sx_Close()
-                ScanOffsetPrimary = 0
+                ReportExtraColumnAFArea = 0
             End If
             Return False
         End Try
@@ -81,14 +81,14 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same steps as OpenReportExtraColumnAFTable, for ReportExtraColumnAC and ScanOffsetSecondary.
+    ''' Same steps as OpenReportExtraColumnAFTable, for ReportExtraColumnAC and ReportExtraColumnACArea.
     ''' </summary>
     Public Function OpenReportExtraColumnACTable(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
         Try
-            ScanOffsetSecondary = 0
+            ReportExtraColumnACArea = 0
             Dim failureCount As Integer = 0
             If mode = GetString2(70) Then
-                While (TryLockFileForAppend(AppState.ReportExtraColumnAC, ScanOffsetSecondary, GetString2(1265154), "", 0))
+                While (TryLockFileForAppend(AppState.ReportExtraColumnAC, ReportExtraColumnACArea, GetString2(1265154), "", 0))
                     failureCount += 1
                     If failureCount > _maxFailures Then
                         WriteLog(GetString2(1264684) & AppState.ReportExtraColumnAC & GetString2(1264562) & _maxFailures.ToString & Environment.NewLine, True, "")
@@ -104,7 +104,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While (TryLockFileForRead(AppState.ReportExtraColumnAC, ScanOffsetSecondary, GetString2(1265154), "", 0))
+                While (TryLockFileForRead(AppState.ReportExtraColumnAC, ReportExtraColumnACArea, GetString2(1265154), "", 0))
                     failureCount += 1
                     If failureCount > _maxFailures Then
                         WriteLog(GetString2(1264684) & AppState.ReportExtraColumnAC & GetString2(1264562) & _maxFailures.ToString & Environment.NewLine, True, "")
@@ -122,9 +122,9 @@ Partial Module BatchRunner
             End If
             sx_SetOrder(sx_TagArea(GetString2(30350)))
         Catch ex As Exception
-            If ScanOffsetSecondary > 0 Then
+            If ReportExtraColumnACArea > 0 Then
                 sx_Close()
-                ScanOffsetSecondary = 0
+                ReportExtraColumnACArea = 0
             End If
             Return False
         End Try
@@ -181,14 +181,14 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same steps as OpenReportExtraColumnAFTable, for ReportExtraColumnAH and ScanOffsetQuaternary.
+    ''' Same steps as OpenReportExtraColumnAFTable, for ReportExtraColumnAH and ReportExtraColumnAHArea.
     ''' </summary>
     Public Function OpenReportExtraColumnAHTable(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
         Try
-            ScanOffsetQuaternary = 0
+            ReportExtraColumnAHArea = 0
             Dim failureCount As Integer = 0
             If mode = GetString2(70) Then
-                While (TryLockFileForAppend(AppState.ReportExtraColumnAH, ScanOffsetQuaternary, GetString2(701214), "", 0))
+                While (TryLockFileForAppend(AppState.ReportExtraColumnAH, ReportExtraColumnAHArea, GetString2(701214), "", 0))
                     failureCount += 1
                     If failureCount > _maxFailures Then
                         WriteLog(GetString2(1264684) & AppState.ReportExtraColumnAH & GetString2(1264562) & _maxFailures.ToString & Environment.NewLine, True, "")
@@ -204,7 +204,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While (TryLockFileForRead(AppState.ReportExtraColumnAH, ScanOffsetQuaternary, GetString2(701214), "", 0))
+                While (TryLockFileForRead(AppState.ReportExtraColumnAH, ReportExtraColumnAHArea, GetString2(701214), "", 0))
                     failureCount += 1
                     If failureCount > _maxFailures Then
                         WriteLog(GetString2(1264684) & AppState.ReportExtraColumnAH & GetString2(1264562) & _maxFailures.ToString & Environment.NewLine, True, "")
@@ -222,23 +222,23 @@ Partial Module BatchRunner
             End If
             sx_SetOrder(sx_TagArea(GetString2(30350)))
         Catch ex As Exception
-            If ScanOffsetQuaternary > 0 Then
+            If ReportExtraColumnAHArea > 0 Then
                 sx_Close()
-                ScanOffsetQuaternary = 0
+                ReportExtraColumnAHArea = 0
             End If
             Return False
         End Try
         Return True
     End Function
     ''' <summary>
-    ''' Same steps as OpenReportExtraColumnAFTable, for ReportExtraColumnAK and ScanOffsetQuinary.
+    ''' Same steps as OpenReportExtraColumnAFTable, for ReportExtraColumnAK and ReportExtraColumnAKArea.
     ''' </summary>
     Public Function OpenReportExtraColumnAKTable(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
         Try
-            ScanOffsetQuinary = 0
+            ReportExtraColumnAKArea = 0
             Dim failureCount As Integer = 0
             If mode = GetString2(70) Then
-                While (TryLockFileForAppend(AppState.ReportExtraColumnAK, ScanOffsetQuinary, GetString2(1265174), "", 0))
+                While (TryLockFileForAppend(AppState.ReportExtraColumnAK, ReportExtraColumnAKArea, GetString2(1265174), "", 0))
                     failureCount += 1
                     If failureCount > _maxFailures Then
                         WriteLog(GetString2(1264684) & AppState.ReportExtraColumnAK & GetString2(1264562) & _maxFailures.ToString & Environment.NewLine, True, "")
@@ -254,7 +254,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While (TryLockFileForRead(AppState.ReportExtraColumnAK, ScanOffsetQuinary, GetString2(1265174), "", 0))
+                While (TryLockFileForRead(AppState.ReportExtraColumnAK, ReportExtraColumnAKArea, GetString2(1265174), "", 0))
                     failureCount += 1
                     If failureCount > _maxFailures Then
                         WriteLog(GetString2(1264684) & AppState.ReportExtraColumnAK & GetString2(1264562) & _maxFailures.ToString & Environment.NewLine, True, "")
@@ -272,9 +272,9 @@ Partial Module BatchRunner
             End If
             sx_SetOrder(sx_TagArea(GetString2(30350)))
         Catch ex As Exception
-            If ScanOffsetQuinary > 0 Then
+            If ReportExtraColumnAKArea > 0 Then
                 sx_Close()
-                ScanOffsetQuinary = 0
+                ReportExtraColumnAKArea = 0
             End If
             Return False
         End Try

@@ -2,8 +2,8 @@ Imports Resources2
 
 Namespace Data
     Partial Module BatchRunner
-        Public ScanIndexSecondary As Short
-        Public ScanIndexTertiary As Short
+        Public ReportCategoryColumnArea As Short
+        Public ReportBranchColumnArea As Short
 
         ''' <summary>
         ''' Opens the report-type table and sets its index order. Returns True only when both steps
@@ -15,7 +15,7 @@ Namespace Data
             Try
                 ' Cleared first so the Catch below cannot close a handle left over from an earlier
                 ' call.
-                ScanIndexPrimary = 0
+                ReportTypeColumnArea = 0
                 ' Counts failures in the current round only, not all attempts.
                 Dim retryCount As Integer = 0
                 ' The mode string picks the open style. Any other value, including the empty
@@ -23,7 +23,7 @@ Namespace Data
                 If mode = StringTable.GetString2(70) Then
                     ' The loop repeats while the call returns True. A False result means the table
                     ' opened and lets the code reach the order step.
-                    Do While TryLockFileForAppend(SessionState.AppState.ReportTypeColumn, ScanIndexPrimary, StringTable.GetString2(1264834), "", 0)
+                    Do While TryLockFileForAppend(SessionState.AppState.ReportTypeColumn, ReportTypeColumnArea, StringTable.GetString2(1264834), "", 0)
                         retryCount += 1
                         ' Strictly greater, so exactly _maxFailures failures are tolerated
                         ' silently in each round.
@@ -51,7 +51,7 @@ Namespace Data
                 Else
                     ' Same retry, log and prompt rules as the append branch. Only the open call
                     ' differs.
-                    Do While TryLockFileForRead(SessionState.AppState.ReportTypeColumn, ScanIndexPrimary, StringTable.GetString2(1264834), "", 0)
+                    Do While TryLockFileForRead(SessionState.AppState.ReportTypeColumn, ReportTypeColumnArea, StringTable.GetString2(1264834), "", 0)
                         retryCount += 1
                         If retryCount > _maxFailures Then
                             AmountTools.AppHelpers.WriteLog(StringTable.GetString2(1264684) & SessionState.AppState.ReportTypeColumn & StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
@@ -74,7 +74,7 @@ Namespace Data
                 ' Any exception, including one from the dialog or the log, lands here. A close
                 ' runs only if a handle was recorded, and the field is zeroed so it never points
                 ' at a closed table.
-                If ScanIndexPrimary > 0 Then Apollo.ApolloAPI.sx_Close() : ScanIndexPrimary = 0
+                If ReportTypeColumnArea > 0 Then Apollo.ApolloAPI.sx_Close() : ReportTypeColumnArea = 0
                 Return False
             End Try
             ' Reached only after a successful open and a successful order step.
@@ -82,15 +82,15 @@ Namespace Data
         End Function
 
         ''' <summary>
-        ''' Same steps as OpenReportTypeColumnTable, for the report-category table and ScanIndexSecondary.
+        ''' Same steps as OpenReportTypeColumnTable, for the report-category table and ReportCategoryColumnArea.
         ''' </summary>
         Function OpenReportCategoryColumnTable(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
             Try
                 ' Cleared so the Catch only closes a table opened during this call.
-                ScanIndexSecondary = 0
+                ReportCategoryColumnArea = 0
                 Dim retryCount As Integer = 0
                 If mode = StringTable.GetString2(70) Then
-                    Do While TryLockFileForAppend(SessionState.AppState.ReportCategoryColumn, ScanIndexSecondary, StringTable.GetString2(1264844), "", 0)
+                    Do While TryLockFileForAppend(SessionState.AppState.ReportCategoryColumn, ReportCategoryColumnArea, StringTable.GetString2(1264844), "", 0)
                         retryCount += 1
                         If retryCount > _maxFailures Then
                             AmountTools.AppHelpers.WriteLog(StringTable.GetString2(1264684) & SessionState.AppState.ReportCategoryColumn & StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
@@ -105,7 +105,7 @@ Namespace Data
                         End If
                     Loop
                 Else
-                    Do While TryLockFileForRead(SessionState.AppState.ReportCategoryColumn, ScanIndexSecondary, StringTable.GetString2(1264844), "", 0)
+                    Do While TryLockFileForRead(SessionState.AppState.ReportCategoryColumn, ReportCategoryColumnArea, StringTable.GetString2(1264844), "", 0)
                         retryCount += 1
                         If retryCount > _maxFailures Then
                             AmountTools.AppHelpers.WriteLog(StringTable.GetString2(1264684) & SessionState.AppState.ReportCategoryColumn & StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
@@ -122,22 +122,22 @@ Namespace Data
                 End If
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
             Catch ex As Exception
-                If ScanIndexSecondary > 0 Then Apollo.ApolloAPI.sx_Close() : ScanIndexSecondary = 0
+                If ReportCategoryColumnArea > 0 Then Apollo.ApolloAPI.sx_Close() : ReportCategoryColumnArea = 0
                 Return False
             End Try
             Return True
         End Function
 
         ''' <summary>
-        ''' Same steps as OpenReportTypeColumnTable, for the report-branch table and ScanIndexTertiary.
+        ''' Same steps as OpenReportTypeColumnTable, for the report-branch table and ReportBranchColumnArea.
         ''' </summary>
         Function OpenReportBranchColumnTable(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
             Try
                 ' Cleared so the Catch only closes a table opened during this call.
-                ScanIndexTertiary = 0
+                ReportBranchColumnArea = 0
                 Dim retryCount As Integer = 0
                 If mode = StringTable.GetString2(70) Then
-                    Do While TryLockFileForAppend(SessionState.AppState.ReportBranchColumn, ScanIndexTertiary, StringTable.GetString2(314580), "", 0)
+                    Do While TryLockFileForAppend(SessionState.AppState.ReportBranchColumn, ReportBranchColumnArea, StringTable.GetString2(314580), "", 0)
                         retryCount += 1
                         If retryCount > _maxFailures Then
                             AmountTools.AppHelpers.WriteLog(StringTable.GetString2(1264684) & SessionState.AppState.ReportBranchColumn & StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
@@ -152,7 +152,7 @@ Namespace Data
                         End If
                     Loop
                 Else
-                    Do While TryLockFileForRead(SessionState.AppState.ReportBranchColumn, ScanIndexTertiary, StringTable.GetString2(314580), "", 0)
+                    Do While TryLockFileForRead(SessionState.AppState.ReportBranchColumn, ReportBranchColumnArea, StringTable.GetString2(314580), "", 0)
                         retryCount += 1
                         If retryCount > _maxFailures Then
                             AmountTools.AppHelpers.WriteLog(StringTable.GetString2(1264684) & SessionState.AppState.ReportBranchColumn & StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
@@ -169,22 +169,22 @@ Namespace Data
                 End If
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
             Catch ex As Exception
-                If ScanIndexTertiary > 0 Then Apollo.ApolloAPI.sx_Close() : ScanIndexTertiary = 0
+                If ReportBranchColumnArea > 0 Then Apollo.ApolloAPI.sx_Close() : ReportBranchColumnArea = 0
                 Return False
             End Try
             Return True
         End Function
 
         ''' <summary>
-        ''' Same steps as OpenReportTypeColumnTable, for the report-section table and ScanIndexQuaternary.
+        ''' Same steps as OpenReportTypeColumnTable, for the report-section table and ReportSectionColumnArea.
         ''' </summary>
         Function OpenReportSectionColumnTable(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
             Try
                 ' Cleared so the Catch only closes a table opened during this call.
-                ScanIndexQuaternary = 0
+                ReportSectionColumnArea = 0
                 Dim retryCount As Integer = 0
                 If mode = StringTable.GetString2(70) Then
-                    Do While TryLockFileForAppend(SessionState.AppState.ReportSectionColumn, ScanIndexQuaternary, StringTable.GetString2(1264854), "", 0)
+                    Do While TryLockFileForAppend(SessionState.AppState.ReportSectionColumn, ReportSectionColumnArea, StringTable.GetString2(1264854), "", 0)
                         retryCount += 1
                         If retryCount > _maxFailures Then
                             AmountTools.AppHelpers.WriteLog(StringTable.GetString2(1264684) & SessionState.AppState.ReportSectionColumn & StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
@@ -199,7 +199,7 @@ Namespace Data
                         End If
                     Loop
                 Else
-                    Do While TryLockFileForRead(SessionState.AppState.ReportSectionColumn, ScanIndexQuaternary, StringTable.GetString2(1264854), "", 0)
+                    Do While TryLockFileForRead(SessionState.AppState.ReportSectionColumn, ReportSectionColumnArea, StringTable.GetString2(1264854), "", 0)
                         retryCount += 1
                         If retryCount > _maxFailures Then
                             AmountTools.AppHelpers.WriteLog(StringTable.GetString2(1264684) & SessionState.AppState.ReportSectionColumn & StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
@@ -216,22 +216,22 @@ Namespace Data
                 End If
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
             Catch ex As Exception
-                If ScanIndexQuaternary > 0 Then Apollo.ApolloAPI.sx_Close() : ScanIndexQuaternary = 0
+                If ReportSectionColumnArea > 0 Then Apollo.ApolloAPI.sx_Close() : ReportSectionColumnArea = 0
                 Return False
             End Try
             Return True
         End Function
 
         ''' <summary>
-        ''' Same steps as OpenReportTypeColumnTable, for the report-region table and ScanIndexQuinary.
+        ''' Same steps as OpenReportTypeColumnTable, for the report-region table and ReportRegionColumnArea.
         ''' </summary>
         Function OpenReportRegionColumnTable(Optional mode As String = "", Optional showPrompt As Boolean = True) As Boolean
             Try
                 ' Cleared so the Catch only closes a table opened during this call.
-                ScanIndexQuinary = 0
+                ReportRegionColumnArea = 0
                 Dim retryCount As Integer = 0
                 If mode = StringTable.GetString2(70) Then
-                    Do While TryLockFileForAppend(SessionState.AppState.ReportRegionColumn, ScanIndexQuinary, StringTable.GetString2(1264864), "", 0)
+                    Do While TryLockFileForAppend(SessionState.AppState.ReportRegionColumn, ReportRegionColumnArea, StringTable.GetString2(1264864), "", 0)
                         retryCount += 1
                         If retryCount > _maxFailures Then
                             AmountTools.AppHelpers.WriteLog(StringTable.GetString2(1264684) & SessionState.AppState.ReportRegionColumn & StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
@@ -246,7 +246,7 @@ Namespace Data
                         End If
                     Loop
                 Else
-                    Do While TryLockFileForRead(SessionState.AppState.ReportRegionColumn, ScanIndexQuinary, StringTable.GetString2(1264864), "", 0)
+                    Do While TryLockFileForRead(SessionState.AppState.ReportRegionColumn, ReportRegionColumnArea, StringTable.GetString2(1264864), "", 0)
                         retryCount += 1
                         If retryCount > _maxFailures Then
                             AmountTools.AppHelpers.WriteLog(StringTable.GetString2(1264684) & SessionState.AppState.ReportRegionColumn & StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
@@ -265,7 +265,7 @@ Namespace Data
             Catch ex As Exception
                 ' The close and reset are one statement line, so the field is zeroed only when a
                 ' close was attempted.
-                If ScanIndexQuinary > 0 Then Apollo.ApolloAPI.sx_Close() : ScanIndexQuinary = 0
+                If ReportRegionColumnArea > 0 Then Apollo.ApolloAPI.sx_Close() : ReportRegionColumnArea = 0
                 Return False
             End Try
             Return True

@@ -16,13 +16,13 @@ Partial Module BatchRunner
 			
 			' Cleared first so that a positive value seen in the catch block can only have been
 			' set during this call.
-			FirstCursor3 = 0
+			ReportExtraColumnPArea = 0
 			Dim attempts As Integer = 0
 			If a = StringTable.GetString2(70) Then
 				
 				' The loop keeps going while the lock call returns True, so True means the lock
 				' was not taken.
-				Do While TryLockFileForAppend(AppState.ReportExtraColumnP, FirstCursor3, StringTable.GetString2(1265004), "", 0)
+				Do While TryLockFileForAppend(AppState.ReportExtraColumnP, ReportExtraColumnPArea, StringTable.GetString2(1265004), "", 0)
 					
 					attempts += 1
 					If attempts > _maxFailures Then
@@ -53,7 +53,7 @@ Partial Module BatchRunner
 			Else
 				
 				' Same retry, log and prompt rules as the append loop above.
-				Do While TryLockFileForRead(AppState.ReportExtraColumnP, FirstCursor3, StringTable.GetString2(1265004), "", 0)
+				Do While TryLockFileForRead(AppState.ReportExtraColumnP, ReportExtraColumnPArea, StringTable.GetString2(1265004), "", 0)
 					
 					attempts += 1
 					If attempts > _maxFailures Then
@@ -85,10 +85,10 @@ Partial Module BatchRunner
 			
 			' sx_Close runs only when the cursor became positive during this call. Clearing the
 			' cursor afterwards keeps a later check from treating the area as still open.
-			If FirstCursor3 > 0 Then
+			If ReportExtraColumnPArea > 0 Then
 				
 				Call Apollo.ApolloAPI.sx_Close()
-				FirstCursor3 = 0
+				ReportExtraColumnPArea = 0
 			End If
 			
 			Return False
@@ -253,17 +253,17 @@ Partial Module BatchRunner
 		
 	End Function
 	''' <summary>
-	''' Same steps as OpenReportExtraColumnPTable, for ReportExtraColumnR with FifthCursor.
+	''' Same steps as OpenReportExtraColumnPTable, for ReportExtraColumnR with ReportExtraColumnRArea.
 	''' </summary>
 	Public Function OpenReportExtraColumnRTable(Optional a As String = "", Optional c As Boolean = True) As Boolean
 		
 		Try
 			
-			FifthCursor = 0
+			ReportExtraColumnRArea = 0
 			Dim attempts As Integer = 0
 			If a = StringTable.GetString2(70) Then
 				
-				Do While TryLockFileForAppend(AppState.ReportExtraColumnR, FifthCursor, StringTable.GetString2(1265034), "", 0)
+				Do While TryLockFileForAppend(AppState.ReportExtraColumnR, ReportExtraColumnRArea, StringTable.GetString2(1265034), "", 0)
 					
 					attempts += 1
 					If attempts > _maxFailures Then
@@ -287,7 +287,7 @@ Partial Module BatchRunner
 				
 			Else
 				
-				Do While TryLockFileForRead(AppState.ReportExtraColumnR, FifthCursor, StringTable.GetString2(1265034), "", 0)
+				Do While TryLockFileForRead(AppState.ReportExtraColumnR, ReportExtraColumnRArea, StringTable.GetString2(1265034), "", 0)
 					
 					attempts += 1
 					If attempts > _maxFailures Then
@@ -315,10 +315,10 @@ Partial Module BatchRunner
 			
 		Catch ex As Exception
 			
-			If FifthCursor > 0 Then
+			If ReportExtraColumnRArea > 0 Then
 				
 				Call Apollo.ApolloAPI.sx_Close()
-				FifthCursor = 0
+				ReportExtraColumnRArea = 0
 			End If
 			
 			Return False

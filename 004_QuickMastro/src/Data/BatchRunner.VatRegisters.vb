@@ -1,7 +1,7 @@
 Namespace Data
 Partial Module BatchRunner
     ''' <summary>Work area of register 3's delivery-note table (VatRegisters2 picks the area by register
-    ''' number: QuinaryBatchIndex, Setting68, this, ScanCursor).</summary>
+    ''' number: ReportExtraColumnADArea, Setting68, this, ScanCursor).</summary>
     Public TertiaryBatchIndex As Short
 
     ''' <summary>Opens the pro-rata work table (TmpRegPrev, tag TAG_TmpRegPrev) the way OpenNamedTable opens

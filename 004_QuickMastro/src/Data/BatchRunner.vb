@@ -37,13 +37,13 @@ Namespace Data
         Public LastIndexFifth As Short
         Public Setting16 As Short
         Public ReportSequenceColumnArea As Short
-        Public ScanIndexQuaternary As Short
+        Public ReportSectionColumnArea As Short
         Public Setting19 As Short
         Public ReportNoteColumnArea As Short
         Public ReportIdColumnArea As Short
-        Public ScanIndexPrimary As Short
+        Public ReportTypeColumnArea As Short
         Public Setting23 As Short
-        Public ScanIndexQuinary As Short
+        Public ReportRegionColumnArea As Short
         Public ReportOwnerColumnArea As Short
         Public SecondaryPageCursor As Short
         Public ReportExtraColumnBArea As Short
@@ -59,28 +59,28 @@ Namespace Data
         Public QuinaryPageCursor As Short
         Public BetaCursor As Short
         Public DeltaCursor As Short
-        Public FirstCursor3 As Short
+        Public ReportExtraColumnPArea As Short
         Public SecondCursor4 As Short
         Public ReportExtraColumnXArea As Short
         Public Setting43 As Short
         Public FourthCursor As Short
-        Public FifthCursor As Short
+        Public ReportExtraColumnRArea As Short
         Public FirstCursor2 As Short
         Public Setting47 As Short
         Public FirstUseResult As Short
-        Public PrimaryBatchIndex As Short
+        Public ReportExtraColumnSArea As Short
         Public SecondUseResult As Short
         Public Setting51 As Short
-        Public SecondaryBatchIndex As Short
-        Public Setting53 As Short
-        Public ScanOffsetPrimary As Short
-        Public QuaternaryBatchIndex As Short
-        Public QuinaryBatchIndex As Short
-        Public ScanOffsetSecondary As Short
+        Public ReportExtraColumnAAArea As Short
+        Public ReportExtraColumnABArea As Short
+        Public ReportExtraColumnAFArea As Short
+        Public ReportExtraColumnAEArea As Short
+        Public ReportExtraColumnADArea As Short
+        Public ReportExtraColumnACArea As Short
         Public ScanOffsetTertiary As Short
         Public Setting59 As Short
-        Public ScanOffsetQuaternary As Short
-        Public ScanOffsetQuinary As Short
+        Public ReportExtraColumnAHArea As Short
+        Public ReportExtraColumnAKArea As Short
         Public SecondaryCursor5 As Short
         Public Setting63 As Short
         Public Counter64 As Integer

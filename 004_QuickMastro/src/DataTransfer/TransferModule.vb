@@ -77,11 +77,11 @@ Module TransferModule
             ' act on the selected area, so the Select calls around them decide which area is the
             ' source and which the target.
             ApolloAPI.sx_GetRecord(buffer2)
-            ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
             ' Only keys absent from the current area are appended. Existing rows are never changed
             ' here.
             If ApolloAPI.sx_Seek(wnewcode) = 0 Then
-                ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 ApolloAPI.sx_AppendBlank()
                 ApolloAPI.sx_PutRecord(buffer2)
                 ApolloAPI.sx_Commit()
@@ -713,21 +713,21 @@ Module TransferModule
             End If
 
             Dim trovosto As Integer = 0
-            ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
             ' This key is the 13-character code followed by the second field exactly as read.
             ' Unlike ImportRecords, the field is neither trimmed nor cut to three characters.
             wnewcode = Mid(wCODSTUD & Space(13), 1, 13) & lDSstudente
             If ApolloAPI.sx_Seek(wnewcode) Then
                 trovosto = 0
 
-                ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 Dim vCODSTUD As String
 
                 vCODSTUD = ApolloAPI.sx_GetString(StringTable.GetString2(31266)).Trim
                 bCODRID = ApolloAPI.sx_GetString(StringTable.GetString2(31282))
             Else
 
-                ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 ApolloAPI.sx_AppendBlank()
                 ApolloAPI.sx_Replace(StringTable.GetString2(31266), 1024, ByteConverter.ToDefaultBytes(wCODSTUD))
                 ApolloAPI.sx_Replace(StringTable.GetString2(31298), 1024, ByteConverter.ToDefaultBytes(lDSstudente))

@@ -237,7 +237,7 @@ Namespace FiscalReports
             End If
 
             BatchRunner.OpenReportExtraColumnRTable(StringTable.GetString2(70), True)
-            sx_Select(BatchRunner.FifthCursor)
+            sx_Select(BatchRunner.ReportExtraColumnRArea)
             ' A zero result from tagging only shows a message, and the build continues.
             tagResult = sx_IndexTag("", StringTable.GetString2(1283292), StringTable.GetString2(1333714), 0, 0, "")
             If tagResult = 0 Then
@@ -402,7 +402,7 @@ Namespace FiscalReports
                         ' A row is written only when at least one code is not all spaces. An empty
                         ' code counts as blank, because it equals Space(0).
                         If debitCode <> Space(Len(debitCode)) Or creditCode <> Space(Len(creditCode)) Then
-                            sx_Select(BatchRunner.FifthCursor)
+                            sx_Select(BatchRunner.ReportExtraColumnRArea)
                             sx_AppendBlank()
                             ' All values are stored as formatted text and are read back with Val
                             ' when the detail lines are built.
@@ -725,7 +725,7 @@ Namespace FiscalReports
                 End With
 
                 If accounts(rowIndex, 1) <> "" Then
-                    sx_Select(BatchRunner.FifthCursor)
+                    sx_Select(BatchRunner.ReportExtraColumnRArea)
                     sx_GoTop()
 
                     ' The seek positions on the first work row for this code. The inner loop stops
@@ -735,7 +735,7 @@ Namespace FiscalReports
                     If sx_Seek(Trim(accounts(rowIndex, 1))) And accounts(rowIndex, 1) <> lastAccountCode Then
                         lastAccountCode = accounts(rowIndex, 1)
                         Do
-                            sx_Select(BatchRunner.FifthCursor)
+                            sx_Select(BatchRunner.ReportExtraColumnRArea)
                             If sx_GetString(StringTable.GetString2(599924)).Trim() <> Trim(accounts(rowIndex, 1)) Then Exit Do
 
                             linkedAccount = Trim(sx_GetString(StringTable.GetString2(599934)))
@@ -797,7 +797,7 @@ Namespace FiscalReports
                                 lineCount = lineCount + 1
                             End If
 
-                            sx_Select(BatchRunner.FifthCursor)
+                            sx_Select(BatchRunner.ReportExtraColumnRArea)
                             sx_Skip(1)
                         Loop
                     End If

@@ -1291,7 +1291,7 @@ errori:
                                         Case 1
                                             sSuffisso = AppState.ButtonIgnoreText
                                             BatchRunner.OpenReportExtraColumnAETable(StringTable.GetString2(70), True)
-                                            qDestinazione = BatchRunner.QuaternaryBatchIndex
+                                            qDestinazione = BatchRunner.ReportExtraColumnAEArea
                                             If copyGroup1 Then bCopia = True
                                         Case 2
                                             sSuffisso = AppState.ButtonGridText
@@ -1439,7 +1439,7 @@ errori:
                                     Apollo.ApolloAPI.sx_Select(qCollegati)
                                     sCodiceRiga = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31266)).Trim()
                                     sVariante = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31298))
-                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                     ' Linked records are keyed by the code padded to 13 characters
                                     ' plus the variant, e.g. "AB12" followed by nine spaces. Only
                                     ' records absent from the destination are copied, with field
@@ -1451,7 +1451,7 @@ errori:
                                         sCodiceNuovo = TranslateCode(sCodice)
                                         Apollo.ApolloAPI.sx_Select(qCollegati)
                                         Apollo.ApolloAPI.sx_GetRecord(bRecord)
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                         Apollo.ApolloAPI.sx_AppendBlank()
                                         Apollo.ApolloAPI.sx_PutRecord(bRecord)
                                         Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(31342), 1024, ByteConverter.ToDefaultBytes(sCodiceNuovo))
@@ -1462,7 +1462,7 @@ errori:
                                 Loop
                                 Apollo.ApolloAPI.sx_Select(qCollegati)
                                 Apollo.ApolloAPI.sx_Close()
-                                Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                 Apollo.ApolloAPI.sx_Close()
                             End If
                         End If

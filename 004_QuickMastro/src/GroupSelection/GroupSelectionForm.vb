@@ -341,7 +341,7 @@ Namespace GroupSelection
             Dim SaltaRiga As Boolean
             Dim Righe As New List(Of String)
             While Not Apollo.ApolloAPI.sx_Eof()
-                Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 Spazi = Space(10)
                 Codice = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31266))
                 Descrizione = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31282))
@@ -398,7 +398,7 @@ Namespace GroupSelection
                                 .RowHidden(.RowCount - 1) = True
                             End With
                         End If
-                        Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                        Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                     End If
 
                     ' Hides the row when group plus account is not found on the "Quarto" order.
@@ -412,16 +412,16 @@ Namespace GroupSelection
                                 .RowHidden(.RowCount - 1) = True
                             End With
                         End If
-                        Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                        Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                     End If
                 End If
 
                 ' Skip must act on the scanned table. The seeks above change the selected area.
-                Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 Call Apollo.ApolloAPI.sx_Skip(1)
             End While
 
-            Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             Call Apollo.ApolloAPI.sx_Close()
 
             Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)

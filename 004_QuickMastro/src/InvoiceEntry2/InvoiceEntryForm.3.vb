@@ -227,7 +227,7 @@ Partial Class InvoiceEntryForm
                     ' Two work areas are used: the scan area walks the sales records, and the
                     ' primary cursor looks up group membership. The scan area must be selected
                     ' again before Skip, or the wrong table moves.
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                     articleCode = Apollo.ApolloAPI.sx_GetString("MVENDITE.CODICE_ARTICOLO")
                     padding = Space(10)
                     description = Apollo.ApolloAPI.sx_GetString("MVENDITE.CODICE_ARTICOLO").Trim
@@ -263,7 +263,7 @@ Partial Class InvoiceEntryForm
                         .TextMatrix(gridRow, 8) = userName
                         gridRow = gridRow + 1
                     End If
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                     Apollo.ApolloAPI.sx_Skip(1)
 
                 Loop

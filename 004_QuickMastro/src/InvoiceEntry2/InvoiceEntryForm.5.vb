@@ -222,7 +222,7 @@ Partial Friend Class InvoiceEntryForm
 					quantity = 0
 					If (Trim(itemCode) <> "" And Trim(itemCode) <> Trim(Resources2.StringTable.GetString(31160))) And Trim(itemCode) <> Trim(Resources2.StringTable.GetString(30530)) Then
 						quantity = Val(Formatting.AmountFormatter.DecodeAmountText((.TextMatrix(gridRow, 2))))
-						Call ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+						Call ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 						If ApolloAPI.sx_Seek(itemCode) Then
 							If optFattura.Checked = True Then
 								invoiceFieldName = Resources2.StringTable.GetString(61206) & Trim(DocumentKind)
@@ -246,7 +246,7 @@ Partial Friend Class InvoiceEntryForm
 					End If
 				Next
 
-				Call ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+				Call ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 				Call ApolloAPI.sx_Close()
 			End With
 

@@ -106,7 +106,7 @@ Partial Friend Class InvoiceEntryForm
                 Rg = ReHM
             End If
 
-            sx_Select(BatchRunner.ScanOffsetPrimary)
+            sx_Select(BatchRunner.ReportExtraColumnAFArea)
             If sx_Seek(LilForn) Then
 
                 AliasPr = sx_GetString(StringTable.GetString2(31190)).Trim
@@ -123,7 +123,7 @@ Partial Friend Class InvoiceEntryForm
                             Exit Do
                         End If
 
-                        sx_Select(BatchRunner.ScanOffsetPrimary)
+                        sx_Select(BatchRunner.ReportExtraColumnAFArea)
                         LilCod = Space(10) : LilDesc = sx_GetString(StringTable.GetString2(31266))
                         ' Records with the same key follow each other after the seek. The first
                         ' record with a different key ends the pass.
@@ -157,7 +157,7 @@ Partial Friend Class InvoiceEntryForm
 
                             ' The primary area has to be selected again before the skip, because
                             ' sx_Skip and sx_Eof work on the selected area.
-                            sx_Select(BatchRunner.ScanOffsetPrimary)
+                            sx_Select(BatchRunner.ReportExtraColumnAFArea)
                             ' Only the first row of a pass, which is the row the code was typed
                             ' in, gets the record's data. Later rows get the fixed text and zeros.
                             If ReHM = Rg Then
@@ -216,7 +216,7 @@ Partial Friend Class InvoiceEntryForm
         ' The row before ReHM is selected. That is the last filled row when any rows were
         ' written.
         flexFatture.Row = ReHM - 1
-        sx_Select(BatchRunner.ScanOffsetPrimary)
+        sx_Select(BatchRunner.ReportExtraColumnAFArea)
         Call sx_Close()
         sx_Select(CShort(BatchRunner.Counter64))
         Call sx_Close()
@@ -253,7 +253,7 @@ Partial Friend Class InvoiceEntryForm
                 Exit Do
             End If
 
-            sx_Select(BatchRunner.ScanOffsetPrimary)
+            sx_Select(BatchRunner.ReportExtraColumnAFArea)
             R1 = Space(10) : LilDesc = sx_GetString(StringTable.GetString2(31266))
             If LilForn = LilDesc Then
                 LilName = sx_GetString(StringTable.GetString2(31282))
@@ -297,7 +297,7 @@ Partial Friend Class InvoiceEntryForm
                     ReHM = ReHM + 1
                 End If
 
-                sx_Select(BatchRunner.ScanOffsetPrimary)
+                sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 ' The inner seek below moves the cursor. This record number lets the loop return
                 ' to the box line afterwards and step to the next one.
                 RecTrovato1 = sx_RecNo()
@@ -309,7 +309,7 @@ Partial Friend Class InvoiceEntryForm
                             Exit Do
                         End If
 
-                        sx_Select(BatchRunner.ScanOffsetPrimary)
+                        sx_Select(BatchRunner.ReportExtraColumnAFArea)
                         R1 = Space(10) : LilDesc = sx_GetString(StringTable.GetString2(31266))
                         If LilCod = LilDesc Then
                             LilName = sx_GetString(StringTable.GetString2(31282))
@@ -362,7 +362,7 @@ Partial Friend Class InvoiceEntryForm
                     Loop
                 End If
 
-                sx_Select(BatchRunner.ScanOffsetPrimary)
+                sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 ' This goes back to the box line saved before the contents seek, so that the skip
                 ' moves on to the next box line and not past the contents.
                 Call sx_Go(RecTrovato1)

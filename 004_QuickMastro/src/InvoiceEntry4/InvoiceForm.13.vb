@@ -72,7 +72,7 @@ Namespace InvoiceEntry4
                         Exit While
                     End If
 
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                     lsCod = Space(10)
                     lsTemp = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31266))
 
@@ -177,7 +177,7 @@ Namespace InvoiceEntry4
                     End If
 
                     '2 STEP
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                     ' Remember the current item record before seeking the series code, so the scan
                     ' can return to it afterwards.
                     liRecOld = Apollo.ApolloAPI.sx_RecNo
@@ -195,7 +195,7 @@ Namespace InvoiceEntry4
                                        , MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                                 Exit While
                             End If
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                             lsCod = Space(10)
                             lsTemp = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31266))
 
@@ -292,7 +292,7 @@ Namespace InvoiceEntry4
                         End While
                     End If
 
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                     ' The seek for linked rows moves the record pointer, so go back to the saved
                     ' item record and skip past it. The outer scan then carries on from the row
                     ' after the item, wherever the inner loop stopped.

@@ -201,7 +201,7 @@ Namespace InvoiceEntry4
                                 If sx_Seek(sChiave & sArt) Then
                                     nPrezzo = sx_GetDouble(StringTable.GetString2(31378))
                                 Else
-                                    Call sx_Select(BatchRunner.ScanOffsetPrimary)
+                                    Call sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                     If sx_Seek(sArt) Then
                                         nPrezzo = sx_GetDouble(StringTable.GetString2(28878))
                                     Else
@@ -214,7 +214,7 @@ Namespace InvoiceEntry4
                         Next
                         Call sx_Select(CShort(BatchRunner.Counter64))
                         Call sx_Close()
-                        Call sx_Select(BatchRunner.ScanOffsetPrimary)
+                        Call sx_Select(BatchRunner.ReportExtraColumnAFArea)
                         Call sx_Close()
                         ' Totals are rebuilt because column 4 prices may have changed.
                         Call RecalculateInvoiceTotals(False)
@@ -805,7 +805,7 @@ Namespace InvoiceEntry4
                         If Trim(sArt) <> "" And Trim(sArt) <> Trim(StringTable.GetString2(31160)) And Trim(sArt) <> Trim(StringTable.GetString2(30530)) Then
 
                             dTotConta = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(cms, 2)))
-                            Call sx_Select(BatchRunner.ScanOffsetPrimary)
+                            Call sx_Select(BatchRunner.ReportExtraColumnAFArea)
                             If sx_Seek(sArt) Then
                                 If optFattura.Checked Then
                                     sCampoVen = "CampoMemo0" & Trim(OperationMode.ToString())
@@ -825,7 +825,7 @@ Namespace InvoiceEntry4
                             End If
                         End If
                     Next
-                    Call sx_Select(BatchRunner.ScanOffsetPrimary)
+                    Call sx_Select(BatchRunner.ReportExtraColumnAFArea)
                     Call sx_Close()
                 End With
 

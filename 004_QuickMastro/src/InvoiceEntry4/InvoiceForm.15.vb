@@ -167,11 +167,11 @@ Partial Friend Class InvoiceForm
             If rowCode <> "" And _documentAmounts(rowIndex) = AppState.ClientNote Then
                 Select Case OperationMode
                     Case 1
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.QuinaryBatchIndex)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnADArea)
                     Case 2
                         Apollo.ApolloAPI.sx_Select(BatchRunner.Setting68)
                     Case 3
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.QuaternaryBatchIndex)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                     Case 4
                         Apollo.ApolloAPI.sx_Select(BatchRunner.ScanCursor)
                 End Select
@@ -200,11 +200,11 @@ Partial Friend Class InvoiceForm
                                     ' The batch area is selected again because the stock seek
                                     ' below switches the current area.
                                     Case 1
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.QuinaryBatchIndex)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnADArea)
                                     Case 2
                                         Apollo.ApolloAPI.sx_Select(BatchRunner.Setting68)
                                     Case 3
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.QuaternaryBatchIndex)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                                     Case 4
                                         Apollo.ApolloAPI.sx_Select(BatchRunner.ScanCursor)
                                 End Select
@@ -215,7 +215,7 @@ Partial Friend Class InvoiceForm
                                     ' The quantity is read from 7 characters starting at position
                                     ' 161. Blank text reads as 0.
                                     quantity = Val(Mid(lineData, 161, 7))
-                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                     ' Item codes not found in the stock table are skipped without
                                     ' a message.
                                     If Apollo.ApolloAPI.sx_Seek(itemCode) <> 0 Then
@@ -241,11 +241,11 @@ Partial Friend Class InvoiceForm
                         ' was selected last.
                         Select Case OperationMode
                             Case 1
-                                Apollo.ApolloAPI.sx_Select(BatchRunner.QuinaryBatchIndex)
+                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnADArea)
                             Case 2
                                 Apollo.ApolloAPI.sx_Select(BatchRunner.Setting68)
                             Case 3
-                                Apollo.ApolloAPI.sx_Select(BatchRunner.QuaternaryBatchIndex)
+                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                             Case 4
                                 Apollo.ApolloAPI.sx_Select(BatchRunner.ScanCursor)
                         End Select

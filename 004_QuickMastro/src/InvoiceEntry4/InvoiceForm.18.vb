@@ -103,7 +103,7 @@ Namespace InvoiceEntry4
                             Case 1
                                 ' The mode's work area is selected on every pass, so the field
                                 ' reads, the Eof test and the skip all act on it.
-                                sx_Select(BatchRunner.QuinaryBatchIndex)
+                                sx_Select(BatchRunner.ReportExtraColumnADArea)
                             Case 2
                                 sx_Select(BatchRunner.Setting68)
                             Case 3
@@ -267,7 +267,7 @@ lpNext:
                     Do
                         Select Case OperationMode
                             Case 1
-                                sx_Select(BatchRunner.QuinaryBatchIndex)
+                                sx_Select(BatchRunner.ReportExtraColumnADArea)
                             Case 2
                                 sx_Select(BatchRunner.Setting68)
                             Case 3

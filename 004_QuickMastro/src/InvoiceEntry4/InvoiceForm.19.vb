@@ -65,7 +65,7 @@ PROX_SCAD:
 						' read for one item: 1, 16, 31 and so on below 1465, so at most 98
 						' records.
 						For slot = blockStart To blockStart + 15
-							' The seek below switches to the BatchRunner.ScanOffsetPrimary area,
+							' The seek below switches to the BatchRunner.ReportExtraColumnAFArea area,
 							' so the lot table must be selected again before each slot is read.
 							Call ApolloAPI.sx_Select(tableHandle)
 							slotNumber = 1 + (slot - blockStart)
@@ -75,7 +75,7 @@ PROX_SCAD:
 								' The quantity is the 7 characters from position 161 of the slot
 								' record. The lot code is its first 13 characters.
 								quantity = Val(Mid$(slotRecord, 161, 7))
-								Call ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+								Call ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
 								If ApolloAPI.sx_Seek(slotCode) <> 0 Then
 									If lotKind = StringTable.GetString2(50548) Then
 										' The field name ends with OperationMode, so mode 2

@@ -76,7 +76,7 @@ Partial Class InvoiceForm
                                         ' The area is selected again before each read and each
                                         ' skip, so both act on the cursor of the current operation
                                         ' mode.
-                                        sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                                        sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                                     Case 2
                                         sx_Select(Data.BatchRunner.SecondaryCursor3)
                                     Case 3
@@ -102,7 +102,7 @@ Partial Class InvoiceForm
                                 End If
                                 Select Case OperationMode
                                     Case 1
-                                        sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                                        sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                                     Case 2
                                         sx_Select(Data.BatchRunner.SecondaryCursor3)
                                     Case 3
@@ -137,7 +137,7 @@ Partial Class InvoiceForm
                 Do
                     Select Case OperationMode
                         Case 1
-                            sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                            sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                         Case 2
                             sx_Select(Data.BatchRunner.SecondaryCursor3)
                         Case 3
@@ -160,7 +160,7 @@ Partial Class InvoiceForm
                     End If
                     Select Case OperationMode
                         Case 1
-                            sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                            sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                         Case 2
                             sx_Select(Data.BatchRunner.SecondaryCursor3)
                         Case 3

@@ -134,7 +134,7 @@ Partial Friend Class InvoiceForm
                 nRiga = lRowRifPren
             End If
 
-            sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             If sx_Seek(vArt) <> 0 Then
                 sDeskArt = sx_GetString(StringTable.GetString2(31190)).Trim
 
@@ -153,7 +153,7 @@ Partial Friend Class InvoiceForm
                             Exit While
                         End If
 
-                        sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                        sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                         vArtCod = sx_GetString(StringTable.GetString2(31266))
                         If vArt = vArtCod Then
                             vArtDes = sx_GetString(StringTable.GetString2(31282))
@@ -196,7 +196,7 @@ Partial Friend Class InvoiceForm
                             ' Reselect the primary table before moving on, because the history
                             ' lookup switched to Counter64 and sx_Skip and sx_Eof act on the
                             ' selected table.
-                            sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                            sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
                             ' Only the first record of each article gets a full row; further
                             ' records with the same code become continuation rows that carry just
@@ -296,7 +296,7 @@ Partial Friend Class InvoiceForm
             End If
         Next iSel
 
-        sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+        sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
         sx_Close()
         sx_Select(Data.BatchRunner.Counter64)
         sx_Close()

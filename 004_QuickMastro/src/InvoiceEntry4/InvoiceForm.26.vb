@@ -331,7 +331,7 @@ Partial Friend Class InvoiceForm
             While True
                 Select Case OperationMode
                     Case 1
-                        sx_Select(BatchRunner.QuaternaryBatchIndex)
+                        sx_Select(BatchRunner.ReportExtraColumnAEArea)
                     Case 2
                         sx_Select(BatchRunner.SecondaryCursor3)
                     Case 3
@@ -781,7 +781,7 @@ Partial Friend Class InvoiceForm
 
                     del = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(j8, 2)))
 
-                    sx_Select(BatchRunner.ScanOffsetPrimary)
+                    sx_Select(BatchRunner.ReportExtraColumnAFArea)
                     If sx_Seek(articleCode) <> 0 Then
                         If optFattura.Checked Then
 
@@ -810,7 +810,7 @@ Partial Friend Class InvoiceForm
 
                 End If
             Next
-            sx_Select(BatchRunner.ScanOffsetPrimary) : sx_Close()
+            sx_Select(BatchRunner.ReportExtraColumnAFArea) : sx_Close()
 
         End With
 

@@ -259,7 +259,7 @@ Namespace InvoiceEntry4
                                 Case 1
                                     ' The invoice area must be reselected on every pass because
                                     ' the item seek below switches areas.
-                                    sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                                    sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                                 Case 2
                                     sx_Select(Data.BatchRunner.SecondaryCursor3)
                                 Case 3
@@ -277,7 +277,7 @@ Namespace InvoiceEntry4
                                 ' character, uses a period as the decimal separator, and gives 0
                                 ' for blank text.
                                 QuantitaRigo = Val(Mid(codice, 161, 7))
-                                sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                                sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                                 ' Codes not found among the items are skipped without a message.
                                 If sx_Seek(mTmp) <> 0 Then
                                     ' TipoDocumento is read once per invoice record and applies to
@@ -303,7 +303,7 @@ Namespace InvoiceEntry4
                     ' rather than items.
                     Select Case OperationMode
                         Case 1
-                            sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                            sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                         Case 2
                             sx_Select(Data.BatchRunner.SecondaryCursor3)
                         Case 3

@@ -57,7 +57,7 @@ Partial Friend Class InvoiceForm
             Next Riga
 
             Do
-                sx_Select(BatchRunner.ScanOffsetSecondary)
+                sx_Select(BatchRunner.ReportExtraColumnACArea)
                 NumeroLetto = sx_GetString(StringTable.GetString2(93306)).Trim
                 ClienteLetto = sx_GetString(StringTable.GetString2(29648)).Trim
                 If NumeroLetto = NumeroFT And Cliente = ClienteLetto And ColorLine < 1465 Then

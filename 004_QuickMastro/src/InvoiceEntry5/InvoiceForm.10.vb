@@ -124,7 +124,7 @@ Partial Friend Class InvoiceForm
                     a = CShort(MyRowDoc)
                 End If
 
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 ' Non-zero means found. A document code that is not found is skipped without a
                 ' message.
                 If Apollo.ApolloAPI.sx_Seek(xCodDoc) <> 0 Then
@@ -140,7 +140,7 @@ Partial Friend Class InvoiceForm
                                 Exit Do
                             End If
 
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                             xNBolla = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31266))
                             ' Rows are read in key order after the seek. The first record with
                             ' another document number ends this document.
@@ -176,7 +176,7 @@ Partial Friend Class InvoiceForm
 
                             If Mid(xTipoBolla, 1, 2) = Resources2.StringTable.GetString2(31394) Then xNBolla = Resources2.StringTable.GetString2(30530)
 
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
                             ' Only the first row of each document gets the header values.
                             ' Following rows get fixed resource texts, while columns 1 and 8 are
@@ -240,7 +240,7 @@ Partial Friend Class InvoiceForm
                 End If
             Next
 
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_Select(CShort(Data.BatchRunner.Counter64))
             Apollo.ApolloAPI.sx_Close()

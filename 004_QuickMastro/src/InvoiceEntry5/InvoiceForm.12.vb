@@ -174,7 +174,7 @@ Partial Friend Class InvoiceForm
                                 ' nothing.
                                 amount = Val(vb.Mid(lineData, 161, 7))
                                 'recupero il saldo del conto
-                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
                                 If (Apollo.ApolloAPI.sx_Seek(accountCode) <> 0) Then
                                     Dim fldName As String

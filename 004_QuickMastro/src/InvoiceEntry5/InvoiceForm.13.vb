@@ -244,7 +244,7 @@ Partial Friend Class InvoiceForm
                 ' Rows with a blank code or either of the two reserved codes do not change stock.
                 If Trim(xVk) <> "" And Trim(xVk) <> Trim(StringTable.GetString2(31160)) And Trim(xVk) <> Trim(StringTable.GetString2(30530)) Then
                     xImp = Val(AmountFormatter.NormalizeDecimalText((.TextMatrix(_numRighe, 2))))
-                    ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                     ' An unknown item only raises a message. The document records are already
                     ' committed and the other rows are still processed.
                     If ApolloAPI.sx_Seek(xVk) <> 0 Then
@@ -263,7 +263,7 @@ Partial Friend Class InvoiceForm
             Next
         End With
 
-        ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
         ApolloAPI.sx_Close()
 
         If MsgBox(StringTable.GetString2(222186), vbQuestion + vbYesNo, StringTable.GetString2(1720)) = vbYes Then

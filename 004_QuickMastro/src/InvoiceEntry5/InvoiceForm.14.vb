@@ -223,7 +223,7 @@ Namespace InvoiceEntry5
                             ' quantity.
                             If Trim(articleCode) <> "" And Trim(articleCode) <> Trim(Resources2.StringTable.GetString2(31160)) And Trim(articleCode) <> Trim(Resources2.StringTable.GetString2(30530)) Then
                                 quantity = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(rowIdx, 2)))
-                                sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                                sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                                 If sx_Seek(articleCode) <> 0 Then
                                     ' Each registration number has its own counter field. For
                                     ' example, registration 4 uses the prefix followed by "4".
@@ -240,7 +240,7 @@ Namespace InvoiceEntry5
                                 End If
                             End If
                         Next
-                        sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                        sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                         sx_Close()
                     End With
                     If QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(222186), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Resources2.StringTable.GetString2(1720)) = MsgBoxResult.Yes Then

@@ -149,7 +149,7 @@ Partial Friend Class InvoiceForm
         Exit While
       End If
 
-      ApolloAPI.sx_Select(Global.Data.BatchRunner.ScanOffsetPrimary)
+      ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportExtraColumnAFArea)
       riempimento = Space(10)
       sqlQuant = ApolloAPI.sx_GetString(StringTable.GetString2(31266))
       ' The scan relies on records with the same key being next to each other, and it ends at the
@@ -199,7 +199,7 @@ Partial Friend Class InvoiceForm
         flexFatture.TextMatrix(target, 8) = Descrizione2
         target += 1
       End If
-      ApolloAPI.sx_Select(Global.Data.BatchRunner.ScanOffsetPrimary)
+      ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportExtraColumnAFArea)
       ris9 = ApolloAPI.sx_RecNo()
       If ApolloAPI.sx_Seek(ricercaNoIva) Then
         primaRiga = target
@@ -208,7 +208,7 @@ Partial Friend Class InvoiceForm
             QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(31210), MsgBoxStyle.Critical, StringTable.GetString2(1720))
             Exit While
           End If
-          ApolloAPI.sx_Select(Global.Data.BatchRunner.ScanOffsetPrimary)
+          ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportExtraColumnAFArea)
           riempimento = Space(10)
           sqlQuant = ApolloAPI.sx_GetString(StringTable.GetString2(31266))
           If ricercaNoIva <> sqlQuant Then
@@ -277,7 +277,7 @@ Partial Friend Class InvoiceForm
           If ApolloAPI.sx_Eof() Then Exit While
         End While
       End If
-      ApolloAPI.sx_Select(Global.Data.BatchRunner.ScanOffsetPrimary)
+      ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportExtraColumnAFArea)
       ApolloAPI.sx_Go(ris9)
       ApolloAPI.sx_Skip(1)
       If ApolloAPI.sx_Eof() Then Exit While

@@ -190,7 +190,7 @@ Partial Friend Class InvoiceEntryForm
                     If Trim(articleCode) <> "" And Trim(articleCode) <> Trim(StringTable.GetString2(31160)) And Trim(articleCode) <> Trim(StringTable.GetString2(30530)) Then
                         quantity = Val(AmountFormatter.RoundToDecimals(.TextMatrix(gridRow, 2), CShort(AppState.ColumnWeights(CurrentIndex))))
 
-                        sx_Select(BatchRunner.ScanOffsetPrimary)
+                        sx_Select(BatchRunner.ReportExtraColumnAFArea)
                         If sx_Seek(articleCode) Then
                             ' An invoice adds to the loaded quantity and overwrites the last cost
                             ' with the row amount. A credit note only adds to the credited
@@ -219,7 +219,7 @@ Partial Friend Class InvoiceEntryForm
                     End If
                 Next
 
-                sx_Select(BatchRunner.ScanOffsetPrimary)
+                sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 sx_Close()
 
             End If

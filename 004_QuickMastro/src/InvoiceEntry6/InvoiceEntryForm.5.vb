@@ -327,7 +327,7 @@ Namespace InvoiceEntry6
                                 ' Seeking moves to the article area. The scan area is reselected
                                 ' at the top of each slot and before the skip, so that reading and
                                 ' skipping happen on the invoice records.
-                                Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                 If Apollo.ApolloAPI.sx_Seek(art) <> 0 Then
                                     Dim balanceField As String
                                     Dim qt As Decimal

@@ -129,7 +129,7 @@ Partial Friend Class InvoiceEntryForm
             End If
 
 
-            Call sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            Call sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
 
             If sx_Seek(codArticolo) Then
@@ -154,7 +154,7 @@ NextCampione:
                         GoTo FineCampione
                     End If
 
-                    Call sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                    Call sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
                     Dim codLetto As String
                     codLetto = sx_GetString(Resources2.StringTable.GetString2(31266))
@@ -225,7 +225,7 @@ NextCampione:
 
                     ' Reselect the primary table, because the supplier lookup left Counter64
                     ' selected and the skip below must move the primary scan.
-                    Call sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                    Call sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
                     If nRett = riga Then
 
@@ -296,7 +296,7 @@ FineCampione:
         Me.flexFatture.Row = nRett - 1
         ' Each close acts on the selected table, so both tables are selected in turn before
         ' closing.
-        Call sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+        Call sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
         Call sx_Close()
         Call sx_Select(Data.BatchRunner.Counter64)
         Call sx_Close()
@@ -330,7 +330,7 @@ NextCampione:
             GoTo FineCampioni
         End If
 
-        Call sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+        Call sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
         Dim codLetto As String
         codLetto = sx_GetString(Resources2.StringTable.GetString2(31266))
@@ -416,7 +416,7 @@ NextCampione:
 
         End If
 
-        Call sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+        Call sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
         Dim recNo As Integer
         recNo = sx_RecNo
@@ -431,7 +431,7 @@ NextCampione2:
                 GoTo FineCollegati
             End If
 
-            Call sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            Call sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
             codLetto = sx_GetString(Resources2.StringTable.GetString2(31266))
 
@@ -525,7 +525,7 @@ NextCampione2:
 
 FineCollegati:
 
-        Call sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+        Call sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
         Call sx_Go(recNo)
 
         Call sx_Skip(1)

@@ -56,7 +56,7 @@ Partial Class InvoiceForm
             End If
             ' Reselect the primary area on every pass, since the price lookup below switches to
             ' another area.
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             filler = Space(10)
             codChiave = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31266))
             ' Reading starts at the current position and stops at the first record whose key is
@@ -106,7 +106,7 @@ Partial Class InvoiceForm
                 flexFatture.TextMatrix(riga, 8) = riferimento
                 riga = riga + 1
             End If
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             ' The inner seek moves this same area off the article's record, so its record number
             ' is kept here and restored at the end of each pass before skipping to the next
             ' record.
@@ -119,7 +119,7 @@ Partial Class InvoiceForm
                         limite = True
                         Exit Do
                     End If
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                     filler = Space(10)
                     codChiave = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31266))
                     If cod_art <> codChiave Then
@@ -184,7 +184,7 @@ Partial Class InvoiceForm
                     End If
                 Loop
             End If
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             ' Return to the article record saved before the component seek, because skipping from
             ' where the component scan stopped would lose the outer position.
             Apollo.ApolloAPI.sx_Go(rifRecNo)

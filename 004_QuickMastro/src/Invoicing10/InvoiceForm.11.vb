@@ -119,7 +119,7 @@ Namespace Invoicing10
                                     If sx_Seek(priceKey & articleCode) Then
                                         price = sx_GetDouble("PRICE")
                                     Else
-                                        sx_Select(BatchRunner.ScanOffsetPrimary)
+                                        sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                         If sx_Seek(articleCode) Then
                                             price = sx_GetDouble("SELL_PRICE")
                                         Else
@@ -134,7 +134,7 @@ Namespace Invoicing10
                             ' amounts written below reflect the new prices.
                             sx_Select(CShort(BatchRunner.Counter64))
                             sx_Close()
-                            sx_Select(BatchRunner.ScanOffsetPrimary)
+                            sx_Select(BatchRunner.ReportExtraColumnAFArea)
                             sx_Close()
 
                             RecalculateTotals(False)
@@ -451,7 +451,7 @@ Namespace Invoicing10
 
                                 quantity = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(priceRow, 2)))
 
-                                sx_Select(BatchRunner.ScanOffsetPrimary)
+                                sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                 If sx_Seek(articleCode) Then
                                     If optFattura.Checked Then
                                         ' The sold quantity goes to a field for the current mode.
@@ -476,7 +476,7 @@ Namespace Invoicing10
                             End If
                         Next priceRow
 
-                        sx_Select(BatchRunner.ScanOffsetPrimary)
+                        sx_Select(BatchRunner.ReportExtraColumnAFArea)
                         sx_Close()
 
                     End With

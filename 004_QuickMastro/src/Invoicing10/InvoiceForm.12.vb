@@ -184,11 +184,11 @@ Partial Friend Class InvoiceForm
             If stmpCod <> "" And InvoiceDescriptions(intVal_Lv) = AppState.ClientNote Then
                 Select Case ActionMode
                     Case 1
-                        sx_Select(BatchRunner.QuinaryBatchIndex)
+                        sx_Select(BatchRunner.ReportExtraColumnADArea)
                     Case 2
                         sx_Select(BatchRunner.Setting68)
                     Case 3
-                        sx_Select(BatchRunner.QuaternaryBatchIndex)
+                        sx_Select(BatchRunner.ReportExtraColumnAEArea)
                     Case 4
                         sx_Select(BatchRunner.ScanCursor)
                 End Select
@@ -210,16 +210,16 @@ Partial Friend Class InvoiceForm
                     If currentKey = firstKey And blockStart < 1465 Then
                         gzm_Lv = sx_GetString(GetString2(61138))
                         For StrPos_Lv = blockStart To blockStart + 15
-                            ' The seek on ScanOffsetPrimary below changes the current area. The
+                            ' The seek on ReportExtraColumnAFArea below changes the current area. The
                             ' document table must therefore be reselected before each line is
                             ' read, and again before sx_Skip.
                             Select Case ActionMode
                                 Case 1
-                                    sx_Select(BatchRunner.QuinaryBatchIndex)
+                                    sx_Select(BatchRunner.ReportExtraColumnADArea)
                                 Case 2
                                     sx_Select(BatchRunner.Setting68)
                                 Case 3
-                                    sx_Select(BatchRunner.QuaternaryBatchIndex)
+                                    sx_Select(BatchRunner.ReportExtraColumnAEArea)
                                 Case 4
                                     sx_Select(BatchRunner.ScanCursor)
                             End Select
@@ -232,7 +232,7 @@ Partial Friend Class InvoiceForm
                             lineCode = Mid(lineData & Space(13), 1, 13)
                             If Trim(lineCode) <> "" And (Trim(lineCode) <> Trim(GetString2(31160)) And Trim(lineCode) <> Trim(GetString2(30530))) Then
                                 StrParPro_Lv = Val(Mid(lineData, 161, 7))
-                                sx_Select(BatchRunner.ScanOffsetPrimary)
+                                sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                 ' A line whose code is not found is skipped without a message.
                                 If sx_Seek(lineCode) Then
                                     If gzm_Lv = GetString2(54286) Then
@@ -259,11 +259,11 @@ Partial Friend Class InvoiceForm
                     End If
                     Select Case ActionMode
                         Case 1
-                            sx_Select(BatchRunner.QuinaryBatchIndex)
+                            sx_Select(BatchRunner.ReportExtraColumnADArea)
                         Case 2
                             sx_Select(BatchRunner.Setting68)
                         Case 3
-                            sx_Select(BatchRunner.QuaternaryBatchIndex)
+                            sx_Select(BatchRunner.ReportExtraColumnAEArea)
                         Case 4
                             sx_Select(BatchRunner.ScanCursor)
                     End Select

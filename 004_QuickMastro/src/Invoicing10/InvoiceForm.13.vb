@@ -176,9 +176,9 @@ Partial Class InvoiceForm
                     CurrentCustomer = sx_GetString(GetString2(29616))
                     Do
                         Select Case ActionMode
-                            Case 1 : Call sx_Select(BatchRunner.QuinaryBatchIndex)
+                            Case 1 : Call sx_Select(BatchRunner.ReportExtraColumnADArea)
                             Case 2 : Call sx_Select(BatchRunner.Setting68)
-                            Case 3 : Call sx_Select(BatchRunner.QuaternaryBatchIndex)
+                            Case 3 : Call sx_Select(BatchRunner.ReportExtraColumnAEArea)
                             Case 4 : Call sx_Select(BatchRunner.ScanCursor)
                         End Select
                         If sx_Eof() <> 0 Then Exit Do
@@ -318,9 +318,9 @@ Partial Class InvoiceForm
                     CurrentCustomer = sx_GetString(GetString2(29616))
                     Do
                         Select Case ActionMode
-                            Case 1 : Call sx_Select(BatchRunner.QuinaryBatchIndex)
+                            Case 1 : Call sx_Select(BatchRunner.ReportExtraColumnADArea)
                             Case 2 : Call sx_Select(BatchRunner.Setting68)
-                            Case 3 : Call sx_Select(BatchRunner.QuaternaryBatchIndex)
+                            Case 3 : Call sx_Select(BatchRunner.ReportExtraColumnAEArea)
                             Case 4 : Call sx_Select(BatchRunner.ScanCursor)
                         End Select
                         ' Documents after the thirtieth slot are ignored.

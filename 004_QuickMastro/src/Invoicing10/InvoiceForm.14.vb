@@ -87,7 +87,7 @@ Partial Friend Class InvoiceForm
                                     ' Characters 161 to 167 hold the amount; Val gives 0 when they
                                     ' are not numeric.
                                     ansAlias = Val(Mid(cod_articolo_rich, 161, 7))
-                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
                                     If Apollo.ApolloAPI.sx_Seek(dsc_classe) <> 0 Then
 

@@ -144,7 +144,7 @@ Private Function LoadInvoiceRows(_iRiga As Short, _bl_FromButton As Boolean) As 
             _iRiga = wRiga
         End If
 
-        ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+        ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
         ' A seek result of 0 means no record for this code, so the code is skipped.
         If ApolloAPI.sx_Seek(CodiceScelto) = 0 Then GoTo next_I
@@ -171,7 +171,7 @@ Private Function LoadInvoiceRows(_iRiga As Short, _bl_FromButton As Boolean) As 
 
             End If
 
-            ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
             TipoRiga = ApolloAPI.sx_GetString(StringTable.GetString2(31266))
 
@@ -232,7 +232,7 @@ Private Function LoadInvoiceRows(_iRiga As Short, _bl_FromButton As Boolean) As 
 
             End If
 
-            ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
             ' Only the first row of a code gets codes, quantities and prices. The rows after it
             ' get placeholder values, plus Mg and Descr.
@@ -342,7 +342,7 @@ next_I:
 
 
     ' Both work areas are closed here, so they are reopened on the next call.
-    ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+    ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
     ApolloAPI.sx_Close()
     ApolloAPI.sx_Select(CShort(Data.BatchRunner.Counter64))
     ApolloAPI.sx_Close()

@@ -204,7 +204,7 @@ Namespace Invoicing10
                 Do
                     Select Case ActionMode
                         Case 1
-                            Call ApolloAPI.sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                            Call ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                         Case 2
                             Call ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor3)
                         Case 3
@@ -344,7 +344,7 @@ Namespace Invoicing10
                     ' match the key written in the row layout.
                     If Trim(UltimoCampo) <> "" And Trim(UltimoCampo) <> Trim(Resources2.StringTable.GetString2(31160)) And Trim(UltimoCampo) <> Trim(Resources2.StringTable.GetString2(30530)) Then
                         Impo1 = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(LoopRighe, 2)))
-                        ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                        ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                         If ApolloAPI.sx_Seek(UltimoCampo) <> 0 Then
                             If optFattura.Checked Then
                                 ' The field name ends with ActionMode, so each mode keeps its own
@@ -366,7 +366,7 @@ Namespace Invoicing10
                         End If
                     End If
                 Next
-                ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 ApolloAPI.sx_Close()
             End With
 

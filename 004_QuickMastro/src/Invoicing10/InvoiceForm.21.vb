@@ -193,7 +193,7 @@ Partial Friend Class InvoiceForm
                     For pos = k To k + 15
                         Select Case ActionMode
                             Case 1 'a FATTURE
-                                ApolloAPI.sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                                ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                             Case 2 'a N.C.
                                 ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor3)
                             Case 3 'a PF
@@ -210,7 +210,7 @@ Partial Friend Class InvoiceForm
                             ' The amount is the 7 characters from position 161 of the field; Val
                             ' reads leading digits only and gives 0 when they are blank.
                             Dim str As Decimal = Val(Mid(QUELLA, 161, 7))
-                            ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                            ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                             If ApolloAPI.sx_Seek(mCODE) <> 0 Then
                                 Dim cmpo As String
                                 If mtiposcelto = Fdoc_D Then
@@ -232,10 +232,10 @@ Partial Friend Class InvoiceForm
                     Exit Do
                 End If
                 ' The document area must be selected again because the inner seek left
-                ' ScanOffsetPrimary selected.
+                ' ReportExtraColumnAFArea selected.
                 Select Case ActionMode
                     Case 1 'a FATTURE
-                        Call ApolloAPI.sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                        Call ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                     Case 2 'a N.C.
                         Call ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor3)
                     Case 3 'a PF

@@ -83,7 +83,7 @@ Partial Friend Class InvoiceForm
                             ' skipping, so both act on that cursor.
                             Select Case ActionMode
                                 Case 1
-                                    sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                                    sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                                 Case 2
                                     sx_Select(Data.BatchRunner.SecondaryCursor3)
                                 Case 3
@@ -104,7 +104,7 @@ Partial Friend Class InvoiceForm
                             End If
                             Select Case ActionMode
                                 Case 1
-                                    sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                                    sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                                 Case 2
                                     sx_Select(Data.BatchRunner.SecondaryCursor3)
                                 Case 3
@@ -148,7 +148,7 @@ Partial Friend Class InvoiceForm
             Do
                 Select Case ActionMode
                     Case 1
-                        sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                        sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                     Case 2
                         sx_Select(Data.BatchRunner.SecondaryCursor3)
                     Case 3
@@ -176,7 +176,7 @@ Partial Friend Class InvoiceForm
 
                 Select Case ActionMode
                     Case 1
-                        sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                        sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                     Case 2
                         sx_Select(Data.BatchRunner.SecondaryCursor3)
                     Case 3

@@ -50,7 +50,7 @@ Partial Class InvoiceForm
             ' while the invoice number and customer still match, and stops at the first mismatch
             ' or at end of table.
             Do While True
-                sx_Select(BatchRunner.ScanOffsetSecondary)
+                sx_Select(BatchRunner.ReportExtraColumnACArea)
                 xCk = sx_GetString(CliNrDoc_PF).Trim
                 k = sx_GetString(CliCodCU_F).Trim
                 ' r starts at 1 and grows by 15 per record, so the limit caps how many records are

@@ -58,7 +58,7 @@ Partial Friend Class InvoiceForm
                 Exit Do
             End If
 
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             taut = Space(10)
 
             cliente = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31266))
@@ -133,7 +133,7 @@ Partial Friend Class InvoiceForm
             End If
             ' Back to the primary area before reading the record number, because the price lookup
             ' may have selected the counter area.
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
             ' The seek for linked entries moves the primary pointer, so the record number is saved
             ' here and restored before skipping. Without it the outer scan would resume after the
@@ -151,7 +151,7 @@ Partial Friend Class InvoiceForm
                         Exit Do
                     End If
 
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                     taut = Space(10)
                     cliente = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31266))
 
@@ -236,7 +236,7 @@ Partial Friend Class InvoiceForm
 
             End If
 
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             Apollo.ApolloAPI.sx_Go(tmprecno)
             Apollo.ApolloAPI.sx_Skip(1)
             If Apollo.ApolloAPI.sx_Eof() <> 0 Then

@@ -42,7 +42,7 @@ Partial Friend Class InvoiceForm
             If Key1 <> "" And ItemUnits(ww) = AppState.ClientNote Then
                 Select Case ActionKind
                     Case 1
-                        Call sx_Select(BatchRunner.QuinaryBatchIndex)
+                        Call sx_Select(BatchRunner.ReportExtraColumnADArea)
                     Case 2
                         Call sx_Select(BatchRunner.Setting68)
                     Case 3
@@ -75,11 +75,11 @@ Partial Friend Class InvoiceForm
                         ' slots numbered 1 to 16 through tmpSubIndex.
                         For i = tmpIndex To tmpIndex + 15
                             ' The area is selected again on every pass because the account update
-                            ' below switches to ScanOffsetPrimary. Reading the next slot without
+                            ' below switches to ReportExtraColumnAFArea. Reading the next slot without
                             ' this would read the wrong table.
                             Select Case ActionKind
                                 Case 1
-                                    Call sx_Select(BatchRunner.QuinaryBatchIndex)
+                                    Call sx_Select(BatchRunner.ReportExtraColumnADArea)
                                 Case 2
                                     Call sx_Select(BatchRunner.Setting68)
                                 Case 3
@@ -99,7 +99,7 @@ Partial Friend Class InvoiceForm
                             If Trim(CodConto) <> "" And Trim(CodConto) <> Trim(GetString2(31160)) And Trim(CodConto) <> Trim(GetString2(30530)) Then
                                 'Storno dei costi sul conto relativo
                                 Quantity = Val(Mid$(tmpConto, 161, 7))
-                                Call sx_Select(BatchRunner.ScanOffsetPrimary)
+                                Call sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                 If sx_Seek(CodConto) Then
                                     ' Choice decides which field family is reduced. The field name
                                     ' gets the ActionKind number appended, so ActionKind 3 writes
@@ -125,11 +125,11 @@ Partial Friend Class InvoiceForm
                     Else
                         Exit Do
                     End If
-                    ' ScanOffsetPrimary may still be selected, so the per-kind area must be
+                    ' ReportExtraColumnAFArea may still be selected, so the per-kind area must be
                     ' current before Skip moves to the next record.
                     Select Case ActionKind
                         Case 1
-                            Call sx_Select(BatchRunner.QuinaryBatchIndex)
+                            Call sx_Select(BatchRunner.ReportExtraColumnADArea)
                         Case 2
                             Call sx_Select(BatchRunner.Setting68)
                         Case 3

@@ -354,11 +354,11 @@ Partial Friend Class InvoiceForm
                     Do
                         Select Case ActionKind
                             Case 1
-                                sx_Select(Data.BatchRunner.QuinaryBatchIndex)
+                                sx_Select(Data.BatchRunner.ReportExtraColumnADArea)
                             Case 2
                                 sx_Select(Data.BatchRunner.Setting68)
                             Case 3
-                                sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                                sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                             Case 4
                                 sx_Select(Data.BatchRunner.ScanCursor)
                         End Select

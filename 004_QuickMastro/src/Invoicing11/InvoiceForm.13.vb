@@ -113,11 +113,11 @@ Namespace Invoicing11
 
                             Select Case ActionKind
                                 Case 1
-                                    sx_Select(BatchRunner.QuinaryBatchIndex)
+                                    sx_Select(BatchRunner.ReportExtraColumnADArea)
                                 Case 2
                                     sx_Select(BatchRunner.Setting68)
                                 Case 3
-                                    sx_Select(BatchRunner.QuaternaryBatchIndex)
+                                    sx_Select(BatchRunner.ReportExtraColumnAEArea)
                                 Case 4
                                     sx_Select(BatchRunner.ScanCursor)
                             End Select
@@ -325,7 +325,7 @@ gesterr:
                                         ' so the seek key has a fixed length.
                                         qdet = Val(Mid(qcod, 161, 7))
 
-                                        sx_Select(BatchRunner.ScanOffsetPrimary)
+                                        sx_Select(BatchRunner.ReportExtraColumnAFArea)
 
                                         If sx_Seek(gg$) Then
 

@@ -132,7 +132,7 @@ Partial Friend Class InvoiceForm
                     cCodArti = AppState.ColumnHeaders(iArticolo)
                     nRiga = iRowSupp
                 End If
-                sx_Select(BatchRunner.ScanOffsetPrimary)
+                sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 ' A code that is not found writes no rows and leaves iRowSupp unchanged.
                 If sx_Seek(cCodArti) = 0 Then Continue For
                 cCodColore = sx_GetString(StringTable.GetString2(31190)).Trim
@@ -148,7 +148,7 @@ Partial Friend Class InvoiceForm
                         QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(31210), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                         Exit Do
                     End If
-                    sx_Select(BatchRunner.ScanOffsetPrimary)
+                    sx_Select(BatchRunner.ReportExtraColumnAFArea)
                     cValore = sx_GetString(StringTable.GetString2(31266))
                     ' Records after the seek are read while they still carry the chosen code. The
                     ' first record with a different code ends this article.
@@ -194,7 +194,7 @@ Partial Friend Class InvoiceForm
                     End If
                     ' The primary table must be selected again before sx_Skip. Otherwise the skip
                     ' would move the price table.
-                    sx_Select(BatchRunner.ScanOffsetPrimary)
+                    sx_Select(BatchRunner.ReportExtraColumnAFArea)
                     ' Only the first record of an article gets full data. Later records of the
                     ' same article become child rows with placeholder values.
                     If iRowSupp = nRiga Then
@@ -260,7 +260,7 @@ Partial Friend Class InvoiceForm
                 End If
             Next iArticolo
             ' Both tables are closed once, after all articles are processed.
-            sx_Select(BatchRunner.ScanOffsetPrimary)
+            sx_Select(BatchRunner.ReportExtraColumnAFArea)
             sx_Close()
             sx_Select(CShort(BatchRunner.Counter64))
             sx_Close()

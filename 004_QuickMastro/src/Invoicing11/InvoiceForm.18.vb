@@ -440,7 +440,7 @@ Partial Friend Class InvoiceForm
             ' 31160, the same rows checked for VAT at 42, and rows matching string 30530.
             If Trim(itemKey) <> "" And Trim(itemKey) <> Trim(StringTable.GetString2(31160)) And Trim(itemKey) <> Trim(StringTable.GetString2(30530)) Then
                 rowAmount = Val(AmountFormatter.NormalizeDecimalText(flexFatture.TextMatrix(scanRow, 2)))
-                ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 If ApolloAPI.sx_Seek(itemKey) <> 0 Then
                     ' Invoices add the row amount to one field and credit notes to another. Both
                     ' add it with a positive sign, rounded to 2 decimals, and each ActionKind
@@ -466,7 +466,7 @@ Partial Friend Class InvoiceForm
                 End If
             End If
         Next scanRow
-        ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
         ApolloAPI.sx_Close()
 
         'Salva il file LOG della fattura emessa:

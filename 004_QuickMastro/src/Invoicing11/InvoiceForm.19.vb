@@ -157,9 +157,9 @@ Partial Friend Class InvoiceForm
                         ' value of counter.
                         For slot = counter To counter + 15
                             Select Case ActionKind
-                                Case 1 : sx_Select(Data.BatchRunner.QuinaryBatchIndex)
+                                Case 1 : sx_Select(Data.BatchRunner.ReportExtraColumnADArea)
                                 Case 2 : sx_Select(Data.BatchRunner.Setting68)
-                                Case 3 : sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                                Case 3 : sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                                 Case 4 : sx_Select(Data.BatchRunner.ScanCursor)
                             End Select
 
@@ -174,7 +174,7 @@ Partial Friend Class InvoiceForm
                                 ' the leading numeric part and gives 0 when there is none.
                                 lineAmount = Val(Mid$(itemText, 161, 7))
 
-                                sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                                sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                                 If sx_Seek(itemCode) <> 0 Then
 
                                     ' The field that is reduced depends on the document type. Its
@@ -199,9 +199,9 @@ Partial Friend Class InvoiceForm
                         Exit Do
                     End If
                     Select Case ActionKind
-                        Case 1 : sx_Select(Data.BatchRunner.QuinaryBatchIndex)
+                        Case 1 : sx_Select(Data.BatchRunner.ReportExtraColumnADArea)
                         Case 2 : sx_Select(Data.BatchRunner.Setting68)
-                        Case 3 : sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                        Case 3 : sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                         Case 4 : sx_Select(Data.BatchRunner.ScanCursor)
                     End Select
                     ' Records for one invoice follow each other after the seek. The loop stops at

@@ -160,7 +160,7 @@ Partial Friend Class InvoiceForm
 			End With
 			
 			Do
-				sx_Select(BatchRunner.ScanOffsetSecondary)
+				sx_Select(BatchRunner.ReportExtraColumnACArea)
 				' verifiche per caricare solo certi recordfatture
 				
 				NumeroFattureTrovata = sx_GetString(StringTable.GetString2(93306)).Trim

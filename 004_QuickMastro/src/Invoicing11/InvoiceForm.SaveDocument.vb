@@ -108,7 +108,7 @@ Partial Friend Class InvoiceForm
                             If Query.sx_Seek(ClientKey & Alph) <> 0 Then
                                 CostoPer = Query.sx_GetDouble(StringTable.GetString2(31378))
                             Else
-                                Query.sx_Select(BatchRunner.ScanOffsetPrimary)
+                                Query.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                 If Query.sx_Seek(Alph) <> 0 Then
                                     CostoPer = Query.sx_GetDouble(StringTable.GetString2(28878))
                                 Else
@@ -123,7 +123,7 @@ Partial Friend Class InvoiceForm
                     ' in column 4.
                     Query.sx_Select(BatchRunner.Counter64)
                     Query.sx_Close()
-                    Query.sx_Select(BatchRunner.ScanOffsetPrimary)
+                    Query.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                     Query.sx_Close()
                     Call RecalculateTotals(False)
                 End If
@@ -518,7 +518,7 @@ Partial Friend Class InvoiceForm
                     If Trim(Alph) <> "" And Trim(Alph) <> Trim(StringTable.GetString2(31160)) And Trim(Alph) <> Trim(StringTable.GetString2(30530)) Then
                         PrzMed0 = Val(AmountFormatter.NormalizeDecimalText(flexFatture.get_TextMatrix(rowLoop, 2)))
 
-                        Query.sx_Select(BatchRunner.ScanOffsetPrimary)
+                        Query.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                         If Query.sx_Seek(Alph) <> 0 Then
                             If optFattura.Checked = True Then
                                 CostoMedio = StringTable.GetString2(61256) & Trim(ActionKind.ToString)
@@ -540,7 +540,7 @@ Partial Friend Class InvoiceForm
 
                     End If
                 Next
-                Query.sx_Select(BatchRunner.ScanOffsetPrimary)
+                Query.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 Query.sx_Close()
 
                 ' ***********************************************************************

@@ -64,7 +64,7 @@ Partial Friend Class InvoiceEntryForm
                 Exit Do
             End If
 
-            sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             campo_2 = Space(10)
             CampoMovimento = sx_GetString(Resources2.StringTable.GetString2(31266))
             ' Only records whose movement field equals tipodoc are imported; the first record that
@@ -116,7 +116,7 @@ Partial Friend Class InvoiceEntryForm
                 Exit Do
             End If
 
-            sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             ' NumRecord2 saves the outer scan position because the seek and component loop below
             ' move the record pointer; sx_Go(NumRecord2) restores it before stepping to the next
             ' record.
@@ -131,7 +131,7 @@ Partial Friend Class InvoiceEntryForm
                         QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(31210), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                         Exit Do
                     End If
-                    sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                    sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
                     campo_2 = Space(10)
                     CampoMovimento = sx_GetString(Resources2.StringTable.GetString2(31266))
@@ -209,7 +209,7 @@ Partial Friend Class InvoiceEntryForm
                     End If
                 Loop
             End If
-            sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             sx_Go(NumRecord2)
             sx_Skip(1)
             If sx_Eof() <> False Then Exit Do

@@ -238,7 +238,7 @@ Partial Friend Class InvoiceEntryForm
 
                     ' The seek works on the selected area, so the scan area is selected again
                     ' before each row.
-                    ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
 
                     lRecord = ApolloAPI.sx_Seek(cCodice)
 
@@ -266,7 +266,7 @@ Partial Friend Class InvoiceEntryForm
             Next
         End With
 
-        ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
         ApolloAPI.sx_Close()
         a = 1
         AppState.LastRunStamp = txtDataDoc.Text

@@ -191,7 +191,7 @@ Partial Class InvoiceEntryForm
                     arg_intRiga = sngDoc
                 End If
 
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 If Apollo.ApolloAPI.sx_Seek(strCodeTemp) Then
                     strCodOp = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31190)).Trim
                     ' Records whose operation code starts with this prefix are handed to
@@ -211,7 +211,7 @@ Partial Class InvoiceEntryForm
                             End If
 
                             '-------Aggiungo righe automatiche
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
                             strCodString = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31266))
 
@@ -245,7 +245,7 @@ Partial Class InvoiceEntryForm
 
                                 ' The primary area is selected again so that the skip moves the
                                 ' primary cursor.
-                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
                                 If sngDoc = arg_intRiga Then
 
@@ -329,7 +329,7 @@ Partial Class InvoiceEntryForm
             Next i_row
 
 
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             ' This closes the area opened by OpenReportExtraColumnAFTable. It runs on every path except the
             ' early exit on result 27.
             Apollo.ApolloAPI.sx_Close()

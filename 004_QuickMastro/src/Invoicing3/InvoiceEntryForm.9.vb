@@ -217,7 +217,7 @@ Partial Friend Class InvoiceEntryForm
                 Dim quantity As Decimal = Nothing
                 If Trim(articleCode) <> "" And Trim(articleCode) <> Trim(GetString2(31160)) And Trim(articleCode) <> Trim(GetString2(30530)) Then 'codice cliente fittizio ed anonimo  
                     quantity = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(articleRow, 2)))
-                    sx_Select(BatchRunner.ScanOffsetPrimary)
+                    sx_Select(BatchRunner.ReportExtraColumnAFArea)
                     If sx_Seek(articleCode) Then
                         If optFattura.Checked Then
                             ' The field name ends with the document type, so each document type
@@ -240,7 +240,7 @@ Partial Friend Class InvoiceEntryForm
                     End If
                 End If
             Next
-            sx_Select(BatchRunner.ScanOffsetPrimary)
+            sx_Select(BatchRunner.ReportExtraColumnAFArea)
             sx_Close()
         End With
 

@@ -51,7 +51,7 @@ Namespace Invoicing4
                     QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(31210), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                     Exit While
                 End If
-                sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 atxtCodIvaSottoCon = Space(10)
                 'Controllo se l'articolo esiste e se è valido
                 atxtCodArt = sx_GetString(Resources2.StringTable.GetString2(31266))
@@ -144,7 +144,7 @@ Namespace Invoicing4
                     alng_Riga = alng_Riga + 1
                 End If
 
-                sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 ' The nested seek below moves the record pointer, so the header record is saved
                 ' here and restored before the outer scan skips forward.
                 lngRecNo = sx_RecNo()
@@ -159,7 +159,7 @@ Namespace Invoicing4
                             lbln_Limite = True
                             Exit While
                         End If
-                        sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                        sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                         atxtCodIvaSottoCon = Space(10)
                         'Controllo se l'articolo esiste e se è valido
                         atxtCodArt = sx_GetString(Resources2.StringTable.GetString2(31266))
@@ -232,7 +232,7 @@ Namespace Invoicing4
                     End While
                     '-----------------------------------------
                 End If
-                sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 sx_Go(lngRecNo)
                 If lbln_Limite Then Exit While
                 ' Moving one past the restored header record continues the kit scan where it left

@@ -117,7 +117,7 @@ Namespace Invoicing4
                                 If sx_Seek(lcLstIdxCli + lboAppo) Then
                                     lcPrezzo = sx_GetDouble("PRLST1")
                                 Else
-                                    sx_Select(BatchRunner.ScanOffsetPrimary)
+                                    sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                     If sx_Seek(lboAppo) Then
                                         lcPrezzo = sx_GetDouble("PRL1")
                                     Else
@@ -132,7 +132,7 @@ Namespace Invoicing4
                         Next
                         sx_Select(BatchRunner.Counter64)
                         sx_Close()
-                        sx_Select(BatchRunner.ScanOffsetPrimary)
+                        sx_Select(BatchRunner.ReportExtraColumnAFArea)
                         sx_Close()
 
                         ' Totals are recomputed after repricing so that the amounts written and
@@ -566,7 +566,7 @@ Namespace Invoicing4
                             ' Column 2 is added as is, and repricing does not change this column.
                             lPrezzo = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(xxx, 2)))
 
-                            sx_Select(BatchRunner.ScanOffsetPrimary)
+                            sx_Select(BatchRunner.ReportExtraColumnAFArea)
                             If sx_Seek(lboAppo) Then
                                 Dim lcNoteCarico As String
 
@@ -589,7 +589,7 @@ Namespace Invoicing4
                         End If
                     Next
                 End With
-                sx_Select(BatchRunner.ScanOffsetPrimary)
+                sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 sx_Close()
 
                 If Trim(_attachmentPath) <> "" Then

@@ -133,11 +133,11 @@ Partial Friend Class InvoiceForm
             If documentKey <> "" And _installmentDates(index) = SessionState.AppState.ClientNote Then
                 Select Case ModeIndex
                     Case 1
-                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuinaryBatchIndex)
+                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnADArea)
                     Case 2
                         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting68)
                     Case 3
-                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                     Case 4
                         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanCursor)
                 End Select
@@ -165,11 +165,11 @@ Partial Friend Class InvoiceForm
                             ' table must be reselected before each row field is read.
                             Select Case ModeIndex
                                 Case 1
-                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuinaryBatchIndex)
+                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnADArea)
                                 Case 2
                                     Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting68)
                                 Case 3
-                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                                 Case 4
                                     Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanCursor)
                             End Select
@@ -182,7 +182,7 @@ Partial Friend Class InvoiceForm
                                 ' Quantity is the 7 characters from position 161. Val returns 0 if
                                 ' they are not numeric, which leaves the counter unchanged.
                                 rowQuantity = CDec(Val(Mid(rowData, 161, 7)))
-                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                                 ' An item code not found in the item table is skipped without a
                                 ' message.
                                 If Apollo.ApolloAPI.sx_Seek(itemCode) <> 0 Then
@@ -212,11 +212,11 @@ Partial Friend Class InvoiceForm
                     ' before skipping.
                     Select Case ModeIndex
                         Case 1
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuinaryBatchIndex)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnADArea)
                         Case 2
                             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting68)
                         Case 3
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                         Case 4
                             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanCursor)
                     End Select

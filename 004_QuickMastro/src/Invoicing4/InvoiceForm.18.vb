@@ -416,7 +416,7 @@ Partial Friend Class InvoiceForm
 
           Do
             Select Case ModeIndex
-              Case 1 : ApolloAPI.sx_Select(BatchRunner.QuinaryBatchIndex)
+              Case 1 : ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnADArea)
               Case 2 : ApolloAPI.sx_Select(BatchRunner.Setting68)
               Case 3 : ApolloAPI.sx_Select(BatchRunner.TertiaryCursor)
               Case 4 : ApolloAPI.sx_Select(BatchRunner.ScanCursor)

@@ -90,11 +90,11 @@ Partial Friend Class InvoiceForm
 Lista:
                     Select Case ModeIndex
                         Case 1
-                            sx_Select(BatchRunner.QuinaryBatchIndex)
+                            sx_Select(BatchRunner.ReportExtraColumnADArea)
                         Case 2
                             sx_Select(BatchRunner.Setting68)
                         Case 3
-                            sx_Select(BatchRunner.QuaternaryBatchIndex)
+                            sx_Select(BatchRunner.ReportExtraColumnAEArea)
                         Case 4
                             sx_Select(BatchRunner.ScanCursor)
                     End Select
@@ -243,7 +243,7 @@ ErrorHandler:
                                 ' The quantity is read from characters 161-167. Val stops at the
                                 ' first character that cannot be part of a number.
                                 lineQuantity = Val(Mid(um, 161, 7))
-                                sx_Select(BatchRunner.ScanOffsetPrimary)
+                                sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                 ' Items missing from the stock table are passed over without
                                 ' notice.
                                 If sx_Seek(qe) Then

@@ -194,7 +194,7 @@ Partial Friend Class InvoiceForm
                         rsCodArt = AppState.ColumnHeaders(iRow)
                         nRow = SelectedRow
                     End If
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
 
                     If Apollo.ApolloAPI.sx_Seek(rsCodArt) <> 0 Then
 
@@ -216,7 +216,7 @@ Partial Friend Class InvoiceForm
                                     Exit Do
                                 End If
 
-                                Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                 xrCodArt = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31266))
 
                                 ' Records are read in key order, so the first record with a
@@ -268,7 +268,7 @@ Partial Friend Class InvoiceForm
                                 ' current, so the primary area must be selected again here;
                                 ' otherwise the sx_Skip below would move the price-list cursor
                                 ' instead of stepping to the next record of this article.
-                                Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                                Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
 
                                 ' Only the first record of an article fills the whole line. Later
                                 ' records with the same code go on the following rows with
@@ -386,7 +386,7 @@ Partial Friend Class InvoiceForm
 
             ' Both work areas opened for the lookup are closed on every path that reached the
             ' batch calls.
-            Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_Select(CShort(BatchRunner.Counter64))
             Apollo.ApolloAPI.sx_Close()

@@ -234,11 +234,11 @@ Namespace Invoicing4
                 Do
                     Select Case ModeIndex
                         Case 1
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuinaryBatchIndex)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnADArea)
                         Case 2
                             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting68)
                         Case 3
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                         Case 4
                             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanCursor)
                     End Select
@@ -476,7 +476,7 @@ Namespace Invoicing4
                     quantity = 0
                     If Trim(itemCode) <> "" And Trim(itemCode) <> Trim(Resources2.StringTable.GetString2(31160)) And Trim(itemCode) <> Trim(Resources2.StringTable.GetString2(30530)) Then
                         quantity = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(itemIndex, 2)))
-                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                         If Apollo.ApolloAPI.sx_Seek(itemCode) Then
                             If optFattura.Checked Then
                                 ' The field name ends in ModeIndex, so each mode keeps its own
@@ -501,7 +501,7 @@ Namespace Invoicing4
                     End If
                 Next
 
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                 Apollo.ApolloAPI.sx_Close()
             End With
             ExportInvoices(invoiceNumber, SessionState.AppState.ClientNote, ModeIndex.ToString(Resources2.StringTable.GetString2(1580)))

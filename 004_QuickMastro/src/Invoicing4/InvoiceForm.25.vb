@@ -260,7 +260,7 @@ Partial Friend Class InvoiceForm
 
                     Select Case ModeIndex
                         Case 1
-                            Call sx_Select(Data.BatchRunner.QuinaryBatchIndex)
+                            Call sx_Select(Data.BatchRunner.ReportExtraColumnADArea)
                         Case 2
                             Call sx_Select(Data.BatchRunner.Setting68)
                         Case 3
@@ -286,7 +286,7 @@ Partial Friend Class InvoiceForm
 
                         ' The ledger area is selected here, so the document area is selected again
                         ' at the top of each line and before the skip.
-                        Call sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                        Call sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
                         If sx_Seek(codeKey) Then
 
@@ -318,7 +318,7 @@ Partial Friend Class InvoiceForm
             End If
             Select Case ModeIndex
                 Case 1
-                    Call sx_Select(Data.BatchRunner.QuinaryBatchIndex)
+                    Call sx_Select(Data.BatchRunner.ReportExtraColumnADArea)
                 Case 2
                     Call sx_Select(Data.BatchRunner.Setting68)
                 Case 3

@@ -222,9 +222,9 @@ Partial Class InvoiceForm
                         lastIDFT = SessionState.AppState.ClientNote
                         Do
                             Select Case ModeIndex
-                                Case 1 : sx_Select(Data.BatchRunner.QuinaryBatchIndex)
+                                Case 1 : sx_Select(Data.BatchRunner.ReportExtraColumnADArea)
                                 Case 2 : sx_Select(Data.BatchRunner.Setting68)
-                                Case 3 : sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                                Case 3 : sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                                 Case 4 : sx_Select(Data.BatchRunner.ScanCursor)
                             End Select
                             If sx_Eof() Then Exit Do
@@ -246,9 +246,9 @@ Partial Class InvoiceForm
                                 Exit Do
                             End If
                             Select Case ModeIndex
-                                Case 1 : sx_Select(Data.BatchRunner.QuinaryBatchIndex)
+                                Case 1 : sx_Select(Data.BatchRunner.ReportExtraColumnADArea)
                                 Case 2 : sx_Select(Data.BatchRunner.Setting68)
-                                Case 3 : sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                                Case 3 : sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                                 Case 4 : sx_Select(Data.BatchRunner.ScanCursor)
                             End Select
                             sx_Skip(1)
@@ -281,9 +281,9 @@ Partial Class InvoiceForm
                 ' The register's area is selected again before each read and skip, so the cursor
                 ' stays on the register opened for this mode.
                 Select Case ModeIndex
-                    Case 1 : sx_Select(Data.BatchRunner.QuinaryBatchIndex)
+                    Case 1 : sx_Select(Data.BatchRunner.ReportExtraColumnADArea)
                     Case 2 : sx_Select(Data.BatchRunner.Setting68)
-                    Case 3 : sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                    Case 3 : sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                     Case 4 : sx_Select(Data.BatchRunner.ScanCursor)
                 End Select
                 If sx_Eof() Then Exit Do
@@ -300,9 +300,9 @@ Partial Class InvoiceForm
                     Exit Do
                 End If
                 Select Case ModeIndex
-                    Case 1 : sx_Select(Data.BatchRunner.QuinaryBatchIndex)
+                    Case 1 : sx_Select(Data.BatchRunner.ReportExtraColumnADArea)
                     Case 2 : sx_Select(Data.BatchRunner.Setting68)
-                    Case 3 : sx_Select(Data.BatchRunner.QuaternaryBatchIndex)
+                    Case 3 : sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                     Case 4 : sx_Select(Data.BatchRunner.ScanCursor)
                 End Select
                 sx_Skip(1)

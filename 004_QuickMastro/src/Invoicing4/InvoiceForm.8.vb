@@ -66,7 +66,7 @@ Partial Friend Class InvoiceForm
             End With
             Do
 
-                Call sx_Select(BatchRunner.ScanOffsetSecondary)
+                Call sx_Select(BatchRunner.ReportExtraColumnACArea)
 
                 num = sx_GetString(StringTable.GetString2(93306)).Trim
                 affe = sx_GetString(StringTable.GetString2(29648)).Trim

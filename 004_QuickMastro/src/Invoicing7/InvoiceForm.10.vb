@@ -85,7 +85,7 @@ Namespace Invoicing7
                                 If ApolloAPI.sx_Seek(TrimmedConto & AppCod) <> 0 Then
                                     PrzListinoStd = CDec(ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(31378)))
                                 Else
-                                    Call ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                                    Call ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                                     If ApolloAPI.sx_Seek(AppCod) <> 0 Then
                                         PrzListinoStd = CDec(ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(28878)))
                                     Else
@@ -106,7 +106,7 @@ Namespace Invoicing7
                         ' archive batch opens its own.
                         Call ApolloAPI.sx_Select(CShort(Data.BatchRunner.Counter64))
                         Call ApolloAPI.sx_Close()
-                        Call ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                        Call ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                         Call ApolloAPI.sx_Close()
 
                         ' Totals are recalculated after the price refresh, so the totals boxes

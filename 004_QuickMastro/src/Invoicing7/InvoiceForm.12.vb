@@ -110,11 +110,11 @@ Partial Friend Class InvoiceForm
                     Do
                         Select Case BranchId
                             Case 1
-                                sx_Select(BatchRunner.QuinaryBatchIndex)
+                                sx_Select(BatchRunner.ReportExtraColumnADArea)
                             Case 2
                                 sx_Select(BatchRunner.Setting68)
                             Case 3
-                                sx_Select(BatchRunner.QuaternaryBatchIndex)
+                                sx_Select(BatchRunner.ReportExtraColumnAEArea)
                             Case 4
                                 sx_Select(BatchRunner.ScanCursor)
                         End Select

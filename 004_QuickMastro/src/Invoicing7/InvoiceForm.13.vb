@@ -63,7 +63,7 @@ Restart:
 
         End If
 
-        Call sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+        Call sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
         s16 = Space(10)
 
@@ -131,7 +131,7 @@ Restart:
 
         End If
 
-        Call sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+        Call sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
         W1 = sx_RecNo()
 
@@ -150,7 +150,7 @@ BtnBt5511:
 
             End If
 
-            Call sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            Call sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
             s16 = Space(10)
 
@@ -251,7 +251,7 @@ BtnBt5511:
         End If
 
 AfterLines:
-        Call sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+        Call sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
         ' Returns to the outer record and moves one past it. This way, nested seeks never skip or
         ' repeat outer records.
         sx_Go(W1)

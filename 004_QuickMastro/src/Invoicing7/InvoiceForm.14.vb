@@ -118,7 +118,7 @@ Partial Friend Class InvoiceForm
                     A = CShort(riga)
                 End If
 
-                sx_Select(BatchRunner.ScanOffsetPrimary)
+                sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 If sx_Seek(CodArt) <> 0 Then
                     Dim Cod2 As String = sx_GetString(StringTable.GetString2(31190)).Trim
                     Dim CodArt2 As String
@@ -140,7 +140,7 @@ Partial Friend Class InvoiceForm
                                 Exit Do
                             End If
 
-                            sx_Select(BatchRunner.ScanOffsetPrimary)
+                            sx_Select(BatchRunner.ReportExtraColumnAFArea)
                             CodArt2 = sx_GetString(StringTable.GetString2(31266))
                             If CodArt <> CodArt2 Then Exit Do
 
@@ -170,7 +170,7 @@ Partial Friend Class InvoiceForm
                             End If
                             ' sx_Skip below acts on the selected area, so the article scan must be
                             ' reselected after the customer-price lookup.
-                            sx_Select(BatchRunner.ScanOffsetPrimary)
+                            sx_Select(BatchRunner.ReportExtraColumnAFArea)
 
                             If riga = A Then
                                 _cellMatrix(riga, 1) = CodArt
@@ -244,7 +244,7 @@ Partial Friend Class InvoiceForm
 
             ' Both work areas opened by the batch calls are closed before the busy flag is
             ' released.
-            sx_Select(BatchRunner.ScanOffsetPrimary)
+            sx_Select(BatchRunner.ReportExtraColumnAFArea)
             sx_Close()
             sx_Select(CShort(BatchRunner.Counter64))
             sx_Close()

@@ -295,7 +295,7 @@ Partial Friend Class InvoiceForm
                 Next
             End With
             Do
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetSecondary)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnACArea)
                 strRecFattura = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(93306)).Trim()
                 strRecFornitore = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(29648)).Trim()
                 ' Records are read only while both the invoice number and the supplier still match

@@ -67,7 +67,7 @@ Partial Friend Class InvoiceForm
                 Exit While
             End If
             ' Reselects the primary table, because the price lookup below switches to Counter64.
-            sx_Select(BatchRunner.ScanOffsetPrimary)
+            sx_Select(BatchRunner.ReportExtraColumnAFArea)
             codArtPred = Space(10)
             cod = sx_GetString(GetString2(31266))
             ' The scan relies on rows of one article being consecutive, and it ends at the first
@@ -149,7 +149,7 @@ Partial Friend Class InvoiceForm
                 flexFatture.TextMatrix(riga, 8) = faPed
                 riga = riga + 1
             End If
-            sx_Select(BatchRunner.ScanOffsetPrimary)
+            sx_Select(BatchRunner.ReportExtraColumnAFArea)
             ' Saves the record number, since the nested seek moves the pointer away from the outer
             ' scan.
             toAdd = sx_RecNo
@@ -161,7 +161,7 @@ Partial Friend Class InvoiceForm
                         capShown = True
                         Exit While
                     End If
-                    sx_Select(BatchRunner.ScanOffsetPrimary)
+                    sx_Select(BatchRunner.ReportExtraColumnAFArea)
                     codArtPred = Space(10)
                     cod = sx_GetString(GetString2(31266))
                     If nome <> cod Then Exit While
@@ -235,7 +235,7 @@ Partial Friend Class InvoiceForm
                 End While
             End If
             ' Returns to the saved outer record and moves one past it.
-            sx_Select(BatchRunner.ScanOffsetPrimary)
+            sx_Select(BatchRunner.ReportExtraColumnAFArea)
             sx_Go(toAdd)
             sx_Skip(1)
             If sx_Eof() Then

@@ -120,7 +120,7 @@ Partial Friend Class InvoiceForm
                                     Valore = CDec(ApolloAPI.sx_GetDouble(StringTable.GetString2(31378)))
                                 Else
                                     '--- Cerco nei Prodotti
-                                    ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                     If ApolloAPI.sx_Seek(CodClie) <> 0 Then
                                         Valore = CDec(ApolloAPI.sx_GetDouble(StringTable.GetString2(28878)))
                                     Else
@@ -138,7 +138,7 @@ Partial Friend Class InvoiceForm
                         ' been priced.
                         ApolloAPI.sx_Select(CShort(BatchRunner.Counter64))
                         ApolloAPI.sx_Close()
-                        ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                         ApolloAPI.sx_Close()
                         ' Column 4 prices may have changed, so the totals are rebuilt before the
                         ' lines and instalments are read.

@@ -55,7 +55,7 @@ Partial Class InvoiceForm
 
                 Select Case SearchMode
                     Case 1
-                        sx_Select(Data.BatchRunner.QuinaryBatchIndex)
+                        sx_Select(Data.BatchRunner.ReportExtraColumnADArea)
                     Case 2
                         sx_Select(Data.BatchRunner.Setting68)
                     Case 3
@@ -89,10 +89,10 @@ Partial Class InvoiceForm
                             For k = WkCntPrezzo To WkCntPrezzo + 15
 
                                 ' The area is selected again on every pass because the article
-                                ' lookup below switches to ScanOffsetPrimary.
+                                ' lookup below switches to ReportExtraColumnAFArea.
                                 Select Case SearchMode
                                     Case 1
-                                        sx_Select(Data.BatchRunner.QuinaryBatchIndex)
+                                        sx_Select(Data.BatchRunner.ReportExtraColumnADArea)
                                     Case 2
                                         sx_Select(Data.BatchRunner.Setting68)
                                     Case 3
@@ -113,7 +113,7 @@ Partial Class InvoiceForm
                                     ' Quantity is taken from characters 161 to 167; Val returns 0
                                     ' for text that is not a number.
                                     QtaRiga = CDec(Val(Mid(WrkBuffer, 161, 7)))
-                                    sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                                    sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                                     ' A line whose article is not found is skipped with no
                                     ' message.
                                     If sx_Seek(WrkRiga) <> 0 Then
@@ -145,7 +145,7 @@ Partial Class InvoiceForm
                         ' selection away before the skip.
                         Select Case SearchMode
                             Case 1
-                                sx_Select(Data.BatchRunner.QuinaryBatchIndex)
+                                sx_Select(Data.BatchRunner.ReportExtraColumnADArea)
                             Case 2
                                 sx_Select(Data.BatchRunner.Setting68)
                             Case 3

@@ -412,7 +412,7 @@ Partial Friend Class InvoiceForm
                     Do
                         Select Case SearchMode
                             Case 1
-                                Call sx_Select(BatchRunner.QuinaryBatchIndex)
+                                Call sx_Select(BatchRunner.ReportExtraColumnADArea)
                             Case 2
                                 Call sx_Select(BatchRunner.Setting68)
                             Case 3

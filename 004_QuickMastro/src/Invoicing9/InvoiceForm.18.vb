@@ -82,7 +82,7 @@ Partial Friend Class InvoiceForm
                     Me.LastDocumentNumber = Apollo.ApolloAPI.sx_GetString("IDPDXCCNRDO")
                     Do While True
                         Select Case SearchMode
-                            Case 1 : Apollo.ApolloAPI.sx_Select(BatchRunner.QuinaryBatchIndex)
+                            Case 1 : Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnADArea)
                             Case 2 : Apollo.ApolloAPI.sx_Select(BatchRunner.Setting68)
                             Case 3 : Apollo.ApolloAPI.sx_Select(BatchRunner.QuaternaryCursor)
                             Case 4 : Apollo.ApolloAPI.sx_Select(BatchRunner.ScanCursor)
@@ -220,7 +220,7 @@ wrapErr:
                             If Trim(ss2) <> "" And Trim(ss2) <> Trim("VARI") And Trim(ss2) <> Trim("VARI-SERV/MO") Then
                                 ' The article code is the first 13 characters of the slot and the
                                 ' quantity is characters 161 to 167.
-                                qta = Val(Mid(big1, 161, 7)) : Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                                qta = Val(Mid(big1, 161, 7)) : Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                 If Apollo.ApolloAPI.sx_Seek(ss2) <> 0 Then
                                     If strappo1 = "IDPDVE" Then
                                         ' The field suffix comes from SearchMode; Str(2) gives "

@@ -113,7 +113,7 @@ Partial Friend Class InvoiceForm
                     ' the full row, and any further records land on the rows below.
                     rowIndex = rowup
                 End If
-                sx_Select(BatchRunner.ScanOffsetPrimary)
+                sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 If sx_Seek(mskCodSC) <> 0 Then
                     'ok c'è codice articolo
                     LastCod = sx_GetString(GetString2(31190)).Trim()
@@ -127,7 +127,7 @@ Partial Friend Class InvoiceForm
                                 MsgBoxOverrides.MsgBox(GetString2(31210), vbCritical, GetString2(1720))
                                 Exit Do
                             End If
-                            sx_Select(BatchRunner.ScanOffsetPrimary)
+                            sx_Select(BatchRunner.ReportExtraColumnAFArea)
                             strTemp = sx_GetString(GetString2(31266))
                             ' Reading continues only while the key field still equals the padded
                             ' code, so only the contiguous records for this article are copied.
@@ -171,7 +171,7 @@ Partial Friend Class InvoiceForm
 
                             ' The price lookup switched the current area, so the primary area must
                             ' be reselected before sx_Skip or the wrong table would advance.
-                            sx_Select(BatchRunner.ScanOffsetPrimary)
+                            sx_Select(BatchRunner.ReportExtraColumnAFArea)
                             ' Only the first record of a code gets a full row. Later records
                             ' matching the same code go on the following rows with placeholder
                             ' values, keeping just the description and unit.
@@ -258,7 +258,7 @@ Partial Friend Class InvoiceForm
 
             ' Both work areas are closed on every path that reaches here, including when no code
             ' matched.
-            sx_Select(BatchRunner.ScanOffsetPrimary)
+            sx_Select(BatchRunner.ReportExtraColumnAFArea)
             sx_Close()
             sx_Select(BatchRunner.Counter64)
             sx_Close()

@@ -515,7 +515,7 @@ Partial Friend Class InvoiceForm
                     And Trim(app) <> Trim(Resources2.StringTable.GetString2(30530)) Then
 
                     appPrezzoTot = Val(Formatting.AmountFormatter.NormalizeDecimalText(.TextMatrix(i1, 2)))
-                    Call sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                    Call sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                     If sx_Seek(app) <> 0 Then
 
                         ' Invoices add to the field family from string 61206's counterpart 61256,
@@ -552,7 +552,7 @@ Partial Friend Class InvoiceForm
             Next i1
         End With
 
-        Call sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+        Call sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
         Call sx_Close()
 
         '----------------------------------------------------

@@ -248,7 +248,7 @@ Partial Friend Class InvoiceForm
                         ' to another area.
                         Select Case SearchMode
                             Case 1
-                                Call sx_Select(Data.BatchRunner.QuinaryBatchIndex)
+                                Call sx_Select(Data.BatchRunner.ReportExtraColumnADArea)
                             Case 2
                                 Call sx_Select(Data.BatchRunner.Setting68)
                             Case 3
@@ -268,7 +268,7 @@ Partial Friend Class InvoiceForm
                             ' first non-numeric character and gives 0 if none is numeric.
                             x_qt = Val(Mid(x_doc, 161, 7))
 
-                            Call sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                            Call sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
                             ' Unlike the export, a missing order record is skipped silently.
                             If sx_Seek(x_key) <> 0 Then
@@ -299,7 +299,7 @@ Partial Friend Class InvoiceForm
                 ' Reselects the document area so the skip advances through document records.
                 Select Case SearchMode
                     Case 1
-                        Call sx_Select(Data.BatchRunner.QuinaryBatchIndex)
+                        Call sx_Select(Data.BatchRunner.ReportExtraColumnADArea)
                     Case 2
                         Call sx_Select(Data.BatchRunner.Setting68)
                     Case 3

@@ -201,7 +201,7 @@ Partial Friend Class InvoiceForm
                 End If
             Next
             Do
-                sx_Select(Data.BatchRunner.ScanOffsetSecondary)
+                sx_Select(Data.BatchRunner.ReportExtraColumnACArea)
                 lstNumFatt = sx_GetString(Resources2.StringTable.GetString2(93306)).Trim
                 lstAnno = sx_GetString(Resources2.StringTable.GetString2(29648)).Trim
 

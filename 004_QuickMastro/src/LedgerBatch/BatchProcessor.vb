@@ -233,7 +233,7 @@ Riprova:
                     ' Each organization code gets one summary row. When the seek misses, the code
                     ' is looked up elsewhere and a new row is appended. Later records with the
                     ' same code then find that row and add to it.
-                    ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
+                    ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
                     ApolloAPI.sx_Seek(tipoorganizz)
                     If Not ApolloAPI.sx_Found() Then
                         ' Only pass 16 goes straight to ReportTertiaryTableArea. Every later pass first
@@ -294,7 +294,7 @@ Riprova:
                                 Exit Sub
                             End If
                         End If
-                        ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
+                        ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
                         ' The appended row becomes the current record. The code, name, Frec and
                         ' destination go in first, so the totals below land on the same row.
                         ApolloAPI.sx_AppendBlank()
@@ -306,7 +306,7 @@ Riprova:
                     ' Read-modify-write of the summary row. It is either the row found by the seek
                     ' or the row just appended. Each journal record adds its amounts to the
                     ' running totals and to its month slot, and OpIva counts one per record.
-                    ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
+                    ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
 
                     IncInt = ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(1179756))
                     XEX = ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(1179778))
@@ -435,7 +435,7 @@ Riprova:
             ' only once all eight passes are done.
             ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             ApolloAPI.sx_Close()
-            ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
+            ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
             ApolloAPI.sx_Close()
             ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
             ApolloAPI.sx_Close()
@@ -453,7 +453,7 @@ Riprova:
                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30080)))
                 ApolloAPI.sx_GoTop()
                 While Not ApolloAPI.sx_Eof()
-                    ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
+                    ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
                     tipoorganizz = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(94358))
                     nomefile1 = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(700890))
                     INDIRIZZO = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(1178886))

@@ -159,7 +159,7 @@ Module LegacyRecordModule
             '
             Do While (True)
                 '-------------------------------
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuinary)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAKArea)
                 ' sx_Go addresses physical record numbers from 1 upward, not index order. The
                 ' source area must be reselected on every pass because the appends leave the work
                 ' file selected. Eof after the last record ends the loop, and an empty source

@@ -331,12 +331,12 @@ Module ScheduleHelper
         ' -1 is returned when bound matches none of the values, or when tipoConto is outside 1 to
         ' 4 in a matched branch.
         ResolveActionCode = -1
-        If bound = Resources2.StringTable.GetString2(55262) Then Data.BatchRunner.OpenReportExtraColumnALTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.PrimaryBatchIndex
+        If bound = Resources2.StringTable.GetString2(55262) Then Data.BatchRunner.OpenReportExtraColumnALTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.ReportExtraColumnSArea
         If bound = Resources2.StringTable.GetString2(55270) Then Data.BatchRunner.OpenTabSerieLockFileTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.BlockCursorThree
         ' Each test runs on its own, so if several matched, the last one would set the result.
         If bound = Resources2.StringTable.GetString2(54278) Then
             Select Case tipoConto
-                Case 1 : Data.BatchRunner.OpenReportExtraColumnAETable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.QuaternaryBatchIndex
+                Case 1 : Data.BatchRunner.OpenReportExtraColumnAETable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.ReportExtraColumnAEArea
                 Case 2 : Data.BatchRunner.OpenReportExtraColumnAATable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.SecondaryCursor3
                 Case 3 : Data.BatchRunner.OpenReportExtraColumnASTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.Setting70
                 Case 4 : Data.BatchRunner.OpenReportExtraColumnATTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.QuinaryCursor
@@ -345,7 +345,7 @@ Module ScheduleHelper
 
         If bound = Resources2.StringTable.GetString2(54286) Then
             Select Case tipoConto
-                Case 1 : Data.BatchRunner.OpenReportExtraColumnADTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.QuinaryBatchIndex
+                Case 1 : Data.BatchRunner.OpenReportExtraColumnADTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.ReportExtraColumnADArea
                 Case 2 : Data.BatchRunner.AcquireOrderLock(utile_flex) : ResolveActionCode = Data.BatchRunner.Setting68
                 Case 3 : Data.BatchRunner.OpenReportExtraColumnAPTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.QuaternaryCursor
                 Case 4 : Data.BatchRunner.RunScanSequence(utile_flex, True) : ResolveActionCode = Data.BatchRunner.ScanCursor

@@ -43,30 +43,30 @@ Module ModeRouter
             BatchRunner.StatusText = AppState.ButtonCloseText
             BatchRunner.ErrorText = AppState.ReportTypeColumn
             BatchRunner.OpenReportTypeColumnTable(d, True)
-            BatchRunner.Setting144 = BatchRunner.ScanIndexPrimary
+            BatchRunner.Setting144 = BatchRunner.ReportTypeColumnArea
 
         ElseIf (a = 20) Then '*** dettaglio x sottocategoria o calssificazione riga x riga x movimenti ordine
             BatchRunner.StatusText = AppState.ButtonPrintText
             BatchRunner.ErrorText = AppState.ReportCategoryColumn
             BatchRunner.OpenReportCategoryColumnTable(d, True)
-            BatchRunner.Setting144 = BatchRunner.ScanIndexSecondary
+            BatchRunner.Setting144 = BatchRunner.ReportCategoryColumnArea
         ElseIf (a = 21) Then 'riassuntiva il rag. riassuntiva deve contenere le categorie
             BatchRunner.StatusText = AppState.ButtonBrowseText
             BatchRunner.ErrorText = AppState.ReportBranchColumn
             BatchRunner.OpenReportBranchColumnTable(d, True)
-            BatchRunner.Setting144 = BatchRunner.ScanIndexTertiary
+            BatchRunner.Setting144 = BatchRunner.ReportBranchColumnArea
 
         ElseIf (a = 22) Then 'dettaglio x singolo conto cod di collegamento object
             BatchRunner.StatusText = AppState.ButtonRefreshText
             BatchRunner.ErrorText = AppState.ReportAccountColumn
             BatchRunner.OpenReportSectionColumnTable(d, True)
-            BatchRunner.Setting144 = BatchRunner.ScanIndexQuaternary
+            BatchRunner.Setting144 = BatchRunner.ReportSectionColumnArea
 
         ElseIf (a = 23) Then '****** dettaglio cod conto riga x riga per movimenti 
             BatchRunner.StatusText = AppState.ButtonExportText
             BatchRunner.ErrorText = AppState.ReportRegionColumn
             BatchRunner.OpenReportRegionColumnTable(d, True)
-            BatchRunner.Setting144 = BatchRunner.ScanIndexQuinary
+            BatchRunner.Setting144 = BatchRunner.ReportRegionColumnArea
 
         ElseIf (a = 24) Then '*** dettaglio x categoria conto riga x riga per movimenti 
             BatchRunner.StatusText = AppState.ButtonSaveText

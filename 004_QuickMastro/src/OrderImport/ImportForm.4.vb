@@ -174,7 +174,7 @@ Partial Friend Class ImportForm
                     If mCodCostoArticoli_Trovato <> "" Then
                         mExistRecno = False
 
-                        ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                         ' The seek key is padded or cut to 13 characters, e.g. "ABC" becomes "ABC"
                         ' plus 10 spaces. A code longer than 13 matches on its first 13 characters
                         ' only.
@@ -272,7 +272,7 @@ Partial Friend Class ImportForm
 
             ' Selects the primary area again before closing it, since the loop leaves the last
             ' selected area active.
-            ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
             ApolloAPI.sx_Close()
         End If
 

@@ -41,7 +41,7 @@ Partial Friend Class PriceListForm
         ProgressBar.Value = 1
         labelfondo.Text = Str$(Int(ProgressBar.Value / ProgressBar.Maximum * 100)) & StringTable.GetString2(118050)
 
-        Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
 
         Dim rSelected% = Apollo.ApolloAPI.sx_RecCount()
         Dim rCurr%, rLastPercent%, pStep%
@@ -80,7 +80,7 @@ Partial Friend Class PriceListForm
 
             ' Reselect the scan area on every pass, because the group seek below switches to
             ' another area.
-            Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
             ggArt = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31266))
             zw = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31282))
             prz = Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(28878))
@@ -127,7 +127,7 @@ Partial Friend Class PriceListForm
 
             ' Return to the scan area before skipping, since the seek may have left another area
             ' selected.
-            Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
             Apollo.ApolloAPI.sx_Skip(1)
             rCurr += 1
             ProgressBar.Refresh()

@@ -315,7 +315,7 @@ Partial Public Class frm_ETS_Soci
                     Dim Allegato1 As String = ""
                     Dim Allegato2 As String = ""
 
-                    sx_Select(BatchRunner.SecondaryBatchIndex)
+                    sx_Select(BatchRunner.ReportExtraColumnAAArea)
                     sx_SetOrder(sx_TagArea(KEY_ID_ANAGRAFICA))
                     If sx_Seek(SearchID) Then
                         ' The values are read before sx_Delete because the record is gone

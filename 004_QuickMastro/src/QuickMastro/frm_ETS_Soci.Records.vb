@@ -25,7 +25,7 @@ Partial Public Class frm_ETS_Soci
     End Property
     Private ReadOnly Property ARCHIVIO_ETSSOC As Integer
         Get
-            Return Global.Data.BatchRunner.SecondaryBatchIndex
+            Return Global.Data.BatchRunner.ReportExtraColumnAAArea
         End Get
     End Property
     ''' <summary>Who wrote the fee record (its note).</summary>

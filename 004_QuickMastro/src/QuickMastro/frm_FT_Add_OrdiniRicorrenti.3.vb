@@ -92,7 +92,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
                         Exit Do
 
                     End If
-                    sx_Select(Global.Data.BatchRunner.ScanOffsetPrimary)
+                    sx_Select(Global.Data.BatchRunner.ReportExtraColumnAFArea)
 
                     Dim xCODICE As String
                     Dim xDESCRIZIONE As String
@@ -141,7 +141,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
 
                     ' The primary area must be selected again before sx_Skip, which moves the area
                     ' that is currently selected, not the price table.
-                    sx_Select(Global.Data.BatchRunner.ScanOffsetPrimary)
+                    sx_Select(Global.Data.BatchRunner.ReportExtraColumnAFArea)
 
                     ' Only the starting row gets the record's own fields. Later rows get fixed
                     ' string-table values, and only columns 1 and 8 come from the record.
@@ -251,7 +251,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
 
 
         ' Both work areas are closed whether or not the seek found the article.
-        sx_Select(Global.Data.BatchRunner.ScanOffsetPrimary)
+        sx_Select(Global.Data.BatchRunner.ReportExtraColumnAFArea)
         sx_Close()
         sx_Select(CShort(Global.Data.BatchRunner.Counter64))
         sx_Close()

@@ -52,7 +52,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
             End If
 
             REM inserisce l articolo
-            ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             aply1 = Space(10)
             aply2 = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31266))
 
@@ -136,7 +136,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
 
                 CounterPrg = CounterPrg + 1
             End If
-            ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             ' The component seek below moves the record pointer of this same work area, so the
             ' article record's position is saved here and restored before skipping to the next
             ' one; without it the outer scan would resume after the last component.
@@ -147,7 +147,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
                         MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(31210), MsgBoxStyle.Critical, Resources2.StringTable.GetString2(1720))
                         Exit Do
                     End If
-                    ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                    ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
 
                     aply1 = Space(10)
                     aply2 = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31266))
@@ -212,7 +212,7 @@ Partial Public Class frm_FT_Add_OrdiniRicorrenti
 
                 Loop
             End If
-            ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+            ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
             ApolloAPI.sx_Go(CInt(xx))
 
             ApolloAPI.sx_Skip(1)

@@ -120,7 +120,7 @@ Friend Class ReceiptExportForm
 							SelectedClientCode = .TextMatrix(rowIndex, 4) 'codice cliente
 							Select Case TableIndex
 								Case 1
-									Apollo.ApolloAPI.sx_Select(BatchRunner.QuaternaryBatchIndex)
+									Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
 								Case 2
 									Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
 								Case 3
@@ -193,7 +193,7 @@ Friend Class ReceiptExportForm
 		If OperationCode = "E" Then
 			Select Case TableIndex
 				Case 1
-					Apollo.ApolloAPI.sx_Select(BatchRunner.QuaternaryBatchIndex)
+					Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
 				Case 2
 					Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
 				Case 3
@@ -244,7 +244,7 @@ Friend Class ReceiptExportForm
 				For lineIndex = groupStart To groupStart + 15
 					Select Case TableIndex
 						Case 1
-							Apollo.ApolloAPI.sx_Select(BatchRunner.QuaternaryBatchIndex)
+							Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
 						Case 2
 							Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
 						Case 3
@@ -344,7 +344,7 @@ Friend Class ReceiptExportForm
 					If itemCode = myLabels.Str_No Then writeLine = False
 					If itemCode = "*  *" And Mid(description, 1, Len("Tot Fatt")) = "Tot Fatt" Then writeLine = False
 					If writeLine = True Then
-						contractId = myLabels.Str_No : Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+						contractId = myLabels.Str_No : Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
 						' The key is padded or cut to exactly 13 characters to match the contract
 						' index.
 						If Apollo.ApolloAPI.sx_Seek(Mid(itemCode + Space(13), 1, 13)) <> 0 Then contractId = Apollo.ApolloAPI.sx_GetString("Contratto_id").Trim()
@@ -427,7 +427,7 @@ Friend Class ReceiptExportForm
 				Next
 				Select Case TableIndex
 					Case 1
-						Apollo.ApolloAPI.sx_Select(BatchRunner.QuaternaryBatchIndex)
+						Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
 					Case 2
 						Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
 					Case 3

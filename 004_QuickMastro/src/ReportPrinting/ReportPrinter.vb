@@ -134,7 +134,7 @@ Namespace ReportPrinting
 
             rows = New List(Of String)()
             BatchRunner.OpenReportExtraColumnAHTable("", True)
-            ApolloAPI.sx_Select(BatchRunner.ScanOffsetQuaternary)
+            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAHArea)
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("NUMOBB"))
             ApolloAPI.sx_GoTop()
 
@@ -493,7 +493,7 @@ Namespace ReportPrinting
                             End If
                         End If
                     Next
-                    ApolloAPI.sx_Select(BatchRunner.ScanOffsetQuaternary)
+                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAHArea)
                     If ApolloAPI.sx_Seek(conto) = 0 Then
                         If limitaz > 16 Then
                             ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
@@ -563,7 +563,7 @@ Namespace ReportPrinting
                         If Trim(codAlt) <> "" Then includi = False
                     End If
                     If includi Then
-                        ApolloAPI.sx_Select(BatchRunner.ScanOffsetQuaternary)
+                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAHArea)
                         ' The lookups switched areas, so the summary record is sought again; a
                         ' miss appends a new record for the account.
                         If ApolloAPI.sx_Seek(conto) <> 0 Then
@@ -615,7 +615,7 @@ Namespace ReportPrinting
                         amov1 = amov1 + avz1
                         amov2 = amov2 + avz2
                         numobbsol += 1
-                        ApolloAPI.sx_Select(BatchRunner.ScanOffsetQuaternary)
+                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAHArea)
                         ApolloAPI.sx_PutDouble("AMOVAVZ1", CDbl(amov1))
                         ApolloAPI.sx_PutDouble("AMOVAVZ2", CDbl(amov2))
                         ApolloAPI.sx_PutDouble("AMOVAVZ3", CDbl(amov3))
@@ -643,7 +643,7 @@ Namespace ReportPrinting
 
             ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             ApolloAPI.sx_Close()
-            ApolloAPI.sx_Select(BatchRunner.ScanOffsetQuaternary)
+            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAHArea)
             ApolloAPI.sx_Close()
             ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
             ApolloAPI.sx_Close()

@@ -779,7 +779,7 @@ Namespace ReportingApp
                         balanceText = AmountFormatter.NormalizeDecimalText(Str(Math.Round(balance, 2)))
                         netText = AmountFormatter.NormalizeDecimalText(Str(Math.Round(netAmount, 2)))
                         rateText = AmountFormatter.NormalizeDecimalText(Str(Math.Round(rate, 2)))
-                        ApolloAPI.sx_Select(BatchRunner.FifthCursor)
+                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnRArea)
                         ApolloAPI.sx_AppendBlank()
                         ApolloAPI.sx_Replace(StringTable.GetString2(599924), 1024, ByteConverter.ToDefaultBytes(groupLabel))
                         ApolloAPI.sx_Replace(StringTable.GetString2(599934), 1024, ByteConverter.ToDefaultBytes(accountCode))
@@ -866,13 +866,13 @@ Namespace ReportingApp
             lineCounter = 0
             headerDone = 0
             recordCounter = 1
-            ApolloAPI.sx_Select(BatchRunner.FifthCursor)
+            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnRArea)
             ApolloAPI.sx_GoTop()
             formatter = New DateFormatter()
             Do
                 If ApolloAPI.sx_Eof() <> 0 Then Exit Do
                 recordCounter = recordCounter + 1
-                ApolloAPI.sx_Select(BatchRunner.FifthCursor)
+                ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnRArea)
                 rowGroup = ApolloAPI.sx_GetString(StringTable.GetString2(599924)).Trim()
                 rowAccount = ApolloAPI.sx_GetString(StringTable.GetString2(599934)).Trim()
                 rowBalance = Val(ApolloAPI.sx_GetString(StringTable.GetString2(599944)))
@@ -958,7 +958,7 @@ Namespace ReportingApp
                     reportGrid.AddItem(line, -1)
                     rowCounter = rowCounter + 1
                 End If
-                ApolloAPI.sx_Select(BatchRunner.FifthCursor)
+                ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnRArea)
                 ApolloAPI.sx_Skip(1)
             Loop
             line = StringTable.GetString2(1285128)

@@ -194,7 +194,7 @@ Partial Friend Class DeclarationForm
         sx_Select(BatchRunner.LastIndexFourth)
         sx_Close()
 
-        sx_Select(BatchRunner.SecondaryBatchIndex)
+        sx_Select(BatchRunner.ReportExtraColumnAAArea)
         sx_Close()
 
         ' Totals are recalculated only when both monthly and quarterly data were loaded.

@@ -103,7 +103,7 @@ Partial Friend Class DeclarationForm
             dr = "" : dr2 = "" : dr1 = "" : dr1p = ""
             iniCred = "" : finCred = "" : iniCredP = ""
 
-            ApolloAPI.sx_Select(BatchRunner.SecondaryBatchIndex)
+            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAAArea)
             ' Data for period iniA is read from record iniA + 1. At end of file every string stays
             ' empty, and the matching grid cells are blanked.
             ApolloAPI.sx_Go(iniA + 1)

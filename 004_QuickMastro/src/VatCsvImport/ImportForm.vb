@@ -329,7 +329,7 @@ ERR_handler:
                 If Not sx_Seek(Mid(sCodMag & Space(10), 1, 7)) Or Not Len(Trim(sCodMag)) = 7 Then sCodMag = "MAG0000"
                 If Not sx_Seek(Mid(sNumDoc & Space(10), 1, 7)) Or Not Len(Trim(sNumDoc)) = 7 Then sNumDoc = "DOC0000"
 
-                sx_Select(BatchRunner.ScanOffsetPrimary)
+                sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 sx_GoTop()
                 If Trim(sCodArt) <> "" AndAlso sx_Seek(Mid(sCodArt & Space(13), 1, 13)) <> 0 Then
                     nRisp = MsgBoxResult.Yes
@@ -386,7 +386,7 @@ ERR_handler:
 
                         If sValore <> "" And Trim(sCodArt) <> "" Then
                             sProgr = nProgr.ToString("00")
-                            sx_Select(BatchRunner.ScanOffsetPrimary)
+                            sx_Select(BatchRunner.ReportExtraColumnAFArea)
                             sx_AppendBlank()
                             sx_Replace("CODART", 1024, ByteConverter.ToDefaultBytes(Trim(sCodArt)))
                             sx_Replace("PROGR", 1024, ByteConverter.ToDefaultBytes(sProgr))

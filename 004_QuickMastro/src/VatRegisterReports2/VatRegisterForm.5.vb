@@ -40,11 +40,11 @@ Public Sub UpdateAmounts()
 
     'verifica se ci sono Clienti da selezionare 
     If Apollo.ApolloAPI.sx_Eof = 0 And reccount > 0 Then
-      Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+      Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
       Apollo.ApolloAPI.sx_GoTop()
       Do While True
         ' The loop body switches work areas, so the account area is reselected on every pass.
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
         If Apollo.ApolloAPI.sx_Eof <> 0 Then
           Exit Do
         End If
@@ -127,7 +127,7 @@ Public Sub UpdateAmounts()
                   If Importo <> 0 Then
                     ' The primary area must be selected again before the write; otherwise the
                     ' amount lands on the journal record.
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
                     Apollo.ApolloAPI.sx_PutDouble(Resources2.StringTable.GetString2(117802), Importo)
                     trovariga = True
                     Exit For
@@ -141,7 +141,7 @@ Public Sub UpdateAmounts()
         End If
 
         ' The primary area is selected again before Skip(1) so the account loop advances.
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetPrimary)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAFArea)
         Apollo.ApolloAPI.sx_Skip(1)
       Loop
     End If

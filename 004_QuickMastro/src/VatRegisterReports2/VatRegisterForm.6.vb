@@ -243,7 +243,7 @@ Namespace VatRegisterReports2
 
                     Select Case k
                         Case 1
-                            ApolloAPI.sx_Select(BatchRunner.QuaternaryBatchIndex)
+                            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                         Case 2
                             ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
                         Case 3
@@ -265,7 +265,7 @@ Namespace VatRegisterReports2
                         Do
                             Select Case k
                                 Case 1
-                                    ApolloAPI.sx_Select(BatchRunner.QuaternaryBatchIndex)
+                                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                                 Case 2
                                     ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
                                 Case 3
@@ -440,7 +440,7 @@ Namespace VatRegisterReports2
                                             ' loop reads, skips or tests Eof on it.
                                             Select Case k
                                                 Case 1
-                                                    ApolloAPI.sx_Select(BatchRunner.QuaternaryBatchIndex)
+                                                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                                                 Case 2
                                                     ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
                                                 Case 3
@@ -528,7 +528,7 @@ Namespace VatRegisterReports2
 
                                 Select Case k
                                     Case 1
-                                        ApolloAPI.sx_Select(BatchRunner.QuaternaryBatchIndex)
+                                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                                     Case 2
                                         ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
                                     Case 3
@@ -540,7 +540,7 @@ Namespace VatRegisterReports2
                             Else
                                 Select Case k
                                     Case 1
-                                        ApolloAPI.sx_Select(BatchRunner.QuaternaryBatchIndex)
+                                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                                     Case 2
                                         ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
                                     Case 3
@@ -638,7 +638,7 @@ Namespace VatRegisterReports2
                     With gridTmp
                         jc0 = 0
                         Do
-                            ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
                             ApolloAPI.sx_GoTop()
 

@@ -298,7 +298,7 @@ Namespace VatRegisters
 
 
             cPrezzoQta = 2
-            sx_Select(BatchRunner.ScanOffsetPrimary)
+            sx_Select(BatchRunner.ReportExtraColumnAFArea)
             sx_GoTop()
 
             'azzero le variabili che mi serviranno per il prossimo ciclo di stampa
@@ -359,7 +359,7 @@ Namespace VatRegisters
                 End If
                 ' Other work areas get selected inside the loop, so the movement cursor is
                 ' selected again before the end-of-file test.
-                sx_Select(BatchRunner.ScanOffsetPrimary)
+                sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 ' The end-of-file test comes after the progress update, so the last pass still
                 ' refreshes the bar.
                 If sx_Eof() <> 0 Then Exit Do
@@ -415,7 +415,7 @@ Namespace VatRegisters
                     End If
                 End If
 
-                sx_Select(BatchRunner.ScanOffsetPrimary)
+                sx_Select(BatchRunner.ReportExtraColumnAFArea)
 
                 'il movimento è quello di un'articolo di interesse
                 If bOnlyAutoMov = True Then
@@ -676,7 +676,7 @@ Namespace VatRegisters
                     End If
                 End If
                 'passo al movimento successivo
-                sx_Select(BatchRunner.ScanOffsetPrimary)
+                sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 ' Must stay the last step in the loop; any earlier Exit or Continue would stop or
                 ' repeat the scan.
                 sx_Skip(1)

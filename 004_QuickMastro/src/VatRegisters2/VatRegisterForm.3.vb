@@ -840,7 +840,7 @@ Partial Friend Class VatRegisterForm
 
             Select Case _registerNumber
                 Case 1
-                    ddtArea = BatchRunner.QuinaryBatchIndex
+                    ddtArea = BatchRunner.ReportExtraColumnADArea
                     ddtPrefix = AppState.ButtonAllText
                 Case 2
                     ddtArea = BatchRunner.Setting68

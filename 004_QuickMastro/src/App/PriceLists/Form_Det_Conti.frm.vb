@@ -156,7 +156,7 @@ Partial Friend Class PriceListForm
 
 			If SearchMode = 2 Then
 				'CODICE A BARRA
-				Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+				Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
 				Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(46454)))
 				CarSalva = Mid$(CarSalva & Space$(15), 1, 15)
 				If CarSalva.Trim() = "" Then
@@ -169,7 +169,7 @@ Partial Friend Class PriceListForm
 
 			If SearchMode = 3 Then
 				'INDICE DB
-				Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+				Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
 				Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(61350)))
 				filterText = Trim(txtFiltro.Text)
 				If Trim(filterText) <> "" Then
@@ -178,7 +178,7 @@ Partial Friend Class PriceListForm
 			End If
 
 			If SearchMode = 1 Then
-				Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+				Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
 				Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 				CarSalva = Mid$(CarSalva & Space$(13), 1, 13)
 				If CarSalva.Trim() <> "" Then
@@ -194,7 +194,7 @@ Partial Friend Class PriceListForm
 
 				recordNumber = Apollo.ApolloAPI.sx_RecNo()
 
-				Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+				Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
 				opened = True
 
 				filterText = Trim(txtFiltro.Text)
@@ -202,7 +202,7 @@ Partial Friend Class PriceListForm
 				' Each pass skips before reading, so the record at the seek position, which is the
 				' grid row the batch starts from, is never added again.
 				Do
-					Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+					Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
 					' Only direction = 1 moves forward. Any other value, zero included, walks
 					' backward.
 					If direction = 1 Then
@@ -224,7 +224,7 @@ Partial Friend Class PriceListForm
 
 					padding = Space$(10)
 					'Leggo riga su conti
-					Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+					Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
 					code = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31266)) 'Codice
 					description = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31282)) 'Descrizione
 					quantity = Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(28878)) 'Quantita
@@ -307,7 +307,7 @@ Partial Friend Class PriceListForm
 						inGroup = True
 					End If
 					'MASTRO SEEK
-					Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+					Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
 					' The description filter is a case-insensitive substring match. An empty
 					' filter keeps every row.
 					If filterText <> "" Then
@@ -510,7 +510,7 @@ Partial Friend Class PriceListForm
 
 		Apollo.ApolloAPI.sx_Select(BatchRunner.PrimaryCursor)
 		Apollo.ApolloAPI.sx_Close()
-		Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+		Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
 		Apollo.ApolloAPI.sx_Close()
 
 	End Sub

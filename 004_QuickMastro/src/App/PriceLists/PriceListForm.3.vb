@@ -95,7 +95,7 @@ Namespace App.PriceLists
             Dim psFilt As String
             psFilt = ""
             'Apro il file
-            Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
             If SearchMode = 2 Then
                 'IMPOSTO L'ORDINE
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(GetString2(46454)))
@@ -196,7 +196,7 @@ Namespace App.PriceLists
 
                     ' Reselect the primary area so the calls after this branch act on it and not
                     ' on the area just closed.
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 Else
                     trovato = True
                 End If
@@ -218,7 +218,7 @@ Namespace App.PriceLists
 
                 If BatchRunner.OpenReportTertiaryTable("", True) Then
 
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                     CR = Space$(3)
                     NumRifCont = 1
                     _rowIndex = NumRifCont
@@ -226,18 +226,18 @@ Namespace App.PriceLists
                     Dim rs As Boolean
                     If verso = GetString2(16796) Then
                         rs = False
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                         If Not Apollo.ApolloAPI.sx_Seek(LastCodArti) Then
                             rs = True
                             Apollo.ApolloAPI.sx_GoTop()
                         End If
                     Else
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                         'vado al primo record
                         Apollo.ApolloAPI.sx_GoTop()
                     End If
 
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
 
                     Dim trovat, esciInsert As Boolean
                     Dim ListRigheToAdd As New List(Of String)
@@ -268,7 +268,7 @@ Namespace App.PriceLists
                         ' The loop body switches to the price-list, group and tertiary areas, so
                         ' the primary area is reselected before every read and again before the
                         ' Skip.
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                         CR = Apollo.ApolloAPI.sx_GetString(GetString2(31266))
                         cdArtiAlt = Apollo.ApolloAPI.sx_GetString(GetString2(31190)).Trim
                         cdArti = Apollo.ApolloAPI.sx_GetString(GetString2(31282))
@@ -363,7 +363,7 @@ Namespace App.PriceLists
                             trovatoC = True
                         End If
 
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
 
                         If xx <> "" Then
                             If InStr(1, cdArti, xx, CompareMethod.Text) > 0 Then
@@ -443,7 +443,7 @@ Namespace App.PriceLists
                             Exit Do
                         End If
                         'LEGGO SKIPPANDO
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
 
                         Apollo.ApolloAPI.sx_Skip(1)
                         If Apollo.ApolloAPI.sx_Eof() Then
@@ -480,7 +480,7 @@ Namespace App.PriceLists
             Apollo.ApolloAPI.sx_Select(CShort(BatchRunner.Counter64))
             Apollo.ApolloAPI.sx_Close()
 
-            Apollo.ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+            Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
             Apollo.ApolloAPI.sx_Close()
 
             If trovato = True Then

@@ -126,7 +126,7 @@ Partial Friend Class PriceListForm
                         ItemCode = RagCli
                     End If
                     ' This runs whether or not the seek found a record.
-                    Sx_Select(BatchRunner.ScanOffsetPrimary)
+                    Sx_Select(BatchRunner.ReportExtraColumnAFArea)
                     Sx_Close()
                 End If
             End If
@@ -167,7 +167,7 @@ Partial Friend Class PriceListForm
                 For i = 0 To .RowCount - 1
                     ' Lookups inside the loop switch areas, so the primary area is reselected at
                     ' the start of each row.
-                    Sx_Select(BatchRunner.ScanOffsetPrimary)
+                    Sx_Select(BatchRunner.ReportExtraColumnAFArea)
                     If .TextMatrix(i, 0) = StringTable.GetString2(8578) Then
                         index = index + 1
                         AppState.ColumnHeaders(index) = .TextMatrix(i, 1)
@@ -236,7 +236,7 @@ Partial Friend Class PriceListForm
                                 If Sx_Seek(Trim$(RigaDesc)) <> 0 Then AppState.ColumnTooltips(index) = Sx_GetString(StringTable.GetString2(135572)).Trim
                             End If
 
-                            Sx_Select(BatchRunner.ScanOffsetPrimary)
+                            Sx_Select(BatchRunner.ReportExtraColumnAFArea)
                             If chkListino.CheckState = CheckState.Checked Then
                                 ' CShort throws OverflowException if Counter64 is outside the
                                 ' Short range.
@@ -246,7 +246,7 @@ Partial Friend Class PriceListForm
                                     Prz = Sx_GetDouble(StringTable.GetString2(31378))
                                 End If
                             End If
-                            Sx_Select(BatchRunner.ScanOffsetPrimary)
+                            Sx_Select(BatchRunner.ReportExtraColumnAFArea)
                             AppState.CellValues(index) = RagCli
                             AppState.CellAmounts(index) = System.Convert.ToDouble(Prz)
                             AppState.ColumnFormats(index) = RigaDesc
@@ -260,9 +260,9 @@ Partial Friend Class PriceListForm
                         MsgBox(StringTable.GetString2(192538) & Str(UBound(AppState.ColumnHeaders)), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                         Exit For
                     End If
-                    Sx_Select(BatchRunner.ScanOffsetPrimary)
+                    Sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 Next
-                Sx_Select(BatchRunner.ScanOffsetPrimary)
+                Sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 Sx_Close()
                 Sx_Select(CShort(BatchRunner.Counter64))
                 Sx_Close()

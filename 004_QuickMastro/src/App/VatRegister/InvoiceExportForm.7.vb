@@ -160,7 +160,7 @@ Partial Friend Class InvoiceExportForm
 
                                 Select Case ActionMode2
                                     Case 1
-                                        ApolloAPI.sx_Select(BatchRunner.QuaternaryBatchIndex)
+                                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                                     Case 2
                                         ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
                                     Case 3
@@ -199,7 +199,7 @@ Partial Friend Class InvoiceExportForm
 
                     Select Case ActionMode2
                         Case 1
-                            Call ApolloAPI.sx_Select(BatchRunner.QuaternaryBatchIndex)
+                            Call ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                         Case 2
                             Call ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
                         Case 3

@@ -177,7 +177,7 @@ Partial Friend Class InvoiceEntryForm
                 End If
                 txtNumMemo.Text = ret
                 If z > 0 Then
-                    Call sx_Select(BatchRunner.ScanOffsetSecondary)
+                    Call sx_Select(BatchRunner.ReportExtraColumnACArea)
                     Call sx_SetOrder(sx_TagArea(StringTable.GetString2(190076)))
                     ' The key is the number followed by the year, so the same number in another
                     ' year is not a clash.
@@ -191,12 +191,12 @@ Partial Friend Class InvoiceEntryForm
                         Exit Sub
                     End If
 
-                    Call sx_Select(BatchRunner.ScanOffsetSecondary)
+                    Call sx_Select(BatchRunner.ReportExtraColumnACArea)
                     Call sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
                     ' One record per pass. o numbers the records of the same document as 01, 02,
                     ' and so on.
                     Do While True
-                        Call sx_Select(BatchRunner.ScanOffsetSecondary)
+                        Call sx_Select(BatchRunner.ReportExtraColumnACArea)
                         Call sx_AppendBlank()
                         Call sx_Replace(StringTable.GetString2(29616), 1024, ByteConverter.ToDefaultBytes(ret))
                         Call sx_Replace(StringTable.GetString2(29632), 1024, ByteConverter.ToDefaultBytes(AmountFormatter.FormatPaddedValue(CStr(o), 2)))

@@ -109,7 +109,7 @@ Partial Friend Class InvoiceEntryForm
                         ' full row.
                         a = uab
                     End If
-                    ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                     ' Codes that are not found are skipped without a message.
                     If ApolloAPI.sx_Seek(NewCod) = 0 Then Continue For
                     Dim NewCodAtt As String = ApolloAPI.sx_GetString(StringTable.GetString2(31190)).Trim
@@ -127,7 +127,7 @@ Partial Friend Class InvoiceEntryForm
                             QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(31210), MsgBoxStyle.Critical, StringTable.GetString2(1720))
                             Exit Do
                         End If
-                        ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                         Dim NewDeskAtt As String = ApolloAPI.sx_GetString(StringTable.GetString2(31266))
                         If NewCod <> NewDeskAtt Then Exit Do
                         Dim MacroArea As String = ApolloAPI.sx_GetString(StringTable.GetString2(31282))
@@ -153,7 +153,7 @@ Partial Friend Class InvoiceEntryForm
                         If Mid(numOp, 1, 2) = StringTable.GetString2(31394) Then NewDeskAtt = StringTable.GetString2(30530)
                         ' The primary area must be selected again before sx_Skip, because
                         ' Counter64 is still the selected one.
-                        ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                         ' Only the first row of a code gets the full detail. Later rows get
                         ' placeholders, but columns 1 and 8 are always filled.
                         If uab = a Then
@@ -204,7 +204,7 @@ Partial Friend Class InvoiceEntryForm
                     End If
                 Next
                 ' Both areas are closed here, so the next call opens them again.
-                ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                 ApolloAPI.sx_Close()
                 ApolloAPI.sx_Select(BatchRunner.Counter64)
                 ApolloAPI.sx_Close()

@@ -68,7 +68,7 @@ Partial Friend Class InvoiceEntryForm
                 If Not capShown Then QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(31210), vbCritical, Resources2.StringTable.GetString2(1720))
                 Exit Do
             End If
-            sx_Select(BatchRunner.ScanOffsetPrimary)
+            sx_Select(BatchRunner.ReportExtraColumnAFArea)
             unmi = Space(10)
             cod = sx_GetString(Resources2.StringTable.GetString2(31266))
             ' The scan ends at the first record whose code differs from the requested one.
@@ -123,7 +123,7 @@ Partial Friend Class InvoiceEntryForm
                 flexFatture.TextMatrix(row, 8) = scontoOrd
                 row += 1
             End If
-            sx_Select(BatchRunner.ScanOffsetPrimary)
+            sx_Select(BatchRunner.ReportExtraColumnAFArea)
             rec = sx_RecNo()
             If sx_Seek(serie) <> 0 Then
                 i = row
@@ -133,7 +133,7 @@ Partial Friend Class InvoiceEntryForm
                         capShown = True
                         Exit Do
                     End If
-                    sx_Select(BatchRunner.ScanOffsetPrimary)
+                    sx_Select(BatchRunner.ReportExtraColumnAFArea)
                     unmi = Space(10)
                     cod = sx_GetString(Resources2.StringTable.GetString2(31266))
                     If serie <> cod Then Exit Do
@@ -208,7 +208,7 @@ Partial Friend Class InvoiceEntryForm
             End If
             ' This returns to the saved order line and steps past it, so the outer scan resumes
             ' after the sub-lines.
-            sx_Select(BatchRunner.ScanOffsetPrimary)
+            sx_Select(BatchRunner.ReportExtraColumnAFArea)
             sx_Go(rec)
             sx_Skip(1)
             If sx_Eof() <> 0 Then Exit Do

@@ -327,7 +327,7 @@ Namespace Checkup.Sync
                         ' line left them. All nine lines read the same customer, so a record is
                         ' written here exactly when its lines were counted.
                         If (ndata_liq = Resources2.StringTable.GetString2(360) Or ndata_liq = Resources2.StringTable.GetString2(480) Or ndata_liq = Resources2.StringTable.GetString2(100) And bVal) And cq Then
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
                             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(46454)))
                             ' Summary rows are keyed by the seven-character code followed by the
                             ' four-character year, giving one row per code and year. A miss
@@ -379,7 +379,7 @@ Namespace Checkup.Sync
                                         Return -1
                                     End If
                                 End If
-                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
+                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
                                 ' AppendBlank leaves the new row current with zero totals, so the
                                 ' reads from 288 on start at 0. The key written here lets the next
                                 ' record with the same code and year find this row.
@@ -391,7 +391,7 @@ Namespace Checkup.Sync
                                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(153898), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(fendi_roma))
                                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(1178910), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(nanno))
                             End If
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
                             fendi_col1 = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(1178934))
                             fendi_col2 = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(1178956))
                             fendi_col3 = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(1178978))
@@ -446,7 +446,7 @@ Namespace Checkup.Sync
             ' one before CloseAll and the progress form is closed.
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_Close()
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
             Apollo.ApolloAPI.sx_Close()
@@ -648,7 +648,7 @@ Namespace Checkup.Sync
                         Next r
                         ' Here the summary row is found by code alone, with no year in the key, so
                         ' all years of a code add into one row.
-                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
+                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
                         Apollo.ApolloAPI.sx_Seek(scod_cadenzato)
                         If Not Apollo.ApolloAPI.sx_Found() Then
                             ' On the first pass (increm 16), a code must exist in ReportTertiaryTableArea
@@ -688,14 +688,14 @@ Namespace Checkup.Sync
                             End If
                             ' New rows here get only the code, the name and the two fiscal fields.
                             ' No year and no coordinate are written.
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
                             Apollo.ApolloAPI.sx_AppendBlank()
                             Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(94358), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(scod_cadenzato))
                             Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(700890), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(fendi_ragsoc))
                             Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(1178886), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(fendi_iva))
                             Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(153898), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(fendi_roma))
                         End If
-                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
+                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
                         fendi_col1 = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(1179756))
                         fendi_col2 = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(1179778))
                         fendi_col3 = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(1179800))
@@ -756,7 +756,7 @@ Namespace Checkup.Sync
             Loop
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_Close()
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
             Apollo.ApolloAPI.sx_Close()
@@ -1069,7 +1069,7 @@ Namespace Checkup.Sync
                         ' when its lines were counted. Records outside the date range reach this
                         ' point with cq False from 739, which keeps them out as well.
                         If (ndata_liq = Resources2.StringTable.GetString2(360) Or ndata_liq = Resources2.StringTable.GetString2(480) Or ndata_liq = Resources2.StringTable.GetString2(100) And bVal) And cq Then
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
                             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(46454)))
                             If Not Apollo.ApolloAPI.sx_Seek(scod_cadenzato & nanno) Then
                                 If cal2 > 16 Then
@@ -1113,7 +1113,7 @@ Namespace Checkup.Sync
                                         Exit Function
                                     End If
                                 End If
-                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
+                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
                                 Apollo.ApolloAPI.sx_AppendBlank()
                                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(94358), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(scod_cadenzato))
                                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(1178864), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(fendi_coordinate))
@@ -1122,7 +1122,7 @@ Namespace Checkup.Sync
                                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(153898), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(fendi_roma))
                                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(1178910), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(nanno))
                             End If
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
                             fendi_col1 = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(1178934))
                             fendi_col2 = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(1178956))
                             fendi_col3 = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(1178978))
@@ -1165,7 +1165,7 @@ Namespace Checkup.Sync
                 Next z
                 Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
                 Apollo.ApolloAPI.sx_Close()
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanOffsetQuaternary)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
                 Apollo.ApolloAPI.sx_Close()
                 Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
                 Apollo.ApolloAPI.sx_Close()

@@ -178,7 +178,7 @@ Module AdjustmentBatch
             End If
             ' The primary area is selected again so the final commit applies to it before all
             ' areas close.
-            ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
             ApolloAPI.sx_CommitLevel(1)
             ApolloAPI.sx_Commit()
             ApolloAPI.sx_CloseAll()
@@ -194,7 +194,7 @@ Module AdjustmentBatch
     ''' committed once, after the whole file.
     ''' </summary>
     Private Sub ClearBalances(Optional azzera22 As Boolean = True, Optional azzera10 As Boolean = True, Optional azzera5 As Boolean = True, Optional azzeraSc As Boolean = True)
-        ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
         ApolloAPI.sx_GoTop()
         Do
             If ApolloAPI.sx_Eof() <> 0 Then Exit Do
@@ -247,7 +247,7 @@ Module AdjustmentBatch
         Dim quantita, importo, valore As Decimal
         Dim tipo As String
         Dim trovato As Boolean = False
-        ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
         ' The area is resolved once and reused for all four sectors, with each pass only swapping
         ' the filter. If it cannot be resolved, the message is shown and nothing is added.
@@ -333,7 +333,7 @@ Module AdjustmentBatch
                                     ' The quantity sits in characters 161-167. Val stops at the
                                     ' first non-numeric character and gives 0 for blank text.
                                     quantita = CDec(Val(Mid(riga, 161, 7)))
-                                    ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                     ' A line whose code has no item record is ignored.
                                     If ApolloAPI.sx_Seek(codice) <> 0 Then
                                         ' The field name is the prefix plus the sector digit, so
@@ -494,7 +494,7 @@ Module AdjustmentBatch
                     quantita = CDec(Val(Mid(riga, 161, 7)))
                 End If
                 If Trim(codice) <> "" And Trim(codice) <> Trim(StringTable.GetString2(31160)) And Trim(codice) <> Trim(StringTable.GetString2(30530)) Then
-                    ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                     If ApolloAPI.sx_Seek(codice) <> 0 Then
                         ' The same two fields are also fed by AccumulateDeliveryNotes and
                         ' AccumulateSuppliers, so after a rebuild they hold combined totals.
@@ -535,7 +535,7 @@ Module AdjustmentBatch
         Dim quantita, valore2, valore1 As Decimal
         Dim tipo As String
         Dim trovato As Boolean = False
-        ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
         Dim filtro As String = ""
         settore = 1
@@ -610,7 +610,7 @@ Module AdjustmentBatch
                             codice = Mid(riga + Space(13), 1, 13)
                             If Trim(codice) <> "" And Trim(codice) <> Trim(StringTable.GetString2(31160)) And Trim(codice) <> Trim(StringTable.GetString2(30530)) Then
                                 quantita = CDec(Val(Mid(riga, 161, 7)))
-                                ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                                ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                 If ApolloAPI.sx_Seek(codice) <> 0 Then
                                     ' Rows typed like the area itself go to the first field, and
                                     ' every other type goes to the second.
@@ -655,7 +655,7 @@ Module AdjustmentBatch
         Dim quantita, valore2, valore1 As Decimal
         Dim tipo As String
         Dim trovato As Boolean = False
-        ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
         Dim filtro As String = ""
         Dim includi As Boolean
@@ -727,7 +727,7 @@ Module AdjustmentBatch
                             codice = Mid(riga + Space(13), 1, 13)
                             If Trim(codice) <> "" And Trim(codice) <> Trim(StringTable.GetString2(31160)) And Trim(codice) <> Trim(StringTable.GetString2(30530)) Then
                                 quantita = CDec(Val(Mid(riga, 161, 7)))
-                                ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                                ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                 If ApolloAPI.sx_Seek(codice) <> 0 Then
                                     ' Rows typed like the area go to the field that invoices fill
                                     ' for types other than the matching one.
@@ -786,7 +786,7 @@ Module AdjustmentBatch
             settore = settore + 1
         Loop While settore <= 4
         ApolloAPI.sx_Close()
-        ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
         settore = 1
         Dim includi As Boolean
@@ -852,7 +852,7 @@ Module AdjustmentBatch
                             codice = Mid(riga + Space(13), 1, 13)
                             If Trim(codice) <> "" And Trim(codice) <> Trim(StringTable.GetString2(31160)) And Trim(codice) <> Trim(StringTable.GetString2(30530)) Then
                                 quantita = CDec(Val(Mid(riga, 161, 7)))
-                                ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+                                ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
                                 If ApolloAPI.sx_Seek(codice) <> 0 Then
                                     ' Rows typed like the area go to the first field, and all
                                     ' others to the second.
@@ -1098,7 +1098,7 @@ Module AdjustmentBatch
             If ApolloAPI.sx_Bof() <> 0 Then Exit Do
         Loop
         k = 1
-        ApolloAPI.sx_Select(BatchRunner.ScanOffsetPrimary)
+        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAFArea)
         Do
             ' The list is walked in load order and ends at numRec or at the first empty code.
             If k > numRec Then Exit Do

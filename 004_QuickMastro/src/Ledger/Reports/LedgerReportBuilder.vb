@@ -439,7 +439,7 @@ Namespace Ledger.Reports
                         ' per assigned account. The print loops find these rows by seeking the
                         ' destination key.
                         If contoDare2 <> Space(Len(contoDare2)) Or contoAvere2 <> Space(Len(contoAvere2)) Then
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                             Apollo.ApolloAPI.sx_Seek(Trim(contoDest) & Trim(codice))
                             ' The amount is stored as text and read back later with Val, which
                             ' accepts only a period as decimal separator.
@@ -866,7 +866,7 @@ Namespace Ledger.Reports
                     rigaTesto = StringTable.GetString2(11550) & dataStampa & StringTable.GetString2(1334232)
                     .AddItem(rigaTesto, -1)
                 End With
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                 Apollo.ApolloAPI.sx_GoTop()
                 Do
                     chiave = ""
@@ -901,7 +901,7 @@ Namespace Ledger.Reports
                     End If
                     righeStampate = righeStampate + 1
                     If gl(indiceGl, 1) <> "" And Mid(chiave, 1, 1) <> StringTable.GetString2(366) Then
-                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                         Apollo.ApolloAPI.sx_GoTop()
                         ' ultimaChiave stops the accounts of one key from being listed twice in a
                         ' row. It is not reset before the balance sheet, so it carries the last
@@ -909,7 +909,7 @@ Namespace Ledger.Reports
                         If Apollo.ApolloAPI.sx_Seek(Trim(CStr(gl(indiceGl, 1)))) And gl(indiceGl, 1) <> ultimaChiave Then
                             ultimaChiave = CStr(gl(indiceGl, 1))
                             Do
-                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                                 ' Stops at the first detail row with another destination, or at
                                 ' end of file.
                                 If Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(599924)).Trim() <> Trim(CStr(gl(indiceGl, 1))) Or Apollo.ApolloAPI.sx_Eof() Then
@@ -934,7 +934,7 @@ Namespace Ledger.Reports
                                     grid.AddItem(Space(10) & Mid(rigaTesto, 1, 78) & StringTable.GetString2(11550) & Mid(rigaTesto, 79, 15) & StringTable.GetString2(11550) & Mid(rigaTesto, 95, 15) & StringTable.GetString2(11550) & codiceConto, -1)
                                     righeStampate = righeStampate + 1
                                 End If
-                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                                 Apollo.ApolloAPI.sx_Skip(1)
                             Loop
                         End If
@@ -994,12 +994,12 @@ Namespace Ledger.Reports
                             End If
                         End If
                         If gl(indiceGl, 1) <> "" And Mid(chiave, 1, 1) = StringTable.GetString2(366) Then
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                             Apollo.ApolloAPI.sx_GoTop()
                             If Apollo.ApolloAPI.sx_Seek(Trim(CStr(gl(indiceGl, 1)))) And gl(indiceGl, 1) <> ultimaChiave Then
                                 ultimaChiave = CStr(gl(indiceGl, 1))
                                 Do
-                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                                     If Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(599924)).Trim() <> Trim(CStr(gl(indiceGl, 1))) Or Apollo.ApolloAPI.sx_Eof() Then
                                         Exit Do
                                     End If
@@ -1016,7 +1016,7 @@ Namespace Ledger.Reports
                                         grid.AddItem(Space(10) & Mid(rigaTesto, 1, 78) & StringTable.GetString2(11550) & Mid(rigaTesto, 79, 15) & StringTable.GetString2(11550) & Mid(rigaTesto, 95, 15) & StringTable.GetString2(11550) & codiceConto, -1)
                                         righeStampate = righeStampate + 1
                                     End If
-                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                                     Apollo.ApolloAPI.sx_Skip(1)
                                 Loop
                             End If
@@ -1080,12 +1080,12 @@ Namespace Ledger.Reports
                     End If
                 End If
                 If tl(indiceTl, 1) <> "" Then
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                     Apollo.ApolloAPI.sx_GoTop()
                     If Apollo.ApolloAPI.sx_Seek(Trim(CStr(tl(indiceTl, 1)))) And tl(indiceTl, 1) <> ultimaChiave Then
                         ultimaChiave = CStr(tl(indiceTl, 1))
                         Do
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                             If Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(599924)).Trim() <> Trim(CStr(tl(indiceTl, 1))) Then
                                 Exit Do
                             End If
@@ -1104,7 +1104,7 @@ Namespace Ledger.Reports
                                 grid.AddItem(Space(10) & Mid(rigaTesto, 1, 78) & StringTable.GetString2(11550) & Mid(rigaTesto, 79, 15) & StringTable.GetString2(11550) & Mid(rigaTesto, 95, 15) & StringTable.GetString2(11550) & codiceConto, -1)
                                 righeStampate = righeStampate + 1
                             End If
-                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthCursor)
+                            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnRArea)
                             Apollo.ApolloAPI.sx_Skip(1)
                         Loop
                     End If

@@ -74,11 +74,11 @@ Partial Class ContributorForm
             Case 16 : Data.BatchRunner.Setting144 = Data.BatchRunner.ReportSequenceColumnArea
             Case 17 : Data.BatchRunner.Setting144 = Data.BatchRunner.ReportIdColumnArea
             Case 18 : Data.BatchRunner.Setting144 = Data.BatchRunner.ReportNoteColumnArea
-            Case 19 : Data.BatchRunner.Setting144 = Data.BatchRunner.ScanIndexPrimary
-            Case 20 : Data.BatchRunner.Setting144 = Data.BatchRunner.ScanIndexSecondary
-            Case 21 : Data.BatchRunner.Setting144 = Data.BatchRunner.ScanIndexTertiary
-            Case 22 : Data.BatchRunner.Setting144 = Data.BatchRunner.ScanIndexQuaternary
-            Case 23 : Data.BatchRunner.Setting144 = Data.BatchRunner.ScanIndexQuinary
+            Case 19 : Data.BatchRunner.Setting144 = Data.BatchRunner.ReportTypeColumnArea
+            Case 20 : Data.BatchRunner.Setting144 = Data.BatchRunner.ReportCategoryColumnArea
+            Case 21 : Data.BatchRunner.Setting144 = Data.BatchRunner.ReportBranchColumnArea
+            Case 22 : Data.BatchRunner.Setting144 = Data.BatchRunner.ReportSectionColumnArea
+            Case 23 : Data.BatchRunner.Setting144 = Data.BatchRunner.ReportRegionColumnArea
             Case 24 : Data.BatchRunner.Setting144 = Data.BatchRunner.ReportOwnerColumnArea
         End Select
         Dim pianoDeiContiCondizioniVend(10) As Object
