@@ -444,11 +444,11 @@ Partial Friend Class ImportForm
 					Case 1
 						sx_Select(BatchRunner.ScanCursorFive)
 					Case 2
-						sx_Select(BatchRunner.PrimaryCursor2)
+						sx_Select(BatchRunner.ReportExtraColumnBBArea)
 					Case 3
-						sx_Select(BatchRunner.SecondaryCursor2)
+						sx_Select(BatchRunner.ReportExtraColumnBFArea)
 					Case 4
-						sx_Select(BatchRunner.Setting84)
+						sx_Select(BatchRunner.ReportExtraColumnBGArea)
 				End Select
 				sx_SetOrder(sx_TagArea(".forder"))
 				' An order already present is never imported and is not counted, whatever the

@@ -148,11 +148,11 @@ Partial Friend Class ImportForm
                 Case 1
                     Apollo.ApolloAPI.sx_Select(BatchRunner.ScanCursorFive)
                 Case 2
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.PrimaryCursor2)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBBArea)
                 Case 3
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryCursor2)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBFArea)
                 Case 4
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.Setting84)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBGArea)
             End Select
 
 
@@ -189,11 +189,11 @@ Partial Friend Class ImportForm
                 Case 1
                     Apollo.ApolloAPI.sx_Select(BatchRunner.ScanCursorFive)
                 Case 2
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.PrimaryCursor2)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBBArea)
                 Case 3
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryCursor2)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBFArea)
                 Case 4
-                    Apollo.ApolloAPI.sx_Select(BatchRunner.Setting84)
+                    Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBGArea)
             End Select
 
 
@@ -270,11 +270,11 @@ Partial Friend Class ImportForm
                     Case 1
                         Apollo.ApolloAPI.sx_Select(BatchRunner.ScanCursorFive)
                     Case 2
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.PrimaryCursor2)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBBArea)
                     Case 3
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryCursor2)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBFArea)
                     Case 4
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.Setting84)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBGArea)
                 End Select
 
                 Apollo.ApolloAPI.sx_AppendBlank()

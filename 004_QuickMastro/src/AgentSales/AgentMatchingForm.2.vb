@@ -226,9 +226,9 @@ Partial Friend Class AgentMatchingForm
                             ' document table for this pass is selected again before the
                             ' Replace and the skip, or they would act on the customer table.
                             Case 1 : Call sx_Select(BatchRunner.ReportExtraColumnAEArea)
-                            Case 2 : Call sx_Select(BatchRunner.SecondaryCursor3)
-                            Case 3 : Call sx_Select(BatchRunner.Setting70)
-                            Case 4 : Call sx_Select(BatchRunner.QuinaryCursor)
+                            Case 2 : Call sx_Select(BatchRunner.ReportExtraColumnARArea)
+                            Case 3 : Call sx_Select(BatchRunner.ReportExtraColumnASArea)
+                            Case 4 : Call sx_Select(BatchRunner.ReportExtraColumnATArea)
                         End Select
                         If Trim(Indirizzo) <> "" Then
                             Dati = StringTable.GetString2(88116) & Indirizzo
@@ -243,9 +243,9 @@ Partial Friend Class AgentMatchingForm
 
             Select Case i
                 Case 1 : Call sx_Select(BatchRunner.ReportExtraColumnAEArea)
-                Case 2 : Call sx_Select(BatchRunner.SecondaryCursor3)
-                Case 3 : Call sx_Select(BatchRunner.Setting70)
-                Case 4 : Call sx_Select(BatchRunner.QuinaryCursor)
+                Case 2 : Call sx_Select(BatchRunner.ReportExtraColumnARArea)
+                Case 3 : Call sx_Select(BatchRunner.ReportExtraColumnASArea)
+                Case 4 : Call sx_Select(BatchRunner.ReportExtraColumnATArea)
             End Select
 
         Next i

@@ -308,11 +308,11 @@ Namespace AgentSales
                     Case 1
                         ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                     Case 2
-                        ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
+                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnARArea)
                     Case 3
-                        ApolloAPI.sx_Select(BatchRunner.Setting70)
+                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnASArea)
                     Case 4
-                        ApolloAPI.sx_Select(BatchRunner.QuinaryCursor)
+                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnATArea)
                 End Select
                 ApolloAPI.sx_Close()
             Next

@@ -230,7 +230,7 @@ Partial Class CollectionCodeForm
 
                 ' FRetail must be selected again before Skip. Otherwise the loop would advance the
                 ' table used for the description lookup instead of the scanned one.
-                Call sx_Select(BatchRunner.TertiaryCursor)
+                Call sx_Select(BatchRunner.ReportExtraColumnAMArea)
                 Call sx_Skip(1)
             Loop
         End If

@@ -6,7 +6,7 @@ Imports AmountTools
 
 Namespace Data
 Partial Module BatchRunner
-    Public TertiaryCursor As Short
+    Public ReportExtraColumnAMArea As Short
 
     ''' <summary>
     ''' Opens the table at AppState.ReportExtraColumnAL into PrimaryCursor and sets its index order.
@@ -81,17 +81,17 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same as OpenReportExtraColumnALTable, for AppState.ReportExtraColumnAJ into SecondaryCursor5.
+    ''' Same as OpenReportExtraColumnALTable, for AppState.ReportExtraColumnAJ into ReportExtraColumnAJArea.
     ''' </summary>
     Function OpenReportExtraColumnAJTable(Optional accessMode As String = "", Optional showPrompt As Boolean = True) As Boolean
         Try
             ' Cleared first so the catch block's "above 0" test sees only this call's open.
-            SecondaryCursor5 = 0
+            ReportExtraColumnAJArea = 0
             Dim failures As Integer = 0
 
             If accessMode = StringTable.GetString2(70) Then
                 ' Each True return is one failed attempt, counted toward _maxFailures.
-                While TryLockFileForAppend(AppState.ReportExtraColumnAJ, SecondaryCursor5, StringTable.GetString2(1265194), "", 0)
+                While TryLockFileForAppend(AppState.ReportExtraColumnAJ, ReportExtraColumnAJArea, StringTable.GetString2(1265194), "", 0)
                     failures += 1
                     If failures > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) & AppState.ReportExtraColumnAJ & StringTable.GetString2(1264562) & _maxFailures.ToString & System.Environment.NewLine, True, "")
@@ -109,7 +109,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While TryLockFileForRead(AppState.ReportExtraColumnAJ, SecondaryCursor5, StringTable.GetString2(1265194), "", 0)
+                While TryLockFileForRead(AppState.ReportExtraColumnAJ, ReportExtraColumnAJArea, StringTable.GetString2(1265194), "", 0)
                     failures += 1
                     If failures > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) & AppState.ReportExtraColumnAJ & StringTable.GetString2(1264562) & _maxFailures.ToString & System.Environment.NewLine, True, "")
@@ -132,23 +132,23 @@ Partial Module BatchRunner
         Catch ex As Exception
             ' Any exception, from the open or from setting the order, ends here. Nothing is shown
             ' to the user.
-            If SecondaryCursor5 > 0 Then sx_Close() : SecondaryCursor5 = 0
+            If ReportExtraColumnAJArea > 0 Then sx_Close() : ReportExtraColumnAJArea = 0
             Return False
         End Try
         Return True
     End Function
 
     ''' <summary>
-    ''' Same as OpenReportExtraColumnALTable, for AppState.ReportExtraColumnAM into TertiaryCursor.
+    ''' Same as OpenReportExtraColumnALTable, for AppState.ReportExtraColumnAM into ReportExtraColumnAMArea.
     ''' </summary>
     Function OpenReportExtraColumnAMTable(Optional accessMode As String = "", Optional showPrompt As Boolean = True) As Boolean
         Try
-            TertiaryCursor = 0
+            ReportExtraColumnAMArea = 0
             Dim failures As Integer = 0
 
             If accessMode = StringTable.GetString2(70) Then
                 ' Each True return is one failed attempt, counted toward _maxFailures.
-                While TryLockFileForAppend(AppState.ReportExtraColumnAM, TertiaryCursor, StringTable.GetString2(1265204), "", 0)
+                While TryLockFileForAppend(AppState.ReportExtraColumnAM, ReportExtraColumnAMArea, StringTable.GetString2(1265204), "", 0)
                     failures += 1
                     If failures > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) & AppState.ReportExtraColumnAM & StringTable.GetString2(1264562) & _maxFailures.ToString & System.Environment.NewLine, True, "")
@@ -165,7 +165,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While TryLockFileForRead(AppState.ReportExtraColumnAM, TertiaryCursor, StringTable.GetString2(1265204), "", 0)
+                While TryLockFileForRead(AppState.ReportExtraColumnAM, ReportExtraColumnAMArea, StringTable.GetString2(1265204), "", 0)
                     failures += 1
                     If failures > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) & AppState.ReportExtraColumnAM & StringTable.GetString2(1264562) & _maxFailures.ToString & System.Environment.NewLine, True, "")
@@ -188,7 +188,7 @@ Partial Module BatchRunner
             ' Unlike the other four functions, this one shows the exception message before
             ' cleanup. The dialog blocks until dismissed, so the table stays open until then.
             MsgBoxOverrides.MsgBox(ex.Message, MsgBoxStyle.Critical, StringTable.GetString2(1720))
-            If TertiaryCursor > 0 Then sx_Close() : TertiaryCursor = 0
+            If ReportExtraColumnAMArea > 0 Then sx_Close() : ReportExtraColumnAMArea = 0
             Return False
         End Try
         Return True

@@ -6,7 +6,7 @@ Partial Module BatchRunner
 #Region "Dynamic Lookup"
 
     ''' <summary>
-    ''' Opens the table named by ReportExtraColumnBB into PrimaryCursor2 and retries the lock until
+    ''' Opens the table named by ReportExtraColumnBB into ReportExtraColumnBBArea and retries the lock until
     ''' it succeeds or the user cancels. If askUser is False, it stops once the retry limit is
     ''' reached. Returns False on that limit or on any exception; a user cancel closes all areas and
     ''' exits the application.
@@ -15,15 +15,15 @@ Partial Module BatchRunner
         Try
             ' Cleared first so the Catch block never acts on a value left over from an earlier
             ' call.
-            PrimaryCursor2 = 0
+            ReportExtraColumnBBArea = 0
             Dim retryCount As Integer = 0
             ' The append-mode lock is used only when accessMode matches string 70. Any other
             ' value, including the default empty string, takes the read-lock branch.
             If accessMode = Resources2.StringTable.GetString2(70) Then
                 ' The loop repeats for as long as the lock call returns True, so only a False
-                ' return leads on to setting the order below. PrimaryCursor2 is passed to the call
+                ' return leads on to setting the order below. ReportExtraColumnBBArea is passed to the call
                 ' and is checked again in the Catch block.
-                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnBB, PrimaryCursor2, Resources2.StringTable.GetString2(1265394), "", 0)
+                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnBB, ReportExtraColumnBBArea, Resources2.StringTable.GetString2(1265394), "", 0)
                     retryCount = retryCount + 1
                     ' The check is strictly greater than, so the limit is reached on the attempt
                     ' after _maxFailures. With _maxFailures = 3, the log entry and prompt come on
@@ -43,7 +43,7 @@ Partial Module BatchRunner
                             End If
                         Else
                             ' When the user is not asked, the call ends with False the first time
-                            ' the limit is reached. PrimaryCursor2 is not cleared on this path.
+                            ' the limit is reached. ReportExtraColumnBBArea is not cleared on this path.
                             Return False
                         End If
                     End If
@@ -51,7 +51,7 @@ Partial Module BatchRunner
             Else
                 ' This branch mirrors the append branch step for step, using the read lock
                 ' instead.
-                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnBB, PrimaryCursor2, Resources2.StringTable.GetString2(1265394), "", 0)
+                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnBB, ReportExtraColumnBBArea, Resources2.StringTable.GetString2(1265394), "", 0)
                     retryCount = retryCount + 1
                     If retryCount > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnBB + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString() + Environment.NewLine, True, "")
@@ -73,9 +73,9 @@ Partial Module BatchRunner
         Catch ex As Exception
             ' A cursor above zero is taken to mean the area was opened, so it is closed and set
             ' back to 0. When the cursor is 0, nothing is closed.
-            If PrimaryCursor2 > 0 Then
+            If ReportExtraColumnBBArea > 0 Then
                 sx_Close()
-                PrimaryCursor2 = 0
+                ReportExtraColumnBBArea = 0
             End If
             Return False
         End Try
@@ -83,14 +83,14 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same steps as OpenReportExtraColumnBBTable, for ReportExtraColumnBF and SecondaryCursor2.
+    ''' Same steps as OpenReportExtraColumnBBTable, for ReportExtraColumnBF and ReportExtraColumnBFArea.
     ''' </summary>
     Public Function OpenReportExtraColumnBFTable(Optional accessMode As String = "", Optional askUser As Boolean = True) As Boolean
         Try
-            SecondaryCursor2 = 0
+            ReportExtraColumnBFArea = 0
             Dim retryCount As Integer = 0
             If accessMode = Resources2.StringTable.GetString2(70) Then
-                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnBF, SecondaryCursor2, Resources2.StringTable.GetString2(1265404), "", 0)
+                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnBF, ReportExtraColumnBFArea, Resources2.StringTable.GetString2(1265404), "", 0)
                     retryCount = retryCount + 1
                     If retryCount > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnBF + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString() + Environment.NewLine, True, "")
@@ -106,7 +106,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnBF, SecondaryCursor2, Resources2.StringTable.GetString2(1265404), "", 0)
+                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnBF, ReportExtraColumnBFArea, Resources2.StringTable.GetString2(1265404), "", 0)
                     retryCount = retryCount + 1
                     If retryCount > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnBF + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString() + Environment.NewLine, True, "")
@@ -124,23 +124,23 @@ Partial Module BatchRunner
             End If
             sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30350)))
         Catch ex As Exception
-            If SecondaryCursor2 > 0 Then
+            If ReportExtraColumnBFArea > 0 Then
                 sx_Close()
-                SecondaryCursor2 = 0
+                ReportExtraColumnBFArea = 0
             End If
             Return False
         End Try
         Return True
     End Function
     ''' <summary>
-    ''' Same steps as OpenReportExtraColumnBBTable, for ReportExtraColumnBG and Setting84.
+    ''' Same steps as OpenReportExtraColumnBBTable, for ReportExtraColumnBG and ReportExtraColumnBGArea.
     ''' </summary>
     Public Function OpenReportExtraColumnBGTable(Optional accessMode As String = "", Optional askUser As Boolean = True) As Boolean
         Try
-            Setting84 = 0
+            ReportExtraColumnBGArea = 0
             Dim retryCount As Integer = 0
             If accessMode = Resources2.StringTable.GetString2(70) Then
-                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnBG, Setting84, Resources2.StringTable.GetString2(1265414), "", 0)
+                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnBG, ReportExtraColumnBGArea, Resources2.StringTable.GetString2(1265414), "", 0)
                     retryCount = retryCount + 1
                     If retryCount > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnBG + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString() + Environment.NewLine, True, "")
@@ -156,7 +156,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnBG, Setting84, Resources2.StringTable.GetString2(1265414), "", 0)
+                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnBG, ReportExtraColumnBGArea, Resources2.StringTable.GetString2(1265414), "", 0)
                     retryCount = retryCount + 1
                     If retryCount > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnBG + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString() + Environment.NewLine, True, "")
@@ -174,9 +174,9 @@ Partial Module BatchRunner
             End If
             sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30350)))
         Catch ex As Exception
-            If Setting84 > 0 Then
+            If ReportExtraColumnBGArea > 0 Then
                 sx_Close()
-                Setting84 = 0
+                ReportExtraColumnBGArea = 0
             End If
             Return False
         End Try
@@ -184,14 +184,14 @@ Partial Module BatchRunner
     End Function
     ''' <summary>
     ''' Same steps as OpenReportExtraColumnBBTable, for ReportExtraColumnBI. This function fills
-    ''' QuinaryCursor2, not QuaternaryCursor.
+    ''' ReportExtraColumnBIArea, not QuaternaryCursor.
     ''' </summary>
     Public Function OpenReportExtraColumnBITable(Optional accessMode As String = "", Optional askUser As Boolean = True) As Boolean
         Try
-            QuinaryCursor2 = 0
+            ReportExtraColumnBIArea = 0
             Dim retryCount As Integer = 0
             If accessMode = Resources2.StringTable.GetString2(70) Then
-                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnBI, QuinaryCursor2, Resources2.StringTable.GetString2(1265424), "", 0)
+                While TryLockFileForAppend(SessionState.AppState.ReportExtraColumnBI, ReportExtraColumnBIArea, Resources2.StringTable.GetString2(1265424), "", 0)
                     retryCount = retryCount + 1
                     If retryCount > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnBI + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString() + Environment.NewLine, True, "")
@@ -207,7 +207,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnBI, QuinaryCursor2, Resources2.StringTable.GetString2(1265424), "", 0)
+                While TryLockFileForRead(SessionState.AppState.ReportExtraColumnBI, ReportExtraColumnBIArea, Resources2.StringTable.GetString2(1265424), "", 0)
                     retryCount = retryCount + 1
                     If retryCount > _maxFailures Then
                         AmountTools.AppHelpers.WriteLog(Resources2.StringTable.GetString2(1264684) + SessionState.AppState.ReportExtraColumnBI + Resources2.StringTable.GetString2(1264562) + _maxFailures.ToString() + Environment.NewLine, True, "")
@@ -225,9 +225,9 @@ Partial Module BatchRunner
             End If
             sx_SetOrder(sx_TagArea(Resources2.StringTable.GetString2(30350)))
         Catch ex As Exception
-            If QuinaryCursor2 > 0 Then
+            If ReportExtraColumnBIArea > 0 Then
                 sx_Close()
-                QuinaryCursor2 = 0
+                ReportExtraColumnBIArea = 0
             End If
             Return False
         End Try
@@ -235,7 +235,7 @@ Partial Module BatchRunner
     End Function
     ''' <summary>
     ''' Same steps as OpenReportExtraColumnBBTable, for ReportExtraColumnBH. This function fills
-    ''' QuaternaryCursor, not QuinaryCursor2.
+    ''' QuaternaryCursor, not ReportExtraColumnBIArea.
     ''' </summary>
     Public Function OpenReportExtraColumnBHTable(Optional accessMode As String = "", Optional askUser As Boolean = True) As Boolean
         Try

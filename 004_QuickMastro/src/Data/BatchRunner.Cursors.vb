@@ -70,11 +70,11 @@ Partial Module BatchRunner
     Public Function OpenReportExtraColumnARTable(Optional a As String = "", Optional c As Boolean = True) As Boolean
         Try
 
-            SecondaryCursor3 = 0
+            ReportExtraColumnARArea = 0
             Dim b As Integer = 0
 
             If a = "TP" Then
-                Do While TryLockFileForAppend(AppState.ReportExtraColumnAR, SecondaryCursor3, "EE4_TP", "", 0)
+                Do While TryLockFileForAppend(AppState.ReportExtraColumnAR, ReportExtraColumnARArea, "EE4_TP", "", 0)
                     b += 1
                     If b > _maxFailures Then
                         If c Then
@@ -88,7 +88,7 @@ Partial Module BatchRunner
                     End If
                 Loop
             Else
-                Do While TryLockFileForRead(AppState.ReportExtraColumnAR, SecondaryCursor3, "EE4_TP", "", 0)
+                Do While TryLockFileForRead(AppState.ReportExtraColumnAR, ReportExtraColumnARArea, "EE4_TP", "", 0)
                     b += 1
                     If b > _maxFailures Then
                         If c Then
@@ -155,16 +155,16 @@ Partial Module BatchRunner
 
     ''' <summary>
     ''' Same pattern as OpenReportExtraColumnAOTable, for ReportExtraColumnAS under alias APP2_TP, storing
-    ''' the handle in Setting70.
+    ''' the handle in ReportExtraColumnASArea.
     ''' </summary>
     Public Function OpenReportExtraColumnASTable(Optional a As String = "", Optional c As Boolean = True) As Boolean
         Try
 
-            Setting70 = 0
+            ReportExtraColumnASArea = 0
             Dim b As Integer = 0
 
             If a = "TP" Then
-                Do While TryLockFileForAppend(AppState.ReportExtraColumnAS, Setting70, "APP2_TP", "", 0)
+                Do While TryLockFileForAppend(AppState.ReportExtraColumnAS, ReportExtraColumnASArea, "APP2_TP", "", 0)
                     b += 1
                     If b > _maxFailures Then
                         If c Then
@@ -178,7 +178,7 @@ Partial Module BatchRunner
                     End If
                 Loop
             Else
-                Do While TryLockFileForRead(AppState.ReportExtraColumnAS, Setting70, "APP2_TP", "", 0)
+                Do While TryLockFileForRead(AppState.ReportExtraColumnAS, ReportExtraColumnASArea, "APP2_TP", "", 0)
                     b += 1
                     If b > _maxFailures Then
                         If c Then
@@ -273,11 +273,11 @@ Partial Module BatchRunner
     Public Function OpenReportExtraColumnATTable(Optional a As String = "", Optional c As Boolean = True) As Boolean
         Try
 
-            QuinaryCursor = 0
+            ReportExtraColumnATArea = 0
             Dim b As Integer = 0
 
             If a = "TP" Then
-                Do While TryLockFileForAppend(AppState.ReportExtraColumnAT, QuinaryCursor, "EE3_TP", "", 0)
+                Do While TryLockFileForAppend(AppState.ReportExtraColumnAT, ReportExtraColumnATArea, "EE3_TP", "", 0)
                     b += 1
                     If b > _maxFailures Then
                         If c Then
@@ -291,7 +291,7 @@ Partial Module BatchRunner
                     End If
                 Loop
             Else
-                Do While TryLockFileForRead(AppState.ReportExtraColumnAT, QuinaryCursor, "EE3_TP", "", 0)
+                Do While TryLockFileForRead(AppState.ReportExtraColumnAT, ReportExtraColumnATArea, "EE3_TP", "", 0)
                     b += 1
                     If b > _maxFailures Then
                         If c Then

@@ -81,16 +81,16 @@ Namespace Data
         Public Setting59 As Short
         Public ReportExtraColumnAHArea As Short
         Public ReportExtraColumnAKArea As Short
-        Public SecondaryCursor5 As Short
+        Public ReportExtraColumnAJArea As Short
         Public Setting63 As Short
         Public Counter64 As Integer
         Public Counter65 As Integer
         Public PrimaryCursor As Short
         Public Setting67 As Short
         Public Setting68 As Short
-        Public SecondaryCursor3 As Short
-        Public Setting70 As Short
-        Public QuinaryCursor As Short
+        Public ReportExtraColumnARArea As Short
+        Public ReportExtraColumnASArea As Short
+        Public ReportExtraColumnATArea As Short
         Public ScanCursor As Short
         Public RouteCursor As Short
         Public Setting74 As Short
@@ -98,14 +98,14 @@ Namespace Data
         Public LaneCursor As Short
         Public ScanCursorOne As Short
         Public ScanCursorTwo As Short
-        Public PrimaryCursor2 As Short
+        Public ReportExtraColumnBBArea As Short
         Public ScanCursorThree As Short
         Public ScanCursorFour As Short
         Public ScanCursorFive As Short
-        Public SecondaryCursor2 As Short
-        Public Setting84 As Short
+        Public ReportExtraColumnBFArea As Short
+        Public ReportExtraColumnBGArea As Short
         Public QuaternaryCursor As Short
-        Public QuinaryCursor2 As Short
+        Public ReportExtraColumnBIArea As Short
         Public FirstPassCursor As Short
         Public SecondPassCursor As Short
         Public Setting89 As Short

@@ -1296,17 +1296,17 @@ errori:
                                         Case 2
                                             sSuffisso = AppState.ButtonGridText
                                             BatchRunner.OpenReportExtraColumnARTable(StringTable.GetString2(70), True)
-                                            qDestinazione = BatchRunner.SecondaryCursor3
+                                            qDestinazione = BatchRunner.ReportExtraColumnARArea
                                             If copyGroup2 Then bCopia = True
                                         Case 3
                                             sSuffisso = AppState.ButtonTodayText
                                             BatchRunner.OpenReportExtraColumnASTable(StringTable.GetString2(70), True)
-                                            qDestinazione = BatchRunner.Setting70
+                                            qDestinazione = BatchRunner.ReportExtraColumnASArea
                                             If copyGroup3 Then bCopia = True
                                         Case 4
                                             sSuffisso = AppState.ButtonWeekText
                                             BatchRunner.OpenReportExtraColumnATTable(StringTable.GetString2(70), True)
-                                            qDestinazione = BatchRunner.QuinaryCursor
+                                            qDestinazione = BatchRunner.ReportExtraColumnATArea
                                             If copyGroup4 Then bCopia = True
                                     End Select
                                     If bCopia Then

@@ -730,7 +730,7 @@ Namespace InvoiceEntry4
                         ' Only ticked instalments with a non-zero amount create a record.
                         If rzR(kMM) AndAlso nRate(kMM) <> 0 Then
 
-                            Call sx_Select(BatchRunner.QuinaryCursor2)
+                            Call sx_Select(BatchRunner.ReportExtraColumnBIArea)
                             bit12Query = "SELECT * from Scadenze WHERE IVA = '" & OperationMode.ToString(StringTable.GetString2(1580)) & StringTable.GetString2(1978)
                             nQuery = sx_Query(bit12Query)
                             aB = sx_QueryRecCount()

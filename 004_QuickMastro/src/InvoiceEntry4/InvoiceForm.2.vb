@@ -78,11 +78,11 @@ Partial Class InvoiceForm
                                         ' mode.
                                         sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                                     Case 2
-                                        sx_Select(Data.BatchRunner.SecondaryCursor3)
+                                        sx_Select(Data.BatchRunner.ReportExtraColumnARArea)
                                     Case 3
-                                        sx_Select(Data.BatchRunner.Setting70)
+                                        sx_Select(Data.BatchRunner.ReportExtraColumnASArea)
                                     Case 4
-                                        sx_Select(Data.BatchRunner.QuinaryCursor)
+                                        sx_Select(Data.BatchRunner.ReportExtraColumnATArea)
                                 End Select
                                 If sx_Eof() Then Exit Do
                                 sNumDoc = Trim(sx_GetString(Resources2.StringTable.GetString2(29616)))
@@ -104,11 +104,11 @@ Partial Class InvoiceForm
                                     Case 1
                                         sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                                     Case 2
-                                        sx_Select(Data.BatchRunner.SecondaryCursor3)
+                                        sx_Select(Data.BatchRunner.ReportExtraColumnARArea)
                                     Case 3
-                                        sx_Select(Data.BatchRunner.Setting70)
+                                        sx_Select(Data.BatchRunner.ReportExtraColumnASArea)
                                     Case 4
-                                        sx_Select(Data.BatchRunner.QuinaryCursor)
+                                        sx_Select(Data.BatchRunner.ReportExtraColumnATArea)
                                 End Select
                                 sx_Skip(1)
                                 If sx_Eof() Then Exit Do
@@ -139,11 +139,11 @@ Partial Class InvoiceForm
                         Case 1
                             sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                         Case 2
-                            sx_Select(Data.BatchRunner.SecondaryCursor3)
+                            sx_Select(Data.BatchRunner.ReportExtraColumnARArea)
                         Case 3
-                            sx_Select(Data.BatchRunner.Setting70)
+                            sx_Select(Data.BatchRunner.ReportExtraColumnASArea)
                         Case 4
-                            sx_Select(Data.BatchRunner.QuinaryCursor)
+                            sx_Select(Data.BatchRunner.ReportExtraColumnATArea)
                     End Select
                     If sx_Eof() Then Exit Do
                     sNumDoc = Trim(sx_GetString(Resources2.StringTable.GetString2(29616)))
@@ -162,11 +162,11 @@ Partial Class InvoiceForm
                         Case 1
                             sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                         Case 2
-                            sx_Select(Data.BatchRunner.SecondaryCursor3)
+                            sx_Select(Data.BatchRunner.ReportExtraColumnARArea)
                         Case 3
-                            sx_Select(Data.BatchRunner.Setting70)
+                            sx_Select(Data.BatchRunner.ReportExtraColumnASArea)
                         Case 4
-                            sx_Select(Data.BatchRunner.QuinaryCursor)
+                            sx_Select(Data.BatchRunner.ReportExtraColumnATArea)
                     End Select
                     sx_Skip(1)
                     If sx_Eof() Then Exit Do

@@ -85,9 +85,9 @@ Namespace InvoiceEntry4
                             If Ordinamento = "OrderBY" Then
                                 Select Case OperationMode
                                     Case 1 : ApolloAPI.sx_Select(Data.BatchRunner.ScanCursorFive)
-                                    Case 2 : ApolloAPI.sx_Select(Data.BatchRunner.PrimaryCursor2)
-                                    Case 3 : ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor2)
-                                    Case 4 : ApolloAPI.sx_Select(Data.BatchRunner.Setting84)
+                                    Case 2 : ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnBBArea)
+                                    Case 3 : ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnBFArea)
+                                    Case 4 : ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnBGArea)
                                 End Select
                             Else
                                 Select Case OperationMode

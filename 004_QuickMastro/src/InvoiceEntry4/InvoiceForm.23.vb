@@ -113,11 +113,11 @@ Partial Friend Class InvoiceForm
                                 Case 1
                                     sx_Select(BatchRunner.ScanCursorFive)
                                 Case 2
-                                    sx_Select(BatchRunner.PrimaryCursor2)
+                                    sx_Select(BatchRunner.ReportExtraColumnBBArea)
                                 Case 3
-                                    sx_Select(BatchRunner.SecondaryCursor2)
+                                    sx_Select(BatchRunner.ReportExtraColumnBFArea)
                                 Case 4
-                                    sx_Select(BatchRunner.Setting84)
+                                    sx_Select(BatchRunner.ReportExtraColumnBGArea)
                             End Select
                         Else
                             Select Case OperationMode

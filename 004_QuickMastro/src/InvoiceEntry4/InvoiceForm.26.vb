@@ -333,11 +333,11 @@ Partial Friend Class InvoiceForm
                     Case 1
                         sx_Select(BatchRunner.ReportExtraColumnAEArea)
                     Case 2
-                        sx_Select(BatchRunner.SecondaryCursor3)
+                        sx_Select(BatchRunner.ReportExtraColumnARArea)
                     Case 3
-                        sx_Select(BatchRunner.Setting70)
+                        sx_Select(BatchRunner.ReportExtraColumnASArea)
                     Case 4
-                        sx_Select(BatchRunner.QuinaryCursor)
+                        sx_Select(BatchRunner.ReportExtraColumnATArea)
                 End Select
                 sx_AppendBlank()
                 ' Every record repeats the whole header, so each one can be read on its own.
@@ -701,7 +701,7 @@ Partial Friend Class InvoiceForm
             For gai = 0 To 3
                 If vceH(gai) = True Then
 
-                    sx_Select(BatchRunner.QuinaryCursor2)
+                    sx_Select(BatchRunner.ReportExtraColumnBIArea)
                     Dim sqy As String
                     sqy = GetString2(110546) & OperationMode.ToString(GetString2(1580)) & GetString2(1978)
 

@@ -261,11 +261,11 @@ Namespace InvoiceEntry4
                                     ' the item seek below switches areas.
                                     sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                                 Case 2
-                                    sx_Select(Data.BatchRunner.SecondaryCursor3)
+                                    sx_Select(Data.BatchRunner.ReportExtraColumnARArea)
                                 Case 3
-                                    sx_Select(Data.BatchRunner.Setting70)
+                                    sx_Select(Data.BatchRunner.ReportExtraColumnASArea)
                                 Case 4
-                                    sx_Select(Data.BatchRunner.QuinaryCursor)
+                                    sx_Select(Data.BatchRunner.ReportExtraColumnATArea)
                             End Select
                             rigo = 1 + (i - inizio)
                             ' The field name is built as text. For example, rigo 3 gives
@@ -305,11 +305,11 @@ Namespace InvoiceEntry4
                         Case 1
                             sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                         Case 2
-                            sx_Select(Data.BatchRunner.SecondaryCursor3)
+                            sx_Select(Data.BatchRunner.ReportExtraColumnARArea)
                         Case 3
-                            sx_Select(Data.BatchRunner.Setting70)
+                            sx_Select(Data.BatchRunner.ReportExtraColumnASArea)
                         Case 4
-                            sx_Select(Data.BatchRunner.QuinaryCursor)
+                            sx_Select(Data.BatchRunner.ReportExtraColumnATArea)
                     End Select
                     sx_Skip(1)
                     If sx_Eof() <> 0 Then Exit Do

@@ -133,11 +133,11 @@ Partial Friend Class InvoiceForm
                                 Case 1
                                     Sx_Select(Data.BatchRunner.ScanCursorFive)
                                 Case 2
-                                    Sx_Select(Data.BatchRunner.PrimaryCursor2)
+                                    Sx_Select(Data.BatchRunner.ReportExtraColumnBBArea)
                                 Case 3
-                                    Sx_Select(Data.BatchRunner.SecondaryCursor2)
+                                    Sx_Select(Data.BatchRunner.ReportExtraColumnBFArea)
                                 Case 4
-                                    Sx_Select(Data.BatchRunner.Setting84)
+                                    Sx_Select(Data.BatchRunner.ReportExtraColumnBGArea)
                             End Select
                         Else
                             Select Case ActionMode

@@ -206,11 +206,11 @@ Namespace Invoicing10
                         Case 1
                             Call ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                         Case 2
-                            Call ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor3)
+                            Call ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnARArea)
                         Case 3
-                            Call ApolloAPI.sx_Select(Data.BatchRunner.Setting70)
+                            Call ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnASArea)
                         Case 4
-                            Call ApolloAPI.sx_Select(Data.BatchRunner.QuinaryCursor)
+                            Call ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnATArea)
                     End Select
                     ApolloAPI.sx_AppendBlank()
 

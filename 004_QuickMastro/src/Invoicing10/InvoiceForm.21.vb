@@ -195,11 +195,11 @@ Partial Friend Class InvoiceForm
                             Case 1 'a FATTURE
                                 ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                             Case 2 'a N.C.
-                                ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor3)
+                                ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnARArea)
                             Case 3 'a PF
-                                ApolloAPI.sx_Select(Data.BatchRunner.Setting70)
+                                ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnASArea)
                             Case 4 'a DESTINAZIONE SPECIALE TMP
-                                ApolloAPI.sx_Select(Data.BatchRunner.QuinaryCursor)
+                                ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnATArea)
                         End Select
                         ' MB runs 1 to 16 whatever k is, so every record reads fields ST_RSIGLA1
                         ' to ST_RSIGLA16.
@@ -237,11 +237,11 @@ Partial Friend Class InvoiceForm
                     Case 1 'a FATTURE
                         Call ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                     Case 2 'a N.C.
-                        Call ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor3)
+                        Call ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnARArea)
                     Case 3 'a PF
-                        Call ApolloAPI.sx_Select(Data.BatchRunner.Setting70)
+                        Call ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnASArea)
                     Case 4 'a DESTINAZIONE SPECIALE TMP
-                        Call ApolloAPI.sx_Select(Data.BatchRunner.QuinaryCursor)
+                        Call ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnATArea)
                 End Select
                 ApolloAPI.sx_Skip(1)
 

@@ -85,11 +85,11 @@ Partial Friend Class InvoiceForm
                                 Case 1
                                     sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                                 Case 2
-                                    sx_Select(Data.BatchRunner.SecondaryCursor3)
+                                    sx_Select(Data.BatchRunner.ReportExtraColumnARArea)
                                 Case 3
-                                    sx_Select(Data.BatchRunner.Setting70)
+                                    sx_Select(Data.BatchRunner.ReportExtraColumnASArea)
                                 Case 4
-                                    sx_Select(Data.BatchRunner.QuinaryCursor)
+                                    sx_Select(Data.BatchRunner.ReportExtraColumnATArea)
                             End Select
 
                             If sx_Eof() Then Exit Do
@@ -106,11 +106,11 @@ Partial Friend Class InvoiceForm
                                 Case 1
                                     sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                                 Case 2
-                                    sx_Select(Data.BatchRunner.SecondaryCursor3)
+                                    sx_Select(Data.BatchRunner.ReportExtraColumnARArea)
                                 Case 3
-                                    sx_Select(Data.BatchRunner.Setting70)
+                                    sx_Select(Data.BatchRunner.ReportExtraColumnASArea)
                                 Case 4
-                                    sx_Select(Data.BatchRunner.QuinaryCursor)
+                                    sx_Select(Data.BatchRunner.ReportExtraColumnATArea)
                             End Select
                             sx_Skip(1)
                             If sx_Eof() Then Exit Do
@@ -150,11 +150,11 @@ Partial Friend Class InvoiceForm
                     Case 1
                         sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                     Case 2
-                        sx_Select(Data.BatchRunner.SecondaryCursor3)
+                        sx_Select(Data.BatchRunner.ReportExtraColumnARArea)
                     Case 3
-                        sx_Select(Data.BatchRunner.Setting70)
+                        sx_Select(Data.BatchRunner.ReportExtraColumnASArea)
                     Case 4
-                        sx_Select(Data.BatchRunner.QuinaryCursor)
+                        sx_Select(Data.BatchRunner.ReportExtraColumnATArea)
                 End Select
 
                 If sx_Eof() Then Exit Do
@@ -178,11 +178,11 @@ Partial Friend Class InvoiceForm
                     Case 1
                         sx_Select(Data.BatchRunner.ReportExtraColumnAEArea)
                     Case 2
-                        sx_Select(Data.BatchRunner.SecondaryCursor3)
+                        sx_Select(Data.BatchRunner.ReportExtraColumnARArea)
                     Case 3
-                        sx_Select(Data.BatchRunner.Setting70)
+                        sx_Select(Data.BatchRunner.ReportExtraColumnASArea)
                     Case 4
-                        sx_Select(Data.BatchRunner.QuinaryCursor)
+                        sx_Select(Data.BatchRunner.ReportExtraColumnATArea)
                 End Select
                 sx_Skip(1)
                 If sx_Eof() Then Exit Do

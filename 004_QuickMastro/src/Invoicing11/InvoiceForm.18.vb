@@ -222,11 +222,11 @@ Partial Friend Class InvoiceForm
                 Case 1
                     ApolloAPI.sx_Select(BatchRunner.ScanCursorFive)
                 Case 2
-                    ApolloAPI.sx_Select(BatchRunner.PrimaryCursor2)
+                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBBArea)
                 Case 3
-                    ApolloAPI.sx_Select(BatchRunner.SecondaryCursor2)
+                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBFArea)
                 Case 4
-                    ApolloAPI.sx_Select(BatchRunner.Setting84)
+                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBGArea)
             End Select
             ApolloAPI.sx_AppendBlank()
 

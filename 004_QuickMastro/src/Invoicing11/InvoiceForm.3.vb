@@ -297,9 +297,9 @@ OK_QUI:
 
                                 Select Case ActionKind
                                     Case 1 : sx_Select(BatchRunner.ScanCursorFive)
-                                    Case 2 : sx_Select(BatchRunner.PrimaryCursor2)
-                                    Case 3 : sx_Select(BatchRunner.SecondaryCursor2)
-                                    Case 4 : sx_Select(BatchRunner.Setting84)
+                                    Case 2 : sx_Select(BatchRunner.ReportExtraColumnBBArea)
+                                    Case 3 : sx_Select(BatchRunner.ReportExtraColumnBFArea)
+                                    Case 4 : sx_Select(BatchRunner.ReportExtraColumnBGArea)
                                 End Select
 
                                 If sx_Eof() Then Exit Do
@@ -330,9 +330,9 @@ OK_QUI:
 
                                 Select Case ActionKind
                                     Case 1 : sx_Select(BatchRunner.ScanCursorFive)
-                                    Case 2 : sx_Select(BatchRunner.PrimaryCursor2)
-                                    Case 3 : sx_Select(BatchRunner.SecondaryCursor2)
-                                    Case 4 : sx_Select(BatchRunner.Setting84)
+                                    Case 2 : sx_Select(BatchRunner.ReportExtraColumnBBArea)
+                                    Case 3 : sx_Select(BatchRunner.ReportExtraColumnBFArea)
+                                    Case 4 : sx_Select(BatchRunner.ReportExtraColumnBGArea)
                                 End Select
 
                                 sx_Skip(1)
@@ -378,9 +378,9 @@ OK_QUI:
                     ' both act on this area's cursor.
                     Select Case ActionKind
                         Case 1 : sx_Select(BatchRunner.ScanCursorFive)
-                        Case 2 : sx_Select(BatchRunner.PrimaryCursor2)
-                        Case 3 : sx_Select(BatchRunner.SecondaryCursor2)
-                        Case 4 : sx_Select(BatchRunner.Setting84)
+                        Case 2 : sx_Select(BatchRunner.ReportExtraColumnBBArea)
+                        Case 3 : sx_Select(BatchRunner.ReportExtraColumnBFArea)
+                        Case 4 : sx_Select(BatchRunner.ReportExtraColumnBGArea)
                     End Select
 
                     If sx_Eof() Then Exit Do
@@ -412,9 +412,9 @@ OK_QUI:
 
                     Select Case ActionKind
                         Case 1 : sx_Select(BatchRunner.ScanCursorFive)
-                        Case 2 : sx_Select(BatchRunner.PrimaryCursor2)
-                        Case 3 : sx_Select(BatchRunner.SecondaryCursor2)
-                        Case 4 : sx_Select(BatchRunner.Setting84)
+                        Case 2 : sx_Select(BatchRunner.ReportExtraColumnBBArea)
+                        Case 3 : sx_Select(BatchRunner.ReportExtraColumnBFArea)
+                        Case 4 : sx_Select(BatchRunner.ReportExtraColumnBGArea)
                     End Select
 
                     sx_Skip(1)

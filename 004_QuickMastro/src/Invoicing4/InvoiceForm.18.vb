@@ -418,7 +418,7 @@ Partial Friend Class InvoiceForm
             Select Case ModeIndex
               Case 1 : ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnADArea)
               Case 2 : ApolloAPI.sx_Select(BatchRunner.Setting68)
-              Case 3 : ApolloAPI.sx_Select(BatchRunner.TertiaryCursor)
+              Case 3 : ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAMArea)
               Case 4 : ApolloAPI.sx_Select(BatchRunner.ScanCursor)
             End Select
 

@@ -246,9 +246,9 @@ Partial Friend Class InvoiceForm
                             If a = StringTable.GetString2(50548) Then
                                 Select Case ModeIndex
                                     Case 1 : sx_Select(BatchRunner.ScanCursorFive)
-                                    Case 2 : sx_Select(BatchRunner.PrimaryCursor2)
-                                    Case 3 : sx_Select(BatchRunner.SecondaryCursor2)
-                                    Case 4 : sx_Select(BatchRunner.Setting84)
+                                    Case 2 : sx_Select(BatchRunner.ReportExtraColumnBBArea)
+                                    Case 3 : sx_Select(BatchRunner.ReportExtraColumnBFArea)
+                                    Case 4 : sx_Select(BatchRunner.ReportExtraColumnBGArea)
                                 End Select
                             Else
                                 Select Case ModeIndex

@@ -99,11 +99,11 @@ Partial Friend Class InvoiceForm
                                 Case 1
                                     Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanCursorFive)
                                 Case 2
-                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.PrimaryCursor2)
+                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnBBArea)
                                 Case 3
-                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor2)
+                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnBFArea)
                                 Case 4
-                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting84)
+                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnBGArea)
                             End Select
                         Else
                             Select Case BranchId

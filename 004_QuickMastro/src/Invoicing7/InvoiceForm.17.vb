@@ -137,11 +137,11 @@ Namespace Invoicing7
                                     Case 1
                                         Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ScanCursorFive)
                                     Case 2
-                                        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.PrimaryCursor2)
+                                        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportExtraColumnBBArea)
                                     Case 3
-                                        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.SecondaryCursor2)
+                                        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportExtraColumnBFArea)
                                     Case 4
-                                        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.Setting84)
+                                        Apollo.ApolloAPI.sx_Select(Global.Data.BatchRunner.ReportExtraColumnBGArea)
                                 End Select
                             Else
                                 Select Case BranchId

@@ -239,11 +239,11 @@ L0:
 								Case 1
 									sx_Select(Data.BatchRunner.ScanCursorFive)
 								Case 2
-									sx_Select(Data.BatchRunner.PrimaryCursor2)
+									sx_Select(Data.BatchRunner.ReportExtraColumnBBArea)
 								Case 3
-									sx_Select(Data.BatchRunner.SecondaryCursor2)
+									sx_Select(Data.BatchRunner.ReportExtraColumnBFArea)
 								Case 4
-									sx_Select(Data.BatchRunner.Setting84)
+									sx_Select(Data.BatchRunner.ReportExtraColumnBGArea)
 							End Select
 						Else
 							Select Case SearchMode

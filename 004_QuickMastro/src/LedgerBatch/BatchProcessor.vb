@@ -241,7 +241,7 @@ Riprova:
                         ' user confirms. On pass 16 a miss in ReportTertiaryTableArea ends the whole
                         ' batch with pred = -1.
                         If progAtt > 16 Then
-                            ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
+                            ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAJArea)
                             ApolloAPI.sx_Seek(tipoorganizz)
                             If Not ApolloAPI.sx_Found() Then
                                 ' Cancel stops the batch with pred = -1. Totals already written
@@ -437,7 +437,7 @@ Riprova:
             ApolloAPI.sx_Close()
             ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
             ApolloAPI.sx_Close()
-            ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
+            ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAJArea)
             ApolloAPI.sx_Close()
             f.Close()
             If tipo = 2 Then

@@ -337,9 +337,9 @@ Module ScheduleHelper
         If bound = Resources2.StringTable.GetString2(54278) Then
             Select Case tipoConto
                 Case 1 : Data.BatchRunner.OpenReportExtraColumnAETable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.ReportExtraColumnAEArea
-                Case 2 : Data.BatchRunner.OpenReportExtraColumnAATable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.SecondaryCursor3
-                Case 3 : Data.BatchRunner.OpenReportExtraColumnASTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.Setting70
-                Case 4 : Data.BatchRunner.OpenReportExtraColumnATTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.QuinaryCursor
+                Case 2 : Data.BatchRunner.OpenReportExtraColumnAATable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.ReportExtraColumnARArea
+                Case 3 : Data.BatchRunner.OpenReportExtraColumnASTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.ReportExtraColumnASArea
+                Case 4 : Data.BatchRunner.OpenReportExtraColumnATTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.ReportExtraColumnATArea
             End Select
         End If
 
@@ -357,11 +357,11 @@ Module ScheduleHelper
                 Case 1 : Data.BatchRunner.RunOrderFive(utile_flex, True)
                     ResolveActionCode = Data.BatchRunner.ScanCursorFive
                 Case 2 : Data.BatchRunner.OpenReportExtraColumnBBTable(utile_flex, True)
-                    ResolveActionCode = Data.BatchRunner.PrimaryCursor2
+                    ResolveActionCode = Data.BatchRunner.ReportExtraColumnBBArea
                 Case 3 : Data.BatchRunner.OpenReportExtraColumnBFTable(utile_flex, True)
-                    ResolveActionCode = Data.BatchRunner.SecondaryCursor2
+                    ResolveActionCode = Data.BatchRunner.ReportExtraColumnBFArea
                 Case 4 : Data.BatchRunner.OpenReportExtraColumnBGTable(utile_flex, True)
-                    ResolveActionCode = Data.BatchRunner.Setting84
+                    ResolveActionCode = Data.BatchRunner.ReportExtraColumnBGArea
             End Select
         End If
 

@@ -164,12 +164,12 @@ Namespace OrderImport
                                     Case 1
                                         Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanCursorFive)
                                     Case 2
-                                        Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.PrimaryCursor2)
+                                        Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnBBArea)
                                     Case 3
-                                        Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor2)
+                                        Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnBFArea)
 
                                     Case 4
-                                        Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting84)
+                                        Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnBGArea)
 
                                 End Select
 

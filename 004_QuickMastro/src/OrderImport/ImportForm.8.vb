@@ -37,11 +37,11 @@ Namespace OrderImport
                 Case 1
                     sx_Select(BatchRunner.ScanCursorFive)
                 Case 2
-                    sx_Select(BatchRunner.PrimaryCursor2)
+                    sx_Select(BatchRunner.ReportExtraColumnBBArea)
                 Case 3
-                    sx_Select(BatchRunner.SecondaryCursor2)
+                    sx_Select(BatchRunner.ReportExtraColumnBFArea)
                 Case 4
-                    sx_Select(BatchRunner.Setting84)
+                    sx_Select(BatchRunner.ReportExtraColumnBGArea)
             End Select
             ' The order is set before the count, GoBottom and Seek below, which all work on it.
             sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
@@ -109,11 +109,11 @@ Namespace OrderImport
                         Case 1
                             sx_Select(BatchRunner.ScanCursorFive)
                         Case 2
-                            sx_Select(BatchRunner.PrimaryCursor2)
+                            sx_Select(BatchRunner.ReportExtraColumnBBArea)
                         Case 3
-                            sx_Select(BatchRunner.SecondaryCursor2)
+                            sx_Select(BatchRunner.ReportExtraColumnBFArea)
                         Case 4
-                            sx_Select(BatchRunner.Setting84)
+                            sx_Select(BatchRunner.ReportExtraColumnBGArea)
                     End Select
                     _lastOrderId = OrderProductCode
                     sx_AppendBlank()

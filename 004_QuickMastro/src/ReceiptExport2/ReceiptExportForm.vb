@@ -122,11 +122,11 @@ Friend Class ReceiptExportForm
 								Case 1
 									Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
 								Case 2
-									Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
+									Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnARArea)
 								Case 3
-									Apollo.ApolloAPI.sx_Select(BatchRunner.Setting70)
+									Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnASArea)
 								Case 4
-									Apollo.ApolloAPI.sx_Select(BatchRunner.QuinaryCursor)
+									Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnATArea)
 							End Select
 							' A client that is not found closes every area and stops the scan. The
 							' function then returns False without updating the total, and records
@@ -195,11 +195,11 @@ Friend Class ReceiptExportForm
 				Case 1
 					Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
 				Case 2
-					Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
+					Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnARArea)
 				Case 3
-					Apollo.ApolloAPI.sx_Select(BatchRunner.Setting70)
+					Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnASArea)
 				Case 4
-					Apollo.ApolloAPI.sx_Select(BatchRunner.QuinaryCursor)
+					Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnATArea)
 			End Select
 		Else
 			' Operation codes other than "E" return before any record is built.
@@ -246,11 +246,11 @@ Friend Class ReceiptExportForm
 						Case 1
 							Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
 						Case 2
-							Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
+							Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnARArea)
 						Case 3
-							Apollo.ApolloAPI.sx_Select(BatchRunner.Setting70)
+							Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnASArea)
 						Case 4
-							Apollo.ApolloAPI.sx_Select(BatchRunner.QuinaryCursor)
+							Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnATArea)
 					End Select
 					' rowNumber always runs from 1 to 16 whatever groupStart is. For example,
 					' groupStart 16 and lineIndex 20 read field riga5, so Lines only ever uses
@@ -429,11 +429,11 @@ Friend Class ReceiptExportForm
 					Case 1
 						Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
 					Case 2
-						Apollo.ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
+						Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnARArea)
 					Case 3
-						Apollo.ApolloAPI.sx_Select(BatchRunner.Setting70)
+						Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnASArea)
 					Case 4
-						Apollo.ApolloAPI.sx_Select(BatchRunner.QuinaryCursor)
+						Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnATArea)
 				End Select
 			Else
 				Exit Do

@@ -245,11 +245,11 @@ Namespace VatRegisterReports2
                         Case 1
                             ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                         Case 2
-                            ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
+                            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnARArea)
                         Case 3
-                            ApolloAPI.sx_Select(BatchRunner.Setting70)
+                            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnASArea)
                         Case 4
-                            ApolloAPI.sx_Select(BatchRunner.QuinaryCursor)
+                            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnATArea)
                     End Select
 
                     If ApolloAPI.sx_Seek(COD_CLIENTE) <> 0 Then
@@ -267,11 +267,11 @@ Namespace VatRegisterReports2
                                 Case 1
                                     ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                                 Case 2
-                                    ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
+                                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnARArea)
                                 Case 3
-                                    ApolloAPI.sx_Select(BatchRunner.Setting70)
+                                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnASArea)
                                 Case 4
-                                    ApolloAPI.sx_Select(BatchRunner.QuinaryCursor)
+                                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnATArea)
                             End Select
 
                             If ApolloAPI.sx_Eof() <> 0 Then
@@ -442,11 +442,11 @@ Namespace VatRegisterReports2
                                                 Case 1
                                                     ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                                                 Case 2
-                                                    ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
+                                                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnARArea)
                                                 Case 3
-                                                    ApolloAPI.sx_Select(BatchRunner.Setting70)
+                                                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnASArea)
                                                 Case 4
-                                                    ApolloAPI.sx_Select(BatchRunner.QuinaryCursor)
+                                                    ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnATArea)
                                             End Select
 
                                         End If
@@ -530,11 +530,11 @@ Namespace VatRegisterReports2
                                     Case 1
                                         ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                                     Case 2
-                                        ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
+                                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnARArea)
                                     Case 3
-                                        ApolloAPI.sx_Select(BatchRunner.Setting70)
+                                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnASArea)
                                     Case 4
-                                        ApolloAPI.sx_Select(BatchRunner.QuinaryCursor)
+                                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnATArea)
                                 End Select
                                 ApolloAPI.sx_Skip(1)
                             Else
@@ -542,11 +542,11 @@ Namespace VatRegisterReports2
                                     Case 1
                                         ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                                     Case 2
-                                        ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
+                                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnARArea)
                                     Case 3
-                                        ApolloAPI.sx_Select(BatchRunner.Setting70)
+                                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnASArea)
                                     Case 4
-                                        ApolloAPI.sx_Select(BatchRunner.QuinaryCursor)
+                                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnATArea)
                                 End Select
                                 ApolloAPI.sx_Skip(1)
                                 If ApolloAPI.sx_Eof() <> 0 Then

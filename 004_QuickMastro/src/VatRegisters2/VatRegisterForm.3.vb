@@ -544,13 +544,13 @@ Partial Friend Class VatRegisterForm
                     ordArea = BatchRunner.ScanCursorFive
                     ordPrefix = AppState.ButtonLinkText
                 Case 2
-                    ordArea = BatchRunner.PrimaryCursor2
+                    ordArea = BatchRunner.ReportExtraColumnBBArea
                     ordPrefix = AppState.ButtonSplitText
                 Case 3
-                    ordArea = BatchRunner.SecondaryCursor2
+                    ordArea = BatchRunner.ReportExtraColumnBFArea
                     ordPrefix = AppState.ButtonUnlinkText
                 Case 4
-                    ordArea = BatchRunner.Setting84
+                    ordArea = BatchRunner.ReportExtraColumnBGArea
                     ordPrefix = AppState.OrderFilePrefix4
             End Select
 

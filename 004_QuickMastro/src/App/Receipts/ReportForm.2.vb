@@ -114,7 +114,7 @@ Partial Friend Class ReportForm
         ' left by the deletion loop.
         Apollo.ApolloAPI.sx_CloseAll()
         Data.BatchRunner.OpenReportExtraColumnBITable(StringTable.GetString2(70), True)
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuinaryCursor2)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnBIArea)
         string_comm = "ANAGRAFICA=" & CurrentIndex.ToString(StringTable.GetString2(1580)) & StringTable.GetString2(1978)
         nrE = Apollo.ApolloAPI.sx_Query(string_comm)
         Result_NumberOfRecords = Apollo.ApolloAPI.sx_QueryRecCount()

@@ -278,7 +278,7 @@ Namespace App.Receipts
                             CurY = CurY + .AddRow(graph, TestoRiga, CurY)
 
                             chiaveScadenza = chiaveParte1 & chiaveParte2
-                            ApolloAPI.sx_Select(BatchRunner.QuinaryCursor2)
+                            ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBIArea)
                             ' The record is found by column 14 followed by column 15, the same
                             ' pair ShowSelectedRow keeps. If the seek misses, the receipt is still
                             ' printed and totalled, but it gets no stamp.

@@ -363,7 +363,7 @@ Partial Friend Class ReportForm
 
                 Dim stNumDataSqu As String = DataScad & NumRata
 
-                Call ApolloAPI.sx_Select(BatchRunner.QuinaryCursor2)
+                Call ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBIArea)
                 ' When the installment is found, today's date is written into it and committed at
                 ' once, for each row in turn. This happens while the preview is being built, so
                 ' closing the preview without printing does not undo it.

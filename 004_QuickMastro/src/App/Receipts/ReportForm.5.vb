@@ -188,7 +188,7 @@ Partial Friend Class ReportForm
 		Call Data.BatchRunner.OpenReportLabelTextTable("", True)
 		Call Data.BatchRunner.RunOrderedPageBatch("", True)
 		Call Data.BatchRunner.OpenReportExtraColumnBITable("", True)
-		Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuinaryCursor2)
+		Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnBIArea)
 		sMsg = "Select top 0 * From FATELBTES Where cd_cfbtesin='" & Me.CurrentIndex.ToString(Resources2.StringTable.GetString2(1580)) & "'"
 		'**Richieste filtri aggiuntivi
 		Dim sFiltroPagamentoEseguito As String = ""
@@ -235,7 +235,7 @@ Partial Friend Class ReportForm
 			' The work area is selected again on every pass. The customer and payment seeks
 			' further down switch the current area, and skip and EOF act on whichever area is
 			' current.
-			Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuinaryCursor2)
+			Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnBIArea)
 			If Apollo.ApolloAPI.sx_Eof() <> 0 Then
 				Exit Do
 			End If
@@ -342,7 +342,7 @@ Partial Friend Class ReportForm
 			
 			' The record cursor must be current again before the skip. Otherwise the skip would
 			' move the lookup area.
-			Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuinaryCursor2)
+			Call Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnBIArea)
 			Call Apollo.ApolloAPI.sx_Skip(1)
 			If Apollo.ApolloAPI.sx_Eof() <> 0 Then
 				Exit Do

@@ -212,7 +212,7 @@ Partial Friend Class ReportForm
                 Dim PzQtaProg As String = Formattatore.Format(PZQtaProgrammata, "###,###,###,##0.00")
                 Dim NomeCampo As String = StringTable.GetString2(208784) & VersDalleOre & StringTable.GetString2(31402) & DeskCodiceRubricaC & StringTable.GetString2(208798) & CittaRubricaC & StringTable.GetString2(208798) & IndirizzoPG & StringTable.GetString2(31402) & PhoneanRubricaC & StringTable.GetString2(31402) & CodiceRubricaC & StringTable.GetString2(31402) & CodiceCCasse & StringTable.GetString2(31402) & PZNumFatMCAS & StringTable.GetString2(31402) & PZDataFatMCAS & StringTable.GetString2(31402) & PhVariabili & StringTable.GetString2(31402) & PhCliente & StringTable.GetString2(31402) & PZNumeroTicket & StringTable.GetString2(31402) & PzQtaProg
                 Dim PrimaChiave As String = PhSacco & DataMovMCAS
-                ApolloAPI.sx_Select(BatchRunner.QuinaryCursor2)
+                ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBIArea)
                 ' The date is written only when a record matches PrimaChiave. Each matching row is
                 ' committed on its own, so rows handled before a failure stay stamped.
                 If ApolloAPI.sx_Seek(PrimaChiave) <> 0 Then

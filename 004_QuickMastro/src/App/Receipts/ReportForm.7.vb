@@ -149,7 +149,7 @@ Partial Friend Class ReportForm
         Call BatchRunner.RunOrderedPageBatch("", True)
         Call BatchRunner.OpenReportExtraColumnBITable("", True)
 
-        Call Apollo.ApolloAPI.sx_Select(BatchRunner.QuinaryCursor2)
+        Call Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBIArea)
         Dim Query, Query4, Play, Personalizzata, QueryTesta, Query_AUS_Pag_C_F As String
 
         Query4 = "*  from Giornal  where   Da_Fatt_a_Firma in ('C') and Firma_Dig_Codice = '" & CurrentIndex.ToString("") & "' and    "
@@ -203,7 +203,7 @@ Partial Friend Class ReportForm
             Do
                 ' The account and payment lookups below change the selected work area, so the
                 ' query cursor is reselected before each read.
-                Call Apollo.ApolloAPI.sx_Select(BatchRunner.QuinaryCursor2)
+                Call Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBIArea)
                 If Apollo.ApolloAPI.sx_Eof() <> 0 Then
                     Exit Do
                 End If
@@ -298,7 +298,7 @@ Partial Friend Class ReportForm
 
                 ' Reselects the query cursor before advancing, since a lookup may have left
                 ' another area selected.
-                Call Apollo.ApolloAPI.sx_Select(BatchRunner.QuinaryCursor2)
+                Call Apollo.ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnBIArea)
                 Apollo.ApolloAPI.sx_Skip(1)
                 If Apollo.ApolloAPI.sx_Eof() <> 0 Then
                     Exit Do

@@ -162,11 +162,11 @@ Partial Friend Class InvoiceExportForm
                                     Case 1
                                         ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                                     Case 2
-                                        ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
+                                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnARArea)
                                     Case 3
-                                        ApolloAPI.sx_Select(BatchRunner.Setting70)
+                                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnASArea)
                                     Case 4
-                                        ApolloAPI.sx_Select(BatchRunner.QuinaryCursor)
+                                        ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnATArea)
                                 End Select
 
                                 ' In the second work area, records with the same description get
@@ -201,11 +201,11 @@ Partial Friend Class InvoiceExportForm
                         Case 1
                             Call ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnAEArea)
                         Case 2
-                            Call ApolloAPI.sx_Select(BatchRunner.SecondaryCursor3)
+                            Call ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnARArea)
                         Case 3
-                            Call ApolloAPI.sx_Select(BatchRunner.Setting70)
+                            Call ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnASArea)
                         Case 4
-                            Call ApolloAPI.sx_Select(BatchRunner.QuinaryCursor)
+                            Call ApolloAPI.sx_Select(BatchRunner.ReportExtraColumnATArea)
                     End Select
 
                     Call ApolloAPI.sx_Close()

@@ -334,7 +334,7 @@ Namespace Checkup.Sync
                             ' creates the row before its totals are read.
                             If Not Apollo.ApolloAPI.sx_Seek(scod_cadenzato & nanno) Then
                                 If cal2 > 16 Then
-                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
+                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAJArea)
                                     If Apollo.ApolloAPI.sx_Seek(scod_cadenzato) = 0 Then
                                         ' Here it is a miss in SecondaryArea that brings up the
                                         ' prompt. OK takes the name and coordinate from
@@ -448,7 +448,7 @@ Namespace Checkup.Sync
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
             Apollo.ApolloAPI.sx_Close()
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAJArea)
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_CloseAll()
             frmStampeMastriCliente.Close()
@@ -656,7 +656,7 @@ Namespace Checkup.Sync
                             ' SecondaryArea is offered to the user, and OK falls back to the
                             ' ReportTertiaryTableArea name with blank fiscal fields.
                             If increm > 16 Then
-                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
+                                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAJArea)
                                 If Apollo.ApolloAPI.sx_Seek(scod_cadenzato) = 0 Then
                                     If QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(1178656) & scod_cadenzato & Resources2.StringTable.GetString2(1178820) & clicodice, MsgBoxStyle.OkCancel, "") = MsgBoxResult.Cancel Then
                                         Apollo.ApolloAPI.sx_CloseAll()
@@ -758,7 +758,7 @@ Namespace Checkup.Sync
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
             Apollo.ApolloAPI.sx_Close()
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAJArea)
             Apollo.ApolloAPI.sx_Close()
             Apollo.ApolloAPI.sx_CloseAll()
             frmStampeMastriCliente.Close()
@@ -1073,7 +1073,7 @@ Namespace Checkup.Sync
                             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(46454)))
                             If Not Apollo.ApolloAPI.sx_Seek(scod_cadenzato & nanno) Then
                                 If cal2 > 16 Then
-                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
+                                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAJArea)
                                     ' A code missing from SecondaryArea is offered to the user. OK
                                     ' takes the name and coordinate from ReportTertiaryTableArea with
                                     ' blank fiscal fields, and Cancel ends the run with -1.
@@ -1167,7 +1167,7 @@ Namespace Checkup.Sync
                 Apollo.ApolloAPI.sx_Close()
                 Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAHArea)
                 Apollo.ApolloAPI.sx_Close()
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor5)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportExtraColumnAJArea)
                 Apollo.ApolloAPI.sx_Close()
                 Apollo.ApolloAPI.sx_CloseAll()
                 frmStampeMastriCliente.Close()
