@@ -326,9 +326,9 @@ aro_vai:
 
             LedgerDatabase.TransferRecord(StringTable.GetString2(61422))
 
-            ' For each source record, one blank record is appended on BlockCursorTwo before the
+            ' For each source record, one blank record is appended on NextNumeroLockFileArea before the
             ' second transfer.
-            sx_Select(BatchRunner.BlockCursorTwo)
+            sx_Select(BatchRunner.NextNumeroLockFileArea)
             sx_AppendBlank()
             LedgerDatabase.TransferRecord(StringTable.GetString2(61434))
 

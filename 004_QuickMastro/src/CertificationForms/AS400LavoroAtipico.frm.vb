@@ -208,25 +208,25 @@ Partial Class CertificationForm
 
 					Dim iCodFisLen As Integer = sx_Query(cmd)
 
-					sx_Select(Data.BatchRunner.PrimaryCursor4)
+					sx_Select(Data.BatchRunner.SecondFolderPathArea)
 					sx_GoTop()
 					Do
 						' Reselected on every pass because the seek below switches the current
-						' area to Setting91.
-						sx_Select(Data.BatchRunner.PrimaryCursor4)
+						' area to FifthFolderPathArea.
+						sx_Select(Data.BatchRunner.SecondFolderPathArea)
 						If sx_Eof() <> 0 Then Exit Do
 
 						sCodFisc = sx_GetString(StringTable.GetString2(31548))
 						If sCodFisc.Trim() <> "" Then
-							sx_Select(Data.BatchRunner.Setting91)
-							' A code is collected only if Setting91 also has it.
+							sx_Select(Data.BatchRunner.FifthFolderPathArea)
+							' A code is collected only if FifthFolderPathArea also has it.
 							If sx_Seek(sCodFisc) <> 0 Then
 								iRighe = iRighe + 1
 								aCodiFiscRAPP(iRighe) = sCodFisc
 							End If
 						End If
 
-						sx_Select(Data.BatchRunner.PrimaryCursor4)
+						sx_Select(Data.BatchRunner.SecondFolderPathArea)
 						sx_Skip(1)
 					Loop
 					sx_CloseAll()

@@ -285,7 +285,7 @@ Partial Friend Class CertificationForm
                 Dim ret As Boolean
                 BatchRunner.OpenSecondFolderPathTable("anagrafe", True)
 
-                ApolloAPI.sx_Select(BatchRunner.PrimaryCursor4)
+                ApolloAPI.sx_Select(BatchRunner.SecondFolderPathArea)
                 ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea("Codfisc"))
                 ' The index key is the fiscal code padded with spaces and cut to 16 characters.
                 ' For example, an 11-character code gets 5 trailing spaces.
@@ -316,7 +316,7 @@ Partial Friend Class CertificationForm
                     ApolloAPI.sx_Commit()
                 End If
                 ' The cursor is reselected and closed whether or not the record was found.
-                ApolloAPI.sx_Select(BatchRunner.PrimaryCursor4)
+                ApolloAPI.sx_Select(BatchRunner.SecondFolderPathArea)
                 ApolloAPI.sx_Close()
             End If
         End If

@@ -8,7 +8,7 @@ Partial Module GridReportHelpers
     ''' description equals productDesc. Each document gets one row, plus one per extra customer; a
     ''' document with exactly two customers is folded back into one row. Returns the number of
     ''' documents added, -1 when documentKey is not found or nothing matches, or -5 when a registro
-    ''' value is missing from Setting91. lineIndex is ByRef and is left as the last document's row
+    ''' value is missing from FifthFolderPathArea. lineIndex is ByRef and is left as the last document's row
     ''' counter.
     ''' </summary>
     Public Function LoadItemRows(ByRef grid As UC_FLEXGRID.UC_DataGridView, ByVal productDesc As String, ByVal documentKey As String, ByRef lineIndex As Short) As Short
@@ -70,7 +70,7 @@ Partial Module GridReportHelpers
             GoTo uscita1
         End If
 
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.PrimaryCursor4)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondFolderPathArea)
 
         Dim recordCount As Integer = Apollo.ApolloAPI.sx_RecCount()
         Dim percentage As Integer = 0
@@ -81,7 +81,7 @@ Partial Module GridReportHelpers
 
         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor)
         xdeltaClode = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(463068)).Trim
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.PrimaryCursor4)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondFolderPathArea)
         ' When the agent record is found, its own code replaces the one read from the document and
         ' becomes the filter for the scan. Otherwise the document's code is used as it is.
         If Apollo.ApolloAPI.sx_Seek(xdeltaClode) Then
@@ -185,11 +185,11 @@ Partial Module GridReportHelpers
                 If Mid(tipo, 1, 1) = Resources2.StringTable.GetString2(384) And
                 xdeltaClodeExp = xdeltaClode Then
 
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting91)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthFolderPathArea)
                     Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(CStr(Resources2.StringTable.GetString2(30080))))
 
                     ' Str of a positive Integer has a leading space, e.g. Str(12) = " 12", hence
-                    ' the Trim before seeking. A registro value missing from Setting91 ends the
+                    ' the Trim before seeking. A registro value missing from FifthFolderPathArea ends the
                     ' whole call with -5 and no grid rows, and lineIndex may already have changed.
                     If Apollo.ApolloAPI.sx_Seek(Str(registro).Trim) = 0 Then
                         Apollo.ApolloAPI.sx_CloseAll()
@@ -420,7 +420,7 @@ Partial Module GridReportHelpers
                 End If
 
             End If
-            ' The body may have left Setting91 selected, so the skip must be done on the secondary
+            ' The body may have left FifthFolderPathArea selected, so the skip must be done on the secondary
             ' cursor.
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondaryCursor)
             Apollo.ApolloAPI.sx_Skip(1)

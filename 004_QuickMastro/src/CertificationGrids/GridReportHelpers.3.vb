@@ -6,10 +6,10 @@ Namespace CertificationGrids
     Partial Module GridReportHelpers
 
         ''' <summary>
-        ''' Collects the components whose Setting91 reference equals ReferenceSearch under the part
+        ''' Collects the components whose FifthFolderPathArea reference equals ReferenceSearch under the part
         ''' list of ModelCode and adds one grid row per collected slot. It returns the number of
         ''' main rows, -1 if ModelCode is blank, the model is not found or no main row was built,
-        ''' and -5 if a Setting91 lookup fails. No grid row is added before the scan ends, so on
+        ''' and -5 if a FifthFolderPathArea lookup fails. No grid row is added before the scan ends, so on
         ''' every early exit fg keeps its rows, though its column count may already be widened.
         ''' CurrentRowPos is changed in place and ends as the last position given inside the last
         ''' group.
@@ -176,7 +176,7 @@ Namespace CertificationGrids
                 Exit Function
             End If
 
-            sx_Select(BatchRunner.PrimaryCursor4)
+            sx_Select(BatchRunner.SecondFolderPathArea)
             RowNumBOM = sx_RecCount()
             MyCounter = 0
             CounterComponent = 0
@@ -189,7 +189,7 @@ Namespace CertificationGrids
             ' below are used instead.
             sx_Select(BatchRunner.SecondaryCursor)
             mmReference = sx_GetString(StringTable.GetString2(463068)).Trim ' reference
-            sx_Select(BatchRunner.PrimaryCursor4)
+            sx_Select(BatchRunner.SecondFolderPathArea)
 
             If sx_Seek(mmReference) <> 0 Then
 
@@ -297,9 +297,9 @@ Namespace CertificationGrids
                     QUAL5 = AmountFormatter.NormalizeDecimalText(sx_GetString(StringTable.GetString2(463376)))
 
                     ' Only records whose position field starts with the character held in table
-                    ' entry 384 go on to the Setting91 lookup.
+                    ' entry 384 go on to the FifthFolderPathArea lookup.
                     If Mid(pos, 1, 1) = StringTable.GetString2(384) And searchKey = mmReference Then
-                        sx_Select(BatchRunner.Setting91)
+                        sx_Select(BatchRunner.FifthFolderPathArea)
                         sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
                         ' Str puts a leading blank before a non-negative number, so Str(12) is "
                         ' 12". The Trim is needed for the key to match. A failed lookup closes
@@ -315,7 +315,7 @@ Namespace CertificationGrids
                         MoltConv = Val(sx_GetString(StringTable.GetString2(538094)))
                         MoltConv2 = Val(sx_GetString(StringTable.GetString2(538104)))
                         ' UCD and UA3B read from the secondary record are replaced here. The UA3B
-                        ' stored in field 16 therefore comes from the Setting91 record.
+                        ' stored in field 16 therefore comes from the FifthFolderPathArea record.
                         UCD = sx_GetString(StringTable.GetString2(538114))
                         diInutile12 = sx_GetString(StringTable.GetString2(538124))
                         diInutile13 = sx_GetString(StringTable.GetString2(538134))
@@ -534,7 +534,7 @@ Namespace CertificationGrids
                     End If
                 End If
 
-                ' The body may have left Setting91 selected, so the secondary work area must be
+                ' The body may have left FifthFolderPathArea selected, so the secondary work area must be
                 ' selected again before skipping.
                 sx_Select(BatchRunner.SecondaryCursor)
                 sx_Skip(1)

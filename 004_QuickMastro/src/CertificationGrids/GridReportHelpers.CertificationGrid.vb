@@ -53,7 +53,7 @@ Namespace CertificationGrids
             If grid.Cols < 3 Then grid.Cols = 3
             Dim found As Integer = 0
             For Each c As String In codes
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.PrimaryCursor4)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondFolderPathArea)
                 If Apollo.ApolloAPI.sx_Seek(Mid(c & Space(30), 1, 30)) <> 0 Then
                     found += 1
                     grid.AddItem(c & vbTab & Trim(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(31548))) & vbTab & year, -1)

@@ -232,9 +232,9 @@ Friend Class GridReportForm
             OpenSecondFolderPathTable("", True)
             OpenSecondaryTablePathTable("", True)
             OpenFifthFolderPathTable("", True)
-            ' The three batches are prepared first. The loop then walks PrimaryCursor4 from the
+            ' The three batches are prepared first. The loop then walks SecondFolderPathArea from the
             ' top.
-            sx_Select(PrimaryCursor4)
+            sx_Select(SecondFolderPathArea)
             sx_GoTop()
 
             Quale_Rec = sx_RecNo()
@@ -244,7 +244,7 @@ Friend Class GridReportForm
             percent = 0
 
             Do
-                sx_Select(PrimaryCursor4)
+                sx_Select(SecondFolderPathArea)
                 agentCode = sx_GetString("FGCanSede")
                 componCan = sx_GetString("FGCanCompo")
                 segno = sx_GetString("FGCanSeg")
@@ -307,7 +307,7 @@ Friend Class GridReportForm
                     Do While Not sx_Eof()
 
                         ' Each iteration reselects the secondary area because the year lookup
-                        ' below leaves Setting91 selected.
+                        ' below leaves FifthFolderPathArea selected.
                         sx_Select(SecondaryCursor)
 
                         tipoLavoro = sx_GetString("hTipoLavoro")
@@ -356,7 +356,7 @@ Friend Class GridReportForm
                         ' record's AGENTE still equals the agent being totalled.
                         If Mid(tipoLavoro, 1, 1) = "C" And Trim(currentAgent) = Trim(agentCode) Then
 
-                            sx_Select(Setting91)
+                            sx_Select(FifthFolderPathArea)
                             sx_SetOrder(sx_TagArea("ANNO"))
 
                             ' Str puts a leading space before a non-negative number, so the Trim
@@ -521,7 +521,7 @@ Friend Class GridReportForm
                 ' The inner loop switched work areas and moved other cursors. Returning to the
                 ' saved record number and skipping one steps to the next primary record, one agent
                 ' per primary record.
-                sx_Select(PrimaryCursor4)
+                sx_Select(SecondFolderPathArea)
                 sx_Go(Quale_Rec)
                 sx_Skip(1)
 

@@ -5,20 +5,20 @@ Partial Module BatchRunner
     ''' cash register counter in RunSeptenaryBatch. Each routine resets and passes only its own
     ''' field.
     ''' </summary>
-    Public BlockCursorOne As Int16
-    Public BlockCursorFive As Int16
+    Public IncassiLockFileArea As Int16
+    Public CliPagamesLockFileArea As Int16
     Public BlockCursorSeven As Int16
 
     ''' <summary>
     ''' Takes the receipts lock file either for append (mode "ULock") or for read, keeping its state
-    ''' in BlockCursorOne. Returns False when showPrompt is False and the retry count passes
+    ''' in IncassiLockFileArea. Returns False when showPrompt is False and the retry count passes
     ''' _maxFailures, or when an exception is raised. Every other path returns True.
     ''' </summary>
     Public Function OpenIncassiLockFileTable(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
         Try
             ' Cleared before the attempts start so that no value left by an earlier call is passed
             ' to the lock routine.
-            BlockCursorOne = 0
+            IncassiLockFileArea = 0
 
             Dim cont As Int32 = 0
             ' Only the exact string "ULock" selects the append path. The default empty mode and
@@ -26,7 +26,7 @@ Partial Module BatchRunner
             If mode = "ULock" Then
                 ' The loop repeats while the call returns True, and each repeat adds one attempt
                 ' to cont.
-                While TryLockFileForAppend(SessionState.AppState.IncassiLockFile, BlockCursorOne, "Lock Documento incassi", "", 0)
+                While TryLockFileForAppend(SessionState.AppState.IncassiLockFile, IncassiLockFileArea, "Lock Documento incassi", "", 0)
                     cont += 1
                     ' With _maxFailures = 5, the sixth True result is the first to prompt or fail.
                     ' Because cont keeps growing, every later True result prompts again.
@@ -49,7 +49,7 @@ Partial Module BatchRunner
                 End While
             Else
                 ' Same retry and prompt rules as the append branch, using TryLockFileForRead.
-                While TryLockFileForRead(SessionState.AppState.IncassiLockFile, BlockCursorOne, "Lock Documento incassi", "", 0)
+                While TryLockFileForRead(SessionState.AppState.IncassiLockFile, IncassiLockFileArea, "Lock Documento incassi", "", 0)
                     cont += 1
                     If cont > _maxFailures Then
                         If showPrompt = True Then
@@ -75,16 +75,16 @@ Partial Module BatchRunner
 
     ''' <summary>
     ''' Same rules as OpenReportExtraColumnALTable, applied to the document numbering lock file and
-    ''' BlockCursorTwo.
+    ''' NextNumeroLockFileArea.
     ''' </summary>
     Public Function OpenNextNumeroLockFileTable(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
         Try
-            BlockCursorTwo = 0
+            NextNumeroLockFileArea = 0
             Dim cont As Int32 = 0
             If mode = "ULock" Then
                 ' The loop repeats while the call returns True. Past _maxFailures it prompts on
                 ' every attempt or returns False.
-                While TryLockFileForAppend(SessionState.AppState.NextNumeroLockFile, BlockCursorTwo, "Lock next_Numero", "", 0)
+                While TryLockFileForAppend(SessionState.AppState.NextNumeroLockFile, NextNumeroLockFileArea, "Lock next_Numero", "", 0)
                     cont += 1
                     If cont > _maxFailures Then
                         If showPrompt = True Then
@@ -98,7 +98,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While TryLockFileForRead(SessionState.AppState.NextNumeroLockFile, BlockCursorTwo, "Lock next_Numero", "", 0)
+                While TryLockFileForRead(SessionState.AppState.NextNumeroLockFile, NextNumeroLockFileArea, "Lock next_Numero", "", 0)
                     cont += 1
                     If cont > _maxFailures Then
                         If showPrompt = True Then
@@ -122,17 +122,17 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same rules as OpenReportExtraColumnALTable, applied to the series lock file and BlockCursorThree.
+    ''' Same rules as OpenReportExtraColumnALTable, applied to the series lock file and TabSerieLockFileArea.
     ''' </summary>
     Public Function OpenTabSerieLockFileTable(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
         Try
-            BlockCursorThree = 0
+            TabSerieLockFileArea = 0
 
             Dim cont As Int32 = 0
             If mode = "ULock" Then
                 ' The loop repeats while the call returns True. Past _maxFailures it prompts on
                 ' every attempt or returns False.
-                While TryLockFileForAppend(SessionState.AppState.TabSerieLockFile, BlockCursorThree, "Lock TabSerie", "", 0)
+                While TryLockFileForAppend(SessionState.AppState.TabSerieLockFile, TabSerieLockFileArea, "Lock TabSerie", "", 0)
                     cont += 1
                     If cont > _maxFailures Then
                         If showPrompt = True Then
@@ -146,7 +146,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While TryLockFileForRead(SessionState.AppState.TabSerieLockFile, BlockCursorThree, "Lock TabSerie", "", 0)
+                While TryLockFileForRead(SessionState.AppState.TabSerieLockFile, TabSerieLockFileArea, "Lock TabSerie", "", 0)
                     cont += 1
                     If cont > _maxFailures Then
                         If showPrompt = True Then
@@ -169,17 +169,17 @@ Partial Module BatchRunner
         Return True
     End Function
     ''' <summary>
-    ''' Same rules as OpenReportExtraColumnALTable, applied to the status lock file and BlockCursorFour.
+    ''' Same rules as OpenReportExtraColumnALTable, applied to the status lock file and StatusLockFileArea.
     ''' </summary>
     Public Function OpenStatusLockFileTable(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
         Try
-            BlockCursorFour = 0
+            StatusLockFileArea = 0
 
             Dim cont As Int32 = 0
             If mode = "ULock" Then
                 ' The loop repeats while the call returns True. Past _maxFailures it prompts on
                 ' every attempt or returns False.
-                While TryLockFileForAppend(SessionState.AppState.StatusLockFile, BlockCursorFour, "Lock STATUS", "", 0)
+                While TryLockFileForAppend(SessionState.AppState.StatusLockFile, StatusLockFileArea, "Lock STATUS", "", 0)
                     cont += 1
                     If cont > _maxFailures Then
                         If showPrompt = True Then
@@ -194,7 +194,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While TryLockFileForRead(SessionState.AppState.StatusLockFile, BlockCursorFour, "Lock STATUS", "", 0)
+                While TryLockFileForRead(SessionState.AppState.StatusLockFile, StatusLockFileArea, "Lock STATUS", "", 0)
                     cont += 1
                     If cont > _maxFailures Then
                         If showPrompt = True Then
@@ -218,17 +218,17 @@ Partial Module BatchRunner
     End Function
     ''' <summary>
     ''' Same rules as OpenReportExtraColumnALTable, applied to the customer payments lock file and
-    ''' BlockCursorFive.
+    ''' CliPagamesLockFileArea.
     ''' </summary>
     Public Function OpenCliPagamesLockFileTable(Optional ByVal mode As String = "", Optional ByVal showPrompt As Boolean = True) As Boolean
         Try
-            BlockCursorFive = 0
+            CliPagamesLockFileArea = 0
 
             Dim cont As Int32 = 0
             If mode = "ULock" Then
                 ' The loop repeats while the call returns True. Past _maxFailures it prompts on
                 ' every attempt or returns False.
-                While TryLockFileForAppend(SessionState.AppState.CliPagamesLockFile, BlockCursorFive, "Lock Cli_Pagames", "", 0)
+                While TryLockFileForAppend(SessionState.AppState.CliPagamesLockFile, CliPagamesLockFileArea, "Lock Cli_Pagames", "", 0)
                     cont += 1
                     If cont > _maxFailures Then
                         If showPrompt = True Then
@@ -243,7 +243,7 @@ Partial Module BatchRunner
                     End If
                 End While
             Else
-                While TryLockFileForRead(SessionState.AppState.CliPagamesLockFile, BlockCursorFive, "Lock Cli_Pagames", "", 0)
+                While TryLockFileForRead(SessionState.AppState.CliPagamesLockFile, CliPagamesLockFileArea, "Lock Cli_Pagames", "", 0)
                     cont += 1
                     If cont > _maxFailures Then
                         If showPrompt = True Then

@@ -19,12 +19,12 @@ Partial Module BatchRunner
     Try
 
       ' Reset first so the Catch closes an area only if one was recorded during this call.
-      PrimaryCursor4 = 0
+      SecondFolderPathArea = 0
       Dim attempts = 0
 
       If mode = StringTable.GetString2(70) Then
         ' The loop repeats while the lock call returns True and ends as soon as it returns False.
-        Do Until Not TryLockFileForAppend(Bootstrapper.SecondFolderPath, PrimaryCursor4, StringTable.GetString2(1266224), "", 0)
+        Do Until Not TryLockFileForAppend(Bootstrapper.SecondFolderPath, SecondFolderPathArea, StringTable.GetString2(1266224), "", 0)
           attempts += 1
           ' attempts is never reset, so once past the limit every further failure shows the prompt
           ' again. Any answer other than Cancel retries.
@@ -41,7 +41,7 @@ Partial Module BatchRunner
           End If
         Loop
       Else
-        Do Until Not TryLockFileForRead(Bootstrapper.SecondFolderPath, PrimaryCursor4, StringTable.GetString2(1266236), "", 0)
+        Do Until Not TryLockFileForRead(Bootstrapper.SecondFolderPath, SecondFolderPathArea, StringTable.GetString2(1266236), "", 0)
           attempts += 1
           If attempts > _maxFailures Then
             If prompt Then
@@ -62,9 +62,9 @@ Partial Module BatchRunner
     Catch ex As Exception
       ' Closes the area opened here before reporting failure, and clears the handle so it is not
       ' reused.
-      If PrimaryCursor4 > 0 Then
+      If SecondFolderPathArea > 0 Then
         Apollo.ApolloAPI.sx_Close()
-        PrimaryCursor4 = 0
+        SecondFolderPathArea = 0
       End If
       Return False
     End Try
@@ -161,15 +161,15 @@ Partial Module BatchRunner
   End Sub
 
   ''' <summary>
-  ''' Same retry pattern as OpenSecondFolderPathTable, applied to FifthFolderPath and Setting91.
+  ''' Same retry pattern as OpenSecondFolderPathTable, applied to FifthFolderPath and FifthFolderPathArea.
   ''' </summary>
   Public Function OpenFifthFolderPathTable(Optional ByVal mode As String = "", Optional ByVal prompt As Boolean = True) As Boolean
     Try
-      Setting91 = 0
+      FifthFolderPathArea = 0
 
       Dim i As Integer = 0
       If mode = StringTable.GetString2(70) Then
-        Do Until Not TryLockFileForAppend(Bootstrapper.FifthFolderPath, Setting91, StringTable.GetString2(1266278), "", 0)
+        Do Until Not TryLockFileForAppend(Bootstrapper.FifthFolderPath, FifthFolderPathArea, StringTable.GetString2(1266278), "", 0)
           i += 1
           If i > _maxFailures Then
             If prompt Then
@@ -183,7 +183,7 @@ Partial Module BatchRunner
           End If
         Loop
       Else
-        Do Until Not TryLockFileForRead(Bootstrapper.FifthFolderPath, Setting91, StringTable.GetString2(1266290), "", 0)
+        Do Until Not TryLockFileForRead(Bootstrapper.FifthFolderPath, FifthFolderPathArea, StringTable.GetString2(1266290), "", 0)
           i += 1
           If i > _maxFailures Then
             If prompt Then
@@ -200,9 +200,9 @@ Partial Module BatchRunner
       Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
     Catch ex As Exception
-      If Setting91 > 0 Then
+      If FifthFolderPathArea > 0 Then
         Apollo.ApolloAPI.sx_Close()
-        Setting91 = 0
+        FifthFolderPathArea = 0
       End If
       Return False
     End Try

@@ -18,14 +18,14 @@ Partial Module BatchRunner
         Try
             ' Assigning Nothing to a Short stores 0, which the Catch block treats as no handle to
             ' close.
-            Setting130 = Nothing
+            PrimaryTablePathArea = Nothing
             Dim retryCount As Integer = 0
             ' A match with this string-table entry selects append locking, and every other value
             ' selects read locking. Both branches share the same retry, log and prompt handling.
             If mode = StringTable.GetString2(70) Then
                 ' The loop continues while the call returns True, so True here means the attempt
                 ' did not succeed.
-                Do While TryLockFileForAppend(AppState.PrimaryTablePath, Setting130, StringTable.GetString2(1266906), "", 0)
+                Do While TryLockFileForAppend(AppState.PrimaryTablePath, PrimaryTablePathArea, StringTable.GetString2(1266906), "", 0)
                     retryCount = retryCount + 1
                     If retryCount > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) + AppState.PrimaryTablePath + StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -47,7 +47,7 @@ Partial Module BatchRunner
                     End If
                 Loop
             Else
-                Do While TryLockFileForRead(AppState.PrimaryTablePath, Setting130, StringTable.GetString2(1266906), "", 0)
+                Do While TryLockFileForRead(AppState.PrimaryTablePath, PrimaryTablePathArea, StringTable.GetString2(1266906), "", 0)
                     retryCount = retryCount + 1
                     If retryCount > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) + AppState.PrimaryTablePath + StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -70,9 +70,9 @@ Partial Module BatchRunner
         Catch ex As Exception
             ' Closes only when the field holds a positive value. It then clears the field so later
             ' checks see zero.
-            If Setting130 > 0 Then
+            If PrimaryTablePathArea > 0 Then
                 sx_Close()
-                Setting130 = Nothing
+                PrimaryTablePathArea = Nothing
             End If
             Return False
         End Try
@@ -136,15 +136,15 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same steps as OpenPrimaryTablePathTable, for the tertiary table path and Setting132.
+    ''' Same steps as OpenPrimaryTablePathTable, for the tertiary table path and TertiaryTablePathArea.
     ''' </summary>
     Public Function OpenTertiaryTablePathTable(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
 
         Try
-            Setting132 = Nothing
+            TertiaryTablePathArea = Nothing
             Dim retryCount As Integer = 0
             If mode = StringTable.GetString2(70) Then
-                Do While TryLockFileForAppend(AppState.TertiaryTablePath, Setting132, StringTable.GetString2(1266930), "", 0)
+                Do While TryLockFileForAppend(AppState.TertiaryTablePath, TertiaryTablePathArea, StringTable.GetString2(1266930), "", 0)
                     retryCount = retryCount + 1
                     If retryCount > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) + AppState.TertiaryTablePath + StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -160,7 +160,7 @@ Partial Module BatchRunner
                     End If
                 Loop
             Else
-                Do While TryLockFileForRead(AppState.TertiaryTablePath, Setting132, StringTable.GetString2(1266930), "", 0)
+                Do While TryLockFileForRead(AppState.TertiaryTablePath, TertiaryTablePathArea, StringTable.GetString2(1266930), "", 0)
                     retryCount = retryCount + 1
                     If retryCount > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) + AppState.TertiaryTablePath + StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -179,9 +179,9 @@ Partial Module BatchRunner
 
             sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
         Catch ex As Exception
-            If Setting132 > 0 Then
+            If TertiaryTablePathArea > 0 Then
                 sx_Close()
-                Setting132 = Nothing
+                TertiaryTablePathArea = Nothing
             End If
             Return False
         End Try
@@ -190,15 +190,15 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same steps as OpenPrimaryTablePathTable, for the quaternary table path and Setting133.
+    ''' Same steps as OpenPrimaryTablePathTable, for the quaternary table path and QuaternaryTablePathArea.
     ''' </summary>
     Public Function OpenQuaternaryTablePathTable(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
 
         Try
-            Setting133 = Nothing
+            QuaternaryTablePathArea = Nothing
             Dim retryCount As Integer = 0
             If mode = StringTable.GetString2(70) Then
-                Do While TryLockFileForAppend(AppState.QuaternaryTablePath, Setting133, StringTable.GetString2(1266942), "", 0)
+                Do While TryLockFileForAppend(AppState.QuaternaryTablePath, QuaternaryTablePathArea, StringTable.GetString2(1266942), "", 0)
                     retryCount = retryCount + 1
                     If retryCount > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) + AppState.QuaternaryTablePath + StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -214,7 +214,7 @@ Partial Module BatchRunner
                     End If
                 Loop
             Else
-                Do While TryLockFileForRead(AppState.QuaternaryTablePath, Setting133, StringTable.GetString2(1266942), "", 0)
+                Do While TryLockFileForRead(AppState.QuaternaryTablePath, QuaternaryTablePathArea, StringTable.GetString2(1266942), "", 0)
                     retryCount = retryCount + 1
                     If retryCount > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) + AppState.QuaternaryTablePath + StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -233,9 +233,9 @@ Partial Module BatchRunner
 
             sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
         Catch ex As Exception
-            If Setting133 > 0 Then
+            If QuaternaryTablePathArea > 0 Then
                 sx_Close()
-                Setting133 = Nothing
+                QuaternaryTablePathArea = Nothing
             End If
             Return False
         End Try
@@ -244,15 +244,15 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same steps as OpenPrimaryTablePathTable, for the quinary table path and Setting134.
+    ''' Same steps as OpenPrimaryTablePathTable, for the quinary table path and QuinaryTablePathArea.
     ''' </summary>
     Public Function OpenQuinaryTablePathTable(Optional ByVal mode As String = "", Optional ByVal interactive As Boolean = True) As Boolean
 
         Try
-            Setting134 = Nothing
+            QuinaryTablePathArea = Nothing
             Dim retryCount As Integer = 0
             If mode = StringTable.GetString2(70) Then
-                Do While TryLockFileForAppend(AppState.QuinaryTablePath, Setting134, StringTable.GetString2(1266954), "", 0)
+                Do While TryLockFileForAppend(AppState.QuinaryTablePath, QuinaryTablePathArea, StringTable.GetString2(1266954), "", 0)
                     retryCount = retryCount + 1
                     If retryCount > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) + AppState.QuinaryTablePath + StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -268,7 +268,7 @@ Partial Module BatchRunner
                     End If
                 Loop
             Else
-                Do While TryLockFileForRead(AppState.QuinaryTablePath, Setting134, StringTable.GetString2(1266954), "", 0)
+                Do While TryLockFileForRead(AppState.QuinaryTablePath, QuinaryTablePathArea, StringTable.GetString2(1266954), "", 0)
                     retryCount = retryCount + 1
                     If retryCount > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) + AppState.QuinaryTablePath + StringTable.GetString2(1264562) + _maxFailures.ToString + Environment.NewLine, True, "")
@@ -287,9 +287,9 @@ Partial Module BatchRunner
 
             sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
         Catch ex As Exception
-            If Setting134 > 0 Then
+            If QuinaryTablePathArea > 0 Then
                 sx_Close()
-                Setting134 = Nothing
+                QuinaryTablePathArea = Nothing
             End If
             Return False
         End Try

@@ -8,7 +8,7 @@ Imports AmountTools
 
 Namespace Data
 Partial Module BatchRunner
-    Public FirstPosition As Short
+    Public FirstFileNameArea As Short
     ''' <summary>
     ''' Locks and opens the first file, retrying while the lock call returns True. Returns False on
     ''' any exception, or when retries run out and chiediEuro is False.
@@ -20,11 +20,11 @@ Partial Module BatchRunner
         Dim conta As Integer
         Try
             ' Reset first so the Catch block never closes an area left from an earlier call.
-            FirstPosition = 0
+            FirstFileNameArea = 0
             conta = 0
             If indice = "1" Then
                 ' indice "1" locks for append; any other value, including empty, locks for read.
-                Do While TryLockFileForAppend(AppState.FirstFileName, FirstPosition, StringTable.GetString2(1266966), "", 0)
+                Do While TryLockFileForAppend(AppState.FirstFileName, FirstFileNameArea, StringTable.GetString2(1266966), "", 0)
                     conta += 1
                     ' The warning comes after _maxFailures + 1 consecutive retries.
                     If conta > _maxFailures Then
@@ -47,7 +47,7 @@ Partial Module BatchRunner
                     End If
                 Loop
             Else
-                Do While TryLockFileForRead(AppState.FirstFileName, FirstPosition, StringTable.GetString2(1266966), "", 0)
+                Do While TryLockFileForRead(AppState.FirstFileName, FirstFileNameArea, StringTable.GetString2(1266966), "", 0)
                     conta += 1
                     If conta > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) & AppState.FirstFileName & StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
@@ -67,9 +67,9 @@ Partial Module BatchRunner
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
         Catch ex As Exception
             ' Close only when a position was assigned.
-            If FirstPosition > 0 Then
+            If FirstFileNameArea > 0 Then
                 Apollo.ApolloAPI.sx_Close()
-                FirstPosition = 0
+                FirstFileNameArea = 0
             End If
             Return False
         End Try
@@ -77,7 +77,7 @@ Partial Module BatchRunner
     End Function
 
     ''' <summary>
-    ''' Same as OpenFirstFileNameTable, for the second file and SecondPosition.
+    ''' Same as OpenFirstFileNameTable, for the second file and SecondFileNameArea.
     ''' </summary>
     Public Function OpenSecondFileNameTable(Optional ByVal indice As String = "", Optional ByVal chiediEuro As Boolean = True) As Boolean
         '-----------------------------------------------
@@ -85,10 +85,10 @@ Partial Module BatchRunner
         '-----------------------------------------------
         Dim conta As Integer
         Try
-            SecondPosition = 0
+            SecondFileNameArea = 0
             conta = 0
             If indice = "1" Then
-                Do While TryLockFileForAppend(AppState.SecondFileName, SecondPosition, StringTable.GetString2(1266978), "", 0)
+                Do While TryLockFileForAppend(AppState.SecondFileName, SecondFileNameArea, StringTable.GetString2(1266978), "", 0)
                     conta += 1
                     If conta > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) & AppState.SecondFileName & StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
@@ -104,7 +104,7 @@ Partial Module BatchRunner
                     End If
                 Loop
             Else
-                Do While TryLockFileForRead(AppState.SecondFileName, SecondPosition, StringTable.GetString2(1266978), "", 0)
+                Do While TryLockFileForRead(AppState.SecondFileName, SecondFileNameArea, StringTable.GetString2(1266978), "", 0)
                     conta += 1
                     If conta > _maxFailures Then
                         AppHelpers.WriteLog(StringTable.GetString2(1264684) & AppState.SecondFileName & StringTable.GetString2(1264562) & _maxFailures.ToString() & Environment.NewLine, True, "")
@@ -122,9 +122,9 @@ Partial Module BatchRunner
             End If
             Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
         Catch ex As Exception
-            If SecondPosition > 0 Then
+            If SecondFileNameArea > 0 Then
                 Apollo.ApolloAPI.sx_Close()
-                SecondPosition = 0
+                SecondFileNameArea = 0
             End If
             Return False
         End Try

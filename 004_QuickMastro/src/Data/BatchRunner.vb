@@ -110,9 +110,9 @@ Namespace Data
         Public SecondPassCursor As Short
         Public Setting89 As Short
         Public Setting90 As Short
-        Public Setting91 As Short
+        Public FifthFolderPathArea As Short
         Public SecondaryCursor As Short
-        Public PrimaryCursor4 As Short
+        Public SecondFolderPathArea As Short
         Public FirstUseStatus As Short
         Public SecondUseStatus As Short
         Public Setting97 As Short
@@ -133,9 +133,9 @@ Namespace Data
         Public Setting112 As Short
         Public FifthPassCursor As Short
         Public Setting114 As Short
-        Public BlockCursorTwo As Short
-        Public BlockCursorThree As Short
-        Public BlockCursorFour As Short
+        Public NextNumeroLockFileArea As Short
+        Public TabSerieLockFileArea As Short
+        Public StatusLockFileArea As Short
         Public Setting118 As Short
         Public BlockCursorSix As Short
         Public Setting120 As Short
@@ -147,13 +147,13 @@ Namespace Data
         Public Setting127 As Short
         Public Setting128 As Short
         Public Setting129 As Short
-        Public Setting130 As Short
+        Public PrimaryTablePathArea As Short
         Public Setting131 As Short
-        Public Setting132 As Short
-        Public Setting133 As Short
-        Public Setting134 As Short
+        Public TertiaryTablePathArea As Short
+        Public QuaternaryTablePathArea As Short
+        Public QuinaryTablePathArea As Short
         Public Setting135 As Short
-        Public SecondPosition As Short
+        Public SecondFileNameArea As Short
         Public Setting137 As Short
         Public LastUseResult As Short
         Public Setting139 As Short

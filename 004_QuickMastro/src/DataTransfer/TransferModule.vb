@@ -449,7 +449,7 @@ Module TransferModule
                     wCODSTUD = ApolloAPI.sx_GetString(StringTable.GetString2(94358))
                     ApolloAPI.sx_GetRecord(buffer2)
 
-                    ApolloAPI.sx_Select(BatchRunner.BlockCursorFour)
+                    ApolloAPI.sx_Select(BatchRunner.StatusLockFileArea)
                     If ApolloAPI.sx_Seek(wCODSTUD) = 0 Then
                         ApolloAPI.sx_AppendBlank()
                         IsAvelign = True

@@ -130,7 +130,7 @@ Namespace Filters
                 Do
                     ' The area is selected before each Go so reads come from this table. Records
                     ' are read from 1 upward until end of file.
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondPosition) : Apollo.ApolloAPI.sx_Go(mrecX)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondFileNameArea) : Apollo.ApolloAPI.sx_Go(mrecX)
                     If Apollo.ApolloAPI.sx_Eof Then Exit Do
                     Dim wCodice As String = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(79034))
                     Dim oAll As New Record
@@ -151,7 +151,7 @@ Namespace Filters
                     If Not oAll.Code.StartsWith(Resources2.StringTable.GetString2(70)) Then arrRigaStampaIntera.Add(oAll)
                     mrecX = mrecX + 1
                 Loop
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondPosition) : Apollo.ApolloAPI.sx_Close()
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondFileNameArea) : Apollo.ApolloAPI.sx_Close()
             End If
             ImpegniChiusura = 0
             ImpegniVarPos = 0

@@ -171,7 +171,7 @@ Partial Friend Class InvoiceForm
                 Exit Sub
             End If
             Do
-                sx_Select(Data.BatchRunner.BlockCursorThree)
+                sx_Select(Data.BatchRunner.TabSerieLockFileArea)
                 sx_AppendBlank()
                 sx_Replace(StringTable.GetString2(29592), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(94598)))
                 sx_Replace(StringTable.GetString2(29616), 1024, ByteConverter.ToDefaultBytes(invoiceNumber))

@@ -240,7 +240,7 @@ Friend Class ItemLookupForm
 
             ' RIcerca per descrizione
 
-            sx_Select(BatchRunner.PrimaryCursor4)
+            sx_Select(BatchRunner.SecondFolderPathArea)
 
             ' Cerca in con IDCO.RIC la descrizione eguale a quella inserita dall'utente
             If sx_Seek(Mid(AppState.CurrentCode + Space(30), 1, 30)) Then
@@ -413,7 +413,7 @@ Friend Class ItemLookupForm
 
         End If
 
-        sx_Select(BatchRunner.PrimaryCursor4)
+        sx_Select(BatchRunner.SecondFolderPathArea)
 
         sx_Close()
 
@@ -624,7 +624,7 @@ Friend Class ItemLookupForm
 
         End If
 
-        sx_Select(BatchRunner.PrimaryCursor4)
+        sx_Select(BatchRunner.SecondFolderPathArea)
 
         sx_Close()
 

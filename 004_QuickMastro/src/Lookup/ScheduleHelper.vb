@@ -332,7 +332,7 @@ Module ScheduleHelper
         ' 4 in a matched branch.
         ResolveActionCode = -1
         If bound = Resources2.StringTable.GetString2(55262) Then Data.BatchRunner.OpenReportExtraColumnALTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.ReportExtraColumnSArea
-        If bound = Resources2.StringTable.GetString2(55270) Then Data.BatchRunner.OpenTabSerieLockFileTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.BlockCursorThree
+        If bound = Resources2.StringTable.GetString2(55270) Then Data.BatchRunner.OpenTabSerieLockFileTable(utile_flex, True) : ResolveActionCode = Data.BatchRunner.TabSerieLockFileArea
         ' Each test runs on its own, so if several matched, the last one would set the result.
         If bound = Resources2.StringTable.GetString2(54278) Then
             Select Case tipoConto

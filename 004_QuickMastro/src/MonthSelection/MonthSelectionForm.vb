@@ -78,7 +78,7 @@ Friend Class MonthSelectionForm
         Dim Anno, Mese As Object
 
         Do
-            sx_Select(BatchRunner.Setting91)
+            sx_Select(BatchRunner.FifthFolderPathArea)
             If sx_Eof() <> 0 Then
                 Exit Do
             End If
@@ -123,10 +123,10 @@ Friend Class MonthSelectionForm
                     End If
                 End If
             End If
-            sx_Select(BatchRunner.Setting91)
+            sx_Select(BatchRunner.FifthFolderPathArea)
             sx_Skip(1)
         Loop
-        sx_Select(BatchRunner.Setting91)
+        sx_Select(BatchRunner.FifthFolderPathArea)
         ' Pack drops only the records marked above, so other years' records stay.
         sx_Pack()
         BatchRunner.WaitForSecondaryUse("csd")
@@ -184,7 +184,7 @@ Friend Class MonthSelectionForm
             ' With neither link set, the whole flag is reset to three spaces.
             If Collegato1 = 0 And Collegato2 = 0 Then sx_Replace(StringTable.GetString2(463048), 1024, ByteConverter.ToDefaultBytes(Space(3)))
             If Collegato1 <> 0 Then
-                sx_Select(BatchRunner.Setting91)
+                sx_Select(BatchRunner.FifthFolderPathArea)
                 sx_SetOrder(sx_TagArea(StringTable.GetString2(30080)))
                 ' A link whose target is not found is reported with the entry's date (first 10
                 ' characters) and description, then cleared.

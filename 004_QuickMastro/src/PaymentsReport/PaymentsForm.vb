@@ -386,7 +386,7 @@ Friend Class PaymentsForm
             While True
                 Riga = "Skip"
 
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting91)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthFolderPathArea)
 
                 ' End of file is the only way out of the scan.
                 If Apollo.ApolloAPI.sx_Eof() <> 0 Then GoTo ForceExit
@@ -437,7 +437,7 @@ Friend Class PaymentsForm
                 If Not Riga = "END" Then
                     Exit While
                 End If
-                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting91)
+                Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthFolderPathArea)
                 Apollo.ApolloAPI.sx_Skip(1)
             End While
 
@@ -457,7 +457,7 @@ Friend Class PaymentsForm
                 ImportoVersato1234 = Val(Apollo.ApolloAPI.sx_GetString("IMPVERS").Trim)
             End If
 
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting91)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthFolderPathArea)
 
             ' A subtotal row goes in when IdRegGiur or IdModello changes, before the first detail
             ' row of the new group. The empty PrecIdModell keeps one from appearing before the
@@ -503,8 +503,8 @@ Friend Class PaymentsForm
             Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FirstUseStatus)
             Apollo.ApolloAPI.sx_AppendBlank()
             Apollo.ApolloAPI.sx_PutDouble("NRECORD", IdRegReg)
-            ' Skip acts on the selected area, so Setting91 is reselected after the append.
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting91)
+            ' Skip acts on the selected area, so FifthFolderPathArea is reselected after the append.
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthFolderPathArea)
             Apollo.ApolloAPI.sx_Skip(1)
         End While
 ForceExit:
@@ -512,7 +512,7 @@ ForceExit:
         Apollo.ApolloAPI.sx_Close()
         Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FirstUseStatus)
         Apollo.ApolloAPI.sx_Close()
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting91)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthFolderPathArea)
         Apollo.ApolloAPI.sx_Close()
         L = Val(PrecIdModell)
         With FlexVersamenti
@@ -670,7 +670,7 @@ ForceExit:
         Dim lNumReg As Integer
 
         '--Cerca la riga che si sta cancellando
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting91)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthFolderPathArea)
         Apollo.ApolloAPI.sx_Go(ProgReg)
 
         '--Copia dati da cancellare

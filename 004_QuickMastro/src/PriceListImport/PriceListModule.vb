@@ -82,10 +82,10 @@ Namespace PriceListImport
                 sx_SetOrder(sx_TagArea(StringTable.GetString2(46454)))
                 sx_Pack()
 
-                sx_Select(BatchRunner.PrimaryCursor4)
+                sx_Select(BatchRunner.SecondFolderPathArea)
                 sx_GoTop()
                 Do While True
-                    sx_Select(BatchRunner.PrimaryCursor4)
+                    sx_Select(BatchRunner.SecondFolderPathArea)
                     If sx_Eof() <> 0 Then Exit Do
                     cCodCli = sx_GetString(StringTable.GetString2(31548))
                     nPresenze = 0
@@ -97,29 +97,29 @@ Namespace PriceListImport
                     If sx_Seek(Mid(cCodCli & Space(30), 1, 30)) <> 0 Then
                         nPresenze += 1
                     End If
-                    sx_Select(BatchRunner.Setting91)
+                    sx_Select(BatchRunner.FifthFolderPathArea)
                     If sx_Seek(Mid(cCodCli & Space(30), 1, 30)) <> 0 Then
                         nPresenze += 1
                     End If
-                    ' A customer found in neither the secondary table nor Setting91 is marked
+                    ' A customer found in neither the secondary table nor FifthFolderPathArea is marked
                     ' deleted. sx_Delete only marks it, so the Skip below still moves on, and the
                     ' Pack after the loop removes it.
                     If nPresenze = 0 Then
                         'QuestoConto e' asteriscato
-                        sx_Select(BatchRunner.PrimaryCursor4)
+                        sx_Select(BatchRunner.SecondFolderPathArea)
                         sx_Delete()
                     End If
                     ' The seeks selected other areas; reselect before skipping.
-                    sx_Select(BatchRunner.PrimaryCursor4)
+                    sx_Select(BatchRunner.SecondFolderPathArea)
                     sx_Skip(1)
                 Loop
 
                 'RIPULISCO GLI ASTERISCATI
-                sx_Select(BatchRunner.PrimaryCursor4)
+                sx_Select(BatchRunner.SecondFolderPathArea)
                 sx_Pack()
                 sx_Select(BatchRunner.SecondaryCursor)
                 sx_Pack()
-                sx_Select(BatchRunner.Setting91)
+                sx_Select(BatchRunner.FifthFolderPathArea)
                 sx_Pack()
 
                 ' All areas are closed so the next section can reopen them with its own orders.
@@ -142,7 +142,7 @@ Namespace PriceListImport
             Dim cFiltro As String
             Dim nIdxTmpcon As Integer = 0
             Do While True
-                sx_Select(BatchRunner.PrimaryCursor4)
+                sx_Select(BatchRunner.SecondFolderPathArea)
                 If sx_Eof() <> 0 Then Exit Do
 
                 cCodConto = sx_GetString(StringTable.GetString2(31548))
@@ -180,9 +180,9 @@ Namespace PriceListImport
                 sx_SetOrder(sx_TagArea(StringTable.GetString2(92264)))
 
                 If fCodPag = False Then
-                    sx_Select(BatchRunner.Setting91)
+                    sx_Select(BatchRunner.FifthFolderPathArea)
 
-                    ' Restricts Setting91 to the current archive; nrecord counts the matching
+                    ' Restricts FifthFolderPathArea to the current archive; nrecord counts the matching
                     ' rows.
                     cArchivio = StringTable.GetString2(59736) & AppState.ClientNote
                     cFiltro = StringTable.GetString2(299526) & cArchivio & StringTable.GetString2(1978)
@@ -204,7 +204,7 @@ Namespace PriceListImport
                     End If
 
                 End If
-                sx_Select(BatchRunner.PrimaryCursor4)
+                sx_Select(BatchRunner.SecondFolderPathArea)
                 sx_Skip(1)
             Loop
 
@@ -261,13 +261,13 @@ Namespace PriceListImport
                         ' Only detail rows whose aTipcon equals entry 106 and whose cCodStcon
                         ' starts with entry 16802 are reconciled into the primary table.
                         If aTipcon = StringTable.GetString2(106) And Mid(cCodStcon, 1, 1) = StringTable.GetString2(16802) Then
-                            sx_Select(BatchRunner.PrimaryCursor4)
+                            sx_Select(BatchRunner.SecondFolderPathArea)
                             sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
                             ' Looked up by code first, then by fiscal code padded to 16 when that
                             ' code is longer than 10 chars.
                             fCodPag = sx_Seek(Mid(cCodCli & Space(30), 1, 30)) <> 0
                             If Not fCodPag And Len(aCodFisc) > 10 Then
-                                sx_Select(BatchRunner.PrimaryCursor4)
+                                sx_Select(BatchRunner.SecondFolderPathArea)
                                 sx_SetOrder(sx_TagArea(StringTable.GetString2(46454)))
                                 fCodPag = sx_Seek(Mid(aCodFisc & Space(16), 1, 16)) <> 0
                             End If
@@ -320,7 +320,7 @@ Namespace PriceListImport
                                         cSesso = StringTable.GetString2(330)
                                     End If
                                 End If
-                                sx_Select(BatchRunner.PrimaryCursor4)
+                                sx_Select(BatchRunner.SecondFolderPathArea)
                                 sx_Replace(StringTable.GetString2(31548), 1024, ByteConverter.ToDefaultBytes(cCodCli))
                                 sx_Replace(StringTable.GetString2(31592), 1024, ByteConverter.ToDefaultBytes(aDescri))
                                 sx_Replace(StringTable.GetString2(31608), 1024, ByteConverter.ToDefaultBytes(aIndiriz))
@@ -392,7 +392,7 @@ Namespace PriceListImport
                     sx_Close()
                 End If
 
-                sx_Select(BatchRunner.PrimaryCursor4)
+                sx_Select(BatchRunner.SecondFolderPathArea)
                 sx_Close()
             End If
 

@@ -1,10 +1,10 @@
 ' The ETS record procedures the member, card-holder, sponsor, donor, office and import screens call
 ' (written from those callers and the tables they write themselves):
 '  - member table: area Setting126 (RunSecondaryTagSync), fields as the import writes them;
-'  - subscriptions: area Setting132 (OpenTertiaryTablePathTable), instalments: area Setting134
+'  - subscriptions: area TertiaryTablePathArea (OpenTertiaryTablePathTable), instalments: area QuinaryTablePathArea
 '    (OpenQuinaryTablePathTable), with the field keys SaveNewSubscription writes;
 '  - notes: area Setting125 (RunPrimaryTagSync), keyed by field #801900;
-'  - instructors' events: area Setting133 (OpenQuaternaryTablePathTable), keyed by EventID;
+'  - instructors' events: area QuaternaryTablePathArea (OpenQuaternaryTablePathTable), keyed by EventID;
 '  - attachments: files under EtsAllegatiDir, one folder per archive key.
 Imports Apollo.ApolloAPI
 Imports ApolloFormatting
@@ -96,8 +96,8 @@ Partial Public Module Mod_VARIE_ETS
 
     ''' <summary>Appends a new subscription record with the next code (last code + 1) and returns that code.</summary>
     Public Function rll_ETS_AppendNewCodAbbonamento() As String
-        OpenIfClosed(Global.Data.BatchRunner.Setting132, AddressOf Global.Data.BatchRunner.OpenTertiaryTablePathTable)
-        Dim prev As Integer = sx_Select(Global.Data.BatchRunner.Setting132)
+        OpenIfClosed(Global.Data.BatchRunner.TertiaryTablePathArea, AddressOf Global.Data.BatchRunner.OpenTertiaryTablePathTable)
+        Dim prev As Integer = sx_Select(Global.Data.BatchRunner.TertiaryTablePathArea)
         Dim maxCod As Double = 0
         sx_GoTop()
         Do Until sx_Eof()
@@ -116,9 +116,9 @@ Partial Public Module Mod_VARIE_ETS
     ''' due date, note) and its single instalment falling due on scadenza.
     ''' </summary>
     Public Sub rll_ETS_ScriveQuotaIscrizione(codQuota As String, codAna As String, nota As String, importo As Double, scadenza As Date, tipologia As String)
-        OpenIfClosed(Global.Data.BatchRunner.Setting132, AddressOf Global.Data.BatchRunner.OpenTertiaryTablePathTable)
-        OpenIfClosed(Global.Data.BatchRunner.Setting134, AddressOf Global.Data.BatchRunner.OpenQuinaryTablePathTable)
-        Dim prev As Integer = sx_Select(Global.Data.BatchRunner.Setting132)
+        OpenIfClosed(Global.Data.BatchRunner.TertiaryTablePathArea, AddressOf Global.Data.BatchRunner.OpenTertiaryTablePathTable)
+        OpenIfClosed(Global.Data.BatchRunner.QuinaryTablePathArea, AddressOf Global.Data.BatchRunner.OpenQuinaryTablePathTable)
+        Dim prev As Integer = sx_Select(Global.Data.BatchRunner.TertiaryTablePathArea)
         Dim dScad As String = scadenza.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
         If Not GoToCode(F_ABB_COD, codQuota) Then sx_AppendBlank() : Put(F_ABB_COD, codQuota)
         Put(F_CODANA, codAna)
@@ -127,7 +127,7 @@ Partial Public Module Mod_VARIE_ETS
         Put(F_ABB_INI, Today.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture))
         Put(F_ABB_END, dScad)
         Put(F_ABB_NOTE, nota)
-        sx_Select(Global.Data.BatchRunner.Setting134)
+        sx_Select(Global.Data.BatchRunner.QuinaryTablePathArea)
         DeleteWhere(F_ABB_COD, codQuota)
         Dim maxSeq As Double = 0
         sx_GoTop()
@@ -225,9 +225,9 @@ Partial Public Module Mod_VARIE_ETS
     Public Sub rll_ETS_LoadAbbonamenti(grid As UC_FLEXGRID.UC_DataGridView, codAna As String)
         grid.RowCount = 0
         If Not Global.Data.BatchRunner.OpenTertiaryTablePathTable("", True) Then Exit Sub
-        If Not Global.Data.BatchRunner.OpenQuinaryTablePathTable("", True) Then CloseArea(Global.Data.BatchRunner.Setting132) : Exit Sub
+        If Not Global.Data.BatchRunner.OpenQuinaryTablePathTable("", True) Then CloseArea(Global.Data.BatchRunner.TertiaryTablePathArea) : Exit Sub
         Dim abb As New List(Of String())
-        sx_Select(Global.Data.BatchRunner.Setting132)
+        sx_Select(Global.Data.BatchRunner.TertiaryTablePathArea)
         sx_GoTop()
         Do Until sx_Eof()
             If Not sx_Deleted() AndAlso Fld(F_CODANA) = codAna.Trim Then
@@ -235,7 +235,7 @@ Partial Public Module Mod_VARIE_ETS
             End If
             sx_Skip(1)
         Loop
-        sx_Select(Global.Data.BatchRunner.Setting134)
+        sx_Select(Global.Data.BatchRunner.QuinaryTablePathArea)
         For Each a As String() In abb
             Dim rate As New List(Of String())
             sx_GoTop()
@@ -253,35 +253,35 @@ Partial Public Module Mod_VARIE_ETS
                 Next
             Next
         Next
-        CloseArea(Global.Data.BatchRunner.Setting134)
-        CloseArea(Global.Data.BatchRunner.Setting132)
+        CloseArea(Global.Data.BatchRunner.QuinaryTablePathArea)
+        CloseArea(Global.Data.BatchRunner.TertiaryTablePathArea)
     End Sub
 
     ''' <summary>Deletes subscription codAbb of person codAna and all its instalments.</summary>
     Public Sub rll_ETS_CancellaAbbonamento(codAbb As String, codAna As String, Optional owner As Object = Nothing)
         If codAbb.Trim = "" Then Exit Sub
         If Global.Data.BatchRunner.OpenTertiaryTablePathTable(StringTable.GetString2(70), True) Then
-            sx_Select(Global.Data.BatchRunner.Setting132)
+            sx_Select(Global.Data.BatchRunner.TertiaryTablePathArea)
             DeleteWhere(F_ABB_COD, codAbb, codAna)
-            CloseArea(Global.Data.BatchRunner.Setting132)
+            CloseArea(Global.Data.BatchRunner.TertiaryTablePathArea)
         End If
         If Global.Data.BatchRunner.OpenQuinaryTablePathTable(StringTable.GetString2(70), True) Then
-            sx_Select(Global.Data.BatchRunner.Setting134)
+            sx_Select(Global.Data.BatchRunner.QuinaryTablePathArea)
             DeleteWhere(F_ABB_COD, codAbb)
-            CloseArea(Global.Data.BatchRunner.Setting134)
+            CloseArea(Global.Data.BatchRunner.QuinaryTablePathArea)
         End If
     End Sub
 
     ''' <summary>Gives every instalment of subscription codAbb (person codAna) the one due date scadenza (dd/MM/yyyy).</summary>
     Public Sub rll_ETS_UnificaScadenze(codAbb As String, codAna As String, scadenza As String)
         If Not Global.Data.BatchRunner.OpenQuinaryTablePathTable(StringTable.GetString2(70), True) Then Exit Sub
-        sx_Select(Global.Data.BatchRunner.Setting134)
+        sx_Select(Global.Data.BatchRunner.QuinaryTablePathArea)
         sx_GoTop()
         Do Until sx_Eof()
             If Not sx_Deleted() AndAlso Fld(F_ABB_COD) = codAbb.Trim AndAlso (Fld(F_CODANA) = "" OrElse Fld(F_CODANA) = codAna.Trim) Then Put(F_RATA_DATA, scadenza)
             sx_Skip(1)
         Loop
-        CloseArea(Global.Data.BatchRunner.Setting134)
+        CloseArea(Global.Data.BatchRunner.QuinaryTablePathArea)
     End Sub
 
     ''' <summary>
@@ -351,12 +351,12 @@ Partial Public Module Mod_VARIE_ETS
         Return (max + 1).ToString(CodeFormat)
     End Function
 
-    ''' <summary>Deletes event codEvento from the instructors' event table (area Setting133).</summary>
+    ''' <summary>Deletes event codEvento from the instructors' event table (area QuaternaryTablePathArea).</summary>
     Public Sub rll_ETS_CancellaEvento(codEvento As String)
         If codEvento.Trim = "" OrElse Not Global.Data.BatchRunner.OpenQuaternaryTablePathTable(StringTable.GetString2(70), True) Then Exit Sub
-        sx_Select(Global.Data.BatchRunner.Setting133)
+        sx_Select(Global.Data.BatchRunner.QuaternaryTablePathArea)
         DeleteWhere("EventID", codEvento)
-        CloseArea(Global.Data.BatchRunner.Setting133)
+        CloseArea(Global.Data.BatchRunner.QuaternaryTablePathArea)
     End Sub
 
     ''' <summary>Unlinks child codFiglio from parent codGenitore: the parent codes in the child's member record are cleared.</summary>

@@ -149,7 +149,7 @@ Partial Public Class frm_ETS_Soci
             sx_Close()
         End If
         If pubCodQuota <> "" AndAlso Global.Data.BatchRunner.OpenTertiaryTablePathTable("", True) Then
-            sx_Select(Global.Data.BatchRunner.Setting132)
+            sx_Select(Global.Data.BatchRunner.TertiaryTablePathArea)
             If FindRecord(Resources2.StringTable.GetString2(802548), pubCodQuota) Then
                 txtQuota.Text = Formatting.AmountFormatter.FormatDecimalPlaces(Val(sx_GetString(Resources2.StringTable.GetString2(110704))), 2)
                 DTP_ScadQuota.Value = ToDate(sx_GetString(Resources2.StringTable.GetString2(322466)), Today)

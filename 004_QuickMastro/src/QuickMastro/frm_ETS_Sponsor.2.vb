@@ -40,7 +40,7 @@ Partial Public Class frm_ETS_Sponsor
                         nPosMod = listModalitaPagamento.FindIndex(Function(p) p.iIndice = sID_PAY)
                     End If
 
-                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting132)
+                    Apollo.ApolloAPI.sx_Select(Data.BatchRunner.TertiaryTablePathArea)
                     Dim sLastNumRata As String = Resources2.StringTable.GetString2(1580)
                     ' The last number is read from the bottom record, so numbering depends on that
                     ' record holding the highest value.
@@ -95,7 +95,7 @@ Partial Public Class frm_ETS_Sponsor
                         '
                         'Se trova delle rate di scadenza abbonamento, le aggiunge al db
                         '
-                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting134)
+                        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.QuinaryTablePathArea)
                         Dim sLastNumDoc As String = Resources2.StringTable.GetString2(1580)
                         Apollo.ApolloAPI.sx_GoBottom()
                         If Apollo.ApolloAPI.sx_Eof() = 0 Then

@@ -267,7 +267,7 @@ Partial Public Class frm_ETS_Tesserati
                             sx_Pack()
                         End If
                         'Movimento Contabile associato all'iscrizione del tesserato
-                        sx_Select(Data.BatchRunner.Setting132)
+                        sx_Select(Data.BatchRunner.TertiaryTablePathArea)
                         ' Single quotes are doubled so the value stays inside the SQL literal.
                         Dim commandtext As String = "SELECT * FROM " & pub_GetDBF("TES_ETS_PAY") & " WHERE CODICEANA='" & Replace(NomeFilePDF, "'", "''") & "'"
                         Dim Status As Integer = sx_Query("")

@@ -39,7 +39,7 @@ Partial Public Class frm_ETS_Tesserati
                         Indice = _pendingSubscriptions.FindIndex(Function(p) p.strCodice = xTipoAbb)
                     End If
 
-                    ApolloAPI.sx_Select(Data.BatchRunner.Setting132)
+                    ApolloAPI.sx_Select(Data.BatchRunner.TertiaryTablePathArea)
                     Dim xMaxCod As String = Resources2.StringTable.GetString2(1580)
                     ApolloAPI.sx_GoBottom()
                     ' The new code is the bottom record's code plus one, so this relies on the
@@ -86,7 +86,7 @@ Partial Public Class frm_ETS_Tesserati
                     End If
 
                     If lstScadenze.Count > 0 Then
-                        ApolloAPI.sx_Select(Data.BatchRunner.Setting134)
+                        ApolloAPI.sx_Select(Data.BatchRunner.QuinaryTablePathArea)
                         Dim xMaxSeq As String = Resources2.StringTable.GetString2(1580)
                         ApolloAPI.sx_GoBottom()
                         If ApolloAPI.sx_Eof() = 0 Then xMaxSeq = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(803934))

@@ -209,7 +209,7 @@ Partial Public Class frm_ETS_Tesserati
             sx_Close()
         End If
         If pubCodQuota <> "" AndAlso Global.Data.BatchRunner.OpenTertiaryTablePathTable("", True) Then
-            sx_Select(Global.Data.BatchRunner.Setting132)
+            sx_Select(Global.Data.BatchRunner.TertiaryTablePathArea)
             If FindRecord(Resources2.StringTable.GetString2(802548), pubCodQuota) Then
                 txtQuota.Text = Formatting.AmountFormatter.FormatDecimalPlaces(Val(sx_GetString(Resources2.StringTable.GetString2(110704))), 2)
                 DTP_ScadQuota.Value = ToDate(sx_GetString(Resources2.StringTable.GetString2(322466)), Today)
@@ -231,7 +231,7 @@ Partial Public Class frm_ETS_Tesserati
         Dim abb As String = If(cmbAbbonamentoFiltro.SelectedIndex > 0, (cmbAbbonamentoFiltro.Text & "   ").Substring(0, 3).Trim, "")
         Dim conAbb As New HashSet(Of String)
         If abb <> "" AndAlso Global.Data.BatchRunner.OpenTertiaryTablePathTable("", True) Then
-            sx_Select(Global.Data.BatchRunner.Setting132)
+            sx_Select(Global.Data.BatchRunner.TertiaryTablePathArea)
             sx_GoTop()
             Do Until sx_Eof()
                 If sx_GetString(Resources2.StringTable.GetString2(802564)).Trim = abb Then conAbb.Add(sx_GetString(Resources2.StringTable.GetString2(772640)).Trim)

@@ -192,7 +192,7 @@ Partial Module GridReportHelpers
         End If
 
         Dim GriglieCC_Conta, ContaGriglie, GriglieCC_DaFare As Int32
-        Sx_Select(BatchRunner.PrimaryCursor4)
+        Sx_Select(BatchRunner.SecondFolderPathArea)
         GriglieCC_DaFare = Sx_RecCount()
         GriglieCC_Conta = 0
         Dim TotaleOre As Integer = 0
@@ -279,7 +279,7 @@ Partial Module GridReportHelpers
             ' The account code is always taken from the current movement record, whatever the seek
             ' above returned.
             Codice_ConF = Sx_GetString("Codice").Trim
-            Sx_Select(BatchRunner.PrimaryCursor4)
+            Sx_Select(BatchRunner.SecondFolderPathArea)
             ' An account missing from the master gets blank-padded fields of fixed widths, so the
             ' header layout keeps its spacing.
             If Sx_Seek(Codice_ConF) Then
@@ -382,7 +382,7 @@ Partial Module GridReportHelpers
                 Vice64 = AmountFormatter.NormalizeDecimalText(GrandeStringa)
 
                 If Mid(Categoria, 1, 1) = StringTable.GetString2(384) And CodiceCliFor = Codice_ConF Then
-                    Sx_Select(BatchRunner.Setting91)
+                    Sx_Select(BatchRunner.FifthFolderPathArea)
                     Sx_SetOrder(Sx_TagArea(StringTable.GetString2(30080)))
                     ' Str puts a leading blank on positive numbers (Str(5) is " 5"), so the Trim
                     ' is needed for the key to match.
@@ -593,11 +593,11 @@ Partial Module GridReportHelpers
                 ' Steps the account master past the current account to the next one that has
                 ' movement records. An empty code means the master ran out and the outer loop
                 ' ends.
-                Sx_Select(BatchRunner.PrimaryCursor4)
+                Sx_Select(BatchRunner.SecondFolderPathArea)
                 Sx_Seek(CodiceCliFor)
                 Sx_Skip(1)
                 Do
-                    Sx_Select(BatchRunner.PrimaryCursor4)
+                    Sx_Select(BatchRunner.SecondFolderPathArea)
                     If Sx_Eof() Then
                         Codice_Conto_Selezionato = ""
                         Exit Do
@@ -606,7 +606,7 @@ Partial Module GridReportHelpers
                     Sx_Select(BatchRunner.SecondaryCursor)
                     Sx_SetOrder(Sx_TagArea("IK_Ma"))
                     If Sx_Seek(Codice_Conto_Selezionato) Then Exit Do
-                    Sx_Select(BatchRunner.PrimaryCursor4)
+                    Sx_Select(BatchRunner.SecondFolderPathArea)
                     Sx_Skip(1)
                 Loop
                 If Codice_Conto_Selezionato = "" Then Exit Do

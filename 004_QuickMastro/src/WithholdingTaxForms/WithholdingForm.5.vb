@@ -394,7 +394,7 @@ Partial Friend Class WithholdingForm
                 Apollo.ApolloAPI.sx_Skip(1)
             Loop
         End If
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.PrimaryCursor4)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondFolderPathArea)
         Apollo.ApolloAPI.sx_Close()
     End Sub
 

@@ -117,22 +117,22 @@ Partial Friend Class WorkerSelectionForm
         seekstr = "AGEC" & FilterCode & "#"
 
         numrow = Apollo.ApolloAPI.sx_Query(seekstr)
-        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.PrimaryCursor4)
+        Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondFolderPathArea)
         Apollo.ApolloAPI.sx_GoTop()
         ' The cursor is reselected at the top of every pass because the seek below switches the
-        ' current area to Setting91. Without this, Eof and Skip would act on the wrong area.
+        ' current area to FifthFolderPathArea. Without this, Eof and Skip would act on the wrong area.
         While True
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.PrimaryCursor4)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondFolderPathArea)
             If Apollo.ApolloAPI.sx_Eof() Then Exit While
             codAgente = Apollo.ApolloAPI.sx_GetString("stgr.gruppo").Trim
             ''''''''''''Leggo tutti i clienti di quell'agente
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting91)
-            ' An agent is kept only if its code is found in the Setting91 area.
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.FifthFolderPathArea)
+            ' An agent is kept only if its code is found in the FifthFolderPathArea area.
             If Apollo.ApolloAPI.sx_Seek(codAgente) Then
                 a = a + 1
                 arraycodice(a) = codAgente
             End If
-            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.PrimaryCursor4)
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.SecondFolderPathArea)
             Apollo.ApolloAPI.sx_Skip(1)
         End While
         ' All areas are closed here, and AddCustomerRow opens its own areas for each row.

@@ -289,7 +289,7 @@ L5:
 
             ' Every Apollo call acts on the currently selected work area. The loop therefore
             ' reselects SecondaryCursor before reading, testing Eof and skipping, because the seek
-            ' on Setting91 changes the current area.
+            ' on FifthFolderPathArea changes the current area.
             Do While True
                 Call ApolloAPI.sx_Select(BatchRunner.SecondaryCursor)
                 If ApolloAPI.sx_Eof() <> 0 Then
@@ -301,13 +301,13 @@ L5:
                 CodCli = ApolloAPI.sx_GetString(StringTable.GetString2(463048))
                 Parametro = ApolloAPI.sx_GetInteger(StringTable.GetString2(463608))
 
-                Call ApolloAPI.sx_Select(BatchRunner.Setting91)
+                Call ApolloAPI.sx_Select(BatchRunner.FifthFolderPathArea)
 
                 ' Rows whose field holds -9999 are left unchanged.
                 If Parametro = -9999 Then
 
                 Else
-                    ' The seek runs on whatever order is active on Setting91. Str puts a leading
+                    ' The seek runs on whatever order is active on FifthFolderPathArea. Str puts a leading
                     ' space before positive numbers: Str(42) is " 42", and Trim makes the key
                     ' "42".
                     If ApolloAPI.sx_Seek(Str(Parametro).Trim) = 0 Then
@@ -330,36 +330,36 @@ L5:
             Loop
 
             ' The first loop runs before this one, so references cleared there are settled before
-            ' Setting91 rows are tested against SecondaryCursor.
-            Call ApolloAPI.sx_Select(BatchRunner.Setting91)
+            ' FifthFolderPathArea rows are tested against SecondaryCursor.
+            Call ApolloAPI.sx_Select(BatchRunner.FifthFolderPathArea)
             Call ApolloAPI.sx_GoTop()
             Do While True
                 If ApolloAPI.sx_Eof() <> 0 Then
                     Exit Do
                 End If
-                Call ApolloAPI.sx_Select(BatchRunner.Setting91)
+                Call ApolloAPI.sx_Select(BatchRunner.FifthFolderPathArea)
                 Parametro = ApolloAPI.sx_GetInteger(StringTable.GetString2(538200))
                 ' Rows with 0, or with no matching SecondaryCursor row, are only marked for
                 ' deletion here.
                 If Parametro = 0 Then
-                    Call ApolloAPI.sx_Select(BatchRunner.Setting91)
+                    Call ApolloAPI.sx_Select(BatchRunner.FifthFolderPathArea)
                     Call ApolloAPI.sx_Delete()
                 Else
                     Call ApolloAPI.sx_Select(BatchRunner.SecondaryCursor)
                     Call ApolloAPI.sx_Seek(Str(Parametro).Trim)
                     If Not ApolloAPI.sx_Found() Then
-                        Call ApolloAPI.sx_Select(BatchRunner.Setting91)
+                        Call ApolloAPI.sx_Select(BatchRunner.FifthFolderPathArea)
                         Call ApolloAPI.sx_Delete()
                     End If
                 End If
 
-                Call ApolloAPI.sx_Select(BatchRunner.Setting91)
+                Call ApolloAPI.sx_Select(BatchRunner.FifthFolderPathArea)
                 Call ApolloAPI.sx_Skip(1)
             Loop
 
             ' sx_Pack physically removes the rows marked above. Both work areas are closed
             ' afterwards, so RepairTables leaves no table open.
-            Call ApolloAPI.sx_Select(BatchRunner.Setting91)
+            Call ApolloAPI.sx_Select(BatchRunner.FifthFolderPathArea)
             Call ApolloAPI.sx_Pack()
             Call ApolloAPI.sx_Close()
 

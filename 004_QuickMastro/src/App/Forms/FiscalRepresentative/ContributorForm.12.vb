@@ -155,7 +155,7 @@ Partial Friend Class ContributorForm
         pcLOca = sx_GetString(StringTable.GetString2(386578))
         pcPROCa = sx_GetString(StringTable.GetString2(386596))
         If pcLOca = StringTable.GetString2(106) Or pcPROCa = StringTable.GetString2(106) Then
-            sx_Select(BatchRunner.BlockCursorFour)
+            sx_Select(BatchRunner.StatusLockFileArea)
             ' If the customer has no row on this cursor, the reference and beneficiary fields stay
             ' empty.
             If sx_Seek(customerCode) <> 0 Then
