@@ -30,20 +30,20 @@ Partial Friend Class AccountForm
         For Each myItem In StatusBar1.Items
             myItem.Text = Space(8)
         Next myItem
-        StatusBar1.Items(0).Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(328686)
+        StatusBar1.Items(0).Text = Resources2.StringTable.GetString2(328686)
         If IsLocked = False Then
-            StatusBar1.Items(3).Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(328740)
-            StatusBar1.Items(4).Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(328778)
-            StatusBar1.Items(5).Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(328812)
-            StatusBar1.Items(10).Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(328852)
-            StatusBar1.Items(12).Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(328882)
+            StatusBar1.Items(3).Text = Resources2.StringTable.GetString2(328740)
+            StatusBar1.Items(4).Text = Resources2.StringTable.GetString2(328778)
+            StatusBar1.Items(5).Text = Resources2.StringTable.GetString2(328812)
+            StatusBar1.Items(10).Text = Resources2.StringTable.GetString2(328852)
+            StatusBar1.Items(12).Text = Resources2.StringTable.GetString2(328882)
         End If
         ' Item 7 depends on the mode flags set in SetModCancella, and it changes only while the
         ' form is unlocked.
         If IsLocked = False AndAlso (IsAborted = True Or IsBusy = True) Then
-            StatusBar1.Items(7).Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(328902)
+            StatusBar1.Items(7).Text = Resources2.StringTable.GetString2(328902)
         Else
-            StatusBar1.Items(7).Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(480)
+            StatusBar1.Items(7).Text = Resources2.StringTable.GetString2(480)
         End If
 
     End Sub
@@ -74,9 +74,9 @@ Partial Friend Class AccountForm
                     ' a row never keeps both a debit and a credit.
                     If Val(AmountFormatter.NormalizeDecimalText(testo)) <> 0 Then
                         If col = 2 Then
-                            .TextMatrix(row, 3) = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(31134)
+                            .TextMatrix(row, 3) = Resources2.StringTable.GetString2(31134)
                         Else
-                            .TextMatrix(row, 2) = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(31134)
+                            .TextMatrix(row, 2) = Resources2.StringTable.GetString2(31134)
                         End If
                     End If
                     UpdateTotals()
@@ -175,7 +175,7 @@ Partial Friend Class AccountForm
 
     Public Sub SetModCancella()
         frameAvantiDietro.Visible = True
-        btnPrecNum.Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(60844)
+        btnPrecNum.Text = Resources2.StringTable.GetString2(60844)
         ' For number 1 or lower, the previous button keeps its fixed caption instead of a number.
         If Val(CurrentNumber) > 1 Then
             btnPrecNum.Text = (Val(CurrentNumber) - 1).ToString(AppState.NumberFormat)
@@ -183,7 +183,7 @@ Partial Friend Class AccountForm
         btnNextNum.Text = (Val(CurrentNumber) + 1).ToString(AppState.NumberFormat)
         ' This is cleared so that a value from an earlier navigation is not taken as a new choice.
         AppState.ExportPath = ""
-        Me.Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(322236)
+        Me.Text = Resources2.StringTable.GetString2(322236)
         cmdCancella.Visible = True
 
         IsLocked = False
@@ -191,7 +191,7 @@ Partial Friend Class AccountForm
         IsAborted = True
         ' IsBusy is set only in this request mode, and together with ShouldSubmit it triggers the
         ' automatic save at the end.
-        If RequestMode = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(97136) Then
+        If RequestMode = Resources2.StringTable.GetString2(97136) Then
             IsBusy = True
             IsAborted = False
         End If
@@ -212,43 +212,43 @@ Partial Friend Class AccountForm
         mskDataDoc.Text = AppState.LastRunStamp
         Dim chiave As String = AmountFormatter.FormatNumberText(CurrentNumber)
 
-        BatchRunner.OpenReportTertiaryTable(nmuCRfJm7iVxExdPVsn.StringTable.GetString2(51220), True)
-        BatchRunner.RunSecondaryCapture(nmuCRfJm7iVxExdPVsn.StringTable.GetString2(51220), True)
+        BatchRunner.OpenReportTertiaryTable(Resources2.StringTable.GetString2(51220), True)
+        BatchRunner.RunSecondaryCapture(Resources2.StringTable.GetString2(51220), True)
         ' If the entry number is not found, all open areas are closed before the message, and the
         ' form closes without loading anything.
         If sx_Seek(chiave) = 0 Then
             sx_CloseAll()
-            RalveTra.MsgBoxOverrides.MsgBox(nmuCRfJm7iVxExdPVsn.StringTable.GetString2(251568) & CurrentNumber, MsgBoxStyle.Information, nmuCRfJm7iVxExdPVsn.StringTable.GetString2(1720))
+            RalveTra.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(251568) & CurrentNumber, MsgBoxStyle.Information, Resources2.StringTable.GetString2(1720))
             Me.Close()
             Exit Sub
         End If
-        Dim causale As String = sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString2(134900))
-        AttachmentFileName = sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString2(97532)).Trim
-        Dim rigocontinuazione As Integer = sx_GetInteger(nmuCRfJm7iVxExdPVsn.StringTable.GetString2(134974))
+        Dim causale As String = sx_GetString(Resources2.StringTable.GetString2(134900))
+        AttachmentFileName = sx_GetString(Resources2.StringTable.GetString2(97532)).Trim
+        Dim rigocontinuazione As Integer = sx_GetInteger(Resources2.StringTable.GetString2(134974))
 
-        Dim datadocS As String = sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString2(134866))
-        Dim dataregS As String = sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString2(134882))
-        Dim c_E As String = sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString2(132866)).TrimEnd
+        Dim datadocS As String = sx_GetString(Resources2.StringTable.GetString2(134866))
+        Dim dataregS As String = sx_GetString(Resources2.StringTable.GetString2(134882))
+        Dim c_E As String = sx_GetString(Resources2.StringTable.GetString2(132866)).TrimEnd
 
-        Dim ssrr As String = sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString2(318028))
+        Dim ssrr As String = sx_GetString(Resources2.StringTable.GetString2(318028))
         DocumentType = causale
         txtTypeDoc.Text = causale
-        If ssrr = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(106) Then
+        If ssrr = Resources2.StringTable.GetString2(106) Then
             chkSuReddito.Checked = True
         Else
             chkSuReddito.Checked = False
         End If
         ' Stored dates are read by position: two characters, two characters, then four, joined
         ' with the separator from the string table.
-        datadoc = Mid(datadocS, 1, 2) & nmuCRfJm7iVxExdPVsn.StringTable.GetString2(666) & Mid(datadocS, 3, 2) & nmuCRfJm7iVxExdPVsn.StringTable.GetString2(666) & Mid(datadocS, 5, 4)
-        datareg = Mid(dataregS, 1, 2) & nmuCRfJm7iVxExdPVsn.StringTable.GetString2(666) & Mid(dataregS, 3, 2) & nmuCRfJm7iVxExdPVsn.StringTable.GetString2(666) & Mid(dataregS, 5, 4)
+        datadoc = Mid(datadocS, 1, 2) & Resources2.StringTable.GetString2(666) & Mid(datadocS, 3, 2) & Resources2.StringTable.GetString2(666) & Mid(datadocS, 5, 4)
+        datareg = Mid(dataregS, 1, 2) & Resources2.StringTable.GetString2(666) & Mid(dataregS, 3, 2) & Resources2.StringTable.GetString2(666) & Mid(dataregS, 5, 4)
 
         Dim ninix As Integer = 0
         Dim _i_conto As String
         ' An entry can span several consecutive records that share the same key. The scan stops at
         ' the first record with a different key.
         Do While sx_Eof() = 0
-            Dim contin As String = sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString2(134854))
+            Dim contin As String = sx_GetString(Resources2.StringTable.GetString2(134854))
             If contin <> chiave Then
                 Exit Do
             End If
@@ -259,9 +259,9 @@ Partial Friend Class AccountForm
                 ' The entry's area is selected again before every read and before the skip,
                 ' because the lookup call runs between reads.
                 sx_Select(BatchRunner.LastIndexThird)
-                Dim _e_ As String = sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString2(134940) _
+                Dim _e_ As String = sx_GetString(Resources2.StringTable.GetString2(134940) _
                              & Trim(Str(arr7)))
-                Dim _i_ As String = sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString2(113250) _
+                Dim _i_ As String = sx_GetString(Resources2.StringTable.GetString2(113250) _
                              & Trim(Str(arr7)))
                 ' Each line is fixed-width: characters 1 to 7 are the account, 8 to 16 are the
                 ' amount, and 17 is the sign.
@@ -273,13 +273,13 @@ Partial Friend Class AccountForm
                 If Trim(_i_conto) <> "" Then
 
                     Dim scelta1 As String = codicecontoprimanota
-                    Dim col2 As String = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(36966)
-                    Dim prompt2 As String = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(36966)
-                    Dim col3 As String = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(36966)
-                    Dim prompt3 As String = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(36966)
-                    Dim col4 As String = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(36966)
-                    Dim prompt4 As String = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(36966)
-                    Dim col5 As String = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(36966)
+                    Dim col2 As String = Resources2.StringTable.GetString2(36966)
+                    Dim prompt2 As String = Resources2.StringTable.GetString2(36966)
+                    Dim col3 As String = Resources2.StringTable.GetString2(36966)
+                    Dim prompt3 As String = Resources2.StringTable.GetString2(36966)
+                    Dim col4 As String = Resources2.StringTable.GetString2(36966)
+                    Dim prompt4 As String = Resources2.StringTable.GetString2(36966)
+                    Dim col5 As String = Resources2.StringTable.GetString2(36966)
 
                     Dim elencofonte As Integer = 0
                     Dim strufiltro As String = ""
@@ -293,7 +293,7 @@ Partial Friend Class AccountForm
 
                     ' One sign value sends the amount to column 3. Any other value, including
                     ' blank, sends it to column 2.
-                    If segno = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(46) Then
+                    If segno = Resources2.StringTable.GetString2(46) Then
                         FlexConti.TextMatrix(ninix, 3) = AmountFormatter.FormatDecimal(importo, 2)
                     Else
                         FlexConti.TextMatrix(ninix, 2) = AmountFormatter.FormatDecimal(importo, 2)
@@ -341,7 +341,7 @@ Partial Friend Class AccountForm
             End If
             sx_Skip(1)
         Loop
-        btnPrecNum.Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(60844)
+        btnPrecNum.Text = Resources2.StringTable.GetString2(60844)
         If prec <> "" AndAlso Val(prec) >= 1 Then btnPrecNum.Text = prec
         btnNextNum.Text = succ
         ' Both areas opened above are closed here, before the grid is styled.
@@ -384,7 +384,7 @@ Partial Friend Class AccountForm
                 If AppState.IsReadOnly Then
                     Dim r_idric As Object = FileHelper.BuildStampedName(AppState.ArchiveKey)
                     Dim li As New List(Of FileHelper.RecordEntry)
-                    Dim el1 As New FileHelper.RecordEntry With {.Title = mskProgress.Text, .Detail = nmuCRfJm7iVxExdPVsn.StringTable.GetString2(58), .Note = AppState.ArchiveDocumentType}
+                    Dim el1 As New FileHelper.RecordEntry With {.Title = mskProgress.Text, .Detail = Resources2.StringTable.GetString2(58), .Note = AppState.ArchiveDocumentType}
                     li.Add(el1)
                     FileHelper.ExportRecords(CStr(r_idric), li)
                 End If

@@ -4,7 +4,7 @@ Imports AmountTools
 Imports ApolloFormatting
 Imports Formatting
 Imports CodeValues
-Imports nmuCRfJm7iVxExdPVsn
+Imports Resources2
 Imports QuickMastro
 
 Namespace AccountingImport

@@ -60,27 +60,27 @@ Partial Friend Class InvoiceEntryForm
 				' before the form closes.
 				If Apollo.ApolloAPI.sx_Seek(strYdoc) = 0 Then
 					Apollo.ApolloAPI.sx_CloseAll()
-					QuickMastro.MsgBoxOverrides.MsgBox(nmuCRfJm7iVxExdPVsn.StringTable.GetString(498508) & ProgressText, MsgBoxStyle.Information, nmuCRfJm7iVxExdPVsn.StringTable.GetString(1720))
+					QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString(498508) & ProgressText, MsgBoxStyle.Information, Resources2.StringTable.GetString(1720))
 					HasChanges = True
 					CloseRequested = True
 					Me.Close()
 					Exit Sub
 				End If
 
-				Documento = Apollo.ApolloAPI.sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(134900))
+				Documento = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString(134900))
 				DocumentType = Documento
 				Me.txtTypeDoc.Text = Documento
-				StrTypeCliFor = Apollo.ApolloAPI.sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(134866))
-				StrDeskCliFor = Apollo.ApolloAPI.sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(134882))
-				Me.mskDeskOp.Text = Apollo.ApolloAPI.sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(132866))
+				StrTypeCliFor = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString(134866))
+				StrDeskCliFor = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString(134882))
+				Me.mskDeskOp.Text = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString(132866))
 
-				RegisterNumber = Apollo.ApolloAPI.sx_GetInteger(nmuCRfJm7iVxExdPVsn.StringTable.GetString(134974)) 'ultimo numprog
-				AttachmentName = Apollo.ApolloAPI.sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(97532)).Trim
+				RegisterNumber = Apollo.ApolloAPI.sx_GetInteger(Resources2.StringTable.GetString(134974)) 'ultimo numprog
+				AttachmentName = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString(97532)).Trim
 				' CShort overflows if the register number plus the header height exceeds 32767.
 				CurrentRow = CShort(RegisterNumber + AppState.HeaderRowHeight)
 				NProt = CurrentRow
 				Dim str_1_conto As String
-				str_1_conto = Apollo.ApolloAPI.sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(489920))
+				str_1_conto = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString(489920))
 				' The field has a fixed layout: 1-7 is the code, 8-16 is an encoded amount, and 17
 				' is a one-character category.
 				VatCode = Mid(str_1_conto, 1, 7)
@@ -93,7 +93,7 @@ Partial Friend Class InvoiceEntryForm
 				Dim xVoce As Integer
 				' Fills entries 0 to 9. The grid loop below reads only entries 1 to 9.
 				For xVoce = 0 To 9
-					Dim AppMsk As String = nmuCRfJm7iVxExdPVsn.StringTable.GetString(134940) & Trim(Str(xVoce))
+					Dim AppMsk As String = Resources2.StringTable.GetString(134940) & Trim(Str(xVoce))
 					Dim Appo As String = Apollo.ApolloAPI.sx_GetString(AppMsk)
 					MyMatArray(xVoce) = Appo
 				Next
@@ -106,7 +106,7 @@ Partial Friend Class InvoiceEntryForm
 			Prog = 0
 			' Prog is reset to 0 first. A value of 3 afterwards stops the load without setting
 			' HasChanges.
-			Call ModeRouter.ApplyMode(CurrentRow, Prog, nmuCRfJm7iVxExdPVsn.StringTable.GetString(480))
+			Call ModeRouter.ApplyMode(CurrentRow, Prog, Resources2.StringTable.GetString(480))
 
 			If (Prog = 3) Then
 
@@ -120,7 +120,7 @@ Partial Friend Class InvoiceEntryForm
 			End If
 
 			Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting144)
-			Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(nmuCRfJm7iVxExdPVsn.StringTable.GetString(30080))) 'anno + numdoc
+			Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString(30080))) 'anno + numdoc
 			' Same not-found handling as the first seek, shown through a dialog instead of a
 			' message box.
 			If Apollo.ApolloAPI.sx_Seek(strYdoc) = 0 Then
@@ -128,7 +128,7 @@ Partial Friend Class InvoiceEntryForm
 				Dim frmerrKey As New Dialogs.MessageDialog
 
 
-				frmerrKey.lblTesto.Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString(498508) & ProgressText
+				frmerrKey.lblTesto.Text = Resources2.StringTable.GetString(498508) & ProgressText
 				frmerrKey.ShowDialog()
 
 				HasChanges = True
@@ -138,25 +138,25 @@ Partial Friend Class InvoiceEntryForm
 			End If
 
 			Dim c_reg_iva As String
-			c_reg_iva = Apollo.ApolloAPI.sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(135010))
+			c_reg_iva = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString(135010))
 
 			NProtIVA = AmountFormatter.NormalizeText(c_reg_iva)
 			IvaProtocol = AmountFormatter.NormalizeText(c_reg_iva)
 			lblProtIVA.Text = NProtIVA
-			cTipo = Apollo.ApolloAPI.sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(134854)) 'codnumprog
+			cTipo = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString(134854)) 'codnumprog
 			cProg = AmountFormatter.NormalizeTextSafe(cTipo)
 			ProgressText = cProg
 			Me.mskProgress.Text = cProg
 
 
-			Dim dmp_DocDdoc As String = Apollo.ApolloAPI.sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(134882))
-			Dim dmp_DocNumero As String = Apollo.ApolloAPI.sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(135036))
+			Dim dmp_DocDdoc As String = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString(134882))
+			Dim dmp_DocNumero As String = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString(135036))
 			' Splits an 8-character date into 2, 2 and 4 characters with a separator between them,
 			' e.g. "15032024" becomes day, month and year parts.
-			FirstDate = Mid$(StrTypeCliFor, 1, 2) & nmuCRfJm7iVxExdPVsn.StringTable.GetString(666) & Mid$(StrTypeCliFor, 3, 2) & nmuCRfJm7iVxExdPVsn.StringTable.GetString(666) & Mid$(StrTypeCliFor, 5, 4)
-			FirstColumnValue = Mid$(StrDeskCliFor, 1, 2) & nmuCRfJm7iVxExdPVsn.StringTable.GetString(666) & Mid$(StrDeskCliFor, 3, 2) & nmuCRfJm7iVxExdPVsn.StringTable.GetString(666) & Mid$(StrDeskCliFor, 5, 4)
+			FirstDate = Mid$(StrTypeCliFor, 1, 2) & Resources2.StringTable.GetString(666) & Mid$(StrTypeCliFor, 3, 2) & Resources2.StringTable.GetString(666) & Mid$(StrTypeCliFor, 5, 4)
+			FirstColumnValue = Mid$(StrDeskCliFor, 1, 2) & Resources2.StringTable.GetString(666) & Mid$(StrDeskCliFor, 3, 2) & Resources2.StringTable.GetString(666) & Mid$(StrDeskCliFor, 5, 4)
 			Dim cDdocChk As String
-			cDdocChk = Mid$(dmp_DocDdoc, 1, 2) & nmuCRfJm7iVxExdPVsn.StringTable.GetString(666) & Mid$(dmp_DocDdoc, 3, 2) & nmuCRfJm7iVxExdPVsn.StringTable.GetString(666) & Mid$(dmp_DocDdoc, 5, 4)
+			cDdocChk = Mid$(dmp_DocDdoc, 1, 2) & Resources2.StringTable.GetString(666) & Mid$(dmp_DocDdoc, 3, 2) & Resources2.StringTable.GetString(666) & Mid$(dmp_DocDdoc, 5, 4)
 			Dim cAnno As String = ""
 			' Periods 13 and 14 belong to the next year. For example, 13 becomes month 1 with the
 			' year increased by one. With one-character separators, positions 7-10 of the joined
@@ -164,12 +164,12 @@ Partial Friend Class InvoiceEntryForm
 			If Val(dmp_DocNumero) > 12 Then '=pr mese 13 e 14
 				cAnno = Trim(Str(Val(Mid$(cDdocChk, 7, 4)) + 1))
 				Dim pr_mese_num As Double = Val(dmp_DocNumero) - 12
-				dmp_DocNumero = pr_mese_num.ToString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(498))
+				dmp_DocNumero = pr_mese_num.ToString(Resources2.StringTable.GetString(498))
 			Else
 				cAnno = Trim(Mid$(cDdocChk, 7, 4))
 			End If
 
-			Dim pr_movic_IVA As String = Apollo.ApolloAPI.sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(318612))
+			Dim pr_movic_IVA As String = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString(318612))
 			Dim StrControl As String = Mid(pr_movic_IVA, 1, 7)
 			mskConto.Text = StrControl
 			MainAccount = StrControl
@@ -185,7 +185,7 @@ Partial Friend Class InvoiceEntryForm
 			For nIndex As Integer = 1 To 9
 				Dim LocInd As Short = nIndex - 1
 				Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting144)
-				pr_movic_IVA = Apollo.ApolloAPI.sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(113250) & Trim(Str(nIndex))) 'Control_anno_docc_nrProgg_numRiga
+				pr_movic_IVA = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString(113250) & Trim(Str(nIndex))) 'Control_anno_docc_nrProgg_numRiga
 				Dim StrControlIva As String = Mid(pr_movic_IVA, 1, 7)
 				' Blank first 7 characters mean an unused line, which gets the default values in
 				' the Else branch.
@@ -199,7 +199,7 @@ Partial Friend Class InvoiceEntryForm
 					Dim strtotIva As String = AmountFormatter.FormatDecimal(CDec(Val(ImponibileIva)), 2)
 					Me.FlexConti.TextMatrix(LocInd, 5) = AmountFormatter.FormatDecimal(CDec(Val(ImponibileIva)), 2)
 
-					StrConto = nmuCRfJm7iVxExdPVsn.StringTable.GetString(30308) & Trim(Str(nIndex))
+					StrConto = Resources2.StringTable.GetString(30308) & Trim(Str(nIndex))
 					Valore = Apollo.ApolloAPI.sx_GetString(StrConto).Trim
 					Dim Strimposta As String
 					Dim VarImposteIVA As Decimal = 0
@@ -226,10 +226,10 @@ Partial Friend Class InvoiceEntryForm
 
 					' Position 29 selects one of two labels for column 7.
 					Dim Datadocumento As String = Mid(pr_movic_IVA, 29, 1)
-					If Datadocumento = nmuCRfJm7iVxExdPVsn.StringTable.GetString(106) Then
-						Me.FlexConti.TextMatrix(LocInd, 7) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(8578)
+					If Datadocumento = Resources2.StringTable.GetString(106) Then
+						Me.FlexConti.TextMatrix(LocInd, 7) = Resources2.StringTable.GetString(8578)
 					Else
-						Me.FlexConti.TextMatrix(LocInd, 7) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(1580)
+						Me.FlexConti.TextMatrix(LocInd, 7) = Resources2.StringTable.GetString(1580)
 					End If
 
 					Me.FlexConti.TextMatrix(LocInd, 8) = If(MyMatArray(nIndex), "").TrimEnd
@@ -244,7 +244,7 @@ Partial Friend Class InvoiceEntryForm
 
 					' Valore is seeded with the code. Column 10 shows whatever the lookup leaves
 					' in it.
-					Call RecordLookup.LoadRecordBatch(StrControlIva, Valore, nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), Prog, "", True)
+					Call RecordLookup.LoadRecordBatch(StrControlIva, Valore, Resources2.StringTable.GetString(36966), Resources2.StringTable.GetString(36966), Resources2.StringTable.GetString(36966), Resources2.StringTable.GetString(36966), Resources2.StringTable.GetString(36966), Resources2.StringTable.GetString(36966), Resources2.StringTable.GetString(36966), Prog, "", True)
 
 					Me.FlexConti.TextMatrix(LocInd, 10) = Valore
 				Else
@@ -261,13 +261,13 @@ Partial Friend Class InvoiceEntryForm
 					End Try
 					Dim result_to_set As Date = DateAdd(DateInterval.Day, 1, date_to_set)
 					' Day and month share one format string and the year uses another.
-					Dim new_date As String = result_to_set.Day.ToString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(498)) + nmuCRfJm7iVxExdPVsn.StringTable.GetString(666) + result_to_set.Month.ToString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(498)) + nmuCRfJm7iVxExdPVsn.StringTable.GetString(666) + result_to_set.Year.ToString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(486))
+					Dim new_date As String = result_to_set.Day.ToString(Resources2.StringTable.GetString(498)) + Resources2.StringTable.GetString(666) + result_to_set.Month.ToString(Resources2.StringTable.GetString(498)) + Resources2.StringTable.GetString(666) + result_to_set.Year.ToString(Resources2.StringTable.GetString(486))
 					Me.FlexConti.TextMatrix(LocInd, 0) = new_date 'data doc
 					Me.FlexConti.TextMatrix(LocInd, 1) = new_date
 
 					' The account flag decides which default code and description pair an empty
 					' line receives.
-					If AccountFlag = nmuCRfJm7iVxExdPVsn.StringTable.GetString(64) Then
+					If AccountFlag = Resources2.StringTable.GetString(64) Then
 						Me.FlexConti.TextMatrix(LocInd, 9) = DefaultCode2
 						Me.FlexConti.TextMatrix(LocInd, 10) = ExemptReason
 					Else
@@ -275,25 +275,25 @@ Partial Friend Class InvoiceEntryForm
 						Me.FlexConti.TextMatrix(LocInd, 10) = DeskAccount
 					End If
 					If AppState.IsAutoSave Then
-						Me.FlexConti.TextMatrix(LocInd, 7) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(8578)
+						Me.FlexConti.TextMatrix(LocInd, 7) = Resources2.StringTable.GetString(8578)
 					Else
-						Me.FlexConti.TextMatrix(LocInd, 7) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(1580)
+						Me.FlexConti.TextMatrix(LocInd, 7) = Resources2.StringTable.GetString(1580)
 					End If
 
-					Me.FlexConti.TextMatrix(LocInd, 2) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
-					Me.FlexConti.TextMatrix(LocInd, 3) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
-					Me.FlexConti.TextMatrix(LocInd, 4) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
-					Me.FlexConti.TextMatrix(LocInd, 5) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
-					Me.FlexConti.TextMatrix(LocInd, 6) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
-					Me.FlexConti.TextMatrix(LocInd, 8) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
+					Me.FlexConti.TextMatrix(LocInd, 2) = Resources2.StringTable.GetString(480)
+					Me.FlexConti.TextMatrix(LocInd, 3) = Resources2.StringTable.GetString(480)
+					Me.FlexConti.TextMatrix(LocInd, 4) = Resources2.StringTable.GetString(480)
+					Me.FlexConti.TextMatrix(LocInd, 5) = Resources2.StringTable.GetString(480)
+					Me.FlexConti.TextMatrix(LocInd, 6) = Resources2.StringTable.GetString(480)
+					Me.FlexConti.TextMatrix(LocInd, 8) = Resources2.StringTable.GetString(480)
 				End If
 			Next nIndex
 			Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting144)
 			Apollo.ApolloAPI.sx_Close()
-			If (AccountFlag = nmuCRfJm7iVxExdPVsn.StringTable.GetString(46)) Then
-				lblTipoDoc.Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString(505466)
+			If (AccountFlag = Resources2.StringTable.GetString(46)) Then
+				lblTipoDoc.Text = Resources2.StringTable.GetString(505466)
 				' Requires at least seven status bar panels.
-				StatusBar1.Items(6).Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString(505768)
+				StatusBar1.Items(6).Text = Resources2.StringTable.GetString(505768)
 				StatusBar1.Refresh()
 			End If
 
@@ -307,7 +307,7 @@ Partial Friend Class InvoiceEntryForm
 			Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ReportTertiaryTableArea)
 			StrConto = Me.mskConto.Text.Trim
 			Valore = StrConto
-			Call RecordLookup.LoadRecordBatch(StrConto, Valore, nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), nmuCRfJm7iVxExdPVsn.StringTable.GetString(36966), Prog, "", True)
+			Call RecordLookup.LoadRecordBatch(StrConto, Valore, Resources2.StringTable.GetString(36966), Resources2.StringTable.GetString(36966), Resources2.StringTable.GetString(36966), Resources2.StringTable.GetString(36966), Resources2.StringTable.GetString(36966), Resources2.StringTable.GetString(36966), Resources2.StringTable.GetString(36966), Prog, "", True)
 			Me.mskDeskConto.Text = Valore
 
 

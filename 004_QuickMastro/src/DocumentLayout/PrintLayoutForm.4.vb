@@ -1,7 +1,7 @@
 #Region "Imports"
 
 Imports Apollo.ApolloAPI
-Imports nmuCRfJm7iVxExdPVsn
+Imports Resources2
 Imports QuickMastro
 
 #End Region

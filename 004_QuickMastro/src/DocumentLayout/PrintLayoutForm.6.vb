@@ -3,7 +3,7 @@ Imports QuickMastro
 Imports ApolloFormatting
 Imports Connections
 Imports Data
-Imports nmuCRfJm7iVxExdPVsn
+Imports Resources2
 
 Namespace DocumentLayout
 Partial Friend Class PrintLayoutForm

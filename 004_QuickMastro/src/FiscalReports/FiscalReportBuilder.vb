@@ -1,6 +1,6 @@
 Imports Apollo.ApolloAPI
 Imports Data
-Imports nmuCRfJm7iVxExdPVsn
+Imports Resources2
 Imports S10ScyHCnmHRoyoffFT
 Imports SessionState
 

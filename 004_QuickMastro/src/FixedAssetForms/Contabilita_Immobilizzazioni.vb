@@ -4,7 +4,7 @@ Imports AmountTools
 Imports CsvSupport
 Imports Data
 Imports Formatting
-Imports nmuCRfJm7iVxExdPVsn
+Imports Resources2
 Imports ProgressDialogs
 Imports QuickMastro
 Imports SessionState

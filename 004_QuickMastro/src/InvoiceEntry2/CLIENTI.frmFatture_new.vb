@@ -7,7 +7,7 @@ Imports Dialogs
 Imports Formatting
 Imports GridForms
 Imports Lookup
-Imports nmuCRfJm7iVxExdPVsn
+Imports Resources2
 Imports SessionState
 
 Namespace InvoiceEntry2

@@ -18,40 +18,40 @@ Partial Friend Class InvoiceEntryForm
 
         AuxText = ""
 
-        CurrentStatus = nmuCRfJm7iVxExdPVsn.StringTable.GetString(46)
+        CurrentStatus = Resources2.StringTable.GetString(46)
 
         For Riga As Integer = 0 To FlexFA.RowCount - 1
             With FlexFA
-                .TextMatrix(Riga, 0) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
-                .TextMatrix(Riga, 1) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
-                .TextMatrix(Riga, 2) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(31134)
-                .TextMatrix(Riga, 3) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
-                .TextMatrix(Riga, 4) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(31134)
-                .TextMatrix(Riga, 5) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
-                .TextMatrix(Riga, 6) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(1580)
-                .TextMatrix(Riga, 7) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(8578)
+                .TextMatrix(Riga, 0) = Resources2.StringTable.GetString(480)
+                .TextMatrix(Riga, 1) = Resources2.StringTable.GetString(480)
+                .TextMatrix(Riga, 2) = Resources2.StringTable.GetString(31134)
+                .TextMatrix(Riga, 3) = Resources2.StringTable.GetString(480)
+                .TextMatrix(Riga, 4) = Resources2.StringTable.GetString(31134)
+                .TextMatrix(Riga, 5) = Resources2.StringTable.GetString(480)
+                .TextMatrix(Riga, 6) = Resources2.StringTable.GetString(1580)
+                .TextMatrix(Riga, 7) = Resources2.StringTable.GetString(8578)
             End With
         Next Riga
 
         For Riga As Integer = 0 To FlexFV.RowCount - 1
             With FlexFV
-                .TextMatrix(Riga, 0) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
-                .TextMatrix(Riga, 1) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
-                .TextMatrix(Riga, 2) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(31134)
-                .TextMatrix(Riga, 3) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
-                .TextMatrix(Riga, 4) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(31134)
-                .TextMatrix(Riga, 5) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
-                .TextMatrix(Riga, 6) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(1580)
+                .TextMatrix(Riga, 0) = Resources2.StringTable.GetString(480)
+                .TextMatrix(Riga, 1) = Resources2.StringTable.GetString(480)
+                .TextMatrix(Riga, 2) = Resources2.StringTable.GetString(31134)
+                .TextMatrix(Riga, 3) = Resources2.StringTable.GetString(480)
+                .TextMatrix(Riga, 4) = Resources2.StringTable.GetString(31134)
+                .TextMatrix(Riga, 5) = Resources2.StringTable.GetString(480)
+                .TextMatrix(Riga, 6) = Resources2.StringTable.GetString(1580)
             End With
         Next Riga
 
         mskConto.Text = ""
         mskDeskConto.Text = ""
-        mskTotFattura.Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString(31134)
+        mskTotFattura.Text = Resources2.StringTable.GetString(31134)
         mskNumFT.Text = ""
-        mskDeskOp.Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString(483188) & Space(40)
+        mskDeskOp.Text = Resources2.StringTable.GetString(483188) & Space(40)
 
-        lblPeriodoIVA.Text = SessionState.AppState.DisplayFooterText & nmuCRfJm7iVxExdPVsn.StringTable.GetString(59918) & SessionState.AppState.PeriodEndText
+        lblPeriodoIVA.Text = SessionState.AppState.DisplayFooterText & Resources2.StringTable.GetString(59918) & SessionState.AppState.PeriodEndText
 
 
         txtTypeDoc.Text = CurrentUser
@@ -67,7 +67,7 @@ Partial Friend Class InvoiceEntryForm
 
         ' Register numbers are cleared only in this mode; otherwise the values from the last load
         ' are kept.
-        If OperationMode = nmuCRfJm7iVxExdPVsn.StringTable.GetString(135300) Then
+        If OperationMode = Resources2.StringTable.GetString(135300) Then
             NextSalesNumber = ""
             NextPurchaseNumber = ""
             CurrentNumber = ""
@@ -76,19 +76,19 @@ Partial Friend Class InvoiceEntryForm
         PurchaseVatCode = ConfigValue2
         SalesVatCode = ConfigValue1
 
-        CurrentStatus = nmuCRfJm7iVxExdPVsn.StringTable.GetString(46)
-        Prefix = nmuCRfJm7iVxExdPVsn.StringTable.GetString(64)
+        CurrentStatus = Resources2.StringTable.GetString(46)
+        Prefix = Resources2.StringTable.GetString(64)
 
         ' Rows 0 to 4 are overwritten on both grids, so FlexFA and FlexFV need at least five rows
         ' or TextMatrix fails.
         For Riga As Integer = 0 To 4
 
             If SessionState.AppState.IsAutoSave Then
-                FlexFA.TextMatrix(Riga, 6) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(8578)
-                FlexFV.TextMatrix(Riga, 6) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(8578)
+                FlexFA.TextMatrix(Riga, 6) = Resources2.StringTable.GetString(8578)
+                FlexFV.TextMatrix(Riga, 6) = Resources2.StringTable.GetString(8578)
             Else
-                FlexFA.TextMatrix(Riga, 6) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(1580)
-                FlexFV.TextMatrix(Riga, 6) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(1580)
+                FlexFA.TextMatrix(Riga, 6) = Resources2.StringTable.GetString(1580)
+                FlexFV.TextMatrix(Riga, 6) = Resources2.StringTable.GetString(1580)
             End If
         Next Riga
 
@@ -124,7 +124,7 @@ Partial Friend Class InvoiceEntryForm
         If Trim(X_Conto) = "" Then
 
             Apollo.ApolloAPI.sx_CloseAll()
-            MsgBox(nmuCRfJm7iVxExdPVsn.StringTable.GetString(499846), vbInformation, nmuCRfJm7iVxExdPVsn.StringTable.GetString(1720))
+            MsgBox(Resources2.StringTable.GetString(499846), vbInformation, Resources2.StringTable.GetString(1720))
             Exit Sub
 
         End If
@@ -153,7 +153,7 @@ Partial Friend Class InvoiceEntryForm
         ' line above, and this path closes all of them.
         If Trim(X_Conto) = "" Then
 
-            MsgBox(nmuCRfJm7iVxExdPVsn.StringTable.GetString(500236), vbInformation, nmuCRfJm7iVxExdPVsn.StringTable.GetString(1720))
+            MsgBox(Resources2.StringTable.GetString(500236), vbInformation, Resources2.StringTable.GetString(1720))
             Apollo.ApolloAPI.sx_CloseAll()
             Exit Sub
         End If
@@ -165,20 +165,20 @@ Partial Friend Class InvoiceEntryForm
         mskDataDoc.Text = DocumentDate
         mskDataReg.Text = RegistrationDate
 
-        lblTipoDoc.Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString(501690)
+        lblTipoDoc.Text = Resources2.StringTable.GetString(501690)
 
-        StatusBar1.Items(6).Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString(485102)
+        StatusBar1.Items(6).Text = Resources2.StringTable.GetString(485102)
 
 
         Dim MyStringa As String = "", MyMese As String
         ' Characters 4-5 of the document date go through Val, so a month text such as "07" becomes
         ' 7 before formatting.
-        MyMese = Val(Mid(DocumentDate, 4, 2)).ToString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(498))
+        MyMese = Val(Mid(DocumentDate, 4, 2)).ToString(Resources2.StringTable.GetString(498))
         Dim MyGiorno As String
         MyGiorno = Mid(DocumentDate, 9, 2)
         ' Rebuilt from the first three characters of the stamp, the month and characters 9-10 of
         ' the document date; this replaces the value set a few lines up.
-        txtDataIVA.Text = Mid(SessionState.AppState.LastRunStamp, 1, 3) & MyMese & nmuCRfJm7iVxExdPVsn.StringTable.GetString(190006) & MyGiorno
+        txtDataIVA.Text = Mid(SessionState.AppState.LastRunStamp, 1, 3) & MyMese & Resources2.StringTable.GetString(190006) & MyGiorno
 
     End Sub
 
@@ -188,14 +188,14 @@ Partial Friend Class InvoiceEntryForm
     ''' </summary>
     Private Sub ReadStatusAndClose()
 
-        Dim MyTrimmedFile As String = nmuCRfJm7iVxExdPVsn.StringTable.GetString(894)
+        Dim MyTrimmedFile As String = Resources2.StringTable.GetString(894)
 
         Call Data.BatchRunner.OpenStatusDb("", True)
 
         ' The last record holds the value to advance; on an empty table the read reflects the
         ' bottom position.
         Apollo.ApolloAPI.sx_GoBottom()
-        Dim S As String = Apollo.ApolloAPI.sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(134854))
+        Dim S As String = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString(134854))
 
         MyTrimmedFile = Formatting.AmountFormatter.NormalizeTextSafe(S)
         Apollo.ApolloAPI.sx_Close()
@@ -203,7 +203,7 @@ Partial Friend Class InvoiceEntryForm
         CurrentNumber = Formatting.AmountFormatter.IncrementWithLimits(MyTrimmedFile)
 
         ' The form is hidden before Close and the number stays in CurrentNumber either way.
-        If CurrentNumber = nmuCRfJm7iVxExdPVsn.StringTable.GetString(30804) Then
+        If CurrentNumber = Resources2.StringTable.GetString(30804) Then
             Me.Visible = False
             Me.Close()
         End If
@@ -219,9 +219,9 @@ Partial Friend Class InvoiceEntryForm
 
         Dim MyDocNum1 As String = "", MyDocNum2 As String = "", myRetVal As Integer, MyDocType As String = ""
 
-        lblPartitaIVA.Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString(116178)
+        lblPartitaIVA.Text = Resources2.StringTable.GetString(116178)
 
-        btnTotaleDinamico.Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString(494316)
+        btnTotaleDinamico.Text = Resources2.StringTable.GetString(494316)
 
         txtAnnoFatRif.Text = ""
         frameElenchi.Visible = False
@@ -241,56 +241,56 @@ Partial Friend Class InvoiceEntryForm
             End With
         Next Riga
 
-        FlexGC.TextMatrix(0, 3) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(31134)
+        FlexGC.TextMatrix(0, 3) = Resources2.StringTable.GetString(31134)
 
         For Riga As Integer = 1 To FlexGC.RowCount - 1
             With FlexGC
-                .TextMatrix(Riga, 3) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(31134)
-                .TextMatrix(Riga, 4) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
+                .TextMatrix(Riga, 3) = Resources2.StringTable.GetString(31134)
+                .TextMatrix(Riga, 4) = Resources2.StringTable.GetString(480)
             End With
         Next Riga
 
 
         For Riga As Integer = 0 To FlexFV.RowCount - 1
             With FlexFV
-                .TextMatrix(Riga, 0) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
-                .TextMatrix(Riga, 1) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
-                .TextMatrix(Riga, 2) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(31134)
-                .TextMatrix(Riga, 3) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
-                .TextMatrix(Riga, 4) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(31134)
-                .TextMatrix(Riga, 5) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
-                .TextMatrix(Riga, 6) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(1580)
+                .TextMatrix(Riga, 0) = Resources2.StringTable.GetString(480)
+                .TextMatrix(Riga, 1) = Resources2.StringTable.GetString(480)
+                .TextMatrix(Riga, 2) = Resources2.StringTable.GetString(31134)
+                .TextMatrix(Riga, 3) = Resources2.StringTable.GetString(480)
+                .TextMatrix(Riga, 4) = Resources2.StringTable.GetString(31134)
+                .TextMatrix(Riga, 5) = Resources2.StringTable.GetString(480)
+                .TextMatrix(Riga, 6) = Resources2.StringTable.GetString(1580)
             End With
         Next Riga
 
         txtDeskFV.Text = ""
-        txtTotMaskFV.Text = nmuCRfJm7iVxExdPVsn.StringTable.GetString(31134)
+        txtTotMaskFV.Text = Resources2.StringTable.GetString(31134)
 
 
         For Riga As Integer = 0 To FlexGC.RowCount - 1
             With FlexGC
-                .TextMatrix(Riga, 2) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(31134)
-                .TextMatrix(Riga, 3) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(31134)
-                .TextMatrix(Riga, 4) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
+                .TextMatrix(Riga, 2) = Resources2.StringTable.GetString(31134)
+                .TextMatrix(Riga, 3) = Resources2.StringTable.GetString(31134)
+                .TextMatrix(Riga, 4) = Resources2.StringTable.GetString(480)
             End With
         Next Riga
 
 
         ' FlexGC needs at least three rows.
         With FlexGC
-            .TextMatrix(2, 0) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
-            .TextMatrix(2, 1) = nmuCRfJm7iVxExdPVsn.StringTable.GetString(480)
+            .TextMatrix(2, 0) = Resources2.StringTable.GetString(480)
+            .TextMatrix(2, 1) = Resources2.StringTable.GetString(480)
         End With
 
         Dim X_CodDoc1 As String = "", X_CodDoc2 As String = "", MyTip As String = ""
 
         ' If CurrentUser ends with more than one suffix, the last matching test wins; with no
         ' match MyTip stays empty.
-        If CurrentUser.Trim.EndsWith(nmuCRfJm7iVxExdPVsn.StringTable.GetString(16802)) = True Then MyTip = nmuCRfJm7iVxExdPVsn.StringTable.GetString(16802)
-        If CurrentUser.Trim.EndsWith(nmuCRfJm7iVxExdPVsn.StringTable.GetString(46092)) = True Then MyTip = nmuCRfJm7iVxExdPVsn.StringTable.GetString(46092)
-        If CurrentUser.Trim.EndsWith(nmuCRfJm7iVxExdPVsn.StringTable.GetString(44972)) = True Then MyTip = nmuCRfJm7iVxExdPVsn.StringTable.GetString(44972)
+        If CurrentUser.Trim.EndsWith(Resources2.StringTable.GetString(16802)) = True Then MyTip = Resources2.StringTable.GetString(16802)
+        If CurrentUser.Trim.EndsWith(Resources2.StringTable.GetString(46092)) = True Then MyTip = Resources2.StringTable.GetString(46092)
+        If CurrentUser.Trim.EndsWith(Resources2.StringTable.GetString(44972)) = True Then MyTip = Resources2.StringTable.GetString(44972)
 
-        MyDocType = Trim(nmuCRfJm7iVxExdPVsn.StringTable.GetString(59224) & MyTip)
+        MyDocType = Trim(Resources2.StringTable.GetString(59224) & MyTip)
 
         ' Reset so a failed parse leaves 0 and leads to the message below instead of a lookup.
         FirstSequence = 0
@@ -322,26 +322,26 @@ Partial Friend Class InvoiceEntryForm
                         ' The stored value is reduced by 1 here and raised by 1 later, so a field
                         ' holding 120 gives "119" here and 120 both in X_CodDoc1 and in
                         ' NextSalesNumber.
-                        MyDocNum1 = Trim(Str(Apollo.ApolloAPI.sx_GetInteger(nmuCRfJm7iVxExdPVsn.StringTable.GetString(453582)) - 1))
+                        MyDocNum1 = Trim(Str(Apollo.ApolloAPI.sx_GetInteger(Resources2.StringTable.GetString(453582)) - 1))
                     Case 18
-                        MyDocNum1 = Trim(Str(Apollo.ApolloAPI.sx_GetInteger(nmuCRfJm7iVxExdPVsn.StringTable.GetString(453602)) - 1))
+                        MyDocNum1 = Trim(Str(Apollo.ApolloAPI.sx_GetInteger(Resources2.StringTable.GetString(453602)) - 1))
                     Case 19
-                        MyDocNum1 = Trim(Str(Apollo.ApolloAPI.sx_GetInteger(nmuCRfJm7iVxExdPVsn.StringTable.GetString(453622)) - 1))
+                        MyDocNum1 = Trim(Str(Apollo.ApolloAPI.sx_GetInteger(Resources2.StringTable.GetString(453622)) - 1))
                     Case 20
-                        MyDocNum1 = Trim(Str(Apollo.ApolloAPI.sx_GetInteger(nmuCRfJm7iVxExdPVsn.StringTable.GetString(453642)) - 1))
+                        MyDocNum1 = Trim(Str(Apollo.ApolloAPI.sx_GetInteger(Resources2.StringTable.GetString(453642)) - 1))
 
                 End Select
 
                 Apollo.ApolloAPI.sx_Close()
                 Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting144)
 
-                X_CodDoc1 = nmuCRfJm7iVxExdPVsn.StringTable.GetString(500568) & Trim(Str(Val(MyDocNum1) + 1))
+                X_CodDoc1 = Resources2.StringTable.GetString(500568) & Trim(Str(Val(MyDocNum1) + 1))
 
             Else
 
                 ' With records present, the next number is the last one plus 1; a non-numeric text
                 ' gives Val 0 and so 1.
-                Dim S As String = Apollo.ApolloAPI.sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(135010))
+                Dim S As String = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString(135010))
                 MyDocNum1 = Formatting.AmountFormatter.NormalizeText(S)
 
             End If
@@ -350,7 +350,7 @@ Partial Friend Class InvoiceEntryForm
             NextSalesNumber = (Val(MyDocNum1) + 1).ToString(SessionState.AppState.NumberFormat)
         Else
 
-            MsgBox(nmuCRfJm7iVxExdPVsn.StringTable.GetString(485528), vbInformation, nmuCRfJm7iVxExdPVsn.StringTable.GetString(1720))
+            MsgBox(Resources2.StringTable.GetString(485528), vbInformation, Resources2.StringTable.GetString(1720))
 
         End If
         ' The integer result is shown as text; when no register was found, FirstSequence is 0 and
@@ -359,11 +359,11 @@ Partial Friend Class InvoiceEntryForm
 
         MyTip = ""
 
-        If CurrentUser.Trim.EndsWith(nmuCRfJm7iVxExdPVsn.StringTable.GetString(16802)) = True Then MyTip = nmuCRfJm7iVxExdPVsn.StringTable.GetString(16802)
-        If CurrentUser.Trim.EndsWith(nmuCRfJm7iVxExdPVsn.StringTable.GetString(46092)) = True Then MyTip = nmuCRfJm7iVxExdPVsn.StringTable.GetString(46092)
-        If CurrentUser.Trim.EndsWith(nmuCRfJm7iVxExdPVsn.StringTable.GetString(44972)) = True Then MyTip = nmuCRfJm7iVxExdPVsn.StringTable.GetString(44972)
+        If CurrentUser.Trim.EndsWith(Resources2.StringTable.GetString(16802)) = True Then MyTip = Resources2.StringTable.GetString(16802)
+        If CurrentUser.Trim.EndsWith(Resources2.StringTable.GetString(46092)) = True Then MyTip = Resources2.StringTable.GetString(46092)
+        If CurrentUser.Trim.EndsWith(Resources2.StringTable.GetString(44972)) = True Then MyTip = Resources2.StringTable.GetString(44972)
 
-        MyDocType = Trim(nmuCRfJm7iVxExdPVsn.StringTable.GetString(132828) & MyTip)
+        MyDocType = Trim(Resources2.StringTable.GetString(132828) & MyTip)
         PurchaseRegisterIndex = 0
 
         Call ModeRouting.ModeRouter.ParseModeCode(MyDocType, PurchaseRegisterIndex)
@@ -388,13 +388,13 @@ Partial Friend Class InvoiceEntryForm
                 Select Case PurchaseRegisterIndex
 
                     Case 21
-                        MyDocNum2 = Trim(Str(Apollo.ApolloAPI.sx_GetInteger(nmuCRfJm7iVxExdPVsn.StringTable.GetString(453662)) - 1))
+                        MyDocNum2 = Trim(Str(Apollo.ApolloAPI.sx_GetInteger(Resources2.StringTable.GetString(453662)) - 1))
                     Case 22
-                        MyDocNum2 = Trim(Str(Apollo.ApolloAPI.sx_GetInteger(nmuCRfJm7iVxExdPVsn.StringTable.GetString(453682)) - 1))
+                        MyDocNum2 = Trim(Str(Apollo.ApolloAPI.sx_GetInteger(Resources2.StringTable.GetString(453682)) - 1))
                     Case 23
-                        MyDocNum2 = Trim(Str(Apollo.ApolloAPI.sx_GetInteger(nmuCRfJm7iVxExdPVsn.StringTable.GetString(453702)) - 1))
+                        MyDocNum2 = Trim(Str(Apollo.ApolloAPI.sx_GetInteger(Resources2.StringTable.GetString(453702)) - 1))
                     Case 24
-                        MyDocNum2 = Trim(Str(Apollo.ApolloAPI.sx_GetInteger(nmuCRfJm7iVxExdPVsn.StringTable.GetString(453722)) - 1))
+                        MyDocNum2 = Trim(Str(Apollo.ApolloAPI.sx_GetInteger(Resources2.StringTable.GetString(453722)) - 1))
 
                 End Select
 
@@ -402,10 +402,10 @@ Partial Friend Class InvoiceEntryForm
                 Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting144)
                 Apollo.ApolloAPI.sx_Close()
 
-                X_CodDoc2 = nmuCRfJm7iVxExdPVsn.StringTable.GetString(500656) & Trim(Str(Val(MyDocNum2) + 1))
+                X_CodDoc2 = Resources2.StringTable.GetString(500656) & Trim(Str(Val(MyDocNum2) + 1))
 
             Else
-                Dim S As String = Apollo.ApolloAPI.sx_GetString(nmuCRfJm7iVxExdPVsn.StringTable.GetString(135010))
+                Dim S As String = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString(135010))
                 MyDocNum2 = Formatting.AmountFormatter.NormalizeText(S)
                 Apollo.ApolloAPI.sx_Select(Data.BatchRunner.Setting144)
                 Apollo.ApolloAPI.sx_Close()
@@ -416,12 +416,12 @@ Partial Friend Class InvoiceEntryForm
             ' The seeding message is shown only here, so a seeded sales register goes unreported
             ' when no purchase register is found.
             If X_CodDoc1 <> "" Or X_CodDoc2 <> "" Then
-                MsgBox(nmuCRfJm7iVxExdPVsn.StringTable.GetString(500726) & X_CodDoc1 & nmuCRfJm7iVxExdPVsn.StringTable.GetString(1866) & X_CodDoc2 & nmuCRfJm7iVxExdPVsn.StringTable.GetString(500784), vbInformation, nmuCRfJm7iVxExdPVsn.StringTable.GetString(1720))
+                MsgBox(Resources2.StringTable.GetString(500726) & X_CodDoc1 & Resources2.StringTable.GetString(1866) & X_CodDoc2 & Resources2.StringTable.GetString(500784), vbInformation, Resources2.StringTable.GetString(1720))
             End If
 
         Else
 
-            MsgBox(nmuCRfJm7iVxExdPVsn.StringTable.GetString(485528), vbInformation, nmuCRfJm7iVxExdPVsn.StringTable.GetString(1720))
+            MsgBox(Resources2.StringTable.GetString(485528), vbInformation, Resources2.StringTable.GetString(1720))
 
         End If
 

@@ -6,7 +6,7 @@ Imports Connections
 Imports Data
 Imports Formatting
 Imports ModeRouting
-Imports nmuCRfJm7iVxExdPVsn
+Imports Resources2
 Imports SessionState
 
 Namespace RecordMaintenance

@@ -1,4 +1,4 @@
-Imports nmuCRfJm7iVxExdPVsn
+Imports Resources2
 
 Namespace ReportGrid
 

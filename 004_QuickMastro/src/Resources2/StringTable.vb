@@ -13,9 +13,6 @@ Namespace Resources2
 End Namespace
 
 ' The other spellings of the same table.
-Namespace nmuCRfJm7iVxExdPVsn
-    Public Class StringTable : Inherits Resources2.StringTable : End Class
-End Namespace
 Namespace Localization
     Public Class StringTable : Inherits Resources2.StringTable : End Class
 End Namespace

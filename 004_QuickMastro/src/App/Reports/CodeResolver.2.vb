@@ -1,6 +1,6 @@
 Option Explicit On
 Imports Apollo
-Imports nmuCRfJm7iVxExdPVsn
+Imports Resources2
 
 Namespace App.Reports
 
