@@ -64,7 +64,7 @@ Public Class Issue35_AccountingImportTests
             f.FlexSource.AddItem("B200", -1) : f.FlexSource.AddItem("A100", -1)
             f.FlexInclusione.Cols = 2
             f.FlexInclusione.AddItem("A", -1)
-            CoreTests.RunEntry(Sub() Issue5_MainMenuTests.Click(f.cmdApplicaFiltro), Function(x) False)
+            CoreTests.RunEntry(Sub() MainMenuTests.Click(f.cmdApplicaFiltro), Function(x) False)
             Assert.Equal({"A100"}, Enumerable.Range(0, f.FlexSource.RowCount).Select(Function(r) f.FlexSource.TextMatrix(r, 0)))
         End Using
     End Sub
@@ -82,7 +82,7 @@ Public Class Issue35_AccountingImportTests
             f.cmbTipoFile.Items.Add(Resources2.StringTable.GetString2(1474) & " estratto")
             f.cmbTipoFile.SelectedIndex = f.cmbTipoFile.Items.Count - 1
             f.txtEsclude1.Text = ""
-            CoreTests.RunEntry(Sub() Issue5_MainMenuTests.Click(f.cmdApplica), Function(x) False)
+            CoreTests.RunEntry(Sub() MainMenuTests.Click(f.cmdApplica), Function(x) False)
             Assert.Equal({"48", "BONIFICO"}, Enumerable.Range(0, f.FlexEC.RowCount).Select(Function(r) f.FlexEC.TextMatrix(r, 4)))
         End Using
     End Sub
@@ -103,7 +103,7 @@ Public Class Issue35_AccountingImportTests
         Using f
             f.txtPercorsoEC.Text = dir & "ec.csv" : f.txtCodBanca.Text = "0100001" : f.txtCodPortafoglio.Text = "0100002"
             f.cmbTipoFile.SelectedIndex = 2
-            CoreTests.RunEntry(Sub() Issue5_MainMenuTests.Click(f.cmdImport), Function(x) False)
+            CoreTests.RunEntry(Sub() MainMenuTests.Click(f.cmdImport), Function(x) False)
             Assert.Equal({"AFFITTO", "BONIFICO"}, Enumerable.Range(0, f.FlexEC.RowCount).Select(Function(r) f.FlexEC.TextMatrix(r, 4)))
             Assert.Equal({Formatting.AmountFormatter.FormatDecimal(40D, 2), Formatting.AmountFormatter.FormatDecimal(60D, 2)}, {f.lblTotaleDEBITO.Text, f.lblTOTALE.Text})
         End Using

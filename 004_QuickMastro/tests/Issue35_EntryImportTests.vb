@@ -75,7 +75,7 @@ Public Class Issue35_EntryImportTests
                 .TextMatrix(0, 0) = "0101001" : .TextMatrix(0, 1) = "Cassa" : .TextMatrix(0, 2) = "100,00"
                 .TextMatrix(1, 0) = "0202002" : .TextMatrix(1, 1) = "Banca" : .TextMatrix(1, 3) = "100,00"
             End With
-            Answer(Sub() Issue5_MainMenuTests.Click(entry.cmdPDF), file)
+            Answer(Sub() MainMenuTests.Click(entry.cmdPDF), file)
             Dim text = IO.File.ReadAllText(file)
             Assert.Contains("0101001", text)
             Assert.Contains("0202002", text)

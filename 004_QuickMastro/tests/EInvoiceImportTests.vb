@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 ' Issue 31: the received e-invoices' import (QuickMastro.frm_FTE_Import_FTELE_XML), opened from the suppliers
 ' page behind the licence check, with the layout its lost designer held.
 <Collection("AppState")>
-Public Class Issue31_ImportTests
+Public Class EInvoiceImportTests
     Implements IDisposable
 
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i31" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
@@ -54,9 +54,9 @@ Public Class Issue31_ImportTests
         File.WriteAllText(Path.Combine(folder, "leggimi.xml"), "<Ordine><Numero>1</Numero></Ordine>")
         Dim listed As String() = Nothing, cols As Integer() = Nothing, acquisti As Boolean
         SessionState.AppState.CurrencyCode = "01/01/2024" : SessionState.AppState.CurrencySymbol = "31/12/2024" ' the period imported
-        Issue5_MainMenuTests.Click(menu.btnFornitori)
+        MainMenuTests.Click(menu.btnFornitori)
         Dim page = menu.MdiChildren.OfType(Of QuickMastro.frm_MenuFT_Fornitori).Single()
-        Dim shown = CoreTests.RunEntry(Sub() Issue5_MainMenuTests.Click(page.cmdImportFEXML),
+        Dim shown = CoreTests.RunEntry(Sub() MainMenuTests.Click(page.cmdImportFEXML),
             Function(f)
                 Dim import = TryCast(f, QuickMastro.frm_FTE_Import_FTELE_XML)
                 If import Is Nothing Then ' Mono's folder dialog: the folder chosen, then OK

@@ -6,7 +6,7 @@ Imports SessionState
 ' Issue 24: documents opened from a VAT register row, the working-date dialog of the start, the
 ' cash-desk posting and the manual e-invoice, on a company folder.
 <Collection("AppState")>
-Public Class Issue24Tests
+Public Class DocumentScreensAndWorkingDateTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i24_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private Shared ReadOnly G As Func(Of Integer, String) = Function(n) Resources2.StringTable.GetString2(n)

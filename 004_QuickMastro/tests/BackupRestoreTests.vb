@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 ' Issue 21: the main window's backup writes a company folder into an archive, and its restore
 ' gives the tables of that archive back.
 <Collection("AppState")>
-Public Class Issue21_BackupTests
+Public Class BackupRestoreTests
     ' Main window (as RunStartup makes it), "Backup dei Dati": the single company chosen, start;
     ' the company's tables are then deleted, and "Ripristino Backup" given that archive (picked
     ' in its file dialog), restore, brings both tables back with their records. A screen still

@@ -6,7 +6,7 @@ Imports System.Windows.Forms
 ' Issue 5: the VAT page (QuickMastro.frm_MenuIVA) behind the licence check: its entries open their
 ' screens, and the entries the licence gates open nothing while the licence is refused.
 <Collection("AppState")>
-Public Class Issue5_VatPageTests
+Public Class VatPageTests
     Implements IDisposable
 
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004iva" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar

@@ -6,7 +6,7 @@ Imports Apollo.ApolloAPI
 ' mends. Each is created the way a caller would, behind the main menu (its size follows the main
 ' screen), for a company of year 24.
 <Collection("AppState")>
-Public Class Issue27_LeftOutTests
+Public Class TaxCalculatorAndReportTests
     Private ReadOnly _dir As String
 
     Public Sub New()

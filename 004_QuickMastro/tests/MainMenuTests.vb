@@ -6,7 +6,7 @@ Imports Resources2.StringTable
 ' Issue 5: the main window's entries joined to their screens, behind the licence check (the menu is
 ' made the way RunStartup makes it; its buttons are clicked as a click reaches them).
 <Collection("AppState")>
-Public Class Issue5_MainMenuTests
+Public Class MainMenuTests
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i5" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
 
     Public Sub New()

@@ -9,7 +9,7 @@ Imports SessionState
 ' (btnUtilitaFT) behind the licence check: its Load builds the months' tree, asks the access mode and
 ' lists the working month's supplies of the header table.
 <Collection("AppState")>
-Public Class Issue32_TelematicTests
+Public Class TelematicServicesTests
     Implements IDisposable
 
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i32" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
@@ -46,7 +46,7 @@ Public Class Issue32_TelematicTests
     ' once the screen was shown, "left open" if it stayed open (the test then closes it) and "closed".
     Private Function Open(choose As Action(Of ChoiceDialog.ChoiceDialogForm), look As Func(Of QuickMastro.frm_FTE_ServiziTelematici, String)) As List(Of String)
         Dim seen As New List(Of String)
-        CoreTests.RunEntry(Sub() Issue5_MainMenuTests.Click(menu.btnUtilitaFT),
+        CoreTests.RunEntry(Sub() MainMenuTests.Click(menu.btnUtilitaFT),
             Function(f)
                 Dim q = TryCast(f, ChoiceDialog.ChoiceDialogForm), s = TryCast(f, QuickMastro.frm_FTE_ServiziTelematici)
                 If q IsNot Nothing Then choose(q) : Return True

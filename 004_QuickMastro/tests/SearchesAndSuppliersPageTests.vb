@@ -8,7 +8,7 @@ Imports Resources2.StringTable
 ' (frm_MenuFT_Fornitori), opened by the main window's buttons behind the licence check; each page
 ' button runs the old launcher's (Accounting2.MainForm) routine of its entry.
 <Collection("AppState")>
-Public Class Issue22_PagesTests
+Public Class SearchesAndSuppliersPageTests
     Implements IDisposable
 
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i22" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
@@ -47,7 +47,7 @@ Public Class Issue22_PagesTests
     ' Clicks the main window's button, then each button of the page it shows: per button the
     ' screens it opened (each closed) and the texts of the messages it showed.
     Private Function ClickEach(Of T As Form)(mainButton As Control, buttons As Func(Of T, Control())) As List(Of (Screens As List(Of String), Messages As List(Of String)))
-        Issue5_MainMenuTests.Click(mainButton)
+        MainMenuTests.Click(mainButton)
         Dim page As T = menu.MdiChildren.OfType(Of T).Single()
         Dim result As New List(Of (List(Of String), List(Of String)))
         For Each b In buttons(page)
@@ -60,7 +60,7 @@ Public Class Issue22_PagesTests
                                        Next
                                    End Sub
                 watch.Start()
-                result.Add((CoreTests.RunEntry(Sub() Issue5_MainMenuTests.Click(b), AddressOf CloseWhenLoaded), messages))
+                result.Add((CoreTests.RunEntry(Sub() MainMenuTests.Click(b), AddressOf CloseWhenLoaded), messages))
             End Using
         Next
         Return result

@@ -7,7 +7,7 @@ Imports QuickMastro.DocCommercialeAdE
 ' saved-data file pointing ReceiptSubmitter at the receipt-service stand-in (stubs/ReceiptService)
 ' on 127.0.0.1.
 <Collection("AppState")>
-Public Class Issue12_ReceiptTests
+Public Class DigitalReceiptTests
     Implements IDisposable
 
     ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "h004rec" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar

@@ -6,7 +6,7 @@ Imports SessionState
 ' Issue 30: the document forms the sales-document list opens for a row (orders, quotes, invoices and the
 ' 54286 register), made and opened the way the list makes them, over a company folder.
 <Collection("AppState")>
-Public Class Issue30_SalesDocumentsTests
+Public Class SalesDocumentFormsTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i30_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private Shared ReadOnly G As Func(Of Integer, String) = Function(n) Resources2.StringTable.GetString2(n)
