@@ -10,7 +10,7 @@ Public Class Issue37_DTests
     ' stores "1" in the invoice's PRINVMAK, whose sigla field is padded as the table keeps it.
     <Fact>
     Public Sub RegisterSendTickIsStored()
-        Dim dir = Issue35_ToolsTests.NewCompany()
+        Dim dir = DueDatesAgentsAndAttachmentsTests.NewCompany()
         PartB1_AccountTests.Fill(SessionState.AppState.ReportExtraColumnAD, Resources2.StringTable.GetString2(30350), "NUM",
                                  {"NUM", "00012", "PRSIGLA", "AB   ", "PRCONTO", "1000001", "PRINVMAK", "0"})
         Dim t = GetType(App.VatRegister.InvoiceExportForm), flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance

@@ -41,7 +41,7 @@ Public Class Issue37_FTests
     ' the oldest year, grid row 0, to its month record.
     <Fact>
     Public Sub CeilingSaveWritesTheFirstRow()
-        Dim dir = Issue35_ToolsTests.NewCompany()
+        Dim dir = DueDatesAgentsAndAttachmentsTests.NewCompany()
         SessionState.AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Windows.Forms.Screen.PrimaryScreen}
         SessionState.AppState.ReportFormatText = ""
         Dim file = SessionState.AppState.ClientCode & SessionState.AppState.ClientRegion & SessionState.AppState.SpacerTwenty & SessionState.AppState.FormNoteText & "23"

@@ -8,7 +8,7 @@ Imports SessionState
 ' import's schedule (AccountImport.ImportForm), made as their callers make them, behind the licence
 ' check, on a company folder of their own.
 <Collection("AppState")>
-Public Class Issue35_EntryImportTests
+Public Class EntryExportAndInvoiceImportTests
     Implements IDisposable
 
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i35e" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar

@@ -5,7 +5,7 @@ Imports SessionState
 
 ' Issue 35, account forms: the screens opened as their callers open them.
 <Collection("AppState")>
-Public Class Issue35_AccountFormsTests
+Public Class CustomerSchedulesSelectionTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i35af_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly _menu As QuickMastro.frm__MainMenu = AppState.MainMenuForm

@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 ' Issue 35: the accounting imports (AccountingImport.ImportForm, AccountingImport2.EntryImportForm),
 ' made as their callers make them, behind the licence check.
 <Collection("AppState")>
-Public Class Issue35_AccountingImportTests
+Public Class AccountingImportTests
     Implements IDisposable
 
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i35" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar

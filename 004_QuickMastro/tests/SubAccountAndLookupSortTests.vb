@@ -6,7 +6,7 @@ Imports SessionState
 ' Issue 35 (lookup group): adding sub-accounts to a master and the account list's sort keys,
 ' run through the program's own code.
 <Collection("AppState")>
-Public Class Issue35_LookupTests
+Public Class SubAccountAndLookupSortTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i35l_" & Guid.NewGuid().ToString("N"))
 

@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 ' Issue 35: the order import from a JSON file (AccountImport4.ImportForm, opened by Accounting2.MainForm)
 ' and the accounts and movements import from CSV files (AccountImport3.ImportForm).
 <Collection("AppState")>
-Public Class Issue35_ImportsTests
+Public Class OrderAndMovementImportTests
     Implements IDisposable
 
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i35" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar

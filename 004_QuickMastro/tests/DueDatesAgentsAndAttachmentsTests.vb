@@ -1,7 +1,7 @@
 ' Issue 35 (tools group): the due-dates totals, the agents' report headings, the attachment search and
 ' the simplified e-invoice, run through the program's own code.
 <Collection("AppState")>
-Public Class Issue35_ToolsTests
+Public Class DueDatesAgentsAndAttachmentsTests
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")

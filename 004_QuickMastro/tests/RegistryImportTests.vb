@@ -4,7 +4,7 @@ Imports SessionState
 
 ' Issue 35 (accounting group): jobs whose mends a run can show.
 <Collection("AppState")>
-Public Class Issue35_AccountingTests
+Public Class RegistryImportTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i35a_" & Guid.NewGuid().ToString("N"))
 
