@@ -2,7 +2,7 @@ Imports System.IO
 
 ' Issue 37: the balance sheet's comparative grid, run through the program's own code.
 <Collection("AppState")>
-Public Class Issue37_BalanceSheetTests
+Public Class BalanceSheetComparativeGridTests
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
     End Sub

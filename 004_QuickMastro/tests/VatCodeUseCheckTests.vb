@@ -5,7 +5,7 @@ Imports SessionState
 
 ' Issue 37 (group C): the VAT code table's use check, run through the program's own code.
 <Collection("AppState")>
-Public Class Issue37_CTests
+Public Class VatCodeUseCheckTests
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")

@@ -1,7 +1,7 @@
 ' Issue 37 (group F): the billing reports' progressive number, the bank lookup's close and the
 ' ceiling screen's save, run through the program's own code.
 <Collection("AppState")>
-Public Class Issue37_FTests
+Public Class BillingReportBankLookupAndCeilingTests
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")

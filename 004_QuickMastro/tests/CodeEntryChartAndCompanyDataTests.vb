@@ -5,7 +5,7 @@ Imports SessionState
 ' Issue 37 (group H): the unit codes of the code entry screen, the chart of accounts' date check
 ' and the company data's staff rows, run through the program's own code.
 <Collection("AppState")>
-Public Class Issue37_HTests
+Public Class CodeEntryChartAndCompanyDataTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i37h_" & Guid.NewGuid().ToString("N"))
 

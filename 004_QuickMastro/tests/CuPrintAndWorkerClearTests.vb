@@ -1,7 +1,7 @@
 ' Issue 37 (group G): the CU form's 2024 print and its clearing of the worker fields, run through the
 ' program's own code.
 <Collection("AppState")>
-Public Class Issue37_GTests
+Public Class CuPrintAndWorkerClearTests
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")

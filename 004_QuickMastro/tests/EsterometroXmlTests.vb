@@ -2,7 +2,7 @@ Imports System.IO
 
 ' Issue 37 (group B): the Esterometro contributor form's XML steps, run through the program's own code.
 <Collection("AppState")>
-Public Class Issue37_BTests
+Public Class EsterometroXmlTests
     Implements IDisposable
 
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i37b" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 
 ' Issue 37 (group E): the backup's archive, run through the program's own code.
 <Collection("AppState")>
-Public Class Issue37_ETests
+Public Class BackupArchiveTests
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
     End Sub

@@ -5,7 +5,7 @@ Imports SessionState
 ' Issue 37 (billing): the billing screen's save (Billing.InvoiceEntry, opened from the reminders
 ' screen AccountImport5.ImportForm), run through the program's own code.
 <Collection("AppState")>
-Public Class Issue37_BillingTests
+Public Class BillingSaveTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i37bill_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
 

@@ -3,7 +3,7 @@ Imports System.Linq
 
 ' Issue 37 (group A): the accounting export screen's date check, run through the program's own code.
 <Collection("AppState")>
-Public Class Issue37_ATests
+Public Class AccountingExportDateCheckTests
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")

@@ -1,6 +1,6 @@
 ' Issue 37 (group D): the VAT register's send tick and the article save, run through the program's own code.
 <Collection("AppState")>
-Public Class Issue37_DTests
+Public Class RegisterSendTickTests
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
