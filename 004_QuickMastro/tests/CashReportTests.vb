@@ -3,7 +3,7 @@ Imports System.Linq
 
 ' Issue 39 (group F): the cash report, run through the program's own code.
 <Collection("AppState")>
-Public Class Issue39_FTests
+Public Class CashReportTests
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")

@@ -5,7 +5,7 @@ Imports Resources2.StringTable
 
 ' Issue 39 (group C): the print layout screen run through the program's own code.
 <Collection("AppState")>
-Public Class Issue39_CTests
+Public Class PrintLayoutScreenTests
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")

@@ -3,7 +3,7 @@ Imports System.Reflection
 
 ' Issue 39 (group B): the receipts import's field mapping, run through the program's own code.
 <Collection("AppState")>
-Public Class Issue39_BTests
+Public Class ReceiptsImportMappingTests
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")

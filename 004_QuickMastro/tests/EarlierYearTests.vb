@@ -4,7 +4,7 @@ Imports System.Linq
 ' Issue 39 (group A): the orders import's year and the earlier-year source, run through the program's
 ' own code.
 <Collection("AppState")>
-Public Class Issue39_ATests
+Public Class EarlierYearTests
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")

@@ -7,7 +7,7 @@ Imports Apollo.ApolloAPI
 ' Issue 39 (group E): annotation numbering, the withholding invoice list and the account lookup in
 ' refresh mode, run through the program's own code.
 <Collection("AppState")>
-Public Class Issue39_ETests
+Public Class AnnotationWithholdingAndLookupTests
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")

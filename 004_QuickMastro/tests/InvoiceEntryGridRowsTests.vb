@@ -5,7 +5,7 @@ Imports SessionState
 
 ' Issue 39 (group G): the invoice-entry screens' jobs, run through the program's own code.
 <Collection("AppState")>
-Public Class Issue39_GTests
+Public Class InvoiceEntryGridRowsTests
     Implements IDisposable
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "i39g_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly saved As List(Of (Reflection.FieldInfo, Object)) = GetType(AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso p.FieldType Is GetType(String)).Select(Function(p) (p, p.GetValue(Nothing))).ToList()

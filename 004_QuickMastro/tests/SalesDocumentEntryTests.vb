@@ -6,7 +6,7 @@ Imports SessionState
 ' Issue 39 (group H): the sales document entry (InvoiceEntry3), opened as the operations navigator
 ' opens it (New with the type, DocumentType2) with the EU option on, run through its own code.
 <Collection("AppState")>
-Public Class Issue39_HTests
+Public Class SalesDocumentEntryTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i39h_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly _saved As Collections.Generic.List(Of (FieldInfo, Object)) = GetType(AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso (p.FieldType Is GetType(String) OrElse p.FieldType Is GetType(Boolean))).Select(Function(p) (p, p.GetValue(Nothing))).ToList()

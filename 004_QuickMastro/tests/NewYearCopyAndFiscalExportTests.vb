@@ -4,7 +4,7 @@ Imports System.Linq
 ' Issue 39 (group D): the new-year file copy and the fiscal export's owner check, run through the
 ' program's own code.
 <Collection("AppState")>
-Public Class Issue39_DTests
+Public Class NewYearCopyAndFiscalExportTests
 
     ' New-year migration (FileMigrator.ConfirmAndCopyFiles, as PromptAndRunPeriod calls it for
     ' year 24), OK to the question: each year file is copied from the year's folder into the
