@@ -7,7 +7,7 @@ Imports SessionState
 ' Issue 41 (group C): the invoice form of InvoiceEntry4, made the way the sales-document list makes it,
 ' over a company folder.
 <Collection("AppState")>
-Public Class Issue41_CTests
+Public Class InvoiceDeclarationAndDuplicateTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i41c_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly _saved As Collections.Generic.List(Of (Reflection.FieldInfo, Object))

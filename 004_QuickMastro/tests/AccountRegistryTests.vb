@@ -5,7 +5,7 @@ Imports Apollo.ApolloAPI
 ' Issue 41 (group D): the account registry (Invoicing2.AccountEntryForm), opened the way its callers
 ' open it (New AccountEntryForm, e.g. Accounting2 cmdAnagrafica) on a temp company folder.
 <Collection("AppState")>
-Public Class Issue41_DTests
+Public Class AccountRegistryTests
     Implements IDisposable
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i41d" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly saved As List(Of (Reflection.FieldInfo, Object)) = GetType(SessionState.AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso p.FieldType Is GetType(String)).Select(Function(p) (p, p.GetValue(Nothing))).ToList()

@@ -5,7 +5,7 @@ Imports Apollo.ApolloAPI
 
 ' Issue 41 (group F): the registration entry screen, run through the program's own code.
 <Collection("AppState")>
-Public Class Issue41_FTests
+Public Class RegistrationEntryCloseTests
     Implements IDisposable
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i41f" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly saved As Collections.Generic.List(Of (Reflection.FieldInfo, Object))

@@ -6,7 +6,7 @@ Imports SessionState
 ' Issue 41 (group B): the invoice form of Invoicing10, made and opened the way the register list
 ' opens it, over a company folder.
 <Collection("AppState")>
-Public Class Issue41_BTests
+Public Class InvoiceFormFullGridTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i41b_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private Shared ReadOnly G As Func(Of Integer, String) = Function(n) Resources2.StringTable.GetString2(n)

@@ -6,7 +6,7 @@ Imports System.Reflection
 ' Issue 41 (group A): the sales invoice form (Invoicing11.InvoiceForm), made as the sales-document
 ' list makes it, its due-date shares and its alias column run through the form's own handlers.
 <Collection("AppState")>
-Public Class Issue41_ATests
+Public Class SalesInvoiceFormTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "h004i41a" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly _saved As Collections.Generic.List(Of (FieldInfo, Object))

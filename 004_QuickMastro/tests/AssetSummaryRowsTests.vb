@@ -6,7 +6,7 @@ Imports SessionState
 ' Issue 41 (group H): the invoice form of Invoicing12, made as the operations navigator makes it
 ' (New with the command, ContextCode), run through its own code.
 <Collection("AppState")>
-Public Class Issue41_HTests
+Public Class AssetSummaryRowsTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i41h_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly _saved As Collections.Generic.List(Of (FieldInfo, Object)) = GetType(AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso (p.FieldType Is GetType(String) OrElse p.FieldType Is GetType(Boolean))).Select(Function(p) (p, p.GetValue(Nothing))).ToList()

@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 ' Issue 41 (group E): the VAT register's print options, the due-date dialog and its posting, run
 ' through the program's own code.
 <Collection("AppState")>
-Public Class Issue41_ETests
+Public Class PrintOptionsAndDueDatesTests
     Implements IDisposable
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i41e" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly saved As List(Of (Reflection.FieldInfo, Object)) = GetType(SessionState.AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso p.FieldType Is GetType(String)).Select(Function(p) (p, p.GetValue(Nothing))).ToList()
