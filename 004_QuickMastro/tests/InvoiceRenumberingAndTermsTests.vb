@@ -8,7 +8,7 @@ Imports SessionState
 ' Issue 43 (group A): the invoice form of Invoicing4 over a company folder, its handlers run as the
 ' controls raise them.
 <Collection("AppState")>
-Public Class Issue43_ATests
+Public Class InvoiceRenumberingAndTermsTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "h004i43a" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private Shared ReadOnly G As Func(Of Integer, String) = Function(n) Resources2.StringTable.GetString2(n)

@@ -5,7 +5,7 @@ Imports Resources2.StringTable
 
 ' Issue 43 (group E): the document template's record copy run through the program's own code.
 <Collection("AppState")>
-Public Class Issue43_ETests
+Public Class DocumentTemplateCopyTests
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")

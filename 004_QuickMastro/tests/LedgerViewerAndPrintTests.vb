@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 
 ' Issue 43 (group F): the ledger viewer and the ledger book dialog, run through the program's own code.
 <Collection("AppState")>
-Public Class Issue43_FTests
+Public Class LedgerViewerAndPrintTests
     Implements IDisposable
     Private ReadOnly dir As String
     Private ReadOnly saved As Collections.Generic.List(Of (Reflection.FieldInfo, Object))

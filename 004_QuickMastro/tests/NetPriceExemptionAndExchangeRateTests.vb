@@ -7,7 +7,7 @@ Imports SessionState
 ' Issue 43 (group C): the invoice form of Invoicing7 and the register settings of Invoicing8, over a
 ' company folder.
 <Collection("AppState")>
-Public Class Issue43_CTests
+Public Class NetPriceExemptionAndExchangeRateTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "h004i43c" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly _saved As Collections.Generic.List(Of (FieldInfo, Object))

@@ -5,7 +5,7 @@ Imports Apollo.ApolloAPI
 ' Issue 43 (group D): the invoice screen of Invoicing9, made the way its callers make it (New
 ' Invoicing9.InvoiceForm), its grid laid out by the form's own ConfigureGrid, on a temp company folder.
 <Collection("AppState")>
-Public Class Issue43_DTests
+Public Class InvoiceGridTotalsTests
     Implements IDisposable
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i43d" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly saved As List(Of (Reflection.FieldInfo, Object)) = GetType(SessionState.AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso p.FieldType Is GetType(String)).Select(Function(p) (p, p.GetValue(Nothing))).ToList()

@@ -3,7 +3,7 @@ Imports System.Reflection
 ' Issue 43 (group H): the order import's description splitter and the payment allocation's
 ' recalculation, run through the forms' own code.
 <Collection("AppState")>
-Public Class Issue43_HTests
+Public Class DescriptionSplitAndAllocationTests
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")

@@ -7,7 +7,7 @@ Imports SessionState
 ' Issue 43 (group B): the entry forms of Invoicing5 and Invoicing6, opened the way the operation
 ' list opens them, over a company folder.
 <Collection("AppState")>
-Public Class Issue43_BTests
+Public Class EntryFormLoadAndAccrualTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i43b_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private Shared ReadOnly G As Func(Of Integer, String) = Function(n) Resources2.StringTable.GetString2(n)
