@@ -9,7 +9,7 @@ Imports SessionState
 ' run as the form runs them, and the accruals reconciliation (ReportProcessing), over a company
 ' folder.
 <Collection("AppState")>
-Public Class Issue45_ATests
+Public Class ContributionsAndReconciliationTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "h004i45a" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly _saved As Collections.Generic.List(Of (FieldInfo, Object))

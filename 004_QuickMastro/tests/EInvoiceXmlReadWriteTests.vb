@@ -5,7 +5,7 @@ Imports SessionState
 ' Issue 45 (G): the e-invoice screen frm_FT_CREA_XML_15 reading an invoice file the way
 ' InvoiceUtilities opens one (New, ResetForm, ReadXML) and writing it back (CreaXML, as GenerateXml).
 <Collection("AppState")>
-Public Class Issue45_GTests
+Public Class EInvoiceXmlReadWriteTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i45g_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
 

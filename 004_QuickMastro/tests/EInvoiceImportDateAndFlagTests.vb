@@ -4,7 +4,7 @@ Imports System.Linq
 ' Issue 45 (group D): the received e-invoices' import (QuickMastro.frm_FTE_Import_FTELE_XML), made
 ' as its callers make it (New), on a temp company folder.
 <Collection("AppState")>
-Public Class Issue45_DTests
+Public Class EInvoiceImportDateAndFlagTests
     Implements IDisposable
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i45d" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly saved As List(Of (Reflection.FieldInfo, Object)) = GetType(SessionState.AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso p.FieldType Is GetType(String)).Select(Function(p) (p, p.GetValue(Nothing))).ToList()

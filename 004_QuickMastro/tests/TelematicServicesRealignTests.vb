@@ -6,7 +6,7 @@ Imports Resources2.StringTable
 ' Issue 45 (group F): the telematic services screen's realign button (btnRipristinoArchivi), run
 ' through the program's own code on a temp company's supply tables.
 <Collection("AppState")>
-Public Class Issue45_FTests
+Public Class TelematicServicesRealignTests
     Implements IDisposable
     Private ReadOnly dir As String
     Private ReadOnly saved As Collections.Generic.List(Of (Reflection.FieldInfo, Object))

@@ -8,7 +8,7 @@ Imports SessionState
 ' Issue 45 (group C): the cardholder import of the ETS import screen and the tax-code clean-up of
 ' the officers' screen, over a company folder.
 <Collection("AppState")>
-Public Class Issue45_CTests
+Public Class CardholderImportAndOfficerTaxCodeTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "h004i45c" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly _saved As Collections.Generic.List(Of (FieldInfo, Object))

@@ -8,7 +8,7 @@ Imports SessionState
 ' Issue 45 (group H): the document-number dialog and the VAT page's receipts register, run through
 ' the forms' own code.
 <Collection("AppState")>
-Public Class Issue45_HTests
+Public Class QuoteNumberAndReceiptsRegisterTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i45h_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly _saved As List(Of (FieldInfo, Object)) = GetType(AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso (p.FieldType Is GetType(String) OrElse p.FieldType Is GetType(Boolean))).Select(Function(p) (p, p.GetValue(Nothing))).ToList()
