@@ -7,7 +7,7 @@ Imports SessionState
 ' Issue 47 (group B): the tax calculator's stored grids, read back as the form opens, over a
 ' company folder of year 24.
 <Collection("AppState")>
-Public Class Issue47_BTests
+Public Class TaxCalculatorLoadTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i47b_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly saved As Collections.Generic.List(Of (Reflection.FieldInfo, Object))

@@ -5,7 +5,7 @@ Imports SessionState
 
 ' Issue 47 (G): the fixed-assets book, run through its own handlers on a small asset workbook.
 <Collection("AppState")>
-Public Class Issue47_GTests
+Public Class FixedAssetsDisposalAndGroupTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i47g_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly _was As String() = {AppState.DefaultFile, AppState.CurrencySymbol, AppState.CurrencyCode}

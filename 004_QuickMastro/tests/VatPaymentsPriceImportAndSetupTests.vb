@@ -6,7 +6,7 @@ Imports SessionState
 
 ' Issue 47 (group D): mended screens, made as their callers make them, on a temp company folder.
 <Collection("AppState")>
-Public Class Issue47_DTests
+Public Class VatPaymentsPriceImportAndSetupTests
     Implements IDisposable
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i47d" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly saved As List(Of (Reflection.FieldInfo, Object)) = GetType(AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso p.FieldType Is GetType(String)).Select(Function(p) (p, p.GetValue(Nothing))).ToList()

@@ -7,7 +7,7 @@ Imports SessionState
 
 ' Issue 47 (group H): the price lists' price edit, run through the form's own code.
 <Collection("AppState")>
-Public Class Issue47_HTests
+Public Class PriceListPriceEditTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "i47h_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly _saved As Collections.Generic.List(Of (FieldInfo, Object)) = GetType(AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso (p.FieldType Is GetType(String) OrElse p.FieldType Is GetType(Boolean))).Select(Function(p) (p, p.GetValue(Nothing))).ToList()
