@@ -17,7 +17,7 @@ Public Class AccountRegistryTests
         FileServices.FileSetup.rll_setfile()
         ' The company's bank table (rll_setfile leaves its path unset) exists but holds no records.
         SessionState.AppState.ReportSubtotalText = dir & "BANCHE.dbf"
-        PartB1_AccountTests.Fill(SessionState.AppState.ReportSubtotalText, "", "")
+        AccountLookupAndStockTests.Fill(SessionState.AppState.ReportSubtotalText, "", "")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -22,7 +22,7 @@ Public Class AnnotationWithholdingAndLookupTests
         Dim saved = GetType(SessionState.AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso p.FieldType Is GetType(String)).Select(Function(p) (p, p.GetValue(Nothing))).ToList()
         Directory.CreateDirectory(dir)
         SessionState.AppState.ClientCode = dir : SessionState.AppState.UnitOfMeasure = "COOPERATIVE" : SessionState.AppState.CurrencyCode = "01/01/2024"
-        PartB1_AccountTests.Fill(dir & SessionState.AppState.ClientRegion & SessionState.AppState.SpacerTwenty & SessionState.AppState.ButtonCreateText & "24", "TAG_NAME", "HKey")
+        AccountLookupAndStockTests.Fill(dir & SessionState.AppState.ClientRegion & SessionState.AppState.SpacerTwenty & SessionState.AppState.ButtonCreateText & "24", "TAG_NAME", "HKey")
         Try
             Using f As New Annotations.AnnotationForm()
                 f.FiscalYear = "2024"
@@ -75,7 +75,7 @@ Public Class AnnotationWithholdingAndLookupTests
         SessionState.AppState.ReportTertiaryTable = Path.Combine(dir, "tert.dbf")
         SessionState.AppState.ReportOutputText = Path.Combine(dir, "sec.dbf")
         SessionState.AppState.ReportDestinationText = Path.Combine(dir, "page.dbf")
-        PartB1_AccountTests.Fill(SessionState.AppState.ReportTertiaryTable, "#30350", "#127532", {"#127532", "4010001", "#44606", "Rossi Srl", "#127542", " "})
+        AccountLookupAndStockTests.Fill(SessionState.AppState.ReportTertiaryTable, "#30350", "#127532", {"#127532", "4010001", "#44606", "Rossi Srl", "#127542", " "})
         SessionState.AppState.IsRefreshing = True
         Try
             Using f As New AccountLookup.AccountLookupForm()

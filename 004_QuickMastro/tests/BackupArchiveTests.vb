@@ -21,7 +21,7 @@ Public Class BackupArchiveTests
         SessionState.AppState.ClientCode = dir & "C" : SessionState.AppState.ClientRegion = "\DATI\" : SessionState.AppState.SpacerTwenty = "AZ1_P"
         FileServices.FileSetup.rll_setfile()
         SessionState.AppState.PathSeparatorPrefix = dir & "C\DATI\"
-        PartB1_AccountTests.Fill(company & "MOVES.DBF", "", "", {"CODE", "A1"})
+        AccountLookupAndStockTests.Fill(company & "MOVES.DBF", "", "", {"CODE", "A1"})
         Dim menu As New QuickMastro.frm__MainMenu()
         Try
             For pass = 1 To 3

@@ -13,7 +13,7 @@ Public Class BalanceSheetComparativeGridTests
     <Fact>
     Public Sub StatisticaBuildsTheComparativeGrid()
         Dim menu = SessionState.AppState.MainMenuForm
-        Dim dir = PartF_S2Tests.NewData()
+        Dim dir = ReportScreensTests.NewData()
         Dim f As New BalanceReports2.BalanceSheetForm
         Try
             f._FlexBilancio_1.Cols = 4

@@ -33,10 +33,10 @@ Public Class BillingSaveTests
         AppState.CurrencyCode = "01/01/2024" : AppState.CurrentDateTimeText = "15/03/2024"
         ' The company record the screen reloads from after the save (last memo number 0).
         AppState.ReportExtraColumnAG = _dir & "ditta.dbf"
-        PartB1_AccountTests.Fill(AppState.ReportExtraColumnAG, "", "", {G(77616), "0"})
+        AccountLookupAndStockTests.Fill(AppState.ReportExtraColumnAG, "", "", {G(77616), "0"})
         ' The memo table, open in the area the save writes to.
         AppState.ReportExtraColumnAC = _dir & "memo.dbf"
-        PartB1_AccountTests.Fill(AppState.ReportExtraColumnAC, G(30350), G(29616))
+        AccountLookupAndStockTests.Fill(AppState.ReportExtraColumnAC, G(30350), G(29616))
         sx_Use(AppState.ReportExtraColumnAC, "M", 0, 3) : sx_IndexTag(0, G(190076), G(29616)) : sx_CloseAll()
         Data.BatchRunner.OpenReportExtraColumnACTable(G(70), False)
         Using f As New Billing.InvoiceEntry.InvoiceEntryForm()

@@ -20,7 +20,7 @@ Public Class CashReportTests
         FileServices.FileSetup.rll_setfile()
         Dim grid As New UC_FLEXGRID.UC_DataGridView With {.Cols = 19}
         Try
-            PartB1_AccountTests.Fill(SessionState.AppState.ReportOutputText, "", "", Enumerable.Range(1, 31).Select(Function(i) {"#256366", "C" & i.ToString("00"), "#586474", "C"}).ToArray())
+            AccountLookupAndStockTests.Fill(SessionState.AppState.ReportOutputText, "", "", Enumerable.Range(1, 31).Select(Function(i) {"#256366", "C" & i.ToString("00"), "#586474", "C"}).ToArray())
             Dim n As Integer, tipo As Integer = 1, pag As Integer = 1, d1 = "01/01/2024", d2 = "31/12/2024", e = ""
             CoreTests.RunEntry(Sub() CashReports.ReportGridBuilder.BuildReport(grid, n, d1, d2, tipo, e, e, e, e, e, e, e, pag, e, "", False, ""), AddressOf CoreTests.CloseForm)
             Assert.True(grid.RowCount > 0)

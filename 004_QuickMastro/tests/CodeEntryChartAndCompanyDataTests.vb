@@ -24,7 +24,7 @@ Public Class CodeEntryChartAndCompanyDataTests
     <Fact>
     Public Sub SavingTwoUnitsStoresBothWithTheNextCode()
         AppState.NextNumeroLockFile = Path.Combine(_dir, "matr.dbf")
-        PartB1_AccountTests.Fill(AppState.NextNumeroLockFile, "FAffe01", "CODMATR", {"CODMATR", "LOT00000009", "CODART", "ART1"})
+        AccountLookupAndStockTests.Fill(AppState.NextNumeroLockFile, "FAffe01", "CODMATR", {"CODMATR", "LOT00000009", "CODART", "ART1"})
         Using f As New CodeEntry.ProductEntryForm()
             f.txtCodArticolo.Text = "ART1" : f.txtCodMatricola.Text = "LOT00000010" : f.txtNumColli.Text = "2"
             CoreTests.RunEntry(Sub() GetType(CodeEntry.ProductEntryForm).GetMethod("cmdAutoCod_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.cmdAutoCod, EventArgs.Empty}), AddressOf CoreTests.CloseForm)
@@ -66,7 +66,7 @@ Public Class CodeEntryChartAndCompanyDataTests
     Public Sub SavingCompanyDataStoresRowsFourAndFive()
         AppState.ClientCode = _dir & Path.DirectorySeparatorChar : AppState.ClientRegion = "" : AppState.SpacerTwenty = "AZ1" : AppState.ClientNote = "2024"
         AppState.ReportKeyColumn = Path.Combine(_dir, "azienda.dbf")
-        PartB1_AccountTests.Fill(AppState.ReportKeyColumn, "", "", {"#104080", "RSSMRA80A01H501U"}, {"#251538", "10000"})
+        AccountLookupAndStockTests.Fill(AppState.ReportKeyColumn, "", "", {"#104080", "RSSMRA80A01H501U"}, {"#251538", "10000"})
         Using f As New CompanyInfo.CompanyInfoForm()
             f.txtAltridipendenti.Text = "4" : f.txtServiziConsulenza.Text = "250" : f.txtAltriServiziDiversi.Text = "300"
             CoreTests.RunEntry(Sub() GetType(CompanyInfo.CompanyInfoForm).GetMethod("SaveCompanyData", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing), AddressOf CoreTests.CloseForm)

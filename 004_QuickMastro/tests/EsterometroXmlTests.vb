@@ -47,7 +47,7 @@ Public Class EsterometroXmlTests
         Apollo.ApolloAPI.sx_CloseAll()
         SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
         FileServices.FileSetup.rll_setfile()
-        PartB1_AccountTests.Fill(SessionState.AppState.ReportDateColumn, "", "", Enumerable.Range(1, 1001).Select(Function(i) {"DPRIF", CStr(i)}).ToArray())
+        AccountLookupAndStockTests.Fill(SessionState.AppState.ReportDateColumn, "", "", Enumerable.Range(1, 1001).Select(Function(i) {"DPRIF", CStr(i)}).ToArray())
         Dim f As New App.Forms.FiscalRepresentative.ContributorForm
         Try
             GetType(App.Forms.FiscalRepresentative.ContributorForm).GetMethod("LoadEntries", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)

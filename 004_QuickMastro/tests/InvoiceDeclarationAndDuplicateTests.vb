@@ -66,7 +66,7 @@ Public Class InvoiceDeclarationAndDuplicateTests
     Public Sub InstalmentHalfAUnitOffTheNetIsRefused()
         Dim G As Func(Of Integer, String) = Function(n) Resources2.StringTable.GetString2(n)
         Dim row = "ART1".PadRight(13) & "Articolo uno".PadRight(70) & "100.00".PadRight(16) & Space(20) & "N" & "100.00".PadRight(16) & Space(23) & "N" & "1".PadRight(7)
-        PartB1_AccountTests.Fill(AppState.ReportExtraColumnAE, G(30350), G(29616),
+        AccountLookupAndStockTests.Fill(AppState.ReportExtraColumnAE, G(30350), G(29616),
                                  {G(29616), 8.ToString(G(894)), "CODICE_CONTO", 8.ToString(G(894)), "NOME_CONTO", "C001", "DESK_CONTO", "ROSSI SRL", "DATADOC", "15/03/2025", G(29806) & 1.ToString(G(498)), row})
         Dim f As New InvoiceEntry4.InvoiceForm With {.InvoiceNumber = "8", .OperationMode = 1}
         Dim net As String = Nothing

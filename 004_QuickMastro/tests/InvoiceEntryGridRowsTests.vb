@@ -32,8 +32,8 @@ Public Class InvoiceEntryGridRowsTests
     <Fact>
     Public Sub SavingStoresAndCountsTheFirstAndLastGridRows()
         AppState.ReportExtraColumnAZ = dir & "doc.dbf" : AppState.ReportExtraColumnAF = dir & "art.dbf"
-        PartB1_AccountTests.Fill(AppState.ReportExtraColumnAZ, "", "")
-        PartB1_AccountTests.Fill(AppState.ReportExtraColumnAF, G(30350), "CODE", {"CODE", "ART01" & Space(8)}, {"CODE", "ART03" & Space(8)})
+        AccountLookupAndStockTests.Fill(AppState.ReportExtraColumnAZ, "", "")
+        AccountLookupAndStockTests.Fill(AppState.ReportExtraColumnAF, G(30350), "CODE", {"CODE", "ART01" & Space(8)}, {"CODE", "ART03" & Space(8)})
         ' The document table, open in the area the save appends to.
         Data.BatchRunner.RunOrderOne(G(70), False)
         Using f As New InvoiceEntry2.InvoiceEntryForm()
@@ -65,10 +65,10 @@ Public Class InvoiceEntryGridRowsTests
         AppState.ReportTertiaryTable = dir & "tert.dbf" : AppState.ReportQuantityColumn = dir & "prot.dbf"
         AppState.ReportSequenceColumn = dir & "reg.dbf" : AppState.ReportAmountColumn = dir & "cfg.dbf"
         For Each t In {AppState.ReportTertiaryTable, AppState.ReportSequenceColumn, AppState.ReportAmountColumn}
-            PartB1_AccountTests.Fill(t, "", "")
+            AccountLookupAndStockTests.Fill(t, "", "")
         Next
         ' The three protocol records (purchase, sale, giro); the purchase register is 16.
-        PartB1_AccountTests.Fill(AppState.ReportQuantityColumn, G(30350), "KEY", {"KEY", "P1", G(490636), "1"}, {"KEY", "P2", G(134940) & "1", "Vendita uno", G(134940) & "2", "Vendita due"}, {"KEY", "P3"})
+        AccountLookupAndStockTests.Fill(AppState.ReportQuantityColumn, G(30350), "KEY", {"KEY", "P1", G(490636), "1"}, {"KEY", "P2", G(134940) & "1", "Vendita uno", G(134940) & "2", "Vendita due"}, {"KEY", "P3"})
         Using f As New InvoiceEntry.InvoiceEntryForm("FT")
             CoreTests.RunEntry(Sub() GetType(InvoiceEntry.InvoiceEntryForm).GetMethod("LoadInvoiceData", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New String() {"P1", "P2", "P3"}}), AddressOf CoreTests.CloseForm)
             Assert.Equal({"Vendita uno", "Vendita due"}, {f.FlexFV.TextMatrix(0, 5), f.FlexFV.TextMatrix(1, 5)})

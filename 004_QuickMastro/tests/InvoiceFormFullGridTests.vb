@@ -57,7 +57,7 @@ Public Class InvoiceFormFullGridTests
     ' Invoice 5 of register 1 (the register-1 table of the form, as the list's documents carry it),
     ' with one line, sought by its number.
     Private Shared Sub StoreInvoice5()
-        PartB1_AccountTests.Fill(AppState.ReportExtraColumnAE, G(30350), G(29616),
+        AccountLookupAndStockTests.Fill(AppState.ReportExtraColumnAE, G(30350), G(29616),
                                  {G(29616), "5", G(29648), "C001", G(29926), "ROSSI SRL", G(29676), "15/03/2025", G(29806) & 1.ToString(G(498)), "ART1         Articolo uno"})
     End Sub
 

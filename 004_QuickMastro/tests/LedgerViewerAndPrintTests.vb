@@ -12,7 +12,7 @@ Public Class LedgerViewerAndPrintTests
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
         saved = GetType(SessionState.AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso p.FieldType Is GetType(String)).Select(Function(p) (p, p.GetValue(Nothing))).ToList()
-        dir = PartF_S2Tests.NewData()
+        dir = ReportScreensTests.NewData()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -48,7 +48,7 @@ Public Class NetPriceExemptionAndExchangeRateTests
     ' with an index out of range.
     <Fact>
     Public Sub ExemptionTableOfMoreThanAHundredCodesLoads()
-        PartB1_AccountTests.Fill(AppState.ReportDateColumn, "", "", Enumerable.Range(1, 101).Select(Function(n) {"#30350", "E" & n}).ToArray())
+        AccountLookupAndStockTests.Fill(AppState.ReportDateColumn, "", "", Enumerable.Range(1, 101).Select(Function(n) {"#30350", "E" & n}).ToArray())
         Using f As New Invoicing7.InvoiceForm()
             Run(f, "LoadRows")
         End Using
@@ -58,7 +58,7 @@ Public Class NetPriceExemptionAndExchangeRateTests
     ' table, not the whole number 1.
     <Fact>
     Public Sub RegisterSaveKeepsAFractionalExchangeRate()
-        PartB1_AccountTests.Fill(AppState.ReportExtraColumnAG, "", "", Enumerable.Range(1, 12).Select(Function(n) {"#77854", ""}).ToArray())
+        AccountLookupAndStockTests.Fill(AppState.ReportExtraColumnAG, "", "", Enumerable.Range(1, 12).Select(Function(n) {"#77854", ""}).ToArray())
         Dim rate As Double = AppState.ScaleFactorY
         Try
             Using f As New Invoicing8.InvoiceSettingsForm()

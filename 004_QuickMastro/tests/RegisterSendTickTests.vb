@@ -11,7 +11,7 @@ Public Class RegisterSendTickTests
     <Fact>
     Public Sub RegisterSendTickIsStored()
         Dim dir = DueDatesAgentsAndAttachmentsTests.NewCompany()
-        PartB1_AccountTests.Fill(SessionState.AppState.ReportExtraColumnAD, Resources2.StringTable.GetString2(30350), "NUM",
+        AccountLookupAndStockTests.Fill(SessionState.AppState.ReportExtraColumnAD, Resources2.StringTable.GetString2(30350), "NUM",
                                  {"NUM", "00012", "PRSIGLA", "AB   ", "PRCONTO", "1000001", "PRINVMAK", "0"})
         Dim t = GetType(App.VatRegister.InvoiceExportForm), flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Try

@@ -24,7 +24,7 @@ Public Class RegistryImportTests
     ' the masters of the chosen kind (customers) whose code starts with CG or CP.
     <Fact>
     Public Sub RegistryImportListsTheCustomerMasters()
-        PartB1_AccountTests.Fill(AppState.ReportOutputText, "", "",
+        AccountLookupAndStockTests.Fill(AppState.ReportOutputText, "", "",
              {"MASTRI->LD_DRF_MAS", "CG1", "MASTRI->LE_DRF_MAS", "CLIENTI ITALIA", "MASTRI->LC_DRF_MAS", "C"},
              {"MASTRI->LD_DRF_MAS", "CP2", "MASTRI->LE_DRF_MAS", "FORNITORI", "MASTRI->LC_DRF_MAS", "F"},
              {"MASTRI->LD_DRF_MAS", "401", "MASTRI->LE_DRF_MAS", "ALTRI", "MASTRI->LC_DRF_MAS", "C"})

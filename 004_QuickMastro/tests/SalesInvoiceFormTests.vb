@@ -96,7 +96,7 @@ Public Class SalesInvoiceFormTests
     Public Sub InstalmentHalfAUnitOffTheNetIsRefused()
         Dim G As Func(Of Integer, String) = Function(n) Resources2.StringTable.GetString2(n)
         Dim row = "ART1".PadRight(13) & "Articolo uno".PadRight(70) & "100.00".PadRight(16) & Space(20) & "N" & "100.00".PadRight(16) & Space(23) & "N" & "1".PadRight(7)
-        PartB1_AccountTests.Fill(SessionState.AppState.ReportExtraColumnBE, G(30350), G(29616),
+        AccountLookupAndStockTests.Fill(SessionState.AppState.ReportExtraColumnBE, G(30350), G(29616),
                                  {G(29616), 5.ToString(G(894)), G(29648), "C001", G(29926), "ROSSI SRL", G(29676), "15/03/2025", G(29806) & 1.ToString(G(498)), row})
         Dim f As New Invoicing11.InvoiceForm With {.DocumentType2 = "5", .ActionKind = 1}
         Dim net As String = Nothing

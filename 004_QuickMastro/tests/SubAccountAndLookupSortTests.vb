@@ -27,8 +27,8 @@ Public Class SubAccountAndLookupSortTests
     ' 401 give two new accounts in the chart, not three.
     <Fact>
     Public Sub AddingSubAccountsCreatesAsManyAsAsked()
-        PartB1_AccountTests.Fill(AppState.ReportOutputText, "#30350", "#79034", {"#79034", "401", "#79050", "X"})
-        PartB1_AccountTests.Fill(AppState.ReportTertiaryTable, "#30350", "#127532", {"#127532", "5010001", "#44606", "Cassa"})
+        AccountLookupAndStockTests.Fill(AppState.ReportOutputText, "#30350", "#79034", {"#79034", "401", "#79050", "X"})
+        AccountLookupAndStockTests.Fill(AppState.ReportTertiaryTable, "#30350", "#127532", {"#127532", "5010001", "#44606", "Cassa"})
         Using f As New AccountMaintenance.AccountCopyForm()
             CoreTests.RunEntry(Sub() f.ShowDialog(),
                 Function(x)
@@ -49,7 +49,7 @@ Public Class SubAccountAndLookupSortTests
     ' again instead of failing with the grid hidden.
     <Fact>
     Public Sub AccountLookupSortKeyOnAnEmptyListShowsTheListAgain()
-        PartB1_AccountTests.Fill(AppState.ReportTertiaryTable, "#30350", "#127532", {"#127532", "4010001", "#44606", "Rossi Srl", "#127542", " "})
+        AccountLookupAndStockTests.Fill(AppState.ReportTertiaryTable, "#30350", "#127532", {"#127532", "4010001", "#44606", "Rossi Srl", "#127542", " "})
         Using f As New AccountLookup.AccountLookupForm()
             AppState.CurrentCode = ""
             GetType(Form).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(Keys.F2)})

@@ -14,7 +14,7 @@ Public Class TelematicServicesRealignTests
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
         saved = GetType(SessionState.AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso p.FieldType Is GetType(String)).Select(Function(p) (p, p.GetValue(Nothing))).ToList()
-        dir = PartF_S2Tests.NewData()
+        dir = ReportScreensTests.NewData()
         SessionState.AppState.SupplierName = dir & "AZ1SUP.dbf"
     End Sub
 
@@ -54,11 +54,11 @@ Public Class TelematicServicesRealignTests
     <Fact>
     Public Sub RealignKeepsTheLinkOfAnEntryMovedUpByThePack()
         Dim sep = GetString2(1308), excluded = GetString2(793088)
-        PartB1_AccountTests.Fill(SessionState.AppState.FaxNumber, GetString2(30080), GetString2(113442),
+        AccountLookupAndStockTests.Fill(SessionState.AppState.FaxNumber, GetString2(30080), GetString2(113442),
              {GetString2(113442), "K", GetString2(949428), "Y" & sep & "Q" & sep & "W", GetString2(240000), excluded},
              {GetString2(113442), "M", GetString2(949428), "ZZ" & sep & "A" & sep & "W", GetString2(240000), excluded})
         Dim zz = "ZZ" & sep & "A" & sep & "F.XML"
-        PartB1_AccountTests.Fill(SessionState.AppState.StateName, GetString2(265860), GetString2(949428),
+        AccountLookupAndStockTests.Fill(SessionState.AppState.StateName, GetString2(265860), GetString2(949428),
              {GetString2(949428), "X1"}, {GetString2(949428), "X1"},
              {GetString2(949428), "Z", GetString2(113442), "K"},
              {GetString2(949428), zz, GetString2(113442), "M"})
@@ -74,7 +74,7 @@ Public Class TelematicServicesRealignTests
     <Fact>
     Public Sub RealignRewritesAPathThatStartsWithTheSearchedText()
         Dim stale = GetString2(226704) & "F1.XML"
-        PartB1_AccountTests.Fill(SessionState.AppState.StateName, GetString2(265860), GetString2(949428), {GetString2(949428), stale})
+        AccountLookupAndStockTests.Fill(SessionState.AppState.StateName, GetString2(265860), GetString2(949428), {GetString2(949428), stale})
         Dim links = Realign()
         Assert.Equal({stale.Replace(GetString2(226704), GetString2(584))}, links.Keys.ToArray())
     End Sub

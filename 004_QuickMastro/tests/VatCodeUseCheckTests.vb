@@ -27,9 +27,9 @@ Public Class VatCodeUseCheckTests
         AppState.ReportOwnerColumn = Path.Combine(d, "F24")
         For n = 16 To 24
             If n <= 17 Then
-                PartB1_AccountTests.Fill(Path.Combine(d, "F" & n), "", "", {GetString2(134882), "15032024", GetString2(135162) & "1", If(n = 16, "10", "22")})
+                AccountLookupAndStockTests.Fill(Path.Combine(d, "F" & n), "", "", {GetString2(134882), "15032024", GetString2(135162) & "1", If(n = 16, "10", "22")})
             Else
-                PartB1_AccountTests.Fill(Path.Combine(d, "F" & n), "", "")
+                AccountLookupAndStockTests.Fill(Path.Combine(d, "F" & n), "", "")
             End If
         Next
         Try

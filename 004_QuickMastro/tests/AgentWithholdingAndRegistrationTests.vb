@@ -5,7 +5,7 @@ Imports SessionState
 
 ' Parts C and D, round 2: the invoicing, billing and sales screens opened the way their callers open them.
 <Collection("AppState")>
-Public Class PartCD_S2Tests
+Public Class AgentWithholdingAndRegistrationTests
     Implements IDisposable
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004cd" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private ReadOnly fourth As String = App.Launcher.Bootstrapper.FourthFolderPath

@@ -2,7 +2,7 @@ Imports System.IO
 Imports Apollo
 
 ' Part D (invoice entry, billing, sales and stock): jobs of its folders that are in the build.
-Public Class PartD_SalesTests
+Public Class SalesDialogTests
 
     ' A table of the Apollo stand-in holding the given records (field, value, field, value, ...).
     Private Shared Function NewTable(ParamArray records As String()()) As String

@@ -1,5 +1,5 @@
 ' Part H (QuickMastro's own forms, RalveTra, fixed assets): jobs of its files that are in the build.
-Public Class PartH_QuickMastroTests
+Public Class QuickMastroFormsTests
 
     ' Message boxes of the code under test are closed as soon as they show.
     Private Shared Function CloseMessageBoxes() As Windows.Forms.Timer

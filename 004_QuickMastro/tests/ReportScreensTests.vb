@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 
 ' Part F, round 2: report, print and layout screens opened the way their callers open them.
 <Collection("AppState")>
-Public Class PartF_S2Tests
+Public Class ReportScreensTests
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
     End Sub

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 
 ' Part G, round 2: data tools and maintenance jobs as the program starts them.
 <Collection("AppState")>
-Public Class PartG_S2Tests
+Public Class MaintenanceJobsTests
     Private Shared Function NewDataFolder(company As String) As String
         Dim dir As String = Path.Combine(Path.GetTempPath(), "h004g2" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
         Directory.CreateDirectory(dir)

@@ -7,7 +7,7 @@ Imports SessionState
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ' Part E (VAT, tax and withholding): jobs of its folders that are in the build.
-Public Class PartE_VatTests
+Public Class VatScreensTests
     Implements IDisposable
 
     ' The VAT-payments tests switch the VAT books' mode; later VAT-page tests expect the plain mode.

@@ -1,5 +1,5 @@
 ' Part G (data tools, maintenance and utilities): jobs of its folders that are in the build.
-Public Class PartG_ToolsTests
+Public Class PeriodCompanyDataAndAnnotationTests
 
     ' The IVA menu (frm_MenuIVA, annotation and inventory book entries) opens PeriodDialog and
     ' reads FromPeriod/ToPeriod/ResultCode after it closes: the second option picks the previous year.

@@ -5,7 +5,7 @@ Imports SessionState
 
 ' Part B (accounts, accounting, ledgers, banks, payments), session 2: jobs opened the way their callers open them.
 <Collection("AppState")>
-Public Class PartB_S2Tests
+Public Class JournalBookAndSchedulesTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "bs2_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
 

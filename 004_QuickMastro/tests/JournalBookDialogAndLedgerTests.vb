@@ -1,5 +1,5 @@
 ' Part B2 (accounting, ledgers, banks): jobs of its folders that are in the build.
-Public Class PartB2_AccountingTests
+Public Class JournalBookDialogAndLedgerTests
     Shared Sub New()
         ' Tables the screens open go to a fresh folder (the stand-in creates them empty).
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "b2_" & Guid.NewGuid().ToString("N"))

@@ -4,7 +4,7 @@ Imports SessionState
 
 ' Part E, session 2: VAT jobs as the program opens them (behind the licence check).
 <Collection("AppState")>
-Public Class PartE_S2Tests
+Public Class ProRataTests
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
     End Sub

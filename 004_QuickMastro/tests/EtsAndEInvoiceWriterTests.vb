@@ -7,7 +7,7 @@ Imports Resources2.StringTable
 ' Part H, session 2: the ETS screens, the e-invoice writer and the fixed-assets book, begun the way
 ' their callers begin them (behind the licence check).
 <Collection("AppState")>
-Public Class PartH_S2Tests
+Public Class EtsAndEInvoiceWriterTests
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
     End Sub

@@ -1,7 +1,7 @@
 Imports AmountTools
 
 ' Part C (invoicing): the registry checks its screens rest on (fiscal code, VAT number, IBAN).
-Public Class PartC_InvoicingTests
+Public Class RegistryCodeCheckTests
 
     <Fact>
     Public Sub FiscalCodeIsCheckedByItsControlLetterAndNumericCodesAsVatNumbers()

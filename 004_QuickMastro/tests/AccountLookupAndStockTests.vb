@@ -3,7 +3,7 @@ Imports Apollo.ApolloAPI
 Imports SessionState
 
 ' Part B1 (accounts): jobs of its folders that are in the build.
-Public Class PartB1_AccountTests
+Public Class AccountLookupAndStockTests
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "b1_" & Guid.NewGuid().ToString("N"))
 
     Public Sub New()
