@@ -20,7 +20,7 @@ Public Class BalanceSheetComparativeGridTests
             For Each r In {"2024|100|2023|90", "||", "Crediti|10|Debiti|20", "Cassa|30|Capitale|40", "Banca|50|Fondi|60", "Utile|70|Perdita|80"}
                 f._FlexBilancio_1.AddItem(r.Replace("|", vbTab))
             Next
-            S3_HangTests.RunGuarded(Sub() f.BuildBalanceReport(Nothing, Nothing), AddressOf CoreTests.CloseForm)
+            MonoHangTests.RunGuarded(Sub() f.BuildBalanceReport(Nothing, Nothing), AddressOf CoreTests.CloseForm)
             Dim g = f._FlexBilancio_4
             Assert.Equal(10, g.RowCount)
             Assert.Equal({"Anno:2024", "100", "Anno:2023", "90"}, {g.get_TextMatrix(0, 0), g.get_TextMatrix(0, 1), g.get_TextMatrix(0, 4), g.get_TextMatrix(0, 5)})

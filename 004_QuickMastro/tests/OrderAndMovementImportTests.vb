@@ -88,7 +88,7 @@ Public Class OrderAndMovementImportTests
         Using form As New AccountImport3.ImportForm()
             form.Show()
             form.txtPercorsoConti.Text = dir & "conti.csv" : form.txtPercorsoMovimenti.Text = dir & "movimenti.csv"
-            S3_HangTests.RunGuarded(AddressOf form.cmdImport.PerformClick, AddressOf CoreTests.CloseForm)
+            MonoHangTests.RunGuarded(AddressOf form.cmdImport.PerformClick, AddressOf CoreTests.CloseForm)
             Assert.Equal({"15/12/2023", "0200001", "100"}, {2, 3, 6}.Select(Function(c) form.flexTuttaLaPrimaNota.TextMatrix(1, c)))
         End Using
     End Sub

@@ -4,7 +4,7 @@ Imports Apollo.ApolloAPI
 
 ' Session 3: Load handlers joined to their forms (list D3).
 <Collection("AppState")>
-Public Class S3_OrphanD3Tests
+Public Class EsterometroAndSchedulesLoadTests
     Implements IDisposable
 
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004s3od3" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar

@@ -5,7 +5,7 @@ Imports Apollo.ApolloAPI
 ' Session 3: the screens that hung under Mono (F24 slip, company deletion, balance sheet), each run
 ' behind a watchdog so a hang fails the test instead of stopping the run.
 <Collection("AppState")>
-Public Class S3_HangTests
+Public Class MonoHangTests
     Implements IDisposable
 
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004s3h" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar

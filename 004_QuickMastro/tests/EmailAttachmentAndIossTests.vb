@@ -5,7 +5,7 @@ Imports SessionState
 
 ' Session 3, round 2: invoicing, e-mail and price-list handlers that nothing joined, now joined.
 <Collection("AppState")>
-Public Class S3_OrphanD2Tests
+Public Class EmailAttachmentAndIossTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "s3od2_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
 

@@ -5,7 +5,7 @@ Imports SessionState
 
 ' Session 3: jobs that stopped at run time on a value read under another name, mended in place.
 <Collection("AppState")>
-Public Class S3_MendTests
+Public Class CompanyListAndCashDeskTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "s3m_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
     Private Shared ReadOnly G As Func(Of Integer, String) = Function(n) Resources2.StringTable.GetString2(n)

@@ -5,7 +5,7 @@ Imports SessionState
 ' Session 3: handlers of the ETS donations screen that nothing joined, now joined to its controls; the
 ' screen opened the way its caller (the ETS menu) opens it.
 <Collection("AppState")>
-Public Class S3_OrphanD1Tests
+Public Class EtsDonationsTests
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
         Dim dir As String = Path.Combine(Path.GetTempPath(), "s3od1_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 
 ' Session 3: values the program reads under one name and sets under another, joined.
 <Collection("AppState")>
-Public Class S3_NamesTests
+Public Class NewWorkingYearTests
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
     End Sub

@@ -4,7 +4,7 @@ Imports Apollo.ApolloAPI
 
 ' Session 3: change handlers joined to their boxes (list C: accounting, banks, tax forms).
 <Collection("AppState")>
-Public Class S3_OrphanCTests
+Public Class F24BalanceTests
     Implements IDisposable
 
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004s3oc" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar

@@ -5,7 +5,7 @@ Imports SessionState
 
 ' Session 3: event handlers of the first commit that nothing joined, now joined to their controls.
 <Collection("AppState")>
-Public Class S3_OrphanBTests
+Public Class EmailPriceListAndCarrierHandlerTests
     Implements IDisposable
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "s3ob_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
 

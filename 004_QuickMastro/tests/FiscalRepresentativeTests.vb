@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 
 ' Session 3: event handlers of the first commit that nothing joined (list D4), now joined.
 <Collection("AppState")>
-Public Class S3_OrphanD4Tests
+Public Class FiscalRepresentativeTests
 
     ' Focus enters the box and leaves it for the next one, so its Validating runs.
     Private Shared Sub TypeAndLeave(box As Control, text As String, [next] As Control)
