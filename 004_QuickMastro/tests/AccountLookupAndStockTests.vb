@@ -2,7 +2,7 @@ Imports System.IO
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Part B1 (accounts): jobs of its folders that are in the build.
+' Accounts: jobs of the account folders that are in the build.
 Public Class AccountLookupAndStockTests
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "b1_" & Guid.NewGuid().ToString("N"))
 

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Linq
 Imports Apollo.ApolloAPI
 
-' Issue 41 (group D): the account registry (Invoicing2.AccountEntryForm), opened the way its callers
+' The account registry (Invoicing2.AccountEntryForm), opened the way its callers
 ' open it (New AccountEntryForm, e.g. Accounting2 cmdAnagrafica) on a temp company folder.
 <Collection("AppState")>
 Public Class AccountRegistryTests

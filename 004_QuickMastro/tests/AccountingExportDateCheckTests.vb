@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Linq
 
-' Issue 37 (group A): the accounting export screen's date check, run through the program's own code.
+' The accounting export screen's date check, run through the program's own code.
 <Collection("AppState")>
 Public Class AccountingExportDateCheckTests
 

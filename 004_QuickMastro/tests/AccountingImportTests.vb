@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Linq
 Imports System.Windows.Forms
 
-' Issue 35: the accounting imports (AccountingImport.ImportForm, AccountingImport2.EntryImportForm),
+' The accounting imports (AccountingImport.ImportForm, AccountingImport2.EntryImportForm),
 ' made as their callers make them, behind the licence check.
 <Collection("AppState")>
 Public Class AccountingImportTests

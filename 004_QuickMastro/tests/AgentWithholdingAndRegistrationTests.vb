@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Parts C and D, round 2: the invoicing, billing and sales screens opened the way their callers open them.
+' The invoicing, billing and sales screens opened the way their callers open them.
 <Collection("AppState")>
 Public Class AgentWithholdingAndRegistrationTests
     Implements IDisposable

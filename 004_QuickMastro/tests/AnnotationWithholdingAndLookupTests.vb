@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 
-' Issue 39 (group E): annotation numbering, the withholding invoice list and the account lookup in
+' Annotation numbering, the withholding invoice list and the account lookup in
 ' refresh mode, run through the program's own code.
 <Collection("AppState")>
 Public Class AnnotationWithholdingAndLookupTests

@@ -3,7 +3,7 @@ Imports System.Linq
 Imports System.Reflection
 Imports SessionState
 
-' Issue 41 (group H): the invoice form of Invoicing12, made as the operations navigator makes it
+' The invoice form of Invoicing12, made as the operations navigator makes it
 ' (New with the command, ContextCode), run through its own code.
 <Collection("AppState")>
 Public Class AssetSummaryRowsTests

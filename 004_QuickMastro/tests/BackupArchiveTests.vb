@@ -2,7 +2,7 @@ Imports System.IO
 Imports Apollo.ApolloAPI
 Imports System.Windows.Forms
 
-' Issue 37 (group E): the backup's archive, run through the program's own code.
+' The backup's archive, run through the program's own code.
 <Collection("AppState")>
 Public Class BackupArchiveTests
     Public Sub New()

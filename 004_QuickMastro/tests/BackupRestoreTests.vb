@@ -2,7 +2,7 @@ Imports System.IO
 Imports Apollo.ApolloAPI
 Imports System.Windows.Forms
 
-' Issue 21: the main window's backup writes a company folder into an archive, and its restore
+' The main window's backup writes a company folder into an archive, and its restore
 ' gives the tables of that archive back.
 <Collection("AppState")>
 Public Class BackupRestoreTests

@@ -1,6 +1,6 @@
 Imports System.IO
 
-' Issue 37: the balance sheet's comparative grid, run through the program's own code.
+' The balance sheet's comparative grid, run through the program's own code.
 <Collection("AppState")>
 Public Class BalanceSheetComparativeGridTests
     Public Sub New()

@@ -1,4 +1,4 @@
-' Issue 37 (group F): the billing reports' progressive number, the bank lookup's close and the
+' The billing reports' progressive number, the bank lookup's close and the
 ' ceiling screen's save, run through the program's own code.
 <Collection("AppState")>
 Public Class BillingReportBankLookupAndCeilingTests

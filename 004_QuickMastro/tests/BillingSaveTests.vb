@@ -2,7 +2,7 @@ Imports System.IO
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 37 (billing): the billing screen's save (Billing.InvoiceEntry, opened from the reminders
+' The billing screen's save (Billing.InvoiceEntry, opened from the reminders
 ' screen AccountImport5.ImportForm), run through the program's own code.
 <Collection("AppState")>
 Public Class BillingSaveTests

@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 45 (group C): the cardholder import of the ETS import screen and the tax-code clean-up of
+' The cardholder import of the ETS import screen and the tax-code clean-up of
 ' the officers' screen, over a company folder.
 <Collection("AppState")>
 Public Class CardholderImportAndOfficerTaxCodeTests

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Linq
 
-' Issue 39 (group F): the cash report, run through the program's own code.
+' The cash report, run through the program's own code.
 <Collection("AppState")>
 Public Class CashReportTests
 

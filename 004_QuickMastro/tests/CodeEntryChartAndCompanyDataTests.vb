@@ -2,7 +2,7 @@ Imports System.IO
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 37 (group H): the unit codes of the code entry screen, the chart of accounts' date check
+' The unit codes of the code entry screen, the chart of accounts' date check
 ' and the company data's staff rows, run through the program's own code.
 <Collection("AppState")>
 Public Class CodeEntryChartAndCompanyDataTests

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Session 3: jobs that stopped at run time on a value read under another name, mended in place.
+' Jobs that stopped at run time on a value read under another name, mended in place.
 <Collection("AppState")>
 Public Class CompanyListAndCashDeskTests
     Implements IDisposable

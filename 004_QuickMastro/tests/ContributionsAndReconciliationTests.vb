@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 45 (group A): the contributions list (PaymentsReport), its load and its movement deletion
+' The contributions list (PaymentsReport), its load and its movement deletion
 ' run as the form runs them, and the accruals reconciliation (ReportProcessing), over a company
 ' folder.
 <Collection("AppState")>

@@ -2,7 +2,7 @@ Imports System.IO
 Imports Apollo.ApolloAPI
 Imports System.Windows.Forms
 
-' The shared core (issue 4) and the start behind the licence check (issue 5).
+' The shared core and the start behind the licence check.
 <Collection("AppState")>
 Public Class CoreTests
     Public Sub New()

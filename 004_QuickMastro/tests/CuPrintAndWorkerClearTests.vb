@@ -1,4 +1,4 @@
-' Issue 37 (group G): the CU form's 2024 print and its clearing of the worker fields, run through the
+' The CU form's 2024 print and its clearing of the worker fields, run through the
 ' program's own code.
 <Collection("AppState")>
 Public Class CuPrintAndWorkerClearTests

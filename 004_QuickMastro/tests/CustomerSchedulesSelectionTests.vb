@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 35, account forms: the screens opened as their callers open them.
+' Account forms: the screens opened as their callers open them.
 <Collection("AppState")>
 Public Class CustomerSchedulesSelectionTests
     Implements IDisposable

@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-' Issue 43 (group H): the order import's description splitter and the payment allocation's
+' The order import's description splitter and the payment allocation's
 ' recalculation, run through the forms' own code.
 <Collection("AppState")>
 Public Class DescriptionSplitAndAllocationTests

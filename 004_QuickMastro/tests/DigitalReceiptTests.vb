@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports QuickMastro.DocCommercialeAdE
 
-' Issue 12, electronic receipts: DigitalReceiptForm made as the invoice entry form makes it, its
+' Electronic receipts: DigitalReceiptForm made as the invoice entry form makes it, its
 ' saved-data file pointing ReceiptSubmitter at the receipt-service stand-in (stubs/ReceiptService)
 ' on 127.0.0.1.
 <Collection("AppState")>

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 24: documents opened from a VAT register row, the working-date dialog of the start, the
+' Documents opened from a VAT register row, the working-date dialog of the start, the
 ' cash-desk posting and the manual e-invoice, on a company folder.
 <Collection("AppState")>
 Public Class DocumentScreensAndWorkingDateTests

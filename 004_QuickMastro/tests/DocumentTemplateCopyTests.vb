@@ -3,7 +3,7 @@ Imports System.Linq
 Imports Apollo.ApolloAPI
 Imports Resources2.StringTable
 
-' Issue 43 (group E): the document template's record copy run through the program's own code.
+' The document template's record copy run through the program's own code.
 <Collection("AppState")>
 Public Class DocumentTemplateCopyTests
 

@@ -1,4 +1,4 @@
-' Issue 35 (tools group): the due-dates totals, the agents' report headings, the attachment search and
+' The due-dates totals, the agents' report headings, the attachment search and
 ' the simplified e-invoice, run through the program's own code.
 <Collection("AppState")>
 Public Class DueDatesAgentsAndAttachmentsTests

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Linq
 
-' Issue 45 (group D): the received e-invoices' import (QuickMastro.frm_FTE_Import_FTELE_XML), made
+' The received e-invoices' import (QuickMastro.frm_FTE_Import_FTELE_XML), made
 ' as its callers make it (New), on a temp company folder.
 <Collection("AppState")>
 Public Class EInvoiceImportDateAndFlagTests

@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports UC_FLEXGRID
 
-' Session 3, orphan handlers (list A1): the e-invoice import's set-up grids, joined to their grids'
+' Orphan handlers: the e-invoice import's set-up grids, joined to their grids'
 ' events. The form is created as Accounting2.MainForm's import entry does (New) and shown; each test then
 ' gives it a grid of its own.
 <Collection("AppState")>

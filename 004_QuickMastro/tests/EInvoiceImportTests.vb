@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Linq
 Imports System.Windows.Forms
 
-' Issue 31: the received e-invoices' import (QuickMastro.frm_FTE_Import_FTELE_XML), opened from the suppliers
+' The received e-invoices' import (QuickMastro.frm_FTE_Import_FTELE_XML), opened from the suppliers
 ' page behind the licence check, with the layout its lost designer held.
 <Collection("AppState")>
 Public Class EInvoiceImportTests

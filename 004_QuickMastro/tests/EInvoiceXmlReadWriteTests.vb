@@ -2,7 +2,7 @@ Imports System.IO
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 45 (G): the e-invoice screen frm_FT_CREA_XML_15 reading an invoice file the way
+' The e-invoice screen frm_FT_CREA_XML_15 reading an invoice file the way
 ' InvoiceUtilities opens one (New, ResetForm, ReadXML) and writing it back (CreaXML, as GenerateXml).
 <Collection("AppState")>
 Public Class EInvoiceXmlReadWriteTests

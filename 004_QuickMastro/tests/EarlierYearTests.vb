@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Linq
 
-' Issue 39 (group A): the orders import's year and the earlier-year source, run through the program's
+' The orders import's year and the earlier-year source, run through the program's
 ' own code.
 <Collection("AppState")>
 Public Class EarlierYearTests

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Session 3, round 2: invoicing, e-mail and price-list handlers that nothing joined, now joined.
+' Invoicing, e-mail and price-list handlers that nothing joined, now joined.
 <Collection("AppState")>
 Public Class EmailAttachmentAndIossTests
     Implements IDisposable

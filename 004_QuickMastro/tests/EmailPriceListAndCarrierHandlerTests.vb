@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Session 3: event handlers of the first commit that nothing joined, now joined to their controls.
+' Event handlers of the first commit that nothing joined, now joined to their controls.
 <Collection("AppState")>
 Public Class EmailPriceListAndCarrierHandlerTests
     Implements IDisposable

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 35: the entry screen's journal export (AccountEntry.DeferredVatForm) and the invoices
+' The entry screen's journal export (AccountEntry.DeferredVatForm) and the invoices
 ' import's schedule (AccountImport.ImportForm), made as their callers make them, behind the licence
 ' check, on a company folder of their own.
 <Collection("AppState")>

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 43 (group B): the entry forms of Invoicing5 and Invoicing6, opened the way the operation
+' The entry forms of Invoicing5 and Invoicing6, opened the way the operation
 ' list opens them, over a company folder.
 <Collection("AppState")>
 Public Class EntryFormLoadAndAccrualTests

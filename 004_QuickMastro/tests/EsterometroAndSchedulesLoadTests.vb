@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 
-' Session 3: Load handlers joined to their forms (list D3).
+' Load handlers joined to their forms.
 <Collection("AppState")>
 Public Class EsterometroAndSchedulesLoadTests
     Implements IDisposable

@@ -1,6 +1,6 @@
 Imports System.IO
 
-' Issue 37 (group B): the Esterometro contributor form's XML steps, run through the program's own code.
+' The Esterometro contributor form's XML steps, run through the program's own code.
 <Collection("AppState")>
 Public Class EsterometroXmlTests
     Implements IDisposable

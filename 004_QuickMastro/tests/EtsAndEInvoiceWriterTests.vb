@@ -4,7 +4,7 @@ Imports Apollo.ApolloAPI
 Imports SessionState
 Imports Resources2.StringTable
 
-' Part H, session 2: the ETS screens, the e-invoice writer and the fixed-assets book, begun the way
+' The ETS screens, the e-invoice writer and the fixed-assets book, begun the way
 ' their callers begin them (behind the licence check).
 <Collection("AppState")>
 Public Class EtsAndEInvoiceWriterTests

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Windows.Forms
 Imports SessionState
 
-' Session 3: handlers of the ETS, e-invoice and fixed-assets screens that nothing joined, now joined to
+' Handlers of the ETS, e-invoice and fixed-assets screens that nothing joined, now joined to
 ' their controls; each screen opened the way its caller opens it.
 <Collection("AppState")>
 Public Class EtsAndFixedAssetsHandlerTests

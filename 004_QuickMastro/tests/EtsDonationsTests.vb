@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Windows.Forms
 Imports SessionState
 
-' Session 3: handlers of the ETS donations screen that nothing joined, now joined to its controls; the
+' Handlers of the ETS donations screen that nothing joined, now joined to its controls; the
 ' screen opened the way its caller (the ETS menu) opens it.
 <Collection("AppState")>
 Public Class EtsDonationsTests

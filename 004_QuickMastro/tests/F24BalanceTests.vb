@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 
-' Session 3: change handlers joined to their boxes (list C: accounting, banks, tax forms).
+' Change handlers joined to their boxes (accounting, banks, tax forms).
 <Collection("AppState")>
 Public Class F24BalanceTests
     Implements IDisposable

@@ -1,6 +1,6 @@
 Imports System.Windows.Forms
 
-' Session 3: event handlers of the first commit that nothing joined (list D4), now joined.
+' Event handlers of the first commit that nothing joined, now joined.
 <Collection("AppState")>
 Public Class FiscalRepresentativeTests
 

@@ -3,7 +3,7 @@ Imports System.Linq
 Imports System.Reflection
 Imports SessionState
 
-' Issue 47 (G): the fixed-assets book, run through its own handlers on a small asset workbook.
+' The fixed-assets book, run through its own handlers on a small asset workbook.
 <Collection("AppState")>
 Public Class FixedAssetsDisposalAndGroupTests
     Implements IDisposable

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 41 (group C): the invoice form of InvoiceEntry4, made the way the sales-document list makes it,
+' The invoice form of InvoiceEntry4, made the way the sales-document list makes it,
 ' over a company folder.
 <Collection("AppState")>
 Public Class InvoiceDeclarationAndDuplicateTests

@@ -3,7 +3,7 @@ Imports System.Linq
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 39 (group G): the invoice-entry screens' jobs, run through the program's own code.
+' The invoice-entry screens' jobs, run through the program's own code.
 <Collection("AppState")>
 Public Class InvoiceEntryGridRowsTests
     Implements IDisposable

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 41 (group B): the invoice form of Invoicing10, made and opened the way the register list
+' The invoice form of Invoicing10, made and opened the way the register list
 ' opens it, over a company folder.
 <Collection("AppState")>
 Public Class InvoiceFormFullGridTests

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Linq
 Imports Apollo.ApolloAPI
 
-' Issue 43 (group D): the invoice screen of Invoicing9, made the way its callers make it (New
+' The invoice screen of Invoicing9, made the way its callers make it (New
 ' Invoicing9.InvoiceForm), its grid laid out by the form's own ConfigureGrid, on a temp company folder.
 <Collection("AppState")>
 Public Class InvoiceGridTotalsTests

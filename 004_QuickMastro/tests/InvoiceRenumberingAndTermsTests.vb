@@ -5,7 +5,7 @@ Imports System.Reflection
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 43 (group A): the invoice form of Invoicing4 over a company folder, its handlers run as the
+' The invoice form of Invoicing4 over a company folder, its handlers run as the
 ' controls raise them.
 <Collection("AppState")>
 Public Class InvoiceRenumberingAndTermsTests

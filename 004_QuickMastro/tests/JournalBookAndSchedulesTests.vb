@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Part B (accounts, accounting, ledgers, banks, payments), session 2: jobs opened the way their callers open them.
+' Accounts, accounting, ledgers, banks, payments: jobs opened the way their callers open them.
 <Collection("AppState")>
 Public Class JournalBookAndSchedulesTests
     Implements IDisposable

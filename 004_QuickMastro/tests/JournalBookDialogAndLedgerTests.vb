@@ -1,4 +1,4 @@
-' Part B2 (accounting, ledgers, banks): jobs of its folders that are in the build.
+' Accounting, ledgers, banks: jobs of their folders that are in the build.
 Public Class JournalBookDialogAndLedgerTests
     Shared Sub New()
         ' Tables the screens open go to a fresh folder (the stand-in creates them empty).

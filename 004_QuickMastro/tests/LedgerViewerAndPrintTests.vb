@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Linq
 Imports System.Windows.Forms
 
-' Issue 43 (group F): the ledger viewer and the ledger book dialog, run through the program's own code.
+' The ledger viewer and the ledger book dialog, run through the program's own code.
 <Collection("AppState")>
 Public Class LedgerViewerAndPrintTests
     Implements IDisposable

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports Resources2.StringTable
 
-' Issue 5: the main window's entries joined to their screens, behind the licence check (the menu is
+' The main window's entries joined to their screens, behind the licence check (the menu is
 ' made the way RunStartup makes it; its buttons are clicked as a click reaches them).
 <Collection("AppState")>
 Public Class MainMenuTests

@@ -2,7 +2,7 @@ Imports System.IO
 Imports Apollo.ApolloAPI
 Imports System.Windows.Forms
 
-' Part G, round 2: data tools and maintenance jobs as the program starts them.
+' Data tools and maintenance jobs as the program starts them.
 <Collection("AppState")>
 Public Class MaintenanceJobsTests
     Private Shared Function NewDataFolder(company As String) As String

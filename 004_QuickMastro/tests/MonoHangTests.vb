@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 
-' Session 3: the screens that hung under Mono (F24 slip, company deletion, balance sheet), each run
+' The screens that hung under Mono (F24 slip, company deletion, balance sheet), each run
 ' behind a watchdog so a hang fails the test instead of stopping the run.
 <Collection("AppState")>
 Public Class MonoHangTests

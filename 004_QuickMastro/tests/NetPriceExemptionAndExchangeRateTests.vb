@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 43 (group C): the invoice form of Invoicing7 and the register settings of Invoicing8, over a
+' The invoice form of Invoicing7 and the register settings of Invoicing8, over a
 ' company folder.
 <Collection("AppState")>
 Public Class NetPriceExemptionAndExchangeRateTests

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Windows.Forms
 
-' Session 3: values the program reads under one name and sets under another, joined.
+' Values the program reads under one name and sets under another, joined.
 <Collection("AppState")>
 Public Class NewWorkingYearTests
     Public Sub New()

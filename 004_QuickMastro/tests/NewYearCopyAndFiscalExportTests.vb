@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Linq
 
-' Issue 39 (group D): the new-year file copy and the fiscal export's owner check, run through the
+' The new-year file copy and the fiscal export's owner check, run through the
 ' program's own code.
 <Collection("AppState")>
 Public Class NewYearCopyAndFiscalExportTests

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Linq
 Imports System.Windows.Forms
 
-' Issue 35: the order import from a JSON file (AccountImport4.ImportForm, opened by Accounting2.MainForm)
+' The order import from a JSON file (AccountImport4.ImportForm, opened by Accounting2.MainForm)
 ' and the accounts and movements import from CSV files (AccountImport3.ImportForm).
 <Collection("AppState")>
 Public Class OrderAndMovementImportTests

@@ -1,4 +1,4 @@
-' Part G (data tools, maintenance and utilities): jobs of its folders that are in the build.
+' Data tools, maintenance and utilities: jobs of their folders that are in the build.
 Public Class PeriodCompanyDataAndAnnotationTests
 
     ' The IVA menu (frm_MenuIVA, annotation and inventory book entries) opens PeriodDialog and

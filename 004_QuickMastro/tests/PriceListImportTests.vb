@@ -3,7 +3,7 @@ Imports System.Linq
 Imports System.Reflection
 Imports SessionState
 
-' Issue 43 (group G): the price import of the warehouse price lists, run through its own code.
+' The price import of the warehouse price lists, run through its own code.
 <Collection("AppState")>
 Public Class PriceListImportTests
     Implements IDisposable

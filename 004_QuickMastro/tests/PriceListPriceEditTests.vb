@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 47 (group H): the price lists' price edit, run through the form's own code.
+' The price lists' price edit, run through the form's own code.
 <Collection("AppState")>
 Public Class PriceListPriceEditTests
     Implements IDisposable

@@ -3,7 +3,7 @@ Imports System.Linq
 Imports Apollo.ApolloAPI
 Imports Resources2.StringTable
 
-' Issue 39 (group C): the print layout screen run through the program's own code.
+' The print layout screen run through the program's own code.
 <Collection("AppState")>
 Public Class PrintLayoutScreenTests
 

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Linq
 Imports System.Windows.Forms
 
-' Issue 41 (group E): the VAT register's print options, the due-date dialog and its posting, run
+' The VAT register's print options, the due-date dialog and its posting, run
 ' through the program's own code.
 <Collection("AppState")>
 Public Class PrintOptionsAndDueDatesTests

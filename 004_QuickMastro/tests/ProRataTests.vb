@@ -2,7 +2,7 @@ Imports System.IO
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Part E, session 2: VAT jobs as the program opens them (behind the licence check).
+' VAT jobs as the program opens them (behind the licence check).
 <Collection("AppState")>
 Public Class ProRataTests
     Public Sub New()

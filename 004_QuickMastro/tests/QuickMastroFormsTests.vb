@@ -1,4 +1,4 @@
-' Part H (QuickMastro's own forms, RalveTra, fixed assets): jobs of its files that are in the build.
+' QuickMastro's own forms, RalveTra, fixed assets: jobs of their files that are in the build.
 Public Class QuickMastroFormsTests
 
     ' Message boxes of the code under test are closed as soon as they show.

@@ -5,7 +5,7 @@ Imports System.Collections.Generic
 Imports System.Windows.Forms
 Imports SessionState
 
-' Issue 45 (group H): the document-number dialog and the VAT page's receipts register, run through
+' The document-number dialog and the VAT page's receipts register, run through
 ' the forms' own code.
 <Collection("AppState")>
 Public Class QuoteNumberAndReceiptsRegisterTests

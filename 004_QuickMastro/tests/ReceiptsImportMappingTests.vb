@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Reflection
 
-' Issue 39 (group B): the receipts import's field mapping, run through the program's own code.
+' The receipts import's field mapping, run through the program's own code.
 <Collection("AppState")>
 Public Class ReceiptsImportMappingTests
 

@@ -1,4 +1,4 @@
-' Issue 37 (group D): the VAT register's send tick and the article save, run through the program's own code.
+' The VAT register's send tick and the article save, run through the program's own code.
 <Collection("AppState")>
 Public Class RegisterSendTickTests
 

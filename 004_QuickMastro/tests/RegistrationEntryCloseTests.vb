@@ -3,7 +3,7 @@ Imports System.Linq
 Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 
-' Issue 41 (group F): the registration entry screen, run through the program's own code.
+' The registration entry screen, run through the program's own code.
 <Collection("AppState")>
 Public Class RegistrationEntryCloseTests
     Implements IDisposable

@@ -1,6 +1,6 @@
 Imports AmountTools
 
-' Part C (invoicing): the registry checks its screens rest on (fiscal code, VAT number, IBAN).
+' The registry checks the invoicing screens rest on (fiscal code, VAT number, IBAN).
 Public Class RegistryCodeCheckTests
 
     <Fact>

@@ -2,7 +2,7 @@ Imports System.IO
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 35 (accounting group): jobs whose mends a run can show.
+' Accounting: jobs whose mends a run can show.
 <Collection("AppState")>
 Public Class RegistryImportTests
     Implements IDisposable

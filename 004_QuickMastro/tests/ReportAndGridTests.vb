@@ -1,4 +1,4 @@
-' Part F (reports, grids and printing): jobs of its folders that are in the build.
+' Reports, grids and printing: jobs of their folders that are in the build.
 Public Class ReportAndGridTests
     ' Table paths of a company folder of its own: paths left by another test may name a folder it
     ' has deleted, where the openers' lock loop would ask Retry/Cancel for ever.

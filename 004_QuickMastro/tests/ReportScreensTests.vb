@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Windows.Forms
 
-' Part F, round 2: report, print and layout screens opened the way their callers open them.
+' Report, print and layout screens opened the way their callers open them.
 <Collection("AppState")>
 Public Class ReportScreensTests
     Public Sub New()

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Apollo
 
-' Part D (invoice entry, billing, sales and stock): jobs of its folders that are in the build.
+' Invoice entry, billing, sales and stock: jobs of their folders that are in the build.
 Public Class SalesDialogTests
 
     ' A table of the Apollo stand-in holding the given records (field, value, field, value, ...).

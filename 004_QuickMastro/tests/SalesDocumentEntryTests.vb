@@ -3,7 +3,7 @@ Imports System.Linq
 Imports System.Reflection
 Imports SessionState
 
-' Issue 39 (group H): the sales document entry (InvoiceEntry3), opened as the operations navigator
+' The sales document entry (InvoiceEntry3), opened as the operations navigator
 ' opens it (New with the type, DocumentType2) with the EU option on, run through its own code.
 <Collection("AppState")>
 Public Class SalesDocumentEntryTests

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 30: the document forms the sales-document list opens for a row (orders, quotes, invoices and the
+' The document forms the sales-document list opens for a row (orders, quotes, invoices and the
 ' 54286 register), made and opened the way the list makes them, over a company folder.
 <Collection("AppState")>
 Public Class SalesDocumentFormsTests

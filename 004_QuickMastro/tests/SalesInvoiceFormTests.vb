@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Linq
 Imports System.Reflection
 
-' Issue 41 (group A): the sales invoice form (Invoicing11.InvoiceForm), made as the sales-document
+' The sales invoice form (Invoicing11.InvoiceForm), made as the sales-document
 ' list makes it, its due-date shares and its alias column run through the form's own handlers.
 <Collection("AppState")>
 Public Class SalesInvoiceFormTests

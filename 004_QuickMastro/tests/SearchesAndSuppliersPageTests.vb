@@ -4,7 +4,7 @@ Imports System.Collections.Generic
 Imports System.Windows.Forms
 Imports Resources2.StringTable
 
-' Issue 22: the main window's searches page (frm_MenuRicercheScade) and suppliers page
+' The main window's searches page (frm_MenuRicercheScade) and suppliers page
 ' (frm_MenuFT_Fornitori), opened by the main window's buttons behind the licence check; each page
 ' button runs the old launcher's (Accounting2.MainForm) routine of its entry.
 <Collection("AppState")>

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Diagnostics
 
-' The start itself (issue 5): App.exe run as the README says, under the X server the tests use.
+' The start itself: App.exe run as the README says, under the X server the tests use.
 Public Class StartTests
     ' My.MyApplication starts the launcher, which shows the licence dialog; the stand-in refuses
     ' the key typed there and the launcher's licence loop ends the program.

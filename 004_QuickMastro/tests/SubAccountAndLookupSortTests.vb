@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 35 (lookup group): adding sub-accounts to a master and the account list's sort keys,
+' Adding sub-accounts to a master and the account list's sort keys,
 ' run through the program's own code.
 <Collection("AppState")>
 Public Class SubAccountAndLookupSortTests

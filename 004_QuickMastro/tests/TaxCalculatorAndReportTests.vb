@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 
-' Issue 27: screens of the first commit that nothing opens, brought into the build with small
+' Screens of the first commit that nothing opens, brought into the build with small
 ' mends. Each is created the way a caller would, behind the main menu (its size follows the main
 ' screen), for a company of year 24.
 <Collection("AppState")>

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 47 (group B): the tax calculator's stored grids, read back as the form opens, over a
+' The tax calculator's stored grids, read back as the form opens, over a
 ' company folder of year 24.
 <Collection("AppState")>
 Public Class TaxCalculatorLoadTests

@@ -3,7 +3,7 @@ Imports System.Linq
 Imports Apollo.ApolloAPI
 Imports Resources2.StringTable
 
-' Issue 45 (group F): the telematic services screen's realign button (btnRipristinoArchivi), run
+' The telematic services screen's realign button (btnRipristinoArchivi), run
 ' through the program's own code on a temp company's supply tables.
 <Collection("AppState")>
 Public Class TelematicServicesRealignTests

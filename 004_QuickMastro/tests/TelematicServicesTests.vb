@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 Imports Apollo.ApolloAPI
 Imports SessionState
 
-' Issue 32: the telematic services screen, opened by the main window's "Sistema di Interscambio"
+' The telematic services screen, opened by the main window's "Sistema di Interscambio"
 ' (btnUtilitaFT) behind the licence check: its Load builds the months' tree, asks the access mode and
 ' lists the working month's supplies of the header table.
 <Collection("AppState")>

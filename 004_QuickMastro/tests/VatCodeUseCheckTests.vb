@@ -3,7 +3,7 @@ Imports Apollo.ApolloAPI
 Imports Resources2.StringTable
 Imports SessionState
 
-' Issue 37 (group C): the VAT code table's use check, run through the program's own code.
+' The VAT code table's use check, run through the program's own code.
 <Collection("AppState")>
 Public Class VatCodeUseCheckTests
 

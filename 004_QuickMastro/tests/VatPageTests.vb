@@ -3,7 +3,7 @@ Imports System.Linq
 Imports System.Collections.Generic
 Imports System.Windows.Forms
 
-' Issue 5: the VAT page (QuickMastro.frm_MenuIVA) behind the licence check: its entries open their
+' The VAT page (QuickMastro.frm_MenuIVA) behind the licence check: its entries open their
 ' screens, and the entries the licence gates open nothing while the licence is refused.
 <Collection("AppState")>
 Public Class VatPageTests
@@ -122,7 +122,7 @@ Public Class VatPageTests
         Next
     End Sub
 
-    ' Issue 31, reverse charge, as the page opens it: two received invoices as the telematic services'
+    ' Reverse charge, as the page opens it: two received invoices as the telematic services'
     ' supply unpack writes them (frm_FTE_ServiziTelematici.3.vb), a search of March lists the March one
     ' (and the count row), and the XML button opens the e-invoice screen on the invoice selected in column 0.
     <Fact>

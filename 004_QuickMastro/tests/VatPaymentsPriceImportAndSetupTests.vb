@@ -4,7 +4,7 @@ Imports Apollo.ApolloAPI
 Imports Resources2.StringTable
 Imports SessionState
 
-' Issue 47 (group D): mended screens, made as their callers make them, on a temp company folder.
+' Mended screens, made as their callers make them, on a temp company folder.
 <Collection("AppState")>
 Public Class VatPaymentsPriceImportAndSetupTests
     Implements IDisposable

@@ -6,7 +6,7 @@ Imports SessionState
 ' The program keeps its session in shared modules (AppState, open work areas): tests run one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-' Part E (VAT, tax and withholding): jobs of its folders that are in the build.
+' VAT, tax and withholding: jobs of their folders that are in the build.
 Public Class VatScreensTests
     Implements IDisposable
 
