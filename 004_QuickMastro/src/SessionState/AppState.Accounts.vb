@@ -1,5 +1,5 @@
 Namespace SessionState
-    ' AppState fields read by the account screens (part B1) that no other file declares.
+    ' AppState fields read by the account screens that no other file declares.
     Partial Module AppState
         ''' <summary>Index file the closing clean-up (AccountCodes) needs before it runs; no run without it.</summary>
         Public file_temp_rr00_idr As String = ""

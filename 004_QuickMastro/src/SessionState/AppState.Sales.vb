@@ -1,5 +1,5 @@
 Namespace SessionState
-    ' AppState fields set by the sales/billing screens (part D) that no other file declares.
+    ' AppState fields set by the sales/billing screens that no other file declares.
     Partial Module AppState
         Public SelectionType As String
     End Module

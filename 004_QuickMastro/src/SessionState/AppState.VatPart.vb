@@ -1,5 +1,5 @@
 Namespace SessionState
-    ' AppState fields read by the VAT/tax screens (part E) that no other file declares.
+    ' AppState fields read by the VAT/tax screens that no other file declares.
     Partial Module AppState
         Public MotoreAttivo As String
     End Module
