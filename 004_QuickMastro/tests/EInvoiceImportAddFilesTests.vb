@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 ' The received e-invoices' import (QuickMastro.frm_FTE_Import_FTELE_XML), opened from the suppliers
 ' page behind the licence check, with the layout its lost designer held.
 <Collection("AppState")>
-Public Class EInvoiceImportTests
+Public Class EInvoiceImportAddFilesTests
     Implements IDisposable
 
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "h004i31" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar

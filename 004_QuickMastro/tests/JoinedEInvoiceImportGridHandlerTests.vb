@@ -5,7 +5,7 @@ Imports UC_FLEXGRID
 ' events. The form is created as Accounting2.MainForm's import entry does (New) and shown; each test then
 ' gives it a grid of its own.
 <Collection("AppState")>
-Public Class EInvoiceImportSetUpGridTests
+Public Class JoinedEInvoiceImportGridHandlerTests
 
     Private Shared Function Grid(f As Form, cols As Integer, rows As Integer) As UC_DataGridView
         Dim g As New UC_DataGridView With {.Cols = cols, .RowCount = rows}

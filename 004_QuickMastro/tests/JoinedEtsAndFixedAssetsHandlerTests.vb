@@ -5,7 +5,7 @@ Imports SessionState
 ' Handlers of the ETS, e-invoice and fixed-assets screens that nothing joined, now joined to
 ' their controls; each screen opened the way its caller opens it.
 <Collection("AppState")>
-Public Class EtsAndFixedAssetsHandlerTests
+Public Class JoinedEtsAndFixedAssetsHandlerTests
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
         Dim dir As String = Path.Combine(Path.GetTempPath(), "s3oa2_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
