@@ -55,8 +55,8 @@ Public Class CoreTests
         Assert.Equal("1,234.5", Formatting.AmountFormatter.SwapCharacterPairs("1.234,5"))
         Assert.Equal(New Date(2024, 2, 29), AmountTools.AppHelpers.ParseDate("29/02/2024"))
         Assert.Equal(Date.MinValue, AmountTools.AppHelpers.ParseDate("31/02/2024"))
-        Assert.True(ControlTheming.AppUtilities.EqLorlobmor(System.Drawing.Color.FromArgb(40, 40, 90), 175))
-        Assert.False(ControlTheming.AppUtilities.EqLorlobmor(System.Drawing.Color.FromArgb(212, 181, 179), 175))
+        Assert.True(ControlTheming.AppUtilities.IsDarkColor(System.Drawing.Color.FromArgb(40, 40, 90), 175))
+        Assert.False(ControlTheming.AppUtilities.IsDarkColor(System.Drawing.Color.FromArgb(212, 181, 179), 175))
     End Sub
 
     ' The licence dialog refuses every key; the start's check that follows then finds no licence.

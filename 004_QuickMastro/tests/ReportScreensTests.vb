@@ -166,7 +166,7 @@ Public Class ReportScreensTests
     <Fact>
     Public Sub LedgerBookVideoOpensTheReportAndCancelEndsTheLoop()
         Dim dir = NewData()
-        Data.BatchRunner.RunSecondaryCapture("", True)
+        Data.BatchRunner.OpenReportOutputTextTable("", True)
         Apollo.ApolloAPI.sx_AppendBlank()
         Apollo.ApolloAPI.sx_Replace("Livello1", 1024, "01") : Apollo.ApolloAPI.sx_Replace("DescrCont", 1024, "CASSA") : Apollo.ApolloAPI.sx_Replace("Prg", 1024, "10")
         Apollo.ApolloAPI.sx_Commit() : Apollo.ApolloAPI.sx_CloseAll()

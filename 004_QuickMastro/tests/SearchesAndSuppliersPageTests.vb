@@ -25,7 +25,7 @@ Public Class SearchesAndSuppliersPageTests
         SessionState.AppState.UnitOfMeasure = "N" : SessionState.AppState.nr_days_to_go = ""
         SessionState.AppState.CurrencyCode = "01/01/2024" : SessionState.AppState.CurrencySymbol = "31/12/2024" : SessionState.AppState.CurrentDateTimeText = "31/12/2024"
         FileServices.FileSetup.rll_setfile()
-        Data.BatchRunner.RunSecondaryCapture(GetString2(70), False)
+        Data.BatchRunner.OpenReportOutputTextTable(GetString2(70), False)
         For Each r In {({"01", "Cassa", "10"}), ({"02", "Banca", "20"}), ({"40", "Fornitori", "40"})}
             Apollo.ApolloAPI.sx_AppendBlank()
             Apollo.ApolloAPI.sx_Replace("Livello1", 1024, r(0)) : Apollo.ApolloAPI.sx_Replace("DescrCont", 1024, r(1)) : Apollo.ApolloAPI.sx_Replace("Prg", 1024, r(2))

@@ -61,7 +61,7 @@ Public Class VatPageTests
 
     ' Writes ledgers (level, description, number) to the company's ledger table with the program's opener.
     Private Shared Sub WriteLedgers(ParamArray rows As String()())
-        Data.BatchRunner.RunSecondaryCapture(Resources2.StringTable.GetString2(70), False)
+        Data.BatchRunner.OpenReportOutputTextTable(Resources2.StringTable.GetString2(70), False)
         For Each r In rows
             Apollo.ApolloAPI.sx_AppendBlank()
             Apollo.ApolloAPI.sx_Replace("Livello1", 1024, r(0)) : Apollo.ApolloAPI.sx_Replace("DescrCont", 1024, r(1)) : Apollo.ApolloAPI.sx_Replace("Prg", 1024, r(2))

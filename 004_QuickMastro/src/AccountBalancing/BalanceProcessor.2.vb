@@ -81,7 +81,7 @@ Partial Module BalanceProcessor
         w_lotto = Space(30)
 
         BatchRunner.OpenReportTertiaryTable(dbprinc, True)
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
         Dim work_query As String = ""
         Dim w_numq, w_numriga As Integer
         ' The per-article check further down filters on ordini_flgrif whatever query is set here.

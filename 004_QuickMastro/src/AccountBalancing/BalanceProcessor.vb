@@ -77,7 +77,7 @@ Partial Module BalanceProcessor
         w_lotto = Space(30)
 
         BatchRunner.OpenReportTertiaryTable(dbprinc, True)
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
         sx_Select(BatchRunner.ReportOutputTextArea)
         sx_GoTop()
         While True

@@ -61,7 +61,7 @@ Partial Friend Class AccountCodeForm
                 Exit Sub
             End If
 
-            BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True)
             sx_Go(2)
             ' If moving to the record leaves the table at end of file, a blank row is appended so
             ' the replace below has a row to write into.
@@ -116,7 +116,7 @@ Partial Friend Class AccountCodeForm
         txtCodice.Text = StringTable.GetString2(264282)
         txtCodice.Focus()
 
-        BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True)
         ' Record 1 is overwritten with default codes on every confirmed load, so the reads from
         ' record 1 further down start from these values.
         Call sx_Go(1)
@@ -157,7 +157,7 @@ Partial Friend Class AccountCodeForm
                 Catch ex As Exception
                 End Try
             Else
-                BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
+                BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True)
                 sx_Go(1)
                 Dim cMastro1 As String = sx_GetString(StringTable.GetString2(264422))
                 Dim cCtoussumer1 As String = sx_GetString(StringTable.GetString2(264138))

@@ -93,7 +93,7 @@ Partial Friend Class AccountCodeForm
 
         If Onora <> 3 Then
 
-            If Data.BatchRunner.ProcessFifthBatch("NEWDOC", True) Then
+            If Data.BatchRunner.OpenReportAmountColumnTable("NEWDOC", True) Then
             ' The replacements apply to record 1 of the NEWDOC table. sx_Close follows them
             ' directly.
             ApolloAPI.sx_Go(1)
@@ -221,13 +221,13 @@ Partial Friend Class AccountCodeForm
         Dim Shift As Short = e.KeyData \ &H10000
 
         ' 116 is F5. It prefills the code and rewrites records 1 to 3 of NEWDOC, but only when
-        ' ProcessFifthBatch returns True.
+        ' OpenReportAmountColumnTable returns True.
         If KeyCode = 116 Then
             txtCodice.Text = "##"
             txtCodice.Focus()
 
 
-            If Data.BatchRunner.ProcessFifthBatch("NEWDOC", True) Then
+            If Data.BatchRunner.OpenReportAmountColumnTable("NEWDOC", True) Then
                 ApolloAPI.sx_Go(1)
                 ApolloAPI.sx_Replace("DESCRIZIONE0", 1024, ByteConverter.ToDefaultBytes("DOCUMENTO DA CHIUDERE DA COMMERCIALISTA"))
                 ApolloAPI.sx_Replace("DESCRIZIONE1", 1024, ByteConverter.ToDefaultBytes("SPESE ACC. VERSO TUTTI I CLIENTI PER UTILIZZO SW"))

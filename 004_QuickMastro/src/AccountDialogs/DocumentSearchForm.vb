@@ -596,11 +596,11 @@ Friend Class DocumentSearchForm
 
         If _useCustomColors = True Then
             ' When custom colors are on, the back color is the header color. AutoForeColorControls is
-            ' called when EqLorlobmor passes with threshold 175.
+            ' called when IsDarkColor passes with threshold 175.
             Call ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.ThemeStyle, SessionState.AppState.ItemCount, False)
 
             Me.BackColor = SessionState.AppState.HeaderColor
-            If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) = True Then
+            If ControlTheming.AppUtilities.IsDarkColor(SessionState.AppState.HeaderColor, 175) = True Then
                 ControlTheming.AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
             End If
 

@@ -108,7 +108,7 @@ Partial Friend Class DeferredVatForm
 		Dim lookupCode As String
 
 		' leggo mastro clienti fornitori
-		If Data.BatchRunner.ProcessFifthBatch("", True) Then
+		If Data.BatchRunner.OpenReportAmountColumnTable("", True) Then
 
 			sx_Go(1)
 			CompanyName = sx_GetString(Resources2.StringTable.GetString2(320646)) ' descr.mastro

@@ -367,7 +367,7 @@ Partial Friend Class DeferredVatForm
         ' The counterpart scan runs only when the schedule checkbox is both checked and visible.
         ' Otherwise the schedule flag is cleared.
         If chkScadenzario.Checked = True And chkScadenzario.Visible = True Then
-            If BatchRunner.ProcessFifthBatch("", True) Then
+            If BatchRunner.OpenReportAmountColumnTable("", True) Then
                 ' The first record of this table supplies the two codes that later become
                 ' wCodDitta, plus the payment code.
                 Apollo.ApolloAPI.sx_Go(1)

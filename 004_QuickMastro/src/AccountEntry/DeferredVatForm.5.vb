@@ -58,7 +58,7 @@ Namespace AccountEntry
                     Dim netAtPayment As Decimal
                     Dim chiaveSeek As String
                     Dim codval As String = AmountFormatter.FormatNumberText(conto)
-                    BatchRunner.ProcessFifthBatch("", True)
+                    BatchRunner.OpenReportAmountColumnTable("", True)
                     ApolloAPI.sx_Go(1)
                     varidpcon = ApolloAPI.sx_GetString(StringTable.GetString2(318292)).Trim()
                     corrispon = varidpcon

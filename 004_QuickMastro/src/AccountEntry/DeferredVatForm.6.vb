@@ -41,7 +41,7 @@ Namespace AccountEntry
                 FileSetup.rll_setfile()
                 'trovo il numerr e la data del DDT
                 Dim docKey As String = AmountFormatter.FormatNumberText(docTitle)
-                BatchRunner.ProcessFifthBatch("", True)
+                BatchRunner.OpenReportAmountColumnTable("", True)
                 Apollo.ApolloAPI.sx_Go(1)
                 ' baseCode comes from the first record of the area opened just above. accountCode
                 ' starts equal to it.

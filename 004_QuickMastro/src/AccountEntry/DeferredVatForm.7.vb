@@ -349,7 +349,7 @@ Partial Friend Class DeferredVatForm
 
         ' The four default accounts come from the first record. If that read fails, they stay
         ' blank.
-        If BatchRunner.ProcessFifthBatch("", True) Then
+        If BatchRunner.OpenReportAmountColumnTable("", True) Then
 
             ' The defaults are read from record 1 only.
             sx_Go(1)

@@ -47,7 +47,7 @@ Partial Friend Class AccountFilterForm
 
         If AppState.ShowAllAccounts = False Then
             comboMastro.Items.Clear()
-            If BatchRunner.RunSecondaryCapture("", True) = True Then
+            If BatchRunner.OpenReportOutputTextTable("", True) = True Then
                 ApolloAPI.sx_GoTop()
                 Do While ApolloAPI.sx_Eof = 0
                     ConOld = ApolloAPI.sx_GetString(StringTable.GetString2(79034))
@@ -89,7 +89,7 @@ Partial Friend Class AccountFilterForm
             CheckRicavi.Visible = True
             comboMastro.Items.Clear()
             comboMastro.Items.Add(StringTable.GetString2(36966) & Space(2) & StringTable.GetString2(79002) & Space(2) & StringTable.GetString2(480))
-            If BatchRunner.RunSecondaryCapture("", True) = True Then
+            If BatchRunner.OpenReportOutputTextTable("", True) = True Then
                 ApolloAPI.sx_GoTop()
                 Do While ApolloAPI.sx_Eof = 0
                     CodMastro = ApolloAPI.sx_GetString(StringTable.GetString2(79034))

@@ -11,7 +11,7 @@ Partial Class ImportForm
 
     Private Sub Importazione()
         Dim i As Integer
-        BatchRunner.ProcessFifthBatch("", True)
+        BatchRunner.OpenReportAmountColumnTable("", True)
         Call sx_Go(1)
         _emptyValue = sx_GetString("opzioni.Unita_attuale")
         _textValue14 = sx_GetString("opzioni.Nome_di_esercizio").Trim
@@ -59,7 +59,7 @@ Partial Class ImportForm
         Dim wsUltimaColonna As Integer = flexConti.Cols - 1
         ' Adds a column after the file's own columns. Each row's resolved code is written there.
         flexConti.Cols = flexConti.Cols + 1
-        Call BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
+        Call BatchRunner.OpenReportOutputTextTable(StringTable.GetString2(70), True)
         Call BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
         Call BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
         labeltop.Text = "Verifica del file importato"
@@ -482,7 +482,7 @@ Partial Class ImportForm
                 If wsEsistente = True Then
                     ApolloAPI.sx_CloseAll()
                     Connections.LicenseVerifier.RunProcess(SessionState.AppState.WebsiteUrl, False, False, False)
-                    Call BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
+                    Call BatchRunner.OpenReportOutputTextTable(StringTable.GetString2(70), True)
                     Call BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
                     Call BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
                 End If

@@ -168,7 +168,7 @@ Partial Friend Class MainForm
 
         comboMastro.Items.Clear()
 
-        Data.BatchRunner.RunSecondaryCapture("", True)
+        Data.BatchRunner.OpenReportOutputTextTable("", True)
         sx_GoTop()
         Do Until sx_Eof
             Dim WsAccount_Code = sx_GetString("ANCODICE")

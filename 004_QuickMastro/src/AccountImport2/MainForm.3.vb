@@ -123,7 +123,7 @@ Namespace AccountImport2
             groupMaster = ""
             groupAccount = ""
 
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
 
             ' Ricavo i valori associati al mastro selezionato
             sx_GoTop()

@@ -34,7 +34,7 @@ Namespace AccountImport3
             ' UltimoNumero is read from record 1 of the current area, and the area is closed
             ' before either grid is loaded.
             Dim UltimoNumero As String
-            BatchRunner.ProcessFifthBatch("", True)
+            BatchRunner.OpenReportAmountColumnTable("", True)
             Apollo.ApolloAPI.sx_Go(1)
             UltimoNumero = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(129660)).Trim()
             Apollo.ApolloAPI.sx_Close()
@@ -221,7 +221,7 @@ Namespace AccountImport3
 
                 ' These batch calls run before any seek on ReportOutputTextArea, ReportTertiaryTableArea or
                 ' PrimaryPosition in the row loop.
-                BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
+                BatchRunner.OpenReportOutputTextTable(StringTable.GetString2(70), True)
                 BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
                 BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
                 labeltop.Text = StringTable.GetString2(130008)

@@ -67,7 +67,7 @@ Partial Friend Class ImportForm
 
         cmbMastroCliente.Items.Clear()
 
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
 
         sx_GoTop()
 

@@ -141,7 +141,7 @@ Namespace AccountImport4
                 ' 567-574 use kcols.
                 .Cols = .Cols + 1
 
-                BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
+                BatchRunner.OpenReportOutputTextTable(StringTable.GetString2(70), True)
                 BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
                 BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
                 labeltop.Text = StringTable.GetString2(130008)

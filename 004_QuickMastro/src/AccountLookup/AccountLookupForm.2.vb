@@ -93,7 +93,7 @@ Partial Friend Class AccountLookupForm
 		' The grid is built before rows are cached. Loading does not touch the grid.
 		Call InitializeGrid()
 
-		BatchRunner.RunSecondaryCapture("", True)
+		BatchRunner.OpenReportOutputTextTable("", True)
 		' Reads until sx_Eof returns nonzero. Each pass must call sx_Skip(1) or the loop never
 		' ends. If sx_Eof is nonzero at once, CachedRows stays empty.
 		Do While Apollo.ApolloAPI.sx_Eof() = 0

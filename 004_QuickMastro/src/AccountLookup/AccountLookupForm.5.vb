@@ -108,7 +108,7 @@ Partial Friend Class AccountLookupForm
         If Not SessionState.AppState.ShowAllAccounts Then
             If Not _isCityMode Then
                 comboMastro.Items.Clear()
-                Data.BatchRunner.RunSecondaryCapture("", True)
+                Data.BatchRunner.OpenReportOutputTextTable("", True)
                 ApolloAPI.sx_GoTop()
                 While ApolloAPI.sx_Eof() = 0
                     Prefix = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(79034))
@@ -145,7 +145,7 @@ Partial Friend Class AccountLookupForm
             comboMastro.Items.Clear()
             ' This fixed first entry is index 0, so the non-city branch always selects it.
             comboMastro.Items.Add(Resources2.StringTable.GetString2(36966) & Space(2) & Resources2.StringTable.GetString2(79002) & Space(2) & Resources2.StringTable.GetString2(480))
-            Data.BatchRunner.RunSecondaryCapture("", True)
+            Data.BatchRunner.OpenReportOutputTextTable("", True)
             ApolloAPI.sx_GoTop()
             While ApolloAPI.sx_Eof() = 0
                 codiceCombo = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(79034))

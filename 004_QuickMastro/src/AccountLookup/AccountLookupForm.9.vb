@@ -310,7 +310,7 @@ Partial Friend Class AccountLookupForm
             flexConti.ColHidden(col) = True
         Next
 
-        Call Global.Data.BatchRunner.RunSecondaryCapture("", True)
+        Call Global.Data.BatchRunner.OpenReportOutputTextTable("", True)
         Apollo.ApolloAPI.sx_GoTop()
 
         Do While Apollo.ApolloAPI.sx_Eof() = 0

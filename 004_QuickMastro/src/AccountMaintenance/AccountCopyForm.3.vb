@@ -36,7 +36,7 @@ Partial Class AccountCopyForm
         'apertura tabelle
         '----------------
         sx_numero = Val(txtNumConti.Text)
-        BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportOutputTextTable(StringTable.GetString2(70), True)
         BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
         BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
 

@@ -122,7 +122,7 @@ Partial Friend Class AccountCopyForm
         ' other parameters and query.
         comboMastro.Items.Add(StringTable.GetString2(36966) & Space(2) & StringTable.GetString2(79002) & Space(2) & StringTable.GetString2(480))
 
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
 
         Apollo.ApolloAPI.sx_GoTop()
 

@@ -65,7 +65,7 @@ loop1:
         paraOggi = mskGruppo.Text
         ' Cleared first so a failed lookup leaves no key from an earlier account.
         _currentKey = ""
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
         sx_GoTop()
         ' A failed seek shows its own message and then still falls into the not-found branch
         ' below, so the create prompt can follow it.

@@ -19,7 +19,7 @@ Partial Friend Class AccountMappingForm
         ' three-character key.
         cMastro = Mid(mskGruppo.Text, 1, 1) & Mid(mskMastro.Text, 1, 2)
         txtDescriMastro.Text = Trim(UCase(txtDescriMastro.Text))
-        Data.BatchRunner.RunSecondaryCapture(cTable_CONTI, True)
+        Data.BatchRunner.OpenReportOutputTextTable(cTable_CONTI, True)
         ' A record is written only when the key is not already present. An existing mastro is left
         ' unchanged here.
         If sx_Seek(cMastro) = False Then ' Aggiunge
@@ -50,7 +50,7 @@ Partial Friend Class AccountMappingForm
         cMastro = Mid(mskGruppo.Text, 1, 1) & Mid(mskMastro.Text, 1, 2)
         risposta = QuickMastro.MsgBoxOverrides.MsgBox("ATTENZIONE CONFERMA ELIMINAZIONE MASTRO " & cMastro, MsgBoxStyle.OkCancel, "Quick Mastro")
         If risposta = MsgBoxResult.Ok Then
-            Data.BatchRunner.RunSecondaryCapture(cTable_CONTI, True)
+            Data.BatchRunner.OpenReportOutputTextTable(cTable_CONTI, True)
             If sx_Seek(cMastro) = False Then
                 sx_Close()
                 QuickMastro.MsgBoxOverrides.MsgBox("MASTRO NON PRESENTE IN DATABASE " & cMastro, MsgBoxStyle.Exclamation, "Quick Mastro")
@@ -115,7 +115,7 @@ Partial Friend Class AccountMappingForm
         Dim cGruppo As String
         cGruppo = Mid(mskGruppo.Text, 1, 1) & Mid(mskMastro.Text, 1, 2)
         txtDescriMastro.Text = Trim(UCase(txtDescriMastro.Text))
-        Data.BatchRunner.RunSecondaryCapture(cTable_CONTI, True)
+        Data.BatchRunner.OpenReportOutputTextTable(cTable_CONTI, True)
         ' An unknown mastro is appended only after confirmation. On Cancel the table is closed and
         ' nothing is written.
         If sx_Seek(cGruppo) = False Then

@@ -188,7 +188,7 @@ Partial Friend Class AccountOperationsForm
 
     Private Sub OnConfirmClick(sender As Object, e As System.EventArgs) Handles cmdPrintAndBlock.Click
         Dim ultimostampato As String = _endCode
-        If BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True) = True Then
+        If BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True) = True Then
             Call Apollo.ApolloAPI.sx_GoTop()
             Dim iltop As String = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(129660)).Trim
             ' The stored value only moves forward: it is replaced when empty or when it sorts

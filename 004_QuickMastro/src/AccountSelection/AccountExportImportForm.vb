@@ -138,7 +138,7 @@ Friend Class AccountExportImportForm
         flexGridAnaComune.Visible = True
 
         comboMastro.Items.Clear()
-        Call BatchRunner.RunSecondaryCapture("", True)
+        Call BatchRunner.OpenReportOutputTextTable("", True)
         ApolloAPI.sx_GoTop()
         Do While ApolloAPI.sx_Eof() = 0
             Dim tipo As String

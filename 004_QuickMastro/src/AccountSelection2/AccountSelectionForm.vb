@@ -384,7 +384,7 @@ Partial Friend Class AccountSelectionForm
         Dim sFatt As Object
         Dim numberclie As Object
         comboMastro.Items.Clear()
-        Data.BatchRunner.RunSecondaryCapture("", True)
+        Data.BatchRunner.OpenReportOutputTextTable("", True)
         Apollo.ApolloAPI.sx_GoTop()
         ' The "401" entry is always first, so SelectedIndex 0 below picks it.
         comboMastro.Items.Add("401" & Space(2) & "CLIENTI" & Space(2) & " ")

@@ -241,7 +241,7 @@ Partial Class MainForm
 
 
         'Inserimento Note da f_ftve
-        Call BatchRunner.ProcessFifthBatch("", True)
+        Call BatchRunner.OpenReportAmountColumnTable("", True)
 
         'Estrazione dati anagrafici sede negozio mittente
         ApolloAPI.sx_Go(1)

@@ -14,7 +14,7 @@ Partial Class AccountingForm
 #Region "Funzioni"
 
     Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        BatchRunner.ProcessFifthBatch("", True)
+        BatchRunner.OpenReportAmountColumnTable("", True)
         sx_Go(1)
         Dim NomeFileCheckPaypal As String
 

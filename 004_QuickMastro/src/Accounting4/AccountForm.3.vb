@@ -252,7 +252,7 @@ Namespace Accounting4
 
                     Dim wKey As String = AmountFormatter.FormatNumberText(nTipDoc)
 
-                    BatchRunner.ProcessFifthBatch("", True)
+                    BatchRunner.OpenReportAmountColumnTable("", True)
                     ' The first record of that batch supplies the code used both as the
                     ' withholding row account and as ConoPost.
                     sx_Go(1)

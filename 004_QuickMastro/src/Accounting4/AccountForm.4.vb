@@ -55,7 +55,7 @@ Partial Friend Class AccountForm
             FileSetup.rll_setfile()
 
             seekKey = AmountFormatter.FormatNumberText(accountCode)
-            BatchRunner.ProcessFifthBatch("", True)
+            BatchRunner.OpenReportAmountColumnTable("", True)
 
             Apollo.ApolloAPI.sx_Go(1)
 
@@ -64,7 +64,7 @@ Partial Friend Class AccountForm
             Apollo.ApolloAPI.sx_Close()
 
             BatchRunner.OpenReportTertiaryTable("", True)
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
 
             ' When an account is not found, all areas are closed and the note is restored before
             ' leaving. Later selected rows are skipped, and rows already written to the grid stay

@@ -168,7 +168,7 @@ Partial Friend Class AccountForm
 
         ' The four configured accounts are read from the first record before sx_Close. They must
         ' be read before the area is closed.
-        Data.BatchRunner.ProcessFifthBatch("", True)
+        Data.BatchRunner.OpenReportAmountColumnTable("", True)
         sx_Go(1)
         Dim contoDareA As String = sx_GetString(Resources2.StringTable.GetString2(319198)).Trim
         Dim contoDareP As String = sx_GetString(Resources2.StringTable.GetString2(319220)).Trim

@@ -213,7 +213,7 @@ Partial Friend Class AccountForm
         Dim chiave As String = AmountFormatter.FormatNumberText(CurrentNumber)
 
         BatchRunner.OpenReportTertiaryTable(Resources2.StringTable.GetString2(51220), True)
-        BatchRunner.RunSecondaryCapture(Resources2.StringTable.GetString2(51220), True)
+        BatchRunner.OpenReportOutputTextTable(Resources2.StringTable.GetString2(51220), True)
         ' If the entry number is not found, all open areas are closed before the message, and the
         ' form closes without loading anything.
         If sx_Seek(chiave) = 0 Then

@@ -36,7 +36,7 @@ Partial Friend Class AssetCodesForm
             Exit Sub
         Else
 
-            Data.BatchRunner.ProcessFifthBatch("P.P.", True)
+            Data.BatchRunner.OpenReportAmountColumnTable("P.P.", True)
 
             ' The codes are stored in the first record of the table opened just above.
             Apollo.ApolloAPI.sx_Go(1)
@@ -132,7 +132,7 @@ Partial Friend Class AssetCodesForm
 		Dim sDes3 As Object = ""
 		Dim sDes4 As Object = ""
 
-        Call Data.BatchRunner.ProcessFifthBatch("", True)
+        Call Data.BatchRunner.OpenReportAmountColumnTable("", True)
 
         Apollo.ApolloAPI.sx_Go(1)
 

@@ -102,7 +102,7 @@ Partial Friend Class ImportForm
         CheckIndexTags()
 
         LicenseVerifier.RunProcess(SessionState.AppState.ReportTargetText, True, False, False)
-        BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportOutputTextTable(StringTable.GetString2(70), True)
         BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
         BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
 

@@ -121,7 +121,7 @@ Namespace AccountingImport
 
             ' These run before the row loop, which then selects work areas by the BatchRunner
             ' positions.
-            BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportOutputTextTable(StringTable.GetString2(70), True)
             BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
             BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
 

@@ -196,7 +196,7 @@ CONTROTROVATOIMPOSTE:
 
         ' Reads one field from the first record, then closes the table before the grid is changed
         ' further.
-        Data.BatchRunner.ProcessFifthBatch("", True)
+        Data.BatchRunner.OpenReportAmountColumnTable("", True)
         Apollo.ApolloAPI.sx_Go(1)
         _logText = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(129660)).Trim
         Apollo.ApolloAPI.sx_Close()

@@ -21,7 +21,7 @@ Partial Friend Class ImportForm
 		nEscludi = False
 		nNumVar = 0
 
-        Data.BatchRunner.ProcessFifthBatch("", True)
+        Data.BatchRunner.OpenReportAmountColumnTable("", True)
 
         ' The header fields come from record 1 of the current work area. They must be read before
         ' the area is closed.

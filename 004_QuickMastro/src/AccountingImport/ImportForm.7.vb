@@ -45,7 +45,7 @@ Partial Friend Class ImportForm
             .Cols = 11
             .FixedCols = 1
 
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
             sx_GoTop()
             Do While sx_Eof() = False
 
@@ -188,7 +188,7 @@ ERRORE_DD:
             .Cols = 11
             .FixedCols = 1
 
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
             sx_GoTop()
             Do While sx_Eof() = False
 
@@ -245,7 +245,7 @@ ERRORE_DD:
             .Cols = 11
             .FixedCols = 1
 
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
             sx_GoTop()
             Do While sx_Eof() = False
 

@@ -92,7 +92,7 @@ Partial Friend Class EntryImportForm
 
         ' The bank and portfolio codes are written into records 2 and 3 before the balance is
         ' built.
-        Data.BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
+        Data.BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True)
         Call sx_Go(2)
         Call sx_Replace(StringTable.GetString2(320666), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtCodBanca.Text))
         Call sx_Go(3)

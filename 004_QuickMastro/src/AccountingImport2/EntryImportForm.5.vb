@@ -51,7 +51,7 @@ Partial Friend Class EntryImportForm
 
         Dim recTrovati As Integer, recCnt As Integer
 
-        BatchRunner.RunSecondaryCapture("DB2", True)
+        BatchRunner.OpenReportOutputTextTable("DB2", True)
 
         Apollo.ApolloAPI.sx_Query("")
         recTrovati = Apollo.ApolloAPI.sx_Query(stgPrimaNotaVenditeSelDELSTATUS2)
@@ -141,7 +141,7 @@ Partial Friend Class EntryImportForm
         Dim indiceRiga As Integer = 0
 
         BatchRunner.RunPrimaryCapture("DB2", True)
-        BatchRunner.RunSecondaryCapture("DB2", True)
+        BatchRunner.OpenReportOutputTextTable("DB2", True)
         BatchRunner.OpenReportTertiaryTable("DB2", True)
 
         Dim iAC(9) As RecordExporter.FixedCharLayoutOne

@@ -58,7 +58,7 @@ Partial Class EntryImportForm
         txtDeleteINI.Text = AppState.CurrencySymbol
         txtDeleteEND.Text = AppState.CurrencySymbol
 
-        BatchRunner.ProcessFifthBatch("", True)
+        BatchRunner.OpenReportAmountColumnTable("", True)
         '--- carica
         Dim sCodPort As String
         Dim sCodBanca As String

@@ -71,7 +71,7 @@ Partial Friend Class BankDetailsForm
         txtAliqAccontoIVA.Text = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(389306))
         Apollo.ApolloAPI.sx_Close()
 
-        BatchRunner.ProcessFifthBatch("", True)
+        BatchRunner.OpenReportAmountColumnTable("", True)
         Apollo.ApolloAPI.sx_GoTop()
         txtImportoBollo.Text = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(453218))
         txtLimiteBollo.Text = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(453232))

@@ -50,7 +50,7 @@ Partial Friend Class BankDetailsForm
 		' First table. Record 1 gets the stamp amounts and the data blocks, and records 2 to 5
 		' each get one txtDeskReg value in the same field. These must stay on their own record
 		' numbers.
-		Data.BatchRunner.ProcessFifthBatch(Resources2.StringTable.GetString2(70), True)
+		Data.BatchRunner.OpenReportAmountColumnTable(Resources2.StringTable.GetString2(70), True)
 		Apollo.ApolloAPI.sx_Go(1)
 		' Val stops at the first non-numeric character and accepts only "." as the decimal
 		' separator, so "2,50" gives 2 and blank text gives 0.

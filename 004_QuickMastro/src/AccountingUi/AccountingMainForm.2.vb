@@ -138,7 +138,7 @@ Partial Class AccountingMainForm
         ' Cerco i parametri movimento
         '------------------------------------------------------------
         sx_Close()
-        Data.BatchRunner.ProcessFifthBatch("", True)
+        Data.BatchRunner.OpenReportAmountColumnTable("", True)
         sx_Go(1)
         salesVatAccount = sx_GetString(Resources2.StringTable.GetString2(320712))
         purchaseVatAccount = sx_GetString(Resources2.StringTable.GetString2(320724))

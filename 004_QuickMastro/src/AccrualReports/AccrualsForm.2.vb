@@ -211,7 +211,7 @@ Partial Friend Class AccrualsForm
             If blnConferma Then
                 strMessaggio = StringTable.GetString2(534194) & strCodice & StringTable.GetString2(534322) & strDescrizione
                 If MsgBox(strMessaggio, vbYesNo Or vbInformation Or vbDefaultButton2, "") = vbYes Then
-                    Call BatchRunner.RunThirdPass2(StringTable.GetString2(70), True)
+                    Call BatchRunner.OpenReportExtraColumnUTable(StringTable.GetString2(70), True)
                     sx_SetOrder(sx_TagArea(StringTable.GetString2(30350)))
                     If sx_Seek(strChiave) Then
                         sx_Delete()

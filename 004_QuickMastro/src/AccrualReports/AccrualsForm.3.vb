@@ -145,9 +145,9 @@ Namespace AccrualReports
             labelfondo.Text = Str(Int(ProgressBar.Value / ProgressBar.Maximum * 100)) & Resources2.StringTable.GetString2(118050)
 
             Data.BatchRunner.OpenReportTertiaryTable("", True)
-            Data.BatchRunner.RunSecondaryCapture("", True)
+            Data.BatchRunner.OpenReportOutputTextTable("", True)
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(534804)))
-            Data.BatchRunner.RunThirdPass2("", True)
+            Data.BatchRunner.OpenReportExtraColumnUTable("", True)
             ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(30080)))
 
             RecCount = ApolloAPI.sx_RecCount()

@@ -302,7 +302,7 @@ Namespace AllDueDatesForms
             ' quote there would break the expression.
             ls_NumeroConto = ls_NumeroConto.Replace("'", "").Replace("""", "")
 
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
             ls_EseguiQuery = StringTable.GetString2(678830) & ls_NumeroConto & StringTable.GetString2(490070)
             ' Only a 7-character account adds the account condition. Any other length queries by
             ' date range alone, and the account is then filtered per record at 415.

@@ -230,7 +230,7 @@ Friend Class AnnotationForm
             Cannoprec = "19" & currentNote
         End If
 
-        BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True)
         sx_Go(1)
         sx_PutDouble(StringTable.GetString2(630144), 0)
         sx_PutDouble(StringTable.GetString2(630160), 0)
@@ -265,7 +265,7 @@ Friend Class AnnotationForm
         End If
         ' This writes back into the restored session's table, setting the year to "19" plus the
         ' note minus one, so "05" gives "1904".
-        BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True)
         sx_Go(1)
         sx_Replace(StringTable.GetString2(264736), 1024, ByteConverter.ToDefaultBytes(AppState.SpacerTwenty))
         sx_Replace(StringTable.GetString2(264750), 1024, ByteConverter.ToDefaultBytes("19" & (Val(AppState.ClientNote) - 1).ToString("00")))

@@ -1006,7 +1006,7 @@ Friend Class AnnotationForm
             BackColor = AppState.HeaderColor
             ' For a light header colour (threshold 175), white in the controls is replaced by the
             ' header colour.
-            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) Then
                 AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
         Else

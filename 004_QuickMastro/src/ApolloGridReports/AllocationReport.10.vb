@@ -65,10 +65,10 @@ Partial Module AllocationReport
         End Function
     End Class
 
-    ''' <summary>Name of a master account (code 79034, description 79042 of the table RunSecondaryCapture opens); "" when missing.</summary>
+    ''' <summary>Name of a master account (code 79034, description 79042 of the table OpenReportOutputTextTable opens); "" when missing.</summary>
     Private Function LookupAccountName(code As String) As String
         Dim name As String = ""
-        If Not Global.Data.BatchRunner.RunSecondaryCapture("", True) Then Return ""
+        If Not Global.Data.BatchRunner.OpenReportOutputTextTable("", True) Then Return ""
         If Apollo.ApolloAPI.sx_Seek(code) Then name = Trim(Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(79042)))
         Apollo.ApolloAPI.sx_Close()
         Return name

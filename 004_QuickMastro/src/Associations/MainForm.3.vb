@@ -95,7 +95,7 @@ Partial Friend Class MainForm
         ' The flag is reset before the scan, so it turns True only if some record matches in this
         ' run.
         AppState.IsMaintenanceMode = False
-        Call Data.BatchRunner.RunSecondaryCapture("", True)
+        Call Data.BatchRunner.OpenReportOutputTextTable("", True)
         Do Until sx_Eof()
             If sx_GetString(GetString2(695076)) = GetString2(58) Then
                 AppState.IsMaintenanceMode = True
@@ -311,7 +311,7 @@ Partial Friend Class MainForm
             If sx_GetString(GetString2(453430)) = GetString2(106) Then AppState.ShowDateStamp = True
             sx_Close()
         End If '****************************************************************************************
-        Call Data.BatchRunner.ProcessFifthBatch("", True)
+        Call Data.BatchRunner.OpenReportAmountColumnTable("", True)
         Call sx_Go(1)
         CODICEO = CStr(sx_GetString(GetString2(264736))).Trim.ToUpper
 
@@ -333,7 +333,7 @@ Partial Friend Class MainForm
         ' An empty stored code skips the check. The rewrite happens only when the user confirms.
         If CODICEO.Length <> 0 AndAlso CODICEO <> AppState.SpacerTwenty.ToUpper.Trim Then
             If MsgBoxOverrides.MsgBox(GetString2(695176) & CODICEO & GetString2(2238) & AppState.SpacerTwenty.ToUpper.Trim & GetString2(695266), MsgBoxStyle.Question + MsgBoxStyle.YesNo, GetString2(1720)) = MsgBoxResult.Yes Then
-                Call Data.BatchRunner.ProcessFifthBatch(GetString2(70), True)
+                Call Data.BatchRunner.OpenReportAmountColumnTable(GetString2(70), True)
                 Call sx_Go(1)
                 Call sx_Replace(GetString2(264736), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(AppState.SpacerTwenty.ToUpper.Trim))
                 Call sx_Close()

@@ -273,7 +273,7 @@ Namespace BalanceReports
                 Reports.Export.ExportTasks.ExportSortedRecords()
                 Reports.Export.ExportTasks.ExportAlternateRecords()
             End If
-            Data.BatchRunner.RunSecondaryCapture("", True)
+            Data.BatchRunner.OpenReportOutputTextTable("", True)
             result = 0
             saldoda = 1
             saldoav = 1

@@ -74,7 +74,7 @@ Partial Module BalanceReportBuilder
 
 
                 ' The purchase invoices are checked whatever the sales result was.
-                BatchRunner.RunThirdPass2("", True)
+                BatchRunner.OpenReportExtraColumnUTable("", True)
                 'Fatture di acquisto
                 nRec = sx_RecCount()
                 ' Reset so the sales count cannot trigger the purchase booking search.

@@ -85,7 +85,7 @@ Partial Friend Class BalanceSheetForm
             Dim ARRIVO1 As List(Of String) = New List(Of String)
 
             Global.Data.BatchRunner.OpenReportTertiaryTable("", True)
-            Global.Data.BatchRunner.RunSecondaryCapture("", True)
+            Global.Data.BatchRunner.OpenReportOutputTextTable("", True)
             Try
 
             With _FlexBilancio_1

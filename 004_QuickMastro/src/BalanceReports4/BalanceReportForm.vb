@@ -384,7 +384,7 @@ Friend Class BalanceReportForm
 
         OldPdcCategoria = 0
 
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
         BatchRunner.RunOrderedCapture("", True)
         BatchRunner.OpenReportTertiaryTable("PDC", True)
         ' Delete every record whose key seeks as seven spaces, and pack after each delete, before

@@ -216,7 +216,7 @@ Partial Class ReportFilterForm
         If PaymentsMode = True Then
             ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.ThemeStyle, SessionState.AppState.ItemCount, False)
             Me.BackColor = SessionState.AppState.HeaderColor
-            If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then
+            If ControlTheming.AppUtilities.IsDarkColor(SessionState.AppState.HeaderColor, 175) Then
                 Call ControlTheming.AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
             End If
         Else

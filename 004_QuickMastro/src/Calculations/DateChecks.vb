@@ -275,15 +275,15 @@ Module DateChecks
 	End Sub
 
 	''' <summary>
-	''' esito is 0 whenever no expiry is read, either because ProcessFifthBatch fails or because the
+	''' esito is 0 whenever no expiry is read, either because OpenReportAmountColumnTable fails or because the
 	''' field is blank. It is 3 only when the date falls outside the inclusive range
 	''' CurrencyCode..Scadenza.
 	''' </summary>
 	Public Sub CheckRemoteExpiry(ByVal dataVerifica As String, ByRef esito As Integer)
 		Dim Scadenza As String = ""
 		esito = 3
-		' Record 1 is read and the table closed only when ProcessFifthBatch returns True.
-		If Data.BatchRunner.ProcessFifthBatch("", True) Then
+		' Record 1 is read and the table closed only when OpenReportAmountColumnTable returns True.
+		If Data.BatchRunner.OpenReportAmountColumnTable("", True) Then
 			Apollo.ApolloAPI.sx_Go(1)
 			Scadenza = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(129660)).Trim()
 			Apollo.ApolloAPI.sx_Close()
@@ -314,7 +314,7 @@ Module DateChecks
 		Else
 			Chiave = Mid(codice & Space(3), 1, 3)
 		End If
-		If Data.BatchRunner.ProcessFifthBatch("", True) Then
+		If Data.BatchRunner.OpenReportAmountColumnTable("", True) Then
 			Apollo.ApolloAPI.sx_Go(1)
 			Scadenza = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(1174522) & Chiave).Trim()
 			Apollo.ApolloAPI.sx_Close()

@@ -253,7 +253,7 @@ Namespace CashReports
                 codesC(tableIndex, 2) = ""
             Next
 
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
             Apollo.ApolloAPI.sx_GoTop()
             If Apollo.ApolloAPI.sx_RecCount() > 30 Then
                 ReDim codesA(Apollo.ApolloAPI.sx_RecCount(), 2)

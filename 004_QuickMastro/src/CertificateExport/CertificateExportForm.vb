@@ -258,7 +258,7 @@ ErrOpenFile:
         If IsEmbeddedMode Then
             AppUtilities.PositionForm(Me, AppState.NomeSfondoMaschere, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
-            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) Then
                 AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
         Else

@@ -143,7 +143,7 @@ Partial Friend Class ChartOfAccountsForm
 		
 		AppState.IsDirty = False
 		
-		Call Data.BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
+		Call Data.BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True)
 		
 		' The five descriptions and the value of string 106 are written into record 1.
 		ApolloAPI.sx_Go(1)

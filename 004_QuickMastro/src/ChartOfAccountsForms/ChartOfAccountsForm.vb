@@ -151,7 +151,7 @@ Partial Friend Class ChartOfAccountsForm
         Dim xInizioEsercizio As String, xFineEsercizio As String
         xInizioEsercizio = AppState.CurrencyCode
         xFineEsercizio = AppState.CurrencySymbol
-        BatchRunner.ProcessFifthBatch("", True)
+        BatchRunner.OpenReportAmountColumnTable("", True)
 
 
         Sx_Go(1)
@@ -219,7 +219,7 @@ Partial Friend Class ChartOfAccountsForm
         xdeskTemp = ""
         xdeskTemp2 = ""
 
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
         If Sx_Seek(xcodMastro) Then
             xdeskTemp = Sx_GetString(StringTable.GetString2(79042)).Trim
             xtrova = 1
@@ -279,7 +279,7 @@ Partial Friend Class ChartOfAccountsForm
         _txtDescrizione_2.Text = StringTable.GetString2(375978)
         _txtDescrizione_3.Text = StringTable.GetString2(376024)
         _txtDescrizione_4.Text = StringTable.GetString2(376024)
-        BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True)
         Sx_Go(1)
 
         Sx_Replace(StringTable.GetString2(374988), 1024, ByteConverter.ToDefaultBytes(_txtDescrizione_0.Text))

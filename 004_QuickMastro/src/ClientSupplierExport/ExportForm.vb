@@ -1232,7 +1232,7 @@ ERRORNONPREVISTOesplosione1:
             Me.BackColor = AppState.HeaderColor
             ' When IsDarkColor reports the header color as dark at threshold 175, control text
             ' turns white against it.
-            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) = True Then
+            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) = True Then
                 AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
             'Fine Colorazioni

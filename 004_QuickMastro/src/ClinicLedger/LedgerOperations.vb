@@ -1320,7 +1320,7 @@ Namespace ClinicLedger
                 doctorGroups(groupIndex, 1) = ""
                 doctorGroups(groupIndex, 2) = ""
             Next
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
             Apollo.ApolloAPI.sx_GoTop()
             Do
                 If Apollo.ApolloAPI.sx_Eof() <> 0 Then

@@ -368,7 +368,7 @@ Partial Friend Class GridSelectionForm
             Me.BackColor = AppState.HeaderColor
             ' Only on a header colour judged dark against 175 are controls recoloured to white
             ' text.
-            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) Then
                 AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, AppState.HeaderColor)
             End If
         Else

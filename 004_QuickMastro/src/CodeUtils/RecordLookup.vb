@@ -34,7 +34,7 @@ Module RecordLookup
 
         '------------------ Si posiziona sull'archivio sul primo discrimine ogni volta che entra
 
-        If qOpen = True Then BatchRunner.RunSecondaryCapture("", True)
+        If qOpen = True Then BatchRunner.OpenReportOutputTextTable("", True)
         sx_Select(BatchRunner.ReportTertiaryTableArea)
 
         Dim mmastro As String = Space(3)
@@ -133,7 +133,7 @@ Module RecordLookup
 
         ' Tables are opened and the secondary area closed on every call; qOpen only controls
         ' whether messages are shown.
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
         sx_Select(BatchRunner.ReportTertiaryTableArea)
 
         sx_Select(BatchRunner.ReportTertiaryTableArea)
@@ -258,7 +258,7 @@ Module RecordLookup
 
         ' Cleared first so an early exit on a missing group returns an empty name.
         rdescconto = ""
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
         sx_Select(BatchRunner.ReportTertiaryTableArea)
 
         Dim mmastro As String = Space(3)
@@ -353,7 +353,7 @@ Module RecordLookup
         Dim mcausalecontrpart As String
         Dim mserialefiscale As String
 
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
         sx_Select(BatchRunner.ReportTertiaryTableArea)
 
         Dim mmastro As String = Space(3)

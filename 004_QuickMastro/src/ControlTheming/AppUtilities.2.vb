@@ -59,7 +59,7 @@ Namespace ControlTheming
             Dim formatter As DateFormatter
 
             result = False
-            BatchRunner.ProcessFifthBatch("", True)
+            BatchRunner.OpenReportAmountColumnTable("", True)
             ' Record 1 of the area selected after the batch call holds both candidate account
             ' codes. They are read once and reused for every rewritten record.
             ApolloAPI.sx_Go(1)

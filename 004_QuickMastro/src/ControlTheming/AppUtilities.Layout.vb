@@ -6,7 +6,7 @@ Partial Module AppUtilities
     ''' True when the colour is dark: its perceived brightness (sqrt of .299 R² + .587 G² + .114 B²)
     ''' is below level. Callers then switch text to white (level 175 throughout the program).
     ''' </summary>
-    Public Function EqLorlobmor(c As Color, level As Integer) As Boolean
+    Public Function IsDarkColor(c As Color, level As Integer) As Boolean
         Return Math.Sqrt(0.299 * c.R * c.R + 0.587 * c.G * c.G + 0.114 * c.B * c.B) < level
     End Function
 

@@ -13,9 +13,9 @@ Partial Module AppUtilities
     ''' <param name="d">colore del background</param>
     ''' <remarks></remarks>
     Public Sub FC_AutoForeColorsubControls(ByRef a As Control, Optional c As Color = Nothing, Optional d As Color = Nothing, Optional recoursiveToChildren As Boolean = False)
-        ' The container text colour is 32,32,32, or White when EqLorlobmor(d, 175) is True.
+        ' The container text colour is 32,32,32, or White when IsDarkColor(d, 175) is True.
         Dim newb As Color = Color.FromArgb(32, 32, 32)
-        If EqLorlobmor(d, 175) Then
+        If IsDarkColor(d, 175) Then
             newb = Color.White
         End If
         For Each ctrl As Control In a.Controls
@@ -104,19 +104,19 @@ Partial Module AppUtilities
                     End If
                 End If
                 ' And binds tighter than Or, and neither short-circuits, so this reads (both True)
-                ' or (both False). When EqLorlobmor gives the same answer for the background and
+                ' or (both False). When IsDarkColor gives the same answer for the background and
                 ' for c, the text gets c with its RGB inverted and its alpha kept. For example,
                 ' White FFFFFFFF becomes FF000000, which is black, and 32,32,32 becomes
                 ' 223,223,223.
-                If EqLorlobmor(Colore, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(Colore, 175) = False And EqLorlobmor(c, 175) = False Then
+                If IsDarkColor(Colore, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(Colore, 175) = False And IsDarkColor(c, 175) = False Then
                     'controlla invertendo il valore del colore passato se non è bianco o nero allora diventa bianco o nero a seconda
                     ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                 Else
-                    If EqLorlobmor(Colore, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(Colore, 175) = False And EqLorlobmor(c, 175) = False Then
+                    If IsDarkColor(Colore, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(Colore, 175) = False And IsDarkColor(c, 175) = False Then
                         'prende il grigio medio che è come fosse bianco e nero e non prende il colore, ideale se vuoi vedere camba il bianco e nero se il c.rgb è maggiore e meno di un tot
                         ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                     Else
-                        ' This branch runs whenever EqLorlobmor gives different answers for Colore
+                        ' This branch runs whenever IsDarkColor gives different answers for Colore
                         ' and c, and then c is used as given.
                         ctrl.ForeColor = c
                     End If
@@ -126,7 +126,7 @@ Partial Module AppUtilities
                 If TypeOf ctrl Is Button Or TypeOf ctrl Is CButtonLib.CButton Then
                     ' Button text is judged against DarkGrayColor, the back colour about to be
                     ' set, not against the button's current BackColor.
-                    If EqLorlobmor(SessionState.AppState.DarkGrayColor, 175) = True And EqLorlobmor(ctrl.ForeColor, 175) = True Or EqLorlobmor(SessionState.AppState.DarkGrayColor, 175) = False And EqLorlobmor(ctrl.ForeColor, 175) = False Then
+                    If IsDarkColor(SessionState.AppState.DarkGrayColor, 175) = True And IsDarkColor(ctrl.ForeColor, 175) = True Or IsDarkColor(SessionState.AppState.DarkGrayColor, 175) = False And IsDarkColor(ctrl.ForeColor, 175) = False Then
                         'controlla invertendo il valore del colore passato se non è bianco o nero allora diventa bianco o nero a seconda
                         ctrl.ForeColor = Color.FromArgb(((ctrl.ForeColor.ToArgb Xor &HFFFFFF)))
                     End If
@@ -137,7 +137,7 @@ Partial Module AppUtilities
                     If TypeOf ctrl Is CButtonLib.CButton Then
                         Dim yyy As CButtonLib.CButton = ctrl
                         'se è bianco tt oppure diversamente blu c'è più contrasto
-                        If EqLorlobmor(ctrl.ForeColor, 175) Then
+                        If IsDarkColor(ctrl.ForeColor, 175) Then
                             yyy.BorderColor = Color.Black
                         Else
                             yyy.BorderColor = Color.DarkGray
@@ -149,7 +149,7 @@ Partial Module AppUtilities
                         AutoForeColorControls(ctrl, ctrl.ForeColor)
                 End If
                 If TypeOf ctrl Is GroupBox Then
-                    If EqLorlobmor(Colore, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(Colore, 175) = False And EqLorlobmor(c, 175) = False Then
+                    If IsDarkColor(Colore, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(Colore, 175) = False And IsDarkColor(c, 175) = False Then
                         ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                     Else
                         ctrl.ForeColor = c
@@ -159,7 +159,7 @@ Partial Module AppUtilities
                         AutoForeColorControls(ctrl, c)
                 End If
                 If TypeOf ctrl Is Panel Then
-                    If EqLorlobmor(Colore, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(Colore, 175) = False And EqLorlobmor(c, 175) = False Then
+                    If IsDarkColor(Colore, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(Colore, 175) = False And IsDarkColor(c, 175) = False Then
                         ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                     Else
                         ctrl.ForeColor = c
@@ -167,7 +167,7 @@ Partial Module AppUtilities
                         AutoForeColorControls(ctrl, c)
                 End If
                 If TypeOf ctrl Is TabControl Then
-                    If EqLorlobmor(Colore, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(Colore, 175) = False And EqLorlobmor(c, 175) = False Then
+                    If IsDarkColor(Colore, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(Colore, 175) = False And IsDarkColor(c, 175) = False Then
                         ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                     Else
                         ctrl.ForeColor = c
@@ -248,11 +248,11 @@ Partial Module AppUtilities
                 If TypeOf ctrl Is CButtonLib.CButton Then
                     Dim Button1 As CButtonLib.CButton = ctrl
                     ColoreBackground = Button1.ColorFillSolid
-                    If EqLorlobmor(ColoreBackground, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(ColoreBackground, 175) = False And EqLorlobmor(c, 175) = False Then
+                    If IsDarkColor(ColoreBackground, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(ColoreBackground, 175) = False And IsDarkColor(c, 175) = False Then
                         'se il background è scurto e il ForeColor è bianco allora viene bianco il background del pulsante
                         ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                     Else
-                        If EqLorlobmor(ColoreBackground, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(ColoreBackground, 175) = False And EqLorlobmor(c, 175) = False Then
+                        If IsDarkColor(ColoreBackground, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(ColoreBackground, 175) = False And IsDarkColor(c, 175) = False Then
                             ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                         Else
                             ctrl.ForeColor = c
@@ -266,7 +266,7 @@ Partial Module AppUtilities
                         appo = SessionState.AppState.DarkGrayColor
                     End If
                     Dim appo2 As Color = Color.White
-                    If EqLorlobmor(appo, 175) = False Then
+                    If IsDarkColor(appo, 175) = False Then
                         'quando il background è scuro prende il colore del bordo indicato
                         appo2 = e
                     End If
@@ -275,7 +275,7 @@ Partial Module AppUtilities
                     Button1.BorderColor = e
                     'diventa bianco se appo è scuro v.v. controlla il ForeColor
                     Dim bas As Color = Button1.ForeColor
-                    If EqLorlobmor(appo, 175) = True And EqLorlobmor(bas, 175) = True Or EqLorlobmor(appo, 175) = False And EqLorlobmor(bas, 175) = False Then
+                    If IsDarkColor(appo, 175) = True And IsDarkColor(bas, 175) = True Or IsDarkColor(appo, 175) = False And IsDarkColor(bas, 175) = False Then
                         'se il background è scurto e il ForeColor è bianco allora viene bianco il background del pulsante
                         Button1.ForeColor = Color.FromArgb(((bas.ToArgb Xor &HFFFFFF)))
                     Else
@@ -290,10 +290,10 @@ Partial Module AppUtilities
                     Else
                         ctrl.BackColor = SessionState.AppState.DarkGrayColor
                     End If
-                    If EqLorlobmor(ColoreBackground, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(ColoreBackground, 175) = False And EqLorlobmor(c, 175) = False Then
+                    If IsDarkColor(ColoreBackground, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(ColoreBackground, 175) = False And IsDarkColor(c, 175) = False Then
                         ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                     Else
-                        If EqLorlobmor(ColoreBackground, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(ColoreBackground, 175) = False And EqLorlobmor(c, 175) = False Then
+                        If IsDarkColor(ColoreBackground, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(ColoreBackground, 175) = False And IsDarkColor(c, 175) = False Then
                             ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                         Else
                             ctrl.ForeColor = c
@@ -302,7 +302,7 @@ Partial Module AppUtilities
                 End If
             Else
                 If TypeOf ctrl Is GroupBox Then
-                    If EqLorlobmor(cca, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(cca, 175) = False And EqLorlobmor(c, 175) = False Then
+                    If IsDarkColor(cca, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(cca, 175) = False And IsDarkColor(c, 175) = False Then
                         ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                     Else
                         ctrl.ForeColor = c
@@ -312,7 +312,7 @@ Partial Module AppUtilities
                         ApplyButtonTheme(ctrl, c, d)
                 End If
                 If TypeOf ctrl Is Panel Then
-                    If EqLorlobmor(cca, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(cca, 175) = False And EqLorlobmor(c, 175) = False Then
+                    If IsDarkColor(cca, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(cca, 175) = False And IsDarkColor(c, 175) = False Then
                         ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                     Else
                         ctrl.ForeColor = c
@@ -320,7 +320,7 @@ Partial Module AppUtilities
                         ApplyButtonTheme(ctrl, c, d)
                 End If
                 If TypeOf ctrl Is TabControl Then
-                    If EqLorlobmor(cca, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(cca, 175) = False And EqLorlobmor(c, 175) = False Then
+                    If IsDarkColor(cca, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(cca, 175) = False And IsDarkColor(c, 175) = False Then
                         ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                     Else
                         ctrl.ForeColor = c
@@ -409,11 +409,11 @@ Partial Module AppUtilities
                 If TypeOf ctrl Is CButtonLib.CButton Then
                     Dim Button1 As CButtonLib.CButton = ctrl
                     ColoreBackground = Button1.ColorFillSolid
-                    If EqLorlobmor(ColoreBackground, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(ColoreBackground, 175) = False And EqLorlobmor(c, 175) = False Then
+                    If IsDarkColor(ColoreBackground, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(ColoreBackground, 175) = False And IsDarkColor(c, 175) = False Then
                         'se il background è scurto e il ForeColor è bianco allora viene bianco il background del pulsante
                         ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                     Else
-                        If EqLorlobmor(ColoreBackground, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(ColoreBackground, 175) = False And EqLorlobmor(c, 175) = False Then
+                        If IsDarkColor(ColoreBackground, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(ColoreBackground, 175) = False And IsDarkColor(c, 175) = False Then
                             ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                         Else
                             ctrl.ForeColor = c
@@ -428,9 +428,9 @@ Partial Module AppUtilities
                     End If
                     'diventa bianco se appo è scuro v.v.
                     Dim appo2 As Color = Color.White
-                    ' The border is Black when EqLorlobmor(appo, 175) is True, and White
+                    ' The border is Black when IsDarkColor(appo, 175) is True, and White
                     ' otherwise.
-                    If EqLorlobmor(appo, 175) Then
+                    If IsDarkColor(appo, 175) Then
                         'quando il background è bianco prende il nero, così si vede maggiormente
                         appo2 = Color.Black
                     End If
@@ -438,14 +438,14 @@ Partial Module AppUtilities
                     CType(Button1, CButtonLib.CButton).BorderColor = appo2
                     'controlla il ForeColor
                     Dim bas As Color = Button1.ForeColor
-                    If EqLorlobmor(appo, 175) = True And EqLorlobmor(bas, 175) = True Or EqLorlobmor(appo, 175) = False And EqLorlobmor(bas, 175) = False Then
+                    If IsDarkColor(appo, 175) = True And IsDarkColor(bas, 175) = True Or IsDarkColor(appo, 175) = False And IsDarkColor(bas, 175) = False Then
                         'se il background è scurto e il ForeColor è bianco allora viene bianco il background del pulsante
                         Button1.ForeColor = Color.FromArgb(((bas.ToArgb Xor &HFFFFFF)))
                     Else
                         Button1.ForeColor = bas
                     End If
                     'al posto di questo coiè tutto il controllo Button per renderli belli
-                    If EqLorlobmor(ctrl.BackColor, 175) Then
+                    If IsDarkColor(ctrl.BackColor, 175) Then
                         CType(ctrl, CButtonLib.CButton).BorderColor = Color.Black
                     Else
                         CType(ctrl, CButtonLib.CButton).BorderColor = Color.DarkGray
@@ -457,10 +457,10 @@ Partial Module AppUtilities
                     Else
                         ctrl.BackColor = SessionState.AppState.WhiteColor
                     End If
-                    If EqLorlobmor(ColoreBackground, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(ColoreBackground, 175) = False And EqLorlobmor(c, 175) = False Then
+                    If IsDarkColor(ColoreBackground, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(ColoreBackground, 175) = False And IsDarkColor(c, 175) = False Then
                         ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                     Else
-                        If EqLorlobmor(ColoreBackground, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(ColoreBackground, 175) = False And EqLorlobmor(c, 175) = False Then
+                        If IsDarkColor(ColoreBackground, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(ColoreBackground, 175) = False And IsDarkColor(c, 175) = False Then
                             ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                         Else
                             ctrl.ForeColor = c
@@ -469,7 +469,7 @@ Partial Module AppUtilities
                 End If
             Else
                 If TypeOf ctrl Is GroupBox Then
-                    If EqLorlobmor(cca, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(cca, 175) = False And EqLorlobmor(c, 175) = False Then
+                    If IsDarkColor(cca, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(cca, 175) = False And IsDarkColor(c, 175) = False Then
                         ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                     Else
                         ctrl.ForeColor = c
@@ -480,7 +480,7 @@ Partial Module AppUtilities
                         ApplyButtonTheme(ctrl, c)
                 End If
                 If TypeOf ctrl Is Panel Then
-                    If EqLorlobmor(cca, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(cca, 175) = False And EqLorlobmor(c, 175) = False Then
+                    If IsDarkColor(cca, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(cca, 175) = False And IsDarkColor(c, 175) = False Then
                         ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                     Else
                         ctrl.ForeColor = c
@@ -488,7 +488,7 @@ Partial Module AppUtilities
                         ApplyButtonTheme(ctrl, c)
                 End If
                 If TypeOf ctrl Is TabControl Then
-                    If EqLorlobmor(cca, 175) = True And EqLorlobmor(c, 175) = True Or EqLorlobmor(cca, 175) = False And EqLorlobmor(c, 175) = False Then
+                    If IsDarkColor(cca, 175) = True And IsDarkColor(c, 175) = True Or IsDarkColor(cca, 175) = False And IsDarkColor(c, 175) = False Then
                         ctrl.ForeColor = Color.FromArgb(((c.ToArgb Xor &HFFFFFF)))
                     Else
                         ctrl.ForeColor = c

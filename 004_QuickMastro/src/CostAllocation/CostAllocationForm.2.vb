@@ -534,13 +534,13 @@ Namespace CostAllocation
 
         ''' <summary>
         ''' Writes cost and revenue center codes to the accounts table, but only when
-        ''' RunSecondaryCapture returns True. RefreshGrids runs either way.
+        ''' OpenReportOutputTextTable returns True. RefreshGrids runs either way.
         ''' </summary>
         Private Sub SaveCostCenterCodes(sender As System.Object, e As System.EventArgs) Handles btnRegistraCentri.Click
 
             Dim i As Integer
 
-            If Data.BatchRunner.RunSecondaryCapture(Resources2.StringTable.GetString2(70), True) Then
+            If Data.BatchRunner.OpenReportOutputTextTable(Resources2.StringTable.GetString2(70), True) Then
 
                 With Me.flexCentriCosto
 

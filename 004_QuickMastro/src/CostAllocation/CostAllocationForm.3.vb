@@ -10,7 +10,7 @@ Partial Class CostAllocationForm
         Dim Abbin As String
 
         ' pulisco la colonna di abbinamento
-        If Data.BatchRunner.RunSecondaryCapture(Resources2.StringTable.GetString2(70), True) = True Then
+        If Data.BatchRunner.OpenReportOutputTextTable(Resources2.StringTable.GetString2(70), True) = True Then
             ' Clear every detail field of the matching records first, so allocations removed from
             ' the grid do not survive the rewrite below.
             Apollo.ApolloAPI.sx_GoTop()
@@ -121,7 +121,7 @@ Partial Class CostAllocationForm
 
         Dim grigliaA As UC_FLEXGRID.UC_DataGridView
 
-        If Data.BatchRunner.RunSecondaryCapture("", True) = True Then
+        If Data.BatchRunner.OpenReportOutputTextTable("", True) = True Then
 
             Apollo.ApolloAPI.sx_GoTop()
             grigliaA = flexAbbinamentiCosti

@@ -27,7 +27,7 @@ Partial Friend Class CostAllocationForm
         strDOTDP = String.Concat(ChrW(34), ChrW(34))
         strDOTEE = String.Concat(ChrW(34), ChrW(34))
 
-        Data.BatchRunner.RunSecondaryCapture("", True)
+        Data.BatchRunner.OpenReportOutputTextTable("", True)
         'Imposto il puntatore in testa al file
         Apollo.ApolloAPI.sx_GoTop()
 

@@ -313,7 +313,7 @@ Namespace CostAllocation
         End Sub
         Private Sub ExportRevenueRows(Optional noMessage As Boolean = False)
             '--- Andiamo sul file degli a/mento
-            If Data.BatchRunner.RunSecondaryCapture(Resources2.StringTable.GetString2(70), True) Then
+            If Data.BatchRunner.OpenReportOutputTextTable(Resources2.StringTable.GetString2(70), True) Then
 
                 Call Apollo.ApolloAPI.sx_GoTop()
                 Dim cCodice As String
@@ -440,7 +440,7 @@ Namespace CostAllocation
         End Function
 
         Private Sub ImportRevenueRows()
-            If Data.BatchRunner.RunSecondaryCapture("", True) Then
+            If Data.BatchRunner.OpenReportOutputTextTable("", True) Then
 
                 Call Apollo.ApolloAPI.sx_GoTop()
                 With flexAbbinamentiRicavi

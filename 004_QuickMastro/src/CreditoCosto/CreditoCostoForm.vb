@@ -81,7 +81,7 @@ Partial Friend Class CreditoCostoForm
             Me.BackColor = AppState.HeaderColor
 
             ' On a header colour darker than threshold 175, white text keeps the labels readable.
-            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) Then
                 AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
 

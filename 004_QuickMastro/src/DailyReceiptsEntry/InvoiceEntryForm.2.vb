@@ -51,7 +51,7 @@ Partial Friend Class InvoiceEntryForm
 
         ' If this returns False, every code below keeps its constructor value and the seeks
         ' further down run with those values.
-        If BatchRunner.ProcessFifthBatch("", True) Then
+        If BatchRunner.OpenReportAmountColumnTable("", True) Then
             sx_Go(1)
 
             _primaryVatCode = sx_GetString(StringTable.GetString2(320712))

@@ -163,7 +163,7 @@ Partial Module BatchRunner
     ''' Same retry, limit and prompt rules as OpenReportOwnerColumnTable, applied to AppState.ReportExtraColumnU
     ''' with Setting47.
     ''' </summary>
-    Public Function RunThirdPass2(Optional ByVal tent As String = "", Optional ByVal be_quiet As Boolean = True) As Boolean
+    Public Function OpenReportExtraColumnUTable(Optional ByVal tent As String = "", Optional ByVal be_quiet As Boolean = True) As Boolean
         Try
             Dim cont As Integer = 0
             Dim ris As Boolean

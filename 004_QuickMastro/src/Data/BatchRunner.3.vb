@@ -267,7 +267,7 @@ Partial Module BatchRunner
     ''' Same steps and rules as OpenReportTextColumnTable, for the table behind AppState.ReportAmountColumn.
     ''' Its state lives in LastIndexFifth.
     ''' </summary>
-    Function ProcessFifthBatch(Optional ByVal AliasStampa As String = "", Optional ByVal bMessage As Boolean = True) As Boolean
+    Function OpenReportAmountColumnTable(Optional ByVal AliasStampa As String = "", Optional ByVal bMessage As Boolean = True) As Boolean
 
         Try
 

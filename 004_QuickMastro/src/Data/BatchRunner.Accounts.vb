@@ -4,7 +4,7 @@ Partial Module BatchRunner
     Public DetailArea As Short
 
     ' Field names AccountSelection2 reads through BatchRunner: the same fields other account screens
-    ' (AccountLookup, AccountFilterForms) read by key. Mastri table (RunSecondaryCapture):
+    ' (AccountLookup, AccountFilterForms) read by key. Mastri table (OpenReportOutputTextTable):
     Public ReadOnly CampoMastroCodice As String = Resources2.StringTable.GetString2(79034)
     Public ReadOnly CampoMastroDescrizione As String = Resources2.StringTable.GetString2(79042)
     Public ReadOnly CampoMastroTipo As String = Resources2.StringTable.GetString2(79050)

@@ -12,7 +12,7 @@ Namespace Data
         Public Setting2 As Short
         Public Setting3 As Short
         ''' <summary>
-        ''' Zero means RunSecondaryCapture has no open work area, and its catch block closes the
+        ''' Zero means OpenReportOutputTextTable has no open work area, and its catch block closes the
         ''' area only when this is positive.
         ''' </summary>
         Public ReportOutputTextArea As Short
@@ -432,7 +432,7 @@ L0:
         ''' Opens AppState.ReportOutputText and sets its index order. Repeated failures are neither
         ''' logged nor counted back to zero.
         ''' </summary>
-        Public Function RunSecondaryCapture(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
+        Public Function OpenReportOutputTextTable(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
             Try
                 ReportOutputTextArea = 0
                 Dim failures As Integer = 0
@@ -460,7 +460,7 @@ L0:
                                         AppHelpers.ExitApplication(False, "")
                                     End If
                                 Else
-                                    RunSecondaryCapture = False
+                                    OpenReportOutputTextTable = False
                                     GoTo L0
                                 End If
 
@@ -485,7 +485,7 @@ L0:
                                         AppHelpers.ExitApplication(False, "")
                                     End If
                                 Else
-                                    RunSecondaryCapture = False
+                                    OpenReportOutputTextTable = False
                                     GoTo L0
                                 End If
 
@@ -502,15 +502,15 @@ L0:
                     Apollo.ApolloAPI.sx_Close()
                     ReportOutputTextArea = 0
                 End If
-                RunSecondaryCapture = False
+                OpenReportOutputTextTable = False
                 Exit Function
             End Try
-            RunSecondaryCapture = True
+            OpenReportOutputTextTable = True
 L0:
         End Function
 
         ''' <summary>
-        ''' Opens AppState.ReportTertiaryTable under the same rules as RunSecondaryCapture, with its
+        ''' Opens AppState.ReportTertiaryTable under the same rules as OpenReportOutputTextTable, with its
         ''' own tag name.
         ''' </summary>
         Public Function OpenReportTertiaryTable(Optional mode As String = "", Optional askUser As Boolean = True) As Boolean
@@ -531,7 +531,7 @@ L0:
                         If isLocked Then
                             failures += 1
                             If failures > _maxFailures Then
-                                ' As in RunSecondaryCapture, failures is never reset, so from the
+                                ' As in OpenReportOutputTextTable, failures is never reset, so from the
                                 ' sixth failed attempt on, every retry asks the user again.
                                 If askUser Then
                                     If QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(1264684) + AppState.ReportTertiaryTable, MsgBoxStyle.OkCancel + MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, StringTable.GetString2(1720)) = MsgBoxResult.Cancel Then

@@ -88,7 +88,7 @@ Module ImportModule
         xx.Refresh()
         'INIZIALIZZAZIONI
         PostDifferences()
-        BatchRunner.ProcessFifthBatch("", True)
+        BatchRunner.OpenReportAmountColumnTable("", True)
         ' The accounts and causali used by every document come from record 1 of this table.
         sx_Go(1)
         Conto1 = sx_GetString(StringTable.GetString2(264380))
@@ -544,7 +544,7 @@ Module ImportModule
         ' take its result.
         CountStaleRecords(nRecVecchi)
         LedgerUtilities.RecalculateBalances("")
-        BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True)
         sx_Go(1)
         sx_Replace(StringTable.GetString2(264444), 1024, ByteConverter.ToDefaultBytes(CStr(nRecVecchi)))
         sx_PutDouble(StringTable.GetString2(314600), CDbl(Importo))

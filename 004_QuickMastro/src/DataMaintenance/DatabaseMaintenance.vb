@@ -32,7 +32,7 @@ Module DatabaseMaintenance
             Exit Function
         End If
 
-        Call Data.BatchRunner.ProcessFifthBatch("", True)
+        Call Data.BatchRunner.OpenReportAmountColumnTable("", True)
 
         ' Menu code, quantity and causal code must be read from record 1 here, because they are
         ' blanked at the end of this function.
@@ -131,7 +131,7 @@ Module DatabaseMaintenance
         sx_Select(Data.BatchRunner.LastIndexThird)
         sx_Pack()
 
-        Call Data.BatchRunner.ProcessFifthBatch(nomeFileNMENU, True)
+        Call Data.BatchRunner.OpenReportAmountColumnTable(nomeFileNMENU, True)
 
         Call sx_Go(1)
         ' The stored role goes back to SenzaRicetta. A later run passes the role check only once
@@ -220,7 +220,7 @@ Prob:
 
     Public Function ReadStoredValue() As String
 
-        Call Data.BatchRunner.ProcessFifthBatch("", True)
+        Call Data.BatchRunner.OpenReportAmountColumnTable("", True)
         Call sx_Go(1)
         SessionState.AppState.DefaultTimeText = sx_GetString("C->cROLDARIP")
         Call sx_Close()

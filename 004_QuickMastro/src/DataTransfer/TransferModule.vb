@@ -512,7 +512,7 @@ Module TransferModule
             Exit Sub
         End If
         ApolloAPI.sx_SetOrder(ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
-        BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportOutputTextTable(StringTable.GetString2(70), True)
         ApolloAPI.sx_Select(ctrComet)
         lrec = ApolloAPI.sx_RecCount()
 

@@ -86,7 +86,7 @@ Module DatabaseMigration
                 NiPTmp1 = AppState.ClientCode & AppState.ClientRegion & AppState.ReportTargetText & StringTable.GetString2(90252)
             End If
             '******************************************************
-            BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportOutputTextTable(StringTable.GetString2(70), True)
             ' Both captures run before the branch on a, so either branch works on the same two
             ' positions.
             BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
@@ -492,7 +492,7 @@ Module DatabaseMigration
             Else
                 NiPTmp1 = AppState.ClientCode & AppState.ClientRegion & AppState.MenuOpenText & StringTable.GetString2(90252)
             End If
-            BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportOutputTextTable(StringTable.GetString2(70), True)
             BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
             '******************************************************
             If a = 0 Then
@@ -793,7 +793,7 @@ Module DatabaseMigration
 
         If MsgBox(StringTable.GetString2(1299338), MsgBoxStyle.Question + MsgBoxStyle.OkCancel, StringTable.GetString2(1720)) = MsgBoxResult.Ok Then
             '******************************************************
-            BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportOutputTextTable(StringTable.GetString2(70), True)
             BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
             '******************************************************
             gg2 = AppState.ClientCode & AppState.ClientRegion & StringTable.GetString2(254760) & AppState.ButtonNoText & StringTable.GetString2(90252)

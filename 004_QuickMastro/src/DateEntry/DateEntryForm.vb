@@ -213,7 +213,7 @@ Friend Class DateEntryForm
 			ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.SavedFormLeft, SessionState.AppState.ItemCount, False)
 			Me.BackColor = SessionState.AppState.HeaderColor
 			' A header colour judged dark against 175 switches the controls to white for contrast.
-			If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then
+			If ControlTheming.AppUtilities.IsDarkColor(SessionState.AppState.HeaderColor, 175) Then
 				ControlTheming.AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
 			End If
 		End If

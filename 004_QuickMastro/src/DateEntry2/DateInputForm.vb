@@ -83,7 +83,7 @@ erh:
             AppUtilities.PositionForm(Me, AppState.ItemSize, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
             ' Over a dark header colour, the form's controls are recoloured in white.
-            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
+            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) Then AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
         Else
             AppUtilities.PositionForm(Me, 0, 0, True)
         End If

@@ -51,7 +51,7 @@ Namespace DbfExport
             Dim w_Sigla As String
             Dim w_Totale As Decimal = 0
 
-            BatchRunner.ProcessFifthBatch("", True)
+            BatchRunner.OpenReportAmountColumnTable("", True)
 
             Apollo.ApolloAPI.sx_Go(1)
 
@@ -521,7 +521,7 @@ Namespace DbfExport
             Dim x_AliIva(9) As Decimal
             Dim x_AliIvaCod(9) As String
 
-            BatchRunner.ProcessFifthBatch("", True)
+            BatchRunner.OpenReportAmountColumnTable("", True)
             Apollo.ApolloAPI.sx_Go(1)
             w_DataDoc = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(264380))
             w_NumeroDoc = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(264340))
@@ -634,7 +634,7 @@ Namespace DbfExport
             Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
             Apollo.ApolloAPI.sx_Close()
 
-            BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
+            BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True)
             Apollo.ApolloAPI.sx_Go(1)
             ' The total replaces the stored value. If no record matched, 0 is written.
             Apollo.ApolloAPI.sx_PutDouble(StringTable.GetString2(410676), w_resocep)

@@ -58,7 +58,7 @@ Partial Friend Class DocumentTypeForm
         If _useClassicTheme = True Then
             AppUtilities.PositionForm(Me, AppState.FrameWidth, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
-            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) Then
                 Call AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
         Else

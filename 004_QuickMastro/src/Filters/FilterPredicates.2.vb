@@ -1244,7 +1244,7 @@ Partial Friend Module FilterPredicates
 
             ' If the batch fails, all xx values stay 0 and the summary shows zeros. Row 1 fills
             ' the odd-numbered values and row 2 the even ones, from the same four fields.
-            If Data.BatchRunner.ProcessFifthBatch("", True) Then
+            If Data.BatchRunner.OpenReportAmountColumnTable("", True) Then
                 Apollo.ApolloAPI.sx_Go(1)
                 xx01 = Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(776202))
                 xx03 = Apollo.ApolloAPI.sx_GetDouble(StringTable.GetString2(776244))

@@ -56,7 +56,7 @@ Namespace Filters
             Dim cdOrdTit6 As String = ""
             ' The six commitment title accounts come from records 1 to 6. If the table cannot be
             ' opened they stay blank, and titles 2 to 6 are then skipped.
-            If Data.BatchRunner.ProcessFifthBatch("", True) Then
+            If Data.BatchRunner.OpenReportAmountColumnTable("", True) Then
                 Apollo.ApolloAPI.sx_Go(1)
                 cdOrdTit1 = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(410766))
                 Apollo.ApolloAPI.sx_Go(2)
@@ -820,7 +820,7 @@ do_over2:
             ' If the table cannot be opened, the ScrP figures keep their default of 0 and the
             ' summary shows zeros. Records 1 and 2 each supply four amounts, and the totals add
             ' the two records.
-            If Data.BatchRunner.ProcessFifthBatch("", True) Then
+            If Data.BatchRunner.OpenReportAmountColumnTable("", True) Then
                 Apollo.ApolloAPI.sx_Go(1)
                 ScrP1 = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(776202))
                 ScrP2 = Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(776244))

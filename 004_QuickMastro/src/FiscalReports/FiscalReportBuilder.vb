@@ -111,7 +111,7 @@ Namespace FiscalReports
                 .ColAlignment(4) = DataGridViewContentAlignment.MiddleRight
             End With
 
-            BatchRunner.ProcessFifthBatch("", True)
+            BatchRunner.OpenReportAmountColumnTable("", True)
             sx_Go(1)
             firstAccount = sx_GetString(StringTable.GetString2(410562))
             secondAccount = sx_GetString(StringTable.GetString2(410584))

@@ -214,7 +214,7 @@ Namespace FixedAssetAnnotations
             'RICOSTRUISCO LE STRUTTURE PER REDAZIONE INIZIALI
             ExportTasks.ExportSortedRecords()
 
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
             iRisposta = 0
             iRecIniziale = 1
             iRecFinale = 1

@@ -64,7 +64,7 @@ Partial Friend Class FixedAssets
             flexCespiti.Enabled = True
         End If
 
-        Global.Data.BatchRunner.ProcessFifthBatch("", True)
+        Global.Data.BatchRunner.OpenReportAmountColumnTable("", True)
 
         ' Only the first record's field decides the button state below. The table is closed right
         ' after the read.

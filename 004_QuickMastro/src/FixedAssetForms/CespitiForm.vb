@@ -50,7 +50,7 @@ Partial Friend Class FixedAssets
 
         ' This runs only after the modal dialog has closed, so the record at position 1 is
         ' rewritten after the user's edits, whatever the user chose.
-        BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True)
         Apollo.ApolloAPI.sx_Go(1)
         Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(363512), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(StringTable.GetString2(30576)))
         Apollo.ApolloAPI.sx_Close()

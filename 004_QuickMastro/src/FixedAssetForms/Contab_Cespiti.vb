@@ -74,7 +74,7 @@ Partial Friend Class FixedAssets
         ' at 1.
         Dim MatDataSend(500) As String
         Dim indiceDS As Object = 1
-        Data.BatchRunner.RunSecondaryCapture("", True)
+        Data.BatchRunner.OpenReportOutputTextTable("", True)
 
         ' The table is checked for end-of-file before the first read, and it is closed on both
         ' branches.

@@ -200,9 +200,9 @@ Partial Friend Class FixedAssets
                 If MsgBox("Cancellazioni Ammortamenti " & Chr(13) &
                               "Iniziamo i lavori?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, msgTitle) = vbYes Then
                     DeleteMarkedRecords()
-                    BatchRunner.ProcessFifthBatch("", True)
+                    BatchRunner.OpenReportAmountColumnTable("", True)
                     Apollo.ApolloAPI.sx_Go(1)
-                    ' Record 1 of the file opened by ProcessFifthBatch has MA_CAUSALE set to "F3".
+                    ' Record 1 of the file opened by OpenReportAmountColumnTable has MA_CAUSALE set to "F3".
                     Apollo.ApolloAPI.sx_Replace("MA_CAUSALE", 1024, ByteConverter.ToDefaultBytes("F3"))
                     Apollo.ApolloAPI.sx_Close()
                     ' Delete is disabled and posting is enabled only after a confirmed deletion.

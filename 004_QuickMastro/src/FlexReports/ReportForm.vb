@@ -242,7 +242,7 @@ ExportFailed:
         Dim progress As New ProgressForm()
 
         ' The report settings come from record 1. filterCode controls the optional second pass.
-        BatchRunner.ProcessFifthBatch("", True)
+        BatchRunner.OpenReportAmountColumnTable("", True)
         Apollo.ApolloAPI.sx_Go(1)
         settingA = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(375088))
         filterCode = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(375110))
@@ -631,7 +631,7 @@ ExportFailed:
         ' the group codes are sought in.
         If keepOpen = 0 Then Apollo.ApolloAPI.sx_CloseAll()
         If ReportType = StringTable.GetString2(88) Then
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
         Else
             BatchRunner.OpenReportTertiaryTable("", True)
         End If

@@ -49,7 +49,7 @@ Namespace GridExport2
             Dim PercCompl As Integer = 0
             Dim pArea As Integer = 0
             ImportGridToDatabase = True
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
 
             Dim sDescrTab As String
             Dim sDescr As String
@@ -191,7 +191,7 @@ Namespace GridExport2
             Dim qCollegati As Integer = 0
             RebuildDatabaseFromGrid = True
             BatchRunner.RunOrderedPageBatch(StringTable.GetString2(70), True)
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
             BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
 
             Dim sDescrCaus As String

@@ -367,7 +367,7 @@ Namespace GridReports
 
             ' This collects codes of two registration types from the secondary capture:
             ' GetString2(58) into sMastri and GetString2(330) into sCausale.
-            Data.BatchRunner.RunSecondaryCapture("", True)
+            Data.BatchRunner.OpenReportOutputTextTable("", True)
             ApolloAPI.sx_GoTop()
             If ApolloAPI.sx_RecCount() > 30 Then
                 ReDim sCausale(ApolloAPI.sx_RecCount(), 2)

@@ -77,8 +77,8 @@ Partial Friend Class InvoiceEntryForm
 		Call AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, Nothing)
 
 		'-----------------------------------IMPOSTAZIONI CLIENTE
-		If BatchRunner.ProcessFifthBatch("", True) Then
-			' The defaults are read only when ProcessFifthBatch succeeds. Otherwise the config
+		If BatchRunner.OpenReportAmountColumnTable("", True) Then
+			' The defaults are read only when OpenReportAmountColumnTable succeeds. Otherwise the config
 			' values stay Nothing and CustomerCode stays empty.
 			Apollo.ApolloAPI.sx_Go(1)
 

@@ -85,7 +85,7 @@ Namespace InvoiceEntry3
             IsLoading = True
             CeeMask.Text = StringTable.GetString2(360)
             AppState.TableMode = 2
-            If BatchRunner.ProcessFifthBatch("", True) Then
+            If BatchRunner.OpenReportAmountColumnTable("", True) Then
                 ApolloAPI.sx_Go(1)
                 VatRegister = ApolloAPI.sx_GetString(StringTable.GetString2(320712))
                 DefaultVatDate = ApolloAPI.sx_GetString(StringTable.GetString2(320724))

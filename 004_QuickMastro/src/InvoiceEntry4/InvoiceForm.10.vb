@@ -63,7 +63,7 @@ Partial Class InvoiceForm
         ResizeToScreen()
         ResetForm()
 
-        Data.BatchRunner.ProcessFifthBatch("", True)
+        Data.BatchRunner.OpenReportAmountColumnTable("", True)
         ' The default payment code is always taken from the first record.
         sx_Go(1)
         _paymentCode = sx_GetString(StringTable.GetString2(93816))

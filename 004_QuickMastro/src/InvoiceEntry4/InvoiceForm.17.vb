@@ -64,7 +64,7 @@ Partial Friend Class InvoiceForm
         Dim nomematcliforResearch, iCodMatclifor, betweenStr, iCodicePagamento As String
         Dim cMatclifori(15) As String
 
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
 
         nRift = 1
 

@@ -67,7 +67,7 @@ Partial Friend Class InvoiceForm
         ResetForm()
 
 
-        Data.BatchRunner.ProcessFifthBatch("", True)
+        Data.BatchRunner.OpenReportAmountColumnTable("", True)
 
 
         Dim lNum As String

@@ -182,7 +182,7 @@ Partial Friend Class InvoiceForm
 
         ResetInvoiceFields()
 
-        Data.BatchRunner.ProcessFifthBatch("", True)
+        Data.BatchRunner.OpenReportAmountColumnTable("", True)
 
         Apollo.ApolloAPI.sx_Go(1)
 
@@ -245,7 +245,7 @@ Partial Friend Class InvoiceForm
 
         ResetInvoiceFields()
 
-        Data.BatchRunner.ProcessFifthBatch("", True)
+        Data.BatchRunner.OpenReportAmountColumnTable("", True)
 
         Apollo.ApolloAPI.sx_Go(1)
 

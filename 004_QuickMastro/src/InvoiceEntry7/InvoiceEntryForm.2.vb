@@ -116,7 +116,7 @@ Partial Friend Class InvoiceEntryForm
 
         ' Defaults are read only when the batch call succeeds. If it fails, the client and account
         ' fields stay empty and the Apollo values keep their previous contents.
-        If ProcessFifthBatch("", True) Then
+        If OpenReportAmountColumnTable("", True) Then
             sx_Go(1)
 
             ApolloUserName = sx_GetString(GetString2(320724))

@@ -460,7 +460,7 @@ TornaQua:
         AppState.NumberingMode = 2
 
         ' MA_CONTRIC is read into both DefaultVatCode and StandardVatCode.
-        If Data.BatchRunner.ProcessFifthBatch("", True) Then
+        If Data.BatchRunner.OpenReportAmountColumnTable("", True) Then
             Apollo.ApolloAPI.sx_Go(1)
             DefaultVatCode = Apollo.ApolloAPI.sx_GetString("MA_CONTRIC")
             DefaultVatDescription = Apollo.ApolloAPI.sx_GetString("MA_CONTRAC")

@@ -8,7 +8,7 @@ Partial Friend Class InvoiceEntryForm
             ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.blnSmartClient, SessionState.AppState.ItemCount, False)
             Me.BackColor = SessionState.AppState.HeaderColor
 
-            If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then
+            If ControlTheming.AppUtilities.IsDarkColor(SessionState.AppState.HeaderColor, 175) Then
                 ControlTheming.AppUtilities.AutoForeColorControls(Me, Color.White, SessionState.AppState.HeaderColor)
             End If
 

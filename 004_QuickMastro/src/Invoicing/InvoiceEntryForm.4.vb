@@ -35,7 +35,7 @@ Partial Friend Class InvoiceEntryForm
 
         ' Company settings are read only when this returns True. Otherwise CompanyCode stays empty
         ' and LinkedDescription stays Nothing.
-        If BatchRunner.ProcessFifthBatch("", True) = True Then
+        If BatchRunner.OpenReportAmountColumnTable("", True) = True Then
             ' All sx_GetString reads must stay between sx_Go and sx_Close.
             ApolloAPI.sx_Go(1)
             CompanyCode = ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(318292)).Trim()

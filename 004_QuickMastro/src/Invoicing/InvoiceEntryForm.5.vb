@@ -249,7 +249,7 @@ Partial Friend Class InvoiceEntryForm
                 ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                 ApolloAPI.sx_Close()
             End If
-            If BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True) Then
+            If BatchRunner.OpenReportOutputTextTable(StringTable.GetString2(70), True) Then
                 For nRiga = 0 To FlexScadenze.RowCount - 1
                     sRecord = FlexScadenze.TextMatrix(nRiga, 5)
                     ' Column 5 holds the due-date record number. Rows with zero or blank are not

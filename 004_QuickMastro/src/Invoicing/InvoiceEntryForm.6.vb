@@ -155,7 +155,7 @@ Partial Friend Class InvoiceEntryForm
             End If
 
             ' 02/04/2013 MODIFICHE al TITOLO della ProceduraFattura
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
             If Me.chkFatNC.Checked = True Then
                 scampoFatturaNC = StringTable.GetString2(110500)
             Else

@@ -33,7 +33,7 @@ Partial Friend Class InvoiceEntryForm
             AppState.Column7 = "Numeric;10;0;Codice"
             AppState.Column8 = "Numeric;10;0;Codice"
             AppState.DescriptionColumn = "Character(30);Descrizione"
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
             sx_GoTop()
             n = 1
             Do Until sx_Eof()

@@ -77,7 +77,7 @@ Partial Friend Class InvoiceForm
         FitToScreen()
         ResetForm()
 
-        Data.BatchRunner.ProcessFifthBatch("", True)
+        Data.BatchRunner.OpenReportAmountColumnTable("", True)
 
         ' Record 1 holds the price list shared by all document kinds.
         Apollo.ApolloAPI.sx_Go(1)

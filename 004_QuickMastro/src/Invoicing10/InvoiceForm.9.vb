@@ -226,7 +226,7 @@ Partial Friend Class InvoiceForm
 		'visualizza tipo documento nel titolo
 		Call ResetForm()
 		'sbianca Dati Cliente
-		Call Data.BatchRunner.ProcessFifthBatch("", True)
+		Call Data.BatchRunner.OpenReportAmountColumnTable("", True)
 		'read default data from table directly in case props change
 		'prendi dati default
 		sx_Go(1)

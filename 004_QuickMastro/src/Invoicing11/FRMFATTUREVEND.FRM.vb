@@ -348,7 +348,7 @@ Partial Friend Class InvoiceForm
         ResetForm()
 
 
-        Data.BatchRunner.ProcessFifthBatch("", True)
+        Data.BatchRunner.OpenReportAmountColumnTable("", True)
         ' The default payment code comes from record 1 of this table.
         Apollo.ApolloAPI.sx_Go(1)
         _defaultPaymentCode = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(93816))

@@ -73,7 +73,7 @@ Partial Friend Class InvoiceForm
         Dim f, quale As Integer
         Dim Descrpag(15) As String
 
-        Data.BatchRunner.RunSecondaryCapture("", True)
+        Data.BatchRunner.OpenReportOutputTextTable("", True)
 
         quale = 1
         f = 1

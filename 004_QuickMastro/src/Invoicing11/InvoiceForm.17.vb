@@ -62,7 +62,7 @@ Partial Friend Class InvoiceForm
 		
 		ResetForm()
 		
-		Data.BatchRunner.ProcessFifthBatch("", True)
+		Data.BatchRunner.OpenReportAmountColumnTable("", True)
 		Apollo.ApolloAPI.sx_Go(CInt(1))
 		_defaultPaymentCode = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(93816)) ' cod pag default
 		Apollo.ApolloAPI.sx_Close()

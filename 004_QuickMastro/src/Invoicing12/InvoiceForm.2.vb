@@ -69,7 +69,7 @@ Partial Friend Class InvoiceForm
         ' Defaults are read only when this call returns True. Otherwise the VAT codes,
         ' descriptions and currency symbol stay Nothing, while _currencyCode and DefaultFaCode
         ' stay empty strings.
-        If Data.BatchRunner.ProcessFifthBatch("", True) = True Then
+        If Data.BatchRunner.OpenReportAmountColumnTable("", True) = True Then
             ' Each group of reads takes its values from the position set by the sx_Go just above
             ' it, so a read must not be moved across an sx_Go.
             Apollo.ApolloAPI.sx_Go(1)

@@ -55,7 +55,7 @@ Partial Friend Class AccountEntryForm
 
 		comboMastro.Items.Clear()
 
-		Call Data.BatchRunner.RunSecondaryCapture("", True)
+		Call Data.BatchRunner.OpenReportOutputTextTable("", True)
 
 		Dim descr As String
 		Dim gruppo As String

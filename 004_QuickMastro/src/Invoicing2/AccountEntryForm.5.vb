@@ -192,7 +192,7 @@ Partial Friend Class AccountEntryForm
         Else ' quì entro se il mastro è inesistente
             ' If the master isn't found at first, the secondary data is searched. Only if it is
             ' missing there too is the master rejected.
-            Call BatchRunner.RunSecondaryCapture("", True)
+            Call BatchRunner.OpenReportOutputTextTable("", True)
             If Not sx_Seek(CStr(Puntatore)) Then
                 sx_CloseAll()
                 MsgBoxOverrides.MsgBox(StringTable.GetString2(648290), MsgBoxStyle.Critical, StringTable.GetString2(1720))

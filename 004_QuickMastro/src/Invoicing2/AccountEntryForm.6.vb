@@ -68,7 +68,7 @@ Namespace Invoicing2
             ' characters. For example, group "4" with ledger "12" gives "412".
             mastro = Mid(mskGruppo.Text, 1, 1) &
                 Mid(mskMastro.Text & Resources2.StringTable.GetString2(498), 1, 2)
-            Global.Data.BatchRunner.RunSecondaryCapture("", True)
+            Global.Data.BatchRunner.OpenReportOutputTextTable("", True)
 
             mastroF = Resources2.StringTable.GetString2(
                 648478) & mastro & Resources2.StringTable.GetString2(1978)
@@ -581,7 +581,7 @@ Namespace Invoicing2
                 Loop Until i > 100
 
                 i = 0
-                Global.Data.BatchRunner.RunSecondaryCapture("", True)
+                Global.Data.BatchRunner.OpenReportOutputTextTable("", True)
 
                 Apollo.ApolloAPI.sx_GoTop()
 

@@ -68,7 +68,7 @@ startdup:
         If SubjectType = "C" Or SubjectType = "P" Then
             If Trim(txtCodFondo.Text) = "" Then
                 cCoservSN = cSeqCo
-                Call Data.BatchRunner.RunSecondaryCapture("", True)
+                Call Data.BatchRunner.OpenReportOutputTextTable("", True)
                 Call sx_Seek(cSeqCo)
                 If sx_Found() <> 0 Then cCoservSN = sx_GetString("e").Trim
                 Call sx_Close()

@@ -29,7 +29,7 @@ Partial Friend Class InvoiceEntryForm
         Dim SegnoAvere As String = StringTable.GetString2(64)
         Dim sgnCns As String = StringTable.GetString2(46)
 
-        If BatchRunner.ProcessFifthBatch("", True) Then
+        If BatchRunner.OpenReportAmountColumnTable("", True) Then
             ' Record 1 holds the debit, credit and VAT causali. Record 2 holds the expense
             ' causale, read from the same field as the credit one.
             sx_Go(1)

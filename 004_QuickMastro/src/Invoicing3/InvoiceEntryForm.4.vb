@@ -178,7 +178,7 @@ Partial Friend Class InvoiceEntryForm
 		
 		ResetFields()
 		
-		Data.BatchRunner.ProcessFifthBatch("", True)
+		Data.BatchRunner.OpenReportAmountColumnTable("", True)
 		Apollo.ApolloAPI.sx_Go(1)
 		
 		_documentCode = Apollo.ApolloAPI.sx_GetString("93816")

@@ -60,7 +60,7 @@ Partial Friend Class InvoiceEntryForm
 
 		ResetFields()
 
-		Data.BatchRunner.ProcessFifthBatch("", True)
+		Data.BatchRunner.OpenReportAmountColumnTable("", True)
 		Apollo.ApolloAPI.sx_Go(1)
 		Me._documentCode = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(93816))
 		Apollo.ApolloAPI.sx_Close()

@@ -55,7 +55,7 @@ Partial Friend Class InvoiceForm
 
         ' Each BatchRunner call opens a table that the sx_ calls then act on until sx_Close. Reads
         ' must stay inside their own open/close pair.
-        Call Data.BatchRunner.ProcessFifthBatch("", True)
+        Call Data.BatchRunner.OpenReportAmountColumnTable("", True)
         Apollo.ApolloAPI.sx_Go(1)
         DefaultPaymentCode = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(93816))
         Apollo.ApolloAPI.sx_Close()

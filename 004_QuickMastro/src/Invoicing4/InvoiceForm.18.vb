@@ -90,7 +90,7 @@ Partial Friend Class InvoiceForm
     Dim WW As Integer
 
     Dim lsTipoPagamentoChoice(15) As String
-    BatchRunner.RunSecondaryCapture("", True)
+    BatchRunner.OpenReportOutputTextTable("", True)
 
 
     IndX = 1

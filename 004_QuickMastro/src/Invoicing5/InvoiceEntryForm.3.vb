@@ -80,7 +80,7 @@ Partial Friend Class InvoiceEntryForm
 
         ' Settings are read only when this call returns True. Otherwise DefaultCustomerCode stays
         ' "" and the other config values stay Nothing.
-        If Global.Data.BatchRunner.ProcessFifthBatch("", True) Then
+        If Global.Data.BatchRunner.OpenReportAmountColumnTable("", True) Then
             Apollo.ApolloAPI.sx_Go(1)
             ConfigValue1 = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(320724))
             ConfigValue2 = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(320712))

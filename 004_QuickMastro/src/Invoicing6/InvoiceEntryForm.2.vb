@@ -65,7 +65,7 @@ Partial Friend Class InvoiceEntryForm
         AppUtilities.ApplyDefaultTheme(Me, Color.White, Nothing)
         ' Defaults are read only when this batch call returns True. Otherwise these fields stay
         ' unset.
-        If BatchRunner.ProcessFifthBatch("", True) Then
+        If BatchRunner.OpenReportAmountColumnTable("", True) Then
             Apollo.ApolloAPI.sx_Go(1)
             _reference = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(320724))
             _defaultVatCode = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(320712))

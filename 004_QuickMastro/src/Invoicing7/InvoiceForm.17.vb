@@ -428,7 +428,7 @@ ErrorHandler:
             ConfigureGrid()
             ResetForm()
 
-            Global.Data.BatchRunner.ProcessFifthBatch("", True)
+            Global.Data.BatchRunner.OpenReportAmountColumnTable("", True)
             Apollo.ApolloAPI.sx_Go(1)
             _companyName = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(93816))
             Apollo.ApolloAPI.sx_Close()

@@ -308,7 +308,7 @@ Partial Class InvoiceForm
 		
 		ResetForm()
 		
-		Call Data.BatchRunner.ProcessFifthBatch("", True)
+		Call Data.BatchRunner.OpenReportAmountColumnTable("", True)
 		
 		ApolloAPI.sx_Go(1)
 		_companyName = ApolloAPI.sx_GetString("ALFA->SERIE")

@@ -108,7 +108,7 @@ Partial Friend Class InvoiceSettingsForm
         Me.comboMastroClienti.Items.Add(Space(3) + Space(2) + Mid$(StringTable.GetString2(79002) + Space(30), 1, 30) + Space(2))
 
 
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
         Apollo.ApolloAPI.sx_GoTop()
         While Apollo.ApolloAPI.sx_Eof = 0
             tmpContoRaz = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(79034))

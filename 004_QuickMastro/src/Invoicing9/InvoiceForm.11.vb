@@ -63,7 +63,7 @@ Partial Friend Class InvoiceForm
         ConfigureGrid()
         FitLayout()
         ResetForm()
-        Data.BatchRunner.ProcessFifthBatch("", True)
+        Data.BatchRunner.OpenReportAmountColumnTable("", True)
 
         sx_Go(1)
         _defaultPaymentCode = sx_GetString(GetString2(93816))

@@ -82,7 +82,7 @@ Partial Friend Class InvoiceForm
         Dim cpagam(15) As String
 
 
-        Call BatchRunner.RunSecondaryCapture("", True)
+        Call BatchRunner.OpenReportOutputTextTable("", True)
 
         '------------------
         nRecord = 1

@@ -275,7 +275,7 @@ Partial Class InvoiceForm
         Call ResetForm()
 
 
-        Data.BatchRunner.ProcessFifthBatch("", True)
+        Data.BatchRunner.OpenReportAmountColumnTable("", True)
 
         ' Record 1 holds the default payment code, whatever the register.
         sx_Go(1)

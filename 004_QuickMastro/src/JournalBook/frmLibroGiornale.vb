@@ -306,7 +306,7 @@ Friend Class frmLibroGiornale
 		If UseThemeColors Then
 			ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.FormPositionX, SessionState.AppState.ItemCount, False)
 			Me.BackColor = SessionState.AppState.HeaderColor
-			If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then
+			If ControlTheming.AppUtilities.IsDarkColor(SessionState.AppState.HeaderColor, 175) Then
 				ControlTheming.AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
 			End If
 		Else

@@ -140,7 +140,7 @@ Namespace LedgerBalances
                 mastroTotal = 1
             Else
                 mastroCount = 1
-                BatchRunner.RunSecondaryCapture("", True)
+                BatchRunner.OpenReportOutputTextTable("", True)
                 Apollo.ApolloAPI.sx_GoTop()
                 If Not Apollo.ApolloAPI.sx_Eof() Then
                     Do

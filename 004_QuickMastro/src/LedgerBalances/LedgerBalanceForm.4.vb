@@ -123,7 +123,7 @@ Partial Friend Class LedgerBalanceForm
             Me.Top = AppState.ItemCount
             windowBounds = AppUtilities.PositionForm(Me, AppState.FormLeft, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
-            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) Then
                 AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
         Else

@@ -61,7 +61,7 @@ Namespace LedgerBalances
             Dim liqs As New List(Of classConti)
             Dim sCodiceLetto As String
             iX = 1
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
             ApolloAPI.sx_GoTop()
             If Not ApolloAPI.sx_Eof() Then
                 Do While True

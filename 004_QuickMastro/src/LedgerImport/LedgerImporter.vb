@@ -186,7 +186,7 @@ Namespace LedgerImport
                     AppState.ArchiveKey = AppState.ClientNote
                     FileServices.FileSetup.rll_setfile()
                     BatchRunner.RunOrderedPageBatch("", True)
-                    BatchRunner.RunSecondaryCapture("", True) ' step data base riga 2 caricamento scadenzario 
+                    BatchRunner.OpenReportOutputTextTable("", True) ' step data base riga 2 caricamento scadenzario 
 
                     Dim regxaggiornare As Integer = sx_RecCount()
                     Dim numeroregistrazionipnr As Integer = 0

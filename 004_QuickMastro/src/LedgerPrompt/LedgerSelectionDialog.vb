@@ -21,7 +21,7 @@ Friend Class LedgerSelectionDialog
         If UseAlternateTheme = True Then
             ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.LayoutMode, SessionState.AppState.ItemCount, False)
             BackColor = SessionState.AppState.HeaderColor
-            If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) = True Then ControlTheming.AppUtilities.AutoForeColorControls(Me, Color.White, SessionState.AppState.HeaderColor)
+            If ControlTheming.AppUtilities.IsDarkColor(SessionState.AppState.HeaderColor, 175) = True Then ControlTheming.AppUtilities.AutoForeColorControls(Me, Color.White, SessionState.AppState.HeaderColor)
         Else
             Call ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         End If

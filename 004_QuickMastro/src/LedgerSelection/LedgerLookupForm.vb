@@ -306,7 +306,7 @@ Friend Class LedgerLookupForm
 
     Private Sub CaricaMastri()
         comboMastro.Items.Clear()
-        Data.BatchRunner.RunSecondaryCapture("", True)
+        Data.BatchRunner.OpenReportOutputTextTable("", True)
         sx_GoTop()
         comboMastro.Items.Add(("%" & Space(2) & "Tutti i mastri" & Space(2) & "%"))
         Do While sx_Eof() = 0

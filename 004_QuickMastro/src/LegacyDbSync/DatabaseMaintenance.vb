@@ -91,7 +91,7 @@ Module DatabaseMaintenance
         Else
             ' With no record in this series, Codice must exist in the capture table, and the
             ' series starts from the default suffix.
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
             If Not sx_Seek(Chiave_) Then
                 sx_CloseAll()
                 QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(1133500) + Codice + StringTable.GetString2(1133548), MsgBoxStyle.Critical, StringTable.GetString2(1720))
@@ -242,7 +242,7 @@ Module DatabaseMaintenance
         ReDim Rec_(15000)
 
         DittaDa_ = "" : AgenteDa_ = ""
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
         ' DittaDa_ and AgenteDa_ stay empty when Codice is not in the capture table.
         If sx_Seek(Codice) Then
             DittaDa_ = sx_GetString(StringTable.GetString2(131136)).Trim()

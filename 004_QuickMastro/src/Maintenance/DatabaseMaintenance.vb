@@ -95,7 +95,7 @@ Module DatabaseMaintenance
 
         ' Cancel returns False. No data has been touched at this point.
         If MsgBox(GetString2(1257424), vbQuestion + vbOKCancel, GetString2(1720)) = vbCancel Then Exit Function
-        BatchRunner.ProcessFifthBatch(, True)
+        BatchRunner.OpenReportAmountColumnTable(, True)
         ApolloAPI.sx_Go(1)
         Dim ProgrCliente As String = ApolloAPI.sx_GetString(GetString2(264340))
         Dim sconto As Decimal = ApolloAPI.sx_GetDouble(GetString2(314600))
@@ -184,7 +184,7 @@ Module DatabaseMaintenance
         ' Pack runs after the loop and physically removes the records marked deleted inside it.
         ApolloAPI.sx_Select(BatchRunner.LastIndexThird) : ApolloAPI.sx_Pack()
 
-        BatchRunner.ProcessFifthBatch(GetString2(70), True)
+        BatchRunner.OpenReportAmountColumnTable(GetString2(70), True)
         ApolloAPI.sx_Go(1)
         ApolloAPI.sx_Replace(GetString2(265218), 1024, ByteConverter.ToDefaultBytes(GetString2(480)))
         ApolloAPI.sx_PutDouble(GetString2(314600), 0)
@@ -294,7 +294,7 @@ Module DatabaseMaintenance
     End Function
 
     Public Function ReadStoredValue() As String
-        BatchRunner.ProcessFifthBatch(, True)
+        BatchRunner.OpenReportAmountColumnTable(, True)
         ApolloAPI.sx_Go(1)
         ' As a side effect, AppState.DefaultDateText is overwritten with the stored field.
         AppState.DefaultDateText = ApolloAPI.sx_GetString(GetString2(265218))

@@ -105,7 +105,7 @@ Module DatabaseMaintenance
 
         ' Company codes are first collected into the two arrays by emission type while only this
         ' table is open. The cleanup below then reopens another table and works through them.
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
 
         sx_GoTop()
         Do While True
@@ -282,7 +282,7 @@ Module DatabaseMaintenance
         Dim QPC As Integer, Prog As Integer
         Dim CodAu As String, Pers As String, Person As String
 
-        BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True)
         sx_Go(1)
         sx_PutDouble(StringTable.GetString2(1133928), 0)
         sx_PutDouble(StringTable.GetString2(1133944), 0)
@@ -505,7 +505,7 @@ Module DatabaseMaintenance
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.RunThirdPass2(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnUTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()
@@ -856,7 +856,7 @@ GestioneErrore:
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True)
         sx_Go(1)
         sx_PutDouble(StringTable.GetString2(1133928), 0)
         sx_PutDouble(StringTable.GetString2(1133944), 0)
@@ -1076,7 +1076,7 @@ GestioneErrore:
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.RunThirdPass2(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnUTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()
@@ -1209,7 +1209,7 @@ GestioneErrore:
         sx_Replace(StringTable.GetString2(134854), 1024, ByteConverter.ToDefaultBytes(StringTable.GetString2(894)))
         sx_Close()
 
-        BatchRunner.RunSecondaryCapture(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportOutputTextTable(StringTable.GetString2(70), True)
         sx_GoTop()
         Do While True
             If sx_Eof() Then Exit Do
@@ -1249,7 +1249,7 @@ GestioneErrore:
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True)
         sx_Go(1)
         sx_PutDouble(StringTable.GetString2(1133928), 0)
         sx_PutDouble(StringTable.GetString2(1133944), 0)
@@ -1458,7 +1458,7 @@ GestioneErrore:
         sx_Commit()
         sx_CloseAll()
 
-        BatchRunner.RunThirdPass2(StringTable.GetString2(70), True)
+        BatchRunner.OpenReportExtraColumnUTable(StringTable.GetString2(70), True)
         sx_Zap()
         sx_Commit()
         sx_CloseAll()

@@ -740,7 +740,7 @@ EventExitSub:
             AppUtilities.PositionForm(Me, AppState.ItemSize, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
             ' White text is used on header colours darker than the 175 threshold.
-            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) Then
                 AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
         Else

@@ -230,7 +230,7 @@ Friend Class MonthSelectionForm
             Me.Top = AppState.ItemCount
             AppUtilities.PositionForm(Me, AppState.MDIWindowLeft, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
-            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) Then
                 Call AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
         Else

@@ -522,7 +522,7 @@ Friend Class OperationNavigatorForm
 			thisForm = Me
 			ControlTheming.AppUtilities.PositionForm(thisForm, SessionState.AppState.ThemeMode, SessionState.AppState.ItemCount, False)
 			Me.BackColor = SessionState.AppState.HeaderColor
-			If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then
+			If ControlTheming.AppUtilities.IsDarkColor(SessionState.AppState.HeaderColor, 175) Then
 				ControlTheming.AppUtilities.AutoForeColorControls(CType(Me, System.Windows.Forms.Control), Color.White, SessionState.AppState.HeaderColor)
 			End If
 		Else

@@ -73,7 +73,7 @@ Namespace OrderImport
 			'
 			Call ApolloAPI.sx_CloseIndexes()
 			'
-			Call Data.BatchRunner.RunSecondaryCapture("", True)
+			Call Data.BatchRunner.OpenReportOutputTextTable("", True)
 			'
 			Call Data.BatchRunner.OpenReportTertiaryTable(Resources2.StringTable.GetString2(70), True)
 			'

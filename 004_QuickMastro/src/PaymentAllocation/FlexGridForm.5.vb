@@ -60,7 +60,7 @@ Namespace PaymentAllocation
             BatchRunner.RunZoneSequence(StringTable.GetString2(70), True)
             sx_CloseIndexes()
             BatchRunner.OpenReportTertiaryTable("", True)
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
             BatchRunner.RunBankSequence("", True)
 
             sx_Select(BatchRunner.Setting74)

@@ -25,7 +25,7 @@ Partial Class PaymentScheduleForm
         Currency = ""
 
         ' ApolloVersion stays empty unless this call succeeds.
-        If BatchRunner.ProcessFifthBatch("", True) = True Then
+        If BatchRunner.OpenReportAmountColumnTable("", True) = True Then
             'APOLLO
             sx_Go(1)
             '

@@ -105,7 +105,7 @@ Partial Friend Class PaymentScheduleForm
             End If
         End If
 
-        Call BatchRunner.RunSecondaryCapture("", True)
+        Call BatchRunner.OpenReportOutputTextTable("", True)
 
         If chkFatNC.Checked = True Then
             Afser = "A021"

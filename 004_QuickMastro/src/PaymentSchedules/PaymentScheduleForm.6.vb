@@ -35,7 +35,7 @@ Partial Friend Class PaymentScheduleForm
 
             SessionState.AppState.LookupTable = Resources2.StringTable.GetString2(82)
 
-            Call Data.BatchRunner.RunSecondaryCapture("", True)
+            Call Data.BatchRunner.OpenReportOutputTextTable("", True)
 
             ApolloAPI.sx_GoTop()
             Riga = 1

@@ -145,7 +145,7 @@ Friend Class PercipienteDialog
             AppUtilities.PositionForm(Me, AppState.ThemeMode, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
 
-            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) = True Then
+            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) = True Then
                 Call AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
 

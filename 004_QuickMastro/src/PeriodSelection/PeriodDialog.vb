@@ -100,7 +100,7 @@ Friend Class PeriodDialog
             CurrForm = Me
             ControlTheming.AppUtilities.PositionForm(CurrForm, SessionState.AppState.ThemeStyle, SessionState.AppState.ItemCount, False)
             Me.BackColor = SessionState.AppState.HeaderColor
-            If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) = True Then
+            If ControlTheming.AppUtilities.IsDarkColor(SessionState.AppState.HeaderColor, 175) = True Then
                 Call ControlTheming.AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
             End If
         Else

@@ -99,7 +99,7 @@ Friend Class PrintOptionsForm
 			Dim storedDate, fieldName, formattedDate As String
 			Dim formatter As New QuickMastro.DateFormatter()
 			formattedDate = formatter.Format(_endDate, StringTable.GetString2(1114))
-			Global.Data.BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
+			Global.Data.BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True)
 			' Reads and writes below act on the first record.
 			Apollo.ApolloAPI.sx_GoTop()
 			' Only the first three characters of _mode pick the field to update. The padding
@@ -325,11 +325,11 @@ Friend Class PrintOptionsForm
 	Private Sub PrintOptionsForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 		Dim selectionSuffix As String
 		' _centerOnParent selects the theming path here. Text turns white only when
-		' AppUtilities.EqLorlobmor reports HeaderColor dark against 175.
+		' AppUtilities.IsDarkColor reports HeaderColor dark against 175.
 		If _centerOnParent Then
 			AppUtilities.PositionForm(Me, AppState.StyleIndex, AppState.ItemCount, False)
 			Me.BackColor = AppState.HeaderColor
-			If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+			If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) Then
 				AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
 			End If
 		Else

@@ -80,7 +80,7 @@ Friend Class ProRataForm
             sx_Close()
         End If
         '---------------------------------------------------------
-        BatchRunner.ProcessFifthBatch("", True)
+        BatchRunner.OpenReportAmountColumnTable("", True)
         '---------------------------------------------------------
         sx_Go(1)
         _vatCodeId = sx_GetString("IdiVAorata")

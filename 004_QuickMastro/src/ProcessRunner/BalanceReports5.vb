@@ -26,7 +26,7 @@ Namespace ProcessRunner
         ''' that point is returned.
         ''' </summary>
         Public Function BuildBalanceSheet(ByRef testa As Integer, ByRef mesata2 As String, sTipo As String, Optional bDecimali As Boolean = False, Optional bDataPeriodo As Boolean = False, Optional bEscludiChiusure As Boolean = False, Optional bIsFromMenu As Boolean = False) As Dictionary(Of String, strcFaSaldi)
-            BatchRunner.ProcessFifthBatch("", True)
+            BatchRunner.OpenReportAmountColumnTable("", True)
             ' The three special account codes come from the first record of the area opened just
             ' above. That area is closed again before the journal is opened.
             sx_Go(1)

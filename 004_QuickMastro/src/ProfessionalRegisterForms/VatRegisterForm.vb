@@ -978,7 +978,7 @@ Partial Friend Class VatRegisterForm
 			codeIndex = codeIndex + 1
 		Loop Until codeIndex > 30
 
-		BatchRunner.RunSecondaryCapture("", True)
+		BatchRunner.OpenReportOutputTextTable("", True)
 		Apollo.ApolloAPI.sx_GoTop()
 		Do Until Apollo.ApolloAPI.sx_Eof() <> 0
 			codeValue = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(256366)).Trim()

@@ -26,7 +26,7 @@ Public Class frmAddAgenda
             Me.Left = AppState.FormLeft : Me.Top = AppState.ItemCount
             AppUtilities.PositionForm(Me, AppState.FormLeft, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
-            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) Then
                 AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
         Else

@@ -95,7 +95,7 @@ Partial Public Class frm_Bilanci_ETS
 
         ' Nothing is written to the text boxes or the database unless this batch call returns
         ' True. sx_Close is called only on that path.
-        If Data.BatchRunner.ProcessFifthBatch(Resources2.StringTable.GetString2(70), True) = True Then
+        If Data.BatchRunner.OpenReportAmountColumnTable(Resources2.StringTable.GetString2(70), True) = True Then
             Select Case intMask
                 Case 1
                     txtCodCASSA.Text = SessionState.AppState.CurrentCode

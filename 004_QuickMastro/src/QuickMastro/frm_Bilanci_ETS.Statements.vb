@@ -123,7 +123,7 @@ Partial Public Class frm_Bilanci_ETS
     ''' <summary>Reads the saved cash (record 1) and bank (records 2-6) slot codes.</summary>
     Private Sub LoadSlots()
         Dim codes() As TextBox = {txtCodCASSA, txtCodBanca1, txtCodBanca2, txtCodBanca3, txtCodBanca4, txtCodBanca5}
-        If Data.BatchRunner.ProcessFifthBatch("", False) Then
+        If Data.BatchRunner.OpenReportAmountColumnTable("", False) Then
             For i As Integer = 0 To 5
                 If sx_RecCount() > i Then
                     sx_Go(i + 1)

@@ -211,13 +211,13 @@ path_di_uscita:
 
 
     ''' <summary>
-    ''' Clears a saved slot only when ProcessFifthBatch returns True. Index 1 is the cash slot in
+    ''' Clears a saved slot only when OpenReportAmountColumnTable returns True. Index 1 is the cash slot in
     ''' record 1, and 21 to 25 are bank slots 1 to 5 in records 2 to 6. Any other index changes no
     ''' record, but sx_Close still runs.
     ''' </summary>
     Private Sub ClearDeskEntry(ByVal index As Short)
 
-        If BatchRunner.ProcessFifthBatch(passwordsblocco, True) Then
+        If BatchRunner.OpenReportAmountColumnTable(passwordsblocco, True) Then
 
             Select Case index
 

@@ -53,7 +53,7 @@ Partial Public Class frm_FTE_DettaglioFA
 
         ' If the batch fails, the method returns before any field or grid is filled. The
         ' class-level codes then keep values from any earlier call.
-        If Not BatchRunner.ProcessFifthBatch("", True) Then Exit Sub
+        If Not BatchRunner.OpenReportAmountColumnTable("", True) Then Exit Sub
 
         ' Every code is read from record 1, and the area is closed before the lookups below.
         Apollo.ApolloAPI.sx_Go(1)
@@ -73,7 +73,7 @@ Partial Public Class frm_FTE_DettaglioFA
         Dim descrizioneAliquota As String = ""
         ' The secondary result is not checked. Its position is closed further down whether or not
         ' the tertiary capture succeeds.
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
         If BatchRunner.OpenReportTertiaryTable("", True) Then
 
             Dim strCODICE As String = FaiAccountCode
@@ -158,7 +158,7 @@ Partial Public Class frm_FTE_DettaglioFA
             SupplierAccountCode = pubCallerForm.listaFATTURE(pubiIdxFT).FTE_SEMP.FatturaElettronicaHeader.CedentePrestatore.xxxCodiceConto
         End If
 
-        If Not BatchRunner.ProcessFifthBatch("", True) Then Exit Sub
+        If Not BatchRunner.OpenReportAmountColumnTable("", True) Then Exit Sub
 
         Apollo.ApolloAPI.sx_Go(1)
         FaiCodeOne = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(320724))
@@ -176,7 +176,7 @@ Partial Public Class frm_FTE_DettaglioFA
 
         ' ------------------------------------------------------------------------
         Dim codiceAliquota As String = ""
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
         If BatchRunner.OpenReportTertiaryTable("", True) Then
 
             Dim strCODICE As String = FarcAccountCode

@@ -37,9 +37,9 @@ Partial Public Class frm_FTE_DettaglioFA
         Else
             SupplierAccountCode = pubCallerForm.listaFATTURE.Item(pubiIdxFT).FTE_SEMP.FatturaElettronicaHeader.CedentePrestatore.xxxCodiceConto
         End If
-        ' Everything below runs only when ProcessFifthBatch returns True. Otherwise the codes,
+        ' Everything below runs only when OpenReportAmountColumnTable returns True. Otherwise the codes,
         ' descriptions, text boxes and counterpart rows stay as they were.
-        If BatchRunner.ProcessFifthBatch("", True) Then
+        If BatchRunner.OpenReportAmountColumnTable("", True) Then
             ' The codes are read between sx_Go(1) and sx_Close, so all eight come from the same
             ' record.
             sx_Go(1)
@@ -55,7 +55,7 @@ Partial Public Class frm_FTE_DettaglioFA
 
             ' The result is not checked. ReportOutputTextArea is still selected and closed further
             ' down, whatever this returns.
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
             'RICERCO COD CLI NELLE CONTROPARTI SE L'HO IMPOSTATA
             If BatchRunner.OpenReportTertiaryTable("", True) Then
                 ' The parentheses turn the second argument into an expression. Even if that

@@ -53,7 +53,7 @@ Partial Public Class frm_FTE_DettaglioFA
         SupplierDescription = txtRagione.Text
 
         ' The account descriptions are read from the chart of accounts the two captures open.
-        Data.BatchRunner.RunSecondaryCapture("", True)
+        Data.BatchRunner.OpenReportOutputTextTable("", True)
         Dim chartOpen As Boolean = Data.BatchRunner.OpenReportTertiaryTable("", True)
         For i As Integer = 0 To rows.Count - 1
             Dim r As String() = rows(i)

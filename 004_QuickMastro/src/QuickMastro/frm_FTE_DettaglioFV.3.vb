@@ -247,7 +247,7 @@ Partial Public Class frm_FTE_DettaglioFV
                 ' Both work areas are opened before the row loop and closed after it. Every lookup
                 ' in the loop and in the contribution block depends on them being open, so the
                 ' open and the close must stay paired around that code.
-                BatchRunner.RunSecondaryCapture("", True)
+                BatchRunner.OpenReportOutputTextTable("", True)
                 BatchRunner.OpenReportTertiaryTable("", True)
 
                 Dim TOT_IMP As Decimal = 0
@@ -398,7 +398,7 @@ Partial Public Class frm_FTE_DettaglioFV
 
             With pubCallerForm.listaFATTURE(pubiIdxFT).FTE_SEMP.FatturaElettronicaBody(pubiIdxBody)
 
-                BatchRunner.RunSecondaryCapture("", True)
+                BatchRunner.OpenReportOutputTextTable("", True)
                 BatchRunner.OpenReportTertiaryTable("", True)
 
                 For Each RowIVA As clsFatturaXML_Semplificata._FatturaElettronicaBody._DatiBeniServizi In .DatiBeniServizi

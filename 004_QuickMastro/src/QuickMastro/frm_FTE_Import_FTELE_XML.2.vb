@@ -61,9 +61,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
             ' The fifth table is opened last, so sx_Go(1) and the reads below take the defaults
             ' from its record 1. Record 1 is also the record that is written back at 294 and 387.
-            Data.BatchRunner.RunSecondaryCapture("", True)
+            Data.BatchRunner.OpenReportOutputTextTable("", True)
             Data.BatchRunner.OpenReportTertiaryTable("", True)
-            Data.BatchRunner.ProcessFifthBatch("", True)
+            Data.BatchRunner.OpenReportAmountColumnTable("", True)
 
             Apollo.ApolloAPI.sx_Go(1)
 
@@ -315,7 +315,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             ' highlights it and still shows the warning.
             If txtCodCostoPred.Text = "" Then
 
-                If Data.BatchRunner.ProcessFifthBatch(Resources2.StringTable.GetString2(70), True) Then
+                If Data.BatchRunner.OpenReportAmountColumnTable(Resources2.StringTable.GetString2(70), True) Then
 
                     Apollo.ApolloAPI.sx_Go(1)
 
@@ -410,7 +410,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
         Try
 
-            If Data.BatchRunner.ProcessFifthBatch(Resources2.StringTable.GetString2(70), True) Then
+            If Data.BatchRunner.OpenReportAmountColumnTable(Resources2.StringTable.GetString2(70), True) Then
 
                 Apollo.ApolloAPI.sx_Go(1)
                 Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(1000932), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtCodCostoPred.Text))

@@ -94,9 +94,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             ' Reset before any check so that a failure from an earlier load does not persist.
             _validationFailed = False
 
-            Data.BatchRunner.RunSecondaryCapture("", True)
+            Data.BatchRunner.OpenReportOutputTextTable("", True)
             Data.BatchRunner.OpenReportTertiaryTable("", True)
-            Data.BatchRunner.ProcessFifthBatch("", True)
+            Data.BatchRunner.OpenReportAmountColumnTable("", True)
 
             Dim strRicevuto As String
 

@@ -91,9 +91,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
             _validationFailed = False
 
 
-            Data.BatchRunner.RunSecondaryCapture("", True)
+            Data.BatchRunner.OpenReportOutputTextTable("", True)
             Data.BatchRunner.OpenReportTertiaryTable("", True)
-            Data.BatchRunner.ProcessFifthBatch("", True)
+            Data.BatchRunner.OpenReportAmountColumnTable("", True)
 
             ' Record 1 holds the cash and revenue defaults, record 2 the electronic payment
             ' accounts, record 3 the voucher accounts, and record 4 only a device id. All four

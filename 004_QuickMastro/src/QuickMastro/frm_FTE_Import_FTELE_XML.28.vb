@@ -80,7 +80,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
             End If
 
-            If Data.BatchRunner.ProcessFifthBatch(Resources2.StringTable.GetString2(70), True) Then
+            If Data.BatchRunner.OpenReportAmountColumnTable(Resources2.StringTable.GetString2(70), True) Then
 
                 'Codici entrata predefiniti in Parametri
 

@@ -13,7 +13,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
     Private Sub ExportVatCodes()
 
-        If Data.BatchRunner.ProcessFifthBatch(gc_MAIN_ROUTINE, True) Then
+        If Data.BatchRunner.OpenReportAmountColumnTable(gc_MAIN_ROUTINE, True) Then
             sx_Go(1)
             sx_Replace("M102_CODR", 1024, ToDefaultBytes(txtCodCASSA.Text))
             sx_Replace("M102_CODIL", 1024, ToDefaultBytes(txtCodIVA_INDETRAIB.Text))
@@ -122,7 +122,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
                 SessionState.AppState.txtMastroReg4 = cmbMastroClientiReg4.Text
             End If
 
-            If Data.BatchRunner.ProcessFifthBatch(gc_MAIN_ROUTINE, True) Then
+            If Data.BatchRunner.OpenReportAmountColumnTable(gc_MAIN_ROUTINE, True) Then
                 sx_Go(1)
                 ' ExportVatCodes writes M102_CODID and M102_CODIL of record 1 from other text
                 ' boxes, so whichever method runs last decides those two values.

@@ -61,7 +61,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
         Dim ammontareImporComplessivamente As Double = 0
 
-        Data.BatchRunner.RunSecondaryCapture("", True)
+        Data.BatchRunner.OpenReportOutputTextTable("", True)
         Try
 
         ' Only this capture's result decides whether rows are built. Otherwise no rows are added

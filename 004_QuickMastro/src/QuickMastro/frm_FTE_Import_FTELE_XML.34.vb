@@ -75,7 +75,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
 
         Dim totaleIVATemp As Double = 0
 
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
 
         ' Rows are built only when the tertiary capture succeeds; otherwise the grid is left
         ' unchanged.

@@ -91,9 +91,9 @@ vediamo:
 
             ' Reset before the checks; it is set again only when a required account is missing.
             _validationFailed = False
-            Call BatchRunner.RunSecondaryCapture("", True)
+            Call BatchRunner.OpenReportOutputTextTable("", True)
             Call BatchRunner.OpenReportTertiaryTable("", True)
-            Call BatchRunner.ProcessFifthBatch("", True)
+            Call BatchRunner.OpenReportAmountColumnTable("", True)
 
             ' Rows 1 to 5 of the same field hold revenue accounts 1 to 4 and then the
             ' non-withholding revenue account.
@@ -382,7 +382,7 @@ vediamo:
             ' The text box is not updated here, so the field stays flagged and the warning below
             ' still fires; the written value is only read back on the next load.
             If Me.txtCodRicavoPred1.Text = "" Then
-                If BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True) Then
+                If BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True) Then
                     sx_Go(1)
 
                     sx_Replace(StringTable.GetString2(426198), 1024, ByteConverter.ToDefaultBytes(CStr(4010001)))

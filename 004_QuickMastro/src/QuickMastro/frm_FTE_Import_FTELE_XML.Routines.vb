@@ -350,7 +350,7 @@ Partial Public Class frm_FTE_Import_FTELE_XML
     ''' receipts mode, then its own VAT code field.</summary>
     Private Sub RegistraContiPredefinitiDCO()
         RegistraContiPredefinitiCO()
-        If Data.BatchRunner.ProcessFifthBatch(Resources2.StringTable.GetString2(70), True) Then
+        If Data.BatchRunner.OpenReportAmountColumnTable(Resources2.StringTable.GetString2(70), True) Then
             sx_Go(1)
             sx_Replace(Resources2.StringTable.GetString2(320724), 1024, ByteConverter.ToDefaultBytes(txtCodIvaCorrispettivi.Text))
             sx_Close()

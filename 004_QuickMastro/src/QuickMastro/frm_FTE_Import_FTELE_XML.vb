@@ -106,9 +106,9 @@ Partial Public Class frm_FTE_Import_FTELE_XML
         ' restored at the end.
         DGW_ABB_ALIQIVA.EditMode = DataGridViewEditMode.EditProgrammatically
 
-        Global.Data.BatchRunner.RunSecondaryCapture("", True)
+        Global.Data.BatchRunner.OpenReportOutputTextTable("", True)
         Global.Data.BatchRunner.OpenReportTertiaryTable("", True)
-        Global.Data.BatchRunner.ProcessFifthBatch("", True)
+        Global.Data.BatchRunner.OpenReportAmountColumnTable("", True)
         ' Record 1 supplies the three default codes shown in the text boxes. The same table is
         ' then walked from record 1 in the loop below.
         Apollo.ApolloAPI.sx_Go(1)

@@ -293,7 +293,7 @@ Public Class frm_FT_AskNumSingle
         If pubIsFromMenu = True Then
             ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.pubMDIForeColor, SessionState.AppState.ItemCount, False)
             Me.BackColor = SessionState.AppState.HeaderColor
-            If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then
+            If ControlTheming.AppUtilities.IsDarkColor(SessionState.AppState.HeaderColor, 175) Then
                 ControlTheming.AppUtilities.AutoForeColorControls(Me, Color.White, SessionState.AppState.HeaderColor)
             End If
         Else

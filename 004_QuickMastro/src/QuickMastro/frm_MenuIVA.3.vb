@@ -329,7 +329,7 @@ label_bottomFunc:
 
                 ' When GrayScale returns True for the header color, the form's text is switched to
                 ' white on that color.
-                If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then
+                If ControlTheming.AppUtilities.IsDarkColor(SessionState.AppState.HeaderColor, 175) Then
                     ControlTheming.AppUtilities.AutoForeColorControls(Me, Color.White, SessionState.AppState.HeaderColor)
                 End If
             Else

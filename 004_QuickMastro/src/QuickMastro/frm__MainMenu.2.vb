@@ -148,7 +148,7 @@ Partial Public Class frm__MainMenu
             Apollo.ApolloAPI.sx_Close()
         End If
 
-        BatchRunner.ProcessFifthBatch("", True)
+        BatchRunner.OpenReportAmountColumnTable("", True)
         Apollo.ApolloAPI.sx_Go(1)
         AppState.ReportHeading = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(410766)).Trim
         Apollo.ApolloAPI.sx_Close()

@@ -201,7 +201,7 @@ Friend Class RecipientDialog
         If _isThemed Then
             AppUtilities.PositionForm(CType(Me, Form), AppState.PnLeft, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
-            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) Then
                 AppUtilities.AutoForeColorControls(CType(Me, Control), Color.White, AppState.HeaderColor)
             End If
         Else

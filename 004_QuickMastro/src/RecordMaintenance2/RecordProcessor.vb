@@ -39,7 +39,7 @@ Namespace RecordMaintenance2
             Dim nNumGiorni, cDataRifFmt, cDataFinFmt, cDataIniFmt, cSegno, cDataFin, cDataRif, cDataIni, cTipoRep, cPctIvaA, cValoreA, cDataScadA, cValore, cCodCarta As Object
             Dim iConta As Integer = 0
 
-            BatchRunner.RunThirdPass2("PianoContab", True)
+            BatchRunner.OpenReportExtraColumnUTable("PianoContab", True)
             sx_GoTop()
             Do
                 sx_Select(BatchRunner.Setting47)
@@ -305,7 +305,7 @@ Namespace RecordMaintenance2
             nContaMovimenti = 0
             Dim bCarta As Boolean = False
 
-            BatchRunner.RunThirdPass2("PianoContab", True)
+            BatchRunner.OpenReportExtraColumnUTable("PianoContab", True)
             sx_GoTop()
 
             Do
@@ -374,7 +374,7 @@ Namespace RecordMaintenance2
 
             If bCarta Then
 
-                BatchRunner.ProcessFifthBatch("PianoContab", True)
+                BatchRunner.OpenReportAmountColumnTable("PianoContab", True)
                 sx_Go(1)
                 ' The codes for the two signs come from record 1 of this table.
                 cUltimoMov = sx_GetString(StringTable.GetString2(410720)).Trim
@@ -391,7 +391,7 @@ Namespace RecordMaintenance2
                 bTrovatoMov = False
                 bTrovatoAcc = False
 
-                BatchRunner.RunSecondaryCapture("", True)
+                BatchRunner.OpenReportOutputTextTable("", True)
                 ' Both codes are looked up to get the account and sub-account that are copied into
                 ' new accounts.
                 If sx_Seek(cUltimoMov) <> 0 Then
@@ -413,10 +413,10 @@ Namespace RecordMaintenance2
                     Return nRisultato
                 End If
 
-                BatchRunner.RunSecondaryCapture("", True)
+                BatchRunner.OpenReportOutputTextTable("", True)
                 BatchRunner.OpenReportTertiaryTable("PianoContab", True)
-                BatchRunner.RunThirdPass2("PianoContab", True)
-                BatchRunner.RunThirdPass2("PianoContab", True)
+                BatchRunner.OpenReportExtraColumnUTable("PianoContab", True)
+                BatchRunner.OpenReportExtraColumnUTable("PianoContab", True)
                 sx_GoTop()
                 Do
                     sx_Select(BatchRunner.Setting47)
@@ -748,7 +748,7 @@ Namespace RecordMaintenance2
 
                     iConta = 0
 
-                    BatchRunner.RunThirdPass2("PianoContab", True)
+                    BatchRunner.OpenReportExtraColumnUTable("PianoContab", True)
                     sx_Select(BatchRunner.Setting139)
                     sx_GoTop()
 
@@ -830,7 +830,7 @@ Namespace RecordMaintenance2
                     Loop
                     sx_CloseAll()
 
-                    BatchRunner.RunThirdPass2("PianoContab", True)
+                    BatchRunner.OpenReportExtraColumnUTable("PianoContab", True)
                     sx_GoTop()
                     Do
                         sx_Select(BatchRunner.Setting47)
@@ -922,7 +922,7 @@ Namespace RecordMaintenance2
             Dim dDataScad As String = ""
             Dim clsCast As New DateFormatter
 
-            If BatchRunner.RunThirdPass2("PianoContab", True) Then
+            If BatchRunner.OpenReportExtraColumnUTable("PianoContab", True) Then
                 sx_GoTop()
                 Do While sx_Eof() = 0
                     dDataScad = sx_GetString(StringTable.GetString2(258972)).Trim
@@ -937,7 +937,7 @@ Namespace RecordMaintenance2
                 sx_Close()
             End If
 
-            If BatchRunner.RunThirdPass2("PianoContab", True) Then
+            If BatchRunner.OpenReportExtraColumnUTable("PianoContab", True) Then
                 sx_GoTop()
                 nCanc = 0
                 Do While Not sx_Eof()
@@ -984,7 +984,7 @@ Namespace RecordMaintenance2
                 cProgress.Refresh()
             End With
 
-            If BatchRunner.RunThirdPass2("PianoContab", True) Then
+            If BatchRunner.OpenReportExtraColumnUTable("PianoContab", True) Then
                 sx_GoTop()
                 nTot = 0
                 While Not sx_Eof()
@@ -1085,7 +1085,7 @@ Let_Err:
                 Dim bCarta As Boolean = False
                 Dim oFormat As New DateFormatter
 
-                If BatchRunner.RunThirdPass2("PianoContab", True) Then
+                If BatchRunner.OpenReportExtraColumnUTable("PianoContab", True) Then
 
                     sx_GoTop()
 
@@ -1153,7 +1153,7 @@ Let_Err:
                 End If
 
                 If bCarta Then
-                    BatchRunner.ProcessFifthBatch("PianoContab", True)
+                    BatchRunner.OpenReportAmountColumnTable("PianoContab", True)
                     sx_Go(1)
                     cUltimoMov = sx_GetString(StringTable.GetString2(410720)).Trim
                     cUltimoAcc = sx_GetString("ultimoacc").Trim
@@ -1169,7 +1169,7 @@ Let_Err:
                     iTrovatoMov = 0
                     iTrovatoAcc = 0
 
-                    BatchRunner.RunSecondaryCapture("", True)
+                    BatchRunner.OpenReportOutputTextTable("", True)
                     If sx_Seek(cUltimoMov) <> 0 Then
                         cMovCampo1 = sx_GetString(StringTable.GetString2(131688)).Trim
                         cMovCampo2 = sx_GetString(StringTable.GetString2(131700)).Trim
@@ -1190,10 +1190,10 @@ Let_Err:
                         Return cRisultato
                     End If
 
-                    BatchRunner.RunSecondaryCapture("", True)
+                    BatchRunner.OpenReportOutputTextTable("", True)
                     BatchRunner.OpenReportTertiaryTable("PianoContab", True)
-                    BatchRunner.RunThirdPass2("PianoContab", True)
-                    BatchRunner.RunThirdPass2("PianoContab", True)
+                    BatchRunner.OpenReportExtraColumnUTable("PianoContab", True)
+                    BatchRunner.OpenReportExtraColumnUTable("PianoContab", True)
                     sx_GoTop()
                     Do
                         sx_Select(BatchRunner.Setting47)

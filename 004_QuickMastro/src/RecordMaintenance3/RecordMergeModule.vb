@@ -29,7 +29,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
 
         ' Runs before any table is read. ReportOutputTextArea, which the seeks below use, is closed
         ' at the end of the method.
-        RunSecondaryCapture("", True)
+        OpenReportOutputTextTable("", True)
 
         sx_Select(ReportExtraColumnCArea)
         sx_GoTop()
@@ -399,7 +399,7 @@ Public Sub MergeRecordsByCode(progress As ProgressForm)
         Dim Tipo As String
 
 
-        If tmplen = 3 Then RunSecondaryCapture("", True)
+        If tmplen = 3 Then OpenReportOutputTextTable("", True)
         If tmplen > 3 Then OpenReportTertiaryTable("", True)
 
         CodStr = Space(tmplen)

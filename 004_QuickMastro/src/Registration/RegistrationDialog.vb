@@ -88,7 +88,7 @@ Friend Class RegistrationDialog
             ControlTheming.AppUtilities.PositionForm(Me, SessionState.AppState.ThemeMode, SessionState.AppState.ItemCount, False)
             Me.BackColor = SessionState.AppState.HeaderColor
             ' Dark header colours get white text so the labels stay readable.
-            If ControlTheming.AppUtilities.EqLorlobmor(SessionState.AppState.HeaderColor, 175) Then ControlTheming.AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
+            If ControlTheming.AppUtilities.IsDarkColor(SessionState.AppState.HeaderColor, 175) Then ControlTheming.AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, SessionState.AppState.HeaderColor)
         Else
             ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         End If

@@ -187,12 +187,12 @@ Friend Class MainForm
         End If
         ' The first store's top record supplies the two codes. They are then looked up in the
         ' second store to read BLOB_FIELD.
-        BatchRunner.ProcessFifthBatch("", True)
+        BatchRunner.OpenReportAmountColumnTable("", True)
         Apollo.ApolloAPI.sx_GoTop()
         CodRecordCommessa = Apollo.ApolloAPI.sx_GetString(pubDatCommessa)
         CodRecordOrd = Apollo.ApolloAPI.sx_GetString(pubDatPartita)
         Apollo.ApolloAPI.sx_Close()
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
         ' If a seek fails, the matching field stays Nothing.
         If Apollo.ApolloAPI.sx_Seek(CodRecordCommessa) Then primoEsercizio = Apollo.ApolloAPI.sx_GetString(BLOB_FIELD).Trim
         If Apollo.ApolloAPI.sx_Seek(CodRecordOrd) Then secondoEsercizio = Apollo.ApolloAPI.sx_GetString(BLOB_FIELD).Trim
@@ -397,7 +397,7 @@ Friend Class MainForm
 
     Private Sub RegistraRiparto()
         If Not ControllaRighe() Then Exit Sub
-        BatchRunner.RunThirdPass2("R", True)
+        BatchRunner.OpenReportExtraColumnUTable("R", True)
         Apollo.ApolloAPI.sx_GoBottom()
         Dim utente, strDiff, differenza, strResiduo, strQuota, strImporto, strTaglio, dataFine, dataInizio2, dataInizio, codRecord As Object
         Dim residuo As Decimal

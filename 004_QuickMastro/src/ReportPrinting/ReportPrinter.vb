@@ -51,7 +51,7 @@ Namespace ReportPrinting
 
             DeterminaImporti(PCON, DESCONT)
 
-            BatchRunner.ProcessFifthBatch("", True)
+            BatchRunner.OpenReportAmountColumnTable("", True)
             ApolloAPI.sx_Go(1)
             descobbl = ApolloAPI.sx_GetString("DESCAUSEST")
             ApolloAPI.sx_Close()

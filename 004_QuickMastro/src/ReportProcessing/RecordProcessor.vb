@@ -357,7 +357,7 @@ Module RecordProcessor
 		' "0000000 ".
 		If pagBanca = 1 Or chiusoTotale = 1 Then
 
-			BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
+			BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True)
 			sx_Go(1)
 			mastroCliente = sx_GetString(StringTable.GetString2(375088)).Trim
 			mastroBanca = sx_GetString(StringTable.GetString2(375110)).Trim
@@ -375,7 +375,7 @@ Module RecordProcessor
 			trovatoCliente = 0
 			trovatoBanca = 0
 
-			BatchRunner.RunSecondaryCapture("", True)
+			BatchRunner.OpenReportOutputTextTable("", True)
 
 			If sx_Seek(mastroCliente) <> 0 Then
 				contoCliente1 = sx_GetString(StringTable.GetString2(131688)).Trim
@@ -398,7 +398,7 @@ Module RecordProcessor
 			End If
 			' Tables are reopened in this order. The work areas LastIndexThird, ReportTertiaryTableArea
 			' and ReportExtraColumnXArea used below come from these calls.
-			BatchRunner.RunSecondaryCapture("", True)
+			BatchRunner.OpenReportOutputTextTable("", True)
 			BatchRunner.OpenReportTertiaryTable(StringTable.GetString2(70), True)
 			BatchRunner.OpenReportQuantityColumnTable(StringTable.GetString2(70), True)
 			BatchRunner.OpenReportExtraColumnXTable(StringTable.GetString2(70), True)
@@ -649,7 +649,7 @@ Module RecordProcessor
 		Dim ct1 As New DateFormatter
 
 		sx_CloseAll()
-		BatchRunner.ProcessFifthBatch("", True)
+		BatchRunner.OpenReportAmountColumnTable("", True)
 		sx_Go(1)
 		mastroCliente = sx_GetString(StringTable.GetString2(375088)).Trim
 		mastroBanca = sx_GetString(StringTable.GetString2(375110)).Trim
@@ -663,7 +663,7 @@ Module RecordProcessor
 
 		trovatoCliente = 0
 		trovatoBanca = 0
-		BatchRunner.RunSecondaryCapture("", True)
+		BatchRunner.OpenReportOutputTextTable("", True)
 		If sx_Seek(mastroCliente) <> 0 Then
 			contoCliente1 = sx_GetString(StringTable.GetString2(131688)).Trim
 			contoCliente2 = sx_GetString(StringTable.GetString2(131700)).Trim

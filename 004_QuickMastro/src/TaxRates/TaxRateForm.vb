@@ -48,7 +48,7 @@ Partial Friend Class TaxRateForm 'PredocVisualizza
         Dim myPair(500) As String
         Dim nTab As Short
         Dim myCounter As Integer = 1
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
         'Nuovi settaggi
         sx_GoTop() : If (Not sx_Eof()) Then
             Do

@@ -472,7 +472,7 @@ Primanota6:
                 ApolloAPI.sx_Close()
             End If
 
-            Data.BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
+            Data.BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True)
             ApolloAPI.sx_Go(1)
             ' Record 1 is cleared with 40 spaces. It receives the restored session value at 543.
             ApolloAPI.sx_Replace(StringTable.GetString2(264736), 1024, ByteConverter.ToDefaultBytes(Space(40)))
@@ -620,7 +620,7 @@ Primanota6:
                 FileServices.FileSetup.rll_setfile()
             End If
 
-            Data.BatchRunner.ProcessFifthBatch(StringTable.GetString2(70), True)
+            Data.BatchRunner.OpenReportAmountColumnTable(StringTable.GetString2(70), True)
             ApolloAPI.sx_Go(1)
             ApolloAPI.sx_Replace(StringTable.GetString2(264736), 1024, ByteConverter.ToDefaultBytes(AppState.SpacerTwenty))
             ' Stores a prefix followed by the previous year of the restored session, e.g.

@@ -54,7 +54,7 @@ Partial Friend Class VatDeskForm
     ''' </summary>
     Private Sub ConfirmClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdApplica.Click
 
-        Data.BatchRunner.RunSecondaryCapture("", True)
+        Data.BatchRunner.OpenReportOutputTextTable("", True)
         Dim DefaultIndetraibile As String
 
         Dim ChiaveMastro As String = Trim(txtMastroRiscAtt.Text)
@@ -110,7 +110,7 @@ Partial Friend Class VatDeskForm
             DefaultIndetraibile = cTr(1580)
         End If
 
-        Data.BatchRunner.ProcessFifthBatch(cTr(70), True)
+        Data.BatchRunner.OpenReportAmountColumnTable(cTr(70), True)
 
         ' Record 1 holds most settings. Records 2 and 3 hold only the fields written after
         ' sx_Go(2) and sx_Go(3).

@@ -38,8 +38,8 @@ Partial Friend Class VatDeskForm
             txtMastroRiscAtt.CtlEnabled = True
             txtMastroRiscPass.CtlEnabled = True
         End If
-        Data.BatchRunner.RunThirdPass2("", True)
-        ' Same rule for the accrual master fields, based on the table opened by RunThirdPass2.
+        Data.BatchRunner.OpenReportExtraColumnUTable("", True)
+        ' Same rule for the accrual master fields, based on the table opened by OpenReportExtraColumnUTable.
         Dim lRecRatei As Integer = Apollo.ApolloAPI.sx_RecCount()
         Apollo.ApolloAPI.sx_Close()
         If lRecRatei = 0 Then
@@ -48,7 +48,7 @@ Partial Friend Class VatDeskForm
         End If
 
         '---------------------------------------------------------------------------- DATI SOCIETA
-        Data.BatchRunner.ProcessFifthBatch("", True)
+        Data.BatchRunner.OpenReportAmountColumnTable("", True)
         ' All the fields below, up to sx_Go(2), come from record 1 of the company table.
         Apollo.ApolloAPI.sx_Go(1)
 
@@ -276,7 +276,7 @@ Partial Friend Class VatDeskForm
         ' The code table opened here is searched by sx_Seek. When a code is not found, its
         ' description box keeps whatever text it already had, so an old description can survive
         ' next to a new code.
-        Data.BatchRunner.RunSecondaryCapture("", True)
+        Data.BatchRunner.OpenReportOutputTextTable("", True)
 
         ' scarica le strighe dei mastri su due differenti label
         sTmp = txtMastroRiscAtt.Text
@@ -302,7 +302,7 @@ Partial Friend Class VatDeskForm
             txtdeskRateiPass.Text = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(79042)).Trim
         End If
 
-        ' Closes the master table opened by RunSecondaryCapture.
+        ' Closes the master table opened by OpenReportOutputTextTable.
         Apollo.ApolloAPI.sx_Close()
 
     End Sub

@@ -44,7 +44,7 @@ Partial Friend Class VatDeskForm
                 _isBusy = False
                 Exit Sub
             End If
-            Data.BatchRunner.RunSecondaryCapture(DirectCast(StringTable.GetString2(1124), String), True)
+            Data.BatchRunner.OpenReportOutputTextTable(DirectCast(StringTable.GetString2(1124), String), True)
             ' A zero result from the seek counts as an unknown code. The field is emptied, but
             ' validation is not cancelled, so focus still moves on.
             If Apollo.ApolloAPI.sx_Seek(CStr(codice)) = 0 Then
@@ -72,7 +72,7 @@ Partial Friend Class VatDeskForm
 				_isBusy = False
 				Exit Sub
 			End If
-			Data.BatchRunner.RunSecondaryCapture(DirectCast(StringTable.GetString2(1124), String), True)
+			Data.BatchRunner.OpenReportOutputTextTable(DirectCast(StringTable.GetString2(1124), String), True)
 			If Apollo.ApolloAPI.sx_Seek(CStr(codice)) = 0 Then
 				QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(410078) + codice + StringTable.GetString2(54352) + StringTable.GetString2(2238) + StringTable.GetString2(2238) + StringTable.GetString2(410912), MsgBoxStyle.Information, StringTable.GetString2(1720))
 				DirectCast(txtMastroRateiAtt, TextBox).Text = ""
@@ -96,7 +96,7 @@ Partial Friend Class VatDeskForm
 				_isBusy = False
 				Exit Sub
 			End If
-			Data.BatchRunner.RunSecondaryCapture(DirectCast(StringTable.GetString2(1124), String), True)
+			Data.BatchRunner.OpenReportOutputTextTable(DirectCast(StringTable.GetString2(1124), String), True)
 			If Apollo.ApolloAPI.sx_Seek(CStr(codice)) = 0 Then
 				QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(410078) + codice + StringTable.GetString2(54352) + StringTable.GetString2(2238) + StringTable.GetString2(2238) + StringTable.GetString2(410912), MsgBoxStyle.Information, StringTable.GetString2(1720))
 				DirectCast(txtMastroRateiPass, TextBox).Text = ""
@@ -121,7 +121,7 @@ Partial Friend Class VatDeskForm
 				_isBusy = False
 				Exit Sub
 			End If
-			Data.BatchRunner.RunSecondaryCapture(DirectCast(StringTable.GetString2(1124), String), True)
+			Data.BatchRunner.OpenReportOutputTextTable(DirectCast(StringTable.GetString2(1124), String), True)
 			If Apollo.ApolloAPI.sx_Seek(CStr(codice)) = 0 Then
 				QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(410078) + codice + StringTable.GetString2(54352) + StringTable.GetString2(2238) + StringTable.GetString2(2238) + StringTable.GetString2(410912), MsgBoxStyle.Information, StringTable.GetString2(1720))
 				DirectCast(txtMastroRiscAtt, TextBox).Text = ""

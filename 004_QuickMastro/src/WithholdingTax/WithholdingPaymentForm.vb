@@ -231,7 +231,7 @@ Partial Friend Class WithholdingPaymentForm
         Dim wDescANAIV As String
         If wRispoX = "" Then
         Else
-            Call BatchRunner.ProcessFifthBatch("", True)
+            Call BatchRunner.OpenReportAmountColumnTable("", True)
             ' Only the first record supplies the document code and the employer value.
             Apollo.ApolloAPI.sx_Go(1)
             wANAIV = Apollo.ApolloAPI.sx_GetString("DATFL1_CODFT").Trim

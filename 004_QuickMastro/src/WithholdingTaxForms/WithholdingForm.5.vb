@@ -78,7 +78,7 @@ Partial Friend Class WithholdingForm
         Frm.Visible = False
         ' The whole table is scanned from the top, and sx_CloseAll afterwards closes every area
         ' before the tertiary table is opened.
-        Data.BatchRunner.RunSecondaryCapture("", True)
+        Data.BatchRunner.OpenReportOutputTextTable("", True)
         Apollo.ApolloAPI.sx_GoTop()
         If Not Apollo.ApolloAPI.sx_Eof Then
             Do

@@ -283,7 +283,7 @@ Namespace Accounting.BalanceReports
             TotRigheQuota = 0
 
             Data.BatchRunner.OpenReportTertiaryTable("", True)
-            Data.BatchRunner.RunSecondaryCapture("", True)
+            Data.BatchRunner.OpenReportOutputTextTable("", True)
             ' If the zone sequence fails, every area is closed and the grid keeps only its empty
             ' layout, with no totals row.
             If Not Data.BatchRunner.RunZoneSequence(Resources2.StringTable.GetString2(70), True) Then

@@ -125,7 +125,7 @@ Friend Class PrintOptionsForm
         If UseParentStyle = True Then
             AppUtilities.PositionForm(Me, AppState.ModuloCorrente, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
-            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
+            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) Then AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
         Else
             AppUtilities.PositionForm(Me, 0, 0, True)
         End If

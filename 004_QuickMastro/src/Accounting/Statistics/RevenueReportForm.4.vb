@@ -106,7 +106,7 @@ Inherits System.Windows.Forms.Form
                 'SELEZIONO REGISTRAZIONI
                 AmountFormatter.RebuildRecordFile()
 
-                BatchRunner.RunSecondaryCapture("", True)
+                BatchRunner.OpenReportOutputTextTable("", True)
 
                 BatchRunner.OpenReportTertiaryTable("", True)
 

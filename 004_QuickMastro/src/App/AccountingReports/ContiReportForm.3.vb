@@ -346,7 +346,7 @@ Partial Friend Class ContiReportForm
         TotCosto = 0
 
         Global.Data.BatchRunner.OpenReportTertiaryTable("", True)
-        Global.Data.BatchRunner.RunSecondaryCapture("", True)
+        Global.Data.BatchRunner.OpenReportOutputTextTable("", True)
         Global.Data.BatchRunner.RunBankSequence("", True)
         Global.Data.BatchRunner.RunZoneSequence("", True)
 

@@ -107,7 +107,7 @@ Partial Friend Class PercipientForm
             Call AppUtilities.PositionForm(Me, AppState.ParentLeft, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
             ' White text is applied only when the header colour counts as dark against 175.
-            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) = True Then
+            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) = True Then
                 Call AppUtilities.AutoForeColorControls(Me, Color.White, AppState.HeaderColor)
             End If
         Else

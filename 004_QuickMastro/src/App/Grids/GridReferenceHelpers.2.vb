@@ -131,10 +131,10 @@ Namespace App.Grids
 
             ApolloAPI.sx_Close()
 
-            BatchRunner.RunSecondaryCapture("", True)
+            BatchRunner.OpenReportOutputTextTable("", True)
             BatchRunner.RunOrderedPageBatch("", True)
             BatchRunner.OpenReportTertiaryTable("", True)
-            BatchRunner.ProcessFifthBatch("", True)
+            BatchRunner.OpenReportAmountColumnTable("", True)
 
             ' A shared field may be passed by reference as reportType, so its value is saved
             ' before the import and put back afterwards. The rest of the method then works with

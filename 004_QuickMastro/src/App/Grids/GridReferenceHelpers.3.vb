@@ -93,7 +93,7 @@ Partial Module GridReferenceHelpers
         End If
 
         BatchRunner.OpenReportTertiaryTable("", True)
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
 
         DataImporter.UpdatePriceSequences()
 

@@ -103,7 +103,7 @@ Partial Module GridReferenceHelpers
         Call sx_Close()
         ' The two codes are read from the first record only. They decide below which sales entries
         ' go to the invoices-to-issue grid.
-        Call Data.BatchRunner.ProcessFifthBatch("", True)
+        Call Data.BatchRunner.OpenReportAmountColumnTable("", True)
         Call sx_Go(1)
         CodiceIVADichiarazioneVS = sx_GetString(Resources2.StringTable.GetString2(410398)).Trim
         CodiceIVAFatturaVS = sx_GetString(Resources2.StringTable.GetString2(410442)).Trim

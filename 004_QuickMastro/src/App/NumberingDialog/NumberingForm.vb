@@ -177,7 +177,7 @@ Friend Class NumberingForm
         Else
             Descr = "DD" & tipoAzienda
         End If
-        BatchRunner.ProcessFifthBatch("Reg", True)
+        BatchRunner.OpenReportAmountColumnTable("Reg", True)
         sx_Go(1)
         sx_PutDouble("Reg_DARE", 0.0#)
         sx_PutDouble("Reg_CAVERE", 0.0#)

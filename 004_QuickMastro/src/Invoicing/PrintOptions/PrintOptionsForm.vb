@@ -228,7 +228,7 @@ Friend Class PrintOptionsForm
 			AppUtilities.PositionForm(Me, AppState.FontName, AppState.ItemCount, False)
 			Me.BackColor = AppState.HeaderColor
 			' On a dark header colour the text is switched to white so it stays readable.
-			If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) = True Then AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, AppState.HeaderColor)
+			If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) = True Then AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, AppState.HeaderColor)
 		Else
 			AppUtilities.PositionForm(Me, 0, 0, True)
 		End If 

@@ -560,7 +560,7 @@ Partial Friend Class RegistrationForm
                 ApolloAPI.sx_Select(BatchRunner.SecondCursor2)
                 ApolloAPI.sx_Close()
                 ApolloAPI.sx_CloseAll()
-                BatchRunner.ProcessFifthBatch("PRIMANOTA", True)
+                BatchRunner.OpenReportAmountColumnTable("PRIMANOTA", True)
                 ApolloAPI.sx_Go(1)
                 ApolloAPI.sx_Replace("STATO", 1024, ByteConverter.ToDefaultBytes("-"))
                 ApolloAPI.sx_Replace("SEGNO", 1024, ByteConverter.ToDefaultBytes("A"))

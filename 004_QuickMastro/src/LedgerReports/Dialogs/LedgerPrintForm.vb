@@ -243,7 +243,7 @@ Partial Friend Class LedgerPrintForm
         If _useCustomColors Then
             AppUtilities.PositionForm(Me, AppState.AmbientColor, AppState.ItemCount, False)
             Me.BackColor = AppState.HeaderColor
-            If AppUtilities.EqLorlobmor(AppState.HeaderColor, 175) Then
+            If AppUtilities.IsDarkColor(AppState.HeaderColor, 175) Then
                 AppUtilities.AutoForeColorControls(Me, System.Drawing.Color.White, AppState.HeaderColor)
             End If
         Else
@@ -284,7 +284,7 @@ Partial Friend Class LedgerPrintForm
         Dim MastroDefault As Integer = 0
         comboMastroStart.Items.Clear()
         comboMastroEnd.Items.Clear()
-        BatchRunner.RunSecondaryCapture("", True)
+        BatchRunner.OpenReportOutputTextTable("", True)
         Apollo.ApolloAPI.sx_GoTop()
         ' sx_Eof returns 0 while records remain.
         Do While Apollo.ApolloAPI.sx_Eof = 0
