@@ -1,5 +1,5 @@
 Imports Resources2.StringTable
-Imports S10ScyHCnmHRoyoffFT.DoubleFieldFormatter
+Imports DoubleFormatting.DoubleFieldFormatter
 
 Namespace DecimalText
 

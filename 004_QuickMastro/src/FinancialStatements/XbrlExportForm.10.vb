@@ -1,6 +1,6 @@
 Imports ControlTheming
 Imports QuickMastro
-Imports S10ScyHCnmHRoyoffFT
+Imports DoubleFormatting
 Imports SessionState
 
 Namespace FinancialStatements

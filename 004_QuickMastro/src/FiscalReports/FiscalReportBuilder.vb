@@ -1,7 +1,7 @@
 Imports Apollo.ApolloAPI
 Imports Data
 Imports Resources2
-Imports S10ScyHCnmHRoyoffFT
+Imports DoubleFormatting
 Imports SessionState
 
 Namespace FiscalReports

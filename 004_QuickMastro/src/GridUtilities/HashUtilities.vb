@@ -1,7 +1,7 @@
 Imports System.IO
 Imports SessionState.AppState
 Imports Resources2.StringTable
-Imports S10ScyHCnmHRoyoffFT
+Imports DoubleFormatting
 
 Namespace GridUtilities
 Module HashUtilities

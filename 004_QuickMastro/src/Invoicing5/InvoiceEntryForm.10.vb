@@ -39,7 +39,7 @@ EventExitSub:
 		If _isLocked Then Exit Sub
 		
 		If AbortOnFailure Then
-			msJFCEAP1lS(bIsValid)
+			SaveEntriesWithTransfer(bIsValid)
 		Else
 			SaveVatEntries(bIsValid)
 		End If

@@ -27,7 +27,7 @@ Namespace Invoicing5
         ''' only when every step has run; any early Exit Sub, or the unbalanced-transfer message,
         ''' leaves it False.
         ''' </summary>
-        Private Sub msJFCEAP1lS(ByRef a As Boolean)
+        Private Sub SaveEntriesWithTransfer(ByRef a As Boolean)
             PurchaseVatCode = txtCodIVAACQ.Text.Trim
             SalesVatCode = txtCodIVAVEN.Text.Trim
             ' Set to False before any check, so every early exit reports failure to the caller.

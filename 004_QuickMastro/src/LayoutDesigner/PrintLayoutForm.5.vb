@@ -237,7 +237,7 @@ ErrHandler:
         flexLayout.Visible = False
         On Error GoTo Errore
         Dim fileDialog As OpenFileDialog = New OpenFileDialog
-        Dim WzHrzwa67G As DialogResult
+        Dim answer As DialogResult
         With fileDialog
             .FileName = ""
             .Filter = Resources2.StringTable.GetString2(177734)
@@ -246,8 +246,8 @@ ErrHandler:
         ' From here on every error is skipped silently, except that a failed copy is shown in a
         ' message. The Errore handler covers only the dialog setup above.
         On Error Resume Next
-        WzHrzwa67G = fileDialog.ShowDialog()
-        If WzHrzwa67G = DialogResult.OK And fileDialog.FileName.Trim <> "" Then
+        answer = fileDialog.ShowDialog()
+        If answer = DialogResult.OK And fileDialog.FileName.Trim <> "" Then
             Dim FileNameTemp As String = fileDialog.FileName.Trim
             Select Case index
             Case 0
@@ -286,7 +286,7 @@ Errore:
         ' fallback folder.
         If Dir(directory, FileAttribute.Directory) = "" Then directory = Resources2.StringTable.GetString2(178466)
         Dim fileDialog As OpenFileDialog = New OpenFileDialog
-        Dim WzHrzwa67G As DialogResult
+        Dim answer As DialogResult
         With fileDialog
             .InitialDirectory = directory
             .FileName = ""
@@ -296,8 +296,8 @@ Errore:
         ' This replaces ErrHandler, so errors from the dialog onward are ignored, except a failed
         ' copy, which is reported. Only errors raised before this point reach the message below.
         On Error Resume Next
-        WzHrzwa67G = fileDialog.ShowDialog()
-        If WzHrzwa67G = DialogResult.OK And fileDialog.FileName.Trim <> "" Then
+        answer = fileDialog.ShowDialog()
+        If answer = DialogResult.OK And fileDialog.FileName.Trim <> "" Then
             Dim FileNameTemp As String = fileDialog.FileName.Trim
             Select Case index
             Case 0

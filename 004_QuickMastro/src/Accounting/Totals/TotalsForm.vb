@@ -11,7 +11,7 @@ Imports Activation
 Imports AmountTools
 Imports CsvSupport
 Imports ApolloFormatting
-Imports S10ScyHCnmHRoyoffFT
+Imports DoubleFormatting
 
 Namespace Accounting.Totals
 Friend Class TotalsForm
