@@ -349,7 +349,7 @@ Namespace CsvSupport
                             ' Prima salva il primo pezzo del file originale, e passa al secondo appena creato
                             If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
                                 ' The first part is stored under the current file name, in the
-                                ' cache through phXIqvQJggK or on disk.
+                                ' cache through StoreFile or on disk.
                                 SessionHost.SpreadsheetCacheModule.Instance.StoreFile(sFile, oSheet1)
                             Else
                                 ' The old file is deleted before the reduced workbook is saved
@@ -1657,7 +1657,7 @@ Namespace CsvSupport
                                             ' otherwise "1,234.56" gives "1234.56". Str adds a
                                             ' leading space, which Trim removes. Text with '*', or
                                             ' text not accepted by IsFormattedCode, goes through
-                                            ' VGSosytU8sV instead.
+                                            ' NormalizeDecimalText instead.
                                             If sYM = "," Then
                                                 row(ce.ColumnIndex) = Str(Val(ce.Value.ToString.Replace(".", "").Replace(",", "."))).Trim
                                             Else
@@ -2149,20 +2149,20 @@ Namespace CsvSupport
                 iLastPage = iyz
                 Dim bres As Boolean = False
                 ' Scans sheet rows 0 to RowCount - 1, header included. Text containing the marker
-                ' in saxISe559GY gets the total page count, and text containing the marker in
-                ' iXe1fs3fh gets iLastPage. Both are written as three digits, so 12 becomes "012".
+                ' in PageCountMarker gets the total page count, and text containing the marker in
+                ' PageNumberMarker gets iLastPage. Both are written as three digits, so 12 becomes "012".
                 For i1 As Integer = 0 To grid.RowCount - 1
                     For j1 As Integer = 0 To grid.ColumnCount - 1
                         If CType(worksheet.Cells(i1, j1).Value, Object) IsNot Nothing Then
                             Dim s1 As String = CType(worksheet.Cells(i1, j1).Value, Object).ToString ' Contenuto
-                            If s1.Contains(saxISe559GY) Then
-                                s1 = s1.Replace(saxISe559GY, imaxpage.ToString("000"))
+                            If s1.Contains(PageCountMarker) Then
+                                s1 = s1.Replace(PageCountMarker, imaxpage.ToString("000"))
                                 worksheet.Cells(i1, j1).Value = s1
                                 bres = True
                             End If
 
-                            If s1.Contains(iXe1fs3fh) Then
-                                s1 = s1.Replace(iXe1fs3fh, iyz.ToString("000"))
+                            If s1.Contains(PageNumberMarker) Then
+                                s1 = s1.Replace(PageNumberMarker, iyz.ToString("000"))
                                 worksheet.Cells(i1, j1).Value = s1
                                 bres = True
                             End If

@@ -351,7 +351,7 @@ Partial Friend Module FilterPredicates
             ' value of 3 afterwards closes all cursors and the form and returns the error text.
             ' Whatever sPrm holds after the call becomes sAmm, the period heading and normal
             ' return value.
-            faQqpRQUypRos7rvuFV.BalanceReports5.BuildBalanceSheet(iii, sPrm, StringTable.GetString2(480), True, False, bGiocPart, False)
+            ProcessRunner.BalanceReports5.BuildBalanceSheet(iii, sPrm, StringTable.GetString2(480), True, False, bGiocPart, False)
             oStat.Show()
             If iii = 3 Then
                 Apollo.ApolloAPI.sx_CloseAll()
@@ -363,7 +363,7 @@ Partial Friend Module FilterPredicates
 
             sPrm = Space(10)
             oStat.Hide()
-            faQqpRQUypRos7rvuFV.BalanceReports5.BuildBalanceSheet(iii, sPrm, StringTable.GetString2(52), True, False, bGiocPart, False)
+            ProcessRunner.BalanceReports5.BuildBalanceSheet(iii, sPrm, StringTable.GetString2(52), True, False, bGiocPart, False)
             oStat.Show()
             If iii = 3 Then
                 Apollo.ApolloAPI.sx_CloseAll()

@@ -29,7 +29,7 @@ Public Module ModConstant
     Public Const SISTEMA As String = "SISTEMA", TIT_APPLICAZIONE As String = "TIT_APPLICAZIONE", EVLEDEX_TITOLO As String = "EVLEDEX_TITOLO"
     Public Const scEsci As String = "scEsci", YYYY_PARM As String = "YYYY_PARM"
     ' Page markers a spreadsheet report replaces with the page count and the page number.
-    Public Const saxISe559GY As String = "saxISe559GY", iXe1fs3fh As String = "iXe1fs3fh"
+    Public Const PageCountMarker As String = "saxISe559GY", PageNumberMarker As String = "iXe1fs3fh"
     ' Edition names of the activation screen.
     Public Const VALTOT_VERSIONE As String = "VALTOT_VERSIONE", VALTOT_MONOPREZZO As String = "VALTOT_MONOPREZZO", Valtot_ETS As String = "Valtot_ETS"
     Public Const Valtot_EDU As String = "Valtot_EDU", Valtot_CED As String = "Valtot_CED", Valtot_STUDIO As String = "Valtot_STUDIO"
