@@ -73,4 +73,28 @@ Public Class LedgerViewerAndPrintTests
         Assert.Null(thrown)
         Assert.True(stayedOpen)
     End Sub
+
+    ' Ledger search (AccountDialogs.DocumentSearchForm, as the accounts screen's F6 opens it for a
+    ' ledger): dates and a group, then OK. The form hides itself and ends; the search is not taken
+    ' as a cancel and the ledger it fills gets the group and the dates. (Before, the form's own close
+    ' counted as a user close: ExitKey became 27 and the ledger got no criteria.)
+    <Fact>
+    Public Sub LedgerSearchByGroupGivesTheLedgerItsCriteria()
+        Dim ledger As New LedgerViewer.LedgerForm With {.SkipInitialLoad = True}
+        Dim search As New AccountDialogs.DocumentSearchForm With {._resultRecord = ledger}
+        Try
+            CoreTests.RunEntry(Sub() search.ShowDialog(),
+                               Function(f)
+                                   If f IsNot search Then Return False
+                                   search.mskData1.Text = "01/01/2024" : search.txtDataProg.Text = "01/01/2024" : search.mskData2.Text = "31/12/2024"
+                                   search.mskGruppo.Text = "01"
+                                   search.cmdOK.PerformClick()
+                                   Return True
+                               End Function)
+            Assert.NotEqual(27S, search.ExitKey)
+            Assert.Equal(("01", "01/01/2024", "31/12/2024"), (ledger.FirstAccount, ledger.FirstDate, ledger.LastDate))
+        Finally
+            search.Dispose() : ledger.Dispose()
+        End Try
+    End Sub
 End Class

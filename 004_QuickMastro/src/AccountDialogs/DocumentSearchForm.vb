@@ -256,7 +256,7 @@ Friend Class DocumentSearchForm
                 _searchText = Me.txtTestoRicerca.Text
 
                 If Not ExitKey = 27 And a = True Then
-                    ' Hides rather than closes, so Form_FormClosing does not run on this path.
+                    ' Hiding ends the dialog; Form_FormClosing then copies the criteria.
                     Call Me.Hide()
                 End If
                 ExitKey = 0
@@ -331,7 +331,7 @@ Friend Class DocumentSearchForm
                     _amountToText = Me.mskImporto2.Text
                     _searchText = a1
                     If Not ExitKey = 27 And a = True Then
-                        Call Me.Close()
+                        Call Me.Hide()
                     End If
                     ExitKey = 0
 
@@ -364,7 +364,7 @@ Friend Class DocumentSearchForm
                     _amountToText = Me.mskImporto2.Text
                     _searchText = a1
                     If Not ExitKey = 27 And a = True Then
-                        Call Me.Close()
+                        Call Me.Hide()
                     End If
                     ExitKey = 0
 
@@ -520,10 +520,10 @@ Friend Class DocumentSearchForm
 
     End Sub
 
-    Private Sub Form_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.Closing
-        ' A user close counts as a cancel. The criteria are copied only for other close reasons,
-        ' and only when ExitKey is not 27.
-        If eventArgs.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
+    Private Sub Form_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' A user close of the shown form counts as a cancel. The criteria are copied for a close
+        ' once the form has hidden itself, and only when ExitKey is not 27.
+        If eventArgs.CloseReason = System.Windows.Forms.CloseReason.UserClosing AndAlso Visible Then
             ExitKey = 27
         Else
             Me.Visible = False
