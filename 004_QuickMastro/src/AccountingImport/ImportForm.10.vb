@@ -452,9 +452,8 @@ Partial Friend Class ImportForm
                             ' name (first 50 characters), the same root and the same account type
                             ' is reused after the VAT and tax code checks. If the row's type is
                             ' neither of the two master types, a same-name, same-root record is
-                            ' reused whatever its type. Reaching a different full name ends the
-                            ' search with w_NuovoConto False, and w_CodiceInterno_CS holds the
-                            ' code of that last visited record. Reaching EOF asks for a new code.
+                            ' reused whatever its type. Reaching a different full name or EOF
+                            ' asks for a new code.
                             Do
                                 Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                 w_CodiceInterno_CS = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(127532)).Trim()
@@ -524,7 +523,7 @@ Partial Friend Class ImportForm
                                 End If
 
                                 If w_ragsoc_archivio <> W_NomeCli Then
-                                    w_NuovoConto = False
+                                    w_NuovoConto = True
                                     Exit Do
                                 End If
 
