@@ -247,7 +247,7 @@ Partial Friend Class ImportForm
 
         _savedDecimal8 = sx_GetDouble(103)
         _savedDecimal7 = sx_GetDouble(105)
-        _savedDecimal9 = sx_GetDouble(105)
+        _savedDecimal9 = sx_GetDouble(107)
         _savedDecimal10 = sx_GetDouble(49)
 
 
