@@ -62,6 +62,46 @@ Public Class ReportAndGridTests
         End Using
         IO.File.Delete(t)
     End Sub
+    ' Gestione tabelle again: a dot-prefixed code whose text holds the marker has the marker
+    ' stripped from its record and the table is loaded once more, after a message; the grid then
+    ' lists each stored code once.
+    <Fact>
+    Public Sub VatRateTableReloadAfterCleanupListsEachCodeOnce()
+        Dim t As String = IO.Path.Combine(IO.Path.GetTempPath(), "partf" & Guid.NewGuid().ToString("N") & ".dbf")
+        Dim textField As String = Resources2.StringTable.GetString2(30608), marker As String = Resources2.StringTable.GetString2(1458)
+        Apollo.ApolloAPI.sx_Use(t, "T")
+        For Each r As String() In {New String() {"007", "seven", ""}, New String() {"EX", "exempt", ""}, New String() {".X", "dot", "note" & marker}}
+            Apollo.ApolloAPI.sx_AppendBlank()
+            Apollo.ApolloAPI.sx_Replace("CB_HANDOVERS.CNTCODE", 1024, r(0))
+            Apollo.ApolloAPI.sx_Replace("CB_HANDOVERS.CNOCNT", 1024, r(1))
+            Apollo.ApolloAPI.sx_Replace(textField, 1024, r(2))
+        Next
+        Apollo.ApolloAPI.sx_Commit() : Apollo.ApolloAPI.sx_CloseAll()
+        SessionState.AppState.ReportDateColumn = t
+        SessionState.AppState.IsMultiSelect = False : SessionState.AppState.IsSearchEnabled = False
+        SessionState.AppState.AllowDelete = False : SessionState.AppState.AllowCreate = False
+        ' The message shown before the reload is closed as soon as it shows.
+        Using tm As New Windows.Forms.Timer With {.Interval = 100}
+            AddHandler tm.Tick, Sub()
+                                    For Each m As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+                                        If m.GetType().Name.Contains("MessageBox") Then m.Close()
+                                    Next
+                                End Sub
+            tm.Start()
+            Using f As New App.VatDetails.VatRateForm()
+                f.Hide() : f.IsClosing = True : f.SelectedCode = "EX"
+                f.PopulateForm()
+                Dim g = f.FlexConti
+                Assert.Equal(2, g.RowCount)
+                Assert.Equal({"7", "EX"}, {g.TextMatrix(0, 0), g.TextMatrix(1, 0)})
+            End Using
+        End Using
+        Apollo.ApolloAPI.sx_Use(t, "T") : Apollo.ApolloAPI.sx_Go(3)
+        Assert.Equal("note", Apollo.ApolloAPI.sx_GetString(textField).Trim)
+        Apollo.ApolloAPI.sx_CloseAll()
+        IO.File.Delete(t)
+    End Sub
+
     ' The stock-table rewrite the balance close runs (Reports.Export.ExportTasks): the table opened by
     ' OpenReportExtraColumnCTable and then the one opened by OpenReportExtraColumnDTable are each rewritten in the order of the
     ' first three characters of the order code followed by the article code.

@@ -220,6 +220,7 @@ Partial Class VatRateForm
         If needsCleanup Then
             If Not CleanRecordText() Then Exit Sub
             MsgBox(StringTable.GetString2(1114428), MsgBoxStyle.Information, StringTable.GetString2(1720))
+            FlexConti.RowCount = 0
             LoadGridRows()
         End If
 
