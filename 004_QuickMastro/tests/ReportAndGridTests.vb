@@ -102,6 +102,28 @@ Public Class ReportAndGridTests
         IO.File.Delete(t)
     End Sub
 
+    ' The digital-preservation lookup (AllocationReport.TrovaDigital) over the table
+    ' OpenReportDateColumnTable opens: a code found in the first of two records gives that record's
+    ' description and its ABI, not the last record's.
+    <Fact>
+    Public Sub DigitalLookupGivesTheMatchedRecordsAbi()
+        Dim t As String = IO.Path.Combine(IO.Path.GetTempPath(), "partf" & Guid.NewGuid().ToString("N") & ".dbf")
+        Apollo.ApolloAPI.sx_Use(t, "T")
+        For Each r As String() In {New String() {"A1", "first", "11111"}, New String() {"B2", "second", "22222"}}
+            Apollo.ApolloAPI.sx_AppendBlank()
+            Apollo.ApolloAPI.sx_Replace("NSCOD", 1024, r(0))
+            Apollo.ApolloAPI.sx_Replace("DSCOD", 1024, r(1))
+            Apollo.ApolloAPI.sx_Replace("ABI", 1024, r(2))
+        Next
+        Apollo.ApolloAPI.sx_Commit() : Apollo.ApolloAPI.sx_CloseAll()
+        SessionState.AppState.ReportDateColumn = t
+        Assert.True(Data.BatchRunner.OpenReportDateColumnTable("", True))
+        Dim abi As String = ""
+        Assert.Equal("first", ApolloGridReports.AllocationReport.TrovaDigital("A1", abi))
+        Assert.Equal("11111", abi.Trim)
+        Apollo.ApolloAPI.sx_CloseAll()
+        IO.File.Delete(t)
+    End Sub
     ' The stock-table rewrite the balance close runs (Reports.Export.ExportTasks): the table opened by
     ' OpenReportExtraColumnCTable and then the one opened by OpenReportExtraColumnDTable are each rewritten in the order of the
     ' first three characters of the order code followed by the article code.

@@ -66,9 +66,9 @@ Partial Module AllocationReport
             cSpot = sx_GetString("INT")
             cModPag = sx_GetString("AFIC13")
             cBanca = sx_GetString("CDBAN")
-            ' Set on every record, so CodFisc ends with the ABI of the last record read, and stays
-            ' unchanged when the table is empty.
-            CodFisc = sx_GetString("ABI")
+            ' Set on a matching record, so CodFisc ends with the ABI of the last match, and stays
+            ' unchanged when no record matches.
+            If nscod <> "" And tempcodice = nscod Then CodFisc = sx_GetString("ABI")
             cCAB = sx_GetString("CAB").Trim
             cIban = sx_GetString("FGCM9A").Trim
             If nscod <> "" And tempcodice = nscod Then digpref = cDescr
