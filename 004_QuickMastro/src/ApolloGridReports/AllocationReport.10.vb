@@ -181,8 +181,8 @@ Partial Module AllocationReport
                                         Dim scad As New ResultRow
                                         scad.Pass = livelloScad
                                         scad.Code = codice
-                                        scad.FirstValue = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(testoArticolo, 8, 9)))
-                                        scad.SecondValue = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(testoArticolo, 20, 9)))
+                                        scad.FirstValue = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(testoArticolo, 8, 9))) * add
+                                        scad.SecondValue = Val(Formatting.AmountFormatter.DecodeAmountText(Mid(testoArticolo, 20, 9))) * add
                                         Dim livello As Integer = livelloScad
                                         ' The key is the code together with the pass, so the same
                                         ' code seen in different passes stays in separate rows.
@@ -190,8 +190,8 @@ Partial Module AllocationReport
                                         If idxPeriodo < 0 Then
                                             lista.Add(scad)
                                         Else
-                                            lista(idxPeriodo).FirstValue = scad.FirstValue * add
-                                            lista(idxPeriodo).SecondValue = scad.SecondValue * add
+                                            lista(idxPeriodo).FirstValue += scad.FirstValue
+                                            lista(idxPeriodo).SecondValue += scad.SecondValue
                                         End If
                                     End If
 
