@@ -102,6 +102,46 @@ Public Class ReportAndGridTests
         IO.File.Delete(t)
     End Sub
 
+    ' Gestione tabelle, deleting a code (cmdDelete, answered OK): the code's linked fields are
+    ' emptied and the table is loaded once more; the grid then lists each stored code once.
+    <Fact>
+    Public Sub VatRateTableReloadAfterDeleteListsEachCodeOnce()
+        Dim t As String = IO.Path.Combine(IO.Path.GetTempPath(), "partf" & Guid.NewGuid().ToString("N") & ".dbf")
+        Apollo.ApolloAPI.sx_Use(t, "T")
+        For Each r As String() In {New String() {"007", "seven"}, New String() {"EX", "exempt"}}
+            Apollo.ApolloAPI.sx_AppendBlank()
+            Apollo.ApolloAPI.sx_Replace("CB_HANDOVERS.CNTCODE", 1024, r(0))
+            Apollo.ApolloAPI.sx_Replace("CB_HANDOVERS.CNOCNT", 1024, r(1))
+        Next
+        Apollo.ApolloAPI.sx_Commit() : Apollo.ApolloAPI.sx_CloseAll()
+        SessionState.AppState.ReportDateColumn = t
+        SessionState.AppState.IsMultiSelect = False : SessionState.AppState.IsSearchEnabled = False
+        SessionState.AppState.AllowDelete = False : SessionState.AppState.AllowCreate = False
+        ' The question gets OK, any other message is closed.
+        Using tm As New Windows.Forms.Timer With {.Interval = 100}
+            AddHandler tm.Tick, Sub()
+                                    For Each m As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+                                        If m.GetType().Name.Contains("MessageBox") AndAlso m.Visible Then
+                                            Dim ok = m.Controls.OfType(Of Windows.Forms.Button).FirstOrDefault(Function(b) b.Text = "OK")
+                                            If ok IsNot Nothing Then m.BeginInvoke(Sub() ok.PerformClick()) Else m.Close()
+                                        End If
+                                    Next
+                                End Sub
+            tm.Start()
+            Using f As New App.VatDetails.VatRateForm()
+                f.Hide() : f.IsClosing = True : f.SelectedCode = "EX"
+                f.PopulateForm()
+                Dim g = f.FlexConti
+                g.CurrentCell = g.Rows(1).Cells(0)
+                GetType(App.VatDetails.VatRateForm).GetMethod("OnDeleteClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+                Assert.Equal(2, g.RowCount)
+                Assert.Equal({"7", "EX"}, {g.TextMatrix(0, 0), g.TextMatrix(1, 0)})
+            End Using
+        End Using
+        Apollo.ApolloAPI.sx_CloseAll()
+        IO.File.Delete(t)
+    End Sub
+
     ' The digital-preservation lookup (AllocationReport.TrovaDigital) over the table
     ' OpenReportDateColumnTable opens: a code found in the first of two records gives that record's
     ' description and its ABI, not the last record's.

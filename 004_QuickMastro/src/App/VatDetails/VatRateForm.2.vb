@@ -144,9 +144,8 @@ Partial Friend Class VatRateForm
             ApolloAPI.sx_CloseAll()
             Call LicenseVerifier.RunProcess(AppState.FormSubheadText, False, False, False)
 
-            ' Cutting the grid to one row drops the old rows, so LoadGridRows does not append to
-            ' stale data.
-            FlexConti.RowCount = 1
+            ' Emptying the grid drops the old rows, so LoadGridRows does not append to stale data.
+            FlexConti.RowCount = 0
             Call LoadGridRows()
 
         End If
