@@ -87,4 +87,34 @@ Public Class CompanyListAndCashDeskTests
         CoreTests.RunEntry(Sub() frmOp.ShowDialog(), Function(f) AnswerWhen(f, Function() frmOp.txtNumOp.Text <> "", Sub() number = frmOp.txtNumOp.Text))
         Assert.Equal("42", number)
     End Sub
+
+    ' Company list, drive button (LAN): the drive dialog closed with Cancel changes no setting, so
+    ' neither the "done, restart the program" message nor the exit follows.
+    <Fact>
+    Public Sub CompanyListDriveDialogCancelledShowsNoSuccessAndGoesOn()
+        Dim folder As String = DatabaseSetup.SetupInstaller.DataFolder
+        DatabaseSetup.SetupInstaller.DataFolder = _dir
+        Dim list As New Associations.MainForm
+        Dim titles As New Collections.Generic.List(Of String)
+        Dim watch As New Timer With {.Interval = 20}
+        AddHandler watch.Tick, Sub()
+                                   For Each w As Form In Application.OpenForms
+                                       If w.GetType().Name.Contains("MessageBox") Then titles.Add(w.Text)
+                                   Next
+                               End Sub
+        watch.Start()
+        Try
+            CoreTests.RunEntry(Sub() GetType(Associations.MainForm).GetMethod("RunReport", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, Nothing),
+                Function(f)
+                    Dim d = TryCast(f, DriveSelection.DriveSelectionForm)
+                    If d Is Nothing Then Return CoreTests.CloseForm(f)
+                    d.cmdCancel.PerformClick()
+                    Return True
+                End Function)
+        Finally
+            watch.Dispose() : list.Dispose()
+            DatabaseSetup.SetupInstaller.DataFolder = folder
+        End Try
+        Assert.DoesNotContain("Conferma", titles)
+    End Sub
 End Class

@@ -58,8 +58,10 @@ Partial Class MainForm
 
     Private Sub RunReport()
         Dim f82 As New DriveSelection.DriveSelectionForm
-        f82.ShowDialog()
+        Dim answer As DialogResult = f82.ShowDialog()
         f82.Close()
+        ' A cancelled or closed dialog saved nothing, so there is nothing to restart for.
+        If answer <> DialogResult.OK Then Exit Sub
         ' The new drive setting applies only after a restart, so the program exits right after the
         ' message.
         MsgBox(("Operazione completata con successo! Riavvia il software per applicare le modifiche!"), MsgBoxStyle.Information, ("Conferma"))

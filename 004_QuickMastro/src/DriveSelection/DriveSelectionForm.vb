@@ -274,6 +274,7 @@ lbl_Errore:
             End If
 
             Apollo.ApolloAPI.sx_Close()
+            Me.DialogResult = DialogResult.OK
             Me.Close()
         End If
 
