@@ -35,6 +35,7 @@ Partial Friend Class BalanceSheetForm
                             If F.ReturnedFromEntry = True Then
                                 AppState.TipoMenuSelezionato = Costanti.TipoMenuElencoNote
                                 Me.Close()
+                                Exit Sub
                             End If
                         Else
 
@@ -67,6 +68,7 @@ Partial Friend Class BalanceSheetForm
                             If F.ReturnedFromEntry = True Then
                                 AppState.TipoMenuSelezionato = Costanti.TipoMenuElencoNote
                                 Me.Close()
+                                Exit Sub
                             End If
                         Else
 
