@@ -33,6 +33,23 @@ Public Class FixedAssetsDisposalAndGroupTests
         Assert.Equal("", CsvSupport.ExcelExport.WriteGridToWorksheet(AppState.DefaultFile, name, g, True, 0, True))
     End Sub
 
+    ' A workbook split over three files (the index sheet's H1 says 3): rewriting a sheet that is in
+    ' the second file saves it there, and the third file's sheets stay where they were (before, the
+    ' third file was loaded after the match and saved over the second).
+    <Fact>
+    Public Sub SheetInTheSecondOfThreeFilesIsSavedInPlace()
+        Dim main As String = AppState.DefaultFile
+        Sheet("NUMERO MAX PAGINE", "||||||NUMERO MAX PAGINE|3")
+        AppState.DefaultFile = _dir & "CESPITI2.XLS" : Sheet("CESP0002", "|Vecchio")
+        AppState.DefaultFile = _dir & "CESPITI3.XLS" : Sheet("CESP0003", "|Terzo")
+        AppState.DefaultFile = main : Sheet("CESP0002", "|Nuovo")
+        Dim back As New UC_FLEXGRID.UC_DataGridView
+        Assert.Equal("", CsvSupport.ExcelExport.ReadWorksheetIntoGrid(_dir & "CESPITI2.XLS", "CESP0002", back))
+        Assert.Equal("Nuovo", back.TextMatrix(0, 1).Trim)
+        Assert.Equal("", CsvSupport.ExcelExport.ReadWorksheetIntoGrid(_dir & "CESPITI3.XLS", "CESP0003", back))
+        Assert.Equal("Terzo", back.TextMatrix(0, 1).Trim)
+    End Sub
+
     ' Disposal button on an asset whose last row is the disposal mark: that row is dropped and the
     ' rows are saved as before the disposal (the sheet was cut to one row, then kept DISM).
     <Fact>

@@ -279,6 +279,7 @@ Namespace CsvSupport
                             End If
                         Next
 
+                        If ValTotO <> -1 Then Exit For
                     Next
                 End If
 
