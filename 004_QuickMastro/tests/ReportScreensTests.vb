@@ -197,4 +197,17 @@ Public Class ReportScreensTests
         Assert.Contains("GridReports2.ReportForm", seen)
         Apollo.ApolloAPI.sx_CloseAll()
     End Sub
+
+    ' Customers/suppliers status: one click on the XLS button asks for the file name once (before,
+    ' two handlers on the button each asked and exported).
+    <Fact>
+    Public Sub StatusXlsButtonAsksForTheFileOnce()
+        NewData()
+        Dim f As CustomersSuppliersStatusForms.MainForm = Nothing
+        CoreTests.RunEntry(Sub() f = New CustomersSuppliersStatusForms.MainForm(), Function(x) CoreTests.CloseForm(x))
+        f.Show()
+        Dim seen = CoreTests.RunEntry(Sub() f.cmdXls.PerformClick(), Function(x) CoreTests.CloseForm(x))
+        f.Dispose() : Apollo.ApolloAPI.sx_CloseAll()
+        Assert.Equal(1, seen.Count)
+    End Sub
 End Class

@@ -1136,7 +1136,7 @@ Friend Class MainForm
         End If
     End Sub
 
-    Private Sub cmdXls_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdXls.Click
+    Private Sub cmdXls_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ''' routine per l' esportazione in XLS
         Dim SaveFileDialog As New SaveFileDialog
         ' This name is replaced by the Select below for each of the four tabs.
