@@ -13,7 +13,7 @@ Partial Friend Class CreditoCostoForm
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         BatchRunner.OpenReportCodeColumnTable("OK", True)
 
-        Dim chiave As String
+        Dim chiave As String = AppState.RecordKey
         If chiave = StringTable.GetString2(16796) Then
             Apollo.ApolloAPI.sx_Go(1)
         Else
