@@ -79,4 +79,28 @@ Public Class CodeEntryChartAndCompanyDataTests
         sx_CloseAll()
         Assert.Equal({"4", "250", "300"}, {staff, fee, other})
     End Sub
+
+    ' The company and bank window (AccountingTools.BankDetailsForm) opens these tables when it
+    ' loads; all are kept in this test's folder, with the users table's template beside them.
+    Private Sub UseCompanyTables()
+        AppState.ClientCode = _dir & Path.DirectorySeparatorChar : AppState.ClientRegion = "" : AppState.SpacerTwenty = "AZ1" : AppState.ClientNote = "2024"
+        AppState.ReportKeyColumn = Path.Combine(_dir, "azienda.dbf")
+        AppState.ReportExtraColumnW = Path.Combine(_dir, "aliquote.dbf") : AppState.ReportAmountColumn = Path.Combine(_dir, "bolli.dbf")
+        AppState.ReportCodeColumn = Path.Combine(_dir, "crediti.dbf") : AppState.ReportTertiaryTable = Path.Combine(_dir, "conti.dbf")
+        AppState.ReportOutputText = Path.Combine(_dir, "ritenute.dbf")
+        File.WriteAllText(Path.Combine(_dir, "#1264440"), "")
+    End Sub
+
+    ' Company and bank data, load: the ten bank rows are read from records 1 to 10, so the
+    ' fifth row's account number (record 5) shows in its own box.
+    <Fact>
+    Public Sub LoadingCompanyDataShowsTheFifthBankAccount()
+        UseCompanyTables()
+        AccountLookupAndStockTests.Fill(AppState.ReportKeyColumn, "", "", {"#93864", ""}, {"#93864", ""}, {"#93864", ""}, {"#93864", ""}, {"#93864", "000012345678"})
+        Using f As New AccountingTools.BankDetailsForm()
+            CoreTests.RunEntry(Sub() GetType(AccountingTools.BankDetailsForm).GetMethod("LoadCompanyData", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing), AddressOf CoreTests.CloseForm)
+            Assert.Equal("000012345678", f.txtNumCC(4).Text)
+        End Using
+    End Sub
+
 End Class

@@ -8,7 +8,7 @@ Partial Class BankDetailsForm
     Public WithEvents _ssTabBanche_TabPage3 As TabPage
     Public WithEvents _txtCAB_4 As mrTextbox.mrTextbox
     Public WithEvents _txtABI_4 As mrTextbox.mrTextbox
-    Public WithEvents AccountNumberTextbox As mrTextbox.mrTextbox
+    Public WithEvents _txtNumCC_4 As mrTextbox.mrTextbox
     Public WithEvents _txtIBAN_4 As mrTextbox.mrTextbox
     Public WithEvents _txtBIC_4 As mrTextbox.mrTextbox
     Public WithEvents _txtIstitutoFinanziario_4 As mrTextbox.mrTextbox
