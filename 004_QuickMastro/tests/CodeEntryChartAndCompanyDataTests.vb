@@ -103,4 +103,16 @@ Public Class CodeEntryChartAndCompanyDataTests
         End Using
     End Sub
 
+    ' Company and bank data, load: each of the first two group flags shows its own stored field
+    ' (the fields the save writes them to), so a company with only the first one set shows only
+    ' that box checked.
+    <Fact>
+    Public Sub LoadingCompanyDataShowsEachGroupFlagFromItsOwnField()
+        UseCompanyTables()
+        AccountLookupAndStockTests.Fill(AppState.ReportKeyColumn, "", "", {"#415390", "#106", "#415412", "#360"})
+        Using f As New AccountingTools.BankDetailsForm()
+            CoreTests.RunEntry(Sub() GetType(AccountingTools.BankDetailsForm).GetMethod("LoadCompanyData", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing), AddressOf CoreTests.CloseForm)
+            Assert.Equal({Windows.Forms.CheckState.Checked, Windows.Forms.CheckState.Unchecked}, {f.chkCapSocIntVers.CheckState, f.chkCoordEsterno.CheckState})
+        End Using
+    End Sub
 End Class

@@ -215,7 +215,7 @@ Partial Friend Class BankDetailsForm
         txtDenomSocCapoGruppo.Text = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(415350)).Trim
         txtISOCapoGruppo.Text = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(415368)).Trim
 
-        Wrk_CondizioniTr = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(415412)).Trim
+        Wrk_CondizioniTr = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(415390)).Trim
         Wrk_Condizionidirif = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(415412)).Trim
         ScrAltriDati = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(415432)).Trim
 
