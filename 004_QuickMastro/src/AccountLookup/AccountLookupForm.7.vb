@@ -49,13 +49,13 @@ Partial Friend Class AccountLookupForm
         chiave = ""
         Dim codice2 As String = ""
 
-        ' The engine takes no query parameters, so the marks that close a quoted value (', " and ])
+        ' The engine takes no query parameters, so the quotes that would end the value's literal
         ' are left out of the typed tax ID, which never holds them.
         If searchCode <> "" Then
-            q = Resources2.StringTable.GetString2(602824) & Replace(Replace(Replace(searchCode, "'", ""), """", ""), "]", "") & Resources2.StringTable.GetString2(1111904)
+            q = Resources2.StringTable.GetString2(602824) & AmountTools.AppHelpers.EscapeQueryValue(searchCode) & Resources2.StringTable.GetString2(1111904)
             codice2 = searchCode
         Else
-            q = Resources2.StringTable.GetString2(602824) & Replace(Replace(Replace(searchText, "'", ""), """", ""), "]", "") & Resources2.StringTable.GetString2(1111944)
+            q = Resources2.StringTable.GetString2(602824) & AmountTools.AppHelpers.EscapeQueryValue(searchText) & Resources2.StringTable.GetString2(1111944)
             codice2 = searchText
         End If
         t = Apollo.ApolloAPI.sx_Query(q)
