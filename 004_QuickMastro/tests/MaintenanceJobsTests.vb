@@ -136,4 +136,35 @@ Public Class MaintenanceJobsTests
             Assert.False(f.Visible)
         End Using
     End Sub
+    ' Database repair, ledger with fewer than 7 fields (DatabaseMaintenance.RepairLedgerTable, as the
+    ' start's repair pass calls it): the ledger takes the template's fields and keeps its rows, and
+    ' the work file goes.
+    <Fact>
+    Public Sub LedgerRepairKeepsTheRowsInTheWiderLayout()
+        Dim dir = NewDataFolder("AZ1")
+        Dim st = SessionState.AppState.PathSeparatorPrefix, hp = SessionState.AppState.ReportHeaderPrefix, lp = SessionState.AppState.LedgerTablePath, cwd = Environment.CurrentDirectory
+        SessionState.AppState.PathSeparatorPrefix = dir : SessionState.AppState.ReportHeaderPrefix = "LEDGER"
+        SessionState.AppState.LedgerTablePath = CStr(SessionState.AppState.Fatture)
+        sx_Use(dir & "tpl.dbf", "T")
+        sx_AppendBlank()
+        For Each f In {"CODE", "F2", "F3", "F4", "F5", "F6", "F7"} : sx_Replace(f, 1024, "x") : Next
+        sx_CloseAll() : File.Copy(dir & "tpl.dbf", dir & "#254760LEDGER#90252")
+        sx_Use(SessionState.AppState.LedgerTablePath, "L")
+        For Each code In {"A", "B", "C", "D"}
+            sx_AppendBlank() : sx_Replace("CODE", 1024, code) : sx_Replace("F2", 1024, "y")
+        Next
+        sx_CloseAll()
+        Environment.CurrentDirectory = dir
+        Try
+            CoreTests.RunEntry(Sub() GetType(DatabaseRepair.DatabaseMaintenance).GetMethod("RepairLedgerTable", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing), AddressOf CoreTests.CloseForm)
+            sx_Use(SessionState.AppState.LedgerTablePath, "L")
+            Assert.Equal((7, 4, "A"), (sx_FieldCount(), sx_RecCount(), sx_GetString("CODE").Trim))
+            Assert.Empty(Directory.GetFiles(dir, "*.#1171242"))
+        Finally
+            sx_CloseAll()
+            Environment.CurrentDirectory = cwd
+            SessionState.AppState.PathSeparatorPrefix = st : SessionState.AppState.ReportHeaderPrefix = hp : SessionState.AppState.LedgerTablePath = lp
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
 End Class

@@ -130,9 +130,6 @@ Partial Module DatabaseMaintenance
                 ' The seeded records must be written before the files are closed and copied.
                 Apollo.ApolloAPI.sx_CloseAll()
                 cmp = AppState.LedgerTablePath
-                ' Here the file copied over the live ledger comes from a fixed name under the path
-                ' prefix.
-                fn = AppState.PathSeparatorPrefix + StringTable.GetString2(1172584)
                 FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
                 If File.Exists(fn) Then Kill(fn)
             End If
