@@ -72,4 +72,27 @@ Public Class EInvoiceImportDateAndFlagTests
         Apollo.ApolloAPI.sx_Close()
         Assert.Equal({"X", "Y"}, names)
     End Sub
+    ' Folder check of the received files (InvoiceUtilities.SynchronizeDirectoryFiles): a file whose
+    ' first identifier is not yet in the alternate file, with its code in the registry, writes that
+    ' identifier on the alternate record of the code.
+    <Fact>
+    Public Sub FolderCheckWritesANewIdentifierOnItsCodesRecord()
+        Dim G = Function(n As Integer) Resources2.StringTable.GetString2(n)
+        ' A value is read from one character after the delimiter's start (one character long in the program).
+        Dim id = G(1938).Substring(1) & "ID9", code = G(1938).Substring(1) & "IT123"
+        Apollo.ApolloAPI.sx_Use(SessionState.AppState.CountryName, "M")
+        Apollo.ApolloAPI.sx_AppendBlank() : Apollo.ApolloAPI.sx_Replace(G(113260), 1024, code)
+        Apollo.ApolloAPI.sx_IndexTag(0, G(46454), G(113260))
+        Apollo.ApolloAPI.sx_Use(SessionState.AppState.StateName, "A")
+        Apollo.ApolloAPI.sx_AppendBlank() : Apollo.ApolloAPI.sx_Replace(G(949428), 1024, code) : Apollo.ApolloAPI.sx_Replace(G(113442), 1024, "OLD")
+        Apollo.ApolloAPI.sx_IndexTag(0, G(92264), G(113442)) : Apollo.ApolloAPI.sx_IndexTag(0, G(265860), G(949428))
+        Apollo.ApolloAPI.sx_CloseAll()
+        SessionState.AppState.ShipToAddress = dir : SessionState.AppState.SupplierName = SessionState.AppState.StateName
+        Directory.CreateDirectory(dir & "F" & G(37208))
+        File.WriteAllText(Path.Combine(dir & "F" & G(37208), "a.xml"), "x" & G(1012018) & G(1938) & "ID9" & G(1217340) & G(1217382) & G(1938) & "IT123" & G(1217404))
+        CoreTests.RunEntry(Sub() ElectronicInvoiceImport.InvoiceUtilities.SynchronizeDirectoryFiles("F"), AddressOf CoreTests.CloseForm)
+        Apollo.ApolloAPI.sx_Use(SessionState.AppState.StateName, "A")
+        Apollo.ApolloAPI.sx_Go(1)
+        Assert.Equal(id, Apollo.ApolloAPI.sx_GetString(G(113442)).Trim)
+    End Sub
 End Class

@@ -657,6 +657,7 @@ Namespace ElectronicInvoiceImport
                                         End If
                                     End If
                                 Else
+                                    ApolloAPI.sx_Select(BatchRunner.MainUseStatus)
                                     Dim key As String = UCase(code1)
                                     If ApolloAPI.sx_Seek(key) <> 0 Then
                                         ApolloAPI.sx_Select(BatchRunner.AltUseStatus)
