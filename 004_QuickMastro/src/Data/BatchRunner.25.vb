@@ -147,7 +147,7 @@ Partial Module BatchRunner
         R = ""
         Pos = -1
         If Len(codice) > 4 Then
-            For N = 1 To UBound(XX)
+            For N = 0 To UBound(XX)
                 If Mid(XX(N), 1, 2) = Mid(codice, 1, 2) Then R = Mid(XX(N), 1, 2) : Pos = CInt(Val(Mid(XX(N), 3, 2)))
             Next
         End If
