@@ -41,4 +41,41 @@ Public Class AccountingExportDateCheckTests
             Directory.Delete(dir, True)
         End Try
     End Sub
+
+    ' Export run (GridExportUtilities.ProcessGridRecords) with two archives selected, movements only,
+    ' one ordinary document dated 05/03/2024 in each: the number mapping keeps the old-to-new pair of
+    ' both archives, the second one's too.
+    <Fact>
+    Public Sub ExportKeepsTheNumberPairsOfEveryArchive()
+        Dim dir = Path.Combine(Path.GetTempPath(), "h004i53b" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Dim saved = GetType(SessionState.AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso p.FieldType Is GetType(String)).Select(Function(p) (p, p.GetValue(Nothing))).ToList()
+        Directory.CreateDirectory(dir & "AZ1")
+        SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
+        FileServices.FileSetup.rll_setfile()
+        Dim G = Function(n As Integer) Resources2.StringTable.GetString2(n)
+        Dim grid As New UC_FLEXGRID.UC_DataGridView
+        Try
+            grid.Cols = 1 : grid.RowCount = 8
+            For Each a In {("A1", "7"), ("A2", "9")}
+                AccountLookupAndStockTests.Fill(dir & a.Item1 & G(313882) & SessionState.AppState.ReportNotesText & "24" & G(90252), "", "",
+                                                {G(134882), "05032024", G(134854), a.Item2})
+            Next
+            grid.TextMatrix(0, 0) = "A1..24" : grid.TextMatrix(1, 0) = "A2..24"
+            Dim copied As Integer
+            CoreTests.RunEntry(Sub() GridExport2.GridExportUtilities.ProcessGridRecords(grid, False, True, True, False, False, False, False, False, False, False, False, False,
+                                                                                         "", "01/01/2024", "31/12/2024", False, False, False, False, False, copied), Function(x) False)
+            Apollo.ApolloAPI.sx_Use(SessionState.AppState.ReportExtraColumnD, "M", 0, 3)
+            Dim olds As New Collections.Generic.List(Of String)
+            Do While Not Apollo.ApolloAPI.sx_Eof()
+                olds.Add(Apollo.ApolloAPI.sx_GetString(G(599924)))
+                Apollo.ApolloAPI.sx_Skip(1)
+            Loop
+            Assert.Equal({"7", "9"}, olds)
+        Finally
+            grid.Dispose()
+            For Each v In saved : v.Item1.SetValue(Nothing, v.Item2) : Next
+            Apollo.ApolloAPI.sx_CloseAll()
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
 End Class

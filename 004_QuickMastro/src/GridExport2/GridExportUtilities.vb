@@ -1096,9 +1096,10 @@ errori:
                                     Apollo.ApolloAPI.sx_Skip(1)
                                 Loop
                                 Apollo.ApolloAPI.sx_Select(BatchRunner.FourthPassCursor)
-                                ' The number mapping is closed here; it is reopened with a new
-                                ' index only when bRegistri is set.
-                                Apollo.ApolloAPI.sx_Close()
+                                ' The number mapping is closed here only when bRegistri is set,
+                                ' as it is then reopened with a new index; otherwise it stays open
+                                ' for the next archive's pairs.
+                                If bRegistri Then Apollo.ApolloAPI.sx_Close()
                                 sIndice = AppState.ClientCode & AppState.ClientRegion & Trim(AppState.SpacerTwenty) & AppState.ButtonApproveText & AppState.ClientNote & StringTable.GetString2(177568)
                                 If Dir(sIndice) <> "" Then Kill(sIndice)
                                 Do
