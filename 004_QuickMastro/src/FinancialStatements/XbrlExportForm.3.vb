@@ -20,8 +20,8 @@ Partial Friend Class XbrlExportForm
             ' export still runs.
             Dim T = 0
             ret = Dir(supportFile)
-            ' ret is read before PrepareWorkbook, so the closing message depends on whether the
-            ' support file existed before the export, not after it.
+            ' ret is read before PrepareWorkbook, so the closing message reports success only
+            ' when the support file was missing and PrepareWorkbook built it afresh.
             If ret = "" Then
                 If DataMaintenance.DatabaseMaintenance.ReadStoredValue() = StringTable.GetString2(106) Then
                     MsgBox("FILE DI SUPPORTO PER XBRL MANCANTE - RiMetterlo in SUPPORTO o contattare l'assistenza", vbInformation, StringTable.GetString2(1720))
@@ -83,7 +83,7 @@ Partial Friend Class XbrlExportForm
                 PrepareWorkbook()
                 Beep()
                 cmdControlloXBRL.Visible = True
-                If ret <> "" Then
+                If ret = "" Then
                     MsgBox("XBRL CREATO CON CORRETTO SUCCESSO", vbInformation, StringTable.GetString2(1720))
                 Else
                     MsgBox("ERRORE DI CREAZIONE DEL FILE XBRL", vbInformation, StringTable.GetString2(1720))
