@@ -92,6 +92,30 @@ Public Class ReportScreensTests
         Directory.Delete(dir, True)
     End Sub
 
+    ' Page viewer's preview of a page whose JPG is in the program's PDF folder: the page is kept.
+    <Fact>
+    Public Sub PageViewerPreviewKeepsTheLoadedPage()
+        Dim label = SessionState.AppState.DefaultPageLabel, caption = SessionState.AppState.ReportCaptionText
+        SessionState.AppState.DefaultPageLabel = "P" & Guid.NewGuid().ToString("N") : SessionState.AppState.ReportCaptionText = ""
+        Dim bin = Path.GetDirectoryName(GetType(PageViewer.PageViewerForm).Assembly.Location)
+        Dim jpg = bin & "\PDF\" & SessionState.AppState.DefaultPageLabel & "1.JPG"
+        Directory.CreateDirectory(Path.Combine(bin, "PDF"))
+        Using b As New Drawing.Bitmap(40, 30), m As New MemoryStream
+            ' Under Mono the file check maps the backslashes and the image load does not, so the page
+            ' is written both ways.
+            b.Save(jpg, Drawing.Imaging.ImageFormat.Png) : b.Save(m, Drawing.Imaging.ImageFormat.Png) : File.WriteAllBytes(jpg, m.ToArray())
+        End Using
+        Dim v As New PageViewer.PageViewerForm
+        Try
+            CoreTests.RunEntry(Sub() v.LoadPreviewImage(1, True), AddressOf CoreTests.CloseForm)
+            Dim pages = CType(GetType(PageViewer.PageViewerForm).GetField("Immagini", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(v), PictureBox())
+            Assert.Equal(40, pages(1).Image.Width)
+        Finally
+            v.Dispose() : File.Delete(jpg)
+            SessionState.AppState.DefaultPageLabel = label : SessionState.AppState.ReportCaptionText = caption
+        End Try
+    End Sub
+
     ' Company setup (VatOptionsForm) applies the regime's layout to each document slot: slot 1's
     ' layout file becomes a copy of the chosen one and its companion file is removed; a slot past
     ' the four has no file and copies nothing.

@@ -362,6 +362,7 @@ ErrorHandler:
         oBmp = Nothing
         If CodeValues.DataHelper.FileExists(PathSfondo) Then
             oBmp = Image.FromFile(PathSfondo)
+            Immagini(xpag) = New PictureBox With {.Image = New Bitmap(oBmp)}
             oBmp.Dispose()
             TrovaPath = True
         End If
@@ -465,6 +466,7 @@ ErrorHandler:
         oBmp = Nothing
         If CodeValues.DataHelper.FileExists(PathSfondo) Then
             oBmp = Image.FromFile(PathSfondo)
+            Immagini(xpag) = New PictureBox With {.Image = New Bitmap(oBmp)}
             oBmp.Dispose()
             portraitImage = True
         End If
