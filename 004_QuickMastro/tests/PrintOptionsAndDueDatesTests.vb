@@ -80,6 +80,25 @@ Public Class PrintOptionsAndDueDatesTests
         End Try
     End Sub
 
+    ' Payment schedule (PaymentSchedules.PaymentScheduleForm): a due date typed as six digits in the
+    ' date column is taken as day, month and two-digit year.
+    <Fact>
+    Public Sub ScheduleDateTypedAsSixDigitsIsKept()
+        SessionState.AppState.CurrentDateTimeText = "15/03/2024"
+        Dim f As PaymentSchedules.PaymentScheduleForm = Nothing
+        Try
+            CoreTests.RunEntry(Sub()
+                                   f = New PaymentSchedules.PaymentScheduleForm()
+                                   f.flexScadenze.ColumnCount = 4 : f.flexScadenze.RowCount = 0
+                                   f.flexScadenze.TextMatrix(f.flexScadenze.AddItem("", -1), 0) = "051224"
+                                   GetType(PaymentSchedules.PaymentScheduleForm).GetMethod("OnGridCellEndEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.flexScadenze, New DataGridViewCellEventArgs(0, 0)})
+                               End Sub, AddressOf CoreTests.CloseForm)
+            Assert.Equal("05/12/24", f.flexScadenze.TextMatrix(0, 0))
+        Finally
+            If f IsNot Nothing Then f.Dispose()
+        End Try
+    End Sub
+
     ' Due-date dialog with accounting on (as the purchase-invoice save opens it): posting an invoice
     ' dated 01/03/2024 on registration date 15/03/2024 stores the invoice's date as the journal
     ' record's document date and keeps 15/03/2024 as its registration date.

@@ -40,7 +40,9 @@ Partial Friend Class PaymentScheduleForm
                         dataScad = numScad.ToString("000000")
                         dataScad = Mid(dataScad, 1, 2) & UC_icoCa & Mid(dataScad, 3, 2) & UC_icoCa & Mid(dataScad, 5, 2)
                     End If
-                    If Len(dataScad) <= 8 Then
+                    ' The separators were removed above, so one here comes from the six-digit step,
+                    ' whose text is already complete.
+                    If Len(dataScad) <= 8 And InStr(dataScad, UC_icoCa) = 0 Then
                         numScad = Val(dataScad)
                         dataScad = numScad.ToString("00000000")
                         dataScad = Mid(dataScad, 1, 2) & UC_icoCa & Mid(dataScad, 3, 2) & UC_icoCa & Mid(dataScad, 5, 4)
