@@ -87,4 +87,35 @@ Public Class SalesDocumentFormsTests
             Assert.Equal(f.GetType().FullName & ":C001|Articolo uno|" & 5895.ToString(G(894)) & "|" & Now.ToString("dd/MM/yyyy"), f.GetType().FullName & ":" & shown)
         Next
     End Sub
+
+    ' Each form's step that takes invoice 5 off customer C001's ledger entries (the table its opener
+    ' opens, sought by customer on tag 61350): the next customer's entry of number 5 keeps it.
+    <Fact>
+    Public Sub ClearingTheInvoiceNumberStopsAtTheNextCustomer()
+        Dim expected = "", got = ""
+        For Each c In {(GetType(Invoicing4.InvoiceForm), "OpenLedgerArchive", "ClearLedgerInvoiceNumber", "_txtNumFT"),
+                       (GetType(Invoicing9.InvoiceForm), "RunIndexedBatch", "ClearMatchingInvoiceNumber", "InvoiceNumberBox"),
+                       (GetType(Invoicing10.InvoiceForm), "ProcessMovementsBatch", "ReplaceMatchingRecords", "InvoiceNumberBox"),
+                       (GetType(InvoiceEntry4.InvoiceForm), "ProcessMovementsBatch", "ReplaceInvoiceNumber", "InvoiceNumberTextBox")}
+            Dim table = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & c.Item2 & ".dbf", numbers = ""
+            File.Delete(table)
+            sx_Use(table, "L", 0, 3)
+            For Each customer In {"C001", "C002"}
+                sx_AppendBlank() : sx_Replace(G(29648), 1024, customer) : sx_Replace(G(93946), 1024, "") : sx_Replace(G(93306), 1024, "000005")
+            Next
+            sx_IndexTag(0, G(61350), G(29648))
+            sx_Commit() : sx_CloseAll()
+            Using f As Object = Activator.CreateInstance(c.Item1)
+                f.txtCliente.Text = "C001" : CallByName(f, c.Item4, CallType.Get).Text = "000005"
+                CoreTests.RunEntry(Sub() c.Item1.GetMethod(c.Item3, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing), AddressOf CoreTests.CloseForm)
+            End Using
+            sx_Use(table, "L", 0, 3)
+            While sx_Eof() = 0
+                numbers &= sx_GetString(G(93306)).Trim() & ";" : sx_Skip(1)
+            End While
+            sx_CloseAll()
+            expected &= c.Item1.FullName & ":;000005;|" : got &= c.Item1.FullName & ":" & numbers & "|"
+        Next
+        Assert.Equal(expected, got)
+    End Sub
 End Class

@@ -368,7 +368,7 @@ Partial Class InvoiceForm
             sx_SetOrder(sx_TagArea(StringTable.GetString2(61350)))
             If sx_Seek(Cliente) <> 0 Then
 
-                Do
+                Do While sx_GetString(StringTable.GetString2(29648)).Trim = Trim(Cliente)
                     ' Only records whose checked field is blank are looked at; the others are
                     ' stepped over.
                     If sx_GetString(StringTable.GetString2(93946)).Trim = "" Then
@@ -380,8 +380,7 @@ Partial Class InvoiceForm
                             sx_Commit()
                         Else
                             ' Walking stops at the first such record holding a different number,
-                            ' or at end of file. There is no check on whether the customer code
-                            ' changes along the way.
+                            ' at the next customer's first record, or at end of file.
                             Exit Do
                         End If
                     End If

@@ -418,9 +418,9 @@ Partial Friend Class InvoiceForm
 		If sx_Seek(txtCliente.Text) <> 0 Then
 			' Records whose first field read is not blank are skipped. Among the rest, each one
 			' whose number equals the invoice number is blanked and committed on its own, and the
-			' first one with a different number ends the walk. The customer code is not checked
-			' again, so only end of file or that mismatch stops it.
-			While True
+			' first one with a different number ends the walk, as do the next customer's first
+			' record and end of file.
+			While sx_GetString(StringTable.GetString2(29648)).Trim() = Trim(txtCliente.Text)
 				If sx_GetString(StringTable.GetString2(93946)).Trim() = "" Then
 					NumDelClienteInMovements = sx_GetString(StringTable.GetString2(93306)).Trim()
 					' An empty invoice number matches records whose number is already blank, and

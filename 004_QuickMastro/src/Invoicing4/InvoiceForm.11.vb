@@ -356,9 +356,9 @@ Partial Friend Class InvoiceForm
         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(Resources2.StringTable.GetString2(61350)))
         ' The walk starts at the customer's first ledger entry. Entries whose field 93946 is not
         ' blank are skipped. The walk stops at the first blank-field entry whose number differs
-        ' from this invoice, or at end of file.
+        ' from this invoice, at the next customer's first entry, or at end of file.
         If Apollo.ApolloAPI.sx_Seek(CStr(txtCliente.Text)) <> 0 Then
-            Do
+            Do While Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(29648)).Trim = Trim(txtCliente.Text)
                 If Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(93946)).Trim = "" Then
                     CF_prec = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(93306)).Trim
                     If CF_prec = CF Then

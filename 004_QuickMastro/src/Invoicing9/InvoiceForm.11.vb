@@ -413,10 +413,10 @@ Partial Friend Class InvoiceForm
             sx_SetOrder(sx_TagArea(GetString2(61350)))
             If sx_Seek(txtCliente.Text) Then
 
-                ' Records whose field read below is not blank are passed over. The walk ends only
-                ' at end of file or at the first record with that field blank whose number differs
-                ' from X; nothing stops it at the end of the customer's records.
-                Do While 1
+                ' Records whose field read below is not blank are passed over. The walk ends at
+                ' end of file, at the end of the customer's records, or at the first record with
+                ' that field blank whose number differs from X.
+                Do While sx_GetString(GetString2(29648)).Trim = Trim(txtCliente.Text)
 
                     If sx_GetString(GetString2(93946)).Trim = "" Then
                         R = sx_GetString(GetString2(93306)).Trim
