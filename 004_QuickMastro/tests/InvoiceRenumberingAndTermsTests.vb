@@ -88,6 +88,28 @@ Public Class InvoiceRenumberingAndTermsTests
         Assert.Equal("000050;000010;000050;000050;", Column(AppState.ReportExtraColumnBE, "NUMFT"))
     End Sub
 
+    ' Loading document 000099, which the table of register 1 does not hold (it holds 000010): the
+    ' not-found message is shown.
+    <Fact>
+    Public Sub LoadingAMissingDocumentSaysSo()
+        sx_Use(AppState.ReportExtraColumnAD, "F", 0, 3)
+        sx_AppendBlank() : sx_Replace(G(29616), 1024, "000010")
+        sx_IndexTag(0, G(30350), G(29616))
+        sx_Commit() : sx_CloseAll()
+        Dim messages As New Collections.Generic.List(Of String), boxes As New Collections.Generic.HashSet(Of Windows.Forms.Form)
+        Using f As New Invoicing4.InvoiceForm With {.ModeIndex = 1}, watch As New Windows.Forms.Timer With {.Interval = 50}
+            AddHandler watch.Tick, Sub()
+                                       For Each m In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+                                           If m.GetType().Name = "MessageBoxForm" AndAlso boxes.Add(m) Then messages.Add(CStr(m.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m)))
+                                       Next
+                                   End Sub
+            watch.Start()
+            f._txtNumFT.Text = "000099"
+            CoreTests.RunEntry(Sub() Raise(f, "LoadInvoiceData2"), Function(w) CoreTests.CloseForm(w))
+        End Using
+        Assert.Equal({G(62906) & "000099"}, messages)
+    End Sub
+
     ' The table of payment terms and carriers holds one carrier and no payment term: saving the
     ' typed payment term (cmdRegModPag) stores it as the first one, as a carrier would be.
     <Fact>

@@ -89,7 +89,7 @@ Partial Friend Class InvoiceForm
         If Sx_Seek(_txtNumFT.Text) = 0 Then
             Sx_Close()
 
-            If _suppressValidation = False Then
+            If lp_ritorna_modifica = False Then
                 QuickMastro.MsgBoxOverrides.MsgBox(Resources2.StringTable.GetString2(62906) & _txtNumFT.Text, MsgBoxStyle.Exclamation, Resources2.StringTable.GetString2(1720))
                 _txtNumFT.Focus()
             End If
