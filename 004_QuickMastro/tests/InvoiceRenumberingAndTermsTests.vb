@@ -110,6 +110,40 @@ Public Class InvoiceRenumberingAndTermsTests
         Assert.Equal({G(62906) & "000099"}, messages)
     End Sub
 
+    ' The article table holds ART1 and ART2 (one record each, sought on tag 30350 by the padded code);
+    ' the article dialog answers with the given choice, then the grid's descriptions of rows 0 and 1.
+    Private Function LoadArticles(choose As Action(Of App.PriceLists.PriceListForm)) As String
+        sx_Use(AppState.ReportExtraColumnAF, "F", 0, 3)
+        For Each a In {("ART1", "Articolo uno"), ("ART2", "Articolo due")}
+            sx_AppendBlank() : sx_Replace(G(31266), 1024, a.Item1.PadRight(13)) : sx_Replace(G(31282), 1024, a.Item2)
+        Next
+        sx_IndexTag(0, G(30350), G(31266))
+        sx_Commit() : sx_CloseAll()
+        Dim mode = AppState.RecentFiles(1)
+        AppState.RecentFiles(1) = "4"
+        Try
+            Using f As New Invoicing4.InvoiceForm With {.ModeIndex = 1}
+                Raise(f, "InitializeGrid")
+                CoreTests.RunEntry(Sub() f.GetType().GetMethod("LoadInvoiceLines", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {CShort(0), False}),
+                                   Function(w)
+                                       If TypeOf w Is App.PriceLists.PriceListForm Then choose(w)
+                                       Return CoreTests.CloseForm(w)
+                                   End Function)
+                Return f.flexFatture.TextMatrix(0, 1) & "|" & f.flexFatture.TextMatrix(1, 1)
+            End Using
+        Finally
+            AppState.RecentFiles(1) = mode
+        End Try
+    End Function
+
+    ' One article, ART1, chosen in the dialog: its line goes on row 0.
+    <Fact>
+    Public Sub ChosenArticleFillsTheRow()
+        Assert.Equal("Articolo uno|", LoadArticles(Sub(d)
+                                                        d.AccountCode = "ART1" : d.ResultCode = 0
+                                                    End Sub))
+    End Sub
+
     ' The table of payment terms and carriers holds one carrier and no payment term: saving the
     ' typed payment term (cmdRegModPag) stores it as the first one, as a carrier would be.
     <Fact>

@@ -12,7 +12,7 @@ Partial Friend Class InvoiceForm
 	''' Stored per grid row: column 1 is the article code, and columns 2 and 3 are the purchase
 	''' values.
 	''' </summary>
-	Dim UnitPrice(,) As String
+	Dim UnitPrice(1480, 3) As String
     '*** Matrice elenco codici IVA
 
     Private Sub ApplyRoundingRow()
