@@ -144,6 +144,16 @@ Public Class InvoiceRenumberingAndTermsTests
                                                     End Sub))
     End Sub
 
+    ' ART2 and then ART1 ticked in the dialog: ART2, whose records run to the end of the table, goes on
+    ' row 0 and ART1 on row 1, not over it.
+    <Fact>
+    Public Sub SecondTickedArticleGoesOnTheNextRow()
+        Assert.Equal("Articolo due|Articolo uno", LoadArticles(Sub(d)
+                                                                    AppState.ColumnHeaders(1) = "ART2".PadRight(13) : AppState.ColumnHeaders(2) = "ART1".PadRight(13)
+                                                                    d.ConfirmOnSelect = True : d.DisplayOrder = 2 : d.ResultCode = 0
+                                                                End Sub))
+    End Sub
+
     ' The table of payment terms and carriers holds one carrier and no payment term: saving the
     ' typed payment term (cmdRegModPag) stores it as the first one, as a carrier would be.
     <Fact>

@@ -357,21 +357,22 @@ Partial Friend Class InvoiceForm
                                 flexFatture.TextMatrix(SelectedRow, 8) = lDist
                                 Apollo.ApolloAPI.sx_Skip(1)
 
-                                ' SelectedRow is only advanced when another record follows. On end
-                                ' of file it stays on the last row written.
+                                ' SelectedRow moves on after every record written, so it ends on
+                                ' the row after the last one written, where the next article starts.
+                                SelectedRow = SelectedRow + 1
+
                                 If Apollo.ApolloAPI.sx_Eof() <> 0 Then
                                     Exit Do
                                 End If
-
-                                SelectedRow = SelectedRow + 1
 
                                 ' ********************************
                             Loop
 
                             '***
                             If CDbl(AppState.RecentFiles(ModeIndex)) = 4 Or CDbl(AppState.RecentFiles(ModeIndex)) = 0 Then
-                                ' With mode 4 or 0 the cursor goes to the last row written; any
-                                ' other mode sends it back to the row where the lookup began.
+                                ' With mode 4 or 0 the cursor goes to the row after the last row
+                                ' written; any other mode sends it back to the row where the lookup
+                                ' began.
                                 flexFatture.NextCurrentRow = SelectedRow
                                 flexFatture.NextCurrentCol = 0
                             Else
