@@ -89,25 +89,31 @@ Public Class InvoiceRenumberingAndTermsTests
     End Sub
 
     ' Loading document 000099, which the table of register 1 does not hold (it holds 000010): the
-    ' not-found message is shown.
+    ' not-found message is shown; so too by Invoicing3's entry form, which loads from its own table
+    ' the same way.
     <Fact>
     Public Sub LoadingAMissingDocumentSaysSo()
-        sx_Use(AppState.ReportExtraColumnAD, "F", 0, 3)
-        sx_AppendBlank() : sx_Replace(G(29616), 1024, "000010")
-        sx_IndexTag(0, G(30350), G(29616))
-        sx_Commit() : sx_CloseAll()
+        For Each table In {AppState.ReportExtraColumnAD, AppState.ReportNameColumn}
+            sx_Use(table, "F", 0, 3)
+            sx_AppendBlank() : sx_Replace(G(29616), 1024, "000010")
+            sx_IndexTag(0, G(30350), G(29616))
+            sx_Commit() : sx_CloseAll()
+        Next
         Dim messages As New Collections.Generic.List(Of String), boxes As New Collections.Generic.HashSet(Of Windows.Forms.Form)
-        Using f As New Invoicing4.InvoiceForm With {.ModeIndex = 1}, watch As New Windows.Forms.Timer With {.Interval = 50}
+        Using f As New Invoicing4.InvoiceForm With {.ModeIndex = 1}, g As New Invoicing3.InvoiceEntryForm, watch As New Windows.Forms.Timer With {.Interval = 50}
             AddHandler watch.Tick, Sub()
                                        For Each m In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
                                            If m.GetType().Name = "MessageBoxForm" AndAlso boxes.Add(m) Then messages.Add(CStr(m.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m)))
                                        Next
                                    End Sub
             watch.Start()
-            f._txtNumFT.Text = "000099"
-            CoreTests.RunEntry(Sub() Raise(f, "LoadInvoiceData2"), Function(w) CoreTests.CloseForm(w))
+            f._txtNumFT.Text = "000099" : g.InvoiceNumberBox.Text = "000099"
+            CoreTests.RunEntry(Sub()
+                                   Raise(f, "LoadInvoiceData2")
+                                   g.GetType().GetMethod("LoadInvoiceRows2", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, Nothing)
+                               End Sub, Function(w) CoreTests.CloseForm(w))
         End Using
-        Assert.Equal({G(62906) & "000099"}, messages)
+        Assert.Equal({G(62906) & "000099", G(62906) & "000099"}, messages)
     End Sub
 
     ' The article table holds ART1 and ART2 (one record each, sought on tag 30350 by the padded code);

@@ -103,7 +103,7 @@ Partial Friend Class InvoiceEntryForm
 
         If sx_Seek(InvoiceNumberBox.Text) = 0 Then
             sx_Close()
-            If _dataLoaded = 0 Then
+            If wasLoaded = 0 Then
                 MsgBoxOverrides.MsgBox(StringTable.GetString2(62906) & InvoiceNumberBox.Text, MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
                 InvoiceNumberBox.Focus()
             End If
