@@ -4,7 +4,7 @@ Namespace Invoicing4
     Partial Friend Class InvoiceForm
         Inherits Form
 
-        Private _importedRows(,) As String
+        Private _importedRows(1480, 3) As String
 
         ''' <summary>
         ''' Imports the rows of kit astr_CodKit, starting from the current record of the primary
