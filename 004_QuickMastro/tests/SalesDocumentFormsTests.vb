@@ -88,33 +88,39 @@ Public Class SalesDocumentFormsTests
         Next
     End Sub
 
-    ' Each form's step that takes invoice 5 off customer C001's ledger entries (the table its opener
-    ' opens, sought by customer on tag 61350): the next customer's entry of number 5 keeps it.
+    ' Each form's steps on customer C001's ledger entries of invoice 5 (in the table each opener opens):
+    ' taking the number off them (sought by customer, tag 61350) and marking them (sought by number and
+    ' customer, tag 30080) leave the next customer's entry of number 5 as it was. Entries: mark/number.
     <Fact>
-    Public Sub ClearingTheInvoiceNumberStopsAtTheNextCustomer()
+    Public Sub LedgerStepsStopAtTheNextCustomer()
+        Dim byCustomer = (G(61350), G(29648), "/;/000005;"), byNumber = (G(30080), G(93306) & "+" & G(29648), G(106) & "/000005;/000005;")
         Dim expected = "", got = ""
-        For Each c In {(GetType(Invoicing4.InvoiceForm), "OpenLedgerArchive", "ClearLedgerInvoiceNumber", "_txtNumFT"),
-                       (GetType(Invoicing9.InvoiceForm), "RunIndexedBatch", "ClearMatchingInvoiceNumber", "InvoiceNumberBox"),
-                       (GetType(Invoicing10.InvoiceForm), "ProcessMovementsBatch", "ReplaceMatchingRecords", "InvoiceNumberBox"),
-                       (GetType(InvoiceEntry4.InvoiceForm), "ProcessMovementsBatch", "ReplaceInvoiceNumber", "InvoiceNumberTextBox")}
-            Dim table = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & c.Item2 & ".dbf", numbers = ""
+        For Each c In {(GetType(Invoicing4.InvoiceForm), "_txtNumFT", "OpenLedgerArchive", "ClearLedgerInvoiceNumber", byCustomer),
+                       (GetType(Invoicing9.InvoiceForm), "InvoiceNumberBox", "RunIndexedBatch", "ClearMatchingInvoiceNumber", byCustomer),
+                       (GetType(Invoicing10.InvoiceForm), "InvoiceNumberBox", "ProcessMovementsBatch", "ReplaceMatchingRecords", byCustomer),
+                       (GetType(InvoiceEntry4.InvoiceForm), "InvoiceNumberTextBox", "ProcessMovementsBatch", "ReplaceInvoiceNumber", byCustomer),
+                       (GetType(Invoicing4.InvoiceForm), "_txtNumFT", "OpenTable", "MarkCustomerInvoices", byNumber),
+                       (GetType(Invoicing9.InvoiceForm), "InvoiceNumberBox", "OpenTable", "MarkInvoiceRows", byNumber),
+                       (GetType(Invoicing10.InvoiceForm), "InvoiceNumberBox", "OpenTable", "MarkInvoiceRows", byNumber),
+                       (GetType(InvoiceEntry4.InvoiceForm), "InvoiceNumberTextBox", "OpenTable", "MarkMatchingInvoices", byNumber)}
+            Dim table = AppState.ClientCode & AppState.ClientRegion & AppState.SpacerTwenty & c.Item3 & ".dbf", entries = ""
             File.Delete(table)
             sx_Use(table, "L", 0, 3)
             For Each customer In {"C001", "C002"}
                 sx_AppendBlank() : sx_Replace(G(29648), 1024, customer) : sx_Replace(G(93946), 1024, "") : sx_Replace(G(93306), 1024, "000005")
             Next
-            sx_IndexTag(0, G(61350), G(29648))
+            sx_IndexTag(0, c.Item5.Item1, c.Item5.Item2)
             sx_Commit() : sx_CloseAll()
             Using f As Object = Activator.CreateInstance(c.Item1)
-                f.txtCliente.Text = "C001" : CallByName(f, c.Item4, CallType.Get).Text = "000005"
-                CoreTests.RunEntry(Sub() c.Item1.GetMethod(c.Item3, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing), AddressOf CoreTests.CloseForm)
+                f.txtCliente.Text = "C001" : CallByName(f, c.Item2, CallType.Get).Text = "000005"
+                CoreTests.RunEntry(Sub() c.Item1.GetMethod(c.Item4, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing), AddressOf CoreTests.CloseForm)
             End Using
             sx_Use(table, "L", 0, 3)
             While sx_Eof() = 0
-                numbers &= sx_GetString(G(93306)).Trim() & ";" : sx_Skip(1)
+                entries &= sx_GetString(G(93946)).Trim() & "/" & sx_GetString(G(93306)).Trim() & ";" : sx_Skip(1)
             End While
             sx_CloseAll()
-            expected &= c.Item1.FullName & ":;000005;|" : got &= c.Item1.FullName & ":" & numbers & "|"
+            expected &= c.Item1.FullName & "." & c.Item4 & ":" & c.Item5.Item3 & "|" : got &= c.Item1.FullName & "." & c.Item4 & ":" & entries & "|"
         Next
         Assert.Equal(expected, got)
     End Sub

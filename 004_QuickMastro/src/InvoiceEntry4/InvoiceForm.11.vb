@@ -118,8 +118,9 @@ Partial Class InvoiceForm
         ' The seek key is the trimmed invoice number followed by the customer code.
         If sx_Seek(RifFT & txtCliente.Text) <> 0 Then
             ' Records whose flag is already set are skipped without comparison. The walk stops at
-            ' the first unflagged record with a different number, or at end of file.
-            Do While True
+            ' the first unflagged record with a different number, at another customer's record,
+            ' or at end of file.
+            Do While sx_GetString(Resources2.StringTable.GetString2(29648)).Trim = Trim(txtCliente.Text)
                 If sx_GetString(Resources2.StringTable.GetString2(93946)).Trim = "" Then
                     NomeFT = sx_GetString(Resources2.StringTable.GetString2(93306)).Trim
 

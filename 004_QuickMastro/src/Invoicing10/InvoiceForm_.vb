@@ -22,8 +22,9 @@ Partial Friend Class InvoiceForm
         ' the padding in txtCliente must match the stored key.
         If sx_Seek(szAppo & txtCliente.Text) Then
             ' The walk skips rows that are already marked and stops at the first unmarked row
-            ' whose reference differs from the invoice number, or at end of file.
-            Do
+            ' whose reference differs from the invoice number, at another customer's row, or at
+            ' end of file.
+            Do While sx_GetString(StringTable.GetString2(29648)).Trim = Trim(txtCliente.Text)
                 If sx_GetString(StringTable.GetString2(93946)).Trim = "" Then
                     stRef = sx_GetString(StringTable.GetString2(93306)).Trim
                     If stRef = szAppo Then

@@ -13,7 +13,7 @@ Partial Friend Class InvoiceForm
         ' The seek uses the invoice number followed by the customer code, so the walk starts at
         ' this invoice's records for this customer.
         If sx_Seek(NumFT & txtCliente.Text) <> 0 Then
-            Do While True
+            Do While sx_GetString(Resources2.StringTable.GetString2(29648)).Trim = Trim(txtCliente.Text)
                 ' Records whose flag field is already filled are skipped and do not stop the walk.
                 If sx_GetString(Resources2.StringTable.GetString2(93946)).Trim = "" Then
                     recordNumFT = sx_GetString(Resources2.StringTable.GetString2(93306)).Trim
@@ -23,7 +23,8 @@ Partial Friend Class InvoiceForm
                         ' the loop exits stay flagged.
                         sx_Commit()
                     Else
-                        ' The first unflagged record with another invoice number ends the walk.
+                        ' The first unflagged record with another invoice number ends the walk, as
+                        ' does the first record of another customer.
                         Exit Do
                     End If
                 End If

@@ -15,11 +15,11 @@ Partial Friend Class InvoiceForm
         ' The seek key is the trimmed invoice number followed by the customer code as typed,
         ' untrimmed. When nothing matches, no record is touched and the table is still closed.
         If Apollo.ApolloAPI.sx_Seek(So & txtCliente.Text) Then
-            Do
+            Do While Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(29648)).Trim = Trim(txtCliente.Text)
                 If Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(93946)).Trim = "" Then
                     St = Apollo.ApolloAPI.sx_GetString(Resources2.StringTable.GetString2(93306)).Trim
                     ' The first unmarked record whose number differs from the invoice number ends
-                    ' the walk, even if matching records follow it.
+                    ' the walk, even if matching records follow it; so does another customer's.
                     If St = So Then
                         Apollo.ApolloAPI.sx_Replace(Resources2.StringTable.GetString2(93946), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(106)))
                         ' Each record is committed on its own, so records marked before a failure
