@@ -88,6 +88,78 @@ Public Class InvoiceRenumberingAndTermsTests
         Assert.Equal("000050;000010;000050;000050;", Column(AppState.ReportExtraColumnBE, "NUMFT"))
     End Sub
 
+    ' Loading document 000099, which the table of register 1 does not hold (it holds 000010): the
+    ' not-found message is shown; so too by Invoicing3's entry form, which loads from its own table
+    ' the same way.
+    <Fact>
+    Public Sub LoadingAMissingDocumentSaysSo()
+        For Each table In {AppState.ReportExtraColumnAD, AppState.ReportNameColumn}
+            sx_Use(table, "F", 0, 3)
+            sx_AppendBlank() : sx_Replace(G(29616), 1024, "000010")
+            sx_IndexTag(0, G(30350), G(29616))
+            sx_Commit() : sx_CloseAll()
+        Next
+        Dim messages As New Collections.Generic.List(Of String), boxes As New Collections.Generic.HashSet(Of Windows.Forms.Form)
+        Using f As New Invoicing4.InvoiceForm With {.ModeIndex = 1}, g As New Invoicing3.InvoiceEntryForm, watch As New Windows.Forms.Timer With {.Interval = 50}
+            AddHandler watch.Tick, Sub()
+                                       For Each m In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+                                           If m.GetType().Name = "MessageBoxForm" AndAlso boxes.Add(m) Then messages.Add(CStr(m.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m)))
+                                       Next
+                                   End Sub
+            watch.Start()
+            f._txtNumFT.Text = "000099" : g.InvoiceNumberBox.Text = "000099"
+            CoreTests.RunEntry(Sub()
+                                   Raise(f, "LoadInvoiceData2")
+                                   g.GetType().GetMethod("LoadInvoiceRows2", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, Nothing)
+                               End Sub, Function(w) CoreTests.CloseForm(w))
+        End Using
+        Assert.Equal({G(62906) & "000099", G(62906) & "000099"}, messages)
+    End Sub
+
+    ' The article table holds ART1 and ART2 (one record each, sought on tag 30350 by the padded code);
+    ' the article dialog answers with the given choice, then the grid's descriptions of rows 0 and 1.
+    Private Function LoadArticles(choose As Action(Of App.PriceLists.PriceListForm)) As String
+        sx_Use(AppState.ReportExtraColumnAF, "F", 0, 3)
+        For Each a In {("ART1", "Articolo uno"), ("ART2", "Articolo due")}
+            sx_AppendBlank() : sx_Replace(G(31266), 1024, a.Item1.PadRight(13)) : sx_Replace(G(31282), 1024, a.Item2)
+        Next
+        sx_IndexTag(0, G(30350), G(31266))
+        sx_Commit() : sx_CloseAll()
+        Dim mode = AppState.RecentFiles(1)
+        AppState.RecentFiles(1) = "4"
+        Try
+            Using f As New Invoicing4.InvoiceForm With {.ModeIndex = 1}
+                Raise(f, "InitializeGrid")
+                CoreTests.RunEntry(Sub() f.GetType().GetMethod("LoadInvoiceLines", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {CShort(0), False}),
+                                   Function(w)
+                                       If TypeOf w Is App.PriceLists.PriceListForm Then choose(w)
+                                       Return CoreTests.CloseForm(w)
+                                   End Function)
+                Return f.flexFatture.TextMatrix(0, 1) & "|" & f.flexFatture.TextMatrix(1, 1)
+            End Using
+        Finally
+            AppState.RecentFiles(1) = mode
+        End Try
+    End Function
+
+    ' One article, ART1, chosen in the dialog: its line goes on row 0.
+    <Fact>
+    Public Sub ChosenArticleFillsTheRow()
+        Assert.Equal("Articolo uno|", LoadArticles(Sub(d)
+                                                        d.AccountCode = "ART1" : d.ResultCode = 0
+                                                    End Sub))
+    End Sub
+
+    ' ART2 and then ART1 ticked in the dialog: ART2, whose records run to the end of the table, goes on
+    ' row 0 and ART1 on row 1, not over it.
+    <Fact>
+    Public Sub SecondTickedArticleGoesOnTheNextRow()
+        Assert.Equal("Articolo due|Articolo uno", LoadArticles(Sub(d)
+                                                                    AppState.ColumnHeaders(1) = "ART2".PadRight(13) : AppState.ColumnHeaders(2) = "ART1".PadRight(13)
+                                                                    d.ConfirmOnSelect = True : d.DisplayOrder = 2 : d.ResultCode = 0
+                                                                End Sub))
+    End Sub
+
     ' The table of payment terms and carriers holds one carrier and no payment term: saving the
     ' typed payment term (cmdRegModPag) stores it as the first one, as a carrier would be.
     <Fact>
