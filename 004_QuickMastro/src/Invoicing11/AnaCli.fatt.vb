@@ -50,7 +50,7 @@ Partial Class InvoiceForm
         'faccio un seek sul numero di fattura
         If Apollo.ApolloAPI.sx_Seek(strGoToRec) <> 0 Then
             Apollo.ApolloAPI.sx_Close()
-            MsgBox("Il numero desiderato è disponibile per la creazione", vbCritical, "Creazione fattura")
+            MsgBox("Il numero desiderato non è disponibile per la creazione", vbCritical, "Creazione fattura")
             Exit Sub
         Else
             Apollo.ApolloAPI.sx_GoBottom() 'trovo l'ultimo
@@ -85,7 +85,7 @@ Partial Class InvoiceForm
                     ' IsPrinted becomes True only when the typed number is assigned here.
                     IsPrinted = True
                 Else
-                    ' Reached only when both the previous and the next number were found.
+                    ' Reached only when neither the previous nor the next number was found.
                     MsgBox("Il numero desiderato non è disponibile per la creazione del documento", vbCritical, "Creazione fattura")
                     Exit Sub
                 End If
