@@ -125,7 +125,7 @@ Partial Friend Class InvoiceForm
                         cliente = sx_GetString("Cliente_ID")
                         codice = sx_GetString("Codice_Documento")
 
-                        statoDocumento = sx_GetString("Data_Documento").Trim
+                        statoDocumento = sx_GetString(StringTable.GetString2(29592)).Trim
 
                         dataVariazione = sx_GetString("Data_Ultima_Variazione")
                         giornoInizio = Val(Mid(dataInizio, 1, 2))
@@ -143,8 +143,8 @@ Partial Friend Class InvoiceForm
                                  meseInizio, giornoInizio, annoFine, meseFine, giornoFine)
 
                         ' A row counts only when IsDatePartsInRange sets esitoData to 1 and the trimmed
-                        ' Data_Documento field reads "Aperto".
-                        If esitoData = 1 And statoDocumento = "Aperto" Then
+                        ' state field holds the open state.
+                        If esitoData = 1 And statoDocumento = StringTable.GetString2(94598) Then
                             If Trim(codiceDocumento) <> codice Then
 
                             Else
