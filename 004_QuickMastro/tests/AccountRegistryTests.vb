@@ -40,6 +40,21 @@ Public Class AccountRegistryTests
         End Using
     End Sub
 
+    ' The sequence grid of the registry, loaded with group 2 typed in and a column table that
+    ' gives group 2 three columns, runs to its end (before, the full-page flag was set on an
+    ' object never made and the load threw).
+    <Fact>
+    Public Sub SequenceGridLoadsWhenTheGroupHasThreeColumns()
+        SessionState.AppState.ReportSourceTable = dir & "PK.dbf"
+        AccountLookupAndStockTests.Fill(SessionState.AppState.ReportSourceTable, "", "",
+            Enumerable.Range(1, 9).Select(Function(i) {"PK_DESCR", "G" & i, "PK_COLS", If(i = 2, "3", "2")}).ToArray())
+        Using f As New Invoicing2.AccountEntryForm
+            f.mskGruppo.Text = "2"
+            Dim load = GetType(Invoicing2.AccountEntryForm).GetMethod("LoadSequenceGrid", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Assert.Null(Record.Exception(Sub() load.Invoke(f, Nothing)))
+        End Using
+    End Sub
+
     ' Saving a subject whose country is left blank (domestic, as every later check of the save
     ' treats it) with a valid VAT number and postcode: the checks pass.
     <Fact>

@@ -9,7 +9,7 @@ Partial Friend Class AccountEntryForm
 	Public ItemValue As String
 
 	Private Sub LoadSequenceGrid()
-		Dim pkptr As Object
+		Dim pkptr As Object = New With {.fullpage = False}
 		Dim STRINGA, STRINGA0 As String
 		Dim i As Integer
 		Dim pknum As String = ""
