@@ -271,28 +271,24 @@ Partial Friend Class InvoiceEntryForm
                     operContro = Mid(Trim(strCodIVA) & Space(6), 1, 6)
                     sx_Replace(campo, 1024, ByteConverter.ToDefaultBytes(operContro))
 
-                    ' Unlike the header, the detail rows 2 to 9 repeat the same VAT line as row 1,
-                    ' not blanks.
+                    ' As in the header, the detail rows 2 to 9 get the same fixed layout with a
+                    ' blank account, amounts, VAT code and reference.
                     For Riga As Integer = 2 To 9
 
-                        operContro = Mid(CausaleIVA, 1, 7)
-                        operImport = Mid(Trim(AmountFormatter.FormatCheckAmount(Str(vdbl_Imponibile), 9)) & Space(9), 1, 9)
-                        operSegnoImport = Mid(Trim(strCodIVA) & Space(3), 1, 3)
+                        operContro = Space(7)
+                        operImport = Space(9)
+                        operSegnoImport = Space(3)
 
-                        If Val(strImposta) = 0 Then
-                            operDescr = Mid(Trim(strImposta) & Space(9), 1, 9)
-                        Else
-                            operDescr = Mid(Trim(AmountFormatter.FormatCheckAmount(strImposta, 9)) & Space(9), 1, 9)
-                        End If
+                        operDescr = Space(9)
                         Imponibile = StringTable.GetString2(360)
                         operSegnoCns = sgnCns
 
-                        operRif = Mid(Key1, 1, 14)
+                        operRif = Space(14)
                         campo = StringTable.GetString2(134930) & Trim(Str(Riga))
                         sx_Replace(campo, 1024, ByteConverter.ToDefaultBytes(operContro & operImport & operSegnoImport & operDescr & Imponibile & operSegnoCns & operRif))
 
                         campo = StringTable.GetString2(135162) & Trim(Str(Riga))
-                        operContro = Mid(Trim(strCodIVA) & Space(6), 1, 6)
+                        operContro = Space(6)
                         sx_Replace(campo, 1024, ByteConverter.ToDefaultBytes(operContro))
 
 
