@@ -65,4 +65,17 @@ Public Class RegistrationEntryCloseTests
         Assert.Equal(1, questions)
         Assert.True(stayedOpen)
     End Sub
+    ' Choosing for a grid row an account whose code starts with none of the allowed characters
+    ' (here 4): the refusal is shown and the row keeps what it held.
+    <Fact>
+    Public Sub RefusedAccountIsNotWrittenIntoTheRow()
+        AccountLookupAndStockTests.Fill(SessionState.AppState.ReportTertiaryTable, "#30350", "#127532",
+             {"#127532", "4010001", "#44606", "Rossi Srl", "#127542", " "})
+        Using f As New InvoiceForms.InvoiceEntryForm("ALFA")
+            f.FlexConti.TextMatrix(0, 0) = "4010001"
+            Dim edit = GetType(InvoiceForms.InvoiceEntryForm).GetMethod("EditGridRow", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            CoreTests.RunEntry(Sub() edit.Invoke(f, {CShort(0)}), Function(x) False)
+            Assert.Equal("", f.FlexConti.TextMatrix(0, 1).Trim)
+        End Using
+    End Sub
 End Class

@@ -54,11 +54,12 @@ Partial Friend Class InvoiceEntryForm
 
         accountCode = AppState.CurrentCode
 
-        ' A code with an unexpected first character only triggers a message. It is still written
-        ' into the grid.
+        ' A code with an unexpected first character triggers a message and is not written into
+        ' the grid.
         If Mid(accountCode, 1, 1) <> StringTable.GetString2(16796) _
            And Mid(accountCode, 1, 1) <> StringTable.GetString2(46092) Then
             QuickMastro.MsgBoxOverrides.MsgBox(StringTable.GetString2(486496), MsgBoxStyle.Information, StringTable.GetString2(1720))
+            Exit Sub
         End If
 
         Dim headerCell As String = FlexFA.TextMatrix(0, 0)

@@ -58,11 +58,12 @@ Partial Friend Class InvoiceEntryForm
         End With
         selezione = AppState.CurrentCode
         ' Codes starting with 8 or 5 are accepted silently, and "C" is too when the operation is
-        ' "04 ". Any other code shows the message, but the row is still written below.
+        ' "04 ". Any other code shows the message and leaves the row as it was.
         If Mid(selezione, 1, 1) <> "8" And Mid(selezione, 1, 1) <> "5" Then
             If Mid(mskDeskOp.Text, 1, 3) = "04 " And Mid(selezione, 1, 1) = "C" Then
             Else
                 MsgBox("Selezione non Consentita", MsgBoxStyle.Information, StringTable.GetString2(1720))
+                Exit Sub
             End If
         End If
 

@@ -61,6 +61,7 @@ Partial Friend Class InvoiceEntryForm
                 If Mid(mskDeskOp.Text, 1, 3) = StringTable.GetString2(251614) And Mid(FirstLetter, 1, 1) = StringTable.GetString2(44972) Then
                 Else
                     MsgBox(StringTable.GetString2(486496), MsgBoxStyle.Information, StringTable.GetString2(1720))
+                    Exit Sub
                 End If
             End If
         End If
@@ -75,8 +76,8 @@ Partial Friend Class InvoiceEntryForm
 
         rigadesk = FlexFA.TextMatrix(0, 0)
 
-        ' The chosen code is written even after the warning above. DetailLines must be sized
-        ' beyond Cell.
+        ' Only a code that passed the check above is written. DetailLines must be sized beyond
+        ' Cell.
         FlexFA.TextMatrix(Cell, 0) = AppState.CurrentCode
         FlexFA.TextMatrix(Cell, 1) = AppState.CurrentDescription
 
