@@ -72,6 +72,7 @@ Public Class EInvoiceImportDateAndFlagTests
         Apollo.ApolloAPI.sx_Close()
         Assert.Equal({"X", "Y"}, names)
     End Sub
+
     ' Folder check of the received files (InvoiceUtilities.SynchronizeDirectoryFiles): a file whose
     ' first identifier is not yet in the alternate file, with its code in the registry, writes that
     ' identifier on the alternate record of the code.

@@ -136,6 +136,7 @@ Public Class MaintenanceJobsTests
             Assert.False(f.Visible)
         End Using
     End Sub
+
     ' Database repair, ledger with fewer than 7 fields (DatabaseMaintenance.RepairLedgerTable, as the
     ' start's repair pass calls it): the ledger takes the template's fields and keeps its rows, and
     ' the work file goes.

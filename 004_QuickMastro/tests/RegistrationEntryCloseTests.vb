@@ -65,6 +65,7 @@ Public Class RegistrationEntryCloseTests
         Assert.Equal(1, questions)
         Assert.True(stayedOpen)
     End Sub
+
     ' Choosing for a grid row an account whose code starts with none of the allowed characters
     ' (here 4): the refusal is shown and the row keeps what it held.
     <Fact>
