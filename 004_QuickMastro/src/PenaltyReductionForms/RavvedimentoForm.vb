@@ -97,7 +97,7 @@ Partial Friend Class RavvedimentoForm
         End If
 
         ' A zero penalty rate blocks confirmation. This includes the zero rate set when the day
-        ' count is zero.
+        ' count is zero and the rate cleared when the dates are refused.
         If Val(txtAliqSanz.Text) = 0 Then
             QuickMastro.MsgBoxOverrides.MsgBox("Verificare la % di sanzione!", MsgBoxStyle.Information, Me.Text)
             Exit Function
@@ -429,15 +429,18 @@ Partial Friend Class RavvedimentoForm
         Aaa = Val(Mid(mDataScadenza, 7, 4))
         msett = Val(Mid(mDataRavv, 7, 4))
         ' Due or payment years before 2012 are rejected, and so is a payment date that falls more
-        ' than one day before the due date.
+        ' than one day before the due date. The penalty rate is then cleared, so no earlier rate
+        ' is confirmed.
         If gg3 < 0 Or Aaa < 2012 Or msett < 2012 Then
             QuickMastro.MsgBoxOverrides.MsgBox("VERIFICARE LA DATA DI RAVVEDIMENTO E LA DATA DI SCADENZA", MsgBoxStyle.Information, Me.Text)
+            txtAliqSanz.Text = ""
             Exit Sub
         End If
 
         ' The payment year may be at most one year after the due year.
         If msett - Aaa > 1 Then
             QuickMastro.MsgBoxOverrides.MsgBox("VERIFICARE LA DATA DI RAVVEDIMENTO: NON E' AMMESSO IL RAVVEDIMENTO ESTERNO DEL SECONDO ANNO SUCCESSIVO", MsgBoxStyle.Information, Me.Text)
+            txtAliqSanz.Text = ""
             Exit Sub
         End If
 
