@@ -81,4 +81,20 @@ Public Class QuoteNumberAndReceiptsRegisterTests
         Assert.IsType(Of PrintDialogs.PrintOptionsForm)(dialogs(0))
         Assert.True(dialogs(0).IsDisposed)
     End Sub
+
+    ' The registers' print options (PrintDialogs.PrintOptionsForm): a heading typed for the register
+    ' is kept when the field is left and handed on as the register's name (the field took numbers
+    ' only, so the heading was emptied and the register entry's name taken instead).
+    <Fact>
+    Public Sub RegisterOptionsKeepATypedHeading()
+        AppState.CurrencyCode = "01/01/2024" : AppState.CurrencySymbol = "31/12/2024"
+        Using f As New PrintDialogs.PrintOptionsForm()
+            f.Show()
+            f.cmbRegistro.Items.Add("01 - Vendite") : f.cmbRegistro.SelectedIndex = 0
+            f.txtIntestazione.Text = "Registro negozio"
+            f.ValidateChildren()
+            f.cmdVideo.PerformClick()
+            Assert.Equal("Registro negozio", f._registerName)
+        End Using
+    End Sub
 End Class

@@ -878,7 +878,7 @@ Partial Class PrintOptionsForm
         Me.txtIntestazione.DecimalSign = Global.Microsoft.VisualBasic.ChrW(44)
         Me.txtIntestazione.ErrorBeep = False
         Me.txtIntestazione.Flash = False
-        Me.txtIntestazione.InputType = mrTextbox.mrTextbox._IType.Numeric
+        Me.txtIntestazione.InputType = mrTextbox.mrTextbox._IType.Text
         Me.txtIntestazione.IsTextToBeSelected = False
         Me.txtIntestazione.Location = New System.Drawing.Point(136, 44)
         Me.txtIntestazione.MaxDate = New Date(2060, 1, 1, 0, 0, 0, 0)
