@@ -196,6 +196,36 @@ Public Class ReportAndGridTests
         Apollo.ApolloAPI.sx_CloseAll()
     End Sub
 
+    ' The same rewrite with an order code blank or shorter than three characters: its key is the code
+    ' as it is, and both tables are still rewritten.
+    <Fact>
+    Public Sub SortedExportTakesShortOrderCodes()
+        Dim f As String() = {Resources2.StringTable.GetString2(599924), Resources2.StringTable.GetString2(599934), Resources2.StringTable.GetString2(599944)}
+        SessionState.AppState.ReportExtraColumnC = IO.Path.GetTempFileName()
+        SessionState.AppState.ReportExtraColumnD = IO.Path.GetTempFileName()
+        Data.BatchRunner.OpenReportExtraColumnCTable(Resources2.StringTable.GetString2(70), False)
+        Data.BatchRunner.OpenReportExtraColumnDTable(Resources2.StringTable.GetString2(70), False)
+        Dim areas As Short() = {Data.BatchRunner.ReportExtraColumnCArea, Data.BatchRunner.FourthPassCursor}
+        For Each a In areas
+            Apollo.ApolloAPI.sx_Select(a)
+            For Each r In {({"ZZZ1", "B"}), ({"AB", "C"}), ({"", "A"})}
+                Apollo.ApolloAPI.sx_AppendBlank()
+                Apollo.ApolloAPI.sx_Replace(f(0), 1024, r(0)) : Apollo.ApolloAPI.sx_Replace(f(1), 1024, r(1))
+            Next
+        Next
+        Global.Reports.Export.ExportTasks.ExportSortedRecords()
+        For Each a In areas
+            Apollo.ApolloAPI.sx_Select(a) : Apollo.ApolloAPI.sx_GoTop()
+            Dim got As New List(Of String)
+            While Not Apollo.ApolloAPI.sx_Eof()
+                got.Add(Apollo.ApolloAPI.sx_GetString(f(0)).Trim & Apollo.ApolloAPI.sx_GetString(f(1)).Trim)
+                Apollo.ApolloAPI.sx_Skip(1)
+            End While
+            Assert.Equal({"A", "ABC", "ZZZ1B"}, got.ToArray())
+        Next
+        Apollo.ApolloAPI.sx_CloseAll()
+    End Sub
+
     ' The VAT settlement (Accounting2's VAT menu: AllocationReport.WriteRow outside secure mode): only
     ' entries dated inside the period reach the sums (an in-period slot amount cannot be read here: the
     ' amount parser appends a hidden-string placeholder), and the statement ends with the marker row the

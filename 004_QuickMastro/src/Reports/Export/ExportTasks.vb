@@ -27,9 +27,8 @@ Module ExportTasks
 
             Dim r As REORDER_DATASET = New REORDER_DATASET
             ' The key is the first three characters of the order code plus the article code. For
-            ' example, "ABC123" with "X9" gives "ABCX9". An order code shorter than three
-            ' characters makes Substring throw.
-            r.SortKey = ORD.Substring(0, 3) & COD_ART
+            ' example, "ABC123" with "X9" gives "ABCX9". A shorter order code is taken whole.
+            r.SortKey = Mid(ORD, 1, 3) & COD_ART
             r.Code = ORD
             r.Title = COD_ART
             r.Amount = QTA
@@ -60,7 +59,7 @@ Module ExportTasks
             Dim QTA = sx_GetDouble(StringTable.GetString2(599944))
 
             Dim r As REORDER_DATASET = New REORDER_DATASET
-            r.SortKey = ORD.Substring(0, 3) & COD_ART
+            r.SortKey = Mid(ORD, 1, 3) & COD_ART
             r.Code = ORD
             r.Title = COD_ART
             r.Amount = QTA
@@ -99,7 +98,7 @@ Module ExportTasks
             Dim QTA = sx_GetDouble(StringTable.GetString2(599944))
 
             Dim r As REORDER_DATASET = New REORDER_DATASET
-            r.SortKey = ORD.Substring(0, 3) & COD_ART
+            r.SortKey = Mid(ORD, 1, 3) & COD_ART
             r.Code = ORD
             r.Title = COD_ART
             r.Amount = QTA
@@ -126,7 +125,7 @@ Module ExportTasks
             Dim QTA = sx_GetDouble(StringTable.GetString2(599944))
 
             Dim r As REORDER_DATASET = New REORDER_DATASET
-            r.SortKey = ORD.Substring(0, 3) & COD_ART
+            r.SortKey = Mid(ORD, 1, 3) & COD_ART
             r.Code = ORD
             r.Title = COD_ART
             r.Amount = QTA
