@@ -334,8 +334,7 @@ Partial Friend Class ProductLookupForm
     Private Sub ModuloDocumento_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-        ' This runs on every close, including Annulla and Esc, so marked rows are passed back even
-        ' when the dialog is cancelled.
+        ' This runs on every close; Annulla first puts back the marks the dialog was given.
         SaveSelectedRows()
         ' The Cancel value is written back unchanged, so the close is never blocked here.
         eventArgs.Cancel = Cancel
@@ -357,6 +356,7 @@ Partial Friend Class ProductLookupForm
         End With
     End Sub
     Private Sub cmdCancel_Click(eventSender As Object, eventArgs As EventArgs) Handles cmdCancel.Click
+        LoadContiRows()
         Me.Close()
     End Sub
 
