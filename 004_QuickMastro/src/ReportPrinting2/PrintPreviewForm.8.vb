@@ -55,10 +55,10 @@ Partial Friend Class PrintPreviewForm
         End If
 
 
-        ' When the name returned by GetDefaultPrinterName is in the list, it replaces the printer
-        ' chosen for the document type above.
+        ' When the printer chosen for the document type above is not in the list, the name
+        ' returned by GetDefaultPrinterName is taken if it is.
         defaultPrinter = GetDefaultPrinterName()
-        If cmbPrinter.Items.Contains(defaultPrinter) Then
+        If Not cmbPrinter.Items.Contains(selectedPrinter) AndAlso cmbPrinter.Items.Contains(defaultPrinter) Then
             cmbPrinter.SelectedItem = defaultPrinter
         End If
 
