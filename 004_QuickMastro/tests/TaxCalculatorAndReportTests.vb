@@ -54,6 +54,24 @@ Public Class TaxCalculatorAndReportTests
         End Try
     End Sub
 
+    ' The date prompt a report opens from no menu (DialogPrompts.PromptForText with the flag off, as
+    ' the report builder asks it) keeps its own colour, not the menu header's.
+    <Fact>
+    Public Sub DatePromptNotFromTheMenuKeepsItsOwnColour()
+        Dim header = SessionState.AppState.HeaderColor, seen As Drawing.Color, v As String = "", r As Integer
+        SessionState.AppState.HeaderColor = Drawing.Color.DarkRed
+        Try
+            CoreTests.RunEntry(Sub() PromptDialogs.DialogPrompts.PromptForText(v, r, False, False), Function(x)
+                                                                                                      seen = x.BackColor
+                                                                                                      Return CoreTests.CloseForm(x)
+                                                                                                  End Function)
+            Assert.NotEqual(Drawing.Color.DarkRed, seen)
+        Finally
+            SessionState.AppState.HeaderColor = header
+            Directory.Delete(_dir, True)
+        End Try
+    End Sub
+
     ' Tax report: after an edit in the IRES adjustments grid every amount of the grid is shown
     ' rounded to two decimals.
     <Fact>

@@ -7,7 +7,6 @@ Module DialogPrompts
         Dim frmDATA As New DateEntry2.DateInputForm
         frmDATA.blnPrimaVolta = flag
         frmDATA.mskData.Text = SessionState.AppState.CurrentDateTimeText
-        frmDATA.blnPrimaVolta = True
         ' When CacheMinutes is 7 or 6, CurrencySymbol replaces the default text.
         If SessionState.AppState.CacheMinutes = 7 Or SessionState.AppState.CacheMinutes = 6 Then
             frmDATA.mskData.Text = SessionState.AppState.CurrencySymbol
