@@ -85,6 +85,33 @@ Public Class EntryExportAndInvoiceImportTests
         End Try
     End Sub
 
+    ' Entry screen, deferrals of an entry of eleven rows: the schedule holds nine rows a record, so
+    ' rows 10 and 11 go into a second record, and the first record keeps row 1 in its first slot.
+    <Fact>
+    Public Sub EntryDeferralsPastTheNinthRowGoIntoASecondRecord()
+        Dim entry As New AccountEntry.DeferredVatForm(menu)
+        Try
+            entry.mskDataReg.Text = "01/03/2024" : entry.mskDataDoc.Text = "01/03/2024"
+            With entry.FlexRatei
+                .Cols = 8 : .RowCount = 11
+                For r = 0 To 10 : .TextMatrix(r, 0) = "D" & (100 + r).ToString("000000") : .TextMatrix(r, 3) = "01/03/2024" : Next
+            End With
+            Dim records(11) As Accounting.RecordExporter.FixedCharLayoutOne
+            CoreTests.RunEntry(Sub() GetType(AccountEntry.DeferredVatForm).GetMethod("WriteRecords", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(entry, {"1", records}), AddressOf CoreTests.CloseForm)
+            Dim firstSlots As New Collections.Generic.List(Of String)
+            sx_Use(AppState.ReportExtraColumnX, "T", 0, 3)
+            sx_GoTop()
+            Do Until sx_Eof()
+                firstSlots.Add(sx_GetString("DAREAVERE(1").Trim())
+                sx_Skip(1)
+            Loop
+            sx_CloseAll()
+            Assert.Equal({"D000100", "D000109"}, firstSlots)
+        Finally
+            entry.Dispose()
+        End Try
+    End Sub
+
     ' Invoices import, schedule: a row with two instalments (amount and due date each) writes two
     ' schedule records, each with the order number of its instalment.
     <Fact>

@@ -122,9 +122,9 @@ ErroreEsportazione:
     End Sub
 
     ''' <summary>
-    ''' Appends one CONTIT record under a new control number built from the FlexRatei rows, then
-    ''' stamps that number on the CONTIT rows that follow Conto. vetT and CreditAmounts are read at
-    ''' indexes 1 to 9.
+    ''' Appends a CONTIT record for each block of nine FlexRatei rows under a new control number,
+    ''' then stamps that number on the CONTIT rows that follow Conto. vetT is read at indexes 1 to
+    ''' 9, CreditAmounts at the row's index plus one.
     ''' </summary>
     Private Sub WriteRecords(ByVal Conto As String, ByRef vetT() As RecordExporter.FixedCharLayoutOne)
         Dim descrizione3, descrizione0, descr2, c, datainizio, operazione As String
@@ -137,10 +137,13 @@ ErroreEsportazione:
 
         If BatchRunner.OpenReportExtraColumnXTable("CONTIT", True) Then
             If CachedCustomerName <> "" Then
-                ' Any record left under the cached name is removed first. The table is packed only
-                ' when the session is validated.
+                ' The records left under the cached name are removed first. The table is packed
+                ' only when the session is validated.
                 If sx_Seek(CachedCustomerName) <> 0 Then
-                    sx_Delete()
+                    Do
+                        sx_Delete()
+                        sx_Skip(1)
+                    Loop While sx_Eof() = 0 AndAlso sx_GetString(CONTIT.CNT_NUMREG0).Trim = CachedCustomerName
                     If AppState.IsValidated = True Then sx_Pack()
                 End If
             End If
@@ -179,13 +182,22 @@ ErroreEsportazione:
             sx_Replace(CONTIT.CNT_NUMREG, 1024, ByteConverter.ToDefaultBytes(c))
             sx_Replace(CONTIT.CNT_DATADOC, 1024, ByteConverter.ToDefaultBytes(causale))
             Dim contoin As String
+            Dim recordBlock As Integer = 0
             With FlexRatei
                 ' Rows are read in blocks of nine. Row gg+HH-1 fills the field set whose name ends
-                ' in "(HH", such as "DARE(3".
+                ' in "(HH", such as "DARE(3". Each later block that holds an account gets a record
+                ' of its own under the same number and dates.
                 For gg = 0 To .RowCount - 1 Step 9
                     For HH = 1 To 9
                         contoin = .TextMatrix(gg + HH - 1, 0).Trim
                         If contoin <> "" Then
+                            If gg <> recordBlock Then
+                                sx_AppendBlank()
+                                sx_Replace(CONTIT.CNT_NUMREG0, 1024, ByteConverter.ToDefaultBytes(chiave))
+                                sx_Replace(CONTIT.CNT_NUMREG, 1024, ByteConverter.ToDefaultBytes(c))
+                                sx_Replace(CONTIT.CNT_DATADOC, 1024, ByteConverter.ToDefaultBytes(causale))
+                                recordBlock = gg
+                            End If
                             dareavere = .TextMatrix(gg + HH - 1, 3)
                             desco = .TextMatrix(gg + HH - 1, 4)
                             datainizio = Mid(dareavere, 1, 2) & Mid(dareavere, 4, 2) & Mid(dareavere, 7, 4)
@@ -201,7 +213,7 @@ ErroreEsportazione:
                             descrizione3 = Microsoft.VisualBasic.Mid(descrizione3, 1, 12)
 
                             dare = AmountFormatter.NormalizeDecimalText(.TextMatrix(gg + HH - 1, 6))
-                            avere = AmountFormatter.NormalizeDecimalText(CreditAmounts(HH))
+                            avere = AmountFormatter.NormalizeDecimalText(CreditAmounts(gg + HH))
 
                             descr2 = Microsoft.VisualBasic.Mid(New String(vetT(HH).Part6), 1, 1)
                             ' For example, 100.00 - (30.00 + 20.00) gives 50.00, rounded to 2
