@@ -168,4 +168,34 @@ Public Class MaintenanceJobsTests
             Directory.Delete(dir, True)
         End Try
     End Sub
+
+    ' Database repair, table one with fewer than 17 fields (DatabaseMaintenance.RepairTableOne, as
+    ' the start's repair pass calls it): when the table's records cannot be read for the append,
+    ' the table is left as it was instead of being replaced by the emptied work copy.
+    <Fact>
+    Public Sub TableOneRepairKeepsATableItCannotRead()
+        Dim dir = NewDataFolder("AZ1")
+        Dim st = SessionState.AppState.PathSeparatorPrefix, rs = SessionState.AppState.ReportSubtitleText, bp = SessionState.AppState.TableOneBackupPath, cwd = Environment.CurrentDirectory
+        SessionState.AppState.PathSeparatorPrefix = dir : SessionState.AppState.ReportSubtitleText = "ONE"
+        SessionState.AppState.TableOneBackupPath = dir & "one.dbf"
+        sx_Use(dir & "tpl.dbf", "T")
+        sx_AppendBlank()
+        For i = 1 To 17 : sx_Replace("F" & i, 1024, "x") : Next
+        sx_CloseAll() : File.Copy(dir & "tpl.dbf", dir & "#254760ONE#90252")
+        sx_Use(dir & "AZ1OpenTableOne.dbf", "O")
+        sx_AppendBlank() : sx_Replace("CODE", 1024, "A")
+        sx_CloseAll()
+        File.WriteAllText(dir & "one.dbf", "records the engine cannot read")
+        Environment.CurrentDirectory = dir
+        Try
+            CoreTests.RunEntry(Sub() GetType(DatabaseRepair.DatabaseMaintenance).GetMethod("RepairTableOne", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing), AddressOf CoreTests.CloseForm)
+            Assert.Equal("records the engine cannot read", File.ReadAllText(dir & "one.dbf"))
+            Assert.Empty(Directory.GetFiles(dir, "*.#1171242"))
+        Finally
+            sx_CloseAll()
+            Environment.CurrentDirectory = cwd
+            SessionState.AppState.PathSeparatorPrefix = st : SessionState.AppState.ReportSubtitleText = rs : SessionState.AppState.TableOneBackupPath = bp
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
 End Class

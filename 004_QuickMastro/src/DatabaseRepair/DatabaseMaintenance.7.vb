@@ -59,9 +59,9 @@ Partial Module DatabaseMaintenance
 
                 ' The variable now names the temporary file, which is copied out and then deleted.
                 sSourceFileName = sTempFileName
-                ' The rebuilt file overwrites the backup path. From now on the backup has the new
-                ' layout with the old records.
-                FileUtilities.FileReplacer.ReplaceFile(sSourceFileName, SessionState.AppState.TableOneBackupPath, Resources2.StringTable.GetString2(70))
+                ' When the append worked (z not 0), the rebuilt file overwrites the backup path and
+                ' the backup has the new layout with the old records; else the backup stays as it was.
+                If z <> 0 Then FileUtilities.FileReplacer.ReplaceFile(sSourceFileName, SessionState.AppState.TableOneBackupPath, Resources2.StringTable.GetString2(70))
 
                 ' Kill raises an error when the file is missing, so it is called only if the
                 ' temporary file still exists.
@@ -114,7 +114,7 @@ Partial Module DatabaseMaintenance
                 ApolloAPI.sx_CloseAll()
 
                 sSourceFileName = sTempFileName
-                FileUtilities.FileReplacer.ReplaceFile(sSourceFileName, SessionState.AppState.TableTwoBackupPath, Resources2.StringTable.GetString2(70))
+                If z <> 0 Then FileUtilities.FileReplacer.ReplaceFile(sSourceFileName, SessionState.AppState.TableTwoBackupPath, Resources2.StringTable.GetString2(70))
 
                 If System.IO.File.Exists(sSourceFileName) Then
                     Kill(sSourceFileName)
@@ -162,7 +162,7 @@ Partial Module DatabaseMaintenance
                 ApolloAPI.sx_CloseAll()
 
                 sSourceFileName = sTempFileName
-                FileUtilities.FileReplacer.ReplaceFile(sSourceFileName, SessionState.AppState.TableThreeBackupPath, Resources2.StringTable.GetString2(70))
+                If z <> 0 Then FileUtilities.FileReplacer.ReplaceFile(sSourceFileName, SessionState.AppState.TableThreeBackupPath, Resources2.StringTable.GetString2(70))
 
                 If System.IO.File.Exists(sSourceFileName) Then
                     Kill(sSourceFileName)
@@ -212,7 +212,7 @@ Partial Module DatabaseMaintenance
                 ApolloAPI.sx_CloseAll()
 
                 sSourceFileName = sTempFileName
-                FileUtilities.FileReplacer.ReplaceFile(sSourceFileName, SessionState.AppState.TableFourBackupPath, Resources2.StringTable.GetString2(70))
+                If z <> 0 Then FileUtilities.FileReplacer.ReplaceFile(sSourceFileName, SessionState.AppState.TableFourBackupPath, Resources2.StringTable.GetString2(70))
 
                 If System.IO.File.Exists(sSourceFileName) Then
                     Kill(sSourceFileName)
