@@ -199,7 +199,7 @@ Partial Module DatabaseMaintenance
                     ' table, so neither file is held open during the copy.
                     Apollo.ApolloAPI.sx_CloseAll()
                     _currentStep = 204
-                    FileReplacer.ReplaceFile(tempFile, AppState.ReportSpacerText, StringTable.GetString2(70))
+                    If appended <> 0 Then FileReplacer.ReplaceFile(tempFile, AppState.ReportSpacerText, StringTable.GetString2(70))
                     _currentStep = 205
                     If IO.File.Exists(tempFile) Then Kill(tempFile)
                     Dim recordNo As Integer

@@ -279,7 +279,7 @@ error_handler:
 
             ' The filled copy replaces the file it was filled from. The temp file is deleted
             ' afterwards if it still exists.
-            FileUtilities.FileReplacer.ReplaceFile(li_path_ini_dbf, orig_file, Resources2.StringTable.GetString2(70))
+            If tot_err <> 0 Then FileUtilities.FileReplacer.ReplaceFile(li_path_ini_dbf, orig_file, Resources2.StringTable.GetString2(70))
             If System.IO.File.Exists(li_path_ini_dbf) Then
                 Kill(li_path_ini_dbf)
             End If
@@ -317,7 +317,7 @@ error_handler:
             tot_err = Apollo.ApolloAPI.sx_AppendFrom(SessionState.AppState.ReportExtraColumnG, 3, "")
             Apollo.ApolloAPI.sx_CloseAll()
             orig_file = SessionState.AppState.ReportExtraColumnG
-            FileUtilities.FileReplacer.ReplaceFile(li_path_ini_dbf, orig_file, Resources2.StringTable.GetString2(70))
+            If tot_err <> 0 Then FileUtilities.FileReplacer.ReplaceFile(li_path_ini_dbf, orig_file, Resources2.StringTable.GetString2(70))
             If System.IO.File.Exists(li_path_ini_dbf) Then
                 Kill(li_path_ini_dbf)
             End If

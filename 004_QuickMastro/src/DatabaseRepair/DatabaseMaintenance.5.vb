@@ -56,7 +56,7 @@ Partial Module DatabaseMaintenance
                 ' is held open while the original is overwritten.
                 sx_CloseAll()
                 'ESEGUO IL COPY DEL FILE TEMPORANEO SUL ORIGINALE
-                FileUtilities.FileReplacer.ReplaceFile(sTemp1, SessionState.AppState.CountryName, Resources2.StringTable.GetString2(70))
+                If yiUnita <> 0 Then FileUtilities.FileReplacer.ReplaceFile(sTemp1, SessionState.AppState.CountryName, Resources2.StringTable.GetString2(70))
                 ' The temp file is removed only after it has been copied over the original.
                 If System.IO.File.Exists(sTemp1) Then System.IO.File.Delete(sTemp1)
                 sx_CloseAll()
@@ -95,7 +95,7 @@ Partial Module DatabaseMaintenance
                 Dim yiUnita As Integer = sx_AppendFrom(SessionState.AppState.StateName, 3, "")
                 sx_CloseAll()
                 'ESEGUO IL COPY DEL FILE TEMPORANEO SUL ORIGINALE
-                FileUtilities.FileReplacer.ReplaceFile(sTemp1, SessionState.AppState.StateName, Resources2.StringTable.GetString2(70))
+                If yiUnita <> 0 Then FileUtilities.FileReplacer.ReplaceFile(sTemp1, SessionState.AppState.StateName, Resources2.StringTable.GetString2(70))
                 If System.IO.File.Exists(sTemp1) Then System.IO.File.Delete(sTemp1)
                 sx_CloseAll()
             End If
@@ -135,7 +135,7 @@ Partial Module DatabaseMaintenance
                 Dim yiUnita As Integer = sx_AppendFrom(SessionState.AppState.FaxNumber, 3, "")
                 sx_CloseAll()
                 'ESEGUO IL COPY DEL FILE TEMPORANEO SUL ORIGINALE
-                FileUtilities.FileReplacer.ReplaceFile(sTemp1, SessionState.AppState.FaxNumber, Resources2.StringTable.GetString2(70))
+                If yiUnita <> 0 Then FileUtilities.FileReplacer.ReplaceFile(sTemp1, SessionState.AppState.FaxNumber, Resources2.StringTable.GetString2(70))
                 If System.IO.File.Exists(sTemp1) Then System.IO.File.Delete(sTemp1)
                 sx_CloseAll()
             End If
@@ -173,7 +173,7 @@ Partial Module DatabaseMaintenance
                 Dim yiUnita As Integer = sx_AppendFrom(SessionState.AppState.PhoneNumber, 3, "")
                 sx_CloseAll()
                 'ESEGUO IL COPY DEL FILE TEMPORANEO SUL ORIGINALE
-                FileUtilities.FileReplacer.ReplaceFile(sTemp1, SessionState.AppState.PhoneNumber, Resources2.StringTable.GetString2(70))
+                If yiUnita <> 0 Then FileUtilities.FileReplacer.ReplaceFile(sTemp1, SessionState.AppState.PhoneNumber, Resources2.StringTable.GetString2(70))
                 If System.IO.File.Exists(sTemp1) Then System.IO.File.Delete(sTemp1)
                 sx_CloseAll()
             End If
@@ -216,7 +216,7 @@ Partial Module DatabaseMaintenance
                 Dim yiUnita As Integer = sx_AppendFrom(SessionState.AppState.ReportExtraColumnAK, 3, "")
                 sx_CloseAll()
                 'ESEGUO IL COPY DEL FILE TEMPORANEO SUL ORIGINALE
-                FileUtilities.FileReplacer.ReplaceFile(sTemp1, SessionState.AppState.ReportExtraColumnAK, Resources2.StringTable.GetString2(70))
+                If yiUnita <> 0 Then FileUtilities.FileReplacer.ReplaceFile(sTemp1, SessionState.AppState.ReportExtraColumnAK, Resources2.StringTable.GetString2(70))
                 If System.IO.File.Exists(sTemp1) Then Kill(sTemp1)
             End If
         End If
@@ -248,7 +248,7 @@ Partial Module DatabaseMaintenance
                 Dim yiUnita As Integer = sx_AppendFrom(SessionState.AppState.ReportExtraColumnAY, 3, "")
                 sx_CloseAll()
                 'ESEGUO IL COPY DEL FILE TEMPORANEO SUL ORIGINALE
-                FileUtilities.FileReplacer.ReplaceFile(sTemp1, SessionState.AppState.ReportExtraColumnAY, Resources2.StringTable.GetString2(70))
+                If yiUnita <> 0 Then FileUtilities.FileReplacer.ReplaceFile(sTemp1, SessionState.AppState.ReportExtraColumnAY, Resources2.StringTable.GetString2(70))
                 If System.IO.File.Exists(sTemp1) Then Kill(sTemp1)
             End If
         End If

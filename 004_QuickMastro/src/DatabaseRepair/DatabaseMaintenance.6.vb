@@ -190,7 +190,7 @@ Partial Module DatabaseMaintenance
         cFilOriDBF = AppState.ReportKeyColumn
         cFilDesDBF = cTmpDbf
         ' The temp copy, now holding the live data in the new layout, replaces the live table.
-        FileReplacer.ReplaceFile(cFilDesDBF, cFilOriDBF, StringTable.GetString2(70))
+        If NumCpo <> 0 Then FileReplacer.ReplaceFile(cFilDesDBF, cFilOriDBF, StringTable.GetString2(70))
 
         If System.IO.File.Exists(cTmpDbf) Then Kill(cTmpDbf)
         '
@@ -265,7 +265,7 @@ Partial Module DatabaseMaintenance
             Dim cFilDesDBF As String = AppState.ReportExtraColumnAF
 
 
-            FileReplacer.ReplaceFile(cFilOriDBF, cFilDesDBF, StringTable.GetString2(70))
+            If NumCpo <> 0 Then FileReplacer.ReplaceFile(cFilOriDBF, cFilDesDBF, StringTable.GetString2(70))
 
             If Dir(cFilOriDBF) <> "" Then Kill(cFilOriDBF)
 
@@ -374,7 +374,7 @@ Partial Module DatabaseMaintenance
                 Dim cFilDesDBF As String = AppState.DescriptionsTablePath
                 cFilOriDBF = cTmpDbf
 
-                FileReplacer.ReplaceFile(cFilOriDBF, cFilDesDBF, StringTable.GetString2(70))
+                If NumCpo <> 0 Then FileReplacer.ReplaceFile(cFilOriDBF, cFilDesDBF, StringTable.GetString2(70))
                 ' The temp file is deleted only after its contents have been copied over the live
                 ' table.
                 If System.IO.File.Exists(cFilOriDBF) Then Kill(cFilOriDBF)

@@ -52,7 +52,7 @@ Partial Module DatabaseMaintenance
                 Apollo.ApolloAPI.sx_CloseAll()
                 cmp = AppState.PaymentTablePath
                 ' The rebuilt copy replaces the live table, and then the work file is deleted.
-                FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
+                If qq <> 0 Then FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
                 If File.Exists(fn) Then Kill(fn)
             End If
         End If
@@ -82,7 +82,7 @@ Partial Module DatabaseMaintenance
                 qq = Apollo.ApolloAPI.sx_AppendFrom(AppState.SecondaryTablePath, 3, "")
                 Apollo.ApolloAPI.sx_CloseAll()
                 cmp = AppState.SecondaryTablePath
-                FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
+                If qq <> 0 Then FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
                 If File.Exists(fn) Then Kill(fn)
             End If
         End If
@@ -130,7 +130,7 @@ Partial Module DatabaseMaintenance
                 ' The seeded records must be written before the files are closed and copied.
                 Apollo.ApolloAPI.sx_CloseAll()
                 cmp = AppState.LedgerTablePath
-                FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
+                If qq <> 0 Then FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
                 If File.Exists(fn) Then Kill(fn)
             End If
         End If
@@ -160,7 +160,7 @@ Partial Module DatabaseMaintenance
                 qq = Apollo.ApolloAPI.sx_AppendFrom(AppState.ArchiveTablePath, 3, "")
                 Apollo.ApolloAPI.sx_CloseAll()
                 cmp = AppState.ArchiveTablePath
-                FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
+                If qq <> 0 Then FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
                 If File.Exists(fn) Then Kill(fn)
             End If
         End If
@@ -190,7 +190,7 @@ Partial Module DatabaseMaintenance
                 qq = Apollo.ApolloAPI.sx_AppendFrom(AppState.AuditTablePath, 3, "")
                 Apollo.ApolloAPI.sx_CloseAll()
                 cmp = AppState.AuditTablePath
-                FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
+                If qq <> 0 Then FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
                 If File.Exists(fn) Then Kill(fn)
             End If
         End If
@@ -241,7 +241,7 @@ Partial Module DatabaseMaintenance
                 qq = Apollo.ApolloAPI.sx_AppendFrom(AppState.IndexTablePath, 3, "")
                 Apollo.ApolloAPI.sx_CloseAll()
                 cmp = AppState.IndexTablePath
-                FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
+                If qq <> 0 Then FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
                 If File.Exists(fn) Then Kill(fn)
             End If
         End If
@@ -271,7 +271,7 @@ Partial Module DatabaseMaintenance
                 qq = Apollo.ApolloAPI.sx_AppendFrom(AppState.SummaryTablePath, 3, "")
                 Apollo.ApolloAPI.sx_CloseAll()
                 cmp = AppState.SummaryTablePath
-                FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
+                If qq <> 0 Then FileReplacer.ReplaceFile(fn, cmp, StringTable.GetString2(70))
                 If File.Exists(fn) Then Kill(fn)
             End If
         End If

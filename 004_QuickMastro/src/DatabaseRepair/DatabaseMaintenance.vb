@@ -58,7 +58,7 @@ Partial Module DatabaseMaintenance
             ' runs after the table is closed.
             Apollo.ApolloAPI.sx_CloseAll()
 
-            FileUtilities.FileReplacer.ReplaceFile(destFileNameCtrL, AppState.ReportExtraColumnAG, "")
+            If j <> 0 Then FileUtilities.FileReplacer.ReplaceFile(destFileNameCtrL, AppState.ReportExtraColumnAG, "")
             If System.IO.File.Exists(destFileNameCtrL) Then
                 Kill(destFileNameCtrL)
             End If
@@ -122,7 +122,7 @@ Partial Module DatabaseMaintenance
                 Dim j2 As Integer = Apollo.ApolloAPI.sx_AppendFrom(m, 3, "")
                 Apollo.ApolloAPI.sx_CloseAll()
 
-                FileUtilities.FileReplacer.ReplaceFile(filedestinationPathC, m, "")
+                If j2 <> 0 Then FileUtilities.FileReplacer.ReplaceFile(filedestinationPathC, m, "")
                 If System.IO.File.Exists(filedestinationPathC) Then
                     Kill(filedestinationPathC)
                 End If
