@@ -269,6 +269,8 @@ Err.Clear()
                     Dim leggo As String
                     leggo = ExcelExport.ReadWorksheetIntoGrid(AppState.BackupFile, StringTable.GetString2(362392), flexCespiti)
                     If leggo <> "" Then
+                        MsgBoxOverrides.MsgBox(leggo, vbCritical, StringTable.GetString2(1720))
+                        Exit Sub
                     End If
 
                     FormatGrid(flexCespiti, False)
