@@ -201,6 +201,8 @@ Namespace FixedAssetForms
 
                         ' Only rows whose trimmed column 1 matches one of these labels exactly,
                         ' including case and trailing dots, add to the totals.
+                        ' Each amount is cleared once added, so a cell that ParseAmount cannot read
+                        ' (its assignment skipped by Resume Next) adds 0, not the amount before it.
                         Select Case Trim(.TextMatrix(ctr, 1))
                             Case "TOTALE A SALDO (a).", "TOTALE A RIPORTARE.."
 
@@ -209,38 +211,38 @@ Namespace FixedAssetForms
                                 If groupCode = "001-002" Then
 
                                     amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 2)), 2)
-                                    tot1Col2 = tot1Col2 + amount
+                                    tot1Col2 = tot1Col2 + amount : amount = 0
                                     amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 11)), 2)
-                                    tot1Col11 = tot1Col11 + amount
+                                    tot1Col11 = tot1Col11 + amount : amount = 0
                                     amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 12)), 2)
-                                    tot1Col12 = tot1Col12 + amount
+                                    tot1Col12 = tot1Col12 + amount : amount = 0
                                     amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 13)), 2)
-                                    tot1Col13 = tot1Col13 + amount
+                                    tot1Col13 = tot1Col13 + amount : amount = 0
 
                                     amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 7)), 2)
-                                    tot1Col7 = tot1Col7 + amount
+                                    tot1Col7 = tot1Col7 + amount : amount = 0
                                     amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 8)), 2)
-                                    tot1Col8 = tot1Col8 + amount
+                                    tot1Col8 = tot1Col8 + amount : amount = 0
                                     amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 10)), 2)
-                                    tot1Col10 = tot1Col10 + amount
+                                    tot1Col10 = tot1Col10 + amount : amount = 0
 
                                 Else
 
                                     amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 2)), 2)
-                                    tot2Col2 = tot2Col2 + amount
+                                    tot2Col2 = tot2Col2 + amount : amount = 0
                                     amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 11)), 2)
-                                    tot2Col11 = tot2Col11 + amount
+                                    tot2Col11 = tot2Col11 + amount : amount = 0
                                     amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 12)), 2)
-                                    tot2Col12 = tot2Col12 + amount
+                                    tot2Col12 = tot2Col12 + amount : amount = 0
                                     amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 13)), 2)
-                                    tot2Col13 = tot2Col13 + amount
+                                    tot2Col13 = tot2Col13 + amount : amount = 0
 
                                     amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 7)), 2)
-                                    tot2Col7 = tot2Col7 + amount
+                                    tot2Col7 = tot2Col7 + amount : amount = 0
                                     amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 8)), 2)
-                                    tot2Col8 = tot2Col8 + amount
+                                    tot2Col8 = tot2Col8 + amount : amount = 0
                                     amount = Math.Round(Formatting.AmountFormatter.ParseAmount(.TextMatrix(ctr, 10)), 2)
-                                    tot2Col10 = tot2Col10 + amount
+                                    tot2Col10 = tot2Col10 + amount : amount = 0
 
                                 End If
                         End Select
