@@ -336,6 +336,8 @@ Namespace FixedAssetForms
                     ' Removes the summary marker written below, so a rerun replaces the old
                     ' summary row.
                     If mFindDoc <> "" And mNumDocu <> StringTable.GetString2(362562) Then
+                        ' Each amount is cleared once added, so a cell that ParseAmount cannot read
+                        ' (its assignment skipped by Resume Next) adds 0, not the amount before it.
                         tMovIVA = Formatting.AmountFormatter.ParseAmount((.TextMatrix(myind, 2)))
 
                         If mDataCompe <> "" Then
@@ -348,21 +350,21 @@ Namespace FixedAssetForms
                             If dataDoc > FineDataDocumenti Then tMovIVA = 0
                         End If
 
-                        tOperSoll = tOperSoll + tMovIVA
+                        tOperSoll = tOperSoll + tMovIVA : tMovIVA = 0
                         tMovIVA = Formatting.AmountFormatter.ParseAmount((.TextMatrix(myind, 5)))
-                        TotaleCosto8 = TotaleCosto8 + tMovIVA
+                        TotaleCosto8 = TotaleCosto8 + tMovIVA : tMovIVA = 0
                         tMovIVA = Formatting.AmountFormatter.ParseAmount((.TextMatrix(myind, 6)))
-                        mExtraCosto = mExtraCosto + tMovIVA
+                        mExtraCosto = mExtraCosto + tMovIVA : tMovIVA = 0
                         tMovIVA = Formatting.AmountFormatter.ParseAmount((.TextMatrix(myind, 11)))
-                        tOperAvere = tOperAvere + tMovIVA
+                        tOperAvere = tOperAvere + tMovIVA : tMovIVA = 0
                         tMovIVA = Formatting.AmountFormatter.ParseAmount((.TextMatrix(myind, 12)))
-                        Imponibile = Imponibile + tMovIVA
+                        Imponibile = Imponibile + tMovIVA : tMovIVA = 0
                         tMovIVA = Formatting.AmountFormatter.ParseAmount((.TextMatrix(myind, 7)))
-                        IvaDetraihle = IvaDetraihle + tMovIVA
+                        IvaDetraihle = IvaDetraihle + tMovIVA : tMovIVA = 0
                         tMovIVA = Formatting.AmountFormatter.ParseAmount((.TextMatrix(myind, 8)))
-                        Indetraibile = Indetraibile + tMovIVA
+                        Indetraibile = Indetraibile + tMovIVA : tMovIVA = 0
                         tMovIVA = Formatting.AmountFormatter.ParseAmount((.TextMatrix(myind, 10)))
-                        TotAmmortamento = TotAmmortamento + tMovIVA
+                        TotAmmortamento = TotAmmortamento + tMovIVA : tMovIVA = 0
                     Else
                         flexCespiti.RemoveItem(myind)
                         myind -= 1
