@@ -65,6 +65,23 @@ Public Class OrderAndMovementImportTests
         End Using
     End Sub
 
+    ' Orders import, an order of 200 written with no settings (numbered from its grid row): its whole total
+    ' is the first share, stored as 100 per cent, as the default and the registry's shares are (it was 1).
+    <Fact>
+    Public Sub OrderShareIsStoredAsAPercentage()
+        Using form As New AccountImport4.ImportForm()
+            Dim t = GetType(AccountImport4.ImportForm), flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            t.GetField("_decimalPlacesIndex", flags).SetValue(form, 1)
+            t.GetField("_grandTotal", flags).SetValue(form, 200D)
+            t.GetField("_pendingOrderNumber", flags).SetValue(form, "000001")
+            form.chkNumerazioneOrdini.Checked = True
+            Data.BatchRunner.RunOrderFive(Resources2.StringTable.GetString2(70), True)
+            t.GetMethod("WriteOrderRow", flags).Invoke(form, {0})
+            Apollo.ApolloAPI.sx_Select(Data.BatchRunner.ScanCursorFive)
+            Assert.Equal(100.0, Apollo.ApolloAPI.sx_GetDouble(Resources2.StringTable.GetString2(132194)))
+        End Using
+    End Sub
+
     ' A second document without its customer block stops the import at that document with a message: its
     ' order is not filed under the first document's customer, and the accounts' step is not reached (the
     ' customers' grid keeps its 47 columns).

@@ -131,13 +131,13 @@ Partial Friend Class ImportForm
             Dim Mgp As Decimal = CDec(0.0)
             Dim Sp As Decimal = CDec(0.0)
 
-            ' The values are ratios rounded to two decimals, not multiplied by 100 (190 / 200 =
-            ' 0.95). A zero total skips the division and keeps the defaults 100 and 0.
+            ' The values are percentages of the total rounded to two decimals (190 / 200 gives
+            ' 95). A zero total skips the division and keeps the defaults 100 and 0.
             If _grandTotal <> 0 Then
-                SRp = CDec(Math.Round(SconRif / _grandTotal, 2))
-                ScPp = CDec(Math.Round(Sconto / _grandTotal, 2))
-                Mgp = CDec(Math.Round(Maggiora / _grandTotal, 2))
-                Sp = CDec(Math.Round(Spese / _grandTotal, 2))
+                SRp = CDec(Math.Round(SconRif * 100 / _grandTotal, 2))
+                ScPp = CDec(Math.Round(Sconto * 100 / _grandTotal, 2))
+                Mgp = CDec(Math.Round(Maggiora * 100 / _grandTotal, 2))
+                Sp = CDec(Math.Round(Spese * 100 / _grandTotal, 2))
             End If
 
 
