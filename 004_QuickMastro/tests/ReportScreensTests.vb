@@ -34,6 +34,22 @@ Public Class ReportScreensTests
         dlg.Dispose() : Apollo.ApolloAPI.sx_CloseAll()
     End Sub
 
+    ' VAT page, pending invoices list (Accounting.BalanceReports.ReportForm, opened by frm_MenuIVA.OpenListForm):
+    ' a row the search put in the grid is still there when the user comes back to the window (each
+    ' activation emptied the grid).
+    <Fact>
+    Public Sub PendingInvoicesListKeepsItsRowsWhenActivatedAgain()
+        Dim dir = NewData()
+        Using f As New Accounting.BalanceReports.ReportForm()
+            Dim activate = Sub() CoreTests.RunEntry(Sub() GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {EventArgs.Empty}), Function(x) False)
+            f.Show() : activate()
+            f.FlexConti.AddItem("FT1", -1)
+            activate()
+            Assert.Equal("FT1", f.FlexConti.TextMatrix(f.FlexConti.RowCount - 1, 0))
+        End Using
+        Apollo.ApolloAPI.sx_CloseAll()
+    End Sub
+
     ' VAT page, Esterometro button: the contributor form opens with the reference year of the
     ' company's period.
     <Fact>

@@ -97,6 +97,8 @@ Partial Friend Class ReportForm
     End Sub
 
 
+    Private gridClearedOnce As Boolean = False
+
     Private Sub ResizeLayout()
         Me.Width = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Width - 50
         Me.Height = SessionState.AppState.MainMenuForm.pubMainScreen.Bounds.Height - 50
@@ -105,7 +107,10 @@ Partial Friend Class ReportForm
         If Me.Width > 1600 Then Me.Width = 1600
         ControlTheming.AppUtilities.PositionForm(Me, 0, 0, True)
         With FlexConti
-            .Clear()
+            If Not gridClearedOnce Then
+                .Clear()
+                gridClearedOnce = True
+            End If
             ' The grid takes the height left below its top edge after the bottom frame, the status
             ' bar and a 10-unit margin.
             .Height = Me.Height - (FlexConti.Top + FrameBottom.Height + 10 + StatusBar1.Height)
@@ -115,7 +120,8 @@ Partial Friend Class ReportForm
 
     Private Sub OnFormActivated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
 
-        ' This runs on every activation, so the grid is resized and cleared each time.
+        ' This runs on every activation, so the grid is resized each time; it is cleared only the
+        ' first time, so the rows a search loaded stay.
         ResizeLayout()
         ' With exactly one row, focus, row selection and the warning are all skipped.
         If FlexConti.RowCount = 1 Then
