@@ -541,12 +541,14 @@ Namespace AllDueDatesForms
                 ld_ImportoBolAlDoc = 0
                 ld_ScadenzeApertoAlDoc = 0
                 ld_ImportoScad = 0
+                ld_ImportoSaldo = 0
+                ls_Solleciti = ""
+                ls_PagamentoRif = ""
+                ls_IndexSaldo = ""
 
                 ' Any nonzero counter other than 99 skips the account lookup and uses the fixed
                 ' placeholders in the Else branch.
                 If li_Contatore = 0 Then
-                    ls_PagamentoRif = ""
-                    ls_IndexSaldo = ""
                     Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
                     ' A code that is not found, or the special code, gets a placeholder
@@ -603,8 +605,6 @@ Namespace AllDueDatesForms
                         ' The open amount minus the billed amount gives the due amount. For
                         ' example, 1500.00 open and 400.00 billed gives 1100.00.
                         ld_ImportoScad = ld_ScadenzeApertoAlDoc - ld_ImportoBolAlDoc
-                        ld_ImportoSaldo = 0
-                        ls_Solleciti = ""
                         If ln_Listino <> 0 Then
                             ls_DataDecorr = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(134958))
                             ls_IndexSaldo = Mid(ls_DataDecorr, 1, 7)
