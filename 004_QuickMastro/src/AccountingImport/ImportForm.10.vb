@@ -370,7 +370,7 @@ Partial Friend Class ImportForm
                         ' the primary area.
                         w_Chiave = w_prefisso & w_cf
 
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.PrimaryPosition)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(46454)))
 
                         If Apollo.ApolloAPI.sx_Seek(w_Chiave) Then
@@ -429,7 +429,7 @@ Partial Friend Class ImportForm
                             w_codliber4 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(151304)).Trim()
                         End If
 
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.PrimaryPosition)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
                         If Apollo.ApolloAPI.sx_Seek(w_CodiceInterno_CS) = 0 Then
@@ -476,7 +476,7 @@ Partial Friend Class ImportForm
                                             w_piva = Trim(.TextMatrix(w_riga, _columnIndexes(5)))
                                         End If
 
-                                        Apollo.ApolloAPI.sx_Select(BatchRunner.PrimaryPosition)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                                         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
                                         If Apollo.ApolloAPI.sx_Seek(w_CodiceInterno_CS) Then
@@ -784,7 +784,7 @@ Partial Friend Class ImportForm
                             End If
                         End If
 
-                        Apollo.ApolloAPI.sx_Select(BatchRunner.PrimaryPosition)
+                        Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
                         ' Upsert keyed on the internal code. A missing code gets a blank record,
