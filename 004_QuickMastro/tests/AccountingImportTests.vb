@@ -54,6 +54,33 @@ Public Class AccountingImportTests
         End Using
     End Sub
 
+    ' Chart of accounts import of a customer row (code C01, matched to the customers' category) whose tax
+    ' code is on file as customer C010001 with a balance of 500: the registry record is updated from the
+    ' row (the lookup and the update used a work area this import never opens), and the account keeps its
+    ' balance (its record was rewritten with zeros).
+    <Fact>
+    Public Sub CustomerOnFileKeepsItsAccountBalance()
+        Dim S = Function(n As Integer) Resources2.StringTable.GetString2(n)
+        SessionState.AppState.ReportTargetText = dir & "journal.dbf"
+        AgentWithholdingAndRegistrationTests.Fill(SessionState.AppState.ReportDestinationText, "", {S(103644), "C010001", S(31548), "ROSSI MARIO", S(586154), S(16796) & "RSSMRA80A01H501U"})
+        AgentWithholdingAndRegistrationTests.Fill(SessionState.AppState.ReportTertiaryTable, S(30350) & ":" & S(127532), {S(127532), "C010001", S(44606), "ROSSI MARIO", S(127574), "500"})
+        Using f As New AccountingImport.ImportForm()
+            f.flexSourceHeader.Cols = 3 : f.flexSourceHeader.AddItem("", -1) : f.FlexSource.Cols = 3 : f.FlexSource.AddItem("", -1)
+            For Each c In {(0, S(580144), "C01"), (1, S(580220), "ROSSI MARIO"), (2, S(460652), "RSSMRA80A01H501U")}
+                f.flexSourceHeader.TextMatrix(0, c.Item1) = c.Item2 : f.FlexSource.TextMatrix(0, c.Item1) = c.Item3
+            Next
+            f.flexAbbinamento.Cols = 1 : f.flexAbbinamento.AddItem("", -1) : f.flexAbbinamento.Rows(0).HeaderCell.Value = "CLI"
+            Dim t = GetType(AccountingImport.ImportForm), flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            t.GetField("_matchPatterns", flags).SetValue(f, New String(,) {{""}, {"C01"}})
+            t.GetField("_flexHeaderItems", flags).SetValue(f, New Collections.Generic.List(Of Ledger.Numbering.DocumentNumbering.NumberingKey) From {New Ledger.Numbering.DocumentNumbering.NumberingKey With {.Prefix = "CLI", .StationCode = S(58)}})
+            CoreTests.RunEntry(Sub() t.GetMethod("ProcessGridRows", flags).Invoke(f, Nothing), AddressOf CoreTests.CloseForm)
+        End Using
+        Apollo.ApolloAPI.sx_Use(SessionState.AppState.ReportDestinationText, "R", 0, 3)
+        Assert.Equal(S(16796), Apollo.ApolloAPI.sx_GetString(S(94174)).Trim())
+        Apollo.ApolloAPI.sx_Use(SessionState.AppState.ReportTertiaryTable, "T", 0, 3)
+        Assert.Equal(500.0, Apollo.ApolloAPI.sx_GetDouble(S(127574)))
+    End Sub
+
     ' Import screen, "apply filter" with the include criterion A in the first column: of the rows
     ' B200 and A100 only A100 is kept.
     <Fact>

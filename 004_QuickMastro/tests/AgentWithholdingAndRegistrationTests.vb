@@ -24,7 +24,7 @@ Public Class AgentWithholdingAndRegistrationTests
     End Sub
 
     ' Writes records (field, value, ...) to a table of the Apollo stand-in; tag = "name:field" adds an index tag.
-    Private Shared Sub Fill(table As String, tag As String, ParamArray records As String()())
+    Friend Shared Sub Fill(table As String, tag As String, ParamArray records As String()())
         sx_Use(table, "CD", 0, 3)
         For Each r In records
             sx_AppendBlank()

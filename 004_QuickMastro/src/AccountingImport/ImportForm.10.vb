@@ -404,13 +404,12 @@ Partial Friend Class ImportForm
                         End If
                     End If
 
-                    ' Even for an existing code this sets w_NuovoConto to True, so the tertiary
-                    ' record found at the seek below is rewritten at the block starting "If
-                    ' w_NuovoConto". The four codes read here are written back unchanged, but the
-                    ' numeric fields there are reset to 0.
+                    ' An existing code keeps its tertiary record as it stands: with w_NuovoConto
+                    ' False the block starting "If w_NuovoConto" does not rewrite it, so its
+                    ' balances and rates are not reset to 0.
                     If w_CodiceInterno <> "" Then
 
-                        w_NuovoConto = True
+                        w_NuovoConto = False
                         w_CodiceInterno_CS = w_CodiceInterno
                         w_codliber1 = ""
                         w_codliber2 = ""
@@ -609,8 +608,7 @@ Partial Friend Class ImportForm
 
                     ' The earlier branches can leave the primary area selected. The replaces below
                     ' act on the current record of the tertiary area: the one found or appended by
-                    ' the code loop for a new account, or the one found by the code seek for an
-                    ' existing internal code.
+                    ' the code loop for a new account.
                     Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
 
                     frmCheckColumnsMovimenti.AddGridRow(w_CodiceInterno_CS & StringTable.GetString2(480) & w_punto & StringTable.GetString2(480) & w_tipo_conto & StringTable.GetString2(480) & w_tipo_archivio & StringTable.GetString2(11550) & W_NomeCli, "", False)
