@@ -182,22 +182,14 @@ Public Class VatScreensTests
     <Fact>
     Public Sub PenaltyReductionRefusesAPaymentBeforeTheDueDate()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
-        Using t As New Windows.Forms.Timer With {.Interval = 100}
-            AddHandler t.Tick, Sub()
-                                   For Each m As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
-                                       If m.GetType().Name.Contains("MessageBox") Then m.Close()
-                                   Next
-                               End Sub
-            t.Start()
-            Using f As New PenaltyReductionForms.RavvedimentoForm()
-                f.Show()
-                f.txtDataScadenza.Text = "16/12/2013" : f.txtDataRavv.Text = "15/01/2014" : f.txtImportoDaRavvedere.Text = "1000"
-                f.txtAnnoRif.Text = "2013" : f.cmbCodTrib.SelectedIndex = 1
-                f.cmdElaboraRavv.PerformClick()
-                f.txtDataRavv.Text = "10/12/2013"
-                f.cmdAggRavv.PerformClick()
-                Assert.False(f.Confirmed)
-            End Using
+        Using f As New PenaltyReductionForms.RavvedimentoForm()
+            f.Show()
+            f.txtDataScadenza.Text = "16/12/2013" : f.txtDataRavv.Text = "15/01/2014" : f.txtImportoDaRavvedere.Text = "1000"
+            f.txtAnnoRif.Text = "2013" : f.cmbCodTrib.SelectedIndex = 1
+            f.cmdElaboraRavv.PerformClick()
+            f.txtDataRavv.Text = "10/12/2013"
+            CoreTests.RunEntry(AddressOf f.cmdAggRavv.PerformClick, AddressOf CoreTests.CloseForm)
+            Assert.False(f.Confirmed)
         End Using
     End Sub
 End Class

@@ -411,21 +411,12 @@ Partial Friend Class ImportForm
 
                         w_NuovoConto = False
                         w_CodiceInterno_CS = w_CodiceInterno
-                        w_codliber1 = ""
-                        w_codliber2 = ""
-                        w_codliber3 = ""
-                        w_codliber4 = ""
 
                         Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                         Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
 
                         If Apollo.ApolloAPI.sx_Seek(w_CodiceInterno_CS) = 0 Then
                             MsgBoxOverrides.MsgBox(StringTable.GetString2(131008) & w_CodiceInterno_CS & StringTable.GetString2(131100), MsgBoxStyle.Information, StringTable.GetString2(1720))
-                        Else
-                            w_codliber1 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(131136)).Trim()
-                            w_codliber2 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(131148)).Trim()
-                            w_codliber3 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(151282)).Trim()
-                            w_codliber4 = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(151304)).Trim()
                         End If
 
                         Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
