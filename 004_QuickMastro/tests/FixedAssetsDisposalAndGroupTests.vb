@@ -50,6 +50,22 @@ Public Class FixedAssetsDisposalAndGroupTests
         Assert.Equal("Terzo", back.TextMatrix(0, 1).Trim)
     End Sub
 
+    ' A sheet in the second file, whose 142 sheets make it split: the second file keeps its first
+    ' 140 sheets, the main file's count goes to 3, and the third file takes the last two (before,
+    ' the main workbook was saved over the second file and the count stayed 2).
+    <Fact>
+    Public Sub SplittingTheSecondFileKeepsItsSheetsAndRaisesTheCount()
+        Sheet("NUMERO MAX PAGINE", "||||||NUMERO MAX PAGINE|2")
+        Dim part As New GemBox.Spreadsheet.ExcelFile
+        For n = 1 To 142 : part.Worksheets.Add("S" & n.ToString("000")) : Next
+        part.Save(_dir & "CESPITI2.XLS", GemBox.Spreadsheet.SaveOptions.XlsDefault)
+        Sheet("S001", "|Bene")
+        Dim count As Integer, names As New Collections.Generic.List(Of String)
+        Assert.Equal("", CsvSupport.ExcelExport.ReadSheetNames(AppState.DefaultFile, count, names))
+        Assert.Equal(143, count)
+        Assert.Contains("S140", names)
+    End Sub
+
     ' Disposal button on an asset whose last row is the disposal mark: that row is dropped and the
     ' rows are saved as before the disposal (the sheet was cut to one row, then kept DISM).
     <Fact>

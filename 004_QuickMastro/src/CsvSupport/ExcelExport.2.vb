@@ -364,7 +364,7 @@ Namespace CsvSupport
                             ics2 += 1
                             If sFile <> sOrigFile Then
                                 If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-                                    ef = SessionHost.SpreadsheetCacheModule.Instance.GetFile(sOrigFile, False)
+                                    oSheet1 = SessionHost.SpreadsheetCacheModule.Instance.GetFile(sOrigFile, False)
                                 Else
                                     oSheet1 = ExcelFile.Load(sOrigFile, LoadOptions.XlsDefault)
                                 End If
@@ -382,9 +382,9 @@ Namespace CsvSupport
                             Next
 
                             If SessionHost.SpreadsheetCacheModule.Instance IsNot Nothing Then
-                                SessionHost.SpreadsheetCacheModule.Instance.StoreFile(sFile, oSheet1)
+                                SessionHost.SpreadsheetCacheModule.Instance.StoreFile(sOrigFile, oSheet1)
                             Else
-                                oSheet1.Save(sFile, SaveOptions.XlsDefault)
+                                oSheet1.Save(sOrigFile, SaveOptions.XlsDefault)
                             End If
 
                             'Creo il prossimo file ed il relativo path
