@@ -507,12 +507,12 @@ Friend Class MainForm
             Dim archivioBase As String = archivio
             archivio = archivio & ".DBF"
             ' A missing archive only leaves its column with the year header and no figures; no
-            ' message is shown.
+            ' message is shown. One that cannot be opened does the same after its message.
             If System.IO.File.Exists(archivio) Then
-07:             Dim useResult As Integer = Apollo.ApolloAPI.sx_Use(archivio, "Archivio", 0, 3)
+                Dim useResult As Integer = Apollo.ApolloAPI.sx_Use(archivio, "Archivio", 0, 3)
                 If useResult = 0 Then
                     QuickMastro.MsgBoxOverrides.MsgBox("Errore Apertura Archivio: " & archivio, MsgBoxStyle.Critical, "ATTENZIONE")
-                    GoTo 07
+                    Continue For
                 End If
 
                 ' Archives are walked from the top in Tag2 order over all codes, not just one
@@ -940,10 +940,10 @@ Friend Class MainForm
             Dim archivioBase As String = archivio
             archivio = archivio & ".DBF"
             If System.IO.File.Exists(archivio) Then
-09:             Dim useResult As Integer = Apollo.ApolloAPI.sx_Use(archivio, "Archivio", 0, 3)
+                Dim useResult As Integer = Apollo.ApolloAPI.sx_Use(archivio, "Archivio", 0, 3)
                 If useResult = 0 Then
                     QuickMastro.MsgBoxOverrides.MsgBox("Errore Apertura Archivio: " & archivio, MsgBoxStyle.Critical, "ATTENZIONE")
-                    GoTo 09
+                    Continue For
                 End If
 
                 Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea("Tag2"))
