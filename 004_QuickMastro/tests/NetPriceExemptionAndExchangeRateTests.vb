@@ -71,4 +71,22 @@ Public Class NetPriceExemptionAndExchangeRateTests
             AppState.ScaleFactorY = rate
         End Try
     End Sub
+
+    ' Settings, payment codes (CollectionCodeForm): F7 on the first row of the grid deletes that
+    ' article's record (before, rows 0 and 1 were refused as a wrong position).
+    <Fact>
+    Public Sub PaymentCodeOfTheFirstRowIsDeletedByF7()
+        Dim rec = Function(art As String) {"restUnderArt", "codunderart", "restarticolo", Left(art & Space(50), 50), "restIVA", "RB"}
+        AccountLookupAndStockTests.Fill(AppState.ReportExtraColumnAM, "#30350", "restUnderArt+restarticolo", rec("ART1"), rec("ART2"))
+        AppState.MainMenuForm = New QuickMastro.frm__MainMenu() With {.pubMainScreen = Windows.Forms.Screen.PrimaryScreen}
+        Using f As New CollectionCodes.CollectionCodeForm()
+            f.Show()
+            Assert.Equal(2, f.FlexConti.RowCount)
+            f.FlexConti.CurrentCell = f.FlexConti(0, 0)
+            Dim keyDown = GetType(CollectionCodes.CollectionCodeForm).GetMethod("frmCentriCosto_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic)
+            CoreTests.RunEntry(Sub() keyDown.Invoke(f, {f, New Windows.Forms.KeyEventArgs(Windows.Forms.Keys.F7)}), Function(x) False)
+            Assert.Equal(1, f.FlexConti.RowCount)
+            Assert.Equal("ART2", f.FlexConti.TextMatrix(0, 0).Trim)
+        End Using
+    End Sub
 End Class

@@ -297,8 +297,8 @@ Partial Class CollectionCodeForm
                     Dim sCurrentTemplate As String, sCurrentAsset As String
 
                     nCurrentRowIndex = FlexConti.CurrentCell.RowIndex
-                    ' Rows with index 0 and 1 are not deleted and get a message instead.
-                    If nCurrentRowIndex > 1 Then
+                    ' Every data row, from index 0, can be deleted; a row below that gets a message.
+                    If nCurrentRowIndex >= 0 Then
                         sCurrentTemplate = Trim(FlexConti.TextMatrix(nCurrentRowIndex, 1))
                         sCurrentAsset = FlexConti.TextMatrix(nCurrentRowIndex, 0)
 
