@@ -25,4 +25,22 @@ Public Class CuReaderTests
         End Using
         IO.File.Delete(file)
     End Sub
+
+    ' The CU job's export form, file button: cancelling the file dialog leaves the form open with
+    ' no file (before, it closed with code 0 and an empty path, and the job went on).
+    <Fact>
+    Public Sub CancellingTheFileDialogKeepsTheExportFormOpen()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "i57b" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(dir)
+        SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
+        FileServices.FileSetup.rll_setfile()
+        Using f As New CertificateExport.CertificateExportForm()
+            f.Show()
+            CoreTests.RunEntry(Sub() MainMenuTests.Click(f.cmdOpenFile), AddressOf CoreTests.CloseForm)
+            Assert.True(f.Visible)
+            Assert.Equal("", f.SelectedFilePath)
+        End Using
+        Apollo.ApolloAPI.sx_CloseAll()
+        Directory.Delete(dir, True)
+    End Sub
 End Class

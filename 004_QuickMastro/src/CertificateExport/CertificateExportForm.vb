@@ -158,8 +158,7 @@ Partial Friend Class CertificateExportForm
             .Title = "Apri file"
             dataFile = Mid(AppState.CurrentDateTimeText, 1, 2) & Mid(AppState.CurrentDateTimeText, 4, 2) & Mid(AppState.CurrentDateTimeText, 7, 4)
             .Filter = "File di testo (*.txt)|*.txt|Tutti i file (*.*)|*.*"
-            .ShowDialog()
-            If Err.Number = 2 Then
+            If .ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then
                 Exit Sub
             End If
             ' Load clears SelectedFilePath, so it is non-empty only after this runs.
