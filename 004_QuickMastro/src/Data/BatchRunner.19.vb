@@ -319,9 +319,9 @@ Namespace Data
                 TryAccess = True
 
                 Try
-                    ' FileMode.Append creates a missing file, so this probe can leave an empty
-                    ' file at DbPath.
-                    Using fileToWrite As FileStream = New FileStream(DbPath, FileMode.Append, FileAccess.Write)
+                    ' FileMode.Open creates nothing, so a missing file reaches the not-found
+                    ' handling below.
+                    Using fileToWrite As FileStream = New FileStream(DbPath, FileMode.Open, FileAccess.Write)
                         Using reader As StreamReader = New StreamReader(fileToWrite)
                         End Using
                     End Using
