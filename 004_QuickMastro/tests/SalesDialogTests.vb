@@ -37,6 +37,20 @@ Public Class SalesDialogTests
         End Using
     End Sub
 
+    ' The built-in "C18 91" entry, picked and confirmed, goes back whole, not cut to its first five
+    ' characters.
+    <Fact>
+    Public Sub DocumentTypeFormReturnsTheWholeSixCharacterCode()
+        SessionState.AppState.ReportValueColumn = NewTable()
+        SessionState.AppState.ReportSummaryText = NewTable()
+        Using s As New DocumentTypes.DocumentTypeForm
+            s.Show()
+            s.cTipoDoc.SelectedItem = s.cTipoDoc.Items.Cast(Of String)().First(Function(i) i.StartsWith("C18 91"))
+            s.cmdOK.PerformClick()
+            Assert.Equal("C18 91", s.SelectedDocType)
+        End Using
+    End Sub
+
     ' The IVA menu's payments report (frm_MenuIVA ExportTempReport) opens ReportFilterForm with
     ' PaymentsMode and reads ExitCode, the dates and the flags after the payments button.
     <Fact>

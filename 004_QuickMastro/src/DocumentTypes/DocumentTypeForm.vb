@@ -130,8 +130,9 @@ Partial Friend Class DocumentTypeForm
         ' item falls through to the message after the loop.
         For Each ELEMENTO In cTipoDoc.Items
             If COD_TIPO_DOC_COMMERCIALE = Mid(ELEMENTO, 1, 5) Then
-                ' The trailing padding is trimmed, so a caller receives "NC", not "NC   ".
-                SelectedDocType = Trim(COD_TIPO_DOC_COMMERCIALE) & ""
+                ' The item's own code goes back, up to its two-space gap and trimmed, so a caller
+                ' receives "NC", not "NC   ", and the whole "C18 91".
+                SelectedDocType = Trim(Split(ELEMENTO, Space(2))(0)) & ""
                 _resultCode = 13
                 Me.Close() : Exit Sub
             End If
