@@ -52,6 +52,42 @@ Public Class EmailPriceListAndCarrierHandlerTests
         Assert.Equal("Fattura 7", subject)
     End Sub
 
+    ' E-mail window, sending to a one-connection SMTP listener on 127.0.0.1: the message's Reply-To
+    ' is the address typed in the reply-to box, not the sender's.
+    <Fact>
+    Public Sub EmailSendTakesReplyToFromItsBox()
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0), data As String = ""
+        listener.Start()
+        Dim server = Threading.Tasks.Task.Run(
+            Sub()
+                Using c = listener.AcceptTcpClient(), r As New StreamReader(c.GetStream()), w As New StreamWriter(c.GetStream()) With {.AutoFlush = True, .NewLine = vbCrLf}
+                    w.WriteLine("220 test")
+                    Dim line = r.ReadLine()
+                    Do Until line Is Nothing OrElse line.StartsWith("QUIT")
+                        If line.StartsWith("EHLO") Then w.WriteLine("250-test" & vbCrLf & "250 AUTH PLAIN") Else If line.StartsWith("AUTH") Then w.WriteLine("235 ok") Else If line.StartsWith("DATA") Then w.WriteLine("354 go") Else w.WriteLine("250 ok")
+                        If line.StartsWith("DATA") Then data = r.ReadLine() : Do Until data.EndsWith(vbLf & ".") : data &= vbLf & r.ReadLine() : Loop : w.WriteLine("250 ok")
+                        line = r.ReadLine()
+                    Loop
+                    w.WriteLine("221 bye")
+                End Using
+            End Sub)
+        CoreTests.RunEntry(Sub()
+                               Dim frm As New EmailSender.EmailSenderForm
+                               If frm.InvioMultiNoAllegatoPredef() = False Then Exit Sub
+                               frm.ShowDialog()
+                           End Sub,
+            Function(f)
+                Dim m = CType(f, EmailSender.EmailSenderForm)
+                m.textSMTPServer.Text = "127.0.0.1" : m.textSMTPPort.Text = CStr(CType(listener.LocalEndpoint, Net.IPEndPoint).Port)
+                m.textSMTPUsername.Text = "u" : m.textSMTPPassword.Text = "p" : m.chkSSLOnConnect.Checked = False
+                m.textToEmail.Text = "rossi@example.it" : m.textSenderEmail.Text = "ditta@example.it" : m.txtReplyTo.Text = "risposte@example.it"
+                m.cmdSend.PerformClick()
+                Return CoreTests.CloseForm(f)
+            End Function)
+        server.Wait(10000) : listener.Stop()
+        Assert.Contains("risposte@example.it", data.Split(ChrW(10)).First(Function(l) l.StartsWith("Reply-To:")))
+    End Sub
+
     ' Price list search (no screen of the tree opens it; made as a form is, with the main menu its Load
     ' sizes it by): the custom-price box shows only while the customer option is the chosen one, as
     ' entering the customer box makes it.

@@ -232,7 +232,7 @@ Partial Friend Class EmailSenderForm
                     End If
                     Iteration = Iteration + 1
 
-                    Message.ReplyTo.Add(New MailAddress(SenderEmail, SenderName))
+                    Message.ReplyTo.Add(New MailAddress(If(ReplyToAddress <> "", ReplyToAddress, SenderEmail), SenderName))
                     Message.From.Add(New MailAddress(SenderEmail, SenderName))
 
                     '  **************************************************************
