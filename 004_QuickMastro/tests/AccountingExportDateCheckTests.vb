@@ -78,4 +78,36 @@ Public Class AccountingExportDateCheckTests
             Directory.Delete(dir, True)
         End Try
     End Sub
+
+    ' Export run (GridExportUtilities.ProcessGridRecords) with the tables ticked and neither documents
+    ' nor registers, the code mapping closed as the rebuild leaves it: the tertiary table's code "OLD"
+    ' is rewritten to the mapping's new code "NEW".
+    <Fact>
+    Public Sub ExportOfTablesAloneTranslatesTheCodes()
+        Dim dir = Path.Combine(Path.GetTempPath(), "h004i57d" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Dim saved = GetType(SessionState.AppState).GetFields().Where(Function(p) Not p.IsLiteral AndAlso Not p.IsInitOnly AndAlso p.FieldType Is GetType(String)).Select(Function(p) (p, p.GetValue(Nothing))).ToList()
+        Directory.CreateDirectory(dir & "AZ1")
+        SessionState.AppState.ClientCode = dir : SessionState.AppState.ClientRegion = "" : SessionState.AppState.SpacerTwenty = "AZ1"
+        FileServices.FileSetup.rll_setfile()
+        Dim G = Function(n As Integer) Resources2.StringTable.GetString2(n)
+        Dim grid As New UC_FLEXGRID.UC_DataGridView
+        Try
+            Apollo.ApolloAPI.sx_CloseAll()
+            Data.BatchRunner.ReportExtraColumnCArea = 0
+            AccountLookupAndStockTests.Fill(SessionState.AppState.ReportExtraColumnC, "", "", {G(1222572), "OLD", G(1222582), "NEW"})
+            AccountLookupAndStockTests.Fill(SessionState.AppState.ReportTertiaryTable, "", "", {G(1222706), "OLD"})
+            grid.Cols = 1 : grid.RowCount = 8
+            grid.TextMatrix(0, 0) = "A1..24"
+            Dim copied As Integer
+            CoreTests.RunEntry(Sub() GridExport2.GridExportUtilities.ProcessGridRecords(grid, True, False, False, False, False, False, False, False, False, False, False, False,
+                                                                                         "", "01/01/2024", "31/12/2024", False, False, False, False, False, copied), Function(x) False)
+            Apollo.ApolloAPI.sx_Use(SessionState.AppState.ReportTertiaryTable, "T", 0, 3)
+            Assert.Equal("NEW", Apollo.ApolloAPI.sx_GetString(G(1222706)).Trim())
+        Finally
+            grid.Dispose()
+            For Each v In saved : v.Item1.SetValue(Nothing, v.Item2) : Next
+            Apollo.ApolloAPI.sx_CloseAll()
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
 End Class

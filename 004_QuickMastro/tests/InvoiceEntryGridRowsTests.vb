@@ -74,4 +74,17 @@ Public Class InvoiceEntryGridRowsTests
             Assert.Equal({"Vendita uno", "Vendita due"}, {f.FlexFV.TextMatrix(0, 5), f.FlexFV.TextMatrix(1, 5)})
         End Using
     End Sub
+
+    ' Item entry (InvoiceEntry2): an amount typed in column 5 of a row whose price (column 2) is empty
+    ' gives 0 in column 4 (column 5 over the price), in place of a crash on the division.
+    <Fact>
+    Public Sub ColumnFiveWithNoPriceGivesZeroInColumnFour()
+        Using f As New InvoiceEntry2.InvoiceEntryForm()
+            f.flexFatture.Cols = 9 : f.flexFatture.RowCount = 1
+            f.flexFatture.TextMatrix(0, 0) = "ART01" : f.flexFatture.TextMatrix(0, 4) = "7" : f.flexFatture.TextMatrix(0, 5) = "15"
+            f.ActiveControl = f.cmdOK
+            GetType(InvoiceEntry2.InvoiceEntryForm).GetMethod("HandleCellValueChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.flexFatture, New Windows.Forms.DataGridViewCellEventArgs(5, 0)})
+            Assert.Equal(0.0, Val(f.flexFatture.TextMatrix(0, 4)))
+        End Using
+    End Sub
 End Class

@@ -853,6 +853,13 @@ errori:
             Dim nCopia As Short
             Dim sCausale As String, sDescrizione As String, sPrimoNumero As String
             Dim frmProgBar As New ProgressForm
+            ' Without documents or registers the code mapping, closed at the end of the rebuild,
+            ' is opened here, ordered by the old code, for the table copy's TranslateCode.
+            If includeTables And Not (includeDocuments Or includeRegisters) Then
+                BatchRunner.ReportExtraColumnCArea = BatchRunner.TryOpenUniqueFile(AppState.ReportExtraColumnC, StringTable.GetString2(70), StringTable.GetString2(1221570))
+                Apollo.ApolloAPI.sx_IndexTag(AppState.ButtonApproveText & AppState.ArchiveKey, StringTable.GetString2(30350), StringTable.GetString2(1222572), 0, 0, "")
+                Apollo.ApolloAPI.sx_SetOrder(Apollo.ApolloAPI.sx_TagArea(StringTable.GetString2(30350)))
+            End If
             With qTrasf
                 nentita = .Cols * 7
                 For I As Integer = 0 To .Cols - 1
@@ -1397,6 +1404,7 @@ errori:
                                     sCodice = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(1222706)).Trim()
                                     If sCodice <> "" Then
                                         sCodiceNuovo = TranslateCode(sCodice)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ReportTertiaryTableArea)
                                         Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(1222706), 1024, ByteConverter.ToDefaultBytes(sCodiceNuovo))
                                         Apollo.ApolloAPI.sx_Commit()
                                     End If
@@ -1413,6 +1421,7 @@ errori:
                                     sCodice = Apollo.ApolloAPI.sx_GetString(StringTable.GetString2(31566)).Trim()
                                     If sCodice <> "" Then
                                         sCodiceNuovo = TranslateCode(sCodice)
+                                        Apollo.ApolloAPI.sx_Select(BatchRunner.ThirdCursor2)
                                         Apollo.ApolloAPI.sx_Replace(StringTable.GetString2(31566), 1024, ByteConverter.ToDefaultBytes(sCodiceNuovo))
                                         Apollo.ApolloAPI.sx_Commit()
                                     End If

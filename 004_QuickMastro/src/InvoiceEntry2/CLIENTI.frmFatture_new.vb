@@ -81,10 +81,10 @@ Partial Friend Class InvoiceEntryForm
                     With flexFatture
                         ' Editing column 5 derives column 4 as column 5 divided by the price in
                         ' column 2, rounded to 2 places. For example, 15 over a price of 100 gives
-                        ' 0.15.
+                        ' 0.15. An empty or zero price gives 0.
                         importo_rif = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(e.RowIndex, 5)))
                         PrezzoSconto = Val(AmountFormatter.NormalizeDecimalText(.TextMatrix(e.RowIndex, 2)))
-                        sPercent = Math.Round(Val(importo_rif) / PrezzoSconto, 2)
+                        If PrezzoSconto <> 0 Then sPercent = Math.Round(Val(importo_rif) / PrezzoSconto, 2)
                         .TextMatrix(e.RowIndex, 4) = AmountFormatter.FormatDecimalPlaces(sPercent, 2)
                     End With
                 End If

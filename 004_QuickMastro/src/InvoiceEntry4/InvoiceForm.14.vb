@@ -731,7 +731,7 @@ Namespace InvoiceEntry4
                         If rzR(kMM) AndAlso nRate(kMM) <> 0 Then
 
                             Call sx_Select(BatchRunner.ReportExtraColumnBIArea)
-                            bit12Query = "SELECT * from Scadenze WHERE IVA = '" & OperationMode.ToString(StringTable.GetString2(1580)) & StringTable.GetString2(1978)
+                            bit12Query = "SELECT * from Scadenze WHERE ScadenzeTOT = '" & OperationMode.ToString(StringTable.GetString2(1580)) & StringTable.GetString2(1978)
                             nQuery = sx_Query(bit12Query)
                             aB = sx_QueryRecCount()
 
@@ -760,8 +760,8 @@ Namespace InvoiceEntry4
 
 
                             Call sx_AppendBlank()
-                            ' The field named IVA receives the instalment box index, 0 to 3, which
-                            ' is also what the query above filters on.
+                            ' The field named IVA receives the instalment box index, 0 to 3; the
+                            ' query above filters on the mode in ScadenzeTOT.
                             Call sx_Replace("IVA", 1024, ByteConverter.ToDefaultBytes(CStr(kMM)))
                             Call sx_Replace("NumScad", 1024, ByteConverter.ToDefaultBytes(LsD))
                             Call sx_Replace("DTMF", 1024, ByteConverter.ToDefaultBytes(LsE))
