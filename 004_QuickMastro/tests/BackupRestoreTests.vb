@@ -24,6 +24,17 @@ Public Class BackupRestoreTests
             End Sub)
     End Sub
 
+    ' The same with a password given to the backup and, typed again, to the restore: the restore
+    ' reads the protected archive with it.
+    <Fact>
+    Public Sub PasswordProtectedBackupIsRestoredWithItsPassword()
+        BackupEmptyAndRestore({"ACCOUNTS"}, Function(r) r.cmdRestore,
+            Sub(company)
+                sx_Use(company & "ACCOUNTS.DBF", "ACCOUNTS")
+                Assert.Equal(3, sx_RecCount())
+            End Sub, "secret")
+    End Sub
+
     ' The same with a table for each of two years (named from the year's last two digits, which the
     ' year restore reads) and "Ripristino Anno" with last year picked: last year's table comes back,
     ' this year's stays deleted.
@@ -44,8 +55,8 @@ Public Class BackupRestoreTests
 
     ' Company AZ1_P with the tables given (three records each) backed up, its tables deleted, the
     ' archive picked in the restore's file dialog and restored with the button restore gives; then
-    ' check runs on the company folder.
-    Private Shared Sub BackupEmptyAndRestore(tables As String(), restore As Func(Of ArchiveExtractor.MainForm, Button), check As Action(Of String))
+    ' check runs on the company folder. A password is typed into both screens.
+    Private Shared Sub BackupEmptyAndRestore(tables As String(), restore As Func(Of ArchiveExtractor.MainForm, Button), check As Action(Of String), Optional password As String = "")
         Dim dir As String = Path.Combine(Path.GetTempPath(), "h004bk" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
         Dim company As String = dir & "C/DATI/AZ1_P" & Path.DirectorySeparatorChar
         Directory.CreateDirectory(company)
@@ -72,7 +83,12 @@ Public Class BackupRestoreTests
                                           End Sub
                 deadline.Start()
                 CoreTests.RunEntry(AddressOf menu.BackupToolStripMenuItem.PerformClick,
-                    Function(f) TypeOf f Is BackupTool.BackupForm AndAlso Click(DirectCast(f, BackupTool.BackupForm).cmdBckGlobale))
+                    Function(f)
+                        Dim b = TryCast(f, BackupTool.BackupForm)
+                        If b Is Nothing Then Return False
+                        b.txtPassword.Text = password
+                        Return Click(b.cmdBckGlobale)
+                    End Function)
                 Dim archive = Directory.GetFiles(dir, "*AZ1_P").Single()
                 For Each file In Directory.GetFiles(company)
                     IO.File.Delete(file)
@@ -82,6 +98,7 @@ Public Class BackupRestoreTests
                     Function(f)
                         Dim r = TryCast(f, ArchiveExtractor.MainForm)
                         If r IsNot Nothing Then
+                            r.txtPassword.Text = password
                             r.cmdSeleziona.PerformClick()
                             shownCompany = r.cmbListaAziende.Text
                             restore(r).PerformClick()

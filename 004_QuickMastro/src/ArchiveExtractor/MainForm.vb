@@ -625,8 +625,12 @@ Partial Friend Class MainForm
         Me.sCurrPath = "Ripristinando i dati delle aziende..."
         Dim pbopt As New ParallelOptions() With {.MaxDegreeOfParallelism = Environment.ProcessorCount}
 
-        Using archive As IO.Compression.ZipArchive = IO.Compression.ZipFile.OpenRead(fileZip)
+        Using archive As IO.Compression.ZipArchive = IO.Compression.ZipFile.OpenRead(fileZip), zip As ZipFile = New ZipFile(fileZip, Nothing)
 
+            ' Entries are read through zip, which takes the password of a protected backup.
+            If txtPassword.Text.Trim() <> "" Then
+                zip.Password = txtPassword.Text.Trim()
+            End If
             ' m_idxAnnozero is empty for a full restore. For a single-year restore it holds the
             ' two-digit year, which turns on the prefix rules in DeveEstrarre.
             Dim filtro As Func(Of IO.Compression.ZipArchiveEntry, Boolean) = Function(x) DeveEstrarre(x, m_idxAnnozero)
@@ -676,7 +680,7 @@ Partial Friend Class MainForm
                                                                          IO.Directory.CreateDirectory(cartella)
                                                                      End If
                                                                  End If
-                                                                 Using stream As IO.Stream = entry.Open()
+                                                                 Using stream As IO.Stream = zip.GetInputStream(archive.Entries.IndexOf(entry))
                                                                      ' File.Create replaces an existing file of the same
                                                                      ' name, so restored files overwrite the company's
                                                                      ' current ones.
@@ -686,10 +690,13 @@ Partial Friend Class MainForm
                                                                      Me.m_filecopyOK += 1
                                                                  End Using
                                                              Catch ex As Exception
-                                                                 ' A failing entry is only logged. The loop carries
-                                                                 ' on with the other entries, and m_filecopyOK counts
-                                                                 ' only files that were fully copied.
+                                                                 ' A failing entry is logged and counted, so the end
+                                                                 ' reports the anomalies. The loop carries on with the
+                                                                 ' other entries, and m_filecopyOK counts only files
+                                                                 ' that were fully copied.
                                                                  ScriviErrore(ex.Message)
+                                                                 Me.m_filecopyerror += 1
+                                                                 Me.vbFatalError = True
                                                              Finally
                                                                  AppState.CopySemaphore.Release()
                                                              End Try
@@ -715,12 +722,15 @@ Partial Friend Class MainForm
         If anno > 0 Then
             prefisso = anno.ToString("0") & ""
         End If
-        Using archive As IO.Compression.ZipArchive = IO.Compression.ZipFile.OpenRead(fileZip)
+        Using archive As IO.Compression.ZipArchive = IO.Compression.ZipFile.OpenRead(fileZip), zip As ZipFile = New ZipFile(fileZip, Nothing)
+            If txtPassword.Text.Trim() <> "" Then
+                zip.Password = txtPassword.Text.Trim()
+            End If
             For Each entry As IO.Compression.ZipArchiveEntry In archive.Entries
                 Dim destinazione As String = IO.Path.Combine(percorsoDestinazione, entry.FullName)
                 If DeveEstrarre(entry, prefisso) AndAlso PercorsoInCartella(destinazione, percorsoDestinazione) Then
                     Me.m_filecopyOK += 1
-                    Using stream As IO.Stream = entry.Open()
+                    Using stream As IO.Stream = zip.GetInputStream(archive.Entries.IndexOf(entry))
                         Using fs As IO.FileStream = IO.File.Create(destinazione)
                             stream.CopyTo(fs)
                         End Using
