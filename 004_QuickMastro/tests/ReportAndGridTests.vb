@@ -226,6 +226,29 @@ Public Class ReportAndGridTests
         Apollo.ApolloAPI.sx_CloseAll()
     End Sub
 
+    ' The prorata summary (AllocationReport.BuildProrataSummary, report not locked), monthly, period 2
+    ' with the reference date outside it: the carry that period 1 wrote on record 2 is read and, with
+    ' nothing to split, carried on to record 3.
+    <Fact>
+    Public Sub ProrataSummaryCarriesOnThePeriodsOwnCarry()
+        Dim carry As String = Resources2.StringTable.GetString2(270498)
+        SessionState.AppState.IsReportLocked = False : SessionState.AppState.IsPrepaid = False
+        SessionState.AppState.CurrencyCode = "01/01/2024" : SessionState.AppState.ClientNote = "24" : SessionState.AppState.UnitOfMeasure = ""
+        SessionState.AppState.VatPeriodicity = "" : SessionState.AppState.CurrencySymbol = "31/12/2024"
+        Apollo.ApolloAPI.sx_Use(SessionState.AppState.ReportCodeColumn, "L")
+        For r = 1 To 14
+            Apollo.ApolloAPI.sx_AppendBlank() : Apollo.ApolloAPI.sx_PutDouble(carry, If(r = 2, 90, 0))
+        Next
+        Apollo.ApolloAPI.sx_Commit() : Apollo.ApolloAPI.sx_CloseAll()
+        Dim codes(100) As String, amounts(100, 1) As Decimal, g As New UC_FLEXGRID.UC_DataGridView, a, b, c As Decimal
+        For i = 0 To 100 : codes(i) = "" : Next
+        ApolloGridReports.AllocationReport.BuildProrataSummary("2", "01/02/2024", "29/02/2024", codes, amounts, amounts, g, a, b, c)
+        Apollo.ApolloAPI.sx_Use(SessionState.AppState.ReportCodeColumn, "L")
+        Apollo.ApolloAPI.sx_Go(3)
+        Assert.Equal(90.0, Apollo.ApolloAPI.sx_GetDouble(carry))
+        Apollo.ApolloAPI.sx_CloseAll()
+    End Sub
+
     ' The VAT settlement (Accounting2's VAT menu: AllocationReport.WriteRow outside secure mode): only
     ' entries dated inside the period reach the sums (an in-period slot amount cannot be read here: the
     ' amount parser appends a hidden-string placeholder), and the statement ends with the marker row the

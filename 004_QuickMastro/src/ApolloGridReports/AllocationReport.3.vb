@@ -121,6 +121,16 @@ Partial Module AllocationReport
             Res_Flexgrid.AddItem(StringTable.GetString2(480), -1)
             EsercizioPrecluso = perperDeduc
         Else
+            ' The reference date is read and tested as above, to choose the record devolut is
+            ' read from.
+            BatchRunner.RunUnorderedBatch("", True)
+            sx_Go(1)
+            Dim DataRiferimento As String = sx_GetString(StringTable.GetString2(425660)).Trim
+            If DataRiferimento = "" Then DataRiferimento = AppState.CurrencySymbol
+            sx_Close()
+            Dim Conto_riferimento As Integer = 0
+            Call DateChecks.IsSecondDateEarlier(IngDate, DataRiferimento, Conto_riferimento)
+            If Conto_riferimento = 1 And Val(Mid(DataRiferimento, 4, 2)) >= Val(Mid(IngDate, 4, 2)) And Val(Mid(DataRiferimento, 4, 2)) <= Val(Mid(EndDate, 4, 2)) Then Accept_esercizio = True
             TipoOperazione = Mid(AppState.CurrencyCode, 7, 4)
             If AppState.UnitOfMeasure = StringTable.GetString2(360) Or Mid(TipoOperazione, 3, 2) <> AppState.ClientNote Then
                 Riga = AppState.ClientCode + AppState.ClientRegion + AppState.SpacerTwenty + AppState.FormNoteText + Mid(TipoOperazione, 3, 2)
@@ -140,9 +150,11 @@ Partial Module AllocationReport
             End If
             ' Positions the record that devolut is read from. With Accept_esercizio True this is
             ' the record one period ahead: 3 ahead for the periodicity above, or record 13 after
-            ' period 12. Otherwise it is record 14. Period 13 stays on the record chosen above.
+            ' period 12, and record 14 for period 13. Otherwise it is the record chosen above,
+            ' where the previous period's run wrote its carry.
             If Accept_esercizio = True Then
                 If Val(Periodo) = 13 Then
+                    sx_Go(14)
                 ElseIf Val(Periodo) = 12 Or Val(Periodo) = 13 Then
                     sx_Go(13)
                 Else
@@ -152,8 +164,6 @@ Partial Module AllocationReport
                         sx_Go(Val(Periodo) + 1)
                     End If
                 End If
-            Else
-                sx_Go(14)
             End If
             Dim devolut As Decimal
             Dim perdiDEDUCI As Decimal
