@@ -269,9 +269,9 @@ Partial Class ContributorForm
                     End If
 
                     ' A code with this prefix holds a rate in characters 2-6. The expense becomes
-                    ' rate times amount, cut to tenths, then divided by 100. For example, rate 22
-                    ' and amount 150 give Fix(33000)/10 = 3300, then 33. ospesa keeps only the
-                    ' digits for every later lookup.
+                    ' rate times amount, cut to tenths, then divided by 100, with the line's sign.
+                    ' For example, rate 22 and amount 150 give Fix(33000)/10 = 3300, then 33.
+                    ' ospesa keeps only the digits for every later lookup.
                     If Mid(ospesa, 1, 1) = GetString2(342) And Mid(ospesa & Space(3), 1, 3) <> GetString2(386244) Then
                         codiceNumerico = Trim(Str(Val(Mid(Trim(ospesa) & Space(6), 2, 5))))
                         ospesa = Trim(codiceNumerico)
@@ -280,12 +280,12 @@ Partial Class ContributorForm
                         importoArrotondato = Fix(Val(ospesa) * npre * 10)
                         importoArrotondato = importoArrotondato / 10
                         importoFormattato = CDbl([myClass].Format(importoArrotondato / 100, GetString2(31146)))
-                        nspe = AppHelpers.RoundAmount(importoFormattato)
+                        nspe = AppHelpers.RoundAmount(importoFormattato) * segno
                         wo = GetString2(1580)
                     End If
-                    ' The totals start from npre before the sign at 218 but from nspe after it.
-                    ' When CNPRESATT is True, both are negated whatever the flag says.
-                    valoreRiga = npre
+                    ' The totals take the signed amount and expense. When CNPRESATT is True the
+                    ' flag leaves both unsigned, and both are negated.
+                    valoreRiga = nImporto
                     valoreSpesa = nspe
                     If CNPRESATT Then
                         valoreRiga = npre * -1
