@@ -489,7 +489,7 @@ Partial Friend Class MainForm
         ELENCOO = ControlTheming.AppUtilities.LoadCustomFields(GetString2(410224))
 
         If ELENCOO IsNot Nothing Then
-            Dim locu As Integer = ELENCOO.FindIndex(Function(x) x.Value = GetString2(105))
+            Dim locu As Integer = ELENCOO.FindIndex(Function(x) x.Name = GetString2(105))
             If locu >= 0 Then
                 ' CShort throws OverflowException for values outside the Short range. If
                 ' GetCustomFields returns Nothing, MaxLineCount keeps its previous value.
