@@ -49,4 +49,19 @@ Public Class AssetSummaryRowsTests
             Assert.NotEqual(fifty, f.FlexFV.TextMatrix(1, 2))
         End Using
     End Sub
+
+    ' A row whose code the rate lookup has just set is marked as included (-1 in column 7), so the
+    ' refresh keeps its column 5 text (before, its marker read as 0 and the text became "0").
+    <Fact>
+    Public Sub LookedUpRowIsIncludedAndKeepsItsText()
+        Using f = Open()
+            f.FlexFA.TextMatrix(0, 0) = "A1" : f.FlexFA.TextMatrix(0, 2) = "100,00" : f.FlexFA.TextMatrix(0, 5) = "Nota"
+            f.ActiveControl = f.FlexFA
+            f.FlexFA.CurrentCell = f.FlexFA(3, 0)
+            ' The form's loading is over, as after a document's load.
+            GetType(Invoicing12.InvoiceForm).GetField("_isLoading", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, False)
+            CoreTests.RunEntry(Sub() f.RecalculateTotals(True, 3, 0), AddressOf CoreTests.CloseForm)
+            Assert.Equal({"-1", "Nota"}, {f.FlexFA.TextMatrix(0, 7), f.FlexFA.TextMatrix(0, 5)})
+        End Using
+    End Sub
 End Class

@@ -79,4 +79,18 @@ Public Class RegistrationEntryCloseTests
             Assert.Equal("", f.FlexConti.TextMatrix(0, 1).Trim)
         End Using
     End Sub
+
+    ' A VAT date later than the registration date is refused: the check cancels and puts the
+    ' registration date back (before, it only showed its message and the date stayed).
+    <Fact>
+    Public Sub LaterVatDateIsRefused()
+        Using f As New InvoiceForms.InvoiceEntryForm("ALFA")
+            f.mskDataDoc.Text = "01/03/2024" : f.mskDataReg.Text = "10/03/2024" : f.txtDataIVA.Text = "20/03/2024"
+            Dim e As New System.ComponentModel.CancelEventArgs()
+            Dim check = GetType(InvoiceForms.InvoiceEntryForm).GetMethod("ValidateVatDate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            CoreTests.RunEntry(Sub() check.Invoke(f, {f.txtDataIVA, e}), Function(x) False)
+            Assert.True(e.Cancel)
+            Assert.Equal("10/03/2024", f.txtDataIVA.Text)
+        End Using
+    End Sub
 End Class

@@ -122,6 +122,12 @@ Namespace InvoiceEntry5
                         End If
                         Do
                             sx_Select(Data.BatchRunner.PrimaryCursor)
+                            ' A later page is written on the document's next record, or on a new
+                            ' record when the document has no more.
+                            If pageNo > 1 Then
+                                sx_Skip(1)
+                                If Trim(sx_GetString(Resources2.StringTable.GetString2(59744))) & Mid(sx_GetString(Resources2.StringTable.GetString2(29676)), 7, 4) & Trim(sx_GetString(Resources2.StringTable.GetString2(29616))) <> RegistrationNumber.ToString(Resources2.StringTable.GetString2(1580)) & docYear & Trim(docNumber) Then sx_AppendBlank()
+                            End If
                             sx_Replace(Resources2.StringTable.GetString2(29592), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(94598)))
                             sx_Replace(Resources2.StringTable.GetString2(59744), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(RegistrationNumber.ToString(Resources2.StringTable.GetString2(1580))))
                             sx_Replace(Resources2.StringTable.GetString2(29616), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(docNumber))

@@ -96,9 +96,9 @@ Partial Friend Class InvoiceForm
 
                     _txtDestina_0.Text = ApolloAPI.sx_GetString(StringTable.GetString2(91178)).Trim
                     _txtDestina_1.Text = ApolloAPI.sx_GetString(StringTable.GetString2(91198)).Trim
-                    _txtIndirizzo_0.Text = ApolloAPI.sx_GetString(StringTable.GetString2(91218)).Trim
-                    _txtIndirizzo_1.Text = ApolloAPI.sx_GetString(StringTable.GetString2(91240)).Trim
-                    _txtIndirizzo_2.Text = ApolloAPI.sx_GetString(StringTable.GetString2(91262)).Trim
+                    _txtIndirizzoDesti_0.Text = ApolloAPI.sx_GetString(StringTable.GetString2(91218)).Trim
+                    _txtIndirizzoDesti_1.Text = ApolloAPI.sx_GetString(StringTable.GetString2(91240)).Trim
+                    _txtIndirizzoDesti_2.Text = ApolloAPI.sx_GetString(StringTable.GetString2(91262)).Trim
                     txtDataSped.Text = ApolloAPI.sx_GetString(StringTable.GetString2(94650)).Trim
                     txtDataDoc.Text = ApolloAPI.sx_GetString(StringTable.GetString2(29676)).Trim
                     txtNOTE1.Text = ApolloAPI.sx_GetString(StringTable.GetString2(29694)).Trim

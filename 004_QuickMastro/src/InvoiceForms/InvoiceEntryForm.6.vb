@@ -163,10 +163,12 @@ Partial Friend Class InvoiceEntryForm
         ValData3 = CDate(txtDataIVA.Text)
         DataScadenza = DateAdd(DateInterval.Day, 15, CDate(mskDataDoc.Text))
         If CanDeleteRow = False Then
-            ' A VAT date after the registration date shows the message but leaves e.Cancel unset,
-            ' so the value stays.
+            ' A VAT date after the registration date is refused like the other wrong dates.
             If ValData3 > ValData2 Then
                 MsgBox("ATTENZIONE: Data Errata.", MsgBoxStyle.Exclamation, StringTable.GetString2(1720))
+                e.Cancel = True
+                txtDataIVA.Text = mskDataReg.Text
+                txtDataIVA.Focus()
                 Exit Sub
             End If
             ' The VAT date must fall between CDate(AppState.CurrencyCode) and

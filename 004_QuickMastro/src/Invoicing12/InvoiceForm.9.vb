@@ -140,7 +140,7 @@ Partial Class InvoiceForm
                       .TextMatrix(row, 4) = Formatting.AmountFormatter.FormatDecimal(centAmount, 2)
                     End If
 
-                    FlexFA.TextMatrix(row, 7) = "&&&"
+                    FlexFA.TextMatrix(row, 7) = "-1"
                   End With
                 End If
               End If
