@@ -77,23 +77,33 @@ Public Class InvoiceEntryGridRowsTests
 
     ' Purchase invoice entry (InvoiceEntry5), a saved invoice opened again: the supplier's and the
     ' destination's addresses load into their own boxes; saved with 16 lines, the change keeps
-    ' lines 1-15 on the first page's record and puts line 16 on a second one.
+    ' lines 1-15 on the first page's record and puts line 16 on a second one; saved again with one
+    ' line, the other lines and the second page are gone.
     <Fact>
     Public Sub ChangedInvoiceLoadsBothAddressesAndKeepsItsFirstPage()
         FileServices.FileSetup.rll_setfile()
         ' The test's tag gives the key the save seeks: registration 1 in the format G(1580) ("1581"),
         ' the year, the number. The record holds the registration as the loader compares it (1).
-        AccountLookupAndStockTests.Fill(AppState.ReportExtraColumnAL, G(30350), "'158'+TRIM(" & G(59744) & ")+SUBSTR(" & G(29676) & ",7,4)+" & G(29616),
+        AccountLookupAndStockTests.Fill(AppState.ReportExtraColumnAL, G(30350), "'1581'+SUBSTR(" & G(29676) & ",7,4)+" & G(29616),
             {G(59744), "1", G(29676), "10/05/2024", G(29616), "001", G(59760), "ROSSI", G(91106), "Via Roma 1", G(91218), "Via Po 2", G(29806) & Format(1, G(498)), "OLD"})
         Dim m = Function(n As String) GetType(InvoiceEntry5.InvoiceForm).GetMethod(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        ' Line 1 and 2 of each record of the invoice that is not deleted.
+        Dim pages = Function()
+                        sx_CloseAll()
+                        sx_Use(AppState.ReportExtraColumnAL, "D", 0, 3)
+                        Dim lines As New List(Of String)
+                        For rec = 1 To sx_RecCount()
+                            sx_Go(rec)
+                            If Not sx_Deleted() Then lines.Add((sx_GetString(G(29806) & Format(1, G(498))).Trim & " ").Split(" "c)(0) & "/" & (sx_GetString(G(29806) & Format(2, G(498))).Trim & " ").Split(" "c)(0))
+                        Next
+                        sx_CloseAll()
+                        Return String.Join(" ", lines)
+                    End Function
         Using f As New InvoiceEntry5.InvoiceForm With {.RegistrationNumber = 1, .OperationNumber = "001"}
             m("ConfigureGrid").Invoke(f, Nothing)
             f.txtDataDoc.Text = "10/05/2024" : f.InvoiceNumberBox.Text = "001"
             CoreTests.RunEntry(Sub() m("ImportInvoiceLines").Invoke(f, Nothing), AddressOf CoreTests.CloseForm)
             Assert.Equal({"Via Roma 1", "Via Po 2"}, {f._txtIndirizzo_0.Text, f._txtIndirizzoDesti_0.Text})
-            For r = 0 To 15
-                f.flexFatture.TextMatrix(r, 0) = "ART" & r : f.flexFatture.TextMatrix(r, 2) = "1" : f.flexFatture.TextMatrix(r, 4) = "10,00"
-            Next
             ' The save's notices get OK, its closing print question No.
             Dim answered As New HashSet(Of Windows.Forms.Form)
             Using t As New Windows.Forms.Timer With {.Interval = 150}
@@ -105,15 +115,17 @@ Public Class InvoiceEntryGridRowsTests
                                        Next
                                    End Sub
                 t.Start()
+                For r = 0 To 15
+                    f.flexFatture.TextMatrix(r, 0) = "ART" & r : f.flexFatture.TextMatrix(r, 2) = "1" : f.flexFatture.TextMatrix(r, 4) = "10,00"
+                Next
                 m("SaveInvoice").Invoke(f, {0})
+                Assert.Equal("ART0/ART1 ART15/", pages())
+                For r = 1 To 15
+                    f.flexFatture.TextMatrix(r, 0) = " "
+                Next
+                m("SaveInvoice").Invoke(f, {0})
+                Assert.Equal("ART0/", pages())
             End Using
         End Using
-        sx_CloseAll()
-        sx_Use(AppState.ReportExtraColumnAL, "D", 0, 3)
-        Dim lines As New List(Of String)
-        For rec = 1 To sx_RecCount()
-            sx_Go(rec) : lines.Add(sx_GetString(G(29806) & Format(1, G(498))).Trim.Split(" "c)(0))
-        Next
-        Assert.Equal({"ART0", "ART15"}, lines.ToArray())
     End Sub
 End Class

@@ -160,7 +160,7 @@ Namespace InvoiceEntry5
                             sx_Replace(Resources2.StringTable.GetString2(100106), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(txtRiferimento.Text))
                             ' Each record holds sixteen line slots, of which a page fills fifteen,
                             ' as the next page starts fifteen lines on. Slots past rowCount are
-                            ' skipped and keep whatever the record already held.
+                            ' blanked, so a line taken off the document is not read back.
                             For k = firstRow To firstRow + 14
                                 If Not (k > rowCount) Then
                                     ' lineNo restarts at 1 in every record, so the line field
@@ -186,6 +186,8 @@ Namespace InvoiceEntry5
                                     sx_Replace(Resources2.StringTable.GetString2(29806) & lineNo.ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(lineText & Space(164)))
                                     sx_PutDouble(Resources2.StringTable.GetString2(29994) & CStr(lineNo), _amounts(k))
                                     sx_Replace(Resources2.StringTable.GetString2(29026) & lineNo.ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Formatting.AmountFormatter.IntToText(_lineStatuses(k))))
+                                Else
+                                    sx_Replace(Resources2.StringTable.GetString2(29806) & (1 + (k - firstRow)).ToString(Resources2.StringTable.GetString2(498)), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Space(167 + 164)))
                                 End If
                             Next
                             sx_PutDouble(Resources2.StringTable.GetString2(94910), Val(Formatting.AmountFormatter.NormalizeDecimalText(txtTotSconto.Text)))
@@ -213,6 +215,12 @@ Namespace InvoiceEntry5
                             firstRow = firstRow + 15
                             pageNo = pageNo + 1
                         Loop Until firstRow > rowCount
+                        ' Records of pages the document no longer fills are deleted.
+                        sx_Skip(1)
+                        Do While Trim(sx_GetString(Resources2.StringTable.GetString2(59744))) & Mid(sx_GetString(Resources2.StringTable.GetString2(29676)), 7, 4) & Trim(sx_GetString(Resources2.StringTable.GetString2(29616))) = RegistrationNumber.ToString(Resources2.StringTable.GetString2(1580)) & docYear & Trim(docNumber)
+                            sx_Delete()
+                            sx_Skip(1)
+                        Loop
                     End If
                     ' The document areas are closed before the article table is opened.
                     sx_CloseAll()
