@@ -120,13 +120,15 @@ Namespace InvoiceEntry5
                             pnSTA = 99
                             Exit Sub
                         End If
+                        ' True while the current record holds this document's key.
+                        Dim onDocument = Function() Trim(sx_GetString(Resources2.StringTable.GetString2(59744))) & Mid(sx_GetString(Resources2.StringTable.GetString2(29676)), 7, 4) & Trim(sx_GetString(Resources2.StringTable.GetString2(29616))) = RegistrationNumber.ToString(Resources2.StringTable.GetString2(1580)) & docYear & Trim(docNumber)
                         Do
                             sx_Select(Data.BatchRunner.PrimaryCursor)
                             ' A later page is written on the document's next record, or on a new
                             ' record when the document has no more.
                             If pageNo > 1 Then
                                 sx_Skip(1)
-                                If Trim(sx_GetString(Resources2.StringTable.GetString2(59744))) & Mid(sx_GetString(Resources2.StringTable.GetString2(29676)), 7, 4) & Trim(sx_GetString(Resources2.StringTable.GetString2(29616))) <> RegistrationNumber.ToString(Resources2.StringTable.GetString2(1580)) & docYear & Trim(docNumber) Then sx_AppendBlank()
+                                If Not onDocument() Then sx_AppendBlank()
                             End If
                             sx_Replace(Resources2.StringTable.GetString2(29592), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(Resources2.StringTable.GetString2(94598)))
                             sx_Replace(Resources2.StringTable.GetString2(59744), 1024, ApolloFormatting.ByteConverter.ToDefaultBytes(RegistrationNumber.ToString(Resources2.StringTable.GetString2(1580))))
@@ -217,7 +219,7 @@ Namespace InvoiceEntry5
                         Loop Until firstRow > rowCount
                         ' Records of pages the document no longer fills are deleted.
                         sx_Skip(1)
-                        Do While Trim(sx_GetString(Resources2.StringTable.GetString2(59744))) & Mid(sx_GetString(Resources2.StringTable.GetString2(29676)), 7, 4) & Trim(sx_GetString(Resources2.StringTable.GetString2(29616))) = RegistrationNumber.ToString(Resources2.StringTable.GetString2(1580)) & docYear & Trim(docNumber)
+                        Do While onDocument()
                             sx_Delete()
                             sx_Skip(1)
                         Loop
